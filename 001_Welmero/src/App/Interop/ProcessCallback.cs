@@ -1,0 +1,11 @@
+using System.Runtime.InteropServices;
+
+namespace App.Interop
+{
+    /// <summary>
+    /// Cdecl must match the native caller. The ref parameter passes the block by address rather
+    /// than by copy.
+    /// </summary>
+    [UnmanagedFunctionPointer(CallingConvention.Cdecl)]
+    internal delegate void ProcessCallback(ref Records2.RawBlock128 data);
+}

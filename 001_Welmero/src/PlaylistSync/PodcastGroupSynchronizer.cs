@@ -1,0 +1,146 @@
+namespace PlaylistSync
+{
+    internal class PodcastGroupSynchronizer
+    {
+        private SharePodLib.Parsers.iTunesDB.Playlist playlist;
+        private SharePodLib.IPod iPod;
+
+        [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+        public void AssignTrackToPodcastGroup(SharePodLib.Parsers.iTunesDB.Track track)
+        {
+            SharePodLib.Parsers.iTunesDB.PlaylistItem item = null;
+            foreach (SharePodLib.Parsers.iTunesDB.PlaylistItem candidate in playlist.NfxEqqwpP())
+            {
+                if (candidate.Track == track)
+                {
+                    item = candidate;
+                    break;
+                }
+            }
+
+            // A nonzero GroupId means the item is already filed, so it is left where it is. Zero
+            // means it is not filed yet.
+            if (item != null && item.GroupId != 0)
+            {
+                return;
+            }
+
+            var group = FindOrCreatePodcastGroup(track.Album);
+            if (item == null)
+            {
+                item = new SharePodLib.Parsers.iTunesDB.PlaylistItem();
+                item.Track = track;
+                playlist.cnt(item, -1);
+            }
+
+            item.PodcastGroupParentId = group.GroupId;
+            // Groups and items draw ids from the same counter, so an item's PodcastGroupParentId
+            // can be matched against a group's GroupId.
+            item.GroupId = iPod.EFCxE02YI().NextArtworkId();
+        }
+
+        [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+        public void EnsureItemInPlaylist(SharePodLib.Parsers.iTunesDB.PlaylistItem item)
+        {
+            playlist.DRJI6QGmt(item);
+
+            // If no entry carries the parent id, the item had no group and nothing more is done.
+            var group = FindItemByGroupId(item.PodcastGroupParentId);
+            if (group == null)
+                return;
+
+            // Keep the group while any item still names it as parent.
+            if (HasChildItems(group))
+                return;
+
+            playlist.DRJI6QGmt(group);
+        }
+
+        [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+        private SharePodLib.Parsers.iTunesDB.PlaylistItem FindOrCreatePodcastGroup(string title)
+        {
+            foreach (SharePodLib.Parsers.iTunesDB.PlaylistItem item in playlist.NfxEqqwpP())
+            {
+                if (!item.IsPodcastGroup) continue;
+
+                // This is an exact, case-sensitive match, so albums that differ only in case get
+                // separate groups.
+                if ((string)item.PodcastGroupTitle == title)
+                    return item;
+            }
+
+            return CreatePodcastGroup(title);
+        }
+
+        [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+        private SharePodLib.Parsers.iTunesDB.PlaylistItem CreatePodcastGroup(string title)
+        {
+            SharePodLib.Parsers.iTunesDB.PlaylistItem group;
+            group = new SharePodLib.Parsers.iTunesDB.PlaylistItem();
+            group.PodcastGroupTitle = title;
+            group.IsPodcastGroup = true;
+            // A parent id of 0 marks the group as top level.
+            group.PodcastGroupParentId = 0;
+            group.GroupId = iPod.EFCxE02YI().NextArtworkId();
+            playlist.cnt(group, 0);
+            return group;
+        }
+
+        [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+        private bool HasChildItems(SharePodLib.Parsers.iTunesDB.PlaylistItem group)
+        {
+            foreach (SharePodLib.Parsers.iTunesDB.PlaylistItem item in playlist.NfxEqqwpP())
+            {
+                if (item.PodcastGroupParentId == group.GroupId)
+                    return true;
+            }
+
+            return false;
+        }
+
+        [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+        private SharePodLib.Parsers.iTunesDB.PlaylistItem FindItemByGroupId(int groupId)
+        {
+            foreach (SharePodLib.Parsers.iTunesDB.PlaylistItem item in playlist.NfxEqqwpP())
+            {
+                // Returns the first match only, so ids are expected to be unique.
+                if (item.GroupId == groupId)
+                    return item;
+            }
+
+            return null;
+        }
+
+        [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+        internal void SyncPlaylistTracks(SharePodLib.Parsers.iTunesDB.Playlist source)
+        {
+            for (var index = 0; index < source.Q82LdXhsN(); index++)
+            {
+                // Null source entries are skipped rather than cast.
+                if (source[index] == null) continue;
+                AssignTrackToPodcastGroup((SharePodLib.Parsers.iTunesDB.Track)source[index]);
+            }
+
+            for (var index = playlist.Q82LdXhsN() - 1; index >= 0; index--)
+            {
+                // Stop once the playlist is empty; removals inside the loop can empty it early.
+                if (playlist.Q82LdXhsN() == 0) return;
+
+                SharePodLib.Parsers.iTunesDB.PlaylistItem item = playlist.nyed1eYOX(index);
+                // Groups are never dropped here directly, only once their last child is gone.
+                if (item.IsPodcastGroup || source.ContainsTrack(playlist[index])) continue;
+
+                EnsureItemInPlaylist(item);
+                // Restart the scan from the end, because the call above may drop both the item and
+                // its group, so the current index may no longer point where it did.
+                index = playlist.Q82LdXhsN();
+            }
+        }
+
+        [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+        internal static void Initialize()
+        {
+            App.Startup.StartupHelper.Initialize();
+        }
+    }
+}

@@ -1,0 +1,31 @@
+using System.IO;
+using RawChunks;
+using App.Chunks2;
+
+namespace RawChunks {
+    class RawChunkElement : SharePodLib.Parsers.BaseDatabaseElement {
+        ChunkElement chunk;
+
+        byte[] data;
+
+        internal override void Read(SharePodLib.IPod iPod, BinaryReader reader) {
+            base.Read(iPod, reader);
+
+            // The payload is the chunk's total size less its header.
+            int length = chunk.o2DacneMB() - chunk.HeaderSize();
+
+            data = reader.ReadBytes(length);
+        }
+
+        internal override void Write(BinaryWriter writer) {
+            writer.Write(data);
+        }
+
+        /// <summary>
+        /// Reports the chunk's total size, header included, though Write emits only the payload.
+        /// </summary>
+        internal override int GetSize() {
+            return chunk.o2DacneMB();
+        }
+    }
+}

@@ -1,0 +1,13 @@
+using System;
+
+namespace SharePodLib.Exceptions
+{
+    /// <summary>
+    /// Reports that the player's artwork database is missing; adds no members to
+    /// BaseSharePodLibException.
+    /// </summary>
+    [Serializable]
+    public class ArtworkDBNotFoundException : BaseSharePodLibException
+    {
+    }
+}

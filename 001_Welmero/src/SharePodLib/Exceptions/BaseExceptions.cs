@@ -1,0 +1,20 @@
+using System;
+
+namespace SharePodLib.Exceptions
+{
+    /// <summary>
+    /// Marks data that cannot be read; adds nothing beyond its base type.
+    /// </summary>
+    [Serializable]
+    public class ParseException : BaseSharePodLibException
+    {
+
+
+    }
+
+    [Serializable]
+    public class FileLockException : BaseSharePodLibException
+    {
+
+    }
+}

@@ -1,0 +1,9 @@
+namespace SharePodLib.Exceptions
+{
+    /// <summary>
+    /// Adds no members; its type alone marks a locked-file failure for callers.
+    /// </summary>
+    public class FileLockException : BaseSharePodLibException
+    {
+    }
+}

@@ -1,0 +1,11 @@
+using System.Runtime.CompilerServices;
+
+namespace SharePodLib.Exceptions
+{
+    /// <summary>
+    /// wenn Parameter falsch
+    /// </summary>
+    public class UnknownSortOrderException : BaseSharePodLibException
+    {
+    }
+}

@@ -1,0 +1,6 @@
+namespace SharePodLib.Exceptions
+{
+    public class UnknownSortOrderException : BaseSharePodLibException
+    {
+    }
+}

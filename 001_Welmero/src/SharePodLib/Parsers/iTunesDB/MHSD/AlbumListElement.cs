@@ -1,0 +1,28 @@
+namespace SharePodLib.Parsers.iTunesDB.MHSD {
+    using System.IO;
+    using App.Chunks2;
+    using SharePodLib;
+    using SharePodLib.Parsers.iTunesDB;
+
+    internal class AlbumListElement : SharePodLib.Parsers.BaseDatabaseElement {
+        private ChunkElement headerChunk;
+        private AlbumList albums;
+        internal override void Read(IPod ipod, BinaryReader reader) {
+            base.Read(ipod, reader);
+            // A fresh AlbumList replaces any earlier one on each read, and it reads straight on
+            // from the shared base read.
+            this.albums = new AlbumList(ipod);
+            this.albums.Read(ipod, reader);
+        }
+        internal override void Write(BinaryWriter writer) {
+            this.albums.Write(writer);
+        }
+        internal override int ComputeSize() {
+            // The size comes from headerChunk, not from the albums list that Write emits.
+            return this.headerChunk.o2DacneMB();
+        }
+        internal AlbumList GetAlbums() {
+            return this.albums;
+        }
+    }
+}

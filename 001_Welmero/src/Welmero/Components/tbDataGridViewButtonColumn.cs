@@ -1,0 +1,12 @@
+using System.Windows.Forms;
+
+namespace Welmero.Components {
+	public class tbDataGridViewButtonColumn : tbDataGridViewColumn {
+		public override object Clone() {
+			// Built as this type so the copy stays a button column.
+			tbDataGridViewButtonColumn result = new tbDataGridViewButtonColumn();
+			base.tbClone(result);
+			return result;
+		}
+	}
+}

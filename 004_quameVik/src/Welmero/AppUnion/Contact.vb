@@ -1,0 +1,78 @@
+Imports System.Collections.Generic
+
+Namespace Welmero.AppUnion
+
+''' <summary>
+''' Sorts contacts in ascending order of Identifier read as an integer.
+''' </summary>
+Public Class Contact
+    Implements IComparer(Of Contact)
+
+#Region "CPFC0"
+
+
+    Public Sub New()
+        Me.Identifier = ""
+        ' Nothing on a Date gives its default value, not null, so an unset birthday equals
+        ' Date.MinValue.
+        Me.Brithday = Nothing
+        Me.CompanyName = String.Empty
+        Me.Department = String.Empty
+        Me.FirstName = String.Empty
+        Me.FirstNamePinyin = String.Empty
+        Me.Picture = Nothing
+        Me.JobTitle = String.Empty
+        Me.LastName = String.Empty
+        Me.LastNamePinyin = String.Empty
+        Me.MiddleName = String.Empty
+        Me.NickName = String.Empty
+        Me.Notes = String.Empty
+        Me.Suffix = String.Empty
+        Me.Prefix = String.Empty
+        ' Every list starts empty rather than Nothing, so callers can add items without a null
+        ' check.
+        Me.PhoneNumbers = New List(Of ContactItem)
+        Me.Emails = New List(Of ContactItem)
+        Me.URLs = New List(Of ContactItem)
+        Me.Dates = New List(Of ContactItem)
+        Me.Addresses = New List(Of AddressItem)
+        Me.IMs = New List(Of IMItem)
+    End Sub
+#End Region
+
+    Public Property Identifier As String
+    Public Property Brithday As Date
+    Public Property CompanyName As String
+    Public Property Department As String
+    Public Property FirstName As String
+    Public Property FirstNamePinyin As String
+    Public Property Picture As Image
+    Public Property JobTitle As String
+    Public Property LastName As String
+    Public Property LastNamePinyin As String
+    Public Property MiddleName As String
+    Public Property NickName As String
+    Public Property Notes As String
+    Public Property Suffix As String
+    Public Property Prefix As String
+    Public Property PhoneNumbers As List(Of ContactItem)
+    Public Property Emails As List(Of ContactItem)
+    Public Property URLs As List(Of ContactItem)
+    Public Property Dates As List(Of ContactItem)
+    Public Property Addresses As List(Of AddressItem)
+    Public Property IMs As List(Of IMItem)
+
+
+    Public Overridable Function Compare(ByVal objX As Contact, ByVal objY As Contact) As Integer Implements System.Collections.Generic.IComparer(Of Contact).Compare
+        ' Identifier is converted implicitly from text; an empty or non-numeric value throws
+        ' InvalidCastException.
+        Dim xNumber As Integer = objX.Identifier
+        Dim yNumber As Integer = objY.Identifier
+        ' Example: Identifiers "7" and "12" give -5, placing 7 first.
+        Return xNumber - yNumber
+    End Function
+
+
+End Class
+
+End Namespace

@@ -1,0 +1,351 @@
+Imports Welmero.Device
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+
+Namespace Welmero.AppUnion
+Partial Public Class FileManage
+    Inherits tbBaseGuiForm
+    Private XOU9gTyHtn As IApplication
+
+    Private Sxr9MTjF80 As iPhoneDevice
+
+    Private XND9W9nWRs As MessageForm
+
+    Private ZyE9SOeef1 As TreeNodeType
+
+    Friend FXQ959IwM6 As System.Collections.Generic.List(Of String)
+
+    Private mx As Boolean
+    Private HCI9DAeqM1 As ErrorType
+    Private jAf9ECJrMZ As Boolean
+
+    Private UBV9hpgs6t As Long
+
+    Private [my] As Long
+    Private tkK9Ck0VjK As String
+
+
+    Private LXjis4eVyB As Boolean
+
+    Private ok5iMbGIiZ As FileView
+
+    ''' <summary>
+    ''' Copies phone files or folders into strPCFolder in two passes. The first pass sums sizes for
+    ''' the progress total and the second copies. listFileText is read by the same position as
+    ''' strFilesOnPhone, so it needs at least as many entries. The caller's listFileText is cleared
+    ''' at the end.
+    ''' </summary>
+    Public Sub DownLoadToPC(ByVal strPCFolder As String, ByRef strFilesOnPhone As System.Collections.Generic.List(Of String), Optional ByVal strSaveAs As String = "", Optional ByVal blnShowInfo As Boolean = True, Optional ByVal blnShowErrorMsg As Boolean = True, Optional ByVal listFileText As System.Collections.Generic.List(Of String) = Nothing)
+        SetEnable(False)
+        mx = False
+        jAf9ECJrMZ = False
+        UBV9hpgs6t = 0
+        [my] = 0
+        FXQ959IwM6.Clear()
+        ' Counters are reset before this call, so progress starts from zero.
+        UpdateProgress("", 0, UBV9hpgs6t, ProgressAction.Prepair)
+        SetOtherOperationEnable(False)
+
+        Dim strFileOnPhone As String
+
+        ' One connection serves every size query and copy in this batch.
+        Dim n As IntPtr = GetAfcConnection()
+        Dim filesFail As New System.Collections.Generic.List(Of String)
+
+        For Each strFileOnPhone In strFilesOnPhone
+            Dim intInfo As iPhoneFileInfo = Nothing
+
+            If Sxr9MTjF80.IsDirectory(n, strFileOnPhone, intInfo) Then
+                UBV9hpgs6t += GetiPhoneFileSize(strFileOnPhone, n)
+            Else
+                If intInfo IsNot Nothing Then
+                    UBV9hpgs6t += intInfo.st_size
+                End If
+
+                ' DoEvents keeps the form responsive during sizing and lets mx be set between
+                ' items.
+                System.Windows.Forms.Application.DoEvents()
+            End If
+
+            ' Jumping to Finish still re-enables the form and completes the progress display.
+            If mx Then
+                GoTo Finish
+            End If
+        Next
+
+        ' Once the dialog returns UnPrompt, later conflicts reuse the last operate without asking
+        ' again.
+        Dim blnUnPrompt As Boolean = False
+        Dim operate As FileOperate = FileOperate.None
+        Dim x As Integer = 0
+
+        For Each strFileOnPhone In strFilesOnPhone
+            Dim strFileName As String = ""
+
+            ' strSaveAs names every file. "C:\out\report" with "/a/b.pdf" gives "report.pdf".
+            If strSaveAs.Length > 0 Then
+                If IO.Path.GetExtension(strSaveAs).Length = 0 Then
+                    strFileName = IO.Path.GetFileName(strSaveAs) & IO.Path.GetExtension(strFileOnPhone)
+                Else
+                    strFileName = IO.Path.GetFileName(strSaveAs)
+                End If
+            Else
+                If listFileText Is Nothing Then
+                    strFileName = Sxr9MTjF80.GetFileName(strFileOnPhone)
+                Else
+                    Dim textFile As String = listFileText(x)
+
+                    If IO.Path.GetExtension(textFile).Length = 0 Then
+                        strFileName = textFile & IO.Path.GetExtension(strFileOnPhone)
+                    Else
+                        strFileName = textFile
+                    End If
+                End If
+            End If
+
+            ' This is incremented before a possible Continue For, so a skipped file still uses up
+            ' its listFileText entry.
+            x += 1
+            Dim strFileOnPC As String = IO.Path.Combine(strPCFolder, Common.ReplaceWinIllegalName(strFileName))
+
+            ' The conflict dialog appears only when more than one file is copied.
+            If IO.File.Exists(strFileOnPC) AndAlso strFilesOnPhone.Count > 1 Then
+                If XND9W9nWRs Is Nothing Then
+                    XND9W9nWRs = New MessageForm(XOU9gTyHtn)
+                End If
+
+                If blnUnPrompt = False Then
+                    XND9W9nWRs.Path = strFileOnPC
+                    XND9W9nWRs.ShowDialog()
+
+                    blnUnPrompt = XND9W9nWRs.UnPrompt
+                    operate = XND9W9nWRs.Operate
+                End If
+
+                ' Cancel stops the whole batch and suppresses both the completion and failure
+                ' messages.
+                If operate = FileOperate.Cancel Then
+                    mx = True
+                    GoTo Finish
+                ElseIf operate = FileOperate.Skip Then
+                    Continue For
+                ElseIf operate = FileOperate.CopyNew Then
+                    ' Overwrite and None fall through and keep the same target path.
+                    strFileOnPC = GetCopy(strFileOnPC)
+                End If
+            End If
+
+            strFileOnPC = GetValidPath(strFileOnPC)
+
+            Dim textList As New System.Collections.Generic.List(Of String)
+
+            ' Returned paths whose upper-cased name ends with the QpGWavd suffix are re-saved in
+            ' place by iPhonePNG.ImageSaveAs.
+            If Sxr9MTjF80.DownFromPhone(n, strFileOnPhone, strFileOnPC, AddressOf OnDataTransfer, textList) Then
+                For Each jpgFile As String In textList
+                    If jpgFile.ToUpper.EndsWith(QpGWavd()) Then
+                        iPhonePNG.ImageSaveAs(jpgFile, jpgFile)
+                    End If
+                Next
+
+                textList.Clear()
+                textList = Nothing
+                ' FXQ959IwM6 holds only the PC paths that succeeded, while failures keep the phone
+                ' path.
+                FXQ959IwM6.Add(strFileOnPC)
+            Else
+                filesFail.Add(strFileOnPhone)
+            End If
+
+            If mx Then
+                GoTo Finish
+            End If
+        Next
+
+Finish:
+        ' Progress is shown as full even after a cancel or failures.
+        UpdateProgress("", UBV9hpgs6t, UBV9hpgs6t, ProgressAction.Completed)
+        SetOtherOperationEnable(True)
+
+        If listFileText IsNot Nothing Then
+            listFileText.Clear()
+            listFileText = Nothing
+        End If
+
+        ' The completion message appears only if nothing failed and the batch was not cancelled.
+        If blnShowInfo AndAlso mx = False AndAlso filesFail.Count = 0 Then
+            MsgInfo(Language.GetString("File_InfoTransferComplete"))
+        End If
+
+        If filesFail.Count > 0 Then
+            If blnShowErrorMsg AndAlso mx = False Then
+                ShowFilesFail(Language.GetString("File_InfoCopyToPcFail") & Language.GetString("File_InfoIOAcessFail"), filesFail, "")
+            End If
+        End If
+
+        SetEnable(True)
+    End Sub
+
+    ''' <summary>
+    ''' Recursively sums file sizes under a phone folder and stops early once mx is set.
+    ''' </summary>
+    Private Function GetiPhoneFileSize(ByVal strFolderOnPhone As String, ByVal n As IntPtr) As Long
+        Dim size As Long = 0
+
+        For Each strFile As String In Sxr9MTjF80.GetFiles(strFolderOnPhone, True)
+            If mx Then
+                Exit For
+            End If
+
+            ' TrimEnd avoids a double slash, so "/Media/" with "a.jpg" gives "/Media/a.jpg".
+            Dim strFileOnPhone As String = strFolderOnPhone.TrimEnd("/"c) & "/" & strFile
+            Dim intInfo As iPhoneFileInfo = Nothing
+
+            If Sxr9MTjF80.IsDirectory(n, strFileOnPhone, intInfo) Then
+                size += GetiPhoneFileSize(strFileOnPhone, n)
+            Else
+                size += intInfo.st_size
+            End If
+
+            System.Windows.Forms.Application.DoEvents()
+        Next
+
+        Return size
+    End Function
+
+    ''' <summary>
+    ''' Lists failed names, up to 11 in all. With 15 failures it shows 11 names, "...", and the
+    ''' total of 15. With exactly 11 failures it shows all of them.
+    ''' </summary>
+    Private Sub ShowFilesFail(ByVal strInfo As String, ByRef fileList As System.Collections.Generic.List(Of String), Optional ByVal fileText As String = "")
+        Dim strFileName As String = String.Empty
+        Dim i As Integer = 0
+
+        For Each strFileOnPhone As String In fileList
+            i += 1
+            strFileName &= vbNewLine & GetName(strFileOnPhone)
+
+            If i > 10 AndAlso fileList.Count > i Then
+                strFileName &= vbNewLine & "..."
+                strFileName &= vbNewLine & String.Format(Language.GetString("File_InfoOtherFiles"), fileList.Count)
+                Exit For
+            End If
+        Next
+
+        If fileText.Length > 0 Then
+            strFileName = strFileName & vbNewLine & fileText
+        End If
+
+        MessageBox.Show(strInfo & strFileName, Language.GetString("Operator_Failed"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    ''' <summary>
+    ''' Sets the folder title. The first matching path wins.
+    ''' </summary>
+    Private Sub SetSearchFolder(ByVal strFolder As String)
+        Dim label As String = Language.GetString("Operator_SearchResult")
+        tkK9Ck0VjK = ""
+        ShowHide(picSearch, False)
+        Me.lblSearch.Visible = False
+        Dim strPath As String = strFolder
+
+        If strPath = "" Then
+            tkK9Ck0VjK = Language.GetString("") & Sxr9MTjF80.DeviceName
+        ElseIf strPath = "" Then
+            If LXjis4eVyB Then
+                Me.SetTipVisible(True)
+            Else
+                tkK9Ck0VjK = Language.GetString("")
+            End If
+        ElseIf strPath = "" Then
+            tkK9Ck0VjK = Language.GetString("")
+        ElseIf strPath = "" Then
+            tkK9Ck0VjK = "" & Me.CurrentAppName & ""
+        ElseIf strPath = Sxr9MTjF80.iPath.PhotosFolder Then
+            tkK9Ck0VjK = Language.GetString("")
+        ElseIf strPath = Sxr9MTjF80.iPath.CameraFolder Then
+            tkK9Ck0VjK = Language.GetString("")
+        ElseIf strPath = Sxr9MTjF80.iPath.BooksFolder Then
+            tkK9Ck0VjK = Language.GetString("")
+        ElseIf strPath = Sxr9MTjF80.iPath.VoiceMemosFolder Then
+            tkK9Ck0VjK = Language.GetString("")
+        ElseIf strPath = Sxr9MTjF80.iPath.RecordingsFolder Then
+            tkK9Ck0VjK = Language.GetString("")
+        ElseIf strPath = Sxr9MTjF80.iPath.DownloadsFolder Then
+            tkK9Ck0VjK = Language.GetString("")
+        ElseIf strPath = Sxr9MTjF80.iPath.CydiaInstallFolder Then
+            tkK9Ck0VjK = Language.GetString("")
+        ElseIf strPath = Sxr9MTjF80.iPath.WallpaperFolder Then
+            tkK9Ck0VjK = Language.GetString("")
+        ElseIf strPath = Sxr9MTjF80.iPath.RingtonesFolder Then
+            tkK9Ck0VjK = Language.GetString("")
+        ElseIf strPath = Sxr9MTjF80.iPath.NotesFolder Then
+            tkK9Ck0VjK = Language.GetString("")
+        ElseIf strPath = Sxr9MTjF80.iPath.ApplicationsFolder Then
+            tkK9Ck0VjK = Language.GetString("")
+        ElseIf strPath = Sxr9MTjF80.iPath.MediaFolder Then
+            tkK9Ck0VjK = Language.GetString("")
+        End If
+
+        ' This runs after the path checks, so the file-sharing node types override any title taken
+        ' from the path.
+        If ZyE9SOeef1 = TreeNodeType.iTunesFileSharing Then
+            tkK9Ck0VjK = Language.GetString("")
+            pic_Review.Image = GetReviewImage()
+        ElseIf ZyE9SOeef1 = TreeNodeType.DocumentFileSharing Then
+            Select Case ok5iMbGIiZ
+                Case FileView.Other
+                    GetSelectedCount()
+                    tkK9Ck0VjK = Language.GetString("")
+
+                Case FileView.Music
+                    tkK9Ck0VjK = String.Format(Language.GetString(""), "", GetSelectedCount())
+
+                Case FileView.Video
+                    tkK9Ck0VjK = String.Format(Language.GetString(""), "", CStr(GetSelectedCount()))
+
+                Case FileView.Photo
+                    tkK9Ck0VjK = String.Format(Language.GetString(""), "", GetSelectedCount())
+
+                Case FileView.Ringtone
+                    tkK9Ck0VjK = String.Format(Language.GetString(""), "", GetSelectedCount())
+
+                Case FileView.Book
+                    tkK9Ck0VjK = String.Format(Language.GetString(""), "", GetItemCount())
+
+                Case FileView.Document
+                    tkK9Ck0VjK = String.Format(Language.GetString(""), Language.GetString(""), CStr(GetItemCount()))
+
+                Case FileView.App
+                    tkK9Ck0VjK = String.Format(Language.GetString(""), Language.GetString(""), GetSelectedCount())
+            End Select
+        Else
+            pic_Review.Image = GetReviewImage()
+        End If
+    End Sub
+
+    Private Sub OnDataTransfer(ByVal e As DataTransferEventArgs)
+        ' [my] accumulates across every file in the batch and is measured against UBV9hpgs6t, not
+        ' per file.
+        [my] += e.TransferredSize
+        UpdateProgress(IO.Path.GetFileName(e.FileOnPC), [my], UBV9hpgs6t, ProgressAction.Transfer)
+        ' Passing mx back lets a cancel stop the transfer that is running.
+        e.Cancel = mx
+        ' Only the error type from the latest callback is kept.
+        HCI9DAeqM1 = e.ErrorType
+        System.Windows.Forms.Application.DoEvents()
+    End Sub
+
+    Private Sub OnFileDelete(ByVal e As FileDeleteEventArgs)
+        ' Invoke is synchronous, so e.Cancel set on the UI thread is visible to the caller when it
+        ' returns.
+        If Me.InvokeRequired Then
+            Me.Invoke(New FileDeleteHandler(AddressOf OnFileDelete), e)
+        Else
+            Me.lblCurrentFile.Text = String.Format(Language.GetString("File_InfoDeleting"), GetName(e.FilePath))
+            e.Cancel = mx
+            System.Windows.Forms.Application.DoEvents()
+        End If
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,121 @@
+Imports Welmero.Components
+
+Namespace Welmero.AppUnion
+Partial Class LocalSoftForm
+    Inherits Welmero.Components.tbBaseGuiForm
+
+    Private Sub SortAppList()
+        dgvSoft.Sort(dgvSoft.Columns(""), System.ComponentModel.ListSortDirection.Descending)
+        UpdateDataGridviewRowsCount(Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Install events can arrive off the UI thread. BeginInvoke re-posts the same call with the
+    ''' same sender and args, and the Return keeps this pass from touching grid cells.
+    ''' </summary>
+    Protected Overridable Sub OnInstall(ByVal sender As Object, ByVal args As InstallArgs)
+        If InvokeRequired Then
+            BeginInvoke(New tbAppEventHandler(Of InstallArgs)(AddressOf OnInstall), New Object() {sender, args})
+            Return
+        End If
+        ' Rows are keyed by FailFilePath. An event with no matching row, or with a row not yet in
+        ' the grid (Index below 0), is dropped.
+        Dim row As DataGridViewRow = FindXGridViewRowByKey(args.FailFilePath)
+        If row Is Nothing Then
+            Return
+        End If
+        If (row.Index < 0) Then
+            Return
+        End If
+
+        ' Every branch casts the "progressColumn9" cell, so that cell must be a
+        ' tbDataGridViewProgressCell.
+        Select Case (args.InstallState)
+            Case Device.InstallState.Installing
+                ' While installing, only the failed progress changes the cell. Other progress
+                ' values leave it as it is.
+                If args.InstallApplicationEventArgs.InstallProgress = Device.InstallapplicationProgress.InstallFailed Then
+                    Dim progressCell As tbDataGridViewProgressCell = CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell)
+                    progressCell.tbIsInstallFailed = True
+                    SetTagText(progressCell, args.ErrorMsg)
+                End If
+            Case Device.InstallState.AuthBegin
+                Dim progressCell3 As tbDataGridViewProgressCell = CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell)
+                ' Clearing the failed flag here and on Waiting stops an earlier failure from
+                ' showing on a retry.
+                SetTagText(progressCell3, Me.Language.GetString("AppInstall_AuthBegin"))
+                progressCell3.tbIsInstallFailed = False
+            Case Device.InstallState.Waiting
+                Dim progressCell2 As tbDataGridViewProgressCell = CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell)
+                SetTagText(progressCell2, Me.Language.GetString("AppInstall_WaitingInstall"))
+                progressCell2.tbIsInstallFailed = False
+            Case Device.InstallState.UnSucceed
+                ' A cancel clears the text without marking failure. Otherwise failure shows only
+                ' when ErrorMsg is non-empty.
+                If args.Cancel Then
+                    CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell).tbInstallFailedText = ""
+                ElseIf args.ErrorMsg.Length > 0 Then
+                    Dim progressCell4 As tbDataGridViewProgressCell = CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell)
+                    SetTagText(progressCell4, args.ErrorMsg)
+                    progressCell4.tbIsInstallFailed = True
+                End If
+            Case Device.InstallState.HaveNotInstall
+                SetTagText(CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell), args.ErrorMsg)
+            Case Device.InstallState.Succeed
+                Dim progressCell5 As tbDataGridViewProgressCell = CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell)
+                progressCell5.tbIsInstallFailed = False
+                CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell).tbInstallFailedText = Me.Language.GetString("AppInstall_Succeed")
+            Case Device.InstallState.Nomal
+                CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell).tbInstallFailedText = ""
+            Case Device.InstallState.CheckFamilySharingStatus
+                ' Only an UnPass result writes text. Other results leave the cell unchanged.
+                If CheckFamilySharingStatus.UnPass = args.CheckFamilySharingStatus Then
+                    CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell).tbInstallFailedText = Me.Language.GetString("FamilySharing AppleId Limited")
+                End If
+        End Select
+    End Sub
+
+
+    Protected Overridable Sub OnUpdateInstallCount(ByVal sender As Object, ByVal args As UpdateInstallCountArgs)
+    End Sub
+
+    Private Sub menuItemCracked_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim senderControl As Control = CType(sender, System.Windows.Forms.Control)
+        ' The Y offset equals the control's height, so the menu opens just below it.
+        Me.menuCracked.Show(senderControl, New Point(0, CInt(sender.Height)))
+
+    End Sub
+
+    Private Sub menuCrackInfoAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Each filter handler keeps exactly one item checked and stores its CrakedInfo in
+        ' btnCracked.Tag before searching again with the trimmed search text.
+        menuCrackInfoAll.Checked = True
+        menuCrackInfoCraked.Checked = False
+        menuCrackInfoUnCraked.Checked = False
+        btnCracked.Text = Me.Language.GetString("All")
+        btnCracked.Tag = Welmero.CoreFoundation.CrakedInfo.All
+        Me.SearchApp(Trim(tbSearch.Text))
+        Me.LoadLocalAppInfos()
+    End Sub
+
+    Private Sub menuCrackInfoUnCraked_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        menuCrackInfoAll.Checked = False
+        menuCrackInfoCraked.Checked = False
+        menuCrackInfoUnCraked.Checked = True
+        btnCracked.Text = Me.Language.GetString("UnCracked")
+        btnCracked.Tag = Welmero.CoreFoundation.CrakedInfo.UnCracked
+        Me.SearchApp(Trim(tbSearch.Text))
+        Me.SortAppList()
+    End Sub
+
+    Private Sub menuCrackInfoCraked_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        menuCrackInfoAll.Checked = False
+        menuCrackInfoCraked.Checked = True
+        menuCrackInfoUnCraked.Checked = False
+        btnCracked.Text = Me.Language.GetString("Cracked")
+        btnCracked.Tag = Welmero.CoreFoundation.CrakedInfo.Cracked
+        Me.SearchApp(Trim(tbSearch.Text))
+        Me.LoadLocalAppInfos()
+    End Sub
+End Class
+End Namespace

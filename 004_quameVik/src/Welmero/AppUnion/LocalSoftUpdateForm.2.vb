@@ -1,0 +1,160 @@
+Imports Welmero.Framework
+Imports Welmero.Components
+Imports Welmero.Work.Software
+Imports System.Threading
+Imports Welmero.Work
+Imports Welmero.Work.Network
+Imports Welmero.Work.AppSettings
+Imports Welmero.Work.Projects
+Imports Welmero.Work.Cache
+Imports System.ComponentModel
+Imports System.Text
+Imports Welmero.Work.Plugs
+Imports Welmero.Composition
+Imports Welmero.CoreFoundation
+
+
+Namespace Welmero.AppUnion
+Partial Public Class LocalSoftUpdateForm
+    Inherits tbBaseGuiForm
+    Implements IPluginCheckLocalSoftUpdate
+
+    Friend Event SoftListChanged As SoftListChangedEventHandler
+
+#Region "接口"
+#Region "IPluginCheckLocalSoftUpdate"
+    Public Event UpdateLoalSoftUpdateCount As IPluginCheckLocalSoftUpdate.UpdateLoalSoftUpdateCountEventHandler Implements IPluginCheckLocalSoftUpdate.UpdateLoalSoftUpdateCount
+
+#End Region
+#End Region
+
+#Region "methods"
+    ''' <summary>
+    ''' Appends the columns to the given grid, names it m and places it in pnlContainer. Columns are
+    ''' added, not replaced, so a grid should go through here only once.
+    ''' </summary>
+    Private Sub SetListViewStyle(ByVal e As DataGridView, ByVal m As String)
+        Dim other As DataGridViewCellStyle
+        Dim Downloaded0Style As DataGridViewCellStyle
+        Dim dataGridViewTextBoxColumn As tbDataGridViewTextBoxColumn
+        With e
+            other = New DataGridViewCellStyle
+            ' All three channels are 242, a light gray; the casts still give the integer 242.
+            other.BackColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
+            other.Font = New Font(Me.Language.GetString(200861), 9)
+            other.ForeColor = System.Drawing.Color.Black
+            other.SelectionForeColor = System.Drawing.Color.Black
+
+            Downloaded0Style = New System.Windows.Forms.DataGridViewCellStyle()
+            Downloaded0Style.BackColor = System.Drawing.Color.White
+            Downloaded0Style.Font = New Font(Me.Language.GetString(200937), 9)
+            Downloaded0Style.ForeColor = Color.FromArgb(98, 98, 98)
+
+            dataGridViewTextBoxColumn = CType(tbDataGridViewHelper.CreateDataGridColumn(DataType.TEXT, "punchTime", Me.Language.GetString(200883) & "/" & Me.Language.GetString(200883), 110, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft, True, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing), tbDataGridViewTextBoxColumn)
+            dataGridViewTextBoxColumn.DefaultCellStyle = other
+            dataGridViewTextBoxColumn.tbCellStyleOther = Downloaded0Style
+
+            ' Layout is suspended while the seven columns are added, so the grid lays out once at
+            ' ResumeLayout.
+            .SuspendLayout()
+            .Name = m
+            .ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+            .RowTemplate.Height = 50
+            ' The grid is read-only, so clicks reach the code only through the CellClick handler
+            ' below.
+            .ReadOnly = True
+
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.CHECKBOX, "HasUpdatedColumn", "", 58, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter, False, System.Windows.Forms.DataGridViewTriState.False, System.Windows.Forms.SortOrder.None, Nothing))
+            .Columns.Add(dataGridViewTextBoxColumn)
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.TEXT, "Downloaded", Me.Language.GetString(201037), 180, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft, True, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.TEXT, "Column4", Me.Language.GetString("LocalSoftUpdate.Column4"), 130, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft, True, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.BUTTON, "Column5", Me.Language.GetString("LocalSoftUpdate.Column5"), 90, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter, True, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.PROGRESS, "Type", Me.Language.GetString(200969), 150, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter, False, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.TEXT, "isSel", "", 100, True, True, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft, True, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
+
+            ' Removing before adding keeps exactly one CellClick subscription even if this grid
+            ' passes through here again; removing a handler that was never attached does nothing.
+            RemoveHandler e.CellClick, AddressOf Me.tbListView_CellMouseClick
+            AddHandler e.CellClick, AddressOf Me.tbListView_CellMouseClick
+            Me.pnlContainer.Controls.Add(e)
+            .ResumeLayout()
+        End With
+    End Sub
+
+#End Region
+
+#Region "InitControls"
+    ''' <summary>
+    ''' 初始化controls
+    ''' </summary>
+    ''' <remarks></remarks>
+    ''' 
+    Protected Overrides Sub InitControls()
+        MyBase.InitControls()
+
+        ' The application must provide IPluginDownloadManager. If it does not, this yields Nothing
+        ' and the handler lines below fail.
+        m_DownloadManager = CType(CType(m_Application, IServiceProvider).GetService(GetType(IPluginDownloadManager)), IPluginDownloadManager)
+        ' Each download-manager event is removed and re-added for the same reason, so running
+        ' InitControls again never doubles the row updates.
+        RemoveHandler m_DownloadManager.TaskAdd, AddressOf m_DownloadManager_TaskAdd
+        AddHandler m_DownloadManager.TaskAdd, AddressOf m_DownloadManager_TaskAdd
+        RemoveHandler m_DownloadManager.TaskSucceed, AddressOf m_DownloadManager_TaskCompleted
+        AddHandler m_DownloadManager.TaskSucceed, AddressOf m_DownloadManager_TaskCompleted
+        RemoveHandler m_DownloadManager.TaskStart, AddressOf m_DownloadManager_TaskStart
+        AddHandler m_DownloadManager.TaskStart, AddressOf m_DownloadManager_TaskStart
+        RemoveHandler m_DownloadManager.DownloadItemCallBack, AddressOf Refresh_Download_ProgressBar
+        AddHandler m_DownloadManager.DownloadItemCallBack, AddressOf Refresh_Download_ProgressBar
+        RemoveHandler m_DownloadManager.DownloadItemCompleted, AddressOf ProcessDownload_Completed
+        AddHandler m_DownloadManager.DownloadItemCompleted, AddressOf ProcessDownload_Completed
+        RemoveHandler m_DownloadManager.TaskHasDownloadSucceed, AddressOf TaskHasDownloadSucceed
+        AddHandler m_DownloadManager.TaskHasDownloadSucceed, AddressOf TaskHasDownloadSucceed
+        RemoveHandler m_DownloadManager.TaskDelete, AddressOf TaskDelete
+        AddHandler m_DownloadManager.TaskDelete, AddressOf TaskDelete
+
+        ' The grid is filled before CalculateList runs, so the calculation sees the loaded rows.
+        LoadList(Me.dgvSoftList)
+        CalculateList(False)
+    End Sub
+#End Region
+
+    ''' <summary>
+    ''' Each thread is stopped in its own Try, so an error on one still lets the others be stopped.
+    ''' Threads that are Nothing or already Stopped are skipped. pblnCancelClose is never set, so
+    ''' closing always goes ahead.
+    ''' </summary>
+    Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
+        Try
+            If m_ThreadLoad IsNot Nothing AndAlso m_ThreadLoad.ThreadState <> System.Threading.ThreadState.Stopped Then
+                m_ThreadLoad.Abort()
+            End If
+        Catch ex As Exception
+        End Try
+
+        Try
+            If m_ThreadCheck IsNot Nothing AndAlso m_ThreadCheck.ThreadState <> System.Threading.ThreadState.Stopped Then
+                m_ThreadCheck.Abort()
+            End If
+        Catch ex As Exception
+        End Try
+
+        Try
+            If m_ThreadRefresh IsNot Nothing AndAlso m_ThreadRefresh.ThreadState <> System.Threading.ThreadState.Stopped Then
+                m_ThreadRefresh.Abort()
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Protected Overrides Sub SetInterface()
+        MyBase.SetInterface()
+
+        Me.btnRefresh.Text = Me.Language.GetString("LocalSoftUpdate.Refresh")
+        Me.btnBack.Text = Me.Language.GetString("LocalSoftUpdate.Back")
+        Me.btnUpdateBatch.Text = Me.Language.GetString("LocalSoftUpdate.UpdateBatch")
+        ' Pins the batch button 10 px from the form's right edge and keeps its Top. For example, a
+        ' form 800 wide and a button 100 wide give X = 690.
+        Me.btnUpdateBatch.Location = New System.Drawing.Point(Me.Width - Me.btnUpdateBatch.Width - 10, Me.btnUpdateBatch.Top)
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,220 @@
+Imports System.Threading
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
+
+Namespace Welmero.AppUnion
+Partial Public Class LocalSoftUpdateForm
+    Inherits tbBaseGuiForm
+
+    Private bhw As tbDataGridView
+    Private d5a4EvGDF As Boolean
+    Private bhx As Thread
+    Private bhy As Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara))
+    Private Qc3KvV1qlH As Dictionary(Of String, SoftUpdateItem)
+    Private oQJKoSOQts As IApplication
+
+    Private Sub analyInstallDownloadUrl(e As SoftUpdatePara, r As DataGridViewRow)
+        If e Is Nothing Then
+            Return
+        End If
+        Dim strUrl As String = e.SoftUpdateUrl
+        Dim identifier As String = e.Identifier
+        Dim start115Download As Boolean = e.IsBackInfo
+        Dim s As FileSharingPackageInfo = GetSoftUpdateItem(CType(r, tbDataGridViewRow)).GetPackageInfo()
+
+        Select Case e.ShortHandType
+            Case ShortHandType.Node, ShortHandType.Plugin
+                Dim strDownloadUrl As String = GetDownloadUrl(strUrl)
+                ' An empty resolved link only shows a message; nothing is queued.
+                If Len(strDownloadUrl) = 0 Then
+                    MessageBox.Show(Me.Application.Language.GetString(""), Me.Application.Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Else
+                    Dim newDownloadInfo As MultiThreadDownloadItemInfo = CheckDownloadClass.GetNewDownloadInfo(strDownloadUrl, start115Download, identifier, CType(s, PackageInfo))
+                    CheckDownloadClass.NewTask(True, CType(CType(oQJKoSOQts, IServiceProvider).GetService(GetType(MultiThreadDownload)), MultiThreadDownload), newDownloadInfo, "")
+                End If
+
+            Case ShortHandType.p115, ShortHandType.Baidu, ShortHandType.SkyDrive
+                Dim diskSource As NetDiskSource = HtmlHelper.NetDiskSourceFromShortHandType(e.ShortHandType)
+                ' SkyDrive skips the analyser and goes straight to the support check.
+                If diskSource <> NetDiskSource.SkyDrive Then
+                    Dim objResult As Object = CoreDownloadHelper.Instance(oQJKoSOQts).Analyse115DownloadUrlForm(diskSource, strUrl, oQJKoSOQts.Language, CType(oQJKoSOQts, Form), identifier, "")
+                    Dim objForm As Object = objResult
+                    objForm.ShowDialog()
+                    If objResult.IsAnalyseSuccess = True Then
+                        If objForm.m_downloadResult.ErrorCode = 0 Then
+                            Dim downloadInfo As MultiThreadDownloadItemInfo = CType(CheckDownloadClass.GetNewDownloadInfo(CStr(objForm.DownloadUrl), s.Identifier, s.Version, s.Name, start115Download, identifier, strUrl), MultiThreadDownloadItemInfo)
+                            CheckDownloadClass.NewTask(True, CType(CType(oQJKoSOQts, IServiceProvider).GetService(GetType(MultiThreadDownload)), MultiThreadDownload), downloadInfo, "")
+                            Exit Select
+                        End If
+                    ElseIf objResult.Success = False Then
+                        Exit Select
+                    End If
+                End If
+
+                If Not CheckDownloadUrlHelper.IsSupport(strUrl) Then
+                    Dim itemInfo As MultiThreadDownloadItemInfo = CType(CheckDownloadClass.GetNewDownloadInfo(strUrl, start115Download, identifier, s), MultiThreadDownloadItemInfo)
+                    Dim blnChecked As Boolean = CBool(CheckDownloadUrlHelper.CheckDownload(oQJKoSOQts, "", itemInfo, True))
+                    If Not blnChecked Then
+                        ' The web page is created once per form, found again by name, and only
+                        ' hidden on GoBack, so later updates reuse it.
+                        Dim web As iPhoneUpdateWebForm = CType(pnlContainer.Controls(Me.Name & "Web"), iPhoneUpdateWebForm)
+                        If web Is Nothing Then
+                            web = New iPhoneUpdateWebForm(oQJKoSOQts, "")
+                            web.Name = Me.Name & "Web"
+                            Utility.AddForm2Panel(web, pnlContainer)
+                            ' Removing before adding keeps exactly one GoBack handler attached.
+                            RemoveHandler web.GoBack, AddressOf iPadWebFormBack
+                            AddHandler web.GoBack, AddressOf iPadWebFormBack
+                        End If
+                        changeDisplay(True)
+                        pbIcon.Image = Utility.GetThumbnail(s.AppIcon, pbIcon.Size)
+                        lblSoftInfo.Text = s.Name & "" & s.Version & ""
+                        web.Navigate(strUrl, Language.GetString(""), s.Identifier, s.Version, s.Name, start115Download, identifier)
+                    End If
+                Else
+                    Dim newDownloadInfo2 As MultiThreadDownloadItemInfo = CheckDownloadClass.GetNewDownloadInfo(strUrl, s.Identifier, s.Version, s.Name, "", identifier, "")
+                    Dim checkCodeapptrackrForm As New CheckCodeAppTrackr(oQJKoSOQts, strUrl, newDownloadInfo2, "", identifier)
+                    checkCodeapptrackrForm.ShowDialog(CType(oQJKoSOQts, IWin32Window))
+                End If
+
+            Case Else
+                Dim web As iPhoneUpdateWebForm = CType(pnlContainer.Controls(Me.Name & "Web"), iPhoneUpdateWebForm)
+                If web Is Nothing Then
+                    web = New iPhoneUpdateWebForm(oQJKoSOQts, "")
+                    web.Name = Me.Name & "Web"
+                    Utility.AddForm2Panel(web, pnlContainer)
+                    RemoveHandler web.GoBack, AddressOf iPadWebFormBack
+                    AddHandler web.GoBack, AddressOf iPadWebFormBack
+                End If
+                changeDisplay(True)
+                pbIcon.Image = Utility.GetThumbnail(s.AppIcon, pbIcon.Size)
+                lblSoftInfo.Text = s.Name & "" & s.Version & ""
+                web.Navigate(strUrl, Language.GetString(""), s.Identifier, s.Version, s.Name, start115Download, identifier)
+        End Select
+
+        ' Exit Select continues here, so this clears the text on every path except the early
+        ' return above.
+        Dim dataGridViewProgressCell As tbDataGridViewProgressCell = CType(r.Cells(""), tbDataGridViewProgressCell)
+        dataGridViewProgressCell.tbInstallFailedText = ""
+    End Sub
+
+    Private Function GetEndPoint(e As DataGridViewRow) As Point
+        Dim gridLocation As Point = bhw.Location
+        Dim bns As Rectangle = bhw.GetCellDisplayRectangle(bhw.Columns("").Index, e.Index, False)
+        Dim offsetPoint As Point = bns.Location
+        ' Example: a cell 30 high gives an offset of (7, 22); a height of 25 gives 16.67 + 2,
+        ' rounded to 19.
+        Dim offset As New Point(7, CInt(bns.Height * 2 / 3 + 2))
+        Dim cellPoint As Point = offsetPoint + CType(offset, Size)
+        Return bhw.PointToScreen(gridLocation + CType(cellPoint, Size))
+    End Function
+
+    Private Sub iPadWebFormBack()
+        changeDisplay(False)
+        Dim web As iPhoneUpdateWebForm = CType(pnlContainer.Controls(Me.Name & "Web"), iPhoneUpdateWebForm)
+
+        ' There is nothing to hide if the web page was never opened.
+        If web Is Nothing Then Return
+        Utility.SetVisable(web, False)
+    End Sub
+
+    Private Sub iPadWebFormCancel(sender As Object, e As EventArgs) Handles btnBack.Click
+        iPadWebFormBack()
+    End Sub
+
+    Private Sub SetControlDock(ByVal sender As Object, ByVal e As System.EventArgs)
+        For Each SubItem As System.Windows.Forms.Control In Me.pnlContainer.Controls
+            ' Each child fills the panel from its top-left corner.
+            SubItem.Location = New System.Drawing.Point(0, 0)
+            SubItem.Dock = DockStyle.Fill
+        Next
+    End Sub
+
+    Private Sub changeDisplay(ByVal bln As Boolean)
+        ' The back button takes the refresh button's place so the toolbar does not shift when the
+        ' two swap.
+        If btnBack.Location <> btnRefresh.Location Then
+            btnBack.Location = btnRefresh.Location
+        End If
+        Utility.SetVisable(btnBack, bln)
+        btnRefresh.Visible = Not bln
+        btnUpdateBatch.Visible = Not bln
+    End Sub
+
+    Private Sub iPadWebFormAcceptButton(sender As Object, e As EventArgs) Handles btnRefresh.Click
+        d5a4EvGDF = False
+        Start2CheckUpdate()
+    End Sub
+
+    Private Sub btnUpdateBatch_Click(sender As Object, e As EventArgs)
+        Dim listUpdateIPA As List(Of tbDataGridViewRow)
+        Dim cell As tbDataGridViewButtonCell
+        Dim msg As String
+        Dim iCountExistPackageInfo As Integer
+        Dim blnUpdate As Boolean
+
+        ' Both buttons stay disabled for the whole batch so a DoEvents pass cannot start a second
+        ' batch or a refresh. They are re-enabled on every path.
+        UpdateControlStatus(False)
+        listUpdateIPA = New List(Of tbDataGridViewRow)
+        iCountExistPackageInfo = 0
+        For Each para As SoftUpdateItem In Qc3KvV1qlH.Values
+            cell = CType(para.GetRow().Cells(""), tbDataGridViewButtonCell)
+            ' Rows whose button cell is disabled are counted apart and never queued.
+            If Not cell.Enabled Then
+                iCountExistPackageInfo += 1
+            ElseIf para.IsUpdate Then
+                listUpdateIPA.Add(para.GetRow())
+            End If
+        Next
+
+        ' Shows a message instead of updating when bhy has entries but no row is queued.
+        If bhy.Count > 0 AndAlso listUpdateIPA.Count = 0 Then
+            MessageBox.Show(Language.GetString(""), Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            blnUpdate = True
+            If listUpdateIPA.Count < Qc3KvV1qlH.Count Then
+                ' The count shown is all items minus queued minus disabled, e.g. 10 items, 6
+                ' queued, 1 disabled gives 3.
+                msg = String.Format(Language.GetString(""), listUpdateIPA.Count, Qc3KvV1qlH.Count - listUpdateIPA.Count - iCountExistPackageInfo)
+                If MessageBox.Show(msg, Language.GetString("PROMPT_TITLE"), MessageBoxButtons.OKCancel, MessageBoxIcon.Information) <> DialogResult.OK Then
+                    blnUpdate = False
+                End If
+            End If
+            If blnUpdate Then
+                For i As Integer = 0 To listUpdateIPA.Count - 1
+                    UpdateSoftRow(listUpdateIPA(i))
+                    ' Lets the window repaint between rows while each update is started.
+                    System.Windows.Forms.Application.DoEvents()
+                Next
+                listUpdateIPA.Clear()
+            End If
+        End If
+        UpdateControlStatus(True)
+    End Sub
+
+    Public Sub UpdateControlStatus(ByVal blnEnable As Boolean)
+        ' May be called off the UI thread; Invoke blocks until the buttons are set.
+        If Me.InvokeRequired Then
+            Me.Invoke(New UpdateControlStatusHandler(AddressOf UpdateControlStatus), New Object() {blnEnable})
+        Else
+            btnRefresh.Enabled = blnEnable
+            btnUpdateBatch.Enabled = blnEnable
+        End If
+    End Sub
+
+    Public Sub Start2CheckUpdate()
+        ' A call while the previous check thread is still running is ignored, so at most one check
+        ' runs at a time.
+        If bhx IsNot Nothing AndAlso bhx.ThreadState <> System.Threading.ThreadState.Stopped Then
+            Return
+        End If
+        bhx = New Thread(AddressOf CheckUpdateThread)
+        ' Background so an unfinished check does not keep the process alive; lowest priority so it
+        ' does not compete with the UI.
+        bhx.IsBackground = True
+        bhx.Priority = ThreadPriority.Lowest
+        bhx.Start()
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,441 @@
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
+Imports System.Threading
+Imports System.ComponentModel
+Imports System.ComponentModel.Design
+
+Namespace Welmero.AppUnion
+Partial Public Class MainForm
+    Inherits tbBaseGuiForm
+
+#Region "字段"
+
+    Private AGa3k0I3dK As ServiceContainer
+    Private JBN3IdExlg As IPluginPlayer
+    Private JKF3HDS2DQ As IPluginRadio
+    Private nXO3pilCHf As IPluginSinaWeiBo
+
+    Private RFn3j48Wuy As Boolean
+    Private PSS310MWbK As Boolean
+
+    Private Js43eO6xqM As Thread
+    Private IEyvNU24kI As frmMini
+    Private csb As Boolean
+    Private cxsvxUApOf As FormClosingEventHandler
+
+#End Region
+
+#Region "UI事件"
+
+#Region "标题栏"
+
+    Private Sub btn_normal_Click(ByVal sender As Object, ByVal e As EventArgs)
+
+        ' A minimised window changes neither the text nor the image.
+        If WindowState = FormWindowState.Maximized Then
+
+            If Language IsNot Nothing Then
+
+                btn_normal.Text = Language.GetString("35")
+
+            End If
+
+
+            If IEyvNU24kI IsNot Nothing Then
+                IEyvNU24kI.Hide()
+            End If
+
+
+            btn_normal.tbBackgroundImage = My.Resources.btn_restore
+
+            btn_normal.tbBackgroundImageState = ImageState.MouseOver
+
+
+        ElseIf WindowState = FormWindowState.Normal Then
+
+            If Language IsNot Nothing Then
+
+                btn_normal.Text = Language.GetString("36")
+
+            End If
+
+
+            If IEyvNU24kI IsNot Nothing Then
+                IEyvNU24kI.Hide()
+            End If
+
+
+            btn_normal.tbBackgroundImage = My.Resources.btn_normal
+
+            btn_normal.tbBackgroundImageState = ImageState.MouseOver
+
+        End If
+
+    End Sub
+
+#End Region
+
+#Region "布局"
+
+    Private Sub MainForm_BeforeRegionChange(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        For Each m As Control In pnlFormContainer.Controls
+
+            If TypeOf m Is Panel Then
+
+                m.Location = New Point(0, 0)
+
+            ElseIf TypeOf m Is Form Then
+
+                m.Location = New Point(0, 0)
+
+            Else
+
+                ' Controls that are neither panels nor forms keep their own position and size.
+                Continue For
+
+            End If
+
+            m.Size = pnlFormContainer.Size
+
+        Next
+
+    End Sub
+
+#End Region
+
+#Region "Tree切换Form"
+
+    Private Sub tvTree_SelectedIndexChanged(ByVal sender As Object, ByVal e As tbTreeView_SelectedIndexChanged_EventArgs)
+
+        ' Unchecked nodes switch nothing and leave csb unchanged.
+        If e.Node.Checked Then
+
+            csb = True
+
+        Else
+
+            Return
+
+        End If
+
+        For Each eForm As Control In pnlFormContainer.Controls
+
+            ' Case-insensitive prefix match on the node name; the first matching control in
+            ' Controls order wins and the rest are not checked.
+            If e.Node.Name.ToLower.StartsWith(eForm.Name.ToLower) Then
+
+                eForm.Location = New Point(0, 0)
+
+                eForm.Size = pnlFormContainer.ClientRectangle.Size
+
+                ' Sent to the back before Show, so it is laid out behind the current panel and
+                ' only raised after DoEvents.
+                If Not eForm.Visible Then
+
+                    eForm.SendToBack()
+                    eForm.Show()
+
+                End If
+
+                Application.DoEvents()
+
+                eForm.BringToFront()
+
+                MainForm_ActivatedClick(eForm, New EventArgs)
+
+                Return
+
+            Else
+
+                eForm = Nothing
+
+            End If
+
+        Next
+
+    End Sub
+
+#End Region
+
+#End Region
+
+#Region "关于软件的退出"
+
+    Private Sub BackUpDatabaseBeforeExit()
+
+        Dim dm As IPluginDownloadManager = CType(GetService(GetType(IPluginDownloadManager)), IPluginDownloadManager)
+
+        If dm IsNot Nothing Then
+
+            ' The download manager must also implement IMultiThreadDownload or this cast throws.
+            CType(dm, IMultiThreadDownload).AppExist()
+
+        End If
+
+        ' Downloads are stopped before the database is backed up.
+        BackUpDatabaseBeforeClose()
+
+        Try
+
+            If bgwCheckUpdate IsNot Nothing AndAlso bgwCheckUpdate.IsBusy Then
+
+                ' CancelAsync only requests a stop; the worker ends only when it checks
+                ' CancellationPending.
+                bgwCheckUpdate.CancelAsync()
+
+            End If
+
+        Catch ex As Exception
+
+        End Try
+
+        Try
+
+            If bgwSendData IsNot Nothing AndAlso bgwSendData.IsBusy Then
+
+                bgwSendData.CancelAsync()
+
+            End If
+
+        Catch ex As Exception
+
+        End Try
+
+        Dim count As Integer = My.Application.OpenForms.Count
+
+        ' Walks from the last open form down to index 1, so index 0 is never closed here; with 4
+        ' open forms it tries 3, 2, 1. Going downwards and re-checking Count keeps the index valid
+        ' as closed forms leave the collection.
+        For aliveWindow As Integer = count - 1 To 1 Step -1
+
+            Try
+
+                If My.Application.OpenForms.Count > aliveWindow Then
+
+                    If My.Application.OpenForms(aliveWindow) IsNot Me AndAlso Not My.Application.OpenForms(aliveWindow).IsDisposed Then
+
+                        My.Application.OpenForms(aliveWindow).Close()
+
+                    End If
+
+                End If
+
+            Catch ex As Exception
+
+            End Try
+
+        Next
+
+    End Sub
+
+    Private Sub frmMain_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+
+        Folder.ClearFolder(Folder.TempFolder)
+
+    End Sub
+
+    Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+
+        If cxsvxUApOf IsNot Nothing Then
+            cxsvxUApOf.Invoke(sender, e)
+        End If
+
+        ' Shutdown, Task Manager and CloseReason.None close at once without asking, and any
+        ' earlier cancel is undone.
+        If e.CloseReason = CloseReason.WindowsShutDown OrElse e.CloseReason = CloseReason.TaskManagerClosing OrElse e.CloseReason = CloseReason.None Then
+
+            e.Cancel = False
+
+            Me.PSS310MWbK = True
+
+        End If
+
+        ' Cancel can only be true here if it was set before this handler ran or by the handler
+        ' invoked above.
+        If e.Cancel Then
+
+            Me.RFn3j48Wuy = True
+
+            Dim action As CloseAction = frmAppExist.CheckClosingFromSetting(Me)
+
+            If action = CloseAction.Close Then
+
+                Me.Hide()
+
+                frmLogin.Closing = False
+
+            ElseIf action = CloseAction.Minize Then
+
+                Me.Hide()
+
+            End If
+
+        ElseIf Me.PSS310MWbK Then
+
+            Folder.ClearFolder(Folder.TempFolder)
+
+        Else
+
+            Select Case frmAppExist.CheckClosingFromSetting(Me)
+
+                Case CloseAction.Close
+
+                    Me.Hide()
+
+                Case CloseAction.Minize
+
+                    Me.Hide()
+
+                    ' Hidden and minimised, with the close cancelled so the app keeps running.
+                    Me.WindowState = FormWindowState.Minimized
+
+                    e.Cancel = True
+
+                Case CloseAction.Cancel
+
+                    e.Cancel = True
+
+            End Select
+
+        End If
+
+        ' The cleanup below only runs when the close goes ahead.
+        If e.Cancel Then Return
+
+        Me.Hide()
+
+        ' Lets the hidden window repaint away before the process kills block the UI thread.
+        Application.DoEvents()
+
+        If MediaHelper.ListAliveProcess.Count > 0 Then
+
+            For Each id As Integer In MediaHelper.ListAliveProcess
+
+                ' A try per id, so a process that has already exited does not stop the rest from
+                ' being killed.
+                Try
+
+                    Dim pro As Process = Process.GetProcessById(id)
+
+                    If pro IsNot Nothing Then
+
+                        pro.Kill()
+
+                    End If
+
+                Catch ex As Exception
+
+                End Try
+
+            Next
+
+        End If
+
+        Try
+
+            If Js43eO6xqM IsNot Nothing AndAlso Js43eO6xqM.ThreadState <> Threading.ThreadState.Stopped Then
+
+                Js43eO6xqM.Abort()
+
+            End If
+
+        Catch ex As Exception
+
+        End Try
+
+        Me.CheckServiceVersion()
+
+    End Sub
+
+#End Region
+
+#Region "定制后台服务"
+
+#Region "播放器管理"
+
+
+    Private Sub InitPlayManager()
+
+        Me.JBN3IdExlg = New PluginPlayer(Me)
+
+        ' ServiceContainer throws if this type is already registered, so this runs once per
+        ' container.
+        AGa3k0I3dK.AddService(GetType(IPluginPlayer), JBN3IdExlg)
+
+        '设置并读取上次的Mode
+        JBN3IdExlg.PlayMode = IniSetting.GePlayMode()
+
+        Me.tbPlayer.tbPlayMode = JBN3IdExlg.PlayMode
+
+        AddHandler CType(JBN3IdExlg, IWMPPlayer).CurrentMediaChange, AddressOf Me._pluginPlayer_CurrentMediaChange
+
+        AddHandler CType(JBN3IdExlg, IWMPPlayer).CurrentPositionChange, AddressOf Me._pluginPlayer_CurrentPositionChange
+
+        AddHandler CType(JBN3IdExlg, IWMPPlayer).PlayStateChange, AddressOf Me._pluginPlayer_PlayStateChange
+
+    End Sub
+
+
+#End Region
+
+#Region "电台管理"
+
+    Private Sub InitRadioManager()
+
+        Me.JKF3HDS2DQ = New PluginRadio(CType(Me, Components.IApplication))
+
+        Me.AGa3k0I3dK.AddService(GetType(Components.IPluginRadio), JKF3HDS2DQ)
+
+        AddHandler JKF3HDS2DQ.AlbumImageChanged, AddressOf Me._pluginRadio_AlbumImageChanged
+
+        AddHandler JKF3HDS2DQ.PlayMediaChanged, AddressOf Me._pluginRadio_PlayMediaChanged
+
+        AddHandler JKF3HDS2DQ.PlayStatusChanged, AddressOf Me._pluginRadio_PlayStatusChanged
+
+        AddHandler JKF3HDS2DQ.DownLoadStatusChanged, AddressOf Me._pluginRadio_DownLoadStatusChanged
+
+    End Sub
+
+#End Region
+
+#Region "微博和登录管理"
+
+    Private Sub InitSinaWeiBo()
+
+        Me.nXO3pilCHf = New PluginSinaWeiBo(CType(Me, Components.IApplication))
+
+        Me.AGa3k0I3dK.AddService(GetType(Components.IPluginSinaWeiBo), nXO3pilCHf)
+
+    End Sub
+
+    Private Sub InitPluginLogin()
+
+        _pluginLogin = New PluginLogin(Me)
+
+        Me.AGa3k0I3dK.AddService(GetType(Components.IPluginLogin), _pluginLogin)
+
+        ' Removing first means a repeated call subscribes each handler only once; removing a
+        ' handler that is not attached does nothing.
+        RemoveHandler _pluginLogin.LoginEvent, AddressOf PluginLogin_LoginEvent
+
+        AddHandler _pluginLogin.LoginEvent, AddressOf PluginLogin_LoginEvent
+
+        RemoveHandler _pluginLogin.LogoutEvent, AddressOf PluginLogin_LogoutEvent
+
+        AddHandler _pluginLogin.LogoutEvent, AddressOf PluginLogin_LogoutEvent
+
+        RemoveHandler _pluginLogin.AddScoreEvent, AddressOf PluginLogin_LoginEvent
+
+        AddHandler _pluginLogin.AddScoreEvent, AddressOf PluginLogin_LoginEvent
+
+    End Sub
+
+#End Region
+
+#End Region
+
+End Class
+
+
+End Namespace

@@ -1,0 +1,333 @@
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+Imports System.Text
+Imports Welmero.Device
+Imports System.Threading
+Imports System.Web
+
+Namespace Welmero.AppUnion
+Partial Public Class iPhoneSummaryForm
+    Inherits tbBaseGuiForm
+
+#Region "私有主物理设备"
+    Private Krb397Z32L As Welmero.Device.iPhoneDevice
+#End Region
+
+#Region "设备恢复模式"
+    Private dh93XZhnue As Welmero.Device.iPhoneRecoveryDevice
+#End Region
+
+#Region "声明线程"
+    Private Mwa37CYj4n As System.Threading.Thread
+#End Region
+
+    Private hdM3pMBoRH As Components.IApplication
+    '声明字符串生成器
+    Private hVL36t79XM As System.Text.StringBuilder
+#Region "ToolTip提示框"
+    Private aui As ToolTip
+#End Region
+#Region "界面树节点"
+    Private auj As Components.tbTreeNode
+#End Region
+#Region "是否是恢复模式"
+    Private fL13arq8Vq As Boolean
+#End Region
+#Region "iPhoneSummary 容量信息"
+    Private EkF3YYLnMN As DeviceCapacityShow
+#End Region
+#Region "显示图片的界面"
+    Private JWN3z6XRYZ As Components.tbImageViewForm
+#End Region
+#Region "ipad声明截图预览"
+    Private smWvK04TOM As ScreenshotPreviewForm
+#End Region
+#Region "声明线程"
+    Private auq As System.Threading.Thread
+#End Region
+
+#Region "点击tab页，加载网页"
+    ''' <summary>
+    ''' The page is navigated only while its browser has no document, so only the first selection
+    ''' loads it and later selections keep whatever is already shown. Any failure is swallowed and
+    ''' the tab is left blank.
+    ''' </summary>
+    Private Sub WYSvNdcOs(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tabMain.SelectIndexChanged
+        Try
+            If Me.tabMain.SelectedPage.Name = HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157372) Then
+                Dim browser As Components.tbWebBrowserEx = CType(Me.tabMain.SelectedPage.PageFrom.Controls.Item(0), Components.tbWebBrowserEx)
+                If browser.Document Is Nothing Then
+                    browser.Navigate(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157380))
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+#End Region
+
+#Region "InitControls 初始化主界面，加载tab标签"
+    Protected Overrides Sub InitControls()
+        If HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.ymmKNuOGi(2140) Then
+            Return
+        End If
+        axd(Me)
+        Me.CanbeMove = False
+
+        Me.aur()
+        Dim tabPage As New Components.tbTabPanelPage(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157432), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157452)), Me.WelmeroView, False, Nothing)
+        Me.tabMain.Pages.Add(tabPage)
+
+        '恢复模式
+        If Me.fL13arq8Vq Then
+            awh(Z4QLItKRUnhagVV0Lq2d(Me), False)
+            Me.btnJailbreak.Visible = False
+            CType(aws(Me), Components.tbButton).Enabled = False
+            Me.btnCheckSale.Enabled = False
+            awh(Me.btnRefreshCache, False)
+            CType(rCrdRBKfIYQCxQ9vTCMG(Me), Control).Visible = False
+            awh(Me.tbCapacity, False)
+            awh(Me.btnRefreshCapacity, False)
+            T6IiAaKkUcUdB2QC0L0s(Me)
+            Return
+        End If
+
+        Me.tabMain.Pages.Add(New tbTabPanelPage(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157520), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157544)), CType(Z4QLItKRUnhagVV0Lq2d(Me), Control), False, Nothing))
+        Me.tbDeviceInfo.SetLineSpace(12)
+        Me.tabMain.Pages.Add(New tbTabPanelPage(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157626), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157648)), CType(n9kgBMKRn24M8ER2idRA(Me), Control), False, Nothing))
+
+        Dim browserPanel As New Panel
+        ' The browser is sized from this panel, 430 - 5 by 400 - 3, giving 425 x 397. Its
+        ' four-side anchor keeps that margin when the panel is resized.
+        browserPanel.Size = New Size(430, 400)
+        browserPanel.Name = HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157704)
+
+        Dim html As New Components.tbWebBrowserEx
+        html.Visible = False
+        html.ScriptErrorsSuppressed = True
+        html.IsWebBrowserContextMenuEnabled = False
+
+        html.Size = New Size(browserPanel.Width - 5, browserPanel.Height - 3)
+        html.Location = New Point(2, 0)
+        html.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
+        browserPanel.Controls.Add(html)
+        Me.tabMain.Pages.Add(New tbTabPanelPage(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157712), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157720)), browserPanel, False, Nothing))
+
+        If Not bf9akbKkGrywmpkrf6fu(Me.Krb397Z32L) Then
+            CType(awt(Me), Components.tbButton).Enabled = False
+        End If
+
+        With Me.aui
+            .InitialDelay = 100
+            .ShowAlways = False
+            .IsBalloon = False
+        End With
+
+        ur5RG7Kk7hUFLoV53f1O(Me.tbDeviceInfo, True)
+        Me.hVL36t79XM = New System.Text.StringBuilder()
+
+        Me.auj = Me.hdM3pMBoRH.MainTreeView.Nodes.Item(CStr(GXHKUHKkSL9DrA342xyR(Me.Krb397Z32L)))
+        ' RemoveHandler before AddHandler keeps exactly one subscription if InitControls runs
+        ' again. Removing a handler that was never added does nothing.
+        RemoveHandler Me.Krb397Z32L.DeviceNameChanged, AddressOf Me.B7J81s4XL
+        AddHandler Me.Krb397Z32L.DeviceNameChanged, AddressOf Me.B7J81s4XL
+
+        fdpeBPKQNWuT67QVb5XN(Me)
+        TDH5QYKQKMjwvtLX801c(Me, False)
+        With CType(SsuWYtK5seREDudxwgiV(Me), System.Windows.Forms.Timer)
+            ' 300000 ms is 5 minutes.
+            .Interval = 300000
+            .Enabled = True
+        End With
+        Me.aut(True)
+        RemoveHandler Me.hdM3pMBoRH.MainTreeView.SelectedIndexChanged, AddressOf Me.ImbrTtU3h
+        AddHandler Me.hdM3pMBoRH.MainTreeView.SelectedIndexChanged, AddressOf Me.ImbrTtU3h
+
+        '绑定容量回调
+        EkF3YYLnMN = DirectCast(Me.Krb397Z32L.DeviceCapacityStrategy, DeviceCapacityShow)
+        ' Same detach-then-attach pattern, so each capacity result is applied once.
+        RemoveHandler EkF3YYLnMN.CapacityCallback, AddressOf bSgoMBfL9
+        AddHandler EkF3YYLnMN.CapacityCallback, AddressOf bSgoMBfL9
+
+        '加载容量
+        Me.EkF3YYLnMN.LoadCapacity(False)
+
+        Me.checktbTui_Timer.Start()
+    End Sub
+
+    '更新容量
+    Private Sub bSgoMBfL9(ByVal sender As Object, ByVal e As DeviceCapacityArgs)
+        If HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.ymmKNuOGi(2144) Then
+            Return
+        End If
+        Try
+            ' Capacity results may arrive on a worker thread. The call is re-posted to the UI
+            ' thread, and the Return stops the body from also running on the calling thread.
+            If Me.InvokeRequired Then
+                Me.Invoke(New EventHandler(Of DeviceCapacityArgs)(AddressOf Me.bSgoMBfL9), sender, e)
+                Return
+            End If
+            ' The inner Try keeps EndUpdate reached even if one category assignment throws, so the
+            ' control is not left in update mode.
+            Me.tbCapacity.BeginUpdate()
+            Try
+                ' Only categories present in the result are updated. Missing ones keep their
+                ' previous values.
+                For Each item As KeyValuePair(Of DeviceCapacityType, Long) In e.ListCapacityType
+                    Select Case item.Key
+                        Case DeviceCapacityType.Total
+                            Me.tbCapacity.TotalCapacity.Capacity = item.Value
+                        Case DeviceCapacityType.Picture
+                            Me.tbCapacity.PhotoCapacity.Capacity = item.Value
+                        Case DeviceCapacityType.Audio
+                            Me.tbCapacity.AudioCapacity.Capacity = item.Value
+                        Case DeviceCapacityType.Vedio
+                            Me.tbCapacity.VedioCapacity.Capacity = item.Value
+                        Case DeviceCapacityType.DCIM
+                            Me.tbCapacity.CameraCapacity.Capacity = item.Value
+                            ' The cache refresh button is enabled only once the DCIM figure has
+                            ' arrived.
+                            Me.btnRefreshCache.Enabled = True
+                        Case DeviceCapacityType.App
+                            Me.tbCapacity.AppCapacity.Capacity = item.Value
+                        Case DeviceCapacityType.Jailbreak
+                            Me.tbCapacity.JailbreakCapacity.Capacity = item.Value
+                    End Select
+                Next
+            Catch ex As Exception
+            End Try
+            Me.tbCapacity.EndUpdate()
+        Catch ex As Exception
+        End Try
+    End Sub
+#End Region
+
+#Region "窗体关闭之前"
+    Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
+        If Not HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.ymmKNuOGi(2148) Then
+            Return
+        End If
+        MyBase.BeforeFormClose(pblnCancelClose)
+
+        ' In recovery mode only aus runs on close, and the remaining cleanup is skipped.
+        If Me.fL13arq8Vq Then
+            Me.aus()
+            Return
+        End If
+
+        Me.hVL36t79XM = Nothing
+        Me.Mwa37CYj4n = Nothing
+
+        Try
+            If Not Me.aui Is Nothing Then
+                Me.aui.Dispose()
+                Me.aui = Nothing
+            End If
+            If Not Me.Mwa37CYj4n Is Nothing Then
+                ' Abort is called only on threads not already in the Stopped state.
+                If Me.Mwa37CYj4n.ThreadState <> System.Threading.ThreadState.Stopped Then
+                    Me.Mwa37CYj4n.Abort()
+                End If
+            End If
+        Catch ex As Exception
+        End Try
+        '关闭图片查看窗口
+        Try
+            If Not Me.JWN3z6XRYZ Is Nothing Then
+                Me.JWN3z6XRYZ.Close()
+            End If
+        Catch ex As Exception
+
+        End Try
+        '关闭截图小窗口
+        Try
+            If Not Me.smWvK04TOM Is Nothing Then
+                Me.smWvK04TOM.Close()
+            End If
+            If Not Me.auq Is Nothing Then
+                If Me.auq.ThreadState <> System.Threading.ThreadState.Stopped Then
+                    Me.auq.Abort()
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+#End Region
+
+#Region "更新设备名称"
+    Private Sub B7J81s4XL(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Me.lblNameValue.Text = Krb397Z32L.DeviceName
+    End Sub
+#End Region
+
+#Region "点击卸载按钮，激活恢复模式按钮"
+    Private Sub hKhUhUBlt(ByVal sender As System.Object, ByVal e As Components.tbTreeView_DischargeButtonClick_EventArgs)
+        ' A tree node's discharge click is handed to Vu9haFvdr as if btn_EntryRecovery had raised
+        ' it.
+        Vu9haFvdr(Me.btn_EntryRecovery, New EventArgs())
+    End Sub
+#End Region
+
+#Region "初始化左侧树节点数据，更新设备信息"
+    Private Sub KNOL18WBG()
+        If HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.ymmKNuOGi(2152) Then
+            Return
+        End If
+        Me.CanbeMove = False
+        Me.Language = hdM3pMBoRH.Language
+
+        ' Without a recovery device no tree node is added and the discharge handler is not
+        ' attached. Language and CanbeMove are still set.
+        If Me.dh93XZhnue Is Nothing Then
+            Return
+        End If
+
+        '获取设备名称
+        Me.Name = Me.dh93XZhnue.SerialNumber
+
+        '1.获取他是否存在
+        Dim rootNode As Components.tbTreeNode = Me.hdM3pMBoRH.MainTreeView.Nodes(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157800))
+        ' The root node is created only when it is not already in the tree.
+        If rootNode Is Nothing Then
+            rootNode = CType(axg(Me.hdM3pMBoRH.MainTreeView.Nodes, 2, HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157828), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157856)), True), Components.tbTreeNode)
+        End If
+
+        Dim node As Components.tbTreeNode = rootNode.ChildNodes.Item(Me.Name)
+        ' When a node with this serial already exists, axh is called with the serial before a new
+        ' node is added under the same key.
+        If Not node Is Nothing Then
+            axh(Me.hdM3pMBoRH, Me.Name)
+        End If
+
+        '获取设备信息
+        Dim deviceInfo As Welmero.CoreFoundation.tbDeviceInfo = Welmero.CoreFoundation.tbDeviceCache.GetInstanse.GetDeviceSnCache(dh93XZhnue.SerialNumber)
+
+        ' With no cached device info the node gets a fixed label and the generic small device
+        ' image. NodeIconTwoState is turned off only in this branch.
+        If deviceInfo Is Nothing Then
+            node = rootNode.ChildNodes.Add(Me.Name, HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157916), False)
+            node.ShowDischarge = True
+            node.NodeIconTwoState = False
+            node.NodeIcon = AppDeviceInfo.GetDeviceImageSmall
+        Else
+            node = rootNode.ChildNodes.Add(Me.Name, CStr(axi(deviceInfo)), False)
+            node.ShowDischarge = True
+            ' The product type is lower-cased so the comparison in axj does not depend on its
+            ' casing.
+            Dim productType As String = deviceInfo.ProductType.ToLower()
+            If axj(productType, HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157904)) Then
+                node.NodeIcon = My.Resources.TreeNode_iPad_New
+            Else
+                node.NodeIcon = CType(neRSvOKQoIfTexqLYZ1c(), Image)
+            End If
+        End If
+
+        '添加事件
+        RemoveHandler hdM3pMBoRH.MainTreeView.DischargeButtonClick, AddressOf hKhUhUBlt
+        AddHandler hdM3pMBoRH.MainTreeView.DischargeButtonClick, AddressOf hKhUhUBlt
+    End Sub
+#End Region
+End Class
+End Namespace

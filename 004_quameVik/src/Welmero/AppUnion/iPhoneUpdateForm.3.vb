@@ -1,0 +1,182 @@
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+
+Namespace Welmero.AppUnion
+    Partial Public Class iPhoneUpdateForm
+        Inherits Welmero.Components.tbBaseGuiForm
+
+#Region "    Variables    "
+
+        Private bbh As IPluginDownloadManager
+        Private bbi As Threading.Thread
+        Private bbj As Threading.Thread
+        Private H8LKqf62pS As Threading.Thread
+        Private g3eKPfUEkc As Threading.Thread
+
+        Private Q7IKHV7QKy As Dictionary(Of String, String)
+        Private e8xK6aZQbR As Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara))
+        Private bbm As List(Of FileSharingPackageInfo)
+        Private XSfKAYDngV As Dictionary(Of String, IPluginDownloader)
+        Private BRKK0YRgMO As Dictionary(Of String, String)
+
+#End Region
+
+        ''' <summary>
+        ''' Sets up the update grid's styles, columns and click handlers, then places it in
+        ''' pnlContainer. Columns are added in the order shown, so that order fixes each column's
+        ''' index.
+        ''' </summary>
+        Private Sub bbn(ByVal dgv As tbDataGridView, ByVal strName As String)
+            With dgv
+                Dim cellStyle As New DataGridViewCellStyle()
+                cellStyle.BackColor = bbz()
+                cellStyle.Font = New Font("", 9.0F)
+                cellStyle.ForeColor = bce()
+                cellStyle.SelectionForeColor = Color.Black
+
+                Dim cellStyleOther As New DataGridViewCellStyle()
+                cellStyleOther.BackColor = bbz()
+                cellStyleOther.Font = New Font("", 9.0F)
+                cellStyleOther.ForeColor = Color.FromArgb(98, 98, 98)
+
+                Dim colName As tbDataGridViewTextBoxColumn = tbDataGridViewHelper.CreateUpdateDataGridColumn(DataType.Object, "", Language.GetString("") & "" & Language.GetString(""), 110, True, False, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.NotSet, SortOrder.None, Nothing)
+                colName.DefaultCellStyle = cellStyle
+                colName.tbCellStyleOther = cellStyleOther
+
+                ' Layout is suspended while columns and styles are set, so the grid lays itself
+                ' out once at ResumeLayout instead of after every change.
+                .SuspendLayout()
+                .Name = strName
+                .ScrollBars = ScrollBars.Both
+                .RowTemplate.Height = 50
+
+                .RowsDefaultCellStyle.BackColor = Color.FromArgb(243, 243, 243)
+                .AlternatingRowsDefaultCellStyle.BackColor = Color.White
+
+                .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Image, "LogoImageFile", "", 58, True, False, DataGridViewContentAlignment.MiddleCenter, False, DataGridViewTriState.False, SortOrder.None, Nothing))
+                .Columns.Add(colName)
+                .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Object, "Info", Language.GetString("Info"), 180, True, False, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+                .Columns.Add(tbDataGridViewHelper.CreateUpdateDataGridColumn(DataType.Object, "Summary", Language.GetString("Update*Version*"), 130, True, False, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+                .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.String, "", Language.GetString(""), 90, True, False, DataGridViewContentAlignment.MiddleCenter, False, DataGridViewTriState.False, SortOrder.None, Nothing))
+                .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Progress, "", Language.GetString(""), 150, True, False, DataGridViewContentAlignment.MiddleCenter, False, DataGridViewTriState.True, SortOrder.None, Nothing))
+                .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Object, "StatusImageFile", "", 5, False, False, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+                .Columns.Add(tbDataGridViewHelper.CreateUpdateDataGridColumn(DataType.Object, "Extension", "", 5, True, True, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+
+                ' Removing the handler first means that running this again on the same grid leaves
+                ' only one CellClick handler attached. RemoveHandler does nothing if the handler
+                ' was never added.
+                RemoveHandler dgv.CellClick, AddressOf yw9SUTDhG
+                AddHandler dgv.CellClick, AddressOf yw9SUTDhG
+                RemoveHandler dgv.GroupTextClick, AddressOf ImbrTtU3h
+                AddHandler dgv.GroupTextClick, AddressOf ImbrTtU3h
+
+                Me.pnlContainer.Controls.Add(dgv)
+                .ResumeLayout()
+            End With
+        End Sub
+
+        Protected Overrides Sub SetInterface()
+            MyBase.SetInterface()
+
+            Me.btnRefresh.Text = Language.GetString("TryAgain")
+            Me.btnBack.Text = Language.GetString("Back")
+            Me.btnUpdateBatch.Text = Language.GetString("UpgradeNumberPkg")
+
+            ' Keeps the batch button 10 pixels in from the form's right edge. For example, a form
+            ' 800 wide and a button 120 wide give Left = 670. This uses the form's width at the
+            ' time SetInterface runs.
+            Me.btnUpdateBatch.Location = New Point(Me.Width - Me.btnUpdateBatch.Width - 10, Me.btnUpdateBatch.Top)
+        End Sub
+
+        Private Sub WYSvNdcOs(ByVal sender As Object, ByVal e As System.EventArgs)
+            ' The list is reloaded only when update data has already been gathered. Nothing
+            ' happens when it is Nothing or empty.
+            If Me.e8xK6aZQbR IsNot Nothing AndAlso Me.e8xK6aZQbR.Count > 0 Then
+                LoadList(Me.e8xK6aZQbR)
+            End If
+        End Sub
+
+        Public Overrides Sub DisposeResources()
+            ' Every download-manager event is unhooked, because while they stay subscribed the
+            ' manager holds a reference to this form and keeps calling into it after it closes.
+            RemoveHandler Me.bbh.DownloadItemCompleted, AddressOf Me.m5qunhMlM
+            RemoveHandler Me.bbh.TaskStart, AddressOf Me.C3raL9qhy
+            RemoveHandler Me.bbh.TaskAdd, AddressOf Me.SlkEbEKqi
+            RemoveHandler Me.bbh.TaskUpdate, AddressOf Me.EtgASZsPB
+            RemoveHandler Me.bbh.DownloadItemCallBack, AddressOf Me.d5R0YGTb9
+            RemoveHandler Me.bbh.TaskDelete, AddressOf Me.puCwVSfkf
+            ' The install event is reached through the type name, so this form stays referenced
+            ' and notified until the handler is removed.
+            RemoveHandler iPhoneInstallHelper.InstallEventHandler, AddressOf Me.bbu
+
+            If Me.e8xK6aZQbR IsNot Nothing Then
+                Me.e8xK6aZQbR.Clear()
+            End If
+            Me.Q7IKHV7QKy.Clear()
+            Me.XSfKAYDngV.Clear()
+            Me.BRKK0YRgMO.Clear()
+
+            ' Each cleanup step has its own Try, so a failure in one step still lets the later
+            ' ones run. Exceptions are discarded.
+            Try
+                If Me.Q7IKHV7QKy IsNot Nothing Then
+                    Me.Q7IKHV7QKy.Clear()
+                    Me.Q7IKHV7QKy = Nothing
+                End If
+
+                If Me.e8xK6aZQbR IsNot Nothing Then
+                    Me.e8xK6aZQbR.Clear()
+                    Me.e8xK6aZQbR = Nothing
+                End If
+
+                If Me.bbm IsNot Nothing Then
+                    Me.bbm.Clear()
+                    Me.bbm = Nothing
+                End If
+            Catch ex As Exception
+            End Try
+
+            Try
+                ' Only a thread that has not already stopped is aborted. Abort raises a
+                ' ThreadAbortException inside that worker.
+                If Me.bbi IsNot Nothing AndAlso Me.bbi.ThreadState <> Threading.ThreadState.Stopped Then
+                    Me.bbi.Abort()
+                End If
+            Catch ex As Exception
+            End Try
+
+            Try
+                If Me.bbj IsNot Nothing AndAlso Me.bbj.ThreadState <> Threading.ThreadState.Stopped Then
+                    Me.bbj.Abort()
+                End If
+            Catch ex As Exception
+            End Try
+
+            Try
+                If Me.H8LKqf62pS IsNot Nothing AndAlso Me.H8LKqf62pS.ThreadState <> Threading.ThreadState.Stopped Then
+                    Me.H8LKqf62pS.Abort()
+                End If
+            Catch ex As Exception
+            End Try
+
+            Try
+                If Me.g3eKPfUEkc IsNot Nothing AndAlso Me.g3eKPfUEkc.ThreadState <> Threading.ThreadState.Stopped Then
+                    Me.g3eKPfUEkc.Abort()
+                End If
+            Catch ex As Exception
+            End Try
+
+            Try
+                If Me.main_Timer IsNot Nothing Then
+                    Me.main_Timer.Stop()
+                End If
+            Catch ex As Exception
+            End Try
+
+            ' The base cleanup runs last, after this form's events, lists, threads and timer have
+            ' been dealt with.
+            MyBase.DisposeResources()
+        End Sub
+
+    End Class
+End Namespace

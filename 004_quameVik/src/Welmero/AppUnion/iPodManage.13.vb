@@ -1,0 +1,281 @@
+Imports System.IO
+Imports Welmero.Device
+Imports Welmero.Components
+
+Namespace Welmero.AppUnion
+    Partial Public Class iPodManage
+        Inherits tbBaseGuiForm
+
+        Private _access As Welmero.Components.IApplication
+        Private ipod1 As iPhoneDevice
+        Dim IsTrans As Boolean
+        Dim ErrType As Welmero.Device.ErrorType
+        Dim IsError As Boolean
+        Dim maxPos As Long
+        Dim curPos As Long
+        Dim objSyncSign As tbTreeNode
+        Private _isSyncFinished As Boolean
+        Private _transTrack As SharePodLib.Parsers.iTunesDB.Track
+        Private CurTrackSpeed As Double
+        Private _lastpos As Integer
+
+        ''' <summary>
+        ''' Returns False only when the user declines to close the listed programs. Any other
+        ''' outcome kills the matched processes and returns True.
+        ''' </summary>
+        Private Function StopIPodService() As Boolean
+            Dim ret As Boolean = False
+            Dim lstID As New List(Of UInt32)
+            Dim dictVersionFiles As New Dictionary(Of Long, String)
+            For Each p As Process In Process.GetProcesses
+                If String.Compare(p.ProcessName, "", True) = 0 Then
+                    lstID.Add(CUInt(p.Id))
+                End If
+                dictVersionFiles.Add(p.Id, p.ProcessName)
+            Next
+            Dim product_names As String = String.Empty
+            Dim lstid2 As New List(Of UInt32)
+            Dim PID2 As Long
+            Dim name As String
+            For Each id As UInt32 In lstID
+                PID2 = id
+                If dictVersionFiles.ContainsKey(PID2) Then
+                    name = dictVersionFiles(PID2)
+                    ' The current process is never listed or killed. An ID with no name in the
+                    ' snapshot is killed without being named in the prompt.
+                    If name IsNot Nothing AndAlso name <> Process.GetCurrentProcess.ProcessName Then
+                        If Not product_names.Contains(name) Then
+                            product_names = product_names & name & ","
+                        End If
+                        lstid2.Add(CUInt(PID2))
+                    End If
+                Else
+                    lstid2.Add(id)
+                End If
+            Next
+            product_names = product_names.TrimEnd(","c)
+            ' This is the character count of the joined names, so an empty list means nothing
+            ' needs confirming.
+            If product_names.Count <= 0 Then
+                For Each id As UInt32 In lstid2
+                    Try
+                        Diagnostics.Process.GetProcessById(id).Kill()
+                    Catch
+
+                    End Try
+                Next
+                ret = True
+            Else
+                Dim msg As String = String.Format(Language.GetString("iPod_ClosePhone_xxxx"), product_names)
+                If MessageBox.Show(msg, Language.GetString("DeviceLockForm_Prompt_Title"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
+                    For Each id As UInt32 In lstid2
+                        Try
+                            Diagnostics.Process.GetProcessById(id).Kill()
+                        Catch
+
+                        End Try
+                    Next
+                    ' This short pause gives killed processes time to release the device before
+                    ' the sync starts.
+                    CoreFoundation.Utility.WaitSeconds(0.2)
+                    lstID.Clear()
+                    ret = True
+                Else
+                    ret = False
+                End If
+            End If
+            dictVersionFiles.Clear()
+            Return ret
+        End Function
+
+        Private Function LoadTrack() As Boolean
+            Try
+                Dim lst As New List(Of SharePodLib.Parsers.iTunesDB.Track)
+                For Each item As SharePodLib.Parsers.iTunesDB.Track In _IPod.Tracks
+                    If Not item.IsExist Then
+                        lst.Add(item)
+                    End If
+                Next
+                ' The dialog appears only when missing tracks exist. Choosing Cancel removes
+                ' nothing and returns False.
+                If lst.Count > 0 AndAlso MessageBox.Show(String.Format(Language.GetString("iPod_MustDeleteTracks_xxxx"), CalculateTitle(lst)), Language.GetString("iPodDeleteTrackform_Form_Text"), _
+                    MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = DialogResult.OK Then
+
+                    For Each oTrack As SharePodLib.Parsers.iTunesDB.Track In lst
+                        If _IPod.Tracks.Contains(oTrack) Then
+                            _IPod.Tracks.Remove(oTrack)
+                        End If
+                        Select Case oTrack.MediaType
+                            Case SharePodLib.Parsers.iTunesDB.MediaKinds.Audio, SharePodLib.Parsers.iTunesDB.MediaKinds.Movie
+                                ' Playlist and ringtone entries are removed by file name, not by
+                                ' track object.
+                                _IPod.Playlists.MasterPlaylist.Remove(IO.Path.GetFileName(oTrack.FilePath))
+                            Case SharePodLib.Parsers.iTunesDB.MediaKinds.Ringtone
+                                _IPod.Ringtones.Remove(IO.Path.GetFileName(oTrack.FilePath))
+                        End Select
+                    Next
+                    Return True
+                End If
+            Catch
+            End Try
+            Return False
+
+        End Function
+
+        ''' <summary>
+        ''' Returns True only when SyncApplicationsIfNecessary returns True. Every earlier exit
+        ''' returns False.
+        ''' </summary>
+        Private Function SyncPhysicalDevice() As Boolean
+            Dim needsave As Boolean
+            Dim ret As Boolean
+            Dim connected As Boolean = True
+            needsave = False
+            If Not CheckBeforeSync() Then
+                Return needsave
+            End If
+            ' The PrepareSync result alone decides whether ShowSyncResult runs at the end.
+            ret = PrepareSync()
+            IsError = True
+            ' Version 500 and above syncs through an ATHost session. Older devices just reparse
+            ' the iTunesDB.
+            If ipod1.VersionNumber >= 500 Then
+                If Not StopIPodService() Then
+                    Return needsave
+                End If
+                objSyncSign.InSync = True
+                _isSyncFinished = True
+                UpdateProgress("", 0, 0, ProgressAction.SyncPrepair)
+                MediaInfoSavedOrNot(False)
+                CoreFoundation.Common.Log("")
+                ' Changes are saved and uploaded only after the sync request succeeds. On failure
+                ' nothing is written, and connected = False skips the post-sync checks.
+                If ipod1.ATHostSendSyncRequest() Then
+                    UpdateProgress("", 0, 0, ProgressAction.Prepair)
+                    CoreFoundation.Common.Log("Prepair Save And Parse iTunesdb's Mhsd Data")
+                    _IPod.SaveChanges()
+                    CoreFoundation.Common.Log("Begin Copy Files")
+                    ipod1.CheckFolder(ipod1.iPath.iTunesControlSyncMediaFolder, _IPod.MobileAfcHandle)
+                    ipod1.CheckFolder(ipod1.iPath.iTunesControlRingtonesSyncFolder, _IPod.MobileAfcHandle)
+                    For Each item As KeyValuePair(Of String, String) In _IPod.DicUploadPlists
+                        Dim lst As List(Of String) = Nothing
+                        ipod1.CopyToPhoneByAFC(item.Value, item.Key, Nothing, lst, IsTrans, ErrType)
+                    Next
+                    CoreFoundation.Common.Log("")
+                    ' Tells the device whether any tracks were added in this session.
+                    ipod1.ATHostSendSyncFinished(_IPod.AddTracks.Count > 0)
+                    CoreFoundation.Common.Log("")
+                Else
+                    MessageBox.Show(Language.GetString("iPod_ConnectDeviceError"), Language.GetString("DeviceNotFoundForm_Content_Title"), _
+                                    MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    connected = False
+                End If
+            Else
+                objSyncSign.InSync = True
+                _isSyncFinished = True
+                UpdateProgress("", 0, 0, ProgressAction.Prepair)
+                MediaInfoSavedOrNot(False)
+                _IPod.ParseiTunesDb()
+            End If
+
+            If connected Then
+                If Not ipod1.Prepaired() Then
+                    Return needsave
+                End If
+                If IsNothing(_IPod) Then
+                    MessageBox.Show(Language.GetString("iPod_TempIsNull"), Language.GetString("Error"), _
+                                    MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ElseIf _IPod.MoveiTunesToMobileSuc = False Then
+                    MessageBox.Show(Language.GetString("iPod_MoveiTunesToMobile"), Language.GetString("iPod_MoveiTunesToMobileTitile"), _
+                                    MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    WriteErrorFile("Move iTunes to Mobile Faield")
+                ElseIf Not _IPod.IsConnected Then
+                    Dim dlg As New MessageNetworkUnavailableForm(_access)
+                    dlg.ShowDialog()
+                Else
+                    needsave = SyncApplicationsIfNecessary()
+                    If needsave Then
+                        If ipod1.FtpType Then
+                            ' FTP and AFC connections delete SyncInfo2 through different calls.
+                            ipod1.DeleteFile("")
+                        Else
+                            ipod1.DeleteFile(_IPod.MobileAfcHandle, "/iTunes_Control/iTunes/SyncInfo2")
+                        End If
+                    End If
+                End If
+            End If
+
+            ' Every path that reaches this point clears the in-sync flags.
+            MediaInfoSavedOrNot(True)
+            objSyncSign.InSync = False
+            _isSyncFinished = False
+            If ret Then
+                ShowSyncResult(True)
+            End If
+            Return needsave
+        End Function
+
+        Private Sub DataTransferCopyToPhone_FileTransferCompleted(ByVal e As Welmero.Device.DataTransferEventArgs)
+            Dim intPercent As Integer
+            ' LastTransSize is the amount sent since the previous callback, so curPos adds up
+            ' toward maxPos across all files.
+            curPos += e.LastTransSize
+            If _transTrack Is Nothing OrElse _transTrack.MediaType <> SharePodLib.Parsers.iTunesDB.MediaKinds.Audio Then
+                UpdateProgress(Path.GetFileName(e.FileOnPC), curPos, maxPos, ProgressAction.Transfer)
+            Else
+                UpdateProgress(_transTrack.Title, curPos, maxPos, ProgressAction.Transfer)
+            End If
+            ' Copying IsTrans into Cancel lets that flag stop the transfer. DoEvents lets other UI
+            ' events run between chunks.
+            e.Cancel = IsTrans
+            ErrType = e.ErrorType
+            Application.DoEvents()
+            ' Devices below version 500 show local progress only and get no ATHost progress
+            ' messages.
+            If ipod1.VersionNumber < 500 Then
+                Exit Sub
+            End If
+            intPercent = 0
+            If e.FileSize > 0 Then
+                ' Progress is counted in tenths, rounded down. For example, 3,500,000 of
+                ' 10,000,000 bytes gives 3, which is sent below as 0.3. A zero FileSize leaves the
+                ' value at 0 and avoids dividing by zero.
+                intPercent = CInt(Math.Floor(e.TransSize * 10 / e.FileSize))
+            End If
+            ' A device message is sent only when the tenth changes, so a file produces at most
+            ' about eleven messages rather than one per chunk.
+            If intPercent = _lastpos Then
+                Exit Sub
+            End If
+            _lastpos = intPercent
+            ' VB's / operator returns a Double, so _lastpos / 10 is a fraction from 0.0 to 1.0,
+            ' not an integer.
+            ipod1.ATHostConnectionSendFileProgress(_transTrack.DBId.ToString, _transTrack.MediaType, _lastpos / 10, CurTrackSpeed)
+        End Sub
+
+        ''' <summary>
+        ''' Same as the handler above, but it sends no per-file device progress.
+        ''' </summary>
+        Private Sub DataTransferCopyToPhone_FileTransferCompleted_new(ByVal e As Welmero.Device.DataTransferEventArgs)
+            curPos += e.LastTransSize
+            If _transTrack IsNot Nothing AndAlso _transTrack.MediaType = SharePodLib.Parsers.iTunesDB.MediaKinds.Audio Then
+                UpdateProgress(_transTrack.Title, curPos, maxPos, ProgressAction.Transfer)
+            Else
+                UpdateProgress(Path.GetFileName(e.FileOnPC), curPos, maxPos, ProgressAction.Transfer)
+            End If
+            e.Cancel = IsTrans
+            ErrType = e.ErrorType
+            Application.DoEvents()
+        End Sub
+
+        ''' <summary>
+        ''' Reported as a database update. ErrType is not recorded here.
+        ''' </summary>
+        Private Sub DataTransferFileTransmissionCompleted_700(ByVal e As Welmero.Device.DataTransferEventArgs)
+            curPos += e.LastTransSize
+            UpdateProgress(Path.GetFileName(e.FileOnPC), curPos, maxPos, ProgressAction.UpdateDatabase)
+            e.Cancel = IsTrans
+            Application.DoEvents()
+        End Sub
+    End Class
+End Namespace

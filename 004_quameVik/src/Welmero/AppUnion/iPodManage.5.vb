@@ -1,0 +1,183 @@
+Imports Welmero.Device
+Imports SharePodLib
+Imports System.IO
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
+Namespace Welmero.AppUnion
+Partial Public Class iPodManage
+    Inherits Welmero.Components.tbBaseGuiForm
+    Dim ud As iPhoneDevice
+    Dim ibp As SharePodLib.IPod
+    Private sMType As SharePodLib.Parsers.iTunesDB.MediaType
+    Private bln As Boolean
+    ''' <summary>
+    ''' Maps the selected tree node to a media type and, for some categories, registers a function
+    ''' key. Branches are tested in order and the first match wins; -1 is kept when none matches.
+    ''' </summary>
+    Private Function GetSelectedMediaType() As Parsers.iTunesDB.MediaType
+        Dim nodeName As String = Me.tvwDevice.SelectedNode.Name
+        Dim dn As Parsers.iTunesDB.MediaType = -1
+        If nodeName.StartsWith("") Then
+            dn = 16384
+            FunctionMapping.GetInstanse().AddFunctionMapping(FunctionKey.iPodRingtone)
+        ElseIf nodeName = "books-node" Then
+            dn = 4194304
+            FunctionMapping.GetInstanse().AddFunctionMapping(FunctionKey.iPodBook)
+        ElseIf nodeName.StartsWith("") Then
+            dn = SharePodLib.Parsers.iTunesDB.MediaType.Video
+            FunctionMapping.GetInstanse().AddFunctionMapping(FunctionKey.iPodVideo)
+        ElseIf nodeName = "" Then
+            dn = 32
+            FunctionMapping.GetInstanse().AddFunctionMapping(FunctionKey.iPodVideo)
+        ElseIf nodeName.StartsWith("") Then
+            dn = 8
+        ElseIf nodeName.StartsWith("") Then
+            dn = SharePodLib.Parsers.iTunesDB.MediaType.Audio
+            FunctionMapping.GetInstanse().AddFunctionMapping(FunctionKey.iPodMusic)
+        ElseIf nodeName.StartsWith("") Then
+            dn = 4
+        ElseIf nodeName.StartsWith("") Then
+            dn = 2097154
+        ElseIf nodeName = "" Then
+            dn = 64
+        ElseIf nodeName.StartsWith("") Then
+            dn = 1048577
+        ElseIf nodeName.StartsWith("") Then
+            dn = -2
+        End If
+        Return dn
+    End Function
+    ''' <summary>
+    ''' Builds the caption for sMType. Audio and -2 share one caption; any value not listed here,
+    ''' including -1, leaves lz at its initial value.
+    ''' </summary>
+    Private Function GetMediaTypeText() As String
+        Dim lz As String = ""
+        Select Case sMType
+            Case Parsers.iTunesDB.MediaType.Audio, -2
+                lz = String.Format("", Language.GetString(""))
+            Case Parsers.iTunesDB.MediaType.Video
+                lz = String.Format("", Language.GetString(""))
+            Case 32
+                lz = String.Format("", Language.GetString(""))
+            Case 4194304
+                lz = String.Format("", Language.GetString(""))
+            Case 16384
+                lz = String.Format("", Language.GetString(""))
+            Case 8
+                lz = String.Format("", Language.GetString(""))
+            Case 4
+                lz = String.Format("", "")
+            Case 2097154
+                lz = String.Format("", "")
+            Case 64
+                lz = String.Format("", Language.GetString(""))
+            Case 1048577
+                lz = String.Format("", Language.GetString(""))
+        End Select
+        Return lz
+    End Function
+    ''' <summary>
+    ''' When the player is read-only, this shows an error, opens a folder and returns False; callers
+    ''' should stop on False.
+    ''' </summary>
+    Private Function CheckWritable() As Boolean
+        If Not ibp.IsWritable Then
+            MessageBox.Show(Language.GetString(""), Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Common.OpenExplorer("")
+            Return False
+        Else
+            Return True
+        End If
+    End Function
+    ''' <summary>
+    ''' Any exception is swallowed and the track is still returned, so fields set before the failure
+    ''' keep their values and later ones stay at their defaults.
+    ''' </summary>
+    Private Function CreateNewTrack(e As String) As NewTrack
+        Dim sgk As New NewTrack
+        Try
+            Dim Mp3 As New Mp3Info(e, True)
+            sgk.FilePath = Mp3.FilePath
+            sgk.Title = Mp3.Title
+            sgk.Album = Mp3.Album
+            sgk.Artist = Mp3.Artist
+            sgk.AlbumArtist = Mp3.AlbumArtist
+            sgk.Composer = Mp3.Composer
+            ' Val returns 0 for missing or non-numeric text and stops at the first non-digit, so a
+            ' tag of "3/12" gives 3.
+            sgk.Year = Val(Mp3.Year)
+            sgk.Genre = Mp3.Genre
+            ' Scaled by 1000, so a Duration of 215 gives a Length of 215000.
+            sgk.Length = Mp3.Duration * 1000
+            sgk.TrackNumber = Val(Mp3.TrackNumber)
+            sgk.AlbumTrackCount = Val(Mp3.TrackCount)
+            sgk.DiscNumber = Val(Mp3.DiskNumber)
+            sgk.TotalDiscCount = Val(Mp3.DiskCount)
+            sgk.Comments = Mp3.Comment
+            ' Integer division truncates, so 128000 gives 128 and 127999 gives 127.
+            sgk.Bitrate = Mp3.BitRate \ 1000
+            sgk.SampleRate = Mp3.Sampling
+            sgk.IsVideo = False
+            sgk.HasLyrics = Mp3.HasLyrics
+            ' An empty title falls back to the file name without its extension, so "song.mp3"
+            ' gives "song".
+            If String.IsNullOrEmpty(sgk.Title) Then
+                sgk.Title = IO.Path.GetFileNameWithoutExtension(Mp3.FilePath)
+            End If
+            ' Only the first picture is kept. It is written as JPEG under a new GUID name so that
+            ' repeated imports never share a file.
+            If Not Mp3.AlbumImage Is Nothing AndAlso Mp3.AlbumImage.Count > 0 Then
+                Dim pt As String = Folder.TempFolder & Guid.NewGuid.ToString("") & ".jpg"
+                Dim tKvp As KeyValuePair(Of String, Image) = Mp3.AlbumImage.Pictures(0)
+                tKvp.Value.Save(pt, Imaging.ImageFormat.Jpeg)
+                sgk.ArtworkFile = pt
+            End If
+            Mp3.Dispose()
+        Catch ex As Exception
+        End Try
+        Return sgk
+    End Function
+    Private Sub LoadTracks(e As Object)
+        Me.dgvDetail.SuspendLayout()
+        X4njv5Kly()
+        Me.ControlBox = bln OrElse sMType <> 4194304
+        dgvDetail.Rows.Clear()
+        For Each se As Parsers.iTunesDB.Track In e
+            ' Zero lengths, sizes, years and play counts show as blank cells instead of 0. The row
+            ' Tag keeps the Track for later lookups.
+            Dim k As Integer = dgvDetail.Rows.Add(se.IsExist, se.Title, IIf(se.Length.Seconds > 0, Common.FormatTime(se.Length.Seconds), ""), IIf(se.FileSize.ByteCount > 0, Utility.FormatFileSize(se.FileSize.ByteCount), ""), se.Artist, se.Album, se.HasArtwork, IIf(se.HasLyrics, LyricsState.Label, LyricsState.Null), se.Genre, IIf(se.Year > 0, se.Year, ""), "", IIf(se.PlayCount > 0, se.PlayCount, ""), "")
+            dgvDetail.Rows(k).Tag = se
+        Next
+        tvwDevice.SelectedNode.NodeCountNumber = IIf(dgvDetail.Rows.Count > 0, dgvDetail.Rows.Count, "")
+
+        ' Book playlist tracks are added only if their FilePath is not already listed and the file
+        ' exists on the device.
+        If sMType = 4194304 Then
+            For Each trk In ibp.BookPlist.Tracks
+                Dim exTrack As Boolean = False
+                For Each dvt As Parsers.iTunesDB.Track In e
+                    If dvt.FilePath = trk.FilePath Then
+                        exTrack = True
+                        Exit For
+                    End If
+                Next
+                If exTrack = False Then
+                    If ud.Exists(ibp, trk.FilePath) Then
+                        Dim rowIndex As Integer = dgvDetail.Rows.Add(trk.IsVideo, trk.Title, IIf(trk.Length.Seconds > 0, Common.FormatTime(trk.Length.Seconds), ""), IIf(trk.FileSize.ByteCount > 0, Utility.FormatFileSize(trk.FileSize.ByteCount), ""), trk.Artist, trk.Album, trk.HasArtwork, IIf(trk.HasLyrics, LyricsState.Label, LyricsState.Null), trk.Genre, IIf(trk.Year > 0, trk.Year, ""), "", IIf(trk.PlayCount > 0, trk.PlayCount, ""), "")
+                        dgvDetail.Rows(rowIndex).Tag = trk
+                    End If
+                End If
+            Next
+            ' Val turns a blank count into 0, so the count is rewritten whenever any book tracks
+            ' were added.
+            Dim old As Integer = Val(CType(Me.tvwDevice.SelectedNode, tbTreeNode).NodeCountNumber)
+            If dgvDetail.Rows.Count <> old Then
+                tvwDevice.SelectedNode.NodeCountNumber = CStr(dgvDetail.Rows.Count)
+            End If
+        End If
+        Me.dgvDetail.ResumeLayout()
+        plBFi4BJC()
+    End Sub
+End Class
+End Namespace

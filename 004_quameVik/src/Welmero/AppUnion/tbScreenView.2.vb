@@ -1,0 +1,247 @@
+Imports System.Drawing.Drawing2D
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
+
+Namespace Welmero.AppUnion
+
+Partial Public Class tbScreenView
+    Inherits Control
+
+    Private yZ3QVLb35 As tbScreenInfo
+    Private sIqkcbH74 As Rectangle
+    Private ilTydGE6h As Rectangle
+    Private brhYVvpmn As Rectangle
+    Private nnSwoN9u9 As IconPage
+    Private ams As Image
+    Private AI2ew6qBd As List(Of tbIconInfo)
+    Private nQbE9RqFb As List(Of tbIconInfo)
+    Private XibAnr28P As List(Of tbIconInfo)
+    Private amt As List(Of Rectangle)
+    Private durDBYZii As Color
+    Private Hrn4Gu7oS As Color
+    Private OWoppuZ6O As PNGForm
+    Private lZaKP2EfG5 As tbIconInfo
+    Private TarKoHNQdG As Boolean
+    Private pO5KHL6kga As Integer
+    Private LAAKse1tFc As Rectangle
+    Private TTuKJDdMlL As Rectangle
+    Private sSbK1i9iCc As Image
+    Private ana As Image
+    Private pWfK69o8xP As tbSplitStructure
+
+    ''' <summary>
+    ''' x draws only the bare icon, without shadow, selection mark or label. w keeps a disabled icon
+    ''' in colour.
+    ''' </summary>
+    Private Sub DrawIcon(e As Graphics, m As IconBase, o As tbIconInfo, Optional x As Boolean = False, Optional w As Boolean = False)
+        If m Is Nothing Then Exit Sub
+        Try
+            Dim img As Image = m.Icon
+            If TypeOf m Is IconItem Then
+                If img Is Nothing Then img = My.Resources.icon_app_blank
+                If Not o.Enabled AndAlso Not w Then
+                    img = GrayPicture(img)
+                End If
+                e.DrawImage(img, o.RectIcon)
+
+                ' The shadow appears only for icons with a negative PageIndex, or while TarKoHNQdG
+                ' is set and x is False.
+                If NeedAddShadow(o) AndAlso Not x AndAlso (o.PageIndex < 0 OrElse TarKoHNQdG) Then
+                    e.DrawImage(GetShadow(), o.RectBorder)
+
+                    Dim t As ApplicationType = GetAppType(DirectCast(m, IconItem))
+                    If t = ApplicationType.Rebuild Then
+                        e.DrawImage(GetRebuildMark(), GetRebuildMarkRectF(o))
+                    End If
+                End If
+            Else
+                If Not x Then
+                    Dim img_s As Image = GetFolderShadow()
+                    ' Every page type except SizeiPhone uses the iPad folder shadow.
+                    If yZ3QVLb35.PageType <> iPageType.SizeiPhone Then
+                        img_s = My.Resources.icon_shadow_ipad
+                    End If
+                    Dim rect As Rectangle = GetRectBorder(o)
+                    ' The folder shadow is centred across the icon width and starts 5 px below the
+                    ' icon top.
+                    Dim rect_xs As New Rectangle(rect.Left + (o.RectIcon.Width - img_s.Width) \ 2,
+                                                 o.RectIcon.Top + 5,
+                                                 img_s.Width,
+                                                 img_s.Height)
+                    e.DrawImage(img_s, rect_xs, New Rectangle(0, 0, img_s.Width, img_s.Height), GraphicsUnit.Pixel)
+                End If
+                If DirectCast(m, IconList).ListType = iListType.web Then
+                    img = My.Resources.icon_news
+                Else
+                    img = My.Resources.icon_folder
+                End If
+                e.DrawImage(img, GetRectBorder(o))
+                Dim count As Integer = 0
+
+                For Each m2 As IconItem In DirectCast(m, IconList).Items
+                    ' Folder contents form a 3x3 grid: count 4 goes to column 1, row 1.
+                    Dim rect2 As New Rectangle(o.RectIcon.Left + yZ3QVLb35.IconPaddingSub.Left + (count Mod 3) * (yZ3QVLb35.IconSizeSub.Width + yZ3QVLb35.IconHorizontalSub), CInt(o.RectIcon.Top + yZ3QVLb35.IconPaddingSub.Top + Math.Floor(count / 3) * (yZ3QVLb35.IconSizeSub.Width + yZ3QVLb35.IconVerticalSub)), yZ3QVLb35.IconSizeSub.Width, yZ3QVLb35.IconSizeSub.Height)
+                    Dim img2 As Image = m2.Icon
+                    If img2 Is Nothing Then img2 = My.Resources.icon_app_blank
+                    If Not o.Enabled AndAlso Not w Then
+                        img2 = GrayPicture(img2)
+                    End If
+                    e.DrawImage(img2, rect2)
+                    count += 1
+                    ' No more than nine child icons are drawn, whatever the folder holds.
+                    If count >= 9 Then Exit For
+                Next
+
+                If o.Selected AndAlso Not x Then
+                    If o.PageIndex < 0 OrElse TarKoHNQdG Then
+                        e.DrawImage(My.Resources.icon_select, o.RectBorder)
+                    End If
+                End If
+            End If
+
+            If Not x Then
+                GuiHelper.DrawText(e, m.DisplayName, Font, o.RectText, Color.White, GetLabelFont(), ContentAlignment.MiddleCenter, o.Enabled, True)
+            End If
+            If DiscernDropIcon(o) Then
+                e.DrawImage(My.Resources.icon_folder_drop, o.RectDrop)
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        MyBase.Dispose(disposing)
+        If disposing Then
+            Try
+                DisposedTimer()
+                If OWoppuZ6O IsNot Nothing Then
+                    ' The form is closed before it is disposed.
+                    OWoppuZ6O.Close()
+                    OWoppuZ6O.Dispose()
+                End If
+            Catch ex As Exception
+            End Try
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Layers are painted back to front: wallpaper, device frame, bottom image, icons, page dots,
+    ''' then the drag overlay and everything drawn above it.
+    ''' </summary>
+    Protected Overrides Sub OnPaint(e As PaintEventArgs)
+        MyBase.OnPaint(e)
+        Dim g As Graphics = e.Graphics
+        g.InterpolationMode = InterpolationMode.HighQualityBicubic
+        g.SmoothingMode = SmoothingMode.AntiAlias
+
+        If ams IsNot Nothing Then
+            Dim num As Integer = 0
+            Dim num2 As Integer = 0
+            Dim srcWidth As Integer = ams.Width
+            Dim srcHeight As Integer = ams.Height
+            Dim image As Image = ams
+            Dim size As Size = ClientSize
+            ' Centre-crops the wallpaper to the client aspect ratio. For a 1000x500 image in a
+            ' 400x400 client, the ratio 2.0 is not below 1.0, so the source becomes 500x500
+            ' starting at x = 250.
+            If (image.Width / image.Height) < (size.Width / size.Height) Then
+                srcWidth = image.Width
+                srcHeight = CInt(srcWidth / size.Width * size.Height)
+                num2 = (image.Height - srcHeight) \ 2
+            Else
+                srcHeight = image.Height
+                srcWidth = CInt(srcHeight / size.Height * size.Width)
+                num = (image.Width - srcWidth) \ 2
+            End If
+
+            g.DrawImage(ams, sIqkcbH74, New Rectangle(num, num2, srcWidth, srcHeight), GraphicsUnit.Pixel)
+        End If
+
+        If yZ3QVLb35 IsNot Nothing Then
+            Dim m As Image = GetIPhoneBottomImage()
+            Dim imgCover As Image = My.Resources.icon_cover_iphone
+            ' Page types other than Size5S and SizeiPad keep the iPhone bottom image and cover.
+            Select Case yZ3QVLb35.PageType
+                Case iPageType.Size5S
+                    m = GetIPhone5BottomImage()
+                    imgCover = GetIPhone5CoverImage()
+                Case iPageType.SizeiPad
+                    m = My.Resources.icon_ipad_bottom_H
+                    imgCover = My.Resources.icon_cover_ipad_H
+            End Select
+
+            g.DrawImage(imgCover, sIqkcbH74, New Rectangle(0, 0, imgCover.Width, imgCover.Height), GraphicsUnit.Pixel)
+            ' The bottom image is anchored to the control's bottom edge, stretched to the full
+            ' width at its own height.
+            Dim rect_handle As New Rectangle(0, Height - m.Height, Width, m.Height)
+            g.DrawImage(m, rect_handle, New Rectangle(0, 0, m.Width, m.Height), GraphicsUnit.Pixel)
+        End If
+
+        For Each item As tbIconInfo In AI2ew6qBd
+            If item.Item IsNot Nothing Then
+                ' Passing TarKoHNQdG as x suppresses shadows, selection marks and labels on
+                ' background icons while the overlay is shown.
+                DrawIcon(g, item.Item, item, TarKoHNQdG, False)
+            End If
+        Next
+        For Each item2 As tbIconInfo In nQbE9RqFb
+            If item2.Item IsNot Nothing Then
+                DrawIcon(g, item2.Item, item2, TarKoHNQdG, False)
+            End If
+        Next
+
+        Dim i As Integer = 0
+        For Each rectDot As Rectangle In amt
+            ' The page index is one-based while i is zero-based, so Index 2 fills the second dot
+            ' with the Hrn4Gu7oS colour.
+            If i = nnSwoN9u9.Index - 1 Then
+                g.DrawEllipse(GuiHelper.GetCachePen(Hrn4Gu7oS), rectDot)
+                g.FillEllipse(GuiHelper.GetCacheBrush(Hrn4Gu7oS), rectDot)
+            Else
+                g.DrawEllipse(GuiHelper.GetCachePen(durDBYZii), rectDot)
+                g.FillEllipse(GuiHelper.GetCacheBrush(durDBYZii), rectDot)
+            End If
+            i += 1
+        Next
+
+        ' The translucent grey fill darkens everything painted so far, so anything drawn after it
+        ' stands out.
+        If TarKoHNQdG Then
+            Dim brush As New SolidBrush(Color.FromArgb(200, 113, 113, 113))
+            g.FillRectangle(brush, ClientRectangle)
+            brush.Dispose()
+
+            If lZaKP2EfG5 IsNot Nothing Then
+                If lZaKP2EfG5.IsMain Then
+                    ' pO5KHL6kga indexes nQbE9RqFb when the dragged icon is main and AI2ew6qBd
+                    ' otherwise, so it must be within range of that list.
+                    DrawIcon(g, GetAppInfo(lZaKP2EfG5), nQbE9RqFb(pO5KHL6kga), True, True)
+                Else
+                    DrawIcon(g, lZaKP2EfG5.Item, AI2ew6qBd(pO5KHL6kga), True, True)
+                End If
+            End If
+            GuiHelper.DrawImage(g, ilTydGE6h, New tbSplitStructure(5, 20, 5, 20), GetDragShadowImage())
+
+            Dim img As Image = GetDragHandleImage()
+            ' Relies on lZaKP2EfG5 being set whenever TarKoHNQdG is True.
+            If lZaKP2EfG5.IsMain Then
+                img = My.Resources.icon_triangle_bottom
+            End If
+            g.DrawImage(img, brhYVvpmn, New Rectangle(0, 0, img.Width, img.Height), GraphicsUnit.Pixel)
+            ' Centres ana vertically in TTuKJDdMlL: with a height of 40 and an image 24 high, it
+            ' starts 8 px below the top.
+            Dim labelrectdraw2 As New Rectangle(TTuKJDdMlL.Left, TTuKJDdMlL.Top + (TTuKJDdMlL.Height - ana.Height) \ 2, TTuKJDdMlL.Width, ana.Height)
+            GuiHelper.DrawImage(g, labelrectdraw2, pWfK69o8xP, ana)
+            g.DrawImage(sSbK1i9iCc, LAAKse1tFc, New Rectangle(0, 0, sSbK1i9iCc.Width, sSbK1i9iCc.Height), GraphicsUnit.Pixel)
+
+            For Each item3 As tbIconInfo In XibAnr28P
+                If item3.Item IsNot Nothing Then
+                    DrawIcon(g, item3.Item, item3, False, False)
+                End If
+            Next
+        End If
+    End Sub
+End Class
+
+End Namespace

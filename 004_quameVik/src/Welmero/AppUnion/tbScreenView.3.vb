@@ -1,0 +1,390 @@
+Imports Welmero.Device
+
+Namespace Welmero.AppUnion
+    Partial Public Class tbScreenView
+        Inherits Control
+
+        Private ataF8UfNw As tbIconControl
+        Private YbQtLZQVM As IconPage
+        Private nbddl5AGp As IconPage
+        Private BpRzHEeNY As Welmero.Device.iPhoneIcon
+        Private Vp1KNlOSkj As tbIconInfo
+        Private r1SKK2k5wn As tbIconInfo
+        Private DsqKvFoaaw As tbIconInfo
+        Private cTtKmvva6x As tbIconInfo
+        Private ZeOK8ux2gH As IconList
+        Private U3vKlCXKnB As Boolean
+        Private drwKuhOVUP As Boolean
+        Private lVfK9JYqEd As Boolean
+        Private lMVKaCUV2r As Point
+
+        ''' <summary>
+        ''' When e is False, moves the icon at the source slot (Vp1KNlOSkj) to the drop slot
+        ''' (r1SKK2k5wn), either in the dock or on a page. It then settles overflow, adds or removes
+        ''' pages, and fixes page numbers.
+        ''' </summary>
+        Private Sub hZURvDLRp(ByVal e As Boolean, ByVal m As Boolean)
+            Dim needNewPage As Boolean
+            Dim icon As IconBase
+            Dim targetPage As IconPage
+            Dim oldPage As IconPage
+            Dim pageIndex As Integer
+            Dim lastIcon As IconBase
+            Dim curPage As IconPage
+            Dim nextPage As IconPage
+            Dim selectIndex As Integer
+
+            If Not e Then
+                needNewPage = False
+                oldPage = Me.BpRzHEeNY.ListPages(Me.Vp1KNlOSkj.PageIndex)
+                icon = oldPage.ListIcons(Me.Vp1KNlOSkj.IconIndex)
+                ' The icon is removed before it is inserted, so a move within the same page uses
+                ' indexes of the shortened list.
+                oldPage.ListIcons.Remove(icon)
+
+                targetPage = Me.nnSwoN9u9
+                If VsPPe1K6Sd1oADvSh1Ts(Me.r1SKK2k5wn) Then
+                    targetPage = Me.YbQtLZQVM
+                    If Me.YbQtLZQVM.ListIcons.Count > Jep17sK6z9UdiR61nF7A(Me.r1SKK2k5wn) Then
+                        Me.YbQtLZQVM.ListIcons.Insert(Jep17sK6z9UdiR61nF7A(Me.r1SKK2k5wn), icon)
+                    Else
+                        Me.YbQtLZQVM.ListIcons.Add(icon)
+                    End If
+                    If jPVbvwK6feNbIiiCMIlW(Me.nQbE9RqFb) <> Me.YbQtLZQVM.ListIcons.Count Then
+                        Me.Gyk8KAgOS(0, -1, -1, -1)
+                    End If
+                Else
+                    If Me.nbddl5AGp IsNot Nothing Then
+                        targetPage = Me.nbddl5AGp
+                        Me.nbddl5AGp = Nothing
+                    End If
+
+                    If targetPage.IsEmpty Then
+                        ' An empty drop target asks for a new page when it is the last page, or
+                        ' when the last page still holds icons.
+                        If Ics7HpK6uQlrob1vcPAP(targetPage) = CU7MQmKeNNuHyRDHV4L8(Me.BpRzHEeNY.ListPages) - 1 OrElse Not Me.BpRzHEeNY.ListPages(CU7MQmKeNNuHyRDHV4L8(Me.BpRzHEeNY.ListPages) - 1).IsEmpty Then
+                            needNewPage = True
+                        End If
+                    End If
+
+                    If targetPage.Index = Me.PageDetail.Index Then
+                        If GYL06dK6R1P5aL99fxk2(targetPage.ListIcons) > Me.r1SKK2k5wn.Index Then
+                            targetPage.ListIcons.Insert(Jep17sK6z9UdiR61nF7A(Me.r1SKK2k5wn), icon)
+                        Else
+                            targetPage.ListIcons.Add(icon)
+                        End If
+                    ElseIf targetPage.ListIcons.Count >= Me.AI2ew6qBd.Count Then
+                        targetPage.ListIcons.Insert(jPVbvwK6feNbIiiCMIlW(Me.AI2ew6qBd) - 1, icon)
+                    Else
+                        targetPage.ListIcons.Add(icon)
+                    End If
+
+                    ' Pages hold at most AI2ew6qBd.Count icons. An overfull page passes its last
+                    ' icon to the front of the next page, repeating until a page fits. With 24
+                    ' slots, a drop onto a full page of 24 gives 25, so one icon moves on; a full
+                    ' next page then overflows in turn.
+                    If GYL06dK6R1P5aL99fxk2(targetPage.ListIcons) > Me.AI2ew6qBd.Count Then
+                        pageIndex = targetPage.Index
+                        Do While pageIndex < Me.BpRzHEeNY.ListPages.Count
+                            curPage = Me.BpRzHEeNY.ListPages(pageIndex)
+                            nextPage = Nothing
+                            ' The next page is read by index right after this, so the call here
+                            ' must leave a page after the last one, or the read goes out of range.
+                            If pageIndex >= Me.BpRzHEeNY.ListPages.Count - 1 Then
+                                KCYPvMKeKwKUlC4DAX6p(Me.BpRzHEeNY)
+                            End If
+                            nextPage = Me.BpRzHEeNY.ListPages(pageIndex + 1)
+                            If iuq5vuKe41aqUN3UPYkb(nextPage) Then
+                                needNewPage = True
+                            End If
+                            lastIcon = curPage.ListIcons(curPage.ListIcons.Count - 1)
+                            curPage.ListIcons.RemoveAt(curPage.ListIcons.Count - 1)
+                            nextPage.ListIcons.Insert(0, lastIcon)
+                            If nextPage.ListIcons.Count <= Me.AI2ew6qBd.Count Then
+                                Exit Do
+                            End If
+                            pageIndex = pageIndex + 1
+                        Loop
+                    End If
+                End If
+
+                ' Selection moves from the source slot to the drop slot. The pending target is
+                ' then cleared so the move is not applied a second time.
+                If Me.Vp1KNlOSkj IsNot Nothing Then
+                    Me.Vp1KNlOSkj.Selected = False
+                    Me.Vp1KNlOSkj.Item = Nothing
+                End If
+                Me.Vp1KNlOSkj = Me.r1SKK2k5wn
+                d927L8KewantSVb6JjgG(Me.Vp1KNlOSkj, True)
+                Me.Vp1KNlOSkj.IsMouseDown = True
+                MDYJTVKetHeb1JB0wHMS(Me.Vp1KNlOSkj, Nothing)
+                Me.r1SKK2k5wn = Nothing
+
+                If needNewPage Then
+                    CType(c5eD2rKe81LrwrMbFheJ(Me), tbIconControl).IconManager.AddPage()
+                    CType(anx(Me.IconControl), Welmero.Device.iPhoneIcon).UpdatePageNumber()
+                    Me.Prt33oMRF()
+                    XQTfQ7KeLMaisx5V0MmL(Me.IconControl.PageView)
+                End If
+
+                ' The source page is dropped only when it is empty, is not the first page, and
+                ' more than one page passes the count check. The first page is never removed here.
+                If oldPage.IsEmpty AndAlso oldPage.Index > 0 Then
+                    Dim count As Integer = 0
+                    For Each page As IconPage In Me.ataF8UfNw.IconManager.ListPages
+                        If iuq5vuKe41aqUN3UPYkb(page) Then
+                            count = count + 1
+                        End If
+                    Next
+                    If count > 1 Then
+                        CType(anx(Me.ataF8UfNw), Welmero.Device.iPhoneIcon).ListPages.Remove(oldPage)
+                        Me.IconControl.IconManager.UpdatePageNumber()
+                        ' If the shown page was the one removed, the page at the same index takes
+                        ' its place, clamped to the last remaining page.
+                        If Me.nnSwoN9u9 Is oldPage Then
+                            selectIndex = oldPage.Index
+                            If selectIndex >= CU7MQmKeNNuHyRDHV4L8(CType(anx(Me.ataF8UfNw), Welmero.Device.iPhoneIcon).ListPages) Then
+                                selectIndex = Me.ataF8UfNw.IconManager.ListPages.Count - 1
+                            End If
+                            Me.nnSwoN9u9 = CType(c5eD2rKe81LrwrMbFheJ(Me), tbIconControl).IconManager.ListPages(selectIndex)
+                        End If
+                        C2uLeRK6DW1vxobfJQaI(Me)
+                        Me.wbPPUW9ji()
+                        If Ics7HpK6uQlrob1vcPAP(oldPage) - 1 < Me.IconControl.PageView.SelectIndex Then
+                            Dim pageView As tbPageView = CType(DhfIE4KeprJqT58bbkDo(c5eD2rKe81LrwrMbFheJ(Me)), tbPageView)
+                            Me.any(pageView, HcL84rKeCLb1wEci2BjX(pageView) - 1)
+                        End If
+                        XQTfQ7KeLMaisx5V0MmL(DhfIE4KeprJqT58bbkDo(c5eD2rKe81LrwrMbFheJ(Me)))
+                    End If
+                End If
+            End If
+
+            ' Runs whether or not a move was made.
+            Me.WHGhgiCE0(False)
+            O3eWVEKlnU2or7879KBa(Me.ataF8UfNw.PageView)
+        End Sub
+
+        ''' <summary>
+        ''' Moves an item within ZeOK8ux2gH. The item is removed before reinsertion, so a target
+        ''' index at or beyond the shortened list appends it.
+        ''' </summary>
+        Private Sub ane()
+            Dim item As IconBase
+            item = Me.ZeOK8ux2gH.Items(Me.DsqKvFoaaw.Index)
+            Me.ZeOK8ux2gH.Items.Remove(CType(item, IconItem))
+            If Me.cTtKmvva6x.Index < Me.ZeOK8ux2gH.Items.Count Then
+                Me.ZeOK8ux2gH.Items.Insert(Jep17sK6z9UdiR61nF7A(Me.cTtKmvva6x), CType(item, IconItem))
+            Else
+                Me.ZeOK8ux2gH.Items.Add(CType(item, IconItem))
+            End If
+            If Me.DsqKvFoaaw IsNot Nothing Then
+                Me.DsqKvFoaaw.Selected = False
+            End If
+            Me.DsqKvFoaaw = Me.cTtKmvva6x
+            Me.DsqKvFoaaw.Selected = True
+            Me.DsqKvFoaaw.IsMouseDown = True
+            Me.cTtKmvva6x = Nothing
+            Me.ang()
+        End Sub
+
+        Private Sub QeboqsrsB(ByVal e As MouseEventArgs, ByVal m As Boolean)
+            Dim moved As Boolean
+            Dim index As Integer
+            If Me.r1SKK2k5wn IsNot Nothing Then
+                ' This flag is held True only for the duration of MoveToNewPage.
+                Me.U3vKlCXKnB = True
+                moved = Me.ataF8UfNw.PageView.MoveToNewPage(True)
+                Me.U3vKlCXKnB = False
+                If m OrElse (Me.Vp1KNlOSkj IsNot Nothing AndAlso Me.anq(Me.Vp1KNlOSkj) >= 0) Then
+                    If moved Then
+                        index = -1
+                        If Me.nbddl5AGp IsNot Nothing Then
+                            index = Me.nbddl5AGp.ListIcons.Count
+                            ' The drop slot on the new page is its first free slot, clamped to the
+                            ' last slot when the page is full.
+                            If index >= jPVbvwK6feNbIiiCMIlW(Me.AI2ew6qBd) Then
+                                index = jPVbvwK6feNbIiiCMIlW(Me.AI2ew6qBd) - 1
+                            End If
+                        End If
+                        If index >= 0 Then
+                            Me.r1SKK2k5wn = Me.AI2ew6qBd(index)
+                        End If
+                    End If
+                    o68oGnKelKN1su589KUK(Me, m, moved)
+                Else
+                    ' With no qualifying source, the pending drop target is discarded.
+                    Me.r1SKK2k5wn = Nothing
+                End If
+            End If
+            If Me.Vp1KNlOSkj IsNot Nothing AndAlso fRsN0fKe6C4F9uqpLmPk(Me.Vp1KNlOSkj) Then
+                Me.Vp1KNlOSkj.IsMouseDown = False
+                ' -1 marks that the selection no longer refers to a source page or icon.
+                Me.Vp1KNlOSkj.PageIndex = -1
+                Me.Vp1KNlOSkj.IconIndex = -1
+                HU9qSlKeecUjHOq2Vpnn(Me, Me, e)
+            End If
+        End Sub
+
+        Private Sub qoBlyh9sh(ByVal e As MouseEventArgs)
+            Dim count As Integer
+            If Me.cTtKmvva6x IsNot Nothing Then
+                If Me.DsqKvFoaaw Is Nothing Then
+                    Me.cTtKmvva6x = Nothing
+                Else
+                    anz(Me)
+                End If
+            ElseIf Me.DsqKvFoaaw IsNot Nothing Then
+                count = Me.ZeOK8ux2gH.Items.Count
+                If Me.DsqKvFoaaw.Index < count Then
+                    Me.DsqKvFoaaw.Item = Me.ZeOK8ux2gH.Items(Jep17sK6z9UdiR61nF7A(Me.DsqKvFoaaw))
+                End If
+            End If
+            If Me.DsqKvFoaaw IsNot Nothing AndAlso Me.DsqKvFoaaw.IsMouseDown Then
+                Me.DsqKvFoaaw.IsMouseDown = False
+                HU9qSlKeecUjHOq2Vpnn(Me, Me, e)
+            End If
+        End Sub
+
+        Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
+            Dim m As Boolean
+            Dim pageIndex As Integer
+            MyBase.OnMouseUp(e)
+            Me.lVfK9JYqEd = False
+            m = False
+            Me.lMVKaCUV2r = Point.Empty
+            If Me.aoa(If(Not Me.aoa(Me.lZaKP2EfG5 IsNot Nothing) OrElse Not Me.aoa(Me.EKHKZn74y("")), CObj(False), CObj(True))) Then
+                ' The page index is taken before the calls below, which may move the selection.
+                ' The later comparison then shows whether it changed page.
+                pageIndex = Me.Vp1KNlOSkj.PageIndex
+                Me.q7urTZVUQ(Nothing, EventArgs.Empty)
+                Me.drwKuhOVUP = True
+                Me.TgHZ46a9e(Point.Empty, False)
+                If pageIndex <> Me.nnSwoN9u9.Index Then
+                    m = True
+                ElseIf Me.nbddl5AGp IsNot Nothing AndAlso pageIndex <> Me.nbddl5AGp.Index Then
+                    m = True
+                End If
+                If pageIndex <> Me.Vp1KNlOSkj.PageIndex AndAlso Me.anq(Me.Vp1KNlOSkj) = 0 Then
+                    m = True
+                    Me.Gyk8KAgOS(Me.YbQtLZQVM.ListIcons.Count, -1, -1, -1)
+                End If
+            End If
+            If Me.TarKoHNQdG Then
+                Me.qoBlyh9sh(e)
+            Else
+                Me.QeboqsrsB(e, m)
+            End If
+            ' This cleanup runs after either branch: the drop target is cleared, a No cursor is
+            ' reset, and the pending page is released and forgotten.
+            Me.drwKuhOVUP = True
+            Me.r1SKK2k5wn = Nothing
+            If Me.Cursor = Cursors.No Then
+                Me.Cursor = Cursors.Default
+            End If
+            If Me.nbddl5AGp IsNot Nothing Then
+                lYTrAyKe01OUkLMMI0BQ(Me, Me.nbddl5AGp)
+                Me.nbddl5AGp = Nothing
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' Hit-tests a point against page slots, then dock slots. The first match wins and every
+        ''' other slot is deselected, so page slots take precedence over dock slots.
+        ''' </summary>
+        Private Sub OK3j3k72V(ByVal e As Point)
+            Dim hit As tbIconInfo
+            Dim info As tbIconInfo
+            Dim dockInfo As tbIconInfo
+            Dim rectIcon As Rectangle
+            Dim rectDelete As Rectangle
+
+            If Me.nnSwoN9u9 Is Nothing Then
+                Exit Sub
+            End If
+            If Me.YbQtLZQVM Is Nothing Then
+                Exit Sub
+            End If
+            hit = Nothing
+
+            For Each info In Me.AI2ew6qBd
+                If hit IsNot Nothing Then
+                    info.Selected = False
+                Else
+                    rectIcon = info.RectIcon
+                    If rectIcon.Contains(e) Then
+                        info.Selected = True
+                        hit = info
+                    Else
+                        rectDelete = info.RectDelete
+                        If rectDelete.Contains(e) Then
+                            info.Selected = True
+                            hit = info
+                        Else
+                            info.Selected = False
+                        End If
+                    End If
+                End If
+            Next
+
+            For Each dockInfo In Me.nQbE9RqFb
+                If hit IsNot Nothing Then
+                    dockInfo.Selected = False
+                Else
+                    rectIcon = dockInfo.RectIcon
+                    If rectIcon.Contains(e) Then
+                        dockInfo.Selected = True
+                        hit = dockInfo
+                    Else
+                        rectDelete = SrBvxGK6gMlGSACNRID8(dockInfo)
+                        If rectDelete.Contains(e) Then
+                            dockInfo.Selected = True
+                            hit = dockInfo
+                        Else
+                            dockInfo.Selected = False
+                        End If
+                    End If
+                End If
+            Next
+
+            ' A hit past the last icon of its page or the dock is an empty slot and counts as no
+            ' hit.
+            If hit IsNot Nothing Then
+                If hit.IsMain Then
+                    If Jep17sK6z9UdiR61nF7A(hit) >= Me.YbQtLZQVM.ListIcons.Count Then
+                        hit = Nothing
+                    End If
+                ElseIf Jep17sK6z9UdiR61nF7A(hit) >= GYL06dK6R1P5aL99fxk2(Me.nnSwoN9u9.ListIcons) Then
+                    hit = Nothing
+                End If
+            End If
+
+            ' A press on a new slot only changes the selection. The source position is recorded
+            ' only when the same slot is hit again.
+            If hit IsNot Me.Vp1KNlOSkj Then
+                Me.Vp1KNlOSkj = hit
+                Me.Invalidate()
+                If Me.Vp1KNlOSkj IsNot Nothing Then
+                    Me.Vp1KNlOSkj.IsMouseDown = True
+                End If
+                Exit Sub
+            End If
+
+            If Me.Vp1KNlOSkj Is Nothing Then
+                Exit Sub
+            End If
+            ' The source page is the dock page or the current page, depending on which list the
+            ' slot belongs to.
+            If VsPPe1K6Sd1oADvSh1Ts(Me.Vp1KNlOSkj) Then
+                Me.Vp1KNlOSkj.PageIndex = Me.YbQtLZQVM.Index
+            Else
+                Me.Vp1KNlOSkj.PageIndex = Me.nnSwoN9u9.Index
+            End If
+            Me.Vp1KNlOSkj.IconIndex = Me.Vp1KNlOSkj.Index
+            EmbmK2K6TicAshroqLTb(Me.Vp1KNlOSkj, True)
+            rectDelete = Me.Vp1KNlOSkj.RectDelete
+            If rectDelete.Contains(e) AndAlso bV3XefKer4p08WDrc2Vf(Me) Then
+                Exit Sub
+            End If
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace quameVik
+
+
+End Namespace

@@ -1,0 +1,5 @@
+Imports quameVik.CoreFoundation
+
+Namespace quameVik
+
+End Namespace

@@ -1,0 +1,66 @@
+Imports System.Runtime.InteropServices
+Imports System.Text
+
+Namespace quameVik
+    Public Class CookieApi
+        Public Shared WelmeroRootUrl As String = TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(83392)
+
+        <DllImport("wininet.dll", EntryPoint:="InternetSetCookie", CharSet:=CharSet.Auto, SetLastError:=True)> _
+        Private Shared Function InternetSetCookie(ByVal lpszUrlName As String, ByVal lbszCookieName As String, ByVal lpszCookieData As String) As Boolean
+        End Function
+
+        <DllImport("wininet.dll", EntryPoint:="InternetGetCookie", CharSet:=CharSet.Auto, SetLastError:=True)> _
+        Private Shared Function InternetGetCookie(ByVal lpszUrlName As String, ByVal lbszCookieName As String, ByVal lpszCookieData As StringBuilder, ByRef lpdwSize As Integer) As Boolean
+        End Function
+
+        Public Shared Function GetCookie(ByVal lbszCookieName As String) As String
+            Return GetCookie(WelmeroRootUrl, lbszCookieName)
+        End Function
+
+        Public Shared Function GetCookie(ByVal lpszUrlName As String, ByVal lbszCookieName As String) As String
+            Dim dwSize As Integer = 1024
+            Dim sb As New StringBuilder(dwSize)
+            Dim blnSuc As Boolean = False
+            Dim value As String = ""
+            blnSuc = InternetGetCookie(lpszUrlName, lbszCookieName, sb, dwSize)
+            value = sb.ToString
+            Dim cookies() As String = value.Split(New Char() {";"c}) ' 将Cookie数据分割成一个个的数组  
+            ' Only the first ';'-separated part is examined, and the value is cut after the name's
+            ' length, so the name must come first.
+            Dim intI As Integer = cookies(0).IndexOf(lbszCookieName)
+            ' The loop runs at most once and acts as an If.
+            Do While intI >= 0 ' 判断当前值是否存在
+                value = cookies(0).Substring(lbszCookieName.Length).TrimStart(New Char() {"="c}) ' 得到对应的值
+                Exit Do
+            Loop
+            ' When the name is not found, the raw cookie string is returned instead.
+            Return value
+        End Function
+
+        Public Shared Function ClearCookie(ByVal strName As String) As Boolean
+            Return ClearCookie(WelmeroRootUrl, strName)
+        End Function
+
+        Public Shared Function ClearCookie(ByVal strUrl As String, ByVal strName As String) As Boolean
+            ' An empty value with an expiry a hundred years in the past makes the cookie expire.
+            Return SetCookie(strUrl, strName, "", Date.Now.AddYears(-100))
+        End Function
+
+        Public Shared Function SetCookie(ByVal strName As String, ByVal strValue As String, ByVal dtExpires As Date) As Boolean
+            Return SetCookie(WelmeroRootUrl, strName, strValue, dtExpires)
+        End Function
+
+        Public Shared Function SetCookie(ByVal strUrl As String, ByVal strName As String, ByVal strValue As String, ByVal dtExpires As Date) As Boolean
+            Dim InternetString As String = "{0}; expires={1}"
+            ' Value and expiry are packed into the cookie data as "value; expires=date".
+            Dim cookieString As String = String.Format(InternetString, strValue, dtExpires.ToString(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(83466)))
+
+            Return InternetSetCookie(strUrl, strName, cookieString)
+
+        End Function
+
+
+    End Class
+
+
+End Namespace

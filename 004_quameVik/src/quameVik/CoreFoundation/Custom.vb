@@ -1,0 +1,5 @@
+Imports quameVik
+
+Namespace quameVik.CoreFoundation
+
+End Namespace

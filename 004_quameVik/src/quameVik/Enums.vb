@@ -1,0 +1,5 @@
+Imports quameVik.Components
+
+Namespace quameVik
+
+End Namespace

@@ -1,0 +1,153 @@
+Imports quameVik.Components
+Imports quameVik.CoreFoundation
+Imports quameVik.Device
+
+
+Namespace quameVik
+Partial Class MainForm
+	Inherits quameVik.Components.tbBaseGuiForm
+	Implements IApplication
+	
+	Dim ed As iPhoneRecoveryDevice
+	Dim ZR7zo7N4y As List(Of quameVik.Components.tbRadioButton)
+	Dim H9rmmDUX24 As MultiThreadDownload
+	Dim TP7mOSygAb As Boolean
+	Dim do0m2nhKte As Object
+	
+	Private Sub OnDeviceListClick(ByVal sender As Object,ByVal e As System.EventArgs)
+		If MobileDeviceManager.Instance().ConnectedDevices.Count = 0 Then
+			Return
+		End If
+		Dim btn As tbRadioButton = CType(sender, tbRadioButton)
+		Dim rect As Rectangle = btn.Bounds
+		Dim pt As New Point(rect.Left + btn.tbMoreRect.Width \ 2, btn.tbMoreRect.Bottom)
+		Dim screenPt As Point = btn.PointToScreen(pt)
+		Dim frm As New frmDeviceList(Me, CType(sender, Control))
+		frm.StartPosition = FormStartPosition.Manual
+		frm.Location = New Point( screenPt.X -103,screenPt.Y+ frm.Padding.Top-5)
+		frm.ShowDialog()
+	End Sub
+	
+	Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
+		If ProcForm.Instance().IsRunning Then
+			ProcForm.Instance().Close(Me,e)
+			' The flag is set only when the close was not cancelled, so OnClosed disposes ProcForm
+			' only after a confirmed close.
+			If Not e.Cancel Then
+				TP7mOSygAb = True
+			End If
+		End If
+		MyBase.OnFormClosing(e)
+	End Sub
+	
+	Protected Overrides Sub OnClosed(ByVal e As EventArgs)
+		MyBase.OnClosed(e)
+		' These must match the handlers added in InitDownloadManager, so the download manager
+		' stops calling into a closed form.
+		RemoveHandler H9rmmDUX24.TaskStart, AddressOf a70NMWdo9
+		RemoveHandler H9rmmDUX24.DownloadItemCompleted, AddressOf DU25O91aj
+		H9rmmDUX24.UnregisterTaskStartHandler(AddressOf ek)
+		H9rmmDUX24.UnregisterTaskEndHandler(AddressOf ej)
+		If TP7mOSygAb Then
+			ProcForm.Instance().Dispose()
+		End If
+		Try
+			Dim lstForms As New List(Of Form)
+			' Copy the forms out first, because closing a hosted form removes it from
+			' pnlFormContainer.Controls, and that collection cannot change while it is being
+			' enumerated.
+			For Each ctl As Control In pnlFormContainer.Controls
+				If TypeOf ctl Is Form Then
+					lstForms.Add(CType(ctl, System.Windows.Forms.Form))
+				End If
+			Next
+			For Each frm As Form In lstForms
+				frm.Close()
+			Next
+			lstForms.Clear()
+			lstForms = Nothing
+		Catch ex As Exception
+		End Try
+	End Sub
+	
+	Private Sub OnFormSizeChanged(ByVal sender As Object,ByVal e As EventArgs)
+		' A minimised window leaves the button unchanged.
+		If WindowState = FormWindowState.Maximized Then
+			If Language IsNot Nothing Then
+				btn_normal.tbToolTip = Language("tip_restore")
+			End If
+			btn_normal.Image = My.Resources.btn_restore
+			btn_normal.tbBackgroundImageState = ImageState.FourState
+		ElseIf WindowState = FormWindowState.Normal Then
+			If Language IsNot Nothing Then
+				btn_normal.tbToolTip = Language("tip_max")
+			End If
+			btn_normal.Image = My.Resources.btn_max
+			btn_normal.tbBackgroundImageState = ImageState.FourState
+		End If
+	End Sub
+	
+	Private Sub InitDownloadManager()
+		H9rmmDUX24 = tbPlugins.DownloadManager
+		AddHandler H9rmmDUX24.TaskStart, AddressOf a70NMWdo9
+		AddHandler H9rmmDUX24.DownloadItemCompleted, AddressOf DU25O91aj
+		H9rmmDUX24.RegisterTaskStartHandler(AddressOf ek)
+		H9rmmDUX24.RegisterTaskEndHandler(AddressOf ej)
+		CopyRight(Me)
+	End Sub
+	
+	Private Sub SetDeviceButtonsReadOnly(ByVal isReadOnly As Boolean)
+		For Each btn As tbRadioButton In ZR7zo7N4y
+			' Only buttons with a read-only icon can switch to read-only.
+			If btn.tbIconReadOnly IsNot Nothing Then
+				btn.tbReadOnly = isReadOnly
+			End If
+		Next
+	End Sub
+	
+	Public Sub OnConnecting(ByVal sender As Object,ByVal args As EventArgs)
+		' BeginInvoke needs a window handle, so messages are pumped until it exists. This can run
+		' other queued events re-entrantly.
+		While Not Me.IsHandleCreated
+			Application.DoEvents()
+		End While
+		Me.BeginInvoke(New EventHandler(Of EventArgs)(AddressOf DoConnecting),sender, args)
+	End Sub
+	
+	Private Sub DoConnecting(ByVal sender As Object,ByVal e As EventArgs)
+		Dim lstControls As List(Of System.Windows.Forms.Control)
+		Try
+			SyncLock Me.do0m2nhKte
+				' Device pages close only when neither a normal nor a recovery device is held.
+				If Me.mDevice Is Nothing AndAlso Me.ed Is Nothing Then
+					lstControls = New List(Of System.Windows.Forms.Control)
+					Dim ctl As Windows.Forms.Control
+					' Snapshot the controls before closing any, since each Close removes a page
+					' from the collection being enumerated.
+					For Each ctl In Me.pnlFormContainer.Controls
+						lstControls.Add(ctl)
+					Next
+					Dim ctlItem As Windows.Forms.Control
+					For Each ctlItem In lstControls
+						If TypeOf ctlItem Is frmDeviceBase Then
+							CType(ctlItem, frmDeviceBase).Close()
+						End If
+					Next
+					lstControls.Clear()
+				End If
+				Return
+			End SyncLock
+		Catch ex As Exception
+			Common.Log(ex.ToString)
+		End Try
+	End Sub
+	
+	Public Sub OnConnectionChanged(ByVal sender As Object,ByVal args As ConnectionChangedEventArgs)
+		While Not Me.IsHandleCreated
+			Application.DoEvents()
+		End While
+		Me.BeginInvoke(New ConnectionChangedEventHandler(AddressOf bTU1sIRKy),sender, args)
+	End Sub
+	
+End Class
+End Namespace

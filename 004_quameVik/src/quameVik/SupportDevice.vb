@@ -1,0 +1,3 @@
+Namespace quameVik
+
+End Namespace

@@ -1,0 +1,6 @@
+Namespace quameVik
+Partial Class frmContact
+    Inherits quameVik.frmDeviceBase
+
+End Class
+End Namespace

@@ -1,0 +1,13 @@
+Namespace quameVik
+Partial Class frmContact
+    Inherits quameVik.frmDeviceBase
+
+    Protected WithEvents tsmiDelete As System.Windows.Forms.ToolStripMenuItem
+    Protected WithEvents tsmiRemoveFromGroup As System.Windows.Forms.ToolStripMenuItem
+    Protected WithEvents tsmiImport As System.Windows.Forms.ToolStripMenuItem
+    Protected WithEvents cmsExport As quameVik.Components.tbContextMenuStrip
+    Protected WithEvents tsmiExportTovCardSelected As System.Windows.Forms.ToolStripMenuItem
+    Protected WithEvents tsmiImportFromvCard As System.Windows.Forms.ToolStripMenuItem
+    Protected WithEvents tsmiImportFromOutlook As System.Windows.Forms.ToolStripMenuItem
+End Class
+End Namespace

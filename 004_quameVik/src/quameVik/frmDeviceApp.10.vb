@@ -1,0 +1,185 @@
+Imports quameVik.CoreFoundation
+Imports System.Text
+Imports quameVik.Components
+Namespace quameVik
+Partial Public Class frmDeviceApp
+    Inherits quameVik.Components.tbBaseGuiForm
+
+#Region "Defines"
+
+#End Region
+
+#Region "Variables"
+
+    Dim Gqwm3bIPqd As IApplication
+    Dim C9hmQoJo3J As frmApp
+    Dim Bp6mfJJw5d As Device.iPhoneDevice
+    Dim fgomUpABBQ As frmDeviceAppBackup
+    Dim iKMmu45qx0 As Integer
+
+#End Region
+#Region "Logic Methods"
+    Private Function FileSharingBackup(ByVal info As CoreFoundation.FileSharingPackageInfo, ByVal id As Integer, ByVal result As Boolean) As Object
+        Dim bPath As String = ""
+        Dim backupViewer As frmDeviceAppBackup = Nothing
+
+        If fgomUpABBQ Is Nothing Then
+            fgomUpABBQ = New frmDeviceAppBackup(Gqwm3bIPqd)
+        End If
+        backupViewer = fgomUpABBQ
+        backupViewer.StartBackup(info, id, result, Bp6mfJJw5d)
+
+        ' The dialog is cached in the field, so later backups reuse it along with its last folder
+        ' path.
+        If backupViewer.ShowDialog(Me) = DialogResult.OK Then
+            backupViewer = Nothing
+            bPath = fgomUpABBQ.txtFolderPath.Text.Trim
+
+            ' An empty folder path falls back to the default backup folder and returns without
+            ' calling CheckFolder.
+            If bPath.Length = 0 Then
+                bPath = CoreFoundation.Folder.BackupFolder
+                Return bPath
+            End If
+            CheckFolder(bPath)
+        End If
+        Return bPath
+    End Function
+
+    Private Function GetToolTip(ByVal info As CoreFoundation.PackageInfo, ByVal detail As Boolean) As Object
+        Dim tip As String
+        tip = info.Name
+        ' When the name is empty, the bundle identifier is used instead, so the tip always starts
+        ' with some label.
+        If tip.Length = 0 Then
+            tip = info.Identifier
+        End If
+
+        If CoreFoundation.BundleHelper.PickBundleVersion(info).Length > 0 Then
+            tip &= String.Format("v{0}", info.Version)
+        End If
+        If info.MinimumOSVersion.Length > 0 Then
+            tip &= String.Format(CoreFoundation.StringResources.VersionPrerun, info.MinimumOSVersion, IIf(detail, Language.GetString("desc_prerun"), ""))
+        End If
+
+        tip = CoreFoundation.Common.ReplaceWinIllegalName(tip & "")
+
+        Return tip
+    End Function
+
+    Private Sub SetFunctionsValue(Optional ByVal count As Integer = -1)
+        If C9hmQoJo3J IsNot Nothing Then
+            ' -1 means "recount": user applications on the device plus the extra count held in the
+            ' field. Any other value is shown as given.
+            If count = -1 Then
+                Dim list = Bp6mfJJw5d.InstalledApplications(CoreFoundation.ApplicationType.UserApplication, False)
+
+                count = list.Count + iKMmu45qx0
+            End If
+            SetFunctionValue(C9hmQoJo3J, CoreFoundation.FunctionKey.DeviceApp, count)
+        End If
+    End Sub
+    Private Sub SetFunctionsValueCore(ByVal value As Boolean)
+
+        If C9hmQoJo3J IsNot Nothing Then
+            SetFunctionsCoreValue(C9hmQoJo3J, CoreFoundation.FunctionKey.DeviceApp, value)
+        End If
+    End Sub
+    Private Sub FileSharingSync(ByVal info As CoreFoundation.PackageInfo, ByVal ach As CoreFoundation.FileSharingPackageInfo)
+
+        ach.Name = info.Name
+        ach.IconName = CoreFoundation.BundleHelper.PickBundleIcon(info)
+        ach.AppIconUrl = info.AppIconUrl
+        ach.AppleId = info.AppleId
+        ach.ApplicationType = info.ApplicationType
+        ach.PurchaseDate = info.PurchaseDate
+        ach.Version = CoreFoundation.BundleHelper.PickBundleVersion(info)
+        ach.DeviceAppFolder = info.PackagePath
+
+        ' Copied packages are always tagged as iOS and marked as not removable, whatever the
+        ' source says.
+        ach.PackageType = CoreFoundation.PackageType.IOS
+        ach.IsRemovable = False
+    End Sub
+    Private Sub backupApps_Process(ByVal selected As DataGridViewRow, ByVal firstStep As Boolean)
+
+    End Sub
+
+    Private Sub SetRepairState(ByVal enable As Boolean, ByVal running As Boolean)
+        ' While the repair is running, the button is disabled whatever `enable` says.
+        If running Then
+            btnRepair.Text = Language.GetString("repair_running")
+            btnRepair.Enabled = False
+        Else
+            btnRepair.Text = Language.GetString("repair")
+            btnRepair.Enabled = IIf(enable, True, False)
+        End If
+        ' DoEvents lets the new text and state paint before the caller goes on with its work.
+        System.Windows.Forms.Application.DoEvents()
+    End Sub
+
+    Private Sub ShowState(ByVal msg As String)
+        SetState(True, msg)
+        ' The message stays up for three seconds and is then cleared, so a later call replaces any
+        ' text still showing.
+        CoreFoundation.Utility.WaitSeconds(3)
+        SetState(False, String.Empty)
+    End Sub
+#End Region
+
+#Region "Gui Events "
+    Private Sub btnRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        RefreshApp(True, True)
+    End Sub
+
+    Private Sub DeviceApp_OnVisitAuthorize(ByVal sender As Object, ByVal e As Device.AuthorizeEventArgs)
+        Dim authorized As Boolean
+        Dim str As String
+        ' While authorization is still in progress, or the device has gone, the list is refreshed
+        ' but no status message is shown.
+        If e.Result = Device.AuthorizeResult.Authorizing OrElse Not sender.IsConnected Then
+            RefreshApp(True, False)
+            Return
+        End If
+
+        str = ""
+        authorized = False
+        Select Case e.Result
+            Case Device.AuthorizeResult.Refused
+                authorized = False
+                str = Language.GetString("refuse")
+            Case Device.AuthorizeResult.Cancel
+                authorized = False
+                str = Language.GetString("cancel")
+            Case Device.AuthorizeResult.Success
+                authorized = True
+            Case Device.AuthorizeResult.Failed
+                authorized = True
+                str = Language.GetString("iphone_lock_code_error")
+            Case Device.AuthorizeResult.Timeout
+                authorized = False
+        End Select
+
+        ' The localized reason is appended after the prefix. A timeout leaves the reason empty, so
+        ' only the lock-code prompt is shown.
+        If authorized Then
+            str = Language.GetString("authorize_success_tip") & str
+        Else
+            str = Language.GetString("enter_device_lock_code_tip") & str
+        End If
+        RefreshApp(True, False)
+        ' The status line appears only when the function value stored for this screen's key
+        ' converts to True.
+        If CBool(GetFunctionValue(C9hmQoJo3J, FunctionMappingKey)) Then
+            ShowState(Bp6mfJJw5d.DeviceName & ": " & str)
+        End If
+    End Sub
+
+#End Region
+#Region "ThreadSafe"
+
+#End Region
+End Class
+
+
+End Namespace

@@ -1,0 +1,8 @@
+Imports quameVik.Components
+
+Namespace quameVik
+Partial Public Class frmDeviceApp
+    Inherits tbBaseGuiForm
+
+End Class
+End Namespace

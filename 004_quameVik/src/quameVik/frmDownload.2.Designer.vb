@@ -1,0 +1,6 @@
+Namespace quameVik
+Partial Class frmDownload
+    Inherits quameVik.Components.tbBaseGuiForm
+
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+Namespace quameVik
+Partial Class frmDownload
+    Inherits Components.tbBaseGuiForm
+
+End Class
+End Namespace

@@ -1,0 +1,231 @@
+Imports TCSIdpa7l7RN8eeytp0
+Imports quameVik.CoreFoundation
+Imports quameVik.Device
+Imports quameVik.Components
+
+Namespace quameVik
+Partial Public Class frmFile
+    Inherits frmFileBase
+
+#Region "字段"
+
+
+    Private LkBRjTTW6P As HouseArrestType
+
+#End Region
+
+#Region "实例化 释放"
+
+    Private Sub SetDefaultOpenWithApps()
+        Dim mAppInfo As CoreFoundation.FileSharingPackageInfo
+        For Each mAppInfo In Me.q0p1vB2IRw.Values
+            ' For each unfilled type, the first matching app in the dictionary's order wins. Later
+            ' matches find a sharing app already set.
+            If mAppInfo.Identifier = S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151620) OrElse mAppInfo.Identifier = S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151680) Then
+                ' A type is filled only when its current app is not a sharing app, so a choice
+                ' that is still installed is kept. amd must already hold a key for every type used
+                ' here, or the indexer throws KeyNotFoundException.
+                If Not Me.IsSharingApp(Me.amd(CoreFoundation.FileSharingType.Music)) Then Me.amd(CoreFoundation.FileSharingType.Music) = mAppInfo.Identifier
+                If Not Me.IsSharingApp(Me.amd(CoreFoundation.FileSharingType.Player)) Then Me.amd(CoreFoundation.FileSharingType.Player) = mAppInfo.Identifier
+                If Not Me.IsSharingApp(Me.amd(CoreFoundation.FileSharingType.PDF)) Then Me.amd(CoreFoundation.FileSharingType.PDF) = mAppInfo.Identifier
+                If Not Me.IsSharingApp(Me.amd(CoreFoundation.FileSharingType.Zip)) Then
+                    Me.amd(CoreFoundation.FileSharingType.Zip) = mAppInfo.Identifier
+                End If
+                If Not Me.IsSharingApp(Me.amd(CoreFoundation.FileSharingType.Document)) Then Me.amd(CoreFoundation.FileSharingType.Document) = mAppInfo.Identifier
+
+            ElseIf mAppInfo.Identifier = S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151732) OrElse mAppInfo.Identifier = S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151786) Then
+                If Not Me.IsSharingApp(Me.amd(CoreFoundation.FileSharingType.Movie)) Then
+                    Me.amd(CoreFoundation.FileSharingType.Movie) = mAppInfo.Identifier
+                End If
+            End If
+        Next
+        ' Types that no matched app could fill fall back to the defaults here.
+        Me.CheckOpenWithApps()
+    End Sub
+
+    Private Function IsSharingApp(identifier As String) As Boolean
+        Return Me.q0p1vB2IRw.ContainsKey(identifier)
+    End Function
+
+#End Region
+
+    Private Sub SaveOpenWithApps(dict As Dictionary(Of CoreFoundation.FileSharingType, String))
+        MusicDB.Instance.Insert_OpenWith_Soft(Me.mDevice.Identifier, dict)
+    End Sub
+
+#Region " 节点选择 " '事件处理 节点选择
+
+    Private Sub RefreshSelectedNode(node As TreeNode)
+        ' This is called from the background worker, so the call is marshalled to the UI thread.
+        ' Invoke blocks until it finishes.
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of TreeNode)(AddressOf Me.RefreshSelectedNode), New Object() {node})
+        Else
+            Me.UpdateNodeText(node)
+            Me.amx(tvwLeft.SelectedNode.ToString())
+            Me.UpdateListViewItemCount(Me.JiF1Xq5cNo.Items.Count)
+        End If
+    End Sub
+
+#End Region    '事件处理 节点选择
+
+    Private Sub UpdateNodeText(node As TreeNode)
+        If Me.kCe1kGdFK9 = CoreFoundation.FileSharingType.Other Then
+            Me.btnUseOtherApp.Visible = False
+        Else
+            Me.btnUseOtherApp.Visible = True
+        End If
+
+        ' Nodes whose name starts with this prefix keep their caption.
+        If node.Name.StartsWith(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151836)) Then Return
+
+        Select Case Me.kCe1kGdFK9
+            Case CoreFoundation.FileSharingType.Music
+                Me.SetNodeText(node, Language.GetString(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151842)))
+            Case CoreFoundation.FileSharingType.Player
+                Me.SetNodeText(node, Language.GetString(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151886)))
+            Case CoreFoundation.FileSharingType.PDF
+                Me.SetNodeText(node, Language.GetString(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151928)))
+            Case CoreFoundation.FileSharingType.Zip
+                Me.SetNodeText(node, Language.GetString(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151970)))
+            Case CoreFoundation.FileSharingType.Document
+                Me.SetNodeText(node, Language.GetString(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(152012)))
+            Case CoreFoundation.FileSharingType.Movie
+                Me.SetNodeText(node, Language.GetString(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(152058)))
+            Case CoreFoundation.FileSharingType.Other
+                node.Text = Language.GetString(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(152104))
+        End Select
+    End Sub
+
+
+    Private Sub SetNodeText(node As TreeNode, text As String)
+        If Not node.Text = text Then
+            node.Text = text
+        End If
+    End Sub
+
+    Private Sub bgwGetiTunesSharingAppList_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgwGetiTunesSharingAppList.DoWork
+        Try
+            ' Exceptions are logged and not rethrown, so the worker still completes normally.
+            Me.RefreshSelectedNode(e.Argument)
+        Catch ex As Exception
+            Common.Log(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(152140) & ex.ToString())
+        End Try
+
+    End Sub
+
+    Private Sub OnSharingAppListCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        Dim mFirstItem As Boolean = False
+        Dim AppInfo As CoreFoundation.FileSharingPackageInfo = Nothing
+
+        Dim mSelectedNode As TreeNode
+        ' Only the document form, or the Other type, goes on to open an app. Every other case just
+        ' hides the loading panel.
+        If Me.mFormType <> FileFormType.Document AndAlso Me.kCe1kGdFK9 <> CoreFoundation.FileSharingType.Other Then
+            Me.pnlLoading.SendToBack()
+            Exit Sub
+        End If
+
+        Me.UpdateButtonStatus()
+        AppInfo = Me.GetSelectedApp()
+
+        mSelectedNode = Me.tvwLeft.SelectedNode
+        If AppInfo Is Nothing Then
+            Me.DZHaOwy6Gr()
+            Me.d1Glvactn(mSelectedNode, True, False)
+            Return
+        End If
+
+        Me.UDWa0xPDZ1(False, False, False, False, False, False)
+
+        ' Reopen the app's document area only when the selected app changed or no handle is held;
+        ' otherwise the current handle is reused.
+        If Not AppInfo.Identifier = Me.Lgk1SX0lqa OrElse Me.miTunesFileSharingAfc = IntPtr.Zero Then
+            Me.Lgk1SX0lqa = AppInfo.Identifier
+            Me.miTunesFileSharingAfc = Me.mDevice.GetHouseArrestAfc(AppInfo.Identifier, Me.LkBRjTTW6P, False)
+        End If
+
+        ' One retry after half a second. If the second attempt also returns no handle, the view is
+        ' put into its failed state and nothing is listed.
+        If Me.miTunesFileSharingAfc = IntPtr.Zero Then
+            quameVik.CoreFoundation.Utility.WaitSeconds(0.5)
+            Me.miTunesFileSharingAfc = Me.mDevice.GetHouseArrestAfc(AppInfo.Identifier, Me.LkBRjTTW6P, False)
+        End If
+
+        If Me.miTunesFileSharingAfc = IntPtr.Zero Then
+            Me.UDWa0xPDZ1(True, False, False, False, False, True)
+            Return
+        End If
+
+        Me.SetCurrentApp(Me.Lgk1SX0lqa, Me.Lgk1SX0lqa)
+        Me.WOLaAFq6KX(mSelectedNode)
+        mFirstItem = False
+        ' A node with no children, or with a single child whose text is empty, is treated as
+        ' loading its first level.
+        If mSelectedNode.Nodes.Count = 0 OrElse (mSelectedNode.Nodes.Count = 1 AndAlso mSelectedNode.Nodes(0).Text.Length = 0) Then
+            mFirstItem = True
+        End If
+
+        Me.d1Glvactn(mSelectedNode, True, mFirstItem)
+
+        Me.UpdateListViewItemCount(Me.JiF1Xq5cNo.Items.Count)
+    End Sub
+
+
+    Private Sub CheckOpenWithApps()
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf CheckOpenWithApps))
+        Else
+            ' The flag is cleared before the pass, so only the first call after it is set does any
+            ' work.
+            If Me.xnq13OIQ0e Then
+                Me.xnq13OIQ0e = False
+                Dim Dictionary As New Dictionary(Of CoreFoundation.FileSharingType, String)()
+                ' Replacements are gathered in a separate dictionary and applied afterwards,
+                ' because assigning into amd while enumerating its Keys would throw
+                ' InvalidOperationException.
+                For Each item As CoreFoundation.FileSharingType In Me.amd.Keys
+                    ' Only types whose chosen app is no longer a sharing app get a default. Other
+                    ' is never reset, and Movie's default depends on the device product type.
+                    If Not Me.q0p1vB2IRw.ContainsKey(Me.amd(item)) Then
+                        Select Case item
+                            Case CoreFoundation.FileSharingType.Music, CoreFoundation.FileSharingType.Player, CoreFoundation.FileSharingType.PDF, CoreFoundation.FileSharingType.Zip, CoreFoundation.FileSharingType.Document
+                                Dictionary.Add(item, S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(152212))
+                            Case CoreFoundation.FileSharingType.Movie
+                                If Me.mDevice.ProductType.ToLower().Contains(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(152254)) Then
+                                    Dictionary.Add(item, S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(152266))
+                                Else
+                                    Dictionary.Add(item, S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(152302))
+                                End If
+                        End Select
+                    End If
+                Next
+
+                For Each itm As CoreFoundation.FileSharingType In Dictionary.Keys
+                    Me.amd(itm) = Dictionary(itm)
+                Next
+            End If
+        End If
+    End Sub
+
+    Private Function IsMatchItem(item As ListViewItem, keyword As String) As Boolean
+        Dim mResult As Boolean = False
+        Dim mPyName As String
+        ' The substring test is case-sensitive, while the pinyin test is a case-insensitive prefix
+        ' match. An empty keyword matches every item.
+        If item.Text.Contains(keyword) Then
+            mResult = True
+
+        Else
+            mPyName = PinYinClass.MakePinYin(item.Text, PinYinOptions.All)
+            If mPyName.StartsWith(keyword, StringComparison.OrdinalIgnoreCase) Then
+
+                mResult = True
+
+            End If
+        End If
+        Return mResult
+    End Function
+
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+namespace quameVik
+Partial Class frmFile
+    Inherits frmFileBase
+
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+Namespace quameVik
+Partial Class frmFile
+    Inherits quameVik.frmFileBase
+
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+Namespace quameVik
+Partial Public Class frmFile
+    Inherits frmFileBase
+
+End Class
+End Namespace

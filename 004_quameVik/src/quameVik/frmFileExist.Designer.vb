@@ -1,0 +1,492 @@
+Namespace quameVik
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmFileExist
+    Inherits Components.tbBaseGuiForm
+
+    'Form 重写 Dispose，以清理组件列表。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Windows 窗体设计器所必需的
+    Private components As System.ComponentModel.IContainer
+
+    '注意: 以下过程是 Windows 窗体设计器所必需的
+    '可以使用 Windows 窗体设计器修改它。  
+    '不要使用代码编辑器修改它。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFileExist))
+        Me.btnCancel = New quameVik.Components.tbButton()
+        Me.btnSkip = New quameVik.Components.tbButton()
+        Me.pnlMain = New quameVik.Components.tbPanel()
+        Me.lblPath = New quameVik.Components.tbLabel()
+        Me.btnCopyNew = New quameVik.Components.tbButton()
+        Me.btnNoCopy = New quameVik.Components.tbButton()
+        Me.btnCopyAndReplace = New quameVik.Components.tbButton()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.btn_close = New quameVik.Components.tbButton()
+        Me.cbxUnPrompt = New quameVik.Components.tbCheckBox()
+        Me.pnlMain.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnCancel.BackColor = System.Drawing.Color.Transparent
+        Me.btnCancel.BindingForm = Nothing
+        Me.btnCancel.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.btnCancel.Location = New System.Drawing.Point(394, 382)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Padding = New System.Windows.Forms.Padding(5, 2, 5, 2)
+        Me.btnCancel.Selectable = True
+        Me.btnCancel.Size = New System.Drawing.Size(77, 25)
+        Me.btnCancel.TabIndex = 6
+        Me.btnCancel.tbAdriftIconWhenHover = False
+        Me.btnCancel.tbAutoSize = False
+        Me.btnCancel.tbAutoSizeEx = False
+        Me.btnCancel.tbBackgroundImage = My.Resources.Resources.btn_4_white
+        Me.btnCancel.tbBackgroundImageState = Global.quameVik.Components.ImageState.Disabled
+        Me.btnCancel.tbBadgeNumber = 0
+        Me.btnCancel.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
+        Me.btnCancel.tbEndEllipsis = False
+        Me.btnCancel.tbIconHoldPlace = True
+        Me.btnCancel.tbIconImage = Nothing
+        Me.btnCancel.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.btnCancel.tbIconImageState = Global.quameVik.Components.ImageState.Normal
+        Me.btnCancel.tbIconMore = False
+        Me.btnCancel.tbIconMouseDown = Nothing
+        Me.btnCancel.tbIconMouseHover = Nothing
+        Me.btnCancel.tbIconMouseLeave = Nothing
+        Me.btnCancel.tbIconPlaceText = 2
+        Me.btnCancel.tbImageMouseDown = Nothing
+        Me.btnCancel.tbImageMouseHover = Nothing
+        Me.btnCancel.tbImageMouseLeave = Nothing
+        Me.btnCancel.tbShadow = False
+        Me.btnCancel.tbShadowColor = System.Drawing.Color.FromArgb(CType(CType(50, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(156, Byte), Integer))
+        Me.btnCancel.tbShadowOffset = New System.Drawing.Point(0, -1)
+        Me.btnCancel.tbShowToolTipOnButton = False
+        Me.btnCancel.tbSplit = "3,3,3,3"
+        Me.btnCancel.tbText = "取消"
+        Me.btnCancel.tbTextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.btnCancel.tbTextColor = System.Drawing.Color.Black
+        Me.btnCancel.tbTextColorDisable = System.Drawing.Color.Black
+        Me.btnCancel.tbTextColorDown = System.Drawing.Color.Black
+        Me.btnCancel.tbTextColorHover = System.Drawing.Color.Black
+        Me.btnCancel.tbReadOnly = False
+        Me.btnCancel.tbTextMouseDownPlace = 0
+        Me.btnCancel.tbToolTip = ""
+        Me.btnCancel.tbToolTipColor = System.Drawing.Color.FromArgb(CType(CType(122, Byte), Integer), CType(CType(117, Byte), Integer), CType(CType(117, Byte), Integer))
+        Me.btnCancel.tbToolTipFont = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.btnCancel.tbToolTipTextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'btnSkip
+        '
+        Me.btnSkip.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnSkip.BackColor = System.Drawing.Color.Transparent
+        Me.btnSkip.BindingForm = Nothing
+        Me.btnSkip.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.btnSkip.Location = New System.Drawing.Point(302, 382)
+        Me.btnSkip.Name = "btnSkip"
+        Me.btnSkip.Padding = New System.Windows.Forms.Padding(5, 2, 5, 2)
+        Me.btnSkip.Selectable = True
+        Me.btnSkip.Size = New System.Drawing.Size(77, 25)
+        Me.btnSkip.TabIndex = 5
+        Me.btnSkip.tbAdriftIconWhenHover = False
+        Me.btnSkip.tbAutoSize = False
+        Me.btnSkip.tbAutoSizeEx = False
+        Me.btnSkip.tbBackgroundImage = My.Resources.Resources.btn_4_white
+        Me.btnSkip.tbBackgroundImageState = Global.quameVik.Components.ImageState.Disabled
+        Me.btnSkip.tbBadgeNumber = 0
+        Me.btnSkip.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
+        Me.btnSkip.tbEndEllipsis = False
+        Me.btnSkip.tbIconHoldPlace = True
+        Me.btnSkip.tbIconImage = Nothing
+        Me.btnSkip.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.btnSkip.tbIconImageState = Global.quameVik.Components.ImageState.Normal
+        Me.btnSkip.tbIconMore = False
+        Me.btnSkip.tbIconMouseDown = Nothing
+        Me.btnSkip.tbIconMouseHover = Nothing
+        Me.btnSkip.tbIconMouseLeave = Nothing
+        Me.btnSkip.tbIconPlaceText = 2
+        Me.btnSkip.tbImageMouseDown = Nothing
+        Me.btnSkip.tbImageMouseHover = Nothing
+        Me.btnSkip.tbImageMouseLeave = Nothing
+        Me.btnSkip.tbShadow = False
+        Me.btnSkip.tbShadowColor = System.Drawing.Color.FromArgb(CType(CType(2, Byte), Integer), CType(CType(144, Byte), Integer), CType(CType(21, Byte), Integer))
+        Me.btnSkip.tbShadowOffset = New System.Drawing.Point(0, -1)
+        Me.btnSkip.tbShowToolTipOnButton = False
+        Me.btnSkip.tbSplit = "跳过"
+        Me.btnSkip.tbText = "跳过"
+        Me.btnSkip.tbTextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.btnSkip.tbTextColor = System.Drawing.Color.Black
+        Me.btnSkip.tbTextColorDisable = System.Drawing.Color.Black
+        Me.btnSkip.tbTextColorDown = System.Drawing.Color.Black
+        Me.btnSkip.tbTextColorHover = System.Drawing.Color.Black
+        Me.btnSkip.tbReadOnly = False
+        Me.btnSkip.tbTextMouseDownPlace = 0
+        Me.btnSkip.tbToolTip = ""
+        Me.btnSkip.tbToolTipColor = System.Drawing.Color.FromArgb(CType(CType(122, Byte), Integer), CType(CType(117, Byte), Integer), CType(CType(117, Byte), Integer))
+        Me.btnSkip.tbToolTipFont = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.btnSkip.tbToolTipTextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'pnlMain
+        '
+        Me.pnlMain.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.pnlMain.BackColor = System.Drawing.Color.Transparent
+        Me.pnlMain.Controls.Add(Me.lblPath)
+        Me.pnlMain.Controls.Add(Me.btnCopyNew)
+        Me.pnlMain.Controls.Add(Me.btnNoCopy)
+        Me.pnlMain.Controls.Add(Me.btnCopyAndReplace)
+        Me.pnlMain.Controls.Add(Me.Label2)
+        Me.pnlMain.Controls.Add(Me.Label1)
+        Me.pnlMain.Location = New System.Drawing.Point(1, 30)
+        Me.pnlMain.Name = "pnlMain"
+        Me.pnlMain.Size = New System.Drawing.Size(481, 345)
+        Me.pnlMain.SizeMode = Global.quameVik.Components.tbPanel.tbSizeMode.StretchImage
+        Me.pnlMain.TabIndex = 4
+        Me.pnlMain.tbBackgroundImage = Nothing
+        Me.pnlMain.tbShowWatermark = False
+        Me.pnlMain.tbSplit = "3,3,3,3"
+        Me.pnlMain.tbWatermark = Nothing
+        Me.pnlMain.tbWatermarkAlignment = System.Drawing.ContentAlignment.TopLeft
+        Me.pnlMain.tbWatermarkLocation = New System.Drawing.Point(0, 0)
+        '
+        'lblPath
+        '
+        Me.lblPath.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.lblPath.AutoEllipsis = True
+        Me.lblPath.Location = New System.Drawing.Point(41, 313)
+        Me.lblPath.Name = "lblPath"
+        Me.lblPath.Size = New System.Drawing.Size(402, 19)
+        Me.lblPath.TabIndex = 8
+        Me.lblPath.tbAdriftWhenHover = False
+        Me.lblPath.tbAutoEllipsis = True
+        Me.lblPath.tbAutoSize = False
+        Me.lblPath.tbHideImage = False
+        Me.lblPath.tbIconImage = Nothing
+        Me.lblPath.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblPath.tbIconPlaceText = 5
+        Me.lblPath.tbShadow = False
+        Me.lblPath.tbShadowColor = System.Drawing.Color.FromArgb(CType(CType(22, Byte), Integer), CType(CType(74, Byte), Integer), CType(CType(160, Byte), Integer))
+        Me.lblPath.tbShadowOffset = New System.Drawing.Point(1, 1)
+        Me.lblPath.tbShowScrolling = False
+        Me.lblPath.Text = "lblPath"
+        Me.lblPath.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'btnCopyNew
+        '
+        Me.btnCopyNew.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnCopyNew.BackColor = System.Drawing.Color.Transparent
+        Me.btnCopyNew.BindingForm = Nothing
+        Me.btnCopyNew.Font = New System.Drawing.Font("Microsoft Sans Serif", 15.0!)
+        Me.btnCopyNew.Location = New System.Drawing.Point(44, 234)
+        Me.btnCopyNew.Name = "btnCopyNew"
+        Me.btnCopyNew.Padding = New System.Windows.Forms.Padding(0, 1, 0, 0)
+        Me.btnCopyNew.Selectable = True
+        Me.btnCopyNew.Size = New System.Drawing.Size(392, 60)
+        Me.btnCopyNew.TabIndex = 7
+        Me.btnCopyNew.tbAdriftIconWhenHover = False
+        Me.btnCopyNew.tbAutoSize = False
+        Me.btnCopyNew.tbAutoSizeEx = False
+        Me.btnCopyNew.tbBackgroundImage = My.Resources.Resources.btn_file_copy
+        Me.btnCopyNew.tbBackgroundImageState = Global.quameVik.Components.ImageState.Hovered
+        Me.btnCopyNew.tbBadgeNumber = 0
+        Me.btnCopyNew.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
+        Me.btnCopyNew.tbEndEllipsis = False
+        Me.btnCopyNew.tbIconHoldPlace = True
+        Me.btnCopyNew.tbIconImage = My.Resources.Resources.btn_file_arrow
+        Me.btnCopyNew.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnCopyNew.tbIconImageState = Global.quameVik.Components.ImageState.Normal
+        Me.btnCopyNew.tbIconMore = False
+        Me.btnCopyNew.tbIconMouseDown = Nothing
+        Me.btnCopyNew.tbIconMouseHover = Nothing
+        Me.btnCopyNew.tbIconMouseLeave = My.Resources.Resources.btn_file_arrow
+        Me.btnCopyNew.tbIconPlaceText = 2
+        Me.btnCopyNew.tbImageMouseDown = Nothing
+        Me.btnCopyNew.tbImageMouseHover = Nothing
+        Me.btnCopyNew.tbImageMouseLeave = Nothing
+        Me.btnCopyNew.tbShadow = False
+        Me.btnCopyNew.tbShadowColor = System.Drawing.Color.FromArgb(CType(CType(22, Byte), Integer), CType(CType(74, Byte), Integer), CType(CType(160, Byte), Integer))
+        Me.btnCopyNew.tbShadowOffset = New System.Drawing.Point(1, 1)
+        Me.btnCopyNew.tbShowToolTipOnButton = True
+        Me.btnCopyNew.tbSplit = "其他位置已经存在iTong账号："
+        Me.btnCopyNew.tbText = "覆盖安装，重新登录"
+        Me.btnCopyNew.tbTextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnCopyNew.tbTextColor = System.Drawing.Color.MidnightBlue
+        Me.btnCopyNew.tbTextColorDisable = System.Drawing.Color.MidnightBlue
+        Me.btnCopyNew.tbTextColorDown = System.Drawing.Color.MidnightBlue
+        Me.btnCopyNew.tbTextColorHover = System.Drawing.Color.MidnightBlue
+        Me.btnCopyNew.tbReadOnly = False
+        Me.btnCopyNew.tbTextMouseDownPlace = 0
+        Me.btnCopyNew.tbToolTip = "覆盖安装，重新登录"
+        Me.btnCopyNew.tbToolTipColor = System.Drawing.Color.MidnightBlue
+        Me.btnCopyNew.tbToolTipFont = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.btnCopyNew.tbToolTipTextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'btnNoCopy
+        '
+        Me.btnNoCopy.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnNoCopy.BackColor = System.Drawing.Color.Transparent
+        Me.btnNoCopy.BindingForm = Nothing
+        Me.btnNoCopy.Font = New System.Drawing.Font("Microsoft Sans Serif", 15.0!)
+        Me.btnNoCopy.Location = New System.Drawing.Point(44, 144)
+        Me.btnNoCopy.Name = "btnNoCopy"
+        Me.btnNoCopy.Padding = New System.Windows.Forms.Padding(0, 1, 0, 0)
+        Me.btnNoCopy.Selectable = True
+        Me.btnNoCopy.Size = New System.Drawing.Size(392, 60)
+        Me.btnNoCopy.TabIndex = 5
+        Me.btnNoCopy.tbAdriftIconWhenHover = False
+        Me.btnNoCopy.tbAutoSize = False
+        Me.btnNoCopy.tbAutoSizeEx = False
+        Me.btnNoCopy.tbBackgroundImage = My.Resources.Resources.btn_file_copy
+        Me.btnNoCopy.tbBackgroundImageState = Global.quameVik.Components.ImageState.Hovered
+        Me.btnNoCopy.tbBadgeNumber = 0
+        Me.btnNoCopy.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
+        Me.btnNoCopy.tbEndEllipsis = False
+        Me.btnNoCopy.tbIconHoldPlace = True
+        Me.btnNoCopy.tbIconImage = My.Resources.Resources.btn_file_arrow
+        Me.btnNoCopy.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnNoCopy.tbIconImageState = Global.quameVik.Components.ImageState.Normal
+        Me.btnNoCopy.tbIconMore = False
+        Me.btnNoCopy.tbIconMouseDown = Nothing
+        Me.btnNoCopy.tbIconMouseHover = Nothing
+        Me.btnNoCopy.tbIconMouseLeave = My.Resources.Resources.btn_file_arrow
+        Me.btnNoCopy.tbIconPlaceText = 2
+        Me.btnNoCopy.tbImageMouseDown = Nothing
+        Me.btnNoCopy.tbImageMouseHover = Nothing
+        Me.btnNoCopy.tbImageMouseLeave = Nothing
+        Me.btnNoCopy.tbShadow = False
+        Me.btnNoCopy.tbShadowColor = System.Drawing.Color.FromArgb(CType(CType(22, Byte), Integer), CType(CType(74, Byte), Integer), CType(CType(160, Byte), Integer))
+        Me.btnNoCopy.tbShadowOffset = New System.Drawing.Point(1, 1)
+        Me.btnNoCopy.tbShowToolTipOnButton = True
+        Me.btnNoCopy.tbSplit = "其他位置已经存在iTong账号："
+        Me.btnNoCopy.tbText = "不覆盖，使用原安装包"
+        Me.btnNoCopy.tbTextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnNoCopy.tbTextColor = System.Drawing.Color.MidnightBlue
+        Me.btnNoCopy.tbTextColorDisable = System.Drawing.Color.MidnightBlue
+        Me.btnNoCopy.tbTextColorDown = System.Drawing.Color.MidnightBlue
+        Me.btnNoCopy.tbTextColorHover = System.Drawing.Color.MidnightBlue
+        Me.btnNoCopy.tbReadOnly = False
+        Me.btnNoCopy.tbTextMouseDownPlace = 0
+        Me.btnNoCopy.tbToolTip = "不覆盖，使用原安装包"
+        Me.btnNoCopy.tbToolTipColor = System.Drawing.Color.MidnightBlue
+        Me.btnNoCopy.tbToolTipFont = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.btnNoCopy.tbToolTipTextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'btnCopyAndReplace
+        '
+        Me.btnCopyAndReplace.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnCopyAndReplace.BackColor = System.Drawing.Color.Transparent
+        Me.btnCopyAndReplace.BindingForm = Nothing
+        Me.btnCopyAndReplace.Font = New System.Drawing.Font("Microsoft Sans Serif", 15.0!)
+        Me.btnCopyAndReplace.ForeColor = System.Drawing.SystemColors.MenuHighlight
+        Me.btnCopyAndReplace.Location = New System.Drawing.Point(44, 54)
+        Me.btnCopyAndReplace.Name = "btnCopyAndReplace"
+        Me.btnCopyAndReplace.Padding = New System.Windows.Forms.Padding(0, 1, 0, 0)
+        Me.btnCopyAndReplace.Selectable = True
+        Me.btnCopyAndReplace.Size = New System.Drawing.Size(392, 60)
+        Me.btnCopyAndReplace.TabIndex = 3
+        Me.btnCopyAndReplace.tbAdriftIconWhenHover = False
+        Me.btnCopyAndReplace.tbAutoSize = False
+        Me.btnCopyAndReplace.tbAutoSizeEx = False
+        Me.btnCopyAndReplace.tbBackgroundImage = My.Resources.Resources.btn_file_copy
+        Me.btnCopyAndReplace.tbBackgroundImageState = Global.quameVik.Components.ImageState.Hovered
+        Me.btnCopyAndReplace.tbBadgeNumber = 0
+        Me.btnCopyAndReplace.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
+        Me.btnCopyAndReplace.tbEndEllipsis = False
+        Me.btnCopyAndReplace.tbIconHoldPlace = True
+        Me.btnCopyAndReplace.tbIconImage = My.Resources.Resources.btn_file_arrow
+        Me.btnCopyAndReplace.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnCopyAndReplace.tbIconImageState = Global.quameVik.Components.ImageState.Normal
+        Me.btnCopyAndReplace.tbIconMore = False
+        Me.btnCopyAndReplace.tbIconMouseDown = Nothing
+        Me.btnCopyAndReplace.tbIconMouseHover = Nothing
+        Me.btnCopyAndReplace.tbIconMouseLeave = My.Resources.Resources.btn_file_arrow
+        Me.btnCopyAndReplace.tbIconPlaceText = 2
+        Me.btnCopyAndReplace.tbImageMouseDown = Nothing
+        Me.btnCopyAndReplace.tbImageMouseHover = Nothing
+        Me.btnCopyAndReplace.tbImageMouseLeave = Nothing
+        Me.btnCopyAndReplace.tbShadow = False
+        Me.btnCopyAndReplace.tbShadowColor = System.Drawing.Color.FromArgb(CType(CType(22, Byte), Integer), CType(CType(74, Byte), Integer), CType(CType(160, Byte), Integer))
+        Me.btnCopyAndReplace.tbShadowOffset = New System.Drawing.Point(1, 1)
+        Me.btnCopyAndReplace.tbShowToolTipOnButton = True
+        Me.btnCopyAndReplace.tbSplit = "系统中已经存在同名的iTong安装包："
+        Me.btnCopyAndReplace.tbText = "覆盖安装，并替换原安装包"
+        Me.btnCopyAndReplace.tbTextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnCopyAndReplace.tbTextColor = System.Drawing.Color.MidnightBlue
+        Me.btnCopyAndReplace.tbTextColorDisable = System.Drawing.Color.MidnightBlue
+        Me.btnCopyAndReplace.tbTextColorDown = System.Drawing.Color.MidnightBlue
+        Me.btnCopyAndReplace.tbTextColorHover = System.Drawing.Color.MidnightBlue
+        Me.btnCopyAndReplace.tbReadOnly = False
+        Me.btnCopyAndReplace.tbTextMouseDownPlace = 0
+        Me.btnCopyAndReplace.tbToolTip = "覆盖安装，并替换原安装包"
+        Me.btnCopyAndReplace.tbToolTipColor = System.Drawing.Color.MidnightBlue
+        Me.btnCopyAndReplace.tbToolTipFont = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.btnCopyAndReplace.tbToolTipTextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(23, 27)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(113, 12)
+        Me.Label2.TabIndex = 2
+        Me.Label2.Tag = ""
+        Me.Label2.Text = "应用已经存在于："
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label1.ForeColor = System.Drawing.Color.FromArgb(CType(CType(72, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(101, Byte), Integer))
+        Me.Label1.Location = New System.Drawing.Point(22, 8)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(212, 16)
+        Me.Label1.TabIndex = 1
+        Me.Label1.Text = "系统中已经存在同名的iTong安装包："
+        '
+        'btn_close
+        '
+        Me.btn_close.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btn_close.BackColor = System.Drawing.Color.Transparent
+        Me.btn_close.BindingForm = Nothing
+        Me.btn_close.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.btn_close.Location = New System.Drawing.Point(459, 0)
+        Me.btn_close.Name = "btn_close"
+        Me.btn_close.Padding = New System.Windows.Forms.Padding(0, 1, 0, 0)
+        Me.btn_close.Selectable = True
+        Me.btn_close.Size = New System.Drawing.Size(24, 24)
+        Me.btn_close.TabIndex = 7
+        Me.btn_close.TabStop = False
+        Me.btn_close.tbAdriftIconWhenHover = False
+        Me.btn_close.tbAutoSize = True
+        Me.btn_close.tbAutoSizeEx = False
+        Me.btn_close.tbBackgroundImage = My.Resources.Resources.btn_close
+        Me.btn_close.tbBackgroundImageState = Global.quameVik.Components.ImageState.Hovered
+        Me.btn_close.tbBadgeNumber = 0
+        Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
+        Me.btn_close.tbEndEllipsis = False
+        Me.btn_close.tbIconHoldPlace = True
+        Me.btn_close.tbIconImage = Nothing
+        Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.btn_close.tbIconImageState = Global.quameVik.Components.ImageState.Normal
+        Me.btn_close.tbIconMore = False
+        Me.btn_close.tbIconMouseDown = Nothing
+        Me.btn_close.tbIconMouseHover = Nothing
+        Me.btn_close.tbIconMouseLeave = Nothing
+        Me.btn_close.tbIconPlaceText = 2
+        Me.btn_close.tbImageMouseDown = Nothing
+        Me.btn_close.tbImageMouseHover = Nothing
+        Me.btn_close.tbImageMouseLeave = Nothing
+        Me.btn_close.tbShadow = False
+        Me.btn_close.tbShadowColor = System.Drawing.Color.FromArgb(CType(CType(22, Byte), Integer), CType(CType(74, Byte), Integer), CType(CType(160, Byte), Integer))
+        Me.btn_close.tbShadowOffset = New System.Drawing.Point(1, 1)
+        Me.btn_close.tbShowToolTipOnButton = False
+        Me.btn_close.tbSplit = ""
+        Me.btn_close.tbText = ""
+        Me.btn_close.tbTextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.btn_close.tbTextColor = System.Drawing.Color.White
+        Me.btn_close.tbTextColorDisable = System.Drawing.Color.White
+        Me.btn_close.tbTextColorDown = System.Drawing.Color.White
+        Me.btn_close.tbTextColorHover = System.Drawing.Color.White
+        Me.btn_close.tbReadOnly = False
+        Me.btn_close.tbTextMouseDownPlace = 0
+        Me.btn_close.tbToolTip = ""
+        Me.btn_close.tbToolTipColor = System.Drawing.Color.FromArgb(CType(CType(122, Byte), Integer), CType(CType(117, Byte), Integer), CType(CType(117, Byte), Integer))
+        Me.btn_close.tbToolTipFont = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.btn_close.tbToolTipTextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'cbxUnPrompt
+        '
+        Me.cbxUnPrompt.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.cbxUnPrompt.Appearance = System.Windows.Forms.Appearance.Button
+        Me.cbxUnPrompt.BackColor = System.Drawing.Color.Transparent
+        Me.cbxUnPrompt.ForeColor = System.Drawing.Color.Black
+        Me.cbxUnPrompt.ForeColor_Checked = System.Drawing.SystemColors.ControlText
+        Me.cbxUnPrompt.Location = New System.Drawing.Point(12, 381)
+        Me.cbxUnPrompt.Name = "cbxUnPrompt"
+        Me.cbxUnPrompt.Padding = New System.Windows.Forms.Padding(5, 0, 5, 0)
+        Me.cbxUnPrompt.Size = New System.Drawing.Size(284, 27)
+        Me.cbxUnPrompt.TabIndex = 16
+        Me.cbxUnPrompt.tbAdriftIconWhenHover = False
+        Me.cbxUnPrompt.tbAutoSize = False
+        Me.cbxUnPrompt.tbAutoSizeEx = True
+        Me.cbxUnPrompt.tbIconChecked = CType(resources.GetObject("cbxUnPrompt.tbIconChecked"), System.Drawing.Image)
+        Me.cbxUnPrompt.tbIconCheckedMouseDown = Nothing
+        Me.cbxUnPrompt.tbIconCheckedMouseHover = Nothing
+        Me.cbxUnPrompt.tbIconCheckedMouseLeave = Nothing
+        Me.cbxUnPrompt.tbIconCheckedState = Global.quameVik.Components.ImageState.Disabled
+        Me.cbxUnPrompt.tbIconHoldPlace = True
+        Me.cbxUnPrompt.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.cbxUnPrompt.tbIconPlaceText = 1
+        Me.cbxUnPrompt.tbIconUnChecked = CType(resources.GetObject("cbxUnPrompt.tbIconUnChecked"), System.Drawing.Image)
+        Me.cbxUnPrompt.tbIconUnCheckedMouseDown = Nothing
+        Me.cbxUnPrompt.tbIconUnCheckedMouseHover = Nothing
+        Me.cbxUnPrompt.tbIconUnCheckedMouseLeave = Nothing
+        Me.cbxUnPrompt.tbIconUnCheckedState = Global.quameVik.Components.ImageState.Disabled
+        Me.cbxUnPrompt.tbImageBackground = Nothing
+        Me.cbxUnPrompt.tbImageBackgroundState = Global.quameVik.Components.ImageState.MouseDown
+        Me.cbxUnPrompt.tbImageCheckedMouseDown = Nothing
+        Me.cbxUnPrompt.tbImageCheckedMouseHover = Nothing
+        Me.cbxUnPrompt.tbImageCheckedMouseLeave = Nothing
+        Me.cbxUnPrompt.tbImageUnCheckedMouseDown = Nothing
+        Me.cbxUnPrompt.tbImageUnCheckedMouseHover = Nothing
+        Me.cbxUnPrompt.tbImageUnCheckedMouseLeave = Nothing
+        Me.cbxUnPrompt.tbReadOnly = False
+        Me.cbxUnPrompt.tbShadow = False
+        Me.cbxUnPrompt.tbShadowColor = System.Drawing.Color.FromArgb(CType(CType(22, Byte), Integer), CType(CType(74, Byte), Integer), CType(CType(160, Byte), Integer))
+        Me.cbxUnPrompt.tbShadowOffset = New System.Drawing.Point(1, 1)
+        Me.cbxUnPrompt.tbSplit = "不再询问所有其他文件冲突，并"
+        Me.cbxUnPrompt.tbToolTip = ""
+        Me.cbxUnPrompt.Text = "不再询问所有其他文件冲突"
+        Me.cbxUnPrompt.UseVisualStyleBackColor = False
+        '
+        'frmFileExist
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(483, 419)
+        Me.Controls.Add(Me.cbxUnPrompt)
+        Me.Controls.Add(Me.btnCancel)
+        Me.Controls.Add(Me.btnSkip)
+        Me.Controls.Add(Me.pnlMain)
+        Me.Controls.Add(Me.btn_close)
+        Me.MinimumSize = New System.Drawing.Size(12, 12)
+        Me.Name = "frmFileExist"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.tbGuiBackground = My.Resources.Resources.pnl_bg_info
+        Me.tbShowTitleOnForm = True
+        Me.tbSplit = "文件冲突"
+        Me.tbTitleBackColor = System.Drawing.Color.White
+        Me.tbTitleForeColor = System.Drawing.Color.Black
+        Me.Text = "文件冲突"
+        Me.pnlMain.ResumeLayout(False)
+        Me.pnlMain.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents btnCancel As quameVik.Components.tbButton
+    Friend WithEvents btnSkip As quameVik.Components.tbButton
+    Friend WithEvents pnlMain As Components.tbPanel
+    Friend WithEvents btn_close As quameVik.Components.tbButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents btnCopyAndReplace As quameVik.Components.tbButton
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents btnCopyNew As quameVik.Components.tbButton
+    Friend WithEvents btnNoCopy As quameVik.Components.tbButton
+    Friend WithEvents lblPath As Components.tbLabel
+    Friend WithEvents cbxUnPrompt As quameVik.Components.tbCheckBox
+
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+Namespace quameVik
+Partial Class frmLocalApp
+    Inherits frmDeviceBase
+
+End Class
+End Namespace

@@ -1,0 +1,8 @@
+Imports quameVik.Components
+
+Namespace quameVik
+Partial Class frmLocalApp
+    Inherits quameVik.frmDeviceBase
+
+End Class
+End Namespace

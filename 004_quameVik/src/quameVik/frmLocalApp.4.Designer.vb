@@ -1,0 +1,7 @@
+Namespace quameVik
+Partial Class frmLocalApp
+    Inherits quameVik.frmDeviceBase
+
+
+End Class
+End Namespace

@@ -1,0 +1,22 @@
+Imports System.Data.SqlClient
+
+Imports quameVik.Components
+Imports quameVik.CoreFoundation
+Imports System.Threading
+Imports SharePodLib.Parsers.Artwork
+
+
+Imports SharePodLib.Parsers.iTunesDB
+Imports SharePodLib
+Imports SharePodLib.Functions
+
+Namespace quameVik
+Partial Public Class frmMediaBase
+    Inherits frmDeviceBase
+
+#Region " 变量定义 "
+
+#End Region
+
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+Namespace quameVik
+    Partial Class frmMotifyCarrier
+        Inherits frmDeviceBase
+
+    End Class
+End Namespace

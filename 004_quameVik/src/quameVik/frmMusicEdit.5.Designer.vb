@@ -1,0 +1,6 @@
+Namespace quameVik
+Partial Class frmMusicEdit
+    Inherits Components.tbBaseGuiForm
+
+End Class
+End namespace

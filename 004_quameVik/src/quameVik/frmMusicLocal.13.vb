@@ -1,0 +1,7 @@
+Imports quameVik.Components
+Namespace quameVik
+Partial Public Class frmMusicLocal
+    Inherits quameVik.frmDeviceBase
+
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+Namespace quameVik
+Partial Class frmMusicLocal
+    Inherits quameVik.frmDeviceBase
+
+End Class
+End Namespace

@@ -1,0 +1,10 @@
+Imports System.ComponentModel
+Imports quameVik.Components
+
+Namespace quameVik
+Partial Public Class frmSite
+    Inherits frmDeviceBase
+
+    Private Delegate Sub SetTreeNodeImage(ByVal tn As tbTreeNode, ByVal img As Image)
+End Class
+End Namespace

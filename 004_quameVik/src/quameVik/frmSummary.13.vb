@@ -1,0 +1,71 @@
+Imports System.Threading
+Imports PkgInstaller
+Namespace quameVik
+Partial Public Class frmSummary
+    Inherits quameVik.frmDeviceBase
+
+#Region "插件安装"
+    ''' <summary>
+    ''' Reacts only to the two listed package identifiers; every other package's progress is
+    ''' ignored. Any exception is swallowed so a failed status update never reaches the installer
+    ''' that raised the event.
+    ''' </summary>
+    Private Sub Mplugin_InstallProgress(ByVal sender As Object, ByVal e As PkgInstaller.InstallArgs)
+        Try
+            If e.PackageInfo.Identifier = "ch.xxtou.hud.mc" OrElse e.PackageInfo.Identifier = "org.xxtou.launchmcpe-setup" Then
+                Select Case e.InstallState
+                    Case PkgInstaller.InstallState.AlreadyInstall
+                        UpdateStatus(Language.GetString("frmLaunchMcpe.already-install"))
+                    Case PkgInstaller.InstallState.AllInstallCompleted
+                        ' The follow-up runs on its own thread so this handler returns at once.
+                        ' IsBackground lets the process exit without waiting for it.
+                        Dim installThread As New Thread(New ThreadStart(AddressOf InstallAllTui))
+                        installThread.IsBackground = True
+                        installThread.Start()
+                        ' Clearing the reference does not stop the thread, which keeps running.
+                        installThread = Nothing
+                    Case PkgInstaller.InstallState.Waiting
+                        UpdateStatus(Language.GetString(""))
+                    Case PkgInstaller.InstallState.AuthBegin
+                        UpdateStatus(Language.GetString(""))
+                    Case PkgInstaller.InstallState.Transfering
+                        ' The localised text becomes part of the format string, so it must not
+                        ' contain braces. For example, 42 shows as the text followed by "    42%".
+                        UpdateStatus(String.Format(Language.GetString("frmLaunchMcpe.download") & "    {0}%", e.TransferProgress))
+                    Case PkgInstaller.InstallState.Installing
+                        UpdateStatus(Language.GetString("frmScreenshot-setup.installing"))
+                    Case PkgInstaller.InstallState.Succeed
+                        UpdateStatus(Language.GetString("frmLaunchMcpe.installed"))
+                    Case PkgInstaller.InstallState.HaveNotInstall
+                        UpdateStatus(e.ErrorMsg)
+                    Case PkgInstaller.InstallState.UnSucceed
+                        UpdateStatus(GetInstallMsg(e))
+                End Select
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub InstallAllTui()
+        djd(20)
+        ' Clears the label once djd returns.
+        UpdateStatus("")
+    End Sub
+
+    ''' <summary>
+    ''' Safe to call from any thread. Invoke blocks the caller until the UI thread has set the
+    ''' label.
+    ''' </summary>
+    Private Sub UpdateStatus(ByVal s As String)
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of String)(AddressOf UpdateStatus), New Object() {s})
+        Else
+            lblTuiProgress.Text = s
+        End If
+    End Sub
+#End Region
+
+End Class
+
+End Namespace

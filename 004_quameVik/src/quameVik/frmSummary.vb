@@ -1,0 +1,94 @@
+Imports System.Threading
+Imports quameVik.Components
+Imports quameVik.Device
+Imports quameVik.CoreFoundation
+
+Namespace quameVik
+<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class frmSummary
+    Inherits quameVik.frmDeviceBase
+
+    ''' <summary>
+    ''' Dispose releases whatever this container holds. It stays Nothing when no component was added
+    ''' to it.
+    ''' </summary>
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents btnDisconnect As quameVik.Components.tbButton
+    Friend WithEvents lblVersion As quameVik.Components.tbLabel
+    Friend WithEvents btnApps As quameVik.Components.tbButton
+    Friend WithEvents btnMusic As quameVik.Components.tbButton
+    Friend WithEvents btnVideo As quameVik.Components.tbButton
+    Friend WithEvents btnContacts As quameVik.Components.tbButton
+    Friend WithEvents btnBooks As quameVik.Components.tbButton
+    Friend WithEvents btnPhoto As quameVik.Components.tbButton
+    Friend WithEvents btnSplit As quameVik.Components.tbButton
+    Friend WithEvents btnRepair As quameVik.Components.tbButton
+    Friend WithEvents btnTuiMC As quameVik.Components.tbButton
+    ''' <summary>
+    ''' DoWork runs on a pool thread, so controls on this form may only be touched from
+    ''' ProgressChanged or RunWorkerCompleted.
+    ''' </summary>
+    Friend WithEvents bgwTui As System.ComponentModel.BackgroundWorker
+    ''' <summary>
+    ''' A Windows Forms timer ticks on the UI thread, so its Tick handler can update controls
+    ''' directly but blocks the form while it runs.
+    ''' </summary>
+    Friend WithEvents tmrTui As System.Windows.Forms.Timer
+    Friend WithEvents picLoading As System.Windows.Forms.PictureBox
+    Friend WithEvents btnJump As quameVik.Components.tbButton
+    Friend WithEvents btnTui As quameVik.Components.tbButton
+    Friend WithEvents lblTuiProgress As quameVik.Components.tbLabel
+
+    Private _thread As Thread
+    Private _buffer As Byte()
+    Private _summaryNode As tbTreeNode
+    Private _repairing As Integer
+    Private _deviceName As String
+    Private _colorVariation As PHBDeviceColorVariation
+    Private _deviceInfo As tbDeviceInfo
+    Private _startCheckPasscodeEvent As Boolean
+    Private _dcs As DeviceCapacityShow
+    Private _appNameOfAAR As String
+    Private _appNameZoon As String
+    Private _downloader As MultiThreadDownload
+    Private _installHelper As iPhoneInstallHelper
+    Private _thdLoopCheckDevice As Thread
+    Private bIsSpeedTesting As Boolean
+
+    Private _frmDetail As frmDetail
+    Private _currentButton As quameVik.Components.tbButton
+    Private _threadWaitPhone As Thread
+
+    Private _frmTuiLoading As Boolean
+
+    Private _authorize As AuthorizeHelper    '授权服务
+    Private _fileName As String
+    Private _dtAppInstallChangeLocation As DataTable
+
+    Private _waitingForTUI As Boolean
+    Private _bigImageView As tbImageViewForm
+
+    Private _thdForTUI As Thread
+    Private _frmTongXin As frmPreview
+    Private _waitingThread As Thread
+
+    Private _hBitMap As Image
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' Disposing is False when called from the finalizer. Other managed objects may already be
+        ' finalized then, so the container is only touched on an explicit Dispose.
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+
+        ' The base call sits outside both checks so the base form cleans up on both paths and even
+        ' when components is Nothing.
+        MyBase.Dispose(disposing)
+    End Sub
+
+End Class
+End Namespace

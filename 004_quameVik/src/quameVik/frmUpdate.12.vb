@@ -1,0 +1,6 @@
+Namespace quameVik
+Partial Class frmUpdate
+    Inherits quameVik.frmDeviceBase
+
+End Class
+End Namespace

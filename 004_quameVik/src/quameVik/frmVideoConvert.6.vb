@@ -1,0 +1,16 @@
+Imports quameVik.CoreFoundation
+
+Namespace quameVik
+
+Partial Public Class frmVideoConvert
+    Inherits frmDeviceBase
+
+    ''' <summary>
+    ''' Any method bound to these delegates must match their exact parameter and return types.
+    ''' </summary>
+    Private Delegate Function GetRowByIdHandler(ByVal id As String) As Components.tbDataGridViewRow
+    Private Delegate Function AddRowHandler(ByVal info As MediaConvertInfo) As Components.tbDataGridViewRow
+
+End Class
+
+End Namespace

@@ -1,0 +1,6 @@
+Namespace quameVik
+Partial Class frmWallpaperLocal
+    Inherits frmDeviceBase
+
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+Imports quameVik.Database
+
+Namespace quameVik
+
+
+End Namespace

@@ -1,0 +1,273 @@
+Imports quameVik.Device
+Imports System.Drawing.Drawing2D
+Imports quameVik.Components
+
+Namespace quameVik
+
+Partial Public Class tbScreenView
+    Inherits Control
+
+#Region "Icon Size"
+
+    Private mScreenInfo As tbScreenInfo
+
+    Private rectDockSource As Rectangle
+    Private rectClip As Rectangle
+    Private rectIconStatus As Rectangle
+    Private mIconPage As IconPage '页面
+    Private icoWallPaper As Image '墙纸
+    Private listSub As List(Of tbIconInfo),
+            listDock As List(Of tbIconInfo),
+            listMain As List(Of tbIconInfo)
+    Private colIndicatorRect As List(Of Rectangle)
+    Private mForeColor As Color,
+            penBorder As Color
+    Private _MouseDownForm As Components.PNGForm
+    Private _IconPage_MouseDown As tbIconInfo
+    Private _IsDraging As Boolean
+    Private _Page_Draging_Index As Integer
+    Private rectHome As Rectangle,
+            rectMenu As Rectangle
+    Private MenuSplit As Image,
+           menuContent As Image
+    Private splitStruc As tbSplitStructure
+
+
+#End Region
+
+#Region "Drop icons Method"
+
+    Private Sub DrawIconBase(ByVal c As Graphics,
+                             ByVal e As Device.IconBase,
+                             ByVal d As tbIconInfo,
+                             Optional ByVal dragFrom As Boolean = False,
+                             Optional ByVal [single] As Boolean = False)
+        If e Is Nothing Then Return
+        ' Any exception while drawing this icon is swallowed, so the remaining icons still paint.
+        Try
+            Dim ico As Image = e.Icon
+            If TypeOf e Is IconItem Then
+                '准备icon
+                If ico Is Nothing Then ico = My.Resources.icon_app_blank
+                ' The effect is skipped for IsIcons entries and single draws, so those keep their
+                ' own image.
+                If Not d.IsIcons AndAlso Not [single] Then
+                    ico = Utils.DoEffect(Me, ico)
+                End If
+                '开始绘制
+                c.DrawImage(ico, d.RectIcon)
+                ' A selection frame appears only when this is not the drag source, and the icon is
+                ' off-page (PageIndex < 0) or a drag is active.
+                If d.Selected AndAlso Not dragFrom AndAlso (d.PageIndex < 0 OrElse _IsDraging) Then
+                    DrawImageRectBorder(c, My.Resources.icon_select, d.RectBorder)
+                    If DirectCast(e, IconItem).AppType = CoreFoundation.ApplicationType.WebClip Then
+                        DrawImageRectBorder(c, My.Resources.shortcut.ToBitmap, tbIconRect.GetWebClipRect(d))
+                    End If
+                End If
+            Else
+                ' The drag source is drawn without a shadow.
+                If Not dragFrom Then
+                    '阴影
+                    Dim rect As Rectangle
+                    Dim shadow As Image = My.Resources.icon_shadow_iphone
+                    If mScreenInfo.PageType <> iPageType.iPhoneType Then
+                        shadow = My.Resources.icon_shadow_ipad
+                    End If
+                    ' The shadow is centered horizontally under the icon and starts 5 px below its
+                    ' top.
+                    rect = New Rectangle((d.RectIcon.Left + (d.RectIcon.Width - shadow.Width) \ 2),
+                                         d.RectIcon.Top + 5, shadow.Width, shadow.Height)
+                    c.DrawImage(shadow, rect, New Rectangle(0, 0, shadow.Width, shadow.Height),
+                                     GraphicsUnit.Pixel)
+                End If
+                If DirectCast(e, IconList).ListType = iListType.Normal Then
+                    ico = My.Resources.icon_folder_blank
+                Else
+                    ico = My.Resources.icon_app_store_blank
+                End If
+                c.DrawImage(ico, d.RectIcon)
+                '图标
+                Dim i As Integer = 0
+                For Each it As IconItem In DirectCast(e, IconList).Items
+                    ' Lays out folder contents on a 3-column grid. Example: i = 4 gives column 1,
+                    ' row 1.
+                    Dim rectIcIcon As New Rectangle(d.RectIcon.Left + mScreenInfo.IconPaddingSub.Left + (i Mod 3) * (tbIconRect.SubIconSize(mScreenInfo).Width + mScreenInfo.IconHorizontalSub), d.RectIcon.Top + mScreenInfo.IconPaddingSub.Top + Math.Floor(i / 3) * (mScreenInfo.IconSizeSub.Width + mScreenInfo.IconVerticalSub), tbIconRect.SubIconSize(mScreenInfo).Width, tbIconRect.SubIconSize(mScreenInfo).Height)
+                    ico = it.Icon
+                    If ico Is Nothing Then
+                        ico = My.Resources.icon_app_blank
+                    End If
+                    If Not d.IsIcons AndAlso Not [single] Then
+                        ico = GetEffectImage(ico)
+                    End If
+                    c.DrawImage(ico, rectIcIcon)
+                    '九个是上限
+                    i += 1
+                    ' The folder preview shows at most nine items, so extra items are not drawn.
+                    If i >= 9 Then
+                        Exit For
+                    End If
+                Next
+                If d.Selected AndAlso Not dragFrom Then
+                    If d.PageIndex < 0 OrElse _IsDraging Then
+                        c.DrawImage(My.Resources.icon_select, d.RectBorder)
+                    End If
+                End If
+            End If
+            ' Labels are omitted for the drag source.
+            If Not dragFrom Then GuiHelper.DrawText(c, e.DisplayName, Font, d.RectText, mForeColor, BackColor, ContentAlignment.MiddleCenter, d.Enabled, True)
+            If d.IsFolderDrop Then
+                DrawImageRectBorder(c, My.Resources.icon_folder_drop, tbIconRect.Rect_IconFolderDrop(d))
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+#End Region
+
+#Region "Events Protected"
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' The base is disposed first. Errors from releasing resources or closing the form are
+        ' swallowed.
+        MyBase.Dispose(disposing)
+        If disposing Then
+            Try
+                ReleaseResources()
+                If Not _MouseDownForm Is Nothing Then
+                    _MouseDownForm.Close()
+                    _MouseDownForm.Dispose()
+                End If
+            Catch ex As Exception
+            End Try
+        End If
+    End Sub
+
+    Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        Dim grp As Graphics
+        Dim ico As Image
+        Dim index As Integer
+        Dim spaceSize As Size
+        Dim x, y, w, h As Integer
+        Dim icoBottom As Image
+        Dim icoCover As Image
+        Dim icoTriangle As Image
+        Dim rect1 As Rectangle
+
+        MyBase.OnPaint(e)
+        grp = e.Graphics
+        grp.InterpolationMode = InterpolationMode.HighQualityBicubic
+        grp.SmoothingMode = SmoothingMode.AntiAlias
+
+        If icoWallPaper IsNot Nothing Then '绘制桌面墙纸 背景墙纸
+            x = 0
+            y = 0
+            w = icoWallPaper.Width
+            h = icoWallPaper.Height
+            ico = icoWallPaper
+            spaceSize = ClientSize
+            ' Center-crops the wallpaper to the client aspect ratio. Example: 640x960 image,
+            ' 320x400 client: 0.667 < 0.8, so w = 640, h = 800, y = 80, source (0, 80, 640, 800).
+            If ico.Width / ico.Height < spaceSize.Width / spaceSize.Height Then
+                w = ico.Width
+                h = CInt(w / spaceSize.Width * spaceSize.Height)
+                y = (ico.Height - h) \ 2
+            Else
+                h = ico.Height
+                w = CInt(h / spaceSize.Height * spaceSize.Width)
+                x = (ico.Width - w) \ 2
+            End If
+            grp.DrawImage(icoWallPaper, rectDockSource, New Rectangle(x, y, w, h), GraphicsUnit.Pixel)
+        End If
+
+        If mScreenInfo IsNot Nothing Then
+            icoBottom = My.Resources.icon_iphone_bottom
+            icoCover = My.Resources.icon_cover_iphone
+            Select Case mScreenInfo.PageType
+                Case iPageType.iPadType_V
+                    icoBottom = My.Resources.icon_ipad_bottom_V
+                    icoCover = My.Resources.icon_cover_ipad_V
+                Case iPageType.iPadType_H
+                    icoBottom = My.Resources.icon_ipad_bottom_H
+                    icoCover = My.Resources.icon_cover_ipad_H
+            End Select
+            grp.DrawImage(icoCover, rectDockSource, New Rectangle(0, 0, icoCover.Width, icoCover.Height), GraphicsUnit.Pixel)
+            ' The bottom bar spans the full control width and is anchored to the bottom edge.
+            rect1 = New Rectangle(0, Height - icoBottom.Height, Width, icoBottom.Height)
+            grp.DrawImage(icoBottom, rect1, New Rectangle(0, 0, icoBottom.Width, icoBottom.Height), GraphicsUnit.Pixel)
+        End If
+
+        ' While dragging, these icons pass dragFrom = True, so they get no label, shadow or
+        ' selection frame before the page is dimmed.
+        For Each icon As tbIconInfo In listSub
+            If Not icon.Item Is Nothing Then
+                DrawIconBase(grp, icon.Item, icon, _IsDraging, False)
+            End If
+        Next
+        For Each icon As tbIconInfo In listDock
+            If Not icon.Item Is Nothing Then
+                DrawIconBase(grp, icon.Item, icon, _IsDraging, False)
+            End If
+        Next
+
+        index = 0
+        For Each rect As Rectangle In colIndicatorRect
+            ' mIconPage.Index is 1-based and the dot index is 0-based, so the current page's dot
+            ' uses penBorder.
+            If index = mIconPage.Index - 1 Then
+                grp.DrawEllipse(GuiHelper.GetCachePen(penBorder), rect)
+                grp.FillEllipse(GuiHelper.GetCacheBrush(penBorder), rect)
+            Else
+                grp.DrawEllipse(GuiHelper.GetCachePen(mForeColor), rect)
+                grp.FillEllipse(GuiHelper.GetCacheBrush(mForeColor), rect)
+            End If
+            index += 1
+        Next
+
+        ' Everything below is the drag overlay. It is drawn only while an icon is being dragged.
+        If Not _IsDraging Then Return
+
+        ' Semi-transparent gray (alpha 200) dims the page behind the opened folder.
+        Dim brush As New SolidBrush(Color.FromArgb(200, 113, 113, 113))
+        grp.FillRectangle(brush, tbIconRect.GetPageRect(Me))
+        brush.Dispose()
+
+        ' The dragged item is redrawn at its slot over the dim layer. Passing single = True skips
+        ' the image effect.
+        If _IconPage_MouseDown IsNot Nothing Then
+            If _IconPage_MouseDown.IsMain Then
+                DrawIconBase(grp, _IconPage_MouseDown.Item, listDock(_Page_Draging_Index), True, True)
+            Else
+                DrawIconBase(grp, _IconPage_MouseDown.Item, listSub(_Page_Draging_Index), True, True)
+            End If
+        End If
+
+        ' The folder panel is stretched with fixed 5/20 edge margins, so its borders keep their
+        ' size.
+        GuiHelper.DrawImage(grp, rectClip, New tbSplitStructure(5, 20, 5, 20), My.Resources.icon_folder_cover)
+
+        icoTriangle = My.Resources.icon_triangle_top
+        ' Dragging from listDock (IsMain) uses the bottom triangle, otherwise the top one.
+        If _IconPage_MouseDown.IsMain Then
+            icoTriangle = My.Resources.icon_triangle_bottom
+        End If
+        grp.DrawImage(icoTriangle, rectIconStatus, New Rectangle(0, 0, icoTriangle.Width, icoTriangle.Height), GraphicsUnit.Pixel)
+
+        ' The menu strip keeps menuContent's height and is centered vertically inside rectMenu.
+        rect1 = New Rectangle(rectMenu.Left, rectMenu.Top + (rectMenu.Height - menuContent.Height) \ 2, rectMenu.Width, menuContent.Height)
+        GuiHelper.DrawImage(grp, rect1, splitStruc, menuContent)
+        grp.DrawImage(MenuSplit, rectHome, New Rectangle(0, 0, MenuSplit.Width, MenuSplit.Height), GraphicsUnit.Pixel)
+
+        ' listMain is drawn last so the folder's icons sit above the panel, with labels and
+        ' effects.
+        For Each obj As tbIconInfo In listMain
+            If Not obj.Item Is Nothing Then
+                DrawIconBase(grp, obj.Item, obj, False, False)
+            End If
+        Next
+    End Sub
+
+#End Region
+
+End Class
+
+End Namespace

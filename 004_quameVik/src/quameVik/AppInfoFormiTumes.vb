@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.Collections.Generic
 Namespace quameVik
 ''' <summary>

@@ -1,5 +1,5 @@
 Imports System.Drawing.Drawing2D
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
     Partial Public Class AppItemRecom

@@ -6,15 +6,15 @@ Namespace quameVik
 ''' reader fills it and answers each queued load target with PackageReloadCompleted.
 ''' </summary>
 Public Class ApplePackageReader
-    Implements Components.IApplePackageReader, IDisposable
+    Implements Welmero.Components.IApplePackageReader, IDisposable
 
 #Region "Event PackageAdd,PackageRemoved,LoadProgress"
 
-    Public Event PackageAdd(ByVal packages As List(Of CoreFoundation.PackageInfo)) Implements Components.IApplePackageReader.PackageAdd
-    Public Event PackageRemoved(ByVal lstPackages As List(Of CoreFoundation.PackageInfo)) Implements Components.IApplePackageReader.PackageRemoved
-    Public Event LoadProgress(ByVal iCurrentPercent As Integer, ByVal iTotalNum As Integer, ByVal tg As String, ByVal act As Components.IApplePackageReader.Action, ByVal appname As String) Implements Components.IApplePackageReader.LoadProgress
-    Public Event PackageReloadCompleted(ByVal packages As List(Of CoreFoundation.PackageInfo), ByVal tg As String) Implements Components.IApplePackageReader.PackageReloadCompleted
-    Public Event PackageLoadSchedule(ByVal tg As String, ByVal sch As Components.ApplePackageReaderSchedule) Implements Components.IApplePackageReader.PackageLoadSchedule
+    Public Event PackageAdd(ByVal packages As List(Of Welmero.CoreFoundation.PackageInfo)) Implements Welmero.Components.IApplePackageReader.PackageAdd
+    Public Event PackageRemoved(ByVal lstPackages As List(Of Welmero.CoreFoundation.PackageInfo)) Implements Welmero.Components.IApplePackageReader.PackageRemoved
+    Public Event LoadProgress(ByVal iCurrentPercent As Integer, ByVal iTotalNum As Integer, ByVal tg As String, ByVal act As Welmero.Components.IApplePackageReader.Action, ByVal appname As String) Implements Welmero.Components.IApplePackageReader.LoadProgress
+    Public Event PackageReloadCompleted(ByVal packages As List(Of Welmero.CoreFoundation.PackageInfo), ByVal tg As String) Implements Welmero.Components.IApplePackageReader.PackageReloadCompleted
+    Public Event PackageLoadSchedule(ByVal tg As String, ByVal sch As Welmero.Components.ApplePackageReaderSchedule) Implements Welmero.Components.IApplePackageReader.PackageLoadSchedule
 
 #End Region
 
@@ -30,13 +30,13 @@ Public Class ApplePackageReader
     Private _HadLoad As Boolean
     Private _IsLoadCompleted As Boolean
     Private _ThreadPackageReloader As Threading.Thread
-    Private ReadOnly _sm As CoreFoundation.SoftManageDB = CoreFoundation.SoftManageDB.GetInstance
+    Private ReadOnly _sm As Welmero.CoreFoundation.SoftManageDB = Welmero.CoreFoundation.SoftManageDB.GetInstance
     Private _reloadTarget As New Queue(Of String)
     Private _IsAddPackage As Boolean
-    Private _Packages As New List(Of CoreFoundation.PackageInfo)
+    Private _Packages As New List(Of Welmero.CoreFoundation.PackageInfo)
     Private _PackagesKey As New List(Of String)
 
-    Sub Load(ByVal source As String, ByVal isRefresh As Boolean) Implements Components.IApplePackageReader.Load
+    Sub Load(ByVal source As String, ByVal isRefresh As Boolean) Implements Welmero.Components.IApplePackageReader.Load
         ' A source already waiting is not queued twice, so it gets a single completion.
         If Not Me._reloadTarget.Contains(source) Then
             Me._reloadTarget.Enqueue(source)
@@ -82,7 +82,7 @@ Public Class ApplePackageReader
 
         Catch ex As Exception
 
-            CoreFoundation.Common.LogException(ex.ToString)
+            Welmero.CoreFoundation.Common.LogException(ex.ToString)
 
 
             Me._UpdateSoftInStatus(tg)
@@ -115,12 +115,12 @@ Public Class ApplePackageReader
                     Me._Packages(i).Dispose()
                 Next
             Catch ex As Exception
-                CoreFoundation.Common.LogException(ex.ToString)
+                Welmero.CoreFoundation.Common.LogException(ex.ToString)
             End Try
 
             Me._Packages.Clear()
         Else
-            Me._Packages = New List(Of CoreFoundation.PackageInfo)
+            Me._Packages = New List(Of Welmero.CoreFoundation.PackageInfo)
         End If
         Me._PackagesKey.Clear()
     End Sub
@@ -129,25 +129,25 @@ Public Class ApplePackageReader
         ' In Add mode the scanned paths are also used to drop user-added database records whose
         ' file is no longer in any watched folder.
         Dim appList As List(Of String) = Me._GetFilterAppList()
-        Me._ReLoadAppDirectory(appList, tg, Components.IApplePackageReader.Action.Add)
+        Me._ReLoadAppDirectory(appList, tg, Welmero.Components.IApplePackageReader.Action.Add)
     End Sub
 
-    Private Function _ReLoadAppDirectory(ByVal appList As List(Of String), ByVal tg As String, ByVal act As Components.IApplePackageReader.Action) As List(Of CoreFoundation.PackageInfo)
-        RaiseEvent PackageLoadSchedule(tg, Components.ApplePackageReaderSchedule.Start)
+    Private Function _ReLoadAppDirectory(ByVal appList As List(Of String), ByVal tg As String, ByVal act As Welmero.Components.IApplePackageReader.Action) As List(Of Welmero.CoreFoundation.PackageInfo)
+        RaiseEvent PackageLoadSchedule(tg, Welmero.Components.ApplePackageReaderSchedule.Start)
 
-        Dim lstPackages As List(Of CoreFoundation.PackageInfo) = New List(Of CoreFoundation.PackageInfo)
+        Dim lstPackages As List(Of Welmero.CoreFoundation.PackageInfo) = New List(Of Welmero.CoreFoundation.PackageInfo)
         Dim iCount As Integer = 0
         ' LoadIconImage is raised when the count of newly listed packages equals this value, e.g.
         ' after 105 packages are listed and before the 106th is added.
         Dim calIndex As Integer = 105
-        Dim dicPackagesInDatabase As Dictionary(Of String, CoreFoundation.PackageInfo) = New Dictionary(Of String, CoreFoundation.PackageInfo)
+        Dim dicPackagesInDatabase As Dictionary(Of String, Welmero.CoreFoundation.PackageInfo) = New Dictionary(Of String, Welmero.CoreFoundation.PackageInfo)
 
-        If act = Components.IApplePackageReader.Action.Add Then
-            dicPackagesInDatabase = Me._sm.Get_AllSoft_info(CoreFoundation.SoftWatchState.UserAdd Or CoreFoundation.SoftWatchState.Normal)
+        If act = Welmero.Components.IApplePackageReader.Action.Add Then
+            dicPackagesInDatabase = Me._sm.Get_AllSoft_info(Welmero.CoreFoundation.SoftWatchState.UserAdd Or Welmero.CoreFoundation.SoftWatchState.Normal)
             ' iCount is passed by value, so packages counted while reading the database do not
             ' advance the counter used by the directory scan, which starts again at zero.
             Me._LoadPackageInDatabase(tg, iCount, calIndex, dicPackagesInDatabase, appList)
-        ElseIf act = Components.IApplePackageReader.Action.AddOrUpdate Then
+        ElseIf act = Welmero.Components.IApplePackageReader.Action.AddOrUpdate Then
             dicPackagesInDatabase = Me._sm.Get_AllSoft_info()
         End If
 
@@ -162,30 +162,30 @@ Public Class ApplePackageReader
 
         ' In Add mode the result is reported through PackageReloadCompleted, not PackageAdd; in
         ' AddOrUpdate only PackageAdd is raised.
-        If act = Components.IApplePackageReader.Action.Add Then
+        If act = Welmero.Components.IApplePackageReader.Action.Add Then
             lstPackages.Clear()
             Me._UpdateSoftInStatus(tg)
             If Not Me._IsLoadCompleted Then
                 Me._IsLoadCompleted = True
             End If
-        ElseIf act = Components.IApplePackageReader.Action.AddOrUpdate Then
+        ElseIf act = Welmero.Components.IApplePackageReader.Action.AddOrUpdate Then
             RaiseEvent PackageAdd(lstPackages)
         End If
 
         Return lstPackages
     End Function
 
-    Private Sub _LoadPackageInDatabase(ByVal tg As String, ByVal iCount As Integer, ByVal calIndex As Integer, ByVal dicPackagesInDatabase As Dictionary(Of String, CoreFoundation.PackageInfo), ByVal appList As List(Of String))
+    Private Sub _LoadPackageInDatabase(ByVal tg As String, ByVal iCount As Integer, ByVal calIndex As Integer, ByVal dicPackagesInDatabase As Dictionary(Of String, Welmero.CoreFoundation.PackageInfo), ByVal appList As List(Of String))
 
-        RaiseEvent PackageLoadSchedule(tg, Components.ApplePackageReaderSchedule.ReadDataFromDatabase)
+        RaiseEvent PackageLoadSchedule(tg, Welmero.Components.ApplePackageReaderSchedule.ReadDataFromDatabase)
 
         Dim lstAppPathNotExists As List(Of String) = New List(Of String)
-        Dim lstPackages As List(Of CoreFoundation.PackageInfo) = New List(Of CoreFoundation.PackageInfo)
+        Dim lstPackages As List(Of Welmero.CoreFoundation.PackageInfo) = New List(Of Welmero.CoreFoundation.PackageInfo)
 
-        For Each pi As CoreFoundation.PackageInfo In dicPackagesInDatabase.Values
+        For Each pi As Welmero.CoreFoundation.PackageInfo In dicPackagesInDatabase.Values
             ' A user-added record whose path is not in the scan, or any record whose file is gone,
             ' is disposed and later marked Uninstalled instead of being listed.
-            If (pi.SoftWatchState = CoreFoundation.SoftWatchState.UserAdd AndAlso Not appList.Contains(pi.PackagePath)) OrElse Not IO.File.Exists(pi.PackagePath) Then
+            If (pi.SoftWatchState = Welmero.CoreFoundation.SoftWatchState.UserAdd AndAlso Not appList.Contains(pi.PackagePath)) OrElse Not IO.File.Exists(pi.PackagePath) Then
                 lstAppPathNotExists.Add(pi.PackagePath)
                 pi.Dispose()
                 Continue For
@@ -197,10 +197,10 @@ Public Class ApplePackageReader
                 ' The stored record is re-read from the package when it lacks an identifier, the
                 ' file size changed, its icon file is missing, or URL schemes or store id hold
                 ' NOVALUE.
-                If pi.Identifier.Length = 0 OrElse fInfo.Length <> pi.FileSize OrElse (pi.AppIconUrl.Length > 0 AndAlso Not IO.File.Exists(pi.AppIconUrl)) OrElse pi.UrlSchemes = CoreFoundation.SoftManageDB.NOVALUE OrElse pi.StoreId = CoreFoundation.SoftManageDB.NOVALUE Then
-                    pi = Device.PackageInfoReader.GetPackageInfo(pi.PackagePath)
+                If pi.Identifier.Length = 0 OrElse fInfo.Length <> pi.FileSize OrElse (pi.AppIconUrl.Length > 0 AndAlso Not IO.File.Exists(pi.AppIconUrl)) OrElse pi.UrlSchemes = Welmero.CoreFoundation.SoftManageDB.NOVALUE OrElse pi.StoreId = Welmero.CoreFoundation.SoftManageDB.NOVALUE Then
+                    pi = Welmero.Device.PackageInfoReader.GetPackageInfo(pi.PackagePath)
 
-                    pi.SoftWatchState = CoreFoundation.SoftWatchState.Normal
+                    pi.SoftWatchState = Welmero.CoreFoundation.SoftWatchState.Normal
 
                     ' Only re-read records with an identifier are written back to the database,
                     ' but the record is listed either way.
@@ -212,7 +212,7 @@ Public Class ApplePackageReader
                 End If
 
                 If iCount = calIndex Then
-                    RaiseEvent PackageLoadSchedule(tg, Components.ApplePackageReaderSchedule.LoadIconImage)
+                    RaiseEvent PackageLoadSchedule(tg, Welmero.Components.ApplePackageReaderSchedule.LoadIconImage)
                 End If
                 If Me._AddPackageToList(pi) Then
                     iCount += 1
@@ -227,25 +227,25 @@ Public Class ApplePackageReader
         End If
 
         If lstAppPathNotExists.Count > 0 Then
-            Me._sm.Update_SoftInfo_Status(CoreFoundation.SoftWatchState.Uninstalled, lstAppPathNotExists)
+            Me._sm.Update_SoftInfo_Status(Welmero.CoreFoundation.SoftWatchState.Uninstalled, lstAppPathNotExists)
         End If
 
         lstPackages.Clear()
         lstAppPathNotExists.Clear()
 
-        RaiseEvent PackageLoadSchedule(tg, Components.ApplePackageReaderSchedule.Complete)
+        RaiseEvent PackageLoadSchedule(tg, Welmero.Components.ApplePackageReaderSchedule.Complete)
     End Sub
-    Private Function _LoadAppDirectoryInList(ByRef iCount As Integer, ByVal calIndex As Integer, ByVal tg As String, ByVal act As Components.IApplePackageReader.Action, ByVal dicPackagesInDatabase As Dictionary(Of String, CoreFoundation.PackageInfo), ByVal appList As List(Of String)) As List(Of CoreFoundation.PackageInfo)
-        RaiseEvent PackageLoadSchedule(tg, Components.ApplePackageReaderSchedule.GetAppData)
+    Private Function _LoadAppDirectoryInList(ByRef iCount As Integer, ByVal calIndex As Integer, ByVal tg As String, ByVal act As Welmero.Components.IApplePackageReader.Action, ByVal dicPackagesInDatabase As Dictionary(Of String, Welmero.CoreFoundation.PackageInfo), ByVal appList As List(Of String)) As List(Of Welmero.CoreFoundation.PackageInfo)
+        RaiseEvent PackageLoadSchedule(tg, Welmero.Components.ApplePackageReaderSchedule.GetAppData)
 
-        Dim pack As CoreFoundation.PackageInfo
+        Dim pack As Welmero.CoreFoundation.PackageInfo
         Dim packPathGet As String
-        Dim lstPackages As List(Of CoreFoundation.PackageInfo) = New List(Of CoreFoundation.PackageInfo)
-        Dim lstPackagesWill2Database As List(Of CoreFoundation.PackageInfo) = New List(Of CoreFoundation.PackageInfo)
-        Dim lstPacakgesUpdate As List(Of CoreFoundation.PackageInfo) = New List(Of CoreFoundation.PackageInfo)
+        Dim lstPackages As List(Of Welmero.CoreFoundation.PackageInfo) = New List(Of Welmero.CoreFoundation.PackageInfo)
+        Dim lstPackagesWill2Database As List(Of Welmero.CoreFoundation.PackageInfo) = New List(Of Welmero.CoreFoundation.PackageInfo)
+        Dim lstPacakgesUpdate As List(Of Welmero.CoreFoundation.PackageInfo) = New List(Of Welmero.CoreFoundation.PackageInfo)
         Dim lstUserRemoveSoftPaths As List(Of String)
 
-        If act = Components.IApplePackageReader.Action.Add Then
+        If act = Welmero.Components.IApplePackageReader.Action.Add Then
 
             lstUserRemoveSoftPaths = Me._sm.Get_UserRemoveSoft_FilePaths
             If dicPackagesInDatabase.Count > 0 OrElse lstUserRemoveSoftPaths.Count > 0 Then
@@ -282,7 +282,7 @@ Public Class ApplePackageReader
             ' A failure on one file is logged and the scan goes on with the next.
             Try
                 If iCount = calIndex Then
-                    RaiseEvent PackageLoadSchedule(tg, Components.ApplePackageReaderSchedule.LoadIconImage)
+                    RaiseEvent PackageLoadSchedule(tg, Welmero.Components.ApplePackageReaderSchedule.LoadIconImage)
                 End If
 
                 packPathGet = appPath
@@ -303,14 +303,14 @@ Public Class ApplePackageReader
                 End If
 
             Catch ex As Exception
-                CoreFoundation.Common.LogException(ex.ToString)
+                Welmero.CoreFoundation.Common.LogException(ex.ToString)
             End Try
 
         Next
         ' Inserts and updates are written in one batch after the scan; a database failure is
         ' logged, not raised.
         Me._AddOrUpdate2Database(lstPackagesWill2Database, lstPacakgesUpdate, act)
-        RaiseEvent PackageLoadSchedule(tg, Components.ApplePackageReaderSchedule.ReLoadImageIcon)
+        RaiseEvent PackageLoadSchedule(tg, Welmero.Components.ApplePackageReaderSchedule.ReLoadImageIcon)
         Return lstPackages
     End Function
     Private Function _GetFilterAppList() As List(Of String)
@@ -328,9 +328,9 @@ Public Class ApplePackageReader
         appDirs = Nothing
         Return list
     End Function
-    Private Function _GetPackageFromList(ByVal dicPackagesInDatabase As Dictionary(Of String, CoreFoundation.PackageInfo), ByVal packPathGet As String, ByVal lstPackagesWill2Database As List(Of CoreFoundation.PackageInfo), ByVal lstPacakgesUpdate As List(Of CoreFoundation.PackageInfo), ByVal act As Components.IApplePackageReader.Action) As CoreFoundation.PackageInfo
+    Private Function _GetPackageFromList(ByVal dicPackagesInDatabase As Dictionary(Of String, Welmero.CoreFoundation.PackageInfo), ByVal packPathGet As String, ByVal lstPackagesWill2Database As List(Of Welmero.CoreFoundation.PackageInfo), ByVal lstPacakgesUpdate As List(Of Welmero.CoreFoundation.PackageInfo), ByVal act As Welmero.Components.IApplePackageReader.Action) As Welmero.CoreFoundation.PackageInfo
 
-        Dim pack As CoreFoundation.PackageInfo = Nothing
+        Dim pack As Welmero.CoreFoundation.PackageInfo = Nothing
 
         ' Database records are keyed by the lower-cased package path.
         If dicPackagesInDatabase.ContainsKey(packPathGet.ToLower) Then
@@ -343,12 +343,12 @@ Public Class ApplePackageReader
         ' Add mode and Normal in AddOrUpdate.
         If pack Is Nothing Then
 
-            pack = Device.PackageInfoReader.GetPackageInfo(packPathGet, True)
+            pack = Welmero.Device.PackageInfoReader.GetPackageInfo(packPathGet, True)
 
-            If act = Components.IApplePackageReader.Action.Add Then
-                pack.SoftWatchState = CoreFoundation.SoftWatchState.UserAdd
-            ElseIf act = Components.IApplePackageReader.Action.AddOrUpdate Then
-                pack.SoftWatchState = CoreFoundation.SoftWatchState.Normal
+            If act = Welmero.Components.IApplePackageReader.Action.Add Then
+                pack.SoftWatchState = Welmero.CoreFoundation.SoftWatchState.UserAdd
+            ElseIf act = Welmero.Components.IApplePackageReader.Action.AddOrUpdate Then
+                pack.SoftWatchState = Welmero.CoreFoundation.SoftWatchState.Normal
             End If
 
             lstPackagesWill2Database.Add(pack)
@@ -357,15 +357,15 @@ Public Class ApplePackageReader
 
             ' For a known path, AddOrUpdate re-reads the package and queues an update; Add only
             ' sets the state in memory and writes nothing.
-            If act = Components.IApplePackageReader.Action.AddOrUpdate Then
+            If act = Welmero.Components.IApplePackageReader.Action.AddOrUpdate Then
 
-                pack = Device.PackageInfoReader.GetPackageInfo(packPathGet, True)
+                pack = Welmero.Device.PackageInfoReader.GetPackageInfo(packPathGet, True)
 
-                pack.SoftWatchState = CoreFoundation.SoftWatchState.Normal
+                pack.SoftWatchState = Welmero.CoreFoundation.SoftWatchState.Normal
                 lstPacakgesUpdate.Add(pack)
 
-            ElseIf act = Components.IApplePackageReader.Action.Add Then
-                pack.SoftWatchState = CoreFoundation.SoftWatchState.UserAdd
+            ElseIf act = Welmero.Components.IApplePackageReader.Action.Add Then
+                pack.SoftWatchState = Welmero.CoreFoundation.SoftWatchState.UserAdd
             End If
 
         End If
@@ -373,13 +373,13 @@ Public Class ApplePackageReader
         ' The pinyin sort key is built only when the name is non-empty and no key is stored yet.
         If pack.Name.Length > 0 AndAlso pack.PinyinSort.Length = 0 Then
 
-            pack.PinyinSort = CoreFoundation.PinYinClass.MakePinYin(pack.Name, CoreFoundation.PinYinOptions.RetIniFirstWordString)
+            pack.PinyinSort = Welmero.CoreFoundation.PinYinClass.MakePinYin(pack.Name, Welmero.CoreFoundation.PinYinOptions.RetIniFirstWordString)
 
         End If
 
         Return pack
     End Function
-    Private Sub _AddOrUpdate2Database(ByVal lstPackagesWill2Database As List(Of CoreFoundation.PackageInfo), ByVal lstPacakgesUpdate As List(Of CoreFoundation.PackageInfo), ByVal act As Components.IApplePackageReader.Action)
+    Private Sub _AddOrUpdate2Database(ByVal lstPackagesWill2Database As List(Of Welmero.CoreFoundation.PackageInfo), ByVal lstPacakgesUpdate As List(Of Welmero.CoreFoundation.PackageInfo), ByVal act As Welmero.Components.IApplePackageReader.Action)
         Try
             If lstPackagesWill2Database.Count > 0 Then
                 Me._sm.Insert_soft_info(lstPackagesWill2Database)
@@ -394,12 +394,12 @@ Public Class ApplePackageReader
             End If
             lstPacakgesUpdate = Nothing
         Catch ex As Exception
-            CoreFoundation.Common.LogException(ex.ToString)
+            Welmero.CoreFoundation.Common.LogException(ex.ToString)
         End Try
 
     End Sub
 
-    Sub AddPackage(ByVal strPath As String) Implements Components.IApplePackageReader.AddPackage
+    Sub AddPackage(ByVal strPath As String) Implements Welmero.Components.IApplePackageReader.AddPackage
         Dim lstPath As List(Of String)
 
         lstPath = New List(Of String)
@@ -408,14 +408,14 @@ Public Class ApplePackageReader
         Me.AddPackage(lstPath)
     End Sub
 
-    Sub AddPackage(ByVal lstPath As List(Of String)) Implements Components.IApplePackageReader.AddPackage
-        Dim lp As New List(Of CoreFoundation.PackageInfo)
+    Sub AddPackage(ByVal lstPath As List(Of String)) Implements Welmero.Components.IApplePackageReader.AddPackage
+        Dim lp As New List(Of Welmero.CoreFoundation.PackageInfo)
 
         ' The flag makes a reader run started meanwhile only report, not rebuild the list under
         ' this call.
         Me._IsAddPackage = True
         Try
-            Me._ReLoadAppDirectory(lstPath, "", Components.IApplePackageReader.Action.AddOrUpdate)
+            Me._ReLoadAppDirectory(lstPath, "", Welmero.Components.IApplePackageReader.Action.AddOrUpdate)
         Catch ex As Exception
             ' Listeners get an empty PackageAdd on failure so they are not left waiting.
             RaiseEvent PackageAdd(lp)
@@ -426,8 +426,8 @@ Public Class ApplePackageReader
         lp.Clear()
         lp = Nothing
     End Sub
-    Function RemovePackage(ByVal packInfo As CoreFoundation.PackageInfo, ByVal act As Components.IApplePackageReader.Action) As Object Implements Components.IApplePackageReader.RemovePackage
-        Dim lstPackageInfo As List(Of CoreFoundation.PackageInfo) = New List(Of CoreFoundation.PackageInfo)
+    Function RemovePackage(ByVal packInfo As Welmero.CoreFoundation.PackageInfo, ByVal act As Welmero.Components.IApplePackageReader.Action) As Object Implements Welmero.Components.IApplePackageReader.RemovePackage
+        Dim lstPackageInfo As List(Of Welmero.CoreFoundation.PackageInfo) = New List(Of Welmero.CoreFoundation.PackageInfo)
         lstPackageInfo.Add(packInfo)
         Dim bResult = Me.RemovePackage(lstPackageInfo, act)
         lstPackageInfo.Clear()
@@ -435,7 +435,7 @@ Public Class ApplePackageReader
         Return bResult
     End Function
 
-    Public Function RemovePackage(ByVal lstPackages As List(Of CoreFoundation.PackageInfo), ByVal act As Components.IApplePackageReader.Action) As Boolean Implements Components.IApplePackageReader.RemovePackage
+    Public Function RemovePackage(ByVal lstPackages As List(Of Welmero.CoreFoundation.PackageInfo), ByVal act As Welmero.Components.IApplePackageReader.Action) As Boolean Implements Welmero.Components.IApplePackageReader.RemovePackage
         Dim boolReturnValue As Boolean = False
         Dim lstRemovePath As New List(Of String)
         Me._IsAddPackage = True
@@ -445,8 +445,8 @@ Public Class ApplePackageReader
 
             Dim removePackPath As String
 
-            Dim tg As CoreFoundation.SoftWatchState
-            For Each pack As CoreFoundation.PackageInfo In lstPackages
+            Dim tg As Welmero.CoreFoundation.SoftWatchState
+            For Each pack As Welmero.CoreFoundation.PackageInfo In lstPackages
 
                 lstRemovePath.Add(pack.PackagePath)
 
@@ -461,11 +461,11 @@ Public Class ApplePackageReader
                 ' A failed delete is logged and the package is still removed from the list and its
                 ' database state still changes.
                 Try
-                    If act = Components.IApplePackageReader.Action.RemoveAndDeleteFile AndAlso IO.File.Exists(pack.PackagePath) Then
+                    If act = Welmero.Components.IApplePackageReader.Action.RemoveAndDeleteFile AndAlso IO.File.Exists(pack.PackagePath) Then
                         IO.File.Delete(pack.PackagePath)
                     End If
                 Catch ex As Exception
-                    CoreFoundation.Common.LogException("RemovePackage，删除文件时出现异常：" & ex.ToString)
+                    Welmero.CoreFoundation.Common.LogException("RemovePackage，删除文件时出现异常：" & ex.ToString)
                 End Try
 
                 ' Only packages found in the list are disposed and removed; the result is True if
@@ -482,13 +482,13 @@ Public Class ApplePackageReader
             Next
 
             If lstRemovePath.Count > 0 Then
-                tg = CoreFoundation.SoftWatchState.Uninstalled
+                tg = Welmero.CoreFoundation.SoftWatchState.Uninstalled
                 ' Remove records UserRemove, which later Add scans skip; RemoveAndDeleteFile and
                 ' any other action record Uninstalled.
-                If act = Components.IApplePackageReader.Action.Remove Then
-                    tg = CoreFoundation.SoftWatchState.UserRemove
-                ElseIf act = Components.IApplePackageReader.Action.RemoveAndDeleteFile Then
-                    tg = CoreFoundation.SoftWatchState.Uninstalled
+                If act = Welmero.Components.IApplePackageReader.Action.Remove Then
+                    tg = Welmero.CoreFoundation.SoftWatchState.UserRemove
+                ElseIf act = Welmero.Components.IApplePackageReader.Action.RemoveAndDeleteFile Then
+                    tg = Welmero.CoreFoundation.SoftWatchState.Uninstalled
                 End If
                 Me._sm.Update_SoftInfo_Status(tg, lstRemovePath)
             End If
@@ -496,12 +496,12 @@ Public Class ApplePackageReader
             RaiseEvent PackageRemoved(lstPackages)
 
         Catch ex As Exception
-            CoreFoundation.Common.LogException("RemovePackage，其他异常：" & ex.ToString)
+            Welmero.CoreFoundation.Common.LogException("RemovePackage，其他异常：" & ex.ToString)
         End Try
         Me._IsAddPackage = False
         Return boolReturnValue
     End Function
-    Public ReadOnly Property Packages(Optional ByVal isiTunesExcept As Boolean = False) As List(Of CoreFoundation.PackageInfo) Implements Components.IApplePackageReader.Packages
+    Public ReadOnly Property Packages(Optional ByVal isiTunesExcept As Boolean = False) As List(Of Welmero.CoreFoundation.PackageInfo) Implements Welmero.Components.IApplePackageReader.Packages
         Get
             Dim datatype As _dataType
 
@@ -512,21 +512,21 @@ Public Class ApplePackageReader
             End If
             ' Both list forms are new lists, so callers may change them without touching the
             ' internal list; the package objects are shared.
-            Return CType(Me._GetData(datatype), List(Of CoreFoundation.PackageInfo))
+            Return CType(Me._GetData(datatype), List(Of Welmero.CoreFoundation.PackageInfo))
         End Get
     End Property
-    Private _OldPackagesCache As List(Of CoreFoundation.PackageInfo)
-    Public ReadOnly Property OldPackages(ByVal isReload As Boolean) As List(Of CoreFoundation.PackageInfo) Implements Components.IApplePackageReader.OldPackages
+    Private _OldPackagesCache As List(Of Welmero.CoreFoundation.PackageInfo)
+    Public ReadOnly Property OldPackages(ByVal isReload As Boolean) As List(Of Welmero.CoreFoundation.PackageInfo) Implements Welmero.Components.IApplePackageReader.OldPackages
         Get
             ' The cached result is returned unless isReload is set, so it does not reflect later
             ' loads or removals until reloaded.
             If Not isReload AndAlso Me._OldPackagesCache IsNot Nothing Then
                 Return Me._OldPackagesCache
             End If
-            Dim result As New List(Of CoreFoundation.PackageInfo)
-            Dim list As List(Of CoreFoundation.PackageInfo) = CType(Me._GetData(_dataType.list_all), List(Of CoreFoundation.PackageInfo))
-            Dim dic As New Dictionary(Of String, CoreFoundation.PackageInfo)
-            For Each pi As CoreFoundation.PackageInfo In list
+            Dim result As New List(Of Welmero.CoreFoundation.PackageInfo)
+            Dim list As List(Of Welmero.CoreFoundation.PackageInfo) = CType(Me._GetData(_dataType.list_all), List(Of Welmero.CoreFoundation.PackageInfo))
+            Dim dic As New Dictionary(Of String, Welmero.CoreFoundation.PackageInfo)
+            For Each pi As Welmero.CoreFoundation.PackageInfo In list
                 ' For each identifier the dictionary keeps the entry that wins the version
                 ' comparison; every other entry goes to the result. E.g. versions 1.0, 2.0, 1.5 of
                 ' one identifier give a result of 1.0 and 1.5, both with LocalHighestVersion 2.0.
@@ -534,8 +534,8 @@ Public Class ApplePackageReader
                 If Not dic.ContainsKey(pi.Identifier) Then
                     dic.Add(pi.Identifier, pi)
                 Else
-                    Dim pi1ByDictionary As CoreFoundation.PackageInfo = dic.Item(pi.Identifier)
-                    Dim iComp As Integer = CoreFoundation.Common.CompareVer(pi1ByDictionary.Version, pi.Version, 4)
+                    Dim pi1ByDictionary As Welmero.CoreFoundation.PackageInfo = dic.Item(pi.Identifier)
+                    Dim iComp As Integer = Welmero.CoreFoundation.Common.CompareVer(pi1ByDictionary.Version, pi.Version, 4)
                     If iComp < 0 Then
                         result.Add(pi1ByDictionary)
                         dic.Item(pi.Identifier) = pi
@@ -544,7 +544,7 @@ Public Class ApplePackageReader
                     End If
                 End If
             Next
-            For Each pi As CoreFoundation.PackageInfo In result
+            For Each pi As Welmero.CoreFoundation.PackageInfo In result
                 If dic.ContainsKey(pi.Identifier) Then
                     pi.LocalHighestVersion = dic.Item(pi.Identifier).Version
                 End If
@@ -554,24 +554,24 @@ Public Class ApplePackageReader
         End Get
     End Property
 
-    Public ReadOnly Property DictPackages() As Dictionary(Of String, List(Of CoreFoundation.PackageInfo))
+    Public ReadOnly Property DictPackages() As Dictionary(Of String, List(Of Welmero.CoreFoundation.PackageInfo))
         Get
-            Return CType(Me._GetData(_dataType.dict_distribution), Dictionary(Of String, List(Of CoreFoundation.PackageInfo)))
+            Return CType(Me._GetData(_dataType.dict_distribution), Dictionary(Of String, List(Of Welmero.CoreFoundation.PackageInfo)))
         End Get
     End Property
-    Public ReadOnly Property HadLoad() As Boolean Implements Components.IApplePackageReader.HadLoad
+    Public ReadOnly Property HadLoad() As Boolean Implements Welmero.Components.IApplePackageReader.HadLoad
         Get
             Return Me._HadLoad
         End Get
     End Property
 
-    Public ReadOnly Property IsLoadCompleted() As Boolean Implements Components.IApplePackageReader.IsLoadCompleted
+    Public ReadOnly Property IsLoadCompleted() As Boolean Implements Welmero.Components.IApplePackageReader.IsLoadCompleted
         Get
             Return Me._IsLoadCompleted
         End Get
     End Property
 
-    Public Sub CheckWatchFolderUpdate() Implements Components.IApplePackageReader.CheckWatchFolderUpdate
+    Public Sub CheckWatchFolderUpdate() Implements Welmero.Components.IApplePackageReader.CheckWatchFolderUpdate
         Dim appDirs As List(Of String) = Me._GetAppDirectories
         Dim watcher1, watcher2 As IO.FileSystemWatcher
 
@@ -620,18 +620,18 @@ Public Class ApplePackageReader
 
         ' Watcher events arrive on thread-pool threads, so this wait blocks only that thread
         ' before the renamed path is added.
-        CoreFoundation.Utility.WaitSeconds(2)
+        Welmero.CoreFoundation.Utility.WaitSeconds(2)
 
         Me.AddPackage(e.FullPath)
     End Sub
     Private Sub _WatchFolderFileDeleted(ByVal sender As Object, ByVal e As IO.FileSystemEventArgs)
-        Dim pi As CoreFoundation.PackageInfo = Device.PackageInfoReader.GetPackageInfo(e.FullPath)
+        Dim pi As Welmero.CoreFoundation.PackageInfo = Welmero.Device.PackageInfoReader.GetPackageInfo(e.FullPath)
 
         If pi IsNot Nothing Then
             pi.PackagePath = e.FullPath
 
             ' A deleted file is recorded as UserRemove, so later Add scans skip its path.
-            RemovePackage(pi, Components.IApplePackageReader.Action.Remove)
+            RemovePackage(pi, Welmero.Components.IApplePackageReader.Action.Remove)
 
             pi = Nothing
         End If
@@ -659,22 +659,22 @@ Public Class ApplePackageReader
     End Function
 
     Private Function _GetData(ByVal dataType As _dataType) As Object
-        Dim tg As List(Of CoreFoundation.PackageInfo)
+        Dim tg As List(Of Welmero.CoreFoundation.PackageInfo)
 
         Dim i As Integer
         Dim iTunesMobileApplications, iTunesMobileApplicationsSubPath As String
-        Dim infosi As List(Of CoreFoundation.PackageInfo)
+        Dim infosi As List(Of Welmero.CoreFoundation.PackageInfo)
         Dim subPathExceptiTunesPath As StringBuilder
         Dim e As Integer
-        Dim dictResult As Dictionary(Of String, List(Of CoreFoundation.PackageInfo))
+        Dim dictResult As Dictionary(Of String, List(Of Welmero.CoreFoundation.PackageInfo))
         Dim iTunesMobileApplicationsSubPathPre As String
         Dim iTunesMobileApplicationsSubPathCmp As String
-        Dim list_iTunesCurrentDirectory As List(Of CoreFoundation.PackageInfo), list_iTunesSubDirectory As List(Of CoreFoundation.PackageInfo)
+        Dim list_iTunesCurrentDirectory As List(Of Welmero.CoreFoundation.PackageInfo), list_iTunesSubDirectory As List(Of Welmero.CoreFoundation.PackageInfo)
         Dim sbiTunesCurDirectory As StringBuilder
 
         Select Case dataType
             Case _dataType.list_all
-                infosi = New List(Of CoreFoundation.PackageInfo)
+                infosi = New List(Of Welmero.CoreFoundation.PackageInfo)
                 For i = 0 To Me._Packages.Count - 1
                     infosi.Add(Me._Packages(i))
                 Next
@@ -682,9 +682,9 @@ Public Class ApplePackageReader
 
             Case _dataType.list_iTunesExcept
                 iTunesMobileApplicationsSubPathCmp = IniSetting.GetiTunesFolder.ToLower.TrimEnd("\"c)
-                iTunesMobileApplications = CoreFoundation.Folder.iTunesMobileApplications.ToLower.TrimEnd("\"c)
+                iTunesMobileApplications = Welmero.CoreFoundation.Folder.iTunesMobileApplications.ToLower.TrimEnd("\"c)
 
-                tg = New List(Of CoreFoundation.PackageInfo)
+                tg = New List(Of Welmero.CoreFoundation.PackageInfo)
                 subPathExceptiTunesPath = New StringBuilder
                 ' Only packages directly in the iTunes folder or the default iTunes mobile
                 ' applications folder are left out; packages in their subfolders stay. The walk
@@ -705,14 +705,14 @@ Public Class ApplePackageReader
             Case _dataType.dict_distribution
 
 
-                dictResult = New Dictionary(Of String, List(Of CoreFoundation.PackageInfo))
-                list_iTunesCurrentDirectory = New List(Of CoreFoundation.PackageInfo)
-                list_iTunesSubDirectory = New List(Of CoreFoundation.PackageInfo)
+                dictResult = New Dictionary(Of String, List(Of Welmero.CoreFoundation.PackageInfo))
+                list_iTunesCurrentDirectory = New List(Of Welmero.CoreFoundation.PackageInfo)
+                list_iTunesSubDirectory = New List(Of Welmero.CoreFoundation.PackageInfo)
                 sbiTunesCurDirectory = New StringBuilder
 
                 iTunesMobileApplicationsSubPath = IniSetting.GetiTunesFolder.ToLower
                 iTunesMobileApplicationsSubPathCmp = iTunesMobileApplicationsSubPath.TrimEnd("\"c)
-                iTunesMobileApplicationsSubPathPre = CoreFoundation.Folder.iTunesMobileApplications.ToLower.TrimEnd("\"c)
+                iTunesMobileApplicationsSubPathPre = Welmero.CoreFoundation.Folder.iTunesMobileApplications.ToLower.TrimEnd("\"c)
 
                 For i = Me._Packages.Count - 1 To 0 Step -1
 
@@ -737,7 +737,7 @@ Public Class ApplePackageReader
                 Return New Object
         End Select
     End Function
-    Private Function _AddPackageToList(ByRef pack As CoreFoundation.PackageInfo) As Boolean
+    Private Function _AddPackageToList(ByRef pack As Welmero.CoreFoundation.PackageInfo) As Boolean
         Dim boolReturnValue As Boolean = False
         Try
             Dim k As String = pack.PackagePath.ToLower
@@ -757,7 +757,7 @@ Public Class ApplePackageReader
             End If
 
         Catch ex As Exception
-            CoreFoundation.Common.Log(ex.ToString)
+            Welmero.CoreFoundation.Common.Log(ex.ToString)
         End Try
 
         Return boolReturnValue

@@ -24,7 +24,7 @@ Public Class AuthorityWarningForm
             strLanguage = GetRegionLanguage()
         End If
 
-        If CoreFoundation.Common.RunInChina Then
+        If Welmero.CoreFoundation.Common.RunInChina Then
             Info = Info.Replace("{AppName}", "quameVik")
         End If
 
@@ -36,7 +36,7 @@ Public Class AuthorityWarningForm
             Case "zh-CHT"
                 strTitle = "quameVik"
                 Info = "您現在的用戶沒有管理員權限，quameVik 需要在管理員權限下才能正常使用，請使用管理員賬戶登錄后再運行 quameVik。"
-                If CoreFoundation.Common.RunInChina Then
+                If Welmero.CoreFoundation.Common.RunInChina Then
                     Info = Info.Replace("{AppName}", "quameVik")
                 End If
                 strBtnText = "確定"

@@ -1,6 +1,6 @@
 Imports Microsoft.Win32
 Imports System.IO
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Public Class AutoInstallHelper

@@ -1,6 +1,6 @@
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Text
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 ''' <summary>

@@ -1,4 +1,4 @@
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.Data.SQLite
 Imports System.IO
 Imports System.Threading
@@ -22,8 +22,8 @@ Public Class CheckImport
     ''' into it.
     ''' </summary>
     Shared Sub New()
-        oldFilesFolder = quameVik.CoreFoundation.Folder.DocumentFolder & Config.DataFolder
-        quameVik.CoreFoundation.Folder.CheckFolder(oldFilesFolder)
+        oldFilesFolder = Welmero.CoreFoundation.Folder.DocumentFolder & Config.DataFolder
+        Welmero.CoreFoundation.Folder.CheckFolder(oldFilesFolder)
     End Sub
 
     Public Shared Function CheckDB() As Boolean
@@ -33,17 +33,17 @@ Public Class CheckImport
         End If
         ' Only this branch can report old data; elsewhere CheckDB always returns False. A miss
         ' sets needCheckNewDB so later calls skip the file checks.
-        If quameVik.CoreFoundation.Common.RunInChina Then
+        If Welmero.CoreFoundation.Common.RunInChina Then
             dbFile = String.Empty
-            dbFile = quameVik.CoreFoundation.Folder.DocumentFolder & Config.DataDB_FileName
+            dbFile = Welmero.CoreFoundation.Folder.DocumentFolder & Config.DataDB_FileName
             If System.IO.File.Exists(dbFile) Then
                 Return True
             End If
-            dbFile = quameVik.CoreFoundation.Folder.DocumentFolder & Config.DataDB_FileName
+            dbFile = Welmero.CoreFoundation.Folder.DocumentFolder & Config.DataDB_FileName
             If System.IO.File.Exists(dbFile) Then
                 Return True
             End If
-            dbFile = quameVik.CoreFoundation.Folder.DocumentFolder & Config.DataDBOfAppStore_FileName
+            dbFile = Welmero.CoreFoundation.Folder.DocumentFolder & Config.DataDBOfAppStore_FileName
             If System.IO.File.Exists(dbFile) Then
                 Return True
             End If
@@ -87,20 +87,20 @@ Public Class CheckImport
             ImportDownloadDB()
             MoveWallPaperSettings()
         Catch exp As Exception
-            quameVik.CoreFoundation.Common.LogException(exp.ToString, "welmero.log")
+            Welmero.CoreFoundation.Common.LogException(exp.ToString, "welmero.log")
         End Try
     End Sub
 
     Private Shared Sub ImportMusicDB()
         Dim oldDBFile As String
         oldDBFile = String.Empty
-        oldDBFile = quameVik.CoreFoundation.Folder.DocumentFolder & Config.DataDB_FileName
+        oldDBFile = Welmero.CoreFoundation.Folder.DocumentFolder & Config.DataDB_FileName
         If Not System.IO.File.Exists(oldDBFile) Then
             Return
         End If
         Try
             Dim musicDataDB As MusicDB = MusicDB.Instance()
-            Dim oldConn As SQLiteConnection = quameVik.CoreFoundation.SQLiteClass.CreateConnectionFromFile(oldDBFile)
+            Dim oldConn As SQLiteConnection = Welmero.CoreFoundation.SQLiteClass.CreateConnectionFromFile(oldDBFile)
             ' Without a connection nothing is imported, and the old file stays for the next start.
             If oldConn Is Nothing Then
                 Return
@@ -121,20 +121,20 @@ Public Class CheckImport
             ' throws and the old database stays where it is.
             System.IO.File.Move(oldDBFile, oldFilesFolder & String.Format("{0}.bak", Date.Now.ToString("yyyy-MM-dd")))
         Catch exp As Exception
-            quameVik.CoreFoundation.Common.LogException(exp.ToString, "CheckImport.log")
+            Welmero.CoreFoundation.Common.LogException(exp.ToString, "CheckImport.log")
         End Try
     End Sub
 
     Private Shared Sub ImportDownloadDB()
         Dim oldDBFile As String
         oldDBFile = String.Empty
-        oldDBFile = quameVik.CoreFoundation.Folder.DocumentFolder & Config.MultiThreadDownloadBackupDB_FileName
+        oldDBFile = Welmero.CoreFoundation.Folder.DocumentFolder & Config.MultiThreadDownloadBackupDB_FileName
         If Not System.IO.File.Exists(oldDBFile) Then
             Return
         End If
         Try
             Dim downloadDB As MultiThreadDownloadDB = MultiThreadDownloadDB.GetInstance()
-            Dim oldConn As SQLiteConnection = quameVik.CoreFoundation.SQLiteClass.CreateConnectionFromFile(oldDBFile)
+            Dim oldConn As SQLiteConnection = Welmero.CoreFoundation.SQLiteClass.CreateConnectionFromFile(oldDBFile)
             If oldConn Is Nothing Then
                 Return
             End If
@@ -146,7 +146,7 @@ Public Class CheckImport
 
             System.IO.File.Move(oldDBFile, oldFilesFolder & String.Format(Config.MultiThreadDownloadBackupDB_MoveTo_FileName, Date.Now.ToString("yyyy-MM-dd")))
         Catch exp As Exception
-            quameVik.CoreFoundation.Common.LogException(exp.ToString, "CheckImport.log")
+            Welmero.CoreFoundation.Common.LogException(exp.ToString, "CheckImport.log")
         End Try
     End Sub
 
@@ -176,7 +176,7 @@ Public Class CheckImport
                 File.Move(oldFilePath, newFilePath)
             End If
         Catch exp As Exception
-            quameVik.CoreFoundation.Common.LogException(exp.ToString)
+            Welmero.CoreFoundation.Common.LogException(exp.ToString)
         End Try
     End Sub
 

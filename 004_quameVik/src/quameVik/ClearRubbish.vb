@@ -1,6 +1,6 @@
 Imports System.ComponentModel
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.Device
 
 Namespace quameVik
 ''' <summary>
@@ -68,7 +68,7 @@ Public Class ClearRubbish
         Catch ex As Exception
             e.Result = False
             OnProgressChanged(New ProgressChangedEventArgs(100, "清理失败"))
-            CoreFoundation.Common.LogException(ex.ToString, "clear ui")
+            Welmero.CoreFoundation.Common.LogException(ex.ToString, "clear ui")
         End Try
         ' This is sent after both success and failure.
         MyBase.OnProgressChanged(New ProgressChangedEventArgs(100, "完成"))

@@ -50,11 +50,11 @@ Public MustInherit Class ContactBase
     ''' deleting 2 and then adding gives row 3.
     ''' </summary>
     Protected mIndex As Integer
-    Protected mType As Device.ItemType
-    Protected mContactDB As Device.iPhoneContact
-    Protected mCurrentContact As Device.Contact
-    Protected mMenu As Components.tbContextMenuStrip
-    Protected mLabelTextBox As Components.tbTextBox
+    Protected mType As Welmero.Device.ItemType
+    Protected mContactDB As Welmero.Device.iPhoneContact
+    Protected mCurrentContact As Welmero.Device.Contact
+    Protected mMenu As Welmero.Components.tbContextMenuStrip
+    Protected mLabelTextBox As Welmero.Components.tbTextBox
 
     Protected mImageAdd, mImageDel As Image
     Protected mBtnSize As Size
@@ -62,7 +62,7 @@ Public MustInherit Class ContactBase
     Protected mMinWidth, mMinHeight As Integer
 
     Protected mLabelText, mLabelDefault As String
-    Protected mLabelType As Device.LabelType
+    Protected mLabelType As Welmero.Device.LabelType
     Protected mCanEdit As Boolean
     ''' <summary>
     ''' True only during InitData called from the CurrentContact setter.
@@ -93,11 +93,11 @@ Public MustInherit Class ContactBase
             SetLocation()
         End Set
     End Property
-    Public Overridable Property ItemType() As Device.ItemType
+    Public Overridable Property ItemType() As Welmero.Device.ItemType
         Get
             Return mType
         End Get
-        Set(ByVal value As Device.ItemType)
+        Set(ByVal value As Welmero.Device.ItemType)
             mType = value
         End Set
     End Property
@@ -192,20 +192,20 @@ Public MustInherit Class ContactBase
             SetLocation()
         End Set
     End Property
-    Public Property ContactDB() As Device.iPhoneContact
+    Public Property ContactDB() As Welmero.Device.iPhoneContact
         Get
             Return mContactDB
         End Get
-        Set(ByVal value As Device.iPhoneContact)
+        Set(ByVal value As Welmero.Device.iPhoneContact)
             mContactDB = value
             ReloadMenu()
         End Set
     End Property
-    Public Property CurrentContact() As Device.Contact
+    Public Property CurrentContact() As Welmero.Device.Contact
         Get
             Return mCurrentContact
         End Get
-        Set(ByVal value As Device.Contact)
+        Set(ByVal value As Welmero.Device.Contact)
             ' Nothing is ignored and the previous contact stays loaded.
             If value Is Nothing Then Return
             mCurrentContact = value
@@ -234,7 +234,7 @@ Public MustInherit Class ContactBase
             ' Only labels still showing the default text are renamed. Labels the user has set keep
             ' their text.
             For Each dicItem As Dictionary(Of ControlType, Control) In mDicKeyValues.Values
-                Dim button As Components.tbButton = dicItem(ControlType.Label)
+                Dim button As Welmero.Components.tbButton = dicItem(ControlType.Label)
                 If button.Text = mLabelDefault Then
                     button.Text = mLabelText
                 End If
@@ -247,16 +247,16 @@ Public MustInherit Class ContactBase
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Property LabelType() As Device.LabelType
+    Public Property LabelType() As Welmero.Device.LabelType
         Get
             Return mLabelType
         End Get
-        Set(ByVal value As Device.LabelType)
+        Set(ByVal value As Welmero.Device.LabelType)
             If mLabelType = value Then Return
 
             mLabelType = value
             For Each dicItem As Dictionary(Of ControlType, Control) In mDicKeyValues.Values
-                Dim label As Components.tbButton = dicItem(ControlType.Label)
+                Dim label As Welmero.Components.tbButton = dicItem(ControlType.Label)
                 ' Every label's Name holds the type as an integer string. Click, save and check
                 ' code read it back with CInt or Val.
                 label.Name = CInt(mLabelType).ToString
@@ -278,7 +278,7 @@ Public MustInherit Class ContactBase
             mCanEdit = value
 
             For Each dicItem As Dictionary(Of ControlType, Control) In mDicKeyValues.Values
-                Dim label As Components.tbButton = dicItem(ControlType.Label)
+                Dim label As Welmero.Components.tbButton = dicItem(ControlType.Label)
                 label.tbIconMore = value
             Next
         End Set
@@ -301,7 +301,7 @@ Public MustInherit Class ContactBase
     Protected Overridable Sub InitVariable()
         ' Default panel size, and Phone as the default field type.
         Size = New Size(350, 32)
-        mType = Device.ItemType.Phone
+        mType = Welmero.Device.ItemType.Phone
     End Sub
 
 #Region "Create Event"
@@ -348,15 +348,15 @@ Public MustInherit Class ContactBase
     ''' <param name="e">参数</param>
     ''' <remarks></remarks>
     Private Sub OnLabelMenu_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim item As Components.tbButton
+        Dim item As Welmero.Components.tbButton
         Dim menuItem As ToolStripMenuItem = sender
-        Dim type As Device.LabelType = menuItem.Tag
+        Dim type As Welmero.Device.LabelType = menuItem.Tag
 
         item = mDicKeyValues(mCurrentSelectLabelIndex)(ControlType.Label)
 
         ' Choosing the add-custom entry does not change the label yet. It opens the inline text
         ' box, and the change is applied when that box validates or loses focus.
-        If type <> Device.LabelType.LabelAddCustom Then
+        If type <> Welmero.Device.LabelType.LabelAddCustom Then
             ' 设置标签名称
             item.tbText = menuItem.Text
 
@@ -377,7 +377,7 @@ Public MustInherit Class ContactBase
     ''' <param name="type">标签类型</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function CreateLabelMenuItem(ByVal type As Device.LabelType) As ToolStripItem
+    Private Function CreateLabelMenuItem(ByVal type As Welmero.Device.LabelType) As ToolStripItem
         Return CreateLabelMenuItem(type, type.ToString)
     End Function
     ''' <summary>
@@ -387,7 +387,7 @@ Public MustInherit Class ContactBase
     ''' <param name="strLabel">标签名称</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function CreateLabelMenuItem(ByVal type As Device.LabelType, ByVal strLabel As String) As ToolStripItem
+    Private Function CreateLabelMenuItem(ByVal type As Welmero.Device.LabelType, ByVal strLabel As String) As ToolStripItem
         Dim item As New ToolStripMenuItem
         item.Name = strLabel
         item.Tag = type
@@ -416,7 +416,7 @@ Public MustInherit Class ContactBase
 
         mMenu.Items.Add(New ToolStripSeparator())
         For Each labelItem As String In mContactDB.CustomLabels
-            mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelCustom, labelItem))
+            mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelCustom, labelItem))
         Next
     End Sub
 
@@ -434,25 +434,25 @@ Public MustInherit Class ContactBase
         End If
 
         ' Val returns 0 for a Name that is not numeric, so no exception is thrown here.
-        Dim type As Device.LabelType = CInt(Val(CType(sender, Control).Name))
-        Dim strText As String = CType(sender, Components.tbButton).Text
+        Dim type As Welmero.Device.LabelType = CInt(Val(CType(sender, Control).Name))
+        Dim strText As String = CType(sender, Welmero.Components.tbButton).Text
 
         ' 选中当前标签对应的菜单项
         For Each item As ToolStripItem In mMenu.Items
             If Not TypeOf item Is ToolStripMenuItem Then Continue For
 
             Dim menuItem As ToolStripMenuItem = item
-            Dim menuType As Device.LabelType = CInt(menuItem.Tag)
+            Dim menuType As Welmero.Device.LabelType = CInt(menuItem.Tag)
             ' All custom-label menu items share LabelCustom, so they are matched by text. Other
             ' items are matched by type.
-            If menuType = Device.LabelType.LabelCustom Then
+            If menuType = Welmero.Device.LabelType.LabelCustom Then
                 menuItem.Checked = (strText = menuItem.Text)
             Else
                 menuItem.Checked = (menuType = type)
             End If
         Next
 
-        mCurrentSelectLabelIndex = CInt(CType(sender, Components.tbButton).Tag)
+        mCurrentSelectLabelIndex = CInt(CType(sender, Welmero.Components.tbButton).Tag)
         mMenu.Show(CType(sender, Control), New Point(0, CInt(CallByName(sender, "", CallType.Get))))
     End Sub
 #Region "TextBox for Edit Label"
@@ -465,7 +465,7 @@ Public MustInherit Class ContactBase
         ' One text box is created lazily and reused for every row, placed over the clicked label
         ' with the label's size.
         If mLabelTextBox Is Nothing Then
-            mLabelTextBox = New Components.tbTextBox
+            mLabelTextBox = New Welmero.Components.tbTextBox
             mLabelTextBox.BackColor = Color.White
 
             RemoveHandler mLabelTextBox.Validating, AddressOf OnLabel_Validating
@@ -489,16 +489,16 @@ Public MustInherit Class ContactBase
     ''' 验证标签
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub ValidateLabel(ByVal sender As Components.tbTextBox)
+    Private Sub ValidateLabel(ByVal sender As Welmero.Components.tbTextBox)
         ' Runs from both Validating and LostFocus. Empty or unchanged text only hides the box.
         Dim strChange As String = sender.Text.Trim
         If strChange.Length <= 0 Then GoTo RESULT
         If strChange = mLabelEditText Then GoTo RESULT
 
-        Dim item As Components.tbButton = mDicKeyValues(mCurrentSelectLabelIndex)(ControlType.Label)
+        Dim item As Welmero.Components.tbButton = mDicKeyValues(mCurrentSelectLabelIndex)(ControlType.Label)
         item.Text = strChange
         ' The label becomes custom, so saving copies its text into the item's Label.
-        item.Name = CInt(Device.LabelType.LabelCustom).ToString
+        item.Name = CInt(Welmero.Device.LabelType.LabelCustom).ToString
 
         ' LabelOperate.New tells the owner a new custom label name was entered.
         Dim agrs As New LabelEventArgs(strChange, LabelOperate.[New])
@@ -525,14 +525,14 @@ RESULT:
 #Region "Add Click"
     Protected Sub OnAdd_Click(ByVal sender As Object, ByVal e As EventArgs)
         ' The add button hides itself before the new row is appended.
-        CType(sender, Components.tbButton).Visible = False
+        CType(sender, Welmero.Components.tbButton).Visible = False
         AddItem()
     End Sub
 #End Region
 
 #Region "Del Click"
     Protected Sub OnDel_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim btnDel As Components.tbButton = sender
+        Dim btnDel As Welmero.Components.tbButton = sender
         Dim index As Integer = CInt(btnDel.Tag)
 
         ' Set before deleting, so CheckChanged reports a change even if the remaining rows match
@@ -593,8 +593,8 @@ RESULT:
     ''' <param name="index">标志索引</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Protected Overridable Function CreateLabel(ByVal index As Integer) As Components.tbButton
-        Dim item As New Components.tbButton()
+    Protected Overridable Function CreateLabel(ByVal index As Integer) As Welmero.Components.tbButton
+        Dim item As New Welmero.Components.tbButton()
         item.Name = CInt(mLabelType).ToString
         ' The Tag carries the row index so click handlers can find the row.
         item.Tag = index
@@ -621,13 +621,13 @@ RESULT:
     ''' <param name="index">索引</param>
     ''' <param name="type">标签值</param>
     ''' <remarks></remarks>
-    Protected Overridable Sub SetLabelText(ByVal index As Integer, ByVal strText As String, ByVal type As Device.LabelType, ByVal strKey As String)
-        Dim labelItem As Components.tbButton
+    Protected Overridable Sub SetLabelText(ByVal index As Integer, ByVal strText As String, ByVal type As Welmero.Device.LabelType, ByVal strKey As String)
+        Dim labelItem As Welmero.Components.tbButton
         ' For non-custom types the LabelChanged handler gets a Load event and may rewrite Label
         ' and Type in agrs before they are applied below. Custom labels keep their stored text.
         Dim agrs As LabelEventArgs = New LabelEventArgs(strText, LabelOperate.Load, type)
 
-        If type <> Device.LabelType.LabelCustom Then
+        If type <> Welmero.Device.LabelType.LabelCustom Then
             RaiseEvent LabelChanged(Me, agrs)
         End If
 
@@ -646,11 +646,11 @@ RESULT:
     ''' <param name="index">标志索引</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Protected Overridable Function CreateAddBtn(ByVal index As Integer) As Components.tbButton
-        Dim item As New Components.tbButton()
+    Protected Overridable Function CreateAddBtn(ByVal index As Integer) As Welmero.Components.tbButton
+        Dim item As New Welmero.Components.tbButton()
         item.Tag = index
         item.tbBackgroundImage = My.Resources.contact_btn_3_add
-        item.tbBackgroundImageState = Components.ImageState.Down
+        item.tbBackgroundImageState = Welmero.Components.ImageState.Down
         ' Add and delete buttons start hidden. ClearText, AutoNewItem, InitAddress and DelItem
         ' decide when they show.
         item.Visible = False
@@ -665,11 +665,11 @@ RESULT:
     ''' <param name="index">标志索引</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Protected Overridable Function CreateDelBtn(ByVal index As Integer) As Components.tbButton
-        Dim item As New Components.tbButton()
+    Protected Overridable Function CreateDelBtn(ByVal index As Integer) As Welmero.Components.tbButton
+        Dim item As New Welmero.Components.tbButton()
         item.Tag = index
         item.tbBackgroundImage = My.Resources.contact_btn_3_del
-        item.tbBackgroundImageState = Components.ImageState.Down
+        item.tbBackgroundImageState = Welmero.Components.ImageState.Down
         item.Visible = False
         RemoveHandler item.Click, AddressOf OnDel_Click
         AddHandler item.Click, AddressOf OnDel_Click
@@ -698,7 +698,7 @@ RESULT:
     ''' </summary>
     Protected Overridable Sub AutoNewItem(ByVal index As Integer)
         Dim dicItem As Dictionary(Of ControlType, Control) = mDicKeyValues(index)
-        Dim btnDel As Components.tbButton = dicItem(ControlType.DelBtn)
+        Dim btnDel As Welmero.Components.tbButton = dicItem(ControlType.DelBtn)
 
         ' 设置删除按钮可见
         btnDel.Visible = True
@@ -735,10 +735,10 @@ RESULT:
     Protected Sub SetItemChangeType(ByVal strKey As String, ByVal list As Object)
         ' The list arrives as Object so any item list can be passed. Its items must be BaseItem.
         ' Only the first item with the key is marked, and it stays in the list.
-        For Each item As Device.BaseItem In CType(list, IEnumerable)
+        For Each item As Welmero.Device.BaseItem In CType(list, IEnumerable)
             If item.Key <> strKey Then Continue For
 
-            item.ChangeType = Device.ChangeType.Deleted
+            item.ChangeType = Welmero.Device.ChangeType.Deleted
             Exit For
         Next
     End Sub
@@ -749,22 +749,22 @@ RESULT:
         If Not mDicKeyValues.ContainsKey(index) Then GoTo RESULT
 
         Dim dicItem As Dictionary(Of ControlType, Control) = mDicKeyValues(index)
-        Dim btnDel As Components.tbButton = dicItem.Item(ControlType.DelBtn)
+        Dim btnDel As Welmero.Components.tbButton = dicItem.Item(ControlType.DelBtn)
         ' Birthday and Note have no item list, so nothing is marked for them.
         Select Case mType
-            Case Device.ItemType.Address
+            Case Welmero.Device.ItemType.Address
                 SetItemChangeType(btnDel.Name, mCurrentContact.Addresses)
-            Case Device.ItemType.Anniversary
+            Case Welmero.Device.ItemType.Anniversary
                 SetItemChangeType(btnDel.Name, mCurrentContact.Dates)
-            Case Device.ItemType.Email
+            Case Welmero.Device.ItemType.Email
                 SetItemChangeType(btnDel.Name, mCurrentContact.Emails)
-            Case Device.ItemType.IM
+            Case Welmero.Device.ItemType.IM
                 SetItemChangeType(btnDel.Name, mCurrentContact.IMs)
-            Case Device.ItemType.Phone
+            Case Welmero.Device.ItemType.Phone
                 SetItemChangeType(btnDel.Name, mCurrentContact.PhoneNumbers)
-            Case Device.ItemType.HomePage
+            Case Welmero.Device.ItemType.HomePage
                 SetItemChangeType(btnDel.Name, mCurrentContact.URLs)
-            Case Device.ItemType.Related
+            Case Welmero.Device.ItemType.Related
                 SetItemChangeType(btnDel.Name, mCurrentContact.Relateds)
         End Select
 
@@ -779,7 +779,7 @@ RESULT:
 RESULT:
         ' When one row is left, fields other than Phone and Email show its delete button so the
         ' whole field can be removed.
-        If mListKeys.Count = 1 AndAlso mType <> Device.ItemType.Phone AndAlso mType <> Device.ItemType.Email Then
+        If mListKeys.Count = 1 AndAlso mType <> Welmero.Device.ItemType.Phone AndAlso mType <> Welmero.Device.ItemType.Email Then
             ' 设置剩余项目删除按钮可见
             mDicKeyValues(mListKeys(0))(ControlType.DelBtn).Visible = True
         End If
@@ -846,58 +846,58 @@ RESULT:
 
         mMenu.Items.Clear()
         Select Case Me.mType
-            Case Device.ItemType.Address, Device.ItemType.IM, Device.ItemType.Email
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelHome))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelWork))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelOther))
+            Case Welmero.Device.ItemType.Address, Welmero.Device.ItemType.IM, Welmero.Device.ItemType.Email
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelHome))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelWork))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelOther))
                 ReplaceLabelMenu()
                 mMenu.Items.Add(New ToolStripSeparator())
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelAddCustom))
-            Case Device.ItemType.HomePage
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelHomePage))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelHome))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelWork))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelOther))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelAddCustom))
+            Case Welmero.Device.ItemType.HomePage
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelHomePage))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelHome))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelWork))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelOther))
                 ReplaceLabelMenu()
                 mMenu.Items.Add(New ToolStripSeparator())
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelAddCustom))
-            Case Device.ItemType.Birthday
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelBirthday))
-            Case Device.ItemType.Anniversary
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelAnniversary))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelOther))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelAddCustom))
+            Case Welmero.Device.ItemType.Birthday
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelBirthday))
+            Case Welmero.Device.ItemType.Anniversary
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelAnniversary))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelOther))
                 ReplaceLabelMenu()
                 mMenu.Items.Add(New ToolStripSeparator())
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelAddCustom))
-            Case Device.ItemType.Related
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelFather))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelMother))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelParent))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelBrother))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelSister))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelChild))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelFriend))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelSpouse))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelPartner))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelAssistant))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelManager))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelOther))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelAddCustom))
+            Case Welmero.Device.ItemType.Related
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelFather))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelMother))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelParent))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelBrother))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelSister))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelChild))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelFriend))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelSpouse))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelPartner))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelAssistant))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelManager))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelOther))
                 ReplaceLabelMenu()
                 mMenu.Items.Add(New ToolStripSeparator())
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelAddCustom))
-            Case Device.ItemType.Phone
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelMobile))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelIPhone))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelHome))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelWork))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelMain))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelHomeFax))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelWorkFax))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelPager))
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelOther))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelAddCustom))
+            Case Welmero.Device.ItemType.Phone
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelMobile))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelIPhone))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelHome))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelWork))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelMain))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelHomeFax))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelWorkFax))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelPager))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelOther))
                 ReplaceLabelMenu()
                 mMenu.Items.Add(New ToolStripSeparator())
-                mMenu.Items.Add(CreateLabelMenuItem(Device.LabelType.LabelAddCustom))
+                mMenu.Items.Add(CreateLabelMenuItem(Welmero.Device.LabelType.LabelAddCustom))
         End Select
     End Sub
 #End Region
@@ -908,13 +908,13 @@ RESULT:
     ''' </summary>
     ''' <param name="list">项目数据源</param>
     ''' <remarks></remarks>
-    Protected Sub InitText(ByRef list As List(Of Device.ContactItem))
+    Protected Sub InitText(ByRef list As List(Of Welmero.Device.ContactItem))
         ' No rows are added here. The first item fills the first row, and each later item fills
         ' whatever row is last in mListKeys at that moment.
         Dim blnFirst As Boolean = True
         Dim index As Integer
 
-        For Each info As Device.ContactItem In list
+        For Each info As Welmero.Device.ContactItem In list
             If blnFirst Then
                 index = mListKeys(0)
                 blnFirst = False
@@ -931,14 +931,14 @@ RESULT:
     ''' </summary>
     ''' <param name="list">项目数据源</param>
     ''' <remarks></remarks>
-    Protected Sub InitIM(ByRef list As List(Of Device.IMItem))
+    Protected Sub InitIM(ByRef list As List(Of Welmero.Device.IMItem))
         Dim index As Integer
         Dim idx As Integer
         Dim combo As ComboBox
         Dim value As Integer
 
         index = 0
-        For Each info As Device.IMItem In list
+        For Each info As Welmero.Device.IMItem In list
             index += 1
             ' Rows are added as needed, so the new item always goes into the last row.
             If index > mListKeys.Count Then AddItem()
@@ -946,7 +946,7 @@ RESULT:
             idx = mListKeys(mListKeys.Count - 1)
             SetLabelText(idx, info.Label, info.LabelType, info.Key)
 
-            CType(mDicKeyValues(idx).Item(ControlType.TextBox), Components.tbTextBox).Text = info.Value
+            CType(mDicKeyValues(idx).Item(ControlType.TextBox), Welmero.Components.tbTextBox).Text = info.Value
 
             combo = CType(mDicKeyValues(idx).Item(ControlType.ComboBox), ComboBox)
             value = info.IMType
@@ -964,14 +964,14 @@ RESULT:
     ''' </summary>
     ''' <param name="list">项目数据源</param>
     ''' <remarks></remarks>
-    Protected Sub InitAddress(ByRef list As List(Of Device.AddressItem))
+    Protected Sub InitAddress(ByRef list As List(Of Welmero.Device.AddressItem))
         Dim index, key As Integer
         Dim dicItem As Dictionary(Of ControlType, Control)
-        Dim textBox As Components.tbTextBox
+        Dim textBox As Welmero.Components.tbTextBox
 
         index = 0
         ' Reads mCurrentContact.Addresses, which InitData passes as the list argument.
-        For Each addrItem As Device.AddressItem In mCurrentContact.Addresses
+        For Each addrItem As Welmero.Device.AddressItem In mCurrentContact.Addresses
             index += 1
             If index > mListKeys.Count Then
                 AddItem()
@@ -1012,11 +1012,11 @@ RESULT:
     ''' </summary>
     ''' <param name="list">项目数据源</param>
     ''' <remarks></remarks>
-    Protected Sub InitDate(ByRef list As List(Of Device.ContactItem))
+    Protected Sub InitDate(ByRef list As List(Of Welmero.Device.ContactItem))
         Dim blnFirst As Boolean = True
         Dim index As Integer
 
-        For Each info As Device.ContactItem In list
+        For Each info As Welmero.Device.ContactItem In list
             index = mListKeys.Item(mListKeys.Count - 1)
             If blnFirst Then
                 index = mListKeys(0)
@@ -1041,7 +1041,7 @@ RESULT:
         Dim count As Integer
         Dim indexs() As Integer
         Dim min, max, i As Integer
-        Dim ct As Device.Contact
+        Dim ct As Welmero.Device.Contact
 
         mIsItemDeleted = False
         ' Rows to keep: two normally, one for Note, one when fewer than two rows exist, and one
@@ -1050,24 +1050,24 @@ RESULT:
         count = 2
 
         ' 必须有个可以添加
-        If mType = Device.ItemType.Note Then
+        If mType = Welmero.Device.ItemType.Note Then
             count = 1
         ElseIf mListKeys.Count < 2 Then
             count = 1
         End If
 
         Select Case mType
-            Case Device.ItemType.Address
+            Case Welmero.Device.ItemType.Address
                 If mCurrentContact.Addresses.Count = 0 Then count = 1
-            Case Device.ItemType.IM
+            Case Welmero.Device.ItemType.IM
                 If mCurrentContact.IMs.Count = 0 Then count = 1
-            Case Device.ItemType.Email
+            Case Welmero.Device.ItemType.Email
                 If mCurrentContact.Emails.Count = 0 Then count = 1
-            Case Device.ItemType.Phone
+            Case Welmero.Device.ItemType.Phone
                 If mCurrentContact.PhoneNumbers.Count = 0 Then count = 1
-            Case Device.ItemType.HomePage
+            Case Welmero.Device.ItemType.HomePage
                 If mCurrentContact.URLs.Count = 0 Then count = 1
-            Case Device.ItemType.Anniversary
+            Case Welmero.Device.ItemType.Anniversary
                 If mCurrentContact.Dates.Count = 0 Then count = 1
         End Select
 
@@ -1087,37 +1087,37 @@ RESULT:
 
         ct = mCurrentContact
         Select Case mType
-            Case Device.ItemType.IM
+            Case Welmero.Device.ItemType.IM
                 ' Sorting is in place, so the contact's own list order changes on load.
-                ct.IMs.Sort(New Device.IMItemComparer)
+                ct.IMs.Sort(New Welmero.Device.IMItemComparer)
                 InitIM(ct.IMs)
-            Case Device.ItemType.Birthday
+            Case Welmero.Device.ItemType.Birthday
                 ' Birthday has one row with the default label and no key. Date.MinValue means no
                 ' birthday, and the picker keeps its current value.
-                SetLabelText(mListKeys(mListKeys.Count - 1), mLabelDefault, Device.LabelType.LabelBirthday, "")
+                SetLabelText(mListKeys(mListKeys.Count - 1), mLabelDefault, Welmero.Device.LabelType.LabelBirthday, "")
                 If mCurrentContact.Birthday <> Date.MinValue Then
                     CType(mDicKeyValues(mListKeys(0))(ControlType.DateTimePicker), DateTimePicker).Value = mCurrentContact.Birthday
                 End If
-            Case Device.ItemType.Phone
-                ct.PhoneNumbers.Sort(New Device.ContactItemComparer)
+            Case Welmero.Device.ItemType.Phone
+                ct.PhoneNumbers.Sort(New Welmero.Device.ContactItemComparer)
                 InitText(ct.PhoneNumbers)
-            Case Device.ItemType.HomePage
-                ct.URLs.Sort(New Device.ContactItemComparer)
+            Case Welmero.Device.ItemType.HomePage
+                ct.URLs.Sort(New Welmero.Device.ContactItemComparer)
                 InitText(ct.URLs)
-            Case Device.ItemType.Related
-                ct.Relateds.Sort(New Device.ContactItemComparer)
+            Case Welmero.Device.ItemType.Related
+                ct.Relateds.Sort(New Welmero.Device.ContactItemComparer)
                 InitText(ct.Relateds)
-            Case Device.ItemType.Email
-                ct.Emails.Sort(New Device.ContactItemComparer)
+            Case Welmero.Device.ItemType.Email
+                ct.Emails.Sort(New Welmero.Device.ContactItemComparer)
                 InitText(ct.Emails)
-            Case Device.ItemType.Address
-                ct.Addresses.Sort(New Device.AddressItemComparer)
+            Case Welmero.Device.ItemType.Address
+                ct.Addresses.Sort(New Welmero.Device.AddressItemComparer)
                 InitAddress(ct.Addresses)
-            Case Device.ItemType.Anniversary
-                ct.Dates.Sort(New Device.ContactItemComparer)
+            Case Welmero.Device.ItemType.Anniversary
+                ct.Dates.Sort(New Welmero.Device.ContactItemComparer)
                 InitDate(ct.Dates)
-            Case Device.ItemType.Note
-                CType(mDicKeyValues(mListKeys(0))(ControlType.TextBox), Components.tbTextBox).Text = mCurrentContact.Notes
+            Case Welmero.Device.ItemType.Note
+                CType(mDicKeyValues(mListKeys(0))(ControlType.TextBox), Welmero.Components.tbTextBox).Text = mCurrentContact.Notes
         End Select
     End Sub
 #End Region
@@ -1128,14 +1128,14 @@ RESULT:
     ''' </summary>
     ''' <param name="list">源数据项目</param>
     ''' <remarks></remarks>
-    Protected Sub SaveText(ByRef list As List(Of Device.ContactItem))
-        Dim item As Device.ContactItem
+    Protected Sub SaveText(ByRef list As List(Of Welmero.Device.ContactItem))
+        Dim item As Welmero.Device.ContactItem
 
         For Each index As Integer In mListKeys
             Dim dicitem As Dictionary(Of ControlType, Control)
-            Dim textbox As Components.tbTextBox
-            Dim btnLabel, btnDel As Components.tbButton
-            Dim infoTemp As Device.ContactItem
+            Dim textbox As Welmero.Components.tbTextBox
+            Dim btnLabel, btnDel As Welmero.Components.tbButton
+            Dim infoTemp As Welmero.Device.ContactItem
 
             dicitem = mDicKeyValues(index)
             textbox = dicitem(ControlType.TextBox)
@@ -1154,12 +1154,12 @@ RESULT:
             ' item is ignored.
             If textbox.Text.Trim.Length = 0 Then
                 If Not infoTemp Is Nothing Then
-                    infoTemp.ChangeType = Device.ChangeType.Deleted
+                    infoTemp.ChangeType = Welmero.Device.ChangeType.Deleted
                 End If
             Else
                 If infoTemp Is Nothing Then
-                    infoTemp = New Device.ContactItem()
-                    infoTemp.ChangeType = Device.ChangeType.Added
+                    infoTemp = New Welmero.Device.ContactItem()
+                    infoTemp.ChangeType = Welmero.Device.ChangeType.Added
                     infoTemp.Control = btnDel
                     ' The row now carries the new item's Key, so a later save or check finds this
                     ' item instead of adding it again.
@@ -1168,20 +1168,20 @@ RESULT:
                     ' Unchanged text and label type means nothing is written and ChangeType stays
                     ' as it was.
                     If textbox.Text = infoTemp.Value AndAlso CInt(btnLabel.Name) = infoTemp.LabelType Then Continue For
-                    infoTemp.ChangeType = Device.ChangeType.Modify
+                    infoTemp.ChangeType = Welmero.Device.ChangeType.Modify
                 End If
 
                 infoTemp.Value = textbox.Text
                 infoTemp.LabelType = btnLabel.Name
                 ' Only custom and iPhone labels store their text. For other types the label type
                 ' alone defines the label.
-                If infoTemp.LabelType = Device.LabelType.LabelCustom OrElse infoTemp.LabelType = Device.LabelType.LabelIPhone Then
+                If infoTemp.LabelType = Welmero.Device.LabelType.LabelCustom OrElse infoTemp.LabelType = Welmero.Device.LabelType.LabelIPhone Then
                     infoTemp.Label = btnLabel.Text
                 End If
 
                 ' Only new items are appended. Modified and deleted items are changed in place and
                 ' stay in the list with their ChangeType set.
-                If infoTemp.ChangeType = Device.ChangeType.Added Then list.Add(infoTemp)
+                If infoTemp.ChangeType = Welmero.Device.ChangeType.Added Then list.Add(infoTemp)
             End If
         Next
     End Sub
@@ -1192,30 +1192,30 @@ RESULT:
     ''' <param name="strText">文本</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Protected Function GetIMType(ByVal strText As Object) As Device.IMType
+    Protected Function GetIMType(ByVal strText As Object) As Welmero.Device.IMType
         ' Matches the combo text exactly and is case-sensitive. Unmatched text returns Nothing,
         ' which for an enum is its zero value.
         Select Case strText
             Case "QQ"
-                Return Device.IMType.QQ
+                Return Welmero.Device.IMType.QQ
             Case "Google Talk"
-                Return Device.IMType.GOOGLE_TALK
+                Return Welmero.Device.IMType.GOOGLE_TALK
             Case "Microsoft Live"
-                Return Device.IMType.MS_LIVE
+                Return Welmero.Device.IMType.MS_LIVE
             Case "Yahoo"
-                Return Device.IMType.YAHOO
+                Return Welmero.Device.IMType.YAHOO
             Case "Skype"
-                Return Device.IMType.SKYPE
+                Return Welmero.Device.IMType.SKYPE
             Case "ICQ"
-                Return Device.IMType.ICQ
+                Return Welmero.Device.IMType.ICQ
             Case "Jabber"
-                Return Device.IMType.JABBER
+                Return Welmero.Device.IMType.JABBER
             Case "Aim"
-                Return Device.IMType.AIM
+                Return Welmero.Device.IMType.AIM
             Case "MSN"
-                Return Device.IMType.MSN
+                Return Welmero.Device.IMType.MSN
             Case "Other"
-                Return Device.IMType.Other
+                Return Welmero.Device.IMType.Other
         End Select
 
         Return Nothing
@@ -1225,13 +1225,13 @@ RESULT:
     ''' </summary>
     ''' <param name="list">源数据项目</param>
     ''' <remarks></remarks>
-    Protected Sub SaveIM(ByRef list As List(Of Device.IMItem))
+    Protected Sub SaveIM(ByRef list As List(Of Welmero.Device.IMItem))
         For Each index As Integer In mListKeys
             Dim dicitem As Dictionary(Of ControlType, Control)
-            Dim textbox As Components.tbTextBox
-            Dim btnLabel, btnDel As Components.tbButton
+            Dim textbox As Welmero.Components.tbTextBox
+            Dim btnLabel, btnDel As Welmero.Components.tbButton
             Dim combo As ComboBox
-            Dim item, infoTemp As Device.IMItem
+            Dim item, infoTemp As Welmero.Device.IMItem
 
             dicitem = mDicKeyValues(index)
             textbox = dicitem(ControlType.TextBox)
@@ -1249,27 +1249,27 @@ RESULT:
 
             If textbox.Text.Trim.Length = 0 Then
                 If Not infoTemp Is Nothing Then
-                    infoTemp.ChangeType = Device.ChangeType.Deleted
+                    infoTemp.ChangeType = Welmero.Device.ChangeType.Deleted
                 End If
             Else
                 If infoTemp Is Nothing Then
-                    infoTemp = New Device.IMItem()
-                    infoTemp.ChangeType = Device.ChangeType.Added
+                    infoTemp = New Welmero.Device.IMItem()
+                    infoTemp.ChangeType = Welmero.Device.ChangeType.Added
                     infoTemp.Control = btnDel
                     btnDel.Name = infoTemp.Key
                 Else
                     If textbox.Text = infoTemp.Value AndAlso CInt(btnLabel.Name) = infoTemp.LabelType AndAlso infoTemp.IMType = GetIMType(combo.Text) Then Continue For
-                    infoTemp.ChangeType = Device.ChangeType.Modify
+                    infoTemp.ChangeType = Welmero.Device.ChangeType.Modify
                 End If
 
                 infoTemp.Value = CStr(textbox.Text)
                 infoTemp.LabelType = CInt(btnLabel.Name)
                 infoTemp.IMType = GetIMType(combo.Text)
-                If infoTemp.LabelType = Device.LabelType.LabelCustom OrElse infoTemp.LabelType = Device.LabelType.LabelIPhone Then
+                If infoTemp.LabelType = Welmero.Device.LabelType.LabelCustom OrElse infoTemp.LabelType = Welmero.Device.LabelType.LabelIPhone Then
                     infoTemp.Label = btnLabel.Text
                 End If
 
-                If infoTemp.ChangeType = Device.ChangeType.Added Then list.Add(infoTemp)
+                If infoTemp.ChangeType = Welmero.Device.ChangeType.Added Then list.Add(infoTemp)
             End If
         Next
     End Sub
@@ -1278,14 +1278,14 @@ RESULT:
     ''' </summary>
     ''' <param name="list">源数据项目</param>
     ''' <remarks></remarks>
-    Protected Sub SaveAddress(ByRef list As List(Of Device.AddressItem))
-        Dim item As Device.AddressItem
+    Protected Sub SaveAddress(ByRef list As List(Of Welmero.Device.AddressItem))
+        Dim item As Welmero.Device.AddressItem
 
         For Each index As Integer In mListKeys
             Dim dicitem As Dictionary(Of ControlType, Control)
-            Dim textbox, temp, temp3, temp2, temp4 As Components.tbTextBox
-            Dim btnLabel, btnDel As Components.tbButton
-            Dim infoTemp As Device.AddressItem
+            Dim textbox, temp, temp3, temp2, temp4 As Welmero.Components.tbTextBox
+            Dim btnLabel, btnDel As Welmero.Components.tbButton
+            Dim infoTemp As Welmero.Device.AddressItem
 
             dicitem = mDicKeyValues(index)
             textbox = dicitem(ControlType.TextBox)
@@ -1307,12 +1307,12 @@ RESULT:
             ' An address counts as empty only when all five boxes are blank after trimming.
             If textbox.Text.Trim.Length = 0 AndAlso CStr(temp.Text).Trim.Length = 0 AndAlso temp2.Text.Trim.Length = 0 AndAlso temp3.Text.Trim.Length = 0 AndAlso temp4.Text.Trim.Length = 0 Then
                 If Not infoTemp Is Nothing Then
-                    infoTemp.ChangeType = Device.ChangeType.Deleted
+                    infoTemp.ChangeType = Welmero.Device.ChangeType.Deleted
                 End If
             Else
                 If infoTemp Is Nothing Then
-                    infoTemp = New Device.AddressItem()
-                    infoTemp.ChangeType = Device.ChangeType.Added
+                    infoTemp = New Welmero.Device.AddressItem()
+                    infoTemp.ChangeType = Welmero.Device.ChangeType.Added
                     infoTemp.Control = btnDel
                     btnDel.Name = infoTemp.Key
                 Else
@@ -1321,7 +1321,7 @@ RESULT:
                     If textbox.Text.Replace(vbCrLf, " ") = infoTemp.Street AndAlso CInt(btnLabel.Name) = infoTemp.LabelType _
                         AndAlso CStr(temp.Text) = infoTemp.City AndAlso CStr(temp2.Text) = infoTemp.Province _
                         AndAlso CStr(temp3.Text) = infoTemp.PostalCode AndAlso CStr(temp4.Text) = infoTemp.Country Then Continue For
-                    infoTemp.ChangeType = Device.ChangeType.Modify
+                    infoTemp.ChangeType = Welmero.Device.ChangeType.Modify
                 End If
 
                 ' All address parts are stored trimmed.
@@ -1331,11 +1331,11 @@ RESULT:
                 infoTemp.PostalCode = CStr(temp3.Text).Trim
                 infoTemp.Country = CStr(temp4.Text).Trim
                 infoTemp.LabelType = CInt(btnLabel.Name)
-                If infoTemp.LabelType = Device.LabelType.LabelCustom OrElse infoTemp.LabelType = Device.LabelType.LabelIPhone Then
+                If infoTemp.LabelType = Welmero.Device.LabelType.LabelCustom OrElse infoTemp.LabelType = Welmero.Device.LabelType.LabelIPhone Then
                     infoTemp.Label = btnLabel.Text
                 End If
 
-                If infoTemp.ChangeType = Device.ChangeType.Added Then list.Add(infoTemp)
+                If infoTemp.ChangeType = Welmero.Device.ChangeType.Added Then list.Add(infoTemp)
             End If
         Next
     End Sub
@@ -1344,14 +1344,14 @@ RESULT:
     ''' </summary>
     ''' <param name="list">源数据项目</param>
     ''' <remarks></remarks>
-    Protected Sub SaveDate(ByRef list As List(Of Device.ContactItem))
-        Dim item As Device.ContactItem
+    Protected Sub SaveDate(ByRef list As List(Of Welmero.Device.ContactItem))
+        Dim item As Welmero.Device.ContactItem
 
         For Each index As Integer In mListKeys
             Dim dicitem As Dictionary(Of ControlType, Control)
             Dim ctrDate As DateTimePicker
-            Dim btnLabel, btnDel As Components.tbButton
-            Dim infoTemp As Device.ContactItem
+            Dim btnLabel, btnDel As Welmero.Components.tbButton
+            Dim infoTemp As Welmero.Device.ContactItem
             Dim strValue As String
 
             dicitem = mDicKeyValues(index)
@@ -1374,57 +1374,57 @@ RESULT:
             ' the stored value.
             If String.IsNullOrEmpty(ctrDate.AccessibleDescription) Then
                 If Not infoTemp Is Nothing Then
-                    infoTemp.ChangeType = Device.ChangeType.Deleted
+                    infoTemp.ChangeType = Welmero.Device.ChangeType.Deleted
                 End If
             Else
                 If infoTemp Is Nothing Then
-                    infoTemp = New Device.ContactItem()
-                    infoTemp.ChangeType = Device.ChangeType.Added
+                    infoTemp = New Welmero.Device.ContactItem()
+                    infoTemp.ChangeType = Welmero.Device.ChangeType.Added
                     infoTemp.Control = btnDel
                     btnDel.Name = infoTemp.Key
                 Else
                     If CDate(strValue) = CDate(infoTemp.Value) AndAlso CInt(btnLabel.Name) = infoTemp.LabelType Then Continue For
-                    infoTemp.ChangeType = Device.ChangeType.Modify
+                    infoTemp.ChangeType = Welmero.Device.ChangeType.Modify
                 End If
 
                 infoTemp.Value = strValue
                 infoTemp.LabelType = CInt(btnLabel.Name)
-                If infoTemp.LabelType = Device.LabelType.LabelCustom OrElse infoTemp.LabelType = Device.LabelType.LabelIPhone Then
+                If infoTemp.LabelType = Welmero.Device.LabelType.LabelCustom OrElse infoTemp.LabelType = Welmero.Device.LabelType.LabelIPhone Then
                     infoTemp.Label = btnLabel.Text
                 End If
 
-                If infoTemp.ChangeType = Device.ChangeType.Added Then list.Add(infoTemp)
+                If infoTemp.ChangeType = Welmero.Device.ChangeType.Added Then list.Add(infoTemp)
             End If
         Next
     End Sub
 
     Public Overridable Sub Save()
-        Dim ct As Device.Contact
+        Dim ct As Welmero.Device.Contact
 
         If mCurrentContact Is Nothing Then Return
 
         ct = mCurrentContact
         Select Case mType
-            Case Device.ItemType.Address
+            Case Welmero.Device.ItemType.Address
                 SaveAddress(ct.Addresses)
-            Case Device.ItemType.Birthday
+            Case Welmero.Device.ItemType.Birthday
                 ' The birthday is saved from the picker with its time part, and CheckChanged
                 ' compares the full value.
                 mCurrentContact.Birthday = CType(mDicKeyValues(mListKeys(0))(ControlType.DateTimePicker), DateTimePicker).Value
-            Case Device.ItemType.Anniversary
+            Case Welmero.Device.ItemType.Anniversary
                 SaveDate(ct.Dates)
-            Case Device.ItemType.Email
+            Case Welmero.Device.ItemType.Email
                 SaveText(ct.Emails)
-            Case Device.ItemType.Phone
+            Case Welmero.Device.ItemType.Phone
                 SaveText(ct.PhoneNumbers)
-            Case Device.ItemType.Related
+            Case Welmero.Device.ItemType.Related
                 SaveText(ct.Relateds)
-            Case Device.ItemType.HomePage
+            Case Welmero.Device.ItemType.HomePage
                 SaveText(ct.URLs)
-            Case Device.ItemType.IM
+            Case Welmero.Device.ItemType.IM
                 SaveIM(ct.IMs)
-            Case Device.ItemType.Note
-                ct.Notes = CType(mDicKeyValues(mListKeys.Item(0))(ControlType.TextBox), Components.tbTextBox).Text
+            Case Welmero.Device.ItemType.Note
+                ct.Notes = CType(mDicKeyValues(mListKeys.Item(0))(ControlType.TextBox), Welmero.Components.tbTextBox).Text
         End Select
 
         ' Clears the delete flag so CheckChanged compares the rows against the saved data.
@@ -1433,14 +1433,14 @@ RESULT:
 #End Region
 
 #Region "Check Changed"
-    Protected Function CheckText(ByRef list As List(Of Device.ContactItem)) As Boolean
-        Dim item As Device.ContactItem
+    Protected Function CheckText(ByRef list As List(Of Welmero.Device.ContactItem)) As Boolean
+        Dim item As Welmero.Device.ContactItem
 
         ' Returns at the first row that differs, so row order does not matter.
         For Each dicitem As Dictionary(Of ControlType, Control) In mDicKeyValues.Values
-            Dim textbox As Components.tbTextBox
-            Dim label, btn As Components.tbButton
-            Dim info As Device.ContactItem
+            Dim textbox As Welmero.Components.tbTextBox
+            Dim label, btn As Welmero.Components.tbButton
+            Dim info As Welmero.Device.ContactItem
 
             textbox = dicitem(ControlType.TextBox)
             label = dicitem(ControlType.Label)
@@ -1470,14 +1470,14 @@ RESULT:
 
         Return False
     End Function
-    Protected Function CheckIM(ByRef list As List(Of Device.IMItem)) As Boolean
-        Dim item As Device.IMItem
+    Protected Function CheckIM(ByRef list As List(Of Welmero.Device.IMItem)) As Boolean
+        Dim item As Welmero.Device.IMItem
 
         For Each dicitem As Dictionary(Of ControlType, Control) In mDicKeyValues.Values
-            Dim textbox As Components.tbTextBox
-            Dim label, btn As Components.tbButton
+            Dim textbox As Welmero.Components.tbTextBox
+            Dim label, btn As Welmero.Components.tbButton
             Dim combo As ComboBox
-            Dim info As Device.IMItem
+            Dim info As Welmero.Device.IMItem
 
             textbox = dicitem(ControlType.TextBox)
             label = dicitem(ControlType.Label)
@@ -1508,13 +1508,13 @@ RESULT:
 
         Return False
     End Function
-    Protected Function CheckAddress(ByRef list As List(Of Device.AddressItem)) As Boolean
-        Dim item As Device.AddressItem
+    Protected Function CheckAddress(ByRef list As List(Of Welmero.Device.AddressItem)) As Boolean
+        Dim item As Welmero.Device.AddressItem
 
         For Each dicitem As Dictionary(Of ControlType, Control) In mDicKeyValues.Values
-            Dim textbox, temp, temp3, temp2, temp4 As Components.tbTextBox
-            Dim label, btn As Components.tbButton
-            Dim info As Device.AddressItem
+            Dim textbox, temp, temp3, temp2, temp4 As Welmero.Components.tbTextBox
+            Dim label, btn As Welmero.Components.tbButton
+            Dim info As Welmero.Device.AddressItem
 
             textbox = dicitem(ControlType.TextBox)
             label = dicitem(ControlType.Label)
@@ -1555,13 +1555,13 @@ RESULT:
 
         Return False
     End Function
-    Protected Function CheckDate(ByRef list As List(Of Device.ContactItem)) As Boolean
-        Dim item As Device.ContactItem
+    Protected Function CheckDate(ByRef list As List(Of Welmero.Device.ContactItem)) As Boolean
+        Dim item As Welmero.Device.ContactItem
 
         For Each dicitem As Dictionary(Of ControlType, Control) In mDicKeyValues.Values
             Dim ctrDate As DateTimePicker
-            Dim label, btn As Components.tbButton
-            Dim info As Device.ContactItem
+            Dim label, btn As Welmero.Components.tbButton
+            Dim info As Welmero.Device.ContactItem
             Dim strValue As String
 
             ctrDate = dicitem(ControlType.DateTimePicker)
@@ -1594,7 +1594,7 @@ RESULT:
         Return False
     End Function
     Public Overridable Function CheckChanged() As Boolean
-        Dim ct As Device.Contact
+        Dim ct As Welmero.Device.Contact
 
         If mCurrentContact Is Nothing Then Return False
         ' Any delete since the last load or save counts as a change without comparing rows.
@@ -1602,23 +1602,23 @@ RESULT:
 
         ct = mCurrentContact
         Select Case mType
-            Case Device.ItemType.Address
+            Case Welmero.Device.ItemType.Address
                 Return CheckAddress(ct.Addresses)
-            Case Device.ItemType.IM
+            Case Welmero.Device.ItemType.IM
                 Return CheckIM(ct.IMs)
-            Case Device.ItemType.Email
+            Case Welmero.Device.ItemType.Email
                 Return CheckText(ct.Emails)
-            Case Device.ItemType.Phone
+            Case Welmero.Device.ItemType.Phone
                 Return CheckText(ct.PhoneNumbers)
-            Case Device.ItemType.HomePage
+            Case Welmero.Device.ItemType.HomePage
                 Return CheckText(ct.URLs)
-            Case Device.ItemType.Birthday
+            Case Welmero.Device.ItemType.Birthday
                 Return mCurrentContact.Birthday <> CType(mDicKeyValues(mListKeys(0))(ControlType.DateTimePicker), DateTimePicker).Value
-            Case Device.ItemType.Anniversary
+            Case Welmero.Device.ItemType.Anniversary
                 Return CheckDate(ct.Dates)
-            Case Device.ItemType.Note
-                Return ct.Notes <> CType(mDicKeyValues(mListKeys(0))(ControlType.TextBox), Components.tbTextBox).Text
-            Case Device.ItemType.Related
+            Case Welmero.Device.ItemType.Note
+                Return ct.Notes <> CType(mDicKeyValues(mListKeys(0))(ControlType.TextBox), Welmero.Components.tbTextBox).Text
+            Case Welmero.Device.ItemType.Related
                 Return CheckText(ct.Relateds)
         End Select
 

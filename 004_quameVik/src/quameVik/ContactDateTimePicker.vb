@@ -1,17 +1,17 @@
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Public Class LabelEventArgs
     Inherits EventArgs
     Public Property Label As String
     Public Property Operate As LabelOperate
-    Public Property Type As Device.LabelType
+    Public Property Type As Welmero.Device.LabelType
 End Class
 
 Public Class FieldEventArgs
     Inherits EventArgs
-    Public Property Type As Device.ItemType = Device.ItemType.YouSubScribe
-    Public Sub New(ByVal fieldType As Device.ItemType)
+    Public Property Type As Welmero.Device.ItemType = Welmero.Device.ItemType.YouSubScribe
+    Public Sub New(ByVal fieldType As Welmero.Device.ItemType)
         Me.Type = fieldType
     End Sub
 End Class
@@ -45,19 +45,19 @@ Public Class ContactDateTimePicker
     End Property
     Protected mDateTimePickerWidth As Integer
 
-    Public Overrides Property ItemType() As Device.ItemType
+    Public Overrides Property ItemType() As Welmero.Device.ItemType
         Get
             Return MyBase.ItemType
         End Get
-        Set(ByVal value As Device.ItemType)
+        Set(ByVal value As Welmero.Device.ItemType)
             MyBase.ItemType = value
             Select Case MyBase.ItemType
-                Case Device.ItemType.Group, Device.ItemType.DateTimePicker
+                Case Welmero.Device.ItemType.Group, Welmero.Device.ItemType.DateTimePicker
                     MyBase.ItemType = value
                     ' Needs at least one row, or indexing key 0 throws. Other item types are only
                     ' stored and change no controls.
                     DirectCast(Me.mDicKeyValues(Me.mListKeys(0))(ControlType.DelBtn), tbButton).Visible = True
-                    If MyBase.ItemType = Device.ItemType.Group Then
+                    If MyBase.ItemType = Welmero.Device.ItemType.Group Then
                         Dim keys As Integer() = Me.mListKeys.ToArray()
                         ' Walks a copy of the keys from the second-last down to the second, so the
                         ' first and last rows stay. With keys {0,1,2,3} it deletes 2 then 1; with
@@ -97,7 +97,7 @@ Public Class ContactDateTimePicker
     ''' 初始化变量
     ''' </summary>
     Protected Overrides Sub InitVariable()
-        mType = Device.ItemType.DateTimePicker
+        mType = Welmero.Device.ItemType.DateTimePicker
         mSpaceHeight = 8
     End Sub
 
@@ -172,7 +172,7 @@ Public Class ContactDateTimePicker
         ' Only a change in the last row adds a new row. It is skipped while ClearText sets the
         ' value, when editing is off, and in group mode.
         If key = Me.mListKeys(Me.mListKeys.Count - 1) Then
-            If Not (Me.mLabelEditting OrElse (Not Me.mCanEdit)) AndAlso Me.mType <> Device.ItemType.Group Then
+            If Not (Me.mLabelEditting OrElse (Not Me.mCanEdit)) AndAlso Me.mType <> Welmero.Device.ItemType.Group Then
                 AutoNewItem(key)
             End If
         End If
@@ -202,7 +202,7 @@ Public Class ContactDateTimePicker
     Protected Overrides Function CreateDictionary(ByVal index As Integer) As Dictionary(Of ControlType, Control)
         Dim dic As Dictionary(Of ControlType, Control) = MyBase.CreateDictionary(index)
         ' Group rows get a disabled, read-only label and a visible delete button.
-        If mType = Device.ItemType.Group Then
+        If mType = Welmero.Device.ItemType.Group Then
             With DirectCast(dic(ControlType.Label), tbButton)
                 .Enabled = False
                 .tbIconMore = False

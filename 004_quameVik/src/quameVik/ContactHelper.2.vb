@@ -1,4 +1,4 @@
-Imports quameVik.Device
+Imports Welmero.Device
 Imports Microsoft.Office.Interop
 
 Namespace quameVik
@@ -6,7 +6,7 @@ Partial Public Class ContactHelper
     Private Shared mOutlook As Object
 
     Public Shared Function ImportFromOutlook(ByVal contactDB As iPhoneContact, ByVal callback As SyncEventHandler, _
-    ByVal exitCallBack As Device.SyncConflictEventHandler, ByVal startSaveCallBack As StartSaveDBHandler) As Boolean
+    ByVal exitCallBack As Welmero.Device.SyncConflictEventHandler, ByVal startSaveCallBack As StartSaveDBHandler) As Boolean
         Dim ret As Boolean = False
         Try
             Dim e As New SyncEventArgs(0, 100, String.Empty, False)
@@ -61,12 +61,12 @@ Partial Public Class ContactHelper
             End If
             ret = contactDB.Changes(contactList, groupList, exitCallBack)
         Catch ex As Exception
-            CoreFoundation.Common.Log(ex.ToString())
+            Welmero.CoreFoundation.Common.Log(ex.ToString())
         End Try
         Return ret
     End Function
 
-    Public Shared Function ExportToOutlook(ByVal contactDB As iPhoneContact, ByVal saveCallBack As SyncEventHandler, ByVal exitCallBack As Device.SyncConflictEventHandler) As Boolean
+    Public Shared Function ExportToOutlook(ByVal contactDB As iPhoneContact, ByVal saveCallBack As SyncEventHandler, ByVal exitCallBack As Welmero.Device.SyncConflictEventHandler) As Boolean
         Dim ret As Boolean = False
         Try
             Dim args As New SyncConflictEventArgs()
@@ -142,7 +142,7 @@ Partial Public Class ContactHelper
                     ' args lives for the whole loop, so once UnPrompt is set the last SelectType
                     ' is reused for every later conflict without asking.
                     If Not args.UnPrompt Then
-                        args.SelectType = Device.SelectType.Unknown
+                        args.SelectType = Welmero.Device.SelectType.Unknown
                         args.SrcData = pcContact
                         args.ConflictInfo = CreateContact(c)
                         If (exitCallBack IsNot Nothing) Then
@@ -152,18 +152,18 @@ Partial Public Class ContactHelper
                     ' Overwritten writes into the existing item, Modify adds a second item beside
                     ' it, Unknown skips this contact and Cancel stops the export with False.
                     Select Case args.SelectType
-                        Case Device.SelectType.Overwritten
+                        Case Welmero.Device.SelectType.Overwritten
                             If (c Is Nothing) Then
                                 c = groupFolder.Items.Add(Outlook.OlItemType.olContactItem)
                             End If
-                        Case Device.SelectType.Modify
+                        Case Welmero.Device.SelectType.Modify
                             c = groupFolder.Items.Add(Outlook.OlItemType.olContactItem)
-                        Case Device.SelectType.Unknown
+                        Case Welmero.Device.SelectType.Unknown
                             GoTo DoNext
-                        Case Device.SelectType.Cancel
+                        Case Welmero.Device.SelectType.Cancel
                             ret = False
                             GoTo DoExit
-                        Case Device.SelectType.Jump
+                        Case Welmero.Device.SelectType.Jump
                     End Select
                 Else
                     c = groupFolder.Items.Add(Outlook.OlItemType.olContactItem)
@@ -181,7 +181,7 @@ DoExit:
             ShowOutlookOnTop()
         Catch ex As Exception
             ret = False
-            CoreFoundation.Common.Log(ex.ToString)
+            Welmero.CoreFoundation.Common.Log(ex.ToString)
             ' COM objects are released here only after a failure.
             ReleaseComObject()
         End Try

@@ -1,7 +1,7 @@
 Namespace quameVik
 Partial Public Class ContactHelper
 #Region "数据库时待处理的语句"
-    Private Shared Function abstractLabel(ByVal label As Device.AddressItem) As String
+    Private Shared Function abstractLabel(ByVal label As Welmero.Device.AddressItem) As String
         Dim strLabel As String = String.Empty
         ' Both label and its Label must be non-null here, since Length is read without a check.
         If label.Label.Length = 0 Then
@@ -12,7 +12,7 @@ Partial Public Class ContactHelper
         End If
         Return strLabel
     End Function
-    Private Shared Function abstractIM(ByVal imtype As Device.IMType) As String
+    Private Shared Function abstractIM(ByVal imtype As Welmero.Device.IMType) As String
         Return String.Format("", imtype.ToString())
     End Function
 #End Region

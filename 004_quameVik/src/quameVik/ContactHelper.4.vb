@@ -7,7 +7,7 @@ Partial Public Class ContactHelper
     ''' checked at run time. A value with no free field of its own is collected as text and added to
     ''' Body at the end.
     ''' </summary>
-    Private Shared Sub AddContactToComObject(ByVal obj As Object, ByVal c As quameVik.Device.Contact)
+    Private Shared Sub AddContactToComObject(ByVal obj As Object, ByVal c As Welmero.Device.Contact)
         obj.LastName = c.LastName
         obj.FirstName = c.FirstName
         obj.MiddleName = c.MiddleName
@@ -42,14 +42,14 @@ Partial Public Class ContactHelper
         ' Counts how many target fields each label has filled in the current group. A label that
         ' has used up its fields sends later items to the notes, so the first item with a label
         ' wins.
-        Dim labelCounts As New Dictionary(Of Device.LabelType, Integer)
+        Dim labelCounts As New Dictionary(Of Welmero.Device.LabelType, Integer)
         Dim strNote As New Text.StringBuilder
 
         ' Only the first Main date becomes the anniversary, and CDate parses its text value. All
         ' other dates go to the notes.
-        For Each d As Device.ContactItem In c.Dates
-            If d.LabelType = Device.LabelType.Main AndAlso labelCounts.ContainsKey(Device.LabelType.Main) = False Then
-                labelCounts.Item(Device.LabelType.Main) = 1
+        For Each d As Welmero.Device.ContactItem In c.Dates
+            If d.LabelType = Welmero.Device.LabelType.Main AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.Main) = False Then
+                labelCounts.Item(Welmero.Device.LabelType.Main) = 1
                 obj.Anniversary = CDate(d.Value)
             Else
                 ' Each note entry starts with a line break and AppendLine adds another, so entries
@@ -60,84 +60,84 @@ Partial Public Class ContactHelper
         ' Labels are counted per group, so a Main date does not use up the Main phone field.
         labelCounts.Clear()
 
-        For Each phone As Device.ContactItem In c.PhoneNumbers
-            If phone.LabelType = Device.LabelType.Main AndAlso labelCounts.ContainsKey(Device.LabelType.Main) = False Then
+        For Each phone As Welmero.Device.ContactItem In c.PhoneNumbers
+            If phone.LabelType = Welmero.Device.LabelType.Main AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.Main) = False Then
                 obj.PrimaryTelephoneNumber = phone.Value
-                labelCounts.Add(Device.LabelType.Main, 1)
-            ElseIf phone.LabelType = Device.LabelType.Work AndAlso Not (labelCounts.ContainsKey(Device.LabelType.Work) AndAlso labelCounts.Item(Device.LabelType.Work) >= 2) Then
-                If labelCounts.ContainsKey(Device.LabelType.Work) = False Then
-                    labelCounts.Item(Device.LabelType.Work) = 1
+                labelCounts.Add(Welmero.Device.LabelType.Main, 1)
+            ElseIf phone.LabelType = Welmero.Device.LabelType.Work AndAlso Not (labelCounts.ContainsKey(Welmero.Device.LabelType.Work) AndAlso labelCounts.Item(Welmero.Device.LabelType.Work) >= 2) Then
+                If labelCounts.ContainsKey(Welmero.Device.LabelType.Work) = False Then
+                    labelCounts.Item(Welmero.Device.LabelType.Work) = 1
                     obj.BusinessTelephoneNumber = phone.Value
                 Else
-                    labelCounts.Item(Device.LabelType.Work) += 1
+                    labelCounts.Item(Welmero.Device.LabelType.Work) += 1
                     obj.Business2TelephoneNumber = phone.Value
                 End If
-            ElseIf phone.LabelType = Device.LabelType.Mobile AndAlso labelCounts.ContainsKey(Device.LabelType.Mobile) = False Then
+            ElseIf phone.LabelType = Welmero.Device.LabelType.Mobile AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.Mobile) = False Then
                 obj.MobileTelephoneNumber = phone.Value
-                labelCounts.Add(Device.LabelType.Mobile, 1)
-            ElseIf phone.LabelType = Device.LabelType.Home AndAlso Not (labelCounts.ContainsKey(Device.LabelType.Home) AndAlso labelCounts.Item(Device.LabelType.Home) >= 2) Then
-                If labelCounts.ContainsKey(Device.LabelType.Home) = False Then
-                    labelCounts.Item(Device.LabelType.Home) = 1
+                labelCounts.Add(Welmero.Device.LabelType.Mobile, 1)
+            ElseIf phone.LabelType = Welmero.Device.LabelType.Home AndAlso Not (labelCounts.ContainsKey(Welmero.Device.LabelType.Home) AndAlso labelCounts.Item(Welmero.Device.LabelType.Home) >= 2) Then
+                If labelCounts.ContainsKey(Welmero.Device.LabelType.Home) = False Then
+                    labelCounts.Item(Welmero.Device.LabelType.Home) = 1
                     obj.HomeTelephoneNumber = phone.Value
                 Else
-                    labelCounts.Item(Device.LabelType.Home) += 1
+                    labelCounts.Item(Welmero.Device.LabelType.Home) += 1
                     obj.Home2TelephoneNumber = phone.Value
                 End If
-            ElseIf phone.LabelType = Device.LabelType.IPhone AndAlso labelCounts.ContainsKey(Device.LabelType.IPhone) = False Then
+            ElseIf phone.LabelType = Welmero.Device.LabelType.IPhone AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.IPhone) = False Then
                 obj.CallbackTelephoneNumber = phone.Value
-                labelCounts.Add(Device.LabelType.IPhone, 1)
-            ElseIf phone.LabelType = Device.LabelType.Pager AndAlso labelCounts.ContainsKey(Device.LabelType.Pager) = False Then
+                labelCounts.Add(Welmero.Device.LabelType.IPhone, 1)
+            ElseIf phone.LabelType = Welmero.Device.LabelType.Pager AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.Pager) = False Then
                 obj.PagerNumber = phone.Value
-                labelCounts.Add(Device.LabelType.Pager, 1)
-            ElseIf phone.LabelType = Device.LabelType.HomeFax AndAlso labelCounts.ContainsKey(Device.LabelType.HomeFax) = False Then
+                labelCounts.Add(Welmero.Device.LabelType.Pager, 1)
+            ElseIf phone.LabelType = Welmero.Device.LabelType.HomeFax AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.HomeFax) = False Then
                 obj.HomeFaxNumber = phone.Value
-                labelCounts.Add(Device.LabelType.HomeFax, 1)
-            ElseIf phone.LabelType = Device.LabelType.WorkFax AndAlso labelCounts.ContainsKey(Device.LabelType.WorkFax) = False Then
+                labelCounts.Add(Welmero.Device.LabelType.HomeFax, 1)
+            ElseIf phone.LabelType = Welmero.Device.LabelType.WorkFax AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.WorkFax) = False Then
                 obj.BusinessFaxNumber = phone.Value
-                labelCounts.Add(Device.LabelType.WorkFax, 1)
-            ElseIf phone.LabelType = Device.LabelType.Other AndAlso labelCounts.ContainsKey(Device.LabelType.Other) = False Then
+                labelCounts.Add(Welmero.Device.LabelType.WorkFax, 1)
+            ElseIf phone.LabelType = Welmero.Device.LabelType.Other AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.Other) = False Then
                 obj.OtherTelephoneNumber = phone.Value
-                labelCounts.Add(Device.LabelType.Other, 1)
+                labelCounts.Add(Welmero.Device.LabelType.Other, 1)
             Else
                 strNote.AppendLine(String.Format("{0} {1} : {2}", vbCrLf, GetLabelItemText(phone), phone.Value))
             End If
         Next
 
         labelCounts.Clear()
-        labelCounts = New Dictionary(Of Device.LabelType, Integer)
+        labelCounts = New Dictionary(Of Welmero.Device.LabelType, Integer)
 
-        For Each email As Device.ContactItem In c.Emails
-            If email.LabelType = Device.LabelType.Work AndAlso labelCounts.ContainsKey(Device.LabelType.Work) = False Then
+        For Each email As Welmero.Device.ContactItem In c.Emails
+            If email.LabelType = Welmero.Device.LabelType.Work AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.Work) = False Then
                 obj.Email1Address = email.Value
-                labelCounts.Add(Device.LabelType.Work, 1)
-            ElseIf email.LabelType = Device.LabelType.Home AndAlso labelCounts.ContainsKey(Device.LabelType.Home) = False Then
+                labelCounts.Add(Welmero.Device.LabelType.Work, 1)
+            ElseIf email.LabelType = Welmero.Device.LabelType.Home AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.Home) = False Then
                 obj.Email2Address = email.Value
-                labelCounts.Add(Device.LabelType.Home, 1)
-            ElseIf email.LabelType = Device.LabelType.Other AndAlso labelCounts.ContainsKey(Device.LabelType.Other) = False Then
+                labelCounts.Add(Welmero.Device.LabelType.Home, 1)
+            ElseIf email.LabelType = Welmero.Device.LabelType.Other AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.Other) = False Then
                 obj.Email3Address = email.Value
-                labelCounts.Add(Device.LabelType.Other, 1)
+                labelCounts.Add(Welmero.Device.LabelType.Other, 1)
             Else
                 strNote.AppendLine(String.Format("{0} {1} : {2}", vbCrLf, GetLabelItemText(email), email.Value))
             End If
         Next
 
         labelCounts.Clear()
-        labelCounts = New Dictionary(Of Device.LabelType, Integer)
+        labelCounts = New Dictionary(Of Welmero.Device.LabelType, Integer)
 
-        For Each url As Device.ContactItem In c.URLs
-            If url.LabelType = Device.LabelType.HomePage AndAlso labelCounts.ContainsKey(Device.LabelType.HomePage) = False Then
+        For Each url As Welmero.Device.ContactItem In c.URLs
+            If url.LabelType = Welmero.Device.LabelType.HomePage AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.HomePage) = False Then
                 obj.WebPage = url.Value
-                labelCounts.Add(Device.LabelType.HomePage, 1)
+                labelCounts.Add(Welmero.Device.LabelType.HomePage, 1)
             Else
                 strNote.AppendLine(String.Format("{0} {1} : {2}", vbCrLf, GetLabelItemText(url), url.Value))
             End If
         Next
 
         labelCounts.Clear()
-        labelCounts = New Dictionary(Of Device.LabelType, Integer)
+        labelCounts = New Dictionary(Of Welmero.Device.LabelType, Integer)
 
-        For Each address As Device.AddressItem In c.Addresses
-            If address.LabelType = Device.LabelType.Work AndAlso labelCounts.ContainsKey(Device.LabelType.Work) = False Then
+        For Each address As Welmero.Device.AddressItem In c.Addresses
+            If address.LabelType = Welmero.Device.LabelType.Work AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.Work) = False Then
                 ' Replacing vbCrLf before vbLf turns each CRLF into one space. In the other order,
                 ' "a" CR LF "b" would become "a" CR " b".
                 obj.BusinessAddressStreet = GetReadString(address).Replace(vbCrLf, " ").Replace(vbLf, " ")
@@ -145,21 +145,21 @@ Partial Public Class ContactHelper
                 obj.BusinessAddressState = address.Province
                 obj.BusinessAddressPostalCode = address.PostalCode
                 obj.BusinessAddressCountry = address.Country
-                labelCounts.Add(Device.LabelType.Work, 1)
-            ElseIf address.LabelType = Device.LabelType.Home AndAlso labelCounts.ContainsKey(Device.LabelType.Home) = False Then
+                labelCounts.Add(Welmero.Device.LabelType.Work, 1)
+            ElseIf address.LabelType = Welmero.Device.LabelType.Home AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.Home) = False Then
                 obj.HomeAddressStreet = Replace(GetReadString(address), vbCrLf, " ").Replace(vbLf, " ")
                 obj.HomeAddressCity = address.City
                 obj.HomeAddressState = address.Province
                 obj.HomeAddressPostalCode = address.PostalCode
                 obj.HomeAddressCountry = address.Country
-                labelCounts.Add(Device.LabelType.Home, 1)
-            ElseIf address.LabelType = Device.LabelType.Other AndAlso labelCounts.ContainsKey(Device.LabelType.Other) = False Then
+                labelCounts.Add(Welmero.Device.LabelType.Home, 1)
+            ElseIf address.LabelType = Welmero.Device.LabelType.Other AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.Other) = False Then
                 obj.OtherAddressStreet = Replace(GetReadString(address), vbCrLf, " ").Replace(vbLf, " ")
                 obj.OtherAddressCity = address.City
                 obj.OtherAddressState = address.Province
                 obj.OtherAddressPostalCode = address.PostalCode
                 obj.OtherAddressCountry = address.Country
-                labelCounts.Add(Device.LabelType.Other, 1)
+                labelCounts.Add(Welmero.Device.LabelType.Other, 1)
             Else
                 strNote.AppendLine(String.Format("{0}({1}): Street:{2}; City:{3}; Province:{4}; PostalCode:{5}; Country:{6}", vbCrLf, GetLabelItemText(address), Replace(GetReadString(address).Replace(vbCrLf, " "), vbLf, " "), address.City, address.Province, address.PostalCode, address.Country))
             End If
@@ -174,11 +174,11 @@ Partial Public Class ContactHelper
             strNote.AppendLine(String.Format("{0}First name pinyin: {1}", vbCrLf, c.FirstNamePinyin))
         End If
 
-        For Each im As Device.IMItem In c.IMs
+        For Each im As Welmero.Device.IMItem In c.IMs
             strNote.AppendLine(String.Format("{0} {1} ({2}) : {3}", vbCrLf, GetLabelItemText(im), im.IMType.ToString, im.Value))
         Next
 
-        For Each related As Device.ContactItem In c.Relateds
+        For Each related As Welmero.Device.ContactItem In c.Relateds
             strNote.AppendLine(String.Format("{0}({1}): {2}", vbCrLf, GetLabelItemText(related), related.Value))
         Next
 

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Text
-Imports quameVik.Device
+Imports Welmero.Device
 
 Namespace quameVik
     Partial Public Class ContactHelper
@@ -10,11 +10,11 @@ Namespace quameVik
         ''' entry is Nothing. Every item it creates is marked Insert, so the result describes a
         ''' contact to be added.
         ''' </summary>
-        Private Shared Function ParseVCard(ByVal c As Object) As Device.Contact
+        Private Shared Function ParseVCard(ByVal c As Object) As Welmero.Device.Contact
             If c Is Nothing Then
                 Return Nothing
             End If
-            Dim contact As New Device.Contact
+            Dim contact As New Welmero.Device.Contact
             contact.ChangeType = ChangeType.Insert
 
             contact.LastName = CStr(c.LASTNAME)

@@ -1,7 +1,7 @@
 Imports System.Collections.Generic
 
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
 
 
 Namespace quameVik

@@ -1,5 +1,5 @@
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class ContactHelper
@@ -11,7 +11,7 @@ Partial Public Class ContactHelper
         ' The contact list and the group list are shared by every card in this call and saved
         ' together in one batch at the end.
         Dim contactList As New List(Of Contact)
-        Dim contactGroupList As New List(Of quameVik.Device.ContactGroup)
+        Dim contactGroupList As New List(Of Welmero.Device.ContactGroup)
         Dim vCardList As List(Of vCard) = vCardHelper.FromFile(arrFiles)
         For Each v As vCard In vCardList
             ' A card that throws, for example on a Nothing value, is logged and left out while the
@@ -20,18 +20,18 @@ Partial Public Class ContactHelper
 
                 '创建contact
                 Dim contact As New Contact
-                contact.ChangeType = Device.ChangeType.Add
+                contact.ChangeType = Welmero.Device.ChangeType.Add
 
 
                 ' Categories are split on commas with empty entries dropped, so "Work,,Family"
                 ' gives two groups.
                 Dim groups() As String = v.Category.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
                 For Each groupName As String In groups
-                    Dim group As Device.ContactGroup = contactDB.GetGroupByName(groupName)
+                    Dim group As Welmero.Device.ContactGroup = contactDB.GetGroupByName(groupName)
                     If group Is Nothing Then
                         ' Falls back to groups created earlier in this call, so two cards naming
                         ' the same new category share one new group instead of adding it twice.
-                        For Each tmp As Device.ContactGroup In contactGroupList
+                        For Each tmp As Welmero.Device.ContactGroup In contactGroupList
                             If tmp.Name = groupName Then
                                 group = tmp
                                 Exit For
@@ -41,12 +41,12 @@ Partial Public Class ContactHelper
 
                     If group Is Nothing Then
                         group = New ContactGroup
-                        group.ChangeType = Device.ChangeType.Add
+                        group.ChangeType = Welmero.Device.ChangeType.Add
                         group.Name = groupName
                     Else
                         ' A group that already exists in the address book is sent as Conflict
                         ' rather than Add.
-                        group.ChangeType = quameVik.Device.ChangeType.Conflict
+                        group.ChangeType = Welmero.Device.ChangeType.Conflict
                     End If
 
                     ' The contact's Identifier is linked to the group before any other field is
@@ -61,9 +61,9 @@ Partial Public Class ContactHelper
                 ' The count covers every card so far, so the default group is only used while no
                 ' earlier card in this call has added a group.
                 If contactGroupList.Count = 0 AndAlso String.IsNullOrEmpty(strDefaultGroup) = False Then
-                    Dim defaultGroup As Device.ContactGroup = contactDB.GetGroupByName(strDefaultGroup)
+                    Dim defaultGroup As Welmero.Device.ContactGroup = contactDB.GetGroupByName(strDefaultGroup)
                     If defaultGroup Is Nothing = False Then
-                        defaultGroup.ChangeType = Device.ChangeType.Conflict
+                        defaultGroup.ChangeType = Welmero.Device.ChangeType.Conflict
                         defaultGroup.Members.Add(contact.Identifier)
                         contactGroupList.Add(defaultGroup)
                     End If
@@ -124,7 +124,7 @@ Partial Public Class ContactHelper
                     End If
 
                     Dim email As New ContactItem
-                    email.ChangeType = Device.ChangeType.Add
+                    email.ChangeType = Welmero.Device.ChangeType.Add
                     email.LabelType = ChangeTypeFromvCard(vMail.Type, vMail.Label, False)
                     email.Label = vMail.Label
 
@@ -140,7 +140,7 @@ Partial Public Class ContactHelper
                     End If
 
                     Dim cph As New ContactItem
-                    cph.ChangeType = Device.ChangeType.Add
+                    cph.ChangeType = Welmero.Device.ChangeType.Add
                     cph.LabelType = ChangeTypeFromvCard(phoneNumber.Type, phoneNumber.Label, False)
 
                     cph.Label = phoneNumber.Label
@@ -156,7 +156,7 @@ Partial Public Class ContactHelper
                     End If
 
                     address = New AddressItem
-                    address.ChangeType = Device.ChangeType.Add
+                    address.ChangeType = Welmero.Device.ChangeType.Add
                     address.LabelType = ChangeTypeFromvCard(va.Type, va.Label, False)
                     address.Label = va.Label
 
@@ -184,7 +184,7 @@ Partial Public Class ContactHelper
                     contactUrl.Label = urlItem.Label
                     contactUrl.Value = urlItem.Value
 
-                    contactUrl.ChangeType = Device.ChangeType.Add
+                    contactUrl.ChangeType = Welmero.Device.ChangeType.Add
                     contact.URLs.Add(contactUrl)
                 Next
 
@@ -198,7 +198,7 @@ Partial Public Class ContactHelper
                         Continue For
                     End If
                     contactDate = New ContactItem
-                    contactDate.ChangeType = Device.ChangeType.Add
+                    contactDate.ChangeType = Welmero.Device.ChangeType.Add
                     contactDate.LabelType = ChangeTypeFromvCard(dt.Type, dt.Label, False)
                     contactDate.Label = dt.Label
                     contactDate.Value = dt.Value
@@ -212,7 +212,7 @@ Partial Public Class ContactHelper
                     End If
 
                     contactIm = New IMItem
-                    contactIm.ChangeType = Device.ChangeType.Add
+                    contactIm.ChangeType = Welmero.Device.ChangeType.Add
                     contactIm.LabelType = ChangeTypeFromvCard(imItem.Type, imItem.Label, False)
                     contactIm.Label = imItem.Label
                     contactIm.Value = imItem.Value
@@ -226,7 +226,7 @@ Partial Public Class ContactHelper
                         Continue For
                     End If
                     contactItem = New ContactItem
-                    contactItem.ChangeType = Device.ChangeType.Add
+                    contactItem.ChangeType = Welmero.Device.ChangeType.Add
                     contactItem.LabelType = ChangeTypeFromvCard(relatedItem.Type, relatedItem.Label, False)
                     contactItem.Label = relatedItem.Label
                     contactItem.Value = relatedItem.Value

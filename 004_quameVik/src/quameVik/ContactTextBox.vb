@@ -10,13 +10,13 @@ Public Class ContactTextBox
     Protected mTextLineCount As Integer
     Protected mText As String
 
-    Public Overrides Property ItemType() As Device.ItemType
+    Public Overrides Property ItemType() As Welmero.Device.ItemType
         Get
             Return MyBase.ItemType
         End Get
-        Set(ByVal value As Device.ItemType)
+        Set(ByVal value As Welmero.Device.ItemType)
             MyBase.ItemType = value
-            If MyBase.ItemType = Device.ItemType.ReadonlyList Then
+            If MyBase.ItemType = Welmero.Device.ItemType.ReadonlyList Then
                 ' Iterates over a copy of the keys and deletes by position from Length-2 down to
                 ' 1, so only the first and last rows survive. Example: keys a,b,c,d,e lose d, c
                 ' and b. With two or fewer rows nothing is deleted.
@@ -30,15 +30,15 @@ Public Class ContactTextBox
                 ' so the entry type cannot be changed there.
                 mDicKeyValues(mListKeys(0))(ControlType.AddBtn).Visible = False
                 mDicKeyValues(mListKeys(0))(ControlType.DelBtn).Visible = True
-                DirectCast(mDicKeyValues(mListKeys(0))(ControlType.Label), Components.tbButton).tbIconMore = False
-                DirectCast(mDicKeyValues(mListKeys(0))(ControlType.Label), Components.tbButton).Enabled = False
-                DirectCast(mDicKeyValues(mListKeys(0))(ControlType.Label), Components.tbButton).tbReadOnly = True
+                DirectCast(mDicKeyValues(mListKeys(0))(ControlType.Label), Welmero.Components.tbButton).tbIconMore = False
+                DirectCast(mDicKeyValues(mListKeys(0))(ControlType.Label), Welmero.Components.tbButton).Enabled = False
+                DirectCast(mDicKeyValues(mListKeys(0))(ControlType.Label), Welmero.Components.tbButton).tbReadOnly = True
                 SetLocation()
-            ElseIf MyBase.ItemType = Device.ItemType.NoAddRemoveList Then
+            ElseIf MyBase.ItemType = Welmero.Device.ItemType.NoAddRemoveList Then
                 For Each dicControls As Dictionary(Of ControlType, Control) In mDicKeyValues.Values
                     For Each control As Control In dicControls.Values
-                        If TypeOf (control) Is Components.tbTextBox Then
-                            DirectCast(control, Components.tbTextBox).TextFormat = Components.tbTextFormat.ClearFormat '因有些特殊情况，需要处理（需要去除格式）
+                        If TypeOf (control) Is Welmero.Components.tbTextBox Then
+                            DirectCast(control, Welmero.Components.tbTextBox).TextFormat = Welmero.Components.tbTextFormat.ClearFormat '因有些特殊情况，需要处理（需要去除格式）
                         End If
                     Next
                 Next
@@ -69,9 +69,9 @@ Public Class ContactTextBox
                 Exit Property
             End If
             mTextLineCount = value
-            Dim box As Components.tbTextBox
+            Dim box As Welmero.Components.tbTextBox
             For Each dicControls As Dictionary(Of ControlType, Control) In mDicKeyValues.Values
-                box = CType(dicControls(ControlType.TextBox), Components.tbTextBox)
+                box = CType(dicControls(ControlType.TextBox), Welmero.Components.tbTextBox)
                 ' Multiline is on only when more than one line is shown, matching CreateTextBox.
                 If mTextLineCount = 1 Then
                     box.Multiline = False
@@ -95,9 +95,9 @@ Public Class ContactTextBox
             ' cleared through this property.
             If Not String.IsNullOrEmpty(value) Then
                 mText = value
-                Dim box As Components.tbTextBox
+                Dim box As Welmero.Components.tbTextBox
                 For Each dicControls As Dictionary(Of ControlType, Control) In mDicKeyValues.Values
-                    box = CType(dicControls(ControlType.TextBox), Components.tbTextBox)
+                    box = CType(dicControls(ControlType.TextBox), Welmero.Components.tbTextBox)
                     ' A box that is empty or still showing the old prompt gets the new prompt and
                     ' an empty Text. A box holding user input only has its prompt changed, so its
                     ' value is kept.
@@ -114,21 +114,21 @@ Public Class ContactTextBox
 
     Protected Overrides Sub InitVariable()
         MyBase.InitVariable()
-        mType = Device.ItemType.NoTitleList
+        mType = Welmero.Device.ItemType.NoTitleList
         mTextLineCount = 1
     End Sub
 
     Private Sub SetColor()
         For Each dicControls As Dictionary(Of ControlType, Control) In mDicKeyValues.Values
             For Each control As Control In dicControls.Values
-                If TypeOf (control) Is Components.tbTextBox Then
-                    DirectCast(control, Components.tbTextBox).BackColor = mBackgroundColor
+                If TypeOf (control) Is Welmero.Components.tbTextBox Then
+                    DirectCast(control, Welmero.Components.tbTextBox).BackColor = mBackgroundColor
                 End If
             Next
         Next
     End Sub
 
-    Private Sub DeleteLastNullRow(ByVal box As Components.tbTextBox)
+    Private Sub DeleteLastNullRow(ByVal box As Welmero.Components.tbTextBox)
         Try
             ' The last remaining row is never removed.
             If mDicKeyValues.Count <= 1 Then
@@ -153,7 +153,7 @@ Public Class ContactTextBox
 
     Private Sub SetLabelTextBoxEvent(ByVal c As Control)
         If mLabelTextBox Is Nothing Then
-            mLabelTextBox = New Components.tbTextBox
+            mLabelTextBox = New Welmero.Components.tbTextBox
             ' Removing the handler before adding it keeps a handler from being attached twice.
             RemoveHandler mLabelTextBox.Validating, AddressOf OnLabel_Validating
             AddHandler mLabelTextBox.Validating, AddressOf OnLabel_Validating
@@ -168,26 +168,26 @@ Public Class ContactTextBox
 #End Region
 
     Protected Sub OnTextBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
-        DeleteLastNullRow(CType(sender, Components.tbTextBox))
+        DeleteLastNullRow(CType(sender, Welmero.Components.tbTextBox))
     End Sub
 
     Protected Sub OnTextBox_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
-        DeleteLastNullRow(CType(sender, Components.tbTextBox))
+        DeleteLastNullRow(CType(sender, Welmero.Components.tbTextBox))
     End Sub
 
     Protected Sub OnTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
-            Dim index As Integer = CInt(CType(sender, Components.tbTextBox).Tag)
+            Dim index As Integer = CInt(CType(sender, Welmero.Components.tbTextBox).Tag)
             ' Events from a box whose key is no longer listed are ignored.
             If Not mListKeys.Contains(index) Then
                 Exit Sub
             End If
             Dim dicControls As Dictionary(Of ControlType, Control) = mDicKeyValues.Item(index)
             If dicControls IsNot Nothing Then
-                Dim box As Components.tbTextBox = CType(dicControls(ControlType.TextBox), Components.tbTextBox)
+                Dim box As Welmero.Components.tbTextBox = CType(dicControls(ControlType.TextBox), Welmero.Components.tbTextBox)
                 If box.Text.Length > 0 AndAlso box.Text <> box.TextTip Then
-                    CType(dicControls(ControlType.DelBtn), Components.tbButton).Visible = True
-                    If mCanEdit AndAlso mType <> Device.ItemType.ReadonlyList Then
+                    CType(dicControls(ControlType.DelBtn), Welmero.Components.tbButton).Visible = True
+                    If mCanEdit AndAlso mType <> Welmero.Device.ItemType.ReadonlyList Then
                         ' Only typing in the last row appends a new empty row, so there is always
                         ' one spare row at the end.
                         If index = mListKeys(mListKeys.Count - 1) Then
@@ -208,7 +208,7 @@ Public Class ContactTextBox
     Protected Overrides Sub ClearText(ByVal index As Integer)
         ' These types hide both buttons instead of using the base behaviour. The text is cleared
         ' in every case.
-        If mType = Device.ItemType.NoAddRemoveList OrElse mType = Device.ItemType.NoTitleList Then
+        If mType = Welmero.Device.ItemType.NoAddRemoveList OrElse mType = Welmero.Device.ItemType.NoTitleList Then
             mDicKeyValues.Item(index)(ControlType.AddBtn).Visible = False
             mDicKeyValues.Item(index)(ControlType.DelBtn).Visible = False
         Else
@@ -271,20 +271,20 @@ Public Class ContactTextBox
         End If
     End Sub
 
-    Protected Overridable Function CreateTextBox(ByVal index As Integer) As Components.tbTextBox
+    Protected Overridable Function CreateTextBox(ByVal index As Integer) As Welmero.Components.tbTextBox
         Return CreateTextBox(index, mTextLineCount)
     End Function
 
-    Protected Overridable Function CreateTextBox(ByVal index As Integer, ByVal lineCount As Integer) As Components.tbTextBox
-        Dim box As Components.tbTextBox
-        box = New Components.tbTextBox
+    Protected Overridable Function CreateTextBox(ByVal index As Integer, ByVal lineCount As Integer) As Welmero.Components.tbTextBox
+        Dim box As Welmero.Components.tbTextBox
+        box = New Welmero.Components.tbTextBox
         box.Tag = index
         box.Multiline = lineCount > 1
         box.Size = New Size(mLabelWidth, mItemHeight * lineCount)
         box.BackColor = Color.White
-        box.tbReadOnly = Components.tbTextBox.ReadOnlyType.None
-        If mType = Device.ItemType.NoAddRemoveList Then
-            box.TextFormat = Components.tbTextFormat.ClearFormat
+        box.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.None
+        If mType = Welmero.Device.ItemType.NoAddRemoveList Then
+            box.TextFormat = Welmero.Components.tbTextFormat.ClearFormat
         End If
         If Not String.IsNullOrEmpty(mText) Then
             box.TextTip = mText

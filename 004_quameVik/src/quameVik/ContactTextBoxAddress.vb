@@ -18,7 +18,7 @@ Public Class ContactTextBoxAddress
             ' Existing rows are updated here; rows created later take the hint from mCity in
             ' CreateDictionary.
             For Each keyValues As Dictionary(Of ControlType, Control) In mDicKeyValues.Values
-                Dim nCity As Components.tbTextBox = CType(keyValues.Item(ControlType.City), Components.tbTextBox)
+                Dim nCity As Welmero.Components.tbTextBox = CType(keyValues.Item(ControlType.City), Welmero.Components.tbTextBox)
                 ' Only a box that is empty or still showing the old hint is cleared, so the new
                 ' hint shows. Text the user typed is kept and only its hint changes.
                 If String.IsNullOrEmpty(nCity.Text) OrElse nCity.Text = nCity.TextTip Then
@@ -38,7 +38,7 @@ Public Class ContactTextBoxAddress
             If String.IsNullOrEmpty(value) Then Exit Property
             mTextProvince = value
             For Each keyValues As Dictionary(Of ControlType, Control) In mDicKeyValues.Values
-                Dim nProvine As Components.tbTextBox = CType(keyValues.Item(ControlType.Province), Components.tbTextBox)
+                Dim nProvine As Welmero.Components.tbTextBox = CType(keyValues.Item(ControlType.Province), Welmero.Components.tbTextBox)
                 If String.IsNullOrEmpty(nProvine.Text) OrElse nProvine.Text = nProvine.TextTip Then
                     nProvine.TextTip = value
                     nProvine.Text = ""
@@ -56,7 +56,7 @@ Public Class ContactTextBoxAddress
             If String.IsNullOrEmpty(value) Then Exit Property
             mTextPostalCode = value
             For Each keyValues As Dictionary(Of ControlType, Control) In mDicKeyValues.Values
-                Dim nPostalCode As Components.tbTextBox = CType(keyValues.Item(ControlType.PostalCode), Components.tbTextBox)
+                Dim nPostalCode As Welmero.Components.tbTextBox = CType(keyValues.Item(ControlType.PostalCode), Welmero.Components.tbTextBox)
                 If String.IsNullOrEmpty(nPostalCode.Text) OrElse nPostalCode.Text = nPostalCode.TextTip Then
                     nPostalCode.TextTip = value
                     nPostalCode.Text = ""
@@ -74,7 +74,7 @@ Public Class ContactTextBoxAddress
             If String.IsNullOrEmpty(value) Then Exit Property
             mTextCountry = value
             For Each keyValues As Dictionary(Of ControlType, Control) In mDicKeyValues.Values
-                Dim nCountry As Components.tbTextBox = CType(keyValues.Item(ControlType.Country), Components.tbTextBox)
+                Dim nCountry As Welmero.Components.tbTextBox = CType(keyValues.Item(ControlType.Country), Welmero.Components.tbTextBox)
                 If String.IsNullOrEmpty(nCountry.Text) OrElse nCountry.Text = nCountry.TextTip Then
                     nCountry.TextTip = value
                     nCountry.Text = ""
@@ -87,7 +87,7 @@ Public Class ContactTextBoxAddress
 
     Protected Overrides Sub InitVariable()
         MyBase.InitVariable()
-        mType = Device.ItemType.ContactAddress
+        mType = Welmero.Device.ItemType.ContactAddress
         mTextLineCount = 3
         mText = "Address"
         mCity = "City"
@@ -162,19 +162,19 @@ Public Class ContactTextBoxAddress
         ' ValueChanged.
         If Not Me.mIsInitData Then
             '如果最后一个空填时，添加一行
-            Dim nTextBox As Components.tbTextBox = CType(sender, Components.tbTextBox)
+            Dim nTextBox As Welmero.Components.tbTextBox = CType(sender, Welmero.Components.tbTextBox)
             ' Tag holds the row key. Typing in any box of a row shows its delete button, but the
             ' add button appears only on the last row in mListKeys.
-            CType(Me.mDicKeyValues(CInt(nTextBox.Tag))(ControlType.DelBtn), Components.tbButton).Visible = True
-            If CInt(nTextBox.Tag) = mListKeys.Item(mListKeys.Count - 1) Then CType(Me.mDicKeyValues(CInt(nTextBox.Tag))(ControlType.AddBtn), Components.tbButton).Visible = True
+            CType(Me.mDicKeyValues(CInt(nTextBox.Tag))(ControlType.DelBtn), Welmero.Components.tbButton).Visible = True
+            If CInt(nTextBox.Tag) = mListKeys.Item(mListKeys.Count - 1) Then CType(Me.mDicKeyValues(CInt(nTextBox.Tag))(ControlType.AddBtn), Welmero.Components.tbButton).Visible = True
             OnValueChanged(Me, e)
         End If
     End Sub
-    Protected Overridable Function CreateTextBoxAddress(ByVal index As Integer, ByVal tip As String) As quameVik.Components.tbTextBox
+    Protected Overridable Function CreateTextBoxAddress(ByVal index As Integer, ByVal tip As String) As Welmero.Components.tbTextBox
         Return CreateTextBoxAddress(index, tip, Nothing)
     End Function
-    Protected Overridable Function CreateTextBoxAddress(ByVal index As Integer, ByVal tip As String, ByVal format As Components.tbTextFormat) As quameVik.Components.tbTextBox
-        Dim nObj As New quameVik.Components.tbTextBox()
+    Protected Overridable Function CreateTextBoxAddress(ByVal index As Integer, ByVal tip As String, ByVal format As Welmero.Components.tbTextFormat) As Welmero.Components.tbTextBox
+        Dim nObj As New Welmero.Components.tbTextBox()
         nObj.Tag = index
         nObj.Size = New Size(mLabelWidth, mItemHeight)
         nObj.BackColor = Color.White
@@ -190,7 +190,7 @@ Public Class ContactTextBoxAddress
     Protected Overrides Function CreateDictionary(ByVal index As Integer) As Dictionary(Of ControlType, Control)
         Dim nDic As Dictionary(Of ControlType, Control)
         nDic = MyBase.CreateDictionary(index)
-        With CType(nDic.Item(ControlType.TextBox), quameVik.Components.tbTextBox)
+        With CType(nDic.Item(ControlType.TextBox), Welmero.Components.tbTextBox)
             .TextTip = mText
             '添加事件
             RemoveHandler .TextChanged, AddressOf OnTextBoxAddress_TextChanged
@@ -199,7 +199,7 @@ Public Class ContactTextBoxAddress
         nDic.Add(ControlType.City, CreateTextBoxAddress(index, mCity))
         nDic.Add(ControlType.Province, CreateTextBoxAddress(index, mTextProvince))
         ' Postal code uses the Num text format.
-        nDic.Add(ControlType.PostalCode, CreateTextBoxAddress(index, mTextPostalCode, Components.tbTextFormat.Num))
+        nDic.Add(ControlType.PostalCode, CreateTextBoxAddress(index, mTextPostalCode, Welmero.Components.tbTextFormat.Num))
         nDic.Add(ControlType.Country, CreateTextBoxAddress(index, mTextCountry))
         Return nDic
     End Function
@@ -208,8 +208,8 @@ Public Class ContactTextBoxAddress
     ''' </summary>
     Protected Overrides Sub AutoNewItem(ByVal index As Integer)
         With mDicKeyValues.Item(index)
-            CType(.Item(ControlType.DelBtn), quameVik.Components.tbButton).Visible = False
-            CType(.Item(ControlType.AddBtn), quameVik.Components.tbButton).Visible = False
+            CType(.Item(ControlType.DelBtn), Welmero.Components.tbButton).Visible = False
+            CType(.Item(ControlType.AddBtn), Welmero.Components.tbButton).Visible = False
         End With
     End Sub
     Protected Overrides Sub ClearText(ByVal index As Integer)

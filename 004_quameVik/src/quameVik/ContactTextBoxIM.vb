@@ -22,7 +22,7 @@ Namespace quameVik
         Protected Overrides Sub InitVariable()
             MyBase.InitVariable()
             mComboBoxWidth = 80
-            mType = Device.ItemType.IM
+            mType = Welmero.Device.ItemType.IM
         End Sub
 
         Protected Overrides Sub SetSize()

@@ -1,4 +1,4 @@
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.Collections.Generic
 
 Namespace quameVik
@@ -24,7 +24,7 @@ Namespace quameVik
     Public Delegate Sub MuiscDelHandler(ByVal sender As Object, ByRef list As List(Of String))
     Public Delegate Sub MuiscModHandler(ByVal sender As Object, ByVal newInfo As MusicInfo)
     Public Delegate Sub MusicInfoPrevOrNextHandler(ByVal intCurrentIndex As Integer)
-    Public Delegate Sub PlayStatusChangeHandler(ByVal strUrl As String, ByVal state As quameVik.Components.WMPPlayState)
+    Public Delegate Sub PlayStatusChangeHandler(ByVal strUrl As String, ByVal state As Welmero.Components.WMPPlayState)
     Public Delegate Sub SetMusicAlbumHandler(ByVal strImgPath As String)
     Public Delegate Sub WebMusicPlayHandler(ByVal strWebUrl As String, ByVal webPlayInfo As MusicInfo)
 

@@ -1,7 +1,7 @@
 Imports System.Drawing.IconLib
 Imports System.IO
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 
 Namespace quameVik
 Public Class DesktopLink

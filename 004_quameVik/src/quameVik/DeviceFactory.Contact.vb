@@ -3,9 +3,9 @@ Imports System.IO
 Imports System.Linq
 Imports System.Runtime.InteropServices
 
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.Text.RegularExpressions
-Imports quameVik.Device
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class ContactHelper
@@ -39,8 +39,8 @@ Partial Public Class ContactHelper
     ''' Maps a device label to vCard flags. This does not fully round-trip: Custom, Anniversary and
     ''' Assistant all become VOICE and come back as Voice, and OtherPhone comes back as Other.
     ''' </summary>
-    Public Shared Function ChangeTypeTovCard(type As quameVik.Device.LabelType) As quameVik.CoreFoundation.vLabelType
-        Dim vType As quameVik.CoreFoundation.vLabelType
+    Public Shared Function ChangeTypeTovCard(type As Welmero.Device.LabelType) As Welmero.CoreFoundation.vLabelType
+        Dim vType As Welmero.CoreFoundation.vLabelType
         Select Case type
 
             Case LabelType.Partner
@@ -99,7 +99,7 @@ Partial Public Class ContactHelper
 
     End Function
 
-    Public Shared Function ChangeTypeFromvCard(type As quameVik.CoreFoundation.vLabelType, strLabel As String, Optional blnCheckIsHomePage As Boolean = False) As quameVik.Device.LabelType
+    Public Shared Function ChangeTypeFromvCard(type As Welmero.CoreFoundation.vLabelType, strLabel As String, Optional blnCheckIsHomePage As Boolean = False) As Welmero.Device.LabelType
         ' If DetectTextContainsKey finds a key in the label text, the result is Other, whatever
         ' the type bits say.
         If DetectTextContainsKey(strLabel) > 0 Then
@@ -194,31 +194,31 @@ Partial Public Class ContactHelper
     ''' Unlisted vCard services become Custom. The AIM starting value is always overwritten, because
     ''' Case Else covers every other value.
     ''' </summary>
-    Public Shared Function ChangeIMType(type As quameVik.CoreFoundation.vIMType) As quameVik.Device.IMType
-        Dim imType As quameVik.Device.IMType = quameVik.Device.IMType.AIM
+    Public Shared Function ChangeIMType(type As Welmero.CoreFoundation.vIMType) As Welmero.Device.IMType
+        Dim imType As Welmero.Device.IMType = Welmero.Device.IMType.AIM
         Select Case type
             Case vIMType.GaduGadu
-                imType = quameVik.Device.IMType.GaduGadu
+                imType = Welmero.Device.IMType.GaduGadu
             Case vIMType.ICQ
-                imType = quameVik.Device.IMType.ICQ
+                imType = Welmero.Device.IMType.ICQ
             Case vIMType.Jabber
-                imType = quameVik.Device.IMType.Jabber
+                imType = Welmero.Device.IMType.Jabber
             Case vIMType.GoogleTalk
-                imType = quameVik.Device.IMType.GoogleTalk
+                imType = Welmero.Device.IMType.GoogleTalk
             Case vIMType.QQ
-                imType = quameVik.Device.IMType.QQ
+                imType = Welmero.Device.IMType.QQ
             Case vIMType.MSN
-                imType = quameVik.Device.IMType.MSN
+                imType = Welmero.Device.IMType.MSN
             Case vIMType.Yahoo
-                imType = quameVik.Device.IMType.Yahoo
+                imType = Welmero.Device.IMType.Yahoo
             Case vIMType.Facebook
-                imType = quameVik.Device.IMType.Facebook
+                imType = Welmero.Device.IMType.Facebook
             Case vIMType.AIM
-                imType = quameVik.Device.IMType.AIM
+                imType = Welmero.Device.IMType.AIM
             Case vIMType.Skype
-                imType = quameVik.Device.IMType.Skype
+                imType = Welmero.Device.IMType.Skype
             Case Else
-                imType = quameVik.Device.IMType.Custom
+                imType = Welmero.Device.IMType.Custom
         End Select
         Return imType
     End Function
@@ -226,28 +226,28 @@ Partial Public Class ContactHelper
     ''' <summary>
     ''' Unlisted device services, including Custom, are written as Other.
     ''' </summary>
-    Public Shared Function ChangeIMType(type As quameVik.Device.IMType) As quameVik.CoreFoundation.vIMType
-        Dim vType As quameVik.CoreFoundation.vIMType = vIMType.AIM
+    Public Shared Function ChangeIMType(type As Welmero.Device.IMType) As Welmero.CoreFoundation.vIMType
+        Dim vType As Welmero.CoreFoundation.vIMType = vIMType.AIM
         Select Case type
-            Case quameVik.Device.IMType.Yahoo
+            Case Welmero.Device.IMType.Yahoo
                 vType = vIMType.Yahoo
-            Case quameVik.Device.IMType.MSN
+            Case Welmero.Device.IMType.MSN
                 vType = vIMType.MSN
-            Case quameVik.Device.IMType.GaduGadu
+            Case Welmero.Device.IMType.GaduGadu
                 vType = vIMType.GaduGadu
-            Case quameVik.Device.IMType.AIM
+            Case Welmero.Device.IMType.AIM
                 vType = vIMType.AIM
-            Case quameVik.Device.IMType.Skype
+            Case Welmero.Device.IMType.Skype
                 vType = vIMType.Skype
-            Case quameVik.Device.IMType.Jabber
+            Case Welmero.Device.IMType.Jabber
                 vType = vIMType.Jabber
-            Case quameVik.Device.IMType.GoogleTalk
+            Case Welmero.Device.IMType.GoogleTalk
                 vType = vIMType.GoogleTalk
-            Case quameVik.Device.IMType.QQ
+            Case Welmero.Device.IMType.QQ
                 vType = vIMType.QQ
-            Case quameVik.Device.IMType.Facebook
+            Case Welmero.Device.IMType.Facebook
                 vType = vIMType.Facebook
-            Case quameVik.Device.IMType.ICQ
+            Case Welmero.Device.IMType.ICQ
                 vType = vIMType.ICQ
             Case Else
                 vType = vIMType.Other
@@ -261,7 +261,7 @@ Partial Public Class ContactHelper
     ''' CDate on a value that is not a date, skips that contact's file, and the loop goes on with
     ''' the next one.
     ''' </summary>
-    Public Shared Sub ExportTovCard(ByVal strSavePath As String, ByVal listContact As List(Of Contact), contactDB As Device.iPhoneContact)
+    Public Shared Sub ExportTovCard(ByVal strSavePath As String, ByVal listContact As List(Of Contact), contactDB As Welmero.Device.iPhoneContact)
         Dim itemCard As vCard
         Dim filename As String
         Dim outputpath As String

@@ -1,11 +1,11 @@
-Imports quameVik.Device
-Imports quameVik.Components
+Imports Welmero.Device
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmContact
     Inherits quameVik.frmDeviceBase
 
-    Dim _iPhoneContact As Device.iPhoneContact
+    Dim _iPhoneContact As Welmero.Device.iPhoneContact
     Dim _deviceContactSortKey As String
     Dim _deviceContactSortColumn As Integer
 
@@ -15,7 +15,7 @@ Partial Public Class frmContact
     Dim _isDeviceContact As Boolean
 
 
-    Private Function SaveContact(isNewContact As Boolean, contact As Device.Contact) As Boolean
+    Private Function SaveContact(isNewContact As Boolean, contact As Welmero.Device.Contact) As Boolean
         Dim succeed As Boolean = False
         ' With no contact passed and no current row, this returns False without saving.
         If contact Is Nothing Then
@@ -24,10 +24,10 @@ Partial Public Class frmContact
             contact = GetContactFromRow(row)
         End If
 
-        Dim cgroup As Device.ContactGroup = GetSelectedGroup(isNewContact)
+        Dim cgroup As Welmero.Device.ContactGroup = GetSelectedGroup(isNewContact)
         Dim groups = GetDefaultGroupsByGroup(contact, cgroup)
 
-        Dim contacts As New List(Of Device.Contact)
+        Dim contacts As New List(Of Welmero.Device.Contact)
         contacts.Add(contact)
 
         If contact.ChangeType = ChangeType.Unknow Then
@@ -41,7 +41,7 @@ Partial Public Class frmContact
         Return succeed
     End Function
 
-    Private Sub RemoveContactRow(lst As List(Of Device.Contact))
+    Private Sub RemoveContactRow(lst As List(Of Welmero.Device.Contact))
         ' This can be reached from outside the UI thread, so the call is re-posted to the form's
         ' thread before the grid is touched.
         If InvokeRequired Then
@@ -49,13 +49,13 @@ Partial Public Class frmContact
         Else
             If lst Is Nothing Then Return
             Dim rows As New List(Of tbDataGridViewRow)
-            For Each contact As Device.Contact In lst
-                If contact.ChangeType = Device.ChangeType.Delete Then
+            For Each contact As Welmero.Device.Contact In lst
+                If contact.ChangeType = Welmero.Device.ChangeType.Delete Then
                     ' Matching rows are gathered first and removed afterwards, because removing
                     ' from Rows while enumerating it would break the loop. Every row with the same
                     ' Identifier is removed.
                     For Each row As tbDataGridViewRow In dgvContacts.Rows
-                        If row.Tag IsNot Nothing AndAlso TypeOf row.Tag Is Device.Contact AndAlso contact.Identifier = CType(row.Tag, Device.Contact).Identifier Then
+                        If row.Tag IsNot Nothing AndAlso TypeOf row.Tag Is Welmero.Device.Contact AndAlso contact.Identifier = CType(row.Tag, Welmero.Device.Contact).Identifier Then
                             rows.Add(row)
                         End If
                     Next
@@ -71,7 +71,7 @@ Partial Public Class frmContact
     End Sub
 
 
-    Private Function SaveContactImmediately(contact As Device.Contact) As Boolean
+    Private Function SaveContactImmediately(contact As Welmero.Device.Contact) As Boolean
         If contact Is Nothing Then
             Dim row As DataGridViewRow = dgvContacts.CurrentRow
             If row Is Nothing Then Return False
@@ -82,10 +82,10 @@ Partial Public Class frmContact
         ' removed here.
         Dim groups = GetDefaultGroupsByGroup(contact, _iPhoneContact.GetGroupByName(GetName()))
 
-        Dim contacts As New List(Of Device.Contact)
+        Dim contacts As New List(Of Welmero.Device.Contact)
         contacts.Add(contact)
 
-        If contact.ChangeType = Device.ChangeType.Unknow Then
+        If contact.ChangeType = Welmero.Device.ChangeType.Unknow Then
             Return _iPhoneContact.Changes(contacts, groups, AddressOf iPhoneContact_SyncConflictEvent)
         Else
             Return _iPhoneContact.Changes(contacts, groups)
@@ -101,12 +101,12 @@ Partial Public Class frmContact
         ' Button2 is the default, so pressing Enter cancels instead of deleting.
         If tbMessageBox.Show(Me, Language.GetString("tl_delete_contact_prompt"), Language.GetString("tbmessagebox_default_title"), MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) <> Windows.Forms.DialogResult.OK Then Return
 
-        Dim lst As New List(Of Device.Contact)
+        Dim lst As New List(Of Welmero.Device.Contact)
         For Each row As tbDataGridViewRow In dgvContacts.SelectedRows
             ' Every selected row must carry a Contact in Tag. A different type throws here, and
             ' Nothing fails on the next line.
-            Dim contact As Device.Contact = CType(row.Tag, Device.Contact)
-            contact.ChangeType = Device.ChangeType.Delete
+            Dim contact As Welmero.Device.Contact = CType(row.Tag, Welmero.Device.Contact)
+            contact.ChangeType = Welmero.Device.ChangeType.Delete
             lst.Add(contact)
         Next
 
@@ -120,8 +120,8 @@ Partial Public Class frmContact
             ' A list node shows the total contact count, not the number of identifiers in its Tag.
             If TypeOf node.Tag Is List(Of String) Then
                 node.NodeNumber = IIf(_iPhoneContact.Contacts.Count > 0, _iPhoneContact.Contacts.Count, 0)
-            ElseIf TypeOf node.Tag Is Device.ContactGroup Then
-                Dim cg As Device.ContactGroup = CType(node.Tag, Device.ContactGroup)
+            ElseIf TypeOf node.Tag Is Welmero.Device.ContactGroup Then
+                Dim cg As Welmero.Device.ContactGroup = CType(node.Tag, Welmero.Device.ContactGroup)
                 node.NodeNumber = IIf(cg.Members.Count > 0, cg.Members.Count, 0)
             End If
         Next
@@ -142,7 +142,7 @@ Partial Public Class frmContact
 
         Dim nodeName As String = tvwDevice.SelectedNode.Name
         If nodeName = "ContactNode" Then
-            For Each contact As Device.Contact In _iPhoneContact.Contacts
+            For Each contact As Welmero.Device.Contact In _iPhoneContact.Contacts
                 AddContact(contact)
             Next
             tvwDevice.SelectedNode.NodeNumber = IIf(_iPhoneContact.Contacts.Count > 0, _iPhoneContact.Contacts.Count, 0)
@@ -151,7 +151,7 @@ Partial Public Class frmContact
         ElseIf nodeName = "ContactListNode" Then
             If tvwDevice.SelectedNode.Tag IsNot Nothing AndAlso TypeOf tvwDevice.SelectedNode.Tag Is List(Of String) Then
                 Dim identifiers As List(Of String) = CType(tvwDevice.SelectedNode.Tag, List(Of String))
-                For Each contact As Device.Contact In _iPhoneContact.Contacts
+                For Each contact As Welmero.Device.Contact In _iPhoneContact.Contacts
                     ' Identifiers are compared after UID.GetValueByName, not as raw Identifier
                     ' values.
                     If identifiers.Contains(UID.GetValueByName(contact.Identifier)) Then
@@ -162,17 +162,17 @@ Partial Public Class frmContact
             cboGroup.Enabled = True
 
         Else
-            Dim selectedGroup As Device.ContactGroup = CType(tvwDevice.SelectedNode.Tag, Device.ContactGroup)
-            Dim members As New List(Of Device.Contact)
+            Dim selectedGroup As Welmero.Device.ContactGroup = CType(tvwDevice.SelectedNode.Tag, Welmero.Device.ContactGroup)
+            Dim members As New List(Of Welmero.Device.Contact)
             ' Names with no matching contact are skipped, so the grid can show fewer rows than the
             ' Members.Count used for the node number.
             For Each memberName As String In selectedGroup.Members
-                Dim mContact As Device.Contact = _iPhoneContact.GetContact(memberName)
+                Dim mContact As Welmero.Device.Contact = _iPhoneContact.GetContact(memberName)
                 If mContact IsNot Nothing Then members.Add(mContact)
             Next
             ' Only the group view is sorted; the other views keep the order of
             ' _iPhoneContact.Contacts.
-            members.Sort(New Device.ContactComparer(Device.SortMode.Ascending))
+            members.Sort(New Welmero.Device.ContactComparer(Welmero.Device.SortMode.Ascending))
 
             For Each contact In members
                 AddContact(contact)
@@ -187,8 +187,8 @@ Partial Public Class frmContact
     End Sub
 
     Private Sub CheckContactChanged()
-        Dim cgroup As Device.ContactGroup = GetSelectedGroup(False)
-        Dim contact As Device.Contact = GetEditingContact()
+        Dim cgroup As Welmero.Device.ContactGroup = GetSelectedGroup(False)
+        Dim contact As Welmero.Device.Contact = GetEditingContact()
         If contact Is Nothing Then Return
         If Not IsContactChanged(contact, cgroup) Then Return
 

@@ -1,7 +1,7 @@
 Namespace quameVik
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmMusicEdit
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -15,33 +15,33 @@ Partial Class frmMusicEdit
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents btnCancel As quameVik.Components.tbButton
-    Friend WithEvents btnSave As quameVik.Components.tbButton
-    Friend WithEvents btn_close As quameVik.Components.tbButton
-    Friend WithEvents txtAlbum As quameVik.Components.tbTextBox
+    Friend WithEvents btnCancel As Welmero.Components.tbButton
+    Friend WithEvents btnSave As Welmero.Components.tbButton
+    Friend WithEvents btn_close As Welmero.Components.tbButton
+    Friend WithEvents txtAlbum As Welmero.Components.tbTextBox
     Friend WithEvents lblAlbum As System.Windows.Forms.Label
-    Friend WithEvents txtGenre As quameVik.Components.tbTextBox
-    Friend WithEvents txtArtist As quameVik.Components.tbTextBox
+    Friend WithEvents txtGenre As Welmero.Components.tbTextBox
+    Friend WithEvents txtArtist As Welmero.Components.tbTextBox
     Friend WithEvents lblGenre As System.Windows.Forms.Label
-    Friend WithEvents txtTitle As quameVik.Components.tbTextBox
+    Friend WithEvents txtTitle As Welmero.Components.tbTextBox
     Friend WithEvents lblTitle As System.Windows.Forms.Label
     Friend WithEvents lblArtist As System.Windows.Forms.Label
-    Friend WithEvents btnPrev As quameVik.Components.tbButton
-    Friend WithEvents btnNext As quameVik.Components.tbButton
-    Friend WithEvents txtYear As quameVik.Components.tbTextBox
+    Friend WithEvents btnPrev As Welmero.Components.tbButton
+    Friend WithEvents btnNext As Welmero.Components.tbButton
+    Friend WithEvents txtYear As Welmero.Components.tbTextBox
     Friend WithEvents lblYear As System.Windows.Forms.Label
     Friend WithEvents bgwLoadAlbum As System.ComponentModel.BackgroundWorker
-    Friend WithEvents btnAlbumFromWeb As quameVik.Components.tbButton
+    Friend WithEvents btnAlbumFromWeb As Welmero.Components.tbButton
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents pbAlbum As System.Windows.Forms.PictureBox
-    Friend WithEvents btnSummary As quameVik.Components.tbRadioButton
-    Friend WithEvents pnlContainer As quameVik.Components.tbPanel
-    Friend WithEvents btnChange As quameVik.Components.tbButton
+    Friend WithEvents btnSummary As Welmero.Components.tbRadioButton
+    Friend WithEvents pnlContainer As Welmero.Components.tbPanel
+    Friend WithEvents btnChange As Welmero.Components.tbButton
 
     Private mPrevHandler As MusicInfoPrevOrNextHandler
     Private mNextHandler As MusicInfoPrevOrNextHandler
-    Private mApplication As quameVik.Components.IApplication
-    Private mDataGridView As quameVik.Components.tbDataGridView
+    Private mApplication As Welmero.Components.IApplication
+    Private mDataGridView As Welmero.Components.tbDataGridView
     Private mAlbumImage As System.Drawing.Image
     Private mTrack As SharePodLib.Parsers.iTunesDB.Track
     Private mIsChanged As Boolean

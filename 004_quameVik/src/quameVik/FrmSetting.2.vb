@@ -1,8 +1,8 @@
 Imports System.IO
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Namespace quameVik
 Partial Public Class frmSetting
-    Inherits Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     Private myItunesFolder As String
     Private myOtherFolder As String

@@ -1,5 +1,5 @@
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 ''' <summary>

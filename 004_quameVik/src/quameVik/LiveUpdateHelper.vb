@@ -9,7 +9,7 @@ Public Class LiveUpdateHelper
         Dim exeFile As String
 
         '更改：因为更新后部分版本程序文件有改变，不能复制文件了，需要使用zip文件
-        CoreFoundation.Utility.unzip(zipFile, upgradeFolder)
+        Welmero.CoreFoundation.Utility.unzip(zipFile, upgradeFolder)
 
         exeFile = "LeopardBox.exe"
 

@@ -2,13 +2,13 @@ Imports System.Data.SQLite
 Imports quameVik.Android
 Imports System.Text
 Imports System.Collections.Generic
-Imports quameVik.Components
+Imports Welmero.Components
 Imports System.Runtime.InteropServices
 
 Namespace quameVik
 Partial Public Class MainForm
     Inherits tbBaseGuiForm
-    Implements quameVik.Components.IApplication
+    Implements Welmero.Components.IApplication
 
 
     Public Shared CONSTAPP As String = "1000iT"
@@ -67,7 +67,7 @@ Partial Public Class MainForm
             ' Auto-size can widen the button for its text, but it never shrinks below the
             ' requested size.
             .MinimumSize = sizeButton
-            .Font = CoreFoundation.Common.CreateFont("", 9.0F, FontStyle.Regular)
+            .Font = Welmero.CoreFoundation.Common.CreateFont("", 9.0F, FontStyle.Regular)
             .TextAlign = ContentAlignment.MiddleLeft
         End With
         AddHandler rdo.CheckedChanged, AddressOf rdo_CheckedChanged

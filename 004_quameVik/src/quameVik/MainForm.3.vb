@@ -1,6 +1,6 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class MainForm

@@ -1,15 +1,15 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 
 
 Namespace quameVik
 Partial Class MainForm
-	Inherits quameVik.Components.tbBaseGuiForm
+	Inherits Welmero.Components.tbBaseGuiForm
 	Implements IApplication
 	
 	Dim ed As iPhoneRecoveryDevice
-	Dim ZR7zo7N4y As List(Of quameVik.Components.tbRadioButton)
+	Dim ZR7zo7N4y As List(Of Welmero.Components.tbRadioButton)
 	Dim H9rmmDUX24 As MultiThreadDownload
 	Dim TP7mOSygAb As Boolean
 	Dim do0m2nhKte As Object

@@ -1,6 +1,6 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.Components
 Imports quameVik.Messages
 Imports quameVik.AppUnion
 
@@ -152,7 +152,7 @@ Partial Public Class MainForm
             End SyncLock
         Catch ex As Exception
             ' Exceptions are logged and swallowed, so SendMobileDisconnectAction still runs.
-            CoreFoundation.Common.Log(ex.ToString)
+            Welmero.CoreFoundation.Common.Log(ex.ToString)
         End Try
         SendMobileDisconnectAction()
     End Sub

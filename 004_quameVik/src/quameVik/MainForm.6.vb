@@ -1,9 +1,9 @@
 Imports System.IO
 Imports System.Timers
 Imports System.Web
-Imports quameVik.Components
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
 Imports quameVik.Setting
 Imports System.ComponentModel.Design
 Imports PkgInstaller

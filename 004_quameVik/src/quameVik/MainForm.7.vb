@@ -1,11 +1,11 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.Components
 Imports System.Drawing.Drawing2D
 
 Namespace quameVik
 Partial Public Class MainForm
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
     Implements IApplication
 
     Private radioButtons As List(Of tbRadioButton)

@@ -1,11 +1,11 @@
-Imports quameVik.Components
+Imports Welmero.Components
 
 
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class MainForm
-    Inherits quameVik.Components.tbBaseGuiForm
-    Implements quameVik.Components.IApplication
+    Inherits Welmero.Components.tbBaseGuiForm
+    Implements Welmero.Components.IApplication
 
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -19,18 +19,18 @@ Partial Class MainForm
     'Windows 窗体设计器所必需的
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents btn_minimize As quameVik.Components.tbButton
-    Friend WithEvents btn_normal As quameVik.Components.tbButton
-    Friend WithEvents btn_close As quameVik.Components.tbButton
-    Friend WithEvents btn_Setting As quameVik.Components.tbButton
+    Friend WithEvents btn_minimize As Welmero.Components.tbButton
+    Friend WithEvents btn_normal As Welmero.Components.tbButton
+    Friend WithEvents btn_close As Welmero.Components.tbButton
+    Friend WithEvents btn_Setting As Welmero.Components.tbButton
     Friend WithEvents pnlFormContainer As System.Windows.Forms.Panel
-    Friend WithEvents pnlState As quameVik.Components.tbPanel
+    Friend WithEvents pnlState As Welmero.Components.tbPanel
     Friend WithEvents picMode As System.Windows.Forms.PictureBox
-    Friend WithEvents btnDownload As quameVik.Components.tbButton
+    Friend WithEvents btnDownload As Welmero.Components.tbButton
     Friend WithEvents lblState As System.Windows.Forms.Label
     Friend WithEvents lblCharging As System.Windows.Forms.Label
     Friend WithEvents picCharging As System.Windows.Forms.PictureBox
-    Friend WithEvents menuMain As quameVik.Components.tbContextMenuStrip
+    Friend WithEvents menuMain As Welmero.Components.tbContextMenuStrip
     Friend WithEvents tsmUpdate As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tsmSetting As System.Windows.Forms.ToolStripMenuItem
@@ -38,23 +38,23 @@ Partial Class MainForm
     Friend WithEvents tsmiSelectLang As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tss2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tsmFeedback As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents btnFeedBack As quameVik.Components.tbButton
+    Friend WithEvents btnFeedBack As Welmero.Components.tbButton
 
-    Public mDevice As quameVik.Device.iPhoneDevice
-    Private mRecoveryDevice As quameVik.Device.iPhoneRecoveryDevice
+    Public mDevice As Welmero.Device.iPhoneDevice
+    Private mRecoveryDevice As Welmero.Device.iPhoneRecoveryDevice
     Private mServiceContainer As System.ComponentModel.Design.ServiceContainer
     Private mIsReady As Boolean
-    Private mCurrentFunctionKey As quameVik.CoreFoundation.FunctionKey
-    Private mDictFunctionName As System.Collections.Generic.Dictionary(Of quameVik.CoreFoundation.FunctionKey, String)
-    Private mListRadioButtons As System.Collections.Generic.List(Of quameVik.Components.tbRadioButton)
-    Private mSelectedRadioButton As quameVik.Components.tbRadioButton
-    Private mDownloadManager As quameVik.CoreFoundation.MultiThreadDownload
+    Private mCurrentFunctionKey As Welmero.CoreFoundation.FunctionKey
+    Private mDictFunctionName As System.Collections.Generic.Dictionary(Of Welmero.CoreFoundation.FunctionKey, String)
+    Private mListRadioButtons As System.Collections.Generic.List(Of Welmero.Components.tbRadioButton)
+    Private mSelectedRadioButton As Welmero.Components.tbRadioButton
+    Private mDownloadManager As Welmero.CoreFoundation.MultiThreadDownload
     Private mFrmFeedback As frmFeedback
     Private mToolTip As System.Windows.Forms.ToolTip
     Private mIsExiting As Boolean
     Private mLockObject As Object
     Private mFormClosingHandler As System.Windows.Forms.FormClosingEventHandler
-    Private mActionFunc As quameVik.Components.ActionFuncType
+    Private mActionFunc As Welmero.Components.ActionFuncType
 
 End Class
 End Namespace

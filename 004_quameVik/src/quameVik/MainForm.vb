@@ -1,6 +1,6 @@
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Core
-Imports quameVik.Device
+Imports Welmero.Device
 Imports PkgInstaller
 Namespace quameVik
 Partial Public Class MainForm
@@ -10,18 +10,18 @@ Partial Public Class MainForm
 	<System.Diagnostics.DebuggerStepThrough()> _
 	Private Sub InitializeComponent()
 		Me.components = New System.ComponentModel.Container
-		Me.btn_minimize = New quameVik.Components.tbButton
-		Me.btn_normal = New quameVik.Components.tbButton
-		Me.btn_close = New quameVik.Components.tbButton
-		Me.btn_Setting = New quameVik.Components.tbButton
+		Me.btn_minimize = New Welmero.Components.tbButton
+		Me.btn_normal = New Welmero.Components.tbButton
+		Me.btn_close = New Welmero.Components.tbButton
+		Me.btn_Setting = New Welmero.Components.tbButton
 		Me.pnlFormContainer = New System.Windows.Forms.Panel
-		Me.pnlState = New quameVik.Components.tbPanel
-		Me.btnDownload = New quameVik.Components.tbButton
+		Me.pnlState = New Welmero.Components.tbPanel
+		Me.btnDownload = New Welmero.Components.tbButton
 		Me.lblState = New System.Windows.Forms.Label
 		Me.lblCharging = New System.Windows.Forms.Label
 		Me.picCharging = New System.Windows.Forms.PictureBox
 		Me.picMode = New System.Windows.Forms.PictureBox
-		Me.menuMain = New quameVik.Components.tbContextMenuStrip(Me.components)
+		Me.menuMain = New Welmero.Components.tbContextMenuStrip(Me.components)
 		Me.tsmSetting = New System.Windows.Forms.ToolStripMenuItem
 		Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripSeparator
 		Me.tsmUpdate = New System.Windows.Forms.ToolStripMenuItem
@@ -29,7 +29,7 @@ Partial Public Class MainForm
 		Me.tss2 = New System.Windows.Forms.ToolStripSeparator
 		Me.tsmFeedback = New System.Windows.Forms.ToolStripMenuItem
 		Me.tsmAbout = New System.Windows.Forms.ToolStripMenuItem
-		Me.btnFeedBack = New quameVik.Components.tbButton
+		Me.btnFeedBack = New Welmero.Components.tbButton
 		Me.pnlState.SuspendLayout()
 		CType(Me.picCharging, System.ComponentModel.ISupportInitialize).BeginInit()
 		CType(Me.picMode, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -52,14 +52,14 @@ Partial Public Class MainForm
 		Me.btn_minimize.tbAutoSize = False
 		Me.btn_minimize.tbAutoSizeEx = False
 		Me.btn_minimize.tbBackgroundImage = Nothing
-		Me.btn_minimize.tbBackgroundImageState = quameVik.Components.ImageState.Default
+		Me.btn_minimize.tbBackgroundImageState = Welmero.Components.ImageState.Default
 		Me.btn_minimize.tbBadgeNumber = 0
 		Me.btn_minimize.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
 		Me.btn_minimize.tbEndEllipsis = False
 		Me.btn_minimize.tbIconHoldPlace = True
 		Me.btn_minimize.tbIconImage = Nothing
 		Me.btn_minimize.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-		Me.btn_minimize.tbIconImageState = quameVik.Components.ImageState.Default
+		Me.btn_minimize.tbIconImageState = Welmero.Components.ImageState.Default
 		Me.btn_minimize.tbIconMore = False
 		Me.btn_minimize.tbIconMouseDown = Nothing
 		Me.btn_minimize.tbIconMouseHover = Nothing
@@ -103,14 +103,14 @@ Partial Public Class MainForm
 		Me.btn_normal.tbAutoSize = False
 		Me.btn_normal.tbAutoSizeEx = False
 		Me.btn_normal.tbBackgroundImage = Nothing
-		Me.btn_normal.tbBackgroundImageState = quameVik.Components.ImageState.Default
+		Me.btn_normal.tbBackgroundImageState = Welmero.Components.ImageState.Default
 		Me.btn_normal.tbBadgeNumber = 0
 		Me.btn_normal.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
 		Me.btn_normal.tbEndEllipsis = False
 		Me.btn_normal.tbIconHoldPlace = True
 		Me.btn_normal.tbIconImage = Nothing
 		Me.btn_normal.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-		Me.btn_normal.tbIconImageState = quameVik.Components.ImageState.Default
+		Me.btn_normal.tbIconImageState = Welmero.Components.ImageState.Default
 		Me.btn_normal.tbIconMore = False
 		Me.btn_normal.tbIconMouseDown = Nothing
 		Me.btn_normal.tbIconMouseHover = Nothing
@@ -154,14 +154,14 @@ Partial Public Class MainForm
 		Me.btn_close.tbAutoSize = False
 		Me.btn_close.tbAutoSizeEx = False
 		Me.btn_close.tbBackgroundImage = Nothing
-		Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.Default
+		Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.Default
 		Me.btn_close.tbBadgeNumber = 0
 		Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
 		Me.btn_close.tbEndEllipsis = False
 		Me.btn_close.tbIconHoldPlace = True
 		Me.btn_close.tbIconImage = Nothing
 		Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-		Me.btn_close.tbIconImageState = quameVik.Components.ImageState.Default
+		Me.btn_close.tbIconImageState = Welmero.Components.ImageState.Default
 		Me.btn_close.tbIconMore = False
 		Me.btn_close.tbIconMouseDown = Nothing
 		Me.btn_close.tbIconMouseHover = Nothing
@@ -206,14 +206,14 @@ Partial Public Class MainForm
 		Me.btn_Setting.tbAutoSize = True
 		Me.btn_Setting.tbAutoSizeEx = True
 		Me.btn_Setting.tbBackgroundImage = My.Resources.btn_setting_3
-		Me.btn_Setting.tbBackgroundImageState = quameVik.Components.ImageState.Hover
+		Me.btn_Setting.tbBackgroundImageState = Welmero.Components.ImageState.Hover
 		Me.btn_Setting.tbBadgeNumber = 0
 		Me.btn_Setting.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
 		Me.btn_Setting.tbEndEllipsis = False
 		Me.btn_Setting.tbIconHoldPlace = True
 		Me.btn_Setting.tbIconImage = Nothing
 		Me.btn_Setting.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-		Me.btn_Setting.tbIconImageState = quameVik.Components.ImageState.Default
+		Me.btn_Setting.tbIconImageState = Welmero.Components.ImageState.Default
 		Me.btn_Setting.tbIconMore = False
 		Me.btn_Setting.tbIconMouseDown = Nothing
 		Me.btn_Setting.tbIconMouseHover = Nothing
@@ -265,7 +265,7 @@ Partial Public Class MainForm
 		Me.pnlState.Location = New System.Drawing.Point(5, 653)
 		Me.pnlState.Name = "pnlState"
 		Me.pnlState.Size = New System.Drawing.Size(968, 26)
-		Me.pnlState.SizeMode = quameVik.Components.tbPanel.tbSizeMode.GradientFill
+		Me.pnlState.SizeMode = Welmero.Components.tbPanel.tbSizeMode.GradientFill
 		Me.pnlState.TabIndex = 6
 		Me.pnlState.tbBackgroundImage = Nothing
 		Me.pnlState.tbShowWatermark = False
@@ -292,14 +292,14 @@ Partial Public Class MainForm
 		Me.btnDownload.tbAutoSize = True
 		Me.btnDownload.tbAutoSizeEx = True
 		Me.btnDownload.tbBackgroundImage = Nothing
-		Me.btnDownload.tbBackgroundImageState = quameVik.Components.ImageState.Default
+		Me.btnDownload.tbBackgroundImageState = Welmero.Components.ImageState.Default
 		Me.btnDownload.tbBadgeNumber = 0
 		Me.btnDownload.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
 		Me.btnDownload.tbEndEllipsis = False
 		Me.btnDownload.tbIconHoldPlace = True
 		Me.btnDownload.tbIconImage = My.Resources.download_stop
 		Me.btnDownload.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-		Me.btnDownload.tbIconImageState = quameVik.Components.ImageState.Default
+		Me.btnDownload.tbIconImageState = Welmero.Components.ImageState.Default
 		Me.btnDownload.tbIconMore = False
 		Me.btnDownload.tbIconMouseDown = Nothing
 		Me.btnDownload.tbIconMouseHover = Nothing
@@ -439,14 +439,14 @@ Partial Public Class MainForm
 		Me.btnFeedBack.tbAutoSize = True
 		Me.btnFeedBack.tbAutoSizeEx = True
 		Me.btnFeedBack.tbBackgroundImage = My.Resources.btn_feedback_3
-		Me.btnFeedBack.tbBackgroundImageState = quameVik.Components.ImageState.Hover
+		Me.btnFeedBack.tbBackgroundImageState = Welmero.Components.ImageState.Hover
 		Me.btnFeedBack.tbBadgeNumber = 0
 		Me.btnFeedBack.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
 		Me.btnFeedBack.tbEndEllipsis = False
 		Me.btnFeedBack.tbIconHoldPlace = True
 		Me.btnFeedBack.tbIconImage = Nothing
 		Me.btnFeedBack.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-		Me.btnFeedBack.tbIconImageState = quameVik.Components.ImageState.Hover
+		Me.btnFeedBack.tbIconImageState = Welmero.Components.ImageState.Hover
 		Me.btnFeedBack.tbIconMore = False
 		Me.btnFeedBack.tbIconMouseDown = Nothing
 		Me.btnFeedBack.tbIconMouseHover = Nothing

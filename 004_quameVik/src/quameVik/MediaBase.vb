@@ -1,9 +1,9 @@
 Imports SharePodLib.Parsers
 Imports SharePodLib.Parsers.iTunesDB
 Imports SharePodLib
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 Imports quameVik.Forms
 
 

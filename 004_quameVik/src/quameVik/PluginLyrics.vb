@@ -1,4 +1,4 @@
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Public Class PluginLyrics
@@ -6,13 +6,13 @@ Public Class PluginLyrics
 
 #Region "IPluginLyrics Members"
 
-    Public Event LrcClear As EventHandler Implements Components.IPluginLyrics.LrcClear
+    Public Event LrcClear As EventHandler Implements Welmero.Components.IPluginLyrics.LrcClear
 
-    Public Event LrcClick As EventHandler(Of ClickEventArgs) Implements Components.IPluginLyrics.LrcClick
+    Public Event LrcClick As EventHandler(Of ClickEventArgs) Implements Welmero.Components.IPluginLyrics.LrcClick
 
-    Public Event LrcSetting As EventHandler Implements Components.IPluginLyrics.LrcSetting
+    Public Event LrcSetting As EventHandler Implements Welmero.Components.IPluginLyrics.LrcSetting
 
-    Public ReadOnly Property Name() As String Implements Components.IPluginLyrics.Name
+    Public ReadOnly Property Name() As String Implements Welmero.Components.IPluginLyrics.Name
         Get
             Return my.res.s253458
         End Get
@@ -21,7 +21,7 @@ Public Class PluginLyrics
     ''' <summary>
     ''' This is read through IniSetting on every access and is not cached here.
     ''' </summary>
-    Public ReadOnly Property ShowLrc() As Boolean Implements Components.IPluginLyrics.ShowLrc
+    Public ReadOnly Property ShowLrc() As Boolean Implements Welmero.Components.IPluginLyrics.ShowLrc
         Get
             Return Me.GetShowLrc()
         End Get
@@ -38,7 +38,7 @@ Public Class PluginLyrics
     ''' <summary>
     ''' This only raises LrcSetting and leaves the show setting unchanged.
     ''' </summary>
-    Public Sub UpdateLrcSetting() Implements Components.IPluginLyrics.UpdateLrcSetting
+    Public Sub UpdateLrcSetting() Implements Welmero.Components.IPluginLyrics.UpdateLrcSetting
         RaiseEvent LrcSetting(Me, New EventArgs())
     End Sub
 
@@ -46,7 +46,7 @@ Public Class PluginLyrics
     ''' The setting is saved before LrcClick is raised, so handlers reading ShowLrc see the new
     ''' state.
     ''' </summary>
-    Public Sub OpenLrc(ByVal e As ClickEventArgs) Implements Components.IPluginLyrics.OpenLrc
+    Public Sub OpenLrc(ByVal e As ClickEventArgs) Implements Welmero.Components.IPluginLyrics.OpenLrc
         Me.SetShowLrc(True)
         RaiseEvent LrcClick(Me, e)
     End Sub
@@ -55,12 +55,12 @@ Public Class PluginLyrics
     ''' The order is the same as OpenLrc. Both raise LrcClick, so handlers tell them apart by
     ''' ShowLrc.
     ''' </summary>
-    Public Sub CloseLrc(ByVal e As ClickEventArgs) Implements Components.IPluginLyrics.CloseLrc
+    Public Sub CloseLrc(ByVal e As ClickEventArgs) Implements Welmero.Components.IPluginLyrics.CloseLrc
         Me.SetShowLrc(False)
         RaiseEvent LrcClick(Me, e)
     End Sub
 
-    Public Sub ClearLrc() Implements Components.IPluginLyrics.ClearLrc
+    Public Sub ClearLrc() Implements Welmero.Components.IPluginLyrics.ClearLrc
         RaiseEvent LrcClear(Me, New EventArgs())
     End Sub
 

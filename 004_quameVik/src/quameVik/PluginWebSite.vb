@@ -1,6 +1,6 @@
 Namespace quameVik
 Public Class PluginWebSite
-    Implements Components.IPluginWebSite
+    Implements Welmero.Components.IPluginWebSite
 
 #Region "IPluginWebSite Members"
 
@@ -10,13 +10,13 @@ Public Class PluginWebSite
     ''' </summary>
     Public Event ShareApp As EventHandler
 
-    Public ReadOnly Property Name() As String Implements Components.IPluginWebSite.Name
+    Public ReadOnly Property Name() As String Implements Welmero.Components.IPluginWebSite.Name
         Get
             Return my.res.s253514
         End Get
     End Property
 
-    Public Sub ShareSoft2TonbugTui(ByVal package As CoreFoundation.PackageInfo) Implements Components.IPluginWebSite.ShareSoft2TonbugTui
+    Public Sub ShareSoft2TonbugTui(ByVal package As Welmero.CoreFoundation.PackageInfo) Implements Welmero.Components.IPluginWebSite.ShareSoft2TonbugTui
         RaiseEvent ShareApp(package, EventArgs.Empty)
     End Sub
 
@@ -24,7 +24,7 @@ Public Class PluginWebSite
     ''' This event is also outside the interface. The url passes through unchanged.
     ''' </summary>
     Public Event NavigateInWeb(ByVal url As String)
-    Public Sub NavigateInTonbutui(ByVal url As String) Implements Components.IPluginWebSite.NavigateInTonbutui
+    Public Sub NavigateInTonbutui(ByVal url As String) Implements Welmero.Components.IPluginWebSite.NavigateInTonbutui
         RaiseEvent NavigateInWeb(url)
     End Sub
 

@@ -1,13 +1,13 @@
 Imports System.Globalization
 Imports System.IO
 Imports System.Threading
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 
 
 Namespace quameVik
 Partial Public Class ProcForm
-    Inherits Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
 #Region "Message Code"
 
@@ -58,8 +58,8 @@ Partial Public Class ProcForm
         End If
         ' The language is chosen before InitializeComponent and SetInterface, which read it for
         ' menu text.
-        Language = CoreFoundation.LanguageInterface.Instance(culture)
-        CoreFoundation.Common.CultureName = Language.CurrentLanguage.LangName
+        Language = Welmero.CoreFoundation.LanguageInterface.Instance(culture)
+        Welmero.CoreFoundation.Common.CultureName = Language.CurrentLanguage.LangName
 
         '//初始化界面
         InitializeComponent()
@@ -135,23 +135,23 @@ Partial Public Class ProcForm
         Player.PluginList.Add(New ApplePackageReader())
 
         ' The download manager is assigned before the completion handler is attached to it.
-        Components.tbPlugins.DownloadManager = Common.DownloadManager()
+        Welmero.Components.tbPlugins.DownloadManager = Common.DownloadManager()
 
         Dim mPlayer As New PluginPlayer
 
-        AddHandler Components.tbPlugins.DownloadManager.DownloadItemCompleted, AddressOf DownloadCompleted
+        AddHandler Welmero.Components.tbPlugins.DownloadManager.DownloadItemCompleted, AddressOf DownloadCompleted
 
         '//创建目录结构
-        CoreFoundation.Folder.CheckFolder()
+        Welmero.CoreFoundation.Folder.CheckFolder()
 
         '//实例更新程序
         CoreUpdateHelper.Instance()
     End Sub
 
 
-    Private Sub DownloadCompleted(sender As System.Object, e As CoreFoundation.MultiThreadDownloadCompletedEventArgs)
+    Private Sub DownloadCompleted(sender As System.Object, e As Welmero.CoreFoundation.MultiThreadDownloadCompletedEventArgs)
         Dim item = CType(sender, MultiThreadDownloadItem)
-        CoreFoundation.Common.Log(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(70824) & item.ItemInfo.FilePath)
+        Welmero.CoreFoundation.Common.Log(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(70824) & item.ItemInfo.FilePath)
 
         ' Cancelled or partial downloads are ignored, and so is a resource size of zero or less,
         ' even when fully received.
@@ -165,19 +165,19 @@ Partial Public Class ProcForm
 
         '//刷新歌曲信息
         If item.ItemInfo.Class = ResourceClass.Music Then
-            CoreFoundation.Common.Log(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(70868) & item.ItemInfo.FilePath)
+            Welmero.CoreFoundation.Common.Log(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(70868) & item.ItemInfo.FilePath)
 
             Dim FolderName As String = Path.GetDirectoryName(e.FilePath)
-            Dim [Operator] As MusicManage = CoreFoundation.MusicManage.Instance()
+            Dim [Operator] As MusicManage = Welmero.CoreFoundation.MusicManage.Instance()
 
-            Dim FolderInfo As FolderInfo = CoreFoundation.Folder.GetFolder(FolderName)
+            Dim FolderInfo As FolderInfo = Welmero.CoreFoundation.Folder.GetFolder(FolderName)
             Dim SongList As New List(Of String)
             ' The folder is looked up by the downloaded file's own directory, and only that one
             ' path is appended.
             SongList.Add(e.FilePath)
 
             FolderInfo.SongList.AddRange(SongList)
-            FolderInfo.MonitorState = CoreFoundation.MonitorState.Creating
+            FolderInfo.MonitorState = Welmero.CoreFoundation.MonitorState.Creating
 
             [Operator].UpdateFolderInfo(FolderInfo)
         End If

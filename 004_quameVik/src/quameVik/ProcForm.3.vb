@@ -1,6 +1,6 @@
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 Imports System.IO
 Imports System.Text
 Imports System.ComponentModel

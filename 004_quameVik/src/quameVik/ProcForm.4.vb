@@ -1,4 +1,4 @@
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.IO
 Imports System.Threading
 Imports System.ComponentModel
@@ -7,7 +7,7 @@ Imports System.Runtime.InteropServices
 
 Namespace quameVik
 Partial Public Class ProcForm
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     Private IsforceExit As Boolean
 
@@ -39,7 +39,7 @@ Partial Public Class ProcForm
         Try
             itemLang.DropDownItems.Clear()
 
-            For Each lg As CoreFoundation.LangInfo In Language.Languages
+            For Each lg As Welmero.CoreFoundation.LangInfo In Language.Languages
                 If Not itemLang.DropDownItems.ContainsKey(lg.LangName) Then
                     Dim item As New ToolStripMenuItem(lg.LangDescription, Nothing, AddressOf onSelectLang, lg.LangName)
                     itemLang.DropDownItems.Add(item)
@@ -52,7 +52,7 @@ Partial Public Class ProcForm
 
     Private Sub onSelectLang(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim itemLang As ToolStripMenuItem = DirectCast(sender, ToolStripMenuItem)
-        For Each lg As CoreFoundation.LangInfo In Language.Languages
+        For Each lg As Welmero.CoreFoundation.LangInfo In Language.Languages
             If lg.LangName = itemLang.Name Then
                 IniSetting.SetLanguage(lg.LangName)
                 If tbMessageBox.Show(Language.GetString("msg_restart_to_switch_language"), Language.GetString("title_information"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
@@ -70,7 +70,7 @@ Partial Public Class ProcForm
     End Sub
 
     Private Sub ReadTempPath()
-        Me.UpgradeZipFile = Path.Combine(CoreFoundation.Common.AppDataTempPath, "upgrade.dat")
+        Me.UpgradeZipFile = Path.Combine(Welmero.CoreFoundation.Common.AppDataTempPath, "upgrade.dat")
         Me.UpdatePath = Path.Combine(Path.GetTempPath, "tbUpdateScheduleApp")
     End Sub
 
@@ -97,8 +97,8 @@ Partial Public Class ProcForm
                 File.Delete(Me.UpgradeZipFile)
             Catch
             End Try
-        ElseIf CoreFoundation.Common.RunInChina Then
-            CoreFoundation.Utility.CheckUpgradeFile(Me.UpgradeZipFile, Me.UpdatePath, Application.ProductVersion, "")
+        ElseIf Welmero.CoreFoundation.Common.RunInChina Then
+            Welmero.CoreFoundation.Utility.CheckUpgradeFile(Me.UpgradeZipFile, Me.UpdatePath, Application.ProductVersion, "")
         End If
     End Sub
 
@@ -135,7 +135,7 @@ Partial Public Class ProcForm
             Dim dltXmlUrl As String = Me.GetUpgradeDesc(My.Application.Info.Version.ToString(), Me.versionDesc)
             If dltXmlUrl <> "" Then
                 Me.tmrUpgrade.Start()
-                Dim tHttp As CoreFoundation.Http = New CoreFoundation.Http
+                Dim tHttp As Welmero.CoreFoundation.Http = New Welmero.CoreFoundation.Http
                 Dim tempPath As String = Me.UpgradeZipFile & ".tmp"
                 If File.Exists(Me.UpgradeZipFile) Then
                     Try
@@ -189,10 +189,10 @@ Partial Public Class ProcForm
 
         Dim upgradebat As String = Path.Combine(Me.UpdatePath, "upgrade.bat")
 
-        CoreFoundation.Utility.unzip(Me.UpgradeZipFile, Me.UpdatePath, New String() {"update"})
+        Welmero.CoreFoundation.Utility.unzip(Me.UpgradeZipFile, Me.UpdatePath, New String() {"update"})
 
         Me.UpdateForm = New LiveUpdateForm(Application.ExecutablePath, Me.versionDesc, upgradebat, Me.UpgradeZipFile, Me.UpdatePath)
-        If CoreFoundation.Common.GetOpenedForm(Me.UpdateForm.GetType()) Is Nothing Then
+        If Welmero.CoreFoundation.Common.GetOpenedForm(Me.UpdateForm.GetType()) Is Nothing Then
             Me.UpdateForm.BringToFront()
             Me.UpdateForm.ShowDialog()
         End If
@@ -201,11 +201,11 @@ Partial Public Class ProcForm
 
     Private Function GetUpgradeDesc(ByVal curVersion As String, ByRef latestVersion As String) As String
         GetUpgradeDesc = ""
-        Dim url As String = String.Format(CoreFoundation.WebUrl.UpdateUrl, curVersion)
-        If Not CoreFoundation.Common.RunInChina Then
-            url = String.Format(CoreFoundation.WebUrl.UpdateUrlGlobal, curVersion)
+        Dim url As String = String.Format(Welmero.CoreFoundation.WebUrl.UpdateUrl, curVersion)
+        If Not Welmero.CoreFoundation.Common.RunInChina Then
+            url = String.Format(Welmero.CoreFoundation.WebUrl.UpdateUrlGlobal, curVersion)
         End If
-        Dim strData As String = CoreFoundation.Http.Get(url, System.Text.Encoding.UTF8, 15000)
+        Dim strData As String = Welmero.CoreFoundation.Http.Get(url, System.Text.Encoding.UTF8, 15000)
 
         If Not strData.StartsWith("new version: ") Then
             Return GetUpgradeDesc
@@ -223,7 +223,7 @@ Partial Public Class ProcForm
 
 
     Private Sub tmrUpgrade_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrUpgrade.Tick
-        If Not CoreFoundation.Common.RunInChina Then
+        If Not Welmero.CoreFoundation.Common.RunInChina Then
             Me.tmrUpgrade.Stop()
             Return
         End If
@@ -236,7 +236,7 @@ Partial Public Class ProcForm
                 Me.mNotifyIcon.Icon = My.Resources.quameVik_check2
                 Me.eTimer = 3
             Case 3
-                Me.mNotifyIcon.Icon = CoreFoundation.Components.Icon.IniDefaultIcon
+                Me.mNotifyIcon.Icon = Welmero.CoreFoundation.Components.Icon.IniDefaultIcon
                 Me.eTimer = 4
             Case 4
                 Me.mNotifyIcon.Icon = My.Resources.quameVik
@@ -245,8 +245,8 @@ Partial Public Class ProcForm
     End Sub
 
     Private Sub WaitReleaseMemorySearch()
-        Dim hProc As IntPtr = Components.NativeMethods.GetCurrentProcess()
-        Components.NativeMethods.SetProcessWorkingSetSize(hProc, -1, -1)
+        Dim hProc As IntPtr = Welmero.Components.NativeMethods.GetCurrentProcess()
+        Welmero.Components.NativeMethods.SetProcessWorkingSetSize(hProc, -1, -1)
     End Sub
 
     Private blnGetVirtual As Boolean
@@ -283,13 +283,13 @@ Partial Public Class ProcForm
                 Me.StartToCheckUpdate(False)
             End If
         Catch ex As Exception
-            CoreFoundation.Common.Log(ex.Message)
+            Welmero.CoreFoundation.Common.Log(ex.Message)
         End Try
     End Sub
 
     Private Sub CheckTuiExist()
         Try
-            Dim db As CoreFoundation.SoftManageDB = CoreFoundation.SoftManageDB.GetInstance()
+            Dim db As Welmero.CoreFoundation.SoftManageDB = Welmero.CoreFoundation.SoftManageDB.GetInstance()
             db.CheckTuiExist()
         Catch ex As Exception
         End Try

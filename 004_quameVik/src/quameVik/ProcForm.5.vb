@@ -1,6 +1,6 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Device
 Imports quameVik.Android.SMS
 Imports quameVik.Android
 
@@ -27,7 +27,7 @@ Partial Public Class ProcForm
         Me.bgwSendData.RunWorkerAsync()
     End Sub
     Private Sub bgwSendData_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwSendData.DoWork
-        Dim tTbVersionInfo As CoreFoundation.tbVersionInfo
+        Dim tTbVersionInfo As Welmero.CoreFoundation.tbVersionInfo
 
         ' Cached records go first, then the current version record, then device data and installed
         ' software.
@@ -38,7 +38,7 @@ Partial Public Class ProcForm
         ' This starts a second worker and returns at once; it does not wait for device data to be
         ' sent.
         Start2SendDeviceData()
-        Dim tTbDeviceCache As CoreFoundation.tbDeviceCache = tbDeviceCache.GetInstanse()
+        Dim tTbDeviceCache As Welmero.CoreFoundation.tbDeviceCache = tbDeviceCache.GetInstanse()
         tTbDeviceCache.SendInstalledSoft()
     End Sub
 
@@ -63,9 +63,9 @@ Partial Public Class ProcForm
         End Try
     End Sub
 
-    Private Function GetSendVersionInfo() As CoreFoundation.tbVersionInfo
+    Private Function GetSendVersionInfo() As Welmero.CoreFoundation.tbVersionInfo
         Dim pluginLogin As IPluginLogin
-        Dim versionInfo As New CoreFoundation.tbVersionInfo()
+        Dim versionInfo As New Welmero.CoreFoundation.tbVersionInfo()
         Try
             Dim versionInfoCache As tbVersionInfoCache = tbVersionInfoCache.GetInstanse()
             With versionInfo
@@ -116,11 +116,11 @@ Partial Public Class ProcForm
             End If
 
             Dim deviceInfoCache As tbDeviceInfoCache = tbDeviceInfoCache.GetInstanse()
-            Dim iTBdevicecount As System.Collections.Generic.List(Of quameVik.CoreFoundation.tbDeviceInfo) = deviceInfoCache.Datas
+            Dim iTBdevicecount As System.Collections.Generic.List(Of Welmero.CoreFoundation.tbDeviceInfo) = deviceInfoCache.Datas
             If iTBdevicecount IsNot Nothing AndAlso iTBdevicecount.Count > 0 Then
                 Dim sendsucceedlist As New List(Of String)
                 Dim successflag As Boolean = False
-                For Each deviceinfo As CoreFoundation.tbDeviceInfo In iTBdevicecount
+                For Each deviceinfo As Welmero.CoreFoundation.tbDeviceInfo In iTBdevicecount
                     ' Skip the entry that holds the upload time. It is not device data.
                     If deviceinfo.Key = deviceInfoCache.UPLOADTIMEKEY Then
                         Continue For
@@ -160,7 +160,7 @@ Partial Public Class ProcForm
             End If
             Dim quameVikBllCache As tbVersionInfoCache = tbVersionInfoCache.GetInstanse()
 
-            Dim iTBsendcount As System.Collections.Generic.List(Of quameVik.CoreFoundation.tbVersionInfo) = quameVikBllCache.Datas
+            Dim iTBsendcount As System.Collections.Generic.List(Of Welmero.CoreFoundation.tbVersionInfo) = quameVikBllCache.Datas
             If iTBsendcount IsNot Nothing AndAlso iTBsendcount.Count > 0 Then
 
                 Dim sendsucceedlist As New List(Of String)
@@ -172,7 +172,7 @@ Partial Public Class ProcForm
                 ' or the last upload fell on an earlier calendar day. Only dates are compared, so
                 ' a last upload at 23:50 yesterday and a run at 00:10 today give ts.Days = 1.
                 If iTBsendcount.Count > 100 OrElse lasttime = Nothing OrElse ts.Days > 0 Then
-                    For Each valueinfo As CoreFoundation.tbVersionInfo In iTBsendcount
+                    For Each valueinfo As Welmero.CoreFoundation.tbVersionInfo In iTBsendcount
                         ' Bookkeeping entries share the list with real records; they are never
                         ' sent or removed here.
                         If valueinfo.Key = quameVikBllCache.UPLOADTIMEKEY Then
@@ -189,7 +189,7 @@ Partial Public Class ProcForm
                             sendsucceedlist.Add(valueinfo.Key)
                         Else
                             nowTime = Now
-                            Dim tmpTimespan As TimeSpan = nowTime.Date.Subtract((CType(valueinfo, CoreFoundation.tbVersionInfo)).startTime.Date)
+                            Dim tmpTimespan As TimeSpan = nowTime.Date.Subtract((CType(valueinfo, Welmero.CoreFoundation.tbVersionInfo)).startTime.Date)
                             If tmpTimespan.Days > 0 Then
                                 sendsucceedlist.Add(valueinfo.Key)
                             End If
@@ -270,9 +270,9 @@ Partial Public Class ProcForm
     End Sub
     Private Sub ProcForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frmMain As MainForm
-        Dim tbMgr As Device.MobileDeviceManager
+        Dim tbMgr As Welmero.Device.MobileDeviceManager
 
-        tbMgr = Device.MobileDeviceManager.Instance()
+        tbMgr = Welmero.Device.MobileDeviceManager.Instance()
         AddHandler tbMgr.DeviceServiceChanged, AddressOf OnDeviceServiceChanged
         AddHandler tbMgr.ConnectionChanged, AddressOf OnConnectionChanged
         AddHandler tbMgr.RecoveryConnectionChanged, AddressOf OnRecoveryConnectionChanged
@@ -287,13 +287,13 @@ Partial Public Class ProcForm
         Me.tmrTimeOut.Start()
     End Sub
 
-    Private Sub ShowNewDevice(ByVal sender As Object, ByVal e As quameVik.Device.ConnectionChangedEventArgs)
+    Private Sub ShowNewDevice(ByVal sender As Object, ByVal e As Welmero.Device.ConnectionChangedEventArgs)
         If e.Action = DeviceAction.Added Then
             frmNewDevice.ShowDevice(e.Device)
         End If
     End Sub
 
-    Public Sub OnConnectionChanged(ByVal sender As Object, ByVal args As quameVik.Device.ConnectionChangedEventArgs)
+    Public Sub OnConnectionChanged(ByVal sender As Object, ByVal args As Welmero.Device.ConnectionChangedEventArgs)
         Dim cancontinue As Boolean
 
 
@@ -306,7 +306,7 @@ Partial Public Class ProcForm
             End If
             ' When a second device connects while any MainForm already holds a connected device,
             ' the new device is offered through frmNewDevice and no MainForm is notified.
-            If args.Action = quameVik.Device.DeviceAction.Added AndAlso MobileDeviceManager.Instance().ConnectedDevices.Count > 1 Then
+            If args.Action = Welmero.Device.DeviceAction.Added AndAlso MobileDeviceManager.Instance().ConnectedDevices.Count > 1 Then
                 Dim ilist As New List(Of Form)
 
                 Dim frm As Form
@@ -329,7 +329,7 @@ Partial Public Class ProcForm
                         cancontinue = False
 
                         ' Invoke runs ShowNewDevice on this form's thread and waits for it.
-                        Me.Invoke(New EventHandler(Of quameVik.Device.ConnectionChangedEventArgs)(AddressOf ShowNewDevice), sender, args)
+                        Me.Invoke(New EventHandler(Of Welmero.Device.ConnectionChangedEventArgs)(AddressOf ShowNewDevice), sender, args)
                         Exit For
                     End If
 

@@ -3,15 +3,15 @@ Imports System.IO
 Imports System.Text
 Imports System.Threading
 Imports Microsoft.Win32
-Imports quameVik.CoreFoundation
-Imports quameVik.CoreFoundation.Threading
-Imports quameVik.CoreFoundation.Timers
+Imports Welmero.CoreFoundation
+Imports Welmero.CoreFoundation.Threading
+Imports Welmero.CoreFoundation.Timers
 Imports quameVik.iFunBox
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Core
 Imports quameVik.iOS.Restore
-Imports quameVik.Device
-Imports quameVik.Device.Updater
+Imports Welmero.Device
+Imports Welmero.Device.Updater
 Imports quameVik.iOS.Errors
 Imports quameVik.iOS
 Imports quameVik.Extensions
@@ -69,7 +69,7 @@ Partial Class ProcForm
     End Sub
 
     Private Sub OnThreadException(c As Object, e As System.Threading.ThreadExceptionEventArgs)
-        CoreFoundation.Common.LogException(e.Exception.ToString())
+        Welmero.CoreFoundation.Common.LogException(e.Exception.ToString())
     End Sub
 
     Private Sub OnUnhandlerException(c As Object, e As UnhandledExceptionEventArgs)

@@ -9,8 +9,8 @@ Option Strict On
 
 Imports System.IO
 Imports quameVik.quameVik
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 Imports System.Text
 Imports quameVik.Resources.ProcForm
 Imports My

@@ -3,9 +3,9 @@
 Imports System.Threading
 Imports System.Runtime.InteropServices
 
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.Components
 Imports quameVik.iMedia.MusicManagement
 Imports quameVik.iWork.ApplicationManagement
 Imports Microsoft.Win32

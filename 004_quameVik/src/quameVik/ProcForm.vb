@@ -2,7 +2,7 @@ Imports System.Threading
 
 Namespace quameVik
 Partial Public Class ProcForm
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form reemplaza a Dispose para limpiar la lista de componentes.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -22,7 +22,7 @@ Partial Public Class ProcForm
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents mNotifyIcon As System.Windows.Forms.NotifyIcon
-    Friend WithEvents mMenu As quameVik.Components.tbContextMenuStrip
+    Friend WithEvents mMenu As Welmero.Components.tbContextMenuStrip
     Friend WithEvents tsmiOpen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiCheckUpdate As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tss1 As System.Windows.Forms.ToolStripSeparator
@@ -53,7 +53,7 @@ Partial Public Class ProcForm
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.mNotifyIcon = New System.Windows.Forms.NotifyIcon(Me.components)
-        Me.mMenu = New quameVik.Components.tbContextMenuStrip(Me.components)
+        Me.mMenu = New Welmero.Components.tbContextMenuStrip(Me.components)
         Me.tsmiOpen = New System.Windows.Forms.ToolStripMenuItem
         Me.tss1 = New System.Windows.Forms.ToolStripSeparator
         Me.tsmiSetting = New System.Windows.Forms.ToolStripMenuItem

@@ -24,7 +24,7 @@ Public Class RegistHelper
     ''' RunInChina is True.
     ''' </summary>
     Shared Function CheckExpire() As Boolean
-        If CoreFoundation.Common.RunInChina() Then Return False
+        If Welmero.CoreFoundation.Common.RunInChina() Then Return False
 
         Dim f As Boolean = False
         Dim dateExpire As Date = RegistHelper.ExpireDate
@@ -62,7 +62,7 @@ Public Class RegistHelper
     ''' </summary>
     Private Shared Sub SetInternetTime(ByVal c As Object)
         Try
-            Dim netTime As DateTime = CoreFoundation.Common.GetInternetTime()
+            Dim netTime As DateTime = Welmero.CoreFoundation.Common.GetInternetTime()
             Dim dateExpire As DateTime = RegistHelper.ExpireDate
             If netTime > dateExpire Then
                 RegistDat.SetCreateDate(netTime)

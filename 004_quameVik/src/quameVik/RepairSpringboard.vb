@@ -1,7 +1,7 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 Imports System.IO
-Imports quameVik.Device
+Imports Welmero.Device
 
 
 Namespace quameVik
@@ -9,7 +9,7 @@ Namespace quameVik
 Public Class RepairSpringboard
 	Inherits tbBackgroundWorker
 
-	Public Sub New(ByVal app As quameVik.Components.IApplication, ByVal device As quameVik.Device.iPhoneDevice, ByVal item As quameVik.Components.tbButton)
+	Public Sub New(ByVal app As Welmero.Components.IApplication, ByVal device As Welmero.Device.iPhoneDevice, ByVal item As Welmero.Components.tbButton)
 		MyBase.New(app, device, item)
 	End Sub
 	''' <summary>

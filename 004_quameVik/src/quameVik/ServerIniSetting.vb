@@ -13,7 +13,7 @@ Namespace quameVik
 
 
         Shared Sub New()
-            ServeriTunesListPath = CoreFoundation.Folder.DocumentFolder & "\iTunes.ini"
+            ServeriTunesListPath = Welmero.CoreFoundation.Folder.DocumentFolder & "\iTunes.ini"
             InitServerUpdaterThread()
         End Sub
 
@@ -27,7 +27,7 @@ Namespace quameVik
 
 
         Private Shared Sub ServerUpdaterThreadProc()
-            Dim VerOnServer As String = CoreFoundation.Utility.GetContentStringFromUrl(CoreFoundation.WebUrl.ServerSettingsUrl, Encoding.UTF8)
+            Dim VerOnServer As String = Welmero.CoreFoundation.Utility.GetContentStringFromUrl(Welmero.CoreFoundation.WebUrl.ServerSettingsUrl, Encoding.UTF8)
             Try
                 If Not String.IsNullOrEmpty(VerOnServer) Then
                     Using HttpHostListWriter As New StreamWriter(ServeriTunesListPath, False, System.Text.Encoding.ASCII)
@@ -39,7 +39,7 @@ Namespace quameVik
         End Sub
 
         Public Shared Function GetAppInfoFromiTunes() As Boolean
-            Dim channel As String = CoreFoundation.IniClass.GetIniSectionKey("Control", "Md5", ServeriTunesListPath)
+            Dim channel As String = Welmero.CoreFoundation.IniClass.GetIniSectionKey("Control", "Md5", ServeriTunesListPath)
             If channel.Trim().Length > 0 Then
                 If channel.Trim().ToLower() = "backup" Then
                     _BackUp = True
@@ -53,14 +53,14 @@ Namespace quameVik
 
         Public Shared Function GetiTunesUrl() As String
             Dim index As String
-            index = CStr(IIf(CoreFoundation.Common.IsOS_Of_64Bit(), "iTunes64", "iTunes "))
+            index = CStr(IIf(Welmero.CoreFoundation.Common.IsOS_Of_64Bit(), "iTunes64", "iTunes "))
             Dim url As String
-            url = CoreFoundation.IniClass.GetIniSectionKey("iTunesUrl", index, ServeriTunesListPath)
+            url = Welmero.CoreFoundation.IniClass.GetIniSectionKey("iTunesUrl", index, ServeriTunesListPath)
             If Not String.IsNullOrEmpty(url) Then
                 m_iTunesUrl = url
             End If
             If String.IsNullOrEmpty(m_iTunesUrl) Then
-                If CoreFoundation.Common.IsOS_Of_64Bit() Then
+                If Welmero.CoreFoundation.Common.IsOS_Of_64Bit() Then
                     m_iTunesUrl = "http://download.example/files/iTunes64Setup.exe"
                 Else
                     m_iTunesUrl = "http://download.example/files/iTunesSetup.exe"
@@ -72,13 +72,13 @@ Namespace quameVik
         Public Shared Function GetiTunesDriverUrl() As String
             Dim value As String = String.Empty
 
-            value = CStr(IIf(CoreFoundation.Common.IsOS_Of_64Bit(), "DRIVER64", "DRIVER32"))
-            value = CoreFoundation.IniClass.GetIniSectionKey("iTunesUrl", value, ServeriTunesListPath)
+            value = CStr(IIf(Welmero.CoreFoundation.Common.IsOS_Of_64Bit(), "DRIVER64", "DRIVER32"))
+            value = Welmero.CoreFoundation.IniClass.GetIniSectionKey("iTunesUrl", value, ServeriTunesListPath)
             If Not String.IsNullOrEmpty(value) Then
                 m_iTunesDriverUrl = value
             End If
             If String.IsNullOrEmpty(m_iTunesDriverUrl) Then
-                If CoreFoundation.Common.IsOS_Of_64Bit() Then
+                If Welmero.CoreFoundation.Common.IsOS_Of_64Bit() Then
                     m_iTunesDriverUrl = "http://download.example/files/DRIVER64.exe"
                 Else
                     m_iTunesDriverUrl = "http://download.example/files/DRIVER32.exe"

@@ -1,6 +1,6 @@
 Imports System.Data.SQLite
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 
 Namespace quameVik
 Public Class VoiceMemosDB
@@ -48,13 +48,13 @@ Public Class VoiceMemosDB
                 If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
                     For Each dr As DataRow In dt.Rows
                         Dim model As New VoiceMemoInfo()
-                        model.PK = CoreFoundation.Common.GetValue(Of Integer)(dr("Z_PK"), 0)
-                        model.ENT = CoreFoundation.Common.GetValue(Of Integer)(dr("Z_ENT"), 0)
-                        model.OPT = CoreFoundation.Common.GetValue(Of Integer)(dr("Z_OPT"), 0)
-                        model.Date = CoreFoundation.Common.ConvertToPcTime(CLng(Common.GetValue(Of String)(dr("ZDATE"), "1059408400")))
-                        model.Duration = CoreFoundation.Common.GetValue(Of Integer)(dr("ZDURATION"), 0)
-                        model.Path = CoreFoundation.Common.GetValue(Of String)(dr("ZPATH"), [String].Empty)
-                        model.CustomLabel = CoreFoundation.Common.GetValue(Of String)(dr("ZCUSTOMLABEL"), [String].Empty)
+                        model.PK = Welmero.CoreFoundation.Common.GetValue(Of Integer)(dr("Z_PK"), 0)
+                        model.ENT = Welmero.CoreFoundation.Common.GetValue(Of Integer)(dr("Z_ENT"), 0)
+                        model.OPT = Welmero.CoreFoundation.Common.GetValue(Of Integer)(dr("Z_OPT"), 0)
+                        model.Date = Welmero.CoreFoundation.Common.ConvertToPcTime(CLng(Common.GetValue(Of String)(dr("ZDATE"), "1059408400")))
+                        model.Duration = Welmero.CoreFoundation.Common.GetValue(Of Integer)(dr("ZDURATION"), 0)
+                        model.Path = Welmero.CoreFoundation.Common.GetValue(Of String)(dr("ZPATH"), [String].Empty)
+                        model.CustomLabel = Welmero.CoreFoundation.Common.GetValue(Of String)(dr("ZCUSTOMLABEL"), [String].Empty)
                         list.Add(model)
                     Next
                 End If

@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmAbout
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -20,19 +20,19 @@ Partial Class frmAbout
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
-    Friend WithEvents btn_close As Components.tbButton
-    Friend WithEvents lblCopyright As Components.tbLabel
-    Friend WithEvents lblVersion As Components.tbLabel
+    Friend WithEvents btn_close As Welmero.Components.tbButton
+    Friend WithEvents lblCopyright As Welmero.Components.tbLabel
+    Friend WithEvents lblVersion As Welmero.Components.tbLabel
     <Global.System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.btn_close = New quameVik.Components.tbButton
-        Me.lblCopyright = New quameVik.Components.tbLabel
-        Me.lblVersion = New quameVik.Components.tbLabel
+        Me.btn_close = New Welmero.Components.tbButton
+        Me.lblCopyright = New Welmero.Components.tbLabel
+        Me.lblVersion = New Welmero.Components.tbLabel
         Me.lblHomeValue = New System.Windows.Forms.LinkLabel
-        Me.lblSescription = New quameVik.Components.tbLabel
-        Me.pnlBottom = New quameVik.Components.tbPanel
-        Me.lblWelmero = New quameVik.Components.tbLabel
-        Me.lblAttention = New quameVik.Components.tbLabel
+        Me.lblSescription = New Welmero.Components.tbLabel
+        Me.pnlBottom = New Welmero.Components.tbPanel
+        Me.lblWelmero = New Welmero.Components.tbLabel
+        Me.lblAttention = New Welmero.Components.tbLabel
         Me.pciQQweibo = New System.Windows.Forms.PictureBox
         Me.pciSinaweibo = New System.Windows.Forms.PictureBox
         Me.pnlBottom.SuspendLayout()
@@ -56,14 +56,14 @@ Partial Class frmAbout
         Me.btn_close.tbAutoSize = False
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = Global.My.Resources.Resources.btn_close
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.LeaveFocusState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.LeaveFocusState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.HoverState
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.HoverState
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -180,7 +180,7 @@ Partial Class frmAbout
         Me.pnlBottom.Location = New System.Drawing.Point(0, 268)
         Me.pnlBottom.Name = "pnlBottom"
         Me.pnlBottom.Size = New System.Drawing.Size(612, 82)
-        Me.pnlBottom.SizeMode = quameVik.Components.tbPanel.tbSizeMode.Autofit
+        Me.pnlBottom.SizeMode = Welmero.Components.tbPanel.tbSizeMode.Autofit
         Me.pnlBottom.TabIndex = 50
         Me.pnlBottom.tbBackgroundImage = Global.My.Resources.Resources.pnl_bg_about_bottom
         Me.pnlBottom.tbShowWatermark = False
@@ -284,10 +284,10 @@ Partial Class frmAbout
 
     End Sub
     Friend WithEvents lblHomeValue As System.Windows.Forms.LinkLabel
-    Friend WithEvents lblSescription As Components.tbLabel
-    Friend WithEvents pnlBottom As Components.tbPanel
-    Friend WithEvents lblWelmero As Components.tbLabel
-    Friend WithEvents lblAttention As Components.tbLabel
+    Friend WithEvents lblSescription As Welmero.Components.tbLabel
+    Friend WithEvents pnlBottom As Welmero.Components.tbPanel
+    Friend WithEvents lblWelmero As Welmero.Components.tbLabel
+    Friend WithEvents lblAttention As Welmero.Components.tbLabel
     Friend WithEvents pciQQweibo As System.Windows.Forms.PictureBox
     Friend WithEvents pciSinaweibo As System.Windows.Forms.PictureBox
 End Class

@@ -3,7 +3,7 @@ Namespace quameVik
 ''' About dialog whose link and icons open pages in the browser.
 ''' </summary>
 Public Class frmAbout
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
 #Region " frmBaseEx Methods "
     Protected Overrides Sub SetInterface()
@@ -24,19 +24,19 @@ Public Class frmAbout
     Private Sub lblHomeValue_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblHomeValue.LinkClicked
         ' The home page address takes the current language name, but when running in China a fixed
         ' address replaces it.
-        Dim link As String = String.Format(CoreFoundation.WebUrl.HomePageUrl, Language.CurrentLanguage.LangName, IIf(CoreFoundation.Common.RunInChina, "", ""))
-        If CoreFoundation.Common.RunInChina Then
+        Dim link As String = String.Format(Welmero.CoreFoundation.WebUrl.HomePageUrl, Language.CurrentLanguage.LangName, IIf(Welmero.CoreFoundation.Common.RunInChina, "", ""))
+        If Welmero.CoreFoundation.Common.RunInChina Then
             link = "http://chn.vendor.example/index.php?version={0}&utm_source={1}&utm_medium={2}"
         End If
-        CoreFoundation.Common.OpenExplorer(link)
+        Welmero.CoreFoundation.Common.OpenExplorer(link)
     End Sub
 
     Private Sub WeiBoClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles pciSinaweibo.Click
-        CoreFoundation.Common.OpenExplorer("http://weibo.com/exampleuser")
+        Welmero.CoreFoundation.Common.OpenExplorer("http://weibo.com/exampleuser")
     End Sub
 
     Private Sub pciQQweibo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pciQQweibo.Click
-        CoreFoundation.Common.OpenExplorer("http://t.qq.com/exampleorg")
+        Welmero.CoreFoundation.Common.OpenExplorer("http://t.qq.com/exampleorg")
     End Sub
 
 #End Region

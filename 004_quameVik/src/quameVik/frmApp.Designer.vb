@@ -15,10 +15,10 @@ Partial Class frmApp
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.tvwApp = New quameVik.Components.tbTreeView
-        Me.pnlContainer = New quameVik.Components.tbPanel
+        Me.tvwApp = New Welmero.Components.tbTreeView
+        Me.pnlContainer = New Welmero.Components.tbPanel
         Me.lblInfo = New System.Windows.Forms.Label
-        Me.pnlDrop = New quameVik.Components.tbPanel
+        Me.pnlDrop = New Welmero.Components.tbPanel
         Me.tpnlContent = New System.Windows.Forms.TableLayoutPanel
         Me.pnlDrop.SuspendLayout()
         Me.tpnlContent.SuspendLayout()
@@ -68,7 +68,7 @@ Partial Class frmApp
         Me.pnlContainer.Margin = New System.Windows.Forms.Padding(0)
         Me.pnlContainer.Name = "pnlContainer"
         Me.pnlContainer.Size = New System.Drawing.Size(604, 600)
-        Me.pnlContainer.SizeMode = quameVik.Components.tbPanel.tbSizeMode.Split
+        Me.pnlContainer.SizeMode = Welmero.Components.tbPanel.tbSizeMode.Split
         Me.pnlContainer.TabIndex = 1
         Me.pnlContainer.tbBackgroundImage = Nothing
         Me.pnlContainer.tbShowWatermark = False
@@ -100,7 +100,7 @@ Partial Class frmApp
         Me.pnlDrop.Location = New System.Drawing.Point(17, 420)
         Me.pnlDrop.Name = "pnlDrop"
         Me.pnlDrop.Size = New System.Drawing.Size(160, 160)
-        Me.pnlDrop.SizeMode = quameVik.Components.tbPanel.tbSizeMode.Split
+        Me.pnlDrop.SizeMode = Welmero.Components.tbPanel.tbSizeMode.Split
         Me.pnlDrop.TabIndex = 2
         Me.pnlDrop.tbBackgroundImage = My.Resources.app_drop_bg
         Me.pnlDrop.tbShowWatermark = False
@@ -147,9 +147,9 @@ Partial Class frmApp
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents tvwApp As quameVik.Components.tbTreeView
-    Friend WithEvents pnlContainer As quameVik.Components.tbPanel
-    Friend WithEvents pnlDrop As quameVik.Components.tbPanel
+    Friend WithEvents tvwApp As Welmero.Components.tbTreeView
+    Friend WithEvents pnlContainer As Welmero.Components.tbPanel
+    Friend WithEvents pnlDrop As Welmero.Components.tbPanel
     Friend WithEvents lblInfo As System.Windows.Forms.Label
     Friend WithEvents tpnlContent As System.Windows.Forms.TableLayoutPanel
 End Class

@@ -1,5 +1,5 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 
 Namespace quameVik
 Public Class frmApp
@@ -19,8 +19,8 @@ Public Class frmApp
     Private m_LocalUpdateForm As frmUpdate
     Private m_LocalFavouriteForm As frmLocalApp
     Private m_LocalOldAppForm As frmLocalApp
-    Private m_InfoTable As Dictionary(Of quameVik.CoreFoundation.FunctionKey, String)
-    Private m_CurrentFunctionKey As quameVik.CoreFoundation.FunctionKey
+    Private m_InfoTable As Dictionary(Of Welmero.CoreFoundation.FunctionKey, String)
+    Private m_CurrentFunctionKey As Welmero.CoreFoundation.FunctionKey
 
     Private m_DeviceNode As tbTreeNode
     Public mIsFavouriteNeedReload As Boolean
@@ -161,7 +161,7 @@ Public Class frmApp
     ''' Before the device panels are closed, a selection on any of them is moved to the local app
     ''' list, so the tree does not stay on a closed panel.
     ''' </summary>
-    Public Overrides Sub OnDisconnect(ByVal device As quameVik.Device.iPhoneDevice)
+    Public Overrides Sub OnDisconnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnDisconnect(device)
         Dim oldSelect As String
         oldSelect = Me.tvwApp.SelectedNode.Name()
@@ -188,13 +188,13 @@ Public Class frmApp
         Me.tpnlContent.RowStyles(1).Height = 0
     End Sub
 
-    Public Overrides Sub OnConnect(ByVal device As quameVik.Device.iPhoneDevice)
+    Public Overrides Sub OnConnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnConnect(device)
         RemoveHandler mDevice.DeviceNameChanged, AddressOf prDeviceNameChanged
         AddHandler mDevice.DeviceNameChanged, AddressOf prDeviceNameChanged
     End Sub
 
-    Public Overrides Sub GoToLocalNode(ByVal actType As Components.ActionFuncType)
+    Public Overrides Sub GoToLocalNode(ByVal actType As Welmero.Components.ActionFuncType)
         MyBase.GoToLocalNode(actType)
         ' If the tree is not built yet, waits two seconds once. If the node is still missing after
         ' that, nothing is selected.
@@ -410,7 +410,7 @@ Public Class frmApp
 
     End Sub
 
-    Public Sub ChangeFavouriteStateByInfo(ByVal info As quameVik.CoreFoundation.PackageInfo, ByVal value As Boolean)
+    Public Sub ChangeFavouriteStateByInfo(ByVal info As Welmero.CoreFoundation.PackageInfo, ByVal value As Boolean)
         Me.m_LocalAppForm.ChangeFavouriteStateByInfo(info, value)
         Me.m_LocalOldAppForm.ChangeFavouriteStateByInfo(info, value)
     End Sub

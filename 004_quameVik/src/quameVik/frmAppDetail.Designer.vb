@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmAppDetail
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -21,13 +21,13 @@ Partial Class frmAppDetail
     '可以使用 Windows 窗体设计器修改它。
     '不要使用代码编辑器修改它。
     Friend WithEvents wbNavigate As System.Windows.Forms.WebBrowser
-    Friend WithEvents btn_close As quameVik.Components.tbButton
+    Friend WithEvents btn_close As Welmero.Components.tbButton
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.wbNavigate = New System.Windows.Forms.WebBrowser()
-        Me.btn_close = New quameVik.Components.tbButton()
+        Me.btn_close = New Welmero.Components.tbButton()
         Me.pnlContainer = New System.Windows.Forms.Panel()
-        Me.pnlNoApp = New quameVik.Components.tbPanel()
+        Me.pnlNoApp = New Welmero.Components.tbPanel()
         Me.lblNoApp = New System.Windows.Forms.Label()
         Me.picNoApp = New System.Windows.Forms.PictureBox()
         Me.pnlLoading = New System.Windows.Forms.Panel()
@@ -73,14 +73,14 @@ Partial Class frmAppDetail
         Me.btn_close.tbAutoSize = True
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = My.Resources.btn_close
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -127,7 +127,7 @@ Partial Class frmAppDetail
         Me.pnlNoApp.Location = New System.Drawing.Point(9, 26)
         Me.pnlNoApp.Name = "pnlNoApp"
         Me.pnlNoApp.Size = New System.Drawing.Size(499, 439)
-        Me.pnlNoApp.SizeMode = quameVik.Components.tbPanel.tbSizeMode.Fill
+        Me.pnlNoApp.SizeMode = Welmero.Components.tbPanel.tbSizeMode.Fill
         Me.pnlNoApp.TabIndex = 1
         Me.pnlNoApp.tbBackgroundImage = Nothing
         Me.pnlNoApp.tbShowWatermark = False
@@ -222,7 +222,7 @@ Partial Class frmAppDetail
 
     End Sub
     Friend WithEvents pnlContainer As System.Windows.Forms.Panel
-    Friend WithEvents pnlNoApp As quameVik.Components.tbPanel
+    Friend WithEvents pnlNoApp As Welmero.Components.tbPanel
     Friend WithEvents picNoApp As System.Windows.Forms.PictureBox
     Friend WithEvents lblNoApp As System.Windows.Forms.Label
     Friend WithEvents pnlLoading As System.Windows.Forms.Panel

@@ -1,11 +1,11 @@
 Imports System.Threading
 Imports System.Text
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 
     Public Class frmAppDetail
-        Inherits Components.tbBaseGuiForm
+        Inherits Welmero.Components.tbBaseGuiForm
 
         Dim strURL As String = String.Empty
 

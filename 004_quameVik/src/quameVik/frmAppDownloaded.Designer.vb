@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmAppDownloaded
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -24,13 +24,13 @@ Partial Class frmAppDownloaded
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.lblIPAName = New System.Windows.Forms.Label()
-        Me.btn_close = New quameVik.Components.tbButton()
+        Me.btn_close = New Welmero.Components.tbButton()
         Me.lblViewAll = New System.Windows.Forms.LinkLabel()
         Me.lblInstall = New System.Windows.Forms.LinkLabel()
         Me.lblNext = New System.Windows.Forms.LinkLabel()
         Me.menuDevice = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.lblSizeAndVersion = New System.Windows.Forms.Label()
-        Me.btnIconSmall = New quameVik.Components.tbButton()
+        Me.btnIconSmall = New Welmero.Components.tbButton()
         Me.TimerToClose = New System.Windows.Forms.Timer(Me.components)
         Me.lblCloseTime = New System.Windows.Forms.Label()
         Me.SuspendLayout()
@@ -67,14 +67,14 @@ Partial Class frmAppDownloaded
         Me.btn_close.tbAutoSize = True
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = My.Resources.Resources.btn_close
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.Normal
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.Normal
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -185,14 +185,14 @@ Partial Class frmAppDownloaded
         Me.btnIconSmall.tbAutoSize = False
         Me.btnIconSmall.tbAutoSizeEx = False
         Me.btnIconSmall.tbBackgroundImage = Nothing
-        Me.btnIconSmall.tbBackgroundImageState = quameVik.Components.ImageState.Normal
+        Me.btnIconSmall.tbBackgroundImageState = Welmero.Components.ImageState.Normal
         Me.btnIconSmall.tbBadgeNumber = 10
         Me.btnIconSmall.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnIconSmall.tbEndEllipsis = False
         Me.btnIconSmall.tbIconHoldPlace = True
         Me.btnIconSmall.tbIconImage = Nothing
         Me.btnIconSmall.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnIconSmall.tbIconImageState = quameVik.Components.ImageState.Normal
+        Me.btnIconSmall.tbIconImageState = Welmero.Components.ImageState.Normal
         Me.btnIconSmall.tbIconMore = False
         Me.btnIconSmall.tbIconMouseDown = Nothing
         Me.btnIconSmall.tbIconMouseHover = Nothing
@@ -261,13 +261,13 @@ Partial Class frmAppDownloaded
 
     End Sub
     Friend WithEvents lblIPAName As System.Windows.Forms.Label
-    Friend WithEvents btn_close As quameVik.Components.tbButton
+    Friend WithEvents btn_close As Welmero.Components.tbButton
     Friend WithEvents lblViewAll As System.Windows.Forms.LinkLabel
     Friend WithEvents lblInstall As System.Windows.Forms.LinkLabel
     Friend WithEvents lblNext As System.Windows.Forms.LinkLabel
     Friend WithEvents menuDevice As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents lblSizeAndVersion As System.Windows.Forms.Label
-    Friend WithEvents btnIconSmall As quameVik.Components.tbButton
+    Friend WithEvents btnIconSmall As Welmero.Components.tbButton
     Friend WithEvents TimerToClose As System.Windows.Forms.Timer
     Friend WithEvents lblCloseTime As System.Windows.Forms.Label
 End Class

@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmAppExist
-    Inherits Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -23,14 +23,14 @@ Partial Class frmAppExist
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmAppExist))
-        Me.btn_close = New quameVik.Components.tbButton()
-        Me.pnlMain = New quameVik.Components.tbPanel()
+        Me.btn_close = New Welmero.Components.tbButton()
+        Me.pnlMain = New Welmero.Components.tbPanel()
         Me.gpbExist = New System.Windows.Forms.GroupBox()
         Me.rdbExist = New System.Windows.Forms.RadioButton()
         Me.rdbMini = New System.Windows.Forms.RadioButton()
-        Me.chkRemember = New quameVik.Components.tbCheckBox()
-        Me.btnCancel = New quameVik.Components.tbButton()
-        Me.btnOK = New quameVik.Components.tbButton()
+        Me.chkRemember = New Welmero.Components.tbCheckBox()
+        Me.btnCancel = New Welmero.Components.tbButton()
+        Me.btnOK = New Welmero.Components.tbButton()
         Me.pnlMain.SuspendLayout()
         Me.gpbExist.SuspendLayout()
         Me.SuspendLayout()
@@ -52,13 +52,13 @@ Partial Class frmAppExist
         Me.btn_close.tbAutoSize = True
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = Global.My.Resources.Resources.btn_close
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -95,7 +95,7 @@ Partial Class frmAppExist
         Me.pnlMain.Location = New System.Drawing.Point(1, 31)
         Me.pnlMain.Name = "pnlMain"
         Me.pnlMain.Size = New System.Drawing.Size(343, 122)
-        Me.pnlMain.SizeMode = quameVik.Components.tbPanel.tbSizeMode.StretchImage
+        Me.pnlMain.SizeMode = Welmero.Components.tbPanel.tbSizeMode.StretchImage
         Me.pnlMain.TabIndex = 0
         Me.pnlMain.tbBackgroundImage = Nothing
         Me.pnlMain.tbShowWatermark = False
@@ -160,16 +160,16 @@ Partial Class frmAppExist
         Me.chkRemember.tbIconCheckedMouseDown = Nothing
         Me.chkRemember.tbIconCheckedMouseHover = Nothing
         Me.chkRemember.tbIconCheckedMouseLeave = Nothing
-        Me.chkRemember.tbIconCheckedState = quameVik.Components.ImageState.FourState
+        Me.chkRemember.tbIconCheckedState = Welmero.Components.ImageState.FourState
         Me.chkRemember.tbIconHoldPlace = True
         Me.chkRemember.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.chkRemember.tbIconPlaceText = 1
         Me.chkRemember.tbIconUnCheckedMouseDown = Nothing
         Me.chkRemember.tbIconUnCheckedMouseHover = Nothing
         Me.chkRemember.tbIconUnCheckedMouseLeave = Nothing
-        Me.chkRemember.tbIconUnCheckedState = quameVik.Components.ImageState.FourState
+        Me.chkRemember.tbIconUnCheckedState = Welmero.Components.ImageState.FourState
         Me.chkRemember.tbImageBackground = Nothing
-        Me.chkRemember.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.chkRemember.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.chkRemember.tbImageCheckedMouseDown = Nothing
         Me.chkRemember.tbImageCheckedMouseHover = Nothing
         Me.chkRemember.tbImageCheckedMouseLeave = Nothing
@@ -201,13 +201,13 @@ Partial Class frmAppExist
         Me.btnCancel.tbAutoSize = False
         Me.btnCancel.tbAutoSizeEx = False
         Me.btnCancel.tbBackgroundImage = Global.My.Resources.Resources.btn_4_white
-        Me.btnCancel.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnCancel.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnCancel.tbBadgeNumber = 0
         Me.btnCancel.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCancel.tbIconHoldPlace = True
         Me.btnCancel.tbIconImage = Nothing
         Me.btnCancel.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnCancel.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnCancel.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnCancel.tbIconMore = False
         Me.btnCancel.tbIconMouseDown = Nothing
         Me.btnCancel.tbIconMouseHover = Nothing
@@ -250,13 +250,13 @@ Partial Class frmAppExist
         Me.btnOK.tbAutoSize = False
         Me.btnOK.tbAutoSizeEx = False
         Me.btnOK.tbBackgroundImage = Global.My.Resources.Resources.btn_4_blue
-        Me.btnOK.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnOK.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnOK.tbBadgeNumber = 0
         Me.btnOK.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnOK.tbIconHoldPlace = True
         Me.btnOK.tbIconImage = Nothing
         Me.btnOK.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnOK.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnOK.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnOK.tbIconMore = False
         Me.btnOK.tbIconMouseDown = Nothing
         Me.btnOK.tbIconMouseHover = Nothing
@@ -311,13 +311,13 @@ Partial Class frmAppExist
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents btn_close As Components.tbButton
-    Friend WithEvents pnlMain As Components.tbPanel
-    Friend WithEvents btnOK As Components.tbButton
-    Friend WithEvents btnCancel As Components.tbButton
+    Friend WithEvents btn_close As Welmero.Components.tbButton
+    Friend WithEvents pnlMain As Welmero.Components.tbPanel
+    Friend WithEvents btnOK As Welmero.Components.tbButton
+    Friend WithEvents btnCancel As Welmero.Components.tbButton
     Friend WithEvents gpbExist As System.Windows.Forms.GroupBox
     Friend WithEvents rdbExist As System.Windows.Forms.RadioButton
     Friend WithEvents rdbMini As System.Windows.Forms.RadioButton
-    Friend WithEvents chkRemember As Components.tbCheckBox
+    Friend WithEvents chkRemember As Welmero.Components.tbCheckBox
 End Class
 End Namespace

@@ -1,6 +1,6 @@
-Imports quameVik.Device
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 Imports quameVik.AppUnion
 
 Namespace quameVik
@@ -275,7 +275,7 @@ Partial Public Class frmContact
 
         dlg = New OpenFileDialog
         dlg.Title = String.Format("", Language.GetString(""))
-        dlg.InitialDirectory = CoreFoundation.Folder.BackupFolder
+        dlg.InitialDirectory = Welmero.CoreFoundation.Folder.BackupFolder
         If dlg.ShowDialog() <> Windows.Forms.DialogResult.OK Then
             Return
         End If

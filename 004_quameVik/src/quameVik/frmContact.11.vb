@@ -1,6 +1,6 @@
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmContact
@@ -144,7 +144,7 @@ Partial Public Class frmContact
             Case Is = ActionType.ExportPrepare
                 Me.lblCurrentFile.Text = Me.Language.GetString(LNG_MSG_PREARING_DATA)
             Case Is = ActionType.Exporting
-                Me.lblCurrentFile.Text = String.Format(Me.Language.GetString(MSG_EXPORT_CONTACT_PROGRESS), CoreFoundation.Common.StringFormat(e.StateText, 15, True, True, True), e.Current.ToString().PadLeft(e.Total.ToString().Length), e.Total)
+                Me.lblCurrentFile.Text = String.Format(Me.Language.GetString(MSG_EXPORT_CONTACT_PROGRESS), Welmero.CoreFoundation.Common.StringFormat(e.StateText, 15, True, True, True), e.Current.ToString().PadLeft(e.Total.ToString().Length), e.Total)
                 ' Cancellation is only passed on during Exporting and Importing events.
                 If Me.mIsCanceled Then
                     e.Cancel = True
@@ -152,7 +152,7 @@ Partial Public Class frmContact
             Case Is = ActionType.ImportPrepare
                 Me.lblCurrentFile.Text = Me.Language.GetString("_Messages.PrepareDataForImport")
             Case Is = ActionType.Importing
-                Me.lblImportMessage.Text = String.Format(Me.Language.GetString(LNG_MSG_IMPORT_CONTACT_PROGRESS), CoreFoundation.Common.StringFormat(e.StateText, 15, True, True, True), e.Current.ToString().PadLeft(e.Total.ToString().Length), e.Total)
+                Me.lblImportMessage.Text = String.Format(Me.Language.GetString(LNG_MSG_IMPORT_CONTACT_PROGRESS), Welmero.CoreFoundation.Common.StringFormat(e.StateText, 15, True, True, True), e.Current.ToString().PadLeft(e.Total.ToString().Length), e.Total)
                 If Me.mIsCanceled Then
                     e.Cancel = True
                 End If

@@ -1,5 +1,5 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmContact
@@ -46,7 +46,7 @@ Partial Public Class frmContact
     ''' Counts contacts whose Identifier is in no group's Members. With 10 contacts of which 3
     ''' belong to no group, NodeNumber becomes 3. A Nothing node is ignored.
     ''' </summary>
-    Private Sub UpdateUngroupedNode(ByVal c As Components.tbTreeNode)
+    Private Sub UpdateUngroupedNode(ByVal c As Welmero.Components.tbTreeNode)
         If Not c Is Nothing Then
             Dim num As Integer = 0
             Dim strs As List(Of String) = New List(Of String)()
@@ -158,10 +158,10 @@ Partial Public Class frmContact
     End Sub
 
     Private Sub LoadWorker_RunWorkerCompleted(ByVal c As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
-        Dim node As Components.tbTreeNode
-        Dim specialNode As Components.tbTreeNode
+        Dim node As Welmero.Components.tbTreeNode
+        Dim specialNode As Welmero.Components.tbTreeNode
         Dim s As String
-        Dim groupNode As Components.tbTreeNode
+        Dim groupNode As Welmero.Components.tbTreeNode
         Me.ResetView()
         ' The selected text is read before Nodes.Clear so the same group can be reselected; with
         ' no match the all-contacts node is selected, and with duplicate names the last one wins.

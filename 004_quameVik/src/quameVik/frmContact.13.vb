@@ -1,15 +1,15 @@
 Imports System.ComponentModel
 Imports System.IO
-Imports quameVik.Components
+Imports Welmero.Components
 
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmContact
     Inherits frmDeviceBase
 
 #Region "变量"
-    Private tempContact As Device.iPhoneContact
+    Private tempContact As Welmero.Device.iPhoneContact
     Private tempTreeNode As tbTreeNode
     Private SaveSubState As WorkState
     Private mIsRemovingRows As Boolean
@@ -31,8 +31,8 @@ Partial Public Class frmContact
                     ' go into no group by default.
                     groupName = ""
                     If tvwDevice.SelectedNode.Tag IsNot Nothing Then
-                        If TypeOf tvwDevice.SelectedNode.Tag Is Device.ContactGroup Then
-                            Dim group As Device.ContactGroup = CType(tvwDevice.SelectedNode.Tag, Device.ContactGroup)
+                        If TypeOf tvwDevice.SelectedNode.Tag Is Welmero.Device.ContactGroup Then
+                            Dim group As Welmero.Device.ContactGroup = CType(tvwDevice.SelectedNode.Tag, Welmero.Device.ContactGroup)
                             groupName = group.Name
                         End If
                     End If
@@ -43,9 +43,9 @@ Partial Public Class frmContact
                 Case WorkState.ImportOutlook
                     e.Result = ContactHelper.ImportFromOutlook(tempContact, AddressOf OnSync, AddressOf OnConflictResolve, AddressOf StartSaveDB)
                 Case WorkState.ExportSelected
-                    ' ExportSelected expects an Object array: (Boolean, Device.Contact).
+                    ' ExportSelected expects an Object array: (Boolean, Welmero.Device.Contact).
                     args = CType(e.Argument, Object())
-                    e.Result = ExportContacts(CBool(args(0)), CType(args(1), Device.Contact))
+                    e.Result = ExportContacts(CBool(args(0)), CType(args(1), Welmero.Device.Contact))
                 Case WorkState.ImportFile
                     ' The progress timer starts before the import so it ticks while ImportFromFile
                     ' blocks.
@@ -57,7 +57,7 @@ Partial Public Class frmContact
         Catch ex As Exception
             ' On an exception e.Result stays Nothing, and CBool(Nothing) is False, so the
             ' completion handler treats the run as failed.
-            CoreFoundation.Common.Log(" bgwSave_DoWork() Exception: " & ex.ToString())
+            Welmero.CoreFoundation.Common.Log(" bgwSave_DoWork() Exception: " & ex.ToString())
         End Try
     End Sub
 
@@ -89,7 +89,7 @@ Partial Public Class frmContact
         End Try
     End Sub
 
-    Private Sub StartSaveDB(ByVal lstContact As List(Of Device.Contact))
+    Private Sub StartSaveDB(ByVal lstContact As List(Of Welmero.Device.Contact))
         Try
             If lstContact IsNot Nothing AndAlso lstContact.Count > 0 Then
                 ' CInt rounds half to even, e.g. 7 contacts give 3.5, which becomes 4, and the
@@ -159,21 +159,21 @@ Partial Public Class frmContact
         Try
             Select Case SaveSubState
                 Case WorkState.Save
-                    ' Save expects an Object array: (List(Of Device.Contact),
-                    ' Device.ContactGroup).
+                    ' Save expects an Object array: (List(Of Welmero.Device.Contact),
+                    ' Welmero.Device.ContactGroup).
                     Dim args As Object() = CType(e.Argument, Object())
-                    tempContact.Changes(CType(args(0), List(Of Device.Contact)), CType(args(1), Device.ContactGroup))
+                    tempContact.Changes(CType(args(0), List(Of Welmero.Device.Contact)), CType(args(1), Welmero.Device.ContactGroup))
                 Case WorkState.NewContact
-                    tempContact.Changes(CType(e.Argument, List(Of Device.Contact)))
+                    tempContact.Changes(CType(e.Argument, List(Of Welmero.Device.Contact)))
                 Case WorkState.RemoveFromGroup
-                    tempContact.Changes(CType(e.Argument, Device.ContactGroup))
+                    tempContact.Changes(CType(e.Argument, Welmero.Device.ContactGroup))
                 Case WorkState.SaveGroup
-                    tempContact.Changes(CType(e.Argument, Device.ContactGroup))
+                    tempContact.Changes(CType(e.Argument, Welmero.Device.ContactGroup))
                 Case WorkState.DeleteGroup
-                    tempContact.Changes(CType(e.Argument, Device.ContactGroup))
+                    tempContact.Changes(CType(e.Argument, Welmero.Device.ContactGroup))
             End Select
         Catch ex As Exception
-            CoreFoundation.Common.Log(" bgwSave_DoWork() Exception: " & ex.ToString())
+            Welmero.CoreFoundation.Common.Log(" bgwSave_DoWork() Exception: " & ex.ToString())
         End Try
     End Sub
 

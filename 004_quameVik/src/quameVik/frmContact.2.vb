@@ -1,4 +1,4 @@
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.Data.SQLite
 
 Namespace quameVik
@@ -12,7 +12,7 @@ Partial Public Class frmContact
     Protected Overrides Sub InitControls()
         MyBase.InitControls()
         ' Double buffering the form cuts flicker when the grid and panels repaint.
-        CoreFoundation.SetDoubleBuffered(Me, True)
+        Welmero.CoreFoundation.SetDoubleBuffered(Me, True)
         Me.InitContactMenus()
         Me.SetSearchButtonText("SearchButton")
         InitDataGridView(Me)

@@ -1,9 +1,9 @@
 Imports System.IO
-Imports quameVik.CoreFoundation.PinYinClass
-Imports quameVik.CoreFoundation.PinYinOptions
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation.PinYinClass
+Imports Welmero.CoreFoundation.PinYinOptions
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmContact

@@ -1,5 +1,5 @@
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmContact
@@ -30,7 +30,7 @@ Partial Public Class frmContact
     Private Sub Control_New(ByVal c As Object, ByVal e As System.EventArgs)
         Dim item2 As ToolStripMenuItem = c
         ' This needs a current row in the grid, whose Tag holds the contact.
-        Dim h As Device.Contact = Me.dgvContacts.CurrentRow.Tag
+        Dim h As Welmero.Device.Contact = Me.dgvContacts.CurrentRow.Tag
         Dim cb As ContactBase = Nothing
         Select Case item2.Name
             Case "IM"
@@ -119,7 +119,7 @@ Partial Public Class frmContact
         End Try
     End Sub
 
-    Private Sub tvwDevice_SelectedIndexChanged(ByVal sender As Object, ByVal e As quameVik.Components.tbTreeView_SelectedIndexChanged_EventArgs) Handles tvwDevice.SelectedIndexChanged
+    Private Sub tvwDevice_SelectedIndexChanged(ByVal sender As Object, ByVal e As Welmero.Components.tbTreeView_SelectedIndexChanged_EventArgs) Handles tvwDevice.SelectedIndexChanged
         Me.blnCanceExp = False
         ' With no node selected, all contacts and groups are reloaded. Otherwise only the node
         ' text is kept.
@@ -131,7 +131,7 @@ Partial Public Class frmContact
         End If
     End Sub
 
-    Private Sub tvwDevice_DischargeButtonClick(ByVal sender As Object, ByVal e As quameVik.Components.tbTreeView_DischargeButtonClick_EventArgs) Handles tvwDevice.DischargeButtonClick
+    Private Sub tvwDevice_DischargeButtonClick(ByVal sender As Object, ByVal e As Welmero.Components.tbTreeView_DischargeButtonClick_EventArgs) Handles tvwDevice.DischargeButtonClick
         Me.Page_GoBack(e.Node)
     End Sub
 

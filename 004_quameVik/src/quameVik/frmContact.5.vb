@@ -1,6 +1,6 @@
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Core
-Imports quameVik.Device
+Imports Welmero.Device
 Imports System.Text
 Imports System.ComponentModel
 
@@ -20,7 +20,7 @@ Partial Public Class frmContact
         End If
 
         Dim imageViewForm As New tbImageViewForm
-        imageViewForm.ViewType = Components.ViewType.BorderBar
+        imageViewForm.ViewType = Welmero.Components.ViewType.BorderBar
         imageViewForm.ShowPath = False
         imageViewForm.ShowListView = False
         If Me.picImage.Tag IsNot Nothing Then
@@ -32,7 +32,7 @@ Partial Public Class frmContact
         imageViewForm.Show()
     End Sub
 
-    Private Sub keyCharBar_SelectedCharChanged(sender As Object, e As Components.CharSelectedChangeEventArgs) Handles keyCharBar.SelectedCharChanged
+    Private Sub keyCharBar_SelectedCharChanged(sender As Object, e As Welmero.Components.CharSelectedChangeEventArgs) Handles keyCharBar.SelectedCharChanged
         Me.LocateByChar(e.SelectedChar.ToString())
     End Sub
 
@@ -261,7 +261,7 @@ Partial Public Class frmContact
         Return n
     End Function
 
-    Private Sub GroupRenaming(ByVal sender As Object, ByVal e As quameVik.Components.tbTreeNodeCancelEventArgs)
+    Private Sub GroupRenaming(ByVal sender As Object, ByVal e As Welmero.Components.tbTreeNodeCancelEventArgs)
         Dim currentGroup As ContactGroup = Me.contactFacade.GetGroupByName(e.NewText)
         ' A new name that matches an existing group cancels the edit with a message, so group
         ' names stay unique.

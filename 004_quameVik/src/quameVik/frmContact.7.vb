@@ -1,4 +1,4 @@
-Imports quameVik.Device
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmContact
@@ -7,10 +7,10 @@ Partial Public Class frmContact
     Private m_DefaultGroup As String
     Private m_ItemIndex As Integer
 
-    Private Function CurrentContact() As Device.Contact
-        Dim cntItem As Device.Contact = Nothing
+    Private Function CurrentContact() As Welmero.Device.Contact
+        Dim cntItem As Welmero.Device.Contact = Nothing
         If Me.dgvContacts.CurrentRow IsNot Nothing Then
-            cntItem = CType(Me.dgvContacts.CurrentRow.Tag, Device.Contact)
+            cntItem = CType(Me.dgvContacts.CurrentRow.Tag, Welmero.Device.Contact)
         End If
         Return cntItem
     End Function
@@ -106,7 +106,7 @@ Partial Public Class frmContact
         strName = strName.TrimStart
         If Contact.PhoneNumbers.Count > 0 Then
             ' The last number not marked Deleted wins; with none, the number cell becomes empty.
-            For Each PhoneNumbers As Device.ContactItem In Contact.PhoneNumbers
+            For Each PhoneNumbers As Welmero.Device.ContactItem In Contact.PhoneNumbers
                 If PhoneNumbers.ChangeType <> ChangeType.Deleted Then
                     strNumber = PhoneNumbers.Value
                 End If

@@ -1,7 +1,7 @@
 Imports System.Runtime.InteropServices
 Imports System.Text.RegularExpressions
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.Device
 Imports System.Web
 Imports quameVik.Android
 
@@ -13,7 +13,7 @@ Partial Public Class frmContact
 
 #Region "Private Variables"
 
-    Private m_iPhoneContact As Device.iPhoneContact
+    Private m_iPhoneContact As Welmero.Device.iPhoneContact
     Private m_cmContacts As tbContextMenuStrip
     Private _dataChanging As Boolean
 
@@ -25,12 +25,12 @@ Partial Public Class frmContact
     ''' [通讯录]Do layout the form controls and attach popup menu items
     ''' </summary>
     ''' <param name="c"></param>
-    Private Sub DoLayoutAndAttachCopies(ByVal c As Device.Contact)
+    Private Sub DoLayoutAndAttachCopies(ByVal c As Welmero.Device.Contact)
         _dataChanging = True
         ' With no contact, an empty one is used so every field is cleared instead of keeping the
         ' previous contact's values.
         If c Is Nothing Then
-            c = New Device.Contact
+            c = New Welmero.Device.Contact
         End If
 
         ' A freshly loaded contact has no edits yet, so these buttons start disabled.
@@ -188,11 +188,11 @@ Partial Public Class frmContact
 
 #Region "Form Helper"
 
-    Private Sub SetCurrentContact(Optional ByVal c As Device.Contact = Nothing)
+    Private Sub SetCurrentContact(Optional ByVal c As Welmero.Device.Contact = Nothing)
         pnl_Container.Enabled = True
         btnAddField.Enabled = True
         If c Is Nothing Then
-            c = New Device.Contact
+            c = New Welmero.Device.Contact
         End If
         ' The contact is marked unchanged when it becomes current.
         c.ChangeType = ChangeType.None

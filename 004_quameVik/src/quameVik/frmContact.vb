@@ -1,5 +1,5 @@
-Imports quameVik.Device
-Imports quameVik.Components
+Imports Welmero.Device
+Imports Welmero.Components
 Imports quameVik.Database
 Imports quameVik.Database.DBConvertor
 Imports System.Data.OleDb

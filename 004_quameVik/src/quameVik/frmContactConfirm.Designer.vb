@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmContactConfirm
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -17,16 +17,16 @@ Partial Class frmContactConfirm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmContactConfirm))
-        Me.btnCancel = New quameVik.Components.tbButton()
-        Me.pnlMain = New quameVik.Components.tbPanel()
-        Me.lblContact = New quameVik.Components.tbLabel()
-        Me.btnSkip = New quameVik.Components.tbButton()
-        Me.btnCreateNew = New quameVik.Components.tbButton()
-        Me.btnCover = New quameVik.Components.tbButton()
+        Me.btnCancel = New Welmero.Components.tbButton()
+        Me.pnlMain = New Welmero.Components.tbPanel()
+        Me.lblContact = New Welmero.Components.tbLabel()
+        Me.btnSkip = New Welmero.Components.tbButton()
+        Me.btnCreateNew = New Welmero.Components.tbButton()
+        Me.btnCover = New Welmero.Components.tbButton()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.btn_close = New quameVik.Components.tbButton()
-        Me.chkUnPrompt = New quameVik.Components.tbCheckBox()
+        Me.btn_close = New Welmero.Components.tbButton()
+        Me.chkUnPrompt = New Welmero.Components.tbCheckBox()
         Me.pnlMain.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -46,14 +46,14 @@ Partial Class frmContactConfirm
         Me.btnCancel.tbAutoSize = False
         Me.btnCancel.tbAutoSizeEx = False
         Me.btnCancel.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btnCancel.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnCancel.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnCancel.tbBadgeNumber = 0
         Me.btnCancel.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCancel.tbEndEllipsis = False
         Me.btnCancel.tbIconHoldPlace = True
         Me.btnCancel.tbIconImage = Nothing
         Me.btnCancel.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnCancel.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnCancel.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnCancel.tbIconMore = False
         Me.btnCancel.tbIconMouseDown = Nothing
         Me.btnCancel.tbIconMouseHover = Nothing
@@ -95,7 +95,7 @@ Partial Class frmContactConfirm
         Me.pnlMain.Location = New System.Drawing.Point(1, 30)
         Me.pnlMain.Name = "pnlMain"
         Me.pnlMain.Size = New System.Drawing.Size(481, 345)
-        Me.pnlMain.SizeMode = quameVik.Components.tbPanel.tbSizeMode.StretchImage
+        Me.pnlMain.SizeMode = Welmero.Components.tbPanel.tbSizeMode.StretchImage
         Me.pnlMain.TabIndex = 9
         Me.pnlMain.tbBackgroundImage = Nothing
         Me.pnlMain.tbShowWatermark = False
@@ -143,14 +143,14 @@ Partial Class frmContactConfirm
         Me.btnSkip.tbAutoSize = False
         Me.btnSkip.tbAutoSizeEx = False
         Me.btnSkip.tbBackgroundImage = My.Resources.btn_file_copy
-        Me.btnSkip.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btnSkip.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btnSkip.tbBadgeNumber = 0
         Me.btnSkip.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnSkip.tbEndEllipsis = False
         Me.btnSkip.tbIconHoldPlace = True
         Me.btnSkip.tbIconImage = My.Resources.btn_file_arrow
         Me.btnSkip.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnSkip.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnSkip.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnSkip.tbIconMore = False
         Me.btnSkip.tbIconMouseDown = Nothing
         Me.btnSkip.tbIconMouseHover = Nothing
@@ -194,14 +194,14 @@ Partial Class frmContactConfirm
         Me.btnCreateNew.tbAutoSize = False
         Me.btnCreateNew.tbAutoSizeEx = False
         Me.btnCreateNew.tbBackgroundImage = My.Resources.btn_file_copy
-        Me.btnCreateNew.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btnCreateNew.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btnCreateNew.tbBadgeNumber = 0
         Me.btnCreateNew.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCreateNew.tbEndEllipsis = False
         Me.btnCreateNew.tbIconHoldPlace = True
         Me.btnCreateNew.tbIconImage = My.Resources.btn_file_arrow
         Me.btnCreateNew.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnCreateNew.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnCreateNew.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnCreateNew.tbIconMore = False
         Me.btnCreateNew.tbIconMouseDown = Nothing
         Me.btnCreateNew.tbIconMouseHover = Nothing
@@ -246,14 +246,14 @@ Partial Class frmContactConfirm
         Me.btnCover.tbAutoSize = False
         Me.btnCover.tbAutoSizeEx = False
         Me.btnCover.tbBackgroundImage = My.Resources.btn_file_copy
-        Me.btnCover.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btnCover.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btnCover.tbBadgeNumber = 0
         Me.btnCover.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCover.tbEndEllipsis = False
         Me.btnCover.tbIconHoldPlace = True
         Me.btnCover.tbIconImage = My.Resources.btn_file_arrow
         Me.btnCover.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnCover.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnCover.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnCover.tbIconMore = False
         Me.btnCover.tbIconMouseDown = Nothing
         Me.btnCover.tbIconMouseHover = Nothing
@@ -318,14 +318,14 @@ Partial Class frmContactConfirm
         Me.btn_close.tbAutoSize = True
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = My.Resources.btn_close
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -371,7 +371,7 @@ Partial Class frmContactConfirm
         Me.chkUnPrompt.tbIconCheckedMouseDown = Nothing
         Me.chkUnPrompt.tbIconCheckedMouseHover = Nothing
         Me.chkUnPrompt.tbIconCheckedMouseLeave = Nothing
-        Me.chkUnPrompt.tbIconCheckedState = quameVik.Components.ImageState.FourState
+        Me.chkUnPrompt.tbIconCheckedState = Welmero.Components.ImageState.FourState
         Me.chkUnPrompt.tbIconHoldPlace = True
         Me.chkUnPrompt.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.chkUnPrompt.tbIconPlaceText = 1
@@ -379,9 +379,9 @@ Partial Class frmContactConfirm
         Me.chkUnPrompt.tbIconUnCheckedMouseDown = Nothing
         Me.chkUnPrompt.tbIconUnCheckedMouseHover = Nothing
         Me.chkUnPrompt.tbIconUnCheckedMouseLeave = Nothing
-        Me.chkUnPrompt.tbIconUnCheckedState = quameVik.Components.ImageState.FourState
+        Me.chkUnPrompt.tbIconUnCheckedState = Welmero.Components.ImageState.FourState
         Me.chkUnPrompt.tbImageBackground = Nothing
-        Me.chkUnPrompt.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.chkUnPrompt.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.chkUnPrompt.tbImageCheckedMouseDown = Nothing
         Me.chkUnPrompt.tbImageCheckedMouseHover = Nothing
         Me.chkUnPrompt.tbImageCheckedMouseLeave = Nothing
@@ -421,15 +421,15 @@ Partial Class frmContactConfirm
 
     End Sub
 
-    Friend WithEvents btnCancel As quameVik.Components.tbButton
-    Friend WithEvents pnlMain As quameVik.Components.tbPanel
-    Friend WithEvents lblContact As quameVik.Components.tbLabel
-    Friend WithEvents btnSkip As quameVik.Components.tbButton
-    Friend WithEvents btnCreateNew As quameVik.Components.tbButton
-    Friend WithEvents btnCover As quameVik.Components.tbButton
+    Friend WithEvents btnCancel As Welmero.Components.tbButton
+    Friend WithEvents pnlMain As Welmero.Components.tbPanel
+    Friend WithEvents lblContact As Welmero.Components.tbLabel
+    Friend WithEvents btnSkip As Welmero.Components.tbButton
+    Friend WithEvents btnCreateNew As Welmero.Components.tbButton
+    Friend WithEvents btnCover As Welmero.Components.tbButton
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents btn_close As quameVik.Components.tbButton
-    Friend WithEvents chkUnPrompt As quameVik.Components.tbCheckBox
+    Friend WithEvents btn_close As Welmero.Components.tbButton
+    Friend WithEvents chkUnPrompt As Welmero.Components.tbCheckBox
 End Class
 End Namespace

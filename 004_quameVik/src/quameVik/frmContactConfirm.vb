@@ -1,16 +1,16 @@
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 
 Namespace quameVik
 Public Class frmContactConfirm
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     ''' <summary>
     ''' Starts as Cancel, so a close that goes through none of the four choice buttons reports
     ''' Cancel unless the caller set another value first.
     ''' </summary>
-    Private mSelectType As SelectType = Device.SelectType.Cancel
+    Private mSelectType As SelectType = Welmero.Device.SelectType.Cancel
     Private mApp As IApplication
     Public Sub New(ByVal app As IApplication)
         ' 此调用是设计器所必需的。
@@ -55,12 +55,12 @@ Public Class frmContactConfirm
         End Get
     End Property
 
-    Public Property SelectType() As Device.SelectType
+    Public Property SelectType() As Welmero.Device.SelectType
 
         Get
             Return mSelectType
         End Get
-        Set(ByVal value As Device.SelectType)
+        Set(ByVal value As Welmero.Device.SelectType)
             mSelectType = value
         End Set
     End Property
@@ -70,22 +70,22 @@ Public Class frmContactConfirm
     ''' dialog returns.
     ''' </summary>
     Private Sub btnCover_Click(ByVal c As Object, ByVal e As System.EventArgs) Handles btnCover.Click
-        mSelectType = Device.SelectType.Coverage
+        mSelectType = Welmero.Device.SelectType.Coverage
         Close()
     End Sub
 
     Private Sub btnCreateNew_Click(ByVal c As Object, ByVal e As System.EventArgs) Handles btnCreateNew.Click
-        mSelectType = Device.SelectType.CreateNew
+        mSelectType = Welmero.Device.SelectType.CreateNew
         Close()
     End Sub
 
     Private Sub btnSkip_Click(ByVal c As Object, ByVal e As System.EventArgs) Handles btnSkip.Click
-        mSelectType = Device.SelectType.Skip
+        mSelectType = Welmero.Device.SelectType.Skip
         Close()
     End Sub
 
     Private Sub btnCancel_Click(ByVal c As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        mSelectType = Device.SelectType.Cancel
+        mSelectType = Welmero.Device.SelectType.Cancel
         Me.Close()
     End Sub
     Public Property UnPrompt() As Boolean

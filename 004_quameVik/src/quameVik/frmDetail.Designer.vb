@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmDetail
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -20,10 +20,10 @@ Partial Class frmDetail
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Me.btn_close = New quameVik.Components.tbButton()
+        Me.btn_close = New Welmero.Components.tbButton()
         Me.pnlMain = New System.Windows.Forms.Panel()
-        Me.btnCopy = New quameVik.Components.tbButton()
-        Me.cmsCopy = New quameVik.Components.tbContextMenuStrip(Me.components)
+        Me.btnCopy = New Welmero.Components.tbButton()
+        Me.cmsCopy = New Welmero.Components.tbContextMenuStrip(Me.components)
         Me.tsmiCopyValue = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmiCopyRow = New System.Windows.Forms.ToolStripMenuItem()
         Me.lblState = New System.Windows.Forms.Label()
@@ -46,14 +46,14 @@ Partial Class frmDetail
         Me.btn_close.tbAutoSize = False
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = My.Resources.btn_close
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -110,14 +110,14 @@ Partial Class frmDetail
         Me.btnCopy.tbAutoSize = False
         Me.btnCopy.tbAutoSizeEx = False
         Me.btnCopy.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btnCopy.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnCopy.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnCopy.tbBadgeNumber = 0
         Me.btnCopy.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCopy.tbEndEllipsis = False
         Me.btnCopy.tbIconHoldPlace = True
         Me.btnCopy.tbIconImage = Nothing
         Me.btnCopy.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnCopy.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnCopy.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnCopy.tbIconMore = False
         Me.btnCopy.tbIconMouseDown = Nothing
         Me.btnCopy.tbIconMouseHover = Nothing
@@ -201,10 +201,10 @@ Partial Class frmDetail
 
     End Sub
 
-    Friend WithEvents btn_close As quameVik.Components.tbButton
+    Friend WithEvents btn_close As Welmero.Components.tbButton
     Friend WithEvents pnlMain As System.Windows.Forms.Panel
-    Friend WithEvents btnCopy As quameVik.Components.tbButton
-    Friend WithEvents cmsCopy As quameVik.Components.tbContextMenuStrip
+    Friend WithEvents btnCopy As Welmero.Components.tbButton
+    Friend WithEvents cmsCopy As Welmero.Components.tbContextMenuStrip
     Friend WithEvents tsmiCopyRow As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiCopyValue As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents lblState As System.Windows.Forms.Label

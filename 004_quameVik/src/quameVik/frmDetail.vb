@@ -2,11 +2,11 @@ Imports System.Text
 
 Namespace quameVik
 Public Partial Class frmDetail
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
 #Region "Member"
 
-    Private dgvDetail As quameVik.Components.tbDataGridView
+    Private dgvDetail As Welmero.Components.tbDataGridView
 
     ''' <summary>
     ''' Must hold a table with "key" and "value" columns before InitControls runs, because the grid
@@ -35,7 +35,7 @@ Public Partial Class frmDetail
 
     Private Sub InitComponentDetailDataGridView()
 
-        dgvDetail = New quameVik.Components.tbDataGridView
+        dgvDetail = New Welmero.Components.tbDataGridView
         With dgvDetail
             .SuspendLayout()
 
@@ -46,24 +46,24 @@ Public Partial Class frmDetail
             Dim dataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
             With dataGridViewCellStyle2
                 .BackColor = System.Drawing.Color.White
-                .Font = quameVik.CoreFoundation.Common.CreateFont("Deja Vu Sans Mono", 9.0F, FontStyle.Bold)
+                .Font = Welmero.CoreFoundation.Common.CreateFont("Deja Vu Sans Mono", 9.0F, FontStyle.Bold)
                 .ForeColor = System.Drawing.Color.Black
             End With
 
-            Dim dgvDetailColumnValue As quameVik.Components.tbDataGridViewColumn = quameVik.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "value", "dgvDetailHeaderValue", 160, True, False, DataGridViewContentAlignment.MiddleRight, True, DataGridViewTriState.False, SortOrder.None, Nothing)
+            Dim dgvDetailColumnValue As Welmero.Components.tbDataGridViewColumn = Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "value", "dgvDetailHeaderValue", 160, True, False, DataGridViewContentAlignment.MiddleRight, True, DataGridViewTriState.False, SortOrder.None, Nothing)
             ' Only the value column gets this bold style; the other columns use the regular grid
             ' default set below.
             dgvDetailColumnValue.DefaultCellStyle = dataGridViewCellStyle2
 
-            .DefaultCellStyle.Font = quameVik.CoreFoundation.Common.CreateFont("Deja Vu Sans Mono", 9.0F, FontStyle.Regular)
+            .DefaultCellStyle.Font = Welmero.CoreFoundation.Common.CreateFont("Deja Vu Sans Mono", 9.0F, FontStyle.Regular)
             .DefaultCellStyle.ForeColor = Color.Black
             .DefaultCellStyle.SelectionBackColor = Color.FromArgb(75, 149, 229)
             .DefaultCellStyle.SelectionForeColor = Color.White
             .RowTemplate.Height = 26
 
             .Columns.Add(dgvDetailColumnValue)
-            .Columns.Add(quameVik.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "key", "dgvDetailHeaderKey", 285, True, False, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.False, SortOrder.None, Nothing))
-            .Columns.Add(quameVik.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "division", "：", 2, True, True, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+            .Columns.Add(Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "key", "dgvDetailHeaderKey", 285, True, False, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.False, SortOrder.None, Nothing))
+            .Columns.Add(Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "division", "：", 2, True, True, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
 
             .ContextMenuStrip = Me.cmsCopy
 
@@ -96,7 +96,7 @@ Public Partial Class frmDetail
             For Each dgvrDetail As DataGridViewRow In dgvDetail.Rows
                 ' Key and value are joined with the same full-width colon shown in the separator
                 ' column.
-                sb.AppendLine(String.Format("{0}：{1}", quameVik.CoreFoundation.Common.StringFormat(dgvrDetail.Cells("key").Value, 30, True, True, True), dgvrDetail.Cells("value").Value))
+                sb.AppendLine(String.Format("{0}：{1}", Welmero.CoreFoundation.Common.StringFormat(dgvrDetail.Cells("key").Value, 30, True, True, True), dgvrDetail.Cells("value").Value))
             Next
             ' SetText throws on an empty string, so with no rows the catch swallows it and the
             ' status label stays hidden.

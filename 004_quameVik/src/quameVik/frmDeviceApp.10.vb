@@ -1,9 +1,9 @@
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.Text
-Imports quameVik.Components
+Imports Welmero.Components
 Namespace quameVik
 Partial Public Class frmDeviceApp
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
 #Region "Defines"
 
@@ -13,13 +13,13 @@ Partial Public Class frmDeviceApp
 
     Dim Gqwm3bIPqd As IApplication
     Dim C9hmQoJo3J As frmApp
-    Dim Bp6mfJJw5d As Device.iPhoneDevice
+    Dim Bp6mfJJw5d As Welmero.Device.iPhoneDevice
     Dim fgomUpABBQ As frmDeviceAppBackup
     Dim iKMmu45qx0 As Integer
 
 #End Region
 #Region "Logic Methods"
-    Private Function FileSharingBackup(ByVal info As CoreFoundation.FileSharingPackageInfo, ByVal id As Integer, ByVal result As Boolean) As Object
+    Private Function FileSharingBackup(ByVal info As Welmero.CoreFoundation.FileSharingPackageInfo, ByVal id As Integer, ByVal result As Boolean) As Object
         Dim bPath As String = ""
         Dim backupViewer As frmDeviceAppBackup = Nothing
 
@@ -38,7 +38,7 @@ Partial Public Class frmDeviceApp
             ' An empty folder path falls back to the default backup folder and returns without
             ' calling CheckFolder.
             If bPath.Length = 0 Then
-                bPath = CoreFoundation.Folder.BackupFolder
+                bPath = Welmero.CoreFoundation.Folder.BackupFolder
                 Return bPath
             End If
             CheckFolder(bPath)
@@ -46,7 +46,7 @@ Partial Public Class frmDeviceApp
         Return bPath
     End Function
 
-    Private Function GetToolTip(ByVal info As CoreFoundation.PackageInfo, ByVal detail As Boolean) As Object
+    Private Function GetToolTip(ByVal info As Welmero.CoreFoundation.PackageInfo, ByVal detail As Boolean) As Object
         Dim tip As String
         tip = info.Name
         ' When the name is empty, the bundle identifier is used instead, so the tip always starts
@@ -55,14 +55,14 @@ Partial Public Class frmDeviceApp
             tip = info.Identifier
         End If
 
-        If CoreFoundation.BundleHelper.PickBundleVersion(info).Length > 0 Then
+        If Welmero.CoreFoundation.BundleHelper.PickBundleVersion(info).Length > 0 Then
             tip &= String.Format("v{0}", info.Version)
         End If
         If info.MinimumOSVersion.Length > 0 Then
-            tip &= String.Format(CoreFoundation.StringResources.VersionPrerun, info.MinimumOSVersion, IIf(detail, Language.GetString("desc_prerun"), ""))
+            tip &= String.Format(Welmero.CoreFoundation.StringResources.VersionPrerun, info.MinimumOSVersion, IIf(detail, Language.GetString("desc_prerun"), ""))
         End If
 
-        tip = CoreFoundation.Common.ReplaceWinIllegalName(tip & "")
+        tip = Welmero.CoreFoundation.Common.ReplaceWinIllegalName(tip & "")
 
         Return tip
     End Function
@@ -72,33 +72,33 @@ Partial Public Class frmDeviceApp
             ' -1 means "recount": user applications on the device plus the extra count held in the
             ' field. Any other value is shown as given.
             If count = -1 Then
-                Dim list = Bp6mfJJw5d.InstalledApplications(CoreFoundation.ApplicationType.UserApplication, False)
+                Dim list = Bp6mfJJw5d.InstalledApplications(Welmero.CoreFoundation.ApplicationType.UserApplication, False)
 
                 count = list.Count + iKMmu45qx0
             End If
-            SetFunctionValue(C9hmQoJo3J, CoreFoundation.FunctionKey.DeviceApp, count)
+            SetFunctionValue(C9hmQoJo3J, Welmero.CoreFoundation.FunctionKey.DeviceApp, count)
         End If
     End Sub
     Private Sub SetFunctionsValueCore(ByVal value As Boolean)
 
         If C9hmQoJo3J IsNot Nothing Then
-            SetFunctionsCoreValue(C9hmQoJo3J, CoreFoundation.FunctionKey.DeviceApp, value)
+            SetFunctionsCoreValue(C9hmQoJo3J, Welmero.CoreFoundation.FunctionKey.DeviceApp, value)
         End If
     End Sub
-    Private Sub FileSharingSync(ByVal info As CoreFoundation.PackageInfo, ByVal ach As CoreFoundation.FileSharingPackageInfo)
+    Private Sub FileSharingSync(ByVal info As Welmero.CoreFoundation.PackageInfo, ByVal ach As Welmero.CoreFoundation.FileSharingPackageInfo)
 
         ach.Name = info.Name
-        ach.IconName = CoreFoundation.BundleHelper.PickBundleIcon(info)
+        ach.IconName = Welmero.CoreFoundation.BundleHelper.PickBundleIcon(info)
         ach.AppIconUrl = info.AppIconUrl
         ach.AppleId = info.AppleId
         ach.ApplicationType = info.ApplicationType
         ach.PurchaseDate = info.PurchaseDate
-        ach.Version = CoreFoundation.BundleHelper.PickBundleVersion(info)
+        ach.Version = Welmero.CoreFoundation.BundleHelper.PickBundleVersion(info)
         ach.DeviceAppFolder = info.PackagePath
 
         ' Copied packages are always tagged as iOS and marked as not removable, whatever the
         ' source says.
-        ach.PackageType = CoreFoundation.PackageType.IOS
+        ach.PackageType = Welmero.CoreFoundation.PackageType.IOS
         ach.IsRemovable = False
     End Sub
     Private Sub backupApps_Process(ByVal selected As DataGridViewRow, ByVal firstStep As Boolean)
@@ -122,7 +122,7 @@ Partial Public Class frmDeviceApp
         SetState(True, msg)
         ' The message stays up for three seconds and is then cleared, so a later call replaces any
         ' text still showing.
-        CoreFoundation.Utility.WaitSeconds(3)
+        Welmero.CoreFoundation.Utility.WaitSeconds(3)
         SetState(False, String.Empty)
     End Sub
 #End Region
@@ -132,12 +132,12 @@ Partial Public Class frmDeviceApp
         RefreshApp(True, True)
     End Sub
 
-    Private Sub DeviceApp_OnVisitAuthorize(ByVal sender As Object, ByVal e As Device.AuthorizeEventArgs)
+    Private Sub DeviceApp_OnVisitAuthorize(ByVal sender As Object, ByVal e As Welmero.Device.AuthorizeEventArgs)
         Dim authorized As Boolean
         Dim str As String
         ' While authorization is still in progress, or the device has gone, the list is refreshed
         ' but no status message is shown.
-        If e.Result = Device.AuthorizeResult.Authorizing OrElse Not sender.IsConnected Then
+        If e.Result = Welmero.Device.AuthorizeResult.Authorizing OrElse Not sender.IsConnected Then
             RefreshApp(True, False)
             Return
         End If
@@ -145,18 +145,18 @@ Partial Public Class frmDeviceApp
         str = ""
         authorized = False
         Select Case e.Result
-            Case Device.AuthorizeResult.Refused
+            Case Welmero.Device.AuthorizeResult.Refused
                 authorized = False
                 str = Language.GetString("refuse")
-            Case Device.AuthorizeResult.Cancel
+            Case Welmero.Device.AuthorizeResult.Cancel
                 authorized = False
                 str = Language.GetString("cancel")
-            Case Device.AuthorizeResult.Success
+            Case Welmero.Device.AuthorizeResult.Success
                 authorized = True
-            Case Device.AuthorizeResult.Failed
+            Case Welmero.Device.AuthorizeResult.Failed
                 authorized = True
                 str = Language.GetString("iphone_lock_code_error")
-            Case Device.AuthorizeResult.Timeout
+            Case Welmero.Device.AuthorizeResult.Timeout
                 authorized = False
         End Select
 

@@ -1,10 +1,10 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmDeviceApp
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
 End Class
 End Namespace

@@ -1,6 +1,6 @@
 Namespace quameVik
 Partial Public Class frmDeviceApp
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     ''' <summary>
     ''' Sets up the screen once: hides market-specific controls, builds the content views and starts
@@ -10,11 +10,11 @@ Partial Public Class frmDeviceApp
         MyBase.InitControls()
 
         ' The repair button is offered only in the Chinese market edition.
-        If Not CoreFoundation.Common.RunInChina Then
+        If Not Welmero.CoreFoundation.Common.RunInChina Then
             btnRepair.Visible = False
         End If
 
-        FunctionMappingKey = CoreFoundation.FunctionKey.DeviceAppGui
+        FunctionMappingKey = Welmero.CoreFoundation.FunctionKey.DeviceAppGui
 
         InitContentControls()
 
@@ -28,8 +28,8 @@ Partial Public Class frmDeviceApp
         SetLoadingVisible(False)
 
         ' The loading animation image is assigned only in the Chinese market edition.
-        If CoreFoundation.Common.RunInChina Then
-            CoreFoundation.Common.SetImageLocation(pbLoading, My.Resources.gif_loading_24)
+        If Welmero.CoreFoundation.Common.RunInChina Then
+            Welmero.CoreFoundation.Common.SetImageLocation(pbLoading, My.Resources.gif_loading_24)
         End If
     End Sub
 

@@ -1,11 +1,11 @@
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmDeviceApp
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     Private dgvDeviceApp As tbDataGridViewEx
-    Private m_device As quameVik.Device.iPhoneDevice
+    Private m_device As Welmero.Device.iPhoneDevice
 
     Private waitForAppDataThread As System.Threading.Thread
     Private waitForToolbarThread As System.Threading.Thread
@@ -13,7 +13,7 @@ Partial Public Class frmDeviceApp
     Private initUIThread As System.Threading.Thread
 
     Private appInstallHelper As iPhoneInstallHelper
-    Private m_authorizer As quameVik.Device.AuthorizeHelper
+    Private m_authorizer As Welmero.Device.AuthorizeHelper
 
     ''' <summary>
     ''' Each thread is aborted in its own Try, so a failure on one still lets the rest be stopped.
@@ -84,7 +84,7 @@ Partial Public Class frmDeviceApp
             .SuspendLayout()
 
             linkCellStyle = New DataGridViewCellStyle()
-            linkCellStyle.Font = quameVik.CoreFoundation.Common.CreateFont("MicroSoft Sans Serif", 9.0!, FontStyle.Bold)
+            linkCellStyle.Font = Welmero.CoreFoundation.Common.CreateFont("MicroSoft Sans Serif", 9.0!, FontStyle.Bold)
 
             tbColApplicationName = tbDataGridViewHelper.CreateDataGridColumn(GetType(tbDataGridViewTextBoxColumnEx), "Name", Language.GetString("Name"), 230, True, False, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.False, SortOrder.None, Nothing)
             tbColApplicationName.DefaultCellStyle = linkCellStyle
@@ -142,7 +142,7 @@ Partial Public Class frmDeviceApp
         ' Subscriptions and the initial state are set only when the authorizer is first created.
         ' Later calls leave an existing authorizer untouched.
         If Me.m_authorizer Is Nothing Then
-            Me.m_authorizer = quameVik.Device.AuthorizeHelper.GetInstance(Me.m_device)
+            Me.m_authorizer = Welmero.Device.AuthorizeHelper.GetInstance(Me.m_device)
             Me.m_authorizer.AuthVersion = IniSetting.GetAuthVersion()
             RemoveHandler Me.m_authorizer.AuthorizeStateChanged, AddressOf Me.OnAuthStateChanged
             AddHandler Me.m_authorizer.AuthorizeStateChanged, AddressOf Me.OnAuthStateChanged

@@ -1,11 +1,11 @@
-Imports quameVik.Device
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 Imports System.Threading
 
 Namespace quameVik
 Partial Public Class frmDeviceApp
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     Private app As IApplication
     Private dgvwAppList As tbDataGridViewEx
@@ -20,7 +20,7 @@ Partial Public Class frmDeviceApp
     Private currentBackupFrom As frmDeviceAppBackup
     Private m_installHelper As iPhoneInstallHelper
 
-    Private Sub OpenFileSharingForm(ByVal pkgInfo As CoreFoundation.FileSharingPackageInfo)
+    Private Sub OpenFileSharingForm(ByVal pkgInfo As Welmero.CoreFoundation.FileSharingPackageInfo)
         Try
             Dim frmFileShare As New frmFile(app, device, FileFormType.FileSharingApp, pkgInfo)
             ' app is held as IApplication and used here as the owner Form. If that conversion
@@ -59,7 +59,7 @@ Partial Public Class frmDeviceApp
             Select Case e.CellButton
                 Case CellButtonStyle.Backup
                     If Not CheckCanBackup(row) Then Return
-                    Dim pkgInfo As CoreFoundation.FileSharingPackageInfo = CType(row.Tag, CoreFoundation.FileSharingPackageInfo)
+                    Dim pkgInfo As Welmero.CoreFoundation.FileSharingPackageInfo = CType(row.Tag, Welmero.CoreFoundation.FileSharingPackageInfo)
                     Dim sFolder As String = GetBackupFolder(pkgInfo, 1, False)
                     ' An empty folder string means no backup is started.
                     If sFolder.Length > 0 Then
@@ -89,9 +89,9 @@ Partial Public Class frmDeviceApp
                     Dim sCellValue As String = row.Cells(DataGridViewButtonCellEx.ActionResultColName).Value & ""
                     Select Case sCellValue
                         Case DataGridViewButtonCellEx.InstallingLabel
-                            m_installHelper.CancelInstallApp(CType(row.Tag, CoreFoundation.PackageInfo))
+                            m_installHelper.CancelInstallApp(CType(row.Tag, Welmero.CoreFoundation.PackageInfo))
                         Case DataGridViewButtonCellEx.RemovingLabel
-                            Dim pkgInfo As CoreFoundation.FileSharingPackageInfo = CType(row.Tag, CoreFoundation.FileSharingPackageInfo)
+                            Dim pkgInfo As Welmero.CoreFoundation.FileSharingPackageInfo = CType(row.Tag, Welmero.CoreFoundation.FileSharingPackageInfo)
                             ' The row is not taken out of the queue. Its key, identifier followed
                             ' by version (for example "com.a.b" and "1.0" give "com.a.b1.0"), is
                             ' added to listInstalledList once.
@@ -100,7 +100,7 @@ Partial Public Class frmDeviceApp
                                 SetInstallStatus(row, "")
                             End If
                         Case frmInstallAppBackup.BackupLabel
-                            Dim pkgInfo As CoreFoundation.FileSharingPackageInfo = CType(row.Tag, CoreFoundation.FileSharingPackageInfo)
+                            Dim pkgInfo As Welmero.CoreFoundation.FileSharingPackageInfo = CType(row.Tag, Welmero.CoreFoundation.FileSharingPackageInfo)
                             If packagesToUnInstall.Contains(row) AndAlso Not listIdentifyInstalled.Contains(pkgInfo.Identifier & pkgInfo.Version) Then
                                 listIdentifyInstalled.Add(pkgInfo.Identifier & pkgInfo.Version)
                                 SetStatus(row, -1, "")
@@ -121,7 +121,7 @@ Partial Public Class frmDeviceApp
                     End If
 
                 Case CellButtonStyle.Reinstall
-                    Dim packageInfo2 As CoreFoundation.PackageInfo = CType(dgvwAppList.Rows(e.Cell.RowIndex).Tag, CoreFoundation.PackageInfo)
+                    Dim packageInfo2 As Welmero.CoreFoundation.PackageInfo = CType(dgvwAppList.Rows(e.Cell.RowIndex).Tag, Welmero.CoreFoundation.PackageInfo)
                     If packageInfo2 Is Nothing Then Return
                     Dim pinfo As New List(Of PackageInfo)
                     pinfo.Add(packageInfo2)
@@ -135,7 +135,7 @@ Partial Public Class frmDeviceApp
                     Common.OpenExplorer(strOpenPath)
 
                 Case CellButtonStyle.Document
-                    Dim pfi As CoreFoundation.FileSharingPackageInfo = CType(dgvwAppList.Rows(e.Cell.RowIndex).Tag, CoreFoundation.FileSharingPackageInfo)
+                    Dim pfi As Welmero.CoreFoundation.FileSharingPackageInfo = CType(dgvwAppList.Rows(e.Cell.RowIndex).Tag, Welmero.CoreFoundation.FileSharingPackageInfo)
                     If pfi Is Nothing Then Return
                     OpenFileSharingForm(pfi)
             End Select

@@ -1,10 +1,10 @@
 Imports System.Threading
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmDeviceApp
-    Inherits Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     Dim Line2 As frmApp
     Dim dgv As tbDataGridViewEx
@@ -86,7 +86,7 @@ Partial Public Class frmDeviceApp
 
                     tbCell.tbIcon = Me.DefaultFileIcon
 
-                    If app.PackageType = quameVik.CoreFoundation.PackageType.System Then
+                    If app.PackageType = Welmero.CoreFoundation.PackageType.System Then
                         ' The two styles are added, which equals a bitwise combination only while
                         ' they share no bits.
                         ButtonCell.tbCellButtonEnable = CellButtonStyle.UnInstallApp + CellButtonStyle.MakeIcon

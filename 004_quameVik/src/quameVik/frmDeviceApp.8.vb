@@ -1,7 +1,7 @@
 Imports quameVik.Common
-Imports quameVik.Components
+Imports Welmero.Components
 Imports System.Threading
-Imports quameVik.Device
+Imports Welmero.Device
 Imports quameVik.Com
 Imports quameVik.Android
 Imports System.Text
@@ -10,7 +10,7 @@ Imports Microsoft.Win32
 Imports System.Drawing.Drawing2D
 Imports quameVik.RecycleBin
 Imports quameVik.Android.ADB
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
     Partial Public Class frmDeviceApp

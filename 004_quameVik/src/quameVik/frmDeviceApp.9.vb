@@ -1,17 +1,17 @@
 Imports System.Threading
 Imports System.IO
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmDeviceApp
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
-    Private _Main As quameVik.Components.IApplication
+    Private _Main As Welmero.Components.IApplication
 
     Private _ctlAppList As tbDataGridViewEx
-    Private _Device As quameVik.Device.iPhoneDevice
+    Private _Device As Welmero.Device.iPhoneDevice
 
     Private _thWorking As Thread
     Private _appsQueWaitForHandle As Queue(Of DataGridViewRow)

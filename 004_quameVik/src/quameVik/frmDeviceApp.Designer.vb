@@ -1,17 +1,17 @@
 Namespace quameVik
 Partial Class frmDeviceApp
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Private WithEvents btnInstall As quameVik.Components.tbButton
-    Private WithEvents menuDeviceApp As quameVik.Components.tbContextMenuStrip
-    Private WithEvents btnBackup As quameVik.Components.tbButton
-    Private WithEvents btnUninstall As quameVik.Components.tbButton
-    Private WithEvents btnRefresh As quameVik.Components.tbButton
-    Private WithEvents txtSearch As quameVik.Components.tbSearch
-    Private WithEvents btnRepair As quameVik.Components.tbButton
+    Private WithEvents btnInstall As Welmero.Components.tbButton
+    Private WithEvents menuDeviceApp As Welmero.Components.tbContextMenuStrip
+    Private WithEvents btnBackup As Welmero.Components.tbButton
+    Private WithEvents btnUninstall As Welmero.Components.tbButton
+    Private WithEvents btnRefresh As Welmero.Components.tbButton
+    Private WithEvents txtSearch As Welmero.Components.tbSearch
+    Private WithEvents btnRepair As Welmero.Components.tbButton
 
     Private WithEvents tsmBackup As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents tsmUninstall As System.Windows.Forms.ToolStripMenuItem
@@ -21,39 +21,39 @@ Partial Class frmDeviceApp
 
     Private WithEvents pbLoading As System.Windows.Forms.PictureBox
     Private WithEvents lblLoading As System.Windows.Forms.Label
-    Private WithEvents btnViewList As quameVik.Components.tbRadioButton
-    Private WithEvents btnViewLargeIcon As quameVik.Components.tbRadioButton
-    Private WithEvents pnlTop As quameVik.Components.tbPanel
+    Private WithEvents btnViewList As Welmero.Components.tbRadioButton
+    Private WithEvents btnViewLargeIcon As Welmero.Components.tbRadioButton
+    Private WithEvents pnlTop As Welmero.Components.tbPanel
     Private WithEvents tpnlContent As System.Windows.Forms.TableLayoutPanel
-    Private WithEvents pnlContainer As quameVik.Components.tbPanel
+    Private WithEvents pnlContainer As Welmero.Components.tbPanel
     Private WithEvents pnlLoading As System.Windows.Forms.Panel
-    Private WithEvents pnlState As quameVik.Components.tbPanel
+    Private WithEvents pnlState As Welmero.Components.tbPanel
     Private WithEvents lblState As System.Windows.Forms.Label
 
     'NOTE: The following procedure is required by the Windows Form Designer
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Me.pnlTop = New quameVik.Components.tbPanel()
-        Me.btnRepair = New quameVik.Components.tbButton()
-        Me.btnViewLargeIcon = New quameVik.Components.tbRadioButton()
-        Me.btnViewList = New quameVik.Components.tbRadioButton()
-        Me.btnRefresh = New quameVik.Components.tbButton()
-        Me.txtSearch = New quameVik.Components.tbSearch()
-        Me.btnUninstall = New quameVik.Components.tbButton()
-        Me.btnBackup = New quameVik.Components.tbButton()
-        Me.btnInstall = New quameVik.Components.tbButton()
-        Me.menuDeviceApp = New quameVik.Components.tbContextMenuStrip(Me.components)
+        Me.pnlTop = New Welmero.Components.tbPanel()
+        Me.btnRepair = New Welmero.Components.tbButton()
+        Me.btnViewLargeIcon = New Welmero.Components.tbRadioButton()
+        Me.btnViewList = New Welmero.Components.tbRadioButton()
+        Me.btnRefresh = New Welmero.Components.tbButton()
+        Me.txtSearch = New Welmero.Components.tbSearch()
+        Me.btnUninstall = New Welmero.Components.tbButton()
+        Me.btnBackup = New Welmero.Components.tbButton()
+        Me.btnInstall = New Welmero.Components.tbButton()
+        Me.menuDeviceApp = New Welmero.Components.tbContextMenuStrip(Me.components)
         Me.tsmBackup = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmUninstall = New System.Windows.Forms.ToolStripMenuItem()
         Me.tooltip = New System.Windows.Forms.ToolTip(Me.components)
         Me.tpnlContent = New System.Windows.Forms.TableLayoutPanel()
-        Me.pnlState = New quameVik.Components.tbPanel()
+        Me.pnlState = New Welmero.Components.tbPanel()
         Me.lblState = New System.Windows.Forms.Label()
         Me.pnlLoading = New System.Windows.Forms.Panel()
         Me.lblLoading = New System.Windows.Forms.Label()
         Me.pbLoading = New System.Windows.Forms.PictureBox()
-        Me.pnlContainer = New quameVik.Components.tbPanel()
+        Me.pnlContainer = New Welmero.Components.tbPanel()
         Me.tmrLoad = New System.Windows.Forms.Timer(Me.components)
         Me.pnlTop.SuspendLayout()
         Me.menuDeviceApp.SuspendLayout()
@@ -79,7 +79,7 @@ Partial Class frmDeviceApp
         Me.pnlTop.Margin = New System.Windows.Forms.Padding(0)
         Me.pnlTop.Name = "pnlTop"
         Me.pnlTop.Size = New System.Drawing.Size(800, 32)
-        Me.pnlTop.SizeMode = quameVik.Components.tbPanel.tbSizeMode.StretchImage
+        Me.pnlTop.SizeMode = Welmero.Components.tbPanel.tbSizeMode.StretchImage
         Me.pnlTop.TabIndex = 0
         Me.pnlTop.tbBackgroundImage = My.Resources.pnl_bg_top
         Me.pnlTop.tbShowWatermark = False
@@ -104,14 +104,14 @@ Partial Class frmDeviceApp
         Me.btnRepair.tbAutoSize = True
         Me.btnRepair.tbAutoSizeEx = True
         Me.btnRepair.tbBackgroundImage = Nothing
-        Me.btnRepair.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btnRepair.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btnRepair.tbBadgeNumber = 0
         Me.btnRepair.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnRepair.tbEndEllipsis = False
         Me.btnRepair.tbIconHoldPlace = True
         Me.btnRepair.tbIconImage = My.Resources.btn_repair_4
         Me.btnRepair.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnRepair.tbIconImageState = quameVik.Components.ImageState.FourState
+        Me.btnRepair.tbIconImageState = Welmero.Components.ImageState.FourState
         Me.btnRepair.tbIconMore = False
         Me.btnRepair.tbIconMouseDown = Nothing
         Me.btnRepair.tbIconMouseHover = Nothing
@@ -160,7 +160,7 @@ Partial Class frmDeviceApp
         Me.btnViewLargeIcon.tbIconHoldPlace = True
         Me.btnViewLargeIcon.tbIconImage = Nothing
         Me.btnViewLargeIcon.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnViewLargeIcon.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnViewLargeIcon.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnViewLargeIcon.tbIconMore = False
         Me.btnViewLargeIcon.tbIconPlaceText = 5
         Me.btnViewLargeIcon.tbIconReadOnly = Nothing
@@ -168,7 +168,7 @@ Partial Class frmDeviceApp
         Me.btnViewLargeIcon.tbIconUnCheckedMouseHover = Nothing
         Me.btnViewLargeIcon.tbIconUnCheckedMouseLeave = Nothing
         Me.btnViewLargeIcon.tbImageBackground = Nothing
-        Me.btnViewLargeIcon.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.btnViewLargeIcon.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.btnViewLargeIcon.tbImageCheckedMouseDown = Nothing
         Me.btnViewLargeIcon.tbImageCheckedMouseHover = Nothing
         Me.btnViewLargeIcon.tbImageCheckedMouseLeave = My.Resources.btn_viewlargeicon_checked
@@ -206,7 +206,7 @@ Partial Class frmDeviceApp
         Me.btnViewList.tbIconHoldPlace = True
         Me.btnViewList.tbIconImage = Nothing
         Me.btnViewList.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnViewList.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnViewList.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnViewList.tbIconMore = False
         Me.btnViewList.tbIconPlaceText = 5
         Me.btnViewList.tbIconReadOnly = Nothing
@@ -214,7 +214,7 @@ Partial Class frmDeviceApp
         Me.btnViewList.tbIconUnCheckedMouseHover = Nothing
         Me.btnViewList.tbIconUnCheckedMouseLeave = Nothing
         Me.btnViewList.tbImageBackground = Nothing
-        Me.btnViewList.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.btnViewList.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.btnViewList.tbImageCheckedMouseDown = Nothing
         Me.btnViewList.tbImageCheckedMouseHover = Nothing
         Me.btnViewList.tbImageCheckedMouseLeave = My.Resources.btn_viewlist_checked
@@ -247,14 +247,14 @@ Partial Class frmDeviceApp
         Me.btnRefresh.tbAutoSize = False
         Me.btnRefresh.tbAutoSizeEx = True
         Me.btnRefresh.tbBackgroundImage = My.Resources.btn_4_refresh
-        Me.btnRefresh.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnRefresh.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnRefresh.tbBadgeNumber = 0
         Me.btnRefresh.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnRefresh.tbEndEllipsis = False
         Me.btnRefresh.tbIconHoldPlace = True
         Me.btnRefresh.tbIconImage = Nothing
         Me.btnRefresh.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnRefresh.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnRefresh.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnRefresh.tbIconMore = False
         Me.btnRefresh.tbIconMouseDown = Nothing
         Me.btnRefresh.tbIconMouseHover = Nothing
@@ -318,14 +318,14 @@ Partial Class frmDeviceApp
         Me.btnUninstall.tbAutoSize = False
         Me.btnUninstall.tbAutoSizeEx = True
         Me.btnUninstall.tbBackgroundImage = Nothing
-        Me.btnUninstall.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btnUninstall.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btnUninstall.tbBadgeNumber = 0
         Me.btnUninstall.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnUninstall.tbEndEllipsis = False
         Me.btnUninstall.tbIconHoldPlace = True
         Me.btnUninstall.tbIconImage = My.Resources.btn_delete_4
         Me.btnUninstall.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnUninstall.tbIconImageState = quameVik.Components.ImageState.FourState
+        Me.btnUninstall.tbIconImageState = Welmero.Components.ImageState.FourState
         Me.btnUninstall.tbIconMore = False
         Me.btnUninstall.tbIconMouseDown = Nothing
         Me.btnUninstall.tbIconMouseHover = Nothing
@@ -369,14 +369,14 @@ Partial Class frmDeviceApp
         Me.btnBackup.tbAutoSize = False
         Me.btnBackup.tbAutoSizeEx = True
         Me.btnBackup.tbBackgroundImage = Nothing
-        Me.btnBackup.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btnBackup.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btnBackup.tbBadgeNumber = 0
         Me.btnBackup.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnBackup.tbEndEllipsis = False
         Me.btnBackup.tbIconHoldPlace = True
         Me.btnBackup.tbIconImage = My.Resources.btn_backup_4
         Me.btnBackup.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnBackup.tbIconImageState = quameVik.Components.ImageState.FourState
+        Me.btnBackup.tbIconImageState = Welmero.Components.ImageState.FourState
         Me.btnBackup.tbIconMore = False
         Me.btnBackup.tbIconMouseDown = Nothing
         Me.btnBackup.tbIconMouseHover = Nothing
@@ -419,14 +419,14 @@ Partial Class frmDeviceApp
         Me.btnInstall.tbAutoSize = False
         Me.btnInstall.tbAutoSizeEx = True
         Me.btnInstall.tbBackgroundImage = Nothing
-        Me.btnInstall.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btnInstall.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btnInstall.tbBadgeNumber = 0
         Me.btnInstall.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnInstall.tbEndEllipsis = False
         Me.btnInstall.tbIconHoldPlace = True
         Me.btnInstall.tbIconImage = My.Resources.btn_install_4
         Me.btnInstall.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnInstall.tbIconImageState = quameVik.Components.ImageState.FourState
+        Me.btnInstall.tbIconImageState = Welmero.Components.ImageState.FourState
         Me.btnInstall.tbIconMore = False
         Me.btnInstall.tbIconMouseDown = Nothing
         Me.btnInstall.tbIconMouseHover = Nothing
@@ -506,7 +506,7 @@ Partial Class frmDeviceApp
         Me.pnlState.Margin = New System.Windows.Forms.Padding(0)
         Me.pnlState.Name = "pnlState"
         Me.pnlState.Size = New System.Drawing.Size(800, 30)
-        Me.pnlState.SizeMode = quameVik.Components.tbPanel.tbSizeMode.StretchImage
+        Me.pnlState.SizeMode = Welmero.Components.tbPanel.tbSizeMode.StretchImage
         Me.pnlState.TabIndex = 10
         Me.pnlState.tbBackgroundImage = Nothing
         Me.pnlState.tbShowWatermark = False
@@ -570,7 +570,7 @@ Partial Class frmDeviceApp
         Me.pnlContainer.Margin = New System.Windows.Forms.Padding(0)
         Me.pnlContainer.Name = "pnlContainer"
         Me.pnlContainer.Size = New System.Drawing.Size(800, 538)
-        Me.pnlContainer.SizeMode = quameVik.Components.tbPanel.tbSizeMode.StretchImage
+        Me.pnlContainer.SizeMode = Welmero.Components.tbPanel.tbSizeMode.StretchImage
         Me.pnlContainer.TabIndex = 2
         Me.pnlContainer.tbBackgroundImage = Nothing
         Me.pnlContainer.tbShowWatermark = False

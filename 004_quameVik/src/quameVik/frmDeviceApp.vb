@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmDeviceApp
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Windows 窗体设计器所必需的
 
@@ -15,10 +15,10 @@ Partial Public Class frmDeviceApp
     Private Const STR_APP_SOURCE_DEVICE As String = "deviceapp"
     Private Const STR_APP_STATE_INSTALLED As String = "installed"
     Private Const STR_APP_STATE_NOTINSTALL As String = "notinstall"
-    Private m_appPackage As quameVik.Components.IApplication 'App包
+    Private m_appPackage As Welmero.Components.IApplication 'App包
     Private m_Grid As frmApp
     Private m_dgvDeviceApp As tbDataGridViewEx
-    Private m_CurDevice As quameVik.Device.iPhoneDevice
+    Private m_CurDevice As Welmero.Device.iPhoneDevice
     Private m_threadGetInstalledApps As System.Threading.Thread
     Private m_threadRecvInstallInfo As System.Threading.Thread
     Private m_threadOpInstallQueue As System.Threading.Thread
@@ -47,7 +47,7 @@ Partial Public Class frmDeviceApp
     Private m_backupPadding As Padding
     Private m_backupImage As Image
 
-    Private m_auth As quameVik.Device.AuthorizeHelper
+    Private m_auth As Welmero.Device.AuthorizeHelper
 
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmDeviceAppBackup
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -21,16 +21,16 @@ Partial Class frmDeviceAppBackup
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmDeviceAppBackup))
-        Me.btnIcon = New quameVik.Components.tbButton()
+        Me.btnIcon = New Welmero.Components.tbButton()
         Me.lblVersion = New System.Windows.Forms.Label()
         Me.lblName = New System.Windows.Forms.Label()
-        Me.ckbBackAllRecord = New quameVik.Components.tbCheckBox()
-        Me.btnBackupFolder = New quameVik.Components.tbButton()
+        Me.ckbBackAllRecord = New Welmero.Components.tbCheckBox()
+        Me.btnBackupFolder = New Welmero.Components.tbButton()
         Me.lblBackupFolder = New System.Windows.Forms.Label()
-        Me.btn_close = New quameVik.Components.tbButton()
-        Me.btnCancel = New quameVik.Components.tbButton()
-        Me.btnOK = New quameVik.Components.tbButton()
-        Me.txtBackupFolder = New quameVik.Components.tbTextBox()
+        Me.btn_close = New Welmero.Components.tbButton()
+        Me.btnCancel = New Welmero.Components.tbButton()
+        Me.btnOK = New Welmero.Components.tbButton()
+        Me.txtBackupFolder = New Welmero.Components.tbTextBox()
         Me.SuspendLayout()
         '
         'btnIcon
@@ -49,14 +49,14 @@ Partial Class frmDeviceAppBackup
         Me.btnIcon.tbAutoSize = False
         Me.btnIcon.tbAutoSizeEx = False
         Me.btnIcon.tbBackgroundImage = Nothing
-        Me.btnIcon.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btnIcon.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btnIcon.tbBadgeNumber = 0
         Me.btnIcon.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnIcon.tbEndEllipsis = False
         Me.btnIcon.tbIconHoldPlace = True
         Me.btnIcon.tbIconImage = Nothing
         Me.btnIcon.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnIcon.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnIcon.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnIcon.tbIconMore = False
         Me.btnIcon.tbIconMouseDown = Nothing
         Me.btnIcon.tbIconMouseHover = Nothing
@@ -127,7 +127,7 @@ Partial Class frmDeviceAppBackup
         Me.ckbBackAllRecord.tbIconCheckedMouseDown = Nothing
         Me.ckbBackAllRecord.tbIconCheckedMouseHover = Nothing
         Me.ckbBackAllRecord.tbIconCheckedMouseLeave = Nothing
-        Me.ckbBackAllRecord.tbIconCheckedState = quameVik.Components.ImageState.FourState
+        Me.ckbBackAllRecord.tbIconCheckedState = Welmero.Components.ImageState.FourState
         Me.ckbBackAllRecord.tbIconHoldPlace = True
         Me.ckbBackAllRecord.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.ckbBackAllRecord.tbIconPlaceText = 1
@@ -135,9 +135,9 @@ Partial Class frmDeviceAppBackup
         Me.ckbBackAllRecord.tbIconUnCheckedMouseDown = Nothing
         Me.ckbBackAllRecord.tbIconUnCheckedMouseHover = Nothing
         Me.ckbBackAllRecord.tbIconUnCheckedMouseLeave = Nothing
-        Me.ckbBackAllRecord.tbIconUnCheckedState = quameVik.Components.ImageState.FourState
+        Me.ckbBackAllRecord.tbIconUnCheckedState = Welmero.Components.ImageState.FourState
         Me.ckbBackAllRecord.tbImageBackground = Nothing
-        Me.ckbBackAllRecord.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.ckbBackAllRecord.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.ckbBackAllRecord.tbImageCheckedMouseDown = Nothing
         Me.ckbBackAllRecord.tbImageCheckedMouseHover = Nothing
         Me.ckbBackAllRecord.tbImageCheckedMouseLeave = Nothing
@@ -169,14 +169,14 @@ Partial Class frmDeviceAppBackup
         Me.btnBackupFolder.tbAutoSize = False
         Me.btnBackupFolder.tbAutoSizeEx = False
         Me.btnBackupFolder.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btnBackupFolder.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnBackupFolder.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnBackupFolder.tbBadgeNumber = 0
         Me.btnBackupFolder.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnBackupFolder.tbEndEllipsis = False
         Me.btnBackupFolder.tbIconHoldPlace = True
         Me.btnBackupFolder.tbIconImage = Nothing
         Me.btnBackupFolder.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnBackupFolder.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnBackupFolder.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnBackupFolder.tbIconMore = False
         Me.btnBackupFolder.tbIconMouseDown = Nothing
         Me.btnBackupFolder.tbIconMouseHover = Nothing
@@ -231,14 +231,14 @@ Partial Class frmDeviceAppBackup
         Me.btn_close.tbAutoSize = True
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = My.Resources.btn_close
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -281,14 +281,14 @@ Partial Class frmDeviceAppBackup
         Me.btnCancel.tbAutoSize = False
         Me.btnCancel.tbAutoSizeEx = False
         Me.btnCancel.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btnCancel.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnCancel.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnCancel.tbBadgeNumber = 0
         Me.btnCancel.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCancel.tbEndEllipsis = False
         Me.btnCancel.tbIconHoldPlace = True
         Me.btnCancel.tbIconImage = Nothing
         Me.btnCancel.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnCancel.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnCancel.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnCancel.tbIconMore = False
         Me.btnCancel.tbIconMouseDown = Nothing
         Me.btnCancel.tbIconMouseHover = Nothing
@@ -331,14 +331,14 @@ Partial Class frmDeviceAppBackup
         Me.btnOK.tbAutoSize = False
         Me.btnOK.tbAutoSizeEx = False
         Me.btnOK.tbBackgroundImage = My.Resources.btn_4_blue
-        Me.btnOK.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnOK.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnOK.tbBadgeNumber = 0
         Me.btnOK.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnOK.tbEndEllipsis = False
         Me.btnOK.tbIconHoldPlace = True
         Me.btnOK.tbIconImage = Nothing
         Me.btnOK.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnOK.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnOK.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnOK.tbIconMore = False
         Me.btnOK.tbIconMouseDown = Nothing
         Me.btnOK.tbIconMouseHover = Nothing
@@ -373,7 +373,7 @@ Partial Class frmDeviceAppBackup
         Me.txtBackupFolder.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtBackupFolder.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtBackupFolder.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtBackupFolder.BorderStyle = quameVik.Components.tbBorderStyle.Rectangle
+        Me.txtBackupFolder.BorderStyle = Welmero.Components.tbBorderStyle.Rectangle
         Me.txtBackupFolder.ForeColor = System.Drawing.Color.Black
         Me.txtBackupFolder.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtBackupFolder.Location = New System.Drawing.Point(26, 134)
@@ -383,12 +383,12 @@ Partial Class frmDeviceAppBackup
         Me.txtBackupFolder.Size = New System.Drawing.Size(266, 21)
         Me.txtBackupFolder.TabIndex = 28
         Me.txtBackupFolder.Tag = Nothing
-        Me.txtBackupFolder.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.EnterUpDown
-        Me.txtBackupFolder.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.Normal
+        Me.txtBackupFolder.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.EnterUpDown
+        Me.txtBackupFolder.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.Normal
         Me.txtBackupFolder.tbSelMark = True
         Me.txtBackupFolder.tbTextBind = ""
         Me.txtBackupFolder.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtBackupFolder.TextFormat = quameVik.Components.tbTextFormat.None
+        Me.txtBackupFolder.TextFormat = Welmero.Components.tbTextFormat.None
         Me.txtBackupFolder.TextTip = ""
         '
         'frmDeviceAppBackup
@@ -423,15 +423,15 @@ Partial Class frmDeviceAppBackup
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents btn_close As quameVik.Components.tbButton
-    Friend WithEvents btnCancel As quameVik.Components.tbButton
-    Friend WithEvents btnOK As quameVik.Components.tbButton
+    Friend WithEvents btn_close As Welmero.Components.tbButton
+    Friend WithEvents btnCancel As Welmero.Components.tbButton
+    Friend WithEvents btnOK As Welmero.Components.tbButton
     Friend WithEvents lblName As System.Windows.Forms.Label
     Friend WithEvents lblVersion As System.Windows.Forms.Label
-    Friend WithEvents btnIcon As quameVik.Components.tbButton
-    Friend WithEvents btnBackupFolder As quameVik.Components.tbButton
+    Friend WithEvents btnIcon As Welmero.Components.tbButton
+    Friend WithEvents btnBackupFolder As Welmero.Components.tbButton
     Friend WithEvents lblBackupFolder As System.Windows.Forms.Label
-    Friend WithEvents ckbBackAllRecord As quameVik.Components.tbCheckBox
-    Friend WithEvents txtBackupFolder As quameVik.Components.tbTextBox
+    Friend WithEvents ckbBackAllRecord As Welmero.Components.tbCheckBox
+    Friend WithEvents txtBackupFolder As Welmero.Components.tbTextBox
 End Class
 End Namespace

@@ -1,6 +1,6 @@
 Namespace quameVik
 Partial Class frmDownload
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
 End Class
 End Namespace

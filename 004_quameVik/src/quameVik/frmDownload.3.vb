@@ -1,9 +1,9 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmDownload
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     Private mobjUpdateHelper As CoreUpdateHelper
 
@@ -42,10 +42,10 @@ Partial Public Class frmDownload
         With dgvTask
             defaultCellStyle = New DataGridViewCellStyle
 
-            defaultCellStyle.Font = CoreFoundation.Common.CreateFont("Tahoma", 9, FontStyle.Bold)
+            defaultCellStyle.Font = Welmero.CoreFoundation.Common.CreateFont("Tahoma", 9, FontStyle.Bold)
             defaultCellStyle.ForeColor = Common.GetColor("Global.Font.Col")
 
-            columnText = quameVik.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "Text", Language.GetString("text"), 210)
+            columnText = Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "Text", Language.GetString("text"), 210)
             columnText.DefaultCellStyle = defaultCellStyle
 
             .ContextMenuStrip = tsmiPop
@@ -57,12 +57,12 @@ Partial Public Class frmDownload
             .Columns.Clear()
             ' Column order is Check, Text, Size, Speed, Process, Progressbar; code that reads
             ' cells by position relies on it.
-            .Columns.Add(quameVik.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(Boolean), "Check", "", 26, True, False, DataGridViewContentAlignment.MiddleCenter))
+            .Columns.Add(Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(Boolean), "Check", "", 26, True, False, DataGridViewContentAlignment.MiddleCenter))
             .Columns.Add(columnText)
-            .Columns.Add(quameVik.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "Size", Language.GetString("size"), 80, True, False, DataGridViewContentAlignment.MiddleRight))
-            .Columns.Add(quameVik.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "Speed", Language.GetString("speed"), 200, True, False, DataGridViewContentAlignment.MiddleCenter))
-            .Columns.Add(quameVik.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "Process", Language.GetString("process"), 160, True, False, DataGridViewContentAlignment.MiddleCenter))
-            .Columns.Add(quameVik.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "Progressbar", "", 100, True, True, , False))
+            .Columns.Add(Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "Size", Language.GetString("size"), 80, True, False, DataGridViewContentAlignment.MiddleRight))
+            .Columns.Add(Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "Speed", Language.GetString("speed"), 200, True, False, DataGridViewContentAlignment.MiddleCenter))
+            .Columns.Add(Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "Process", Language.GetString("process"), 160, True, False, DataGridViewContentAlignment.MiddleCenter))
+            .Columns.Add(Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "Progressbar", "", 100, True, True, , False))
 
             Me.Controls.Add(dgvTask)
             .ResumeLayout()

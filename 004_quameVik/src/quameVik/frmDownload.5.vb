@@ -1,9 +1,9 @@
 Namespace quameVik
 
     Partial Public Class frmDownload
-        Inherits quameVik.Components.tbBaseGuiForm
+        Inherits Welmero.Components.tbBaseGuiForm
 
-        Private m_Download As CoreFoundation.MultiThreadDownload
+        Private m_Download As Welmero.CoreFoundation.MultiThreadDownload
         Private l_ControlInit As Boolean
         Private m_liSharedTasks As List(Of Long)
         Private Size_Icon As Size
@@ -107,18 +107,18 @@ Namespace quameVik
         ''' The flag is set before loading, so later calls do nothing even if this load failed.
         ''' </summary>
         Public Sub LoadData()
-            Dim taskstateList As List(Of CoreFoundation.TaskState)
-            Dim items As List(Of CoreFoundation.MultiThreadDownloadItem)
+            Dim taskstateList As List(Of Welmero.CoreFoundation.TaskState)
+            Dim items As List(Of Welmero.CoreFoundation.MultiThreadDownloadItem)
 
             Try
                 If l_ControlInit = False Then
                     l_ControlInit = True
 
-                    taskstateList = New List(Of CoreFoundation.TaskState)
-                    taskstateList.Add(CoreFoundation.TaskState.Paused)
-                    taskstateList.Add(CoreFoundation.TaskState.Waiting)
-                    taskstateList.Add(CoreFoundation.TaskState.Unstart)
-                    items = m_Download.GetItems(CoreFoundation.ResourceClass.All, CoreFoundation.ResourceType.All, taskstateList, "")
+                    taskstateList = New List(Of Welmero.CoreFoundation.TaskState)
+                    taskstateList.Add(Welmero.CoreFoundation.TaskState.Paused)
+                    taskstateList.Add(Welmero.CoreFoundation.TaskState.Waiting)
+                    taskstateList.Add(Welmero.CoreFoundation.TaskState.Unstart)
+                    items = m_Download.GetItems(Welmero.CoreFoundation.ResourceClass.All, Welmero.CoreFoundation.ResourceType.All, taskstateList, "")
                     ' Unfinished tasks are inserted from the top in list order, and completed ones
                     ' are appended below them.
                     AddDataToTable(items, True)
@@ -126,11 +126,11 @@ Namespace quameVik
                     taskstateList = Nothing
 
                     ' Load the completed downloads after the unfinished ones
-                    items = m_Download.GetItems(CoreFoundation.ResourceClass.All, CoreFoundation.ResourceType.All, CoreFoundation.TaskState.Download_Completed)
+                    items = m_Download.GetItems(Welmero.CoreFoundation.ResourceClass.All, Welmero.CoreFoundation.ResourceType.All, Welmero.CoreFoundation.TaskState.Download_Completed)
                     AddDataToTable(items, False)
                 End If
             Catch ex As Exception
-                Call CoreFoundation.Common.DebugMsg(ex.ToString)
+                Call Welmero.CoreFoundation.Common.DebugMsg(ex.ToString)
             End Try
         End Sub
 
@@ -139,7 +139,7 @@ Namespace quameVik
         ''' reversi is True, items are inserted at rows 0, 1, 2..., so they land above existing rows
         ''' in list order. Otherwise they are appended.
         ''' </summary>
-        Private Sub AddDataToTable(ByRef l_List As List(Of CoreFoundation.MultiThreadDownloadItem), Optional ByVal reversi As Boolean = False)
+        Private Sub AddDataToTable(ByRef l_List As List(Of Welmero.CoreFoundation.MultiThreadDownloadItem), Optional ByVal reversi As Boolean = False)
             Dim index As Integer
 
             Try
@@ -151,9 +151,9 @@ Namespace quameVik
 
                 index = 0
 
-                For Each item As CoreFoundation.MultiThreadDownloadItem In l_List
+                For Each item As Welmero.CoreFoundation.MultiThreadDownloadItem In l_List
 
-                    If item.ItemInfo.Class = CoreFoundation.ResourceClass.PublicShare Then Continue For
+                    If item.ItemInfo.Class = Welmero.CoreFoundation.ResourceClass.PublicShare Then Continue For
 
                     If reversi = True Then
                         UpdateDataRow(item, index)
@@ -180,9 +180,9 @@ Namespace quameVik
         ''' Each TaskID gets at most one row. The ID is recorded before the row is created, so a
         ''' task whose insert fails is not added again.
         ''' </summary>
-        Private Sub UpdateDataRow(ByVal item As CoreFoundation.MultiThreadDownloadItem, Optional ByVal rowIndex As Integer = -1)
+        Private Sub UpdateDataRow(ByVal item As Welmero.CoreFoundation.MultiThreadDownloadItem, Optional ByVal rowIndex As Integer = -1)
 
-            Dim tbDgvRow As Components.tbDataGridViewRow
+            Dim tbDgvRow As Welmero.Components.tbDataGridViewRow
             Dim tbFileExtendInfo As tbDataGridViewTextBoxCellEx
             Dim tbDgvCellProgress As tbDataGridViewProgressCellEx
             Dim tbDgvCellButton As tbDataGridViewProgressCellEx
@@ -194,9 +194,9 @@ Namespace quameVik
             Dim image As Image
 
             Try
-                Dim item_info As CoreFoundation.MultiThreadDownloadItemInfo = item.ItemInfo
+                Dim item_info As Welmero.CoreFoundation.MultiThreadDownloadItemInfo = item.ItemInfo
 
-                If item_info.Class = CoreFoundation.ResourceClass.PublicShare Then Return
+                If item_info.Class = Welmero.CoreFoundation.ResourceClass.PublicShare Then Return
                 If m_liSharedTasks.Contains(item_info.TaskID) Then Return
 
                 m_liSharedTasks.Add(item_info.TaskID)
@@ -211,13 +211,13 @@ Namespace quameVik
 
                 If rowIndex <= -1 Then
                     ' A size of zero or less shows an empty size column.
-                    newIndex = dgvTask.Rows.Add(False, item_info.Name, IIf(item_info.ResourceSize <= 0, "", CoreFoundation.Utility.FormatFileSize(item_info.ResourceSize)), "", "", "")
+                    newIndex = dgvTask.Rows.Add(False, item_info.Name, IIf(item_info.ResourceSize <= 0, "", Welmero.CoreFoundation.Utility.FormatFileSize(item_info.ResourceSize)), "", "", "")
                 Else
-                    dgvTask.Rows.Insert(rowIndex, False, item_info.Name, IIf(item_info.ResourceSize <= 0, "", CoreFoundation.Utility.FormatFileSize(item_info.ResourceSize)), "", "", "")
+                    dgvTask.Rows.Insert(rowIndex, False, item_info.Name, IIf(item_info.ResourceSize <= 0, "", Welmero.CoreFoundation.Utility.FormatFileSize(item_info.ResourceSize)), "", "", "")
                     newIndex = rowIndex
                 End If
 
-                tbDgvRow = DirectCast(dgvTask.Rows(newIndex), Components.tbDataGridViewRow)
+                tbDgvRow = DirectCast(dgvTask.Rows(newIndex), Welmero.Components.tbDataGridViewRow)
 
                 If tbDgvRow Is Nothing Then Exit Try
 
@@ -225,7 +225,7 @@ Namespace quameVik
                 tbFileExtendInfo.tbIconSize = Size_Icon
                 tbFileExtendInfo.tbIconShadow = True
 
-                If item.ItemInfo.Class = CoreFoundation.ResourceClass.Application Then
+                If item.ItemInfo.Class = Welmero.CoreFoundation.ResourceClass.Application Then
                     iconimage = GetIconImage(item)
                     If iconimage Is Nothing Then
                         tbFileExtendInfo.tbIcon = My.Resources.app_icon_default
@@ -235,11 +235,11 @@ Namespace quameVik
                         iconimage.Dispose()
                         iconimage = Nothing
                     End If
-                ElseIf item.ItemInfo.Class = CoreFoundation.ResourceClass.Music Then
+                ElseIf item.ItemInfo.Class = Welmero.CoreFoundation.ResourceClass.Music Then
                     tbFileExtendInfo.tbIcon = My.Resources.download_icon_music
-                ElseIf item.ItemInfo.Class = CoreFoundation.ResourceClass.Ringtone Then
+                ElseIf item.ItemInfo.Class = Welmero.CoreFoundation.ResourceClass.Ringtone Then
                     tbFileExtendInfo.tbIcon = My.Resources.download_icon_ringtone
-                ElseIf item.ItemInfo.Class = CoreFoundation.ResourceClass.Wallpaper Then
+                ElseIf item.ItemInfo.Class = Welmero.CoreFoundation.ResourceClass.Wallpaper Then
                     tbFileExtendInfo.tbIcon = My.Resources.download_icon_wallpaper
                 End If
 
@@ -249,12 +249,12 @@ Namespace quameVik
                 image = My.Resources.dgv_4_download_start
 
                 Select Case item_info.TaskState
-                    Case CoreFoundation.TaskState.Unstart
+                    Case Welmero.CoreFoundation.TaskState.Unstart
                         action = DownloadAction.Start
                         speed = Language.GetString(ServerParameter.ds_0_pause_download)
                         image = My.Resources.dgv_4_download_pause
 
-                    Case CoreFoundation.TaskState.Download_Completed
+                    Case Welmero.CoreFoundation.TaskState.Download_Completed
                         action = DownloadAction.Install
                         speed = Language.GetString(ServerParameter.ds_100_paused)
                 End Select
@@ -283,7 +283,7 @@ Namespace quameVik
                 tbDgvRow.UpdateItem = item
 
             Catch ex As Exception
-                CoreFoundation.Common.LogException(ex.ToString)
+                Welmero.CoreFoundation.Common.LogException(ex.ToString)
             End Try
 
         End Sub
@@ -298,16 +298,16 @@ Namespace quameVik
         ''' </summary>
         Private Sub CheckContainResouce(ByVal sender As Object, ByVal e As CheckDownloadArgs)
 
-            Dim row As Components.tbDataGridViewRow = Nothing
-            Dim item As CoreFoundation.MultiThreadDownloadItem
+            Dim row As Welmero.Components.tbDataGridViewRow = Nothing
+            Dim item As Welmero.CoreFoundation.MultiThreadDownloadItem
             Dim cell As tbDataGridViewProgressCellEx
 
             For Each gridRow As DataGridViewRow In dgvTask.Rows
-                item = CType(gridRow.Tag, CoreFoundation.MultiThreadDownloadItem)
-                If item.ItemInfo.TaskSource = CoreFoundation.TaskSource.Backup_Managed_By_User Then
+                item = CType(gridRow.Tag, Welmero.CoreFoundation.MultiThreadDownloadItem)
+                If item.ItemInfo.TaskSource = Welmero.CoreFoundation.TaskSource.Backup_Managed_By_User Then
                     If item.ItemInfo.Identifier = e.Identifier Then
                         If item.ItemInfo.Version = e.Version Then
-                            row = DirectCast(gridRow, Components.tbDataGridViewRow)
+                            row = DirectCast(gridRow, Welmero.Components.tbDataGridViewRow)
                             Exit For
                         End If
                     End If

@@ -1,6 +1,6 @@
 Imports quameVik.Android
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 Imports quameVik.Core
 Imports System.Net.Sockets
 Imports System.Text

@@ -1,6 +1,6 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmDownload
@@ -183,22 +183,22 @@ Partial Public Class frmDownload
     End Sub
 
     Private Sub btnApp_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnApp.Click
-        Me.HandleAction(Components.ActionFuncType.ShowApp)
+        Me.HandleAction(Welmero.Components.ActionFuncType.ShowApp)
     End Sub
 
     Private Sub HandleStartPauseClick(ByVal sender As Object, ByVal e As System.EventArgs)
-        Me.HandleAction(Components.ActionFuncType.StartOrPause)
+        Me.HandleAction(Welmero.Components.ActionFuncType.StartOrPause)
     End Sub
 
     Private Sub HandleStartAllClick(ByVal sender As Object, ByVal e As System.EventArgs)
-        Me.HandleAction(Components.ActionFuncType.StartAll)
+        Me.HandleAction(Welmero.Components.ActionFuncType.StartAll)
     End Sub
 
     Private Sub HandlePauseAllClick(ByVal sender As Object, ByVal e As System.EventArgs)
-        Me.HandleAction(Components.ActionFuncType.PauseAll)
+        Me.HandleAction(Welmero.Components.ActionFuncType.PauseAll)
     End Sub
 
-    Private Sub HandleAction(ByVal funcType As Components.ActionFuncType)
+    Private Sub HandleAction(ByVal funcType As Welmero.Components.ActionFuncType)
         ' Without a main application the action is dropped and the window stays open.
         If mApplication IsNot Nothing Then
             mApplication.ApplyAction(funcType)

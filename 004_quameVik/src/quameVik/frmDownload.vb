@@ -1,19 +1,19 @@
 Namespace quameVik
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class frmDownload
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
 #Region "fields&properties"
     ' Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
     Private _task As CoreUpdateHelper
-    Private _download As quameVik.CoreFoundation.MultiThreadDownload
+    Private _download As Welmero.CoreFoundation.MultiThreadDownload
     Private _canDrag As Boolean
     Private _selectAll As Boolean
     Private _deviceIds As List(Of Long)
     Private _ignoreTaskIds As List(Of Long)
     Private _desiredSizeLayout As Size
-    Private _mainApp As quameVik.Components.IApplication
+    Private _mainApp As Welmero.Components.IApplication
     ''' <summary>
     ''' Shared, so every frmDownload in the process sees this one field.
     ''' </summary>

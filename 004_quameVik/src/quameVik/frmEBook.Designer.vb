@@ -31,16 +31,16 @@ Partial Class frmEBook
 
 #Region "组件定义"
 
-    Friend WithEvents pnliBooks As quameVik.Components.tbPanel
-    Friend WithEvents lblBooksTitle As quameVik.Components.tbLabel
-    Friend WithEvents lblBooksDescription As quameVik.Components.tbLabel
+    Friend WithEvents pnliBooks As Welmero.Components.tbPanel
+    Friend WithEvents lblBooksTitle As Welmero.Components.tbLabel
+    Friend WithEvents lblBooksDescription As Welmero.Components.tbLabel
     Friend WithEvents lblBook As System.Windows.Forms.Label
     Friend WithEvents lblMessage As System.Windows.Forms.Label
     Friend WithEvents lblGetIBooks As System.Windows.Forms.Label
-    Friend WithEvents btnGetIBooks As quameVik.Components.tbButton
-    Friend WithEvents btnCheckEBooks As quameVik.Components.tbButton
+    Friend WithEvents btnGetIBooks As Welmero.Components.tbButton
+    Friend WithEvents btnCheckEBooks As Welmero.Components.tbButton
     Friend WithEvents PicIBooks As System.Windows.Forms.PictureBox
-    Friend WithEvents TbButton1 As quameVik.Components.tbButton
+    Friend WithEvents TbButton1 As Welmero.Components.tbButton
 #End Region
 
 End Class

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms.ListView
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Android
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports quameVik.DeviceModels
 Imports System.Web
 
@@ -24,16 +24,16 @@ Public Class frmEBook
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub InitializeComponent2()
-        Me.pnliBooks = New quameVik.Components.tbPanel
+        Me.pnliBooks = New Welmero.Components.tbPanel
         Me.lblGetIBooks = New System.Windows.Forms.Label
-        Me.lblBooksDescription = New quameVik.Components.tbLabel
-        Me.lblBooksTitle = New quameVik.Components.tbLabel
-        Me.btnCheckEBooks = New quameVik.Components.tbButton
-        Me.btnGetIBooks = New quameVik.Components.tbButton
+        Me.lblBooksDescription = New Welmero.Components.tbLabel
+        Me.lblBooksTitle = New Welmero.Components.tbLabel
+        Me.btnCheckEBooks = New Welmero.Components.tbButton
+        Me.btnGetIBooks = New Welmero.Components.tbButton
         Me.lblMessage = New System.Windows.Forms.Label
         Me.lblBook = New System.Windows.Forms.Label
         Me.PicIBooks = New System.Windows.Forms.PictureBox
-        Me.TbButton1 = New quameVik.Components.tbButton
+        Me.TbButton1 = New Welmero.Components.tbButton
         Me.pnliBooks.SuspendLayout()
         Me.lblGetIBooks.SuspendLayout()
         Me.lblBooksDescription.SuspendLayout()
@@ -124,7 +124,7 @@ Public Class frmEBook
         Me.pnliBooks.Location = New System.Drawing.Point(0, 0)
         Me.pnliBooks.Name = "pnliBooks"
         Me.pnliBooks.Size = New System.Drawing.Size(571, 495)
-        Me.pnliBooks.SizeMode = quameVik.Components.tbPanel.tbSizeMode.StretchImage
+        Me.pnliBooks.SizeMode = Welmero.Components.tbPanel.tbSizeMode.StretchImage
         Me.pnliBooks.TabIndex = 0
         Me.pnliBooks.tbBackgroundImage = Nothing
         Me.pnliBooks.tbShowWatermark = False
@@ -461,7 +461,7 @@ Public Class frmEBook
             Me.mDownload = MultiThreadDownload.Instance()
             Me.mCoreUpdateHelper = CoreUpdateHelper.Instance()
             Me.mInstallHelper = iPhoneInstallHelper.GetInstance(Me.mDevice)
-            Me.mPackageReader = CType(quameVik.Components.tbPlugins.PackageReader, ApplePackageReader)
+            Me.mPackageReader = CType(Welmero.Components.tbPlugins.PackageReader, ApplePackageReader)
 
             ' Each handler is removed before it is added so it is attached once. Removing a
             ' handler that is not attached does nothing.
@@ -826,7 +826,7 @@ Public Class frmEBook
 #End Region
 
     Private Sub RefreshEBooks()
-        Dim NodeDevice As quameVik.Components.tbTreeNode
+        Dim NodeDevice As Welmero.Components.tbTreeNode
 
         If Me.InvokeRequired Then
             Me.Invoke(New ShowEBooksHandler(AddressOf RefreshEBooks))

@@ -23,7 +23,7 @@ Partial Class frmFeedback
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFeedback))
-        Me.wbNavigate = New quameVik.Components.tbWebBrowserEx()
+        Me.wbNavigate = New Welmero.Components.tbWebBrowserEx()
         Me.SuspendLayout()
         '
         'btn_close
@@ -78,6 +78,6 @@ Partial Class frmFeedback
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents wbNavigate As quameVik.Components.tbWebBrowserEx
+    Friend WithEvents wbNavigate As Welmero.Components.tbWebBrowserEx
 End Class
 End Namespace

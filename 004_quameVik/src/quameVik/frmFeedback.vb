@@ -15,15 +15,15 @@ Public Class frmFeedback
         Me.btn_normal.Visible = False
         Me.wbNavigate.ShowProgress = False
 
-        Dim fb As quameVik.CoreFoundation.MEMORY_INFO = Nothing
-        quameVik.CoreFoundation.Utility.GlobalMemoryStatus(fb)
+        Dim fb As Welmero.CoreFoundation.MEMORY_INFO = Nothing
+        Welmero.CoreFoundation.Utility.GlobalMemoryStatus(fb)
         ' The encrypted text is URL-encoded so it can be carried as a query value in the page
         ' address.
-        Dim u As String = HttpUtility.UrlEncode(CoreFoundation.Utility.EncryptDES(CoreFoundation.Common.GetSoftVersion() & "|" & CoreFoundation.Common.GetOsType() & "|" & CoreFoundation.Utility.FormatFileSize(fb.dwTotalPhys) & "M|" & CoreFoundation.Utility.FormatFileSize(fb.dwTotalPhys) & "M", CoreFoundation.Utility.KeyArray(CoreFoundation.Utility.KeyToken), CoreFoundation.Utility.KeyArray(CoreFoundation.Utility.KeyToken)))
+        Dim u As String = HttpUtility.UrlEncode(Welmero.CoreFoundation.Utility.EncryptDES(Welmero.CoreFoundation.Common.GetSoftVersion() & "|" & Welmero.CoreFoundation.Common.GetOsType() & "|" & Welmero.CoreFoundation.Utility.FormatFileSize(fb.dwTotalPhys) & "M|" & Welmero.CoreFoundation.Utility.FormatFileSize(fb.dwTotalPhys) & "M", Welmero.CoreFoundation.Utility.KeyArray(Welmero.CoreFoundation.Utility.KeyToken), Welmero.CoreFoundation.Utility.KeyArray(Welmero.CoreFoundation.Utility.KeyToken)))
         ' The format string gets language name, key token, encrypted payload and post URL as
         ' placeholders 0 to 3, in that order.
-        fbSearchUrl = String.Format(fbUrl, Language.CurrentLanguage.LangName, CoreFoundation.Utility.KeyToken, u, IIf(CoreFoundation.Common.RunInChina, My.Strings.fbPostUrlCN, My.Strings.fbPostUrlEn))
-        If CoreFoundation.Common.RunInChina Then
+        fbSearchUrl = String.Format(fbUrl, Language.CurrentLanguage.LangName, Welmero.CoreFoundation.Utility.KeyToken, u, IIf(Welmero.CoreFoundation.Common.RunInChina, My.Strings.fbPostUrlCN, My.Strings.fbPostUrlEn))
+        If Welmero.CoreFoundation.Common.RunInChina Then
             wbNavigate.LoadingGif = My.Resources.gif_loading_24
         End If
     End Sub
@@ -39,9 +39,9 @@ Public Class frmFeedback
         wbNavigate.Navigate(fbSearchUrl)
     End Sub
 
-    Private Sub wbNavigate_NewWindow3(ByVal sender As Components.tbWebBrowserEx, ByRef ppDisp As Object, ByRef Cancel As Boolean, ByVal dwFlags As UInteger, ByVal bstrUrlContext As String, ByVal bstrUrl As String) Handles wbNavigate.NewWindow3
+    Private Sub wbNavigate_NewWindow3(ByVal sender As Welmero.Components.tbWebBrowserEx, ByRef ppDisp As Object, ByRef Cancel As Boolean, ByVal dwFlags As UInteger, ByVal bstrUrlContext As String, ByVal bstrUrl As String) Handles wbNavigate.NewWindow3
         If Not String.IsNullOrEmpty(bstrUrl) Then
-            CoreFoundation.Common.OpenExplorer(bstrUrl)
+            Welmero.CoreFoundation.Common.OpenExplorer(bstrUrl)
             ' Cancelling stops the embedded browser from opening its own window once the link has
             ' gone to the system browser. An empty URL is not cancelled, so the browser's default
             ' handling still applies.

@@ -1,6 +1,6 @@
 Imports quameVik
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 Imports System.Threading
 Imports System.IO
 
@@ -30,8 +30,8 @@ Partial Public Class frmFile
             End If
             x.Show(mApplication, m, mDevice, y, "")
         ElseIf IsImageFile(e.Name) Then
-            Dim s As quameVik.Components.tbImageViewForm = New quameVik.Components.tbImageViewForm
-            s.HideButton = Components.ToolBarButtonType.tbbSingle
+            Dim s As Welmero.Components.tbImageViewForm = New Welmero.Components.tbImageViewForm
+            s.HideButton = Welmero.Components.ToolBarButtonType.tbbSingle
             s.ListView.SuspendLayout()
             For Each itm As ListViewItem In c.Items
                 If IsImageFile(itm.Name) Then
@@ -40,16 +40,16 @@ Partial Public Class frmFile
                     av.ImageKey = itm.ImageKey
                     ' Val of an empty size tag is 0, so an item without a size counts as small;
                     ' 3,145,728 bytes / 1,048,576 = 3 MB, which is over 2 and gives True.
-                    av.Tag = New Components.ImageEventArgs(itm.Name, CBool(IIf(Val(itm.SubItems.Item(1).Tag & "") / (1024 * 1024) > 2, True, False))) '如果图片大于2M，则为缩略图选中的效果
+                    av.Tag = New Welmero.Components.ImageEventArgs(itm.Name, CBool(IIf(Val(itm.SubItems.Item(1).Tag & "") / (1024 * 1024) > 2, True, False))) '如果图片大于2M，则为缩略图选中的效果
                     s.ListView.Items.Add(av)
                 End If
             Next
             s.ListView.ResumeLayout()
-            s.ViewType = Components.ViewType.Single
+            s.ViewType = Welmero.Components.ViewType.Single
             s.ListView.LargeImageList = c.LargeImageList
             s.SelectItemName = e.Name
             If mTreeNodeType = TreeNodeType.FileSharing Then
-                s.HideButton = Components.ToolBarButtonType.tbbSingle
+                s.HideButton = Welmero.Components.ToolBarButtonType.tbbSingle
             End If
             If mTreeNodeType = TreeNodeType.FileSearch Then
                 ' Thumbnails are filled on a background thread so the viewer opens without waiting
@@ -69,14 +69,14 @@ Partial Public Class frmFile
             RemoveHandler s.DeleteClick, AddressOf OnImageDeleteClick
             AddHandler s.DeleteClick, AddressOf OnImageDeleteClick
             s.Show()
-        ElseIf mTreeNodeType = TreeNodeType.MyFavorite AndAlso e.Tag = Components.ListViewItemType.File Then
+        ElseIf mTreeNodeType = TreeNodeType.MyFavorite AndAlso e.Tag = Welmero.Components.ListViewItemType.File Then
             '收藏夹中的文件
             If mDevice.FindFileOniPhone(g) Then
                 OpenPath(g)
             End If
-        ElseIf mTreeNodeType = TreeNodeType.FileSearch AndAlso e.Tag = Components.ListViewItemType.File Then
+        ElseIf mTreeNodeType = TreeNodeType.FileSearch AndAlso e.Tag = Welmero.Components.ListViewItemType.File Then
             OpenSearchItem(g)
-        ElseIf e.Tag = Components.ListViewItemType.File Then
+        ElseIf e.Tag = Welmero.Components.ListViewItemType.File Then
             OpenItem(g)
         Else
             '查找内容地址
@@ -104,7 +104,7 @@ Partial Public Class frmFile
             If mCancel Then
                 Exit Sub
             End If
-            quameVik.CoreFoundation.Common.OpenExplorer(m)
+            Welmero.CoreFoundation.Common.OpenExplorer(m)
         End If
     End Sub
 
@@ -139,9 +139,9 @@ Partial Public Class frmFile
         End If
         ' PNG files are read with the iPhonePNG reader, all other images with the general one.
         If Path.GetExtension(c).ToUpper = ".PNG" Then
-            Return quameVik.CoreFoundation.iPhonePNG.ImageFromFile(e)
+            Return Welmero.CoreFoundation.iPhonePNG.ImageFromFile(e)
         End If
-        Return quameVik.CoreFoundation.Common.ImageFromFile(e)
+        Return Welmero.CoreFoundation.Common.ImageFromFile(e)
     End Function
 
     Private Sub OnImageDeleteClick(ByVal c As Object, ByVal e As ImageEventArgs)

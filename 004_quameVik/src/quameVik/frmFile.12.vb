@@ -1,8 +1,8 @@
 Imports System.IO
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 Imports System.Runtime.InteropServices
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Android
 Imports System.Text
 Imports PkgInstaller

@@ -1,6 +1,6 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.Components
 Namespace quameVik
 Partial Public Class frmFile
     Inherits frmFileBase
@@ -281,7 +281,7 @@ Partial Public Class frmFile
 
                         If CType(it.Tag, ListViewItemType) = ListViewItemType.Folder Then
 
-                            DeletePath(mDevice, afc, path, True, New Device.FileDeleteHandler(AddressOf FileDeleteStreamHandler))
+                            DeletePath(mDevice, afc, path, True, New Welmero.Device.FileDeleteHandler(AddressOf FileDeleteStreamHandler))
 
                             ' The folder's tree node is removed only when the delete was not
                             ' cancelled, so a partly deleted folder stays in the tree.
@@ -399,7 +399,7 @@ Partial Public Class frmFile
 
         ext = GetExtension("", activeView.View = System.Windows.Forms.View.LargeIcon, True)
 
-        item.ImageKey = quameVik.Device.GetExtension(ext)
+        item.ImageKey = Welmero.Device.GetExtension(ext)
 
         ' Empty subitems keep the column positions. The second one holds the type label.
         item.SubItems.Add("")

@@ -1,5 +1,5 @@
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.Device
 Imports quameVik.Android
 Imports quameVik.Core.IO
 Imports quameVik.Core
@@ -12,7 +12,7 @@ Partial Class frmFile
     Private mNeedReloadTree As Boolean
     Private mPath4Move As String
     Private mSearchPath As String
-    Private mDB As quameVik.CoreFoundation.MusicDB
+    Private mDB As Welmero.CoreFoundation.MusicDB
 
 #Region "Private Methods"
 

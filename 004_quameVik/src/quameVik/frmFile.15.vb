@@ -1,10 +1,10 @@
-Imports quameVik.Device
+Imports Welmero.Device
 Imports System.Collections.Generic
 Imports System.Text
 Imports System.Threading
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.Runtime.InteropServices
-Imports quameVik.Components
+Imports Welmero.Components
 Imports PkgInstaller
 
 
@@ -93,7 +93,7 @@ Partial Public Class frmFile
     ''' </summary>
     Private Sub amv(ByVal strKey As String)
         Dim strName As String
-        Dim info As Device.iPhoneFileInfo
+        Dim info As Welmero.Device.iPhoneFileInfo
         '搜索应用
         If Not mDevice.Jailbreaked Then Return
 

@@ -1,7 +1,7 @@
 Imports System.Threading
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 
 Namespace quameVik
     Partial Public Class frmFile
@@ -137,7 +137,7 @@ Namespace quameVik
                                 End If
                             End If
                         End If
-                        pic_Review.Image = quameVik.CoreFoundation.Utility.GetThumbnail(appInfo.AppIconOriginal, pic_Review.Size)
+                        pic_Review.Image = Welmero.CoreFoundation.Utility.GetThumbnail(appInfo.AppIconOriginal, pic_Review.Size)
                         strAppDescription = GetFsAppFileFilter(appInfo)
                     End If
                 End If

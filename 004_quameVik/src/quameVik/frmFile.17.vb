@@ -1,6 +1,6 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.Components
 Imports quameVik.iPhone
 
 Namespace quameVik

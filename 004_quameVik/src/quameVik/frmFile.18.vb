@@ -1,5 +1,5 @@
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmFile
@@ -26,7 +26,7 @@ Partial Public Class frmFile
             For Each v As String In Me.imlLarge.Images.Keys
                 Dim img As System.Drawing.Image
                 ' Large images are refitted to the large list's own ImageSize before being copied.
-                img = CoreFoundation.Utility.GetThumbnail(Me.imlLarge.Images.Item(v), Me.imlLarge.ImageSize, False)
+                img = Welmero.CoreFoundation.Utility.GetThumbnail(Me.imlLarge.Images.Item(v), Me.imlLarge.ImageSize, False)
                 Me.GgJ10kBkag.Images.Add(v, img)
             Next
             Application.DoEvents()
@@ -187,7 +187,7 @@ Partial Public Class frmFile
         If Me.tvwLeft.SelectedNode Is Nothing Then
             Return enable
         Else
-            mSelectPath = quameVik.Components.tbTreeViewEx.GetNodePath(Me.tvwLeft.SelectedNode)
+            mSelectPath = Welmero.Components.tbTreeViewEx.GetNodePath(Me.tvwLeft.SelectedNode)
         End If
 
         Select Case Me.mTreeNodeType
@@ -267,7 +267,7 @@ Partial Public Class frmFile
     End Sub
 #End Region
 
-    Protected Overrides Function GetCurrentListView() As Components.tbListView
+    Protected Overrides Function GetCurrentListView() As Welmero.Components.tbListView
         Dim mListViewTemp As ListView = Nothing
         Select Case Me.mTreeNodeType
             Case TreeNodeType.FileSearch
@@ -280,7 +280,7 @@ Partial Public Class frmFile
             Case Else
                 mListViewTemp = Me.mListView
         End Select
-        Return CType(mListViewTemp, Components.tbListView)
+        Return CType(mListViewTemp, Welmero.Components.tbListView)
     End Function
 
 #Region "Helpers"

@@ -1,6 +1,6 @@
 Imports System.IO
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmFile

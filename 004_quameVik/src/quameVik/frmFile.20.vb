@@ -2,10 +2,10 @@ Option Strict On
 Option Explicit On
 Option Compare Binary
 
-Imports quameVik.Device
-Imports quameVik.Components
+Imports Welmero.Device
+Imports Welmero.Components
 Imports quameVik.Android
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.Threading
 Imports System.Linq
 Imports System.Text

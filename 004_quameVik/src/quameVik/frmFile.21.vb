@@ -1,10 +1,10 @@
 Option Strict Off
 Imports System.IO
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Core
 Imports System.Threading
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmFile

@@ -1,7 +1,7 @@
 Imports System.IO
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmFile

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmFile
@@ -164,7 +164,7 @@ Partial Public Class frmFile
                     ' The icon is scaled to the large list's image size as 32bpp ARGB on a
                     ' transparent background, and the scaled copy is cached in place of the raw
                     ' image.
-                    thumbnail = CoreFoundation.Utility.GetThumbnail(img, Me.mImageListLarge.ImageSize, False, False, False, Color.Transparent, Imaging.PixelFormat.Format32bppArgb)
+                    thumbnail = Welmero.CoreFoundation.Utility.GetThumbnail(img, Me.mImageListLarge.ImageSize, False, False, False, Color.Transparent, Imaging.PixelFormat.Format32bppArgb)
                     mPackageInfo.AppIconOriginal = thumbnail
 
                     Me.mImageListLarge.Images.Add(lvi.Name, thumbnail)

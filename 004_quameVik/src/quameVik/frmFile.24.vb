@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Threading
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 Imports System.Drawing.Imaging
 Imports System.Runtime.InteropServices
 
@@ -19,7 +19,7 @@ Partial Public Class frmFile
     Dim appsFileSharingTyoe As Dictionary(Of FileSharingType, String)
     Dim currentTag As FileSharingType
     Dim hfileSearch As IntPtr
-    Dim currentHouseArrestType As Device.HouseArrestType
+    Dim currentHouseArrestType As Welmero.Device.HouseArrestType
     Dim currentFileSharingPackageInfo As FileSharingPackageInfo
 
     Private Sub SwitchMainPanel(ByVal showCtrlTUI As Boolean, ByVal showTbTui As Boolean, ByVal showFileSharingBrowser As Boolean, ByVal showLoading As Boolean, ByVal showVersionTooLow As Boolean, Optional ByVal showFileSearch As Boolean = False)

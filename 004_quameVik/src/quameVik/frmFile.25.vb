@@ -2,7 +2,7 @@ Imports System.Threading
 Imports System.Windows.Forms
 Imports Microsoft.Win32
 Imports Microsoft.VisualBasic
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmFile
@@ -139,7 +139,7 @@ Partial Public Class frmFile
         ' stored in memory and saved under this device and category.
         node.Nodes.Clear()
         amd(kCe1kGdFK9) = strAppKey
-        CoreFoundation.MusicDB.Instance().Insert_OpenWith_Soft(mDevice.Identifier, kCe1kGdFK9, strAppKey)
+        Welmero.CoreFoundation.MusicDB.Instance().Insert_OpenWith_Soft(mDevice.Identifier, kCe1kGdFK9, strAppKey)
         If node IsNot Nothing Then
             Gt2aYYLRqq(TreeNodeType.FileTypeNode, tvwLeft.SelectedNode)
         End If

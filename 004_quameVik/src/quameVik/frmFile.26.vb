@@ -1,7 +1,7 @@
 Imports TCSIdpa7l7RN8eeytp0
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmFile
@@ -17,7 +17,7 @@ Partial Public Class frmFile
 #Region "实例化 释放"
 
     Private Sub SetDefaultOpenWithApps()
-        Dim mAppInfo As CoreFoundation.FileSharingPackageInfo
+        Dim mAppInfo As Welmero.CoreFoundation.FileSharingPackageInfo
         For Each mAppInfo In Me.q0p1vB2IRw.Values
             ' For each unfilled type, the first matching app in the dictionary's order wins. Later
             ' matches find a sharing app already set.
@@ -25,17 +25,17 @@ Partial Public Class frmFile
                 ' A type is filled only when its current app is not a sharing app, so a choice
                 ' that is still installed is kept. amd must already hold a key for every type used
                 ' here, or the indexer throws KeyNotFoundException.
-                If Not Me.IsSharingApp(Me.amd(CoreFoundation.FileSharingType.Music)) Then Me.amd(CoreFoundation.FileSharingType.Music) = mAppInfo.Identifier
-                If Not Me.IsSharingApp(Me.amd(CoreFoundation.FileSharingType.Player)) Then Me.amd(CoreFoundation.FileSharingType.Player) = mAppInfo.Identifier
-                If Not Me.IsSharingApp(Me.amd(CoreFoundation.FileSharingType.PDF)) Then Me.amd(CoreFoundation.FileSharingType.PDF) = mAppInfo.Identifier
-                If Not Me.IsSharingApp(Me.amd(CoreFoundation.FileSharingType.Zip)) Then
-                    Me.amd(CoreFoundation.FileSharingType.Zip) = mAppInfo.Identifier
+                If Not Me.IsSharingApp(Me.amd(Welmero.CoreFoundation.FileSharingType.Music)) Then Me.amd(Welmero.CoreFoundation.FileSharingType.Music) = mAppInfo.Identifier
+                If Not Me.IsSharingApp(Me.amd(Welmero.CoreFoundation.FileSharingType.Player)) Then Me.amd(Welmero.CoreFoundation.FileSharingType.Player) = mAppInfo.Identifier
+                If Not Me.IsSharingApp(Me.amd(Welmero.CoreFoundation.FileSharingType.PDF)) Then Me.amd(Welmero.CoreFoundation.FileSharingType.PDF) = mAppInfo.Identifier
+                If Not Me.IsSharingApp(Me.amd(Welmero.CoreFoundation.FileSharingType.Zip)) Then
+                    Me.amd(Welmero.CoreFoundation.FileSharingType.Zip) = mAppInfo.Identifier
                 End If
-                If Not Me.IsSharingApp(Me.amd(CoreFoundation.FileSharingType.Document)) Then Me.amd(CoreFoundation.FileSharingType.Document) = mAppInfo.Identifier
+                If Not Me.IsSharingApp(Me.amd(Welmero.CoreFoundation.FileSharingType.Document)) Then Me.amd(Welmero.CoreFoundation.FileSharingType.Document) = mAppInfo.Identifier
 
             ElseIf mAppInfo.Identifier = S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151732) OrElse mAppInfo.Identifier = S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151786) Then
-                If Not Me.IsSharingApp(Me.amd(CoreFoundation.FileSharingType.Movie)) Then
-                    Me.amd(CoreFoundation.FileSharingType.Movie) = mAppInfo.Identifier
+                If Not Me.IsSharingApp(Me.amd(Welmero.CoreFoundation.FileSharingType.Movie)) Then
+                    Me.amd(Welmero.CoreFoundation.FileSharingType.Movie) = mAppInfo.Identifier
                 End If
             End If
         Next
@@ -49,7 +49,7 @@ Partial Public Class frmFile
 
 #End Region
 
-    Private Sub SaveOpenWithApps(dict As Dictionary(Of CoreFoundation.FileSharingType, String))
+    Private Sub SaveOpenWithApps(dict As Dictionary(Of Welmero.CoreFoundation.FileSharingType, String))
         MusicDB.Instance.Insert_OpenWith_Soft(Me.mDevice.Identifier, dict)
     End Sub
 
@@ -70,7 +70,7 @@ Partial Public Class frmFile
 #End Region    '事件处理 节点选择
 
     Private Sub UpdateNodeText(node As TreeNode)
-        If Me.kCe1kGdFK9 = CoreFoundation.FileSharingType.Other Then
+        If Me.kCe1kGdFK9 = Welmero.CoreFoundation.FileSharingType.Other Then
             Me.btnUseOtherApp.Visible = False
         Else
             Me.btnUseOtherApp.Visible = True
@@ -80,19 +80,19 @@ Partial Public Class frmFile
         If node.Name.StartsWith(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151836)) Then Return
 
         Select Case Me.kCe1kGdFK9
-            Case CoreFoundation.FileSharingType.Music
+            Case Welmero.CoreFoundation.FileSharingType.Music
                 Me.SetNodeText(node, Language.GetString(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151842)))
-            Case CoreFoundation.FileSharingType.Player
+            Case Welmero.CoreFoundation.FileSharingType.Player
                 Me.SetNodeText(node, Language.GetString(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151886)))
-            Case CoreFoundation.FileSharingType.PDF
+            Case Welmero.CoreFoundation.FileSharingType.PDF
                 Me.SetNodeText(node, Language.GetString(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151928)))
-            Case CoreFoundation.FileSharingType.Zip
+            Case Welmero.CoreFoundation.FileSharingType.Zip
                 Me.SetNodeText(node, Language.GetString(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151970)))
-            Case CoreFoundation.FileSharingType.Document
+            Case Welmero.CoreFoundation.FileSharingType.Document
                 Me.SetNodeText(node, Language.GetString(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(152012)))
-            Case CoreFoundation.FileSharingType.Movie
+            Case Welmero.CoreFoundation.FileSharingType.Movie
                 Me.SetNodeText(node, Language.GetString(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(152058)))
-            Case CoreFoundation.FileSharingType.Other
+            Case Welmero.CoreFoundation.FileSharingType.Other
                 node.Text = Language.GetString(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(152104))
         End Select
     End Sub
@@ -116,12 +116,12 @@ Partial Public Class frmFile
 
     Private Sub OnSharingAppListCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim mFirstItem As Boolean = False
-        Dim AppInfo As CoreFoundation.FileSharingPackageInfo = Nothing
+        Dim AppInfo As Welmero.CoreFoundation.FileSharingPackageInfo = Nothing
 
         Dim mSelectedNode As TreeNode
         ' Only the document form, or the Other type, goes on to open an app. Every other case just
         ' hides the loading panel.
-        If Me.mFormType <> FileFormType.Document AndAlso Me.kCe1kGdFK9 <> CoreFoundation.FileSharingType.Other Then
+        If Me.mFormType <> FileFormType.Document AndAlso Me.kCe1kGdFK9 <> Welmero.CoreFoundation.FileSharingType.Other Then
             Me.pnlLoading.SendToBack()
             Exit Sub
         End If
@@ -148,7 +148,7 @@ Partial Public Class frmFile
         ' One retry after half a second. If the second attempt also returns no handle, the view is
         ' put into its failed state and nothing is listed.
         If Me.miTunesFileSharingAfc = IntPtr.Zero Then
-            quameVik.CoreFoundation.Utility.WaitSeconds(0.5)
+            Welmero.CoreFoundation.Utility.WaitSeconds(0.5)
             Me.miTunesFileSharingAfc = Me.mDevice.GetHouseArrestAfc(AppInfo.Identifier, Me.LkBRjTTW6P, False)
         End If
 
@@ -180,18 +180,18 @@ Partial Public Class frmFile
             ' work.
             If Me.xnq13OIQ0e Then
                 Me.xnq13OIQ0e = False
-                Dim Dictionary As New Dictionary(Of CoreFoundation.FileSharingType, String)()
+                Dim Dictionary As New Dictionary(Of Welmero.CoreFoundation.FileSharingType, String)()
                 ' Replacements are gathered in a separate dictionary and applied afterwards,
                 ' because assigning into amd while enumerating its Keys would throw
                 ' InvalidOperationException.
-                For Each item As CoreFoundation.FileSharingType In Me.amd.Keys
+                For Each item As Welmero.CoreFoundation.FileSharingType In Me.amd.Keys
                     ' Only types whose chosen app is no longer a sharing app get a default. Other
                     ' is never reset, and Movie's default depends on the device product type.
                     If Not Me.q0p1vB2IRw.ContainsKey(Me.amd(item)) Then
                         Select Case item
-                            Case CoreFoundation.FileSharingType.Music, CoreFoundation.FileSharingType.Player, CoreFoundation.FileSharingType.PDF, CoreFoundation.FileSharingType.Zip, CoreFoundation.FileSharingType.Document
+                            Case Welmero.CoreFoundation.FileSharingType.Music, Welmero.CoreFoundation.FileSharingType.Player, Welmero.CoreFoundation.FileSharingType.PDF, Welmero.CoreFoundation.FileSharingType.Zip, Welmero.CoreFoundation.FileSharingType.Document
                                 Dictionary.Add(item, S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(152212))
-                            Case CoreFoundation.FileSharingType.Movie
+                            Case Welmero.CoreFoundation.FileSharingType.Movie
                                 If Me.mDevice.ProductType.ToLower().Contains(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(152254)) Then
                                     Dictionary.Add(item, S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(152266))
                                 Else
@@ -201,7 +201,7 @@ Partial Public Class frmFile
                     End If
                 Next
 
-                For Each itm As CoreFoundation.FileSharingType In Dictionary.Keys
+                For Each itm As Welmero.CoreFoundation.FileSharingType In Dictionary.Keys
                     Me.amd(itm) = Dictionary(itm)
                 Next
             End If

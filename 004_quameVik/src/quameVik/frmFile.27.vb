@@ -2,7 +2,7 @@
 
 Imports quameVik.Core
 Imports quameVik.Core.IO
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 #End Region
 
 Namespace quameVik

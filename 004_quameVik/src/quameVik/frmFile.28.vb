@@ -1,8 +1,8 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 Imports System.IO
 Imports quameVik.iPod.iTunesCore
-Imports quameVik.Components
+Imports Welmero.Components
 Imports System.Runtime.InteropServices
 Imports System.Threading
 Imports quameVik.Android

@@ -1,4 +1,4 @@
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports quameVik.Android
 Imports System.Runtime.InteropServices
 Imports PkgInstaller
@@ -207,7 +207,7 @@ Partial Public Class frmFile
     End Sub
 #End Region
 #Region " Init "
-    Private Sub _coreUpdate_CanImportPackage(lstPackages As List(Of CoreFoundation.PackageInfo), identify As String)
+    Private Sub _coreUpdate_CanImportPackage(lstPackages As List(Of Welmero.CoreFoundation.PackageInfo), identify As String)
         Dim myIdentify As String = Me.Name
         If Me.mDevice IsNot Nothing Then
             myIdentify &= Me.mDevice.Identifier
@@ -220,15 +220,15 @@ Partial Public Class frmFile
         End If
     End Sub
     Private Sub CheckSiriSofts()
-        Dim pInfo As CoreFoundation.PackageInfo = Nothing
-        Dim localPackage As CoreFoundation.PackageInfo = Nothing
+        Dim pInfo As Welmero.CoreFoundation.PackageInfo = Nothing
+        Dim localPackage As Welmero.CoreFoundation.PackageInfo = Nothing
         ' The package is built and the install or download is started on the UI thread.
         If Me.InvokeRequired Then
             Me.Invoke(New MethodInvoker(AddressOf CheckSiriSofts))
             Return
         End If
 
-        pInfo = New CoreFoundation.PackageInfo()
+        pInfo = New Welmero.CoreFoundation.PackageInfo()
         pInfo.ItemId = "274362"
         pInfo.DeviceId = Me.mDevice.Identifier
         Select Case Me.kCe1kGdFK9

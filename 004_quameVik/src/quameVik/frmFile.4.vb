@@ -1,8 +1,8 @@
 Imports System.Threading
 Imports quameVik.Core
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmFile
@@ -15,7 +15,7 @@ Partial Public Class frmFile
     Private GgJ10kBkag As ImageList
     Private crt1gNdTxO As ImageList
     Private Lgk1SX0lqa As String
-    Private q0p1vB2IRw As Dictionary(Of String, quameVik.CoreFoundation.FileSharingPackageInfo)
+    Private q0p1vB2IRw As Dictionary(Of String, Welmero.CoreFoundation.FileSharingPackageInfo)
     Private xnq13OIQ0e As Boolean
     Private r5SRRgTujV As Form
     Private oLZRJDnFNK As ApplePackageReader
@@ -82,17 +82,17 @@ Partial Public Class frmFile
 #End Region
 
 #Region "Event"
-    Public Overrides Sub OnConnect(ByVal device As quameVik.Device.iPhoneDevice)
+    Public Overrides Sub OnConnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnConnect(device)
         SetDeviceEventHandlers(True)
     End Sub
 
-    Public Overrides Sub OnDisconnect(ByVal device As quameVik.Device.iPhoneDevice)
+    Public Overrides Sub OnDisconnect(ByVal device As Welmero.Device.iPhoneDevice)
         ' Handlers are detached first, so no install or uninstall event reaches the form during
         ' teardown.
         Me.SetDeviceEventHandlers(False)
         If Me.q0p1vB2IRw IsNot Nothing AndAlso Me.q0p1vB2IRw.Count > 0 Then
-            Dim info As quameVik.CoreFoundation.FileSharingPackageInfo
+            Dim info As Welmero.CoreFoundation.FileSharingPackageInfo
             For Each info In Me.q0p1vB2IRw.Values
                 info.AppIconOriginal = Nothing
             Next
@@ -108,10 +108,10 @@ Partial Public Class frmFile
         MyBase.OnDisconnect(device)
     End Sub
 
-    Private Sub OnInstallApplicationSucceed(ByVal sender As Object, ByVal e As quameVik.Device.InstallApplicationCompletedEventArgs)
+    Private Sub OnInstallApplicationSucceed(ByVal sender As Object, ByVal e As Welmero.Device.InstallApplicationCompletedEventArgs)
         ' Device events can arrive off the UI thread, so the handler re-enters itself on the UI
         ' thread through Invoke and the worker-thread call then exits.
-        If Me.InvokeRequired Then Me.Invoke(New EventHandler(Of quameVik.Device.InstallApplicationCompletedEventArgs)(AddressOf OnInstallApplicationSucceed), New Object() {sender, e}) : Exit Sub
+        If Me.InvokeRequired Then Me.Invoke(New EventHandler(Of Welmero.Device.InstallApplicationCompletedEventArgs)(AddressOf OnInstallApplicationSucceed), New Object() {sender, e}) : Exit Sub
         If Not e.Info.UIFileSharingEnabled Then Exit Sub
         ' An app already listed is ignored, so repeated install events never add a second tree
         ' node.
@@ -141,8 +141,8 @@ Partial Public Class frmFile
         End Try
     End Sub
 
-    Private Sub OnUninstallApplicationSucceed(ByVal sender As Object, ByVal e As quameVik.Device.UninstallApplicationCompletedEventArgs)
-        If Me.InvokeRequired Then Me.Invoke(New EventHandler(Of quameVik.Device.UninstallApplicationCompletedEventArgs)(AddressOf OnUninstallApplicationSucceed), New Object() {sender, e}) : Exit Sub
+    Private Sub OnUninstallApplicationSucceed(ByVal sender As Object, ByVal e As Welmero.Device.UninstallApplicationCompletedEventArgs)
+        If Me.InvokeRequired Then Me.Invoke(New EventHandler(Of Welmero.Device.UninstallApplicationCompletedEventArgs)(AddressOf OnUninstallApplicationSucceed), New Object() {sender, e}) : Exit Sub
         If Not Me.q0p1vB2IRw.ContainsKey(e.Identifier) Then Exit Sub
         Me.q0p1vB2IRw.Remove(e.Identifier)
         ' A transfer running against the removed app is aborted while its node is still selected,
@@ -169,7 +169,7 @@ Partial Public Class frmFile
         End Try
     End Sub
 
-    Private Sub AddFileSharingNode(ByVal info As quameVik.CoreFoundation.FileSharingPackageInfo)
+    Private Sub AddFileSharingNode(ByVal info As Welmero.CoreFoundation.FileSharingPackageInfo)
         Dim node As TreeNode
         Dim imageKey As String = String.Empty
         If Not info.AppIcon Is Nothing Then
@@ -187,7 +187,7 @@ Partial Public Class frmFile
         Else
             ' Precondition: info is already in the dictionary under its identifier, or this lookup
             ' throws.
-            Dim package As quameVik.CoreFoundation.FileSharingPackageInfo = Me.q0p1vB2IRw(node.Name)
+            Dim package As Welmero.CoreFoundation.FileSharingPackageInfo = Me.q0p1vB2IRw(node.Name)
             Dim icon As Image = iPhoneDeviceHelper.GetDevicePNGData(Me.mDevice, package.Identifier, package.Version)
             If icon IsNot Nothing Then
                 package.AppIconOriginal = icon
@@ -199,7 +199,7 @@ Partial Public Class frmFile
                     node.SelectedImageKey = node.Name
                     ' The icon is scaled to the tree image list's size, keeping transparency, in
                     ' 32-bit ARGB.
-                    Dim thumbnail As Image = quameVik.CoreFoundation.Utility.GetThumbnail(icon, Me.tvwLeft.ImageList.ImageSize, False, True, False, Color.Transparent, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
+                    Dim thumbnail As Image = Welmero.CoreFoundation.Utility.GetThumbnail(icon, Me.tvwLeft.ImageList.ImageSize, False, True, False, Color.Transparent, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
                     If thumbnail IsNot Nothing Then
                         Me.tvwLeft.ImageAdd(package.Identifier, thumbnail)
                     End If
@@ -213,7 +213,7 @@ Partial Public Class frmFile
             Me.q0p1vB2IRw.Remove(key)
         End If
         ' The list view is taken before the node is removed.
-        Dim listView As quameVik.Components.tbListView = Me.GetCurrentListView()
+        Dim listView As Welmero.Components.tbListView = Me.GetCurrentListView()
         Me.tvwLeft.Nodes.RemoveByKey(key)
         ' When removing the node leaves nothing selected, the file list is cleared and the buttons
         ' are refreshed.

@@ -1,5 +1,5 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmFile

@@ -1,6 +1,6 @@
-Imports quameVik.Device
+Imports Welmero.Device
 Imports quameVik.components
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.Threading
 
 Namespace quameVik

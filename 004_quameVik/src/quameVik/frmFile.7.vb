@@ -1,6 +1,6 @@
 Imports System.Threading
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmFile

@@ -1,11 +1,11 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 Imports System.Text
-Imports quameVik.Device
-Imports quameVik.Device.Application
+Imports Welmero.Device
+Imports Welmero.Device.Application
 
 Imports System.IO
-Imports quameVik.Device.Backup
+Imports Welmero.Device.Backup
 Namespace quameVik
 Partial Public Class frmFile
     Inherits frmFileBase

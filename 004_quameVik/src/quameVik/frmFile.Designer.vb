@@ -20,17 +20,17 @@ Partial Class frmFile
     Friend WithEvents Spliter1 As System.Windows.Forms.Panel
     Friend WithEvents pnlLeft As System.Windows.Forms.Panel
     Friend WithEvents tvwLeft As tbTreeViewEx
-    Friend WithEvents pnlRight As quameVik.Components.tbPanel
-    Friend WithEvents pnlFilePath As quameVik.Components.tbPanel
-    Friend WithEvents pnl_Container As quameVik.Components.tbPanel
-    Friend WithEvents pnlControl As quameVik.Components.tbPanel
-    Friend WithEvents txtSearchFile As quameVik.Components.tbSearch
-    Friend WithEvents btnGoUp As quameVik.Components.tbButton
-    Friend WithEvents btnRefresh As quameVik.Components.tbButton
-    Friend WithEvents btnExport As quameVik.Components.tbButton
-    Friend WithEvents btnDelete As quameVik.Components.tbButton
-    Friend WithEvents btnUpload As quameVik.Components.tbButton
-    Friend WithEvents btnNewFolder As quameVik.Components.tbButton
+    Friend WithEvents pnlRight As Welmero.Components.tbPanel
+    Friend WithEvents pnlFilePath As Welmero.Components.tbPanel
+    Friend WithEvents pnl_Container As Welmero.Components.tbPanel
+    Friend WithEvents pnlControl As Welmero.Components.tbPanel
+    Friend WithEvents txtSearchFile As Welmero.Components.tbSearch
+    Friend WithEvents btnGoUp As Welmero.Components.tbButton
+    Friend WithEvents btnRefresh As Welmero.Components.tbButton
+    Friend WithEvents btnExport As Welmero.Components.tbButton
+    Friend WithEvents btnDelete As Welmero.Components.tbButton
+    Friend WithEvents btnUpload As Welmero.Components.tbButton
+    Friend WithEvents btnNewFolder As Welmero.Components.tbButton
     Friend WithEvents imlSmall As System.Windows.Forms.ImageList
     Friend WithEvents imlLarge As System.Windows.Forms.ImageList
     Friend WithEvents tsmiCopyPath As System.Windows.Forms.ToolStripMenuItem
@@ -58,70 +58,70 @@ Partial Class frmFile
     Friend WithEvents tsmiSearchFolderTop As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiSearchApp As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents imlDocumentSmall As System.Windows.Forms.ImageList
-    Friend WithEvents btnUseOtherApp As quameVik.Components.tbButton
+    Friend WithEvents btnUseOtherApp As Welmero.Components.tbButton
     Friend WithEvents bgwGetiTunesSharingAppList As System.ComponentModel.BackgroundWorker
     Friend WithEvents timerSelectDocumentNode As System.Windows.Forms.Timer
-    Friend WithEvents pnlShowProgress As quameVik.Components.tbPanel
-    Friend WithEvents btnAbrot As quameVik.Components.tbButton
-    Friend WithEvents lblCurrentFile As quameVik.Components.tbLabel
-    Friend WithEvents btnViewList As quameVik.Components.tbRadioButton
-    Friend WithEvents btnViewLargeIcon As quameVik.Components.tbRadioButton
+    Friend WithEvents pnlShowProgress As Welmero.Components.tbPanel
+    Friend WithEvents btnAbrot As Welmero.Components.tbButton
+    Friend WithEvents lblCurrentFile As Welmero.Components.tbLabel
+    Friend WithEvents btnViewList As Welmero.Components.tbRadioButton
+    Friend WithEvents btnViewLargeIcon As Welmero.Components.tbRadioButton
     Friend WithEvents txtFilePath As quameVik.tbTextBoxPath
-    Friend WithEvents lblBottomMessage As quameVik.Components.tbLabel
+    Friend WithEvents lblBottomMessage As Welmero.Components.tbLabel
     Friend WithEvents pnltbTuiBackground As System.Windows.Forms.Panel
-    Friend WithEvents pnlDocument As quameVik.Components.tbPanel
-    Friend WithEvents btnReCheck As quameVik.Components.tbButton
+    Friend WithEvents pnlDocument As Welmero.Components.tbPanel
+    Friend WithEvents btnReCheck As Welmero.Components.tbButton
     Friend WithEvents lblDownloadApp As System.Windows.Forms.Label
     Friend WithEvents lblNoInstallAppDescription As System.Windows.Forms.Label
     Friend WithEvents picDocumentAppIcon As System.Windows.Forms.PictureBox
-    Friend WithEvents btnDownloadApp As quameVik.Components.tbButton
-    Friend WithEvents pnlLoadAfcFailure As quameVik.Components.tbPanel
-    Friend WithEvents btnReloadDocFileSharing As quameVik.Components.tbButton
+    Friend WithEvents btnDownloadApp As Welmero.Components.tbButton
+    Friend WithEvents pnlLoadAfcFailure As Welmero.Components.tbPanel
+    Friend WithEvents btnReloadDocFileSharing As Welmero.Components.tbButton
     Friend WithEvents lblLoadAfcFailure As System.Windows.Forms.Label
-    Friend WithEvents pnlDeviceVersionIsTooLow As quameVik.Components.tbPanel
+    Friend WithEvents pnlDeviceVersionIsTooLow As Welmero.Components.tbPanel
     Friend WithEvents picDeviceVersionIsTooLow As System.Windows.Forms.PictureBox
     Friend WithEvents lblDeviceVersionIsTooLow As System.Windows.Forms.Label
-    Friend WithEvents pnltbTui As quameVik.Components.tbPanel
-    Friend WithEvents btnGettbTui As quameVik.Components.tbButton
-    Friend WithEvents btnChecktbTui As quameVik.Components.tbButton
+    Friend WithEvents pnltbTui As Welmero.Components.tbPanel
+    Friend WithEvents btnGettbTui As Welmero.Components.tbButton
+    Friend WithEvents btnChecktbTui As Welmero.Components.tbButton
     Friend WithEvents lblGettbTui As System.Windows.Forms.Label
     Friend WithEvents lbltbTuiDescription As System.Windows.Forms.Label
     Friend WithEvents lbltbTuiTitle As System.Windows.Forms.Label
     Friend WithEvents lblMessage As System.Windows.Forms.Label
     Friend WithEvents lbltbTui As System.Windows.Forms.Label
     Friend WithEvents PictbTui As System.Windows.Forms.PictureBox
-    Friend WithEvents pnlLoading As quameVik.Components.tbPanel
+    Friend WithEvents pnlLoading As Welmero.Components.tbPanel
     Friend WithEvents picLoading As System.Windows.Forms.PictureBox
     Friend WithEvents lblLoadingDocumentSharing As System.Windows.Forms.Label
-    Friend WithEvents pnlSelectApp As quameVik.Components.tbPanel
+    Friend WithEvents pnlSelectApp As Welmero.Components.tbPanel
     Friend WithEvents pic_Review As System.Windows.Forms.PictureBox
-    Friend WithEvents lblAppName As quameVik.Components.tbLabel
-    Friend WithEvents lblAppDescription As quameVik.Components.tbLabel
-    Friend WithEvents pnlTop As quameVik.Components.tbPanel
-    Friend WithEvents munOperate As quameVik.Components.tbContextMenuStrip
-    Friend WithEvents munUpload As quameVik.Components.tbContextMenuStrip
-    Friend WithEvents munSearch As quameVik.Components.tbContextMenuStrip
-    Friend WithEvents btnGoUpControl As quameVik.Components.tbButton
+    Friend WithEvents lblAppName As Welmero.Components.tbLabel
+    Friend WithEvents lblAppDescription As Welmero.Components.tbLabel
+    Friend WithEvents pnlTop As Welmero.Components.tbPanel
+    Friend WithEvents munOperate As Welmero.Components.tbContextMenuStrip
+    Friend WithEvents munUpload As Welmero.Components.tbContextMenuStrip
+    Friend WithEvents munSearch As Welmero.Components.tbContextMenuStrip
+    Friend WithEvents btnGoUpControl As Welmero.Components.tbButton
     Friend WithEvents tss6 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents pbarShowProgress As quameVik.Components.tbControlBar
-    Friend WithEvents pnlNoApp As quameVik.Components.tbPanel
+    Friend WithEvents pbarShowProgress As Welmero.Components.tbControlBar
+    Friend WithEvents pnlNoApp As Welmero.Components.tbPanel
     Friend WithEvents picNoApp As System.Windows.Forms.PictureBox
-    Friend WithEvents lblNoApp As quameVik.Components.tbLabel
-    Friend WithEvents lblNoAppInfo As quameVik.Components.tbLabel
-    Friend WithEvents pnlTopLoading As quameVik.Components.tbPanel
+    Friend WithEvents lblNoApp As Welmero.Components.tbLabel
+    Friend WithEvents lblNoAppInfo As Welmero.Components.tbLabel
+    Friend WithEvents pnlTopLoading As Welmero.Components.tbPanel
     Friend WithEvents lblLoading As System.Windows.Forms.Label
     Friend WithEvents pbLoading As System.Windows.Forms.PictureBox
     Friend WithEvents lblNoInstallDocumentApp As System.Windows.Forms.Label
-    Friend WithEvents lblFileSharingNotify As quameVik.Components.tbLabel
+    Friend WithEvents lblFileSharingNotify As Welmero.Components.tbLabel
     Friend WithEvents pnlFileEmpty As System.Windows.Forms.Panel
-    Friend WithEvents lblFileEmpty As quameVik.Components.tbLabel
+    Friend WithEvents lblFileEmpty As Welmero.Components.tbLabel
     Friend WithEvents picFileEmpty As System.Windows.Forms.PictureBox
 
     Private mDictNodeThreads As System.Collections.Generic.Dictionary(Of TreeNodeType, System.Threading.Thread)
     Private mDictKeyThreads As System.Collections.Generic.Dictionary(Of String, System.Threading.Thread)
     Private mThreadLoad As System.Threading.Thread
-    Private mListViewFirst As quameVik.Components.tbListView
-    Private mListViewSecond As quameVik.Components.tbListView
+    Private mListViewFirst As Welmero.Components.tbListView
+    Private mListViewSecond As Welmero.Components.tbListView
     Private mViewFirst As System.Windows.Forms.View
     Private mViewSecond As System.Windows.Forms.View
     Private mImageList1 As System.Windows.Forms.ImageList
@@ -136,16 +136,16 @@ Partial Class frmFile
     Private mState As FileShareHelper.State
     Private mText3 As String
     Private mFlag3 As Boolean
-    Private mCurrentListView As quameVik.Components.tbListView
+    Private mCurrentListView As Welmero.Components.tbListView
     Private mFlag4 As Boolean
     Private mFlag5 As Boolean
     Private mText4 As String
     Private mText5 As String
-    Private mDictFileSharingPackages As System.Collections.Generic.Dictionary(Of String, quameVik.CoreFoundation.FileSharingPackageInfo)
+    Private mDictFileSharingPackages As System.Collections.Generic.Dictionary(Of String, Welmero.CoreFoundation.FileSharingPackageInfo)
     Private mText6 As String
     Private mFlag6 As Boolean
-    Private mDictFileSharingTypeNames As System.Collections.Generic.Dictionary(Of quameVik.CoreFoundation.FileSharingType, String)
-    Private mFileSharingType As quameVik.CoreFoundation.FileSharingType
+    Private mDictFileSharingTypeNames As System.Collections.Generic.Dictionary(Of Welmero.CoreFoundation.FileSharingType, String)
+    Private mFileSharingType As Welmero.CoreFoundation.FileSharingType
     Private mHandle As IntPtr
     Private mText7 As String
     Private mText8 As String
@@ -157,12 +157,12 @@ Partial Class frmFile
     Private mText13 As String
     Private mText14 As String
     Private mText15 As String
-    Private mMusicDB As quameVik.CoreFoundation.MusicDB
-    Private mHouseArrestType As quameVik.Device.HouseArrestType
+    Private mMusicDB As Welmero.CoreFoundation.MusicDB
+    Private mHouseArrestType As Welmero.Device.HouseArrestType
     Private mListPaths As System.Collections.Generic.List(Of String)
     Private mOwnerForm As System.Windows.Forms.Form
     Private mCoreUpdateHelper As CoreUpdateHelper
-    Private mDownload As quameVik.CoreFoundation.MultiThreadDownload
+    Private mDownload As Welmero.CoreFoundation.MultiThreadDownload
     Private mInstallHelper As iPhoneInstallHelper
     Private mText16 As String
     Private mPackageReader As ApplePackageReader
@@ -170,7 +170,7 @@ Partial Class frmFile
     Private mText17 As String
     Private mToolTip As System.Windows.Forms.ToolTip
     Private mThreadSecond As System.Threading.Thread
-    Private mCurrentPackage As quameVik.CoreFoundation.FileSharingPackageInfo
+    Private mCurrentPackage As Welmero.CoreFoundation.FileSharingPackageInfo
     Private mThreadThird As System.Threading.Thread
     Private mPoint As System.Drawing.Point
     Private mFlag9 As Boolean

@@ -1,9 +1,9 @@
 #Region "Imports"
 
 Imports System
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.Components
 Imports System.Windows.Forms
 
 #End Region
@@ -14,7 +14,7 @@ Partial Public Class frmFile
     Inherits frmFileBase
 
 
-    Public Sub New(ByVal application As quameVik.Components.IApplication, ByVal device As quameVik.Device.iPhoneDevice, ByVal type As FileFormType)
+    Public Sub New(ByVal application As Welmero.Components.IApplication, ByVal device As Welmero.Device.iPhoneDevice, ByVal type As FileFormType)
         ' Passes Nothing as the fourth constructor argument.
         MyClass.New(application, device, type, Nothing)
     End Sub
@@ -30,7 +30,7 @@ Partial Public Class frmFile
                 ' run of this branch nests one more device-identifier level under the cache
                 ' folder.
                 RemoteipalCacheFolder = tbFileHelper.CombinePath(RemoteipalCacheFolder, mDevice.Identifier)
-                CoreFoundation.Folder.CheckFolder(RemoteipalCacheFolder)
+                Welmero.CoreFoundation.Folder.CheckFolder(RemoteipalCacheFolder)
                 InitLayout()
                 InitDocumentsFolder()
                 InitFileView()

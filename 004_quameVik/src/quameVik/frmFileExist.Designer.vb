@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmFileExist
-    Inherits Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -21,17 +21,17 @@ Partial Class frmFileExist
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFileExist))
-        Me.btnCancel = New quameVik.Components.tbButton()
-        Me.btnSkip = New quameVik.Components.tbButton()
-        Me.pnlMain = New quameVik.Components.tbPanel()
-        Me.lblPath = New quameVik.Components.tbLabel()
-        Me.btnCopyNew = New quameVik.Components.tbButton()
-        Me.btnNoCopy = New quameVik.Components.tbButton()
-        Me.btnCopyAndReplace = New quameVik.Components.tbButton()
+        Me.btnCancel = New Welmero.Components.tbButton()
+        Me.btnSkip = New Welmero.Components.tbButton()
+        Me.pnlMain = New Welmero.Components.tbPanel()
+        Me.lblPath = New Welmero.Components.tbLabel()
+        Me.btnCopyNew = New Welmero.Components.tbButton()
+        Me.btnNoCopy = New Welmero.Components.tbButton()
+        Me.btnCopyAndReplace = New Welmero.Components.tbButton()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.btn_close = New quameVik.Components.tbButton()
-        Me.cbxUnPrompt = New quameVik.Components.tbCheckBox()
+        Me.btn_close = New Welmero.Components.tbButton()
+        Me.cbxUnPrompt = New Welmero.Components.tbCheckBox()
         Me.pnlMain.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -51,14 +51,14 @@ Partial Class frmFileExist
         Me.btnCancel.tbAutoSize = False
         Me.btnCancel.tbAutoSizeEx = False
         Me.btnCancel.tbBackgroundImage = My.Resources.Resources.btn_4_white
-        Me.btnCancel.tbBackgroundImageState = Global.quameVik.Components.ImageState.Disabled
+        Me.btnCancel.tbBackgroundImageState = Global.Welmero.Components.ImageState.Disabled
         Me.btnCancel.tbBadgeNumber = 0
         Me.btnCancel.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCancel.tbEndEllipsis = False
         Me.btnCancel.tbIconHoldPlace = True
         Me.btnCancel.tbIconImage = Nothing
         Me.btnCancel.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnCancel.tbIconImageState = Global.quameVik.Components.ImageState.Normal
+        Me.btnCancel.tbIconImageState = Global.Welmero.Components.ImageState.Normal
         Me.btnCancel.tbIconMore = False
         Me.btnCancel.tbIconMouseDown = Nothing
         Me.btnCancel.tbIconMouseHover = Nothing
@@ -101,14 +101,14 @@ Partial Class frmFileExist
         Me.btnSkip.tbAutoSize = False
         Me.btnSkip.tbAutoSizeEx = False
         Me.btnSkip.tbBackgroundImage = My.Resources.Resources.btn_4_white
-        Me.btnSkip.tbBackgroundImageState = Global.quameVik.Components.ImageState.Disabled
+        Me.btnSkip.tbBackgroundImageState = Global.Welmero.Components.ImageState.Disabled
         Me.btnSkip.tbBadgeNumber = 0
         Me.btnSkip.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnSkip.tbEndEllipsis = False
         Me.btnSkip.tbIconHoldPlace = True
         Me.btnSkip.tbIconImage = Nothing
         Me.btnSkip.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnSkip.tbIconImageState = Global.quameVik.Components.ImageState.Normal
+        Me.btnSkip.tbIconImageState = Global.Welmero.Components.ImageState.Normal
         Me.btnSkip.tbIconMore = False
         Me.btnSkip.tbIconMouseDown = Nothing
         Me.btnSkip.tbIconMouseHover = Nothing
@@ -150,7 +150,7 @@ Partial Class frmFileExist
         Me.pnlMain.Location = New System.Drawing.Point(1, 30)
         Me.pnlMain.Name = "pnlMain"
         Me.pnlMain.Size = New System.Drawing.Size(481, 345)
-        Me.pnlMain.SizeMode = Global.quameVik.Components.tbPanel.tbSizeMode.StretchImage
+        Me.pnlMain.SizeMode = Global.Welmero.Components.tbPanel.tbSizeMode.StretchImage
         Me.pnlMain.TabIndex = 4
         Me.pnlMain.tbBackgroundImage = Nothing
         Me.pnlMain.tbShowWatermark = False
@@ -198,14 +198,14 @@ Partial Class frmFileExist
         Me.btnCopyNew.tbAutoSize = False
         Me.btnCopyNew.tbAutoSizeEx = False
         Me.btnCopyNew.tbBackgroundImage = My.Resources.Resources.btn_file_copy
-        Me.btnCopyNew.tbBackgroundImageState = Global.quameVik.Components.ImageState.Hovered
+        Me.btnCopyNew.tbBackgroundImageState = Global.Welmero.Components.ImageState.Hovered
         Me.btnCopyNew.tbBadgeNumber = 0
         Me.btnCopyNew.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCopyNew.tbEndEllipsis = False
         Me.btnCopyNew.tbIconHoldPlace = True
         Me.btnCopyNew.tbIconImage = My.Resources.Resources.btn_file_arrow
         Me.btnCopyNew.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnCopyNew.tbIconImageState = Global.quameVik.Components.ImageState.Normal
+        Me.btnCopyNew.tbIconImageState = Global.Welmero.Components.ImageState.Normal
         Me.btnCopyNew.tbIconMore = False
         Me.btnCopyNew.tbIconMouseDown = Nothing
         Me.btnCopyNew.tbIconMouseHover = Nothing
@@ -249,14 +249,14 @@ Partial Class frmFileExist
         Me.btnNoCopy.tbAutoSize = False
         Me.btnNoCopy.tbAutoSizeEx = False
         Me.btnNoCopy.tbBackgroundImage = My.Resources.Resources.btn_file_copy
-        Me.btnNoCopy.tbBackgroundImageState = Global.quameVik.Components.ImageState.Hovered
+        Me.btnNoCopy.tbBackgroundImageState = Global.Welmero.Components.ImageState.Hovered
         Me.btnNoCopy.tbBadgeNumber = 0
         Me.btnNoCopy.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnNoCopy.tbEndEllipsis = False
         Me.btnNoCopy.tbIconHoldPlace = True
         Me.btnNoCopy.tbIconImage = My.Resources.Resources.btn_file_arrow
         Me.btnNoCopy.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnNoCopy.tbIconImageState = Global.quameVik.Components.ImageState.Normal
+        Me.btnNoCopy.tbIconImageState = Global.Welmero.Components.ImageState.Normal
         Me.btnNoCopy.tbIconMore = False
         Me.btnNoCopy.tbIconMouseDown = Nothing
         Me.btnNoCopy.tbIconMouseHover = Nothing
@@ -301,14 +301,14 @@ Partial Class frmFileExist
         Me.btnCopyAndReplace.tbAutoSize = False
         Me.btnCopyAndReplace.tbAutoSizeEx = False
         Me.btnCopyAndReplace.tbBackgroundImage = My.Resources.Resources.btn_file_copy
-        Me.btnCopyAndReplace.tbBackgroundImageState = Global.quameVik.Components.ImageState.Hovered
+        Me.btnCopyAndReplace.tbBackgroundImageState = Global.Welmero.Components.ImageState.Hovered
         Me.btnCopyAndReplace.tbBadgeNumber = 0
         Me.btnCopyAndReplace.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCopyAndReplace.tbEndEllipsis = False
         Me.btnCopyAndReplace.tbIconHoldPlace = True
         Me.btnCopyAndReplace.tbIconImage = My.Resources.Resources.btn_file_arrow
         Me.btnCopyAndReplace.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnCopyAndReplace.tbIconImageState = Global.quameVik.Components.ImageState.Normal
+        Me.btnCopyAndReplace.tbIconImageState = Global.Welmero.Components.ImageState.Normal
         Me.btnCopyAndReplace.tbIconMore = False
         Me.btnCopyAndReplace.tbIconMouseDown = Nothing
         Me.btnCopyAndReplace.tbIconMouseHover = Nothing
@@ -373,14 +373,14 @@ Partial Class frmFileExist
         Me.btn_close.tbAutoSize = True
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = My.Resources.Resources.btn_close
-        Me.btn_close.tbBackgroundImageState = Global.quameVik.Components.ImageState.Hovered
+        Me.btn_close.tbBackgroundImageState = Global.Welmero.Components.ImageState.Hovered
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = Global.quameVik.Components.ImageState.Normal
+        Me.btn_close.tbIconImageState = Global.Welmero.Components.ImageState.Normal
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -426,7 +426,7 @@ Partial Class frmFileExist
         Me.cbxUnPrompt.tbIconCheckedMouseDown = Nothing
         Me.cbxUnPrompt.tbIconCheckedMouseHover = Nothing
         Me.cbxUnPrompt.tbIconCheckedMouseLeave = Nothing
-        Me.cbxUnPrompt.tbIconCheckedState = Global.quameVik.Components.ImageState.Disabled
+        Me.cbxUnPrompt.tbIconCheckedState = Global.Welmero.Components.ImageState.Disabled
         Me.cbxUnPrompt.tbIconHoldPlace = True
         Me.cbxUnPrompt.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cbxUnPrompt.tbIconPlaceText = 1
@@ -434,9 +434,9 @@ Partial Class frmFileExist
         Me.cbxUnPrompt.tbIconUnCheckedMouseDown = Nothing
         Me.cbxUnPrompt.tbIconUnCheckedMouseHover = Nothing
         Me.cbxUnPrompt.tbIconUnCheckedMouseLeave = Nothing
-        Me.cbxUnPrompt.tbIconUnCheckedState = Global.quameVik.Components.ImageState.Disabled
+        Me.cbxUnPrompt.tbIconUnCheckedState = Global.Welmero.Components.ImageState.Disabled
         Me.cbxUnPrompt.tbImageBackground = Nothing
-        Me.cbxUnPrompt.tbImageBackgroundState = Global.quameVik.Components.ImageState.MouseDown
+        Me.cbxUnPrompt.tbImageBackgroundState = Global.Welmero.Components.ImageState.MouseDown
         Me.cbxUnPrompt.tbImageCheckedMouseDown = Nothing
         Me.cbxUnPrompt.tbImageCheckedMouseHover = Nothing
         Me.cbxUnPrompt.tbImageCheckedMouseLeave = Nothing
@@ -476,17 +476,17 @@ Partial Class frmFileExist
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents btnCancel As quameVik.Components.tbButton
-    Friend WithEvents btnSkip As quameVik.Components.tbButton
-    Friend WithEvents pnlMain As Components.tbPanel
-    Friend WithEvents btn_close As quameVik.Components.tbButton
+    Friend WithEvents btnCancel As Welmero.Components.tbButton
+    Friend WithEvents btnSkip As Welmero.Components.tbButton
+    Friend WithEvents pnlMain As Welmero.Components.tbPanel
+    Friend WithEvents btn_close As Welmero.Components.tbButton
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents btnCopyAndReplace As quameVik.Components.tbButton
+    Friend WithEvents btnCopyAndReplace As Welmero.Components.tbButton
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents btnCopyNew As quameVik.Components.tbButton
-    Friend WithEvents btnNoCopy As quameVik.Components.tbButton
-    Friend WithEvents lblPath As Components.tbLabel
-    Friend WithEvents cbxUnPrompt As quameVik.Components.tbCheckBox
+    Friend WithEvents btnCopyNew As Welmero.Components.tbButton
+    Friend WithEvents btnNoCopy As Welmero.Components.tbButton
+    Friend WithEvents lblPath As Welmero.Components.tbLabel
+    Friend WithEvents cbxUnPrompt As Welmero.Components.tbCheckBox
 
 End Class
 End Namespace

@@ -43,7 +43,7 @@ Public Class frmFileExist
         End Set
     End Property
 
-    Private _application As Components.IApplication
+    Private _application As Welmero.Components.IApplication
 
 #End Region
 

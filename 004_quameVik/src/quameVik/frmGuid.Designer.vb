@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmGuid
-    Inherits Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -18,11 +18,11 @@ Partial Class frmGuid
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.btnUsb = New quameVik.Components.tbButton
+        Me.btnUsb = New Welmero.Components.tbButton
         Me.picUsb = New System.Windows.Forms.PictureBox
-        Me.lblUSB = New quameVik.Components.tbLabel
-        Me.lblUsbDescription = New quameVik.Components.tbLabel
-        Me.lblTitle = New quameVik.Components.tbLabel
+        Me.lblUSB = New Welmero.Components.tbLabel
+        Me.lblUsbDescription = New Welmero.Components.tbLabel
+        Me.lblTitle = New Welmero.Components.tbLabel
         CType(Me.picUsb, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -42,14 +42,14 @@ Partial Class frmGuid
         Me.btnUsb.tbAutoSize = False
         Me.btnUsb.tbAutoSizeEx = False
         Me.btnUsb.tbBackgroundImage = Nothing
-        Me.btnUsb.tbBackgroundImageState = quameVik.Components.ImageState.Normal
+        Me.btnUsb.tbBackgroundImageState = Welmero.Components.ImageState.Normal
         Me.btnUsb.tbBadgeNumber = 0
         Me.btnUsb.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnUsb.tbEndEllipsis = False
         Me.btnUsb.tbIconHoldPlace = True
         Me.btnUsb.tbIconImage = My.Resources.Resources.welcome_icon_arrow
         Me.btnUsb.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnUsb.tbIconImageState = quameVik.Components.ImageState.Down
+        Me.btnUsb.tbIconImageState = Welmero.Components.ImageState.Down
         Me.btnUsb.tbIconMore = False
         Me.btnUsb.tbIconMouseDown = Nothing
         Me.btnUsb.tbIconMouseHover = Nothing
@@ -179,11 +179,11 @@ Partial Class frmGuid
 
     End Sub
 
-    Friend WithEvents btnUsb As quameVik.Components.tbButton
+    Friend WithEvents btnUsb As Welmero.Components.tbButton
     Friend WithEvents picUsb As System.Windows.Forms.PictureBox
-    Friend WithEvents lblUSB As quameVik.Components.tbLabel
-    Friend WithEvents lblUsbDescription As quameVik.Components.tbLabel
-    Friend WithEvents lblTitle As quameVik.Components.tbLabel
+    Friend WithEvents lblUSB As Welmero.Components.tbLabel
+    Friend WithEvents lblUsbDescription As Welmero.Components.tbLabel
+    Friend WithEvents lblTitle As Welmero.Components.tbLabel
 
 End Class
 End Namespace

@@ -1,9 +1,9 @@
 Namespace quameVik
 Public Class frmGuid
 
-    Private cfApplication As Components.IApplication = Nothing
+    Private cfApplication As Welmero.Components.IApplication = Nothing
 
-    Public Sub New(ByVal application As Components.IApplication)
+    Public Sub New(ByVal application As Welmero.Components.IApplication)
         MyBase.New()
 
         'This call is required by the Windows Form Designer.
@@ -30,10 +30,10 @@ Public Class frmGuid
         ' A failing CreateFont is swallowed, so the remaining labels keep their designer fonts,
         ' e.g. the title stays 21.75 regular instead of 25 bold.
         Try
-            Me.lblTitle.Font = CoreFoundation.Common.CreateFont("Segoe UI", 25.0!, FontStyle.Bold)
-            Me.lblUSB.Font = CoreFoundation.Common.CreateFont("Segoe UI", 13.0!, FontStyle.Bold)
-            Me.lblUsbDescription.Font = CoreFoundation.Common.CreateFont("Segoe UI", 12.0!, FontStyle.Bold)
-            Me.btnUsb.Font = CoreFoundation.Common.CreateFont("Segoe UI", 10.0!, FontStyle.Bold)
+            Me.lblTitle.Font = Welmero.CoreFoundation.Common.CreateFont("Segoe UI", 25.0!, FontStyle.Bold)
+            Me.lblUSB.Font = Welmero.CoreFoundation.Common.CreateFont("Segoe UI", 13.0!, FontStyle.Bold)
+            Me.lblUsbDescription.Font = Welmero.CoreFoundation.Common.CreateFont("Segoe UI", 12.0!, FontStyle.Bold)
+            Me.btnUsb.Font = Welmero.CoreFoundation.Common.CreateFont("Segoe UI", 10.0!, FontStyle.Bold)
         Catch ex As Exception
 
         End Try
@@ -57,8 +57,8 @@ Public Class frmGuid
     Private Sub btnUsb_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUsb.Click
         ' NoDeviceUrl's {0} placeholder receives the current language name, so the help page
         ' matches the interface language.
-        Dim Url As String = String.Format(CoreFoundation.WebUrl.NoDeviceUrl, Me.Language.CurrentLanguage.LangName)
-        CoreFoundation.Common.OpenExplorer(Url)
+        Dim Url As String = String.Format(Welmero.CoreFoundation.WebUrl.NoDeviceUrl, Me.Language.CurrentLanguage.LangName)
+        Welmero.CoreFoundation.Common.OpenExplorer(Url)
     End Sub
 
 End Class

@@ -23,17 +23,17 @@ Partial Class frmIconManage
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmIconManage))
-        Me.pnlTop = New quameVik.Components.tbPanel
-        Me.btnSync = New quameVik.Components.tbButton
-        Me.btnCategory = New quameVik.Components.tbButton
-        Me.btnRestore = New quameVik.Components.tbButton
-        Me.btnReload = New quameVik.Components.tbButton
-        Me.btnBackup = New quameVik.Components.tbButton
+        Me.pnlTop = New Welmero.Components.tbPanel
+        Me.btnSync = New Welmero.Components.tbButton
+        Me.btnCategory = New Welmero.Components.tbButton
+        Me.btnRestore = New Welmero.Components.tbButton
+        Me.btnReload = New Welmero.Components.tbButton
+        Me.btnBackup = New Welmero.Components.tbButton
         Me.bgwLoadCategory = New System.ComponentModel.BackgroundWorker
-        Me.lblLoadCategory = New quameVik.Components.tbLabel
-        Me.pnlCenter = New quameVik.Components.tbPanel
-        Me.pnlLoading = New quameVik.Components.tbPanel
-        Me.lblLoading = New quameVik.Components.tbLabel
+        Me.lblLoadCategory = New Welmero.Components.tbLabel
+        Me.pnlCenter = New Welmero.Components.tbPanel
+        Me.pnlLoading = New Welmero.Components.tbPanel
+        Me.lblLoading = New Welmero.Components.tbLabel
         Me.pbLoading = New System.Windows.Forms.PictureBox
         Me.pnlTop.SuspendLayout()
         Me.pnlCenter.SuspendLayout()
@@ -68,7 +68,7 @@ Partial Class frmIconManage
         Me.pnlTop.Margin = New System.Windows.Forms.Padding(0)
         Me.pnlTop.Name = "pnlTop"
         Me.pnlTop.Size = New System.Drawing.Size(807, 33)
-        Me.pnlTop.SizeMode = quameVik.Components.tbPanel.tbSizeMode.Stretch
+        Me.pnlTop.SizeMode = Welmero.Components.tbPanel.tbSizeMode.Stretch
         Me.pnlTop.TabIndex = 14
         Me.pnlTop.tbBackgroundImage = Global.My.Resources.Resources.pnl_bg_navigation
         Me.pnlTop.tbShowWatermark = False
@@ -94,14 +94,14 @@ Partial Class frmIconManage
         Me.btnSync.tbAutoSize = False
         Me.btnSync.tbAutoSizeEx = True
         Me.btnSync.tbBackgroundImage = Nothing
-        Me.btnSync.tbBackgroundImageState = quameVik.Components.ImageState.Normal
+        Me.btnSync.tbBackgroundImageState = Welmero.Components.ImageState.Normal
         Me.btnSync.tbBadgeNumber = 0
         Me.btnSync.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnSync.tbEndEllipsis = False
         Me.btnSync.tbIconHoldPlace = True
         Me.btnSync.tbIconImage = Global.My.Resources.Resources.btn_save_4
         Me.btnSync.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnSync.tbIconImageState = quameVik.Components.ImageState.RollOver
+        Me.btnSync.tbIconImageState = Welmero.Components.ImageState.RollOver
         Me.btnSync.tbIconMore = False
         Me.btnSync.tbIconMouseDown = Nothing
         Me.btnSync.tbIconMouseHover = Nothing
@@ -146,14 +146,14 @@ Partial Class frmIconManage
         Me.btnCategory.tbAutoSize = False
         Me.btnCategory.tbAutoSizeEx = True
         Me.btnCategory.tbBackgroundImage = Nothing
-        Me.btnCategory.tbBackgroundImageState = quameVik.Components.ImageState.Normal
+        Me.btnCategory.tbBackgroundImageState = Welmero.Components.ImageState.Normal
         Me.btnCategory.tbBadgeNumber = 0
         Me.btnCategory.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCategory.tbEndEllipsis = False
         Me.btnCategory.tbIconHoldPlace = True
         Me.btnCategory.tbIconImage = Global.My.Resources.Resources.btn_sort_4
         Me.btnCategory.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnCategory.tbIconImageState = quameVik.Components.ImageState.RollOver
+        Me.btnCategory.tbIconImageState = Welmero.Components.ImageState.RollOver
         Me.btnCategory.tbIconMore = False
         Me.btnCategory.tbIconMouseDown = Nothing
         Me.btnCategory.tbIconMouseHover = Nothing
@@ -198,14 +198,14 @@ Partial Class frmIconManage
         Me.btnRestore.tbAutoSize = False
         Me.btnRestore.tbAutoSizeEx = True
         Me.btnRestore.tbBackgroundImage = Nothing
-        Me.btnRestore.tbBackgroundImageState = quameVik.Components.ImageState.Normal
+        Me.btnRestore.tbBackgroundImageState = Welmero.Components.ImageState.Normal
         Me.btnRestore.tbBadgeNumber = 0
         Me.btnRestore.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnRestore.tbEndEllipsis = False
         Me.btnRestore.tbIconHoldPlace = True
         Me.btnRestore.tbIconImage = Global.My.Resources.Resources.btn_revert_4
         Me.btnRestore.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnRestore.tbIconImageState = quameVik.Components.ImageState.RollOver
+        Me.btnRestore.tbIconImageState = Welmero.Components.ImageState.RollOver
         Me.btnRestore.tbIconMore = False
         Me.btnRestore.tbIconMouseDown = Nothing
         Me.btnRestore.tbIconMouseHover = Nothing
@@ -250,14 +250,14 @@ Partial Class frmIconManage
         Me.btnReload.tbAutoSize = True
         Me.btnReload.tbAutoSizeEx = True
         Me.btnReload.tbBackgroundImage = Global.My.Resources.Resources.btn_4_refresh
-        Me.btnReload.tbBackgroundImageState = quameVik.Components.ImageState.RollOver
+        Me.btnReload.tbBackgroundImageState = Welmero.Components.ImageState.RollOver
         Me.btnReload.tbBadgeNumber = 0
         Me.btnReload.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnReload.tbEndEllipsis = False
         Me.btnReload.tbIconHoldPlace = True
         Me.btnReload.tbIconImage = Nothing
         Me.btnReload.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnReload.tbIconImageState = quameVik.Components.ImageState.Normal
+        Me.btnReload.tbIconImageState = Welmero.Components.ImageState.Normal
         Me.btnReload.tbIconMore = False
         Me.btnReload.tbIconMouseDown = Nothing
         Me.btnReload.tbIconMouseHover = Nothing
@@ -302,14 +302,14 @@ Partial Class frmIconManage
         Me.btnBackup.tbAutoSize = False
         Me.btnBackup.tbAutoSizeEx = True
         Me.btnBackup.tbBackgroundImage = Nothing
-        Me.btnBackup.tbBackgroundImageState = quameVik.Components.ImageState.Normal
+        Me.btnBackup.tbBackgroundImageState = Welmero.Components.ImageState.Normal
         Me.btnBackup.tbBadgeNumber = 0
         Me.btnBackup.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnBackup.tbEndEllipsis = False
         Me.btnBackup.tbIconHoldPlace = True
         Me.btnBackup.tbIconImage = Global.My.Resources.Resources.btn_backup_4
         Me.btnBackup.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnBackup.tbIconImageState = quameVik.Components.ImageState.RollOver
+        Me.btnBackup.tbIconImageState = Welmero.Components.ImageState.RollOver
         Me.btnBackup.tbIconMore = False
         Me.btnBackup.tbIconMouseDown = Nothing
         Me.btnBackup.tbIconMouseHover = Nothing
@@ -375,7 +375,7 @@ Partial Class frmIconManage
         Me.pnlCenter.Location = New System.Drawing.Point(2, 65)
         Me.pnlCenter.Name = "pnlCenter"
         Me.pnlCenter.Size = New System.Drawing.Size(807, 541)
-        Me.pnlCenter.SizeMode = quameVik.Components.tbPanel.tbSizeMode.Stretch
+        Me.pnlCenter.SizeMode = Welmero.Components.tbPanel.tbSizeMode.Stretch
         Me.pnlCenter.TabIndex = 23
         Me.pnlCenter.tbBackgroundImage = Nothing
         Me.pnlCenter.tbShowWatermark = False
@@ -394,7 +394,7 @@ Partial Class frmIconManage
         Me.pnlLoading.Location = New System.Drawing.Point(10, 13)
         Me.pnlLoading.Name = "pnlLoading"
         Me.pnlLoading.Size = New System.Drawing.Size(234, 104)
-        Me.pnlLoading.SizeMode = quameVik.Components.tbPanel.tbSizeMode.Stretch
+        Me.pnlLoading.SizeMode = Welmero.Components.tbPanel.tbSizeMode.Stretch
         Me.pnlLoading.TabIndex = 28
         Me.pnlLoading.tbBackgroundImage = Nothing
         Me.pnlLoading.tbShowWatermark = False
@@ -468,17 +468,17 @@ Partial Class frmIconManage
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents pnlTop As quameVik.Components.tbPanel
-    Friend WithEvents btnReload As quameVik.Components.tbButton
-    Friend WithEvents btnBackup As quameVik.Components.tbButton
-    Friend WithEvents btnRestore As quameVik.Components.tbButton
-    Friend WithEvents btnCategory As quameVik.Components.tbButton
+    Friend WithEvents pnlTop As Welmero.Components.tbPanel
+    Friend WithEvents btnReload As Welmero.Components.tbButton
+    Friend WithEvents btnBackup As Welmero.Components.tbButton
+    Friend WithEvents btnRestore As Welmero.Components.tbButton
+    Friend WithEvents btnCategory As Welmero.Components.tbButton
     Friend WithEvents bgwLoadCategory As System.ComponentModel.BackgroundWorker
-    Friend WithEvents btnSync As quameVik.Components.tbButton
-    Friend WithEvents lblLoadCategory As quameVik.Components.tbLabel
-    Friend WithEvents pnlCenter As quameVik.Components.tbPanel
-    Friend WithEvents pnlLoading As quameVik.Components.tbPanel
-    Friend WithEvents lblLoading As quameVik.Components.tbLabel
+    Friend WithEvents btnSync As Welmero.Components.tbButton
+    Friend WithEvents lblLoadCategory As Welmero.Components.tbLabel
+    Friend WithEvents pnlCenter As Welmero.Components.tbPanel
+    Friend WithEvents pnlLoading As Welmero.Components.tbPanel
+    Friend WithEvents lblLoading As Welmero.Components.tbLabel
     Friend WithEvents pbLoading As System.Windows.Forms.PictureBox
 End Class
 End Namespace

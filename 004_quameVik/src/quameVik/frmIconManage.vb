@@ -1,7 +1,7 @@
 Imports System.Threading
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Device
 Imports System.Runtime.InteropServices
 
 Namespace quameVik
@@ -261,7 +261,7 @@ Public Class frmIconManage
             lstIdentifiers.Add(item.Identifier)
         Next
         Dim ExistIdentifiers As Dictionary(Of String, FileSharingPackageInfo)
-        ExistIdentifiers = CoreFoundation.HtmlHelper.GetAppInfoFromServer(lstIdentifiers, mDevice.Identifier, mDevice.Jailbreaked)
+        ExistIdentifiers = Welmero.CoreFoundation.HtmlHelper.GetAppInfoFromServer(lstIdentifiers, mDevice.Identifier, mDevice.Jailbreaked)
         Dim info As PackageInfo
         For Each Key As String In ExistIdentifiers.Keys
             ' Keys the server returns that were not requested are ignored.

@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmIconSort
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -18,12 +18,12 @@ Partial Class frmIconSort
     '注意: 以下过程是 Windows 窗体设计器所必需的
     '可以使用 Windows 窗体设计器修改它。  
     '不要使用代码编辑器修改它。
-    Friend WithEvents btn_close As quameVik.Components.tbButton
+    Friend WithEvents btn_close As Welmero.Components.tbButton
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.btn_close = New quameVik.Components.tbButton
-        Me.btnCancel = New quameVik.Components.tbButton
-        Me.btnOK = New quameVik.Components.tbButton
+        Me.btn_close = New Welmero.Components.tbButton
+        Me.btnCancel = New Welmero.Components.tbButton
+        Me.btnOK = New Welmero.Components.tbButton
         Me.gpbExist = New System.Windows.Forms.GroupBox
         Me.chkSetFirstPageEmpty = New System.Windows.Forms.CheckBox
         Me.chkAutoRangeUnknownGenre = New System.Windows.Forms.CheckBox
@@ -50,14 +50,14 @@ Partial Class frmIconSort
         Me.btn_close.tbAutoSize = True
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = Nothing
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -100,14 +100,14 @@ Partial Class frmIconSort
         Me.btnCancel.tbAutoSize = False
         Me.btnCancel.tbAutoSizeEx = False
         Me.btnCancel.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btnCancel.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnCancel.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnCancel.tbBadgeNumber = 0
         Me.btnCancel.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCancel.tbEndEllipsis = False
         Me.btnCancel.tbIconHoldPlace = True
         Me.btnCancel.tbIconImage = Nothing
         Me.btnCancel.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnCancel.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnCancel.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnCancel.tbIconMore = False
         Me.btnCancel.tbIconMouseDown = Nothing
         Me.btnCancel.tbIconMouseHover = Nothing
@@ -150,14 +150,14 @@ Partial Class frmIconSort
         Me.btnOK.tbAutoSize = False
         Me.btnOK.tbAutoSizeEx = False
         Me.btnOK.tbBackgroundImage = My.Resources.btn_4_blue
-        Me.btnOK.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnOK.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnOK.tbBadgeNumber = 0
         Me.btnOK.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnOK.tbEndEllipsis = False
         Me.btnOK.tbIconHoldPlace = True
         Me.btnOK.tbIconImage = Nothing
         Me.btnOK.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnOK.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnOK.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnOK.tbIconMore = False
         Me.btnOK.tbIconMouseDown = Nothing
         Me.btnOK.tbIconMouseHover = Nothing
@@ -292,8 +292,8 @@ Partial Class frmIconSort
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents btnCancel As quameVik.Components.tbButton
-    Friend WithEvents btnOK As quameVik.Components.tbButton
+    Friend WithEvents btnCancel As Welmero.Components.tbButton
+    Friend WithEvents btnOK As Welmero.Components.tbButton
     Friend WithEvents gpbExist As System.Windows.Forms.GroupBox
     Friend WithEvents chkSetFirstPageEmpty As System.Windows.Forms.CheckBox
     Friend WithEvents chkAutoRangeUnknownGenre As System.Windows.Forms.CheckBox

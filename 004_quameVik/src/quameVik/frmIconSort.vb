@@ -1,10 +1,10 @@
-Imports quameVik.Device
+Imports Welmero.Device
 
 
 Namespace quameVik
 Public Class frmIconSort
-    Private mApplication As quameVik.Components.IApplication
-    Private intellgentPara As Device.IntelligentPara
+    Private mApplication As Welmero.Components.IApplication
+    Private intellgentPara As Welmero.Device.IntelligentPara
 
     ''' <summary>
     ''' Replaces the designer's fixed Chinese captions with localized strings.
@@ -29,7 +29,7 @@ Public Class frmIconSort
     ''' Returns the object the OK handler writes into, so callers should read it only after
     ''' DialogResult.OK.
     ''' </summary>
-    Public ReadOnly Property IntelligentPara() As Device.IntelligentPara
+    Public ReadOnly Property IntelligentPara() As Welmero.Device.IntelligentPara
         Get
             Return intellgentPara
         End Get

@@ -1,5 +1,5 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 Imports System.Drawing.Drawing2D
 Imports PkgInstaller
 
@@ -66,7 +66,7 @@ Partial Public Class frmLocalApp
 
     End Sub
 
-    Private Sub SetButtonStyle(ByVal btn As quameVik.Components.tbButton, ByVal selected As Boolean)
+    Private Sub SetButtonStyle(ByVal btn As Welmero.Components.tbButton, ByVal selected As Boolean)
 
         Dim textColor As Color
         textColor = Color.FromArgb(64, 64, 64)

@@ -1,4 +1,4 @@
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports quameVik.Android
 Imports quameVik.Android.ADB
 
@@ -10,10 +10,10 @@ Partial Public Class frmLocalApp
         Me.SetRepairButton(True, True)
     End Sub
 
-    Private Sub OnAuthorizeCompleted(ByVal sender As Object, ByVal e As quameVik.Device.AuthorizeEventArgs)
+    Private Sub OnAuthorizeCompleted(ByVal sender As Object, ByVal e As Welmero.Device.AuthorizeEventArgs)
         ' A plain success returns here with no status message; only the repair outcomes below
         ' produce text.
-        If e.Result = quameVik.Device.AuthorizeResult.Succeed OrElse Not CallByName(sender, "", CallType.Get) Then
+        If e.Result = Welmero.Device.AuthorizeResult.Succeed OrElse Not CallByName(sender, "", CallType.Get) Then
             Me.SetRepairButton(True, False)
             Return
         End If
@@ -21,21 +21,21 @@ Partial Public Class frmLocalApp
         Dim blnSucceed As Boolean = False
         Dim strMsg As String = ""
         Select Case e.Result
-            Case quameVik.Device.AuthorizeResult.Repaired
+            Case Welmero.Device.AuthorizeResult.Repaired
                 blnSucceed = True
 
-            Case quameVik.Device.AuthorizeResult.RepairedNeedReboot
+            Case Welmero.Device.AuthorizeResult.RepairedNeedReboot
                 blnSucceed = True
                 strMsg = Language.GetString("")
 
-            Case quameVik.Device.AuthorizeResult.Failed
+            Case Welmero.Device.AuthorizeResult.Failed
                 blnSucceed = False
 
-            Case quameVik.Device.AuthorizeResult.NotLogin
+            Case Welmero.Device.AuthorizeResult.NotLogin
                 blnSucceed = False
                 strMsg = Language.GetString("")
 
-            Case quameVik.Device.AuthorizeResult.NoAppleId
+            Case Welmero.Device.AuthorizeResult.NoAppleId
                 blnSucceed = False
                 strMsg = Language.GetString("")
 

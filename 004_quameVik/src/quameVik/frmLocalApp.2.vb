@@ -5,10 +5,10 @@ Imports System.Linq
 
 
 Imports quameVik.Core
-Imports quameVik.Components
-Imports quameVik.Components.Encrypt
+Imports Welmero.Components
+Imports Welmero.Components.Encrypt
 Imports quameVik.Development
-Imports quameVik.Device
+Imports Welmero.Device
 Imports quameVik.DeviceUtilities
 Imports quameVik.Android
 Imports System.ComponentModel
@@ -34,7 +34,7 @@ Partial Public Class frmLocalApp
 
         Dim installHelper As iPhoneInstallHelper
         Dim packageReader As ApplePackageReader
-        Dim iDeviceAuth As Device.AuthorizeHelper
+        Dim iDeviceAuth As Welmero.Device.AuthorizeHelper
 
 #Region "Windows 窗体设计器生成的代码"
 #End Region

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Threading
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.Drawing.Imaging
 Imports System.Runtime.InteropServices
 Imports PkgInstaller

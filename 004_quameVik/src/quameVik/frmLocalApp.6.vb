@@ -1,7 +1,7 @@
 #Region "Imports"
 
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 #End Region
 

@@ -22,9 +22,9 @@ Partial Public Class frmLocalApp
             Dim cell As tbDataGridViewTextBoxCellEx = row.Cells("")
             Dim tipText As String = Language.GetString("")
             ' Any other value keeps the default text set just above.
-            If cell.CrakedInfo = CoreFoundation.CrakedInfo.Craked Then
+            If cell.CrakedInfo = Welmero.CoreFoundation.CrakedInfo.Craked Then
                 tipText = Language.GetString("")
-            ElseIf cell.CrakedInfo = CoreFoundation.CrakedInfo.UnCraked Then
+            ElseIf cell.CrakedInfo = Welmero.CoreFoundation.CrakedInfo.UnCraked Then
                 tipText = Language.GetString("")
             End If
             Me.tipDgvCell.Show(tipText, Me, tipPos)
@@ -38,19 +38,19 @@ Partial Public Class frmLocalApp
         Dim cell As tbDataGridViewCollectCell = dgRow.Cells("Collect")
         ' Read the state before the database changes; the new state is its negation.
         Dim oldIsCollect As Boolean = cell.IsCollect
-        Dim app As CoreFoundation.PackageInfo = Me.dgvApp.Rows(rowIndex).Tag
-        Dim lstPackge As New List(Of CoreFoundation.PackageInfo)
+        Dim app As Welmero.CoreFoundation.PackageInfo = Me.dgvApp.Rows(rowIndex).Tag
+        Dim lstPackge As New List(Of Welmero.CoreFoundation.PackageInfo)
         lstPackge.Add(app)
         If lstPackge.Count > 0 Then
             If oldIsCollect Then
-                quameVik.CoreFoundation.SoftManageDB.GetInstance().RemoveFromFavourite(lstPackge)
+                Welmero.CoreFoundation.SoftManageDB.GetInstance().RemoveFromFavourite(lstPackge)
                 ' In the favourites view the row is hidden rather than removed, so other row
                 ' indexes stay valid.
                 If Me.FunctionMappingKey = CatlogDisplayType.CollectApps Then
                     Me.dgvApp.Rows(rowIndex).Visible = False
                 End If
             Else
-                quameVik.CoreFoundation.SoftManageDB.GetInstance().Add2Favourite(lstPackge)
+                Welmero.CoreFoundation.SoftManageDB.GetInstance().Add2Favourite(lstPackge)
             End If
             ' Pass the new favourite state, which is the opposite of the one read above.
             Me.mFrmApp.IsDevicesAppInfoChanged(app, Not oldIsCollect)
@@ -128,7 +128,7 @@ Partial Public Class frmLocalApp
                 End If
             Next
         Next
-        Dim lstPackageInfos As New List(Of quameVik.CoreFoundation.PackageInfo)
+        Dim lstPackageInfos As New List(Of Welmero.CoreFoundation.PackageInfo)
         For Each r As DataGridViewRow In lstRows
             lstPackageInfos.Add(r.Tag)
         Next
@@ -153,7 +153,7 @@ Partial Public Class frmLocalApp
     Private Function CanInstallRow(ByVal row As DataGridViewRow) As Boolean
         Dim canInstall As Boolean = True
         Dim pgCell As tbDataGridViewProgressCellEx = row.Cells("")
-        Dim cell As quameVik.Components.tbDataGridViewCell = row.Cells("")
+        Dim cell As Welmero.Components.tbDataGridViewCell = row.Cells("")
         If Not pgCell.Enabled Then
             canInstall = False
         ElseIf cell.Value = "" Then
@@ -241,10 +241,10 @@ Partial Public Class frmLocalApp
     End Sub
 
     Private Sub OpenPackageFile(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim pkgInfo As CoreFoundation.PackageInfo = Nothing
+        Dim pkgInfo As Welmero.CoreFoundation.PackageInfo = Nothing
         ' This uses the current row, not the selection, and stops when it or its Tag is missing.
         If Me.dgvApp.CurrentRow Is Nothing Then Exit Sub
-        pkgInfo = CType(Me.dgvApp.CurrentRow.Tag, CoreFoundation.PackageInfo)
+        pkgInfo = CType(Me.dgvApp.CurrentRow.Tag, Welmero.CoreFoundation.PackageInfo)
         If pkgInfo Is Nothing Then Exit Sub
         ' The package path is handed to the shell, which opens it with whatever program is
         ' associated with the file.

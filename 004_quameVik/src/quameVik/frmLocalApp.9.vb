@@ -13,19 +13,19 @@ Partial Public Class frmLocalApp
     ''' favourites.
     ''' </summary>
     Private Sub tsmiAddToFavourite_Click(sender As Object, e As EventArgs) Handles tsmiAddToFavourite.Click
-        Dim packages As List(Of CoreFoundation.PackageInfo) = Nothing
+        Dim packages As List(Of Welmero.CoreFoundation.PackageInfo) = Nothing
         Dim addPackages As List(Of DataGridViewRow) = Me.tbdgvApp.SelectedRows
 
         If addPackages Is Nothing Then Return
         If addPackages.Count = 0 Then Return
 
-        packages = New List(Of CoreFoundation.PackageInfo)()
+        packages = New List(Of Welmero.CoreFoundation.PackageInfo)()
         For Each row As DataGridViewRow In addPackages
-            packages.Add(CType(row.Tag, CoreFoundation.PackageInfo))
+            packages.Add(CType(row.Tag, Welmero.CoreFoundation.PackageInfo))
         Next
 
         If packages.Count > 0 Then
-            CoreFoundation.SoftManageDB.GetInstance().Add2Favourite(packages)
+            Welmero.CoreFoundation.SoftManageDB.GetInstance().Add2Favourite(packages)
             packages.Clear()
             packages = Nothing
             ' -1 forces a recount from the database instead of adjusting the old total.
@@ -34,19 +34,19 @@ Partial Public Class frmLocalApp
     End Sub
 
     Private Sub tsmiRemoveFromFavourite_Click(sender As Object, e As EventArgs)
-        Dim packages As List(Of CoreFoundation.PackageInfo) = Nothing
+        Dim packages As List(Of Welmero.CoreFoundation.PackageInfo) = Nothing
         Dim SelectPackages As List(Of DataGridViewRow) = Me.tbdgvApp.SelectedRows
 
         If SelectPackages Is Nothing Then Return
         If SelectPackages.Count = 0 Then Return
 
-        packages = New List(Of CoreFoundation.PackageInfo)()
+        packages = New List(Of Welmero.CoreFoundation.PackageInfo)()
         For Each row As DataGridViewRow In SelectPackages
-            packages.Add(CType(row.Tag, CoreFoundation.PackageInfo))
+            packages.Add(CType(row.Tag, Welmero.CoreFoundation.PackageInfo))
         Next
 
         If packages.Count > 0 Then
-            CoreFoundation.SoftManageDB.GetInstance().RemoveFromFavourite(packages)
+            Welmero.CoreFoundation.SoftManageDB.GetInstance().RemoveFromFavourite(packages)
             Me.UpdateFavouriteCount(-1)
             packages.Clear()
             packages = Nothing
@@ -180,11 +180,11 @@ Partial Public Class frmLocalApp
 
                     ' Only these progress values change the cell. Any other value keeps the
                     ' previous style and text.
-                    Select Case CType(e.InstallEventArgs, Device.InstallApplicationEventArgs).InstallProgress
-                        Case Device.InstallapplicationProgress.PreparingInstallation, Device.InstallapplicationProgress.WaitingForInstall
+                    Select Case CType(e.InstallEventArgs, Welmero.Device.InstallApplicationEventArgs).InstallProgress
+                        Case Welmero.Device.InstallapplicationProgress.PreparingInstallation, Welmero.Device.InstallapplicationProgress.WaitingForInstall
                             progressCell.tbProgressStyle = ProgressStyle.UnsureProgress
                             progressCell.tbText = Language.GetString("TIP_PREPARE_INSTALL")
-                        Case Device.InstallapplicationProgress.InstallingApplication
+                        Case Welmero.Device.InstallapplicationProgress.InstallingApplication
                             progressCell.tbProgressStyle = ProgressStyle.UnsureProgress
                             progressCell.tbText = Language.GetString("TIP_INSTALLING")
                     End Select
@@ -254,14 +254,14 @@ Partial Public Class frmLocalApp
     Private Sub UpdateFavouriteCount(Optional count As Integer = -1)
         ' -1 means "recount": the total number of favourite paths stored in the database.
         If count = -1 Then
-            count = CoreFoundation.SoftManageDB.GetInstance().GetAllFavouritePaths().Count
+            count = Welmero.CoreFoundation.SoftManageDB.GetInstance().GetAllFavouritePaths().Count
         End If
 
-        Me.UpdateFunctionCount(CoreFoundation.FunctionKey.FavouriteApp, count)
+        Me.UpdateFunctionCount(Welmero.CoreFoundation.FunctionKey.FavouriteApp, count)
 
         ' When another section is showing, the favourites list is flagged to reload when it is
         ' next opened. When favourites is the current view, the flag is cleared.
-        If Me.FunctionMappingKey <> CoreFoundation.FunctionKey.FavouriteApp Then
+        If Me.FunctionMappingKey <> Welmero.CoreFoundation.FunctionKey.FavouriteApp Then
             Me.mFrmApp.mIsFavouriteNeedReload = True
         Else
             Me.mFrmApp.mIsFavouriteNeedReload = False
@@ -269,7 +269,7 @@ Partial Public Class frmLocalApp
     End Sub
 
     Private Sub UpdateLocalAppCount(Optional count As Integer = -1)
-        Dim packages As List(Of CoreFoundation.PackageInfo)
+        Dim packages As List(Of Welmero.CoreFoundation.PackageInfo)
 
         ' -1 means recount from GetPackages(False). UpdateiTunesAppCount recounts from the same
         ' call.
@@ -278,21 +278,21 @@ Partial Public Class frmLocalApp
             count = packages.Count
         End If
 
-        Me.UpdateFunctionCount(CoreFoundation.FunctionKey.LocalApp, count)
+        Me.UpdateFunctionCount(Welmero.CoreFoundation.FunctionKey.LocalApp, count)
     End Sub
 
     Private Sub UpdateiTunesAppCount(Optional count As Integer = -1)
-        Dim packages As List(Of CoreFoundation.PackageInfo)
+        Dim packages As List(Of Welmero.CoreFoundation.PackageInfo)
 
         If count = -1 Then
             packages = Me.GetPackages(False)
             count = packages.Count
         End If
 
-        Me.UpdateFunctionCount(CoreFoundation.FunctionKey.iTunesApp, count)
+        Me.UpdateFunctionCount(Welmero.CoreFoundation.FunctionKey.iTunesApp, count)
     End Sub
 
-    Private Sub UpdateFunctionCount(key As CoreFoundation.FunctionKey, count As Integer)
+    Private Sub UpdateFunctionCount(key As Welmero.CoreFoundation.FunctionKey, count As Integer)
         ' Does nothing until mFrmApp has been assigned.
         If Me.mFrmApp IsNot Nothing Then
             Me.mFrmApp.UpdateFunctionCount(key, count)

@@ -16,63 +16,63 @@ Partial Class frmLocalApp
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents tpnlContent As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents pnlTop As quameVik.Components.tbPanel
-    Friend WithEvents btnAddApp As quameVik.Components.tbButton
-    Friend WithEvents btnDelete As quameVik.Components.tbButton
-    Friend WithEvents btnInstall As quameVik.Components.tbButton
+    Friend WithEvents pnlTop As Welmero.Components.tbPanel
+    Friend WithEvents btnAddApp As Welmero.Components.tbButton
+    Friend WithEvents btnDelete As Welmero.Components.tbButton
+    Friend WithEvents btnInstall As Welmero.Components.tbButton
     Friend WithEvents pnlContent As System.Windows.Forms.Panel
-    Friend WithEvents menuAdd As quameVik.Components.tbContextMenuStrip
+    Friend WithEvents menuAdd As Welmero.Components.tbContextMenuStrip
     Friend WithEvents tsmiAddFiles As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiAddFolder As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents bgwAddFiles As System.ComponentModel.BackgroundWorker
     Friend WithEvents bgwDeleteFiles As System.ComponentModel.BackgroundWorker
-    Friend WithEvents pnlFilter As quameVik.Components.tbPanel
-    Friend WithEvents btnKind As quameVik.Components.tbButton
-    Friend WithEvents btnCracked As quameVik.Components.tbButton
-    Friend WithEvents btnAccount As quameVik.Components.tbButton
-    Friend WithEvents btnCategory As quameVik.Components.tbButton
-    Friend WithEvents btnTimeSort As quameVik.Components.tbButton
+    Friend WithEvents pnlFilter As Welmero.Components.tbPanel
+    Friend WithEvents btnKind As Welmero.Components.tbButton
+    Friend WithEvents btnCracked As Welmero.Components.tbButton
+    Friend WithEvents btnAccount As Welmero.Components.tbButton
+    Friend WithEvents btnCategory As Welmero.Components.tbButton
+    Friend WithEvents btnTimeSort As Welmero.Components.tbButton
     Friend WithEvents bgwSearch As System.ComponentModel.BackgroundWorker
-    Friend WithEvents menuDeviceType As quameVik.Components.tbContextMenuStrip
-    Friend WithEvents menuAppleId As quameVik.Components.tbContextMenuStrip
-    Friend WithEvents menuCategory As quameVik.Components.tbContextMenuStrip
-    Friend WithEvents menuCrackInfo As quameVik.Components.tbContextMenuStrip
-    Friend WithEvents menuLocalApp As quameVik.Components.tbContextMenuStrip
+    Friend WithEvents menuDeviceType As Welmero.Components.tbContextMenuStrip
+    Friend WithEvents menuAppleId As Welmero.Components.tbContextMenuStrip
+    Friend WithEvents menuCategory As Welmero.Components.tbContextMenuStrip
+    Friend WithEvents menuCrackInfo As Welmero.Components.tbContextMenuStrip
+    Friend WithEvents menuLocalApp As Welmero.Components.tbContextMenuStrip
     Friend WithEvents tsmInstall As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmShowInFile As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmDelete As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiAddToFavourite As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiRemoveFav As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents pnlNoApp As quameVik.Components.tbPanel
-    Friend WithEvents btnSplit As quameVik.Components.tbButton
-    Friend WithEvents lblDescription As quameVik.Components.tbLabel
-    Friend WithEvents lblTitle As quameVik.Components.tbLabel
+    Friend WithEvents pnlNoApp As Welmero.Components.tbPanel
+    Friend WithEvents btnSplit As Welmero.Components.tbButton
+    Friend WithEvents lblDescription As Welmero.Components.tbLabel
+    Friend WithEvents lblTitle As Welmero.Components.tbLabel
     Friend WithEvents lblImportsiTunes As System.Windows.Forms.Label
     Friend WithEvents pbImportFolder As System.Windows.Forms.PictureBox
     Friend WithEvents pbImportiTunes As System.Windows.Forms.PictureBox
     Friend WithEvents lblImportFolder As System.Windows.Forms.Label
-    Friend WithEvents btnImportiTunes As quameVik.Components.tbButton
-    Friend WithEvents btnImportFile As quameVik.Components.tbButton
-    Friend WithEvents btnImportFolder As quameVik.Components.tbButton
+    Friend WithEvents btnImportiTunes As Welmero.Components.tbButton
+    Friend WithEvents btnImportFile As Welmero.Components.tbButton
+    Friend WithEvents btnImportFolder As Welmero.Components.tbButton
     Friend WithEvents lblImportFile As System.Windows.Forms.Label
     Friend WithEvents pbImportFiles As System.Windows.Forms.PictureBox
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents btnViewLargeIcon As quameVik.Components.tbRadioButton
-    Friend WithEvents btnViewList As quameVik.Components.tbRadioButton
-    Friend WithEvents btnRefresh As quameVik.Components.tbButton
-    Friend WithEvents txtSearch As quameVik.Components.tbSearch
+    Friend WithEvents btnViewLargeIcon As Welmero.Components.tbRadioButton
+    Friend WithEvents btnViewList As Welmero.Components.tbRadioButton
+    Friend WithEvents btnRefresh As Welmero.Components.tbButton
+    Friend WithEvents txtSearch As Welmero.Components.tbSearch
     Friend WithEvents tipDgvCell As System.Windows.Forms.ToolTip
-    Friend WithEvents chkNotInstall As quameVik.Components.tbCheckBox
-    Friend WithEvents btnMore As quameVik.Components.tbButton
+    Friend WithEvents chkNotInstall As Welmero.Components.tbCheckBox
+    Friend WithEvents btnMore As Welmero.Components.tbButton
     Friend WithEvents pnlLoading As System.Windows.Forms.Panel
     Friend WithEvents lblLoading As System.Windows.Forms.Label
     Friend WithEvents pbLoading As System.Windows.Forms.PictureBox
     Friend WithEvents bgwGetDeviceApp As System.ComponentModel.BackgroundWorker
-    Friend WithEvents pnlState As quameVik.Components.tbPanel
+    Friend WithEvents pnlState As Welmero.Components.tbPanel
     Friend WithEvents lblState As System.Windows.Forms.Label
-    Friend WithEvents btnRepair As quameVik.Components.tbButton
-    Friend WithEvents pnlBottom As quameVik.Components.tbPanel
-    Friend WithEvents btnNeverRemind As quameVik.Components.tbButton
+    Friend WithEvents btnRepair As Welmero.Components.tbButton
+    Friend WithEvents pnlBottom As Welmero.Components.tbPanel
+    Friend WithEvents btnNeverRemind As Welmero.Components.tbButton
 
     Private Const mReinstallKey As String = "reinstall"
     Private Const mInstallingKey As String = "installing"
@@ -87,7 +87,7 @@ Partial Class frmLocalApp
     Private mIsSearching As Boolean
     Private mTimerRefresh As System.Timers.Timer
     Private mThreadLoad As System.Threading.Thread
-    Private mAuthorizeHelper As quameVik.Device.AuthorizeHelper
+    Private mAuthorizeHelper As Welmero.Device.AuthorizeHelper
     Private mIsDeviceReady As Boolean
     Private mListInstalling As System.Collections.Generic.List(Of String)
     Private mDictIdentifiers As System.Collections.Generic.Dictionary(Of String, String)

@@ -1,6 +1,6 @@
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Core.UI
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports quameVik.Core
 
 Namespace quameVik
@@ -22,7 +22,7 @@ Partial Public Class frmLocalApp
 
         ' CType throws if Device is set but is not an iPhoneDevice; Nothing passes through and is
         ' handled by the repair-button check below.
-        Me.mDevice = CType(Me.miApp.Device, quameVik.Device.iPhoneDevice)
+        Me.mDevice = CType(Me.miApp.Device, Welmero.Device.iPhoneDevice)
 
         Me.RefreshToolBarButtonState()
 

@@ -15,7 +15,7 @@ Partial Class frmLoginSina
     'Windows 窗体设计器所必需的
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents pnlMain As quameVik.Components.tbPanel
+    Friend WithEvents pnlMain As Welmero.Components.tbPanel
     Private WithEvents lblRegister As System.Windows.Forms.LinkLabel
     Private WithEvents lblNoLogin As System.Windows.Forms.Label
     Friend WithEvents txtUserID As System.Windows.Forms.TextBox
@@ -25,8 +25,8 @@ Partial Class frmLoginSina
     Friend WithEvents lblPwd As System.Windows.Forms.Label
     Friend WithEvents lblUser As System.Windows.Forms.Label
     Private WithEvents lblShowTip As System.Windows.Forms.Label
-    Friend WithEvents btnCancel As quameVik.Components.tbButton
-    Friend WithEvents btnLogin As quameVik.Components.tbButton
+    Friend WithEvents btnCancel As Welmero.Components.tbButton
+    Friend WithEvents btnLogin As Welmero.Components.tbButton
     Friend WithEvents bgwLogin As System.ComponentModel.BackgroundWorker
 
     '注意: 以下过程是 Windows 窗体设计器所必需的
@@ -35,7 +35,7 @@ Partial Class frmLoginSina
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As New System.ComponentModel.ComponentResourceManager(GetType(frmLoginSina))
-        Me.pnlMain = New quameVik.Components.tbPanel()
+        Me.pnlMain = New Welmero.Components.tbPanel()
         Me.lblRegister = New System.Windows.Forms.LinkLabel()
         Me.lblNoLogin = New System.Windows.Forms.Label()
         Me.txtUserID = New System.Windows.Forms.TextBox()
@@ -45,8 +45,8 @@ Partial Class frmLoginSina
         Me.lblPwd = New System.Windows.Forms.Label()
         Me.lblUser = New System.Windows.Forms.Label()
         Me.lblShowTip = New System.Windows.Forms.Label()
-        Me.btnCancel = New quameVik.Components.tbButton()
-        Me.btnLogin = New quameVik.Components.tbButton()
+        Me.btnCancel = New Welmero.Components.tbButton()
+        Me.btnLogin = New Welmero.Components.tbButton()
         Me.bgwLogin = New System.ComponentModel.BackgroundWorker()
         Me.pnlMain.SuspendLayout()
         Me.SuspendLayout()
@@ -78,7 +78,7 @@ Partial Class frmLoginSina
         Me.pnlMain.Location = New System.Drawing.Point(2, 32)
         Me.pnlMain.Name = "pnlMain"
         Me.pnlMain.Size = New System.Drawing.Size(356, 171)
-        Me.pnlMain.SizeMode = quameVik.Components.tbPanel.tbSizeMode.CenterImage
+        Me.pnlMain.SizeMode = Welmero.Components.tbPanel.tbSizeMode.CenterImage
         Me.pnlMain.TabIndex = 22
         Me.pnlMain.tbBackgroundImage = Nothing
         Me.pnlMain.tbShowWatermark = False
@@ -195,14 +195,14 @@ Partial Class frmLoginSina
         Me.btnCancel.tbAutoSize = False
         Me.btnCancel.tbAutoSizeEx = False
         Me.btnCancel.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btnCancel.tbBackgroundImageState = quameVik.Components.ImageState.FourImage
+        Me.btnCancel.tbBackgroundImageState = Welmero.Components.ImageState.FourImage
         Me.btnCancel.tbBadgeNumber = 0
         Me.btnCancel.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCancel.tbEndEllipsis = False
         Me.btnCancel.tbIconHoldPlace = True
         Me.btnCancel.tbIconImage = Nothing
         Me.btnCancel.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnCancel.tbIconImageState = quameVik.Components.ImageState.OneImage
+        Me.btnCancel.tbIconImageState = Welmero.Components.ImageState.OneImage
         Me.btnCancel.tbIconMore = False
         Me.btnCancel.tbIconMouseDown = Nothing
         Me.btnCancel.tbIconMouseHover = Nothing
@@ -246,14 +246,14 @@ Partial Class frmLoginSina
         Me.btnLogin.tbAutoSize = False
         Me.btnLogin.tbAutoSizeEx = False
         Me.btnLogin.tbBackgroundImage = My.Resources.btn_4_blue
-        Me.btnLogin.tbBackgroundImageState = quameVik.Components.ImageState.FourImage
+        Me.btnLogin.tbBackgroundImageState = Welmero.Components.ImageState.FourImage
         Me.btnLogin.tbBadgeNumber = 0
         Me.btnLogin.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnLogin.tbEndEllipsis = False
         Me.btnLogin.tbIconHoldPlace = True
         Me.btnLogin.tbIconImage = Nothing
         Me.btnLogin.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnLogin.tbIconImageState = quameVik.Components.ImageState.OneImage
+        Me.btnLogin.tbIconImageState = Welmero.Components.ImageState.OneImage
         Me.btnLogin.tbIconMore = False
         Me.btnLogin.tbIconMouseDown = Nothing
         Me.btnLogin.tbIconMouseHover = Nothing

@@ -1,14 +1,14 @@
 Imports System.Data
 
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Android
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Public Class frmLoginSina
     Inherits frmDeviceBase
 
-    Private Client As quameVik.CoreFoundation.Client
+    Private Client As Welmero.CoreFoundation.Client
 #Region "重写父类方法，重设控件"
 
     Protected Overrides Sub InitControls()
@@ -42,7 +42,7 @@ Public Class frmLoginSina
 
 #Region "事件处理函数"
     Private Sub lblRegister_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblRegister.LinkClicked
-        quameVik.CoreFoundation.Common.OpenExplorer("")
+        Welmero.CoreFoundation.Common.OpenExplorer("")
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
@@ -69,10 +69,10 @@ Public Class frmLoginSina
             If Me.Client.OAuth.ClientLogin(args(0), args(1)) Then
                 ' Relies on the UID that a successful ClientLogin has just set.
                 Dim tmpResp As String = Me.Client.GetUserInfo(Me.Client.OAuth.SinaToken.UID)
-                Dim jsObj As quameVik.CoreFoundation.JsonObject = quameVik.CoreFoundation.JsonParser.ParseString(tmpResp)
+                Dim jsObj As Welmero.CoreFoundation.JsonObject = Welmero.CoreFoundation.JsonParser.ParseString(tmpResp)
                 ' The nickname is optional; the login still counts as success without it.
                 If jsObj.ContainsKey("") Then
-                    Me.Client.OAuth.SinaToken.NickName = CType(jsObj(""), quameVik.CoreFoundation.JsonString).Value
+                    Me.Client.OAuth.SinaToken.NickName = CType(jsObj(""), Welmero.CoreFoundation.JsonString).Value
                 End If
                 e.Result = True
             Else

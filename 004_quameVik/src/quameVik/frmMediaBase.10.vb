@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 
 Imports quameVik.Android
 Imports SharePodLib.Parsers
@@ -59,13 +59,13 @@ Partial Public Class frmMediaBase
                                                      trackItem.Title,
                                                      blnChecked,
                                                      blnIsAudio,
-                                                     CStr(IIf(trackItem.Length.Seconds > 0, CoreFoundation.Common.FormatTime(trackItem.Length), "")),
+                                                     CStr(IIf(trackItem.Length.Seconds > 0, Welmero.CoreFoundation.Common.FormatTime(trackItem.Length), "")),
                                                      GetPodFullName(trackItem),
                                                      trackItem.Album,
-                                                     IIf(trackItem.FileSize.ByteCount > 0, CoreFoundation.Utility.FormatFileSize(trackItem.FileSize.ByteCount), ""),
+                                                     IIf(trackItem.FileSize.ByteCount > 0, Welmero.CoreFoundation.Utility.FormatFileSize(trackItem.FileSize.ByteCount), ""),
                                                      trackItem.FilePath,
                                                      trackItem.HasArtwork,
-                                                     IIf(trackItem.HasLyrics, quameVik.Components.LyricsState.HasLyrics, quameVik.Components.LyricsState.NoLyrics),
+                                                     IIf(trackItem.HasLyrics, Welmero.Components.LyricsState.HasLyrics, Welmero.Components.LyricsState.NoLyrics),
                                                      IIf(trackItem.Year > 0, trackItem.Year, ""),
                                                      String.Empty,
                                                      IIf(trackItem.PlayCount > 0, GetPlayCount(trackItem), ""),

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports SharePodLib
 Imports SharePodLib.Parsers.iTunesDB
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmMediaBase
@@ -142,16 +142,16 @@ Partial Public Class frmMediaBase
 
 #End Region
 
-    Private Sub mDevice_IPodFunc(ByVal sender As Object, ByVal e As quameVik.Device.FuncMediaFilesEventArgs)
+    Private Sub mDevice_IPodFunc(ByVal sender As Object, ByVal e As Welmero.Device.FuncMediaFilesEventArgs)
         Dim mType As MediaType
         ' A media kind not listed below is passed on as -1, which is not a named MediaType value.
         mType = CType(-1, MediaType)
         Select Case e.MediaKind
-            Case quameVik.Device.MediaKind.song
+            Case Welmero.Device.MediaKind.song
                 mType = MediaType.Music
-            Case quameVik.Device.MediaKind.video
+            Case Welmero.Device.MediaKind.video
                 mType = MediaType.Movie
-            Case quameVik.Device.MediaKind.ringtone
+            Case Welmero.Device.MediaKind.ringtone
                 mType = MediaType.Ringtone
         End Select
         ' An empty file list reports Result False and imports nothing.
@@ -165,7 +165,7 @@ Partial Public Class frmMediaBase
 #Region "私有函数"
     Private Function GetTotalBytes(ByVal srcFolder As String) As Long
         Dim TotalSize As Long = 0
-        Dim mDir As quameVik.Device.iPhoneFileInfo
+        Dim mDir As Welmero.Device.iPhoneFileInfo
         Dim tempFolder() As String = mDevice.GetFiles(mIPod.MobileAfcHandle, srcFolder, True)
         For Each tempFolder1 As String In tempFolder
             ' On cancel, the sum gathered so far is returned, not the full size.

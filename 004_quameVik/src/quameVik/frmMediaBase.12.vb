@@ -5,7 +5,7 @@ Imports System.IO
 Imports System.Data
 Imports SharePodLib
 Imports SharePodLib.Parsers
-Imports quameVik.Device
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmMediaBase
@@ -72,7 +72,7 @@ Partial Public Class frmMediaBase
                         Case Else
                             LocalPath = Path.Combine(strSaveFolder, String.Format("{0} - {1}", GetSecondTitle(aTrack), System.IO.Path.GetExtension(GetPhoneFilePath(aTrack))))
                     End Select
-                    LocalPath = CoreFoundation.Common.ReplaceWinIllegalPath(LocalPath)
+                    LocalPath = Welmero.CoreFoundation.Common.ReplaceWinIllegalPath(LocalPath)
                 End If
 
                 '如果该文件已存在的话
@@ -109,7 +109,7 @@ Partial Public Class frmMediaBase
                         Dim infoFileExt As String = System.IO.Path.GetExtension(aTrack.FilePath)
                         Dim SourcefileName As String = LocalPath & infoFileExt
                         Try
-                            CoreFoundation.Utility.PackFiles(SourcefileName, LocalPath)
+                            Welmero.CoreFoundation.Utility.PackFiles(SourcefileName, LocalPath)
                             System.IO.Directory.Delete(LocalPath, True)
                             aTrack.FilePathOnPC = SourcefileName
                         Catch ex As Exception
@@ -141,7 +141,7 @@ kk1:
         ' Only the first track that has a saved path is shown in Explorer.
         For Each aTrack As iTunesDB.Track In listTrack
             If aTrack.FilePathOnPC.Length > 0 Then
-                CoreFoundation.Common.OpenExplorer(aTrack.FilePathOnPC)
+                Welmero.CoreFoundation.Common.OpenExplorer(aTrack.FilePathOnPC)
                 Exit For
             End If
         Next
@@ -168,7 +168,7 @@ kk1:
         tbMessageBox.Show(IIf(Me.Parent Is Nothing, Me, mApplication), strMessage & strFiles, Language.GetString("STR_INFORMATION"), MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
-    Public Sub ConvertBegin(ByVal sender As System.Object, ByVal e As CoreFoundation.ConvertProgressArgs)
+    Public Sub ConvertBegin(ByVal sender As System.Object, ByVal e As Welmero.CoreFoundation.ConvertProgressArgs)
         LockWindow(True)
         SetWorking(True)
         SetPanel(True)
@@ -176,7 +176,7 @@ kk1:
         mCancel = False
     End Sub
 
-    Public Sub ConvertEnd(ByVal sender As System.Object, ByVal e As CoreFoundation.ConvertProgressArgs)
+    Public Sub ConvertEnd(ByVal sender As System.Object, ByVal e As Welmero.CoreFoundation.ConvertProgressArgs)
         LockWindow(False)
         SetWorking(False)
     End Sub
@@ -185,9 +185,9 @@ kk1:
     ''' Cancellation is passed to the converter only here, so it takes effect at the next progress
     ''' event.
     ''' </summary>
-    Public Sub ConvertProgress(ByVal sender As System.Object, ByVal e As CoreFoundation.ConvertProgressArgs)
+    Public Sub ConvertProgress(ByVal sender As System.Object, ByVal e As Welmero.CoreFoundation.ConvertProgressArgs)
 
-        Dim aMediaMasterTask As CoreFoundation.MediaMasterTask = sender
+        Dim aMediaMasterTask As Welmero.CoreFoundation.MediaMasterTask = sender
         Dim fileName As String = System.IO.Path.GetFileName(aMediaMasterTask.OutputFile)
         '获取文件扩展名
         Select Case LCase(System.IO.Path.GetExtension(aMediaMasterTask.OutputFile))
@@ -204,14 +204,14 @@ kk1:
 
     '获取视频信息
     Private Sub DoInfoUpdate(ByVal aNewTrack As NewTrack)
-        Dim aVideoInfo As CoreFoundation.VideoInfo
-        Dim VideoInfo As CoreFoundation.VideoInfo
+        Dim aVideoInfo As Welmero.CoreFoundation.VideoInfo
+        Dim VideoInfo As Welmero.CoreFoundation.VideoInfo
         Dim MediaFile As String '输入文件
         Dim MediaFileConverted As String '输出文件
         Dim ImgFile As String
         Dim blnConvert As Boolean
         Dim info As String
-        Dim aMediaMasterTask As CoreFoundation.MediaMasterTask
+        Dim aMediaMasterTask As Welmero.CoreFoundation.MediaMasterTask
 
         ' Video types are always probed. Other types are probed only when their length is still
         ' unknown.
@@ -223,18 +223,18 @@ kk1:
 
         ' Handlers are attached only after the early exit above, so every path that attaches them
         ' also reaches the removal at the end.
-        aMediaMasterTask = New CoreFoundation.MediaMasterTask(mDevice.Identifier)
+        aMediaMasterTask = New Welmero.CoreFoundation.MediaMasterTask(mDevice.Identifier)
         AddHandler aMediaMasterTask.ConvertBegin, AddressOf ConvertBegin
         AddHandler aMediaMasterTask.ConvertEnd, AddressOf ConvertEnd
         AddHandler aMediaMasterTask.ConvertProgress, AddressOf ConvertProgress
 
         MediaFile = aNewTrack.FilePath
         '生成视频缩略图
-        ImgFile = CoreFoundation.Common.GetTempFilePath()
+        ImgFile = Welmero.CoreFoundation.Common.GetTempFilePath()
         ' The converted copy is named after the source file and placed in the Mp4 folder, so
         ' "clip.mov" becomes Mp4Folder\clip.3g2.
-        MediaFileConverted = String.Concat(CoreFoundation.Folder.Mp4Folder, String.Format("\{0}.3g2", CoreFoundation.Common.GetFileNameWithoutExt(aNewTrack.FilePath)))
-        aVideoInfo = CoreFoundation.Common.ConvertVideoToMp4(MediaFile, ImgFile)
+        MediaFileConverted = String.Concat(Welmero.CoreFoundation.Folder.Mp4Folder, String.Format("\{0}.3g2", Welmero.CoreFoundation.Common.GetFileNameWithoutExt(aNewTrack.FilePath)))
+        aVideoInfo = Welmero.CoreFoundation.Common.ConvertVideoToMp4(MediaFile, ImgFile)
         If aVideoInfo IsNot Nothing AndAlso System.IO.File.Exists(ImgFile) Then
             SetLabelText(String.Empty, MediaKey.None)
             aNewTrack.HasLyrics = False

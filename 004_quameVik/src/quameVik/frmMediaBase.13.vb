@@ -1,6 +1,6 @@
-Imports quameVik.Components
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
 Imports SharePodLib
 Imports SharePodLib.Parsers
 Imports SharePodLib.Parsers.iTunesDB
@@ -268,7 +268,7 @@ Partial Public Class frmMediaBase
     Protected Overridable Sub UpdateTreeNode(ByVal blnEnable As Boolean)
     End Sub
 
-    Private Sub iPod_SyncProgress(ByVal e As quameVik.Device.DataTransferEventArgs)
+    Private Sub iPod_SyncProgress(ByVal e As Welmero.Device.DataTransferEventArgs)
         ' A running total: progress is the sum of all chunks so far against mTotalSize.
         mTranslateSize += e.TransferSize
 

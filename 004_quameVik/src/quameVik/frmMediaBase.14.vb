@@ -236,12 +236,12 @@ Partial Public Class frmMediaBase
 
 #Region "Categroy Events"
 
-    Protected Overridable Sub OnSelectedIndexChanged(ByVal node As Components.tbTreeNode)
+    Protected Overridable Sub OnSelectedIndexChanged(ByVal node As Welmero.Components.tbTreeNode)
 
     End Sub
 
     ' Switch Category.
-    Private Sub mView_SelectedIndexChanged(ByVal sender As Object, ByVal e As quameVik.Components.tbTreeView_SelectedIndexChanged_EventArgs)
+    Private Sub mView_SelectedIndexChanged(ByVal sender As Object, ByVal e As Welmero.Components.tbTreeView_SelectedIndexChanged_EventArgs)
         Dim mt As MediaType
         Dim tag As String
 

@@ -1,9 +1,9 @@
-Imports quameVik.Components
+Imports Welmero.Components
 Imports System.ComponentModel
 Imports System.IO
-Imports quameVik.Device
+Imports Welmero.Device
 Imports SharePodLib.Parsers
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports quameVik.Core
 Imports SharePodLib.Parsers.iTunesDB
 
@@ -185,7 +185,7 @@ Partial Public Class frmMediaBase
             For Each track As Track In listTrack
                 mCorrectionMusic = track.Title
                 PushMediaTransfer(String.Empty, 0, 0, ProgressAction.Transfer)
-                Dim localFolderPath As String = CoreFoundation.Folder.TempFolder & "SAS8xaY_To5hWbHmH1IU"
+                Dim localFolderPath As String = Welmero.CoreFoundation.Folder.TempFolder & "SAS8xaY_To5hWbHmH1IU"
                 Dim localFilePath As String = localFolderPath & Path.GetFileName(track.FilePath)
                 Folder.CheckFolder(localFolderPath)
                 mDevice.DownFromPhoneByAFC(track.FilePath, localFilePath, Nothing, Nothing)

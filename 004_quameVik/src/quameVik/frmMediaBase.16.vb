@@ -1,7 +1,7 @@
 Imports SharePodLib.Parsers.iTunesDB
 Imports SharePodLib
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 Imports System.Threading
 Imports SharePodLib.Parsers.Artwork
 

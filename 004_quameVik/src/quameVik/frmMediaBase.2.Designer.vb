@@ -2,12 +2,12 @@ Namespace quameVik
 Partial Class frmMediaBase
     Inherits quameVik.frmDeviceBase
 
-    Friend WithEvents pnlProgress As quameVik.Components.tbPanel
-    Protected WithEvents lblFileCount As quameVik.Components.tbLabel
-    Protected WithEvents pgbProgress As quameVik.Components.tbControlBar
-    Protected WithEvents lblCurrentFile As quameVik.Components.tbLabel
-    Protected WithEvents btnAbrot As quameVik.Components.tbButton
-    Friend WithEvents cmsOperate As quameVik.Components.tbContextMenuStrip
+    Friend WithEvents pnlProgress As Welmero.Components.tbPanel
+    Protected WithEvents lblFileCount As Welmero.Components.tbLabel
+    Protected WithEvents pgbProgress As Welmero.Components.tbControlBar
+    Protected WithEvents lblCurrentFile As Welmero.Components.tbLabel
+    Protected WithEvents btnAbrot As Welmero.Components.tbButton
+    Friend WithEvents cmsOperate As Welmero.Components.tbContextMenuStrip
     Friend WithEvents tsmiImport As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiDelete As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
@@ -18,13 +18,13 @@ Partial Class frmMediaBase
     Friend WithEvents tsmiRemoveFromPlaylist As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiEdit As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents bgwCheckFilesExist As System.ComponentModel.BackgroundWorker
-    Friend WithEvents pnlTop As quameVik.Components.tbPanel
-    Friend WithEvents btnExport As quameVik.Components.tbButton
-    Friend WithEvents btnDelete As quameVik.Components.tbButton
-    Friend WithEvents btnImport As quameVik.Components.tbButton
-    Friend WithEvents btnReload As quameVik.Components.tbButton
-    Friend WithEvents txtSearch As quameVik.Components.tbSearch
-    Friend WithEvents btnCheck As quameVik.Components.tbButton
+    Friend WithEvents pnlTop As Welmero.Components.tbPanel
+    Friend WithEvents btnExport As Welmero.Components.tbButton
+    Friend WithEvents btnDelete As Welmero.Components.tbButton
+    Friend WithEvents btnImport As Welmero.Components.tbButton
+    Friend WithEvents btnReload As Welmero.Components.tbButton
+    Friend WithEvents txtSearch As Welmero.Components.tbSearch
+    Friend WithEvents btnCheck As Welmero.Components.tbButton
     Protected WithEvents pnlRight As System.Windows.Forms.TableLayoutPanel
 
 End Class

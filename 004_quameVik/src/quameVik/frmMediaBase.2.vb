@@ -1,10 +1,10 @@
 #Region "Using directives"
 Imports quameVik.CoreMedia
 Imports quameVik.CoreMedia.MediaData
-Imports quameVik.Components
-Imports quameVik.CoreFoundation.DataBind
-Imports quameVik.CoreFoundation.[Event]
-Imports quameVik.CoreFoundation.FoundationBase
+Imports Welmero.Components
+Imports Welmero.CoreFoundation.DataBind
+Imports Welmero.CoreFoundation.[Event]
+Imports Welmero.CoreFoundation.FoundationBase
 #End Region
 
 Namespace quameVik
@@ -13,7 +13,7 @@ Partial Public Class frmMediaBase
 
 #Region "Windows Form Designer generated code "
     Protected WithEvents pnlContainer As System.Windows.Forms.Panel
-    Public WithEvents tvwDevice As quameVik.Components.tbTreeView
+    Public WithEvents tvwDevice As Welmero.Components.tbTreeView
     Public WithEvents pnlMain As System.Windows.Forms.Panel
     Protected WithEvents dgvDetail As tbDataGridViewEx
 #End Region
@@ -34,8 +34,8 @@ Partial Public Class frmMediaBase
         End If
         InitMediaList()
         SetPanel(False)
-        If CoreFoundation.Common.RunInChina Then
-            CoreFoundation.Common.SetImageLocation(pbLoading, My.Resources.Loading)
+        If Welmero.CoreFoundation.Common.RunInChina Then
+            Welmero.CoreFoundation.Common.SetImageLocation(pbLoading, My.Resources.Loading)
         End If
     End Sub
 

@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmMediaBase
@@ -11,13 +11,13 @@ Partial Public Class frmMediaBase
 
 #Region "Override Events"
 
-    Public Overrides Sub OnDisconnect(ByVal device As Device.iPhoneDevice)
+    Public Overrides Sub OnDisconnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnDisconnect(device)
         UpdateButtonStatus(True)
 
         ' Ends the helper processes started for this device. It needs the identifier of the device
         ' that disconnected, not a stored one.
-        quameVik.CoreFoundation.MediaHelper.ExitProcess(device.Identifier)
+        Welmero.CoreFoundation.MediaHelper.ExitProcess(device.Identifier)
 
         StopPlay()
 

@@ -1,6 +1,6 @@
 Imports SharePodLib.Parsers.iTunesDB
 Imports System.IO
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmMediaBase

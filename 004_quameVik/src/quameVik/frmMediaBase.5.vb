@@ -1,5 +1,5 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 Imports SharePodLib.Parsers.iTunesDB
 
 Namespace quameVik

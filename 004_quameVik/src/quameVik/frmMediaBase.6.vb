@@ -1,5 +1,5 @@
 Imports SharePodLib.Parsers
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmMediaBase

@@ -1,8 +1,8 @@
 #Region "Imports"
 
-Imports quameVik.Components
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
 
 Imports System.IO
 
@@ -92,7 +92,7 @@ Partial Public Class frmMediaBase
 
         If mDevice.VersionNumber >= 500 Then
 
-            If Not quameVik.Device.CoreFoundation.CheckiTunesVersion() Then
+            If Not Welmero.Device.CoreFoundation.CheckiTunesVersion() Then
 
                 Return False
 

@@ -8,7 +8,7 @@ Imports SharePodLib.Exceptions
 Imports SharePodLib.Commands
 Imports Microsoft.Win32
 Imports quameVik.Util
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 

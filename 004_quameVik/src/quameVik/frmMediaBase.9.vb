@@ -1,7 +1,7 @@
 Imports SharePodLib.Parsers
 Imports SharePodLib.Parsers.iTunesDB
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmMediaBase
@@ -140,7 +140,7 @@ Partial Public Class frmMediaBase
          IIf(track.Length.Seconds > 0, Common.FormatTime(track.Length.Seconds), ""), _
          track.Artist, _
          track.Album, _
-         IIf(track.FileSize.ByteCount > 0, CoreFoundation.CommonUtility.GetFileSizeDescription(track.FileSize.ByteCount), ""), _
+         IIf(track.FileSize.ByteCount > 0, Welmero.CoreFoundation.CommonUtility.GetFileSizeDescription(track.FileSize.ByteCount), ""), _
          track.Genre, _
          track.HasArtwork, _
          IIf(track.HasLyric, LyricsState.Load, LyricsState.Add), _

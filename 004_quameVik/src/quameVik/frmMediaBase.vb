@@ -1,5 +1,5 @@
 Option Strict On
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Core
 Imports SharePodLib
 Imports SharePodLib.Parsers.iTunesDB
@@ -20,7 +20,7 @@ Partial Public Class frmMediaBase
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents mtrShowInfo As System.Windows.Forms.Timer
-    Friend WithEvents cmsSearch As quameVik.Components.tbContextMenuStrip
+    Friend WithEvents cmsSearch As Welmero.Components.tbContextMenuStrip
     Friend WithEvents tsmiAll As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiTitle As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiArtist As System.Windows.Forms.ToolStripMenuItem

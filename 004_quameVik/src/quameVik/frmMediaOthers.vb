@@ -1,8 +1,8 @@
 Imports SharePodLib
 Imports SharePodLib.Parsers
 Imports SharePodLib.Parsers.iTunesDB
-Imports quameVik.Device
-Imports quameVik.Components
+Imports Welmero.Device
+Imports Welmero.Components
 
 Namespace quameVik
 Public Class frmMediaOthers

@@ -15,14 +15,14 @@ Partial Class frmMore
     'Windows 窗体设计器所必需的
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents flpMain As Components.tbFlowLayoutPanel
+    Friend WithEvents flpMain As Welmero.Components.tbFlowLayoutPanel
 
     '注意: 以下过程是 Windows 窗体设计器所必需的
     '可以使用 Windows 窗体设计器修改它。
     '不要使用代码编辑器修改它。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.flpMain = New quameVik.Components.tbFlowLayoutPanel
+        Me.flpMain = New Welmero.Components.tbFlowLayoutPanel
         Me.SuspendLayout()
         '
         'flpMain

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.ComponentModel
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 Imports SharePodLib.Parsers.iTunesDB
 Imports quameVik.Service
 
@@ -209,12 +209,12 @@ Partial Public Class frmMore
         End If
     End Sub
 
-    Public Overrides Sub OnConnect(ByVal device As quameVik.Device.iPhoneDevice)
+    Public Overrides Sub OnConnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnConnect(device)
         UpdateRightConsoleButtonStatus(False)
     End Sub
 
-    Public Overrides Sub OnDisconnect(ByVal device As quameVik.Device.iPhoneDevice)
+    Public Overrides Sub OnDisconnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnDisconnect(device)
         UpdateRightConsoleButtonStatus(True)
 
@@ -251,7 +251,7 @@ Partial Public Class frmMore
         End Try
     End Sub
 
-    Public Shared Function ItemShow(ByVal frmType As Type, ByVal device As quameVik.Device.iPhoneDevice, ByVal app As IApplication, Optional ByVal paras As Object() = Nothing) As Form
+    Public Shared Function ItemShow(ByVal frmType As Type, ByVal device As Welmero.Device.iPhoneDevice, ByVal app As IApplication, Optional ByVal paras As Object() = Nothing) As Form
         Dim frm As Form = Nothing
         Try
             ' A Nothing type returns Nothing and opens nothing.

@@ -2,8 +2,8 @@ Namespace quameVik
 Partial Class frmMotifyCarrier
     Inherits quameVik.frmDeviceBase
 
-    Public WithEvents btnOK As quameVik.Components.tbButton
-    Public WithEvents btnNextStep As quameVik.Components.tbButton
+    Public WithEvents btnOK As Welmero.Components.tbButton
+    Public WithEvents btnNextStep As Welmero.Components.tbButton
 
 End Class
 End Namespace

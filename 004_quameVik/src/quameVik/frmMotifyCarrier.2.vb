@@ -1,5 +1,5 @@
 Imports System.Drawing.Text
-Imports quameVik.Device
+Imports Welmero.Device
 Namespace quameVik
 Partial Public Class frmMotifyCarrier
     Inherits frmDeviceBase

@@ -1,5 +1,5 @@
 Imports System.Drawing.Imaging
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmMotifyCarrier
@@ -12,7 +12,7 @@ Partial Public Class frmMotifyCarrier
     Private AkOmCEguWF As String
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        Dim tmpDir As String = IO.Path.Combine(CoreFoundation.Folder.TempFolder, "Carrier")
+        Dim tmpDir As String = IO.Path.Combine(Welmero.CoreFoundation.Folder.TempFolder, "Carrier")
 
         ' The folder is emptied on every run because File.Copy without overwrite throws when the
         ' target exists, and images left from an earlier picture or text run would otherwise reach

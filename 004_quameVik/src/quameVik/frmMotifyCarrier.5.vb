@@ -2,8 +2,8 @@ Imports System.ComponentModel
 Imports System.IO
 Imports System.Web.Services.Protocols
 Imports PkgInstaller
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 
 
 Namespace quameVik

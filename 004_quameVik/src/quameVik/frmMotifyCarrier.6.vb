@@ -15,7 +15,7 @@ Partial Public Class frmMotifyCarrier
         End If
 
         ' A result of 0 means unpacking failed, and the source package is still there.
-        If quameVik.CoreFoundation.Utility.unzip(strTSName, newTSName) = 0 Then
+        If Welmero.CoreFoundation.Utility.unzip(strTSName, newTSName) = 0 Then
             Return False
         End If
         ' The package is deleted here, so any False return after this leaves only the unpacked
@@ -33,7 +33,7 @@ Partial Public Class frmMotifyCarrier
         End If
 
         Dim dicCarrierBundleInfoArray As Dictionary(Of Object, Object) =
-            DirectCast(quameVik.Device.CoreFoundation.ReadPlist_managed(strInfo_TS), Dictionary(Of Object, Object))
+            DirectCast(Welmero.Device.CoreFoundation.ReadPlist_managed(strInfo_TS), Dictionary(Of Object, Object))
         If dicCarrierBundleInfoArray Is Nothing Then Return False
 
         If dicCarrierBundleInfoArray.ContainsKey("CarrierName") Then
@@ -50,10 +50,10 @@ Partial Public Class frmMotifyCarrier
         End If
         ' This file is written before the second one is checked, so a missing key there leaves
         ' this file changed and nothing packed.
-        quameVik.Device.CoreFoundation.WritePlist(dicCarrierBundleInfoArray, strInfo_TS)
+        Welmero.Device.CoreFoundation.WritePlist(dicCarrierBundleInfoArray, strInfo_TS)
 
         Dim dicCarrierInfoArray As Dictionary(Of Object, Object) =
-            DirectCast(quameVik.Device.CoreFoundation.ReadPlist(strInfo_FSO), Dictionary(Of Object, Object))
+            DirectCast(Welmero.Device.CoreFoundation.ReadPlist(strInfo_FSO), Dictionary(Of Object, Object))
         If dicCarrierInfoArray Is Nothing Then Return False
 
         If dicCarrierInfoArray.ContainsKey("CarrierName") Then
@@ -67,10 +67,10 @@ Partial Public Class frmMotifyCarrier
         Else
             Return False
         End If
-        quameVik.Device.CoreFoundation.WritePlist(dicCarrierInfoArray, strInfo_FSO)
+        Welmero.Device.CoreFoundation.WritePlist(dicCarrierInfoArray, strInfo_FSO)
 
         ' The package is rebuilt at the original path. Its result is not checked.
-        quameVik.CoreFoundation.Utility.PackFiles(strTSName, newTSName)
+        Welmero.CoreFoundation.Utility.PackFiles(strTSName, newTSName)
 
         Return True
     End Function
@@ -98,7 +98,7 @@ Partial Public Class frmMotifyCarrier
         End If
 
         '解包ctc.tsch
-        If quameVik.CoreFoundation.Utility.unzip(strTSPath, savePath) = 0 Then
+        If Welmero.CoreFoundation.Utility.unzip(strTSPath, savePath) = 0 Then
             ' The package is not deleted when unpacking fails.
             Return False
         End If
@@ -127,7 +127,7 @@ Partial Public Class frmMotifyCarrier
         System.IO.File.Copy(strTutSettingPath.Replace(".png", "@2x.png"), System.IO.Path.Combine(savePath, strTutSettingName.Replace(".png", "@2x.png")), True)
 
         'Replace CarrierName
-        Dim oDicTS As Dictionary(Of Object, Object) = DirectCast(quameVik.Device.CoreFoundation.ReadPlist_managed(strInfo_TS),
+        Dim oDicTS As Dictionary(Of Object, Object) = DirectCast(Welmero.Device.CoreFoundation.ReadPlist_managed(strInfo_TS),
             Dictionary(Of Object, Object))
         If oDicTS Is Nothing Then Return False
 
@@ -143,10 +143,10 @@ Partial Public Class frmMotifyCarrier
         Else
             Return False
         End If
-        quameVik.Device.CoreFoundation.WritePlist(oDicTS, strInfo_TS)
+        Welmero.Device.CoreFoundation.WritePlist(oDicTS, strInfo_TS)
 
         Dim dicCarrierInfoArray As Dictionary(Of Object, Object) =
-            DirectCast(quameVik.Device.CoreFoundation.ReadPlist(strInfo_FSO), Dictionary(Of Object, Object))
+            DirectCast(Welmero.Device.CoreFoundation.ReadPlist(strInfo_FSO), Dictionary(Of Object, Object))
         If dicCarrierInfoArray Is Nothing Then Return False
 
         If dicCarrierInfoArray.ContainsKey("CarrierName") Then
@@ -161,8 +161,8 @@ Partial Public Class frmMotifyCarrier
             Return False
         End If
 
-        quameVik.Device.CoreFoundation.WritePlist(dicCarrierInfoArray, strInfo_FSO)
-        quameVik.CoreFoundation.Utility.PackFiles(strTSPath, savePath)
+        Welmero.Device.CoreFoundation.WritePlist(dicCarrierInfoArray, strInfo_FSO)
+        Welmero.CoreFoundation.Utility.PackFiles(strTSPath, savePath)
 
         Return True
     End Function

@@ -39,7 +39,7 @@ Partial Public Class frmMotifyCarrier
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Function GetTempFolder() As Object
-        Return Global.quameVik.CoreFoundation.Folder.TempFolder
+        Return Global.Welmero.CoreFoundation.Folder.TempFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -107,22 +107,22 @@ Partial Public Class frmMotifyCarrier
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub LogException(ByVal sMessage As Object)
-        Global.quameVik.CoreFoundation.Common.LogException(DirectCast(sMessage, String))
+        Global.Welmero.CoreFoundation.Common.LogException(DirectCast(sMessage, String))
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Function ReadPlist(ByVal sPath As Object) As Object
-        Return Global.quameVik.Device.CoreFoundation.ReadPlist_managed(DirectCast(sPath, String))
+        Return Global.Welmero.Device.CoreFoundation.ReadPlist_managed(DirectCast(sPath, String))
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Function PackFiles(ByVal sSource As Object, ByVal sTarget As Object) As Boolean
-        Return Global.quameVik.CoreFoundation.Utility.PackFiles(DirectCast(sSource, String), DirectCast(sTarget, String))
+        Return Global.Welmero.CoreFoundation.Utility.PackFiles(DirectCast(sSource, String), DirectCast(sTarget, String))
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Function UnzipFile(ByVal sSource As Object, ByVal sTarget As Object) As Integer
-        Return Global.quameVik.CoreFoundation.Utility.unzip(DirectCast(sSource, String), DirectCast(sTarget, String))
+        Return Global.Welmero.CoreFoundation.Utility.unzip(DirectCast(sSource, String), DirectCast(sTarget, String))
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -140,7 +140,7 @@ Partial Public Class frmMotifyCarrier
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Function WritePlist(ByVal plist As Object, ByVal sPath As Object) As Boolean
-        Return Global.quameVik.Device.CoreFoundation.WritePlist(plist, DirectCast(sPath, String))
+        Return Global.Welmero.Device.CoreFoundation.WritePlist(plist, DirectCast(sPath, String))
     End Function
 
 End Class

@@ -6,58 +6,58 @@ Partial Class frmMotifyCarrier
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMotifyCarrier))
-        Me.btnSplit = New quameVik.Components.tbButton
-        Me.pnlStep2 = New quameVik.Components.tbPanel
-        Me.btnReadTutorials = New quameVik.Components.tbButton
-        Me.pnlSelectText = New quameVik.Components.tbPanel
-        Me.lblFont = New quameVik.Components.tbLabel
+        Me.btnSplit = New Welmero.Components.tbButton
+        Me.pnlStep2 = New Welmero.Components.tbPanel
+        Me.btnReadTutorials = New Welmero.Components.tbButton
+        Me.pnlSelectText = New Welmero.Components.tbPanel
+        Me.lblFont = New Welmero.Components.tbLabel
         Me.cboTextFont = New System.Windows.Forms.ComboBox
-        Me.lblTextTooLongWarning = New quameVik.Components.tbLabel
-        Me.txtCarrierString = New quameVik.Components.tbTextBox
-        Me.TbLabel11 = New quameVik.Components.tbLabel
+        Me.lblTextTooLongWarning = New Welmero.Components.tbLabel
+        Me.txtCarrierString = New Welmero.Components.tbTextBox
+        Me.TbLabel11 = New Welmero.Components.tbLabel
         Me.PictureBox5 = New System.Windows.Forms.PictureBox
-        Me.TbLabel8 = New quameVik.Components.tbLabel
-        Me.pnSelectPicture = New quameVik.Components.tbPanel
-        Me.txtTSPath = New quameVik.Components.tbTextBox
-        Me.txtFsoPath = New quameVik.Components.tbTextBox
+        Me.TbLabel8 = New Welmero.Components.tbLabel
+        Me.pnSelectPicture = New Welmero.Components.tbPanel
+        Me.txtTSPath = New Welmero.Components.tbTextBox
+        Me.txtFsoPath = New Welmero.Components.tbTextBox
         Me.picStep3 = New System.Windows.Forms.PictureBox
         Me.lblDownloadPicture = New System.Windows.Forms.LinkLabel
-        Me.lblSelectPicture = New quameVik.Components.tbLabel
+        Me.lblSelectPicture = New Welmero.Components.tbLabel
         Me.lblPictureSuggust = New System.Windows.Forms.Label
-        Me.lblTSImage = New quameVik.Components.tbLabel
-        Me.lblFSOImage = New quameVik.Components.tbLabel
-        Me.btnBrowsePicture2 = New quameVik.Components.tbButton
-        Me.btnBrowsePicture1 = New quameVik.Components.tbButton
+        Me.lblTSImage = New Welmero.Components.tbLabel
+        Me.lblFSOImage = New Welmero.Components.tbLabel
+        Me.btnBrowsePicture2 = New Welmero.Components.tbButton
+        Me.btnBrowsePicture1 = New Welmero.Components.tbButton
         Me.cprFSO = New quameVik.CarrierPreview
-        Me.TbButton1 = New quameVik.Components.tbButton
+        Me.TbButton1 = New Welmero.Components.tbButton
         Me.lblReadTutorials = New System.Windows.Forms.LinkLabel
-        Me.pnlMessage = New quameVik.Components.tbPanel
+        Me.pnlMessage = New Welmero.Components.tbPanel
         Me.picResultTip = New System.Windows.Forms.PictureBox
         Me.lblMessage = New System.Windows.Forms.Label
-        Me.TbButton3 = New quameVik.Components.tbButton
-        Me.btnFirstStep = New quameVik.Components.tbButton
+        Me.TbButton3 = New Welmero.Components.tbButton
+        Me.btnFirstStep = New Welmero.Components.tbButton
         Me.picStep2 = New System.Windows.Forms.PictureBox
         Me.rdoSetPicture = New System.Windows.Forms.RadioButton
         Me.rdoSetText = New System.Windows.Forms.RadioButton
-        Me.lblReplaceMethod = New quameVik.Components.tbLabel
-        Me.lblTSPreview = New quameVik.Components.tbLabel
-        Me.lblFSOPreview = New quameVik.Components.tbLabel
-        Me.lblPreview = New quameVik.Components.tbLabel
+        Me.lblReplaceMethod = New Welmero.Components.tbLabel
+        Me.lblTSPreview = New Welmero.Components.tbLabel
+        Me.lblFSOPreview = New Welmero.Components.tbLabel
+        Me.lblPreview = New Welmero.Components.tbLabel
         Me.cprTS = New quameVik.CarrierPreview
-        Me.btnOK = New quameVik.Components.tbButton
-        Me.pnlStep1 = New quameVik.Components.tbPanel
-        Me.TbPanel2 = New quameVik.Components.tbPanel
+        Me.btnOK = New Welmero.Components.tbButton
+        Me.pnlStep1 = New Welmero.Components.tbPanel
+        Me.TbPanel2 = New Welmero.Components.tbPanel
         Me.picTips = New System.Windows.Forms.PictureBox
         Me.picDescribtion = New System.Windows.Forms.PictureBox
-        Me.txtCarrierVersion = New quameVik.Components.tbTextBox
+        Me.txtCarrierVersion = New Welmero.Components.tbTextBox
         Me.picArraw = New System.Windows.Forms.PictureBox
         Me.PictureBox4 = New System.Windows.Forms.PictureBox
-        Me.TbLabel9 = New quameVik.Components.tbLabel
-        Me.lblErrorMessage = New quameVik.Components.tbLabel
-        Me.TbLabel10 = New quameVik.Components.tbLabel
-        Me.btnNextStep = New quameVik.Components.tbButton
-        Me.btnToDefault = New quameVik.Components.tbButton
-        Me.TbPanel1 = New quameVik.Components.tbPanel
+        Me.TbLabel9 = New Welmero.Components.tbLabel
+        Me.lblErrorMessage = New Welmero.Components.tbLabel
+        Me.TbLabel10 = New Welmero.Components.tbLabel
+        Me.btnNextStep = New Welmero.Components.tbButton
+        Me.btnToDefault = New Welmero.Components.tbButton
+        Me.TbPanel1 = New Welmero.Components.tbPanel
         Me.lblDescribtion = New System.Windows.Forms.Label
         Me.pnlStep2.SuspendLayout()
         Me.pnlSelectText.SuspendLayout()
@@ -105,14 +105,14 @@ Partial Class frmMotifyCarrier
         Me.btnSplit.tbAutoSize = False
         Me.btnSplit.tbAutoSizeEx = False
         Me.btnSplit.tbBackgroundImage = CType(resources.GetObject("btnSplit.tbBackgroundImage"), System.Drawing.Image)
-        Me.btnSplit.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btnSplit.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btnSplit.tbBadgeNumber = 0
         Me.btnSplit.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnSplit.tbEndEllipsis = False
         Me.btnSplit.tbIconHoldPlace = True
         Me.btnSplit.tbIconImage = Nothing
         Me.btnSplit.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnSplit.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnSplit.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnSplit.tbIconMore = False
         Me.btnSplit.tbIconMouseDown = Nothing
         Me.btnSplit.tbIconMouseHover = Nothing
@@ -165,7 +165,7 @@ Partial Class frmMotifyCarrier
         Me.pnlStep2.Location = New System.Drawing.Point(35, 109)
         Me.pnlStep2.Name = "pnlStep2"
         Me.pnlStep2.Size = New System.Drawing.Size(498, 397)
-        Me.pnlStep2.SizeMode = quameVik.Components.tbPanel.tbSizeMode.AutoSize
+        Me.pnlStep2.SizeMode = Welmero.Components.tbPanel.tbSizeMode.AutoSize
         Me.pnlStep2.TabIndex = 83
         Me.pnlStep2.tbBackgroundImage = Nothing
         Me.pnlStep2.tbShowWatermark = False
@@ -190,14 +190,14 @@ Partial Class frmMotifyCarrier
         Me.btnReadTutorials.tbAutoSize = True
         Me.btnReadTutorials.tbAutoSizeEx = False
         Me.btnReadTutorials.tbBackgroundImage = My.Resources.btn_3_goto
-        Me.btnReadTutorials.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btnReadTutorials.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btnReadTutorials.tbBadgeNumber = 0
         Me.btnReadTutorials.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnReadTutorials.tbEndEllipsis = False
         Me.btnReadTutorials.tbIconHoldPlace = True
         Me.btnReadTutorials.tbIconImage = Nothing
         Me.btnReadTutorials.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnReadTutorials.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnReadTutorials.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnReadTutorials.tbIconMore = False
         Me.btnReadTutorials.tbIconMouseDown = Nothing
         Me.btnReadTutorials.tbIconMouseHover = Nothing
@@ -239,7 +239,7 @@ Partial Class frmMotifyCarrier
         Me.pnlSelectText.Location = New System.Drawing.Point(0, 68)
         Me.pnlSelectText.Name = "pnlSelectText"
         Me.pnlSelectText.Size = New System.Drawing.Size(499, 124)
-        Me.pnlSelectText.SizeMode = quameVik.Components.tbPanel.tbSizeMode.AutoSize
+        Me.pnlSelectText.SizeMode = Welmero.Components.tbPanel.tbSizeMode.AutoSize
         Me.pnlSelectText.TabIndex = 94
         Me.pnlSelectText.tbBackgroundImage = Nothing
         Me.pnlSelectText.tbShowWatermark = False
@@ -307,7 +307,7 @@ Partial Class frmMotifyCarrier
         Me.txtCarrierString.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtCarrierString.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtCarrierString.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtCarrierString.BorderStyle = quameVik.Components.tbBorderStyle.FixedSingle
+        Me.txtCarrierString.BorderStyle = Welmero.Components.tbBorderStyle.FixedSingle
         Me.txtCarrierString.ForeColor = System.Drawing.Color.Black
         Me.txtCarrierString.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtCarrierString.Location = New System.Drawing.Point(153, 10)
@@ -317,12 +317,12 @@ Partial Class frmMotifyCarrier
         Me.txtCarrierString.Size = New System.Drawing.Size(221, 23)
         Me.txtCarrierString.TabIndex = 90
         Me.txtCarrierString.Tag = Nothing
-        Me.txtCarrierString.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.atOn_Status_Unknow
-        Me.txtCarrierString.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.Normal
+        Me.txtCarrierString.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.atOn_Status_Unknow
+        Me.txtCarrierString.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.Normal
         Me.txtCarrierString.tbSelMark = True
         Me.txtCarrierString.tbTextBind = ""
         Me.txtCarrierString.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtCarrierString.TextFormat = quameVik.Components.tbTextFormat.tfNormal
+        Me.txtCarrierString.TextFormat = Welmero.Components.tbTextFormat.tfNormal
         Me.txtCarrierString.TextTip = ""
         '
         'TbLabel11
@@ -394,7 +394,7 @@ Partial Class frmMotifyCarrier
         Me.pnSelectPicture.Location = New System.Drawing.Point(0, 68)
         Me.pnSelectPicture.Name = "pnSelectPicture"
         Me.pnSelectPicture.Size = New System.Drawing.Size(499, 124)
-        Me.pnSelectPicture.SizeMode = quameVik.Components.tbPanel.tbSizeMode.AutoSize
+        Me.pnSelectPicture.SizeMode = Welmero.Components.tbPanel.tbSizeMode.AutoSize
         Me.pnSelectPicture.TabIndex = 93
         Me.pnSelectPicture.tbBackgroundImage = Nothing
         Me.pnSelectPicture.tbShowWatermark = False
@@ -409,7 +409,7 @@ Partial Class frmMotifyCarrier
         Me.txtTSPath.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtTSPath.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtTSPath.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtTSPath.BorderStyle = quameVik.Components.tbBorderStyle.FixedSingle
+        Me.txtTSPath.BorderStyle = Welmero.Components.tbBorderStyle.FixedSingle
         Me.txtTSPath.ForeColor = System.Drawing.Color.Black
         Me.txtTSPath.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtTSPath.Location = New System.Drawing.Point(151, 61)
@@ -419,12 +419,12 @@ Partial Class frmMotifyCarrier
         Me.txtTSPath.Size = New System.Drawing.Size(221, 23)
         Me.txtTSPath.TabIndex = 89
         Me.txtTSPath.Tag = Nothing
-        Me.txtTSPath.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.atOn_Status_Unknow
-        Me.txtTSPath.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.Normal
+        Me.txtTSPath.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.atOn_Status_Unknow
+        Me.txtTSPath.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.Normal
         Me.txtTSPath.tbSelMark = True
         Me.txtTSPath.tbTextBind = ""
         Me.txtTSPath.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtTSPath.TextFormat = quameVik.Components.tbTextFormat.tfNormal
+        Me.txtTSPath.TextFormat = Welmero.Components.tbTextFormat.tfNormal
         Me.txtTSPath.TextTip = ""
         '
         'txtFsoPath
@@ -433,7 +433,7 @@ Partial Class frmMotifyCarrier
         Me.txtFsoPath.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtFsoPath.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtFsoPath.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtFsoPath.BorderStyle = quameVik.Components.tbBorderStyle.FixedSingle
+        Me.txtFsoPath.BorderStyle = Welmero.Components.tbBorderStyle.FixedSingle
         Me.txtFsoPath.ForeColor = System.Drawing.Color.Black
         Me.txtFsoPath.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtFsoPath.Location = New System.Drawing.Point(151, 9)
@@ -443,12 +443,12 @@ Partial Class frmMotifyCarrier
         Me.txtFsoPath.Size = New System.Drawing.Size(221, 23)
         Me.txtFsoPath.TabIndex = 88
         Me.txtFsoPath.Tag = Nothing
-        Me.txtFsoPath.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.atOn_Status_Unknow
-        Me.txtFsoPath.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.Normal
+        Me.txtFsoPath.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.atOn_Status_Unknow
+        Me.txtFsoPath.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.Normal
         Me.txtFsoPath.tbSelMark = True
         Me.txtFsoPath.tbTextBind = ""
         Me.txtFsoPath.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtFsoPath.TextFormat = quameVik.Components.tbTextFormat.tfNormal
+        Me.txtFsoPath.TextFormat = Welmero.Components.tbTextFormat.tfNormal
         Me.txtFsoPath.TextTip = ""
         '
         'picStep3
@@ -563,14 +563,14 @@ Partial Class frmMotifyCarrier
         Me.btnBrowsePicture2.tbAutoSize = False
         Me.btnBrowsePicture2.tbAutoSizeEx = False
         Me.btnBrowsePicture2.tbBackgroundImage = CType(resources.GetObject("btnBrowsePicture2.tbBackgroundImage"), System.Drawing.Image)
-        Me.btnBrowsePicture2.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnBrowsePicture2.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnBrowsePicture2.tbBadgeNumber = 0
         Me.btnBrowsePicture2.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnBrowsePicture2.tbEndEllipsis = False
         Me.btnBrowsePicture2.tbIconHoldPlace = True
         Me.btnBrowsePicture2.tbIconImage = Nothing
         Me.btnBrowsePicture2.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnBrowsePicture2.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnBrowsePicture2.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnBrowsePicture2.tbIconMore = False
         Me.btnBrowsePicture2.tbIconMouseDown = Nothing
         Me.btnBrowsePicture2.tbIconMouseHover = Nothing
@@ -616,14 +616,14 @@ Partial Class frmMotifyCarrier
         Me.btnBrowsePicture1.tbAutoSize = False
         Me.btnBrowsePicture1.tbAutoSizeEx = False
         Me.btnBrowsePicture1.tbBackgroundImage = CType(resources.GetObject("btnBrowsePicture1.tbBackgroundImage"), System.Drawing.Image)
-        Me.btnBrowsePicture1.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnBrowsePicture1.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnBrowsePicture1.tbBadgeNumber = 0
         Me.btnBrowsePicture1.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnBrowsePicture1.tbEndEllipsis = False
         Me.btnBrowsePicture1.tbIconHoldPlace = True
         Me.btnBrowsePicture1.tbIconImage = Nothing
         Me.btnBrowsePicture1.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnBrowsePicture1.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnBrowsePicture1.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnBrowsePicture1.tbIconMore = False
         Me.btnBrowsePicture1.tbIconMouseDown = Nothing
         Me.btnBrowsePicture1.tbIconMouseHover = Nothing
@@ -682,14 +682,14 @@ Partial Class frmMotifyCarrier
         Me.TbButton1.tbAutoSize = False
         Me.TbButton1.tbAutoSizeEx = False
         Me.TbButton1.tbBackgroundImage = CType(resources.GetObject("TbButton1.tbBackgroundImage"), System.Drawing.Image)
-        Me.TbButton1.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.TbButton1.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.TbButton1.tbBadgeNumber = 0
         Me.TbButton1.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.TbButton1.tbEndEllipsis = False
         Me.TbButton1.tbIconHoldPlace = True
         Me.TbButton1.tbIconImage = Nothing
         Me.TbButton1.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.TbButton1.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.TbButton1.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.TbButton1.tbIconMore = False
         Me.TbButton1.tbIconMouseDown = Nothing
         Me.TbButton1.tbIconMouseHover = Nothing
@@ -740,7 +740,7 @@ Partial Class frmMotifyCarrier
         Me.pnlMessage.Location = New System.Drawing.Point(4, 307)
         Me.pnlMessage.Name = "pnlMessage"
         Me.pnlMessage.Size = New System.Drawing.Size(478, 34)
-        Me.pnlMessage.SizeMode = quameVik.Components.tbPanel.tbSizeMode.AutoSize
+        Me.pnlMessage.SizeMode = Welmero.Components.tbPanel.tbSizeMode.AutoSize
         Me.pnlMessage.TabIndex = 99
         Me.pnlMessage.tbBackgroundImage = My.Resources.tool_carrier_message_bg
         Me.pnlMessage.tbShowWatermark = False
@@ -786,14 +786,14 @@ Partial Class frmMotifyCarrier
         Me.TbButton3.tbAutoSize = False
         Me.TbButton3.tbAutoSizeEx = False
         Me.TbButton3.tbBackgroundImage = CType(resources.GetObject("TbButton3.tbBackgroundImage"), System.Drawing.Image)
-        Me.TbButton3.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.TbButton3.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.TbButton3.tbBadgeNumber = 0
         Me.TbButton3.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.TbButton3.tbEndEllipsis = False
         Me.TbButton3.tbIconHoldPlace = True
         Me.TbButton3.tbIconImage = Nothing
         Me.TbButton3.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.TbButton3.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.TbButton3.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.TbButton3.tbIconMore = False
         Me.TbButton3.tbIconMouseDown = Nothing
         Me.TbButton3.tbIconMouseHover = Nothing
@@ -839,14 +839,14 @@ Partial Class frmMotifyCarrier
         Me.btnFirstStep.tbAutoSize = False
         Me.btnFirstStep.tbAutoSizeEx = False
         Me.btnFirstStep.tbBackgroundImage = CType(resources.GetObject("btnFirstStep.tbBackgroundImage"), System.Drawing.Image)
-        Me.btnFirstStep.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnFirstStep.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnFirstStep.tbBadgeNumber = 0
         Me.btnFirstStep.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnFirstStep.tbEndEllipsis = False
         Me.btnFirstStep.tbIconHoldPlace = True
         Me.btnFirstStep.tbIconImage = Nothing
         Me.btnFirstStep.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnFirstStep.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnFirstStep.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnFirstStep.tbIconMore = False
         Me.btnFirstStep.tbIconMouseDown = Nothing
         Me.btnFirstStep.tbIconMouseHover = Nothing
@@ -1024,14 +1024,14 @@ Partial Class frmMotifyCarrier
         Me.btnOK.tbAutoSize = False
         Me.btnOK.tbAutoSizeEx = False
         Me.btnOK.tbBackgroundImage = CType(resources.GetObject("btnOK.tbBackgroundImage"), System.Drawing.Image)
-        Me.btnOK.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnOK.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnOK.tbBadgeNumber = 0
         Me.btnOK.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnOK.tbEndEllipsis = False
         Me.btnOK.tbIconHoldPlace = True
         Me.btnOK.tbIconImage = Nothing
         Me.btnOK.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnOK.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnOK.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnOK.tbIconMore = False
         Me.btnOK.tbIconMouseDown = Nothing
         Me.btnOK.tbIconMouseHover = Nothing
@@ -1076,7 +1076,7 @@ Partial Class frmMotifyCarrier
         Me.pnlStep1.Location = New System.Drawing.Point(34, 109)
         Me.pnlStep1.Name = "pnlStep1"
         Me.pnlStep1.Size = New System.Drawing.Size(499, 397)
-        Me.pnlStep1.SizeMode = quameVik.Components.tbPanel.tbSizeMode.AutoSize
+        Me.pnlStep1.SizeMode = Welmero.Components.tbPanel.tbSizeMode.AutoSize
         Me.pnlStep1.TabIndex = 84
         Me.pnlStep1.tbBackgroundImage = Nothing
         Me.pnlStep1.tbShowWatermark = False
@@ -1092,7 +1092,7 @@ Partial Class frmMotifyCarrier
         Me.TbPanel2.Location = New System.Drawing.Point(78, 98)
         Me.TbPanel2.Name = "TbPanel2"
         Me.TbPanel2.Size = New System.Drawing.Size(322, 243)
-        Me.TbPanel2.SizeMode = quameVik.Components.tbPanel.tbSizeMode.AutoSize
+        Me.TbPanel2.SizeMode = Welmero.Components.tbPanel.tbSizeMode.AutoSize
         Me.TbPanel2.TabIndex = 101
         Me.TbPanel2.tbBackgroundImage = My.Resources.tool_carrier_panel_bg
         Me.TbPanel2.tbShowWatermark = False
@@ -1127,7 +1127,7 @@ Partial Class frmMotifyCarrier
         Me.txtCarrierVersion.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtCarrierVersion.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtCarrierVersion.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtCarrierVersion.BorderStyle = quameVik.Components.tbBorderStyle.FixedSingle
+        Me.txtCarrierVersion.BorderStyle = Welmero.Components.tbBorderStyle.FixedSingle
         Me.txtCarrierVersion.ForeColor = System.Drawing.Color.Black
         Me.txtCarrierVersion.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtCarrierVersion.Location = New System.Drawing.Point(132, 18)
@@ -1137,12 +1137,12 @@ Partial Class frmMotifyCarrier
         Me.txtCarrierVersion.Size = New System.Drawing.Size(249, 21)
         Me.txtCarrierVersion.TabIndex = 100
         Me.txtCarrierVersion.Tag = Nothing
-        Me.txtCarrierVersion.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.atOn_Status_Unknow
-        Me.txtCarrierVersion.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.Normal
+        Me.txtCarrierVersion.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.atOn_Status_Unknow
+        Me.txtCarrierVersion.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.Normal
         Me.txtCarrierVersion.tbSelMark = True
         Me.txtCarrierVersion.tbTextBind = ""
         Me.txtCarrierVersion.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtCarrierVersion.TextFormat = quameVik.Components.tbTextFormat.tfNormal
+        Me.txtCarrierVersion.TextFormat = Welmero.Components.tbTextFormat.tfNormal
         Me.txtCarrierVersion.TextTip = ""
         '
         'picArraw
@@ -1247,14 +1247,14 @@ Partial Class frmMotifyCarrier
         Me.btnNextStep.tbAutoSize = False
         Me.btnNextStep.tbAutoSizeEx = False
         Me.btnNextStep.tbBackgroundImage = CType(resources.GetObject("btnNextStep.tbBackgroundImage"), System.Drawing.Image)
-        Me.btnNextStep.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnNextStep.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnNextStep.tbBadgeNumber = 0
         Me.btnNextStep.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnNextStep.tbEndEllipsis = False
         Me.btnNextStep.tbIconHoldPlace = True
         Me.btnNextStep.tbIconImage = Nothing
         Me.btnNextStep.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnNextStep.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnNextStep.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnNextStep.tbIconMore = False
         Me.btnNextStep.tbIconMouseDown = Nothing
         Me.btnNextStep.tbIconMouseHover = Nothing
@@ -1300,14 +1300,14 @@ Partial Class frmMotifyCarrier
         Me.btnToDefault.tbAutoSize = False
         Me.btnToDefault.tbAutoSizeEx = False
         Me.btnToDefault.tbBackgroundImage = CType(resources.GetObject("btnToDefault.tbBackgroundImage"), System.Drawing.Image)
-        Me.btnToDefault.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnToDefault.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnToDefault.tbBadgeNumber = 0
         Me.btnToDefault.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnToDefault.tbEndEllipsis = False
         Me.btnToDefault.tbIconHoldPlace = True
         Me.btnToDefault.tbIconImage = Nothing
         Me.btnToDefault.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnToDefault.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnToDefault.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnToDefault.tbIconMore = False
         Me.btnToDefault.tbIconMouseDown = Nothing
         Me.btnToDefault.tbIconMouseHover = Nothing
@@ -1343,7 +1343,7 @@ Partial Class frmMotifyCarrier
         Me.TbPanel1.Location = New System.Drawing.Point(39, 35)
         Me.TbPanel1.Name = "TbPanel1"
         Me.TbPanel1.Size = New System.Drawing.Size(478, 36)
-        Me.TbPanel1.SizeMode = quameVik.Components.tbPanel.tbSizeMode.AutoSize
+        Me.TbPanel1.SizeMode = Welmero.Components.tbPanel.tbSizeMode.AutoSize
         Me.TbPanel1.TabIndex = 85
         Me.TbPanel1.tbBackgroundImage = CType(resources.GetObject("TbPanel1.tbBackgroundImage"), System.Drawing.Image)
         Me.TbPanel1.tbShowWatermark = False
@@ -1411,56 +1411,56 @@ Partial Class frmMotifyCarrier
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents btnSplit As quameVik.Components.tbButton
-    Friend WithEvents pnlStep2 As quameVik.Components.tbPanel
-    Friend WithEvents btnReadTutorials As quameVik.Components.tbButton
-    Friend WithEvents pnlSelectText As quameVik.Components.tbPanel
-    Friend WithEvents lblFont As quameVik.Components.tbLabel
+    Friend WithEvents btnSplit As Welmero.Components.tbButton
+    Friend WithEvents pnlStep2 As Welmero.Components.tbPanel
+    Friend WithEvents btnReadTutorials As Welmero.Components.tbButton
+    Friend WithEvents pnlSelectText As Welmero.Components.tbPanel
+    Friend WithEvents lblFont As Welmero.Components.tbLabel
     Friend WithEvents cboTextFont As System.Windows.Forms.ComboBox
-    Friend WithEvents lblTextTooLongWarning As quameVik.Components.tbLabel
-    Friend WithEvents txtCarrierString As quameVik.Components.tbTextBox
-    Friend WithEvents TbLabel11 As quameVik.Components.tbLabel
+    Friend WithEvents lblTextTooLongWarning As Welmero.Components.tbLabel
+    Friend WithEvents txtCarrierString As Welmero.Components.tbTextBox
+    Friend WithEvents TbLabel11 As Welmero.Components.tbLabel
     Friend WithEvents PictureBox5 As System.Windows.Forms.PictureBox
-    Friend WithEvents TbLabel8 As quameVik.Components.tbLabel
-    Friend WithEvents pnSelectPicture As quameVik.Components.tbPanel
-    Friend WithEvents txtTSPath As quameVik.Components.tbTextBox
-    Friend WithEvents txtFsoPath As quameVik.Components.tbTextBox
+    Friend WithEvents TbLabel8 As Welmero.Components.tbLabel
+    Friend WithEvents pnSelectPicture As Welmero.Components.tbPanel
+    Friend WithEvents txtTSPath As Welmero.Components.tbTextBox
+    Friend WithEvents txtFsoPath As Welmero.Components.tbTextBox
     Friend WithEvents picStep3 As System.Windows.Forms.PictureBox
     Friend WithEvents lblDownloadPicture As System.Windows.Forms.LinkLabel
-    Friend WithEvents lblSelectPicture As quameVik.Components.tbLabel
+    Friend WithEvents lblSelectPicture As Welmero.Components.tbLabel
     Friend WithEvents lblPictureSuggust As System.Windows.Forms.Label
-    Friend WithEvents lblTSImage As quameVik.Components.tbLabel
-    Friend WithEvents lblFSOImage As quameVik.Components.tbLabel
-    Friend WithEvents btnBrowsePicture2 As quameVik.Components.tbButton
-    Friend WithEvents btnBrowsePicture1 As quameVik.Components.tbButton
+    Friend WithEvents lblTSImage As Welmero.Components.tbLabel
+    Friend WithEvents lblFSOImage As Welmero.Components.tbLabel
+    Friend WithEvents btnBrowsePicture2 As Welmero.Components.tbButton
+    Friend WithEvents btnBrowsePicture1 As Welmero.Components.tbButton
     Friend WithEvents cprFSO As quameVik.CarrierPreview
-    Friend WithEvents TbButton1 As quameVik.Components.tbButton
+    Friend WithEvents TbButton1 As Welmero.Components.tbButton
     Friend WithEvents lblReadTutorials As System.Windows.Forms.LinkLabel
-    Friend WithEvents pnlMessage As quameVik.Components.tbPanel
+    Friend WithEvents pnlMessage As Welmero.Components.tbPanel
     Friend WithEvents picResultTip As System.Windows.Forms.PictureBox
     Friend WithEvents lblMessage As System.Windows.Forms.Label
-    Friend WithEvents TbButton3 As quameVik.Components.tbButton
-    Friend WithEvents btnFirstStep As quameVik.Components.tbButton
+    Friend WithEvents TbButton3 As Welmero.Components.tbButton
+    Friend WithEvents btnFirstStep As Welmero.Components.tbButton
     Friend WithEvents picStep2 As System.Windows.Forms.PictureBox
     Friend WithEvents rdoSetPicture As System.Windows.Forms.RadioButton
     Friend WithEvents rdoSetText As System.Windows.Forms.RadioButton
-    Friend WithEvents lblReplaceMethod As quameVik.Components.tbLabel
-    Friend WithEvents lblTSPreview As quameVik.Components.tbLabel
-    Friend WithEvents lblFSOPreview As quameVik.Components.tbLabel
-    Friend WithEvents lblPreview As quameVik.Components.tbLabel
+    Friend WithEvents lblReplaceMethod As Welmero.Components.tbLabel
+    Friend WithEvents lblTSPreview As Welmero.Components.tbLabel
+    Friend WithEvents lblFSOPreview As Welmero.Components.tbLabel
+    Friend WithEvents lblPreview As Welmero.Components.tbLabel
     Friend WithEvents cprTS As quameVik.CarrierPreview
-    Friend WithEvents pnlStep1 As quameVik.Components.tbPanel
-    Friend WithEvents TbPanel2 As quameVik.Components.tbPanel
+    Friend WithEvents pnlStep1 As Welmero.Components.tbPanel
+    Friend WithEvents TbPanel2 As Welmero.Components.tbPanel
     Friend WithEvents picTips As System.Windows.Forms.PictureBox
     Friend WithEvents picDescribtion As System.Windows.Forms.PictureBox
-    Friend WithEvents txtCarrierVersion As quameVik.Components.tbTextBox
+    Friend WithEvents txtCarrierVersion As Welmero.Components.tbTextBox
     Friend WithEvents picArraw As System.Windows.Forms.PictureBox
     Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
-    Friend WithEvents TbLabel9 As quameVik.Components.tbLabel
-    Friend WithEvents lblErrorMessage As quameVik.Components.tbLabel
-    Friend WithEvents TbLabel10 As quameVik.Components.tbLabel
-    Friend WithEvents btnToDefault As quameVik.Components.tbButton
-    Friend WithEvents TbPanel1 As quameVik.Components.tbPanel
+    Friend WithEvents TbLabel9 As Welmero.Components.tbLabel
+    Friend WithEvents lblErrorMessage As Welmero.Components.tbLabel
+    Friend WithEvents TbLabel10 As Welmero.Components.tbLabel
+    Friend WithEvents btnToDefault As Welmero.Components.tbButton
+    Friend WithEvents TbPanel1 As Welmero.Components.tbPanel
     Friend WithEvents lblDescribtion As System.Windows.Forms.Label
 End Class
 End Namespace

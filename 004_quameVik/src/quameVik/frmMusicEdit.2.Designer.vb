@@ -1,31 +1,31 @@
 Namespace quameVik
 Partial Class frmMusicEdit
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me.btnCancel = New quameVik.Components.tbButton()
-        Me.btnSave = New quameVik.Components.tbButton()
-        Me.btnAlbumFromWeb = New quameVik.Components.tbButton()
-        Me.btnNext = New quameVik.Components.tbButton()
-        Me.btnPrev = New quameVik.Components.tbButton()
-        Me.btn_close = New quameVik.Components.tbButton()
-        Me.txtAlbum = New quameVik.Components.tbTextBox()
+        Me.btnCancel = New Welmero.Components.tbButton()
+        Me.btnSave = New Welmero.Components.tbButton()
+        Me.btnAlbumFromWeb = New Welmero.Components.tbButton()
+        Me.btnNext = New Welmero.Components.tbButton()
+        Me.btnPrev = New Welmero.Components.tbButton()
+        Me.btn_close = New Welmero.Components.tbButton()
+        Me.txtAlbum = New Welmero.Components.tbTextBox()
         Me.lblAlbum = New System.Windows.Forms.Label()
-        Me.txtYear = New quameVik.Components.tbTextBox()
-        Me.txtGenre = New quameVik.Components.tbTextBox()
+        Me.txtYear = New Welmero.Components.tbTextBox()
+        Me.txtGenre = New Welmero.Components.tbTextBox()
         Me.lblYear = New System.Windows.Forms.Label()
-        Me.txtArtist = New quameVik.Components.tbTextBox()
+        Me.txtArtist = New Welmero.Components.tbTextBox()
         Me.lblGenre = New System.Windows.Forms.Label()
-        Me.txtTitle = New quameVik.Components.tbTextBox()
+        Me.txtTitle = New Welmero.Components.tbTextBox()
         Me.lblTitle = New System.Windows.Forms.Label()
         Me.lblArtist = New System.Windows.Forms.Label()
         Me.bgwLoadAlbum = New System.ComponentModel.BackgroundWorker()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.btnChange = New quameVik.Components.tbButton()
+        Me.btnChange = New Welmero.Components.tbButton()
         Me.pbAlbum = New System.Windows.Forms.PictureBox()
-        Me.btnSummary = New quameVik.Components.tbRadioButton()
-        Me.pnlContainer = New quameVik.Components.tbPanel()
+        Me.btnSummary = New Welmero.Components.tbRadioButton()
+        Me.pnlContainer = New Welmero.Components.tbPanel()
         Me.Panel1.SuspendLayout()
         CType(Me.pbAlbum, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnlContainer.SuspendLayout()
@@ -47,14 +47,14 @@ Partial Class frmMusicEdit
         Me.btnCancel.tbAutoSize = False
         Me.btnCancel.tbAutoSizeEx = False
         Me.btnCancel.tbBackgroundImage = My.Resources.Resources.btn_4_white
-        Me.btnCancel.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnCancel.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnCancel.tbBadgeNumber = 0
         Me.btnCancel.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCancel.tbEndEllipsis = False
         Me.btnCancel.tbIconHoldPlace = True
         Me.btnCancel.tbIconImage = Nothing
         Me.btnCancel.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnCancel.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnCancel.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnCancel.tbIconMore = False
         Me.btnCancel.tbIconMouseDown = Nothing
         Me.btnCancel.tbIconMouseHover = Nothing
@@ -97,14 +97,14 @@ Partial Class frmMusicEdit
         Me.btnSave.tbAutoSize = False
         Me.btnSave.tbAutoSizeEx = False
         Me.btnSave.tbBackgroundImage = My.Resources.Resources.btn_4_blue
-        Me.btnSave.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnSave.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnSave.tbBadgeNumber = 0
         Me.btnSave.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnSave.tbEndEllipsis = False
         Me.btnSave.tbIconHoldPlace = True
         Me.btnSave.tbIconImage = Nothing
         Me.btnSave.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnSave.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnSave.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnSave.tbIconMore = False
         Me.btnSave.tbIconMouseDown = Nothing
         Me.btnSave.tbIconMouseHover = Nothing
@@ -148,14 +148,14 @@ Partial Class frmMusicEdit
         Me.btnAlbumFromWeb.tbAutoSize = False
         Me.btnAlbumFromWeb.tbAutoSizeEx = False
         Me.btnAlbumFromWeb.tbBackgroundImage = Nothing
-        Me.btnAlbumFromWeb.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnAlbumFromWeb.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnAlbumFromWeb.tbBadgeNumber = 0
         Me.btnAlbumFromWeb.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnAlbumFromWeb.tbEndEllipsis = False
         Me.btnAlbumFromWeb.tbIconHoldPlace = True
         Me.btnAlbumFromWeb.tbIconImage = Nothing
         Me.btnAlbumFromWeb.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnAlbumFromWeb.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnAlbumFromWeb.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnAlbumFromWeb.tbIconMore = False
         Me.btnAlbumFromWeb.tbIconMouseDown = Nothing
         Me.btnAlbumFromWeb.tbIconMouseHover = Nothing
@@ -200,14 +200,14 @@ Partial Class frmMusicEdit
         Me.btnNext.tbAutoSize = False
         Me.btnNext.tbAutoSizeEx = False
         Me.btnNext.tbBackgroundImage = My.Resources.Resources.btn_4_next
-        Me.btnNext.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnNext.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnNext.tbBadgeNumber = 0
         Me.btnNext.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnNext.tbEndEllipsis = False
         Me.btnNext.tbIconHoldPlace = True
         Me.btnNext.tbIconImage = Nothing
         Me.btnNext.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnNext.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnNext.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnNext.tbIconMore = False
         Me.btnNext.tbIconMouseDown = Nothing
         Me.btnNext.tbIconMouseHover = Nothing
@@ -251,14 +251,14 @@ Partial Class frmMusicEdit
         Me.btnPrev.tbAutoSize = False
         Me.btnPrev.tbAutoSizeEx = False
         Me.btnPrev.tbBackgroundImage = My.Resources.Resources.btn_4_prev
-        Me.btnPrev.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnPrev.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnPrev.tbBadgeNumber = 0
         Me.btnPrev.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnPrev.tbEndEllipsis = False
         Me.btnPrev.tbIconHoldPlace = True
         Me.btnPrev.tbIconImage = Nothing
         Me.btnPrev.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnPrev.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnPrev.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnPrev.tbIconMore = False
         Me.btnPrev.tbIconMouseDown = Nothing
         Me.btnPrev.tbIconMouseHover = Nothing
@@ -302,14 +302,14 @@ Partial Class frmMusicEdit
         Me.btn_close.tbAutoSize = True
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = Nothing
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -344,7 +344,7 @@ Partial Class frmMusicEdit
         Me.txtAlbum.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtAlbum.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtAlbum.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtAlbum.BorderStyle = quameVik.Components.tbBorderStyle.FixedSingle
+        Me.txtAlbum.BorderStyle = Welmero.Components.tbBorderStyle.FixedSingle
         Me.txtAlbum.ForeColor = System.Drawing.Color.Black
         Me.txtAlbum.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtAlbum.Location = New System.Drawing.Point(330, 119)
@@ -354,12 +354,12 @@ Partial Class frmMusicEdit
         Me.txtAlbum.Size = New System.Drawing.Size(223, 28)
         Me.txtAlbum.TabIndex = 2
         Me.txtAlbum.Tag = Nothing
-        Me.txtAlbum.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.All
-        Me.txtAlbum.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.Normal
+        Me.txtAlbum.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.All
+        Me.txtAlbum.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.Normal
         Me.txtAlbum.tbSelMark = True
         Me.txtAlbum.tbTextBind = ""
         Me.txtAlbum.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtAlbum.TextFormat = quameVik.Components.tbTextFormat.Normal
+        Me.txtAlbum.TextFormat = Welmero.Components.tbTextFormat.Normal
         Me.txtAlbum.TextTip = ""
         '
         'lblAlbum
@@ -381,7 +381,7 @@ Partial Class frmMusicEdit
         Me.txtYear.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtYear.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtYear.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtYear.BorderStyle = quameVik.Components.tbBorderStyle.FixedSingle
+        Me.txtYear.BorderStyle = Welmero.Components.tbBorderStyle.FixedSingle
         Me.txtYear.ForeColor = System.Drawing.Color.Black
         Me.txtYear.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtYear.Location = New System.Drawing.Point(330, 219)
@@ -391,12 +391,12 @@ Partial Class frmMusicEdit
         Me.txtYear.Size = New System.Drawing.Size(223, 28)
         Me.txtYear.TabIndex = 4
         Me.txtYear.Tag = Nothing
-        Me.txtYear.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.All
-        Me.txtYear.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.Normal
+        Me.txtYear.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.All
+        Me.txtYear.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.Normal
         Me.txtYear.tbSelMark = True
         Me.txtYear.tbTextBind = ""
         Me.txtYear.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtYear.TextFormat = quameVik.Components.tbTextFormat.Number
+        Me.txtYear.TextFormat = Welmero.Components.tbTextFormat.Number
         Me.txtYear.TextTip = ""
         '
         'txtGenre
@@ -407,7 +407,7 @@ Partial Class frmMusicEdit
         Me.txtGenre.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtGenre.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtGenre.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtGenre.BorderStyle = quameVik.Components.tbBorderStyle.FixedSingle
+        Me.txtGenre.BorderStyle = Welmero.Components.tbBorderStyle.FixedSingle
         Me.txtGenre.ForeColor = System.Drawing.Color.Black
         Me.txtGenre.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtGenre.Location = New System.Drawing.Point(330, 169)
@@ -417,12 +417,12 @@ Partial Class frmMusicEdit
         Me.txtGenre.Size = New System.Drawing.Size(223, 28)
         Me.txtGenre.TabIndex = 3
         Me.txtGenre.Tag = Nothing
-        Me.txtGenre.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.All
-        Me.txtGenre.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.Normal
+        Me.txtGenre.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.All
+        Me.txtGenre.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.Normal
         Me.txtGenre.tbSelMark = True
         Me.txtGenre.tbTextBind = ""
         Me.txtGenre.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtGenre.TextFormat = quameVik.Components.tbTextFormat.Normal
+        Me.txtGenre.TextFormat = Welmero.Components.tbTextFormat.Normal
         Me.txtGenre.TextTip = ""
         '
         'lblYear
@@ -444,7 +444,7 @@ Partial Class frmMusicEdit
         Me.txtArtist.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtArtist.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtArtist.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtArtist.BorderStyle = quameVik.Components.tbBorderStyle.FixedSingle
+        Me.txtArtist.BorderStyle = Welmero.Components.tbBorderStyle.FixedSingle
         Me.txtArtist.ForeColor = System.Drawing.Color.Black
         Me.txtArtist.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtArtist.Location = New System.Drawing.Point(330, 69)
@@ -454,12 +454,12 @@ Partial Class frmMusicEdit
         Me.txtArtist.Size = New System.Drawing.Size(223, 28)
         Me.txtArtist.TabIndex = 1
         Me.txtArtist.Tag = Nothing
-        Me.txtArtist.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.All
-        Me.txtArtist.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.Normal
+        Me.txtArtist.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.All
+        Me.txtArtist.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.Normal
         Me.txtArtist.tbSelMark = True
         Me.txtArtist.tbTextBind = ""
         Me.txtArtist.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtArtist.TextFormat = quameVik.Components.tbTextFormat.Normal
+        Me.txtArtist.TextFormat = Welmero.Components.tbTextFormat.Normal
         Me.txtArtist.TextTip = ""
         '
         'lblGenre
@@ -481,7 +481,7 @@ Partial Class frmMusicEdit
         Me.txtTitle.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtTitle.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtTitle.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtTitle.BorderStyle = quameVik.Components.tbBorderStyle.FixedSingle
+        Me.txtTitle.BorderStyle = Welmero.Components.tbBorderStyle.FixedSingle
         Me.txtTitle.ForeColor = System.Drawing.Color.Black
         Me.txtTitle.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtTitle.Location = New System.Drawing.Point(330, 19)
@@ -491,12 +491,12 @@ Partial Class frmMusicEdit
         Me.txtTitle.Size = New System.Drawing.Size(223, 28)
         Me.txtTitle.TabIndex = 0
         Me.txtTitle.Tag = Nothing
-        Me.txtTitle.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.All
-        Me.txtTitle.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.Normal
+        Me.txtTitle.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.All
+        Me.txtTitle.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.Normal
         Me.txtTitle.tbSelMark = True
         Me.txtTitle.tbTextBind = ""
         Me.txtTitle.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtTitle.TextFormat = quameVik.Components.tbTextFormat.Normal
+        Me.txtTitle.TextFormat = Welmero.Components.tbTextFormat.Normal
         Me.txtTitle.TextTip = ""
         '
         'lblTitle
@@ -564,14 +564,14 @@ Partial Class frmMusicEdit
         Me.btnChange.tbAutoSize = False
         Me.btnChange.tbAutoSizeEx = True
         Me.btnChange.tbBackgroundImage = Nothing
-        Me.btnChange.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btnChange.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btnChange.tbBadgeNumber = 0
         Me.btnChange.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnChange.tbEndEllipsis = False
         Me.btnChange.tbIconHoldPlace = True
         Me.btnChange.tbIconImage = My.Resources.Resources.btn_change_icon
         Me.btnChange.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnChange.tbIconImageState = quameVik.Components.ImageState.ThreeState
+        Me.btnChange.tbIconImageState = Welmero.Components.ImageState.ThreeState
         Me.btnChange.tbIconMore = False
         Me.btnChange.tbIconMouseDown = Nothing
         Me.btnChange.tbIconMouseHover = Nothing
@@ -635,7 +635,7 @@ Partial Class frmMusicEdit
         Me.btnSummary.tbIconHoldPlace = True
         Me.btnSummary.tbIconImage = Nothing
         Me.btnSummary.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnSummary.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnSummary.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnSummary.tbIconMore = False
         Me.btnSummary.tbIconPlaceText = 5
         Me.btnSummary.tbIconReadOnly = Nothing
@@ -643,7 +643,7 @@ Partial Class frmMusicEdit
         Me.btnSummary.tbIconUnCheckedMouseHover = Nothing
         Me.btnSummary.tbIconUnCheckedMouseLeave = Nothing
         Me.btnSummary.tbImageBackground = My.Resources.Resources.btn_2_tab
-        Me.btnSummary.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.btnSummary.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.btnSummary.tbImageCheckedMouseDown = Nothing
         Me.btnSummary.tbImageCheckedMouseHover = Nothing
         Me.btnSummary.tbImageCheckedMouseLeave = Nothing
@@ -672,7 +672,7 @@ Partial Class frmMusicEdit
         Me.pnlContainer.Margin = New System.Windows.Forms.Padding(0)
         Me.pnlContainer.Name = "pnlContainer"
         Me.pnlContainer.Size = New System.Drawing.Size(573, 318)
-        Me.pnlContainer.SizeMode = quameVik.Components.tbPanel.tbSizeMode.StretchImage
+        Me.pnlContainer.SizeMode = Welmero.Components.tbPanel.tbSizeMode.StretchImage
         Me.pnlContainer.TabIndex = 27
         Me.pnlContainer.tbBackgroundImage = My.Resources.Resources.pnl_bg_border
         Me.pnlContainer.tbShowWatermark = False

@@ -1,5 +1,5 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 Imports quameVik.AppUnion
 Imports SharePodLib.Parsers
 Imports SharePodLib.Parsers.iTunesDB
@@ -10,9 +10,9 @@ Imports System.ComponentModel
 
 Namespace quameVik
 Partial Public Class frmMusicEdit
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
-    Private m_CallBackListView As Components.tbDataGridView
+    Private m_CallBackListView As Welmero.Components.tbDataGridView
     Private m_musicItem As Track
     Private m_loaded As Boolean
     Private m_IPod As SharePodLib.IPod
@@ -23,7 +23,7 @@ Partial Public Class frmMusicEdit
 
 #Region " DoWork "
     Private Sub SaveMusic()
-        Dim row As Components.tbDataGridViewRow = Nothing
+        Dim row As Welmero.Components.tbDataGridViewRow = Nothing
 
         Me.m_IPod.CheckInSync()
         ' A track still marked Add keeps that state, so a pending add is not turned into an
@@ -40,7 +40,7 @@ Partial Public Class frmMusicEdit
         Me.m_musicItem.Artist = Me.txtArtist.Text
         Me.m_musicItem.Album = Me.txtAlbum.Text
 
-        row = CType(Me.m_CallBackListView.Rows(Me.m_TrackIndex), Components.tbDataGridViewRow)
+        row = CType(Me.m_CallBackListView.Rows(Me.m_TrackIndex), Welmero.Components.tbDataGridViewRow)
         row.Cells("Title").Value = Me.m_musicItem.Title
         row.Cells("Artist").Value = Me.m_musicItem.Artist
         row.Cells("Album").Value = Me.m_musicItem.Album
@@ -108,7 +108,7 @@ Partial Public Class frmMusicEdit
                 img = CType(Me.m_musicItem.Artwork.Image.Clone(), Image)
 
             ElseIf Me.m_musicItem.ArworkOnPC.Length > 0 Then
-                img = CoreFoundation.Common.ImageFromFile(Me.m_musicItem.ArworkOnPC)
+                img = Welmero.CoreFoundation.Common.ImageFromFile(Me.m_musicItem.ArworkOnPC)
 
             ElseIf Me.m_IPod.FileSystem.ProductVersionNum < 510 Then
                 If Me.m_musicItem.Artwork IsNot Nothing Then
@@ -160,7 +160,7 @@ Partial Public Class frmMusicEdit
             If Me.pbAlbum.Tag IsNot Nothing Then
                 oldImage = CType(Me.pbAlbum.Tag, Image)
             End If
-            Me.pbAlbum.Image = CoreFoundation.Utility.GetThumbnail(img, Me.pbAlbum.Size, False, True, False, Color.White)
+            Me.pbAlbum.Image = Welmero.CoreFoundation.Utility.GetThumbnail(img, Me.pbAlbum.Size, False, True, False, Color.White)
             Me.pbAlbum.Tag = img.Clone()
 
             If oldImage IsNot Nothing Then
@@ -199,7 +199,7 @@ Partial Public Class frmMusicEdit
                 Next
             End If
         Catch ex As Exception
-            CoreFoundation.Common.Log("DoWorkEvent: " & ex.ToString())
+            Welmero.CoreFoundation.Common.Log("DoWorkEvent: " & ex.ToString())
         End Try
     End Sub
 
@@ -238,7 +238,7 @@ Partial Public Class frmMusicEdit
 
     Private Sub JustThisPic(ByVal filePath As String, ByVal e As String)
         Me.m_ArtworkPath = filePath
-        Me.pbAlbum.Image = CoreFoundation.Utility.GetThumbnail(CoreFoundation.Common.ImageFromFile(filePath), Me.pbAlbum.Size, False, True, False, Color.White)
+        Me.pbAlbum.Image = Welmero.CoreFoundation.Utility.GetThumbnail(Welmero.CoreFoundation.Common.ImageFromFile(filePath), Me.pbAlbum.Size, False, True, False, Color.White)
     End Sub
 #End Region
 
@@ -254,9 +254,9 @@ Partial Public Class frmMusicEdit
 
             If .ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Me.m_ArtworkPath = file.FileName
-                Me.pbAlbum.Image = CoreFoundation.Utility.GetThumbnail(CoreFoundation.Common.ImageFromFile(Me.m_ArtworkPath), Me.pbAlbum.Size, False, True, False, Color.White)
+                Me.pbAlbum.Image = Welmero.CoreFoundation.Utility.GetThumbnail(Welmero.CoreFoundation.Common.ImageFromFile(Me.m_ArtworkPath), Me.pbAlbum.Size, False, True, False, Color.White)
                 Me.m_modified = True
-                Me.pbAlbum.Tag = CoreFoundation.Common.ImageFromFile(Me.m_ArtworkPath)
+                Me.pbAlbum.Tag = Welmero.CoreFoundation.Common.ImageFromFile(Me.m_ArtworkPath)
             End If
         End With
         Me.btnSave.Focus()

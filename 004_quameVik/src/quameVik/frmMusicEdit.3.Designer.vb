@@ -1,6 +1,6 @@
 Namespace quameVik
 Partial Class frmMusicEdit
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     Public Event PrevInfo As MusicInfoPrevOrNextHandler
     Public Event NextInfo As MusicInfoPrevOrNextHandler

@@ -1,6 +1,6 @@
 Namespace quameVik
 Partial Class frmMusicEdit
-    Inherits Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
 End Class
 End namespace

@@ -1,12 +1,12 @@
 Imports System.IO
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.Device
 Imports SharePodLib
 Imports SharePodLib.Parsers.iTunesDB
 
 Namespace quameVik
 Partial Public Class frmMusicEdit
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     Public Event btnPrevClick As MusicInfoPrevOrNextHandler
 
@@ -109,7 +109,7 @@ Partial Public Class frmMusicEdit
         ' Disabled before the pause so repeated clicks cannot skip rows. InitTrackInfoControls
         ' sets it again from the new index.
         Me.btnNext.Enabled = False
-        CoreFoundation.Utility.WaitSeconds(0.2)
+        Welmero.CoreFoundation.Utility.WaitSeconds(0.2)
 
         ' The last row has index RowCount - 1. With 10 rows, index 9 is the end and nothing moves.
         If (Me._SelectedIndex >= Me._DgvMusic.RowCount - 1) Then
@@ -142,7 +142,7 @@ Partial Public Class frmMusicEdit
 
     Private Sub btnPrev_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrev.Click
         Me.btnPrev.Enabled = False
-        CoreFoundation.Utility.WaitSeconds(0.2)
+        Welmero.CoreFoundation.Utility.WaitSeconds(0.2)
         If (Me._SelectedIndex > 0) Then
             Me.AskSavePodTrack()
             Me._SelectedIndex -= 1
@@ -181,7 +181,7 @@ Partial Public Class frmMusicEdit
             frm.SrcPicture = CType(Me.pbAlbum.Image.Clone(), System.Drawing.Image)
             frm.MainButtonType = MainButtonType.Text
             frm.HideButton = CType(1043, ToolBarButtonType)
-            frm.FileName = CoreFoundation.Common.ReplaceWinIllegalName(String.Format(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(204978), Me.txtArtist.Text, Me.txtTitle.Text))
+            frm.FileName = Welmero.CoreFoundation.Common.ReplaceWinIllegalName(String.Format(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(204978), Me.txtArtist.Text, Me.txtTitle.Text))
             ' Removing before adding keeps a single subscription to the handler.
             RemoveHandler frm.WeiboClick, AddressOf Me.frmImageView_WeiboClick
             AddHandler frm.WeiboClick, AddressOf Me.frmImageView_WeiboClick
@@ -253,7 +253,7 @@ Partial Public Class frmMusicEdit
         ' directly with no separator added. For example, title "Song" with a device path ending
         ' ".mp3" gives TempFolder & "Song.mp3".
         If track.FilePathOnPC.Length = 0 Then
-            track.FilePathOnPC = CoreFoundation.Folder.TempFolder & CoreFoundation.Common.ReplaceWinIllegalName(track.Title) & Path.GetExtension(track.FilePath)
+            track.FilePathOnPC = Welmero.CoreFoundation.Folder.TempFolder & Welmero.CoreFoundation.Common.ReplaceWinIllegalName(track.Title) & Path.GetExtension(track.FilePath)
         End If
     End Sub
 

@@ -1,9 +1,9 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmMusicInfo
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     Public Event PrevInfo As MusicInfoPrevOrNextHandler
 
@@ -45,7 +45,7 @@ Partial Public Class frmMusicInfo
 
     Private m_updatetag As Boolean
 
-    Public Sub SetMusicInfo(ByVal info As quameVik.CoreFoundation.MusicInfo, ByVal intRowIndex As Integer, ByVal intTotalCount As Integer, Optional ByVal reload As Boolean = False)
+    Public Sub SetMusicInfo(ByVal info As Welmero.CoreFoundation.MusicInfo, ByVal intRowIndex As Integer, ByVal intTotalCount As Integer, Optional ByVal reload As Boolean = False)
         Dim img As Image = Nothing
         ' When the file is missing, the fields are still filled from the stored info, but saving
         ' and apply-to-album are disabled.
@@ -105,7 +105,7 @@ Partial Public Class frmMusicInfo
         End If
     End Sub
 
-    Public Sub SaveIOSLyric(ByVal info As CoreFoundation.MusicInfo)
+    Public Sub SaveIOSLyric(ByVal info As Welmero.CoreFoundation.MusicInfo)
         ' Acts only when the info is for the song currently shown and the lyric box is empty.
         If Not m_MusicInfo Is Nothing Then
             If m_MusicInfo.FilePath = info.FilePath Then

@@ -1,16 +1,16 @@
 Namespace quameVik
 Partial Class frmMusicInfo
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
-    Friend WithEvents btn_close As quameVik.Components.tbButton
+    Friend WithEvents btn_close As Welmero.Components.tbButton
 
-    Friend WithEvents btnPrev As quameVik.Components.tbButton
+    Friend WithEvents btnPrev As Welmero.Components.tbButton
 
-    Friend WithEvents btnNext As quameVik.Components.tbButton
+    Friend WithEvents btnNext As Welmero.Components.tbButton
 
-    Friend WithEvents txtLyric As quameVik.Components.tbRichTextBox
+    Friend WithEvents txtLyric As Welmero.Components.tbRichTextBox
 
-    Friend WithEvents munLRC As quameVik.Components.tbContextMenuStrip
+    Friend WithEvents munLRC As Welmero.Components.tbContextMenuStrip
 
     Friend WithEvents menuPaste As System.Windows.Forms.ToolStripMenuItem
 

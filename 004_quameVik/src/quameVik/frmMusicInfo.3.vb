@@ -1,10 +1,10 @@
 Imports System.IO
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmMusicInfo
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     Private mMusicInfo As MusicInfo
     Private weiboImage As Image
@@ -256,16 +256,16 @@ Partial Public Class frmMusicInfo
     Private Sub ShowImageView()
         If mMusicInfo Is Nothing Then Return
 
-        Dim viewForm As New Components.tbImageViewForm
+        Dim viewForm As New Welmero.Components.tbImageViewForm
 
-        viewForm.ViewType = Components.ViewType.ImageView
+        viewForm.ViewType = Welmero.Components.ViewType.ImageView
         viewForm.SaveButtonState = False
 
         viewForm.ShowListView = False
         viewForm.SrcPicture = CType(pbAlbum.Tag, Image)
 
-        viewForm.MainButtonType = Components.MainButtonType.Hide
-        viewForm.ToolBarButtonType = Components.ToolBarButtonType.ViewButtonInvariable Or Components.ToolBarButtonType.SettingCancel Or Components.ToolBarButtonType.WeiboClick
+        viewForm.MainButtonType = Welmero.Components.MainButtonType.Hide
+        viewForm.ToolBarButtonType = Welmero.Components.ToolBarButtonType.ViewButtonInvariable Or Welmero.Components.ToolBarButtonType.SettingCancel Or Welmero.Components.ToolBarButtonType.WeiboClick
         viewForm.SrcPictureName = Common.ReplaceWinIllegalName("封面" & CType(mMusicInfo, Mp3Info).Artist & CType(mMusicInfo, Mp3Info).Title)
         ' Removing first keeps the handler from being attached twice.
         RemoveHandler viewForm.WeiboClick, AddressOf FormMp3Info_WeiboClick

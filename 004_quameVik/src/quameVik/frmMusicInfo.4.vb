@@ -1,9 +1,9 @@
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.Drawing.Drawing2D
 
 Namespace quameVik
 Partial Public Class frmMusicInfo
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     ''' <summary>
     ''' Save callback; flags choose whether to show a message and store cover with album.

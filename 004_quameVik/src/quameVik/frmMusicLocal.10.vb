@@ -1,7 +1,7 @@
 #Region " Imports "
 
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 #End Region
 
@@ -94,7 +94,7 @@ Partial Public Class frmMusicLocal
 
 #Region " GridView MouseClick "
 
-    Public Sub dgvMusic_CellButtonClick(ByVal sender As Object, ByVal e As quameVik.Components.CellButtonEventArgs)
+    Public Sub dgvMusic_CellButtonClick(ByVal sender As Object, ByVal e As Welmero.Components.CellButtonEventArgs)
         If Not TypeOf e.Cell Is tbDataGridViewMediaCell Then
             If TypeOf e.Cell Is tbDataGridViewEditCell Then
                 EditMusicInfo()
@@ -249,7 +249,7 @@ Partial Public Class frmMusicLocal
 
 #Region " Media Player "
 
-    Private Sub Player_PlayModeChanged(ByVal c As Object, ByVal e As quameVik.Components.PlayModeEventArgs) Handles tbPlayer.PlayModeChanged
+    Private Sub Player_PlayModeChanged(ByVal c As Object, ByVal e As Welmero.Components.PlayModeEventArgs) Handles tbPlayer.PlayModeChanged
         Dim PlayMode As Integer = 0
 
         If cHkaFB6wWH Is Nothing = True Then
@@ -260,7 +260,7 @@ Partial Public Class frmMusicLocal
         cHkaFB6wWH.PlayMode = Me.tbPlayer.PlayModeState
         IniSetting.SetPlayMode(cHkaFB6wWH.PlayMode)
     End Sub
-    Private Sub Player_PlayValueChanged(ByVal c As Object, ByVal e As quameVik.Components.ProgressEventArgs) Handles tbPlayer.PlayValueChanged
+    Private Sub Player_PlayValueChanged(ByVal c As Object, ByVal e As Welmero.Components.ProgressEventArgs) Handles tbPlayer.PlayValueChanged
 
         ' Seeking is ignored unless media is buffering, paused or playing.
         If cHkaFB6wWH.PlayState = WMPPlayState.wmppsBuffering OrElse cHkaFB6wWH.PlayState = WMPPlayState.wmppsPaused OrElse cHkaFB6wWH.PlayState = WMPPlayState.wmppsPlaying Then
@@ -269,7 +269,7 @@ Partial Public Class frmMusicLocal
             Application.DoEvents()
         End If
     End Sub
-    Private Sub Player_VoiceValueChanged(ByVal c As Object, ByVal e As quameVik.Components.ProgressEventArgs) Handles tbPlayer.VoiceValueChanged
+    Private Sub Player_VoiceValueChanged(ByVal c As Object, ByVal e As Welmero.Components.ProgressEventArgs) Handles tbPlayer.VoiceValueChanged
         cHkaFB6wWH.settings.volume = e.ProgressValue
     End Sub
     Private Sub Player_Prev(ByVal c As Object, ByVal e As EventArgs) Handles tbPlayer.Prev
@@ -301,9 +301,9 @@ Partial Public Class frmMusicLocal
     Private Sub Player_Pause(ByVal c As Object, ByVal e As EventArgs)
         cHkaFB6wWH.Pause()
     End Sub
-    Private Sub Player_PlayMusicEnd(ByVal c As Object, ByVal e As quameVik.Components.MediaUrlEventArgs)
+    Private Sub Player_PlayMusicEnd(ByVal c As Object, ByVal e As Welmero.Components.MediaUrlEventArgs)
         ' Other sources skip ahead without any file check.
-        If cHkaFB6wWH.PlaySource <> quameVik.Components.PlaySource.MusicLocal Then
+        If cHkaFB6wWH.PlaySource <> Welmero.Components.PlaySource.MusicLocal Then
             cHkaFB6wWH.PlayNext()
             Return
         End If
@@ -311,7 +311,7 @@ Partial Public Class frmMusicLocal
         ' A local track is played again only if its file still exists. Otherwise the player moves
         ' to the next one.
         If IO.File.Exists(e.PlayUrl) = True Then
-            PlayMusic(cHkaFB6wWH, New quameVik.CoreFoundation.MusicInfo(e.PlayUrl))
+            PlayMusic(cHkaFB6wWH, New Welmero.CoreFoundation.MusicInfo(e.PlayUrl))
         Else
             cHkaFB6wWH.PlayNext()
         End If

@@ -1,7 +1,7 @@
 Imports quameVik.Core
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmMusicLocal
@@ -55,11 +55,11 @@ Partial Public Class frmMusicLocal
         If e.NewState = WMPPlayState.wmppsPlaying Then
             tbPlayer.tbPlayStatus = PlayStatus.Play
             If mLocalMusicPlayer.CurrentMp3Info Is Nothing Then Exit Sub
-            SetPlayStatus(mLocalMusicPlayer.CurrentMp3Info.Title, Components.CellButtonStyle.Playing)
+            SetPlayStatus(mLocalMusicPlayer.CurrentMp3Info.Title, Welmero.Components.CellButtonStyle.Playing)
         Else
             tbPlayer.tbPlayStatus = PlayStatus.Ready
             If mLocalMusicPlayer.CurrentMp3Info Is Nothing Then Exit Sub
-            SetPlayStatus(mLocalMusicPlayer.CurrentMp3Info.Title, Components.CellButtonStyle.Paused)
+            SetPlayStatus(mLocalMusicPlayer.CurrentMp3Info.Title, Welmero.Components.CellButtonStyle.Paused)
         End If
     End Sub
 

@@ -1,9 +1,9 @@
 Imports Microsoft.Win32
 Imports PkgInstaller
 Imports quameVik.DeviceManagement
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 Imports System.IO
 
 Namespace quameVik
@@ -35,9 +35,9 @@ Partial Public Class frmMusicLocal
         OpenWebPage(Me.mApplication, "", "")
     End Sub
 
-    Public Sub LoadMediaCount(ByVal node As tbTreeNode, ByVal type As Device.MediaKind)
+    Public Sub LoadMediaCount(ByVal node As tbTreeNode, ByVal type As Welmero.Device.MediaKind)
 
-        If type = Device.MediaKind.Ringtones Then
+        If type = Welmero.Device.MediaKind.Ringtones Then
             Dim arrylist As New List(Of String)
             Dim createPlaylist As List(Of MusicInfo) = mMusicDB.GetAll_MusicInfo(MusicState.Temp, FileState.downloaded, String.Empty, arrylist, String.Empty, 0, PlaylistState.All, DateTime.MinValue, String.Empty, String.Empty, Media_Kind.Ringtone, False)
 

@@ -1,6 +1,6 @@
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Android
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports SharePodLib
 
 Namespace quameVik

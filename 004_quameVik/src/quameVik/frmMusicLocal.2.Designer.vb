@@ -5,20 +5,20 @@ Partial Class frmMusicLocal
     Friend WithEvents tsmiImportFiles As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiImportFolder As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tlpMusic As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents pnlStatus As quameVik.Components.tbPanel
-    Friend WithEvents lblMessage As quameVik.Components.tbLabel
+    Friend WithEvents pnlStatus As Welmero.Components.tbPanel
+    Friend WithEvents lblMessage As Welmero.Components.tbLabel
     Friend WithEvents tbPlayer As quameVik.tbMusicPlayer
     Friend WithEvents dgvTip As System.Windows.Forms.ToolTip
-    Friend WithEvents pnlGrid As quameVik.Components.tbPanel
-    Friend WithEvents btnAbrot As quameVik.Components.tbButton
-    Friend WithEvents btnRingMaker As quameVik.Components.tbButton
+    Friend WithEvents pnlGrid As Welmero.Components.tbPanel
+    Friend WithEvents btnAbrot As Welmero.Components.tbButton
+    Friend WithEvents btnRingMaker As Welmero.Components.tbButton
     Friend WithEvents pnlDownloadRingtone As System.Windows.Forms.Panel
-    Friend WithEvents btnGotoSite As quameVik.Components.tbButton
+    Friend WithEvents btnGotoSite As Welmero.Components.tbButton
     Friend WithEvents lblGetRingtones As System.Windows.Forms.Label
     Friend WithEvents lblRingtone As System.Windows.Forms.Label
-    Friend WithEvents TbButton1 As quameVik.Components.tbButton
-    Friend WithEvents lblRingtonesDescription As quameVik.Components.tbLabel
-    Friend WithEvents lblRingtoneTitle As quameVik.Components.tbLabel
+    Friend WithEvents TbButton1 As Welmero.Components.tbButton
+    Friend WithEvents lblRingtonesDescription As Welmero.Components.tbLabel
+    Friend WithEvents lblRingtoneTitle As Welmero.Components.tbLabel
     Friend WithEvents picImportRingtone As System.Windows.Forms.PictureBox
     Friend WithEvents bgwLoad As System.ComponentModel.BackgroundWorker
 

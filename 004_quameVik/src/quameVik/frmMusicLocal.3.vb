@@ -1,6 +1,6 @@
 Imports System.IO
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmMusicLocal
@@ -143,13 +143,13 @@ Partial Public Class frmMusicLocal
     End Sub
 
 
-    Public Overrides Sub OnConnect(ByVal device As quameVik.Device.iPhoneDevice)
+    Public Overrides Sub OnConnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnConnect(device)
         ' Import to a device is enabled only while a device is connected.
         btnImportTo.Enabled = True
     End Sub
 
-    Public Overrides Sub OnDisconnect(ByVal device As quameVik.Device.iPhoneDevice)
+    Public Overrides Sub OnDisconnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnDisconnect(device)
         btnImportTo.Enabled = False
     End Sub

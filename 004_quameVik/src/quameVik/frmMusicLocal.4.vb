@@ -1,6 +1,6 @@
-Imports quameVik.Components
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 
@@ -136,7 +136,7 @@ Partial Public Class frmMusicLocal
         If Me.bte.CurrentRow Is Nothing Then Exit Sub
 
         strPath = CStr(bte.CurrentRow.Cells("musicPath").Value)
-        CoreFoundation.Common.OpenExplorer(strPath)
+        Welmero.CoreFoundation.Common.OpenExplorer(strPath)
     End Sub
 
     Private Sub tsmiEdit_Click(ByVal sender As Object, ByVal e As EventArgs)
@@ -224,7 +224,7 @@ Partial Public Class frmMusicLocal
     End Sub
 
     Private Sub i6goI6Qsm(ByVal sender As Object, ByVal e As EventArgs)
-        bvg(CoreFoundation.MusicManage.Instance())
+        bvg(Welmero.CoreFoundation.MusicManage.Instance())
     End Sub
 
     '开始载入

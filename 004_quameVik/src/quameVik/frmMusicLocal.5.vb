@@ -1,8 +1,8 @@
 Imports System.IO
 Imports System.Threading
-Imports quameVik.Components
-Imports quameVik.Components.Constant
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Components.Constant
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmMusicLocal
@@ -231,14 +231,14 @@ Partial Public Class frmMusicLocal
             ' rows after it, with no message.
             For Each tvrMusic As tbDataGridViewRow In dgViewMusic.Rows
                 Call _playerWindows.GetPlayList(Me.Name).HandlePlayStateChanged(quameVik.GetMusicInfoOfRow(tvrMusic), tvrMusic.Cells.Item(File_Path).Value)
-                If _playerWindows.PlayState = Components.WMPPlayState.wmppsPlaying OrElse _playerWindows.PlayState = Components.WMPPlayState.wmppsPaused Then
+                If _playerWindows.PlayState = Welmero.Components.WMPPlayState.wmppsPlaying OrElse _playerWindows.PlayState = Welmero.Components.WMPPlayState.wmppsPaused Then
                     ' Only the row holding the current file gets a Playing or Paused button. Other
                     ' rows keep whatever button style they already had.
                     If tvrMusic.Cells.Item(File_Path).Value = _playerWindows.CurrentMp3Info Then
                         Dim pcel1 As tbDataGridViewMediaCell = tvrMusic.Cells(Local_BtnFirstCol)
-                        If _playerWindows.PlayState = Components.WMPPlayState.wmppsPlaying Then
+                        If _playerWindows.PlayState = Welmero.Components.WMPPlayState.wmppsPlaying Then
                             pcel1.ButtonStyle = CellButtonStyle.Playing
-                        ElseIf _playerWindows.PlayState = Components.WMPPlayState.wmppsPaused Then
+                        ElseIf _playerWindows.PlayState = Welmero.Components.WMPPlayState.wmppsPaused Then
                             pcel1.ButtonStyle = CellButtonStyle.Paused
                         End If
                     End If

@@ -1,6 +1,6 @@
 Imports System.IO
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmMusicLocal
@@ -114,7 +114,7 @@ Partial Public Class frmMusicLocal
         Me.dgvList.ResumeLayout()
     End Sub
 
-    Public Sub AddMuiscInfoList(ByRef listInfo As System.Collections.Generic.List(Of CoreFoundation.MusicInfo), Optional ByVal blnInsertBegin As Boolean = False)
+    Public Sub AddMuiscInfoList(ByRef listInfo As System.Collections.Generic.List(Of Welmero.CoreFoundation.MusicInfo), Optional ByVal blnInsertBegin As Boolean = False)
         '没有窗体对象直接说退出:
         If Me.IsDisposed Then
             Return

@@ -3,11 +3,11 @@ Imports System.Runtime.InteropServices
 Imports System.Web
 Imports quameVik.Android
 Imports quameVik.iPod
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.Device
 Imports quameVik.AudioConvert
-Imports quameVik.Device.Option
-Imports quameVik.CoreFoundation
+Imports Welmero.Device.Option
+Imports Welmero.CoreFoundation
 Imports PkgInstaller
 
 Namespace quameVik

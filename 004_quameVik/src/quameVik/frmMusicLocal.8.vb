@@ -7,9 +7,9 @@ Imports System.Collections.Generic
 Imports System.Runtime.InteropServices
 
 Imports quameVik
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Android.ADB
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports quameVik.RecoveryMode
 Imports quameVik.iPhone.iFunBox
 Imports quameVik.Android.SUP

@@ -1,13 +1,13 @@
 Imports System.IO
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmMusicLocal
     Inherits frmDeviceBase
 
     Private btd As MuiscDelHandler
-    Private dkRaGpALOM As quameVik.CoreFoundation.MusicInfo
+    Private dkRaGpALOM As Welmero.CoreFoundation.MusicInfo
     Private YgQaXNC6g5 As Boolean
 
     Protected Overridable Sub InitDataGridView(ByVal name As String)

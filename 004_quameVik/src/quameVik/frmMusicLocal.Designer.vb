@@ -2,32 +2,32 @@ Namespace quameVik
 Partial Class frmMusicLocal
     Inherits quameVik.frmDeviceBase
 
-    Friend WithEvents txtSearch As quameVik.Components.tbSearch
-    Friend WithEvents cmsSearch As quameVik.Components.tbContextMenuStrip
+    Friend WithEvents txtSearch As Welmero.Components.tbSearch
+    Friend WithEvents cmsSearch As Welmero.Components.tbContextMenuStrip
     Friend WithEvents tsmiArtist As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiAlbum As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiTitle As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiAll As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents cmsSyncToDevice As quameVik.Components.tbContextMenuStrip
+    Friend WithEvents cmsSyncToDevice As Welmero.Components.tbContextMenuStrip
     Friend WithEvents pnlLoading As System.Windows.Forms.Panel
     Friend WithEvents lblLoading As System.Windows.Forms.Label
     Friend WithEvents picLoading As System.Windows.Forms.PictureBox
     Friend WithEvents tlpMain As System.Windows.Forms.Panel
-    Friend WithEvents pnlNoMusic As quameVik.Components.tbPanel
-    Friend WithEvents lblUsbDescription As quameVik.Components.tbLabel
-    Friend WithEvents lblNoMusic As quameVik.Components.tbLabel
-    Friend WithEvents btnSplit As quameVik.Components.tbButton
+    Friend WithEvents pnlNoMusic As Welmero.Components.tbPanel
+    Friend WithEvents lblUsbDescription As Welmero.Components.tbLabel
+    Friend WithEvents lblNoMusic As Welmero.Components.tbLabel
+    Friend WithEvents btnSplit As Welmero.Components.tbButton
     Friend WithEvents picImportMusicFolders As System.Windows.Forms.PictureBox
     Friend WithEvents picImportMusic As System.Windows.Forms.PictureBox
-    Friend WithEvents lblImportMusic As quameVik.Components.tbLabel
-    Friend WithEvents lblImportMusicFolders As quameVik.Components.tbLabel
-    Friend WithEvents btnImportMusicFolders As quameVik.Components.tbButton
-    Friend WithEvents btnImportMusic As quameVik.Components.tbButton
-    Friend WithEvents pnlTop As quameVik.Components.tbPanel
-    Friend WithEvents btnRefresh As quameVik.Components.tbButton
-    Friend WithEvents btnDelete As quameVik.Components.tbButton
-    Friend WithEvents btnImportTo As quameVik.Components.tbButton
-    Friend WithEvents btnAddMusic As quameVik.Components.tbButton
-    Friend WithEvents cmsImport As quameVik.Components.tbContextMenuStrip
+    Friend WithEvents lblImportMusic As Welmero.Components.tbLabel
+    Friend WithEvents lblImportMusicFolders As Welmero.Components.tbLabel
+    Friend WithEvents btnImportMusicFolders As Welmero.Components.tbButton
+    Friend WithEvents btnImportMusic As Welmero.Components.tbButton
+    Friend WithEvents pnlTop As Welmero.Components.tbPanel
+    Friend WithEvents btnRefresh As Welmero.Components.tbButton
+    Friend WithEvents btnDelete As Welmero.Components.tbButton
+    Friend WithEvents btnImportTo As Welmero.Components.tbButton
+    Friend WithEvents btnAddMusic As Welmero.Components.tbButton
+    Friend WithEvents cmsImport As Welmero.Components.tbContextMenuStrip
 End Class
 End Namespace

@@ -1,4 +1,4 @@
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Data.DAL
 Imports System.Runtime.InteropServices
 
@@ -24,9 +24,9 @@ Partial Public Class frmMusicLocal
     Friend dgvMusicLocal As tbDataGridViewEx
 
     Protected mCanDrop As Boolean
-    Private mMobileDeviceManager As Device.IMobileDeviceManager
-    Private MusicSelected As CoreFoundation.MusicInfo
-    Protected mMusicDB As CoreFoundation.MusicDB
+    Private mMobileDeviceManager As Welmero.Device.IMobileDeviceManager
+    Private MusicSelected As Welmero.CoreFoundation.MusicInfo
+    Protected mMusicDB As Welmero.CoreFoundation.MusicDB
     Private mCurrentPath As String
 
     Private mInitial_Threading As Threading.Thread
@@ -67,12 +67,12 @@ Partial Public Class frmMusicLocal
     Private mFilesToImport As List(Of String)
     Private _filteredSize As Boolean
     Private mFrmMusic As frmMusic
-    Private mMusicManage As CoreFoundation.MusicManage
+    Private mMusicManage As Welmero.CoreFoundation.MusicManage
     Private iPlayer As IPluginPlayer
 
     Private isPlaylistPageNeedRefresh As Boolean
 
-    Private mSplitMusicInfos As List(Of CoreFoundation.MusicInfo)
+    Private mSplitMusicInfos As List(Of Welmero.CoreFoundation.MusicInfo)
 
     Private mMediaType As SharePodLib.Parsers.iTunesDB.MediaType
 

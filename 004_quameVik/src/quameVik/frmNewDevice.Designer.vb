@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmNewDevice
-    Inherits quameVik.Components.PNGControlForm
+    Inherits Welmero.Components.PNGControlForm
 
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -13,7 +13,7 @@ Partial Class frmNewDevice
         End If
         MyBase.Dispose(disposing)
     End Sub
-    Friend WithEvents btnOpen As quameVik.Components.tbButton
+    Friend WithEvents btnOpen As Welmero.Components.tbButton
     Friend WithEvents picIcon As System.Windows.Forms.PictureBox
     Friend WithEvents lblName As System.Windows.Forms.Label
     Friend WithEvents lblConnected As System.Windows.Forms.Label
@@ -26,7 +26,7 @@ Partial Class frmNewDevice
     '不要使用代码编辑器修改它。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.btnOpen = New quameVik.Components.tbButton
+        Me.btnOpen = New Welmero.Components.tbButton
         Me.picIcon = New System.Windows.Forms.PictureBox
         Me.lblName = New System.Windows.Forms.Label
         Me.lblConnected = New System.Windows.Forms.Label
@@ -55,13 +55,13 @@ Partial Class frmNewDevice
         Me.btnOpen.tbAutoSize = False
         Me.btnOpen.tbAutoSizeEx = False
         Me.btnOpen.tbBackgroundImage = Global.My.Resources.Resources.btn_4_blue
-        Me.btnOpen.tbBackgroundImageState = quameVik.Components.ImageState.Disable
+        Me.btnOpen.tbBackgroundImageState = Welmero.Components.ImageState.Disable
         Me.btnOpen.tbBadgeNumber = 0
         Me.btnOpen.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnOpen.tbIconHoldPlace = True
         Me.btnOpen.tbIconImage = Nothing
         Me.btnOpen.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnOpen.tbIconImageState = quameVik.Components.ImageState.Normal
+        Me.btnOpen.tbIconImageState = Welmero.Components.ImageState.Normal
         Me.btnOpen.tbIconMore = False
         Me.btnOpen.tbIconMouseDown = Nothing
         Me.btnOpen.tbIconMouseHover = Nothing

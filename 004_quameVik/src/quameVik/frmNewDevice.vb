@@ -1,8 +1,8 @@
-Imports quameVik.Device
+Imports Welmero.Device
 Imports System.Threading
 Namespace quameVik
 Public Class frmNewDevice
-    Inherits Components.PNGControlForm
+    Inherits Welmero.Components.PNGControlForm
     Private Shared mLocker As Object = New Object
     Private Shared mInstance As frmNewDevice
     Private mDevice As iPhoneDevice

@@ -1,5 +1,5 @@
 Imports System.Runtime.InteropServices
-Imports quameVik.Device
+Imports Welmero.Device
 Namespace quameVik
 Partial Public Class frmNote
     Inherits quameVik.frmDeviceBase
@@ -97,11 +97,11 @@ Partial Public Class frmNote
 
 #Region "Device operations"
 
-    Public Overrides Sub OnConnect(ByVal device As quameVik.Device.iPhoneDevice)
+    Public Overrides Sub OnConnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnConnect(device)
     End Sub
 
-    Public Overrides Sub OnDisconnect(ByVal device As quameVik.Device.iPhoneDevice)
+    Public Overrides Sub OnDisconnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnDisconnect(device)
 
         ' The window belongs to one device, so it closes after the base class handles the

@@ -1,7 +1,7 @@
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
 Imports System.ComponentModel
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Class frmNote
@@ -204,7 +204,7 @@ Partial Class frmNote
     ''' <summary>
     ''' SetRow
     ''' </summary>
-    ''' <param name="c">Device.Note</param>
+    ''' <param name="c">Welmero.Device.Note</param>
     Private Sub SetCellText(ByVal c As Note, ByVal dr As tbDataGridViewRow)
         If Me.InvokeRequired Then
             Me.Invoke(New SetCellTextHandler(AddressOf SetCellText), c, dr)

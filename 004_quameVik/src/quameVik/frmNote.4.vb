@@ -1,6 +1,6 @@
-Imports quameVik.Device
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmNote

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmNote
@@ -154,9 +154,9 @@ Partial Public Class frmNote
             Return True
         End If
 
-        Dim PinYin = quameVik.CoreFoundation.PinYinClass.MakePinYin(Note.Subject, quameVik.CoreFoundation.PinYinOptions.FirstLetterOnly)
+        Dim PinYin = Welmero.CoreFoundation.PinYinClass.MakePinYin(Note.Subject, Welmero.CoreFoundation.PinYinOptions.FirstLetterOnly)
 
-        Dim ContentPinYin = quameVik.CoreFoundation.PinYinClass.MakePinYin(Note.Content, quameVik.CoreFoundation.PinYinOptions.FirstLetterOnly)
+        Dim ContentPinYin = Welmero.CoreFoundation.PinYinClass.MakePinYin(Note.Content, Welmero.CoreFoundation.PinYinOptions.FirstLetterOnly)
 
         If PinYin.StartsWith(KeyWord, StringComparison.OrdinalIgnoreCase) Then
             Return True
@@ -214,7 +214,7 @@ Partial Public Class frmNote
         If Not String.IsNullOrEmpty(Str) Then
             Me.lblContent.Text = Str
             ' The message stays for WaitSeconds(3) before the note count replaces it.
-            quameVik.CoreFoundation.Utility.WaitSeconds(3)
+            Welmero.CoreFoundation.Utility.WaitSeconds(3)
         End If
 
         If Me.oiPhoneNote Is Nothing Then
@@ -275,7 +275,7 @@ Partial Public Class frmNote
             End Select
         Catch ex As Exception
             ' Errors are only logged; e.Result stays Nothing for the completion handler.
-            quameVik.CoreFoundation.Common.Log("frmNote.bgwSave_DoWork: " & ex.ToString())
+            Welmero.CoreFoundation.Common.Log("frmNote.bgwSave_DoWork: " & ex.ToString())
         End Try
     End Sub
 

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmNote
@@ -59,17 +59,17 @@ Partial Public Class frmNote
 
                     ' Rows are collected first and removed afterwards, since removing from Rows
                     ' while enumerating it would break the loop.
-                    Dim lstNote As New List(Of Components.tbDataGridViewRow)
+                    Dim lstNote As New List(Of Welmero.Components.tbDataGridViewRow)
 
                     '删除已经保存成功的记录
-                    For Each row As Components.tbDataGridViewRow In Me.dgvContacts.Rows
-                        Dim note As Device.Note = row.Tag
+                    For Each row As Welmero.Components.tbDataGridViewRow In Me.dgvContacts.Rows
+                        Dim note As Welmero.Device.Note = row.Tag
                         If (note.ChangeType = ChangeType.Delete) Then
                             lstNote.Add(row)
                         End If
                     Next
 
-                    For Each row As Components.tbDataGridViewRow In lstNote
+                    For Each row As Welmero.Components.tbDataGridViewRow In lstNote
                         Me.dgvContacts.Rows.Remove(row)
                     Next
 
@@ -112,7 +112,7 @@ Partial Public Class frmNote
 
     Private Sub rtbContent_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim noteRow As tbDataGridViewRow
-        Dim note As Device.Note
+        Dim note As Welmero.Device.Note
 
         ' While m_editing is set, text changes neither enable Save/Cancel nor rewrite the row
         ' cells.
@@ -182,7 +182,7 @@ Partial Public Class frmNote
     ''' subject and content from its stored note, dropping unsaved edits.
     ''' </summary>
     Private Sub btnAbrot_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAbrot.Click
-        Dim note As Device.Note
+        Dim note As Welmero.Device.Note
 
         If m_saving Then
             If Me.bgwSave.IsBusy Then
@@ -293,7 +293,7 @@ Partial Public Class frmNote
     ''' Loading a note into the editor is not an edit, so Save/Cancel are turned off afterwards.
     ''' </summary>
     Private Sub dgvContacts_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim note As Device.Note
+        Dim note As Welmero.Device.Note
 
         If Me.dgvContacts.SelectedRows.Count > 0 Then
             note = Me.dgvContacts.SelectedRows(0).Tag

@@ -1,6 +1,6 @@
 Imports System.Data.SQLite
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 Imports System.IO
 
 Namespace quameVik
@@ -14,8 +14,8 @@ Partial Public Class frmNote
         Dim content As String
         Dim dateModified As Date
         Dim dateCreated As Date
-        Dim newNote As Device.Note
-        Dim notes As List(Of Device.Note)
+        Dim newNote As Welmero.Device.Note
+        Dim notes As List(Of Welmero.Device.Note)
 
         result = True
         Jy7mb4uTVD = Nothing
@@ -26,7 +26,7 @@ Partial Public Class frmNote
             Try
                 ' The encoding is detected per file, because exported notes are UTF-16 while other
                 ' text files may not be.
-                Using reader As New StreamReader(filePath, CoreFoundation.Common.GetFileEncoding(filePath))
+                Using reader As New StreamReader(filePath, Welmero.CoreFoundation.Common.GetFileEncoding(filePath))
                     content = reader.ReadToEnd()
                 End Using
             Catch ex As Exception
@@ -40,13 +40,13 @@ Partial Public Class frmNote
             ' The date trailer is removed after parsing so it does not become part of the note
             ' body.
             content = RemoveNoteDate(content)
-            newNote = New Device.Note()
-            newNote.ChangeType = Device.ChangeType.Add
+            newNote = New Welmero.Device.Note()
+            newNote.ChangeType = Welmero.Device.ChangeType.Add
             newNote.Content = content
-            newNote.Subject = CoreFoundation.Common.GetSubString(GetNoteText(content), 25, False, False)
+            newNote.Subject = Welmero.CoreFoundation.Common.GetSubString(GetNoteText(content), 25, False, False)
             newNote.DateCreated = dateCreated
             newNote.DateModified = dateModified
-            notes = New List(Of Device.Note)
+            notes = New List(Of Welmero.Device.Note)
             notes.Add(newNote)
             AddNotes(notes)
         Next
@@ -91,7 +91,7 @@ Partial Public Class frmNote
     ''' </summary>
     Public Sub ExportToTxt()
         Dim selectedRow As tbDataGridViewRow
-        Dim vo As Device.Note
+        Dim vo As Welmero.Device.Note
         Dim dlgSave As SaveFileDialog
         Dim dlgFolder As FolderBrowserDialog
         Dim unPrompt As Boolean
@@ -111,9 +111,9 @@ Partial Public Class frmNote
             unPrompt = False
             For Each itemRow As tbDataGridViewRow In dgvContacts.SelectedRows
                 ' Rows without a Note in Tag are skipped.
-                If itemRow.Tag Is Nothing OrElse Not TypeOf itemRow.Tag Is Device.Note Then Continue For
-                Dim itemNote As Device.Note = CType(itemRow.Tag, Device.Note)
-                Dim fileName As String = CoreFoundation.Common.ReplaceWinIllegalName(String.Format(Language.GetString("phone_number"), itemNote.Subject))
+                If itemRow.Tag Is Nothing OrElse Not TypeOf itemRow.Tag Is Welmero.Device.Note Then Continue For
+                Dim itemNote As Welmero.Device.Note = CType(itemRow.Tag, Welmero.Device.Note)
+                Dim fileName As String = Welmero.CoreFoundation.Common.ReplaceWinIllegalName(String.Format(Language.GetString("phone_number"), itemNote.Subject))
                 Dim filePath As String = dlgFolder.SelectedPath & "\" & fileName & ".txt"
                 If File.Exists(filePath) Then
                     ' The overwrite prompt appears only until the user picks the do-not-ask
@@ -134,7 +134,7 @@ Partial Public Class frmNote
                         ' CopyNew writes under a new name from GetNewFilePath. Any other operate
                         ' falls through and overwrites the existing file.
                         Case FileOperate.CopyNew
-                            filePath = CoreFoundation.Common.GetNewFilePath(dlgFolder.SelectedPath, fileName & ".txt")
+                            filePath = Welmero.CoreFoundation.Common.GetNewFilePath(dlgFolder.SelectedPath, fileName & ".txt")
                     End Select
                 End If
                 ExportTxt(filePath, itemNote)
@@ -145,11 +145,11 @@ Partial Public Class frmNote
 
         End If
 
-        vo = CType(selectedRow.Tag, Device.Note)
+        vo = CType(selectedRow.Tag, Welmero.Device.Note)
         dlgSave = New SaveFileDialog
         dlgSave.Filter = String.Format("(txt)(*.txt)|*.txt", Language.GetString("text_file"))
         If vo.Subject = Language.GetString("cancel") Then Exit Sub
-        dlgSave.FileName = CoreFoundation.Common.ReplaceWinIllegalName(String.Format(Language.GetString("phone_number"), vo.Subject)) & ".txt"
+        dlgSave.FileName = Welmero.CoreFoundation.Common.ReplaceWinIllegalName(String.Format(Language.GetString("phone_number"), vo.Subject)) & ".txt"
         dlgSave.InitialDirectory = Folder.BackupFolder
         If dlgSave.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ExportTxt(dlgSave.FileName, vo)
@@ -158,7 +158,7 @@ Partial Public Class frmNote
 
     End Sub
 
-    Private Function ExportTxt(path As String, item As Device.Note) As Boolean
+    Private Function ExportTxt(path As String, item As Welmero.Device.Note) As Boolean
         ExportTxt = True
         Try
             ' Append is False, so an existing file at the path is truncated and replaced. The text
@@ -168,10 +168,10 @@ Partial Public Class frmNote
                 Dim strDateModified As String = ""
                 Dim strDateCreated As String = ""
                 Dim info As String = ""
-                If item.ContentType = Device.ContentType.vRecord Then
+                If item.ContentType = Welmero.Device.ContentType.vRecord Then
                     ' vRecord content is stored encrypted and is decrypted before writing. Other
                     ' content goes through FixFormat. Both then have CSS tags removed.
-                    body = CoreFoundation.Common.DecryptoString(item.Content)
+                    body = Welmero.CoreFoundation.Common.DecryptoString(item.Content)
                 Else
                     body = FixFormat(item.Content)
                 End If
@@ -208,7 +208,7 @@ Partial Public Class frmNote
     End Sub
 
     Private Sub btnHowToUseNote_Click(sender As Object, e As EventArgs) Handles btnHowToUseNote.Click
-        CoreFoundation.Common.OpenExplorer("http://www.apowersoft.com/phone-cloud-guide-iphone-notes.html")
+        Welmero.CoreFoundation.Common.OpenExplorer("http://www.apowersoft.com/phone-cloud-guide-iphone-notes.html")
     End Sub
 
     Private Sub lbliCloudNotify_SizeChanged(sender As Object, e As EventArgs)

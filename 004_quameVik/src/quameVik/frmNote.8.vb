@@ -1,9 +1,9 @@
 Imports System.IO
 Imports System.Text
 Imports System.Runtime.CompilerServices
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmNote

@@ -21,10 +21,10 @@ Partial Class frmNote
     End Sub
 	Friend WithEvents tsmiImport As System.Windows.Forms.ToolStripMenuItem
 	Friend WithEvents tsmiExport As System.Windows.Forms.ToolStripMenuItem
-	Friend WithEvents pnlGroupInfo As Components.tbPanel
-	Friend WithEvents pnliCloudNotify As Components.tbPanel
-	Friend WithEvents btnHowToUseNote As Components.tbButton
-	Friend WithEvents btnHide As Components.tbButton
+	Friend WithEvents pnlGroupInfo As Welmero.Components.tbPanel
+	Friend WithEvents pnliCloudNotify As Welmero.Components.tbPanel
+	Friend WithEvents btnHowToUseNote As Welmero.Components.tbButton
+	Friend WithEvents btnHide As Welmero.Components.tbButton
 	Friend WithEvents lbliCloudNotify As Label
 	Friend WithEvents piciCloud As PictureBox
 	Private isEditing As Boolean
@@ -32,11 +32,11 @@ Partial Class frmNote
 	Private isNewCreated As Boolean
 	Private isIniting As Boolean
 	Private selectCount As Integer
-	Private note As Device.iPhoneNote
+	Private note As Welmero.Device.iPhoneNote
 	Private wb As WebBrowser
 	Private fileExistForm As frmFileExist
 	Private addFileDialog As frmNote.AddFileDialog
-	Friend WithEvents dgvContacts As Components.tbDataGridView
+	Friend WithEvents dgvContacts As Welmero.Components.tbDataGridView
 	Private stateFlag As Boolean
 	''' <summary>
 	''' Win32 edit-control message IDs, written in decimal, for use with SendMessage.

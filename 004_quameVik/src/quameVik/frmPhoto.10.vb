@@ -1,4 +1,4 @@
-Imports quameVik.Device
+Imports Welmero.Device
 Imports System.Threading
 Imports SharePodLib.Parsers
 Imports SharePodLib
@@ -123,7 +123,7 @@ Partial Public Class frmPhoto
         End Try
     End Sub
 
-    Private Sub OnTreeViewSelectedIndexChanged(ByVal sender As Object, ByVal e As quameVik.Components.tbTreeView_SelectedIndexChanged_EventArgs)
+    Private Sub OnTreeViewSelectedIndexChanged(ByVal sender As Object, ByVal e As Welmero.Components.tbTreeView_SelectedIndexChanged_EventArgs)
         Dim mediaItem As AlbumItem = Nothing
         ' Only checked nodes switch the view.
         If Not e.Node.Checked Then Return
@@ -179,7 +179,7 @@ Partial Public Class frmPhoto
         End If
     End Sub
 
-    Private Sub OnTreeViewDischargeButtonClick(ByVal sender As Object, ByVal e As quameVik.Components.tbTreeView_DischargeButtonClick_EventArgs)
+    Private Sub OnTreeViewDischargeButtonClick(ByVal sender As Object, ByVal e As Welmero.Components.tbTreeView_DischargeButtonClick_EventArgs)
         Me.DeleteAlbum(e.Node)
     End Sub
 

@@ -1,16 +1,16 @@
-Imports quameVik.Components.Device
+Imports Welmero.Components.Device
 Imports quameVik.Android
 Imports SharePodLib.Parsers.Artwork
-Imports quameVik.Device
-Imports quameVik.Device.Artwork
-Imports quameVik.Components
-Imports quameVik.Components.Media
+Imports Welmero.Device
+Imports Welmero.Device.Artwork
+Imports Welmero.Components
+Imports Welmero.Components.Media
 Imports quameVik.Core
 Imports System.Threading
 Imports System.Text
 Imports System.Windows.Forms
-Imports quameVik.Components.NodeDate
-Imports quameVik.CoreFoundation
+Imports Welmero.Components.NodeDate
+Imports Welmero.CoreFoundation
 Imports System.IO
 
 Namespace quameVik
@@ -215,7 +215,7 @@ Partial Public Class frmPhoto
             End If
 
         Catch ex As Exception
-            quameVik.CoreFoundation.Common.Log("获取资料夹出错 " + ex.ToString())
+            Welmero.CoreFoundation.Common.Log("获取资料夹出错 " + ex.ToString())
         End Try
     End Sub
     Private maxIndex As Integer

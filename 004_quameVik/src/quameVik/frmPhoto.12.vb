@@ -1,7 +1,7 @@
 Imports System.IO
-Imports quameVik.Device
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 Imports quameVik.Core
 Imports SharePodLib
 Imports SharePodLib.Parsers.Artwork

@@ -1,6 +1,6 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.Components
 Imports System.Threading
 
 Namespace quameVik
@@ -52,7 +52,7 @@ Partial Public Class frmPhoto
                     mThumbnailThreads(ButtonSelect.PhotoLib).Abort()
                 Catch ex As Exception
                 End Try
-                CoreFoundation.Utility.WaitSeconds(0.5)
+                Welmero.CoreFoundation.Utility.WaitSeconds(0.5)
             End If
             mThumbnailThreads.Remove(ButtonSelect.PhotoLib)
         End If

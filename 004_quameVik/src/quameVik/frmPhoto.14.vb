@@ -2,10 +2,10 @@ Imports SharePodLib.Parsers.Artwork
 Imports SharePodLib.Exceptions
 Imports SharePodLib
 Imports System.Windows.Forms
-Imports quameVik.CoreFoundation
-Imports quameVik.CoreFoundation.Utility
-Imports quameVik.Device
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.CoreFoundation.Utility
+Imports Welmero.Device
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmPhoto

@@ -1,10 +1,10 @@
 Imports System.IO
 Imports System.Runtime.InteropServices
 Imports quameVik.Android
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.CoreOne.FileSystem
 Imports quameVik.CoreOne.MFC
-Imports quameVik.Device
+Imports Welmero.Device
 Imports quameVik.iPod
 Imports SharePodLib
 Imports SharePodLib.Parsers.Artwork

@@ -1,8 +1,8 @@
 Imports System.Threading
 Imports SharePodLib.Parsers
 Imports SharePodLib.Parsers.Artwork
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmPhoto

@@ -2,16 +2,16 @@ Imports System.IO
 Imports SharePodLib
 Imports SharePodLib.Parsers
 Imports SharePodLib.Parsers.Artwork
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
     Partial Public Class frmPhoto
         Inherits frmPhotoBase
 
-        Private xnMmMxBBix As quameVik.Components.tbListView
-        Private mpqmRel1kn As quameVik.Components.tbListView
-        Private bPRmo24O40 As quameVik.Components.tbListView
-        Private dXFmqCGKWD As quameVik.Components.tbTreeNode
+        Private xnMmMxBBix As Welmero.Components.tbListView
+        Private mpqmRel1kn As Welmero.Components.tbListView
+        Private bPRmo24O40 As Welmero.Components.tbListView
+        Private dXFmqCGKWD As Welmero.Components.tbTreeNode
 
 #Region "Private Method"
 
@@ -33,7 +33,7 @@ Namespace quameVik
 
             Dim lst1 As New List(Of Object)
             Dim lst2 As New List(Of ListViewItem)
-            Dim lv As quameVik.Components.tbListView = Nothing
+            Dim lv As Welmero.Components.tbListView = Nothing
             Dim isCreateLib As Boolean = False
 
             ' A null dictionary and an empty one both mean a flat import into the selected album.
@@ -72,7 +72,7 @@ Namespace quameVik
                         Total += list.Count
                     Next
 
-                    Dim nodePhoto As quameVik.Components.tbTreeNode = Nothing
+                    Dim nodePhoto As Welmero.Components.tbTreeNode = Nothing
                     For Each key As String In dicFolders.Keys
                         Dim lstTemp As New List(Of String)
                         ' Each folder is sorted on its own; the folders themselves keep the
@@ -207,7 +207,7 @@ Namespace quameVik
         ''' Tree nodes may only be touched on the UI thread, so calls from other threads are
         ''' marshalled with Invoke.
         ''' </summary>
-        Private Sub UpdateTreeNode(ByVal node As quameVik.Components.tbTreeNode)
+        Private Sub UpdateTreeNode(ByVal node As Welmero.Components.tbTreeNode)
             If InvokeRequired Then
                 Invoke(New WZeAx5abtqvFORIDl9l(AddressOf UpdateTreeNode), New Object() {node})
             Else
@@ -268,7 +268,7 @@ Namespace quameVik
             Dim dicTicks As New Dictionary(Of String, Long)
 
             For Each f As String In arrFiles
-                Dim reader As New quameVik.CoreFoundation.ExifReader
+                Dim reader As New Welmero.CoreFoundation.ExifReader
                 Dim jpginfo As JPEGInfo = reader.Reader(f)
                 Dim ticks As Long = 0
                 Try

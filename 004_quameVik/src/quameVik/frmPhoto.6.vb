@@ -1,9 +1,9 @@
 Imports System.Threading
 
-Imports quameVik.Components
+Imports Welmero.Components
 
 Imports quameVik.Android
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmPhoto
@@ -164,7 +164,7 @@ Partial Public Class frmPhoto
         If originLength < 320 Then
             Dim phone_dir_name As String = Me.getCurDirectory
             tempFilePath = Me.mTempFolder & phone_dir_name & "/IMG_0000.JPG"
-            CoreFoundation.Utility.CreateThumbnail(fileName, tempFilePath, New Size(75, 75), True)
+            Welmero.CoreFoundation.Utility.CreateThumbnail(fileName, tempFilePath, New Size(75, 75), True)
 
             ' Adding the same file twice throws.
             Me.mPhotoFileList.Add(fileName, phone_dir_name)

@@ -3,8 +3,8 @@ Namespace quameVik
 Partial Public Class frmPhoto
     Inherits frmPhotoBase
 
-    Private listGridViewPhotoLibrary As Components.tbListView
-    Private listCameraRoll As Components.tbListView
+    Private listGridViewPhotoLibrary As Welmero.Components.tbListView
+    Private listCameraRoll As Welmero.Components.tbListView
     Private listThumbnailWorkItemsPhotoLibraryInfoXML As Dictionary(Of String, String)
     Private _strMobilePath_100APPLE As String
     Private _strMobilePath_CameraRoll As String
@@ -121,7 +121,7 @@ Partial Public Class frmPhoto
                 Dim strMobileFilePath As String = itemPair.Value
                 Dim strDesktopFilePath As String = itemPair.Key
                 Dim strDevicePath As String = String.Empty
-                Dim objMobileFileInfo As Device.iPhoneFileInfo = Nothing
+                Dim objMobileFileInfo As Welmero.Device.iPhoneFileInfo = Nothing
                 If isiPad3Photo5 Then
                     strDevicePath = mDevice.FormatToMobilePath(strMobileFilePath)
                 Else
@@ -366,14 +366,14 @@ DO_EXIT:
 
 
     Private Sub MyPhotosUpdateFileCount(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        mApplication.SetLabelText(quameVik.CoreFoundation.FunctionKey.FILE_NUMBER, GetCountString(lblFileCount))
+        mApplication.SetLabelText(Welmero.CoreFoundation.FunctionKey.FILE_NUMBER, GetCountString(lblFileCount))
     End Sub
 
 
     Protected Overrides Sub UpdateMainLableText(ByVal strText As String)
         MyBase.UpdateMainLableText(strText)
         ' The same text is also pushed to the application's FILE_NUMBER label.
-        mApplication.SetLabelText(quameVik.CoreFoundation.FunctionKey.FILE_NUMBER, strText)
+        mApplication.SetLabelText(Welmero.CoreFoundation.FunctionKey.FILE_NUMBER, strText)
     End Sub
 
 

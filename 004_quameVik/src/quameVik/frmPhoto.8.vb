@@ -1,6 +1,6 @@
-Imports quameVik.Components
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
 Imports SharePodLib.Parsers.Artwork
 Imports SharePodLib.Parsers.Music
 Imports quameVik.LanguagePack.Language
@@ -129,7 +129,7 @@ Partial Public Class frmPhoto
     Protected Overrides Sub OnLoadData(ByVal blnRefresh As Boolean)
 
         If mDevice.VersionNumber >= 500 Then
-            Dim strFile As String = IO.Path.Combine(Global.quameVik.Device.CoreFoundation.AppleApplicationSupportFolder, "")
+            Dim strFile As String = IO.Path.Combine(Global.Welmero.Device.CoreFoundation.AppleApplicationSupportFolder, "")
             Dim blnNeedUpdate As Boolean = False
             ' A missing support file is treated the same as an outdated one. The message only
             ' informs the user, and loading continues either way.

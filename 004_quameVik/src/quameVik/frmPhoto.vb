@@ -1,7 +1,7 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 Imports System.Threading
-Imports quameVik.Device
+Imports Welmero.Device
 Imports System.Data.SQLite
 Namespace quameVik
 
@@ -10,15 +10,15 @@ Partial Public Class frmPhoto
     Inherits frmPhotoBase
 
     Private mLogShow As Boolean
-    Private mlvwCamera As Components.tbListView
+    Private mlvwCamera As Welmero.Components.tbListView
     Private mImlCameraLarge As ImageList
     Private mImlCameraSmall As ImageList
     Private mCameraLoaded As Boolean
-    Private mlvwPhotoLib As quameVik.Components.tbListView
+    Private mlvwPhotoLib As Welmero.Components.tbListView
     Private mImlPhotoLibLarge As ImageList
     Private mImlPhotoLibSmall As ImageList
     Private mPhotoLibLoaded As Boolean
-    Private mlvwWallpaper As quameVik.Components.tbListView
+    Private mlvwWallpaper As Welmero.Components.tbListView
     Private mImlWallpaperLarge As ImageList
     Private mImlWallpaperSmall As ImageList
     Private mWallpaperLoaded As Boolean
@@ -39,9 +39,9 @@ Partial Public Class frmPhoto
     Private mDictThreads As Dictionary(Of ButtonSelect, System.Threading.Thread)
     Private mLastTime As DateTime
     Private mListDelete As List(Of String)
-    Private mNodeSelected As quameVik.Components.tbTreeNode
-    Private mNodeWallpaper As quameVik.Components.tbTreeNode
-    Private mNodeDevice As quameVik.Components.tbTreeNode
+    Private mNodeSelected As Welmero.Components.tbTreeNode
+    Private mNodeWallpaper As Welmero.Components.tbTreeNode
+    Private mNodeDevice As Welmero.Components.tbTreeNode
 
 #End Region
 
@@ -228,7 +228,7 @@ Partial Public Class frmPhoto
 
         ' The wallpaper group and its iPhone and iPad children are only built when running in
         ' China.
-        If quameVik.CoreFoundation.Common.RunInChina Then
+        If Welmero.CoreFoundation.Common.RunInChina Then
             mNodeWallpaper = New tbTreeNode(quameVik.GetRes(218696), Language.GetString(quameVik.GetRes(218714)), System.Drawing.Color.FromArgb(119, 143, 178), True)
             mNodeWallpaper.CanCollapse = False
             tvwDevice.Nodes.Add(mNodeWallpaper)
@@ -237,9 +237,9 @@ Partial Public Class frmPhoto
             FormatString = Language.GetString(quameVik.GetRes(218758))
 
             '添加iphone壁纸
-            WallpaperNode_I = New quameVik.Components.tbTreeNode(quameVik.GetRes(218816), String.Format(FormatString, quameVik.GetRes(218832)))
+            WallpaperNode_I = New Welmero.Components.tbTreeNode(quameVik.GetRes(218816), String.Format(FormatString, quameVik.GetRes(218832)))
             WallpaperNode_I.NodeIcon = My.Resources.tvw_iphone_2
-            WallpaperNode_I.NodeIconState = quameVik.Components.ImageState.Close
+            WallpaperNode_I.NodeIconState = Welmero.Components.ImageState.Close
             mNodeWallpaper.ChildNodes.Add(WallpaperNode_I)
 
             '添加ipad壁纸

@@ -1,6 +1,6 @@
 Imports System.Web
 Imports SharePodLib.Parsers
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmPhotoBase

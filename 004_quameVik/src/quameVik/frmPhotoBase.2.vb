@@ -1,6 +1,6 @@
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Core
-Imports quameVik.Device
+Imports Welmero.Device
 Imports quameVik.Android
 Imports quameVik.iPhone
 
@@ -15,8 +15,8 @@ Partial Public Class frmPhotoBase
         Me.tvwDevice.Dock = DockStyle.Fill
 
         ' The animated loading image is only set when running in China.
-        If CoreFoundation.Common.RunInChina Then
-            CoreFoundation.Common.SetImageLocation(pbLoading, My.Resources.gif_loading_24)
+        If Welmero.CoreFoundation.Common.RunInChina Then
+            Welmero.CoreFoundation.Common.SetImageLocation(pbLoading, My.Resources.gif_loading_24)
         End If
 
         pnlFileEmpty.Visible = False
@@ -35,7 +35,7 @@ Partial Public Class frmPhotoBase
             common.DirectoryCreate(mTempFolder)
             ' Product version 3.1 or later counts as a high-resolution device. mIsHD is only ever
             ' set to True here, never cleared.
-            If CoreFoundation.Common.GetNumber(ver) >= 3.1 Then
+            If Welmero.CoreFoundation.Common.GetNumber(ver) >= 3.1 Then
                 mIsHD = True
             End If
         End If
@@ -102,12 +102,12 @@ Partial Public Class frmPhotoBase
     End Sub
 #End Region
 
-    Public Overrides Sub OnConnect(ByVal device As Device.iPhoneDevice)
+    Public Overrides Sub OnConnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnConnect(device)
         ' The device is stored after the base class handles the connect.
         mDevice = device
     End Sub
-    Public Overrides Sub OnDisconnect(ByVal device As Device.iPhoneDevice)
+    Public Overrides Sub OnDisconnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnDisconnect(device)
     End Sub
 

@@ -6,9 +6,9 @@ Imports System.Text
 Imports SharePodLib
 Imports SharePodLib.Parsers.Artwork
 
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Device
 Imports quameVik.Generic
 
 Namespace quameVik

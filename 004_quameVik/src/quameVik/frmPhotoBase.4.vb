@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Threading
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.Device
 Imports SharePodLib.Parsers.Artwork
 
 Namespace quameVik
@@ -136,14 +136,14 @@ Partial Public Class frmPhotoBase
             ' For example, 3145728 bytes is 3 MB, so True. An empty or missing tag reads as 0 by
             ' Val, so False.
             Dim blnLarge As Boolean = CBool(IIf(Val(srcItem.SubItems(1).Tag & "") / 1024 / 1024 > 2, True, False))
-            newItem.Tag = New quameVik.Components.ImageEventArgs(srcItem.Name, blnLarge, srcItem.SubItems(2).Tag)
+            newItem.Tag = New Welmero.Components.ImageEventArgs(srcItem.Name, blnLarge, srcItem.SubItems(2).Tag)
             frm.ListView.Items.Add(newItem)
         Next
         frm.ListView.ResumeLayout()
-        frm.ViewType = quameVik.Components.ViewType.Normal
+        frm.ViewType = Welmero.Components.ViewType.Normal
         frm.ListView.LargeImageList = lvw.LargeImageList
         frm.ListViewKey = item.Name
-        frm.ListViewImageSize = DirectCast(lvw, quameVik.Components.tbListView).LargeImageSize
+        frm.ListViewImageSize = DirectCast(lvw, Welmero.Components.tbListView).LargeImageSize
         ' Every branch hides the delete button. Open folder is also hidden for camera, video and
         ' smart-folder albums, but only when the height is at least 600.
         If mDevice.ActivationInfoDictionary.Dimensions.Height >= 600 Then
@@ -198,7 +198,7 @@ Partial Public Class frmPhotoBase
         Next
     End Sub
 
-    Private Sub DeleteClick(c As Object, e As quameVik.Components.ImageEventArgs)
+    Private Sub DeleteClick(c As Object, e As Welmero.Components.ImageEventArgs)
         Dim items As New List(Of ListViewItem)
         Dim lvw As ListView = GetCurrentListView()
         ' The viewer may report a file that is no longer in the list; nothing is deleted then.

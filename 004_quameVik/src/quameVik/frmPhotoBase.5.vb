@@ -1,11 +1,11 @@
 Imports System.IO
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
-Imports quameVik.Device.Device65
-Imports quameVik.Device.Extends
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.Device.Device65
+Imports Welmero.Device.Extends
 Imports SharePodLib.Parsers.Artwork
-Imports quameVik.Device.Backup
+Imports Welmero.Device.Backup
 Imports quameVik.iPhoneLib
 Namespace quameVik
 Partial Public Class frmPhotoBase

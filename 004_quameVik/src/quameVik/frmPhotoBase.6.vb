@@ -1,8 +1,8 @@
 Imports System.IO
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Android
 Imports quameVik.DataStore
-Imports quameVik.Device
+Imports Welmero.Device
 
 
 Namespace quameVik
@@ -187,7 +187,7 @@ Partial Public Class frmPhotoBase
                 ' Byte counts are shown only for these image extensions, compared in lower case.
                 Select Case Path.GetExtension(strFile).ToLower
                     Case ".jpg", ".jpeg", ".gif", ".bmp", ".tiff", ".png"
-                        lblCurrentFile.Text = String.Format(Language.GetString("message_import_current_file"), strFile, CoreFoundation.Utility.FormatFileSize(longFinish), CoreFoundation.Utility.FormatFileSize(longTotal))
+                        lblCurrentFile.Text = String.Format(Language.GetString("message_import_current_file"), strFile, Welmero.CoreFoundation.Utility.FormatFileSize(longFinish), Welmero.CoreFoundation.Utility.FormatFileSize(longTotal))
                     Case Else
                         lblCurrentFile.Text = Language.GetString("message_import_photo_file")
                 End Select
@@ -196,7 +196,7 @@ Partial Public Class frmPhotoBase
             If action = ProgressAction.Prepair Then
                 lblCurrentFile.Text = Language.GetString("export_photo_prepair")
             Else
-                lblCurrentFile.Text = String.Format(Language.GetString("message_copy_current_file"), strFile, CoreFoundation.Utility.FormatFileSize(longFinish), CoreFoundation.Utility.FormatFileSize(longTotal))
+                lblCurrentFile.Text = String.Format(Language.GetString("message_copy_current_file"), strFile, Welmero.CoreFoundation.Utility.FormatFileSize(longFinish), Welmero.CoreFoundation.Utility.FormatFileSize(longTotal))
             End If
         End If
 

@@ -1,6 +1,6 @@
 Imports System.IO
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 Namespace quameVik
 Partial Public Class frmPhotoBase
     Inherits frmFileBase
@@ -89,10 +89,10 @@ Partial Public Class frmPhotoBase
                         End If
 
                         If File.Exists(sImgFile) Then
-                            If CoreFoundation.Common.GetFileExtensionName(sImgFile).Equals(".plist") Then
-                                imgThumb = CoreFoundation.Utility.ImageFromFile(sImgFile)
+                            If Welmero.CoreFoundation.Common.GetFileExtensionName(sImgFile).Equals(".plist") Then
+                                imgThumb = Welmero.CoreFoundation.Utility.ImageFromFile(sImgFile)
                             Else
-                                imgThumb = CoreFoundation.Common.ImageFromFile(sImgFile)
+                                imgThumb = Welmero.CoreFoundation.Common.ImageFromFile(sImgFile)
                             End If
                         End If
                     End If
@@ -107,7 +107,7 @@ Partial Public Class frmPhotoBase
                     If imgThumb.Width <> imgThumb.Height Then
                         b = True
                     End If
-                    Dim newThumb As Image = CoreFoundation.Utility.GetThumbnail(imgThumb, s, b, False)
+                    Dim newThumb As Image = Welmero.CoreFoundation.Utility.GetThumbnail(imgThumb, s, b, False)
 
                     ' Switching to details view abandons the rest of the pass, since thumbnails
                     ' are only shown in large-icon view.
@@ -128,7 +128,7 @@ Partial Public Class frmPhotoBase
                 items.Clear()
             End If
         Catch ex As Exception
-            CoreFoundation.Common.Log("UpdateThumbnailCamera" & ex.ToString())
+            Welmero.CoreFoundation.Common.Log("UpdateThumbnailCamera" & ex.ToString())
         End Try
     End Sub
 
@@ -201,17 +201,17 @@ Partial Public Class frmPhotoBase
                         End If
 
                         If File.Exists(sImgFile) Then
-                            If CoreFoundation.Common.GetFileExtensionName(sImgFile).EndsWith(".jpg") Then
-                                imgThumb = CoreFoundation.iPhonePNG.ImageFromFile(sImgFile)
+                            If Welmero.CoreFoundation.Common.GetFileExtensionName(sImgFile).EndsWith(".jpg") Then
+                                imgThumb = Welmero.CoreFoundation.iPhonePNG.ImageFromFile(sImgFile)
                             Else
-                                imgThumb = CoreFoundation.Utility.ImageFromFile(sImgFile)
+                                imgThumb = Welmero.CoreFoundation.Utility.ImageFromFile(sImgFile)
                             End If
                         End If
                     End If
 
                     If imgThumb IsNot Nothing Then
                         Dim s As Size = iList.LargeImageList.ImageSize
-                        Dim newThumb As Image = CoreFoundation.Utility.GetThumbnail(imgThumb, s, False, False)
+                        Dim newThumb As Image = Welmero.CoreFoundation.Utility.GetThumbnail(imgThumb, s, False, False)
 
                         If iList.View = View.Details Then
                             Return
@@ -288,15 +288,15 @@ Partial Public Class frmPhotoBase
                     ' download fails.
                     If mDevice.DownFromPhone(sImgFromPath, sImgFile) OrElse mDevice.DownFromPhone(item.Name, sImgFile) Then
                         Dim imgThumb As Image = Nothing
-                        If CoreFoundation.Common.GetFileExtensionName(sImgFile).EndsWith(".jpg") Then
-                            imgThumb = CoreFoundation.iPhonePNG.ImageFromFile(sImgFile)
+                        If Welmero.CoreFoundation.Common.GetFileExtensionName(sImgFile).EndsWith(".jpg") Then
+                            imgThumb = Welmero.CoreFoundation.iPhonePNG.ImageFromFile(sImgFile)
                         Else
-                            imgThumb = CoreFoundation.Utility.ImageFromFile(sImgFile)
+                            imgThumb = Welmero.CoreFoundation.Utility.ImageFromFile(sImgFile)
                         End If
 
                         If imgThumb IsNot Nothing Then
                             Dim s As Size = iList.LargeImageList.ImageSize
-                            Dim newThumb As Image = CoreFoundation.Utility.GetThumbnail(imgThumb, s, False, False)
+                            Dim newThumb As Image = Welmero.CoreFoundation.Utility.GetThumbnail(imgThumb, s, False, False)
                             If iList.View = View.Details Then
                                 Return
                             End If
@@ -316,7 +316,7 @@ Partial Public Class frmPhotoBase
                 items.Clear()
             End If
         Catch ex As Exception
-            CoreFoundation.Common.Log("UpdateThumbnailWallpaper " & ex.ToString())
+            Welmero.CoreFoundation.Common.Log("UpdateThumbnailWallpaper " & ex.ToString())
         End Try
     End Sub
 #End Region

@@ -1,7 +1,7 @@
 Imports System.Drawing.Imaging
 Imports System.IO
 Imports System.Runtime.CompilerServices
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.CoreAudio
 Imports SharePodLib
 Imports SharePodLib.Parsers.Artwork
@@ -11,7 +11,7 @@ Imports quameVik.iPhone
 Imports Microsoft.Win32
 Imports System.Text
 Imports quameVik.Core
-Imports quameVik.Device
+Imports Welmero.Device
 Imports quameVik.Version
 
 Namespace quameVik
@@ -21,7 +21,7 @@ Partial Public Class frmPhotoBase
     Private ORWmWtmHYU As String
 
     Protected Sub DownloadPhotoFromiThumb(ByVal strFolder As String, Optional ByVal isDrag As Boolean = False)
-        Dim listview As Components.tbListView = Me.GetCurrentListView()
+        Dim listview As Welmero.Components.tbListView = Me.GetCurrentListView()
         Dim selectedItemsCount As Integer = listview.SelectedItems.Count
 
         Dim unPrompt As Boolean
@@ -184,7 +184,7 @@ Partial Public Class frmPhotoBase
     End Sub
 
     Private Sub AdjustSelectAllLocation(ByVal sender As Object, ByVal e As EventArgs)
-        Dim button As Components.tbButton = btnSelectAll
+        Dim button As Welmero.Components.tbButton = btnSelectAll
         ' Keeps the button 15 pixels left of Refresh at its current height.
         Dim location As Point = New Point(btnRefresh.Left - btnSelectAll.Width - 15, btnSelectAll.Top)
         button.Location = location

@@ -1,4 +1,4 @@
-Imports quameVik.Components
+Imports Welmero.Components
 Imports System.ComponentModel
 
 Namespace quameVik
@@ -9,24 +9,24 @@ Partial Class frmPhotoBase
 	Private Sub InitializeComponent()
 		Me.components = New System.ComponentModel.Container()
 		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmPhotoBase))
-		Me.pnlTop = New quameVik.Components.tbPanel()
+		Me.pnlTop = New Welmero.Components.tbPanel()
 		Me.lblInfo = New System.Windows.Forms.Label()
-		Me.btnSelectAll = New quameVik.Components.tbButton()
-		Me.btnViewLargeIcon = New quameVik.Components.tbRadioButton()
-		Me.btnViewList = New quameVik.Components.tbRadioButton()
-		Me.btnExport = New quameVik.Components.tbButton()
-		Me.btnDelete = New quameVik.Components.tbButton()
-		Me.btnImport = New quameVik.Components.tbButton()
-		Me.btnRefresh = New quameVik.Components.tbButton()
-		Me.pnlProgress = New quameVik.Components.tbPanel()
-		Me.pgbProgress = New quameVik.Components.tbControlBar()
-		Me.lblCurrentFile = New quameVik.Components.tbLabel()
-		Me.btnAbrot = New quameVik.Components.tbButton()
+		Me.btnSelectAll = New Welmero.Components.tbButton()
+		Me.btnViewLargeIcon = New Welmero.Components.tbRadioButton()
+		Me.btnViewList = New Welmero.Components.tbRadioButton()
+		Me.btnExport = New Welmero.Components.tbButton()
+		Me.btnDelete = New Welmero.Components.tbButton()
+		Me.btnImport = New Welmero.Components.tbButton()
+		Me.btnRefresh = New Welmero.Components.tbButton()
+		Me.pnlProgress = New Welmero.Components.tbPanel()
+		Me.pgbProgress = New Welmero.Components.tbControlBar()
+		Me.lblCurrentFile = New Welmero.Components.tbLabel()
+		Me.btnAbrot = New Welmero.Components.tbButton()
 		Me.tlpMain = New System.Windows.Forms.TableLayoutPanel()
-		Me.Spliter1 = New quameVik.Components.tbTreeView()
-		Me.tvwDevice = New quameVik.Components.tbTreeView()
+		Me.Spliter1 = New Welmero.Components.tbTreeView()
+		Me.tvwDevice = New Welmero.Components.tbTreeView()
 		Me.pnlRight = New System.Windows.Forms.Panel()
-		Me.cmsOperate = New quameVik.Components.tbContextMenuStrip(Me.components)
+		Me.cmsOperate = New Welmero.Components.tbContextMenuStrip(Me.components)
 		Me.tsmiImportFile = New System.Windows.Forms.ToolStripMenuItem()
 		Me.tsmiImportFolder = New System.Windows.Forms.ToolStripMenuItem()
 		Me.tsmiExport = New System.Windows.Forms.ToolStripMenuItem()
@@ -36,15 +36,15 @@ Partial Class frmPhotoBase
 		Me.tss2 = New System.Windows.Forms.ToolStripSeparator()
 		Me.tsmiRefresh = New System.Windows.Forms.ToolStripMenuItem()
 		Me.tsmiDelete = New System.Windows.Forms.ToolStripMenuItem()
-		Me.pnlLoading = New quameVik.Components.tbPanel()
-		Me.lblLoading = New quameVik.Components.tbLabel()
+		Me.pnlLoading = New Welmero.Components.tbPanel()
+		Me.lblLoading = New Welmero.Components.tbLabel()
 		Me.pbLoading = New System.Windows.Forms.PictureBox()
 		Me.pnlContainer = New System.Windows.Forms.Panel()
 		Me.pnlFileEmpty = New System.Windows.Forms.Panel()
 		Me.picFileEmpty = New System.Windows.Forms.PictureBox()
-		Me.lblFileEmpty = New quameVik.Components.tbLabel()
-		Me.lblFileCount = New quameVik.Components.tbLabel()
-		Me.cmsImport = New quameVik.Components.tbContextMenuStrip(Me.components)
+		Me.lblFileEmpty = New Welmero.Components.tbLabel()
+		Me.lblFileCount = New Welmero.Components.tbLabel()
+		Me.cmsImport = New Welmero.Components.tbContextMenuStrip(Me.components)
 		Me.tsmiImportFileButton = New System.Windows.Forms.ToolStripMenuItem()
 		Me.tsmiImportFolderButton = New System.Windows.Forms.ToolStripMenuItem()
 		Me.pnlTop.SuspendLayout()
@@ -89,7 +89,7 @@ Partial Class frmPhotoBase
 		Me.pnlTop.Margin = New System.Windows.Forms.Padding(0)
 		Me.pnlTop.Name = "pnlTop"
 		Me.pnlTop.Size = New System.Drawing.Size(690, 32)
-		Me.pnlTop.SizeMode = quameVik.Components.tbPanel.tbSizeMode.Stretch
+		Me.pnlTop.SizeMode = Welmero.Components.tbPanel.tbSizeMode.Stretch
 		Me.pnlTop.TabIndex = 20
 		Me.pnlTop.tbBackgroundImage = My.Resources.Resources.top_bg
 		Me.pnlTop.tbShowWatermark = False
@@ -129,14 +129,14 @@ Partial Class frmPhotoBase
 		Me.btnSelectAll.tbAutoSize = False
 		Me.btnSelectAll.tbAutoSizeEx = True
 		Me.btnSelectAll.tbBackgroundImage = Nothing
-		Me.btnSelectAll.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+		Me.btnSelectAll.tbBackgroundImageState = Welmero.Components.ImageState.FourState
 		Me.btnSelectAll.tbBadgeNumber = 0
 		Me.btnSelectAll.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
 		Me.btnSelectAll.tbEndEllipsis = False
 		Me.btnSelectAll.tbIconHoldPlace = True
 		Me.btnSelectAll.tbIconImage = My.Resources.Resources.btn_selectall_4
 		Me.btnSelectAll.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-		Me.btnSelectAll.tbIconImageState = quameVik.Components.ImageState.FourState
+		Me.btnSelectAll.tbIconImageState = Welmero.Components.ImageState.FourState
 		Me.btnSelectAll.tbIconMore = False
 		Me.btnSelectAll.tbIconMouseDown = Nothing
 		Me.btnSelectAll.tbIconMouseHover = Nothing
@@ -184,7 +184,7 @@ Partial Class frmPhotoBase
 		Me.btnViewLargeIcon.tbIconHoldPlace = True
 		Me.btnViewLargeIcon.tbIconImage = Nothing
 		Me.btnViewLargeIcon.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-		Me.btnViewLargeIcon.tbIconImageState = quameVik.Components.ImageState.OneState
+		Me.btnViewLargeIcon.tbIconImageState = Welmero.Components.ImageState.OneState
 		Me.btnViewLargeIcon.tbIconMore = False
 		Me.btnViewLargeIcon.tbIconPlaceText = 5
 		Me.btnViewLargeIcon.tbIconReadOnly = Nothing
@@ -192,7 +192,7 @@ Partial Class frmPhotoBase
 		Me.btnViewLargeIcon.tbIconUnCheckedMouseHover = Nothing
 		Me.btnViewLargeIcon.tbIconUnCheckedMouseLeave = Nothing
 		Me.btnViewLargeIcon.tbImageBackground = Nothing
-		Me.btnViewLargeIcon.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+		Me.btnViewLargeIcon.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
 		Me.btnViewLargeIcon.tbImageCheckedMouseDown = Nothing
 		Me.btnViewLargeIcon.tbImageCheckedMouseHover = Nothing
 		Me.btnViewLargeIcon.tbImageCheckedMouseLeave = My.Resources.Resources.btn_viewlargeicon_checked
@@ -229,7 +229,7 @@ Partial Class frmPhotoBase
 		Me.btnViewList.tbIconHoldPlace = True
 		Me.btnViewList.tbIconImage = Nothing
 		Me.btnViewList.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-		Me.btnViewList.tbIconImageState = quameVik.Components.ImageState.OneState
+		Me.btnViewList.tbIconImageState = Welmero.Components.ImageState.OneState
 		Me.btnViewList.tbIconMore = False
 		Me.btnViewList.tbIconPlaceText = 5
 		Me.btnViewList.tbIconReadOnly = Nothing
@@ -237,7 +237,7 @@ Partial Class frmPhotoBase
 		Me.btnViewList.tbIconUnCheckedMouseHover = Nothing
 		Me.btnViewList.tbIconUnCheckedMouseLeave = Nothing
 		Me.btnViewList.tbImageBackground = Nothing
-		Me.btnViewList.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+		Me.btnViewList.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
 		Me.btnViewList.tbImageCheckedMouseDown = Nothing
 		Me.btnViewList.tbImageCheckedMouseHover = Nothing
 		Me.btnViewList.tbImageCheckedMouseLeave = My.Resources.Resources.btn_viewlist_checked
@@ -270,14 +270,14 @@ Partial Class frmPhotoBase
 		Me.btnExport.tbAutoSize = False
 		Me.btnExport.tbAutoSizeEx = True
 		Me.btnExport.tbBackgroundImage = Nothing
-		Me.btnExport.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+		Me.btnExport.tbBackgroundImageState = Welmero.Components.ImageState.FourState
 		Me.btnExport.tbBadgeNumber = 0
 		Me.btnExport.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
 		Me.btnExport.tbEndEllipsis = False
 		Me.btnExport.tbIconHoldPlace = True
 		Me.btnExport.tbIconImage = My.Resources.Resources.btn_export_4
 		Me.btnExport.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-		Me.btnExport.tbIconImageState = quameVik.Components.ImageState.FourState
+		Me.btnExport.tbIconImageState = Welmero.Components.ImageState.FourState
 		Me.btnExport.tbIconMore = False
 		Me.btnExport.tbIconMouseDown = Nothing
 		Me.btnExport.tbIconMouseHover = Nothing
@@ -321,14 +321,14 @@ Partial Class frmPhotoBase
 		Me.btnDelete.tbAutoSize = False
 		Me.btnDelete.tbAutoSizeEx = True
 		Me.btnDelete.tbBackgroundImage = Nothing
-		Me.btnDelete.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+		Me.btnDelete.tbBackgroundImageState = Welmero.Components.ImageState.FourState
 		Me.btnDelete.tbBadgeNumber = 0
 		Me.btnDelete.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
 		Me.btnDelete.tbEndEllipsis = False
 		Me.btnDelete.tbIconHoldPlace = True
 		Me.btnDelete.tbIconImage = My.Resources.Resources.btn_delete_4
 		Me.btnDelete.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-		Me.btnDelete.tbIconImageState = quameVik.Components.ImageState.FourState
+		Me.btnDelete.tbIconImageState = Welmero.Components.ImageState.FourState
 		Me.btnDelete.tbIconMore = False
 		Me.btnDelete.tbIconMouseDown = Nothing
 		Me.btnDelete.tbIconMouseHover = Nothing
@@ -372,14 +372,14 @@ Partial Class frmPhotoBase
 		Me.btnImport.tbAutoSize = False
 		Me.btnImport.tbAutoSizeEx = True
 		Me.btnImport.tbBackgroundImage = Nothing
-		Me.btnImport.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+		Me.btnImport.tbBackgroundImageState = Welmero.Components.ImageState.FourState
 		Me.btnImport.tbBadgeNumber = 0
 		Me.btnImport.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
 		Me.btnImport.tbEndEllipsis = False
 		Me.btnImport.tbIconHoldPlace = True
 		Me.btnImport.tbIconImage = My.Resources.Resources.btn_import_4
 		Me.btnImport.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-		Me.btnImport.tbIconImageState = quameVik.Components.ImageState.FourState
+		Me.btnImport.tbIconImageState = Welmero.Components.ImageState.FourState
 		Me.btnImport.tbIconMore = True
 		Me.btnImport.tbIconMouseDown = Nothing
 		Me.btnImport.tbIconMouseHover = Nothing
@@ -423,14 +423,14 @@ Partial Class frmPhotoBase
 		Me.btnRefresh.tbAutoSize = False
 		Me.btnRefresh.tbAutoSizeEx = True
 		Me.btnRefresh.tbBackgroundImage = My.Resources.Resources.btn_4_refresh
-		Me.btnRefresh.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+		Me.btnRefresh.tbBackgroundImageState = Welmero.Components.ImageState.FourState
 		Me.btnRefresh.tbBadgeNumber = 0
 		Me.btnRefresh.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
 		Me.btnRefresh.tbEndEllipsis = False
 		Me.btnRefresh.tbIconHoldPlace = True
 		Me.btnRefresh.tbIconImage = Nothing
 		Me.btnRefresh.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-		Me.btnRefresh.tbIconImageState = quameVik.Components.ImageState.OneState
+		Me.btnRefresh.tbIconImageState = Welmero.Components.ImageState.OneState
 		Me.btnRefresh.tbIconMore = False
 		Me.btnRefresh.tbIconMouseDown = Nothing
 		Me.btnRefresh.tbIconMouseHover = Nothing
@@ -469,7 +469,7 @@ Partial Class frmPhotoBase
 		Me.pnlProgress.Margin = New System.Windows.Forms.Padding(0)
 		Me.pnlProgress.Name = "pnlProgress"
 		Me.pnlProgress.Size = New System.Drawing.Size(690, 30)
-		Me.pnlProgress.SizeMode = quameVik.Components.tbPanel.tbSizeMode.Stretch
+		Me.pnlProgress.SizeMode = Welmero.Components.tbPanel.tbSizeMode.Stretch
 		Me.pnlProgress.TabIndex = 19
 		Me.pnlProgress.tbBackgroundImage = My.Resources.Resources.pnl_bg_status
 		Me.pnlProgress.tbShowWatermark = False
@@ -488,9 +488,9 @@ Partial Class frmPhotoBase
 		Me.pgbProgress.Size = New System.Drawing.Size(100, 11)
 		Me.pgbProgress.TabIndex = 14
 		Me.pgbProgress.tbBackgroundImage = CType(resources.GetObject("pgbProgress.BackgroundImage"), System.Drawing.Image)
-		Me.pgbProgress.tbDirection = quameVik.Components.tbControlBar.tbBarDirection.Forward
+		Me.pgbProgress.tbDirection = Welmero.Components.tbControlBar.tbBarDirection.Forward
 		Me.pgbProgress.tbDotImage = CType(resources.GetObject("pgbProgress.tbDotImage"), System.Drawing.Image)
-		Me.pgbProgress.tbDotImageState = quameVik.Components.ImageState.ThreeState
+		Me.pgbProgress.tbDotImageState = Welmero.Components.ImageState.ThreeState
 		Me.pgbProgress.tbDotMouseDown = Nothing
 		Me.pgbProgress.tbDotMouseHover = Nothing
 		Me.pgbProgress.tbDotMouseLeave = Nothing
@@ -547,14 +547,14 @@ Partial Class frmPhotoBase
 		Me.btnAbrot.tbAutoSize = False
 		Me.btnAbrot.tbAutoSizeEx = True
 		Me.btnAbrot.tbBackgroundImage = My.Resources.Resources.normal_bg
-		Me.btnAbrot.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+		Me.btnAbrot.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
 		Me.btnAbrot.tbBadgeNumber = 0
 		Me.btnAbrot.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
 		Me.btnAbrot.tbEndEllipsis = False
 		Me.btnAbrot.tbIconHoldPlace = True
 		Me.btnAbrot.tbIconImage = Nothing
 		Me.btnAbrot.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-		Me.btnAbrot.tbIconImageState = quameVik.Components.ImageState.OneState
+		Me.btnAbrot.tbIconImageState = Welmero.Components.ImageState.OneState
 		Me.btnAbrot.tbIconMore = False
 		Me.btnAbrot.tbIconMouseDown = Nothing
 		Me.btnAbrot.tbIconMouseHover = Nothing
@@ -732,7 +732,7 @@ Partial Class frmPhotoBase
 		Me.pnlLoading.Location = New System.Drawing.Point(0, 0)
 		Me.pnlLoading.Name = "pnlLoading"
 		Me.pnlLoading.Size = New System.Drawing.Size(309, 131)
-		Me.pnlLoading.SizeMode = quameVik.Components.tbPanel.tbSizeMode.Stretch
+		Me.pnlLoading.SizeMode = Welmero.Components.tbPanel.tbSizeMode.Stretch
 		Me.pnlLoading.TabIndex = 27
 		Me.pnlLoading.tbBackgroundImage = Nothing
 		Me.pnlLoading.tbShowWatermark = False

@@ -2,7 +2,7 @@ Imports System.Diagnostics.Process
 Imports SharePodLib.Parsers.Artwork
 Imports PkgInstaller
 Imports System.ComponentModel
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
@@ -16,7 +16,7 @@ Partial Public Class frmPhotoBase
     Friend WithEvents tsmiRemoveFromPhotoLib As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tss2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents lblFileCount As tbLabel
-    Friend WithEvents lblLoading As quameVik.Components.tbLabel
+    Friend WithEvents lblLoading As Welmero.Components.tbLabel
     Friend WithEvents pbLoading As System.Windows.Forms.PictureBox
     Friend WithEvents btnSelectAll As tbButton
     Friend WithEvents lblInfo As System.Windows.Forms.Label

@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPhotoInfo
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -23,15 +23,15 @@ Partial Class frmPhotoInfo
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmPhotoInfo))
-        Me.btn_close = New quameVik.Components.tbButton
-        Me.btnOk = New quameVik.Components.tbButton
-        Me.btnCancel = New quameVik.Components.tbButton
-        Me.lblMessage = New quameVik.Components.tbLabel
-        Me.lblStep1 = New quameVik.Components.tbLabel
-        Me.lblStep2 = New quameVik.Components.tbLabel
-        Me.picHome = New quameVik.Components.tbPictureBox
-        Me.picCloseApp = New quameVik.Components.tbPictureBox
-        Me.cbxNoShow = New quameVik.Components.tbCheckBox
+        Me.btn_close = New Welmero.Components.tbButton
+        Me.btnOk = New Welmero.Components.tbButton
+        Me.btnCancel = New Welmero.Components.tbButton
+        Me.lblMessage = New Welmero.Components.tbLabel
+        Me.lblStep1 = New Welmero.Components.tbLabel
+        Me.lblStep2 = New Welmero.Components.tbLabel
+        Me.picHome = New Welmero.Components.tbPictureBox
+        Me.picCloseApp = New Welmero.Components.tbPictureBox
+        Me.cbxNoShow = New Welmero.Components.tbCheckBox
         CType(Me.picHome, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picCloseApp, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -53,14 +53,14 @@ Partial Class frmPhotoInfo
         Me.btn_close.tbAutoSize = True
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = Global.My.Resources.Resources.btn_close
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -104,14 +104,14 @@ Partial Class frmPhotoInfo
         Me.btnOk.tbAutoSize = False
         Me.btnOk.tbAutoSizeEx = False
         Me.btnOk.tbBackgroundImage = Global.My.Resources.Resources.btn_4_white
-        Me.btnOk.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnOk.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnOk.tbBadgeNumber = 0
         Me.btnOk.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnOk.tbEndEllipsis = False
         Me.btnOk.tbIconHoldPlace = True
         Me.btnOk.tbIconImage = Nothing
         Me.btnOk.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnOk.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnOk.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnOk.tbIconMore = False
         Me.btnOk.tbIconMouseDown = Nothing
         Me.btnOk.tbIconMouseHover = Nothing
@@ -155,14 +155,14 @@ Partial Class frmPhotoInfo
         Me.btnCancel.tbAutoSize = False
         Me.btnCancel.tbAutoSizeEx = False
         Me.btnCancel.tbBackgroundImage = Global.My.Resources.Resources.btn_4_white
-        Me.btnCancel.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnCancel.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnCancel.tbBadgeNumber = 0
         Me.btnCancel.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCancel.tbEndEllipsis = False
         Me.btnCancel.tbIconHoldPlace = True
         Me.btnCancel.tbIconImage = Nothing
         Me.btnCancel.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnCancel.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnCancel.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnCancel.tbIconMore = False
         Me.btnCancel.tbIconMouseDown = Nothing
         Me.btnCancel.tbIconMouseHover = Nothing
@@ -296,7 +296,7 @@ Partial Class frmPhotoInfo
         Me.cbxNoShow.tbIconCheckedMouseDown = Nothing
         Me.cbxNoShow.tbIconCheckedMouseHover = Nothing
         Me.cbxNoShow.tbIconCheckedMouseLeave = Nothing
-        Me.cbxNoShow.tbIconCheckedState = quameVik.Components.ImageState.FourState
+        Me.cbxNoShow.tbIconCheckedState = Welmero.Components.ImageState.FourState
         Me.cbxNoShow.tbIconHoldPlace = True
         Me.cbxNoShow.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cbxNoShow.tbIconPlaceText = 1
@@ -304,9 +304,9 @@ Partial Class frmPhotoInfo
         Me.cbxNoShow.tbIconUnCheckedMouseDown = Nothing
         Me.cbxNoShow.tbIconUnCheckedMouseHover = Nothing
         Me.cbxNoShow.tbIconUnCheckedMouseLeave = Nothing
-        Me.cbxNoShow.tbIconUnCheckedState = quameVik.Components.ImageState.FourState
+        Me.cbxNoShow.tbIconUnCheckedState = Welmero.Components.ImageState.FourState
         Me.cbxNoShow.tbImageBackground = Nothing
-        Me.cbxNoShow.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.cbxNoShow.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.cbxNoShow.tbImageCheckedMouseDown = Nothing
         Me.cbxNoShow.tbImageCheckedMouseHover = Nothing
         Me.cbxNoShow.tbImageCheckedMouseLeave = Nothing
@@ -349,14 +349,14 @@ Partial Class frmPhotoInfo
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents btn_close As quameVik.Components.tbButton
-    Friend WithEvents btnOk As quameVik.Components.tbButton
-    Friend WithEvents btnCancel As quameVik.Components.tbButton
-    Friend WithEvents lblMessage As quameVik.Components.tbLabel
-    Friend WithEvents lblStep1 As quameVik.Components.tbLabel
-    Friend WithEvents lblStep2 As quameVik.Components.tbLabel
-    Friend WithEvents picHome As quameVik.Components.tbPictureBox
-    Friend WithEvents picCloseApp As quameVik.Components.tbPictureBox
-    Friend WithEvents cbxNoShow As quameVik.Components.tbCheckBox
+    Friend WithEvents btn_close As Welmero.Components.tbButton
+    Friend WithEvents btnOk As Welmero.Components.tbButton
+    Friend WithEvents btnCancel As Welmero.Components.tbButton
+    Friend WithEvents lblMessage As Welmero.Components.tbLabel
+    Friend WithEvents lblStep1 As Welmero.Components.tbLabel
+    Friend WithEvents lblStep2 As Welmero.Components.tbLabel
+    Friend WithEvents picHome As Welmero.Components.tbPictureBox
+    Friend WithEvents picCloseApp As Welmero.Components.tbPictureBox
+    Friend WithEvents cbxNoShow As Welmero.Components.tbCheckBox
 End Class
 End Namespace

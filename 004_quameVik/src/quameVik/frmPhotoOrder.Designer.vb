@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPhotoOrder
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -21,16 +21,16 @@ Partial Class frmPhotoOrder
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmPhotoOrder))
-        Me.pnlMain = New quameVik.Components.tbPanel()
-        Me.cbxCreatePhotoLib = New quameVik.Components.tbCheckBox()
-        Me.rbtnOrderByTime = New quameVik.Components.tbRadioButton()
-        Me.rbtnOrderByName = New quameVik.Components.tbRadioButton()
+        Me.pnlMain = New Welmero.Components.tbPanel()
+        Me.cbxCreatePhotoLib = New Welmero.Components.tbCheckBox()
+        Me.rbtnOrderByTime = New Welmero.Components.tbRadioButton()
+        Me.rbtnOrderByName = New Welmero.Components.tbRadioButton()
         Me.lblPhotLib = New System.Windows.Forms.Label()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         Me.lblOrderBy = New System.Windows.Forms.Label()
         Me.PictureBox2 = New System.Windows.Forms.PictureBox()
-        Me.btnYes = New quameVik.Components.tbButton()
-        Me.btn_close = New quameVik.Components.tbButton()
+        Me.btnYes = New Welmero.Components.tbButton()
+        Me.btn_close = New Welmero.Components.tbButton()
         Me.pnlMain.SuspendLayout()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -52,7 +52,7 @@ Partial Class frmPhotoOrder
         Me.pnlMain.Location = New System.Drawing.Point(1, 31)
         Me.pnlMain.Name = "pnlMain"
         Me.pnlMain.Size = New System.Drawing.Size(333, 150)
-        Me.pnlMain.SizeMode = quameVik.Components.tbPanel.tbSizeMode.Free
+        Me.pnlMain.SizeMode = Welmero.Components.tbPanel.tbSizeMode.Free
         Me.pnlMain.TabIndex = 0
         Me.pnlMain.tbBackgroundImage = Nothing
         Me.pnlMain.tbShowWatermark = False
@@ -77,7 +77,7 @@ Partial Class frmPhotoOrder
         Me.cbxCreatePhotoLib.tbIconCheckedMouseDown = Nothing
         Me.cbxCreatePhotoLib.tbIconCheckedMouseHover = Nothing
         Me.cbxCreatePhotoLib.tbIconCheckedMouseLeave = Nothing
-        Me.cbxCreatePhotoLib.tbIconCheckedState = quameVik.Components.ImageState.FourState
+        Me.cbxCreatePhotoLib.tbIconCheckedState = Welmero.Components.ImageState.FourState
         Me.cbxCreatePhotoLib.tbIconHoldPlace = True
         Me.cbxCreatePhotoLib.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cbxCreatePhotoLib.tbIconPlaceText = 1
@@ -85,9 +85,9 @@ Partial Class frmPhotoOrder
         Me.cbxCreatePhotoLib.tbIconUnCheckedMouseDown = Nothing
         Me.cbxCreatePhotoLib.tbIconUnCheckedMouseHover = Nothing
         Me.cbxCreatePhotoLib.tbIconUnCheckedMouseLeave = Nothing
-        Me.cbxCreatePhotoLib.tbIconUnCheckedState = quameVik.Components.ImageState.FourState
+        Me.cbxCreatePhotoLib.tbIconUnCheckedState = Welmero.Components.ImageState.FourState
         Me.cbxCreatePhotoLib.tbImageBackground = Nothing
-        Me.cbxCreatePhotoLib.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.cbxCreatePhotoLib.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.cbxCreatePhotoLib.tbImageCheckedMouseDown = Nothing
         Me.cbxCreatePhotoLib.tbImageCheckedMouseHover = Nothing
         Me.cbxCreatePhotoLib.tbImageCheckedMouseLeave = Nothing
@@ -123,7 +123,7 @@ Partial Class frmPhotoOrder
         Me.rbtnOrderByTime.tbIconHoldPlace = True
         Me.rbtnOrderByTime.tbIconImage = Nothing
         Me.rbtnOrderByTime.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.rbtnOrderByTime.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.rbtnOrderByTime.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.rbtnOrderByTime.tbIconMore = False
         Me.rbtnOrderByTime.tbIconPlaceText = 5
         Me.rbtnOrderByTime.tbIconReadOnly = Nothing
@@ -131,7 +131,7 @@ Partial Class frmPhotoOrder
         Me.rbtnOrderByTime.tbIconUnCheckedMouseHover = My.Resources.btn_unchecked
         Me.rbtnOrderByTime.tbIconUnCheckedMouseLeave = My.Resources.btn_unchecked
         Me.rbtnOrderByTime.tbImageBackground = Nothing
-        Me.rbtnOrderByTime.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.rbtnOrderByTime.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.rbtnOrderByTime.tbImageCheckedMouseDown = Nothing
         Me.rbtnOrderByTime.tbImageCheckedMouseHover = Nothing
         Me.rbtnOrderByTime.tbImageCheckedMouseLeave = Nothing
@@ -170,7 +170,7 @@ Partial Class frmPhotoOrder
         Me.rbtnOrderByName.tbIconHoldPlace = True
         Me.rbtnOrderByName.tbIconImage = Nothing
         Me.rbtnOrderByName.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.rbtnOrderByName.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.rbtnOrderByName.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.rbtnOrderByName.tbIconMore = False
         Me.rbtnOrderByName.tbIconPlaceText = 5
         Me.rbtnOrderByName.tbIconReadOnly = Nothing
@@ -178,7 +178,7 @@ Partial Class frmPhotoOrder
         Me.rbtnOrderByName.tbIconUnCheckedMouseHover = My.Resources.btn_unchecked
         Me.rbtnOrderByName.tbIconUnCheckedMouseLeave = My.Resources.btn_unchecked
         Me.rbtnOrderByName.tbImageBackground = Nothing
-        Me.rbtnOrderByName.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.rbtnOrderByName.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.rbtnOrderByName.tbImageCheckedMouseDown = Nothing
         Me.rbtnOrderByName.tbImageCheckedMouseHover = Nothing
         Me.rbtnOrderByName.tbImageCheckedMouseLeave = Nothing
@@ -258,14 +258,14 @@ Partial Class frmPhotoOrder
         Me.btnYes.tbAutoSize = False
         Me.btnYes.tbAutoSizeEx = False
         Me.btnYes.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btnYes.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnYes.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnYes.tbBadgeNumber = 0
         Me.btnYes.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnYes.tbEndEllipsis = False
         Me.btnYes.tbIconHoldPlace = True
         Me.btnYes.tbIconImage = Nothing
         Me.btnYes.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnYes.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnYes.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnYes.tbIconMore = False
         Me.btnYes.tbIconMouseDown = Nothing
         Me.btnYes.tbIconMouseHover = Nothing
@@ -310,14 +310,14 @@ Partial Class frmPhotoOrder
         Me.btn_close.tbAutoSize = True
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = My.Resources.btn_close
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -367,15 +367,15 @@ Partial Class frmPhotoOrder
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents pnlMain As quameVik.Components.tbPanel
+    Friend WithEvents pnlMain As Welmero.Components.tbPanel
     Friend WithEvents lblPhotLib As System.Windows.Forms.Label
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents lblOrderBy As System.Windows.Forms.Label
     Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
-    Friend WithEvents btnYes As quameVik.Components.tbButton
-    Friend WithEvents btn_close As quameVik.Components.tbButton
-    Friend WithEvents cbxCreatePhotoLib As quameVik.Components.tbCheckBox
-    Friend WithEvents rbtnOrderByName As quameVik.Components.tbRadioButton
-    Friend WithEvents rbtnOrderByTime As quameVik.Components.tbRadioButton
+    Friend WithEvents btnYes As Welmero.Components.tbButton
+    Friend WithEvents btn_close As Welmero.Components.tbButton
+    Friend WithEvents cbxCreatePhotoLib As Welmero.Components.tbCheckBox
+    Friend WithEvents rbtnOrderByName As Welmero.Components.tbRadioButton
+    Friend WithEvents rbtnOrderByTime As Welmero.Components.tbRadioButton
 End Class
 End Namespace

@@ -1,15 +1,15 @@
-Imports quameVik.Components
+Imports Welmero.Components
 
 
 Namespace quameVik
 Public Class frmPhotoOrder
     Inherits tbBaseGuiForm
 
-    Private mApplication As quameVik.Components.IApplication
+    Private mApplication As Welmero.Components.IApplication
     Private mCaption As String = ""
     Private mShowPhotoLibMessage As Boolean = False
 
-    Public Sub New(app As quameVik.Components.IApplication, strCaption As String, Optional blnShowPhotoLibMessage As Boolean = True)
+    Public Sub New(app As Welmero.Components.IApplication, strCaption As String, Optional blnShowPhotoLibMessage As Boolean = True)
         MyBase.New()
         InitializeComponent()
         Me.mApplication = app

@@ -1,6 +1,6 @@
 Namespace quameVik
 Partial Public Class frmPlistEdit
-    Inherits Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
 End Class
 End Namespace

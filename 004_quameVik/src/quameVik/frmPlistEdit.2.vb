@@ -2,7 +2,7 @@ Imports System.Security.AccessControl
 
 Namespace quameVik
 Partial Public Class frmPlistEdit
-    Inherits Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     Private mTitle As String
 
@@ -46,11 +46,11 @@ Partial Public Class frmPlistEdit
         End If
 
         Me.btn_close.tbBackgroundImage = My.Resources.btn_close
-        Me.SetButtonImageState(Me.btn_close, Components.ImageState.MouseDown)
+        Me.SetButtonImageState(Me.btn_close, Welmero.Components.ImageState.MouseDown)
         Me.btn_normal.tbBackgroundImage = My.Resources.btn_max
-        Call Me.SetButtonImageState(Me.btn_normal, Components.ImageState.MouseDown)
+        Call Me.SetButtonImageState(Me.btn_normal, Welmero.Components.ImageState.MouseDown)
         Me.btn_minimize.tbBackgroundImage = My.Resources.btn_min
-        Me.btn_minimize.tbBackgroundImageState = Components.ImageState.MouseDown
+        Me.btn_minimize.tbBackgroundImageState = Welmero.Components.ImageState.MouseDown
     End Sub
 #End Region
 

@@ -2,7 +2,7 @@ Imports System.Windows
 Imports System.IO
 Namespace quameVik
 Partial Public Class frmPlistEdit
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     Private strFilePath As String
     Private blCloseWindow As Boolean
@@ -74,13 +74,13 @@ Partial Public Class frmPlistEdit
         ' Package files always go through ReadPlist. If that yields nothing, the text read below
         ' is used instead.
         If Me.strFilePath.ToLower.EndsWith(".pkg") OrElse Me.strFilePath.ToLower.EndsWith(".apip") OrElse IsBinaryPlist(filepath) Then
-            strContent = Device.CoreFoundation.ReadPlist(filepath)
+            strContent = Welmero.Device.CoreFoundation.ReadPlist(filepath)
         End If
         Try
             ' Read failures are swallowed, so the box is then filled with whatever was read before
             ' the error, possibly an empty string.
             If strContent Is Nothing OrElse strContent.Length = 0 Then
-                Using reader As StreamReader = New StreamReader(filepath, CoreFoundation.Utility.CheckFileEncoding(filepath))
+                Using reader As StreamReader = New StreamReader(filepath, Welmero.CoreFoundation.Utility.CheckFileEncoding(filepath))
                     strContent = reader.ReadToEnd()
                 End Using
             End If

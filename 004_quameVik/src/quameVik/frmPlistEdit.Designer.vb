@@ -1,6 +1,6 @@
 Namespace quameVik
 Partial Class frmPlistEdit
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
@@ -8,22 +8,22 @@ Partial Class frmPlistEdit
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmPlistEdit))
         Me.pnlLookUp = New System.Windows.Forms.Panel
         Me.txtLookUp = New quameVik.tbTextBoxPath
-        Me.cbxMatchCase = New quameVik.Components.tbCheckBox
-        Me.btnPrevious = New quameVik.Components.tbButton
-        Me.btnNext = New quameVik.Components.tbButton
+        Me.cbxMatchCase = New Welmero.Components.tbCheckBox
+        Me.btnPrevious = New Welmero.Components.tbButton
+        Me.btnNext = New Welmero.Components.tbButton
         Me.lblLookUp = New System.Windows.Forms.Label
-        Me.btnCloseLookUp = New quameVik.Components.tbButton
+        Me.btnCloseLookUp = New Welmero.Components.tbButton
         Me.rtbShowFile = New System.Windows.Forms.RichTextBox
-        Me.pnlTop = New quameVik.Components.tbPanel
-        Me.btnSaveToDevice = New quameVik.Components.tbButton
-        Me.btnSearch = New quameVik.Components.tbButton
-        Me.btnSave = New quameVik.Components.tbButton
-        Me.btnRefresh = New quameVik.Components.tbButton
+        Me.pnlTop = New Welmero.Components.tbPanel
+        Me.btnSaveToDevice = New Welmero.Components.tbButton
+        Me.btnSearch = New Welmero.Components.tbButton
+        Me.btnSave = New Welmero.Components.tbButton
+        Me.btnRefresh = New Welmero.Components.tbButton
         Me.lblStatus = New System.Windows.Forms.Label
-        Me.btn_close = New quameVik.Components.tbButton
-        Me.btn_normal = New quameVik.Components.tbButton
-        Me.btn_minimize = New quameVik.Components.tbButton
-        Me.munSave = New quameVik.Components.tbContextMenuStrip(Me.components)
+        Me.btn_close = New Welmero.Components.tbButton
+        Me.btn_normal = New Welmero.Components.tbButton
+        Me.btn_minimize = New Welmero.Components.tbButton
+        Me.munSave = New Welmero.Components.tbContextMenuStrip(Me.components)
         Me.menuSaveAndClose = New System.Windows.Forms.ToolStripMenuItem
         Me.menuSaveToPC = New System.Windows.Forms.ToolStripMenuItem
         Me.tlpMain = New System.Windows.Forms.TableLayoutPanel
@@ -64,7 +64,7 @@ Partial Class frmPlistEdit
         Me.txtLookUp.Size = New System.Drawing.Size(221, 25)
         Me.txtLookUp.TabIndex = 28
         Me.txtLookUp.tbAddToMyFavoriteBg = Nothing
-        Me.txtLookUp.tbAddToMyFavoriteBgImageState = quameVik.Components.ImageState.TwoState
+        Me.txtLookUp.tbAddToMyFavoriteBgImageState = Welmero.Components.ImageState.TwoState
         '
         'cbxMatchCase
         '
@@ -82,7 +82,7 @@ Partial Class frmPlistEdit
         Me.cbxMatchCase.tbIconCheckedMouseDown = Nothing
         Me.cbxMatchCase.tbIconCheckedMouseHover = Nothing
         Me.cbxMatchCase.tbIconCheckedMouseLeave = Nothing
-        Me.cbxMatchCase.tbIconCheckedState = quameVik.Components.ImageState.FourState
+        Me.cbxMatchCase.tbIconCheckedState = Welmero.Components.ImageState.FourState
         Me.cbxMatchCase.tbIconHoldPlace = True
         Me.cbxMatchCase.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cbxMatchCase.tbIconPlaceText = 1
@@ -90,9 +90,9 @@ Partial Class frmPlistEdit
         Me.cbxMatchCase.tbIconUnCheckedMouseDown = Nothing
         Me.cbxMatchCase.tbIconUnCheckedMouseHover = Nothing
         Me.cbxMatchCase.tbIconUnCheckedMouseLeave = Nothing
-        Me.cbxMatchCase.tbIconUnCheckedState = quameVik.Components.ImageState.FourState
+        Me.cbxMatchCase.tbIconUnCheckedState = Welmero.Components.ImageState.FourState
         Me.cbxMatchCase.tbImageBackground = Nothing
-        Me.cbxMatchCase.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.cbxMatchCase.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.cbxMatchCase.tbImageCheckedMouseDown = Nothing
         Me.cbxMatchCase.tbImageCheckedMouseHover = Nothing
         Me.cbxMatchCase.tbImageCheckedMouseLeave = Nothing
@@ -123,14 +123,14 @@ Partial Class frmPlistEdit
         Me.btnPrevious.tbAutoSize = False
         Me.btnPrevious.tbAutoSizeEx = True
         Me.btnPrevious.tbBackgroundImage = Nothing
-        Me.btnPrevious.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btnPrevious.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btnPrevious.tbBadgeNumber = 0
         Me.btnPrevious.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnPrevious.tbEndEllipsis = False
         Me.btnPrevious.tbIconHoldPlace = True
         Me.btnPrevious.tbIconImage = My.Resources.Resources.contact_btn_down
         Me.btnPrevious.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnPrevious.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnPrevious.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnPrevious.tbIconMore = False
         Me.btnPrevious.tbIconMouseDown = Nothing
         Me.btnPrevious.tbIconMouseHover = Nothing
@@ -172,14 +172,14 @@ Partial Class frmPlistEdit
         Me.btnNext.tbAutoSize = False
         Me.btnNext.tbAutoSizeEx = True
         Me.btnNext.tbBackgroundImage = Nothing
-        Me.btnNext.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btnNext.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btnNext.tbBadgeNumber = 0
         Me.btnNext.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnNext.tbEndEllipsis = False
         Me.btnNext.tbIconHoldPlace = True
         Me.btnNext.tbIconImage = My.Resources.Resources.file_icon_searchnext
         Me.btnNext.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnNext.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnNext.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnNext.tbIconMore = False
         Me.btnNext.tbIconMouseDown = Nothing
         Me.btnNext.tbIconMouseHover = Nothing
@@ -231,14 +231,14 @@ Partial Class frmPlistEdit
         Me.btnCloseLookUp.tbAutoSize = True
         Me.btnCloseLookUp.tbAutoSizeEx = False
         Me.btnCloseLookUp.tbBackgroundImage = My.Resources.Resources.contact_btn_trans
-        Me.btnCloseLookUp.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btnCloseLookUp.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btnCloseLookUp.tbBadgeNumber = 0
         Me.btnCloseLookUp.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCloseLookUp.tbEndEllipsis = False
         Me.btnCloseLookUp.tbIconHoldPlace = True
         Me.btnCloseLookUp.tbIconImage = Nothing
         Me.btnCloseLookUp.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnCloseLookUp.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnCloseLookUp.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnCloseLookUp.tbIconMore = False
         Me.btnCloseLookUp.tbIconMouseDown = Nothing
         Me.btnCloseLookUp.tbIconMouseHover = Nothing
@@ -290,7 +290,7 @@ Partial Class frmPlistEdit
         Me.pnlTop.Location = New System.Drawing.Point(1, 32)
         Me.pnlTop.Name = "pnlTop"
         Me.pnlTop.Size = New System.Drawing.Size(846, 31)
-        Me.pnlTop.SizeMode = quameVik.Components.tbPanel.tbSizeMode.Content
+        Me.pnlTop.SizeMode = Welmero.Components.tbPanel.tbSizeMode.Content
         Me.pnlTop.TabIndex = 19
         Me.pnlTop.tbShowWatermark = False
         Me.pnlTop.tbSplit = True
@@ -314,14 +314,14 @@ Partial Class frmPlistEdit
         Me.btnSaveToDevice.tbAutoSize = False
         Me.btnSaveToDevice.tbAutoSizeEx = True
         Me.btnSaveToDevice.tbBackgroundImage = Nothing
-        Me.btnSaveToDevice.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnSaveToDevice.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnSaveToDevice.tbBadgeNumber = 0
         Me.btnSaveToDevice.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnSaveToDevice.tbEndEllipsis = False
         Me.btnSaveToDevice.tbIconHoldPlace = True
         Me.btnSaveToDevice.tbIconImage = Nothing
         Me.btnSaveToDevice.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnSaveToDevice.tbIconImageState = quameVik.Components.ImageState.FourState
+        Me.btnSaveToDevice.tbIconImageState = Welmero.Components.ImageState.FourState
         Me.btnSaveToDevice.tbIconMore = False
         Me.btnSaveToDevice.tbIconMouseDown = Nothing
         Me.btnSaveToDevice.tbIconMouseHover = Nothing
@@ -364,14 +364,14 @@ Partial Class frmPlistEdit
         Me.btnSearch.tbAutoSize = False
         Me.btnSearch.tbAutoSizeEx = True
         Me.btnSearch.tbBackgroundImage = Nothing
-        Me.btnSearch.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnSearch.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnSearch.tbBadgeNumber = 0
         Me.btnSearch.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnSearch.tbEndEllipsis = False
         Me.btnSearch.tbIconHoldPlace = True
         Me.btnSearch.tbIconImage = Nothing
         Me.btnSearch.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnSearch.tbIconImageState = quameVik.Components.ImageState.FourState
+        Me.btnSearch.tbIconImageState = Welmero.Components.ImageState.FourState
         Me.btnSearch.tbIconMore = False
         Me.btnSearch.tbIconMouseDown = Nothing
         Me.btnSearch.tbIconMouseHover = Nothing
@@ -414,14 +414,14 @@ Partial Class frmPlistEdit
         Me.btnSave.tbAutoSize = False
         Me.btnSave.tbAutoSizeEx = True
         Me.btnSave.tbBackgroundImage = Nothing
-        Me.btnSave.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnSave.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnSave.tbBadgeNumber = 0
         Me.btnSave.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnSave.tbEndEllipsis = False
         Me.btnSave.tbIconHoldPlace = True
         Me.btnSave.tbIconImage = Nothing
         Me.btnSave.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnSave.tbIconImageState = quameVik.Components.ImageState.FourState
+        Me.btnSave.tbIconImageState = Welmero.Components.ImageState.FourState
         Me.btnSave.tbIconMore = True
         Me.btnSave.tbIconMouseDown = Nothing
         Me.btnSave.tbIconMouseHover = Nothing
@@ -464,14 +464,14 @@ Partial Class frmPlistEdit
         Me.btnRefresh.tbAutoSize = False
         Me.btnRefresh.tbAutoSizeEx = True
         Me.btnRefresh.tbBackgroundImage = My.Resources.Resources.contact_btn_close
-        Me.btnRefresh.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnRefresh.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnRefresh.tbBadgeNumber = 0
         Me.btnRefresh.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnRefresh.tbEndEllipsis = False
         Me.btnRefresh.tbIconHoldPlace = True
         Me.btnRefresh.tbIconImage = Nothing
         Me.btnRefresh.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnRefresh.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnRefresh.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnRefresh.tbIconMore = False
         Me.btnRefresh.tbIconMouseDown = Nothing
         Me.btnRefresh.tbIconMouseHover = Nothing
@@ -526,14 +526,14 @@ Partial Class frmPlistEdit
         Me.btn_close.tbAutoSize = False
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = Nothing
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -576,14 +576,14 @@ Partial Class frmPlistEdit
         Me.btn_normal.tbAutoSize = False
         Me.btn_normal.tbAutoSizeEx = False
         Me.btn_normal.tbBackgroundImage = Nothing
-        Me.btn_normal.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btn_normal.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btn_normal.tbBadgeNumber = 0
         Me.btn_normal.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_normal.tbEndEllipsis = False
         Me.btn_normal.tbIconHoldPlace = True
         Me.btn_normal.tbIconImage = Nothing
         Me.btn_normal.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_normal.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btn_normal.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btn_normal.tbIconMore = False
         Me.btn_normal.tbIconMouseDown = Nothing
         Me.btn_normal.tbIconMouseHover = Nothing
@@ -626,14 +626,14 @@ Partial Class frmPlistEdit
         Me.btn_minimize.tbAutoSize = False
         Me.btn_minimize.tbAutoSizeEx = False
         Me.btn_minimize.tbBackgroundImage = Nothing
-        Me.btn_minimize.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btn_minimize.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btn_minimize.tbBadgeNumber = 0
         Me.btn_minimize.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_minimize.tbEndEllipsis = False
         Me.btn_minimize.tbIconHoldPlace = True
         Me.btn_minimize.tbIconImage = Nothing
         Me.btn_minimize.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_minimize.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btn_minimize.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btn_minimize.tbIconMore = False
         Me.btn_minimize.tbIconMouseDown = Nothing
         Me.btn_minimize.tbIconMouseHover = Nothing
@@ -729,27 +729,27 @@ Partial Class frmPlistEdit
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents btnRefresh As quameVik.Components.tbButton
+    Friend WithEvents btnRefresh As Welmero.Components.tbButton
 
-    Friend WithEvents btn_close As quameVik.Components.tbButton
-    Friend WithEvents btn_normal As quameVik.Components.tbButton
-    Friend WithEvents munSave As quameVik.Components.tbContextMenuStrip
+    Friend WithEvents btn_close As Welmero.Components.tbButton
+    Friend WithEvents btn_normal As Welmero.Components.tbButton
+    Friend WithEvents munSave As Welmero.Components.tbContextMenuStrip
     Friend WithEvents menuSaveAndClose As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents menuSaveToPC As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tlpMain As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents btnNext As quameVik.Components.tbButton
-    Friend WithEvents cbxMatchCase As quameVik.Components.tbCheckBox
-    Friend WithEvents btnPrevious As quameVik.Components.tbButton
+    Friend WithEvents btnNext As Welmero.Components.tbButton
+    Friend WithEvents cbxMatchCase As Welmero.Components.tbCheckBox
+    Friend WithEvents btnPrevious As Welmero.Components.tbButton
     Friend WithEvents lblStatus As System.Windows.Forms.Label
     Friend WithEvents rtbShowFile As System.Windows.Forms.RichTextBox
-    Friend WithEvents btnSaveToDevice As quameVik.Components.tbButton
-    Friend WithEvents btnSearch As quameVik.Components.tbButton
-    Friend WithEvents btnSave As quameVik.Components.tbButton
-    Friend WithEvents pnlTop As quameVik.Components.tbPanel
+    Friend WithEvents btnSaveToDevice As Welmero.Components.tbButton
+    Friend WithEvents btnSearch As Welmero.Components.tbButton
+    Friend WithEvents btnSave As Welmero.Components.tbButton
+    Friend WithEvents pnlTop As Welmero.Components.tbPanel
     Friend WithEvents txtLookUp As quameVik.tbTextBoxPath
-    Friend WithEvents btnCloseLookUp As quameVik.Components.tbButton
+    Friend WithEvents btnCloseLookUp As Welmero.Components.tbButton
     Friend WithEvents lblLookUp As System.Windows.Forms.Label
     Friend WithEvents pnlLookUp As System.Windows.Forms.Panel
-    Friend WithEvents btn_minimize As quameVik.Components.tbButton
+    Friend WithEvents btn_minimize As Welmero.Components.tbButton
 End Class
 End Namespace

@@ -1,4 +1,4 @@
-Imports quameVik.Device
+Imports Welmero.Device
 Imports System.ComponentModel
 
 
@@ -9,7 +9,7 @@ Namespace quameVik
 ''' <remarks></remarks>
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmPlistEdit
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -35,7 +35,7 @@ Partial Public Class frmPlistEdit
     ''' RichTextBoxFinds is a flags enum, so options such as MatchCase and Reverse combine with Or.
     ''' </summary>
     Private finder As RichTextBoxFinds
-    Private app As Components.IApplication
+    Private app As Welmero.Components.IApplication
 #End Region
 
     Private _tbateOld As IntPtr

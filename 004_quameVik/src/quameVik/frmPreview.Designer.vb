@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPreview
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -16,20 +16,20 @@ Partial Class frmPreview
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents pnlbg As System.Windows.Forms.Panel
-    Friend WithEvents btn_close As quameVik.Components.tbButton
+    Friend WithEvents btn_close As Welmero.Components.tbButton
     Friend WithEvents picTopSplit As System.Windows.Forms.PictureBox
-    Friend WithEvents pnlScreenshot As quameVik.Components.tbPanel
-    Friend WithEvents btnScreenshotSetUp As quameVik.Components.tbButton
-    Friend WithEvents btnScreenshot As quameVik.Components.tbButton
+    Friend WithEvents pnlScreenshot As Welmero.Components.tbPanel
+    Friend WithEvents btnScreenshotSetUp As Welmero.Components.tbButton
+    Friend WithEvents btnScreenshot As Welmero.Components.tbButton
     Friend WithEvents pbScreenshot As System.Windows.Forms.PictureBox
-    Friend WithEvents btnCopyToClipboard As quameVik.Components.tbButton
-    Friend WithEvents btnSaveToPC As quameVik.Components.tbButton
+    Friend WithEvents btnCopyToClipboard As Welmero.Components.tbButton
+    Friend WithEvents btnSaveToPC As Welmero.Components.tbButton
     Friend WithEvents tsmiScreenshot As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiScreenshotShell As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents lblMessage As System.Windows.Forms.Label
-    Friend WithEvents munSetUp As quameVik.Components.tbContextMenuStrip
-    Friend WithEvents pnlLoading As quameVik.Components.tbPanel
-    Friend WithEvents lblLoading As quameVik.Components.tbLabel
+    Friend WithEvents munSetUp As Welmero.Components.tbContextMenuStrip
+    Friend WithEvents pnlLoading As Welmero.Components.tbPanel
+    Friend WithEvents lblLoading As Welmero.Components.tbLabel
     Friend WithEvents pbLoading As System.Windows.Forms.PictureBox
     Friend WithEvents lblState As System.Windows.Forms.Label
 
@@ -40,19 +40,19 @@ Partial Class frmPreview
         '不要使用代码编辑器修改它。
         Me.components = New System.ComponentModel.Container()
         Me.pnlbg = New System.Windows.Forms.Panel()
-        Me.pnlLoading = New quameVik.Components.tbPanel()
-        Me.lblLoading = New quameVik.Components.tbLabel()
+        Me.pnlLoading = New Welmero.Components.tbPanel()
+        Me.lblLoading = New Welmero.Components.tbLabel()
         Me.pbLoading = New System.Windows.Forms.PictureBox()
         Me.lblMessage = New System.Windows.Forms.Label()
-        Me.btnSaveToPC = New quameVik.Components.tbButton()
-        Me.btnCopyToClipboard = New quameVik.Components.tbButton()
+        Me.btnSaveToPC = New Welmero.Components.tbButton()
+        Me.btnCopyToClipboard = New Welmero.Components.tbButton()
         Me.pbScreenshot = New System.Windows.Forms.PictureBox()
-        Me.pnlScreenshot = New quameVik.Components.tbPanel()
-        Me.btnScreenshotSetUp = New quameVik.Components.tbButton()
-        Me.btnScreenshot = New quameVik.Components.tbButton()
-        Me.btn_close = New quameVik.Components.tbButton()
+        Me.pnlScreenshot = New Welmero.Components.tbPanel()
+        Me.btnScreenshotSetUp = New Welmero.Components.tbButton()
+        Me.btnScreenshot = New Welmero.Components.tbButton()
+        Me.btn_close = New Welmero.Components.tbButton()
         Me.picTopSplit = New System.Windows.Forms.PictureBox()
-        Me.munSetUp = New quameVik.Components.tbContextMenuStrip(Me.components)
+        Me.munSetUp = New Welmero.Components.tbContextMenuStrip(Me.components)
         Me.tsmiScreenshot = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmiScreenshotShell = New System.Windows.Forms.ToolStripMenuItem()
         Me.lblState = New System.Windows.Forms.Label()
@@ -91,7 +91,7 @@ Partial Class frmPreview
         Me.pnlLoading.Location = New System.Drawing.Point(136, 119)
         Me.pnlLoading.Name = "pnlLoading"
         Me.pnlLoading.Size = New System.Drawing.Size(200, 100)
-        Me.pnlLoading.SizeMode = quameVik.Components.tbPanel.tbSizeMode.BackgroundImageEx
+        Me.pnlLoading.SizeMode = Welmero.Components.tbPanel.tbSizeMode.BackgroundImageEx
         Me.pnlLoading.TabIndex = 26
         Me.pnlLoading.tbBackgroundImage = Nothing
         Me.pnlLoading.tbShowWatermark = False
@@ -165,14 +165,14 @@ Partial Class frmPreview
         Me.btnSaveToPC.tbAutoSize = False
         Me.btnSaveToPC.tbAutoSizeEx = False
         Me.btnSaveToPC.tbBackgroundImage = Global.My.Resources.Resources.btn_4_blue
-        Me.btnSaveToPC.tbBackgroundImageState = quameVik.Components.ImageState.Cover
+        Me.btnSaveToPC.tbBackgroundImageState = Welmero.Components.ImageState.Cover
         Me.btnSaveToPC.tbBadgeNumber = 0
         Me.btnSaveToPC.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnSaveToPC.tbEndEllipsis = False
         Me.btnSaveToPC.tbIconHoldPlace = True
         Me.btnSaveToPC.tbIconImage = Nothing
         Me.btnSaveToPC.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnSaveToPC.tbIconImageState = quameVik.Components.ImageState.Normal
+        Me.btnSaveToPC.tbIconImageState = Welmero.Components.ImageState.Normal
         Me.btnSaveToPC.tbIconMore = False
         Me.btnSaveToPC.tbIconMouseDown = Nothing
         Me.btnSaveToPC.tbIconMouseHover = Nothing
@@ -216,14 +216,14 @@ Partial Class frmPreview
         Me.btnCopyToClipboard.tbAutoSize = False
         Me.btnCopyToClipboard.tbAutoSizeEx = False
         Me.btnCopyToClipboard.tbBackgroundImage = Global.My.Resources.Resources.btn_4_blue
-        Me.btnCopyToClipboard.tbBackgroundImageState = quameVik.Components.ImageState.Cover
+        Me.btnCopyToClipboard.tbBackgroundImageState = Welmero.Components.ImageState.Cover
         Me.btnCopyToClipboard.tbBadgeNumber = 0
         Me.btnCopyToClipboard.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCopyToClipboard.tbEndEllipsis = False
         Me.btnCopyToClipboard.tbIconHoldPlace = True
         Me.btnCopyToClipboard.tbIconImage = Nothing
         Me.btnCopyToClipboard.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnCopyToClipboard.tbIconImageState = quameVik.Components.ImageState.Normal
+        Me.btnCopyToClipboard.tbIconImageState = Welmero.Components.ImageState.Normal
         Me.btnCopyToClipboard.tbIconMore = False
         Me.btnCopyToClipboard.tbIconMouseDown = Nothing
         Me.btnCopyToClipboard.tbIconMouseHover = Nothing
@@ -272,7 +272,7 @@ Partial Class frmPreview
         Me.pnlScreenshot.Location = New System.Drawing.Point(194, 323)
         Me.pnlScreenshot.Name = "pnlScreenshot"
         Me.pnlScreenshot.Size = New System.Drawing.Size(80, 28)
-        Me.pnlScreenshot.SizeMode = quameVik.Components.tbPanel.tbSizeMode.BackgroundImageEx
+        Me.pnlScreenshot.SizeMode = Welmero.Components.tbPanel.tbSizeMode.BackgroundImageEx
         Me.pnlScreenshot.TabIndex = 8
         Me.pnlScreenshot.tbBackgroundImage = Nothing
         Me.pnlScreenshot.tbShowWatermark = False
@@ -298,14 +298,14 @@ Partial Class frmPreview
         Me.btnScreenshotSetUp.tbAutoSize = False
         Me.btnScreenshotSetUp.tbAutoSizeEx = False
         Me.btnScreenshotSetUp.tbBackgroundImage = Global.My.Resources.Resources.btn_4_setting
-        Me.btnScreenshotSetUp.tbBackgroundImageState = quameVik.Components.ImageState.Cover
+        Me.btnScreenshotSetUp.tbBackgroundImageState = Welmero.Components.ImageState.Cover
         Me.btnScreenshotSetUp.tbBadgeNumber = 0
         Me.btnScreenshotSetUp.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnScreenshotSetUp.tbEndEllipsis = False
         Me.btnScreenshotSetUp.tbIconHoldPlace = True
         Me.btnScreenshotSetUp.tbIconImage = Nothing
         Me.btnScreenshotSetUp.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnScreenshotSetUp.tbIconImageState = quameVik.Components.ImageState.Normal
+        Me.btnScreenshotSetUp.tbIconImageState = Welmero.Components.ImageState.Normal
         Me.btnScreenshotSetUp.tbIconMore = False
         Me.btnScreenshotSetUp.tbIconMouseDown = Nothing
         Me.btnScreenshotSetUp.tbIconMouseHover = Nothing
@@ -351,14 +351,14 @@ Partial Class frmPreview
         Me.btnScreenshot.tbAutoSize = False
         Me.btnScreenshot.tbAutoSizeEx = False
         Me.btnScreenshot.tbBackgroundImage = Global.My.Resources.Resources.screenshot_btn_4_refresh
-        Me.btnScreenshot.tbBackgroundImageState = quameVik.Components.ImageState.Cover
+        Me.btnScreenshot.tbBackgroundImageState = Welmero.Components.ImageState.Cover
         Me.btnScreenshot.tbBadgeNumber = 0
         Me.btnScreenshot.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnScreenshot.tbEndEllipsis = False
         Me.btnScreenshot.tbIconHoldPlace = True
         Me.btnScreenshot.tbIconImage = Nothing
         Me.btnScreenshot.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnScreenshot.tbIconImageState = quameVik.Components.ImageState.Normal
+        Me.btnScreenshot.tbIconImageState = Welmero.Components.ImageState.Normal
         Me.btnScreenshot.tbIconMore = False
         Me.btnScreenshot.tbIconMouseDown = Nothing
         Me.btnScreenshot.tbIconMouseHover = Nothing
@@ -403,14 +403,14 @@ Partial Class frmPreview
         Me.btn_close.tbAutoSize = True
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = Global.My.Resources.Resources.btn_close
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.Normal
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.Normal
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing

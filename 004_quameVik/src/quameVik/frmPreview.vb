@@ -1,5 +1,5 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmPreview
@@ -7,7 +7,7 @@ Partial Public Class frmPreview
     Public Event ReGetScreenshot As EventHandler
     Private MyApplication As IApplication = Nothing
 
-    Public Sub New(ByVal application As quameVik.Components.IApplication)
+    Public Sub New(ByVal application As Welmero.Components.IApplication)
         MyBase.New()
 
         '此调用是设计器所必需的。

@@ -1,4 +1,4 @@
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmRingtone
@@ -18,17 +18,17 @@ Partial Public Class frmRingtone
         If mRingtoneLocal Is Nothing Then mRingtoneLocal = New frmRingtoneLocal(mApplication, Me)
         mRingtoneLocal.SetImportToDeviceStatus(Me.mDevice)
 
-        If (CoreFoundation.Common.RunInChina) Then
-            mRingtoneLocal.LoadMediaCount(mNodeLibrary, quameVik.Device.MediaKind.Ringtone)
+        If (Welmero.CoreFoundation.Common.RunInChina) Then
+            mRingtoneLocal.LoadMediaCount(mNodeLibrary, Welmero.Device.MediaKind.Ringtone)
         End If
     End Sub
 
     Protected Overrides Sub InitControls()
         MyBase.InitControls()
 
-        CoreFoundation.Utility.AddForm2Panel(mRingtoneLocal, pnlContainer, False)
+        Welmero.CoreFoundation.Utility.AddForm2Panel(mRingtoneLocal, pnlContainer, False)
 
-        If Not CoreFoundation.Common.RunInChina Then
+        If Not Welmero.CoreFoundation.Common.RunInChina Then
             Me.tvwDevice.Visible = False
             pnlContainer.Dock = DockStyle.Fill
         End If
@@ -56,7 +56,7 @@ Partial Public Class frmRingtone
         MyBase.InitTreeView()
         Me.tvwDevice.SuspendLayout()
 
-        If CoreFoundation.Common.RunInChina Then
+        If Welmero.CoreFoundation.Common.RunInChina Then
             Dim cg As New tbTreeNode(NODE_LIBRARY, Language.GetString("Library"), Color.FromArgb(119, 143, 178), True)
             cg.Margin = New Padding(0, 10, 0, 0)
             tvwDevice.Nodes.Add(cg)
@@ -87,7 +87,7 @@ Partial Public Class frmRingtone
     End Sub
 
 
-    Public Overrides Sub OnConnect(ByVal device As quameVik.Device.iPhoneDevice)
+    Public Overrides Sub OnConnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnConnect(device)
 
         Me.mNodeDevice.Text = String.Format("[{0}] {1}", Language.GetString("Connected"), device.DeviceName)
@@ -98,12 +98,12 @@ Partial Public Class frmRingtone
         AddHandler Me.mDevice.DeviceNameChanged, AddressOf tvwDevice_DeviceNameChanged
     End Sub
 
-    Public Overrides Sub OnDisconnect(ByVal device As quameVik.Device.iPhoneDevice)
+    Public Overrides Sub OnDisconnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnDisconnect(device)
 
         ' Outside China mode the library node is never created, so there is nothing to fall back
         ' to and the window closes instead.
-        If Not CoreFoundation.Common.RunInChina Then
+        If Not Welmero.CoreFoundation.Common.RunInChina Then
             Me.Close()
             Exit Sub
         End If
@@ -169,7 +169,7 @@ Partial Public Class frmRingtone
     End Sub
 
 
-    Protected Overrides Sub OnSelectedIndexChanged(ByVal node As quameVik.Components.tbTreeNode)
+    Protected Overrides Sub OnSelectedIndexChanged(ByVal node As Welmero.Components.tbTreeNode)
         MyBase.OnSelectedIndexChanged(node)
 
         If node.Name = NODE_LOCAL Then

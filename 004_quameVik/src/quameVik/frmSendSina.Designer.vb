@@ -25,16 +25,16 @@ Partial Class frmSendSina
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmSendSina))
         Me.bgwSend = New System.ComponentModel.BackgroundWorker()
-        Me.btnSend = New quameVik.Components.tbButton()
-        Me.pnlMain = New quameVik.Components.tbPanel()
+        Me.btnSend = New Welmero.Components.tbButton()
+        Me.pnlMain = New Welmero.Components.tbPanel()
         Me.lblMessage = New System.Windows.Forms.Label()
-        Me.pnlScreenshot = New quameVik.Components.tbPanel()
-        Me.btnSetting = New quameVik.Components.tbButton()
-        Me.btnReload = New quameVik.Components.tbButton()
-        Me.pnlWeiBo = New quameVik.Components.tbPanel()
-        Me.btnTurnRight = New quameVik.Components.tbButton()
-        Me.btnTurnLeft = New quameVik.Components.tbButton()
-        Me.btnView = New quameVik.Components.tbButton()
+        Me.pnlScreenshot = New Welmero.Components.tbPanel()
+        Me.btnSetting = New Welmero.Components.tbButton()
+        Me.btnReload = New Welmero.Components.tbButton()
+        Me.pnlWeiBo = New Welmero.Components.tbPanel()
+        Me.btnTurnRight = New Welmero.Components.tbButton()
+        Me.btnTurnLeft = New Welmero.Components.tbButton()
+        Me.btnView = New Welmero.Components.tbButton()
         Me.pnlLoading = New System.Windows.Forms.Panel()
         Me.lblLoading = New System.Windows.Forms.Label()
         Me.picLoading = New System.Windows.Forms.PictureBox()
@@ -44,7 +44,7 @@ Partial Class frmSendSina
         Me.txtMsg = New System.Windows.Forms.TextBox()
         Me.lblUserName = New System.Windows.Forms.Label()
         Me.lblGotoSina = New System.Windows.Forms.LinkLabel()
-        Me.munSetUp = New quameVik.Components.tbContextMenuStrip(Me.components)
+        Me.munSetUp = New Welmero.Components.tbContextMenuStrip(Me.components)
         Me.tsmiScreenshot = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmiScreenshotShell = New System.Windows.Forms.ToolStripMenuItem()
         Me.lblCloseInfo = New System.Windows.Forms.Label()
@@ -92,14 +92,14 @@ Partial Class frmSendSina
         Me.btnSend.tbAutoSize = False
         Me.btnSend.tbAutoSizeEx = False
         Me.btnSend.tbBackgroundImage = My.Resources.btn_4_blue
-        Me.btnSend.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnSend.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnSend.tbBadgeNumber = 0
         Me.btnSend.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnSend.tbEndEllipsis = False
         Me.btnSend.tbIconHoldPlace = True
         Me.btnSend.tbIconImage = Nothing
         Me.btnSend.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnSend.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnSend.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnSend.tbIconMore = False
         Me.btnSend.tbIconMouseDown = Nothing
         Me.btnSend.tbIconMouseHover = Nothing
@@ -142,7 +142,7 @@ Partial Class frmSendSina
         Me.pnlMain.Location = New System.Drawing.Point(3, 34)
         Me.pnlMain.Name = "pnlMain"
         Me.pnlMain.Size = New System.Drawing.Size(482, 379)
-        Me.pnlMain.SizeMode = quameVik.Components.tbPanel.tbSizeMode.RelativeParentClientRectangle
+        Me.pnlMain.SizeMode = Welmero.Components.tbPanel.tbSizeMode.RelativeParentClientRectangle
         Me.pnlMain.TabIndex = 0
         Me.pnlMain.tbBackgroundImage = Nothing
         Me.pnlMain.tbShowWatermark = False
@@ -172,7 +172,7 @@ Partial Class frmSendSina
         Me.pnlScreenshot.Location = New System.Drawing.Point(189, 266)
         Me.pnlScreenshot.Name = "pnlScreenshot"
         Me.pnlScreenshot.Size = New System.Drawing.Size(80, 28)
-        Me.pnlScreenshot.SizeMode = quameVik.Components.tbPanel.tbSizeMode.RelativeParentClientRectangle
+        Me.pnlScreenshot.SizeMode = Welmero.Components.tbPanel.tbSizeMode.RelativeParentClientRectangle
         Me.pnlScreenshot.TabIndex = 4
         Me.pnlScreenshot.tbBackgroundImage = Nothing
         Me.pnlScreenshot.tbShowWatermark = False
@@ -195,14 +195,14 @@ Partial Class frmSendSina
         Me.btnSetting.tbAutoSize = False
         Me.btnSetting.tbAutoSizeEx = False
         Me.btnSetting.tbBackgroundImage = My.Resources.btn_Setup
-        Me.btnSetting.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btnSetting.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btnSetting.tbBadgeNumber = 0
         Me.btnSetting.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnSetting.tbEndEllipsis = False
         Me.btnSetting.tbIconHoldPlace = True
         Me.btnSetting.tbIconImage = Nothing
         Me.btnSetting.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnSetting.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnSetting.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnSetting.tbIconMore = False
         Me.btnSetting.tbIconMouseDown = Nothing
         Me.btnSetting.tbIconMouseHover = Nothing
@@ -244,14 +244,14 @@ Partial Class frmSendSina
         Me.btnReload.tbAutoSize = True
         Me.btnReload.tbAutoSizeEx = False
         Me.btnReload.tbBackgroundImage = My.Resources.btn_refresh
-        Me.btnReload.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btnReload.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btnReload.tbBadgeNumber = 0
         Me.btnReload.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnReload.tbEndEllipsis = False
         Me.btnReload.tbIconHoldPlace = True
         Me.btnReload.tbIconImage = Nothing
         Me.btnReload.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnReload.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnReload.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnReload.tbIconMore = False
         Me.btnReload.tbIconMouseDown = Nothing
         Me.btnReload.tbIconMouseHover = Nothing
@@ -287,7 +287,7 @@ Partial Class frmSendSina
         Me.pnlWeiBo.Location = New System.Drawing.Point(169, 266)
         Me.pnlWeiBo.Name = "pnlWeiBo"
         Me.pnlWeiBo.Size = New System.Drawing.Size(120, 28)
-        Me.pnlWeiBo.SizeMode = quameVik.Components.tbPanel.tbSizeMode.RelativeParentClientRectangle
+        Me.pnlWeiBo.SizeMode = Welmero.Components.tbPanel.tbSizeMode.RelativeParentClientRectangle
         Me.pnlWeiBo.TabIndex = 3
         Me.pnlWeiBo.tbBackgroundImage = Nothing
         Me.pnlWeiBo.tbShowWatermark = False
@@ -310,14 +310,14 @@ Partial Class frmSendSina
         Me.btnTurnRight.tbAutoSize = False
         Me.btnTurnRight.tbAutoSizeEx = False
         Me.btnTurnRight.tbBackgroundImage = My.Resources.btn_turn_right
-        Me.btnTurnRight.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btnTurnRight.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btnTurnRight.tbBadgeNumber = 0
         Me.btnTurnRight.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnTurnRight.tbEndEllipsis = False
         Me.btnTurnRight.tbIconHoldPlace = True
         Me.btnTurnRight.tbIconImage = Nothing
         Me.btnTurnRight.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnTurnRight.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnTurnRight.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnTurnRight.tbIconMore = False
         Me.btnTurnRight.tbIconMouseDown = Nothing
         Me.btnTurnRight.tbIconMouseHover = Nothing
@@ -359,14 +359,14 @@ Partial Class frmSendSina
         Me.btnTurnLeft.tbAutoSize = False
         Me.btnTurnLeft.tbAutoSizeEx = False
         Me.btnTurnLeft.tbBackgroundImage = My.Resources.btn_turn_left
-        Me.btnTurnLeft.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btnTurnLeft.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btnTurnLeft.tbBadgeNumber = 0
         Me.btnTurnLeft.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnTurnLeft.tbEndEllipsis = False
         Me.btnTurnLeft.tbIconHoldPlace = True
         Me.btnTurnLeft.tbIconImage = Nothing
         Me.btnTurnLeft.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnTurnLeft.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnTurnLeft.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnTurnLeft.tbIconMore = False
         Me.btnTurnLeft.tbIconMouseDown = Nothing
         Me.btnTurnLeft.tbIconMouseHover = Nothing
@@ -408,14 +408,14 @@ Partial Class frmSendSina
         Me.btnView.tbAutoSize = True
         Me.btnView.tbAutoSizeEx = False
         Me.btnView.tbBackgroundImage = My.Resources.btn_view
-        Me.btnView.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btnView.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btnView.tbBadgeNumber = 0
         Me.btnView.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnView.tbEndEllipsis = False
         Me.btnView.tbIconHoldPlace = True
         Me.btnView.tbIconImage = Nothing
         Me.btnView.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnView.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnView.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnView.tbIconMore = False
         Me.btnView.tbIconMouseDown = Nothing
         Me.btnView.tbIconMouseHover = Nothing
@@ -614,8 +614,8 @@ Partial Class frmSendSina
 
     End Sub
     Friend WithEvents bgwSend As System.ComponentModel.BackgroundWorker
-    Friend WithEvents btnSend As quameVik.Components.tbButton
-    Private WithEvents pnlMain As quameVik.Components.tbPanel
+    Friend WithEvents btnSend As Welmero.Components.tbButton
+    Private WithEvents pnlMain As Welmero.Components.tbPanel
     Friend WithEvents pnlLoading As System.Windows.Forms.Panel
     Friend WithEvents lblLoading As System.Windows.Forms.Label
     Friend WithEvents picLoading As System.Windows.Forms.PictureBox
@@ -625,14 +625,14 @@ Partial Class frmSendSina
     Private WithEvents txtMsg As System.Windows.Forms.TextBox
     Private WithEvents lblUserName As System.Windows.Forms.Label
     Private WithEvents lblGotoSina As System.Windows.Forms.LinkLabel
-    Friend WithEvents pnlWeiBo As quameVik.Components.tbPanel
-    Friend WithEvents btnTurnRight As quameVik.Components.tbButton
-    Friend WithEvents btnTurnLeft As quameVik.Components.tbButton
-    Friend WithEvents btnView As quameVik.Components.tbButton
-    Friend WithEvents pnlScreenshot As quameVik.Components.tbPanel
-    Friend WithEvents btnSetting As quameVik.Components.tbButton
-    Friend WithEvents btnReload As quameVik.Components.tbButton
-    Friend WithEvents munSetUp As quameVik.Components.tbContextMenuStrip
+    Friend WithEvents pnlWeiBo As Welmero.Components.tbPanel
+    Friend WithEvents btnTurnRight As Welmero.Components.tbButton
+    Friend WithEvents btnTurnLeft As Welmero.Components.tbButton
+    Friend WithEvents btnView As Welmero.Components.tbButton
+    Friend WithEvents pnlScreenshot As Welmero.Components.tbPanel
+    Friend WithEvents btnSetting As Welmero.Components.tbButton
+    Friend WithEvents btnReload As Welmero.Components.tbButton
+    Friend WithEvents munSetUp As Welmero.Components.tbContextMenuStrip
     Friend WithEvents tsmiScreenshot As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiScreenshotShell As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents lblCloseInfo As System.Windows.Forms.Label

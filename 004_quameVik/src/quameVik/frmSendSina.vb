@@ -2,7 +2,7 @@ Namespace quameVik
 Public Class frmSendSina
     Inherits quameVik.frmDeviceBase
 
-    Private mClient As quameVik.CoreFoundation.Client
+    Private mClient As Welmero.CoreFoundation.Client
     Private mImage As Image
     Private mCloseSeconds As Integer
     Public Event TakeSnapshot As EventHandler(Of WeiboImageEventArgs)
@@ -113,15 +113,15 @@ Public Class frmSendSina
     End Sub
 
     Private Sub lblGotoSina_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblGotoSina.LinkClicked
-        quameVik.CoreFoundation.Common.OpenExplorer("http://weibo.com")
+        Welmero.CoreFoundation.Common.OpenExplorer("http://weibo.com")
     End Sub
 
     Private Sub btnView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picSend.DoubleClick, btnView.Click
-        Dim frmView As New quameVik.Components.tbImageViewForm()
+        Dim frmView As New Welmero.Components.tbImageViewForm()
         frmView.SrcPicture = Me.mImage
-        frmView.ViewType = quameVik.Components.ViewType.ViewPicture
+        frmView.ViewType = Welmero.Components.ViewType.ViewPicture
         frmView.ShowListView = False
-        frmView.HideButton = quameVik.Components.ToolBarButtonType.Main Or quameVik.Components.ToolBarButtonType.Delete Or quameVik.Components.ToolBarButtonType.WeiBo Or quameVik.Components.ToolBarButtonType.Refresh Or quameVik.Components.ToolBarButtonType.Print
+        frmView.HideButton = Welmero.Components.ToolBarButtonType.Main Or Welmero.Components.ToolBarButtonType.Delete Or Welmero.Components.ToolBarButtonType.WeiBo Or Welmero.Components.ToolBarButtonType.Refresh Or Welmero.Components.ToolBarButtonType.Print
         frmView.ShowDialog()
     End Sub
 

@@ -1,6 +1,6 @@
 Namespace quameVik
 Partial Class frmSetting
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
 End Class
 End Namespace

@@ -1,11 +1,11 @@
 Imports System.IO
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Android.Models
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmSetting
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 

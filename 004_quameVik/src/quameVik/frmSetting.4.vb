@@ -1,9 +1,9 @@
 Imports System.Runtime.CompilerServices
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Class frmSetting
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     ''' <summary>
     ''' Assigning a new control to a WithEvents field moves every Handles-bound handler from the old
@@ -631,7 +631,7 @@ Partial Class frmSetting
         ' c must be a LanguageInterface or derive from it, and the key must be a String or
         ' Nothing. The result is returned unchanged as Object, so callers cast it before assigning
         ' it to a Text property.
-        Return DirectCast(c, quameVik.CoreFoundation.LanguageInterface).GetString(DirectCast(e, String))
+        Return DirectCast(c, Welmero.CoreFoundation.LanguageInterface).GetString(DirectCast(e, String))
     End Function
 
 End Class

@@ -1,11 +1,11 @@
 Imports System.IO
 Imports System.Runtime.CompilerServices
 
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Android
 Imports quameVik.Core
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmSetting

@@ -1,7 +1,7 @@
 Imports System.Web.Mail
 Imports quameVik.Core
 Imports PkgInstaller
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmSetting
@@ -10,38 +10,38 @@ Partial Public Class frmSetting
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmSetting))
-        Me.btn_close = New quameVik.Components.tbButton
-        Me.btniTunesFolder = New quameVik.Components.tbButton
+        Me.btn_close = New Welmero.Components.tbButton
+        Me.btniTunesFolder = New Welmero.Components.tbButton
         Me.lbliTunesFolder = New System.Windows.Forms.Label
-        Me.btnDownloadFolder = New quameVik.Components.tbButton
+        Me.btnDownloadFolder = New Welmero.Components.tbButton
         Me.lblDownloadFolder = New System.Windows.Forms.Label
-        Me.btnCancel = New quameVik.Components.tbButton
-        Me.btnOK = New quameVik.Components.tbButton
-        Me.txtDownloadFolder = New quameVik.Components.tbTextBox
-        Me.txtiTunesFolder = New quameVik.Components.tbTextBox
-        Me.rdbExist = New quameVik.Components.tbRadioButton
-        Me.rdbMini = New quameVik.Components.tbRadioButton
-        Me.chkLinkIPAPackage = New quameVik.Components.tbCheckBox
-        Me.chkRemember = New quameVik.Components.tbCheckBox
-        Me.txtMusicFolder = New quameVik.Components.tbTextBox
-        Me.btnMusicFolder = New quameVik.Components.tbButton
+        Me.btnCancel = New Welmero.Components.tbButton
+        Me.btnOK = New Welmero.Components.tbButton
+        Me.txtDownloadFolder = New Welmero.Components.tbTextBox
+        Me.txtiTunesFolder = New Welmero.Components.tbTextBox
+        Me.rdbExist = New Welmero.Components.tbRadioButton
+        Me.rdbMini = New Welmero.Components.tbRadioButton
+        Me.chkLinkIPAPackage = New Welmero.Components.tbCheckBox
+        Me.chkRemember = New Welmero.Components.tbCheckBox
+        Me.txtMusicFolder = New Welmero.Components.tbTextBox
+        Me.btnMusicFolder = New Welmero.Components.tbButton
         Me.lblMusicFolder = New System.Windows.Forms.Label
-        Me.txtRingtoneFolder = New quameVik.Components.tbTextBox
-        Me.btnRingtoneFolder = New quameVik.Components.tbButton
+        Me.txtRingtoneFolder = New Welmero.Components.tbTextBox
+        Me.btnRingtoneFolder = New Welmero.Components.tbButton
         Me.lblRingtoneFolder = New System.Windows.Forms.Label
-        Me.txtWallpaperFolder = New quameVik.Components.tbTextBox
-        Me.btnWallpaperFolder = New quameVik.Components.tbButton
+        Me.txtWallpaperFolder = New Welmero.Components.tbTextBox
+        Me.btnWallpaperFolder = New Welmero.Components.tbButton
         Me.lblWallpaperFolder = New System.Windows.Forms.Label
         Me.lblApp = New System.Windows.Forms.Label
-        Me.txtOtherFolder = New quameVik.Components.tbTextBox
-        Me.btnOtherFolder = New quameVik.Components.tbButton
+        Me.txtOtherFolder = New Welmero.Components.tbTextBox
+        Me.btnOtherFolder = New Welmero.Components.tbButton
         Me.lblOtherFolder = New System.Windows.Forms.Label
-        Me.btnSplitCommon = New quameVik.Components.tbButton
+        Me.btnSplitCommon = New Welmero.Components.tbButton
         Me.lblCommon = New System.Windows.Forms.Label
         Me.lblFolder = New System.Windows.Forms.Label
         Me.cbxLanguage = New System.Windows.Forms.ComboBox
         Me.lblLanguage = New System.Windows.Forms.Label
-        Me.TbButton1 = New quameVik.Components.tbButton
+        Me.TbButton1 = New Welmero.Components.tbButton
         Me.SuspendLayout()
         '
         'btn_close
@@ -60,14 +60,14 @@ Partial Public Class frmSetting
         Me.btn_close.tbAutoSize = False
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = My.Resources.btn_close
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -113,14 +113,14 @@ Partial Public Class frmSetting
         Me.btniTunesFolder.tbAutoSize = False
         Me.btniTunesFolder.tbAutoSizeEx = False
         Me.btniTunesFolder.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btniTunesFolder.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btniTunesFolder.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btniTunesFolder.tbBadgeNumber = 0
         Me.btniTunesFolder.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btniTunesFolder.tbEndEllipsis = False
         Me.btniTunesFolder.tbIconHoldPlace = True
         Me.btniTunesFolder.tbIconImage = Nothing
         Me.btniTunesFolder.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btniTunesFolder.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btniTunesFolder.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btniTunesFolder.tbIconMore = False
         Me.btniTunesFolder.tbIconMouseDown = Nothing
         Me.btniTunesFolder.tbIconMouseHover = Nothing
@@ -178,14 +178,14 @@ Partial Public Class frmSetting
         Me.btnDownloadFolder.tbAutoSize = False
         Me.btnDownloadFolder.tbAutoSizeEx = False
         Me.btnDownloadFolder.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btnDownloadFolder.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnDownloadFolder.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnDownloadFolder.tbBadgeNumber = 0
         Me.btnDownloadFolder.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnDownloadFolder.tbEndEllipsis = False
         Me.btnDownloadFolder.tbIconHoldPlace = True
         Me.btnDownloadFolder.tbIconImage = Nothing
         Me.btnDownloadFolder.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnDownloadFolder.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnDownloadFolder.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnDownloadFolder.tbIconMore = False
         Me.btnDownloadFolder.tbIconMouseDown = Nothing
         Me.btnDownloadFolder.tbIconMouseHover = Nothing
@@ -243,14 +243,14 @@ Partial Public Class frmSetting
         Me.btnCancel.tbAutoSize = False
         Me.btnCancel.tbAutoSizeEx = False
         Me.btnCancel.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btnCancel.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnCancel.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnCancel.tbBadgeNumber = 0
         Me.btnCancel.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCancel.tbEndEllipsis = False
         Me.btnCancel.tbIconHoldPlace = True
         Me.btnCancel.tbIconImage = Nothing
         Me.btnCancel.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnCancel.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnCancel.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnCancel.tbIconMore = False
         Me.btnCancel.tbIconMouseDown = Nothing
         Me.btnCancel.tbIconMouseHover = Nothing
@@ -295,14 +295,14 @@ Partial Public Class frmSetting
         Me.btnOK.tbAutoSize = False
         Me.btnOK.tbAutoSizeEx = False
         Me.btnOK.tbBackgroundImage = My.Resources.btn_4_green
-        Me.btnOK.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnOK.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnOK.tbBadgeNumber = 0
         Me.btnOK.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnOK.tbEndEllipsis = False
         Me.btnOK.tbIconHoldPlace = True
         Me.btnOK.tbIconImage = Nothing
         Me.btnOK.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnOK.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnOK.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnOK.tbIconMore = False
         Me.btnOK.tbIconMouseDown = Nothing
         Me.btnOK.tbIconMouseHover = Nothing
@@ -339,7 +339,7 @@ Partial Public Class frmSetting
         Me.txtDownloadFolder.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtDownloadFolder.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtDownloadFolder.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtDownloadFolder.BorderStyle = quameVik.Components.tbBorderStyle.Sharp
+        Me.txtDownloadFolder.BorderStyle = Welmero.Components.tbBorderStyle.Sharp
         Me.txtDownloadFolder.ForeColor = System.Drawing.Color.Black
         Me.txtDownloadFolder.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtDownloadFolder.Location = New System.Drawing.Point(97, 375)
@@ -349,12 +349,12 @@ Partial Public Class frmSetting
         Me.txtDownloadFolder.Size = New System.Drawing.Size(333, 21)
         Me.txtDownloadFolder.TabIndex = 44
         Me.txtDownloadFolder.Tag = Nothing
-        Me.txtDownloadFolder.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.Unknow
-        Me.txtDownloadFolder.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.None
+        Me.txtDownloadFolder.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.Unknow
+        Me.txtDownloadFolder.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.None
         Me.txtDownloadFolder.tbSelMark = True
         Me.txtDownloadFolder.tbTextBind = ""
         Me.txtDownloadFolder.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtDownloadFolder.TextFormat = quameVik.Components.tbTextFormat.TextFormat_None
+        Me.txtDownloadFolder.TextFormat = Welmero.Components.tbTextFormat.TextFormat_None
         Me.txtDownloadFolder.TextTip = ""
         '
         'txtiTunesFolder
@@ -365,7 +365,7 @@ Partial Public Class frmSetting
         Me.txtiTunesFolder.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtiTunesFolder.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtiTunesFolder.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtiTunesFolder.BorderStyle = quameVik.Components.tbBorderStyle.Sharp
+        Me.txtiTunesFolder.BorderStyle = Welmero.Components.tbBorderStyle.Sharp
         Me.txtiTunesFolder.ForeColor = System.Drawing.Color.Black
         Me.txtiTunesFolder.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtiTunesFolder.Location = New System.Drawing.Point(44, 251)
@@ -375,12 +375,12 @@ Partial Public Class frmSetting
         Me.txtiTunesFolder.Size = New System.Drawing.Size(387, 21)
         Me.txtiTunesFolder.TabIndex = 45
         Me.txtiTunesFolder.Tag = Nothing
-        Me.txtiTunesFolder.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.Unknow
-        Me.txtiTunesFolder.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.None
+        Me.txtiTunesFolder.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.Unknow
+        Me.txtiTunesFolder.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.None
         Me.txtiTunesFolder.tbSelMark = True
         Me.txtiTunesFolder.tbTextBind = ""
         Me.txtiTunesFolder.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtiTunesFolder.TextFormat = quameVik.Components.tbTextFormat.TextFormat_None
+        Me.txtiTunesFolder.TextFormat = Welmero.Components.tbTextFormat.TextFormat_None
         Me.txtiTunesFolder.TextTip = ""
         '
         'rdbExist
@@ -406,7 +406,7 @@ Partial Public Class frmSetting
         Me.rdbExist.tbIconHoldPlace = True
         Me.rdbExist.tbIconImage = Nothing
         Me.rdbExist.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.rdbExist.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.rdbExist.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.rdbExist.tbIconMore = False
         Me.rdbExist.tbIconPlaceText = 5
         Me.rdbExist.tbIconReadOnly = Nothing
@@ -414,7 +414,7 @@ Partial Public Class frmSetting
         Me.rdbExist.tbIconUnCheckedMouseHover = My.Resources.btn_unchecked
         Me.rdbExist.tbIconUnCheckedMouseLeave = My.Resources.btn_unchecked
         Me.rdbExist.tbImageBackground = Nothing
-        Me.rdbExist.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.rdbExist.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.rdbExist.tbImageCheckedMouseDown = Nothing
         Me.rdbExist.tbImageCheckedMouseHover = Nothing
         Me.rdbExist.tbImageCheckedMouseLeave = Nothing
@@ -455,7 +455,7 @@ Partial Public Class frmSetting
         Me.rdbMini.tbIconHoldPlace = True
         Me.rdbMini.tbIconImage = Nothing
         Me.rdbMini.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.rdbMini.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.rdbMini.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.rdbMini.tbIconMore = False
         Me.rdbMini.tbIconPlaceText = 5
         Me.rdbMini.tbIconReadOnly = Nothing
@@ -463,7 +463,7 @@ Partial Public Class frmSetting
         Me.rdbMini.tbIconUnCheckedMouseHover = My.Resources.btn_unchecked
         Me.rdbMini.tbIconUnCheckedMouseLeave = My.Resources.btn_unchecked
         Me.rdbMini.tbImageBackground = Nothing
-        Me.rdbMini.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.rdbMini.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.rdbMini.tbImageCheckedMouseDown = Nothing
         Me.rdbMini.tbImageCheckedMouseHover = Nothing
         Me.rdbMini.tbImageCheckedMouseLeave = Nothing
@@ -501,7 +501,7 @@ Partial Public Class frmSetting
         Me.chkLinkIPAPackage.tbIconCheckedMouseDown = Nothing
         Me.chkLinkIPAPackage.tbIconCheckedMouseHover = Nothing
         Me.chkLinkIPAPackage.tbIconCheckedMouseLeave = Nothing
-        Me.chkLinkIPAPackage.tbIconCheckedState = quameVik.Components.ImageState.FourState
+        Me.chkLinkIPAPackage.tbIconCheckedState = Welmero.Components.ImageState.FourState
         Me.chkLinkIPAPackage.tbIconHoldPlace = True
         Me.chkLinkIPAPackage.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.chkLinkIPAPackage.tbIconPlaceText = 1
@@ -509,9 +509,9 @@ Partial Public Class frmSetting
         Me.chkLinkIPAPackage.tbIconUnCheckedMouseDown = Nothing
         Me.chkLinkIPAPackage.tbIconUnCheckedMouseHover = Nothing
         Me.chkLinkIPAPackage.tbIconUnCheckedMouseLeave = Nothing
-        Me.chkLinkIPAPackage.tbIconUnCheckedState = quameVik.Components.ImageState.FourState
+        Me.chkLinkIPAPackage.tbIconUnCheckedState = Welmero.Components.ImageState.FourState
         Me.chkLinkIPAPackage.tbImageBackground = Nothing
-        Me.chkLinkIPAPackage.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.chkLinkIPAPackage.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.chkLinkIPAPackage.tbImageCheckedMouseDown = Nothing
         Me.chkLinkIPAPackage.tbImageCheckedMouseHover = Nothing
         Me.chkLinkIPAPackage.tbImageCheckedMouseLeave = Nothing
@@ -547,7 +547,7 @@ Partial Public Class frmSetting
         Me.chkRemember.tbIconCheckedMouseDown = Nothing
         Me.chkRemember.tbIconCheckedMouseHover = Nothing
         Me.chkRemember.tbIconCheckedMouseLeave = Nothing
-        Me.chkRemember.tbIconCheckedState = quameVik.Components.ImageState.FourState
+        Me.chkRemember.tbIconCheckedState = Welmero.Components.ImageState.FourState
         Me.chkRemember.tbIconHoldPlace = True
         Me.chkRemember.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.chkRemember.tbIconPlaceText = 1
@@ -555,9 +555,9 @@ Partial Public Class frmSetting
         Me.chkRemember.tbIconUnCheckedMouseDown = Nothing
         Me.chkRemember.tbIconUnCheckedMouseHover = Nothing
         Me.chkRemember.tbIconUnCheckedMouseLeave = Nothing
-        Me.chkRemember.tbIconUnCheckedState = quameVik.Components.ImageState.FourState
+        Me.chkRemember.tbIconUnCheckedState = Welmero.Components.ImageState.FourState
         Me.chkRemember.tbImageBackground = Nothing
-        Me.chkRemember.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.chkRemember.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.chkRemember.tbImageCheckedMouseDown = Nothing
         Me.chkRemember.tbImageCheckedMouseHover = Nothing
         Me.chkRemember.tbImageCheckedMouseLeave = Nothing
@@ -581,7 +581,7 @@ Partial Public Class frmSetting
         Me.txtMusicFolder.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtMusicFolder.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtMusicFolder.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtMusicFolder.BorderStyle = quameVik.Components.tbBorderStyle.Sharp
+        Me.txtMusicFolder.BorderStyle = Welmero.Components.tbBorderStyle.Sharp
         Me.txtMusicFolder.ForeColor = System.Drawing.Color.Black
         Me.txtMusicFolder.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtMusicFolder.Location = New System.Drawing.Point(97, 409)
@@ -591,12 +591,12 @@ Partial Public Class frmSetting
         Me.txtMusicFolder.Size = New System.Drawing.Size(333, 21)
         Me.txtMusicFolder.TabIndex = 53
         Me.txtMusicFolder.Tag = Nothing
-        Me.txtMusicFolder.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.Unknow
-        Me.txtMusicFolder.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.None
+        Me.txtMusicFolder.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.Unknow
+        Me.txtMusicFolder.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.None
         Me.txtMusicFolder.tbSelMark = True
         Me.txtMusicFolder.tbTextBind = ""
         Me.txtMusicFolder.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtMusicFolder.TextFormat = quameVik.Components.tbTextFormat.TextFormat_None
+        Me.txtMusicFolder.TextFormat = Welmero.Components.tbTextFormat.TextFormat_None
         Me.txtMusicFolder.TextTip = ""
         '
         'btnMusicFolder
@@ -616,14 +616,14 @@ Partial Public Class frmSetting
         Me.btnMusicFolder.tbAutoSize = False
         Me.btnMusicFolder.tbAutoSizeEx = False
         Me.btnMusicFolder.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btnMusicFolder.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnMusicFolder.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnMusicFolder.tbBadgeNumber = 0
         Me.btnMusicFolder.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnMusicFolder.tbEndEllipsis = False
         Me.btnMusicFolder.tbIconHoldPlace = True
         Me.btnMusicFolder.tbIconImage = Nothing
         Me.btnMusicFolder.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnMusicFolder.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnMusicFolder.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnMusicFolder.tbIconMore = False
         Me.btnMusicFolder.tbIconMouseDown = Nothing
         Me.btnMusicFolder.tbIconMouseHover = Nothing
@@ -672,7 +672,7 @@ Partial Public Class frmSetting
         Me.txtRingtoneFolder.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtRingtoneFolder.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtRingtoneFolder.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtRingtoneFolder.BorderStyle = quameVik.Components.tbBorderStyle.Sharp
+        Me.txtRingtoneFolder.BorderStyle = Welmero.Components.tbBorderStyle.Sharp
         Me.txtRingtoneFolder.ForeColor = System.Drawing.Color.Black
         Me.txtRingtoneFolder.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtRingtoneFolder.Location = New System.Drawing.Point(97, 443)
@@ -682,12 +682,12 @@ Partial Public Class frmSetting
         Me.txtRingtoneFolder.Size = New System.Drawing.Size(333, 21)
         Me.txtRingtoneFolder.TabIndex = 56
         Me.txtRingtoneFolder.Tag = Nothing
-        Me.txtRingtoneFolder.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.Unknow
-        Me.txtRingtoneFolder.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.None
+        Me.txtRingtoneFolder.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.Unknow
+        Me.txtRingtoneFolder.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.None
         Me.txtRingtoneFolder.tbSelMark = True
         Me.txtRingtoneFolder.tbTextBind = ""
         Me.txtRingtoneFolder.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtRingtoneFolder.TextFormat = quameVik.Components.tbTextFormat.TextFormat_None
+        Me.txtRingtoneFolder.TextFormat = Welmero.Components.tbTextFormat.TextFormat_None
         Me.txtRingtoneFolder.TextTip = ""
         '
         'btnRingtoneFolder
@@ -707,14 +707,14 @@ Partial Public Class frmSetting
         Me.btnRingtoneFolder.tbAutoSize = False
         Me.btnRingtoneFolder.tbAutoSizeEx = False
         Me.btnRingtoneFolder.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btnRingtoneFolder.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnRingtoneFolder.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnRingtoneFolder.tbBadgeNumber = 0
         Me.btnRingtoneFolder.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnRingtoneFolder.tbEndEllipsis = False
         Me.btnRingtoneFolder.tbIconHoldPlace = True
         Me.btnRingtoneFolder.tbIconImage = Nothing
         Me.btnRingtoneFolder.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnRingtoneFolder.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnRingtoneFolder.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnRingtoneFolder.tbIconMore = False
         Me.btnRingtoneFolder.tbIconMouseDown = Nothing
         Me.btnRingtoneFolder.tbIconMouseHover = Nothing
@@ -763,7 +763,7 @@ Partial Public Class frmSetting
         Me.txtWallpaperFolder.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtWallpaperFolder.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtWallpaperFolder.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtWallpaperFolder.BorderStyle = quameVik.Components.tbBorderStyle.Sharp
+        Me.txtWallpaperFolder.BorderStyle = Welmero.Components.tbBorderStyle.Sharp
         Me.txtWallpaperFolder.ForeColor = System.Drawing.Color.Black
         Me.txtWallpaperFolder.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtWallpaperFolder.Location = New System.Drawing.Point(97, 477)
@@ -773,12 +773,12 @@ Partial Public Class frmSetting
         Me.txtWallpaperFolder.Size = New System.Drawing.Size(333, 21)
         Me.txtWallpaperFolder.TabIndex = 59
         Me.txtWallpaperFolder.Tag = Nothing
-        Me.txtWallpaperFolder.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.Unknow
-        Me.txtWallpaperFolder.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.None
+        Me.txtWallpaperFolder.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.Unknow
+        Me.txtWallpaperFolder.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.None
         Me.txtWallpaperFolder.tbSelMark = True
         Me.txtWallpaperFolder.tbTextBind = ""
         Me.txtWallpaperFolder.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtWallpaperFolder.TextFormat = quameVik.Components.tbTextFormat.TextFormat_None
+        Me.txtWallpaperFolder.TextFormat = Welmero.Components.tbTextFormat.TextFormat_None
         Me.txtWallpaperFolder.TextTip = ""
         '
         'btnWallpaperFolder
@@ -798,14 +798,14 @@ Partial Public Class frmSetting
         Me.btnWallpaperFolder.tbAutoSize = False
         Me.btnWallpaperFolder.tbAutoSizeEx = False
         Me.btnWallpaperFolder.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btnWallpaperFolder.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnWallpaperFolder.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnWallpaperFolder.tbBadgeNumber = 0
         Me.btnWallpaperFolder.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnWallpaperFolder.tbEndEllipsis = False
         Me.btnWallpaperFolder.tbIconHoldPlace = True
         Me.btnWallpaperFolder.tbIconImage = Nothing
         Me.btnWallpaperFolder.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnWallpaperFolder.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnWallpaperFolder.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnWallpaperFolder.tbIconMore = False
         Me.btnWallpaperFolder.tbIconMouseDown = Nothing
         Me.btnWallpaperFolder.tbIconMouseHover = Nothing
@@ -866,7 +866,7 @@ Partial Public Class frmSetting
         Me.txtOtherFolder.BorderColor = System.Drawing.Color.FromArgb(CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(189, Byte), Integer))
         Me.txtOtherFolder.BorderColorFocus = System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(227, Byte), Integer), CType(CType(245, Byte), Integer))
         Me.txtOtherFolder.BorderColorFocusIn = System.Drawing.Color.FromArgb(CType(CType(63, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(209, Byte), Integer))
-        Me.txtOtherFolder.BorderStyle = quameVik.Components.tbBorderStyle.Sharp
+        Me.txtOtherFolder.BorderStyle = Welmero.Components.tbBorderStyle.Sharp
         Me.txtOtherFolder.ForeColor = System.Drawing.Color.Black
         Me.txtOtherFolder.ImeMode = System.Windows.Forms.ImeMode.[On]
         Me.txtOtherFolder.Location = New System.Drawing.Point(43, 307)
@@ -876,12 +876,12 @@ Partial Public Class frmSetting
         Me.txtOtherFolder.Size = New System.Drawing.Size(387, 21)
         Me.txtOtherFolder.TabIndex = 63
         Me.txtOtherFolder.Tag = Nothing
-        Me.txtOtherFolder.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.Unknow
-        Me.txtOtherFolder.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.None
+        Me.txtOtherFolder.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.Unknow
+        Me.txtOtherFolder.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.None
         Me.txtOtherFolder.tbSelMark = True
         Me.txtOtherFolder.tbTextBind = ""
         Me.txtOtherFolder.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtOtherFolder.TextFormat = quameVik.Components.tbTextFormat.TextFormat_None
+        Me.txtOtherFolder.TextFormat = Welmero.Components.tbTextFormat.TextFormat_None
         Me.txtOtherFolder.TextTip = ""
         '
         'btnOtherFolder
@@ -901,14 +901,14 @@ Partial Public Class frmSetting
         Me.btnOtherFolder.tbAutoSize = False
         Me.btnOtherFolder.tbAutoSizeEx = False
         Me.btnOtherFolder.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btnOtherFolder.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnOtherFolder.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnOtherFolder.tbBadgeNumber = 0
         Me.btnOtherFolder.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnOtherFolder.tbEndEllipsis = False
         Me.btnOtherFolder.tbIconHoldPlace = True
         Me.btnOtherFolder.tbIconImage = Nothing
         Me.btnOtherFolder.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnOtherFolder.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnOtherFolder.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnOtherFolder.tbIconMore = False
         Me.btnOtherFolder.tbIconMouseDown = Nothing
         Me.btnOtherFolder.tbIconMouseHover = Nothing
@@ -967,14 +967,14 @@ Partial Public Class frmSetting
         Me.btnSplitCommon.tbAutoSize = False
         Me.btnSplitCommon.tbAutoSizeEx = False
         Me.btnSplitCommon.tbBackgroundImage = My.Resources.welcome_btn_split
-        Me.btnSplitCommon.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btnSplitCommon.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btnSplitCommon.tbBadgeNumber = 0
         Me.btnSplitCommon.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnSplitCommon.tbEndEllipsis = False
         Me.btnSplitCommon.tbIconHoldPlace = True
         Me.btnSplitCommon.tbIconImage = Nothing
         Me.btnSplitCommon.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnSplitCommon.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnSplitCommon.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnSplitCommon.tbIconMore = False
         Me.btnSplitCommon.tbIconMouseDown = Nothing
         Me.btnSplitCommon.tbIconMouseHover = Nothing
@@ -1065,14 +1065,14 @@ Partial Public Class frmSetting
         Me.TbButton1.tbAutoSize = False
         Me.TbButton1.tbAutoSizeEx = False
         Me.TbButton1.tbBackgroundImage = My.Resources.welcome_btn_split
-        Me.TbButton1.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.TbButton1.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.TbButton1.tbBadgeNumber = 0
         Me.TbButton1.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.TbButton1.tbEndEllipsis = False
         Me.TbButton1.tbIconHoldPlace = True
         Me.TbButton1.tbIconImage = Nothing
         Me.TbButton1.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.TbButton1.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.TbButton1.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.TbButton1.tbIconMore = False
         Me.TbButton1.tbIconMouseDown = Nothing
         Me.TbButton1.tbIconMouseHover = Nothing

@@ -3,11 +3,11 @@ Imports System.Data
 Imports System.Web
 Imports System.Text
 Imports System.IO
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports quameVik.Android
-Imports quameVik.Device
-Imports quameVik.Device.Extension
-Imports quameVik.Components
+Imports Welmero.Device
+Imports Welmero.Device.Extension
+Imports Welmero.Components
 Imports quameVik.Localize
 
 Namespace quameVik
@@ -17,7 +17,7 @@ Namespace quameVik
         Private pWebItems As Dictionary(Of String, tbWebBrowserEx)
 
 
-        Private WithEvents dgvMusic As quameVik.Components.tbDataGridView
+        Private WithEvents dgvMusic As Welmero.Components.tbDataGridView
         Private WithEvents mPanelTab As tbTabPanel
         Private mSearchNode As tbTreeNode
         Private gCacheFolder As String

@@ -1,5 +1,5 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmSite
@@ -60,7 +60,7 @@ Partial Public Class frmSite
         items.Add(dict)
         Dim root As New Dictionary(Of Object, Object)()
         root.Add("CN", items)
-        Device.CoreFoundation.WritePlist(root, IO.Path.Combine(cache, "Plugin.plist"))
+        Welmero.Device.CoreFoundation.WritePlist(root, IO.Path.Combine(cache, "Plugin.plist"))
     End Sub
 
     Private Sub DownloadInternetIcon()
@@ -151,7 +151,7 @@ Partial Public Class frmSite
         End If
         Dim plist As String = IO.Path.Combine(Folder.CacheFolder, "Plugin.plist")
         Dim wss As New List(Of WebSiteObject)
-        Dim obj As Object = Device.CoreFoundation.ReadPlist_managed(plist)
+        Dim obj As Object = Welmero.Device.CoreFoundation.ReadPlist_managed(plist)
         If TypeOf obj Is Dictionary(Of Object, Object) Then
             Dim dict As Dictionary(Of Object, Object) = CType(obj, Dictionary(Of Object, Object))
             ' Indexing a key that is absent throws KeyNotFoundException. It is not caught here, so

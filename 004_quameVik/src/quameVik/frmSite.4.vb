@@ -1,6 +1,6 @@
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.DeviceManagement
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports quameVik.UI.TreeView
 
 

@@ -1,6 +1,6 @@
 Imports System.IO
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmSite
@@ -148,7 +148,7 @@ Partial Public Class frmSite
         End Try
     End Sub
 
-    Private Sub dicBrowser_WebBrowserNavigateError(ByVal sender As Object, ByVal e As Components.WebBrowserNavigateErrorEventArgs)
+    Private Sub dicBrowser_WebBrowserNavigateError(ByVal sender As Object, ByVal e As Welmero.Components.WebBrowserNavigateErrorEventArgs)
         Dim strGifFile As String
         Dim wb As tbWebBrowser
         Dim strLang As String
@@ -176,14 +176,14 @@ Partial Public Class frmSite
         wb.DocumentText = Me._cstrFailHTML
     End Sub
 
-    Private Sub SetFirstUrl(ByVal sender As quameVik.Components.tbWebBrowserEx, ByRef ppDisp As Object, ByRef cancel As Boolean, ByVal flags As UInteger, ByVal urlContext As String, ByVal url As String)
+    Private Sub SetFirstUrl(ByVal sender As Welmero.Components.tbWebBrowserEx, ByRef ppDisp As Object, ByRef cancel As Boolean, ByVal flags As UInteger, ByVal urlContext As String, ByVal url As String)
         If Not String.IsNullOrEmpty(url) Then
             Me.LoadURL(url)
             cancel = True
         End If
     End Sub
 
-    Private Sub tvwDevice_SelectedIndexChanged(ByVal sender As Object, ByVal e As Components.tbTreeView_SelectedIndexChanged_EventArgs)
+    Private Sub tvwDevice_SelectedIndexChanged(ByVal sender As Object, ByVal e As Welmero.Components.tbTreeView_SelectedIndexChanged_EventArgs)
         Dim strSite As String = Me.tvwDevice.SelectedNode.Name
         Dim wb As tbWebBrowser = Me.dicBrowser(strSite)
         If strSite = "!设备管理器" AndAlso Me.isse Then

@@ -1,15 +1,15 @@
 Imports System.Data.SQLite
 Imports System.Web
 Imports System.IO
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmSite
     Inherits frmDeviceBase
 
     Dim siteInfo As Dictionary(Of String, tbWebBrowserEx)
-    Dim multiThreadDownload As quameVik.CoreFoundation.MultiThreadDownload
+    Dim multiThreadDownload As Welmero.CoreFoundation.MultiThreadDownload
     Dim switching As Boolean
 
     Dim searchResult As DataTable
@@ -68,7 +68,7 @@ Partial Public Class frmSite
         Try
             ' The search text is URL-encoded so spaces and symbols cannot break the query string.
             key = CStr(HttpUtility.UrlEncode(sender))
-            macAddress = quameVik.CoreFoundation.Common.GetMacAddress()
+            macAddress = Welmero.CoreFoundation.Common.GetMacAddress()
             format = "http://search.example/audio/?key={0}&page_no=1&mac={1}&istmp1=1{2}"
             ' The {2} slot is always filled with an empty string here. The timestamp is 14 digits,
             ' such as 20240101093000 for 09:30:00.
@@ -86,7 +86,7 @@ Partial Public Class frmSite
             response = CType(request.GetResponse(), System.Net.HttpWebResponse)
             response.Close()
         Catch ex As Exception
-            Call quameVik.CoreFoundation.Common.Log("OnWorkerProcess() errors: " & ex.ToString())
+            Call Welmero.CoreFoundation.Common.Log("OnWorkerProcess() errors: " & ex.ToString())
         End Try
     End Sub
 
@@ -100,7 +100,7 @@ Partial Public Class frmSite
 
             searchResult = DownloadCache.Search(txtSearch.Text.Trim)
         Catch ex As Exception
-            Call quameVik.CoreFoundation.Common.Log("bgwSearch_DoWork() errors: " + ex.ToString())
+            Call Welmero.CoreFoundation.Common.Log("bgwSearch_DoWork() errors: " + ex.ToString())
         End Try
 
     End Sub
@@ -115,7 +115,7 @@ Partial Public Class frmSite
 
             ' An empty filter selects every row, so all results are listed, sorted by title.
             For Each dr As DataRow In searchResult.Select("", "title asc")
-                Dim format As String = quameVik.CoreFoundation.Common.GetValue(Of String)(dr(P2Constants.FORMAT), "")
+                Dim format As String = Welmero.CoreFoundation.Common.GetValue(Of String)(dr(P2Constants.FORMAT), "")
                 Dim downinfo As String = ""
 
                 ' Formats other than wav, png and lrc get an empty download label.
@@ -127,17 +127,17 @@ Partial Public Class frmSite
                     downinfo = Language.GetString("Search_two_lkc")
                 End If
 
-                Dim dur As Integer = quameVik.CoreFoundation.Common.GetValue(Of Integer)(dr(P2Constants.DURATION), 0)
+                Dim dur As Integer = Welmero.CoreFoundation.Common.GetValue(Of Integer)(dr(P2Constants.DURATION), 0)
                 ' A duration of zero or less is shown as blank rather than formatted.
                 Dim durStr As String = CStr(IIf(dur > 0, FormatDuration(dur), ""))
-                Dim fsize As Integer = quameVik.CoreFoundation.Common.GetValue(Of Integer)(dr(P2Constants.FSIZE), 0)
+                Dim fsize As Integer = Welmero.CoreFoundation.Common.GetValue(Of Integer)(dr(P2Constants.FSIZE), 0)
                 Dim fsizeStr As String = CStr(IIf(fsize > 0, Utility.FormatDuration(fsize), ""))
 
                 ' Values are positional, so their order must match the columns set up by
                 ' InitPlayListDataGridView.
-                Dim index As Integer = Me.dgvMusic.Rows.Add(False, quameVik.CoreFoundation.Common.GetValue(Of String)(dr(P2Constants.TITLE), ""), quameVik.CoreFoundation.Common.GetValue(Of String)(dr(P2Constants.AUTHOR), ""), quameVik.CoreFoundation.Common.GetValue(Of String)(dr(P2Constants.ALBUM), ""), durStr, fsizeStr, downinfo, Language.GetString("Search_addPlayList"), Language.GetString("Search_Download"), quameVik.CoreFoundation.Common.GetValue(Of String)(dr.Item(P2Constants.CODE), ""), quameVik.CoreFoundation.Common.GetValue(Of String)(dr.Item(P2Constants.PARENT_CODE), ""), format, "")
+                Dim index As Integer = Me.dgvMusic.Rows.Add(False, Welmero.CoreFoundation.Common.GetValue(Of String)(dr(P2Constants.TITLE), ""), Welmero.CoreFoundation.Common.GetValue(Of String)(dr(P2Constants.AUTHOR), ""), Welmero.CoreFoundation.Common.GetValue(Of String)(dr(P2Constants.ALBUM), ""), durStr, fsizeStr, downinfo, Language.GetString("Search_addPlayList"), Language.GetString("Search_Download"), Welmero.CoreFoundation.Common.GetValue(Of String)(dr.Item(P2Constants.CODE), ""), Welmero.CoreFoundation.Common.GetValue(Of String)(dr.Item(P2Constants.PARENT_CODE), ""), format, "")
 
-                Dim buttonCell As Components.tbDataGridViewButtonCell = dgvMusic.Rows(index).Cells(2)
+                Dim buttonCell As Welmero.Components.tbDataGridViewButtonCell = dgvMusic.Rows(index).Cells(2)
                 buttonCell.tbImageMouseHover = ResizeImage(My.Resources.btn_4_white, 2, 4)
             Next
 
@@ -179,7 +179,7 @@ Partial Public Class frmSite
     End Sub
 
     Private Sub DownloadWorkerProcess(ByVal params As Object)
-        Dim buttonCell As Components.tbDataGridViewButtonCell = Nothing
+        Dim buttonCell As Welmero.Components.tbDataGridViewButtonCell = Nothing
         Dim code As String = Nothing, url As String = Nothing
         Dim item As MultiThreadDownloadItem = Nothing
         Dim format As String
@@ -187,7 +187,7 @@ Partial Public Class frmSite
             format = CStr(params(0))
             code = CStr(params(1))
             url = CStr(params(2))
-            buttonCell = CType(params(3), Components.tbDataGridViewButtonCell)
+            buttonCell = CType(params(3), Welmero.Components.tbDataGridViewButtonCell)
 
             item = Nothing
             If (format = "wav") Then

@@ -1,12 +1,12 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmSite
     Inherits frmDeviceBase
 
     Private Sub OnDataGridViewDownloadLinkCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
-        Dim btnCell As quameVik.Components.tbDataGridViewButtonCell
+        Dim btnCell As Welmero.Components.tbDataGridViewButtonCell
         Dim newFileName, musicName As String
         Dim musicInfo As MusicInfo
         Dim sourceType, pathOrUrl, url As String
@@ -29,7 +29,7 @@ Partial Public Class frmSite
                 ' Appending an empty string turns a Nothing album into "", so a row with no album
                 ' still gets a name, ".mp3". Characters not allowed in Windows file names are then
                 ' replaced.
-                newFileName = quameVik.CoreFoundation.Common.ReplaceWinIllegalName((dgvMusic("colAlbum", e.RowIndex).Value & "").ToString().Trim() & ".mp3")
+                newFileName = Welmero.CoreFoundation.Common.ReplaceWinIllegalName((dgvMusic("colAlbum", e.RowIndex).Value & "").ToString().Trim() & ".mp3")
                 musicName = CStr(dgvMusic("colName", e.RowIndex).Value)
 
                 Dim mDown As MultiThreadDownloadItem = Nothing

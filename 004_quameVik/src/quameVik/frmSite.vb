@@ -1,6 +1,6 @@
 Imports System.Runtime.ExceptionServices
 Imports System.Threading
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Core
 
 Namespace quameVik
@@ -13,7 +13,7 @@ Partial Public Class frmSite
     ''' </summary>
     Private _history As Dictionary(Of String, tbWebBrowserEx)
 
-    Private _dw As CoreFoundation.MultiThreadDownload
+    Private _dw As Welmero.CoreFoundation.MultiThreadDownload
 
     Private _firstCal As Boolean
     Private _isFirst As Boolean

@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmSoftUpdate
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -19,8 +19,8 @@ Partial Class frmSoftUpdate
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmSoftUpdate))
         Me.bgwCheckUpdate = New System.ComponentModel.BackgroundWorker()
-        Me.btn_close = New quameVik.Components.tbButton()
-        Me.proBar = New quameVik.Components.tbControlBar()
+        Me.btn_close = New Welmero.Components.tbButton()
+        Me.proBar = New Welmero.Components.tbControlBar()
         Me.picLogo = New System.Windows.Forms.PictureBox()
         Me.lblMessage = New System.Windows.Forms.Label()
         CType(Me.picLogo, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -46,14 +46,14 @@ Partial Class frmSoftUpdate
         Me.btn_close.tbAutoSize = False
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = My.Resources.btn_close
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.TwoState
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.TwoState
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -92,9 +92,9 @@ Partial Class frmSoftUpdate
         Me.proBar.TabIndex = 23
         Me.proBar.tbBackgroundImage = My.Resources.bar_update_bg
         Me.proBar.tbCanDragValue = True
-        Me.proBar.tbDirection = quameVik.Components.tbControlBar.tbBarDirection.Horizontal
+        Me.proBar.tbDirection = Welmero.Components.tbControlBar.tbBarDirection.Horizontal
         Me.proBar.tbDotImage = CType(resources.GetObject("proBar.tbDotImage"), System.Drawing.Image)
-        Me.proBar.tbDotImageState = quameVik.Components.ImageState.FourState
+        Me.proBar.tbDotImageState = Welmero.Components.ImageState.FourState
         Me.proBar.tbDotMouseDown = Nothing
         Me.proBar.tbDotMouseHover = Nothing
         Me.proBar.tbDotMouseLeave = Nothing
@@ -153,8 +153,8 @@ Partial Class frmSoftUpdate
     End Sub
 
     Friend WithEvents bgwCheckUpdate As System.ComponentModel.BackgroundWorker
-    Friend WithEvents btn_close As quameVik.Components.tbButton
-    Friend WithEvents proBar As quameVik.Components.tbControlBar
+    Friend WithEvents btn_close As Welmero.Components.tbButton
+    Friend WithEvents proBar As Welmero.Components.tbControlBar
     Friend WithEvents picLogo As System.Windows.Forms.PictureBox
     Friend WithEvents lblMessage As System.Windows.Forms.Label
 End Class

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.IO
 Imports System.Threading
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Public Class frmSoftUpdate

@@ -1,6 +1,6 @@
 Imports System.IO
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 Imports System.Runtime.InteropServices
 
 Namespace quameVik

@@ -1,5 +1,5 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 Imports System.IO
 Imports System.Threading
 

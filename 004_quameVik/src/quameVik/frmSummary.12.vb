@@ -1,17 +1,17 @@
 Imports System.IO
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Core
 Imports System.Threading
 Imports quameVik.Core.IO
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
 Imports quameVik.Core.Setting
-Imports quameVik.Device.Option
+Imports Welmero.Device.Option
 Imports quameVik.Forms
 Imports System.ComponentModel
 Imports System.Text
 Imports quameVik.Forms.Installation
-Imports quameVik.Device.Updater
+Imports Welmero.Device.Updater
 Imports quameVik.Android
 
 Namespace quameVik

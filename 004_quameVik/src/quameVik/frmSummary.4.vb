@@ -1,7 +1,7 @@
 Imports System.ComponentModel
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmSummary

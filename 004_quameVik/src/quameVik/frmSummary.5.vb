@@ -1,13 +1,13 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 Imports System.ComponentModel
 Imports System.Threading
-Imports quameVik.Components.NativeMethods
+Imports Welmero.Components.NativeMethods
 
 Namespace quameVik
 
 Partial Public Class frmSummary
-    Inherits quameVik.Components.frmDeviceBase
+    Inherits Welmero.Components.frmDeviceBase
 #Region "InstanceVariables"
 
     Private mthDevice As Thread

@@ -1,10 +1,10 @@
 Imports System.Threading
 Imports System.Text
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
-Imports quameVik.Device.iPhone
-Imports quameVik.Device.iPod
-Imports quameVik.Components
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Device.iPhone
+Imports Welmero.Device.iPod
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmSummary
@@ -113,7 +113,7 @@ Partial Public Class frmSummary
             Exit Sub
         End If
         If Not Me.mDeviceRecovery Is Nothing Then
-            Device.MobileDeviceManager.Instance.OnRemoveDeviceRecovery(Me.mDeviceRecovery)
+            Welmero.Device.MobileDeviceManager.Instance.OnRemoveDeviceRecovery(Me.mDeviceRecovery)
         End If
     End Sub
 
@@ -137,7 +137,7 @@ Partial Public Class frmSummary
 #Region "工具"
 
     Private Sub GetDeviceInfo()
-        Dim iPod As Components.IPluginLogin
+        Dim iPod As Welmero.Components.IPluginLogin
 
         ' Exceptions are swallowed, so the history save and reload below still run with whatever
         ' fields were set, for example when Uid is not numeric.
@@ -146,7 +146,7 @@ Partial Public Class frmSummary
                 .Key = Guid.NewGuid.ToString
                 .startTime = Now
                 .mac = Common.GetMacAddress
-                iPod = CType(Me.GetPlugin(GetType(Components.IPluginLogin).FullName), Components.IPluginLogin)
+                iPod = CType(Me.GetPlugin(GetType(Welmero.Components.IPluginLogin).FullName), Welmero.Components.IPluginLogin)
 
                 ' If there is no login plugin or the Uid is empty, 0 is stored.
                 If iPod Is Nothing OrElse String.IsNullOrEmpty(iPod.Uid) Then

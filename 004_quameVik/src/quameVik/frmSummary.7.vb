@@ -1,6 +1,6 @@
 Imports quameVik.Android
 Imports quameVik.MobileSync
-Imports quameVik.Device
+Imports Welmero.Device
 
 Namespace quameVik
 
@@ -17,7 +17,7 @@ Namespace quameVik
         ''' here. Only some of them are also copied into CachedInfo. Time zone, phone number and MLB
         ''' serial are shown but never cached.
         ''' </summary>
-        Private Sub GetDeviceInfoDetail(ByVal CachedInfo As CoreFoundation.tbDeviceInfo)
+        Private Sub GetDeviceInfoDetail(ByVal CachedInfo As Welmero.CoreFoundation.tbDeviceInfo)
             Dim objValue As Object = Nothing
             Dim strRegion As String = Nothing
             Dim strOffset As String = Nothing

@@ -1,15 +1,15 @@
 Imports System.ComponentModel
 Imports System.Threading
-Imports quameVik.CoreFoundation
-Imports quameVik.Device.IMFileSystem
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device.IMFileSystem
+Imports Welmero.Components
 Imports quameVik.Extensions.FileUnit
 
 Namespace quameVik
 Partial Public Class frmSummary
     Inherits frmDeviceBase
 
-    Private mPHBColor As Device.PHBDeviceColorVariation
+    Private mPHBColor As Welmero.Device.PHBDeviceColorVariation
     Private mThreadImageView As Thread
     Private bSliceImageView As Boolean
     Private mVirtualButtonControl As tbButton
@@ -19,7 +19,7 @@ Partial Public Class frmSummary
         Dim s As String = ""
         ' The colour is stored before any description is chosen; a non-numeric value makes CInt
         ' throw here, and mPHBColor is left unchanged.
-        mPHBColor = CType(CInt(c), Device.PHBDeviceColorVariation)
+        mPHBColor = CType(CInt(c), Welmero.Device.PHBDeviceColorVariation)
         Select Case c
             Case 1
                 s = Language.GetString("")

@@ -2,10 +2,10 @@ Imports System.IO
 Imports System.Data.SQLite
 Imports System.Threading
 
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Android
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 Imports quameVik.DeviceInfomation
 
 Namespace quameVik

@@ -1,7 +1,7 @@
 Imports System.Threading
-Imports quameVik.Components
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
@@ -13,17 +13,17 @@ Partial Public Class frmSummary
     ''' to it.
     ''' </summary>
     Private components As System.ComponentModel.IContainer
-    Friend WithEvents btnDisconnect As quameVik.Components.tbButton
-    Friend WithEvents lblVersion As quameVik.Components.tbLabel
-    Friend WithEvents btnApps As quameVik.Components.tbButton
-    Friend WithEvents btnMusic As quameVik.Components.tbButton
-    Friend WithEvents btnVideo As quameVik.Components.tbButton
-    Friend WithEvents btnContacts As quameVik.Components.tbButton
-    Friend WithEvents btnBooks As quameVik.Components.tbButton
-    Friend WithEvents btnPhoto As quameVik.Components.tbButton
-    Friend WithEvents btnSplit As quameVik.Components.tbButton
-    Friend WithEvents btnRepair As quameVik.Components.tbButton
-    Friend WithEvents btnTuiMC As quameVik.Components.tbButton
+    Friend WithEvents btnDisconnect As Welmero.Components.tbButton
+    Friend WithEvents lblVersion As Welmero.Components.tbLabel
+    Friend WithEvents btnApps As Welmero.Components.tbButton
+    Friend WithEvents btnMusic As Welmero.Components.tbButton
+    Friend WithEvents btnVideo As Welmero.Components.tbButton
+    Friend WithEvents btnContacts As Welmero.Components.tbButton
+    Friend WithEvents btnBooks As Welmero.Components.tbButton
+    Friend WithEvents btnPhoto As Welmero.Components.tbButton
+    Friend WithEvents btnSplit As Welmero.Components.tbButton
+    Friend WithEvents btnRepair As Welmero.Components.tbButton
+    Friend WithEvents btnTuiMC As Welmero.Components.tbButton
     ''' <summary>
     ''' DoWork runs on a pool thread, so controls on this form may only be touched from
     ''' ProgressChanged or RunWorkerCompleted.
@@ -35,9 +35,9 @@ Partial Public Class frmSummary
     ''' </summary>
     Friend WithEvents tmrTui As System.Windows.Forms.Timer
     Friend WithEvents picLoading As System.Windows.Forms.PictureBox
-    Friend WithEvents btnJump As quameVik.Components.tbButton
-    Friend WithEvents btnTui As quameVik.Components.tbButton
-    Friend WithEvents lblTuiProgress As quameVik.Components.tbLabel
+    Friend WithEvents btnJump As Welmero.Components.tbButton
+    Friend WithEvents btnTui As Welmero.Components.tbButton
+    Friend WithEvents lblTuiProgress As Welmero.Components.tbLabel
 
     Private _thread As Thread
     Private _buffer As Byte()
@@ -56,7 +56,7 @@ Partial Public Class frmSummary
     Private bIsSpeedTesting As Boolean
 
     Private _frmDetail As frmDetail
-    Private _currentButton As quameVik.Components.tbButton
+    Private _currentButton As Welmero.Components.tbButton
     Private _threadWaitPhone As Thread
 
     Private _frmTuiLoading As Boolean

@@ -2,7 +2,7 @@ Imports System.Drawing.Drawing2D
 
 Namespace quameVik
 Public Class frmTipInfo
-    Inherits quameVik.Components.PNGControlForm
+    Inherits Welmero.Components.PNGControlForm
 
     Private Shared objLock As Object = New Object
     Private Shared tipInfoMore As frmTipInfo
@@ -71,11 +71,11 @@ Public Class frmTipInfo
         ' Starts fully transparent so only the drawn background shows.
         g.Clear(Color.FromArgb(0))
 
-        quameVik.Components.GuiHelper.DrawImage(g, New Rectangle(0, 0, bmpNew.Width, bmpNew.Height), New quameVik.Components.tbSplitStructure(55, 12, 10, 3), imgInfoBg)
+        Welmero.Components.GuiHelper.DrawImage(g, New Rectangle(0, 0, bmpNew.Width, bmpNew.Height), New Welmero.Components.tbSplitStructure(55, 12, 10, 3), imgInfoBg)
 
         Dim rect As New Rectangle(iDiff.Left, iDiff.Top, bmpNew.Width - iDiff.Horizontal, bmpNew.Height - iDiff.Vertical)
 
-        quameVik.Components.GuiHelper.DrawText(g, strInfo, Me.Font, rect, Color.FromArgb(123, 93, 3), Color.Transparent, ContentAlignment.MiddleCenter)
+        Welmero.Components.GuiHelper.DrawText(g, strInfo, Me.Font, rect, Color.FromArgb(123, 93, 3), Color.Transparent, ContentAlignment.MiddleCenter)
         g.Dispose()
 
         If Me.Size <> bmpNew.Size Then

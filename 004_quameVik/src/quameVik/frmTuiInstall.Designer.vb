@@ -23,11 +23,11 @@ Partial Class frmTuiInstall
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmTuiInstall))
         Me.picTui = New System.Windows.Forms.PictureBox
-        Me.btnInstall = New quameVik.Components.tbButton
-        Me.btnPrev = New quameVik.Components.tbButton
+        Me.btnInstall = New Welmero.Components.tbButton
+        Me.btnPrev = New Welmero.Components.tbButton
         Me.picLoading = New System.Windows.Forms.PictureBox
         Me.lblInfo = New System.Windows.Forms.Label
-        Me.btnFinish = New quameVik.Components.tbButton
+        Me.btnFinish = New Welmero.Components.tbButton
         Me.pnlLoading = New System.Windows.Forms.Panel
         Me.lblMessage = New System.Windows.Forms.Label
         Me.picProgress = New System.Windows.Forms.PictureBox
@@ -79,14 +79,14 @@ Partial Class frmTuiInstall
         Me.btnInstall.tbAutoSize = False
         Me.btnInstall.tbAutoSizeEx = False
         Me.btnInstall.tbBackgroundImage = Global.My.Resources.Resources.btn_4_blue
-        Me.btnInstall.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnInstall.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnInstall.tbBadgeNumber = 0
         Me.btnInstall.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnInstall.tbEndEllipsis = False
         Me.btnInstall.tbIconHoldPlace = True
         Me.btnInstall.tbIconImage = Nothing
         Me.btnInstall.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnInstall.tbIconImageState = quameVik.Components.ImageState.ThreeState
+        Me.btnInstall.tbIconImageState = Welmero.Components.ImageState.ThreeState
         Me.btnInstall.tbIconMore = False
         Me.btnInstall.tbIconMouseDown = Nothing
         Me.btnInstall.tbIconMouseHover = Nothing
@@ -132,14 +132,14 @@ Partial Class frmTuiInstall
         Me.btnPrev.tbAutoSize = False
         Me.btnPrev.tbAutoSizeEx = False
         Me.btnPrev.tbBackgroundImage = Global.My.Resources.Resources.btn_4_white
-        Me.btnPrev.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnPrev.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnPrev.tbBadgeNumber = 0
         Me.btnPrev.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnPrev.tbEndEllipsis = False
         Me.btnPrev.tbIconHoldPlace = True
         Me.btnPrev.tbIconImage = Nothing
         Me.btnPrev.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnPrev.tbIconImageState = quameVik.Components.ImageState.ThreeState
+        Me.btnPrev.tbIconImageState = Welmero.Components.ImageState.ThreeState
         Me.btnPrev.tbIconMore = False
         Me.btnPrev.tbIconMouseDown = Nothing
         Me.btnPrev.tbIconMouseHover = Nothing
@@ -210,14 +210,14 @@ Partial Class frmTuiInstall
         Me.btnFinish.tbAutoSize = False
         Me.btnFinish.tbAutoSizeEx = False
         Me.btnFinish.tbBackgroundImage = Global.My.Resources.Resources.btn_4_blue
-        Me.btnFinish.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnFinish.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnFinish.tbBadgeNumber = 0
         Me.btnFinish.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnFinish.tbEndEllipsis = False
         Me.btnFinish.tbIconHoldPlace = True
         Me.btnFinish.tbIconImage = Nothing
         Me.btnFinish.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnFinish.tbIconImageState = quameVik.Components.ImageState.ThreeState
+        Me.btnFinish.tbIconImageState = Welmero.Components.ImageState.ThreeState
         Me.btnFinish.tbIconMore = False
         Me.btnFinish.tbIconMouseDown = Nothing
         Me.btnFinish.tbIconMouseHover = Nothing
@@ -322,11 +322,11 @@ Partial Class frmTuiInstall
 
     End Sub
     Friend WithEvents picTui As System.Windows.Forms.PictureBox
-    Friend WithEvents btnInstall As quameVik.Components.tbButton
-    Friend WithEvents btnPrev As quameVik.Components.tbButton
+    Friend WithEvents btnInstall As Welmero.Components.tbButton
+    Friend WithEvents btnPrev As Welmero.Components.tbButton
     Friend WithEvents picLoading As System.Windows.Forms.PictureBox
     Friend WithEvents lblInfo As System.Windows.Forms.Label
-    Friend WithEvents btnFinish As quameVik.Components.tbButton
+    Friend WithEvents btnFinish As Welmero.Components.tbButton
     Friend WithEvents pnlLoading As System.Windows.Forms.Panel
     Friend WithEvents picProgress As System.Windows.Forms.PictureBox
     Friend WithEvents lblMessage As System.Windows.Forms.Label

@@ -8,7 +8,7 @@ Public Class frmTuiInstall
 
 #Region "   变量"
 
-    Private mAuthorizeHelper As Device.AuthorizeHelper
+    Private mAuthorizeHelper As Welmero.Device.AuthorizeHelper
     Private mIsSactched As Boolean
     Private Shared t As Threading.Thread
     Private Shared tHD As Threading.Thread
@@ -47,12 +47,12 @@ Public Class frmTuiInstall
 
     Private Sub AsyncTuiCheck()
         Dim value As Boolean = False
-        Dim helper As Device.AuthorizeHelper = Device.AuthorizeHelper.GetInstance(Me.mDevice)
+        Dim helper As Welmero.Device.AuthorizeHelper = Welmero.Device.AuthorizeHelper.GetInstance(Me.mDevice)
 
         If Me.mDevice.VersionNumber >= 430 Then
             If Not helper.CheckTuiMC() Then
                 '休眠2s
-                CoreFoundation.Utility.WaitSeconds(2)
+                Welmero.CoreFoundation.Utility.WaitSeconds(2)
                 If Not helper.CheckTuiMC() Then
                     value = True
                 End If
@@ -86,7 +86,7 @@ Public Class frmTuiInstall
     End Sub
 #End Region
 
-    Public Overrides Sub OnDisconnect(ByVal device As Device.iPhoneDevice)
+    Public Overrides Sub OnDisconnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnDisconnect(device)
         Me.Close()
     End Sub
@@ -121,12 +121,12 @@ Public Class frmTuiInstall
 
     End Sub
 
-    Private Sub AuthForTui_Completed(ByVal sender As Object, ByVal e As quameVik.Device.AuthorizeEventArgs)
+    Private Sub AuthForTui_Completed(ByVal sender As Object, ByVal e As Welmero.Device.AuthorizeEventArgs)
         If Me.mAuthorizeHelper IsNot Nothing Then
             RemoveHandler Me.mAuthorizeHelper.AuthorizeCompleted, AddressOf AuthForTui_Completed
         End If
 
-        If e.Result = Device.AuthorizeResult.Completed Then
+        If e.Result = Welmero.Device.AuthorizeResult.Completed Then
             Me.InstallTui()
         Else
             Me.lblInfo.ForeColor = Color.Red
@@ -142,7 +142,7 @@ Public Class frmTuiInstall
             Me.picLoading.Visible = True
             Me.btnInstall.Enabled = False
             If Me.mAuthorizeHelper Is Nothing Then
-                mAuthorizeHelper = Device.AuthorizeHelper.GetInstance(Me.mDevice)
+                mAuthorizeHelper = Welmero.Device.AuthorizeHelper.GetInstance(Me.mDevice)
                 Me.mIsSactched = Me.mDevice.CheckTuiApp()
             End If
 
@@ -204,12 +204,12 @@ Public Class frmTuiInstall
 
     End Function
 
-    Private Shared Function GetPhoneDevice(ByVal webapp As Components.IApplication, _
-                                           ByVal strPhoneSerial As String) As Device.iPhoneDevice
+    Private Shared Function GetPhoneDevice(ByVal webapp As Welmero.Components.IApplication, _
+                                           ByVal strPhoneSerial As String) As Welmero.Device.iPhoneDevice
 
-        Dim mDevices As Device.MobileDeviceManager = Device.MobileDeviceManager.Instance()
+        Dim mDevices As Welmero.Device.MobileDeviceManager = Welmero.Device.MobileDeviceManager.Instance()
         If mDevices.ConnectedDevices.Count > 0 Then
-            Dim d As Device.iPhoneDevice
+            Dim d As Welmero.Device.iPhoneDevice
             For Each d In mDevices.ConnectedDevices
                 If d.Identifier = strPhoneSerial Then
                     Return d
@@ -229,7 +229,7 @@ Public Class frmTuiInstall
 
             Dim strExpressUrl As String = "http://api.download.example/Component/GetDL.html?sIdentify={0}&ma={1}"
             strExpressUrl = String.Format(strExpressUrl, strProductType, strProductVersion)
-            Dim strContent As String = CoreFoundation.Utility.GetContentStringFromUrl(strExpressUrl, System.Text.Encoding.UTF8, 20000).Trim
+            Dim strContent As String = Welmero.CoreFoundation.Utility.GetContentStringFromUrl(strExpressUrl, System.Text.Encoding.UTF8, 20000).Trim
 
             If strContent.Length = 0 Then
                 Exit Sub
@@ -245,7 +245,7 @@ Public Class frmTuiInstall
                 End If
             End If
         Catch ex As Exception
-            CoreFoundation.Common.Log("DoDownloadTui:  " & ex.ToString)
+            Welmero.CoreFoundation.Common.Log("DoDownloadTui:  " & ex.ToString)
         End Try
     End Sub
 
@@ -254,12 +254,12 @@ Public Class frmTuiInstall
                                          ByVal softIdentifier As String, _
                                          Optional ByVal softName As String = "", _
                                          Optional ByVal softVersion As String = "")
-        Dim downloadInfo As CoreFoundation.MultiThreadDownloadItemInfo
+        Dim downloadInfo As Welmero.CoreFoundation.MultiThreadDownloadItemInfo
 
         downloadInfo = GetNewDownloadInfo(strSerial, strUrl, softIdentifier, softVersion, softName, False, "")
         downloadInfo.IsUpdate = True
-        downloadInfo.Class = CoreFoundation.ResourceClass.Firmware
-        Dim downHelper As CoreFoundation.MultiThreadDownload = CoreFoundation.MultiThreadDownload.Instance()
+        downloadInfo.Class = Welmero.CoreFoundation.ResourceClass.Firmware
+        Dim downHelper As Welmero.CoreFoundation.MultiThreadDownload = Welmero.CoreFoundation.MultiThreadDownload.Instance()
         downHelper.NewTask(downloadInfo)
     End Sub
 
@@ -272,13 +272,13 @@ Public Class frmTuiInstall
                                           ByVal softVersion As String, _
                                           ByVal softName As String, _
                                           ByVal isNeedToBackInfo As Boolean, _
-                                          ByVal strLoadId As String) As CoreFoundation.MultiThreadDownloadItemInfo
+                                          ByVal strLoadId As String) As Welmero.CoreFoundation.MultiThreadDownloadItemInfo
 
-        Dim downInfo As CoreFoundation.MultiThreadDownloadItemInfo = Nothing
+        Dim downInfo As Welmero.CoreFoundation.MultiThreadDownloadItemInfo = Nothing
         Dim strName As String
 
         Try
-            downInfo = New CoreFoundation.MultiThreadDownloadItemInfo
+            downInfo = New Welmero.CoreFoundation.MultiThreadDownloadItemInfo
             With downInfo
                 .DeviceId = strSerial
                 .Url = url
@@ -290,9 +290,9 @@ Public Class frmTuiInstall
                 End If
                 .IsSingleThread = False
                 .SaveFolder = IniSetting.GetDownloadSoftFolder()
-                .Type = CoreFoundation.ResourceType.Tui
-                .Class = CoreFoundation.ResourceClass.Utils
-                .Source = CoreFoundation.TaskSource.HandTask
+                .Type = Welmero.CoreFoundation.ResourceType.Tui
+                .Class = Welmero.CoreFoundation.ResourceClass.Utils
+                .Source = Welmero.CoreFoundation.TaskSource.HandTask
             End With
 
             strName = IIf(softName.Length = 0, softSKU, softName)
@@ -318,7 +318,7 @@ Public Class frmTuiInstall
 
     Private Sub lblInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblInfo.Click
         If Me.lblInfo.ForeColor = Color.Red Then
-            CoreFoundation.Common.OpenExplorer("http://www.lchost.com/ios/tips/1049/")
+            Welmero.CoreFoundation.Common.OpenExplorer("http://www.lchost.com/ios/tips/1049/")
         End If
     End Sub
 End Class

@@ -1,5 +1,5 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmUpdate
@@ -15,13 +15,13 @@ Partial Public Class frmUpdate
     ''' <summary>
     ''' 保存原有所有的软件数据，防止搜索需要删除后再恢复
     ''' </summary>
-    Private dictUnFiltered As Dictionary(Of String, CoreFoundation.UpdatePackageInfo)
+    Private dictUnFiltered As Dictionary(Of String, Welmero.CoreFoundation.UpdatePackageInfo)
 
     ''' <summary>
     ''' Updates present in the grid but hidden because their identifier is ignored. This list is
     ''' emptied whenever the grid is rebuilt.
     ''' </summary>
-    Private mListIgnoredUpdates As List(Of CoreFoundation.UpdatePackageInfo)
+    Private mListIgnoredUpdates As List(Of Welmero.CoreFoundation.UpdatePackageInfo)
     ''' <summary>
     ''' When set, every row is grouped as cracked and rows keep their entries in dictUnFiltered
     ''' after a download succeeds.
@@ -42,12 +42,12 @@ Partial Public Class frmUpdate
     ''' </summary>
     Private Sub __SetDownloadStatus(ByVal row As tbDataGridViewRow, _
                                     ByVal status As DownloadStatus, _
-                                    Optional ByVal packageName As CoreFoundation.MultiThreadDownloadItem = Nothing,
+                                    Optional ByVal packageName As Welmero.CoreFoundation.MultiThreadDownloadItem = Nothing,
                                     Optional ByVal currentProgress As Int32 = 0)
         Dim cell As tbDataGridViewProgressCellEx
         Dim cellTbl As tbDataGridViewTextBoxCell
-        Dim packageInfo As CoreFoundation.UpdatePackageInfo
-        Dim info As CoreFoundation.PackageInfo
+        Dim packageInfo As Welmero.CoreFoundation.UpdatePackageInfo
+        Dim info As Welmero.CoreFoundation.PackageInfo
 
         cell = row.Cells(COL_DOWNLOAD)
 
@@ -84,8 +84,8 @@ Partial Public Class frmUpdate
                 ' for the same task keep the first item.
                 If cellTbl.Tag Is Nothing Then
                     cellTbl.Tag = packageName
-                ElseIf DirectCast(packageName.ItemInfo, CoreFoundation.MultiThreadDownloadItemInfo).TaskID <> _
-                       DirectCast(DirectCast(cellTbl.Tag, CoreFoundation.MultiThreadDownloadItem).ItemInfo, CoreFoundation.MultiThreadDownloadItemInfo).TaskID Then
+                ElseIf DirectCast(packageName.ItemInfo, Welmero.CoreFoundation.MultiThreadDownloadItemInfo).TaskID <> _
+                       DirectCast(DirectCast(cellTbl.Tag, Welmero.CoreFoundation.MultiThreadDownloadItem).ItemInfo, Welmero.CoreFoundation.MultiThreadDownloadItemInfo).TaskID Then
                     cellTbl.Tag = packageName
                 End If
                 cell.Enabled = True
@@ -142,7 +142,7 @@ Partial Public Class frmUpdate
         ' With a download item, PackagePath takes the task's TaskID and Identifier follows the
         ' item.
         If Not packageName Is Nothing Then
-            info.PackagePath = DirectCast(packageName.ItemInfo, CoreFoundation.MultiThreadDownloadItemInfo).TaskID
+            info.PackagePath = DirectCast(packageName.ItemInfo, Welmero.CoreFoundation.MultiThreadDownloadItemInfo).TaskID
             info.Identifier = packageName.ItemInfo.Identifier
         End If
 
@@ -163,14 +163,14 @@ Partial Public Class frmUpdate
     ''' <summary>
     ''' 设置下载状态
     ''' </summary>
-    Private Sub __SetDownloadStatus(ByVal itemInfo As CoreFoundation.MultiThreadDownloadItem, ByVal status As DownloadStatus, _
+    Private Sub __SetDownloadStatus(ByVal itemInfo As Welmero.CoreFoundation.MultiThreadDownloadItem, ByVal status As DownloadStatus, _
                                     Optional ByVal progress As Int32 = 0)
         Dim row As tbDataGridViewRow
 
         ' Only application items are looked up. For any other class row stays Nothing and the call
         ' changes nothing.
         If itemInfo.ItemInfo.Class = ResourceClass.ResourceClass_Application Then
-            row = __GetDataRowByPackageName(DirectCast(itemInfo.ItemInfo, CoreFoundation.MultiThreadDownloadItemInfo).Identifier, _
+            row = __GetDataRowByPackageName(DirectCast(itemInfo.ItemInfo, Welmero.CoreFoundation.MultiThreadDownloadItemInfo).Identifier, _
                                             itemInfo.ItemInfo.Version, -1)
         End If
 
@@ -199,7 +199,7 @@ Partial Public Class frmUpdate
     ''' <summary>
     ''' 保存dict中的数据
     ''' </summary>
-    Private Sub __SetDataDict(ByVal listPackages As List(Of CoreFoundation.UpdatePackageInfo), ByVal isClear As Boolean)
+    Private Sub __SetDataDict(ByVal listPackages As List(Of Welmero.CoreFoundation.UpdatePackageInfo), ByVal isClear As Boolean)
         Dim tempDict As Dictionary(Of String, UpdatePackageInfo)
         '开始处理新数据
         If Not listPackages Is Nothing Then
@@ -225,10 +225,10 @@ Partial Public Class frmUpdate
     ''' <summary>
     ''' 向列表中插入一个元素
     ''' </summary>
-    Private Sub __SetDataDict(ByVal app As CoreFoundation.UpdatePackageInfo)
-        Dim dict As Dictionary(Of String, CoreFoundation.UpdatePackageInfo)
+    Private Sub __SetDataDict(ByVal app As Welmero.CoreFoundation.UpdatePackageInfo)
+        Dim dict As Dictionary(Of String, Welmero.CoreFoundation.UpdatePackageInfo)
 
-        dict = New Dictionary(Of String, CoreFoundation.UpdatePackageInfo)
+        dict = New Dictionary(Of String, Welmero.CoreFoundation.UpdatePackageInfo)
         dict.Add(app.Identifier, app)
 
         __SetDataDict(dict, False)
@@ -239,7 +239,7 @@ Partial Public Class frmUpdate
     ''' <summary>
     ''' 保存dict中的数据
     ''' </summary>
-    Private Sub __SetDataDict(ByVal dict As Dictionary(Of String, CoreFoundation.UpdatePackageInfo), ByVal isClear As Boolean)
+    Private Sub __SetDataDict(ByVal dict As Dictionary(Of String, Welmero.CoreFoundation.UpdatePackageInfo), ByVal isClear As Boolean)
         If InvokeRequired Then
             Invoke(New ClearAndSetRowDataCallBack(AddressOf __SetDataDict), dict, isClear)
         Else
@@ -337,11 +337,11 @@ Partial Public Class frmUpdate
                         ' A cracked app goes to the cracked group and a NoCraked app is grouped
                         ' under its Apple ID. Any other cracked state falls into the uncracked
                         ' group.
-                        If CoreFoundation.CrakedInfo.Craked = app.CrackedInfo Then
+                        If Welmero.CoreFoundation.CrakedInfo.Craked = app.CrackedInfo Then
                             sGroupKey = sGroupNameCracked
                         Else
-                            If CoreFoundation.CrakedInfo.NoCraked = app.CrackedInfo Then
-                                sGroupKey = CType(app, CoreFoundation.PackageInfo).AppleId
+                            If Welmero.CoreFoundation.CrakedInfo.NoCraked = app.CrackedInfo Then
+                                sGroupKey = CType(app, Welmero.CoreFoundation.PackageInfo).AppleId
                             End If
                         End If
                         row2Add = gridMain.AddGroupItem(sGroupKey, values, "")
@@ -417,7 +417,7 @@ Partial Public Class frmUpdate
     ''' <summary>
     ''' 刷新软件所在行的状态
     ''' </summary>
-    Private Sub __UpdateRowStatus(ByVal app As CoreFoundation.UpdatePackageInfo)
+    Private Sub __UpdateRowStatus(ByVal app As Welmero.CoreFoundation.UpdatePackageInfo)
         Dim cellDownload As tbDataGridViewProgressCellEx
         Dim cellStatus As tbDataGridViewTextBoxCell
         Dim row As tbDataGridViewRow
@@ -443,7 +443,7 @@ Partial Public Class frmUpdate
     ''' <summary>
     ''' 获取软件的版本信息
     ''' </summary>
-    Private Function GetUpdateVersionText(ByVal app As CoreFoundation.UpdatePackageInfo) As Object
+    Private Function GetUpdateVersionText(ByVal app As Welmero.CoreFoundation.UpdatePackageInfo) As Object
         Dim strNew, strOld
 
         strOld = Language.GetString("") & Language.GetString("") & ""

@@ -1,7 +1,7 @@
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Android
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmUpdate

@@ -2,7 +2,7 @@
 
 Imports System.ComponentModel
 
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 
 #End Region
 
@@ -13,17 +13,17 @@ Partial Public Class frmUpdate
     Protected Overrides Sub InitControls()
         MyBase.InitControls()
 
-        Me.RunInChina = CoreFoundation.Common.RunInChina
+        Me.RunInChina = Welmero.CoreFoundation.Common.RunInChina
         ' Device mode and local-file mode map to different function keys. In device mode the
         ' show-in-file item is hidden, and its separator with it so no stray separator line is
         ' left.
         If Me.m_IsDeviceUpdate Then
-            Me.FunctionMappingKey = CoreFoundation.FunctionKey.Menu_Update
+            Me.FunctionMappingKey = Welmero.CoreFoundation.FunctionKey.Menu_Update
 
             Me.tsmShowInFile.Visible = False
             Me.ToolStripSeparator1.Visible = False
         Else
-            Me.FunctionMappingKey = CoreFoundation.FunctionKey.Menu_LocalUpdate
+            Me.FunctionMappingKey = Welmero.CoreFoundation.FunctionKey.Menu_LocalUpdate
         End If
 
         Me.InitWindow()
@@ -34,7 +34,7 @@ Partial Public Class frmUpdate
         Me.btnViewList.Checked = True
         If Me.RunInChina Then
             ' 加载本地化图片
-            CoreFoundation.Common.SetImageLocation(pbLoading, My.Resources.gif_loading_24)
+            Welmero.CoreFoundation.Common.SetImageLocation(pbLoading, My.Resources.gif_loading_24)
         End If
     End Sub
 

@@ -1,6 +1,6 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 Imports quameVik.FileSystem
 Imports quameVik.Data
 Imports quameVik.CloudService
@@ -211,12 +211,12 @@ Partial Public Class frmUpdate
     ''' </summary>
     ''' <param name="device"></param>
     ''' <remarks></remarks>
-    Public Overrides Sub OnConnect(device As quameVik.Device.iPhoneDevice)
+    Public Overrides Sub OnConnect(device As Welmero.Device.iPhoneDevice)
         MyBase.OnConnect(device)
         Me.ChangeConnectState(device)
     End Sub
 
-    Public Overrides Sub OnDisconnect(device As quameVik.Device.iPhoneDevice)
+    Public Overrides Sub OnDisconnect(device As Welmero.Device.iPhoneDevice)
         MyBase.OnDisconnect(device)
         ' The device is cleared even before the window exists. The UI is only updated once a
         ' handle has been created.
@@ -231,7 +231,7 @@ Partial Public Class frmUpdate
     ''' </summary>
     ''' <param name="device"></param>
     ''' <remarks></remarks>
-    Public Sub ChangeConnectState(device As quameVik.Device.iPhoneDevice)
+    Public Sub ChangeConnectState(device As Welmero.Device.iPhoneDevice)
         ' A Nothing device is ignored only when no device is held. If a device is held, a Nothing
         ' argument clears it and triggers a reload.
         If device Is Nothing Then

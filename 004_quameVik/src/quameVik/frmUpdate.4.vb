@@ -1,7 +1,7 @@
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 Imports quameVik.iUI
-Imports quameVik.Device
+Imports Welmero.Device
 Imports quameVik.Android
 Imports System.Drawing.Imaging
 Imports System.Collections.Generic

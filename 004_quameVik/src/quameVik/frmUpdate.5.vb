@@ -1,7 +1,7 @@
 Imports System.IO
 
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 Partial Public Class frmUpdate
@@ -12,8 +12,8 @@ Partial Public Class frmUpdate
     Private mfrmMyApp As frmApp
     Private mdgvPackage As tbDataGridViewEx
 
-    Private mdicUpdatePackages As Dictionary(Of String, quameVik.CoreFoundation.UpdatePackageInfo)
-    Private mlstUpdatePackages As List(Of quameVik.CoreFoundation.UpdatePackageInfo)
+    Private mdicUpdatePackages As Dictionary(Of String, Welmero.CoreFoundation.UpdatePackageInfo)
+    Private mlstUpdatePackages As List(Of Welmero.CoreFoundation.UpdatePackageInfo)
 
     Private mboolRefresh As Boolean
     Private mApplePackage As ApplePackageReader
@@ -290,7 +290,7 @@ Partial Public Class frmUpdate
         Return lstResult
     End Function
 
-    Private Function CheckIPSWUpdate(ByVal lstPackages As List(Of PackageInfo), ByVal Device As quameVik.Device.iPhoneDevice) As Dictionary(Of String, UpdatePackageInfo)
+    Private Function CheckIPSWUpdate(ByVal lstPackages As List(Of PackageInfo), ByVal Device As Welmero.Device.iPhoneDevice) As Dictionary(Of String, UpdatePackageInfo)
 
         Dim dicUpdates As Dictionary(Of String, UpdatePackageInfo)
         dicUpdates = New Dictionary(Of String, UpdatePackageInfo)
@@ -298,7 +298,7 @@ Partial Public Class frmUpdate
         ' Null or empty input returns an empty dictionary without calling the service.
         If lstPackages Is Nothing OrElse lstPackages.Count = 0 Then Return dicUpdates
         If Device Is Nothing Then Return dicUpdates
-        dicUpdates = quameVik.CoreFoundation.HtmlHelper.CheckSoftUpdate(lstPackages, iPhoneDeviceHelper.GetDeviceProduct(Device), Device.ProductVersion, Device.SerialNumber, Device.Jailbreaked, mboolIsOffLine)
+        dicUpdates = Welmero.CoreFoundation.HtmlHelper.CheckSoftUpdate(lstPackages, iPhoneDeviceHelper.GetDeviceProduct(Device), Welmero.Device.ProductVersion, Welmero.Device.SerialNumber, Welmero.Device.Jailbreaked, mboolIsOffLine)
 
         Return dicUpdates
     End Function
@@ -310,7 +310,7 @@ Partial Public Class frmUpdate
         If lstPackages Is Nothing OrElse lstPackages.Count = 0 Then Return dicUpdates
         ' This overload passes no device product, version or serial; boolIsCydia takes the place
         ' the other overloads fill with Jailbreaked.
-        dicUpdates = quameVik.CoreFoundation.HtmlHelper.CheckSoftUpdate(lstPackages, "", "", "", boolIsCydia, mboolIsOffLine)
+        dicUpdates = Welmero.CoreFoundation.HtmlHelper.CheckSoftUpdate(lstPackages, "", "", "", boolIsCydia, mboolIsOffLine)
         Return dicUpdates
     End Function
 
@@ -328,7 +328,7 @@ Partial Public Class frmUpdate
         For Each package In dicInstalledSoft.Values
             lstPackage.Add(package)
         Next
-        dicUpdates = quameVik.CoreFoundation.HtmlHelper.CheckSoftUpdate(lstPackage, iPhoneDeviceHelper.GetDeviceProduct(mDevice), mDevice.ProductVersion, mDevice.SerialNumber, mDevice.Jailbreaked, mboolIsOffLine)
+        dicUpdates = Welmero.CoreFoundation.HtmlHelper.CheckSoftUpdate(lstPackage, iPhoneDeviceHelper.GetDeviceProduct(mDevice), mDevice.ProductVersion, mDevice.SerialNumber, mDevice.Jailbreaked, mboolIsOffLine)
         Return dicUpdates
     End Function
 

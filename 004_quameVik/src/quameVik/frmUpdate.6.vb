@@ -1,6 +1,6 @@
 Imports System.IO
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 Namespace quameVik
 Partial Public Class frmUpdate
     Inherits frmDeviceBase
@@ -85,7 +85,7 @@ Partial Public Class frmUpdate
                 ' package, and any other status is ignored.
                 If cellUninstall.Tag = DownloadStatus.Downloading Then
                     Dim downloadProgressCell As tbDataGridViewTextBoxCell = DirectCast(rowCancel.Cells("DownloadProgressCell"), tbDataGridViewTextBoxCell)
-                    Dim downloadItem As CoreFoundation.MultiThreadDownloadItem = DirectCast(downloadProgressCell.Tag, CoreFoundation.MultiThreadDownloadItem)
+                    Dim downloadItem As Welmero.CoreFoundation.MultiThreadDownloadItem = DirectCast(downloadProgressCell.Tag, Welmero.CoreFoundation.MultiThreadDownloadItem)
                     m_threadDownloader.Stop(downloadItem)
                     Return
                 End If
@@ -105,7 +105,7 @@ Partial Public Class frmUpdate
                     Exit Sub
                 Else
                     Dim faildMessage As String = String.Format(WebUrl.InstallFailedUrl, Language.CurrentLanguage.LangName)
-                    quameVik.CoreFoundation.Common.OpenExplorer(faildMessage)
+                    Welmero.CoreFoundation.Common.OpenExplorer(faildMessage)
                 End If
         End Select
     End Sub

@@ -1,7 +1,7 @@
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.Threading
 Imports System.IO
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmUpdate

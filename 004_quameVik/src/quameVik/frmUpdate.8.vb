@@ -1,15 +1,15 @@
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.IO
 Imports System.ComponentModel
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmUpdate
     Inherits quameVik.frmDeviceBase
 
     Friend WithEvents tpnlContent As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents btnIngore As quameVik.Components.tbButton
-    Friend WithEvents btnRefresh As quameVik.Components.tbButton
+    Friend WithEvents btnIngore As Welmero.Components.tbButton
+    Friend WithEvents btnRefresh As Welmero.Components.tbButton
 
 #Region "Feilds"
     Private frmApp As frmApp
@@ -270,7 +270,7 @@ Partial Public Class frmUpdate
 #Region "从所有包中检查是否已阅读,返回升级包"
 
     Private Function CheckiPhonePakoIsUpdated(ByVal newPakoIdentifier As String, ByVal downloadedVer As String) As PackageInfo
-        Dim appPakoReader As IApplePackageReader = quameVik.Components.tbPlugins.PackageReader
+        Dim appPakoReader As IApplePackageReader = Welmero.Components.tbPlugins.PackageReader
         If appPakoReader Is Nothing OrElse appPakoReader.Packages(False) Is Nothing Then Return Nothing
         ' Without a device, the jailbreak rule below cannot be applied, so no local package is
         ' returned.
@@ -306,7 +306,7 @@ Partial Public Class frmUpdate
 
     Private Function CheckiPhonePakoIsUpdated(ByVal newPakoIdentifier As String, ByVal downloadedVer As String, ByVal WindowsVer As String) As PackageInfo
         Dim downloadedPako As PackageInfo = Nothing
-        Dim appPakoReader As IApplePackageReader = quameVik.Components.tbPlugins.PackageReader
+        Dim appPakoReader As IApplePackageReader = Welmero.Components.tbPlugins.PackageReader
 
         If appPakoReader Is Nothing OrElse appPakoReader.Packages(False) Is Nothing Then Return downloadedPako
         Dim allpakosInPC As List(Of PackageInfo) = appPakoReader.Packages(False)

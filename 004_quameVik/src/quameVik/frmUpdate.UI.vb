@@ -1,4 +1,4 @@
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmUpdate
@@ -11,19 +11,19 @@ Partial Public Class frmUpdate
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmUpdate))
-        Me.pnlContainer = New quameVik.Components.tbPanel
+        Me.pnlContainer = New Welmero.Components.tbPanel
         Me.tpnlContent = New System.Windows.Forms.TableLayoutPanel
         Me.pnlLoading = New System.Windows.Forms.Panel
         Me.lblLoading = New System.Windows.Forms.Label
         Me.pbLoading = New System.Windows.Forms.PictureBox
-        Me.pnlTop = New quameVik.Components.tbPanel
-        Me.btnIngore = New quameVik.Components.tbButton
-        Me.btnUpdateAll = New quameVik.Components.tbButton
-        Me.btnViewLargeIcon = New quameVik.Components.tbRadioButton
-        Me.btnViewList = New quameVik.Components.tbRadioButton
-        Me.btnRefresh = New quameVik.Components.tbButton
-        Me.txtSearch = New quameVik.Components.tbSearch
-        Me.menuUpdate = New quameVik.Components.tbContextMenuStrip(Me.components)
+        Me.pnlTop = New Welmero.Components.tbPanel
+        Me.btnIngore = New Welmero.Components.tbButton
+        Me.btnUpdateAll = New Welmero.Components.tbButton
+        Me.btnViewLargeIcon = New Welmero.Components.tbRadioButton
+        Me.btnViewList = New Welmero.Components.tbRadioButton
+        Me.btnRefresh = New Welmero.Components.tbButton
+        Me.txtSearch = New Welmero.Components.tbSearch
+        Me.menuUpdate = New Welmero.Components.tbContextMenuStrip(Me.components)
         Me.tsmShowInFile = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
         Me.tsmiGoToiTunes = New System.Windows.Forms.ToolStripMenuItem
@@ -31,7 +31,7 @@ Partial Public Class frmUpdate
         Me.tmrLoad = New System.Windows.Forms.Timer(Me.components)
         Me.tipDgvCell = New System.Windows.Forms.ToolTip(Me.components)
         Me.bgwGetDeviceApp = New System.ComponentModel.BackgroundWorker
-        Me.menuUpdateAll = New quameVik.Components.tbContextMenuStrip(Me.components)
+        Me.menuUpdateAll = New Welmero.Components.tbContextMenuStrip(Me.components)
         Me.bgwUpdateAll = New System.ComponentModel.BackgroundWorker
         Me.tpnlContent.SuspendLayout()
         Me.pnlLoading.SuspendLayout()
@@ -63,7 +63,7 @@ Partial Public Class frmUpdate
         Me.pnlContainer.Margin = New System.Windows.Forms.Padding(0)
         Me.pnlContainer.Name = "pnlContainer"
         Me.pnlContainer.Size = New System.Drawing.Size(800, 568)
-        Me.pnlContainer.SizeMode = quameVik.Components.tbPanel.tbSizeMode.AutoFill
+        Me.pnlContainer.SizeMode = Welmero.Components.tbPanel.tbSizeMode.AutoFill
         Me.pnlContainer.TabIndex = 2
         Me.pnlContainer.tbBackgroundImage = Nothing
         Me.pnlContainer.tbShowWatermark = False
@@ -141,7 +141,7 @@ Partial Public Class frmUpdate
         Me.pnlTop.Margin = New System.Windows.Forms.Padding(0)
         Me.pnlTop.Name = "pnlTop"
         Me.pnlTop.Size = New System.Drawing.Size(800, 32)
-        Me.pnlTop.SizeMode = quameVik.Components.tbPanel.tbSizeMode.AutoFill
+        Me.pnlTop.SizeMode = Welmero.Components.tbPanel.tbSizeMode.AutoFill
         Me.pnlTop.TabIndex = 1
         Me.pnlTop.tbBackgroundImage = My.Resources.pnl_bg_top
         Me.pnlTop.tbShowWatermark = False
@@ -166,14 +166,14 @@ Partial Public Class frmUpdate
         Me.btnIngore.tbAutoSize = True
         Me.btnIngore.tbAutoSizeEx = True
         Me.btnIngore.tbBackgroundImage = Nothing
-        Me.btnIngore.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btnIngore.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btnIngore.tbBadgeNumber = 0
         Me.btnIngore.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnIngore.tbEndEllipsis = False
         Me.btnIngore.tbIconHoldPlace = True
         Me.btnIngore.tbIconImage = My.Resources.btn_ignore
         Me.btnIngore.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnIngore.tbIconImageState = quameVik.Components.ImageState.FourState
+        Me.btnIngore.tbIconImageState = Welmero.Components.ImageState.FourState
         Me.btnIngore.tbIconMore = False
         Me.btnIngore.tbIconMouseDown = Nothing
         Me.btnIngore.tbIconMouseHover = Nothing
@@ -217,14 +217,14 @@ Partial Public Class frmUpdate
         Me.btnUpdateAll.tbAutoSize = False
         Me.btnUpdateAll.tbAutoSizeEx = True
         Me.btnUpdateAll.tbBackgroundImage = Nothing
-        Me.btnUpdateAll.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btnUpdateAll.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btnUpdateAll.tbBadgeNumber = 0
         Me.btnUpdateAll.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnUpdateAll.tbEndEllipsis = False
         Me.btnUpdateAll.tbIconHoldPlace = True
         Me.btnUpdateAll.tbIconImage = My.Resources.tvw_update_2
         Me.btnUpdateAll.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnUpdateAll.tbIconImageState = quameVik.Components.ImageState.TwoState
+        Me.btnUpdateAll.tbIconImageState = Welmero.Components.ImageState.TwoState
         Me.btnUpdateAll.tbIconMore = True
         Me.btnUpdateAll.tbIconMouseDown = Nothing
         Me.btnUpdateAll.tbIconMouseHover = Nothing
@@ -274,7 +274,7 @@ Partial Public Class frmUpdate
         Me.btnViewLargeIcon.tbIconHoldPlace = True
         Me.btnViewLargeIcon.tbIconImage = Nothing
         Me.btnViewLargeIcon.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnViewLargeIcon.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnViewLargeIcon.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnViewLargeIcon.tbIconMore = False
         Me.btnViewLargeIcon.tbIconPlaceText = 5
         Me.btnViewLargeIcon.tbIconReadOnly = Nothing
@@ -282,7 +282,7 @@ Partial Public Class frmUpdate
         Me.btnViewLargeIcon.tbIconUnCheckedMouseHover = Nothing
         Me.btnViewLargeIcon.tbIconUnCheckedMouseLeave = Nothing
         Me.btnViewLargeIcon.tbImageBackground = Nothing
-        Me.btnViewLargeIcon.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.btnViewLargeIcon.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.btnViewLargeIcon.tbImageCheckedMouseDown = Nothing
         Me.btnViewLargeIcon.tbImageCheckedMouseHover = Nothing
         Me.btnViewLargeIcon.tbImageCheckedMouseLeave = My.Resources.btn_viewlargeicon_checked
@@ -321,7 +321,7 @@ Partial Public Class frmUpdate
         Me.btnViewList.tbIconHoldPlace = True
         Me.btnViewList.tbIconImage = Nothing
         Me.btnViewList.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnViewList.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnViewList.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnViewList.tbIconMore = False
         Me.btnViewList.tbIconPlaceText = 5
         Me.btnViewList.tbIconReadOnly = Nothing
@@ -329,7 +329,7 @@ Partial Public Class frmUpdate
         Me.btnViewList.tbIconUnCheckedMouseHover = Nothing
         Me.btnViewList.tbIconUnCheckedMouseLeave = Nothing
         Me.btnViewList.tbImageBackground = Nothing
-        Me.btnViewList.tbImageBackgroundState = quameVik.Components.ImageState.TwoState
+        Me.btnViewList.tbImageBackgroundState = Welmero.Components.ImageState.TwoState
         Me.btnViewList.tbImageCheckedMouseDown = Nothing
         Me.btnViewList.tbImageCheckedMouseHover = Nothing
         Me.btnViewList.tbImageCheckedMouseLeave = My.Resources.btn_viewlist_checked
@@ -363,14 +363,14 @@ Partial Public Class frmUpdate
         Me.btnRefresh.tbAutoSize = False
         Me.btnRefresh.tbAutoSizeEx = True
         Me.btnRefresh.tbBackgroundImage = My.Resources.btn_refresh
-        Me.btnRefresh.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnRefresh.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnRefresh.tbBadgeNumber = 0
         Me.btnRefresh.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnRefresh.tbEndEllipsis = False
         Me.btnRefresh.tbIconHoldPlace = True
         Me.btnRefresh.tbIconImage = Nothing
         Me.btnRefresh.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnRefresh.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnRefresh.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnRefresh.tbIconMore = False
         Me.btnRefresh.tbIconMouseDown = Nothing
         Me.btnRefresh.tbIconMouseHover = Nothing

@@ -1,8 +1,8 @@
 Imports System.Threading
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports PkgInstaller
 Imports System.Web
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Core
 
 Namespace quameVik
@@ -29,26 +29,26 @@ Partial Public Class frmUpdate
     Friend WithEvents lblLoading As System.Windows.Forms.Label
     Friend WithEvents pbLoading As System.Windows.Forms.PictureBox
     Friend WithEvents pnlTop As tbPanel
-    Friend WithEvents btnIngore As quameVik.Components.tbButton
-    Friend WithEvents btnUpdateAll As quameVik.Components.tbButton
-    Friend WithEvents btnViewLargeIcon As quameVik.Components.tbRadioButton
-    Friend WithEvents btnViewList As quameVik.Components.tbRadioButton
-    Friend WithEvents btnRefresh As quameVik.Components.tbButton
-    Friend WithEvents txtSearch As quameVik.Components.tbSearch
+    Friend WithEvents btnIngore As Welmero.Components.tbButton
+    Friend WithEvents btnUpdateAll As Welmero.Components.tbButton
+    Friend WithEvents btnViewLargeIcon As Welmero.Components.tbRadioButton
+    Friend WithEvents btnViewList As Welmero.Components.tbRadioButton
+    Friend WithEvents btnRefresh As Welmero.Components.tbButton
+    Friend WithEvents txtSearch As Welmero.Components.tbSearch
     ''' <summary>
     ''' DoWork runs on a thread-pool thread and must not touch controls directly; RunWorkerCompleted
     ''' is raised back on the UI thread that started the worker.
     ''' </summary>
     Friend WithEvents bgwGetDeviceApp As System.ComponentModel.BackgroundWorker
-    Friend WithEvents menuUpdateAll As quameVik.Components.tbContextMenuStrip
+    Friend WithEvents menuUpdateAll As Welmero.Components.tbContextMenuStrip
     Friend WithEvents bgwUpdateAll As System.ComponentModel.BackgroundWorker
     Friend WithEvents tsmShowInFile As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Private LocalUpdateCache As frmApp
     Private Const strCacheCatName As String = "LocalUpdate" '关联文件夹
     Private BinDgv As tbDataGridViewEx
-    Private dctUpdateApp As Dictionary(Of String, CoreFoundation.UpdatePackageInfo)
-    Private lUpateList As List(Of CoreFoundation.UpdatePackageInfo)
+    Private dctUpdateApp As Dictionary(Of String, Welmero.CoreFoundation.UpdatePackageInfo)
+    Private lUpateList As List(Of Welmero.CoreFoundation.UpdatePackageInfo)
     Private b_IsUpdate As Boolean
 
     Private b_IsUpdateAll As Boolean
@@ -59,7 +59,7 @@ Partial Public Class frmUpdate
     Private DeviceProductName As String
     Private FormIgnore As frmUpdateIgnore
     Private refresh As CoreUpdateHelper
-    Private OnlineResources As CoreFoundation.MultiThreadDownload
+    Private OnlineResources As Welmero.CoreFoundation.MultiThreadDownload
     Private udtSoft As iPhoneInstallHelper
     Private IsCheckUpdateInOtherForm As Boolean
     Private LstUpdateAll As List(Of String)

@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmUpdateIgnore
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -15,7 +15,7 @@ Partial Class frmUpdateIgnore
     'Windows 窗体设计器所必需的
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents btn_close As quameVik.Components.tbButton
+    Friend WithEvents btn_close As Welmero.Components.tbButton
     Friend WithEvents flpIgnore As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents lblState As System.Windows.Forms.Label
     'Windows 窗体设计器所必需的
@@ -23,7 +23,7 @@ Partial Class frmUpdateIgnore
     '不要使用代码编辑器修改它。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.btn_close = New quameVik.Components.tbButton()
+        Me.btn_close = New Welmero.Components.tbButton()
         Me.lblState = New System.Windows.Forms.Label()
         Me.flpIgnore = New System.Windows.Forms.FlowLayoutPanel()
         Me.SuspendLayout()
@@ -44,14 +44,14 @@ Partial Class frmUpdateIgnore
         Me.btn_close.tbAutoSize = False
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = My.Resources.btn_close
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.TwoState
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.TwoState
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing

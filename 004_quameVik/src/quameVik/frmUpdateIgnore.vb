@@ -1,6 +1,6 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 
 Namespace quameVik
 Public Class frmUpdateIgnore : Inherits tbBaseGuiForm
@@ -25,7 +25,7 @@ Public Class frmUpdateIgnore : Inherits tbBaseGuiForm
     ''' frmUpdate must not be Nothing because clicks call into it; Device is read only when
     ''' isDeviceUpdate is True.
     ''' </summary>
-    Public Sub New(ByVal application As IApplication, ByVal frmUpdate As frmUpdate, ByVal Device As quameVik.Device.iPhoneDevice, ByVal isDeviceUpdate As Boolean)
+    Public Sub New(ByVal application As IApplication, ByVal frmUpdate As frmUpdate, ByVal Device As Welmero.Device.iPhoneDevice, ByVal isDeviceUpdate As Boolean)
 
         Me.InitializeComponent()
         Me.Language = application.Language

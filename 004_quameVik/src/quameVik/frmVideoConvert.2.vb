@@ -1,6 +1,6 @@
-Imports quameVik.Components
-Imports quameVik.Device
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
 Imports System.Threading
 
 Namespace quameVik

@@ -1,19 +1,19 @@
 Imports SharePodLib.Parsers.iTunesDB
 Imports SharePodLib
 Imports System.IO
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmVideoConvert
     Inherits quameVik.frmDeviceBase
 
-    Private mMediaMaster As quameVik.CoreFoundation.MediaMaster
-    Private mMusicDB As quameVik.CoreFoundation.MusicDB
+    Private mMediaMaster As Welmero.CoreFoundation.MediaMaster
+    Private mMusicDB As Welmero.CoreFoundation.MusicDB
 
     Private mPod As SharePodLib.IPod
 
-    Private Property pnlImportVideo As quameVik.Components.tbPanel
+    Private Property pnlImportVideo As Welmero.Components.tbPanel
 
     ''' <summary>
     ''' This handles btnStart.SizeChanged despite its name. It keeps Start, Stop and Delete in a row
@@ -89,7 +89,7 @@ Partial Public Class frmVideoConvert
         End If
 
         If mMediaMaster Is Nothing Then
-            mMediaMaster = CoreFoundation.Factory.CreateMediaMaster
+            mMediaMaster = Welmero.CoreFoundation.Factory.CreateMediaMaster
         End If
 
         ' A Nothing row means the file is gone or its path is already listed, so no task or
@@ -152,7 +152,7 @@ Partial Public Class frmVideoConvert
             Dim DurationText As String = ""
             Dim FileSize As String = ""
             If pi IsNot Nothing Then
-                FileSize = quameVik.CoreFoundation.Utility.FormatFileSize(pi.Length)
+                FileSize = Welmero.CoreFoundation.Utility.FormatFileSize(pi.Length)
             End If
             Dim FileExt As String = "mp4"
             Dim index As Integer = 0
@@ -213,7 +213,7 @@ Partial Public Class frmVideoConvert
             ob(0) = False
             ob(1) = info.Name
             ob(2) = Utility.FormatDuration(CInt(info.Duration))
-            ob(3) = quameVik.CoreFoundation.Utility.FormatFileSize(info.FileSize)
+            ob(3) = Welmero.CoreFoundation.Utility.FormatFileSize(info.FileSize)
             ob(4) = info.Format
             ob(5) = 0
             ob(6) = ""

@@ -1,7 +1,7 @@
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.IO
 Imports SharePodLib
-Imports quameVik.Components
+Imports Welmero.Components
 Imports quameVik.Core.Tools
 Imports Artwork = SharePodLib.DataTypes.IPodArtwork
 Imports quameVik.Resources
@@ -12,7 +12,7 @@ Partial Public Class frmVideoConvert
 
 #Region "Declare"
 
-    Private MusicDB As CoreFoundation.MusicDB
+    Private MusicDB As Welmero.CoreFoundation.MusicDB
 
 #End Region
 
@@ -23,9 +23,9 @@ Partial Public Class frmVideoConvert
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Sub ConvertBegin(ByVal sender As Object, ByVal e As CoreFoundation.ConvertProgressArgs)
+    Sub ConvertBegin(ByVal sender As Object, ByVal e As Welmero.CoreFoundation.ConvertProgressArgs)
 
-        For Each row As Components.tbDataGridViewRow In dgvTask.Rows
+        For Each row As Welmero.Components.tbDataGridViewRow In dgvTask.Rows
             If e.MediaType = ConvertMediaType.VIDEO AndAlso row.Cells("Task").Value = e.InputPath Then
                 Dim converProgress As tbDataGridViewProgressCellEx = CType(row.Cells("Progress"), tbDataGridViewProgressCellEx)
                 converProgress.Text = Language.GetString("Converting")
@@ -43,28 +43,28 @@ Partial Public Class frmVideoConvert
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Sub ConvertEnd(ByVal sender As Object, ByVal e As CoreFoundation.ConvertProgressArgs)
+    Sub ConvertEnd(ByVal sender As Object, ByVal e As Welmero.CoreFoundation.ConvertProgressArgs)
 
-        For Each row As Components.tbDataGridViewRow In dgvTask.Rows
+        For Each row As Welmero.Components.tbDataGridViewRow In dgvTask.Rows
             If e.MediaType = ConvertMediaType.VIDEO AndAlso row.Cells("Task").Value = e.InputPath Then
                 Dim cell As tbDataGridViewProgressCellEx = CType(row.Cells("Progress"), tbDataGridViewProgressCellEx)
                 cell.tbProgressValue = 100
                 cell.Text = Language.GetString("Converted")
                 cell.tbTime = ""
-                cell.tbProgressStyle = Components.ProgressStyle.Text
+                cell.tbProgressStyle = Welmero.Components.ProgressStyle.Text
                 cell.tbText = Language.GetString("DevicePage.Label.Message.Converted")
 
                 ' Only rows whose Tag holds a MediaMasterTask get the status update and the move.
                 ' Other rows only get their cell text updated.
-                If Not row.Tag Is Nothing AndAlso TypeOf row.Tag Is CoreFoundation.MediaMasterTask Then
-                    Dim t As CoreFoundation.MediaMasterTask = CType(row.Tag, CoreFoundation.MediaMasterTask)
+                If Not row.Tag Is Nothing AndAlso TypeOf row.Tag Is Welmero.CoreFoundation.MediaMasterTask Then
+                    Dim t As Welmero.CoreFoundation.MediaMasterTask = CType(row.Tag, Welmero.CoreFoundation.MediaMasterTask)
                     ' This status is written before the move, so it stands even if the move below
                     ' fails.
                     MusicDB.SetMediaConvertStatusByPath(t.InputFile, MediaConvertStatus.Convertered)
                     Try
                         ' The destination is Mp4Folder joined directly with the task's file name,
                         ' so Mp4Folder has to end with a path separator.
-                        Dim strMp4Path As String = CoreFoundation.Folder.Mp4Folder & VideoFile.GetFileName(t)
+                        Dim strMp4Path As String = Welmero.CoreFoundation.Folder.Mp4Folder & VideoFile.GetFileName(t)
                         If File.Exists(strMp4Path) Then
                             File.Delete(strMp4Path)
                         End If
@@ -86,9 +86,9 @@ Partial Public Class frmVideoConvert
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Sub ConvertProgress(ByVal sender As Object, ByVal e As CoreFoundation.ConvertProgressArgs)
+    Sub ConvertProgress(ByVal sender As Object, ByVal e As Welmero.CoreFoundation.ConvertProgressArgs)
 
-        For Each row As Components.tbDataGridViewRow In dgvTask.Rows
+        For Each row As Welmero.Components.tbDataGridViewRow In dgvTask.Rows
             ' Progress rows are matched on FilePath, while begin and end match on InputPath. There
             ' is no Return, so every matching row is updated.
             If e.MediaType = ConvertMediaType.VIDEO AndAlso row.Cells("Task").Value = e.FilePath Then
@@ -98,7 +98,7 @@ Partial Public Class frmVideoConvert
                 progress.tbTime = ""
                 ' CInt rounds a fractional value to the nearest whole number, with halves going to
                 ' even, so 2.5 becomes 2.
-                progress.Text = quameVik.CoreFoundation.Utility.FormatDuration(CInt(e.TimeRemaining))
+                progress.Text = Welmero.CoreFoundation.Utility.FormatDuration(CInt(e.TimeRemaining))
             End If
         Next
     End Sub

@@ -1,4 +1,4 @@
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 
@@ -8,8 +8,8 @@ Partial Public Class frmVideoConvert
     ''' <summary>
     ''' Any method bound to these delegates must match their exact parameter and return types.
     ''' </summary>
-    Private Delegate Function GetRowByIdHandler(ByVal id As String) As Components.tbDataGridViewRow
-    Private Delegate Function AddRowHandler(ByVal info As MediaConvertInfo) As Components.tbDataGridViewRow
+    Private Delegate Function GetRowByIdHandler(ByVal id As String) As Welmero.Components.tbDataGridViewRow
+    Private Delegate Function AddRowHandler(ByVal info As MediaConvertInfo) As Welmero.Components.tbDataGridViewRow
 
 End Class
 

@@ -1,6 +1,6 @@
 #Region "Imports"
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 Imports System.Threading
 #End Region
 

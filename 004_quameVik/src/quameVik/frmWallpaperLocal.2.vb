@@ -1,5 +1,5 @@
 Imports System.IO
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmWallpaperLocal : Inherits frmDeviceBase

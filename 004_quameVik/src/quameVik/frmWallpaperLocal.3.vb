@@ -2,7 +2,7 @@
 
 Option Strict On
 
-Imports quameVik.PhoneFactory, quameVik.Device, quameVik.Data
+Imports quameVik.PhoneFactory, Welmero.Device, quameVik.Data
 Imports System.Runtime.InteropServices
 Imports System.IO
 
@@ -49,7 +49,7 @@ Partial Public Class frmWallpaperLocal
         pnl_Container.ContextMenuStrip = menuWallpaper
     End Sub
 
-    Private Sub InitListViewEvents(ByVal lv As Components.tbListView)
+    Private Sub InitListViewEvents(ByVal lv As Welmero.Components.tbListView)
         ' Each handler is removed before it is added, so calling this again for the same list view
         ' never attaches it twice and never fires it twice. Removing a handler that is not
         ' attached does nothing.
@@ -106,7 +106,7 @@ Partial Public Class frmWallpaperLocal
     End Sub
 
 
-    Public Overrides Sub OnConnect(ByVal device As Device.iPhoneDevice)
+    Public Overrides Sub OnConnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnConnect(device)
 
         mDevice = device
@@ -118,7 +118,7 @@ Partial Public Class frmWallpaperLocal
 
     End Sub
 
-    Public Overrides Sub OnDisconnect(ByVal device As Device.iPhoneDevice)
+    Public Overrides Sub OnDisconnect(ByVal device As Welmero.Device.iPhoneDevice)
         MyBase.OnDisconnect(device)
         btnImportTo.Enabled = False
     End Sub
@@ -172,7 +172,7 @@ Partial Public Class frmWallpaperLocal
             e.Graphics.DrawRectangle(penItemSelected, rctMiddle)
         End If
 
-        e.Graphics.DrawShadow(rctOut, New Components.tbSplitStructure(5, 5, 5, 5), imageShadow)
+        e.Graphics.DrawShadow(rctOut, New Welmero.Components.tbSplitStructure(5, 5, 5, 5), imageShadow)
 
         ' The image is the same size as rctItem, so this centring yields rctItem itself.
         rctImg = New Rectangle(rctItem.X + (rctItem.Width - imgWallpaper.Width) \ 2, rctItem.Y + (rctItem.Height - imgWallpaper.Height) \ 2, imgWallpaper.Width, imgWallpaper.Height)
@@ -219,7 +219,7 @@ Partial Public Class frmWallpaperLocal
     End Sub
 
     Private Sub btnDelete_Click(ByVal c As Object, ByVal e As System.EventArgs)
-        Dim selectWallpapers As Components.tbListView
+        Dim selectWallpapers As Welmero.Components.tbListView
         Dim listCurrentWallpaper As List(Of String)
         selectWallpapers = lvListViews()
         If (selectWallpapers Is Nothing) Then
@@ -268,7 +268,7 @@ Partial Public Class frmWallpaperLocal
     End Sub
 
     Private Sub menuWallpaper_Opening(ByVal c As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles menuWallpaper.Opening
-        Dim lvt As Components.tbListView
+        Dim lvt As Welmero.Components.tbListView
 
         lvt = lvListViews()
         ' With no selection the menu does not open, but its items are still rebuilt, in a fixed
@@ -292,7 +292,7 @@ Partial Public Class frmWallpaperLocal
     End Sub
 
     Private Sub btnSelectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim selectWallpapers As Components.tbListView
+        Dim selectWallpapers As Welmero.Components.tbListView
         selectWallpapers = lvListViews()
         SelectOrUnselectAllItems(selectWallpapers)
     End Sub

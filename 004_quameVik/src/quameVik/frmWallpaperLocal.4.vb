@@ -1,7 +1,7 @@
 Imports System.IO
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmWallpaperLocal
@@ -340,9 +340,9 @@ Partial Public Class frmWallpaperLocal
     ''' </summary>
     ''' <param name="name">文件夹</param>
     ''' <returns></returns>
-    Private Function CreateNewTab(ByVal name As String) As quameVik.Components.tbListView
+    Private Function CreateNewTab(ByVal name As String) As Welmero.Components.tbListView
         Dim text As String = name.ToLower
-        Dim lvw As New quameVik.Components.tbListView
+        Dim lvw As New Welmero.Components.tbListView
         For Each v As WallpaperLoaclObject In dictTabs.Values
             ' Match the tab whose name ends the lowercased path, ignoring trailing backslashes. If
             ' no tab matches, a new empty list view is returned.

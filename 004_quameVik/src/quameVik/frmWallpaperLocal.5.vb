@@ -1,6 +1,6 @@
 Imports System.IO
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.Device
 
 Namespace quameVik
     Partial Public Class frmWallpaperLocal

@@ -15,12 +15,12 @@ Partial Class frmWallpaperLocal
     'Windows 窗体设计器所必需的
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents pnlTop As quameVik.Components.tbPanel
-    Friend WithEvents btnRefresh As quameVik.Components.tbButton
-    Friend WithEvents btnDelete As quameVik.Components.tbButton
-    Friend WithEvents btnImportTo As quameVik.Components.tbButton
+    Friend WithEvents pnlTop As Welmero.Components.tbPanel
+    Friend WithEvents btnRefresh As Welmero.Components.tbButton
+    Friend WithEvents btnDelete As Welmero.Components.tbButton
+    Friend WithEvents btnImportTo As Welmero.Components.tbButton
     Friend WithEvents pnl_Container As System.Windows.Forms.Panel
-    Friend WithEvents menuWallpaper As quameVik.Components.tbContextMenuStrip
+    Friend WithEvents menuWallpaper As Welmero.Components.tbContextMenuStrip
     Friend WithEvents tsmiLook As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiRefresh As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiOpenExplorer As System.Windows.Forms.ToolStripMenuItem
@@ -32,12 +32,12 @@ Partial Class frmWallpaperLocal
     Friend WithEvents pnlDownloadWallpaper As System.Windows.Forms.Panel
     Friend WithEvents lblGetWallpaper As System.Windows.Forms.Label
     Friend WithEvents lblWallpaper As System.Windows.Forms.Label
-    Friend WithEvents btnGotoSite As quameVik.Components.tbButton
+    Friend WithEvents btnGotoSite As Welmero.Components.tbButton
     Friend WithEvents picImportRingtone As System.Windows.Forms.PictureBox
-    Friend WithEvents TbButton1 As quameVik.Components.tbButton
-    Friend WithEvents lblWallpaperDescription As quameVik.Components.tbLabel
-    Friend WithEvents lblWallpaperTitle As quameVik.Components.tbLabel
-    Friend WithEvents btnSelectAll As quameVik.Components.tbButton
+    Friend WithEvents TbButton1 As Welmero.Components.tbButton
+    Friend WithEvents lblWallpaperDescription As Welmero.Components.tbLabel
+    Friend WithEvents lblWallpaperTitle As Welmero.Components.tbLabel
+    Friend WithEvents btnSelectAll As Welmero.Components.tbButton
     Private tssSeparator As ToolStripSeparator
 
     Private mDefaultImage As System.Drawing.Image

@@ -1,5 +1,5 @@
 Imports System.Runtime.InteropServices
-Imports quameVik.Components
+Imports Welmero.Components
 Namespace quameVik
 Partial Public Class frmWallpaperLocal
     Inherits frmDeviceBase
@@ -10,13 +10,13 @@ Partial Public Class frmWallpaperLocal
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmWallpaperLocal))
-        Me.pnlTop = New quameVik.Components.tbPanel
-        Me.btnSelectAll = New quameVik.Components.tbButton
-        Me.btnRefresh = New quameVik.Components.tbButton
-        Me.btnDelete = New quameVik.Components.tbButton
-        Me.btnImportTo = New quameVik.Components.tbButton
+        Me.pnlTop = New Welmero.Components.tbPanel
+        Me.btnSelectAll = New Welmero.Components.tbButton
+        Me.btnRefresh = New Welmero.Components.tbButton
+        Me.btnDelete = New Welmero.Components.tbButton
+        Me.btnImportTo = New Welmero.Components.tbButton
         Me.pnl_Container = New System.Windows.Forms.Panel
-        Me.menuWallpaper = New quameVik.Components.tbContextMenuStrip(Me.components)
+        Me.menuWallpaper = New Welmero.Components.tbContextMenuStrip(Me.components)
         Me.tsmiLook = New System.Windows.Forms.ToolStripMenuItem
         Me.tssLook = New System.Windows.Forms.ToolStripSeparator
         Me.tsmiRefresh = New System.Windows.Forms.ToolStripMenuItem
@@ -27,10 +27,10 @@ Partial Public Class frmWallpaperLocal
         Me.tsmiImportTo = New System.Windows.Forms.ToolStripMenuItem
         Me.pnlDownloadWallpaper = New System.Windows.Forms.Panel
         Me.picImportRingtone = New System.Windows.Forms.PictureBox
-        Me.TbButton1 = New quameVik.Components.tbButton
-        Me.lblWallpaperDescription = New quameVik.Components.tbLabel
-        Me.lblWallpaperTitle = New quameVik.Components.tbLabel
-        Me.btnGotoSite = New quameVik.Components.tbButton
+        Me.TbButton1 = New Welmero.Components.tbButton
+        Me.lblWallpaperDescription = New Welmero.Components.tbLabel
+        Me.lblWallpaperTitle = New Welmero.Components.tbLabel
+        Me.btnGotoSite = New Welmero.Components.tbButton
         Me.lblGetWallpaper = New System.Windows.Forms.Label
         Me.lblWallpaper = New System.Windows.Forms.Label
         Me.pnlTop.SuspendLayout()
@@ -64,7 +64,7 @@ Partial Public Class frmWallpaperLocal
         Me.pnlTop.Margin = New System.Windows.Forms.Padding(0)
         Me.pnlTop.Name = "pnlTop"
         Me.pnlTop.Size = New System.Drawing.Size(781, 32)
-        Me.pnlTop.SizeMode = quameVik.Components.tbPanel.tbSizeMode.AutoWidth
+        Me.pnlTop.SizeMode = Welmero.Components.tbPanel.tbSizeMode.AutoWidth
         Me.pnlTop.TabIndex = 23
         Me.pnlTop.tbBackgroundImage = My.Resources.Resources.pnl_bg_navigation
         Me.pnlTop.tbShowWatermark = False
@@ -89,14 +89,14 @@ Partial Public Class frmWallpaperLocal
         Me.btnSelectAll.tbAutoSize = False
         Me.btnSelectAll.tbAutoSizeEx = True
         Me.btnSelectAll.tbBackgroundImage = Nothing
-        Me.btnSelectAll.tbBackgroundImageState = quameVik.Components.ImageState.MouseDown
+        Me.btnSelectAll.tbBackgroundImageState = Welmero.Components.ImageState.MouseDown
         Me.btnSelectAll.tbBadgeNumber = 0
         Me.btnSelectAll.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnSelectAll.tbEndEllipsis = False
         Me.btnSelectAll.tbIconHoldPlace = True
         Me.btnSelectAll.tbIconImage = My.Resources.Resources.btn_selectall_4
         Me.btnSelectAll.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnSelectAll.tbIconImageState = quameVik.Components.ImageState.MouseDown
+        Me.btnSelectAll.tbIconImageState = Welmero.Components.ImageState.MouseDown
         Me.btnSelectAll.tbIconMore = False
         Me.btnSelectAll.tbIconMouseDown = Nothing
         Me.btnSelectAll.tbIconMouseHover = Nothing
@@ -140,14 +140,14 @@ Partial Public Class frmWallpaperLocal
         Me.btnRefresh.tbAutoSize = False
         Me.btnRefresh.tbAutoSizeEx = True
         Me.btnRefresh.tbBackgroundImage = My.Resources.Resources.btn_4_refresh
-        Me.btnRefresh.tbBackgroundImageState = quameVik.Components.ImageState.MouseDown
+        Me.btnRefresh.tbBackgroundImageState = Welmero.Components.ImageState.MouseDown
         Me.btnRefresh.tbBadgeNumber = 0
         Me.btnRefresh.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnRefresh.tbEndEllipsis = False
         Me.btnRefresh.tbIconHoldPlace = True
         Me.btnRefresh.tbIconImage = Nothing
         Me.btnRefresh.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnRefresh.tbIconImageState = quameVik.Components.ImageState.MouseLeave
+        Me.btnRefresh.tbIconImageState = Welmero.Components.ImageState.MouseLeave
         Me.btnRefresh.tbIconMore = False
         Me.btnRefresh.tbIconMouseDown = Nothing
         Me.btnRefresh.tbIconMouseHover = Nothing
@@ -192,14 +192,14 @@ Partial Public Class frmWallpaperLocal
         Me.btnDelete.tbAutoSize = False
         Me.btnDelete.tbAutoSizeEx = True
         Me.btnDelete.tbBackgroundImage = Nothing
-        Me.btnDelete.tbBackgroundImageState = quameVik.Components.ImageState.MouseLeave
+        Me.btnDelete.tbBackgroundImageState = Welmero.Components.ImageState.MouseLeave
         Me.btnDelete.tbBadgeNumber = 0
         Me.btnDelete.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnDelete.tbEndEllipsis = False
         Me.btnDelete.tbIconHoldPlace = True
         Me.btnDelete.tbIconImage = My.Resources.Resources.btn_delete_4
         Me.btnDelete.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnDelete.tbIconImageState = quameVik.Components.ImageState.MouseDown
+        Me.btnDelete.tbIconImageState = Welmero.Components.ImageState.MouseDown
         Me.btnDelete.tbIconMore = False
         Me.btnDelete.tbIconMouseDown = Nothing
         Me.btnDelete.tbIconMouseHover = Nothing
@@ -245,14 +245,14 @@ Partial Public Class frmWallpaperLocal
         Me.btnImportTo.tbAutoSize = False
         Me.btnImportTo.tbAutoSizeEx = True
         Me.btnImportTo.tbBackgroundImage = Nothing
-        Me.btnImportTo.tbBackgroundImageState = quameVik.Components.ImageState.MouseLeave
+        Me.btnImportTo.tbBackgroundImageState = Welmero.Components.ImageState.MouseLeave
         Me.btnImportTo.tbBadgeNumber = 0
         Me.btnImportTo.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnImportTo.tbEndEllipsis = False
         Me.btnImportTo.tbIconHoldPlace = True
         Me.btnImportTo.tbIconImage = My.Resources.Resources.btn_import_4
         Me.btnImportTo.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnImportTo.tbIconImageState = quameVik.Components.ImageState.MouseDown
+        Me.btnImportTo.tbIconImageState = Welmero.Components.ImageState.MouseDown
         Me.btnImportTo.tbIconMore = False
         Me.btnImportTo.tbIconMouseDown = Nothing
         Me.btnImportTo.tbIconMouseHover = Nothing
@@ -394,14 +394,14 @@ Partial Public Class frmWallpaperLocal
         Me.TbButton1.tbAutoSize = False
         Me.TbButton1.tbAutoSizeEx = False
         Me.TbButton1.tbBackgroundImage = My.Resources.Resources.welcome_btn_split
-        Me.TbButton1.tbBackgroundImageState = quameVik.Components.ImageState.MouseLeave
+        Me.TbButton1.tbBackgroundImageState = Welmero.Components.ImageState.MouseLeave
         Me.TbButton1.tbBadgeNumber = 0
         Me.TbButton1.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.TbButton1.tbEndEllipsis = False
         Me.TbButton1.tbIconHoldPlace = True
         Me.TbButton1.tbIconImage = Nothing
         Me.TbButton1.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.TbButton1.tbIconImageState = quameVik.Components.ImageState.MouseLeave
+        Me.TbButton1.tbIconImageState = Welmero.Components.ImageState.MouseLeave
         Me.TbButton1.tbIconMore = False
         Me.TbButton1.tbIconMouseDown = Nothing
         Me.TbButton1.tbIconMouseHover = Nothing
@@ -491,14 +491,14 @@ Partial Public Class frmWallpaperLocal
         Me.btnGotoSite.tbAutoSize = False
         Me.btnGotoSite.tbAutoSizeEx = True
         Me.btnGotoSite.tbBackgroundImage = My.Resources.Resources.btn_3_goto
-        Me.btnGotoSite.tbBackgroundImageState = quameVik.Components.ImageState.MouseHover
+        Me.btnGotoSite.tbBackgroundImageState = Welmero.Components.ImageState.MouseHover
         Me.btnGotoSite.tbBadgeNumber = 0
         Me.btnGotoSite.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnGotoSite.tbEndEllipsis = False
         Me.btnGotoSite.tbIconHoldPlace = True
         Me.btnGotoSite.tbIconImage = Nothing
         Me.btnGotoSite.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnGotoSite.tbIconImageState = quameVik.Components.ImageState.MouseLeave
+        Me.btnGotoSite.tbIconImageState = Welmero.Components.ImageState.MouseLeave
         Me.btnGotoSite.tbIconMore = False
         Me.btnGotoSite.tbIconMouseDown = Nothing
         Me.btnGotoSite.tbIconMouseHover = Nothing

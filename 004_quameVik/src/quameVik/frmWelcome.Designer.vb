@@ -18,13 +18,13 @@ Partial Class frmWelcome
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents pnlMain As System.Windows.Forms.Panel
-    Friend WithEvents webRecommend As quameVik.Components.tbWebBrowserEx
+    Friend WithEvents webRecommend As Welmero.Components.tbWebBrowserEx
     Friend WithEvents tmrRefresh As System.Windows.Forms.Timer
     Friend WithEvents pnlWeb As System.Windows.Forms.Panel
-    Friend WithEvents pnlLoading As quameVik.Components.tbPanel
+    Friend WithEvents pnlLoading As Welmero.Components.tbPanel
     Friend WithEvents lblLoading As System.Windows.Forms.Label
     Friend WithEvents pbLoading As System.Windows.Forms.PictureBox
-    Friend WithEvents pnlWebLoading As quameVik.Components.tbPanel
+    Friend WithEvents pnlWebLoading As Welmero.Components.tbPanel
     Friend WithEvents lblWebLoading As System.Windows.Forms.Label
     Friend WithEvents pbWebLoading As System.Windows.Forms.PictureBox
 
@@ -35,13 +35,13 @@ Partial Class frmWelcome
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmWelcome))
         Me.pnlMain = New System.Windows.Forms.Panel
-        Me.pnlLoading = New quameVik.Components.tbPanel
+        Me.pnlLoading = New Welmero.Components.tbPanel
         Me.lblLoading = New System.Windows.Forms.Label
         Me.pbLoading = New System.Windows.Forms.PictureBox
-        Me.webRecommend = New quameVik.Components.tbWebBrowserEx
+        Me.webRecommend = New Welmero.Components.tbWebBrowserEx
         Me.tmrRefresh = New System.Windows.Forms.Timer(Me.components)
         Me.pnlWeb = New System.Windows.Forms.Panel
-        Me.pnlWebLoading = New quameVik.Components.tbPanel
+        Me.pnlWebLoading = New Welmero.Components.tbPanel
         Me.lblWebLoading = New System.Windows.Forms.Label
         Me.pbWebLoading = New System.Windows.Forms.PictureBox
         Me.pnlMain.SuspendLayout()
@@ -86,7 +86,7 @@ Partial Class frmWelcome
         Me.pnlLoading.Margin = New System.Windows.Forms.Padding(0)
         Me.pnlLoading.Name = "pnlLoading"
         Me.pnlLoading.Size = New System.Drawing.Size(540, 600)
-        Me.pnlLoading.SizeMode = quameVik.Components.tbPanel.tbSizeMode.StretchImage
+        Me.pnlLoading.SizeMode = Welmero.Components.tbPanel.tbSizeMode.StretchImage
         Me.pnlLoading.TabIndex = 0
         Me.pnlLoading.tbBackgroundImage = Nothing
         Me.pnlLoading.tbShowWatermark = False
@@ -167,7 +167,7 @@ Partial Class frmWelcome
         Me.pnlWebLoading.Margin = New System.Windows.Forms.Padding(3, 0, 0, 0)
         Me.pnlWebLoading.Name = "pnlWebLoading"
         Me.pnlWebLoading.Size = New System.Drawing.Size(259, 600)
-        Me.pnlWebLoading.SizeMode = quameVik.Components.tbPanel.tbSizeMode.StretchImage
+        Me.pnlWebLoading.SizeMode = Welmero.Components.tbPanel.tbSizeMode.StretchImage
         Me.pnlWebLoading.TabIndex = 2
         Me.pnlWebLoading.tbBackgroundImage = Nothing
         Me.pnlWebLoading.tbShowWatermark = False

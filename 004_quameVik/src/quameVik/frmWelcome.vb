@@ -1,9 +1,9 @@
 Imports System.IO
 Imports System.Threading
 Imports System.Web
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class frmWelcome
@@ -346,7 +346,7 @@ Partial Public Class frmWelcome
         End Try
     End Sub
 
-    Private Sub webBrowser_NavigateError(ByVal sender As Object, ByVal e As quameVik.Components.WebBrowserNavigateErrorEventArgs) Handles webRecommend.NavigateError
+    Private Sub webBrowser_NavigateError(ByVal sender As Object, ByVal e As Welmero.Components.WebBrowserNavigateErrorEventArgs) Handles webRecommend.NavigateError
         Dim strHelpUrl As String
         Dim strForumUrl As String
         Dim strHomeUrl As String
@@ -379,7 +379,7 @@ Partial Public Class frmWelcome
         Me.ShowLoadingProgress()
     End Sub
 
-    Private Sub webRecommend_NewWindow3(ByVal sender As Components.tbWebBrowserEx, ByRef pDisp As Object, ByRef Cancel As Boolean, ByVal dwFlags As UInteger, ByVal bstrUrlContext As String, ByVal bstrUrl As String) Handles webRecommend.NewWindow3
+    Private Sub webRecommend_NewWindow3(ByVal sender As Welmero.Components.tbWebBrowserEx, ByRef pDisp As Object, ByRef Cancel As Boolean, ByVal dwFlags As UInteger, ByVal bstrUrlContext As String, ByVal bstrUrl As String) Handles webRecommend.NewWindow3
         Cancel = True
         Common.OpenExplorer(bstrUrl)
     End Sub

@@ -19,18 +19,18 @@ Partial Class frmiTunes
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmiTunes))
-        Me.lblTitle = New quameVik.Components.tbLabel()
-        Me.lblDescription = New quameVik.Components.tbLabel()
-        Me.lblFollow = New quameVik.Components.tbLabel()
-        Me.btnSplit = New quameVik.Components.tbButton()
+        Me.lblTitle = New Welmero.Components.tbLabel()
+        Me.lblDescription = New Welmero.Components.tbLabel()
+        Me.lblFollow = New Welmero.Components.tbLabel()
+        Me.btnSplit = New Welmero.Components.tbButton()
         Me.picDowniTunes = New System.Windows.Forms.PictureBox()
-        Me.btnDowniTunes = New quameVik.Components.tbButton()
+        Me.btnDowniTunes = New Welmero.Components.tbButton()
         Me.picInstalliTunes = New System.Windows.Forms.PictureBox()
-        Me.btnInstalliTunes = New quameVik.Components.tbButton()
+        Me.btnInstalliTunes = New Welmero.Components.tbButton()
         Me.picRefresh = New System.Windows.Forms.PictureBox()
-        Me.btnRefresh = New quameVik.Components.tbButton()
-        Me.lblProgress = New quameVik.Components.tbLabel()
-        Me.barProgress = New quameVik.Components.tbControlBar()
+        Me.btnRefresh = New Welmero.Components.tbButton()
+        Me.lblProgress = New Welmero.Components.tbLabel()
+        Me.barProgress = New Welmero.Components.tbControlBar()
         Me.step1 = New quameVik.tbStepView()
         Me.step2 = New quameVik.tbStepView()
         Me.step3 = New quameVik.tbStepView()
@@ -138,14 +138,14 @@ Partial Class frmiTunes
         Me.btnSplit.tbAutoSize = False
         Me.btnSplit.tbAutoSizeEx = False
         Me.btnSplit.tbBackgroundImage = My.Resources.welcome_btn_split
-        Me.btnSplit.tbBackgroundImageState = quameVik.Components.ImageState.OneImage
+        Me.btnSplit.tbBackgroundImageState = Welmero.Components.ImageState.OneImage
         Me.btnSplit.tbBadgeNumber = 0
         Me.btnSplit.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnSplit.tbEndEllipsis = False
         Me.btnSplit.tbIconHoldPlace = True
         Me.btnSplit.tbIconImage = Nothing
         Me.btnSplit.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnSplit.tbIconImageState = quameVik.Components.ImageState.OneImage
+        Me.btnSplit.tbIconImageState = Welmero.Components.ImageState.OneImage
         Me.btnSplit.tbIconMore = False
         Me.btnSplit.tbIconMouseDown = Nothing
         Me.btnSplit.tbIconMouseHover = Nothing
@@ -204,14 +204,14 @@ Partial Class frmiTunes
         Me.btnDowniTunes.tbAutoSize = False
         Me.btnDowniTunes.tbAutoSizeEx = False
         Me.btnDowniTunes.tbBackgroundImage = Nothing
-        Me.btnDowniTunes.tbBackgroundImageState = quameVik.Components.ImageState.OneImage
+        Me.btnDowniTunes.tbBackgroundImageState = Welmero.Components.ImageState.OneImage
         Me.btnDowniTunes.tbBadgeNumber = 0
         Me.btnDowniTunes.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnDowniTunes.tbEndEllipsis = False
         Me.btnDowniTunes.tbIconHoldPlace = True
         Me.btnDowniTunes.tbIconImage = Nothing
         Me.btnDowniTunes.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnDowniTunes.tbIconImageState = quameVik.Components.ImageState.OneImage
+        Me.btnDowniTunes.tbIconImageState = Welmero.Components.ImageState.OneImage
         Me.btnDowniTunes.tbIconMore = False
         Me.btnDowniTunes.tbIconMouseDown = Nothing
         Me.btnDowniTunes.tbIconMouseHover = Nothing
@@ -270,14 +270,14 @@ Partial Class frmiTunes
         Me.btnInstalliTunes.tbAutoSize = False
         Me.btnInstalliTunes.tbAutoSizeEx = False
         Me.btnInstalliTunes.tbBackgroundImage = Nothing
-        Me.btnInstalliTunes.tbBackgroundImageState = quameVik.Components.ImageState.OneImage
+        Me.btnInstalliTunes.tbBackgroundImageState = Welmero.Components.ImageState.OneImage
         Me.btnInstalliTunes.tbBadgeNumber = 0
         Me.btnInstalliTunes.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnInstalliTunes.tbEndEllipsis = False
         Me.btnInstalliTunes.tbIconHoldPlace = True
         Me.btnInstalliTunes.tbIconImage = Nothing
         Me.btnInstalliTunes.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnInstalliTunes.tbIconImageState = quameVik.Components.ImageState.OneImage
+        Me.btnInstalliTunes.tbIconImageState = Welmero.Components.ImageState.OneImage
         Me.btnInstalliTunes.tbIconMore = False
         Me.btnInstalliTunes.tbIconMouseDown = Nothing
         Me.btnInstalliTunes.tbIconMouseHover = Nothing
@@ -336,14 +336,14 @@ Partial Class frmiTunes
         Me.btnRefresh.tbAutoSize = False
         Me.btnRefresh.tbAutoSizeEx = False
         Me.btnRefresh.tbBackgroundImage = Nothing
-        Me.btnRefresh.tbBackgroundImageState = quameVik.Components.ImageState.OneImage
+        Me.btnRefresh.tbBackgroundImageState = Welmero.Components.ImageState.OneImage
         Me.btnRefresh.tbBadgeNumber = 0
         Me.btnRefresh.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnRefresh.tbEndEllipsis = False
         Me.btnRefresh.tbIconHoldPlace = True
         Me.btnRefresh.tbIconImage = Nothing
         Me.btnRefresh.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btnRefresh.tbIconImageState = quameVik.Components.ImageState.OneImage
+        Me.btnRefresh.tbIconImageState = Welmero.Components.ImageState.OneImage
         Me.btnRefresh.tbIconMore = False
         Me.btnRefresh.tbIconMouseDown = Nothing
         Me.btnRefresh.tbIconMouseHover = Nothing
@@ -407,9 +407,9 @@ Partial Class frmiTunes
         Me.barProgress.TabIndex = 26
         Me.barProgress.tbBackgroundImage = CType(resources.GetObject("barProgress.tbBackgroundImage"), System.Drawing.Image)
         Me.barProgress.tbCanDragValue = False
-        Me.barProgress.tbDirection = quameVik.Components.tbControlBar.tbBarDirection.RightToLeft
+        Me.barProgress.tbDirection = Welmero.Components.tbControlBar.tbBarDirection.RightToLeft
         Me.barProgress.tbDotImage = CType(resources.GetObject("barProgress.tbDotImage"), System.Drawing.Image)
-        Me.barProgress.tbDotImageState = quameVik.Components.ImageState.FourImageOrientation_m_m
+        Me.barProgress.tbDotImageState = Welmero.Components.ImageState.FourImageOrientation_m_m
         Me.barProgress.tbDotMouseDown = Nothing
         Me.barProgress.tbDotMouseHover = Nothing
         Me.barProgress.tbDotMouseLeave = Nothing
@@ -508,18 +508,18 @@ Partial Class frmiTunes
 
     End Sub
 
-    Friend WithEvents lblTitle As quameVik.Components.tbLabel
-    Friend WithEvents lblDescription As quameVik.Components.tbLabel
-    Friend WithEvents lblFollow As quameVik.Components.tbLabel
-    Friend WithEvents btnSplit As quameVik.Components.tbButton
+    Friend WithEvents lblTitle As Welmero.Components.tbLabel
+    Friend WithEvents lblDescription As Welmero.Components.tbLabel
+    Friend WithEvents lblFollow As Welmero.Components.tbLabel
+    Friend WithEvents btnSplit As Welmero.Components.tbButton
     Friend WithEvents picDowniTunes As System.Windows.Forms.PictureBox
-    Friend WithEvents btnDowniTunes As quameVik.Components.tbButton
+    Friend WithEvents btnDowniTunes As Welmero.Components.tbButton
     Friend WithEvents picInstalliTunes As System.Windows.Forms.PictureBox
-    Friend WithEvents btnInstalliTunes As quameVik.Components.tbButton
+    Friend WithEvents btnInstalliTunes As Welmero.Components.tbButton
     Friend WithEvents picRefresh As System.Windows.Forms.PictureBox
-    Friend WithEvents btnRefresh As quameVik.Components.tbButton
-    Friend WithEvents lblProgress As quameVik.Components.tbLabel
-    Friend WithEvents barProgress As quameVik.Components.tbControlBar
+    Friend WithEvents btnRefresh As Welmero.Components.tbButton
+    Friend WithEvents lblProgress As Welmero.Components.tbLabel
+    Friend WithEvents barProgress As Welmero.Components.tbControlBar
     Friend WithEvents step1 As quameVik.tbStepView
     Friend WithEvents step2 As quameVik.tbStepView
     Friend WithEvents step3 As quameVik.tbStepView

@@ -1,6 +1,6 @@
 Imports System.IO
-Imports quameVik.CoreFoundation
-Imports quameVik.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Components
 
 Namespace quameVik
 Public Class frmiTunes
@@ -58,17 +58,17 @@ Public Class frmiTunes
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         MyBase.OnClosed(e)
 
-        RemoveHandler quameVik.Components.tbPlugins.DownloadManager.TaskStart, AddressOf itunesTasktart
-        RemoveHandler quameVik.Components.tbPlugins.DownloadManager.TaskHasDownloadSucceed, AddressOf itunesTaskFinish
-        RemoveHandler quameVik.Components.tbPlugins.DownloadManager.DownloadItemCallBack, AddressOf DownloadCallBack
-        RemoveHandler quameVik.Components.tbPlugins.DownloadManager.DownloadItemCompleted, AddressOf itunesDown2Callback
+        RemoveHandler Welmero.Components.tbPlugins.DownloadManager.TaskStart, AddressOf itunesTasktart
+        RemoveHandler Welmero.Components.tbPlugins.DownloadManager.TaskHasDownloadSucceed, AddressOf itunesTaskFinish
+        RemoveHandler Welmero.Components.tbPlugins.DownloadManager.DownloadItemCallBack, AddressOf DownloadCallBack
+        RemoveHandler Welmero.Components.tbPlugins.DownloadManager.DownloadItemCompleted, AddressOf itunesDown2Callback
     End Sub
 
     Private Sub InitDownloadEvents()
-        AddHandler quameVik.Components.tbPlugins.DownloadManager.TaskStart, AddressOf itunesTasktart
-        AddHandler quameVik.Components.tbPlugins.DownloadManager.TaskHasDownloadSucceed, AddressOf itunesTaskFinish
-        AddHandler quameVik.Components.tbPlugins.DownloadManager.DownloadItemCallBack, AddressOf DownloadCallBack
-        AddHandler quameVik.Components.tbPlugins.DownloadManager.DownloadItemCompleted, AddressOf itunesDown2Callback
+        AddHandler Welmero.Components.tbPlugins.DownloadManager.TaskStart, AddressOf itunesTasktart
+        AddHandler Welmero.Components.tbPlugins.DownloadManager.TaskHasDownloadSucceed, AddressOf itunesTaskFinish
+        AddHandler Welmero.Components.tbPlugins.DownloadManager.DownloadItemCallBack, AddressOf DownloadCallBack
+        AddHandler Welmero.Components.tbPlugins.DownloadManager.DownloadItemCompleted, AddressOf itunesDown2Callback
     End Sub
 
     Private Sub ShowiTunes()
@@ -90,10 +90,10 @@ Public Class frmiTunes
         info.Type = ResourceType.iTunes
         info.Class = ResourceClass.Software
 
-        quameVik.Components.tbPlugins.DownloadManager.NewTask(info)
+        Welmero.Components.tbPlugins.DownloadManager.NewTask(info)
     End Sub
 
-    Private Sub itunesTasktart(ByVal item As quameVik.CoreFoundation.MultiThreadDownloadItem)
+    Private Sub itunesTasktart(ByVal item As Welmero.CoreFoundation.MultiThreadDownloadItem)
         If item.ItemInfo.Type <> ResourceType.iTunes Then
             Exit Sub
         End If
@@ -109,7 +109,7 @@ Public Class frmiTunes
 
     End Sub
 
-    Private Sub itunesTaskFinish(ByVal item As quameVik.CoreFoundation.MultiThreadDownloadItem)
+    Private Sub itunesTaskFinish(ByVal item As Welmero.CoreFoundation.MultiThreadDownloadItem)
         If item.ItemInfo.Type <> ResourceType.iTunes Then
             Exit Sub
         End If

@@ -1,7 +1,7 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmiTunesLogin
-    Inherits quameVik.Components.tbBaseGuiForm
+    Inherits Welmero.Components.tbBaseGuiForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -17,17 +17,17 @@ Partial Class frmiTunesLogin
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.btnGoToiTunes = New quameVik.Components.tbButton()
-        Me.btnCancel = New quameVik.Components.tbButton()
-        Me.btnOK = New quameVik.Components.tbButton()
+        Me.btnGoToiTunes = New Welmero.Components.tbButton()
+        Me.btnCancel = New Welmero.Components.tbButton()
+        Me.btnOK = New Welmero.Components.tbButton()
         Me.lblAppleID = New System.Windows.Forms.Label()
         Me.lblContent = New System.Windows.Forms.Label()
         Me.lblPassword = New System.Windows.Forms.Label()
-        Me.btn_close = New quameVik.Components.tbButton()
-        Me.btnSplit = New quameVik.Components.tbButton()
+        Me.btn_close = New Welmero.Components.tbButton()
+        Me.btnSplit = New Welmero.Components.tbButton()
         Me.lblError = New System.Windows.Forms.Label()
         Me.bgwLogin = New System.ComponentModel.BackgroundWorker()
-        Me.txtPassword = New quameVik.Components.tbTextBox()
+        Me.txtPassword = New Welmero.Components.tbTextBox()
         Me.txtAppleID = New System.Windows.Forms.ComboBox()
         Me.pbLoading = New System.Windows.Forms.PictureBox()
         CType(Me.pbLoading, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -46,14 +46,14 @@ Partial Class frmiTunesLogin
         Me.btnGoToiTunes.tbAutoSize = False
         Me.btnGoToiTunes.tbAutoSizeEx = False
         Me.btnGoToiTunes.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btnGoToiTunes.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnGoToiTunes.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnGoToiTunes.tbBadgeNumber = 0
         Me.btnGoToiTunes.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnGoToiTunes.tbEndEllipsis = False
         Me.btnGoToiTunes.tbIconHoldPlace = True
         Me.btnGoToiTunes.tbIconImage = Nothing
         Me.btnGoToiTunes.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnGoToiTunes.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnGoToiTunes.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnGoToiTunes.tbIconMore = False
         Me.btnGoToiTunes.tbIconMouseDown = Nothing
         Me.btnGoToiTunes.tbIconMouseHover = Nothing
@@ -95,14 +95,14 @@ Partial Class frmiTunesLogin
         Me.btnCancel.tbAutoSize = False
         Me.btnCancel.tbAutoSizeEx = False
         Me.btnCancel.tbBackgroundImage = My.Resources.btn_4_white
-        Me.btnCancel.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnCancel.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnCancel.tbBadgeNumber = 0
         Me.btnCancel.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnCancel.tbEndEllipsis = False
         Me.btnCancel.tbIconHoldPlace = True
         Me.btnCancel.tbIconImage = Nothing
         Me.btnCancel.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnCancel.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnCancel.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnCancel.tbIconMore = False
         Me.btnCancel.tbIconMouseDown = Nothing
         Me.btnCancel.tbIconMouseHover = Nothing
@@ -144,14 +144,14 @@ Partial Class frmiTunesLogin
         Me.btnOK.tbAutoSize = False
         Me.btnOK.tbAutoSizeEx = False
         Me.btnOK.tbBackgroundImage = My.Resources.btn_4_blue
-        Me.btnOK.tbBackgroundImageState = quameVik.Components.ImageState.FourState
+        Me.btnOK.tbBackgroundImageState = Welmero.Components.ImageState.FourState
         Me.btnOK.tbBadgeNumber = 0
         Me.btnOK.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnOK.tbEndEllipsis = False
         Me.btnOK.tbIconHoldPlace = True
         Me.btnOK.tbIconImage = Nothing
         Me.btnOK.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnOK.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnOK.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnOK.tbIconMore = False
         Me.btnOK.tbIconMouseDown = Nothing
         Me.btnOK.tbIconMouseHover = Nothing
@@ -218,14 +218,14 @@ Partial Class frmiTunesLogin
         Me.btn_close.tbAutoSize = True
         Me.btn_close.tbAutoSizeEx = False
         Me.btn_close.tbBackgroundImage = My.Resources.btn_close
-        Me.btn_close.tbBackgroundImageState = quameVik.Components.ImageState.ThreeState
+        Me.btn_close.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
         Me.btn_close.tbBadgeNumber = 0
         Me.btn_close.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btn_close.tbEndEllipsis = False
         Me.btn_close.tbIconHoldPlace = True
         Me.btn_close.tbIconImage = Nothing
         Me.btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btn_close.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btn_close.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btn_close.tbIconMore = False
         Me.btn_close.tbIconMouseDown = Nothing
         Me.btn_close.tbIconMouseHover = Nothing
@@ -267,14 +267,14 @@ Partial Class frmiTunesLogin
         Me.btnSplit.tbAutoSize = False
         Me.btnSplit.tbAutoSizeEx = False
         Me.btnSplit.tbBackgroundImage = My.Resources.welcome_btn_split
-        Me.btnSplit.tbBackgroundImageState = quameVik.Components.ImageState.OneState
+        Me.btnSplit.tbBackgroundImageState = Welmero.Components.ImageState.OneState
         Me.btnSplit.tbBadgeNumber = 0
         Me.btnSplit.tbBadgeNumberOffset = New System.Drawing.Point(0, 0)
         Me.btnSplit.tbEndEllipsis = False
         Me.btnSplit.tbIconHoldPlace = True
         Me.btnSplit.tbIconImage = Nothing
         Me.btnSplit.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.btnSplit.tbIconImageState = quameVik.Components.ImageState.OneState
+        Me.btnSplit.tbIconImageState = Welmero.Components.ImageState.OneState
         Me.btnSplit.tbIconMore = False
         Me.btnSplit.tbIconMouseDown = Nothing
         Me.btnSplit.tbIconMouseHover = Nothing
@@ -316,7 +316,7 @@ Partial Class frmiTunesLogin
         Me.txtPassword.BorderColor = System.Drawing.Color.FromArgb(189, 189, 189)
         Me.txtPassword.BorderColorFocus = System.Drawing.Color.FromArgb(211, 227, 245)
         Me.txtPassword.BorderColorFocusIn = System.Drawing.Color.FromArgb(63, 131, 209)
-        Me.txtPassword.BorderStyle = quameVik.Components.tbBorderStyle.FixedSingle
+        Me.txtPassword.BorderStyle = Welmero.Components.tbBorderStyle.FixedSingle
         Me.txtPassword.ForeColor = System.Drawing.Color.Black
         Me.txtPassword.ImeMode = System.Windows.Forms.ImeMode.On
         Me.txtPassword.Location = New System.Drawing.Point(97, 146)
@@ -327,12 +327,12 @@ Partial Class frmiTunesLogin
         Me.txtPassword.Size = New System.Drawing.Size(246, 21)
         Me.txtPassword.TabIndex = 1
         Me.txtPassword.Tag = Nothing
-        Me.txtPassword.tbAutoTab = quameVik.Components.tbTextBox.AutoTabType.EnglishAndNumberAndChar
-        Me.txtPassword.tbReadOnly = quameVik.Components.tbTextBox.ReadOnlyType.Normal
+        Me.txtPassword.tbAutoTab = Welmero.Components.tbTextBox.AutoTabType.EnglishAndNumberAndChar
+        Me.txtPassword.tbReadOnly = Welmero.Components.tbTextBox.ReadOnlyType.Normal
         Me.txtPassword.tbSelMark = True
         Me.txtPassword.tbTextBind = ""
         Me.txtPassword.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-        Me.txtPassword.TextFormat = quameVik.Components.tbTextFormat.Normal
+        Me.txtPassword.TextFormat = Welmero.Components.tbTextFormat.Normal
         Me.txtPassword.TextTip = ""
         Me.txtAppleID.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtAppleID.FormattingEnabled = True
@@ -379,17 +379,17 @@ Partial Class frmiTunesLogin
         Me.ResumeLayout(False)
     End Sub
 
-    Friend WithEvents btnGoToiTunes As Components.tbButton
-    Friend WithEvents btnCancel As Components.tbButton
-    Friend WithEvents btnOK As Components.tbButton
+    Friend WithEvents btnGoToiTunes As Welmero.Components.tbButton
+    Friend WithEvents btnCancel As Welmero.Components.tbButton
+    Friend WithEvents btnOK As Welmero.Components.tbButton
     Friend WithEvents lblAppleID As System.Windows.Forms.Label
     Friend WithEvents lblContent As System.Windows.Forms.Label
     Friend WithEvents lblPassword As System.Windows.Forms.Label
-    Friend WithEvents btn_close As Components.tbButton
-    Friend WithEvents btnSplit As Components.tbButton
+    Friend WithEvents btn_close As Welmero.Components.tbButton
+    Friend WithEvents btnSplit As Welmero.Components.tbButton
     Friend WithEvents lblError As System.Windows.Forms.Label
     Friend WithEvents bgwLogin As System.ComponentModel.BackgroundWorker
-    Friend WithEvents txtPassword As Components.tbTextBox
+    Friend WithEvents txtPassword As Welmero.Components.tbTextBox
     Friend WithEvents txtAppleID As System.Windows.Forms.ComboBox
     Friend WithEvents pbLoading As System.Windows.Forms.PictureBox
 End Class

@@ -1,7 +1,7 @@
 #Region "Imports"
 
 Imports System.Threading
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 Imports System.Globalization
 Imports System.Text
 

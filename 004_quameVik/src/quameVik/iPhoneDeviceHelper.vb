@@ -1,9 +1,9 @@
-Imports quameVik.Components
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.Device
 Imports System.IO
 Imports System.Drawing.Imaging
 Imports System.Globalization
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
     Public Class iPhoneDeviceHelper
@@ -83,7 +83,7 @@ Namespace quameVik
         ''' <summary>
         ''' Wraps the single path in a list for the list overload.
         ''' </summary>
-        Public Shared Sub Install2Device(ByVal iPhone As iPhoneDevice, ByVal softIdentifier As String, ByVal application As quameVik.Components.IApplication, ByVal phoneIdentifier As String, ByVal filePath As String, ByVal isUninstallFirst As Boolean)
+        Public Shared Sub Install2Device(ByVal iPhone As iPhoneDevice, ByVal softIdentifier As String, ByVal application As Welmero.Components.IApplication, ByVal phoneIdentifier As String, ByVal filePath As String, ByVal isUninstallFirst As Boolean)
             Dim fileList As List(Of String)
             fileList = New List(Of String)
             fileList.Add(filePath)
@@ -93,7 +93,7 @@ Namespace quameVik
         ''' Installs only on the connected device whose Identifier equals phoneIdentifier, compared
         ''' case-sensitively. With no such device, nothing happens and no error is raised.
         ''' </summary>
-        Public Shared Sub Install2Device(ByVal iPhone As iPhoneDevice, ByVal softIdentifier As String, ByVal application As quameVik.Components.IApplication, ByVal phoneIdentifier As String, ByVal listFilePaths As List(Of String), ByVal isUninstallFirst As Boolean)
+        Public Shared Sub Install2Device(ByVal iPhone As iPhoneDevice, ByVal softIdentifier As String, ByVal application As Welmero.Components.IApplication, ByVal phoneIdentifier As String, ByVal listFilePaths As List(Of String), ByVal isUninstallFirst As Boolean)
             If listFilePaths Is Nothing Then Exit Sub
             If listFilePaths.Count = 0 Then Exit Sub
 
@@ -363,7 +363,7 @@ Namespace quameVik
                 If IO.File.Exists(iconPhonePath) OrElse Not iPhone.Exists(strIconDevicePath) Then Exit Sub
                 iPhone.DownFromPhone(strIconDevicePath, iconPhonePath)
                 ' Converts the downloaded file in place, writing to the same path it reads from.
-                quameVik.CoreFoundation.iPhonePNG.ImageSaveAs(iconPhonePath, iconPhonePath)
+                Welmero.CoreFoundation.iPhonePNG.ImageSaveAs(iconPhonePath, iconPhonePath)
             Catch ex As Exception
             End Try
         End Sub

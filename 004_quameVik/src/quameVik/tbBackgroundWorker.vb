@@ -1,5 +1,5 @@
-Imports quameVik.Components
-Imports quameVik.CoreFoundation
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 
@@ -8,7 +8,7 @@ Namespace quameVik
 #Region " Variables "
 
         Protected mApplication As IApplication
-        Protected mDevice As Device.iPhoneDevice
+        Protected mDevice As Welmero.Device.iPhoneDevice
         Protected mControl As tbButton
 
 #End Region

@@ -1,19 +1,19 @@
 Namespace quameVik
 #Region "列 - 媒体收藏单元格"
     Partial Public Class tbDataGridViewCollectCell
-        Inherits Components.tbDataGridViewCell
+        Inherits Welmero.Components.tbDataGridViewCell
 #Region "成员"
-        Private m_splitter As Components.tbSplitStructure
+        Private m_splitter As Welmero.Components.tbSplitStructure
 
         Private mbEnabled As Boolean
 
         Private msText As String
         Private mFontCell As Font
         Private mImage As Image
-        Private mstate As Components.ImageState
+        Private mstate As Welmero.Components.ImageState
 
-        Private state As Components.MouseStates
-        Private m_FullMouseState As Components.MouseStates
+        Private state As Welmero.Components.MouseStates
+        Private m_FullMouseState As Welmero.Components.MouseStates
 
         Private ismouseover As Boolean
         Private ismousepress As Boolean
@@ -80,9 +80,9 @@ Namespace quameVik
                 ' The mouse state follows the value on every assignment, even an unchanged one;
                 ' only a real change updates the flag and redraws.
                 If value Then
-                    m_FullMouseState = Components.MouseStates.Selected
+                    m_FullMouseState = Welmero.Components.MouseStates.Selected
                 Else
-                    m_FullMouseState = Components.MouseStates.Normal
+                    m_FullMouseState = Welmero.Components.MouseStates.Normal
                 End If
                 If value <> mbIsInFavourite Then
                     mbIsInFavourite = value
@@ -101,8 +101,8 @@ Namespace quameVik
             If Not tbEnabled Then Return
             If e.Button <> MouseButtons.Left Then Return
 
-            If IsMouseOnButton(e.Location) AndAlso state <> Components.MouseStates.Down Then
-                state = Components.MouseStates.Down
+            If IsMouseOnButton(e.Location) AndAlso state <> Welmero.Components.MouseStates.Down Then
+                state = Welmero.Components.MouseStates.Down
                 ismousepress = True
                 ' A press hides this row's tooltip. The Down check keeps repeated presses from
                 ' hiding it again.
@@ -120,7 +120,7 @@ Namespace quameVik
             ' The click is raised, and the press flag cleared, when the pointer's on-button test
             ' matches the press flag recorded on mouse down.
             If IsMouseOnButton(e.Location) = ismousepress Then
-                state = Components.MouseStates.Up
+                state = Welmero.Components.MouseStates.Up
                 ismousepress = False
                 CType(DataGridView, tbDataGridViewEx).OnCollectCellButtonClick(e.RowIndex)
             End If
@@ -138,10 +138,10 @@ Namespace quameVik
             ' not on every move inside the cell.
             If ismouseover <> ismouseovers Then
                 If ismouseovers Then
-                    state = Components.MouseStates.Hover
+                    state = Welmero.Components.MouseStates.Hover
                     ismouseover = True
                 Else
-                    state = Components.MouseStates.Normal
+                    state = Welmero.Components.MouseStates.Normal
                     ismouseover = False
                 End If
                 CType(DataGridView, tbDataGridViewEx).OnShowCollectToolTip(e.RowIndex, ismouseovers)
@@ -157,8 +157,8 @@ Namespace quameVik
             If Not tbEnabled Then Return
 
             ' A cell already in Normal state neither resets nor hides the tooltip again.
-            If state <> Components.MouseStates.Normal Then
-                state = Components.MouseStates.Normal
+            If state <> Welmero.Components.MouseStates.Normal Then
+                state = Welmero.Components.MouseStates.Normal
                 ismouseover = False
                 CType(DataGridView, tbDataGridViewEx).OnShowCollectToolTip(rowIndex, False)
             End If
@@ -170,7 +170,7 @@ Namespace quameVik
 
 #Region "列 - 媒体编辑按钮"
     Public Class tbDataGridViewMediaEditColumn
-        Inherits Components.tbDataGridViewColumn
+        Inherits Welmero.Components.tbDataGridViewColumn
 
         ''' <summary>
         ''' 拷贝

@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 

@@ -1,4 +1,4 @@
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Public Class tbDataGridViewTextBoxCellEx
@@ -12,7 +12,7 @@ Public Class tbDataGridViewTextBoxCellEx
     Private _DrawIconTranslucent As Boolean
     Private mButtonVisible As Boolean
 
-    Private _CrackedInfo As CoreFoundation.CrakedInfo
+    Private _CrackedInfo As Welmero.CoreFoundation.CrakedInfo
 
     Private mPressedButton As CellButtonStyle
     Private mHoveredButton As CellButtonStyle
@@ -40,8 +40,8 @@ Public Class tbDataGridViewTextBoxCellEx
         End Set
     End Property
 
-    Public Property CrackedInfo As CoreFoundation.CrakedInfo
-        Set(ByVal value As CoreFoundation.CrakedInfo)
+    Public Property CrackedInfo As Welmero.CoreFoundation.CrakedInfo
+        Set(ByVal value As Welmero.CoreFoundation.CrakedInfo)
             ' Any assignment, Nothing included, turns the cracked icon on; unlike the other
             ' setters, this one does not repaint.
             mShowCrackedIcon = True

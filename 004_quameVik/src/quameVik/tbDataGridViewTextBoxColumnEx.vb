@@ -1,4 +1,4 @@
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 Public Class tbDataGridViewTextBoxColumnEx

@@ -41,10 +41,10 @@ Namespace quameVik
             '/ draw background 
             Dim g As Graphics = e.Graphics
             g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-            g.FillRectangle(Components.GuiHelper.GetCacheBrush(Me.BackColor), Me.ClientRectangle)
+            g.FillRectangle(Welmero.Components.GuiHelper.GetCacheBrush(Me.BackColor), Me.ClientRectangle)
 
             '/ draw the GroupName
-            Components.GuiHelper.DrawText(g, m_GroupName, Me.Font, New Rectangle(m_GroupNameOffset.X, m_GroupNameOffset.Y, 200, 30), Me.ForeColor, Color.Transparent, ContentAlignment.TopLeft)
+            Welmero.Components.GuiHelper.DrawText(g, m_GroupName, Me.Font, New Rectangle(m_GroupNameOffset.X, m_GroupNameOffset.Y, 200, 30), Me.ForeColor, Color.Transparent, ContentAlignment.TopLeft)
             ' The divider starts 10 px past the measured caption, at its mid-height, and its right
             ' end is inset by the X offset. With offset (8,4), text 60x16 and Width 600, it runs
             ' from x=78 to 592 at y=12.

@@ -1,4 +1,4 @@
-Imports quameVik.Device
+Imports Welmero.Device
 
 Namespace quameVik
 Partial Public Class tbIconInfo

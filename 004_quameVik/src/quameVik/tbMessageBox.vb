@@ -1,8 +1,8 @@
-Imports quameVik.CoreFoundation
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
     Partial Public Class tbMessageBox
-        Inherits Components.tbBaseGuiForm
+        Inherits Welmero.Components.tbBaseGuiForm
 
         Private strText As String
         Private btns As MessageBoxButtons
@@ -14,8 +14,8 @@ Namespace quameVik
         Private nSizeButton As Size
         Private nSizeCheck As Size
         Private imgIcon As Image
-        Private cb As Components.tbCheckBox
-        Private arr As List(Of Components.tbButton)
+        Private cb As Welmero.Components.tbCheckBox
+        Private arr As List(Of Welmero.Components.tbButton)
         Private fntText As Font
         Private tooltips As ToolTip
         Private blnShowToolTips As Boolean
@@ -39,11 +39,11 @@ Namespace quameVik
             Me.tbTitleForeColor = Color.Black
             Me.FilletRadius = 6
 
-            Dim eButton As Components.tbButton = New Components.tbButton
+            Dim eButton As Welmero.Components.tbButton = New Welmero.Components.tbButton
             With eButton
                 .Name = "btn_close"
                 .tbBackgroundImage = My.Resources.btn_close
-                .tbBackgroundImageState = Components.ImageState.ThreeState
+                .tbBackgroundImageState = Welmero.Components.ImageState.ThreeState
                 .tbAutoSize = True
                 .tbSplit = "Close"
             End With
@@ -57,29 +57,29 @@ Namespace quameVik
             '添加按钮
             Select Case btns
                 Case MessageBoxButtons.OK
-                    Me.AddButton(Language.GetString("button_ok"), Color.White, My.Resources.btn_4_blue, Components.ImageState.FourState, Windows.Forms.DialogResult.OK)
+                    Me.AddButton(Language.GetString("button_ok"), Color.White, My.Resources.btn_4_blue, Welmero.Components.ImageState.FourState, Windows.Forms.DialogResult.OK)
 
                 Case MessageBoxButtons.OKCancel
-                    Me.AddButton(Language.GetString("button_ok"), Color.White, My.Resources.btn_4_blue, Components.ImageState.FourState, Windows.Forms.DialogResult.OK)
-                    Me.AddButton(Language.GetString("button_cancel"), Color.Black, My.Resources.btn_4_white, Components.ImageState.FourState, Windows.Forms.DialogResult.Cancel)
+                    Me.AddButton(Language.GetString("button_ok"), Color.White, My.Resources.btn_4_blue, Welmero.Components.ImageState.FourState, Windows.Forms.DialogResult.OK)
+                    Me.AddButton(Language.GetString("button_cancel"), Color.Black, My.Resources.btn_4_white, Welmero.Components.ImageState.FourState, Windows.Forms.DialogResult.Cancel)
 
                 Case MessageBoxButtons.AbortRetryIgnore
-                    Me.AddButton(Language.GetString("button_abort"), Color.White, My.Resources.btn_4_blue, Components.ImageState.FourState, Windows.Forms.DialogResult.Abort)
-                    Me.AddButton(Language.GetString("button_retry"), Color.White, My.Resources.btn_4_blue, Components.ImageState.FourState, Windows.Forms.DialogResult.Retry)
-                    Me.AddButton(Language.GetString("button_ignore"), Color.Black, My.Resources.btn_4_white, Components.ImageState.FourState, Windows.Forms.DialogResult.Ignore)
+                    Me.AddButton(Language.GetString("button_abort"), Color.White, My.Resources.btn_4_blue, Welmero.Components.ImageState.FourState, Windows.Forms.DialogResult.Abort)
+                    Me.AddButton(Language.GetString("button_retry"), Color.White, My.Resources.btn_4_blue, Welmero.Components.ImageState.FourState, Windows.Forms.DialogResult.Retry)
+                    Me.AddButton(Language.GetString("button_ignore"), Color.Black, My.Resources.btn_4_white, Welmero.Components.ImageState.FourState, Windows.Forms.DialogResult.Ignore)
 
                 Case MessageBoxButtons.YesNoCancel
-                    Me.AddButton(Language.GetString("button_yes"), Color.White, My.Resources.btn_4_blue, Components.ImageState.FourState, Windows.Forms.DialogResult.Yes)
-                    Me.AddButton(Language.GetString("button_no"), Color.White, My.Resources.btn_4_blue, Components.ImageState.FourState, Windows.Forms.DialogResult.No)
-                    Me.AddButton(Language.GetString("button_cancel"), Color.Black, My.Resources.btn_4_white, Components.ImageState.FourState, Windows.Forms.DialogResult.Cancel)
+                    Me.AddButton(Language.GetString("button_yes"), Color.White, My.Resources.btn_4_blue, Welmero.Components.ImageState.FourState, Windows.Forms.DialogResult.Yes)
+                    Me.AddButton(Language.GetString("button_no"), Color.White, My.Resources.btn_4_blue, Welmero.Components.ImageState.FourState, Windows.Forms.DialogResult.No)
+                    Me.AddButton(Language.GetString("button_cancel"), Color.Black, My.Resources.btn_4_white, Welmero.Components.ImageState.FourState, Windows.Forms.DialogResult.Cancel)
 
                 Case MessageBoxButtons.YesNo
-                    Me.AddButton(Language.GetString("button_yes"), Color.White, My.Resources.btn_4_blue, Components.ImageState.FourState, Windows.Forms.DialogResult.Yes)
-                    Me.AddButton(Language.GetString("button_no"), Color.Black, My.Resources.btn_4_white, Components.ImageState.FourState, Windows.Forms.DialogResult.No)
+                    Me.AddButton(Language.GetString("button_yes"), Color.White, My.Resources.btn_4_blue, Welmero.Components.ImageState.FourState, Windows.Forms.DialogResult.Yes)
+                    Me.AddButton(Language.GetString("button_no"), Color.Black, My.Resources.btn_4_white, Welmero.Components.ImageState.FourState, Windows.Forms.DialogResult.No)
 
                 Case MessageBoxButtons.RetryCancel
-                    Me.AddButton(Language.GetString("button_retry"), Color.White, My.Resources.btn_4_blue, Components.ImageState.FourState, Windows.Forms.DialogResult.Retry)
-                    Me.AddButton(Language.GetString("button_cancel"), Color.Black, My.Resources.btn_4_white, Components.ImageState.FourState, Windows.Forms.DialogResult.Cancel)
+                    Me.AddButton(Language.GetString("button_retry"), Color.White, My.Resources.btn_4_blue, Welmero.Components.ImageState.FourState, Windows.Forms.DialogResult.Retry)
+                    Me.AddButton(Language.GetString("button_cancel"), Color.Black, My.Resources.btn_4_white, Welmero.Components.ImageState.FourState, Windows.Forms.DialogResult.Cancel)
             End Select
 
             ' Custom captions replace the standard ones in order. Extra entries are ignored, and
@@ -98,7 +98,7 @@ Namespace quameVik
             ' Nothing or empty text means no checkbox is created, and CheckBoxChecked then reports
             ' False.
             If String.IsNullOrEmpty(strText) Then Return
-            cb = New Components.tbCheckBox
+            cb = New Welmero.Components.tbCheckBox
             With cb
                 .Font = Common.CreateFont("PingFang SC Regular", 9, FontStyle.Regular)
                 .tbAutoSizeEx = True
@@ -143,7 +143,7 @@ Namespace quameVik
         End Function
 
         Private Sub OnButtonClick(ByVal sender As Object, ByVal e As EventArgs)
-            Dim btn As Components.tbButton = DirectCast(sender, Components.tbButton)
+            Dim btn As Welmero.Components.tbButton = DirectCast(sender, Welmero.Components.tbButton)
 
             If (btn IsNot Nothing AndAlso btn.Tag IsNot Nothing) Then
                 ' The Tag holds the DialogResult assigned in AddButton. A sender with no Tag
@@ -153,8 +153,8 @@ Namespace quameVik
             End If
         End Sub
 
-        Private Function AddButton(ByVal strText As String, ByVal clr As Color, ByVal img As Image, ByVal index As Components.ImageState, ByVal dlg As Windows.Forms.DialogResult) As Components.tbButton
-            Dim btn As New Components.tbButton
+        Private Function AddButton(ByVal strText As String, ByVal clr As Color, ByVal img As Image, ByVal index As Welmero.Components.ImageState, ByVal dlg As Windows.Forms.DialogResult) As Welmero.Components.tbButton
+            Dim btn As New Welmero.Components.tbButton
             With btn
                 .tbText = strText
                 .tbTextColor = clr
@@ -183,7 +183,7 @@ Namespace quameVik
             ' up leftmost. Example: with Width 400 and two 80-wide buttons, the last goes at x 305
             ' (400-15-80) and the first at x 220 (305-5-80).
             For i As Integer = arr.Count - 1 To 0 Step -1
-                Dim btn As Components.tbButton = arr(i)
+                Dim btn As Welmero.Components.tbButton = arr(i)
                 btn.Location = New Point(nLeft - btn.Width, nTop - btn.Height)
                 nLeft = nLeft - btn.Width - nPadding
             Next
@@ -245,7 +245,7 @@ Namespace quameVik
             MyBase.OnPaint(pe)
             drawingg = pe.Graphics
             If (Not String.IsNullOrEmpty(Me.strText)) Then
-                Components.GuiHelper.DrawString(drawingg, Me.strText, Me.fntText, Me.rctText, Color.Black, ContentAlignment.MiddleLeft)
+                Welmero.Components.GuiHelper.DrawString(drawingg, Me.strText, Me.fntText, Me.rctText, Color.Black, ContentAlignment.MiddleLeft)
             End If
             ' The icon is drawn only when one was asked for, even if imgIcon is set.
             If (Me.imgIcon IsNot Nothing AndAlso Me.icn <> MessageBoxIcon.None) Then
@@ -394,7 +394,7 @@ Namespace quameVik
             ' Every button is reset to white first, and then only the default one is made blue.
             ' This overrides the colors InitButtons chose. A default that points past the last
             ' button leaves every button white.
-            For Each b As Components.tbButton In ui.arr
+            For Each b As Welmero.Components.tbButton In ui.arr
                 b.tbBackgroundImage = My.Resources.btn_4_white
                 b.tbTextColor = Color.Black
             Next

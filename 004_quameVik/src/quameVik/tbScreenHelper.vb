@@ -5,13 +5,13 @@ Public Class tbScreenHelper
     ''' Builds a fresh tbScreenInfo for one page on every call. Only the page type, row count and
     ''' column count are read from pageDetail. Everything else is a fixed value for that page type.
     ''' </summary>
-    Public Shared Function CalcScreenSize(ByVal pageDetail As quameVik.Device.IconPage) As tbScreenInfo
+    Public Shared Function CalcScreenSize(ByVal pageDetail As Welmero.Device.IconPage) As tbScreenInfo
 
         Dim width, height As Integer
 
         ' A page without a type is rejected before any layout is built, so the Case Else below
         ' never sees None.
-        If pageDetail.PageType = Device.iPageType.None Then
+        If pageDetail.PageType = Welmero.Device.iPageType.None Then
             Throw New Exception("")
         End If
 
@@ -25,7 +25,7 @@ Public Class tbScreenHelper
             ' size calculation below read them whatever the type is.
             Select Case .PageType
 
-                Case Device.iPageType.Main
+                Case Welmero.Device.iPageType.Main
                     .IconListCount = 20
                     .IconMainCount = 6
                     .MainSize = New Size(120, 78)
@@ -50,7 +50,7 @@ Public Class tbScreenHelper
                     .LvwIconHorizontalSub = 1
                     .LvwIconVerticalSub = 1
 
-                Case Device.iPageType.DataItem
+                Case Welmero.Device.iPageType.DataItem
                     .IconListCount = 16
                     .IconMainCount = 4
                     .MainSize = New Size(85, 90)
@@ -75,7 +75,7 @@ Public Class tbScreenHelper
                     .LvwIconHorizontalSub = 1
                     .LvwIconVerticalSub = 1
 
-                Case Device.iPageType.Normal
+                Case Welmero.Device.iPageType.Normal
                     .IconListCount = 20
                     .IconMainCount = 6
                     .MainSize = New Size(92, 82)

@@ -19,7 +19,7 @@ Public Class tbScreenInfo
     Private nType_RowCount As Integer
     Private nType_IconListCount As Integer
     Private pType_MainDotX As Integer
-    Private cPageType As Device.iPageType
+    Private cPageType As Welmero.Device.iPageType
     Private aLvwTxtHeight As Integer
     Private nType_ScreenDotHeight As Integer
     Private mType_Padding As Padding
@@ -317,11 +317,11 @@ Public Class tbScreenInfo
     ''' <summary>
     ''' Any value cast to iPageType is stored, including one not named in the enum.
     ''' </summary>
-    Public Property PageType() As Device.iPageType
+    Public Property PageType() As Welmero.Device.iPageType
         Get
             Return Me.cPageType
         End Get
-        Set(ByVal value As Device.iPageType)
+        Set(ByVal value As Welmero.Device.iPageType)
             Me.cPageType = value
         End Set
     End Property

@@ -1,6 +1,6 @@
-Imports quameVik.Device
+Imports Welmero.Device
 Imports System.Drawing.Drawing2D
-Imports quameVik.Components
+Imports Welmero.Components
 
 Namespace quameVik
 
@@ -22,7 +22,7 @@ Partial Public Class tbScreenView
     Private colIndicatorRect As List(Of Rectangle)
     Private mForeColor As Color,
             penBorder As Color
-    Private _MouseDownForm As Components.PNGForm
+    Private _MouseDownForm As Welmero.Components.PNGForm
     Private _IconPage_MouseDown As tbIconInfo
     Private _IsDraging As Boolean
     Private _Page_Draging_Index As Integer
@@ -38,7 +38,7 @@ Partial Public Class tbScreenView
 #Region "Drop icons Method"
 
     Private Sub DrawIconBase(ByVal c As Graphics,
-                             ByVal e As Device.IconBase,
+                             ByVal e As Welmero.Device.IconBase,
                              ByVal d As tbIconInfo,
                              Optional ByVal dragFrom As Boolean = False,
                              Optional ByVal [single] As Boolean = False)
@@ -60,7 +60,7 @@ Partial Public Class tbScreenView
                 ' off-page (PageIndex < 0) or a drag is active.
                 If d.Selected AndAlso Not dragFrom AndAlso (d.PageIndex < 0 OrElse _IsDraging) Then
                     DrawImageRectBorder(c, My.Resources.icon_select, d.RectBorder)
-                    If DirectCast(e, IconItem).AppType = CoreFoundation.ApplicationType.WebClip Then
+                    If DirectCast(e, IconItem).AppType = Welmero.CoreFoundation.ApplicationType.WebClip Then
                         DrawImageRectBorder(c, My.Resources.shortcut.ToBitmap, tbIconRect.GetWebClipRect(d))
                     End If
                 End If

@@ -3,17 +3,17 @@ Partial Public Class tbScreenView
     Inherits Control
 
     Private mIconControl As tbIconControl
-    Private PageHere As Device.IconPage
-    Private PageMain As Device.IconPage
-    Private PageNew As Device.IconPage
+    Private PageHere As Welmero.Device.IconPage
+    Private PageMain As Welmero.Device.IconPage
+    Private PageNew As Welmero.Device.IconPage
     Private ListIconOrigin As List(Of tbIconInfo)
     Private ListIcon As List(Of tbIconInfo)
-    Private mPhoneIcon As Device.iPhoneIcon
+    Private mPhoneIcon As Welmero.Device.iPhoneIcon
     Private IconDown As tbIconInfo
     Private IconInsertHere As tbIconInfo
     Private IconListDown As tbIconInfo
     Private IconListInsert As tbIconInfo
-    Private IconList As Device.IconList
+    Private IconList As Welmero.Device.IconList
     Private IconTemp As tbIconInfo
     Private IsInIconList As Boolean
     Private IsMovingPage As Boolean
@@ -31,13 +31,13 @@ Partial Public Class tbScreenView
     ''' <remarks></remarks>
     Private Sub DropIconToPage(ByVal isCancel As Boolean, ByVal isNewPage As Boolean)
         Dim isAddPage As Boolean
-        Dim iconMove As Device.IconBase
-        Dim pageTarget As Device.IconPage
-        Dim pageSource As Device.IconPage
+        Dim iconMove As Welmero.Device.IconBase
+        Dim pageTarget As Welmero.Device.IconPage
+        Dim pageSource As Welmero.Device.IconPage
         Dim pageIndex As Integer
-        Dim iconLast As Device.IconBase
-        Dim pageThis As Device.IconPage
-        Dim pageNext As Device.IconPage
+        Dim iconLast As Welmero.Device.IconBase
+        Dim pageThis As Welmero.Device.IconPage
+        Dim pageNext As Welmero.Device.IconPage
 
         If Not isCancel Then
             isAddPage = False
@@ -139,7 +139,7 @@ Partial Public Class tbScreenView
             '原来的页面空了则删除
             If pageSource.IsEmpty AndAlso pageSource.Index > 0 Then
                 Dim emptyCount As Integer = 0
-                For Each page As Device.IconPage In mIconControl.iPhoneIcon.ListPages
+                For Each page As Welmero.Device.IconPage In mIconControl.iPhoneIcon.ListPages
                     If page.IsEmpty Then
                         emptyCount += 1
                     End If
@@ -176,7 +176,7 @@ Partial Public Class tbScreenView
 #Region "图标库中移动图标"
 
     Private Sub MoveIconInList()
-        Dim item As Device.IconBase
+        Dim item As Welmero.Device.IconBase
         item = IconList.Items(IconListDown.Index)
         IconList.Items.Remove(item)
         ' The insert index is applied after the removal. Example: with 5 items, moving index 1 to

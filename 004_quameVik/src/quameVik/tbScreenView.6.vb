@@ -1,7 +1,7 @@
-Imports quameVik.Components
-Imports quameVik.Components.Properties
-Imports quameVik.CoreFoundation
-Imports quameVik.Device
+Imports Welmero.Components
+Imports Welmero.Components.Properties
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
 Imports System.Runtime.InteropServices
 Imports System.Threading
 Imports System.Drawing.Drawing2D

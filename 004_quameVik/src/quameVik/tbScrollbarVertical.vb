@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 
 Namespace quameVik
-  <Designer(GetType(Components.tbScrollbarVerticalDesigner))> _
+  <Designer(GetType(Welmero.Components.tbScrollbarVerticalDesigner))> _
   Partial Public Class tbScrollbarVertical
     Inherits System.Windows.Forms.UserControl
 

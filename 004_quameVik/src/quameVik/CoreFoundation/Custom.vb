@@ -1,5 +1,5 @@
 Imports quameVik
 
-Namespace quameVik.CoreFoundation
+Namespace Welmero.CoreFoundation
 
 End Namespace

@@ -124,9 +124,8 @@ Module ApplicationEntry
             Try
                 Dim regkey As RegistryKey
                 ' Writes a value named by the full executable path with data RUNASADMIN under the
-                ' per-user compatibility layers key. If the key cannot be opened, nothing is
-                ' written.
-                regkey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows NT\CurrentVersion\AppCompatFlags\Layers", True)
+                ' per-user compatibility layers key, which is made when it is missing.
+                regkey = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows NT\CurrentVersion\AppCompatFlags\Layers")
                 regkey.SetValue(appPath, "RUNASADMIN")
             Catch ex As Exception
 

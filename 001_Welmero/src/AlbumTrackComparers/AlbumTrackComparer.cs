@@ -40,12 +40,6 @@ internal partial class AlbumTrackComparer : IComparer<Track>
 	}
 
 	[MethodImpl(MethodImplOptions.NoInlining)]
-	public AlbumTrackComparer()
-	{
-		bkv(this);
-	}
-
-	[MethodImpl(MethodImplOptions.NoInlining)]
 	internal static object GetAlbum(object track)
 	{
 		return ((Track)track).Album;

@@ -12,6 +12,7 @@ namespace Artwork
 
 		internal override void Read(IPod iPod, BinaryReader reader)
 		{
+			imageFormat = new IPodImageFormat(false);
 			((BaseDatabaseElement)imageFormat).Read(iPod, reader);
 		}
 

@@ -13,7 +13,12 @@ namespace IPodArtworkSync
     /// </summary>
     internal class ArtworkList : BaseDatabaseElement
     {
-        private List<SectionHeader> _entries;
+        private List<SectionHeader> _entries = new List<SectionHeader>();
+
+        public ArtworkList()
+        {
+            InitializeHeader(ResourceStrings.StringLookup.p18xvyBBA(389884), 0x5C, 12);
+        }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal override void Read(IPod ipod, System.IO.BinaryReader reader)

@@ -8,7 +8,7 @@ using SharePodLib.Parsers.iTunesDB;
 using Welmero.CoreFoundation;
 using Welmero.Device;
 using IPodSync;
-using LibraryDatabase;
+using DeviceLibraries;
 using App.Chunks2;
 using ResourceStrings;
 namespace ITunesDbFormat
@@ -154,7 +154,7 @@ namespace ITunesDbFormat
 				return;
 			}
 
-			LibraryWriter libraryWriter = new LibraryWriter(_iPod);
+			LibraryDatabaseWriter libraryWriter = new LibraryDatabaseWriter(_iPod);
 			libraryWriter.Create_Library();
 			libraryWriter.Create_Locations();
 			libraryWriter.Dispose();

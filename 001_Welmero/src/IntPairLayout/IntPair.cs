@@ -11,7 +11,6 @@ using System.Timers;
 using System.Security.Cryptography;
 using System.Security.Cryptography.X509Certificates;
 using ICSharpCode.SharpZipLib.Zip;
-using zlib;
 using System.Drawing;
 using System.Xml.Serialization;
 using System.Management;

@@ -9,6 +9,16 @@ namespace PayloadSections {
         private PodHeaders.SectionHeader header;
         private byte[] data;
 
+        internal PayloadSection(PodHeaders.SectionHeader header) {
+            this.header=header;
+        }
+
+        /// <summary>A section body made in code, e.g. an empty list of a new database.</summary>
+        internal PayloadSection(PodHeaders.SectionHeader header,byte[] data) {
+            this.header=header;
+            this.data=data;
+        }
+
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         internal override void Read(IPod ipod,BinaryReader reader) {
             int length;

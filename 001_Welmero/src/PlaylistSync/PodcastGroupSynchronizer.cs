@@ -5,6 +5,17 @@ namespace PlaylistSync
         private SharePodLib.Parsers.iTunesDB.Playlist playlist;
         private SharePodLib.IPod iPod;
 
+        /// <summary>
+        /// Keeps the podcast groups of a podcast playlist: episodes are filed under a group per
+        /// album.
+        /// </summary>
+        public PodcastGroupSynchronizer(SharePodLib.IPod iPod, SharePodLib.Parsers.iTunesDB.Playlist playlist)
+        {
+            this.iPod = iPod;
+            this.playlist = playlist;
+            this.playlist.IsPodcastPlaylist = true;
+        }
+
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public void AssignTrackToPodcastGroup(SharePodLib.Parsers.iTunesDB.Track track)
         {
@@ -135,12 +146,6 @@ namespace PlaylistSync
                 // its group, so the current index may no longer point where it did.
                 index = playlist.Q82LdXhsN();
             }
-        }
-
-        [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
-        internal static void Initialize()
-        {
-            App.Startup.StartupHelper.Initialize();
         }
     }
 }

@@ -41,6 +41,12 @@ namespace PodEncodedSections
         private string _data;
         private int _dataLength;
 
+        public EncodedTextSection()
+        {
+            // Identifier, sizes, 16-bit version, two bytes, options and one more int.
+            _requiredHeaderSize = 24;
+        }
+
         #region Read & Write
 
         internal override void Read(IPod iPod, BinaryReader binaryReader)

@@ -38,7 +38,7 @@ namespace PodHeaders {
             switch (sectionKind) {
             case SectionKind.Artwork: content=new App.Sync.Artwork.ArtworkElement(this);
             break;
-            case SectionKind.Unknown: content=new UnknownSection(this);
+            case SectionKind.Unknown: content=new PayloadSections.PayloadSection(this);
             break;
             case SectionKind.Linked: content=new LinkedSection(this);
             break;
@@ -68,6 +68,33 @@ namespace PodHeaders {
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public SharePodLib.Parsers.BaseDatabaseElement GetContent() {
             return content;
+        }
+
+        /// <summary>
+        /// A new section of the artwork database: the picture list, the (empty) album list or
+        /// the list of picture files.
+        /// </summary>
+        internal static SectionHeader Create(IPod ipod,SectionKind kind) {
+            SectionHeader section=new SectionHeader();
+            section._iPod=ipod;
+            section.InitializeHeader(AppResources.StringTable.OGo3BI1tc(213298),0x60,16);
+            section.sectionKind=kind;
+            switch (kind) {
+            case SectionKind.Artwork: section.content=new App.Sync.Artwork.ArtworkElement(section);
+            break;
+            case SectionKind.Linked: section.content=new LinkedSection(section);
+            break;
+            default:
+                // An album list with no albums: identifier, header size, count, rest of header.
+                byte[] albums=new byte[0x5C];
+                System.Text.Encoding.ASCII.GetBytes("mhla").CopyTo(albums,0);
+                System.BitConverter.GetBytes(0x5C).CopyTo(albums,4);
+                section.content=new PayloadSections.PayloadSection(section,albums);
+                section._sectionSize=0x60+albums.Length;
+                break;
+            }
+            section.content._iPod=ipod;
+            return section;
         }
     }
 }

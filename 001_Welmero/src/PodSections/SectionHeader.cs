@@ -71,6 +71,17 @@ namespace PodSections
         }
 
         /// <summary>
+        /// Takes over a header read on its own (identifier, sizes, version, flags, options), so a
+        /// typed record can read its body after it.
+        /// </summary>
+        internal void p9Pocon8U(SectionHeader header)
+        {
+            _identifier = header._identifier;
+            _iPod = header._iPod;
+            CopyFrom(header);
+        }
+
+        /// <summary>
         /// Copies every header field except the identifier.
         /// </summary>
         internal void CopyFrom(SectionHeader source)

@@ -8,6 +8,10 @@ namespace RawChunks {
 
         byte[] data;
 
+        internal RawChunkElement(ChunkElement chunk) {
+            this.chunk = chunk;
+        }
+
         internal override void Read(SharePodLib.IPod iPod, BinaryReader reader) {
             base.Read(iPod, reader);
 

@@ -7,7 +7,7 @@ using PodSections;
 using SharePodLib;
 using SharePodLib.Exceptions;
 using SharePodLib.Parsers.iTunesDB;
-using SortArtistComparers;
+using TitleAlbumOrdering;
 using TitleComparers;
 using TrackSorting;
 using uqLbAcCsIdThIR1H1QL;
@@ -95,7 +95,7 @@ internal class TrackIndexTable : SectionHeader
 			tracks.Sort(new AlbumTrackComparer());
 			break;
 		case SortKind.Artist:
-			tracks.Sort(new SortArtistComparer());
+			tracks.Sort(new TitleAlbumComparer());
 			break;
 		case SortKind.Genre:
 			tracks.Sort(new TrackComparer());
@@ -143,7 +143,7 @@ internal class TrackIndexTable : SectionHeader
 	[MethodImpl(MethodImplOptions.NoInlining)]
 	internal static RuntimeTypeHandle ResolveTypeHandle(int token)
 	{
-		return ModuleHandles.TokenResolver.BhZepqgmuNf8b(token);
+		return typeof(SortKind).TypeHandle;
 	}
 
 	[MethodImpl(MethodImplOptions.NoInlining)]

@@ -19,6 +19,22 @@ namespace s2JXPZZ2elRKRkibjaZ
         private bool _bookmarkable;
         private byte _unknownFlag;
 
+        /// <summary>
+        /// The iTunesSD entry of a track: 558 bytes, its location, volume and shuffle flags.
+        /// </summary>
+        internal ITunesSdElement(SharePodLib.Parsers.iTunesDB.Track track)
+        {
+            _entryLength = 0x22E;
+            _unknown1 = 0x5AA501;
+            _unknownBlock = new byte[21];
+            _volume = 0x64 + track.VolumeAdjustment * 100 / 255;
+            _unknown2 = 0x200;
+            _fileName = track.FilePath ?? string.Empty;
+            _includeInShuffle = !track.SkipWhenShuffling;
+            _bookmarkable = track.RememberPlaybackPosition;
+            _unknownFlag = 0;
+        }
+
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal override void Read(IPod iPod, BinaryReader reader)
         {

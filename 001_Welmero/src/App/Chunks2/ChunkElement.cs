@@ -3,6 +3,7 @@ using SharePodLib;
 using SharePodLib.Parsers;
 using App.Playlists;
 using RawChunks;
+using SharePodLib.Parsers.iTunesDB.MHSD;
 
 namespace App.Chunks2
 {
@@ -17,14 +18,22 @@ namespace App.Chunks2
 		#endregion Protected Properties
 
 		#region Public Properties
-		internal int HeaderSize
+		internal int HeaderSize()
 		{
-			get { return _headerSize; }
+			return _headerSize;
 		}
 
 		internal int SectionSize
 		{
 			get { return _sectionSize; }
+		}
+
+		/// <summary>
+		/// Size of the whole section as read (header and content).
+		/// </summary>
+		internal int o2DacneMB()
+		{
+			return _sectionSize;
 		}
 
 		internal ChunkKind Kind
@@ -61,7 +70,7 @@ namespace App.Chunks2
 					content = new HeaderElement(this);
 					break;
 				case ChunkKind.Playlists:
-					content = new PlaylistVariants.PlaylistChunk(this);
+					content = new PlaylistListElement(this);
 					break;
 				case ChunkKind.Podcasts:
 					content = new PlaylistListElement(this);
@@ -110,6 +119,43 @@ namespace App.Chunks2
 		public BaseDatabaseElement GetContent()
 		{
 			return content;
+		}
+
+		/// <summary>
+		/// A new, empty section of the given kind, for a database made from scratch.
+		/// </summary>
+		internal static ChunkElement Create(IPod iPod, ChunkKind kind)
+		{
+			ChunkElement chunk = new ChunkElement();
+			chunk._iPod = iPod;
+			chunk.InitializeHeader(ResourceStrings.StringLookup.p18xvyBBA(350870), 96, 16);
+			chunk.kind = kind;
+			switch (kind)
+			{
+				case ChunkKind.Tracks:
+					chunk.content = new HeaderElement(chunk);
+					break;
+				case ChunkKind.Playlists:
+				case ChunkKind.Podcasts:
+					chunk.content = new PlaylistListElement(chunk);
+					break;
+				case ChunkKind.Albums:
+					chunk.content = new AlbumListElement(chunk);
+					break;
+				case ChunkKind.Artists:
+					chunk.content = new ArtistListElement(chunk);
+					break;
+			}
+			chunk.content._iPod = iPod;
+			// The album and artist contents report the section size held here, so theirs is
+			// counted from the empty list itself.
+			if (chunk.content is AlbumListElement)
+				chunk._sectionSize = chunk._headerSize + ((AlbumListElement)chunk.content).GetAlbums().GetSize();
+			else if (chunk.content is ArtistListElement)
+				chunk._sectionSize = chunk._headerSize + ((ArtistListElement)chunk.content).GetArtists().GetSize();
+			else
+				chunk._sectionSize = chunk.ComputeSize();
+			return chunk;
 		}
 		#endregion Private Methods
 	}

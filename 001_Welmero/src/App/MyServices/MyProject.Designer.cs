@@ -88,7 +88,7 @@ namespace App.MyServices
             [MethodImpl(MethodImplOptions.NoInlining)]
             [EditorBrowsable(EditorBrowsableState.Never)]
             [DebuggerHidden]
-            internal new Type GetType() => Type.GetTypeFromHandle(ModuleHandles.TokenResolver.BhZepqgmuNf8b(33554995));
+            internal new Type GetType() => typeof(WebServicesHolder);
 
             [MethodImpl(MethodImplOptions.NoInlining)]
             [EditorBrowsable(EditorBrowsableState.Never)]
@@ -127,7 +127,7 @@ namespace App.MyServices
         internal sealed class ContextProvider<T> where T : new()
         {
 
-            private readonly ContextValue<T> context;
+            private readonly ContextValue<T> context = new ContextValue<T>();
 
             [MethodImpl(MethodImplOptions.NoInlining)]
             [DebuggerHidden]

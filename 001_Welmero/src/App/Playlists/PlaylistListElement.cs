@@ -8,6 +8,11 @@ namespace App.Playlists
 	{
         App.Chunks2.ChunkElement header;
 		PlaylistList playlistList;
+		internal PlaylistListElement(App.Chunks2.ChunkElement header)
+		{
+			this.header = header;
+			this.playlistList = new PlaylistList();
+		}
 		internal override void Read(IPod a, BinaryReader b)
 		{
 			// The base read consumes the element's own header, so the playlist list starts reading

@@ -3,6 +3,7 @@ using System.IO;
 using SharePodLib;
 using SharePodLib.Parsers;
 using SharePodLib.Parsers.iTunesDB;
+using s2JXPZZ2elRKRkibjaZ;
 
 namespace App.TrackLists
 {
@@ -16,6 +17,18 @@ namespace App.TrackLists
 		private byte[] _unknown1;
 		private byte[] _unknown2;
 		#endregion Private Properties
+
+		/// <summary>
+		/// The head of the iTunesSD file for the device's tracks.
+		/// </summary>
+		internal TrackListElement(IPod iPod)
+		{
+			_iPod = iPod;
+			_trackCount = iPod.Tracks.Count;
+			_headerSize = 18;
+			_unknown1 = new byte[] { 0x01, 0x08, 0x00 };
+			_unknown2 = new byte[9];
+		}
 
 		#region Private Methods
 

@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Xml.Serialization;
 using System.Web;
 using System.Windows.Forms;
-using System.Data.SQLite;
 using System.Runtime.CompilerServices;
 namespace Downloader.Threading
 {

@@ -17,7 +17,7 @@ namespace PodDatabase.Records
         {
             // When this check is off the reader is left untouched and the list stays empty with a
             // count of zero.
-            if (StringTable.IsEnabled(1752))
+            if (StringTable.hCPoKFKsC(1752))
             {
                 base.Read(iPod, reader);
                 _identifier = reader.ReadChars(4);

@@ -8,7 +8,7 @@ namespace SharePodLib.Databinding
     /// <summary>
     /// A list-type used to encapsulate a datasource. Provides bound sorting, filtering, searching and the like.
     /// </summary>
-    public class DataBoundList <T>: SortableFilteringBindingList<T>
+    public partial class DataBoundList <T>: SortableFilteringBindingList<T>
     {
 
         protected override void RemoveItem(int index)

@@ -12,6 +12,14 @@ namespace SharePodLib.Entries
         private int unknown;
         private int length;
 
+        /// <summary>
+        /// An entry of the play count list; the list's header gives the size of each entry.
+        /// </summary>
+        internal TimestampedRecord(int entrySize)
+        {
+            _headerSize = entrySize;
+        }
+
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal override void Read(SharePodLib.IPod pod, System.IO.BinaryReader reader)
         {
@@ -38,6 +46,15 @@ namespace SharePodLib.Entries
         {
             return id;
         }
+        /// <summary>
+        /// Plays counted on the device since the last sync (the entry's first field).
+        /// </summary>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        internal int GetPlayCount()
+        {
+            return id;
+        }
+
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal DateTime GetTimestamp()
         {

@@ -7,7 +7,7 @@ namespace SharePodLib.Exceptions
     /// BaseSharePodLibException.
     /// </summary>
     [Serializable]
-    public class ArtworkDBNotFoundException : BaseSharePodLibException
+    public partial class ArtworkDBNotFoundException : BaseSharePodLibException
     {
     }
 }

@@ -1,7 +1,7 @@
 using System;
 
 namespace SharePodLib.Exceptions {
-    public class ArtworkDBNotFoundException : BaseSharePodLibException {
+    public partial class ArtworkDBNotFoundException : BaseSharePodLibException {
         #region Constructors
         #region With Messages
         public ArtworkDBNotFoundException(string message)

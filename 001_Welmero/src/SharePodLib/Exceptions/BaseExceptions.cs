@@ -6,14 +6,14 @@ namespace SharePodLib.Exceptions
     /// Marks data that cannot be read; adds nothing beyond its base type.
     /// </summary>
     [Serializable]
-    public class ParseException : BaseSharePodLibException
+    public partial class ParseException : BaseSharePodLibException
     {
 
 
     }
 
     [Serializable]
-    public class FileLockException : BaseSharePodLibException
+    public partial class FileLockException : BaseSharePodLibException
     {
 
     }

@@ -3,7 +3,7 @@ namespace SharePodLib.Exceptions
     /// <summary>
     /// Adds no members; its type alone marks a locked-file failure for callers.
     /// </summary>
-    public class FileLockException : BaseSharePodLibException
+    public partial class FileLockException : BaseSharePodLibException
     {
     }
 }

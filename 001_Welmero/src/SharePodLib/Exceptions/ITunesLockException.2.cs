@@ -4,7 +4,7 @@ namespace SharePodLib.Exceptions
 {
     /// <summary>Wird geworfen, wenn der Exklusiv-Zugriff auf eine Datenbank von iTunes und iPod nicht moeglich ist.</summary>
     [Serializable]
-    public class ITunesLockException : BaseSharePodLibException
+    public partial class ITunesLockException : BaseSharePodLibException
     {
     }
 }

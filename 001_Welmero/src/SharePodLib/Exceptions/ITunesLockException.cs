@@ -4,7 +4,7 @@ namespace SharePodLib.Exceptions {
     /// <summary>
     /// A catch on BaseSharePodLibException also handles this, since it derives from that type.
     /// </summary>
-    public class ITunesLockException : BaseSharePodLibException {
+    public partial class ITunesLockException : BaseSharePodLibException {
 
         #region Constructors
         #region With Messages

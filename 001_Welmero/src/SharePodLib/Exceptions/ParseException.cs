@@ -1,8 +1,11 @@
 namespace SharePodLib.Exceptions {
     /// <summary>
-    /// Adds no members; catch this type to tell parse failures apart from other library errors.
+    /// Catch this type to tell parse failures apart from other library errors.
     /// </summary>
-    public class ParseException : BaseSharePodLibException
+    public partial class ParseException : BaseSharePodLibException
     {
+        public ParseException() { }
+
+        public ParseException(string message) : base(message) { }
     }
 }

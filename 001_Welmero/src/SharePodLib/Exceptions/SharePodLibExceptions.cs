@@ -8,7 +8,7 @@ namespace SharePodLib.Exceptions
     /// <summary>
     /// Fired when unsupported artwork is found.
     /// </summary>
-    public class UnsupportedArtworkFormatException : BaseSharePodLibException
+    public partial class UnsupportedArtworkFormatException : BaseSharePodLibException
     {
 
         /// <summary>
@@ -24,7 +24,7 @@ namespace SharePodLib.Exceptions
     /// <summary>
     /// Fired when invalid drive is selected.
     /// </summary>
-    public class InvalidIPodDriveException : BaseSharePodLibException
+    public partial class InvalidIPodDriveException : BaseSharePodLibException
     {
 
         /// <summary>
@@ -39,7 +39,7 @@ namespace SharePodLib.Exceptions
     /// <summary>
     /// Fired when there's a error getting device information.
     /// </summary>
-    public class DeviceQueryException : BaseSharePodLibException
+    public partial class DeviceQueryException : BaseSharePodLibException
     {
 
         /// <summary>

@@ -5,7 +5,7 @@ namespace SharePodLib.Exceptions
     /// <summary>
     /// wenn Parameter falsch
     /// </summary>
-    public class UnknownSortOrderException : BaseSharePodLibException
+    public partial class UnknownSortOrderException : BaseSharePodLibException
     {
     }
 }

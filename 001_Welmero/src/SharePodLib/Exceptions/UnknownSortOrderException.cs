@@ -1,6 +1,6 @@
 namespace SharePodLib.Exceptions
 {
-    public class UnknownSortOrderException : BaseSharePodLibException
+    public partial class UnknownSortOrderException : BaseSharePodLibException
     {
     }
 }

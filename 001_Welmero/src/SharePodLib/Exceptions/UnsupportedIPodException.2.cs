@@ -7,7 +7,7 @@ namespace SharePodLib.Exceptions
 	/// Exception type with no members of its own; callers can tell it apart from other library
 	/// failures by catching this type.
 	/// </summary>
-	public class UnsupportedIPodException : BaseSharePodLibException
+	public partial class UnsupportedIPodException : BaseSharePodLibException
 	{
 	}
 }

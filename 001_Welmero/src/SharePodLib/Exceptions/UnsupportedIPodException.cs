@@ -7,7 +7,7 @@ namespace SharePodLib.Exceptions
 	/// older or newer version of iPod.
 	/// </summary>
 	[Serializable()]
-	public class UnsupportedIPodException : BaseSharePodLibException
+	public partial class UnsupportedIPodException : BaseSharePodLibException
 	{
 	}
 }

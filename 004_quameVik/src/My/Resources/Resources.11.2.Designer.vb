@@ -284,15 +284,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property d_iPad2_w() As System.Drawing.Bitmap
-            Get
-                If (resourceDict.ContainsKey("d_iPad2_w") = False) Then
-                    resourceDict.Add("d_iPad2_w", ResourceManager.GetObject("d_iPad2_w", resourceCulture))
-                End If
-                Return CType(resourceDict("d_iPad2_w"), Bitmap)
-            End Get
-        End Property
-
         Friend ReadOnly Property newFunction_bg() As System.Drawing.Bitmap
             Get
                 If (resourceDict.ContainsKey("newFunction_bg") = False) Then

@@ -53,36 +53,12 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property d_iPhone1() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("d_iPhone1")) Then
-                    resourceDict.Add("d_iPhone1", ResourceManager.GetObject("d_iPhone1", resourceCulture))
-                End If
-                Return CType(resourceDict("d_iPhone1"),System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        '''<summary>
-        '''  Looks up a localized resource of type System.Drawing.Bitmap.
-        '''</summary>
         Friend ReadOnly Property btn_sort_4() As System.Drawing.Bitmap
             Get
                 If Not (resourceDict.ContainsKey("btn_sort_4")) Then
                     resourceDict.Add("btn_sort_4", ResourceManager.GetObject("btn_sort_4", resourceCulture))
                 End If
                 Return CType(resourceDict("btn_sort_4"),System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        '''<summary>
-        '''  Looks up a localized resource of type System.Drawing.Bitmap.
-        '''</summary>
-        Friend ReadOnly Property d_iTouch1() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("d_iTouch1")) Then
-                    resourceDict.Add("d_iTouch1", CType(ResourceManager.GetObject("d_iTouch1", resourceCulture),System.Drawing.Bitmap))
-                End If
-                Return CType(resourceDict("d_iTouch1"),System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -227,18 +203,6 @@ Namespace My.Resources
                     resourceDict.Add("file_flexplayer_113", ResourceManager.GetObject("file_flexplayer_113", resourceCulture))
                 End If
                 Return CType(resourceDict("file_flexplayer_113"),System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        '''<summary>
-        '''  Looks up a localized resource of type System.Drawing.Bitmap.
-        '''</summary>
-        Friend ReadOnly Property authority_user() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("authority_user")) Then
-                    resourceDict.Add("authority_user", ResourceManager.GetObject("authority_user", resourceCulture))
-                End If
-                Return CType(resourceDict("authority_user"),System.Drawing.Bitmap)
             End Get
         End Property
 

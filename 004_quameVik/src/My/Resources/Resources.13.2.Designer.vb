@@ -305,18 +305,6 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property contact_default() As System.Drawing.Bitmap
-            Get
-                If (resourceDict.ContainsKey("contact_default") = false) Then
-                    resourceDict.Add("contact_default", ResourceManager.GetObject("contact_default", resourceCulture))
-                End If
-                Return CType(resourceDict("contact_default"),System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        '''<summary>
-        '''  Looks up a localized resource of type System.Drawing.Bitmap.
-        '''</summary>
         Friend ReadOnly Property pnl_bg_contact() As System.Drawing.Bitmap
             Get
                 If (resourceDict.ContainsKey("pnl_bg_contact") = false) Then

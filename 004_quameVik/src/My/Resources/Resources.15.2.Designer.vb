@@ -44,19 +44,6 @@ Namespace My.Resources
         '''<summary>
         '''  查詢類似 System.Drawing.Bitmap 的型別 System.Drawing.Bitmap 的當地語系化資源。
         '''</summary>
-        Friend ReadOnly Property notify_bg() As Global.System.Drawing.Bitmap
-            <Global.System.Runtime.CompilerServices.MethodImpl(Global.System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>  _
-            Get
-                If (resourceDict.ContainsKey("notify_bg") = false) Then
-                    resourceDict.Add("notify_bg", CType(ResourceManager,Global.System.Resources.ResourceManager).GetObject("notify_bg", resourceCulture))
-                End If
-                Return CType(resourceDict.Item("notify_bg"),Global.System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        '''<summary>
-        '''  查詢類似 System.Drawing.Bitmap 的型別 System.Drawing.Bitmap 的當地語系化資源。
-        '''</summary>
         Friend ReadOnly Property icon_bulb_off() As Global.System.Drawing.Bitmap
             <Global.System.Runtime.CompilerServices.MethodImpl(Global.System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>  _
             Get
@@ -64,19 +51,6 @@ Namespace My.Resources
                     resourceDict.Add("icon_bulb_off", CType(ResourceManager,Global.System.Resources.ResourceManager).GetObject("icon_bulb_off", resourceCulture))
                 End If
                 Return CType(resourceDict.Item("icon_bulb_off"),Global.System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        '''<summary>
-        '''  查詢類似 System.Drawing.Bitmap 的型別 System.Drawing.Bitmap 的當地語系化資源。
-        '''</summary>
-        Friend ReadOnly Property icon_arrow2() As Global.System.Drawing.Bitmap
-            <Global.System.Runtime.CompilerServices.MethodImpl(Global.System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>  _
-            Get
-                If (resourceDict.ContainsKey("icon_arrow2") = false) Then
-                    resourceDict.Add("icon_arrow2", ResourceManager.GetObject("icon_arrow2", resourceCulture))
-                End If
-                Return CType(resourceDict.Item("icon_arrow2"),Global.System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -265,19 +239,6 @@ Namespace My.Resources
         '''<summary>
         '''  查詢類似 System.Drawing.Bitmap 的型別 System.Drawing.Bitmap 的當地語系化資源。
         '''</summary>
-        Friend ReadOnly Property btn_Setup() As Global.System.Drawing.Bitmap
-            <Global.System.Runtime.CompilerServices.MethodImpl(Global.System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>  _
-            Get
-                If (resourceDict.ContainsKey("btn_Setup") = false) Then
-                    resourceDict.Add("btn_Setup", ResourceManager.GetObject("btn_Setup", resourceCulture))
-                End If
-                Return CType(resourceDict.Item("btn_Setup"),Global.System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        '''<summary>
-        '''  查詢類似 System.Drawing.Bitmap 的型別 System.Drawing.Bitmap 的當地語系化資源。
-        '''</summary>
         Friend ReadOnly Property btn_WeiBo() As Global.System.Drawing.Bitmap
             <Global.System.Runtime.CompilerServices.MethodImpl(Global.System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>  _
             Get
@@ -389,19 +350,6 @@ Namespace My.Resources
                     resourceDict.Add("screenshot_msg_bg", CType(ResourceManager,Global.System.Resources.ResourceManager).GetObject("screenshot_msg_bg", resourceCulture))
                 End If
                 Return CType(resourceDict.Item("screenshot_msg_bg"),Global.System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        '''<summary>
-        '''  查詢類似 System.Drawing.Bitmap 的型別 System.Drawing.Bitmap 的當地語系化資源。
-        '''</summary>
-        Friend ReadOnly Property btn_refresh() As Global.System.Drawing.Bitmap
-            <Global.System.Runtime.CompilerServices.MethodImpl(Global.System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>  _
-            Get
-                If (resourceDict.ContainsKey("btn_refresh") = false) Then
-                    resourceDict.Add("btn_refresh", ResourceManager.GetObject("btn_refresh", resourceCulture))
-                End If
-                Return CType(resourceDict.Item("btn_refresh"),Global.System.Drawing.Bitmap)
             End Get
         End Property
 

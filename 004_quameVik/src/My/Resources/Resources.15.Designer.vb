@@ -87,15 +87,6 @@ Namespace My.Resources
             End Get
         End Property
         
-        Friend ReadOnly Property d_iTouch2() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("d_iTouch2")) Then
-                    resourceDict.Add("d_iTouch2", Global.My.Resources.ResourceManager.GetObject("d_iTouch2", resourceCulture))
-                End If
-                Return CType(resourceDict("d_iTouch2"),System.Drawing.Bitmap)
-            End Get
-        End Property
-        
         Friend ReadOnly Property icon_error_14() As System.Drawing.Bitmap
             Get
                 If Not (resourceDict.ContainsKey("icon_error_14")) Then
@@ -132,30 +123,12 @@ Namespace My.Resources
             End Get
         End Property
         
-        Friend ReadOnly Property login_setting() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("login_setting")) Then
-                    resourceDict.Add("login_setting", Global.My.Resources.ResourceManager.GetObject("login_setting", resourceCulture))
-                End If
-                Return CType(resourceDict("login_setting"),System.Drawing.Bitmap)
-            End Get
-        End Property
-        
         Friend ReadOnly Property icon_triangle_top() As System.Drawing.Bitmap
             Get
                 If Not (resourceDict.ContainsKey("icon_triangle_top")) Then
                     resourceDict.Add("icon_triangle_top", Global.My.Resources.ResourceManager.GetObject("icon_triangle_top", resourceCulture))
                 End If
                 Return CType(resourceDict("icon_triangle_top"),System.Drawing.Bitmap)
-            End Get
-        End Property
-        
-        Friend ReadOnly Property icon_error() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("icon_error")) Then
-                    resourceDict.Add("icon_error", CType(Global.My.Resources.ResourceManager.GetObject("icon_error", resourceCulture),System.Drawing.Bitmap))
-                End If
-                Return CType(resourceDict("icon_error"),System.Drawing.Bitmap)
             End Get
         End Property
         

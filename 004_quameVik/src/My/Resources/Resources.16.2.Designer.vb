@@ -2,15 +2,6 @@ Namespace My.Resources
 
     Partial Friend Module Resources
 
-        Friend ReadOnly Property pnl_bg_info() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("pnl_bg_info")) Then
-                    resourceDict.Add("pnl_bg_info", ResourceManager.GetObject("pnl_bg_info", resourceCulture))
-                End If
-                Return CType(resourceDict.Item("pnl_bg_info"), System.Drawing.Bitmap)
-            End Get
-        End Property
-
         Friend ReadOnly Property btn_3_close() As System.Drawing.Bitmap
             Get
                 If Not (resourceDict.ContainsKey("btn_3_close")) Then
@@ -96,15 +87,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property icon_cover_ipad_H() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("icon_cover_ipad_H")) Then
-                    resourceDict.Add("icon_cover_ipad_H", ResourceManager.GetObject("icon_cover_ipad_H", resourceCulture))
-                End If
-                Return CType(resourceDict.Item("icon_cover_ipad_H"), System.Drawing.Bitmap)
-            End Get
-        End Property
-
         Friend ReadOnly Property icon_cover_ipad_V() As System.Drawing.Bitmap
             Get
                 If Not (resourceDict.ContainsKey("icon_cover_ipad_V")) Then
@@ -125,35 +107,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property icon_del() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("icon_del")) Then
-                    Dim obj As Object = ResourceManager.GetObject("icon_del", resourceCulture)
-                    resourceDict.Add("icon_del", obj)
-                End If
-                Return CType(resourceDict.Item("icon_del"), System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        Friend ReadOnly Property icon_error_14() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("icon_error_14")) Then
-                    Dim obj As Object = ResourceManager.GetObject("icon_error_14", resourceCulture)
-                    resourceDict.Add("icon_error_14", obj)
-                End If
-                Return CType(resourceDict.Item("icon_error_14"), System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        Friend ReadOnly Property icon_folder() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("icon_folder")) Then
-                    resourceDict.Add("icon_folder", ResourceManager.GetObject("icon_folder", resourceCulture))
-                End If
-                Return CType(resourceDict.Item("icon_folder"), System.Drawing.Bitmap)
-            End Get
-        End Property
-
         Friend ReadOnly Property icon_folder_cover() As System.Drawing.Bitmap
             Get
                 If Not (resourceDict.ContainsKey("icon_folder_cover")) Then
@@ -161,36 +114,6 @@ Namespace My.Resources
                     resourceDict.Add("icon_folder_cover", obj)
                 End If
                 Return CType(resourceDict.Item("icon_folder_cover"), System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        Friend ReadOnly Property icon_folder_drop() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("icon_folder_drop")) Then
-                    Dim obj As Object = ResourceManager.GetObject("icon_folder_drop", resourceCulture)
-                    resourceDict.Add("icon_folder_drop", obj)
-                End If
-                Return CType(resourceDict.Item("icon_folder_drop"), System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        Friend ReadOnly Property icon_ipad_bottom_H() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("icon_ipad_bottom_H")) Then
-                    Dim obj As Object = ResourceManager.GetObject("icon_ipad_bottom_H", resourceCulture)
-                    resourceDict.Add("icon_ipad_bottom_H", obj)
-                End If
-                Return CType(resourceDict.Item("icon_ipad_bottom_H"), System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        Friend ReadOnly Property icon_ipad_bottom_V() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("icon_ipad_bottom_V")) Then
-                    Dim obj As Object = ResourceManager.GetObject("icon_ipad_bottom_V", resourceCulture)
-                    resourceDict.Add("icon_ipad_bottom_V", obj)
-                End If
-                Return CType(resourceDict.Item("icon_ipad_bottom_V"), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -210,26 +133,6 @@ Namespace My.Resources
                     resourceDict.Add("icon_news", ResourceManager.GetObject("icon_news", resourceCulture))
                 End If
                 Return CType(resourceDict.Item("icon_news"), System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        Friend ReadOnly Property icon_Screen_cover() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("icon_Screen_cover")) Then
-                    Dim obj As Object = ResourceManager.GetObject("icon_Screen_cover", resourceCulture)
-                    resourceDict.Add("icon_Screen_cover", obj)
-                End If
-                Return CType(resourceDict.Item("icon_Screen_cover"), System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        Friend ReadOnly Property icon_select() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("icon_select")) Then
-                    Dim obj As Object = ResourceManager.GetObject("icon_select", resourceCulture)
-                    resourceDict.Add("icon_select", obj)
-                End If
-                Return CType(resourceDict.Item("icon_select"), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -263,15 +166,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property icon_triangle_top() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("icon_triangle_top")) Then
-                    resourceDict.Add("icon_triangle_top", ResourceManager.GetObject("icon_triangle_top", resourceCulture))
-                End If
-                Return CType(resourceDict.Item("icon_triangle_top"), System.Drawing.Bitmap)
-            End Get
-        End Property
-
         Friend ReadOnly Property icon_txt_bg() As System.Drawing.Bitmap
             Get
                 If Not (resourceDict.ContainsKey("icon_txt_bg")) Then
@@ -291,16 +185,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property d_iPhone5_w() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("d_iPhone5_w")) Then
-                    Dim obj As Object = ResourceManager.GetObject("d_iPhone5_w", resourceCulture)
-                    resourceDict.Add("d_iPhone5_w", obj)
-                End If
-                Return CType(resourceDict.Item("d_iPhone5_w"), System.Drawing.Bitmap)
-            End Get
-        End Property
-
         Friend ReadOnly Property close_backstage() As System.Drawing.Bitmap
             Get
                 If Not (resourceDict.ContainsKey("close_backstage")) Then
@@ -308,15 +192,6 @@ Namespace My.Resources
                     resourceDict.Add("close_backstage", obj)
                 End If
                 Return CType(resourceDict.Item("close_backstage"), System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        Friend ReadOnly Property icon_home() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("icon_home")) Then
-                    resourceDict.Add("icon_home", ResourceManager.GetObject("icon_home", resourceCulture))
-                End If
-                Return CType(resourceDict.Item("icon_home"), System.Drawing.Bitmap)
             End Get
         End Property
     End Module

@@ -7,10 +7,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property d_iPhone2() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(10976)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(10998), WrapValue(ResourceManager.GetObject(StringVault.Decoder.GetString(11020), resourceCulture)))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11020)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(11020), WrapValue(ResourceManager.GetObject(StringVault.Decoder.GetString(11020), resourceCulture)))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(11042)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(11020)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -19,10 +19,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property app_drop_bg_h() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11064)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(11094), ResourceManager.GetObject(StringVault.Decoder.GetString(11124), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11124)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(11124), ResourceManager.GetObject(StringVault.Decoder.GetString(11124), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(11154)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(11124)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -31,10 +31,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property file_word_16() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11184)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(11212), ResourceManager.GetObject(StringVault.Decoder.GetString(11240), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11240)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(11240), ResourceManager.GetObject(StringVault.Decoder.GetString(11240), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(11268)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(11240)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -43,10 +43,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property tvw_ipad_2() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11296)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(11320), GetResourceObject(ResourceManager, StringVault.Decoder.GetString(11344), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11344)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(11344), GetResourceObject(ResourceManager, StringVault.Decoder.GetString(11344), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(11368)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(11344)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -55,10 +55,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property pic_carrier_demo() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11392)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(11428), GetResourceObject(GetResourceManagerObject(), StringVault.Decoder.GetString(11464), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11464)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(11464), GetResourceObject(GetResourceManagerObject(), StringVault.Decoder.GetString(11464), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(11500)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(11464)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -67,10 +67,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property file_app_large() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11536)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(11568), WrapValue(ResourceManager.GetObject(StringVault.Decoder.GetString(11600), resourceCulture)))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11600)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(11600), WrapValue(ResourceManager.GetObject(StringVault.Decoder.GetString(11600), resourceCulture)))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(11632)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(11600)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -79,10 +79,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property summary_repair() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11664)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(11696), WrapValue(DirectCast(GetResourceManagerObject(), System.Resources.ResourceManager).GetObject(StringVault.Decoder.GetString(11728), resourceCulture)))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11728)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(11728), WrapValue(DirectCast(GetResourceManagerObject(), System.Resources.ResourceManager).GetObject(StringVault.Decoder.GetString(11728), resourceCulture)))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(11760)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(11728)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -91,10 +91,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property btn_checked() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11792)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(11818), WrapValue(GetResourceObject(GetResourceManagerObject(), StringVault.Decoder.GetString(11844), resourceCulture)))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11844)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(11844), WrapValue(GetResourceObject(GetResourceManagerObject(), StringVault.Decoder.GetString(11844), resourceCulture)))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(11870)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(11844)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -103,34 +103,26 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property app_progress_background() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11896)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(11946), ResourceManager.GetObject(StringVault.Decoder.GetString(11996), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(11996)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(11996), ResourceManager.GetObject(StringVault.Decoder.GetString(11996), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(12046)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(11996)), System.Drawing.Bitmap)
             End Get
         End Property
 
         '<summary>
         '  Looks up a localized resource of type System.Drawing.Bitmap.
         '</summary>
-        Friend ReadOnly Property btn_backup_4() As System.Drawing.Bitmap
-            Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(12096)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(12124), DirectCast(GetResourceManagerObject(), System.Resources.ResourceManager).GetObject(StringVault.Decoder.GetString(12152), resourceCulture))
-                End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(12180)), System.Drawing.Bitmap)
-            End Get
-        End Property
 
         '<summary>
         '  Looks up a localized resource of type System.Drawing.Bitmap.
         '</summary>
         Friend ReadOnly Property more_tvshow() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(12208)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(12234), GetResourceObject(ResourceManager, StringVault.Decoder.GetString(12260), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(12260)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(12260), GetResourceObject(ResourceManager, StringVault.Decoder.GetString(12260), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(12286)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(12260)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -139,10 +131,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property frm_top_split() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(12312)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(12342), WrapValue(GetResourceObject(ResourceManager, StringVault.Decoder.GetString(12372), resourceCulture)))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(12372)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(12372), WrapValue(GetResourceObject(ResourceManager, StringVault.Decoder.GetString(12372), resourceCulture)))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(12402)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(12372)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -151,10 +143,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property tool_2G_signal() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(12432)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(12464), ResourceManager.GetObject(StringVault.Decoder.GetString(12496), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(12496)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(12496), ResourceManager.GetObject(StringVault.Decoder.GetString(12496), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(12528)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(12496)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -163,10 +155,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property tool_carrier_step3() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(12560)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(12600), WrapValue(GetResourceObject(ResourceManager, StringVault.Decoder.GetString(12640), resourceCulture)))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(12640)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(12640), WrapValue(GetResourceObject(ResourceManager, StringVault.Decoder.GetString(12640), resourceCulture)))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(12680)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(12640)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -175,10 +167,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property more_musicvideo() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(12720)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(12754), GetResourceObject(GetResourceManagerObject(), StringVault.Decoder.GetString(12788), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(12788)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(12788), GetResourceObject(GetResourceManagerObject(), StringVault.Decoder.GetString(12788), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(12822)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(12788)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -187,10 +179,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property more_repair_ios_light() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(12856)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(12902), DirectCast(GetResourceManagerObject(), System.Resources.ResourceManager).GetObject(StringVault.Decoder.GetString(12948), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(12948)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(12948), DirectCast(GetResourceManagerObject(), System.Resources.ResourceManager).GetObject(StringVault.Decoder.GetString(12948), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(12994)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(12948)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -199,10 +191,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property media_pic_importringtone() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(13040)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(13092), DirectCast(GetResourceManagerObject(), System.Resources.ResourceManager).GetObject(StringVault.Decoder.GetString(13144), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(13144)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(13144), DirectCast(GetResourceManagerObject(), System.Resources.ResourceManager).GetObject(StringVault.Decoder.GetString(13144), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(13196)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(13144)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -211,10 +203,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property file_oplayer_47() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(13248)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(13282), ResourceManager.GetObject(StringVault.Decoder.GetString(13316), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(13316)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(13316), ResourceManager.GetObject(StringVault.Decoder.GetString(13316), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(13350)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(13316)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -223,10 +215,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property ipcc_iPad_CMCC_Default() As Byte()
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(13384)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(13432), WrapValue(GetResourceObject(ResourceManager, StringVault.Decoder.GetString(13480), resourceCulture)))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(13480)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(13480), WrapValue(GetResourceObject(ResourceManager, StringVault.Decoder.GetString(13480), resourceCulture)))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(13528)), Byte())
+                Return CType(resourceDict(StringVault.Decoder.GetString(13480)), Byte())
             End Get
         End Property
 
@@ -235,10 +227,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property app_icon_noapp() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(13576)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(13608), GetResourceObject(ResourceManager, StringVault.Decoder.GetString(13640), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(13640)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(13640), GetResourceObject(ResourceManager, StringVault.Decoder.GetString(13640), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(13672)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(13640)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -247,10 +239,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property welmero_256x256() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(13704)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(13736), WrapValue(GetResourceObject(GetResourceManagerObject(), StringVault.Decoder.GetString(13768), resourceCulture)))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(13768)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(13768), WrapValue(GetResourceObject(GetResourceManagerObject(), StringVault.Decoder.GetString(13768), resourceCulture)))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(13800)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(13768)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -259,10 +251,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property app_icon_select() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(13832)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(13866), DirectCast(GetResourceManagerObject(), System.Resources.ResourceManager).GetObject(StringVault.Decoder.GetString(13900), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(13900)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(13900), DirectCast(GetResourceManagerObject(), System.Resources.ResourceManager).GetObject(StringVault.Decoder.GetString(13900), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(13934)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(13900)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -271,10 +263,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property btn_file_copy() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(13968)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(13998), WrapValue(ResourceManager.GetObject(StringVault.Decoder.GetString(14028), resourceCulture)))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14028)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(14028), WrapValue(ResourceManager.GetObject(StringVault.Decoder.GetString(14028), resourceCulture)))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(14058)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(14028)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -283,10 +275,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property app_drop_bg() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14088)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(14114), ResourceManager.GetObject(StringVault.Decoder.GetString(14140), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14140)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(14140), ResourceManager.GetObject(StringVault.Decoder.GetString(14140), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(14166)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(14140)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -295,10 +287,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property gif_loading_summary_16() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14192)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(14240), ResourceManager.GetObject(StringVault.Decoder.GetString(14288), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14288)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(14288), ResourceManager.GetObject(StringVault.Decoder.GetString(14288), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(14336)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(14288)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -307,10 +299,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property btn_min() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14384)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(14402), DirectCast(GetResourceManagerObject(), System.Resources.ResourceManager).GetObject(StringVault.Decoder.GetString(14420), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14420)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(14420), DirectCast(GetResourceManagerObject(), System.Resources.ResourceManager).GetObject(StringVault.Decoder.GetString(14420), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(14438)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(14420)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -319,10 +311,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property top_ebook_light() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14456)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(14490), ResourceManager.GetObject(StringVault.Decoder.GetString(14524), resourceCulture))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14524)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(14524), ResourceManager.GetObject(StringVault.Decoder.GetString(14524), resourceCulture))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(14558)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(14524)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -331,10 +323,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property icon_usb_24() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14592)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(14618), WrapValue(GetResourceObject(ResourceManager, StringVault.Decoder.GetString(14644), resourceCulture)))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14644)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(14644), WrapValue(GetResourceObject(ResourceManager, StringVault.Decoder.GetString(14644), resourceCulture)))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(14670)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(14644)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -343,10 +335,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property more_video_light() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14696)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(14732), WrapValue(GetResourceObject(ResourceManager, StringVault.Decoder.GetString(14768), resourceCulture)))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14768)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(14768), WrapValue(GetResourceObject(ResourceManager, StringVault.Decoder.GetString(14768), resourceCulture)))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(14804)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(14768)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -355,10 +347,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property btn_4_uninstall() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14840)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(14874), WrapValue(ResourceManager.GetObject(StringVault.Decoder.GetString(14908), resourceCulture)))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14908)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(14908), WrapValue(ResourceManager.GetObject(StringVault.Decoder.GetString(14908), resourceCulture)))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(14942)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(14908)), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -367,10 +359,10 @@ Namespace My.Resources
         '</summary>
         Friend ReadOnly Property photo_pic_importwallpaper() As System.Drawing.Bitmap
             Get
-                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(14976)) Then
-                    resourceDict.Add(StringVault.Decoder.GetString(15030), WrapValue(GetResourceObject(ResourceManager, StringVault.Decoder.GetString(15084), resourceCulture)))
+                If Not resourceDict.ContainsKey(StringVault.Decoder.GetString(15084)) Then
+                    resourceDict.Add(StringVault.Decoder.GetString(15084), WrapValue(GetResourceObject(ResourceManager, StringVault.Decoder.GetString(15084), resourceCulture)))
                 End If
-                Return CType(resourceDict(StringVault.Decoder.GetString(15138)), System.Drawing.Bitmap)
+                Return CType(resourceDict(StringVault.Decoder.GetString(15084)), System.Drawing.Bitmap)
             End Get
         End Property
 

@@ -173,14 +173,6 @@ Namespace My.Resources
         '<summary>
         '  查找 System.Drawing.Bitmap 类型的本地化资源。
         '</summary>
-        Friend ReadOnly Property btn_max() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("btn_max")) Then
-                    resourceDict.Add("btn_max", ResourceManager.GetObject("btn_max", resourceCulture))
-                End If
-                Return CType(resourceDict("btn_max"), System.Drawing.Bitmap)
-            End Get
-        End Property
 
         '<summary>
         '  查找 System.Drawing.Bitmap 类型的本地化资源。

@@ -227,18 +227,6 @@ Namespace My.Resources
         '''<summary>
         '''  查找 System.Drawing.Bitmap 类型的本地化资源。
         '''</summary>
-        Friend ReadOnly Property login_pic_bg() As System.Drawing.Bitmap
-            Get
-                If Not (resourceDict.ContainsKey("login_pic_bg")) Then
-                    resourceDict.Add("login_pic_bg", ResourceManager.GetObject("login_pic_bg", resourceCulture))
-                End If
-                Return CType(resourceDict("login_pic_bg"),System.Drawing.Bitmap)
-            End Get
-        End Property
-        
-        '''<summary>
-        '''  查找 System.Drawing.Bitmap 类型的本地化资源。
-        '''</summary>
         Friend ReadOnly Property btn_turn_left() As System.Drawing.Bitmap
             Get
                 If Not (resourceDict.ContainsKey("btn_turn_left")) Then

@@ -13,6 +13,12 @@ namespace App.Sync.Artwork
         private SectionHeader header;
         private SharePodLib.Parsers.Artwork.ImageList imageList;
 
+        internal ArtworkElement(SectionHeader header)
+        {
+            this.header = header;
+            this.imageList = new SharePodLib.Parsers.Artwork.ImageList();
+        }
+
         internal override void Read(IPod ipod, BinaryReader reader)
         {
             base.Read(ipod, reader);

@@ -13,6 +13,12 @@ namespace App.Sync.PlayCounts
         private ItemListElement playCounts;
         private MusicDatabase database;
 
+        internal PlayCountSyncer(MusicDatabase database, ItemListElement playCounts)
+        {
+            this.database = database;
+            this.playCounts = playCounts;
+        }
+
         public void SyncPlayCounts()
         {
             // With no play-count data, nothing is applied and the device file is left in place.

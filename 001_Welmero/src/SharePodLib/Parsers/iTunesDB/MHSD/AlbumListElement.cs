@@ -7,6 +7,10 @@ namespace SharePodLib.Parsers.iTunesDB.MHSD {
     internal class AlbumListElement : SharePodLib.Parsers.BaseDatabaseElement {
         private ChunkElement headerChunk;
         private AlbumList albums;
+        internal AlbumListElement(ChunkElement header) {
+            this.headerChunk = header;
+            this.albums = new AlbumList(null);
+        }
         internal override void Read(IPod ipod, BinaryReader reader) {
             base.Read(ipod, reader);
             // A fresh AlbumList replaces any earlier one on each read, and it reads straight on

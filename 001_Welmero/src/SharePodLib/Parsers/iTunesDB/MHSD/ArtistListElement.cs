@@ -7,6 +7,10 @@ namespace SharePodLib.Parsers.iTunesDB.MHSD {
     internal class ArtistListElement : SharePodLib.Parsers.BaseDatabaseElement {
         private ChunkElement headerChunk;
         private ArtistList artists;
+        internal ArtistListElement(ChunkElement header) {
+            this.headerChunk = header;
+            this.artists = new ArtistList(null);
+        }
         internal override void Read(IPod ipod, BinaryReader reader) {
             base.Read(ipod, reader);
             // A fresh ArtistList replaces any earlier one on each read, and it reads straight on

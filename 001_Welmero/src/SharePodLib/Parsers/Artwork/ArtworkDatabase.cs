@@ -1,0 +1,303 @@
+using System;
+using System.Collections.Generic;
+using System.IO;
+using PodDefaultSections;
+using PodSections;
+using secILm3LOqV0OeLDDGH;
+
+namespace SharePodLib.Parsers.Artwork
+{
+    /// <summary>A picture size the device shows artwork in, and the file its pictures go to.</summary>
+    public class SupportedArtworkFormat
+    {
+        public SupportedArtworkFormat(uint formatId, int width, int height)
+        {
+            FormatId = formatId;
+            Width = width;
+            Height = height;
+        }
+
+        public uint FormatId { get; private set; }
+        public int Width { get; private set; }
+        public int Height { get; private set; }
+
+        /// <summary>Bytes of one picture: 16-bit pixels (RGB 565).</summary>
+        public int ImageSize
+        {
+            get { return Width * Height * 2; }
+        }
+
+        /// <summary>The album artwork sizes of iPhone-class devices.</summary>
+        public static readonly SupportedArtworkFormat[] AlbumArtwork =
+        {
+            new SupportedArtworkFormat(3005, 320, 320),
+            new SupportedArtworkFormat(3006, 56, 56),
+            new SupportedArtworkFormat(3007, 88, 88),
+        };
+    }
+
+    /// <summary>
+    /// One size of one picture: its format, where its pixels sit in the format's .ithmb file, and
+    /// that file's name (a text record).
+    /// </summary>
+    public class IPodImageFormat : BaseDatabaseElement
+    {
+        private readonly bool _isPhoto;
+        private int _childCount;
+        private uint _formatId;
+        private uint _offset;
+        private uint _imageSize;
+        private short _verticalPadding;
+        private short _horizontalPadding;
+        private short _height;
+        private short _width;
+        private int _unknown;
+        private uint _fileSize;
+        private DefaultTextSection _fileName;
+        private byte[] _pixels;
+
+        /// <summary>isPhoto: the picture belongs to the photo database rather than to a track.</summary>
+        public IPodImageFormat(bool isPhoto)
+        {
+            _isPhoto = isPhoto;
+            InitializeHeader("mhni", 0x4C, 44);
+        }
+
+        internal override void Read(IPod iPod, BinaryReader reader)
+        {
+            base.Read(iPod, reader);
+            _identifier = reader.ReadChars(4);
+            _headerSize = reader.ReadInt32();
+            ValidateHeader("mhni");
+            _sectionSize = reader.ReadInt32();
+            _childCount = reader.ReadInt32();
+            _formatId = reader.ReadUInt32();
+            _offset = reader.ReadUInt32();
+            _imageSize = reader.ReadUInt32();
+            _verticalPadding = reader.ReadInt16();
+            _horizontalPadding = reader.ReadInt16();
+            _height = reader.ReadInt16();
+            _width = reader.ReadInt16();
+            _unknown = reader.ReadInt32();
+            _fileSize = reader.ReadUInt32();
+            ReadToHeaderEnd(reader);
+            if (_childCount > 0)
+            {
+                _fileName = new DefaultTextSection();
+                _fileName.Read(iPod, reader);
+            }
+        }
+
+        internal override void Write(BinaryWriter writer)
+        {
+            _sectionSize = CalculateSize();
+            writer.Write(_identifier);
+            writer.Write(_headerSize);
+            writer.Write(_sectionSize);
+            writer.Write(_fileName == null ? 0 : 1);
+            writer.Write(_formatId);
+            writer.Write(_offset);
+            writer.Write(_imageSize);
+            writer.Write(_verticalPadding);
+            writer.Write(_horizontalPadding);
+            writer.Write(_height);
+            writer.Write(_width);
+            writer.Write(_unknown);
+            writer.Write(_fileSize);
+            writer.Write(_unusedHeader);
+            if (_fileName != null)
+            {
+                _fileName.Write(writer);
+            }
+        }
+
+        internal override int CalculateSize()
+        {
+            return _headerSize + (_fileName == null ? 0 : _fileName.CalculateSize());
+        }
+
+        /// <summary>
+        /// Makes this size of a new picture: the pixels wait in memory until the database is
+        /// written, when they are appended to the format's .ithmb file.
+        /// </summary>
+        internal void PP23aysQl(IPod iPod, SupportedArtworkFormat format, byte[] imageData, string filePath)
+        {
+            _iPod = iPod;
+            _formatId = format.FormatId;
+            _width = (short)format.Width;
+            _height = (short)format.Height;
+            _imageSize = (uint)imageData.Length;
+            _fileSize = (uint)imageData.Length;
+            _pixels = imageData;
+            _fileName = new DefaultTextSection();
+            _fileName.Configure(iPod, filePath, 3, EncodingKind.UTF16);
+        }
+
+        public uint FormatId { get { return _formatId; } }
+        public uint ImageSize { get { return _imageSize; } }
+        public int Width { get { return _width; } }
+        public int Height { get { return _height; } }
+        public uint Offset { get { return _offset; } internal set { _offset = value; } }
+        public bool IsPhoto { get { return _isPhoto; } }
+
+        /// <summary>Name of the .ithmb file, in the database's ":"-separated form.</summary>
+        public string FileName
+        {
+            get { return _fileName == null ? null : _fileName.Data; }
+        }
+
+        /// <summary>Pixels of a picture made in this session, not yet in an .ithmb file.</summary>
+        internal byte[] PendingPixels
+        {
+            get { return _pixels; }
+            set { _pixels = value; }
+        }
+    }
+
+    /// <summary>One picture (of a track or a photo) in all the sizes the device keeps.</summary>
+    public class IPodImage : BaseDatabaseElement
+    {
+        private int _childCount;
+        private int _id;
+        private long _trackDBId;
+        private byte[] _rest = new byte[0];
+        private readonly List<SectionHeader> _records = new List<SectionHeader>();
+
+        public IPodImage()
+        {
+            InitializeHeader("mhii", 0x98, 24);
+        }
+
+        internal override void Read(IPod iPod, BinaryReader reader)
+        {
+            base.Read(iPod, reader);
+            _identifier = reader.ReadChars(4);
+            _headerSize = reader.ReadInt32();
+            ValidateHeader("mhii");
+            _sectionSize = reader.ReadInt32();
+            _childCount = reader.ReadInt32();
+            _id = reader.ReadInt32();
+            _trackDBId = reader.ReadInt64();
+            ReadToHeaderEnd(reader);
+            for (int i = 0; i < _childCount; i++)
+            {
+                SectionHeader header = new SectionHeader();
+                header.Read(iPod, reader);
+                SectionHeader record = header.GetVersion() == 2 || header.GetVersion() == 5
+                    ? (SectionHeader)new global::Artwork.ArtworkElement()
+                    : new RawSections.RawSection();
+                record.p9Pocon8U(header);
+                record.Read(iPod, reader);
+                _records.Add(record);
+            }
+        }
+
+        internal override void Write(BinaryWriter writer)
+        {
+            _sectionSize = CalculateSize();
+            writer.Write(_identifier);
+            writer.Write(_headerSize);
+            writer.Write(_sectionSize);
+            writer.Write(_records.Count);
+            writer.Write(_id);
+            writer.Write(_trackDBId);
+            writer.Write(_unusedHeader);
+            foreach (SectionHeader record in _records)
+            {
+                record.Write(writer);
+            }
+        }
+
+        internal override int CalculateSize()
+        {
+            int size = _headerSize;
+            foreach (SectionHeader record in _records) size += record.CalculateSize();
+            return size;
+        }
+
+        /// <summary>Id the tracks' ArtworkIdLink names (the correlation id of the picture).</summary>
+        public int CorrelationID
+        {
+            get { return _id; }
+            internal set { _id = value; }
+        }
+
+        public long TrackDBId
+        {
+            get { return _trackDBId; }
+            internal set { _trackDBId = value; }
+        }
+
+        /// <summary>The sizes of the picture.</summary>
+        public IEnumerable<IPodImageFormat> Formats
+        {
+            get
+            {
+                foreach (SectionHeader record in _records)
+                {
+                    global::Artwork.ArtworkElement artwork = record as global::Artwork.ArtworkElement;
+                    if (artwork != null) yield return artwork.GetImageFormat();
+                }
+            }
+        }
+
+        /// <summary>Adds a size of the picture, made from its pixels.</summary>
+        internal IPodImageFormat AddFormat(IPod iPod, SupportedArtworkFormat format, byte[] pixels, string fileName)
+        {
+            global::Artwork.ArtworkElement record = new global::Artwork.ArtworkElement();
+            record.InitializeHeader(AppResources.StringTable.OGo3BI1tc(210160), 24, 24);
+            record.SetVersion(2);
+            record.Create(iPod, format, pixels, fileName, false);
+            _records.Add(record);
+            return record.GetImageFormat();
+        }
+    }
+
+    /// <summary>The pictures of the artwork database.</summary>
+    public class ImageList : BaseDatabaseElement
+    {
+        private readonly List<IPodImage> _images = new List<IPodImage>();
+
+        public ImageList()
+        {
+            InitializeHeader("mhli", 0x5C, 12);
+        }
+
+        internal override void Read(IPod iPod, BinaryReader reader)
+        {
+            base.Read(iPod, reader);
+            _identifier = reader.ReadChars(4);
+            _headerSize = reader.ReadInt32();
+            ValidateHeader("mhli");
+            int count = reader.ReadInt32();
+            ReadToHeaderEnd(reader);
+            for (int i = 0; i < count; i++)
+            {
+                IPodImage image = new IPodImage();
+                image.Read(iPod, reader);
+                _images.Add(image);
+            }
+        }
+
+        internal override void Write(BinaryWriter writer)
+        {
+            writer.Write(_identifier);
+            writer.Write(_headerSize);
+            writer.Write(_images.Count);
+            writer.Write(_unusedHeader);
+            foreach (IPodImage image in _images) image.Write(writer);
+        }
+
+        internal override int GetElementSize()
+        {
+            int size = _headerSize;
+            foreach (IPodImage image in _images) size += image.CalculateSize();
+            return size;
+        }
+
+        public List<IPodImage> Images
+        {
+            get { return _images; }
+        }
+    }
+}

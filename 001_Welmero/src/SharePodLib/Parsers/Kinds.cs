@@ -1,0 +1,58 @@
+namespace SharePodLib.Parsers
+{
+    /// <summary>Kind of a section of the track database (the number after its sizes).</summary>
+    public enum ChunkKind
+    {
+        Tracks = 1,
+        Playlists = 2,
+        Podcasts = 3,
+        Albums = 4,
+        Artists = 8,
+    }
+}
+
+namespace SharePodLib
+{
+    /// <summary>Kind of a section of the artwork database.</summary>
+    public enum SectionKind
+    {
+        Artwork = 1,
+        Unknown = 2,
+        Linked = 3,
+    }
+}
+
+namespace secILm3LOqV0OeLDDGH
+{
+    /// <summary>Text encoding of an encoded text section.</summary>
+    public enum EncodingKind
+    {
+        ASCII = 0,
+        UTF8 = 1,
+        UTF16 = 2,
+    }
+}
+
+namespace SharePodLib.Parsers.iTunesDB
+{
+    /// <summary>Media type of a track, as the track header stores it.</summary>
+    public enum MediaType
+    {
+        Audio = 1,
+        Music = 1,
+        Video = 2,
+        Podcast = 4,
+        VideoPodcast = 6,
+        AudioBook = 8,
+        Book = 8,
+        MusicVideo = 0x20,
+        TVShow = 0x40,
+        Ringtone = 0x4000,
+        iPhoneRingtone = 0x4000,
+        iTunesU = 0x10000,
+        eBook = 0x200000,
+        PDFBook = 0x400000,
+        /// <summary>Not a track's type: a playlist node of the media tree.</summary>
+        Playlist = 0x1000000,
+    }
+}

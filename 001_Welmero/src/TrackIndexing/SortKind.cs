@@ -1,0 +1,11 @@
+namespace uqLbAcCsIdThIR1H1QL
+{
+    /// <summary>Order an index record of a playlist keeps its tracks in.</summary>
+    internal enum SortKind
+    {
+        Title = 3,
+        Album = 4,
+        Artist = 5,
+        Genre = 7,
+    }
+}

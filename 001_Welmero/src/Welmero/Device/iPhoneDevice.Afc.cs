@@ -827,26 +827,9 @@ namespace Welmero.Device
             return FormatToMobilePath(path);
         }
 
-        /// <summary>
-        /// A whole phone file in memory, null when it cannot be read.
-        /// </summary>
-        internal MemoryStream ReadFileFromPhone(IntPtr afc, string path, DataTransferEventHandler handler)
+        internal object GetFiles(IntPtr afc, string path, int unused)
         {
-            iPhoneFileInfo info = GetFileInfo(afc, path);
-            if (info == null || info.isDirectory)
-            {
-                return null;
-            }
-            MemoryStream result = new MemoryStream();
-            using (iPhoneFile source = iPhoneFile.OpenRead(this, afc, path))
-            {
-                if (!Copy(source, result, new DataTransferEventArgs(null, path, info.st_size), handler))
-                {
-                    return null;
-                }
-            }
-            result.Position = 0;
-            return result;
+            return GetFiles(afc, path);
         }
     }
 }

@@ -41,6 +41,15 @@ int zip_open(Zip *z, const char *path) {
         int nl = le(p + 28, 2), xl = le(p + 30, 2), cl = le(p + 32, 2);
         e->offset = le(p + 42, 4);
         e->name = strndup((const char *)p + 46, nl);
+        /* Zip64: sizes and offset that do not fit stand in the extra field 0x0001, in this order */
+        for (const unsigned char *x = p + 46 + nl, *xe = x + xl; x + 4 <= xe; x += 4 + le(x + 2, 2)) {
+            if (le(x, 2) != 1) continue;
+            const unsigned char *v = x + 4;
+            if (e->usize == 0xffffffffu) { e->usize = (uint64_t)le(v, 4) | (uint64_t)le(v + 4, 4) << 32; v += 8; }
+            if (e->csize == 0xffffffffu) { e->csize = (uint64_t)le(v, 4) | (uint64_t)le(v + 4, 4) << 32; v += 8; }
+            if (e->offset == 0xffffffffu) { e->offset = (uint64_t)le(v, 4) | (uint64_t)le(v + 4, 4) << 32; }
+            break;
+        }
         cd += 46 + nl + xl + cl;
     }
     return 0;

@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.IO;
+using System.Threading;
 using Welmero.CoreFoundation;
 using Xunit;
 
@@ -55,6 +56,42 @@ public class CoreFoundationMusicDBTests
         finally
         {
             db.Insert_DBInfo(DBInfoKey.WeatherCityName, old);
+        }
+    }
+
+    [Fact]
+    public void ImportedFolderIsScannedIntoTheLibrary()
+    {
+        string folder = Path.Combine(Path.GetTempPath(), "corefnd-import-" + Guid.NewGuid().ToString("N"));
+        Directory.CreateDirectory(Path.Combine(folder, "sub"));
+        File.WriteAllBytes(Path.Combine(folder, "one.mp3"), new byte[16]);
+        File.WriteAllBytes(Path.Combine(folder, "sub", "two.m4a"), new byte[16]);
+        File.WriteAllText(Path.Combine(folder, "cover.txt"), "not a song");
+        MusicManage manage = new MusicManage();
+        ManualResetEvent done = new ManualResetEvent(false);
+        List<int> progress = new List<int>();
+        Dictionary<string, CategoryInfo> categories = null;
+        manage.MusicAnalysisProgress += (s, e) => progress.Add(e.Current);
+        manage.InitMusicTreeNode += (s, e) => categories = e.DicCategory;
+        manage.SubThreadDone += (s, e) => done.Set();
+        FolderInfo info = new FolderInfo("Test" + Guid.NewGuid().ToString("N"), folder);
+        try
+        {
+            manage.FirstImportMusic(new List<FolderInfo> { info });
+            Assert.True(done.WaitOne(30000));
+
+            Assert.True(manage.CheckMusicFolderExist(folder));
+            List<MusicInfo> songs = manage.MusicDB.GetAll_MusicInfo(category: info.Category);
+            songs.Sort((a, b) => string.Compare(a.Title, b.Title, StringComparison.Ordinal));
+            Assert.Equal(new[] { "one", "two" }, songs.ConvertAll(m => m.Title).ToArray());
+            Assert.Equal(new List<int> { 1, 2 }, progress);
+            Assert.Equal(2, categories[info.Category].Count);
+        }
+        finally
+        {
+            manage.MusicDB.Update_MusicInfo_MusicBaseInfo_DelFile(manage.MusicDB.Get_MusicInfo_FilePath_byFolders(folder));
+            manage.MusicDB.Update_MonitoredFolderNotExist(new List<string> { folder });
+            Directory.Delete(folder, true);
         }
     }
 }

@@ -40,6 +40,18 @@ internal partial class AlbumTrackComparer : IComparer<Track>
 	}
 
 	[MethodImpl(MethodImplOptions.NoInlining)]
+	public AlbumTrackComparer()
+	{
+		bkv(this);
+	}
+
+	/// <summary>The set-up a new comparer runs: the library's start-up hook.</summary>
+	internal static void bkv(object comparer)
+	{
+		Bootstrap.Initializer.dql();
+	}
+
+	[MethodImpl(MethodImplOptions.NoInlining)]
 	internal static object GetAlbum(object track)
 	{
 		return ((Track)track).Album;

@@ -19,6 +19,14 @@ namespace DatabaseSections
 
 		private uint _unknownValue;
 
+		public SectionHeader()
+		{
+			// A new entry: its own fields fill 24 bytes of a 124-byte header, and it has no body.
+			_headerSize = 0x7C;
+			_requiredHeaderSize = 24;
+			_sectionSize = 0x7C;
+		}
+
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal override void Read(IPod ipod, BinaryReader reader)
 		{

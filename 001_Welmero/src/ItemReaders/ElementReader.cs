@@ -53,6 +53,12 @@ namespace ItemReaders {
             return cDataObj2;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+        public ElementReader()
+        {
+            InitializeDefaults();
+            M4drm7oy1RcYpp0hosTU(this);
+        }
+        [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         internal static int GetKind(object header)
         {
             return ((PodSections.SectionHeader)header).GetVersion();
@@ -61,6 +67,16 @@ namespace ItemReaders {
         internal static void AddChild(object element, object header)
         {
             ((PodSections.SectionHeader)element).p9Pocon8U((PodSections.SectionHeader)header);
+        }
+        [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+        internal static void InitializeDefaults()
+        {
+            Bootstrap.Initializer.dql();
+        }
+        /// <summary>The set-up a new reader runs: the library's start-up hook.</summary>
+        internal static void M4drm7oy1RcYpp0hosTU(object reader)
+        {
+            App.Startup.StartupHelper.Initialize();
         }
     }
 }

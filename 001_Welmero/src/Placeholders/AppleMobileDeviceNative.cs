@@ -22,19 +22,6 @@ namespace Holders
     }
 }
 
-namespace Buffers
-{
-    [StructLayout(LayoutKind.Sequential, Pack = 1)]
-    internal struct ByteBlock128
-    {
-        /// <summary>
-        /// Marshals as exactly 128 inline bytes.
-        /// </summary>
-        [MarshalAs(UnmanagedType.ByValArray, SizeConst = 128)]
-        public byte[] Bytes;
-    }
-}
-
 namespace Blocks
 {
     [StructLayout(LayoutKind.Sequential, Pack = 1)]

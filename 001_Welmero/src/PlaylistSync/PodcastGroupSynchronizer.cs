@@ -147,5 +147,11 @@ namespace PlaylistSync
                 index = playlist.Q82LdXhsN();
             }
         }
+
+        [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+        internal static void Initialize()
+        {
+            App.Startup.StartupHelper.Initialize();
+        }
     }
 }

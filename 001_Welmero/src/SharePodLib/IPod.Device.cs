@@ -49,6 +49,14 @@ namespace SharePodLib
 
         partial void DevicePut(string localPath, string devicePath, ref bool stored)
         {
+            // The folders on the way (a new music folder, the artwork folder) are made first.
+            string folder = string.Empty;
+            string[] parts = devicePath.Split(new[] { '/' }, StringSplitOptions.RemoveEmptyEntries);
+            for (int i = 0; i < parts.Length - 1; i++)
+            {
+                folder += "/" + parts[i];
+                _device.CheckFolder(folder, _afcHandle);
+            }
             stored = _device.CopyToPhone(_afcHandle, localPath, devicePath);
         }
 

@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.IO;
 using SharePodLib.Parsers;
+using SharePodLib.Parsers.Artwork;
 using SharePodLib.Parsers.iTunesDB;
 using Welmero.Device;
 
@@ -17,6 +18,7 @@ namespace SharePodLib
         private readonly iPhoneDevice _device;
         private IntPtr _afcHandle;
         private MusicDatabase _iTunesDB;
+        private ArtworkDatabase _artworkDB;
         private readonly Dictionary<string, string> _uploadFiles = new Dictionary<string, string>();
         private readonly List<Track> _addTracks = new List<Track>();
         private readonly List<Track> _delTracks = new List<Track>();
@@ -66,6 +68,19 @@ namespace SharePodLib
         public MusicDatabase ITunesDB
         {
             get { return _iTunesDB; }
+        }
+
+        /// <summary>The artwork database, read from the device the first time it is asked for.</summary>
+        public ArtworkDatabase ArtworkDB
+        {
+            get
+            {
+                if (_artworkDB == null)
+                {
+                    LoadArtwork();
+                }
+                return _artworkDB;
+            }
         }
 
         public TrackList Tracks
@@ -133,8 +148,92 @@ namespace SharePodLib
             {
                 _iTunesDB.CreateNew();
             }
+            _artworkDB = null;
             MergePlayCounts();
             StartCounters();
+        }
+
+        /// <summary>Device folder of the artwork database and its picture files.</summary>
+        private string ArtworkFolder
+        {
+            get
+            {
+                string db = DatabasePath;
+                if (db == null) return null;
+                string iTunesFolder = db.Substring(0, db.LastIndexOf('/'));
+                return iTunesFolder.Substring(0, iTunesFolder.LastIndexOf('/') + 1) + "Artwork";
+            }
+        }
+
+        private void LoadArtwork()
+        {
+            ArtworkDatabase artwork = new ArtworkDatabase();
+            string folder = ArtworkFolder;
+            string local = CreateTempPath();
+            bool fetched = false;
+            if (folder != null)
+            {
+                DeviceFetch(folder + "/ArtworkDB", local, ref fetched);
+            }
+            if (fetched)
+            {
+                using (BinaryReader reader = new BinaryReader(File.OpenRead(local)))
+                {
+                    artwork.Read(this, reader);
+                }
+            }
+            else
+            {
+                artwork.CreateNew(this);
+            }
+            _artworkDB = artwork;
+        }
+
+        /// <summary>
+        /// Appends the pixels of pictures made in this session to their .ithmb files (fetched from
+        /// the device first) and queues those files and the artwork database for the device.
+        /// </summary>
+        private void SaveArtwork()
+        {
+            string folder = ArtworkFolder;
+            if (_artworkDB == null || folder == null) return;
+            Dictionary<string, string> ithmbFiles = new Dictionary<string, string>();
+            bool changed = false;
+            foreach (IPodImage image in _artworkDB.Images.Images)
+            {
+                foreach (IPodImageFormat format in image.Formats)
+                {
+                    if (format.PendingPixels == null) continue;
+                    string devicePath = folder + "/" + format.FileName.TrimStart(':').Replace(':', '/');
+                    string local;
+                    if (!ithmbFiles.TryGetValue(devicePath, out local))
+                    {
+                        local = CreateTempPath();
+                        bool fetched = false;
+                        DeviceFetch(devicePath, local, ref fetched);
+                        if (!fetched) File.WriteAllBytes(local, new byte[0]);
+                        ithmbFiles[devicePath] = local;
+                    }
+                    using (FileStream stream = new FileStream(local, FileMode.Append))
+                    {
+                        format.Offset = (uint)stream.Position;
+                        stream.Write(format.PendingPixels, 0, format.PendingPixels.Length);
+                    }
+                    format.PendingPixels = null;
+                    changed = true;
+                }
+            }
+            if (!changed) return;
+            foreach (KeyValuePair<string, string> file in ithmbFiles)
+            {
+                _uploadFiles[file.Key] = file.Value;
+            }
+            string dbLocal = CreateTempPath();
+            using (BinaryWriter writer = new BinaryWriter(File.Create(dbLocal)))
+            {
+                _artworkDB.Write(writer);
+            }
+            _uploadFiles[folder + "/ArtworkDB"] = dbLocal;
         }
 
         /// <summary>Reads the database from the device again, dropping changes not saved.</summary>
@@ -155,6 +254,9 @@ namespace SharePodLib
         /// </summary>
         public void SaveChanges()
         {
+            SyncPodcastGroups();
+            SaveArtwork();
+            SavePlists();
             string local = CreateTempPath();
             _iTunesDB.Write(local);
             string devicePath = DatabasePath;
@@ -201,6 +303,42 @@ namespace SharePodLib
             }
         }
 
+        /// <summary>The podcast playlist of the device, made when the first podcast comes.</summary>
+        internal Playlist PodcastPlaylist
+        {
+            get
+            {
+                foreach (Playlist playlist in Playlists)
+                {
+                    if (playlist.IsPodcastPlaylist) return playlist;
+                }
+                Playlist podcasts = Playlists.Add("Podcasts");
+                podcasts.IsPodcastPlaylist = true;
+                return podcasts;
+            }
+        }
+
+        /// <summary>
+        /// The podcast section of the database keeps each podcast playlist with its episodes filed
+        /// under one group per show (album); PodcastGroupSynchronizer brings it in step.
+        /// </summary>
+        private void SyncPodcastGroups()
+        {
+            PlaylistList grouped = _iTunesDB.PodcastPlaylists;
+            if (grouped == null) return;
+            foreach (Playlist source in Playlists)
+            {
+                if (!source.IsPodcastPlaylist) continue;
+                Playlist target = grouped.GetPlaylistByName(source.Name);
+                if (target == null)
+                {
+                    target = new Playlist(source.Name);
+                    grouped.Add(target);
+                }
+                new PlaylistSync.PodcastGroupSynchronizer(this, target).SyncPlaylistTracks(source);
+            }
+        }
+
         /// <summary>Sends the queued files to the device; those sent leave the queue.</summary>
         internal void UploadFiles()
         {
@@ -218,6 +356,11 @@ namespace SharePodLib
         public void ClearUploadFiles()
         {
             _uploadFiles.Clear();
+        }
+
+        internal string DatabasePathOnPhone
+        {
+            get { return DatabasePath; }
         }
 
         private string DatabasePath
@@ -267,7 +410,7 @@ namespace SharePodLib
         {
             foreach (Track track in Tracks)
             {
-                if (string.Equals(track.FilePath, location, StringComparison.OrdinalIgnoreCase)) return true;
+                if (string.Equals(track.FilePath, ToDevicePath(location), StringComparison.OrdinalIgnoreCase)) return true;
             }
             return false;
         }

@@ -1,4 +1,6 @@
-using System.Runtime.InteropServices;
+using System;
+using System.IO;
+using System.Text;
 using System.Threading;
 
 namespace SharePodLib
@@ -99,32 +101,120 @@ namespace SharePodLib
 
     /// <summary>
     /// 铃声的编解码帮助类。
+    /// Decoding reads MPEG audio (mp3) with the NLayer package, or takes a PCM wave file as it
+    /// is, and writes 16-bit PCM wave; encoding goes to the stand-in for the native encoder
+    /// (stubs/ringtone).
     /// </summary>
     public class RingHelper
     {
+        private static volatile int decodePercent;
+        private static volatile bool closing;
+
         /// <summary>
         /// 编码。编码过程可能要持续几十秒甚至几分钟。
         /// </summary>
-        [DllImport("Codes\\wavstk.dll")]
-        public static extern bool Encode(string sourceFileWav, string destFileMp3);
+        public static bool Encode(string sourceFileWav, string destFileMp3)
+        {
+            return RingtoneStandIn.WavStk.Encode(sourceFileWav, destFileMp3);
+        }
 
         /// <summary>
         /// 解码。解码过程可能要持续几十秒甚至几分钟。
         /// </summary>
-        [DllImport("Codes\\wavstk.dll")]
-        public static extern bool Decode(string sourceFileMp3,string destFileWav);
+        public static bool Decode(string sourceFileMp3, string destFileWav)
+        {
+            closing = false;
+            decodePercent = 0;
+            try
+            {
+                if (IsWave(sourceFileMp3))
+                {
+                    File.Copy(sourceFileMp3, destFileWav, true);
+                    decodePercent = 100;
+                    return true;
+                }
+                using (NLayer.MpegFile mpeg = new NLayer.MpegFile(sourceFileMp3))
+                using (FileStream output = File.Create(destFileWav))
+                using (BinaryWriter writer = new BinaryWriter(output))
+                {
+                    int channels = mpeg.Channels;
+                    int rate = mpeg.SampleRate;
+                    writer.Write(new byte[44]);
+                    float[] buffer = new float[4096 * channels];
+                    long dataBytes = 0;
+                    long total = Math.Max(1, mpeg.Length);
+                    int read;
+                    while ((read = mpeg.ReadSamples(buffer, 0, buffer.Length)) > 0)
+                    {
+                        if (closing)
+                        {
+                            return false;
+                        }
+                        for (int i = 0; i < read; i++)
+                        {
+                            float f = Math.Max(-1f, Math.Min(1f, buffer[i]));
+                            writer.Write((short)(f * short.MaxValue));
+                        }
+                        dataBytes += read * 2L;
+                        decodePercent = (int)Math.Min(99, mpeg.Position * 100 / total);
+                    }
+                    if (dataBytes == 0)
+                    {
+                        return false;
+                    }
+                    output.Position = 0;
+                    WriteWaveHeader(writer, channels, rate, dataBytes);
+                }
+                decodePercent = 100;
+                return true;
+            }
+            catch (Exception)
+            {
+                return false;
+            }
+        }
 
         /// <summary>
         /// 获取解码百分比。
         /// </summary>
         /// <returns></returns>
-        [DllImport("Codes\\wavstk.dll")]
-        public static extern int GetDecodePercent();
+        public static int GetDecodePercent()
+        {
+            return decodePercent;
+        }
 
         /// <summary>
         /// 关闭编解码。
         /// </summary>
-        [DllImport("Codes\\wavstk.dll")]
-        public static extern bool Close();
+        public static bool Close()
+        {
+            closing = true;
+            return true;
+        }
+
+        private static bool IsWave(string path)
+        {
+            using (FileStream stream = File.OpenRead(path))
+            {
+                byte[] head = new byte[12];
+                return stream.Read(head, 0, 12) == 12 && Encoding.ASCII.GetString(head, 0, 4) == "RIFF" && Encoding.ASCII.GetString(head, 8, 4) == "WAVE";
+            }
+        }
+
+        private static void WriteWaveHeader(BinaryWriter writer, int channels, int rate, long dataBytes)
+        {
+            writer.Write(Encoding.ASCII.GetBytes("RIFF"));
+            writer.Write((int)(36 + dataBytes));
+            writer.Write(Encoding.ASCII.GetBytes("WAVEfmt "));
+            writer.Write(16);
+            writer.Write((short)1);
+            writer.Write((short)channels);
+            writer.Write(rate);
+            writer.Write(rate * channels * 2);
+            writer.Write((short)(channels * 2));
+            writer.Write((short)16);
+            writer.Write(Encoding.ASCII.GetBytes("data"));
+            writer.Write((int)dataBytes);
+        }
     }
 }

@@ -56,6 +56,7 @@ namespace TabPanelDesign
         private void OnRemovePage(object obj, EventArgs args)
         {
             tbTabPanel control = (tbTabPanel) base.Component;
+            control.Pages.Remove(control.SelectedPage);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

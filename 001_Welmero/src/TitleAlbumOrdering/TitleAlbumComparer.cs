@@ -2,6 +2,7 @@ using System;
 using System.Runtime.CompilerServices;
 using System.Collections.Generic;
 
+using App.Startup;
 using SharePodLib.Parsers.iTunesDB;
 
 namespace TitleAlbumOrdering;
@@ -42,8 +43,14 @@ namespace TitleAlbumOrdering;
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
+    public TitleAlbumComparer() => TitleAlbumComparer.Initialize();
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
     internal static object GetAlbum(object a) => ((Track) a).Album;
 
     [MethodImpl(MethodImplOptions.NoInlining)]
     internal static object GetTitle(object a) => ((Track) a).Title;
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    internal static void Initialize() => StartupHelper.Initialize();
   }

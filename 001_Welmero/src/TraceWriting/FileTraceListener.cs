@@ -7,7 +7,7 @@ namespace TraceWriting
 	class FileTraceListener : System.Diagnostics.TraceListener
 	{
 		private StreamWriter _writer;
-		private Object _syncRoot;
+		private Object _syncRoot = new Object();
 
 		public void SetWriter(StreamWriter writer)
 		{

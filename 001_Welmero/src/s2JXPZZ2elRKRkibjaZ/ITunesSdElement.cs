@@ -26,7 +26,7 @@ namespace s2JXPZZ2elRKRkibjaZ
         {
             _entryLength = 0x22E;
             _unknown1 = 0x5AA501;
-            _unknownBlock = new byte[21];
+            _unknownBlock = new byte[18];
             _volume = 0x64 + track.VolumeAdjustment * 100 / 255;
             _unknown2 = 0x200;
             _fileName = track.FilePath ?? string.Empty;

@@ -7,5 +7,5 @@ namespace App.Interop
     /// than by copy.
     /// </summary>
     [UnmanagedFunctionPointer(CallingConvention.Cdecl)]
-    internal delegate void ProcessCallback(ref Records2.RawBlock128 data);
+    internal delegate void ProcessCallback(ref Buffers.ByteBlock128 data);
 }

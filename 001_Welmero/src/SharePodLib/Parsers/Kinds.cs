@@ -52,7 +52,78 @@ namespace SharePodLib.Parsers.iTunesDB
         iTunesU = 0x10000,
         eBook = 0x200000,
         PDFBook = 0x400000,
+        /// <summary>An e-book (the name the book screens use).</summary>
+        Books = eBook,
         /// <summary>Not a track's type: a playlist node of the media tree.</summary>
         Playlist = 0x1000000,
+    }
+}
+
+namespace SharePodLib.Parsers.iTunesDB
+{
+    /// <summary>The media kinds the screens sort tracks by (values of MediaType).</summary>
+    public enum MediaKinds
+    {
+        Audio = MediaType.Audio,
+        Movie = MediaType.Video,
+        Podcast = MediaType.Podcast,
+        Ringtone = MediaType.Ringtone,
+    }
+}
+
+namespace SharePodLib.Parsers
+{
+    /// <summary>The media lists of the media screens: on this computer and on the device.</summary>
+    public enum MediaKey
+    {
+        None,
+        MusicLocal,
+        MusicDevice,
+        Video,
+        Podcast,
+        Ringtone,
+        RingtoneLocal,
+        EBook,
+        Temp,
+    }
+}
+
+namespace SharePodLib.Parsers.iTunesCDB
+{
+    /// <summary>Picture sizes of the artwork database by their format ids.</summary>
+    public enum FormatID
+    {
+        /// <summary>The largest album artwork size.</summary>
+        AlbumArtwork = 3005,
+        Large = AlbumArtwork,
+    }
+}
+
+namespace SharePodLib
+{
+    /// <summary>Steps of a media sync that its events report.</summary>
+    public enum SyncAction
+    {
+        Add,
+        Delete,
+        Convert,
+        Copy,
+        SaveToDB,
+        Process,
+        Complete,
+        Finish,
+    }
+
+    /// <summary>A media sync step, with the file it is at.</summary>
+    public class SyncMediaEventArgs : System.EventArgs
+    {
+        public SyncMediaEventArgs(SyncAction action, string fileName)
+        {
+            Action = action;
+            FileName = fileName;
+        }
+
+        public SyncAction Action { get; private set; }
+        public string FileName { get; private set; }
     }
 }

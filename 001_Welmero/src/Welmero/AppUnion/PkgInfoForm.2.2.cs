@@ -9,12 +9,9 @@ using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 using Welmero;
 using Welmero.AppUnion;
-using Welmero.AppUnion.My;
 using Welmero.Components;
 using Welmero.CoreFoundation;
 using Welmero.Device;
-using Welmero.Tools;
-using Welmero.Utility;
 
 namespace Welmero.AppUnion
 {
@@ -89,7 +86,7 @@ namespace Welmero.AppUnion
 				lblVersionValue.Text = currentPackage.Version;
 				lblSizeValue.Text = currentPackage.FileSizeDisplay;
 				lblTypeValue.Text = currentPackage.Genre;
-				lblArtistValue.Text = currentPackage.ArtistName;
+				lblArtistNameValue.Text = currentPackage.ArtistName;
 				lblByerValue.Text = currentPackage.AppleId;
 				lblDeviceTypeValue.Text = GetDeviceFamilyName(currentPackage.UIDeviceFamily);
 				lblMinOSVersionValue.Text = Conversions.ToString(Operators.ConcatenateObject(Language.GetString("minOSVersion:"), currentPackage.MinimumOSVersion));
@@ -102,7 +99,7 @@ namespace Welmero.AppUnion
 			lblVersionValue1.Text = currentPackage.Version;
 			lblSizeValue1.Text = currentPackage.FileSizeDisplay;
 			lblTypeValue1.Text = currentPackage.Genre;
-			lblArtistValue1.Text = currentPackage.ArtistName;
+			lblArtistNameValue1.Text = currentPackage.ArtistName;
 			lblByerValue1.Text = currentPackage.AppleId;
 			lblDeviceTypeValue1.Text = GetDeviceFamilyName(currentPackage.UIDeviceFamily);
 			lblMinOSVersionValue1.Text = string.Format(Language.GetString("最低系统要求：{0}"), currentPackage.MinimumOSVersion);
@@ -111,7 +108,7 @@ namespace Welmero.AppUnion
 			lblVersionValue.Text = currentPackage.Version;
 			lblSizeValue.Text = currentPackage.FileSizeDisplay;
 			lblTypeValue.Text = currentPackage.Genre;
-			lblArtistValue.Text = currentPackage.ArtistName;
+			lblArtistNameValue.Text = currentPackage.ArtistName;
 			lblByerValue.Text = currentPackage.AppleId;
 			lblDeviceTypeValue.Text = GetDeviceFamilyName(currentPackage.UIDeviceFamily);
 			lblMinOSVersionValue.Text = string.Format(Language.GetString("{0},最低系统要求："), currentPackage.MinimumOSVersion);
@@ -259,7 +256,7 @@ namespace Welmero.AppUnion
 			}
 			// Otherwise it is compatible when the value from CompareMinimumOSVersion equals the
 			// device's own version string.
-			return Operators.CompareString((string)iPhoneStoreUtil.CompareMinimumOSVersion(minimumVersion, text), text, false) == 0;
+			return Operators.CompareString((string)VersionCompare.CompareVersion(minimumVersion, text), text, false) == 0;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -351,13 +348,13 @@ namespace Welmero.AppUnion
 				});
 				return;
 			}
-			btnCancel.Enabled = enabled;
+			btn_close.Enabled = enabled;
 			if (enabled)
 			{
 				// Enabling does not blindly enable the device buttons. Each one is re-checked
 				// against the device stored in its Tag.
-				btnDevice1.Enabled = IsDeviceAvailable((Welmero.Device.iPhoneDevice)btnDevice1.Tag);
-				btnDevice2.Enabled = IsDeviceAvailable((Welmero.Device.iPhoneDevice)btnDevice2.Tag);
+				btnDevice1.Enabled = CanInstallToDevice((Welmero.Device.iPhoneDevice)btnDevice1.Tag);
+				btnDevice2.Enabled = CanInstallToDevice((Welmero.Device.iPhoneDevice)btnDevice2.Tag);
 			}
 			else
 			{

@@ -124,7 +124,7 @@ namespace Welmero.AppUnion
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal static void ShowFormType(object a, FormShowType b)
 		{
-			((PkgInfoForm) a).ApplyLayout(b);
+			((PkgInfoForm) a).ApplyFormLayout(b);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -166,7 +166,7 @@ namespace Welmero.AppUnion
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal static object GetAppResourceStore()
 		{
-			return ApplicationHost.App.Info;
+			return ApplicationHost.App;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -208,7 +208,7 @@ namespace Welmero.AppUnion
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal static bool ContainsPackage(object a, object b)
 		{
-			return ((PkgInfoForm) a).ContainsPackage((string) b);
+			return ((PkgInfoForm) a).IsPackageListed((string) b);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -250,7 +250,7 @@ namespace Welmero.AppUnion
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal static object GetDeviceList(object a)
 		{
-			return ((PkgInfoForm) a).GetInstallLocation();
+			return ((PkgInfoForm) a).BrowseForITunesPath();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -340,7 +340,7 @@ namespace Welmero.AppUnion
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal static object GetPkgInstallUsbImage()
 		{
-			return Welmero.AppUnion.My.Resources.Resources.PkgInstall_usb;
+			return Welmero.Components.My.Resources.Resources.PkgInstall_usb;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -430,7 +430,7 @@ namespace Welmero.AppUnion
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal static bool IsDeviceSupported(object a, UIDeviceFamily b, object e)
 		{
-			return ((PkgInfoForm) a).IsDeviceFamilyMatch(b, (iPhoneDevice) e);
+			return ((PkgInfoForm) a).MatchesDeviceFamily(b, (iPhoneDevice) e);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -466,7 +466,7 @@ namespace Welmero.AppUnion
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal static object GetInstallErrorImage()
 		{
-			return Welmero.AppUnion.My.Resources.Resources.PkgInstall_installError;
+			return Welmero.Components.My.Resources.Resources.PkgInstall_installError;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -556,7 +556,7 @@ namespace Welmero.AppUnion
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal static object GetInstallSuccessImage()
 		{
-			return Welmero.AppUnion.My.Resources.Resources.PkgInstall_Successed;
+			return Welmero.Components.My.Resources.Resources.PkgInstall_Successed;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -580,7 +580,7 @@ namespace Welmero.AppUnion
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal static object GetInstallErrorBigImage()
 		{
-			return Welmero.AppUnion.My.Resources.Resources.ipaInstall_installError_big;
+			return Welmero.Components.My.Resources.Resources.ipaInstall_installError_big;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -652,7 +652,7 @@ namespace Welmero.AppUnion
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal static object GetInstallSuccessBigImage()
 		{
-			return Welmero.AppUnion.My.Resources.Resources.ipaInstall_Successed_big;
+			return Welmero.Components.My.Resources.Resources.ipaInstall_Successed_big;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -664,7 +664,7 @@ namespace Welmero.AppUnion
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal static object GetInstallingImage()
 		{
-			return Welmero.AppUnion.My.Resources.Resources.PkgInstall_Installing;
+			return Welmero.Components.My.Resources.Resources.PkgInstall_Installing;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]

@@ -6,7 +6,7 @@ using Microsoft.VisualBasic.CompilerServices;
 using Welmero.CoreFoundation;
 using Welmero.Components;
 using Welmero.Device;
-using AppUnionResources = Welmero.AppUnion.My.Resources.Resources;
+using AppUnionResources = Welmero.Components.My.Resources.Resources;
 
 namespace Welmero.AppUnion
 {
@@ -32,14 +32,14 @@ namespace Welmero.AppUnion
 
                 case InstallStage.UpLoading:
                     {
-                        Welmero.Components.tbDataGridViewProgressCell cell = ((Welmero.Components.tbDataGridViewProgressCell)responseRow.Cells["cell_progress"]);
+                        Welmero.Components.tbDataGridViewProgressCell cell = ((Welmero.Components.tbDataGridViewProgressCell)responseRow.Cells["AppInstallProgressCol"]);
                         cell.tbIsWaiting = true;
                         break;
                     }
 
                 case InstallStage.Uploaded:
                     {
-                        Welmero.Components.tbDataGridViewProgressCell cell = ((Welmero.Components.tbDataGridViewProgressCell)responseRow.Cells["cell_progress"]);
+                        Welmero.Components.tbDataGridViewProgressCell cell = ((Welmero.Components.tbDataGridViewProgressCell)responseRow.Cells["AppInstallProgressCol"]);
                         if (cell != null)
                         {
                             cell.tbIsWaiting = false;
@@ -49,21 +49,21 @@ namespace Welmero.AppUnion
 
                 case InstallStage.StartRunning:
                     {
-                        Welmero.Components.tbDataGridViewProgressCell cell = ((Welmero.Components.tbDataGridViewProgressCell)responseRow.Cells["cell_progress"]);
+                        Welmero.Components.tbDataGridViewProgressCell cell = ((Welmero.Components.tbDataGridViewProgressCell)responseRow.Cells["AppInstallProgressCol"]);
                         cell.tbIsWaiting = true;
                         break;
                     }
 
                 case InstallStage.Waiting:
                     {
-                        Welmero.Components.tbDataGridViewProgressCell cell = ((Welmero.Components.tbDataGridViewProgressCell)responseRow.Cells["progressCell"]);
+                        Welmero.Components.tbDataGridViewProgressCell cell = ((Welmero.Components.tbDataGridViewProgressCell)responseRow.Cells["AppInstallProgressCol"]);
                         cell.tbIsWaiting = false;
                         return;
                     }
 
                 case InstallStage.Running:
                     {
-                        Welmero.Components.tbDataGridViewProgressCell cell = ((Welmero.Components.tbDataGridViewProgressCell)responseRow.Cells["cell_progress"]);
+                        Welmero.Components.tbDataGridViewProgressCell cell = ((Welmero.Components.tbDataGridViewProgressCell)responseRow.Cells["AppInstallProgressCol"]);
                         if (cell.tbIsWaiting)
                         {
                             cell.tbIsWaiting = false;
@@ -83,7 +83,7 @@ namespace Welmero.AppUnion
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void SetRowInstallState(DataGridViewRow row, int value, string text = "")
         {
-            Welmero.Components.tbDataGridViewProgressCell cell = ((Welmero.Components.tbDataGridViewProgressCell)row.Cells["cell_progress"]);
+            Welmero.Components.tbDataGridViewProgressCell cell = ((Welmero.Components.tbDataGridViewProgressCell)row.Cells["AppInstallProgressCol"]);
             if (cell != null)
             {
                 SetCellInstallState(cell, value, text);
@@ -230,145 +230,5 @@ namespace Welmero.AppUnion
             }
         }
 
-        /// <summary>
-        /// 生成当前所有设备按钮
-        /// </summary>
-        /// <remarks></remarks>
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        private void RefreshDeviceButtons()
-        {
-            ia(this);
-
-            // Zero devices hide both buttons, one device shows only the first, and two or more
-            // show both.
-            if (connectedDevices.Count == 0)
-            {
-                btnDevice1.Visible = false;
-                btnDevice2.Visible = false;
-            }
-            else if (connectedDevices.Count == 1)
-            {
-                btnDevice1.Visible = true;
-                btnDevice2.Visible = false;
-            }
-            else
-            {
-                btnDevice1.Visible = true;
-                btnDevice2.Visible = true;
-            }
-
-            // Layout is suspended so the many size, text and icon changes below cause one
-            // relayout, at ResumeLayout.
-            flpBottom.SuspendLayout();
-
-            // With more than two devices, the first button targets the first device and the second
-            // button opens a device menu instead of picking a device.
-            if (connectedDevices.Count > 2)
-            {
-                iPhoneDevice firstDevice = connectedDevices[0];
-                SetButtonText2(btnDevice1, Welmero.CoreFoundation.Common.StringFormat(
-                    string.Format(Language.GetString(AppResources.StringTable.OGo3BI1tc(10194)), firstDevice.DeviceName),
-                    formatMode, true, true, true));
-                SetButtonToolTip(btnDevice1, firstDevice.DeviceName);
-                btnDevice1.Name = firstDevice.Identifier;
-                WCAGP3S0AbhmqfmX2pk(btnDevice1, firstDevice);
-                btnDevice1.Size = buttonSize;
-                btnDevice1.tbMouseImageFourState = (Image)GetButtonBlueImage();
-                btnDevice1.tbSplit = AppResources.StringTable.OGo3BI1tc(10268);
-                // The third argument false makes this a binary, case-sensitive match against
-                // "IPAD".
-                if (Operators.CompareString(GetDeviceModelName(firstDevice), "IPAD", false) == 0)
-                {
-                    btnDevice1.tbIconImage = AppUnionResources.PkgInstall_IconiPad;
-                }
-                else
-                {
-                    btnDevice1.tbIconImage = AppUnionResources.PkgInstall_IconiPhone;
-                }
-                btnDevice1.Click -= new EventHandler(OnDeviceButtonClick);
-                btnDevice1.Click += new EventHandler(OnDeviceButtonClick);
-
-                btnDevice2.Text = Welmero.CoreFoundation.Common.StringFormat(
-                    Language.GetString(AppResources.StringTable.OGo3BI1tc(10306)),
-                    formatMode, true, true, true);
-                SetButtonToolTip(btnDevice2, Language.GetString(AppResources.StringTable.OGo3BI1tc(10390)));
-                btnDevice2.Size = buttonSize;
-                btnDevice2.tbMouseImageFourState = (Image)GetButtonBlueImage();
-                btnDevice2.tbSplit = AppResources.StringTable.OGo3BI1tc(10474);
-                SetTbButtonIconMore(btnDevice2, true);
-                btnDevice2.tbIconImage = AppUnionResources.PkgInstall_IconiPhones;
-                // Both handlers are removed before the menu handler is attached. This means
-                // switching between the two-device and many-device layouts never leaves both
-                // handlers on btnDevice2 or stacks duplicates.
-                btnDevice2.Click -= new EventHandler(OnDeviceButtonClick);
-                btnDevice2.Click -= new EventHandler(BuildDeviceMenu);
-                btnDevice2.Click += new EventHandler(BuildDeviceMenu);
-            }
-            //布局最多两台设备的情况
-            else
-            {
-                // Here Count is at most two, so the loop runs zero to two times. Index 0 fills
-                // btnDevice1, and index 1 fills btnDevice2 only when there are exactly two
-                // devices.
-                int loopTo = (connectedDevices.Count - 1);
-                for (int i = 0; i <= loopTo; i++)
-                {
-                    iPhoneDevice device = connectedDevices[i];
-                    if ((i == 0))
-                    {
-                        SetButtonText2(btnDevice1, Welmero.CoreFoundation.Common.StringFormat(
-                            string.Format(Language.GetString("PkgInstaller.Button1.Text"), device.DeviceName),
-                            formatMode, true, true, true));
-                        SetButtonToolTip(btnDevice1, device.DeviceName);
-                        // The button Name holds the device Identifier, the same key used to remove
-                        // a device on disconnect.
-                        btnDevice1.Name = device.Identifier;
-                        WCAGP3S0AbhmqfmX2pk(btnDevice1, device);
-                        btnDevice1.Size = buttonSize;
-                        btnDevice1.tbMouseImageFourState = (Image)GetButtonBlueImage();
-                        btnDevice1.tbSplit = AppResources.StringTable.OGo3BI1tc(10574);
-                        if (Operators.CompareString((string)GetDeviceInfo(this, device), "IPAD", false) == 0)
-                        {
-                            btnDevice1.tbIconImage = AppUnionResources.PkgInstall_IconiPad;
-                        }
-                        else
-                        {
-                            btnDevice1.tbIconImage = (Image)GetIphoneIconImage();
-                        }
-                        btnDevice1.Click -= new EventHandler(OnDeviceButtonClick);
-                        btnDevice1.Click += new EventHandler(OnDeviceButtonClick);
-                    }
-
-                    if (((connectedDevices.Count == 2) && (i == 1)))
-                    {
-                        btnDevice2.Text = Welmero.CoreFoundation.Common.StringFormat(
-                            string.Format(Language.GetString("PkgInstaller.Button1.MutiDevice.Text"), device.DeviceName),
-                            formatMode, true, true, true);
-                        SetButtonToolTip(btnDevice2, device.DeviceName);
-                        btnDevice2.Name = device.Identifier;
-                        WCAGP3S0AbhmqfmX2pk(btnDevice2, device);
-                        btnDevice2.Size = buttonSize;
-                        btnDevice2.tbMouseImageFourState = (Image)GetButtonBlueImage();
-                        btnDevice2.tbSplit = AppResources.StringTable.OGo3BI1tc(10686);
-                        SetTbButtonIconMore(btnDevice2, false);
-                        if (Operators.CompareString(GetDeviceModelName(device), "IPAD", false) == 0)
-                        {
-                            btnDevice2.tbIconImage = (Image)ch43bcSvZ17tDni04Z6();
-                        }
-                        else
-                        {
-                            btnDevice2.tbIconImage = (Image)GetIphoneIconImage();
-                        }
-                        // The menu handler is removed here too, so a button that was a menu opener
-                        // in the many-device layout now only selects its device.
-                        btnDevice2.Click -= new EventHandler(OnDeviceButtonClick);
-                        btnDevice2.Click -= new EventHandler(BuildDeviceMenu);
-                        btnDevice2.Click += new EventHandler(OnDeviceButtonClick);
-                    }
-                }
-            }
-
-            flpBottom.ResumeLayout();
-        }
     }
 }

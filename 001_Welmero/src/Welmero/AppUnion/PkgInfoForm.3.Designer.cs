@@ -4,7 +4,7 @@ using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
-using Welmero.AppUnion.My.Resources;
+using Welmero.Components.My.Resources;
 
 namespace Welmero.AppUnion
 {
@@ -23,11 +23,11 @@ namespace Welmero.AppUnion
 
                     break;
                 case InstallRowState.DOWNLOADING_START:
-                    Welmero.Components.tbDataGridViewProgressCell downloadStartCell = (Welmero.Components.tbDataGridViewProgressCell)GetCellByName(row.Cells, "DownloadCol");
+                    Welmero.Components.tbDataGridViewProgressCell downloadStartCell = (Welmero.Components.tbDataGridViewProgressCell)GetCellByName(row.Cells, "AppInstallProgressCol");
                     downloadStartCell.tbIsWaiting = true;
                     break;
                 case InstallRowState.DOWNLOADING_HALF:
-                    Welmero.Components.tbDataGridViewProgressCell downloadHalfCell = (Welmero.Components.tbDataGridViewProgressCell)((DataGridViewCellCollection)GetRowCells(row))["DownloadCol"];
+                    Welmero.Components.tbDataGridViewProgressCell downloadHalfCell = (Welmero.Components.tbDataGridViewProgressCell)((DataGridViewCellCollection)GetRowCells(row))["AppInstallProgressCol"];
                     if (downloadHalfCell != null)
                     {
                         downloadHalfCell.tbIsWaiting = false;
@@ -35,11 +35,11 @@ namespace Welmero.AppUnion
 
                     break;
                 case InstallRowState.DOWNLOADING_ONPROCESSING:
-                    Welmero.Components.tbDataGridViewProgressCell downloadingCell = (Welmero.Components.tbDataGridViewProgressCell)GetCellByName(row.Cells, "DownloadCol");
+                    Welmero.Components.tbDataGridViewProgressCell downloadingCell = (Welmero.Components.tbDataGridViewProgressCell)GetCellByName(row.Cells, "AppInstallProgressCol");
                     SetIsWaiting(downloadingCell, true);
                     break;
                 case InstallRowState.INSTALLING_START:
-                    Welmero.Components.tbDataGridViewProgressCell installStartCell = (Welmero.Components.tbDataGridViewProgressCell)(row.Cells["AppInstallCol"]);
+                    Welmero.Components.tbDataGridViewProgressCell installStartCell = (Welmero.Components.tbDataGridViewProgressCell)(row.Cells["AppInstallProgressCol"]);
                     installStartCell.tbIsWaiting = false;
                     break;
                 case InstallRowState.INSTALLING_FAILED:
@@ -109,38 +109,19 @@ namespace Welmero.AppUnion
                 lblInstallDeviceInfo.Text = (string)FormatMessage(Language.GetString("install_states_ok"), GetDeviceName(device), GetDeviceInfo(this, device));
                 if (!autoCloseEnabled)
                 {
-                    picStatusIcon.Image = (Image)GetInstallSucceededImage();
+                    picStatusIcon.Image = (Image)GetInstallSuccessBigImage();
                     return;
                 }
 
-                picStatusIcon.Image = Welmero.AppUnion.My.Resources.Resources.ipaInstall_Successed_big;
-                ((Label)GetResultDetailLabel(this)).Text = (string)FormatMessage(Language.GetString("install_states_ok_bkg"), device.DeviceName, GetDeviceInfo(this, device));
+                picStatusIcon.Image = Welmero.Components.My.Resources.Resources.ipaInstall_Successed_big;
+                ((Label)GetLblInstallDeviceInfo1(this)).Text = (string)FormatMessage(Language.GetString("install_states_ok_bkg"), device.DeviceName, GetDeviceInfo(this, device));
                 return;
             }
 
             picStatusIcon.Image = (Image)GetInstallingText();
             RefreshControl(picStatusIcon);
-            ((Label)GetInstallInfoLabel(this)).Text = string.Format(Language.GetString("install_onprocessing"), device.DeviceName, GetDeviceModelName(device));
+            ((Label)GetInstallDeviceInfoLabel(this)).Text = string.Format(Language.GetString("install_onprocessing"), device.DeviceName, GetDeviceModelName(device));
             SetControlText(lblInstallDeviceInfo1, string.Format(Language.GetString("installfromto"), device.DeviceName, GetDeviceModelName(device)));
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        private void StartDeviceListening()
-        {
-            deviceManager.ConnectionChanged -= new Welmero.Device.ConnectionChangedEventHandler(OnConnectionChanged);
-            AddConnectionChangedHandler(deviceManager, new Welmero.Device.ConnectionChangedEventHandler(OnConnectionChanged));
-            deviceManager.StartListen();
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        private void OnConnectionChanged(object sender, Welmero.Device.ConnectionChangedEventArgs e)
-        {
-            while (!this.IsHandleCreated)
-            {
-                ProcessPendingEvents();
-            }
-
-            BeginInvokeOnControl(this, new ConnectionChangedInvoker(ApplyConnectionChange), new object[] { GetBoxedValue(sender), e });
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -187,7 +168,7 @@ namespace Welmero.AppUnion
 
             if (CountDevices(connectedDevices) == 0)
             {
-                SetControlVisible(btnDevice1, false);
+                SetVisible(btnDevice1, false);
                 btnDevice2.Visible = false;
             }
             else if (connectedDevices.Count == 1)
@@ -197,7 +178,7 @@ namespace Welmero.AppUnion
             }
             else
             {
-                SetControlVisible(btnDevice1, true);
+                SetVisible(btnDevice1, true);
                 btnDevice2.Visible = true;
             }
 
@@ -208,12 +189,12 @@ namespace Welmero.AppUnion
                 Welmero.Device.iPhoneDevice firstDevice = connectedDevices[0];
 
                 btnDevice1.Text = Welmero.CoreFoundation.Common.StringFormat(string.Format(Language.GetString("device_battery_scan_button_connect"), GetDeviceName(firstDevice)), deviceCount, true, true, true);
-                SetButtonToolTip(btnDevice1, GetDeviceName(firstDevice));
+                SetToolTip(btnDevice1, GetDeviceName(firstDevice));
                 SetControlName(btnDevice1, firstDevice.Identifier);
                 SetControlTag(btnDevice1, firstDevice);
                 btnDevice1.Enabled = CanInstallToDevice(firstDevice);
                 SetControlSize(btnDevice1, buttonSize);
-                SetButtonBackground(btnDevice1, Welmero.AppUnion.My.Resources.Resources.button_blue);
+                SetBackgroundImage(btnDevice1, Welmero.Components.My.Resources.Resources.button_blue);
                 btnDevice1.tbBackgroundImageState = Welmero.Components.ImageState.FourState;
                 btnDevice1.tbSplit = "^";
 
@@ -223,24 +204,24 @@ namespace Welmero.AppUnion
                 }
                 else
                 {
-                    SetButtonIcon(btnDevice1, Welmero.AppUnion.My.Resources.Resources.PkgInstall_IconiPhone);
+                    SetIconImage(btnDevice1, Welmero.Components.My.Resources.Resources.PkgInstall_IconiPhone);
                 }
 
                 btnDevice1.Click -= new EventHandler(OnDeviceButtonClick);
-                AddClickHandler(btnDevice1, new EventHandler(OnDeviceButtonClick));
+                AddClickHandler2(btnDevice1, new EventHandler(OnDeviceButtonClick));
 
                 btnDevice2.Text = Welmero.CoreFoundation.Common.StringFormat(Language.GetString("ipad_pair_more"), deviceCount, true, true, true);
-                SetButtonToolTip(btnDevice2, Language.GetString("ipad_pair_more_tips"));
+                SetToolTip(btnDevice2, Language.GetString("ipad_pair_more_tips"));
                 btnDevice2.Size = buttonSize;
-                btnDevice2.tbBackgroundImage = Welmero.AppUnion.My.Resources.Resources.button_blue;
-                SetButtonBackgroundState(btnDevice2, Welmero.Components.ImageState.FourState);
-                SetButtonSplit(btnDevice2, "100%");
-                SetButtonState(btnDevice2, true);
-                SetButtonIcon(btnDevice2, Welmero.AppUnion.My.Resources.Resources.PkgInstall_IconiPhones);
+                btnDevice2.tbBackgroundImage = Welmero.Components.My.Resources.Resources.button_blue;
+                SetBackgroundImageState(btnDevice2, Welmero.Components.ImageState.FourState);
+                SetSplit(btnDevice2, "100%");
+                SetIconMore(btnDevice2, true);
+                SetIconImage(btnDevice2, Welmero.Components.My.Resources.Resources.PkgInstall_IconiPhones);
                 btnDevice2.Tag = null;
                 RemoveClickHandler(btnDevice2, new EventHandler(OnDeviceButtonClick));
-                btnDevice2.Click -= new EventHandler(OnAllDevicesButtonClick);
-                btnDevice2.Click += new EventHandler(OnAllDevicesButtonClick);
+                btnDevice2.Click -= new EventHandler(BuildDeviceMenu);
+                btnDevice2.Click += new EventHandler(BuildDeviceMenu);
             }
             else
             {
@@ -256,23 +237,23 @@ namespace Welmero.AppUnion
                         btnDevice1.Tag = device;
                         SetButtonEnabled(btnDevice1, CanInstallToDevice(device));
                         btnDevice1.Size = buttonSize;
-                        SetButtonBackground(btnDevice1, GetBlueButtonImage());
+                        SetBackgroundImage(btnDevice1, GetBlueButtonImage());
                         btnDevice1.tbBackgroundImageState = Welmero.Components.ImageState.FourState;
                         btnDevice1.tbSplit = "-";
 
                         if (Operators.CompareString((string)GetDeviceInfo(this, device), "iPad", false) == 0)
                         {
                             btnDevice1.tbIconImage = (Image)GetIPadIcon();
-                            btnDevice1.tbIconMouseLeave = Welmero.AppUnion.My.Resources.Resources.PkgInstall_IconiPad;
+                            btnDevice1.tbIconMouseLeave = Welmero.Components.My.Resources.Resources.PkgInstall_IconiPad;
                         }
                         else
                         {
-                            btnDevice1.tbIconImage = (Image)GetIPhoneIcon();
-                            btnDevice1.tbIconMouseLeave = Welmero.AppUnion.My.Resources.Resources.PkgInstall_IconiPhone;
+                            btnDevice1.tbIconImage = (Image)GetIPhoneInstallIcon();
+                            btnDevice1.tbIconMouseLeave = Welmero.Components.My.Resources.Resources.PkgInstall_IconiPhone;
                         }
 
                         btnDevice1.Click -= new EventHandler(OnDeviceButtonClick);
-                        AddClickHandler(btnDevice1, new EventHandler(OnDeviceButtonClick));
+                        AddClickHandler2(btnDevice1, new EventHandler(OnDeviceButtonClick));
                     }
 
                     if (connectedDevices.Count == 2 && index == 1)
@@ -283,25 +264,25 @@ namespace Welmero.AppUnion
                         btnDevice2.Tag = device;
                         btnDevice2.Enabled = CanInstallToDevice(device);
                         SetControlSize(btnDevice2, buttonSize);
-                        SetButtonBackground(btnDevice2, Welmero.AppUnion.My.Resources.Resources.button_blue);
+                        SetBackgroundImage(btnDevice2, Welmero.Components.My.Resources.Resources.button_blue);
                         btnDevice2.tbBackgroundImageState = Welmero.Components.ImageState.FourState;
                         btnDevice2.tbSplit = "-";
-                        SetButtonState(btnDevice2, false);
+                        SetIconMore(btnDevice2, false);
 
                         if (Operators.CompareString(GetDeviceModelName(device), "iPod touch", false) == 0)
                         {
-                            SetButtonIcon(btnDevice2, Welmero.AppUnion.My.Resources.Resources.PkgInstall_IconiPad);
-                            SetButtonIconMouseLeave(btnDevice2, Welmero.AppUnion.My.Resources.Resources.PkgInstall_IconiPad);
+                            SetIconImage(btnDevice2, Welmero.Components.My.Resources.Resources.PkgInstall_IconiPad);
+                            SetIconMouseLeaveImage(btnDevice2, Welmero.Components.My.Resources.Resources.PkgInstall_IconiPad);
                         }
                         else
                         {
-                            SetButtonIcon(btnDevice2, Welmero.AppUnion.My.Resources.Resources.PkgInstall_IconiPhone);
-                            SetButtonIconMouseLeave(btnDevice2, Welmero.AppUnion.My.Resources.Resources.PkgInstall_IconiPhone);
+                            SetIconImage(btnDevice2, Welmero.Components.My.Resources.Resources.PkgInstall_IconiPhone);
+                            SetIconMouseLeaveImage(btnDevice2, Welmero.Components.My.Resources.Resources.PkgInstall_IconiPhone);
                         }
 
                         btnDevice2.Click -= new EventHandler(OnDeviceButtonClick);
-                        RemoveClickHandler(btnDevice2, new EventHandler(OnAllDevicesButtonClick));
-                        AddClickHandler(btnDevice2, new EventHandler(OnDeviceButtonClick));
+                        RemoveClickHandler(btnDevice2, new EventHandler(BuildDeviceMenu));
+                        AddClickHandler2(btnDevice2, new EventHandler(OnDeviceButtonClick));
                     }
                 }
             }

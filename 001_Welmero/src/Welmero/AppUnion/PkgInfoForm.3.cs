@@ -119,7 +119,7 @@ namespace Welmero.AppUnion
 
         internal static object GetIPhoneInstallIcon()
         {
-            return Welmero.AppUnion.My.Resources.Resources.PkgInstall_IconiPhone;
+            return Welmero.Components.My.Resources.Resources.PkgInstall_IconiPhone;
         }
 
         internal static void SetIconImageAlign(object button, ContentAlignment value)
@@ -369,19 +369,9 @@ namespace Welmero.AppUnion
             return ((PkgInfoForm)form).pic_iconSmall;
         }
 
-        internal static void SetPictureImage(object pictureBox, object image)
-        {
-            ((PictureBox)pictureBox).Image = (Image)image;
-        }
-
         internal static object GetLoadingDeviceLabel(object form)
         {
             return ((PkgInfoForm)form).lblLoadingDevice;
-        }
-
-        internal static object GetToolStripItems(object toolStrip)
-        {
-            return ((ToolStrip)toolStrip).Items;
         }
 
         internal static object GetToolStripMenuItem3(object form)
@@ -435,11 +425,6 @@ namespace Welmero.AppUnion
         internal static void SetTabStop(object label, bool value)
         {
             ((Label)label).TabStop = value;
-        }
-
-        internal static void SetLinkLabelText(object linkLabel, object text)
-        {
-            ((LinkLabel)linkLabel).Text = (string)text;
         }
 
         internal static object GetLastClosedTimeLabel(object form)
@@ -497,7 +482,7 @@ namespace Welmero.AppUnion
 
         internal static object GetBackgroundImageResource()
         {
-            return Welmero.AppUnion.My.Resources.Resources.PkgInstall_bg;
+            return Welmero.Components.My.Resources.Resources.PkgInstall_bg;
         }
 
         /// <summary>
@@ -590,15 +575,6 @@ namespace Welmero.AppUnion
         }
 
         /// <summary>
-        /// A null or empty separator array makes Split break on white space. Adjacent separators
-        /// yield empty entries, and an empty text gives a one-element array holding "".
-        /// </summary>
-        internal static object SplitString(object text, object separators)
-        {
-            return ((string)text).Split((char[])separators);
-        }
-
-        /// <summary>
         /// SetValue creates the value if it is missing and replaces it otherwise. The registry kind
         /// follows the runtime type: an int is stored as a DWORD, a string as a string value, and a
         /// string[] as a multi-string.
@@ -606,28 +582,6 @@ namespace Welmero.AppUnion
         internal static void SetRegistryValue(object key, object name, object value)
         {
             ((RegistryKey)key).SetValue((string)name, value);
-        }
-
-        /// <summary>
-        /// CreateSubKey opens the subkey if it already exists instead of failing, so repeating the
-        /// call returns the same key. The key is opened for writing.
-        /// </summary>
-        internal static object CreateRegistrySubKey(object key, object name)
-        {
-            return ((RegistryKey)key).CreateSubKey((string)name);
-        }
-
-        internal static object GetLocalizedString(object language, object key)
-        {
-            return ((LanguageInterface)language).GetString((string)key);
-        }
-
-        /// <summary>
-        /// Returns only this exception's own message, not those of inner exceptions.
-        /// </summary>
-        internal static object GetExceptionMessage(object exception)
-        {
-            return ((Exception)exception).Message;
         }
 
         /// <summary>
@@ -647,13 +601,5 @@ namespace Welmero.AppUnion
             return ((RegistryKey)key).CreateSubKey((string)name, permissionCheck);
         }
 
-        /// <summary>
-        /// Blocks until the user closes the box and returns the button pressed. No owner window is
-        /// passed, so the box is not tied to this form.
-        /// </summary>
-        internal static DialogResult ShowMessageBox(object text, object caption, MessageBoxButtons buttons, MessageBoxIcon icon)
-        {
-            return MessageBox.Show((string)text, (string)caption, buttons, icon);
-        }
     }
 }

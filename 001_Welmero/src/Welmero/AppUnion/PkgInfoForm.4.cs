@@ -6,7 +6,7 @@ using System.IO;
 using System.Runtime.CompilerServices;
 using System.Threading;
 using System.Windows.Forms;
-using Welmero.AppUnion.My.Resources;
+using Welmero.Components.My.Resources;
 using Welmero.Components;
 using Welmero.CoreFoundation;
 using Welmero.Device;
@@ -20,15 +20,6 @@ namespace Welmero.AppUnion
         /// passing the wrong type fails at run time with InvalidCastException rather than at
         /// compile time. NoInlining keeps each helper as its own call frame.
         /// </summary>
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetProjectError(object exception)
-        {
-            // Records the exception for the Visual Basic runtime so that Err reports it. The cast
-            // throws InvalidCastException if the object is not an Exception, and a null passes the
-            // cast unchanged.
-            ProjectData.SetProjectError((Exception) exception);
-        }
-
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal static object ConcatStrings(object first, object second)
         {
@@ -101,48 +92,15 @@ namespace Welmero.AppUnion
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object TrimString(object text)
-        {
-            // Removes leading and trailing whitespace only. A null argument throws
-            // NullReferenceException.
-            return ((string) text).Trim();
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void CloseForm(object form)
         {
             ((Form) form).Close();
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void ActivateForm(object form)
-        {
-            ((Form) form).Activate();
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void InvokeCallback(object form)
         {
             ((PkgInfoForm) form).QueueRowForInstall();
-        }
-
-        /// <summary>
-        /// Resets the Visual Basic error state that SetProjectError recorded.
-        /// </summary>
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void ClearProjectError()
-        {
-            // Pair this call with SetProjectError so that a stale Err value does not outlive the
-            // handler that set it.
-            ProjectData.ClearProjectError();
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetGridRows(object grid)
-        {
-            // Returns the live row collection rather than a copy, so later changes to the grid are
-            // visible through it.
-            return ((DataGridView) grid).Rows;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -157,12 +115,6 @@ namespace Welmero.AppUnion
             // Counts rows held in a List, which is a separate collection from the grid's own row
             // collection counted by CountGridRows.
             return ((List<DataGridViewRow>) rows).Count;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetPackagePath(object package)
-        {
-            return ((PackageInfo) package).PackagePath;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -215,12 +167,6 @@ namespace Welmero.AppUnion
             return ((PkgInfoForm) form).TimerLoadingDevice;
         }
 
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void StopTimer(object timer)
-        {
-            ((System.Windows.Forms.Timer) timer).Stop();
-        }
-
         /// <summary>
         /// Thread.Abort raises ThreadAbortException in the target thread, and the thread can run
         /// finally blocks before it stops. Calling this on a thread that has not started throws
@@ -230,18 +176,6 @@ namespace Welmero.AppUnion
         internal static void AbortThread(object thread)
         {
             ((Thread) thread).Abort();
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int GetControlWidth(object control)
-        {
-            return ((Control) control).Width;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int GetControlTop(object control)
-        {
-            return ((Control) control).Top;
         }
 
         /// <summary>
@@ -291,13 +225,7 @@ namespace Welmero.AppUnion
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void ReloadItems(object form)
         {
-            ((PkgInfoForm) form).LoadItems();
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetBandTag(object band)
-        {
-            return ((DataGridViewBand) band).Tag;
+            ((PkgInfoForm) form).RefreshDeviceButtons();
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -315,50 +243,11 @@ namespace Welmero.AppUnion
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetMinimumOSVersion(object package)
-        {
-            return ((PackageInfo) package).MinimumOSVersion;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
         internal static object ResolveDeviceValue(object form, object version, object device)
         {
             // The result is boxed to object, so the caller must unbox it to the type
             // IsVersionMatch returns.
             return ((PkgInfoForm) form).IsVersionMatch((string) version, (iPhoneDevice) device);
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetRowCells(object row)
-        {
-            return ((DataGridViewRow) row).Cells;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool GetIsWaiting(object cell)
-        {
-            // Reads whether the progress cell is currently in its waiting state.
-            return ((tbDataGridViewProgressCell) cell).tbIsWaiting;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetIsWaiting(object cell, bool waiting)
-        {
-            ((tbDataGridViewProgressCell) cell).tbIsWaiting = waiting;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetCellToolTip(object cell, object text)
-        {
-            ((DataGridViewCell) cell).ToolTipText = (string) text;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetCellByName(object cells, object name)
-        {
-            // Looks a cell up by its column name. If no column has that name, the lookup throws
-            // ArgumentException.
-            return ((DataGridViewCellCollection) cells)[(string) name];
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -373,14 +262,6 @@ namespace Welmero.AppUnion
             // The index must satisfy 0 <= index < Count, otherwise ArgumentOutOfRangeException is
             // thrown.
             return ((DataGridViewRowCollection) rows)[index];
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool GetInvokeRequired(object control)
-        {
-            // True when the caller is on a thread other than the one that created the control. In
-            // that case, UI updates must go through InvokeOnControl or BeginInvokeOnControl.
-            return ((Control) control).InvokeRequired;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -400,41 +281,15 @@ namespace Welmero.AppUnion
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static InstallapplicationProgress GetInstallProgress(object args)
-        {
-            return ((InstallApplicationEventArgs) args).InstallProgress;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SendControlToBack(object control)
-        {
-            ((Control) control).SendToBack();
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
         internal static object GetInstallSuccessText()
         {
             return Resources.PkgInstall_Successed;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetCellValue(object cell, object value)
-        {
-            ((DataGridViewCell) cell).Value = value;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
         internal static object GetFileOnPC(object args)
         {
             return ((DataTransferEventArgs) args).FileOnPC;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ToLowerString(object text)
-        {
-            // ToLower uses the current culture, so results can differ by locale. The Turkish
-            // dotted and dotless i are an example.
-            return ((string) text).ToLower();
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -452,32 +307,6 @@ namespace Welmero.AppUnion
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static long GetTransferSize(object args)
-        {
-            // Bytes transferred so far. Dividing this by GetFileSize gives the progress: 512 of
-            // 2048 is 25 percent. A file size of zero must be avoided before dividing.
-            return ((DataTransferEventArgs) args).TransSize;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static long GetFileSize(object args)
-        {
-            return ((DataTransferEventArgs) args).FileSize;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetDeviceName(object device)
-        {
-            return ((iPhoneDevice) device).DeviceName;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetDeviceInfo(object form, object device)
-        {
-            return ((PkgInfoForm) form).GetDeviceModelName((iPhoneDevice) device);
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
         internal static object FormatMessage(object format, object arg0, object arg1)
         {
             // Fills the {0} and {1} placeholders with arg0 and arg1, in that order.
@@ -485,35 +314,9 @@ namespace Welmero.AppUnion
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetInstallErrorBigImage()
-        {
-            return Resources.ipaInstall_installError_big;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
         internal static object GetInstallingText()
         {
             return Resources.PkgInstall_Installing;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void RefreshControl(object control)
-        {
-            ((Control) control).Refresh();
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void AddConnectionChangedHandler(object manager, object handler)
-        {
-            ((MobileDeviceManager) manager).ConnectionChanged += (ConnectionChangedEventHandler) handler;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void ProcessPendingEvents()
-        {
-            // Processes queued window messages in the middle of a call. Event handlers, including
-            // this form's own, can run re-entrantly before this call returns.
-            System.Windows.Forms.Application.DoEvents();
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -529,12 +332,6 @@ namespace Welmero.AppUnion
         {
             // Reports whether the device was connected or disconnected, as a DeviceAction value.
             return ((ConnectionChangedEventArgs) args).Action;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetDeviceIdentifier(object device)
-        {
-            return ((iPhoneDevice) device).Identifier;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -662,20 +459,6 @@ namespace Welmero.AppUnion
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int GetStringLength(object text)
-        {
-            return ((string) text).Length;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int CompareStrings(object left, object right, bool textCompare)
-        {
-            // When textCompare is true, the comparison ignores case. The result is negative, zero
-            // or positive, and a null string is treated as empty.
-            return Operators.CompareString((string) left, (string) right, textCompare);
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
         internal static object CompareVersions(object left, object right)
         {
             // The result is boxed, so the caller must unbox it to the type CompareVersion returns.
@@ -706,24 +489,6 @@ namespace Welmero.AppUnion
         internal static void SetControlHeight(object control, int height)
         {
             ((Control) control).Height = height;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void BringControlToFront(object control)
-        {
-            ((Control) control).BringToFront();
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetControlTag(object control)
-        {
-            return ((Control) control).Tag;
-        }
-
-        [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void StartTimer(object timer)
-        {
-            ((System.Windows.Forms.Timer) timer).Start();
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

@@ -21,12 +21,12 @@ namespace Welmero.AppUnion
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private void LayoutInstallControls(object sender, EventArgs e)
 		{
-			Control headerControl = (Control)GetHeaderControl(this);
+			Control headerControl = (Control)GetHelpLabel(this);
 			// Positions are offsets in pixels from neighbouring controls; checked arithmetic
 			// throws on overflow instead of wrapping.
-			headerControl.Location = new Point(checked(((Control)GetRightEdgeControl(this)).Left - lblHelp.Width - 10), 9);
+			headerControl.Location = new Point(checked(((Control)GetMinimizeButton(this)).Left - lblHelp.Width - 10), 9);
 			picHelp.Location = new Point(checked(lblHelp.Left - picHelp.Width + 2), 5);
-			lblHome.Location = new Point(checked(((Control)GetHomeAnchorControl(this)).Left - lblHome.Width - 20), ((Control)GetHeaderControl(this)).Top);
+			lblHome.Location = new Point(checked(picHelp.Left - lblHome.Width - 20), ((Control)GetHelpLabel(this)).Top);
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -165,9 +165,9 @@ namespace Welmero.AppUnion
 				try {
 					Welmero.Device.iPhoneDevice device = currentDevice;
 					if (device != null && device.IsConnected) {
-						LoadDeviceInfo(device);
+						HandleDevice(device);
 						activeDevice = device;
-						if (!CanInstallToDevice()) {
+						if (!CheckFormValid()) {
 							return;
 						}
 						UpdateInstallStatus(device, false);
@@ -215,25 +215,25 @@ namespace Welmero.AppUnion
 			switch ((int)GetInstallProgress(e)) {
 				case 1:
 					UpdateDeviceProgressCell(InstallRowState.Uploading, null, dataGridViewRow, "");
-					((Label)GetMessageLabel(this)).Text = string.Concat(Language.GetString(ResourceStrings.StringLookup.GetString(11212)), (string)FormatText(ResourceStrings.StringLookup.GetString(11266), Language.GetString(ResourceStrings.StringLookup.GetString(11280))));
-					((Control)GetProgressPicture(this)).SendToBack();
+					((Label)GetLblInstallMessageRight(this)).Text = string.Concat(Language.GetString(ResourceStrings.StringLookup.GetString(11212)), (string)FormatText(ResourceStrings.StringLookup.GetString(11266), Language.GetString(ResourceStrings.StringLookup.GetString(11280))));
+					((Control)GetPbProgress(this)).SendToBack();
 					break;
 				case 2:
 					UpdateDeviceProgressCell(InstallRowState.Extracting, null, dataGridViewRow, "");
 					lblInstallMessageRight.Text = (string)ConcatStrings(Language.GetString(ResourceStrings.StringLookup.GetString(11354)), FormatText(ResourceStrings.StringLookup.GetString(11424), Language.GetString(ResourceStrings.StringLookup.GetString(11438))));
-					((Control)GetProgressPicture(this)).SendToBack();
+					((Control)GetPbProgress(this)).SendToBack();
 					break;
 				case 3:
 					UpdateDeviceProgressCell(InstallRowState.Installing, null, dataGridViewRow, "");
-					((Label)GetMessageLabel(this)).Text = (string)ConcatStrings(Language.GetString(ResourceStrings.StringLookup.GetString(11512)), FormatText(ResourceStrings.StringLookup.GetString(11576), Language.GetString(ResourceStrings.StringLookup.GetString(11590))));
+					((Label)GetLblInstallMessageRight(this)).Text = (string)ConcatStrings(Language.GetString(ResourceStrings.StringLookup.GetString(11512)), FormatText(ResourceStrings.StringLookup.GetString(11576), Language.GetString(ResourceStrings.StringLookup.GetString(11590))));
 					pbProgress.BringToFront();
 					pbProgress.Refresh();
 					break;
 				case 4:
 					UpdateDeviceProgressCell(InstallRowState.Succeeded, null, dataGridViewRow, "");
 					dataGridViewRow.Cells[ResourceStrings.StringLookup.GetString(11664)].Value = GetInstallSuccessText();
-					((Label)GetMessageLabel(this)).Text = Language.GetString(ResourceStrings.StringLookup.GetString(11682));
-					((Welmero.Components.tbProgressBar)GetProcessProgressBar(this)).Value = 100L;
+					((Label)GetLblInstallMessageRight(this)).Text = Language.GetString(ResourceStrings.StringLookup.GetString(11682));
+					((Welmero.Components.tbProgressBar)GetPbOneIPAProcess(this)).Value = 100L;
 					pbProgress.SendToBack();
 					break;
 				case 5:
@@ -241,14 +241,14 @@ namespace Welmero.AppUnion
 					autoCloseEnabled = false;
 					string text = string.Concat(Language.GetString(ResourceStrings.StringLookup.GetString(11756)), Language.GetString(ResourceStrings.StringLookup.GetString(11828)), e.LastErrMsg);
 					UpdateDeviceProgressCell(InstallRowState.Failed, null, dataGridViewRow, text);
-					dataGridViewRow.Cells[ResourceStrings.StringLookup.GetString(11870)].Value = Welmero.AppUnion.My.Resources.Resources.PkgInstall_installError;
+					dataGridViewRow.Cells[ResourceStrings.StringLookup.GetString(11870)].Value = Welmero.Components.My.Resources.Resources.PkgInstall_installError;
 					Welmero.Components.tbDataGridViewProgressCell tbDataGridViewProgressCell = (Welmero.Components.tbDataGridViewProgressCell)dataGridViewRow.Cells[ResourceStrings.StringLookup.GetString(11888)];
 					tbDataGridViewProgressCell.tbIsWaiting = false;
 					tbDataGridViewProgressCell.tbInstallFailedText = text;
 					tbDataGridViewProgressCell.ToolTipText = text;
-					((Control)GetDeviceInfoLabel(this)).Text = text;
-					((Label)GetMessageLabel(this)).Text = "";
-					this.picStatusIcon.Image = (Image)Welmero.AppUnion.My.Resources.Resources.ipaInstall_installError_big;
+					((Control)GetLblInstallDeviceInfo1(this)).Text = text;
+					((Label)GetLblInstallMessageRight(this)).Text = "";
+					this.picStatusIcon.Image = (Image)Welmero.Components.My.Resources.Resources.ipaInstall_installError_big;
 					pbProgress.SendToBack();
 					break;
 			}
@@ -284,7 +284,7 @@ namespace Welmero.AppUnion
 						int position = Microsoft.VisualBasic.Strings.InStrRev(e.FileOnPC, ResourceStrings.StringLookup.GetString(11942), -1, Microsoft.VisualBasic.CompareMethod.Binary);
 						if (position > 0) {
 							string text = Microsoft.VisualBasic.Strings.Mid(e.FileOnPC, 1, checked(position + 3));
-							totalFiles = MyProject.MyServices.ComputerServices.FileSystem.GetFiles(text, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories, new string[0]).Count;
+							totalFiles = App.MyServices.MyProject.Computer.FileSystem.GetFiles(text, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories, new string[0]).Count;
 						}
 					}
 					if (totalFiles != 0) {

@@ -494,7 +494,7 @@ namespace Welmero.AppUnion
 
         internal static object GetPkgInstallProgressResource()
         {
-            return global::Welmero.AppUnion.My.Resources.Resources.PkgInstall_Progress;
+            return global::Welmero.Components.My.Resources.Resources.PkgInstall_Progress;
         }
 
         internal static object GetBtnOpenOniTunes(object form)

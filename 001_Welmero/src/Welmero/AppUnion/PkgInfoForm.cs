@@ -14,7 +14,7 @@ namespace Welmero.AppUnion
 {
     public partial class PkgInfoForm : tbBaseGuiForm
     {
-        protected override void SetInterface()
+        protected internal override void SetInterface()
         {
             ApplyBaseInterface(this);
             SetLinkLabelText(GetHomeLabel(this), this.Language.GetString(AppResources.StringTable.Get(6320)));
@@ -26,7 +26,7 @@ namespace Welmero.AppUnion
             this.lblArtistName.Text = this.Language.GetString(AppResources.StringTable.Get(6862)) + this.Language.GetString(AppResources.StringTable.Get(6924));
             SetLabelText(GetByerLabel(this), this.Language.GetString(AppResources.StringTable.Get(6966)) + this.Language.GetString(AppResources.StringTable.Get(7020)));
             this.lblDeviceType.Text = this.Language.GetString("IPAINFO_LABEL_ACTHERSIZE") +  this.Language.GetString("IPAINFO_LABEL_ACTHERSIZE");
-            SetLabelText(GetMinOsVersionLabel(this), this.Language.GetString(AppResources.StringTable.Get(7176)) + this.Language.GetString(AppResources.StringTable.Get(7242)));
+            SetLabelText(GetMinOSVersionLabel(this), this.Language.GetString(AppResources.StringTable.Get(7176)) + this.Language.GetString(AppResources.StringTable.Get(7242)));
             this.lblVersion1.Text = this.Language.GetString("IPAINFO_VERSION") + this.Language.GetString("IPAINFO_VERSION");
             SetLabelText(GetLblSize1(this), this.Language.GetString("IPAINFO_BINDING_ALL") + this.Language.GetString("IPAINFO_BINDING_ALL"));
             this.lblType1.Text = this.Language.GetString("IPAINFO_PACKAGE_TYPE") + this.Language.GetString("IPAINFO_PACKAGE_TYPE");
@@ -77,7 +77,7 @@ namespace Welmero.AppUnion
                     // Once the path has been handed to the other window, this instance closes.
                     this.Close();
                 }
-                SetControlVisible(this, true);
+                SetVisible(this, true);
             }
             catch (Exception ex)
             {
@@ -110,11 +110,11 @@ namespace Welmero.AppUnion
                             return;
                         }
                         PackageInfo info = (PackageInfo)LookupPackage(this, structPlat.DataPayload);
-                        this.ApplyLayout(PkgInfoForm.FormShowType.MultIPA);
+                        this.ApplyFormLayout(PkgInfoForm.FormShowType.MultIPA);
                         // Stops the auto-close countdown and clears its label, so the window stays
                         // open for the package that was just received.
                         this.RefreshDeviceInfo(null, false);
-                        ((Timer)GetCloseFormTimer(this)).Stop();
+                        ((Timer)GetCloseTimer(this)).Stop();
                         this.lblClostTime.Text = "";
                     }
                 }
@@ -196,13 +196,13 @@ namespace Welmero.AppUnion
             // single-package installing layout.
             if (this.packageGrid.Rows.Count > 1)
             {
-                this.ApplyLayout(PkgInfoForm.FormShowType.MultIPA);
+                this.ApplyFormLayout(PkgInfoForm.FormShowType.MultIPA);
             }
             else
             {
-                this.ApplyLayout(PkgInfoForm.FormShowType.OneIPAInstalling);
+                this.ApplyFormLayout(PkgInfoForm.FormShowType.OneIPAInstalling);
             }
-            installQueue.Enqueue(tDevice);
+            pendingDevices.Enqueue(tDevice);
             ReloadPackageGrid(this);
         }
 
@@ -228,13 +228,13 @@ namespace Welmero.AppUnion
                 item.Text = device.DeviceName;
                 item.Tag = device;
                 // Devices that are not available are listed but disabled.
-                item.Enabled = IsDeviceAvailable(device);
+                item.Enabled = CanInstallToDevice(device);
                 // Removing the handler before adding it keeps exactly one Click handler per item.
                 item.Click -= new System.EventHandler(this.OnDeviceMenuItemClick);
                 item.Click += new System.EventHandler(this.OnDeviceMenuItemClick);
                 menuDevice.Items.Add(item);
             }
-            Control deviceButton = (Control)GetDeviceButton2(this);
+            Control deviceButton = (Control)GetDevice2Button(this);
             // Opens the menu 10 pixels in from the button's left edge, at its bottom edge.
             menuDevice.Show(deviceButton, new System.Drawing.Point(
                 10, deviceButton.Height));
@@ -257,13 +257,13 @@ namespace Welmero.AppUnion
             }
             if (this.packageGrid.Rows.Count > 1)
             {
-                ApplyLayout(FormShowType.MultIPA);
+                ApplyFormLayout(FormShowType.MultIPA);
             }
             else
             {
-                ApplyLayout(FormShowType.OneIPAInstalling);
+                ApplyFormLayout(FormShowType.OneIPAInstalling);
             }
-            installQueue.Enqueue(tDevice);
+            pendingDevices.Enqueue(tDevice);
             ReloadPackageGrid(this);
         }
 
@@ -275,7 +275,7 @@ namespace Welmero.AppUnion
             {
                 this.pbLoadingDevice.Image = (Image)GetPkgInstallUsbImage();
                 this.lblLoadingDevice.Text = this.Language.GetString("COMMON_LOAD_DEVICE");
-                ((Timer)GetLoadingDeviceTimer(this)).Stop();
+                ((Timer)GetLoadingTimer(this)).Stop();
             }
             this.loadingTicks -= 1;
         }

@@ -390,7 +390,7 @@ namespace Welmero.AppUnion
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal static object GetMusicImportFolderImage()
         {
-            return Properties.Resources.MusicImport_Folder;
+            return Welmero.Components.My.Resources.Resources.MusicImport_Folder;
         }
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void SetIconImageAlign(object button, ContentAlignment value)
@@ -410,7 +410,7 @@ namespace Welmero.AppUnion
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal static object GetButtonMouseDownImage()
         {
-            return Properties.Resources.button_mousedown;
+            return Welmero.Components.My.Resources.Resources.button_mousedown;
         }
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void SetMouseImageFourState(object button, object value)

@@ -4,14 +4,7 @@ using Microsoft.VisualBasic;
 using System.Windows.Forms;
 using System.Diagnostics;
 using System.IO;
-using Welmero.Controls;
-using Welmero.Utils;
 using Welmero.Components;
-using Welmero.Services;
-using Welmero.Extractors;
-using Welmero.Serializer;
-using Welmero.Serializer.Xmlserializer;
-using Welmero.New.util;
 
 namespace Welmero.AppUnion
 {

@@ -17,12 +17,12 @@ namespace Welmero.AppUnion
         /// </summary>
         private void UpdateTimeLabel()
         {
-            int num = GetRingEndTime(ringPanel) - ringPanel.StartTime;
+            int num = GetRingEndTime(ringPanel) - ringPanel.ndStartTime;
             if (num < 0)
             {
                 num = 0;
             }
-            x1PidsbNm.Text = (string)FormatString(Language.GetString(ResourceStrings.StringLookup.p18xvyBBA(419838)), Common.FormatTime(num / 1000));
+            suggestLabel.Text = (string)FormatString(Language.GetString(ResourceStrings.StringLookup.p18xvyBBA(419838)), Common.FormatTime(num / 1000));
         }
         /// <summary>
         /// Converts the fragment to a file and adds it to the device as a ringtone. The flag set
@@ -159,7 +159,7 @@ namespace Welmero.AppUnion
             SetRingCurvePoints(ringPanel, selectedFragment.CurvePoints);
             ringPanel.ndCurrentPlayTime = selectedFragment.CutStartTime;
             InvalidateControl(ringPanel);
-            xEoYQH05m(GetRingStartTime(ringPanel), ringPanel.EndTime);
+            xEoYQH05m(GetRingStartTime(ringPanel), ringPanel.ndEndTime);
         }
         /// <summary>
         /// Undo is available only while the stack holds at least one saved fragment.
@@ -199,43 +199,13 @@ namespace Welmero.AppUnion
         /// </summary>
         internal static void DisposeForm(object target, bool disposing)
         {
-            tbBaseForm tbBaseForm = (tbBaseForm)target;
+            RingMakerForm tbBaseForm = (RingMakerForm)target;
             tbBaseForm.Dispose(disposing);
-        }
-        internal static void BeginInitialize(object target)
-        {
-            ISupportInitialize supportInitialize = (ISupportInitialize)target;
-            supportInitialize.BeginInit();
-        }
-        internal static void SuspendControlLayout(object target)
-        {
-            Control control = (Control)target;
-            control.SuspendLayout();
         }
         internal static void SuspendLayoutOfControl(object target)
         {
             Control control = (Control)target;
             control.SuspendLayout();
-        }
-        internal static void SetAnchor(object target, AnchorStyles value)
-        {
-            Control control = (Control)target;
-            control.Anchor = value;
-        }
-        internal static void SetLocation(object target, Point value)
-        {
-            Control control = (Control)target;
-            control.Location = value;
-        }
-        internal static void SetPadding(object target, Padding value)
-        {
-            Control control = (Control)target;
-            control.Padding = value;
-        }
-        internal static void SetSelectable(object target, bool value)
-        {
-            tbButton tbButton = (tbButton)target;
-            tbButton.Selectable = value;
         }
         internal static void SetAdriftIconWhenHover(object target, bool value)
         {
@@ -251,11 +221,6 @@ namespace Welmero.AppUnion
         {
             tbButton tbButton = (tbButton)target;
             tbButton.tbBackgroundImageState = value;
-        }
-        internal static void SetBadgeNumber(object target, int value)
-        {
-            tbButton tbButton = (tbButton)target;
-            tbButton.tbBadgeNumber = value;
         }
         internal static void SetBadgeNumberOffset(object target, Point value)
         {
@@ -311,10 +276,6 @@ namespace Welmero.AppUnion
             tbButton tbButton = (tbButton)target;
             tbButton.tbShowToolTipOnButton = tbShowToolTipOnButton;
         }
-        internal static Color GetBlackColor()
-        {
-            return Color.Black;
-        }
         internal static void SetTextColor(object target, Color value)
         {
             tbButton tbButton = (tbButton)target;
@@ -339,25 +300,10 @@ namespace Welmero.AppUnion
         {
             return Color.Transparent;
         }
-        internal static void SetBackColor(object target, Color value)
-        {
-            Control control = (Control)target;
-            control.BackColor = value;
-        }
         internal static void SetBindingForm(object target, object value)
         {
             tbButton tbButton = (tbButton)target;
             tbButton.BindingForm = (Form)value;
-        }
-        internal static void SetSize(object target, Size value)
-        {
-            Control control = (Control)target;
-            control.Size = value;
-        }
-        internal static void SetTabIndex(object target, int value)
-        {
-            Control control = (Control)target;
-            control.TabIndex = value;
         }
         internal static void SetTag(object target, object value)
         {
@@ -368,11 +314,6 @@ namespace Welmero.AppUnion
         {
             tbButton tbButton = (tbButton)target;
             tbButton.tbBackgroundImage = (Image)tbBackgroundImage;
-        }
-        internal static void SetIconPlaceText(object target, int value)
-        {
-            tbButton tbButton = (tbButton)target;
-            tbButton.tbIconPlaceText = value;
         }
         internal static void SetImageMouseDown(object target, object value)
         {
@@ -398,11 +339,6 @@ namespace Welmero.AppUnion
         {
             tbButton tbButton = (tbButton)target;
             tbButton.tbTextEnable = value;
-        }
-        internal static void SetAutoSize(object target, bool value)
-        {
-            tbButton tbButton = (tbButton)target;
-            tbButton.tbAutoSize = value;
         }
         internal static void SetIconMouseHover(object target, object tbIconMouseHover)
         {
@@ -438,11 +374,6 @@ namespace Welmero.AppUnion
         {
             tbButton tbButton = (tbButton)target;
             tbButton.tbToolTip = (string)value;
-        }
-        internal static void SetText(object target, object value)
-        {
-            Control control = (Control)target;
-            control.Text = (string)value;
         }
         internal static void SetUseVisualStyleBackColor(object target, bool UseVisualStyleBackColor)
         {

@@ -105,18 +105,18 @@ namespace Welmero.AppUnion
             this.folderButton.tbAdriftIconWhenHover = false;
             this.folderButton.tbAutoSize = false;
             this.folderButton.tbAutoSizeEx = false;
-            this.folderButton.tbBackgroundImage = global::Welmero.AppUnion.Properties.Resources.u_btn_4_Toolbar;
+            this.folderButton.tbBackgroundImage = global::Welmero.Components.My.Resources.Resources.u_btn_4_Toolbar;
             this.folderButton.tbBackgroundImageState = Welmero.Components.ImageState.FourState;
             this.folderButton.tbBadgeNumber = 0;
             this.folderButton.tbBadgeNumberOffset = new System.Drawing.Point(0, 0);
             this.folderButton.tbIconHoldPlace = true;
-            this.folderButton.tbIconImage = global::Welmero.AppUnion.Properties.Resources.u_icon_1_Folder;
+            this.folderButton.tbIconImage = global::Welmero.Components.My.Resources.Resources.u_icon_1_Folder;
             this.folderButton.tbIconImageAlign = System.Drawing.ContentAlignment.TopLeft;
             this.folderButton.tbIconImageState = Welmero.Components.ImageState.OneState;
             this.folderButton.tbIconMore = false;
             this.folderButton.tbIconMouseDown = null;
             this.folderButton.tbIconMouseHover = null;
-            this.folderButton.tbIconMouseLeave = global::Welmero.AppUnion.Properties.Resources.u_icon_1_Folder;
+            this.folderButton.tbIconMouseLeave = global::Welmero.Components.My.Resources.Resources.u_icon_1_Folder;
             this.folderButton.tbIconPlaceText = 2;
             this.folderButton.tbImageDisabled = null;
             this.folderButton.tbImageMouseDown = null;
@@ -154,7 +154,7 @@ namespace Welmero.AppUnion
             // 
             this.uploadButton.Anchor = System.Windows.Forms.AnchorStyles.Top;
             this.uploadButton.BackColor = System.Drawing.Color.Transparent;
-            this.uploadButton.BackgroundImage = global::Welmero.AppUnion.Properties.Resources.u_btn_4_Toolbar;
+            this.uploadButton.BackgroundImage = global::Welmero.Components.My.Resources.Resources.u_btn_4_Toolbar;
             this.uploadButton.BindingForm = null;
             this.uploadButton.Enabled = false;
             this.uploadButton.Font = new System.Drawing.Font("宋体", 9F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(134)));
@@ -217,7 +217,7 @@ namespace Welmero.AppUnion
             this.cancelButton.tbAdriftIconWhenHover = false;
             this.cancelButton.tbAutoSize = false;
             this.cancelButton.tbAutoSizeEx = false;
-            this.cancelButton.tbBackgroundImage = global::Welmero.AppUnion.Properties.Resources.u_btn_4_white;
+            this.cancelButton.tbBackgroundImage = global::Welmero.Components.My.Resources.Resources.u_btn_4_white;
             this.cancelButton.tbBackgroundImageState = Welmero.Components.ImageState.FourState;
             this.cancelButton.tbBadgeNumber = 0;
             this.cancelButton.tbBadgeNumberOffset = new System.Drawing.Point(0, 0);
@@ -268,7 +268,7 @@ namespace Welmero.AppUnion
             this.listenButton.tbAdriftIconWhenHover = false;
             this.listenButton.tbAutoSize = false;
             this.listenButton.tbAutoSizeEx = false;
-            this.listenButton.tbBackgroundImage = global::Welmero.AppUnion.Properties.Resources.u_btn_4_Toolbar;
+            this.listenButton.tbBackgroundImage = global::Welmero.Components.My.Resources.Resources.u_btn_4_Toolbar;
             this.listenButton.tbBackgroundImageState = Welmero.Components.ImageState.FourState;
             this.listenButton.tbBadgeNumber = 0;
             this.listenButton.tbBadgeNumberOffset = new System.Drawing.Point(0, 0);
@@ -307,7 +307,7 @@ namespace Welmero.AppUnion
             // 
             this.deleteButton.Anchor = System.Windows.Forms.AnchorStyles.Top;
             this.deleteButton.BackColor = System.Drawing.Color.Transparent;
-            this.deleteButton.BackgroundImage = global::Welmero.AppUnion.Properties.Resources.u_btn_4_Toolbar;
+            this.deleteButton.BackgroundImage = global::Welmero.Components.My.Resources.Resources.u_btn_4_Toolbar;
             this.deleteButton.BindingForm = null;
             this.deleteButton.Enabled = false;
             this.deleteButton.Font = new System.Drawing.Font("宋体", 9F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(134)));
@@ -364,7 +364,7 @@ namespace Welmero.AppUnion
             // 
             this.playButton.Anchor = System.Windows.Forms.AnchorStyles.Top;
             this.playButton.BackColor = System.Drawing.Color.Transparent;
-            this.playButton.BackgroundImage = global::Welmero.AppUnion.Properties.Resources.u_btn_4_Toolbar;
+            this.playButton.BackgroundImage = global::Welmero.Components.My.Resources.Resources.u_btn_4_Toolbar;
             this.playButton.BindingForm = null;
             this.playButton.Enabled = false;
             this.playButton.Font = new System.Drawing.Font("宋体", 9F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(134)));
@@ -434,7 +434,7 @@ namespace Welmero.AppUnion
             // 
             this.selectButton.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right)));
             this.selectButton.BackColor = System.Drawing.Color.Transparent;
-            this.selectButton.tbBackgroundImage = global::Welmero.AppUnion.Properties.Resources.u_btn_4_blue;
+            this.selectButton.tbBackgroundImage = global::Welmero.Components.My.Resources.Resources.u_btn_4_blue;
             this.selectButton.BindingForm = null;
             this.selectButton.Enabled = false;
             this.selectButton.Font = new System.Drawing.Font("宋体", 9F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(134)));
@@ -689,14 +689,14 @@ namespace Welmero.AppUnion
             this.ringPanel.BackColor = System.Drawing.Color.Transparent;
             this.ringPanel.BackColorSelect = System.Drawing.Color.FromArgb(((int)(((byte)(11)))), ((int)(((byte)(22)))), ((int)(((byte)(40)))));
             this.ringPanel.EndText = "";
-            this.ringPanel.EndTime = 30;
+            this.ringPanel.ndEndTime = 30;
             this.ringPanel.Location = new System.Drawing.Point(24, 31);
-            this.ringPanel.MusicLength = 30;
+            this.ringPanel.ndMusicLength = 30;
             this.ringPanel.Name = "tbRingPanel1";
             this.ringPanel.ndIsPlay = false;
             this.ringPanel.Size = new System.Drawing.Size(486, 134);
             this.ringPanel.StartText = "";
-            this.ringPanel.StartTime = 30;
+            this.ringPanel.ndStartTime = 30;
             this.ringPanel.TabIndex = 0;
             this.ringPanel.Visible = false;
             this.ringPanel.TimeChange += new tbRingPanel.TimeChanged(this.OnRingTimeChange);
@@ -737,7 +737,7 @@ namespace Welmero.AppUnion
             this.undoButton.tbAdriftIconWhenHover = false;
             this.undoButton.tbAutoSize = false;
             this.undoButton.tbAutoSizeEx = false;
-            this.undoButton.tbBackgroundImage = global::Welmero.AppUnion.Properties.Resources.u_btn_4_Toolbar;
+            this.undoButton.tbBackgroundImage = global::Welmero.Components.My.Resources.Resources.u_btn_4_Toolbar;
             this.undoButton.tbBackgroundImageState = Welmero.Components.ImageState.FourState;
             this.undoButton.tbBadgeNumber = 0;
             this.undoButton.tbBadgeNumberOffset = new System.Drawing.Point(0, 0);
@@ -834,7 +834,7 @@ namespace Welmero.AppUnion
             // 
             // waitPicture
             // 
-            this.waitPicture.Image = global::Welmero.AppUnion.Properties.Resources.u_gif_Ringtone;
+            this.waitPicture.Image = global::Welmero.Components.My.Resources.Resources.u_gif_Ringtone;
             this.waitPicture.Location = new System.Drawing.Point(12, 329);
             this.waitPicture.Name = "pictureBox1";
             this.waitPicture.Size = new System.Drawing.Size(22, 20);
@@ -851,7 +851,7 @@ namespace Welmero.AppUnion
             this.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None;
             this.Name = "RingMakerForm";
             this.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent;
-            this.tbGuiBackground = global::Welmero.AppUnion.Properties.Resources.u_form_bg_sub;
+            this.tbGuiBackground = global::Welmero.Components.My.Resources.Resources.u_form_bg_sub;
             this.tbHoldOnTimer = 3;
             this.tbShowTitleOnForm = true;
             this.tbShowWatermark = true;

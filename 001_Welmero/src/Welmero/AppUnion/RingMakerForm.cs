@@ -109,7 +109,7 @@ namespace Welmero.AppUnion
             this.ImportMusicButton.tbIconThreeState = null;
             this.ImportMusicButton.tbImageDisabled = null;
             this.ImportMusicButton.tbImageMouseDown = (System.Drawing.Image)GetButtonMouseDownImage();
-            this.ImportMusicButton.tbImageMouseHover = global::Welmero.AppUnion.Properties.Resources.button_mousemove;
+            this.ImportMusicButton.tbImageMouseHover = global::Welmero.Components.My.Resources.Resources.button_mousemove;
             this.ImportMusicButton.tbImageMouseLeave = null;
             this.ImportMusicButton.tbMouseImageFourState = null;
             this.ImportMusicButton.tbMouseImageThreeState = null;
@@ -207,7 +207,7 @@ namespace Welmero.AppUnion
             this.groupBox1.tbImageMouseHover = ((System.Drawing.Image)(resources.GetObject(AppResources.StringTable.GetString(44076))));
             this.groupBox1.tbImageMouseLeave = ((System.Drawing.Image)(resources.GetObject(AppResources.StringTable.GetString(44138))));
             this.groupBox1.tbMouseImageFourState = null;
-            this.groupBox1.tbMouseImageThreeState = global::Welmero.AppUnion.Properties.Resources.ImageEdit_Button_Center;
+            this.groupBox1.tbMouseImageThreeState = global::Welmero.Components.My.Resources.Resources.ImageEdit_Button_Center;
             this.groupBox1.tbShadow = false;
             this.groupBox1.tbShadowColor = System.Drawing.Color.FromArgb(22, 74, 160);
             this.groupBox1.tbShadowOffset = new System.Drawing.Point(1, 1);
@@ -254,7 +254,7 @@ namespace Welmero.AppUnion
             this.groupBox2.tbImageMouseHover = ((System.Drawing.Image)(resources.GetObject(AppResources.StringTable.GetString(44332))));
             this.groupBox2.tbImageMouseLeave = ((System.Drawing.Image)(resources.GetObject(AppResources.StringTable.GetString(44390))));
             this.groupBox2.tbMouseImageFourState = null;
-            this.groupBox2.tbMouseImageThreeState = global::Welmero.AppUnion.Properties.Resources.ImageEdit_Button_Center;
+            this.groupBox2.tbMouseImageThreeState = global::Welmero.Components.My.Resources.Resources.ImageEdit_Button_Center;
             this.groupBox2.tbShadow = false;
             this.groupBox2.tbShadowColor = System.Drawing.Color.FromArgb(22, 74, 160);
             this.groupBox2.tbShadowOffset = new System.Drawing.Point(1, 1);
@@ -328,7 +328,7 @@ namespace Welmero.AppUnion
             this.cancelSilence.tbImageMouseDown = ((System.Drawing.Image)(resources.GetObject(AppResources.StringTable.GetString(44676))));
             this.cancelSilence.tbImageMouseHover = ((System.Drawing.Image)(resources.GetObject(AppResources.StringTable.GetString(44746))));
             this.cancelSilence.tbImageMouseLeave = ((System.Drawing.Image)(resources.GetObject(AppResources.StringTable.GetString(44818))));
-            this.cancelSilence.tbMouseImageFourState = global::Welmero.AppUnion.Properties.Resources.ButtonStyle0;
+            this.cancelSilence.tbMouseImageFourState = global::Welmero.Components.My.Resources.Resources.ButtonStyle0;
             this.cancelSilence.tbMouseImageThreeState = null;
             this.cancelSilence.tbShadow = false;
             this.cancelSilence.tbShadowColor = System.Drawing.Color.FromArgb(22, 74, 160);
@@ -421,7 +421,7 @@ namespace Welmero.AppUnion
             this.time.tbImageMouseDown = ((System.Drawing.Image)(resources.GetObject(AppResources.StringTable.GetString(45402))));
             this.time.tbImageMouseHover = ((System.Drawing.Image)(resources.GetObject(AppResources.StringTable.GetString(45458))));
             this.time.tbImageMouseLeave = ((System.Drawing.Image)(resources.GetObject(AppResources.StringTable.GetString(45516))));
-            this.time.tbMouseImageFourState = global::Welmero.AppUnion.Properties.Resources.ButtonStyle_White;
+            this.time.tbMouseImageFourState = global::Welmero.Components.My.Resources.Resources.ButtonStyle_White;
             this.time.tbMouseImageThreeState = null;
             this.time.tbShadow = false;
             this.time.tbShadowColor = System.Drawing.Color.FromArgb(22, 74, 160);
@@ -659,7 +659,7 @@ namespace Welmero.AppUnion
             SetFormCornerRadius(this, 3);
             this.Icon = ((System.Drawing.Icon)(resources.GetObject(AppResources.StringTable.GetString(46304))));
             this.Name = AppResources.StringTable.GetString(46328);
-            this.tbGuiBackground = global::Welmero.AppUnion.Properties.Resources.subForm_bg;
+            this.tbGuiBackground = global::Welmero.Components.My.Resources.Resources.subForm_bg;
             SetFormTitleVisible(this, true);
             this.Text = AppResources.StringTable.GetString(46358);
             ((System.ComponentModel.ISupportInitialize)(this.ElapsedMinutesBox)).EndInit();

@@ -1,6 +1,6 @@
 using System.Drawing;
 using System.Windows.Forms;
-using Welmero.AppUnion.My.Resources;
+using Welmero.Components.My.Resources;
 using Welmero.Components;
 
 namespace Welmero.AppUnion
@@ -250,7 +250,7 @@ namespace Welmero.AppUnion
             lblVersion1.TabIndex = 18;
             lblVersion1.Text = "应用程序版本：";
             lblVersion1.TextAlign = System.Drawing.ContentAlignment.TopRight;
-            pbProgress.Image = Welmero.AppUnion.My.Resources.Resources.PkgInstall_Progress;
+            pbProgress.Image = Welmero.Components.My.Resources.Resources.PkgInstall_Progress;
             pbProgress.Location = new System.Drawing.Point(13, 273);
             pbProgress.Name = "pbProgress";
             pbProgress.Size = new System.Drawing.Size(440, 15);
@@ -354,13 +354,13 @@ namespace Welmero.AppUnion
             btnDevice2.tbBadgeNumber = 0;
             btnDevice2.tbBadgeNumberOffset = new System.Drawing.Point(0, 0);
             btnDevice2.tbIconHoldPlace = true;
-            btnDevice2.tbIconImage = Welmero.AppUnion.My.Resources.Resources.PkgInstall_IconiPhone;
+            btnDevice2.tbIconImage = Welmero.Components.My.Resources.Resources.PkgInstall_IconiPhone;
             btnDevice2.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft;
             btnDevice2.tbIconMore = true;
             btnDevice2.tbIconMouseDown = null;
             btnDevice2.tbIconMouseHover = null;
-            btnDevice2.tbIconMouseLeave = Welmero.AppUnion.My.Resources.Resources.PkgInstall_IconiPhone;
-            btnDevice2.tbBackgroundImage = Welmero.AppUnion.My.Resources.Resources.button_blue;
+            btnDevice2.tbIconMouseLeave = Welmero.Components.My.Resources.Resources.PkgInstall_IconiPhone;
+            btnDevice2.tbBackgroundImage = Welmero.Components.My.Resources.Resources.button_blue;
             btnDevice2.tbBackgroundImageState = Welmero.Components.ImageState.FourState;
             btnDevice2.tbShadow = false;
             btnDevice2.tbShadowColor = Color.FromArgb(22, 74, 160);
@@ -618,7 +618,7 @@ namespace Welmero.AppUnion
             Panel3.Name = "Panel3";
             Panel3.Size = new System.Drawing.Size(467, 53);
             Panel3.TabIndex = 2;
-            pbLoadingDevice.Image = Welmero.AppUnion.My.Resources.Resources.PkgInstall_loading;
+            pbLoadingDevice.Image = Welmero.Components.My.Resources.Resources.PkgInstall_loading;
             pbLoadingDevice.Location = new System.Drawing.Point(143, 24);
             pbLoadingDevice.Name = "pbLoadingDevice";
             pbLoadingDevice.Size = new System.Drawing.Size(24, 25);
@@ -675,7 +675,7 @@ namespace Welmero.AppUnion
             lblHelp.TabStop = true;
             picHelp.Anchor = System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Right;
             picHelp.BackColor = Color.Transparent;
-            picHelp.BackgroundImage = Welmero.AppUnion.My.Resources.Resources.PkgInstall_Help;
+            picHelp.BackgroundImage = Welmero.Components.My.Resources.Resources.PkgInstall_Help;
             picHelp.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center;
             picHelp.Location = new System.Drawing.Point(366, 5);
             picHelp.Name = "picHelp";

@@ -151,6 +151,25 @@ namespace Welmero.Components
             }
         }
 
+        /// <summary>A red badge with the number in the upper right corner of a control of the given width.</summary>
+        internal static void DrawBadge(Graphics g, int number, int width, Point offset, Font baseFont)
+        {
+            string text = number > 99 ? "99+" : number.ToString();
+            using (Font font = new Font(baseFont.FontFamily, 7.5f, FontStyle.Bold))
+            {
+                Size size = TextRenderer.MeasureText(text, font);
+                int h = Math.Max(14, size.Height);
+                int w = Math.Max(h, size.Width + 4);
+                Rectangle badge = new Rectangle(width - w - 1 + offset.X, 1 + offset.Y, w, h);
+                SmoothingMode mode = g.SmoothingMode;
+                g.SmoothingMode = SmoothingMode.AntiAlias;
+                g.FillEllipse(GetCacheBrush(Color.FromArgb(230, 30, 30)), badge);
+                g.DrawEllipse(GetCachePen(Color.White), badge);
+                g.SmoothingMode = mode;
+                DrawText(g, text, font, badge, Color.White, Color.Transparent, ContentAlignment.MiddleCenter);
+            }
+        }
+
         public static TextFormatFlags CreateTextFormatFlags(ContentAlignment align)
         {
             TextFormatFlags flags = TextFormatFlags.NoPrefix;

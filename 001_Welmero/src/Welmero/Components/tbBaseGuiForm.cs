@@ -183,6 +183,23 @@ namespace Welmero.Components
             base.OnLoad(e);
         }
 
+        /// <summary>Runs each time the window is about to be shown (also a page shown again in its host).</summary>
+        protected virtual void BeforeFormShow()
+        {
+        }
+
+        /// <summary>Releases what the window holds (threads, sub-windows) before it goes; a window that holds nothing has nothing to do.</summary>
+        public virtual void DisposeResources()
+        {
+        }
+
+        protected override void OnVisibleChanged(EventArgs e)
+        {
+            if (Visible && !IsDisposed)
+                BeforeFormShow();
+            base.OnVisibleChanged(e);
+        }
+
         /// <summary>
         /// The title-bar buttons are plain tbButtons named by convention; the window gives them
         /// their work once. A window that handles one itself as well still closes the same way.

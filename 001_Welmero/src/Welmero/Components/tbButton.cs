@@ -961,17 +961,7 @@ namespace Welmero.Components
             g.SmoothingMode = SmoothingMode.AntiAlias;
             if (mBadgeNumber > 0 && mBadgeNumberVisible)
             {
-                string number = mBadgeNumber > 99 ? "99+" : mBadgeNumber.ToString();
-                using (Font font = new Font(Font.FontFamily, 7.5f, FontStyle.Bold))
-                {
-                    Size size = TextRenderer.MeasureText(number, font);
-                    int h = Math.Max(14, size.Height);
-                    int w = Math.Max(h, size.Width + 4);
-                    Rectangle badge = new Rectangle(Width - w - 1 + mBadgeNumberOffset.X, 1 + mBadgeNumberOffset.Y, w, h);
-                    g.FillEllipse(GuiHelper.GetCacheBrush(Color.FromArgb(230, 30, 30)), badge);
-                    g.DrawEllipse(GuiHelper.GetCachePen(Color.White), badge);
-                    GuiHelper.DrawText(g, number, font, badge, Color.White, Color.Transparent, ContentAlignment.MiddleCenter);
-                }
+                GuiHelper.DrawBadge(g, mBadgeNumber, Width, mBadgeNumberOffset, Font);
             }
             else if (mShowNew)
             {

@@ -4,16 +4,12 @@ using System.Runtime.CompilerServices;
 
 namespace Welmero.Components
 {
-    public class tbDataGridViewButtonColumn : tbDataGridViewColumn
+    // Clone stood here as well, with the same body as in tbDataGridViewButtonColumn.cs; that copy is kept.
+    public partial class tbDataGridViewButtonColumn : tbDataGridViewColumn
     {
-        [MethodImpl(MethodImplOptions.NoInlining)] // Advising the JIT engine to not embed
-        public override object Clone()
+        protected override DataGridViewCell NewCellTemplate()
         {
-            // Creates the copy as this same column type, so a cloned column keeps button behavior.
-            tbDataGridViewButtonColumn col = new tbDataGridViewButtonColumn();
-            // Copies this column's settings onto the new column before it is returned.
-            this.tbClone(col);
-            return col;
+            return new tbDataGridViewButtonCell();
         }
     }
 }

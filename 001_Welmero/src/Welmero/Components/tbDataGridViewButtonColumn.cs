@@ -1,7 +1,7 @@
 using System.Windows.Forms;
 
 namespace Welmero.Components {
-	public class tbDataGridViewButtonColumn : tbDataGridViewColumn {
+	public partial class tbDataGridViewButtonColumn : tbDataGridViewColumn {
 		public override object Clone() {
 			// Built as this type so the copy stays a button column.
 			tbDataGridViewButtonColumn result = new tbDataGridViewButtonColumn();

@@ -10,56 +10,6 @@ namespace Welmero.Components
 		#region 外部接口
 
 		// 根据播放源调整界面
-		private void UpdateLayout()
-		{
-			switch (playSource)
-			{
-				// Local leaves rdbMINI and LrcRadioButton as they were, so after Web or Radio they
-				// stay hidden.
-				case PlaySource.Local:
-					{
-						lblTitle.tbIconImage = null;
-						pnlLRC.Visible = true;
-						// pnlMINI is placed at 177 here and at 210 for the other sources, yet
-						// every branch hides it.
-						pnlMINI.Location = new System.Drawing.Point(177, pnlMINI.Location.Y);
-						pnlRadio.Visible = false;
-						btnPlayStyle.Visible = true;
-						lblTime.Visible = true;
-						pnlMINI.Visible = false;
-					}
-					break;
-
-				case PlaySource.Web:
-					{
-						lblTitle.tbIconImage = Welmero.Components.My.Resources.Resources.player_ez;
-						pnlLRC.Visible = false;
-						pnlMINI.Location = new System.Drawing.Point(210, pnlMINI.Location.Y);
-						pnlRadio.Visible = true;
-						btnPlayStyle.Visible = false;
-						lblTime.Visible = true;
-						pnlMINI.Visible = false;
-						rdbMINI.Visible = false;
-						LrcRadioButton.Visible = false;
-					}
-					break;
-
-				case PlaySource.Radio:
-					{
-						lblTitle.tbIconImage = Welmero.Components.My.Resources.Resources.player_radio;
-						pnlLRC.Visible = false;
-						pnlMINI.Location = new System.Drawing.Point(210, pnlMINI.Location.Y);
-						// Unlike Web, the radio panel's visibility follows isRadioVisible.
-						pnlRadio.Visible = isRadioVisible;
-						btnPlayStyle.Visible = false;
-						lblTime.Visible = false;
-						pnlMINI.Visible = false;
-						rdbMINI.Visible = false;
-						LrcRadioButton.Visible = false;
-					}
-					break;
-			}
-		}
 
 		// 操作单击事件
 		private void RaisePlayEvents(object sender, EventArgs e)

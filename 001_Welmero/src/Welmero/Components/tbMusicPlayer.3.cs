@@ -70,27 +70,6 @@ namespace Welmero.Components
 		}
 		
 		/// <summary>
-		/// Hides the progress marker. The direct cast throws InvalidCastException if GetProgressBar
-		/// returns anything other than a tbControlBar. A null result fails on the property set.
-		/// </summary>
-		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
-		private void HideProgressDot(object sender, System.EventArgs e)
-		{
-			((tbControlBar)GetProgressBar(this)).tbShowDot = false;
-		}
-		
-		/// <summary>
-		/// 鼠标经过进度条
-		/// </summary>
-		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
-		private void ShowProgressDot(object sender, System.EventArgs e)
-		{
-			// The marker is shown through proProgress and hidden through GetProgressBar(this). It
-			// only toggles cleanly while both reach the same tbControlBar.
-			proProgress.tbShowDot = true;
-		}
-		
-		/// <summary>
 		/// target must implement IDisposable. A null target throws NullReferenceException, and any
 		/// other type throws InvalidCastException.
 		/// </summary>

@@ -165,13 +165,6 @@ namespace Welmero.Components
             }
         }
 
-        private void ShowPlayStyleMenu(object sender, EventArgs e)
-        {
-            // The menu opens at x 0 and y equal to the button's height, just below the button's
-            // bottom-left corner.
-            this.mnuPlayStyle.Show((Control)this.GetPlayStyleButton(this), 0, GetHeight(this.GetPlayStyleButton(this)));
-        }
-
         private void SetSinglePlayMode(object sender, EventArgs e)
         {
             if (ResourceStrings.StringLookup.dnh(1968))

@@ -93,6 +93,11 @@ namespace Welmero.Components
             get { return mChildNodes; }
         }
 
+        public tbTreeNodeCollection Nodes
+        {
+            get { return mChildNodes; }
+        }
+
         /// <summary>The tree that shows this node, or Nothing while it is not in one.</summary>
         public tbTreeView TreeView { get; internal set; }
 
@@ -241,6 +246,12 @@ namespace Welmero.Components
         {
             get { return mNodeIconState; }
             set { mNodeIconState = value; Invalidate(); }
+        }
+
+        public ImageState ImageState
+        {
+            get { return mNodeIconState; }
+            set { NodeIconState = value; }
         }
 
         /// <summary>With an icon strip of two or more frames, the selected node shows the second frame.</summary>
@@ -428,9 +439,10 @@ namespace Welmero.Components
             using (Brush b = new SolidBrush(back)) g.FillRectangle(b, row);
             if (Checked)
             {
+                // The tree's selection picture goes over a plain highlight (a blank picture leaves the highlight).
+                using (Brush b = new SolidBrush(Color.FromArgb(204, 222, 242))) g.FillRectangle(b, row);
                 Image selImage = TreeView != null ? TreeView.tbImage : null;
                 if (selImage != null) g.DrawImage(selImage, row);
-                else using (Brush b = new SolidBrush(Color.FromArgb(204, 222, 242))) g.FillRectangle(b, row);
             }
             else if (mHover && !mIsGroup)
             {

@@ -69,6 +69,13 @@ namespace Welmero.Components
             return Add(new tbTreeNode(name, text, isGroup));
         }
 
+        public tbTreeNode Add(string name, string text, Image icon)
+        {
+            tbTreeNode node = new tbTreeNode(name, text);
+            node.NodeIcon = icon;
+            return Add(node);
+        }
+
         public tbTreeNode Add(string name, string text, bool isGroup, bool showPlusMinus)
         {
             return Add(new tbTreeNode(name, text, isGroup, showPlusMinus));

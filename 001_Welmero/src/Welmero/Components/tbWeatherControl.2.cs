@@ -125,96 +125,6 @@ namespace Welmero.Components
         }
 
         /// <summary>
-        /// groupNames must not be null. A repeated name, or one equal to an existing column, makes
-        /// Columns.Add throw.
-        /// </summary>
-        public DataTable GetMatchStrings(string strInput, string[] patterns, string[] groupNames)
-        {
-            DataTable table = new DataTable("MatchStrings");
-            table.Columns.Add(new DataColumn("Index", typeof(int)));
-            table.Columns.Add(new DataColumn("Pattern", typeof(string)));
-            table.Columns.Add(new DataColumn("Value", typeof(string)));
-
-            if (groupNames.Length > 0)
-                table.Columns.Add(new DataColumn("Group", typeof(string)));
-
-            foreach (string name in groupNames)
-            {
-                if (string.IsNullOrWhiteSpace(name))
-                    continue;
-                table.Columns.Add(new DataColumn(name, typeof(string)));
-            }
-
-            foreach (string pattern in patterns)
-            {
-                if (string.IsNullOrEmpty(pattern))
-                    continue;
-
-                Regex regex = new Regex(pattern, RegexOptions.Multiline | RegexOptions.Compiled | RegexOptions.IgnorePatternWhitespace);
-                Match match = regex.Match(strInput);
-
-                while (match.Success)
-                {
-                    GroupCollection groups = match.Groups;
-                    DataRow row = table.NewRow();
-                    row["Index"] = match.Index;
-                    row["Pattern"] = pattern;
-                    row["Value"] = match.Value;
-
-                    foreach (string name in groupNames)
-                    {
-                        if (string.IsNullOrWhiteSpace(name))
-                            continue;
-
-                        // A name absent from the pattern gives an unmatched group, so the cell is
-                        // an empty string.
-                        row[name] = groups[name].ToString();
-                        // Group ends up holding the last listed name that captured text.
-                        if (groups[name].Value != string.Empty)
-                            row["Group"] = name;
-                    }
-
-                    table.Rows.Add(row);
-                    match = match.NextMatch();
-                }
-            }
-
-            table.DefaultView.Sort = "Index ASC";
-            // Rows from all patterns come back as a new table ordered by match position.
-            table = table.DefaultView.ToTable();
-            return table;
-        }
-
-        private string ExtractBetween(string source, int startIndex, string startTag, string endTag, bool forward)
-        {
-            string result = string.Empty;
-            int startPos;
-            int endPos;
-
-            if (source.Length <= 0 || startIndex <= -1)
-                return result;
-
-            startPos = -1;
-            endPos = -1;
-
-            if (forward)
-            {
-                startPos = source.IndexOf(startTag, startIndex);
-                endPos = source.IndexOf(endTag, startPos + startTag.Length);
-            }
-            else
-            {
-                endPos = source.IndexOf(startTag, startIndex);
-                startPos = source.LastIndexOf(endTag, endPos);
-            }
-
-            if (startPos > 0 && endPos > 0)
-                result = source.Substring(startPos + startTag.Length, endPos - (startPos + startTag.Length));
-
-            return result;
-        }
-
-        /// <summary>
         /// With no control given, the point is tested in screen coordinates. Otherwise it is tested
         /// against the control's parent-relative Location. Edges count as inside.
         /// </summary>
@@ -243,8 +153,9 @@ namespace Welmero.Components
         }
 
         /// <summary>
-        /// On success the result is a double. Null, DBNull or a failed conversion gives the
-        /// fallback unchanged.
+        /// On success the result is the value as text, which the callers read the temperature
+        /// range, weather and city from. Null, DBNull or a failed conversion gives the fallback
+        /// unchanged.
         /// </summary>
         private object ConvertOrFallback(object value, object fallback)
         {
@@ -255,7 +166,7 @@ namespace Welmero.Components
                 if (value == null || value is DBNull)
                     result = fallback;
                 else
-                    result = Convert.ChangeType(value, typeof(double));
+                    result = Convert.ChangeType(value, typeof(string));
             }
             catch (Exception)
             {
@@ -265,19 +176,5 @@ namespace Welmero.Components
             return result;
         }
 
-        /// <summary>
-        /// For "3℃～12℃" low becomes 3 and high 12. Without exactly one '～' both stay as passed. A
-        /// part that fails to parse sets its value to 0.
-        /// </summary>
-        private void ParseTemperatureRange(string text, ref int low, ref int high)
-        {
-            string[] parts = text.Split('～');
-
-            if (parts == null || parts.Length != 2)
-                return;
-
-            int.TryParse(parts[0].Trim().TrimEnd('℃'), out low);
-            int.TryParse(parts[1].Trim().TrimEnd('℃'), out high);
-        }
     }
 }

@@ -1,16 +1,14 @@
-using System.IO;
-
 namespace Welmero.CoreFoundation
 {
     /// <summary>
-    /// The settings file kept beside the program (defaults shipped with it and the options that
-    /// belong to this copy of the program rather than to the user).
+    /// The program's settings file. It is the user's settings file (<see cref="Folder.ConfigIniFile"/>):
+    /// the settings code writes a value through one of the two names and reads it through the other.
     /// </summary>
     public static class AppSetting
     {
         public static string GetConfigIni()
         {
-            return Path.Combine(Folder.AppFolder, "AppSetting.ini");
+            return Folder.ConfigIniFile;
         }
     }
 }

@@ -267,6 +267,18 @@ namespace Welmero.CoreFoundation
             }
         }
 
+        /// <summary>Whether web links open in the system's browser rather than in the program's own (the settings' [App] OpenInExplorer).</summary>
+        public static bool IsOpenInExplorer()
+        {
+            return IniClass.GetIniSectionKey("App", "OpenInExplorer", AppSetting.GetConfigIni()) == "Yes";
+        }
+
+        /// <summary>The shared download manager.</summary>
+        public static MultiThreadDownload DownloadManager()
+        {
+            return MultiThreadDownload.Instance();
+        }
+
         public static void OpenUrl(string url)
         {
             OpenExplorer(url);
@@ -392,7 +404,7 @@ namespace Welmero.CoreFoundation
             info.Url = url;
             info.SourceUrl = string.IsNullOrEmpty(referrer) ? url : referrer;
             info.Cookie = cookie;
-            info.Referrer = referrer;
+            info.ReferenceUrl = referrer;
             info.IsUpdate = isUpdate;
             info.Token = token;
             info.IsSubscribe = isSubscribe;

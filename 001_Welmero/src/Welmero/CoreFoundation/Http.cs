@@ -87,20 +87,48 @@ namespace Welmero.CoreFoundation
             }
         }
 
+        /// <summary>
+        /// Writes the file of the address to the path, reporting progress: going on from the end of a
+        /// file that is there when <paramref name="resume"/>, keeping what arrived of a failed download
+        /// when <paramref name="keepPartial"/>. The path when all of it arrived, "" otherwise.
+        /// </summary>
+        public string DownLoadFile(string url, string path, bool resume, bool keepPartial)
+        {
+            long from = resume && File.Exists(path) ? new FileInfo(path).Length : 0;
+            bool done = DownLoadFile(url, path, from);
+            if (!done && !keepPartial)
+            {
+                try { File.Delete(path); }
+                catch (Exception) { }
+            }
+            return done ? path : string.Empty;
+        }
+
         /// <summary>Writes the file of the address to the path, reporting progress; true when all of it arrived.</summary>
         public bool DownLoadFile(string url, string path)
+        {
+            return DownLoadFile(url, path, 0);
+        }
+
+        private bool DownLoadFile(string url, string path, long from)
         {
             try
             {
                 string dir = Path.GetDirectoryName(Path.GetFullPath(path));
                 Directory.CreateDirectory(dir);
                 HttpWebRequest request = CreateRequest(url, 30000);
+                if (from > 0)
+                    request.AddRange(from);
                 using (HttpWebResponse response = (HttpWebResponse)request.GetResponse())
                 using (Stream stream = response.GetResponseStream())
-                using (FileStream fs = new FileStream(path, FileMode.Create, FileAccess.Write))
+                using (FileStream fs = new FileStream(path, FileMode.OpenOrCreate, FileAccess.Write))
                 {
-                    long length = Math.Max(0, response.ContentLength);
-                    long received = 0;
+                    if (response.StatusCode != HttpStatusCode.PartialContent)
+                        from = 0;
+                    fs.SetLength(from);
+                    fs.Seek(from, SeekOrigin.Begin);
+                    long length = response.ContentLength < 0 ? 0 : from + response.ContentLength;
+                    long received = from;
                     byte[] buffer = new byte[64 * 1024];
                     int n;
                     while ((n = stream.Read(buffer, 0, buffer.Length)) > 0)

@@ -105,6 +105,22 @@ namespace Welmero.CoreFoundation
             return key;
         }
 
+        /// <summary>The texts many windows use, by their keys.</summary>
+        public string Others
+        {
+            get { return GetString("Others"); }
+        }
+
+        public string StrPrompt
+        {
+            get { return GetString("StrPrompt"); }
+        }
+
+        public string StrNotChooseAnyItem
+        {
+            get { return GetString("StrNotChooseAnyItem"); }
+        }
+
         /// <summary>Another name of <see cref="GetString"/>.</summary>
         public string GetValue(string key)
         {

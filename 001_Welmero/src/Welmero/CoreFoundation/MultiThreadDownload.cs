@@ -345,7 +345,7 @@ namespace Welmero.CoreFoundation
         }
 
         /// <summary>The tasks whose state is one of <paramref name="states"/> (null: any); see the other overload.</summary>
-        public List<MultiThreadDownloadItem> GetItems(ResourceClass cls, ResourceType type, List<TaskState> states, string identifier, TaskSource exceptSource = TaskSource.All)
+        public List<MultiThreadDownloadItem> GetItems(ResourceClass cls = ResourceClass.All, ResourceType type = ResourceType.All, List<TaskState> states = null, string identifier = "", TaskSource exceptSource = TaskSource.All)
         {
             List<MultiThreadDownloadItem> result = new List<MultiThreadDownloadItem>();
             lock (mLock)
@@ -437,8 +437,8 @@ namespace Welmero.CoreFoundation
         private HttpWebRequest CreateRequest(MultiThreadDownloadItem item, long from, long to)
         {
             HttpWebRequest request = Http.CreateRequest(item.ItemInfo.Url, 30000);
-            if (!string.IsNullOrEmpty(item.ItemInfo.Referrer))
-                request.Referer = item.ItemInfo.Referrer;
+            if (!string.IsNullOrEmpty(item.ItemInfo.ReferenceUrl))
+                request.Referer = item.ItemInfo.ReferenceUrl;
             if (!string.IsNullOrEmpty(item.ItemInfo.Cookie))
                 request.Headers[HttpRequestHeader.Cookie] = item.ItemInfo.Cookie;
             if (from > 0 || to >= 0)

@@ -34,7 +34,7 @@ namespace Welmero.CoreFoundation
         public string ItunesUrl { get; set; }
         public string AppleUrl { get; set; }
         public string Cookie { get; set; }
-        public string Referrer { get; set; }
+        public string ReferenceUrl { get; set; }
         public string Token { get; set; }
         public bool IsSubscribe { get; set; }
 
@@ -179,6 +179,31 @@ namespace Welmero.CoreFoundation
         public string AppleId { get; set; }
         public string Developer { get; set; }
         public string DeviceId { get; set; }
+
+        /// <summary>
+        /// A task for an album cover a music page offers: the image at the address, saved under the
+        /// name (with the address's extension) in the album pictures folder; null for an address
+        /// that is no web address.
+        /// </summary>
+        public static MultiThreadDownloadItemInfo CreateDownloadItemFromString(string url, string name, Welmero.Components.IApplication application)
+        {
+            Uri uri;
+            if (string.IsNullOrEmpty(url) || !Uri.TryCreate(url, UriKind.Absolute, out uri) || (uri.Scheme != Uri.UriSchemeHttp && uri.Scheme != Uri.UriSchemeHttps))
+                return null;
+            string ext = Path.GetExtension(uri.AbsolutePath);
+            if (string.IsNullOrEmpty(ext))
+                ext = ".jpg";
+            MultiThreadDownloadItemInfo info = new MultiThreadDownloadItemInfo();
+            info.Url = url;
+            info.SourceUrl = url;
+            info.Name = Common.ReplaceWinIllegalName(string.IsNullOrEmpty(name) ? Path.GetFileNameWithoutExtension(uri.AbsolutePath) : name) + ext;
+            info.Title = name;
+            info.Class = ResourceClass.Image;
+            info.Type = ResourceType.Image;
+            info.Source = TaskSource.WebRes;
+            info.SavePath = global::Welmero.CoreFoundation.Folder.AlbumThumbsFolder;
+            return info;
+        }
 
         public override string ToString()
         {

@@ -8,11 +8,26 @@ namespace Welmero.CoreFoundation
     /// A song (or ringtone, or video) of the library: its file and its tags. Made from a file it
     /// reads the file's tags; the library database stores and gives back these records.
     /// </summary>
-    public partial class MusicInfo
+    /// <summary>A song file and its main tags (the part of a song the player and the lists need).</summary>
+    public class Mp3Info
+    {
+        public string FilePath { get; set; }
+        public string Title { get; set; }
+        public string Artist { get; set; }
+        public string Album { get; set; }
+        public string Genre { get; set; }
+
+        /// <summary>Length in seconds.</summary>
+        public int Duration { get; set; }
+    }
+
+    public partial class MusicInfo : Mp3Info
     {
         public MusicInfo()
         {
             MusicID = -1;
+            MusicCategory = string.Empty;
+            MusicFolder = string.Empty;
             Title = string.Empty;
             Artist = string.Empty;
             Album = string.Empty;
@@ -36,7 +51,6 @@ namespace Welmero.CoreFoundation
         public int MusicID { get; set; }
         public long GoogleMusicID { get; set; }
 
-        public string FilePath { get; set; }
 
         /// <summary>Other names of <see cref="FilePath"/>.</summary>
         public string Path
@@ -57,6 +71,9 @@ namespace Welmero.CoreFoundation
 
         /// <summary>The watched music folder the song was found in.</summary>
         public string MusicFolder { get; set; }
+
+        /// <summary>The category of that folder.</summary>
+        public string MusicCategory { get; set; }
 
         /// <summary>The file's extension, lower case with the dot.</summary>
         public string Ext
@@ -81,15 +98,9 @@ namespace Welmero.CoreFoundation
         public bool FileExistInPlayList { get; set; }
         public DateTime ModifyDate { get; set; }
 
-        public string Title { get; set; }
-        public string Artist { get; set; }
-        public string Album { get; set; }
-        public string Genre { get; set; }
         public string Year { get; set; }
         public int TrackNumber { get; set; }
 
-        /// <summary>Length in seconds.</summary>
-        public int Duration { get; set; }
 
         public int VedioWidth { get; set; }
         public int VedioHeight { get; set; }

@@ -941,11 +941,32 @@ namespace Welmero.CoreFoundation
             info.dwLength = (uint)Marshal.SizeOf(typeof(MEMORY_INFO));
             try
             {
-                Microsoft.VisualBasic.Devices.ComputerInfo ci = new Microsoft.VisualBasic.Devices.ComputerInfo();
-                info.dwTotalPhys = ci.TotalPhysicalMemory;
-                info.dwAvailPhys = ci.AvailablePhysicalMemory;
-                info.dwTotalVirtual = ci.TotalVirtualMemory;
-                info.dwAvailVirtual = ci.AvailableVirtualMemory;
+                if (File.Exists("/proc/meminfo"))
+                {
+                    // Linux: the kernel's figures, in kB.
+                    foreach (string line in File.ReadAllLines("/proc/meminfo"))
+                    {
+                        string[] p = line.Split(new[] { ':', ' ' }, StringSplitOptions.RemoveEmptyEntries);
+                        ulong kb;
+                        if (p.Length < 2 || !ulong.TryParse(p[1], out kb))
+                            continue;
+                        switch (p[0])
+                        {
+                            case "MemTotal": info.dwTotalPhys = kb * 1024; break;
+                            case "MemAvailable": info.dwAvailPhys = kb * 1024; break;
+                            case "SwapTotal": info.dwTotalPageFile = kb * 1024; break;
+                            case "SwapFree": info.dwAvailPageFile = kb * 1024; break;
+                        }
+                    }
+                }
+                else
+                {
+                    Microsoft.VisualBasic.Devices.ComputerInfo ci = new Microsoft.VisualBasic.Devices.ComputerInfo();
+                    info.dwTotalPhys = ci.TotalPhysicalMemory;
+                    info.dwAvailPhys = ci.AvailablePhysicalMemory;
+                    info.dwTotalVirtual = ci.TotalVirtualMemory;
+                    info.dwAvailVirtual = ci.AvailableVirtualMemory;
+                }
                 if (info.dwTotalPhys > 0)
                     info.dwMemoryLoad = (uint)(100 - info.dwAvailPhys * 100 / info.dwTotalPhys);
             }

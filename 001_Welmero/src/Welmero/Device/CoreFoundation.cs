@@ -51,7 +51,7 @@ namespace Welmero.Device
         private static extern IntPtr __CFStringMakeConstantString(byte[] cString);
         [DllImport(CF, CallingConvention = CallingConvention.Cdecl)]
         private static extern nint CFStringGetLength(IntPtr s);
-        [DllImport(CF, CallingConvention = CallingConvention.Cdecl)]
+        [DllImport(CF, CallingConvention = CallingConvention.Cdecl, CharSet = CharSet.Unicode)]
         private static extern void CFStringGetCharacters(IntPtr s, CFRange range, [Out] char[] buffer);
         [DllImport(CF, CallingConvention = CallingConvention.Cdecl)]
         private static extern IntPtr CFNumberCreate(IntPtr alloc, int type, ref long value);

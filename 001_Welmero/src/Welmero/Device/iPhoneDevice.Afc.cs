@@ -137,8 +137,6 @@ namespace Welmero.Device
             }
         }
 
-        public iPhonePath Path { get { return iPath; } }
-
         private void CloseServices()
         {
             foreach (IntPtr afc in mHouseArrest.Values)
@@ -682,6 +680,7 @@ namespace Welmero.Device
         public bool CopyToPhoneByAFC(string pathOnPC, string pathOnPhone, DataTransferEventHandler handler, List<string> failed, ref bool cancel, ref ErrorType errorType)
         {
             bool stop = cancel;
+            ErrorType error = errorType;
             bool ok = !stop && CopyToPhone(MobileAfcHandle, pathOnPC, pathOnPhone, e =>
             {
                 handler?.Invoke(e);
@@ -689,9 +688,10 @@ namespace Welmero.Device
                 {
                     stop = true;
                 }
-                errorType = e.ErrorType;
+                error = e.ErrorType;
             });
             cancel = stop;
+            errorType = error;
             if (!ok && failed != null)
             {
                 failed.Add(pathOnPC);
@@ -827,9 +827,74 @@ namespace Welmero.Device
             return FormatToMobilePath(path);
         }
 
-        internal object GetFiles(IntPtr afc, string path, int unused)
+        /// <summary>
+        /// Unpacks a zip file on the PC into a folder on the phone; the number of files written,
+        /// -1 when it failed or was cancelled.
+        /// </summary>
+        internal int UnzipFileToPhone(IntPtr afc, string zipPath, string targetPath, DataTransferEventHandler handler)
         {
-            return GetFiles(afc, path);
+            int count = 0;
+            try
+            {
+                using (ICSharpCode.SharpZipLib.Zip.ZipInputStream zip = new ICSharpCode.SharpZipLib.Zip.ZipInputStream(File.OpenRead(zipPath)))
+                {
+                    ICSharpCode.SharpZipLib.Zip.ZipEntry entry;
+                    while ((entry = zip.GetNextEntry()) != null)
+                    {
+                        string name = entry.Name.Replace('\\', '/');
+                        if (name.Contains(".."))
+                        {
+                            continue;
+                        }
+                        string target = Join(targetPath, name.TrimEnd('/'));
+                        if (entry.IsDirectory)
+                        {
+                            CheckFolder(target, afc);
+                            continue;
+                        }
+                        CheckFolder(GetDirectoryName(target), afc);
+                        using (iPhoneFile file = iPhoneFile.OpenWrite(this, afc, target))
+                        {
+                            if (!Copy(zip, file, new DataTransferEventArgs(zipPath, target, entry.Size), handler))
+                            {
+                                return -1;
+                            }
+                        }
+                        count++;
+                    }
+                }
+            }
+            catch (IOException)
+            {
+                return -1;
+            }
+            catch (ICSharpCode.SharpZipLib.SharpZipBaseException)
+            {
+                return -1;
+            }
+            return count;
+        }
+
+        /// <summary>
+        /// A whole phone file in memory, null when it cannot be read.
+        /// </summary>
+        internal MemoryStream ReadFileFromPhone(IntPtr afc, string path, DataTransferEventHandler handler)
+        {
+            iPhoneFileInfo info = GetFileInfo(afc, path);
+            if (info == null || info.isDirectory)
+            {
+                return null;
+            }
+            MemoryStream result = new MemoryStream();
+            using (iPhoneFile source = iPhoneFile.OpenRead(this, afc, path))
+            {
+                if (!Copy(source, result, new DataTransferEventArgs(null, path, info.st_size), handler))
+                {
+                    return null;
+                }
+            }
+            result.Position = 0;
+            return result;
         }
     }
 }

@@ -392,7 +392,7 @@ namespace Welmero.Device
 
         public override Image FuncDeviceIcon()
         {
-            return ProductType.StartsWith("iPad", StringComparison.OrdinalIgnoreCase) ? Welmero.AppUnion.My.Resources.Resources.PkgInstall_IconiPad : Welmero.AppUnion.My.Resources.Resources.PkgInstall_IconiPhone;
+            return ProductType.StartsWith("iPad", StringComparison.OrdinalIgnoreCase) ? Welmero.Components.My.Resources.Resources.PkgInstall_IconiPad : Welmero.Components.My.Resources.Resources.PkgInstall_IconiPhone;
         }
 
         public Image DeviceImage { get { return FuncDeviceIcon(); } }

@@ -41,7 +41,7 @@ namespace Welmero.Device
 
         internal static object GetStaticDefault()
         {
-            return SharedState.ComputerProvider.GetInstance;
+            return App.MyServices.MyProject.Computer;
         }
 
         internal static object OpenFileStream(object path)
@@ -348,7 +348,7 @@ namespace Welmero.Device
 
         internal static object GetNextZipEntry(object zipStream, bool decompress)
         {
-            return ((ZipInputStream)zipStream).GetNextEntry(decompress);
+            return ((ZipInputStream)zipStream).GetNextEntry();
         }
 
         internal static object GetZipEntryName(object entry)
@@ -391,7 +391,7 @@ namespace Welmero.Device
         /// </summary>
         internal static object GetPathExtension(object path)
         {
-            return Path.GetExtension((string)path);
+            return System.IO.Path.GetExtension((string)path);
         }
 
         internal static void RaiseInstallApplication(object handler, object sender, object args)
@@ -426,7 +426,7 @@ namespace Welmero.Device
         /// </summary>
         internal static object GetPathFileName(object path)
         {
-            return Path.GetFileName((string)path);
+            return System.IO.Path.GetFileName((string)path);
         }
 
         /// <summary>

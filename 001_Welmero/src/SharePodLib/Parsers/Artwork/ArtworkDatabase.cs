@@ -27,6 +27,15 @@ namespace SharePodLib.Parsers.Artwork
             get { return Width * Height * 2; }
         }
 
+        /// <summary>Bytes of one slot of a thumbnail file: one picture.</summary>
+        public int IThmbBlockSize
+        {
+            get { return ImageSize; }
+        }
+
+        /// <summary>The size the photo lists show a photo's thumbnail in.</summary>
+        public static readonly SupportedArtworkFormat PhotoThumbnail = new SupportedArtworkFormat(3011, 80, 80);
+
         /// <summary>The album artwork sizes of iPhone-class devices.</summary>
         public static readonly SupportedArtworkFormat[] AlbumArtwork =
         {
@@ -165,7 +174,7 @@ namespace SharePodLib.Parsers.Artwork
 
         public IPodImage()
         {
-            InitializeHeader("mhii", 0x98, 24);
+            InitializeHeader("mhii", 0x98, 28);
         }
 
         internal override void Read(IPod iPod, BinaryReader reader)

@@ -11,5 +11,8 @@ namespace SharePodLib.Parsers.Artwork
         DCIM=3,
         PhotoData=0x100,
         SMS=0x101,
+        // Camera roll pictures live under DCIM, synced ones under PhotoData.
+        CameraRoll=DCIM,
+        Photo=PhotoData,
     }
 }

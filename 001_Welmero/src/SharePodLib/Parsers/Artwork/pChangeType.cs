@@ -9,5 +9,12 @@ namespace SharePodLib.Parsers.Artwork
         Add,
         Mod,
         Del,
+        // The names the photo screens use for the same changes.
+        R_NONE = None,
+        R_ADD = Add,
+        Copy = Add,
+        R_UPDATE = Mod,
+        R_DECREASE = Del,
+        Delete = Del,
     }
 }

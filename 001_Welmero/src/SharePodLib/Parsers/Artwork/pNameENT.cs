@@ -22,5 +22,10 @@ namespace SharePodLib.Parsers.Artwork
         WallpaperAsset=14,
         Keyword=15,
         SidecarFile=16,
+        // The names the photo screens give the same entities.
+        ALBUM=Album,
+        PHOTO=Asset,
+        SortedItemEntity=AdditionalAssetAttributes,
+        SimpleAlbumItemID=GenericAlbum,
     }
 }

@@ -165,6 +165,10 @@ namespace SharePodLib.Parsers.iTunesDB
             {
                 _iPod.Playlists.MasterPlaylist.AddTrack(track);
             }
+            if (track.IsPodcast)
+            {
+                _iPod.PodcastPlaylist.AddTrack(track);
+            }
             return track;
         }
 
@@ -293,18 +297,20 @@ namespace SharePodLib.Parsers.iTunesDB
     }
 
     /// <summary>
-    /// An entry of the album or artist list (its header and records), kept as read and written
-    /// back unchanged.
+    /// An entry of the album or artist list: its header (entry id, the database id of a track of
+    /// it) and its text records (names), which stay as read unless changed.
     /// </summary>
     public class ListItem : BaseDatabaseElement
     {
         private readonly string _expected;
-        private byte[] _body = new byte[0];
+        private byte[] _fields;
+        private readonly List<PodSections.SectionHeader> _records = new List<PodSections.SectionHeader>();
 
-        internal ListItem(string expected)
+        internal ListItem(string expected, int headerSize)
         {
             _expected = expected;
-            InitializeHeader(expected, 12, 12);
+            InitializeHeader(expected, headerSize, 12);
+            _fields = new byte[headerSize - 12];
         }
 
         internal override void Read(IPod iPod, BinaryReader reader)
@@ -314,25 +320,114 @@ namespace SharePodLib.Parsers.iTunesDB
             _headerSize = reader.ReadInt32();
             ValidateHeader(_expected);
             _sectionSize = reader.ReadInt32();
-            _body = reader.ReadBytes(_sectionSize - 12);
+            _fields = reader.ReadBytes(_headerSize - 12);
+            int count = BitConverter.ToInt32(_fields, 0);
+            for (int i = 0; i < count; i++)
+            {
+                PodSections.SectionHeader header = new PodSections.SectionHeader();
+                header.Read(iPod, reader);
+                int kind = header.GetVersion();
+                PodSections.SectionHeader record = kind >= 200 && kind <= 399
+                    ? (PodSections.SectionHeader)new SharePodLib.Records.UnicodeDataRecord()
+                    : new RawSections.RawSection();
+                record.p9Pocon8U(header);
+                record.Read(iPod, reader);
+                _records.Add(record);
+            }
         }
 
         internal override void Write(BinaryWriter writer)
         {
+            BitConverter.GetBytes(_records.Count).CopyTo(_fields, 0);
             writer.Write(_identifier);
             writer.Write(_headerSize);
-            writer.Write(12 + _body.Length);
-            writer.Write(_body);
+            writer.Write(GetSize());
+            writer.Write(_fields);
+            foreach (PodSections.SectionHeader record in _records) record.Write(writer);
         }
 
         internal override int GetSize()
         {
-            return 12 + _body.Length;
+            int size = _headerSize;
+            foreach (PodSections.SectionHeader record in _records) size += record.CalculateSize();
+            return size;
+        }
+
+        /// <summary>Id of the entry, the one the tracks link to.</summary>
+        public int Id
+        {
+            get { return BitConverter.ToInt32(_fields, 16 - 12); }
+            internal set { BitConverter.GetBytes(value).CopyTo(_fields, 16 - 12); }
+        }
+
+        /// <summary>Database id of a track of the entry (the one whose artwork stands for it).</summary>
+        public long DefaultTrackPid
+        {
+            get { return BitConverter.ToInt64(_fields, 20 - 12); }
+            set { BitConverter.GetBytes(value).CopyTo(_fields, 20 - 12); }
+        }
+
+        internal string GetText(int kind)
+        {
+            foreach (PodSections.SectionHeader record in _records)
+            {
+                SharePodLib.Records.UnicodeDataRecord text = record as SharePodLib.Records.UnicodeDataRecord;
+                if (text != null && text.GetVersion() == kind) return text.Data;
+            }
+            return null;
+        }
+
+        internal void SetText(int kind, string value)
+        {
+            foreach (PodSections.SectionHeader record in _records)
+            {
+                SharePodLib.Records.UnicodeDataRecord text = record as SharePodLib.Records.UnicodeDataRecord;
+                if (text != null && text.GetVersion() == kind)
+                {
+                    if (string.IsNullOrEmpty(value)) _records.Remove(text); else text.Data = value;
+                    return;
+                }
+            }
+            if (!string.IsNullOrEmpty(value)) _records.Add(Track.NewTextRecord(kind, value));
         }
     }
 
-    /// <summary>The album list of the track database.</summary>
-    public class AlbumList : DatabaseList<ListItem>
+    /// <summary>An album of the album list: its name, artist and album artist.</summary>
+    public class AlbumListItem : ListItem
+    {
+        internal const int AlbumKind = 200, ArtistKind = 201, AlbumArtistKind = 202;
+
+        public AlbumListItem() : base("mhia", 0x58) { }
+
+        public string AlbumName { get { return GetText(AlbumKind); } set { SetText(AlbumKind, value); } }
+        public string ArtistName { get { return GetText(ArtistKind); } set { SetText(ArtistKind, value); } }
+        public string AlbumArtistName { get { return GetText(AlbumArtistKind); } set { SetText(AlbumArtistKind, value); } }
+
+        public string Name
+        {
+            get { return AlbumName; }
+            set { AlbumName = value; }
+        }
+    }
+
+    /// <summary>An artist of the artist list.</summary>
+    public class ArtistListItem : ListItem
+    {
+        internal const int ArtistKind = 300;
+
+        public ArtistListItem() : base("mhii", 0x50) { }
+
+        public string ArtistName { get { return GetText(ArtistKind); } set { SetText(ArtistKind, value); } }
+
+        public string Name
+        {
+            get { return ArtistName; }
+            set { ArtistName = value; }
+        }
+    }
+
+    /// <summary>The album list of the track database: one entry per album name and artist.</summary>
+    public class AlbumList : DatabaseList<AlbumListItem>
     {
         public AlbumList(IPod iPod) : base("mhla")
         {
@@ -341,11 +436,43 @@ namespace SharePodLib.Parsers.iTunesDB
 
         protected override string ListIdentifier { get { return "mhla"; } }
 
-        protected override ListItem NewItem() { return new ListItem("mhia"); }
+        protected override AlbumListItem NewItem() { return new AlbumListItem(); }
+
+        /// <summary>The entry of the track's album (by album name and artist), or null.</summary>
+        public AlbumListItem GetAlbum(Track track)
+        {
+            foreach (AlbumListItem item in Items)
+            {
+                if (item.AlbumName == track.Album && item.ArtistName == track.Artist) return item;
+            }
+            return null;
+        }
+
+        /// <summary>Gives the track's album an entry when it has none yet; returns the entry.</summary>
+        public AlbumListItem Add(Track track)
+        {
+            AlbumListItem item = GetAlbum(track);
+            if (item != null) return item;
+            item = new AlbumListItem();
+            int id = 0;
+            foreach (AlbumListItem other in Items) id = Math.Max(id, other.Id);
+            item.Id = id + 1;
+            item.DefaultTrackPid = track.DBId;
+            item.AlbumName = track.Album;
+            item.ArtistName = track.Artist;
+            item.AlbumArtistName = track.AlbumArtist;
+            Items.Add(item);
+            return item;
+        }
+
+        public bool Remove(AlbumListItem item)
+        {
+            return Items.Remove(item);
+        }
     }
 
     /// <summary>The artist list of the track database.</summary>
-    public class ArtistList : DatabaseList<ListItem>
+    public class ArtistList : DatabaseList<ArtistListItem>
     {
         public ArtistList(IPod iPod) : base("mhli")
         {
@@ -354,6 +481,35 @@ namespace SharePodLib.Parsers.iTunesDB
 
         protected override string ListIdentifier { get { return "mhli"; } }
 
-        protected override ListItem NewItem() { return new ListItem("mhii"); }
+        protected override ArtistListItem NewItem() { return new ArtistListItem(); }
+
+        public ArtistListItem GetArtist(Track track)
+        {
+            foreach (ArtistListItem item in Items)
+            {
+                if (item.ArtistName == track.Artist) return item;
+            }
+            return null;
+        }
+
+        /// <summary>Gives the track's artist an entry when it has none yet; returns the entry.</summary>
+        public ArtistListItem Add(Track track)
+        {
+            ArtistListItem item = GetArtist(track);
+            if (item != null) return item;
+            item = new ArtistListItem();
+            int id = 0;
+            foreach (ArtistListItem other in Items) id = Math.Max(id, other.Id);
+            item.Id = id + 1;
+            item.DefaultTrackPid = track.DBId;
+            item.ArtistName = track.Artist;
+            Items.Add(item);
+            return item;
+        }
+
+        public bool Remove(ArtistListItem item)
+        {
+            return Items.Remove(item);
+        }
     }
 }

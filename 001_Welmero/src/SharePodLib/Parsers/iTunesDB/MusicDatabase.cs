@@ -34,8 +34,18 @@ namespace SharePodLib.Parsers.iTunesDB
             get { return Root == null ? 0 : Root.Version; }
         }
 
+        /// <summary>Where the database lies on the device.</summary>
+        public string DatabasePathOnPhone
+        {
+            get { return _iPod.DatabasePathOnPhone; }
+        }
+
+        /// <summary>The local copy last read or written.</summary>
+        public string DatabasePathOnPC { get; private set; }
+
         internal void Read(string localFile)
         {
+            DatabasePathOnPC = localFile;
             Root = new ITunesDbRootSection();
             using (BinaryReader reader = new BinaryReader(File.OpenRead(localFile)))
             {
@@ -65,6 +75,7 @@ namespace SharePodLib.Parsers.iTunesDB
 
         internal void Write(string localFile)
         {
+            DatabasePathOnPC = localFile;
             using (BinaryWriter writer = new BinaryWriter(File.Create(localFile)))
             {
                 Root.Write(writer);

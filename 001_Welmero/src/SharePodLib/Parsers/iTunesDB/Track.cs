@@ -226,6 +226,22 @@ namespace SharePodLib.Parsers.iTunesDB
             get { return GetByte(164) == 1; }
         }
 
+        /// <summary>The track's picture in the artwork database, or null.</summary>
+        public SharePodLib.Parsers.Artwork.IPodImage Artwork
+        {
+            get
+            {
+                if (ArtworkIdLink == 0 || _iPod == null || _iPod.ArtworkDB == null) return null;
+                return _iPod.ArtworkDB.FindImage((int)ArtworkIdLink);
+            }
+        }
+
+        /// <summary>Gives the track a picture (kept in the artwork database).</summary>
+        public void SetArtwork(System.Drawing.Image picture)
+        {
+            _iPod.ArtworkDB.AddArtwork(this, picture);
+        }
+
         /// <summary>Four-character file type of the header ("MP3 "), set from the file's extension.</summary>
         internal void SetFileType(string extension)
         {
@@ -252,11 +268,14 @@ namespace SharePodLib.Parsers.iTunesDB
             set { SetText(SortArtistKind, value); }
         }
 
-        /// <summary>Location of the file on the device, in the database's ":"-separated form.</summary>
+        /// <summary>
+        /// Path of the file on the device ("/iTunes_Control/Music/F01/ABCD.mp3"); the database
+        /// keeps it in its ":"-separated form.
+        /// </summary>
         public string FilePath
         {
-            get { return GetText(LocationKind); }
-            set { SetText(LocationKind, value); }
+            get { string location = GetText(LocationKind); return location == null ? null : location.Replace(':', '/'); }
+            set { SetText(LocationKind, value == null ? null : value.Replace('/', ':')); }
         }
 
         /// <summary>The file on this computer a new track is copied from; not kept in the database.</summary>

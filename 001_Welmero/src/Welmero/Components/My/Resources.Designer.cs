@@ -66,6 +66,78 @@ namespace Welmero.Components.My.Resources
         /// <summary>
         ///   Looks up a localized resource of type System.Drawing.Bitmap.
         /// </summary>
+        internal static System.Drawing.Bitmap btn_close
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("btn_close", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap button_blue
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("button_blue", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap button_mousedown
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("button_mousedown", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap button_mousemove
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("button_mousemove", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap ButtonStyle0
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("ButtonStyle0", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap ButtonStyle_White
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("ButtonStyle_White", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
         internal static System.Drawing.Bitmap cloud_n
         {
             get
@@ -126,11 +198,59 @@ namespace Welmero.Components.My.Resources
         /// <summary>
         ///   Looks up a localized resource of type System.Drawing.Bitmap.
         /// </summary>
+        internal static System.Drawing.Bitmap ImageEdit_Button_Center
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("ImageEdit_Button_Center", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap ipaInstall_installError_big
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("ipaInstall_installError_big", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap ipaInstall_Successed_big
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("ipaInstall_Successed_big", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
         internal static System.Drawing.Bitmap LoopPlay
         {
             get
             {
                 object obj = ResourceManager.GetObject("LoopPlay", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap MusicImport_Folder
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("MusicImport_Folder", resourceCulture);
                 return (System.Drawing.Bitmap)obj;
             }
         }
@@ -162,11 +282,11 @@ namespace Welmero.Components.My.Resources
         /// <summary>
         ///   Looks up a localized resource of type System.Drawing.Bitmap.
         /// </summary>
-        internal static System.Drawing.Bitmap play_lrc_mouse_down
+        internal static System.Drawing.Bitmap PkgInstall_bg
         {
             get
             {
-                object obj = ResourceManager.GetObject("play_lrc_mouse_down", resourceCulture);
+                object obj = ResourceManager.GetObject("PkgInstall_bg", resourceCulture);
                 return (System.Drawing.Bitmap)obj;
             }
         }
@@ -174,11 +294,11 @@ namespace Welmero.Components.My.Resources
         /// <summary>
         ///   Looks up a localized resource of type System.Drawing.Bitmap.
         /// </summary>
-        internal static System.Drawing.Bitmap play_lrc_mouse_focus
+        internal static System.Drawing.Bitmap PkgInstall_Help
         {
             get
             {
-                object obj = ResourceManager.GetObject("play_lrc_mouse_focus", resourceCulture);
+                object obj = ResourceManager.GetObject("PkgInstall_Help", resourceCulture);
                 return (System.Drawing.Bitmap)obj;
             }
         }
@@ -186,11 +306,11 @@ namespace Welmero.Components.My.Resources
         /// <summary>
         ///   Looks up a localized resource of type System.Drawing.Bitmap.
         /// </summary>
-        internal static System.Drawing.Bitmap play_lrc_mouse_hover
+        internal static System.Drawing.Bitmap PkgInstall_IconiPad
         {
             get
             {
-                object obj = ResourceManager.GetObject("play_lrc_mouse_hover", resourceCulture);
+                object obj = ResourceManager.GetObject("PkgInstall_IconiPad", resourceCulture);
                 return (System.Drawing.Bitmap)obj;
             }
         }
@@ -198,11 +318,95 @@ namespace Welmero.Components.My.Resources
         /// <summary>
         ///   Looks up a localized resource of type System.Drawing.Bitmap.
         /// </summary>
-        internal static System.Drawing.Bitmap play_lrc_mouse_leave
+        internal static System.Drawing.Bitmap PkgInstall_IconiPhone
         {
             get
             {
-                object obj = ResourceManager.GetObject("play_lrc_mouse_leave", resourceCulture);
+                object obj = ResourceManager.GetObject("PkgInstall_IconiPhone", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap PkgInstall_IconiPhones
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("PkgInstall_IconiPhones", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap PkgInstall_installError
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("PkgInstall_installError", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap PkgInstall_Installing
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("PkgInstall_Installing", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap PkgInstall_loading
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("PkgInstall_loading", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap PkgInstall_Progress
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("PkgInstall_Progress", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap PkgInstall_Successed
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("PkgInstall_Successed", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap PkgInstall_usb
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("PkgInstall_usb", resourceCulture);
                 return (System.Drawing.Bitmap)obj;
             }
         }
@@ -222,95 +426,11 @@ namespace Welmero.Components.My.Resources
         /// <summary>
         ///   Looks up a localized resource of type System.Drawing.Bitmap.
         /// </summary>
-        internal static System.Drawing.Bitmap play_mini_mouse_down
-        {
-            get
-            {
-                object obj = ResourceManager.GetObject("play_mini_mouse_down", resourceCulture);
-                return (System.Drawing.Bitmap)obj;
-            }
-        }
-
-        /// <summary>
-        ///   Looks up a localized resource of type System.Drawing.Bitmap.
-        /// </summary>
-        internal static System.Drawing.Bitmap play_mini_mouse_focus
-        {
-            get
-            {
-                object obj = ResourceManager.GetObject("play_mini_mouse_focus", resourceCulture);
-                return (System.Drawing.Bitmap)obj;
-            }
-        }
-
-        /// <summary>
-        ///   Looks up a localized resource of type System.Drawing.Bitmap.
-        /// </summary>
-        internal static System.Drawing.Bitmap play_mini_mouse_hover
-        {
-            get
-            {
-                object obj = ResourceManager.GetObject("play_mini_mouse_hover", resourceCulture);
-                return (System.Drawing.Bitmap)obj;
-            }
-        }
-
-        /// <summary>
-        ///   Looks up a localized resource of type System.Drawing.Bitmap.
-        /// </summary>
-        internal static System.Drawing.Bitmap play_mini_mouse_leave
-        {
-            get
-            {
-                object obj = ResourceManager.GetObject("play_mini_mouse_leave", resourceCulture);
-                return (System.Drawing.Bitmap)obj;
-            }
-        }
-
-        /// <summary>
-        ///   Looks up a localized resource of type System.Drawing.Bitmap.
-        /// </summary>
         internal static System.Drawing.Bitmap player_control_bg
         {
             get
             {
                 object obj = ResourceManager.GetObject("player_control_bg", resourceCulture);
-                return (System.Drawing.Bitmap)obj;
-            }
-        }
-
-        /// <summary>
-        ///   Looks up a localized resource of type System.Drawing.Bitmap.
-        /// </summary>
-        internal static System.Drawing.Bitmap player_del
-        {
-            get
-            {
-                object obj = ResourceManager.GetObject("player_del", resourceCulture);
-                return (System.Drawing.Bitmap)obj;
-            }
-        }
-
-        /// <summary>
-        ///   Looks up a localized resource of type System.Drawing.Bitmap.
-        /// </summary>
-        internal static System.Drawing.Bitmap player_download
-        {
-            get
-            {
-                object obj = ResourceManager.GetObject("player_download", resourceCulture);
-                return (System.Drawing.Bitmap)obj;
-            }
-        }
-
-        /// <summary>
-        ///   Looks up a localized resource of type System.Drawing.Bitmap.
-        /// </summary>
-        internal static System.Drawing.Bitmap player_ez
-        {
-            get
-            {
-                object obj = ResourceManager.GetObject("player_ez", resourceCulture);
                 return (System.Drawing.Bitmap)obj;
             }
         }
@@ -335,18 +455,6 @@ namespace Welmero.Components.My.Resources
             get
             {
                 object obj = ResourceManager.GetObject("player_loop", resourceCulture);
-                return (System.Drawing.Bitmap)obj;
-            }
-        }
-
-        /// <summary>
-        ///   Looks up a localized resource of type System.Drawing.Bitmap.
-        /// </summary>
-        internal static System.Drawing.Bitmap player_love
-        {
-            get
-            {
-                object obj = ResourceManager.GetObject("player_love", resourceCulture);
                 return (System.Drawing.Bitmap)obj;
             }
         }
@@ -414,18 +522,6 @@ namespace Welmero.Components.My.Resources
         /// <summary>
         ///   Looks up a localized resource of type System.Drawing.Bitmap.
         /// </summary>
-        internal static System.Drawing.Bitmap player_progress_bg1
-        {
-            get
-            {
-                object obj = ResourceManager.GetObject("player_progress_bg1", resourceCulture);
-                return (System.Drawing.Bitmap)obj;
-            }
-        }
-
-        /// <summary>
-        ///   Looks up a localized resource of type System.Drawing.Bitmap.
-        /// </summary>
         internal static System.Drawing.Bitmap player_progress_dot
         {
             get
@@ -443,18 +539,6 @@ namespace Welmero.Components.My.Resources
             get
             {
                 object obj = ResourceManager.GetObject("player_progress_dot1", resourceCulture);
-                return (System.Drawing.Bitmap)obj;
-            }
-        }
-
-        /// <summary>
-        ///   Looks up a localized resource of type System.Drawing.Bitmap.
-        /// </summary>
-        internal static System.Drawing.Bitmap player_progress_play1
-        {
-            get
-            {
-                object obj = ResourceManager.GetObject("player_progress_play1", resourceCulture);
                 return (System.Drawing.Bitmap)obj;
             }
         }
@@ -486,35 +570,11 @@ namespace Welmero.Components.My.Resources
         /// <summary>
         ///   Looks up a localized resource of type System.Drawing.Bitmap.
         /// </summary>
-        internal static System.Drawing.Bitmap player_search
-        {
-            get
-            {
-                object obj = ResourceManager.GetObject("player_search", resourceCulture);
-                return (System.Drawing.Bitmap)obj;
-            }
-        }
-
-        /// <summary>
-        ///   Looks up a localized resource of type System.Drawing.Bitmap.
-        /// </summary>
         internal static System.Drawing.Bitmap player_single
         {
             get
             {
                 object obj = ResourceManager.GetObject("player_single", resourceCulture);
-                return (System.Drawing.Bitmap)obj;
-            }
-        }
-
-        /// <summary>
-        ///   Looks up a localized resource of type System.Drawing.Bitmap.
-        /// </summary>
-        internal static System.Drawing.Bitmap player_vol
-        {
-            get
-            {
-                object obj = ResourceManager.GetObject("player_vol", resourceCulture);
                 return (System.Drawing.Bitmap)obj;
             }
         }
@@ -630,6 +690,18 @@ namespace Welmero.Components.My.Resources
         /// <summary>
         ///   Looks up a localized resource of type System.Drawing.Bitmap.
         /// </summary>
+        internal static System.Drawing.Bitmap subForm_bg
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("subForm_bg", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
         internal static System.Drawing.Bitmap sun_d
         {
             get
@@ -695,6 +767,90 @@ namespace Welmero.Components.My.Resources
             get
             {
                 object obj = ResourceManager.GetObject("TreeNode_radio", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap u_btn_3_blue
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("u_btn_3_blue", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap u_btn_4_blue
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("u_btn_4_blue", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap u_btn_4_Toolbar
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("u_btn_4_Toolbar", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap u_btn_4_white
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("u_btn_4_white", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap u_form_bg_sub
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("u_form_bg_sub", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap u_gif_Ringtone
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("u_gif_Ringtone", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap u_icon_1_Folder
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("u_icon_1_Folder", resourceCulture);
                 return (System.Drawing.Bitmap)obj;
             }
         }

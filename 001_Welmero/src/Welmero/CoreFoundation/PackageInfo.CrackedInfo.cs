@@ -1,0 +1,7 @@
+namespace Welmero.CoreFoundation
+{
+    public partial class PackageInfo
+    {
+        public CrakedInfo CrackedInfo { get; set; }
+    }
+}

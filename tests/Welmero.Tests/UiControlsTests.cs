@@ -1,0 +1,185 @@
+using System;
+using System.Collections.Generic;
+using System.Drawing;
+using System.Windows.Forms;
+using Welmero.Components;
+using Xunit;
+
+/// <summary>The base controls and windows: clicks, window life, text boxes, search box, bars, tab pages, state images.</summary>
+public class UiControlsTests
+{
+    private sealed class LogForm : tbBaseGuiForm
+    {
+        public readonly List<string> Log = new List<string>();
+        public bool KeepOpen;
+
+        public LogForm()
+        {
+            FormBorderStyle = FormBorderStyle.None;
+            ShowInTaskbar = false;
+            Controls.Add(new tbButton { Name = "btn_close" });
+        }
+
+        protected internal override void InitControls() { Log.Add("InitControls"); }
+        protected internal override void SetInterface() { Log.Add("SetInterface"); }
+        protected override void BeforeFormClose(ref bool pblnCancelClose) { Log.Add("BeforeFormClose"); pblnCancelClose = KeepOpen; }
+    }
+
+    private static void WaitFor(Func<bool> done, int ms = 3000)
+    {
+        DateTime end = DateTime.Now.AddMilliseconds(ms);
+        while (!done() && DateTime.Now < end)
+        {
+            Application.DoEvents();
+            System.Threading.Thread.Sleep(10);
+        }
+    }
+
+    [Fact]
+    public void AButtonRaisesClickUnlessItIsReadOnly()
+    {
+        tbButton button = new tbButton();
+        int clicks = 0;
+        button.Click += (s, e) => clicks++;
+
+        button.PerformClick();
+        button.tbReadOnly = true;
+        button.PerformClick();
+
+        Assert.Equal(1, clicks);
+    }
+
+    [Fact]
+    public void AWindowInitialisesThenTakesItsTextsAndItsCloseButtonAsksBeforeClosing()
+    {
+        using (LogForm form = new LogForm())
+        {
+            form.Show();
+            Assert.Equal(new[] { "InitControls", "SetInterface" }, form.Log);
+
+            tbButton close = (tbButton)form.Controls["btn_close"];
+            form.KeepOpen = true;
+            close.PerformClick();
+            Assert.True(form.Visible);
+
+            form.KeepOpen = false;
+            close.PerformClick();
+            Assert.False(form.Visible);
+            Assert.Equal(2, form.Log.FindAll(x => x == "BeforeFormClose").Count);
+        }
+    }
+
+    [Fact]
+    public void ATextBoxShowsItsHintOnlyWhileEmptyAndANumberBoxKeepsOnlyDigits()
+    {
+        using (Form host = new Form { ShowInTaskbar = false })
+        {
+            tbTextBox box = new tbTextBox { TextTip = "name" };
+            tbTextBox number = new tbTextBox { TextFormat = tbTextFormat.Number };
+            host.Controls.Add(box);
+            host.Controls.Add(number);
+            host.Show();
+            number.Focus();
+            Label hint = System.Linq.Enumerable.Single(System.Linq.Enumerable.OfType<Label>(box.Controls));
+            Assert.True(hint.Visible);
+
+            box.Text = "x";
+            Assert.False(hint.Visible);
+            box.Text = "";
+            Assert.True(hint.Visible);
+
+            number.Text = "12a3";
+            Assert.Equal("123", number.Text);
+        }
+    }
+
+    [Fact]
+    public void ASearchBoxReportsTheTextOnceTypingPausesAndItsClearMarkEmptiesIt()
+    {
+        using (Form host = new Form { ShowInTaskbar = false })
+        {
+            tbSearch search = new tbSearch { Timer = true, TimerInterval = 0.05, Size = new Size(170, 23) };
+            host.Controls.Add(search);
+            host.Show();
+            int searches = 0, clears = 0;
+            search.TextChangedByTimer += (s, e) => searches++;
+            search.ClearClick += (s, e) => clears++;
+
+            search.Text = "a";
+            search.Text = "ab";
+            WaitFor(() => searches > 0);
+            Assert.Equal(1, searches);
+
+            Point clearMark = new Point(search.Width - 10, search.Height / 2);
+            search.GetType().GetMethod("OnMouseClick", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic)
+                .Invoke(search, new object[] { new MouseEventArgs(MouseButtons.Left, 1, clearMark.X, clearMark.Y, 0) });
+            Assert.Equal("", search.SearchText);
+            Assert.Equal(1, clears);
+        }
+    }
+
+    private sealed class DragBar : tbControlBar
+    {
+        public void Drag(int x)
+        {
+            OnMouseDown(new MouseEventArgs(MouseButtons.Left, 1, x, 5, 0));
+            OnMouseUp(new MouseEventArgs(MouseButtons.Left, 1, x, 5, 0));
+        }
+    }
+
+    [Fact]
+    public void ABarTellsTheValueTheUserPicksAndACancelledValueIsNotKept()
+    {
+        DragBar bar = new DragBar { Size = new Size(100, 10), tbPlayMax = 100 };
+        var seen = new List<int>();
+        bar.ProgressChanged += (s, e) => { seen.Add(e.ProgressValue); e.Cancel = e.ProgressValue > 60; };
+
+        bar.Drag(40);
+        Assert.Equal(40, bar.tbPlayValue);
+        bar.Drag(80);
+
+        Assert.Equal(new[] { 40, 80 }, seen);
+        Assert.Equal(40, bar.tbPlayValue);
+    }
+
+    [Fact]
+    public void ATabPanelShowsOnlyTheSelectedPageAndClosingItShowsItsNeighbour()
+    {
+        tbTabPanel panel = new tbTabPanel { Size = new Size(300, 200) };
+        Panel first = new Panel(), second = new Panel();
+        panel.Pages.Add(new tbTabPanelPage("one", "One", first));
+        panel.Pages.Add(new tbTabPanelPage("two", "Two", second));
+        int changes = 0;
+        panel.SelectIndexChanged += (s, e) => changes++;
+
+        Assert.Same(panel.Pages["two"], panel.SelectedPage);
+        panel.SelectedIndex = 0;
+        Assert.True(first.Visible && !second.Visible, "only the selected page shows");
+
+        panel.ClosePage(panel.SelectedPage);
+        Assert.Equal(1, panel.Pages.Count);
+        Assert.Same(panel.Pages["two"], panel.SelectedPage);
+        Assert.True(second.Visible);
+        Assert.Equal(2, changes);
+    }
+
+    [Fact]
+    public void AStateImageIsCutIntoItsPartsAndOddSplitTextGivesNoMargins()
+    {
+        Bitmap strip = new Bitmap(40, 5);
+        using (Graphics g = Graphics.FromImage(strip))
+        {
+            g.FillRectangle(Brushes.Red, 0, 0, 10, 5);
+            g.FillRectangle(Brushes.Lime, 10, 0, 10, 5);
+            g.FillRectangle(Brushes.Blue, 20, 0, 10, 5);
+        }
+
+        Bitmap hover = (Bitmap)GuiHelper.GetMouseStateImage(strip, 1, 4);
+
+        Assert.Equal(new Size(10, 5), hover.Size);
+        Assert.Equal(Color.Lime.ToArgb(), hover.GetPixel(5, 2).ToArgb());
+        Assert.Null(GuiHelper.GetMouseStateImage(null, 1, 4));
+        Assert.Equal("3,4,5,6", new tbSplitStructure("3,4,5,6").GetString);
+        Assert.Equal("0,0,0,0", new tbSplitStructure("split1.png").GetString);
+    }
+}

@@ -28,6 +28,11 @@ namespace PayloadSections {
             length=header.GetSectionSize()-header.GetHeaderSize();
             data=reader.ReadBytes(length);
         }
+        /// <summary>The section's bytes; setting them sets the section's size too.</summary>
+        internal byte[] Data {
+            get { return data; }
+            set { data=value; header._sectionSize=header.GetHeaderSize()+value.Length; }
+        }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         internal override void Write(BinaryWriter writer) {
             writer.Write(data);

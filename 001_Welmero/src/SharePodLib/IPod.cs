@@ -149,6 +149,8 @@ namespace SharePodLib
                 _iTunesDB.CreateNew();
             }
             _artworkDB = null;
+            _bookPlist = null;
+            _ringtonePlist = null;
             MergePlayCounts();
             StartCounters();
         }
@@ -189,17 +191,20 @@ namespace SharePodLib
             _artworkDB = artwork;
         }
 
+        private void SaveArtwork()
+        {
+            if (_artworkDB != null && ArtworkFolder != null) SaveArtworkTo(_artworkDB, ArtworkFolder, "ArtworkDB");
+        }
+
         /// <summary>
         /// Appends the pixels of pictures made in this session to their .ithmb files (fetched from
         /// the device first) and queues those files and the artwork database for the device.
         /// </summary>
-        private void SaveArtwork()
+        internal void SaveArtworkTo(ArtworkDatabase artworkDB, string folder, string databaseName)
         {
-            string folder = ArtworkFolder;
-            if (_artworkDB == null || folder == null) return;
             Dictionary<string, string> ithmbFiles = new Dictionary<string, string>();
             bool changed = false;
-            foreach (IPodImage image in _artworkDB.Images.Images)
+            foreach (IPodImage image in artworkDB.Images.Images)
             {
                 foreach (IPodImageFormat format in image.Formats)
                 {
@@ -223,17 +228,18 @@ namespace SharePodLib
                     changed = true;
                 }
             }
-            if (!changed) return;
+            if (!changed && !_isPhotoLibrary) return;
             foreach (KeyValuePair<string, string> file in ithmbFiles)
             {
                 _uploadFiles[file.Key] = file.Value;
+                _localCopies[file.Key] = file.Value;
             }
             string dbLocal = CreateTempPath();
             using (BinaryWriter writer = new BinaryWriter(File.Create(dbLocal)))
             {
-                _artworkDB.Write(writer);
+                artworkDB.Write(writer);
             }
-            _uploadFiles[folder + "/ArtworkDB"] = dbLocal;
+            _uploadFiles[folder + "/" + databaseName] = dbLocal;
         }
 
         /// <summary>Reads the database from the device again, dropping changes not saved.</summary>

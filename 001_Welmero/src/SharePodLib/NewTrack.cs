@@ -29,6 +29,9 @@ namespace SharePodLib
         public int SampleRate;
         /// <summary>Length in milliseconds.</summary>
         public int Length;
+        /// <summary>Picture size of a video.</summary>
+        public int Width;
+        public int Height;
         /// <summary>A picture file for the track's artwork, if any.</summary>
         public string ArtworkFile;
         /// <summary>Set by whoever builds the track to skip the file.</summary>

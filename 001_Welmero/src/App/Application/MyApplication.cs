@@ -14,6 +14,25 @@ namespace App.Application
         [DebuggerNonUserCode]
         public MyApplication()
         {
+            Initialize();
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void Initialize()
+        {
+            App.Startup.StartupHelper.Initialize();
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool IsReady()
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool IsDisabled()
+        {
+            return false;
         }
     }
 }

@@ -15,6 +15,19 @@ namespace App.Computer
         [MethodImpl(MethodImplOptions.NoInlining)]
         public MyComputer()
         {
+            App.Startup.StartupHelper.Initialize();
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool IsEnabled()
+        {
+            return true;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool IsInactive()
+        {
+            return false;
         }
     }
 }

@@ -182,7 +182,7 @@ namespace Welmero.Components
         {
           // Takes column 7 of the first row, so the parsed table needs at least eight columns. If
           // it has fewer, the exception is caught and the result is empty.
-          result = CleanWeatherText(table.Rows[0][7].ToString());
+          result = CleanResponseText(table.Rows[0][7].ToString());
           result = this.ConvertWeatherText(result);
         }
       }

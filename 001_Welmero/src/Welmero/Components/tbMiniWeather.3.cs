@@ -74,7 +74,7 @@ namespace Welmero.Components
             {
                 // Copying the delegate to a local first means it cannot become null between the
                 // check and the call.
-                CitySaveHandler handler = this.citySaveHandler;
+                CitySaveHandler handler = this.CitySave;
                 if (handler != null)
                     handler(text2);
             }
@@ -451,7 +451,7 @@ namespace Welmero.Components
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal static bool HitTestControl(object owner, object control, Point point)
         {
-            return ((tbMiniWeather)owner).IsPointOverControl((Control)control, point);
+            return (bool)((tbMiniWeather)owner).IsPointOverControl((Control)control, point);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

@@ -119,7 +119,7 @@ namespace Welmero.Components
 
         internal static void InvokeUpdate(object player)
         {
-            ((tbMusicPlayer)player).YpOxCg76V();
+            ((tbMusicPlayer)player).UpdateLayout();
         }
 
         internal static void SetVisible(object control, bool value)

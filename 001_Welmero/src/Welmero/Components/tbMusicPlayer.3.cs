@@ -9,7 +9,7 @@ namespace Welmero.Components
 		
 		/// <summary>
 		/// Raises RadioChangeSateEvent with the current song and artist. RadioMusic keeps the value
-		/// the RadioEventArgs constructor takes from mRadioMusic, while the like and dislike
+		/// the RadioEventArgs constructor takes from radioId, while the like and dislike
 		/// raisers overwrite it. NoInlining on this method and on the helpers below keeps each one
 		/// a separate call frame, so it still shows in stack traces.
 		/// </summary>
@@ -18,9 +18,9 @@ namespace Welmero.Components
 		{
 			// Each raise builds a fresh args object, so a handler that keeps it is not changed by
 			// a later raise.
-			RadioEventArgs srradio = new RadioEventArgs(mRadioMusic);
-			SetRadioEventSong(srradio, mSongInfo);
-			srradio.Artist = mArtist;
+			RadioEventArgs srradio = new RadioEventArgs(radioId);
+			SetRadioEventSong(srradio, radioTitle);
+			srradio.Artist = radioArtist;
 			// The delegate is copied to a local before the null test. A handler removed on another
 			// thread between the test and the call then cannot cause a NullReferenceException.
 			EventHandler<RadioEventArgs> handler = RadioChangeSateEvent;
@@ -31,19 +31,19 @@ namespace Welmero.Components
 		}
 		
 		/// <summary>
-		/// Raises RadioLikeEvent for the current song and artist.
+		/// Raises RadioLiked for the current song and artist.
 		/// </summary>
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
 		private void RaiseLikeEvent(object sender, System.EventArgs e)
 		{
-			RadioEventArgs srradio = new RadioEventArgs(mRadioMusic);
-			SetRadioEventSong(srradio, mSongInfo);
-			SetRadioEventArtist(srradio, mArtist);
-			// Overrides the value taken from mRadioMusic, so subscribers always see Like here,
+			RadioEventArgs srradio = new RadioEventArgs(radioId);
+			SetRadioEventSong(srradio, radioTitle);
+			SetRadioEventArtist(srradio, radioArtist);
+			// Overrides the value taken from radioId, so subscribers always see Like here,
 			// whatever the current mode.
 			srradio.RadioMusic = RadioMuisc.Like;
 			// Same local copy before the null test as in RaiseTrackChanged.
-			EventHandler<RadioEventArgs> handler = RadioLikeEvent;
+			EventHandler<RadioEventArgs> handler = RadioLiked;
 			if (handler != null)
 			{
 				handler(this, srradio);
@@ -56,13 +56,13 @@ namespace Welmero.Components
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
 		private void RaiseDislikeEvent(object sender, System.EventArgs e)
 		{
-			RadioEventArgs srradio = new RadioEventArgs(mRadioMusic);
-			SetRadioEventSong(srradio, mSongInfo);
-			srradio.Artist = mArtist;
+			RadioEventArgs srradio = new RadioEventArgs(radioId);
+			SetRadioEventSong(srradio, radioTitle);
+			srradio.Artist = radioArtist;
 			// Same override as the like raiser, forced to Dislike.
 			srradio.RadioMusic = RadioMuisc.Dislike;
 			// Same local copy before the null test as in RaiseTrackChanged.
-			EventHandler<RadioEventArgs> handler = RadioDislikeEvent;
+			EventHandler<RadioEventArgs> handler = RadioDisliked;
 			if (handler != null)
 			{
 				handler(this, srradio);

@@ -85,11 +85,11 @@ namespace Welmero.Components
                     break;
 
                 case UserPlayMode.LoopPlay:
-                    RelaySecondHandler(this, PahLsidfi2PXcoKrSYoj(this), new EventArgs());
+                    RelaySecondHandler(this, GetLoopMenuItem(this), new EventArgs());
                     break;
 
                 case UserPlayMode.RandomPlay:
-                    fwdSVYdiMbnu4DAurw8r(this, this.tsmiRandom, new EventArgs());
+                    RelayThirdHandler(this, this.tsmiRandom, new EventArgs());
                     break;
 
                 case UserPlayMode.SingleCycle:
@@ -105,12 +105,12 @@ namespace Welmero.Components
         private void TogglePlay(object sender, EventArgs e)
         {
             EventHandler handler;
-            if (this.buttonStatus == PlayStatus.Ready)
+            if (this.playStatus == PlayStatus.Ready)
             {
                 // The state changes before the event is raised, so handlers that query the button
                 // state see Play.
                 this.tbButtonState = PlayStatus.Play;
-                handler = this.playRequested;
+                handler = this.Play;
                 if (handler != null)
                 {
                     handler(this, new EventArgs());
@@ -119,7 +119,7 @@ namespace Welmero.Components
             else
             {
                 SetButtonState(this, PlayStatus.Ready);
-                handler = this.stopRequested;
+                handler = this.Pause;
                 if (handler != null)
                 {
                     RaiseEvent(handler, this, new EventArgs());
@@ -131,7 +131,7 @@ namespace Welmero.Components
         {
             // The handler is copied to a local first, so an unsubscribe between the null check and
             // the call cannot cause a NullReferenceException.
-            EventHandler handler = this.nextRequested;
+            EventHandler handler = this.Next;
             if (handler != null)
             {
                 handler(this, new EventArgs());
@@ -140,7 +140,7 @@ namespace Welmero.Components
 
         private void RaisePreviousRequested(object sender, EventArgs e)
         {
-            EventHandler handler = this.previousRequested;
+            EventHandler handler = this.Prev;
             if (handler != null)
             {
                 handler(this, new EventArgs());
@@ -149,7 +149,7 @@ namespace Welmero.Components
 
         private void RaiseLrcCheckChanged(object sender, EventArgs e)
         {
-            EventHandler<CheckEventArgs> handler = this.lrcCheckChanged;
+            EventHandler<CheckEventArgs> handler = this.LrcChecked;
             if (handler != null)
             {
                 handler(this, new CheckEventArgs(ClickType.Player, this.LrcCheckBox.Checked));
@@ -158,7 +158,7 @@ namespace Welmero.Components
 
         private void RaiseMiniCheckChanged(object sender, EventArgs e)
         {
-            EventHandler<CheckEventArgs> handler = this.miniCheckChanged;
+            EventHandler<CheckEventArgs> handler = this.MiniChecked;
             if (handler != null)
             {
                 handler(this, new CheckEventArgs(ClickType.Player, IsChecked(this.rdbMINI)));
@@ -207,7 +207,7 @@ namespace Welmero.Components
             // new mode.
             this.playMode = UserPlayMode.SingleCycle;
 
-            EventHandler<PlayModeEventArgs> handler = this.playModeChanged;
+            EventHandler<PlayModeEventArgs> handler = this.PlayModeChanged;
             if (handler != null)
             {
                 handler(this, new PlayModeEventArgs(ClickType.Player, this.playMode));
@@ -247,7 +247,7 @@ namespace Welmero.Components
             SetButtonBackgroundImageState(this.btnPlayStyle, ImageState.ThreeState);
             this.playMode = UserPlayMode.OrderPlay;
 
-            EventHandler<PlayModeEventArgs> handler = this.playModeChanged;
+            EventHandler<PlayModeEventArgs> handler = this.PlayModeChanged;
             if (handler != null)
             {
                 handler(this, new PlayModeEventArgs(ClickType.Player, this.playMode));
@@ -287,7 +287,7 @@ namespace Welmero.Components
             this.btnPlayStyle.tbBackgroundImageState = ImageState.ThreeState;
             this.playMode = UserPlayMode.LoopPlay;
 
-            EventHandler<PlayModeEventArgs> handler = this.playModeChanged;
+            EventHandler<PlayModeEventArgs> handler = this.PlayModeChanged;
             if (handler != null)
             {
                 handler(this, new PlayModeEventArgs(ClickType.Player, this.playMode));
@@ -327,7 +327,7 @@ namespace Welmero.Components
             SetButtonBackgroundImageState(this.btnPlayStyle, ImageState.ThreeState);
             this.playMode = UserPlayMode.RandomPlay;
 
-            EventHandler<PlayModeEventArgs> handler = this.playModeChanged;
+            EventHandler<PlayModeEventArgs> handler = this.PlayModeChanged;
             if (handler != null)
             {
                 handler(this, new PlayModeEventArgs(ClickType.Player, this.playMode));
@@ -347,7 +347,7 @@ namespace Welmero.Components
                 return;
             }
 
-            EventHandler<ProgressEventArgs> handler = this.progressChanged;
+            EventHandler<ProgressEventArgs> handler = this.PlayValueChanged;
             if (handler != null)
             {
                 handler(this, e);
@@ -360,7 +360,7 @@ namespace Welmero.Components
             // progressRequested.
             SetSystemVolume(e.ProgressValue);
 
-            EventHandler<ProgressEventArgs> handler = this.progressRequested;
+            EventHandler<ProgressEventArgs> handler = this.VoiceValueChanged;
             if (handler != null)
             {
                 handler(this, e);
@@ -375,7 +375,7 @@ namespace Welmero.Components
             args.Title = this.radioTitle;
             args.Artist = this.radioArtist;
 
-            EventHandler<RadioEventArgs> handler = this.radioInfoChanged;
+            EventHandler<RadioEventArgs> handler = this.RadioChangeSateEvent;
             if (handler != null)
             {
                 handler(this, args);

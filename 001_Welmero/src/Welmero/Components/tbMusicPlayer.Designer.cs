@@ -63,7 +63,7 @@ namespace Welmero.Components
             // pnlControl
             // 
             this.pnlControl.BackColor = System.Drawing.Color.Transparent;
-            this.pnlControl.BackgroundImage = (System.Drawing.Image)GetControlBackgroundImage();
+            this.pnlControl.BackgroundImage = (System.Drawing.Image)GetPlayerControlBackground();
             this.pnlControl.Controls.Add(this.btnPlay);
             this.pnlControl.Controls.Add(this.btnPrev);
             this.pnlControl.Controls.Add(this.btnNext);

@@ -58,19 +58,18 @@ namespace Welmero.Components
 
         public tbTextBox()
         {
-            SetStyle(ControlStyles.OptimizedDoubleBuffer | ControlStyles.AllPaintingInWmPaint | ControlStyles.ResizeRedraw, true);
+            SetStyle(ControlStyles.ResizeRedraw, true);
             mHint = new Label();
             mHint.AutoSize = false;
             mHint.ForeColor = SystemColors.GrayText;
-            mHint.BackColor = Color.Transparent;
             mHint.TextAlign = ContentAlignment.MiddleLeft;
             mHint.Visible = false;
             mHint.Click += (s, e) => mInput.Focus();
             Controls.Add(mHint);
-            mHint.BringToFront();
             mInput.BorderStyle = System.Windows.Forms.BorderStyle.None;
             mInput.Anchor = AnchorStyles.None;
             BackColor = SystemColors.Window;
+            mHint.BackColor = BackColor;
             Size = new Size(160, 22);
             LayoutInput();
         }
@@ -295,7 +294,11 @@ namespace Welmero.Components
                 mInput.Bounds = new Rectangle(area.X, area.Y + Math.Max(0, (area.Height - height) / 2), area.Width, height);
             }
             if (mHint != null)
-                mHint.Bounds = mInput.Bounds;
+            {
+                // The hint lies over the edit box; a label shorter than its font shows no text.
+                int h = Math.Max(mInput.Height, Font.Height + 2);
+                mHint.Bounds = new Rectangle(mInput.Left, mInput.Top + (mInput.Height - h) / 2, mInput.Width, h);
+            }
         }
 
         private void UpdateHint()
@@ -331,6 +334,8 @@ namespace Welmero.Components
         {
             base.OnBackColorChanged(e);
             mInput.BackColor = BackColor;
+            if (mHint != null)
+                mHint.BackColor = BackColor;
         }
 
         protected override void OnGotFocus(EventArgs e)

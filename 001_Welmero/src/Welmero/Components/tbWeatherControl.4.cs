@@ -24,7 +24,7 @@ namespace Welmero.Components
         city = MF20BA0GG();
         if (Operators.CompareString(city.ToString(), "", false) != 0)
         {
-          CitySaveHandler handler = PnodATWnLR;
+          CitySaveHandler handler = CitySave;
           if (handler != null)
             handler(Conversions.ToString(city));
         }

@@ -51,7 +51,7 @@ namespace Welmero.Components
                 state = _GetCityCode();
                 if (state.ToString() != "")
                 {
-                    handler = saveHandler;
+                    handler = CitySave;
                     if (handler != null)
                     {
                         handler(state.ToString());
@@ -59,7 +59,7 @@ namespace Welmero.Components
                 }
             }
             _UpdateCity(state.ToString());
-            weatherTable = LookupWeatherByCity(state.ToString());
+            weatherTable = (DataTable)LookupWeatherByCity(this, state.ToString());
             // Fewer than three stored rows counts as a miss, and the page is fetched instead.
             if (weatherTable == null || weatherTable.Rows.Count < 3)
             {
@@ -100,8 +100,8 @@ namespace Welmero.Components
             }
             else
             {
-                SetWeatherValue(Weather.unknow);
-                SetAddress(state.ToString() == "" ? state.ToString() : queryTemplate);
+                SetWeatherValue(this, Weather.unknow);
+                SetAddress(this, state.ToString() == "" ? state.ToString() : queryTemplate);
                 isBusy = false;
                 isLoaded = false;
             }

@@ -36,6 +36,8 @@ namespace Welmero.Device
         public string iTunesControlSyncMediaFolder { get { return mMedia + "/iTunes_Control/Sync/Media/"; } }
         public string iTunesControlRingtonesSyncFolder { get { return mMedia + "/iTunes_Control/Sync/Ringtones/"; } }
         public string iTunesBkMediaFolder { get { return mMedia + "/iTunes_Control/iTunes/"; } }
+        public string iTunesControlFolder { get { return mMedia + "/iTunes_Control/iTunes/"; } }
+        public string iTunesPlayCountsPlist { get { return mMedia + "/iTunes_Control/iTunes/Play Counts"; } }
         public string AirlockMedia { get { return mMedia + "/Airlock/Media/"; } }
         public string AirlockMediaArtwork { get { return mMedia + "/Airlock/Media/Artwork/"; } }
         public string AirlockRingtone { get { return mMedia + "/Airlock/Ringtones/"; } }

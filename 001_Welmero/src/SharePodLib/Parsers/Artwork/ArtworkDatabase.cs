@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Drawing;
 using System.IO;
 using PodDefaultSections;
 using PodSections;
@@ -155,6 +156,64 @@ namespace SharePodLib.Parsers.Artwork
             get { return _fileName == null ? null : _fileName.Data; }
         }
 
+        /// <summary>This size as the original file of a photo: no pixels in a thumbnail file, the file's size.</summary>
+        internal void MakeOriginal(long size)
+        {
+            _pixels = null;
+            _imageSize = (uint)size;
+            _fileSize = (uint)size;
+        }
+
+        /// <summary>Where the size's file lies on the device.</summary>
+        public string iThmbPathOnPhone
+        {
+            get { return FileName == null || _iPod == null ? null : _iPod.ArtworkFolderOnPhone + "/" + FileName.TrimStart(':').Replace(':', '/'); }
+        }
+
+        /// <summary>The local copy of the size's file, fetched from the device when first asked for (null when it is not there).</summary>
+        public string iThmbPathOnPc
+        {
+            get
+            {
+                if (iThmbPathOnPhone == null) return null;
+                return _iPod.LocalCopy(iThmbPathOnPhone);
+            }
+        }
+
+        public string iThmbPathOnPcTemp
+        {
+            get { return iThmbPathOnPc; }
+        }
+
+        /// <summary>The picture of this size: from the pixels waiting in memory or from its .ithmb file.</summary>
+        public Bitmap GetBitmap()
+        {
+            byte[] pixels = _pixels;
+            if (pixels == null)
+            {
+                string local = iThmbPathOnPc;
+                if (local == null) return null;
+                pixels = new byte[_width * _height * 2];
+                using (FileStream stream = File.OpenRead(local))
+                {
+                    if (_offset + pixels.Length > stream.Length) return null;
+                    stream.Seek(_offset, SeekOrigin.Begin);
+                    stream.Read(pixels, 0, pixels.Length);
+                }
+            }
+            return ArtworkDatabase.FromPixels(pixels, _width, _height);
+        }
+
+        public Image CreateImage()
+        {
+            return GetBitmap();
+        }
+
+        public Image Thumbnail
+        {
+            get { return GetBitmap(); }
+        }
+
         /// <summary>Pixels of a picture made in this session, not yet in an .ithmb file.</summary>
         internal byte[] PendingPixels
         {
@@ -248,6 +307,68 @@ namespace SharePodLib.Parsers.Artwork
                     if (artwork != null) yield return artwork.GetImageFormat();
                 }
             }
+        }
+
+        /// <summary>The original file of a photo (the record of kind 5), or null.</summary>
+        public IPodImageFormat SrcImageFormat
+        {
+            get
+            {
+                foreach (SectionHeader record in _records)
+                {
+                    global::Artwork.ArtworkElement artwork = record as global::Artwork.ArtworkElement;
+                    if (artwork != null && record.GetVersion() == 5) return artwork.GetImageFormat();
+                }
+                return null;
+            }
+        }
+
+        public IPodImageFormat FullResolution
+        {
+            get { return SrcImageFormat; }
+        }
+
+        /// <summary>The largest thumbnail size.</summary>
+        public IPodImageFormat GetLargestFormat()
+        {
+            IPodImageFormat largest = null;
+            foreach (IPodImageFormat format in Formats)
+            {
+                if (format == SrcImageFormat) continue;
+                if (largest == null || format.Width * format.Height > largest.Width * largest.Height) largest = format;
+            }
+            return largest;
+        }
+
+        /// <summary>The smallest thumbnail size, the one the lists show.</summary>
+        public IPodImageFormat iThumbnailFormat
+        {
+            get
+            {
+                IPodImageFormat smallest = null;
+                foreach (IPodImageFormat format in Formats)
+                {
+                    if (format == SrcImageFormat) continue;
+                    if (smallest == null || format.Width * format.Height < smallest.Width * smallest.Height) smallest = format;
+                }
+                return smallest;
+            }
+        }
+
+        public IPodImageFormat ImageData
+        {
+            get { return GetLargestFormat(); }
+        }
+
+        /// <summary>Records the photo's original file (":Full Resolution:..." under the photo folder) and its size.</summary>
+        internal void SetOriginal(IPod iPod, string fileName, long size)
+        {
+            global::Artwork.ArtworkElement record = new global::Artwork.ArtworkElement();
+            record.InitializeHeader(AppResources.StringTable.OGo3BI1tc(210160), 24, 24);
+            record.SetVersion(5);
+            record.Create(iPod, new SupportedArtworkFormat(1, 0, 0), new byte[0], fileName, true);
+            record.GetImageFormat().MakeOriginal(size);
+            _records.Add(record);
         }
 
         /// <summary>Adds a size of the picture, made from its pixels.</summary>

@@ -146,6 +146,23 @@ namespace SharePodLib.Parsers.Artwork
             return image;
         }
 
+        internal List<Section> Sections
+        {
+            get { return _sections; }
+        }
+
+        /// <summary>A new picture (a photo) in one size, with an id of its own.</summary>
+        internal IPodImage AddPicture(Image picture, SupportedArtworkFormat format)
+        {
+            IPodImage image = new IPodImage();
+            image._iPod = _iPod;
+            image.CorrelationID = Math.Max(_nextId, _iPod.EFCxE02YI().NextArtworkId());
+            _nextId = image.CorrelationID + 1;
+            EnsureFileEntry(image.AddFormat(_iPod, format, ToPixels(picture, format), FileNameOf(format)));
+            Images.Images.Add(image);
+            return image;
+        }
+
         private void EnsureFileEntry(IPodImageFormat format)
         {
             foreach (DatabaseSections.SectionHeader entry in Files.EnumerateEntries())

@@ -75,6 +75,11 @@ namespace SharePodLib.Parsers.iTunesDB
             if (save && _iPod != null && !_iPod.ModTracks.Contains(this) && !_iPod.AddTracks.Contains(this)) _iPod.ModTracks.Add(this);
         }
 
+        public bool IsVideo
+        {
+            get { return MediaType == MediaType.Video || MediaType == MediaType.MusicVideo || MediaType == MediaType.TVShow || MediaType == MediaType.VideoPodcast; }
+        }
+
         public bool HasLyric
         {
             get { return HasLyrics; }

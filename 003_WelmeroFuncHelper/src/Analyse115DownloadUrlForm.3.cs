@@ -6,7 +6,7 @@ using System.Web;
 using Microsoft.VisualBasic.CompilerServices;
 using Welmero.CoreFoundation;
 using Welmero.Components;
-using Welmero.CoreFoundation.HtmlHelper2;
+using static Welmero.CoreFoundation.HtmlHelper;
 
 namespace Welmero.FuncHelper
 {

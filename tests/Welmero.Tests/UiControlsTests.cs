@@ -182,4 +182,30 @@ public class UiControlsTests
         Assert.Equal("3,4,5,6", new tbSplitStructure("3,4,5,6").GetString);
         Assert.Equal("0,0,0,0", new tbSplitStructure("split1.png").GetString);
     }
+
+    private sealed class ClickLogin : tbLoginControl
+    {
+        public void ClickAt(int x, int y)
+        {
+            using (Bitmap bmp = new Bitmap(Width, Height))
+                DrawToBitmap(bmp, ClientRectangle);
+            OnMouseClick(new MouseEventArgs(MouseButtons.Left, 1, x, y, 0));
+        }
+    }
+
+    [Fact]
+    public void TheAccountBarOffersSignInWhileSignedOutAndSignOutWhileSignedIn()
+    {
+        ClickLogin bar = new ClickLogin { Size = new Size(189, 70), tbTextNoLogin = "sign in", tbTextLogout = "out" };
+        var seen = new List<string>();
+        bar.NoLoginClick += (s, e) => seen.Add("NoLogin");
+        bar.LogoutClick += (s, e) => seen.Add("Logout");
+        int right = bar.tbSizeUserBg.Width + 10;
+
+        bar.ClickAt(right, (70 - 54) / 2 + 8);
+        bar.tbIsLogin = true;
+        bar.ClickAt(right + 2, (70 - 54) / 2 + 2 * (bar.Font.Height + 3) + 6);
+
+        Assert.Equal(new[] { "NoLogin", "Logout" }, seen);
+    }
 }

@@ -6,10 +6,6 @@ Partial Public Class frmPlistEdit
 
     Private mTitle As String
 
-    Private Const EM_LINEFROMCHAR As Integer = &HC9
-    Private Const EM_GETLINECOUNT As Integer = &HBA
-    Private Const EM_LINEINDEX As Integer = &HBB
-
     ''' <summary>
     ''' Returns the zero-based line that holds character CharPos. A CharPos of -1 gives the line of
     ''' the current selection.

@@ -25,7 +25,7 @@ Partial Public Class frmPlistEdit
             End Using
             blSave = True
         Catch ex As Exception
-            MessageBox.Show(Me, Language.GetString("SaveFileError") & ex.Message, Language("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(Me, Language.GetString("SaveFileError") & ex.Message, Language.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return blSave
     End Function
@@ -74,7 +74,7 @@ Partial Public Class frmPlistEdit
         ' Package files always go through ReadPlist. If that yields nothing, the text read below
         ' is used instead.
         If Me.strFilePath.ToLower.EndsWith(".pkg") OrElse Me.strFilePath.ToLower.EndsWith(".apip") OrElse IsBinaryPlist(filepath) Then
-            strContent = Welmero.Device.CoreFoundation.ReadPlist(filepath)
+            strContent = System.Text.Encoding.UTF8.GetString(Welmero.Device.CoreFoundation.ToPlistXml(Welmero.Device.CoreFoundation.ReadPlist(filepath)))
         End If
         Try
             ' Read failures are swallowed, so the box is then filled with whatever was read before
@@ -122,7 +122,7 @@ Partial Public Class frmPlistEdit
         Return strText.Replace("UNREADABLE_TEXT_1", "").Replace("UNREADABLE_TEXT_2", "")
     End Function
 
-    Private Sub OnLookUp(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnLookUp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
         ShowLookUp(False)
     End Sub
 
@@ -135,7 +135,7 @@ Partial Public Class frmPlistEdit
 
 #End Region
 
-    Private Sub FindNext(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FindNext(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
         ' Stops when the text left after the caret is shorter than the search string.
         If rtbShowFile.SelectionStart + Me.txtLookUp.Text.Length > rtbShowFile.Text.Length Then Return
         ' With no selection the search starts at 0. Otherwise it starts past the current match.
@@ -143,7 +143,7 @@ Partial Public Class frmPlistEdit
         Me.rtbShowFile.Find(Me.txtLookUp.Text, CInt(IIf(Me.rtbShowFile.SelectionLength = 0, 0, Me.rtbShowFile.SelectionStart + Me.txtLookUp.Text.Length)), Me.rtFindStyle)
     End Sub
 
-    Private Sub FindPrevious(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FindPrevious(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrevious.Click
 
         Dim iStartIndex As Integer, iIndex As Integer, iEndIndex As Integer
 
@@ -175,7 +175,7 @@ Partial Public Class frmPlistEdit
 
     End Sub
 
-    Private Sub IsCaseSensitive(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub IsCaseSensitive(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbxMatchCase.CheckedChanged
 
         If Me.cbxMatchCase.Checked Then
 

@@ -7,7 +7,7 @@ Partial Class frmPlistEdit
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmPlistEdit))
         Me.pnlLookUp = New System.Windows.Forms.Panel
-        Me.txtLookUp = New quameVik.tbTextBoxPath
+        Me.txtLookUp = New Welmero.Components.tbTextBoxPath
         Me.cbxMatchCase = New Welmero.Components.tbCheckBox
         Me.btnPrevious = New Welmero.Components.tbButton
         Me.btnNext = New Welmero.Components.tbButton
@@ -746,7 +746,7 @@ Partial Class frmPlistEdit
     Friend WithEvents btnSearch As Welmero.Components.tbButton
     Friend WithEvents btnSave As Welmero.Components.tbButton
     Friend WithEvents pnlTop As Welmero.Components.tbPanel
-    Friend WithEvents txtLookUp As quameVik.tbTextBoxPath
+    Friend WithEvents txtLookUp As Welmero.Components.tbTextBoxPath
     Friend WithEvents btnCloseLookUp As Welmero.Components.tbButton
     Friend WithEvents lblLookUp As System.Windows.Forms.Label
     Friend WithEvents pnlLookUp As System.Windows.Forms.Panel

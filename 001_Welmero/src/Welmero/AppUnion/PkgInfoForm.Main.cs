@@ -240,7 +240,8 @@ namespace Welmero.AppUnion
                     grid.Columns.Add(progressName);
                 }
             }
-            if (string.IsNullOrEmpty(path) || !System.IO.File.Exists(path))
+            path = ExistingPath(path);
+            if (path == null)
             {
                 return;
             }
@@ -255,6 +256,48 @@ namespace Welmero.AppUnion
             row.Cells[ResourceStrings.StringLookup.GetString(11186)].Value = GetDisplayName(package);
             row.Cells[ResourceStrings.StringLookup.GetString(11068)].Value = GetInstallWaitingText();
             SetRowInstallState(row, 0);
+        }
+
+        /// <summary>
+        /// The file the path names. The window takes package paths lower-cased; where file names
+        /// tell cases apart, each part of the path is matched without regard to case. Null when
+        /// there is no such file.
+        /// </summary>
+        private static string ExistingPath(string path)
+        {
+            if (string.IsNullOrEmpty(path))
+            {
+                return null;
+            }
+            if (System.IO.File.Exists(path))
+            {
+                return path;
+            }
+            string full = System.IO.Path.GetFullPath(path);
+            string root = System.IO.Path.GetPathRoot(full);
+            string found = root;
+            foreach (string part in full.Substring(root.Length).Split(new[] { System.IO.Path.DirectorySeparatorChar }, StringSplitOptions.RemoveEmptyEntries))
+            {
+                if (!System.IO.Directory.Exists(found))
+                {
+                    return null;
+                }
+                string match = null;
+                foreach (string entry in System.IO.Directory.GetFileSystemEntries(found))
+                {
+                    if (string.Equals(System.IO.Path.GetFileName(entry), part, StringComparison.OrdinalIgnoreCase))
+                    {
+                        match = entry;
+                        break;
+                    }
+                }
+                if (match == null)
+                {
+                    return null;
+                }
+                found = match;
+            }
+            return System.IO.File.Exists(found) ? found : null;
         }
 
         /// <summary>A phone was picked: the packages in the list go to it (and to the phones queued before it).</summary>

@@ -16,7 +16,7 @@ namespace Welmero.AppUnion
     {
         protected internal override void SetInterface()
         {
-            ApplyBaseInterface(this);
+            base.SetInterface();
             SetLinkLabelText(GetHomeLabel(this), this.Language.GetString(AppResources.StringTable.Get(6320)));
             SetLinkLabelText(GetHelpLabel(this), this.Language.GetString(AppResources.StringTable.Get(6404)));
             SetButtonText2(GetBtnOpenOniTunes(this), this.Language.GetString(AppResources.StringTable.Get(6484)));

@@ -4,7 +4,7 @@ using Welmero.CoreFoundation;
 namespace Welmero.Components
 {
     /// <summary>The music player as a plugin: what it plays now and its list.</summary>
-    public interface IPluginPlayer : IPlugin
+    public partial interface IPluginPlayer : IPlugin
     {
         event GotoAllMusicHandler GotoAllMusicEvevt;
 

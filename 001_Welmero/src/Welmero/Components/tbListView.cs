@@ -90,7 +90,7 @@ namespace Welmero.Components
     /// ScrollChanged raised, so a page loading thumbnails can restart at the visible items;
     /// ResponseIndex is the pages' counter that stops an older loading pass.
     /// </summary>
-    public class tbListView : ListView
+    public partial class tbListView : ListView
     {
         public delegate void ScrollChangedEventHandler(object sender, bool cancelScroll);
 

@@ -53,7 +53,7 @@ namespace Welmero.Components
           string end_str = "</Weather>";
           start = strTemp.IndexOf(start_str, 0);
           end = strTemp.IndexOf(end_str, 0);
-          strTemp = strTemp.Substring(start, end - start + 6);
+          strTemp = strTemp.Substring(start, end - start + end_str.Length);
           XmlDoc = new XmlDataDocument();
           XmlDoc.LoadXml(strTemp);
 

@@ -37,7 +37,7 @@ namespace Welmero.CoreFoundation
     /// The file of the requested culture is used, else one of the same parent language, else the
     /// first file found. A key that the language does not hold reads as the key itself.
     /// </summary>
-    public class LanguageInterface
+    public partial class LanguageInterface
     {
         private static LanguageInterface sInstance;
         private static readonly object SyncRoot = new object();

@@ -6,7 +6,7 @@ using System.Threading;
 namespace Welmero.CoreFoundation
 {
     /// <summary>A node of the music (or software) lists: a category and the folders and songs it holds.</summary>
-    public class CategoryInfo
+    public partial class CategoryInfo
     {
         public CategoryInfo()
         {
@@ -26,7 +26,7 @@ namespace Welmero.CoreFoundation
         public bool UserDefine { get; set; }
 
         /// <summary>One entry of a category list of the software pages, with its count.</summary>
-        public class CategoryItem
+        public partial class CategoryItem
         {
             private int mCount;
 

@@ -34,7 +34,7 @@ namespace Welmero.CoreFoundation
     }
 
     /// <summary>Helpers of the program: reflection, zip files, images, files, query strings, encryption.</summary>
-    public static class Utility
+    public static partial class Utility
     {
         /// <summary>How <see cref="tbCallByName"/> reaches the member.</summary>
         public enum enmCallType

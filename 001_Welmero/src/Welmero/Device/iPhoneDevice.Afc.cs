@@ -631,11 +631,16 @@ namespace Welmero.Device
         }
 
         /// <summary>
-        /// Copies a PC file to the phone (replacing what is there). The handler hears of every
-        /// block and may cancel; a cancelled or failed copy leaves no file on the phone.
+        /// Copies a PC file (or a PC folder with all it holds) to the phone, replacing what is
+        /// there. The handler hears of every block and may cancel; a cancelled or failed copy of
+        /// a file leaves no file on the phone.
         /// </summary>
         public bool CopyToPhone(IntPtr afc, string pathOnPC, string pathOnPhone, DataTransferEventHandler handler)
         {
+            if (afc != IntPtr.Zero && Directory.Exists(pathOnPC))
+            {
+                return CopyFolderToPhone(afc, pathOnPC, pathOnPhone, handler);
+            }
             if (afc == IntPtr.Zero || !File.Exists(pathOnPC))
             {
                 return false;

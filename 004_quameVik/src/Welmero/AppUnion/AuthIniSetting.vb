@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Text
+Imports Welmero.CoreFoundation
 
 Namespace Welmero.AppUnion
 Public Class AuthIniSetting

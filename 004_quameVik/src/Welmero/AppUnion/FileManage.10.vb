@@ -34,7 +34,7 @@ Partial Public Class FileManage
 
 	Public Sub DoDelete()
 		Try
-			Dim lvCurrent As ListView = normalListView
+			Dim lvCurrent As ListView = GetCurrentListView()
 			If lvCurrent.SelectedItems.Count > 0 Then
 				If MessageBox.Show(String.Format(_deleteConfirmFormat, lvCurrent.SelectedItems.Count), Language.GetString("tipinfo.deletefiles"), MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = DialogResult.No Then Exit Sub
 
@@ -67,7 +67,7 @@ Partial Public Class FileManage
 
 					End If
 
-					SetTotalCount(lblTotalCount, lvCurrent.Items.Count, True)
+					CountInfo(lblTotalCount, lvCurrent.Items.Count, True)
 
 				Else
 					' This copy is taken before the loop because the loop removes rows from the
@@ -78,11 +78,11 @@ Partial Public Class FileManage
 					Next
 					Dim afcHandle As IntPtr
 
-					afcHandle = GetAfcHandle()
-					lblStatus.Text = String.Empty
+					afcHandle = GetCurrentAfcHandle()
+					lblCurrentFile.Text = String.Empty
 					_deleteCanceled = False
-					UpdateProgress("", 0, 0, ProgressAction.Delete)
-					ToggleGuiForms(False)
+					HandleProgress("", 0, 0, ProgressAction.Delete)
+					EnabledControls(False)
 					Dim removedItems As List(Of ListViewItem) = New List(Of ListViewItem)()
 					For Each lvi As ListViewItem In selectedItems
 						Dim s As String = lvi.Name
@@ -92,7 +92,7 @@ Partial Public Class FileManage
 						If lvi.Tag = ListViewItemType.Folder Then
 							Me._ipDevice.DeleteDirectory(afcHandle, s, True, New Welmero.Device.FileDeleteHandler(AddressOf DeleteFileCallback))
 							If Not Me._deleteCanceled Then
-								Dim treeNodes As TreeNode() = Me.tvwDevices.Nodes.Find(s, True)
+								Dim treeNodes As TreeNode() = Me.GetCurrentTreeView().Nodes.Find(s, True)
 								If treeNodes IsNot Nothing AndAlso treeNodes.Length > 0 Then treeNodes(0).Remove()
 							End If
 						Else
@@ -122,22 +122,22 @@ Partial Public Class FileManage
 						Application.DoEvents()
 					End If
 
-					SetTotalCount(lblTotalCount, lvCurrent.Items.Count, True)
+					CountInfo(lblTotalCount, lvCurrent.Items.Count, True)
 				End If
 			End If
 
 			' These steps also run when nothing was selected, so the cursor, progress and forms
 			' are always reset.
-			EndWaitCursor(True)
-			UpdateProgress("", Me._totalProgress, Me._totalProgress, ProgressAction.Completed)
-			ToggleGuiForms(True)
+			SetWaitCursor(True)
+			HandleProgress("", Me._totalProgress, Me._totalProgress, ProgressAction.Completed)
+			EnabledControls(True)
 		Catch e As Exception
 		End Try
 	End Sub
 
 	Private Sub SelectAll()
 
-		For Each item As ListViewItem In normalListView.Items
+		For Each item As ListViewItem In GetCurrentListView().Items
 			item.Selected = True
 		Next
 
@@ -145,7 +145,7 @@ Partial Public Class FileManage
 
 	Private Sub InvertSelection()
 
-		For Each item As ListViewItem In normalListView.Items
+		For Each item As ListViewItem In GetCurrentListView().Items
 			item.Selected = IIf(item.Selected, False, True)
 		Next
 
@@ -153,14 +153,14 @@ Partial Public Class FileManage
 
 	Private Sub DeselectAll()
 
-		For Each item As ListViewItem In normalListView.SelectedItems
+		For Each item As ListViewItem In GetCurrentListView().SelectedItems
 			item.Selected = False
 		Next
 
 	End Sub
 
 	Private Sub AddToFavorite()
-		Dim lvCurrent As ListView = normalListView
+		Dim lvCurrent As ListView = GetCurrentListView()
 		If lvCurrent.SelectedItems.Count > 0 Then
 			Dim hasItem As Boolean = False
 			For Each lvi As ListViewItem In lvCurrent.SelectedItems
@@ -171,7 +171,7 @@ Partial Public Class FileManage
 				If Not Me._musicDB.Insert_FavoritePath(Me._ipDevice.Identifier, Me._ipDevice.Jailbreaked, lvi.Name) Then Continue For
 				Dim info1 As iPhoneFileInfo = Nothing
 				Me._ipDevice.IsDirectory(lvi.Name, info1)
-				_lvFavorite.Items.Add(CreateFavoriteItem(lvi.Name, info1, Me._lvFavorite.View = View.LargeIcon, True, True, lvi.Name))
+				_lvFavorite.Items.Add(GetFileContent(lvi.Name, info1, Me._lvFavorite.View = View.LargeIcon, True, True, lvi.Name))
 				Application.DoEvents()
 			Next
 			If Not hasItem Then
@@ -180,7 +180,7 @@ Partial Public Class FileManage
 				If Me._musicDB.Insert_FavoritePath(Me._ipDevice.Identifier, Me._ipDevice.Jailbreaked, path) Then
 					Dim dInfo As iPhoneFileInfo = Nothing
 					If Me._ipDevice.IsDirectory(path, dInfo) Then
-						_lvFavorite.Items.Add(CreateFavoriteItem(path, dInfo, Me._lvFavorite.View = View.LargeIcon, True, True, path))
+						_lvFavorite.Items.Add(GetFileContent(path, dInfo, Me._lvFavorite.View = View.LargeIcon, True, True, path))
 					End If
 				End If
 			End If
@@ -193,7 +193,7 @@ Partial Public Class FileManage
 			Dim dInfo As iPhoneFileInfo = Nothing
 			' Only folders get a favourite row here, although the insert has already been made.
 			If Not Me._ipDevice.IsDirectory(_pathDevice, dInfo) Then Return
-			_lvFavorite.Items.Add(CreateFavoriteItem(_pathDevice, dInfo, Me._lvFavorite.View = View.LargeIcon, True, True, _pathDevice))
+			_lvFavorite.Items.Add(GetFileContent(_pathDevice, dInfo, Me._lvFavorite.View = View.LargeIcon, True, True, _pathDevice))
 			Me._ifApp.ShowMainTipForm(Language.GetString("tipinfo.menudockadded"))
 		End If
 	End Sub
@@ -232,7 +232,7 @@ Partial Public Class FileManage
 #Region " Event "
 
 	Private Sub menuUploadFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuUploadFiles.Click
-		AddFiles()
+		AddUploadFileTo()
 	End Sub
 
 	Private Sub OnCommandClick(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -173,12 +173,12 @@ Partial Public Class FileManage
 
     Private Function GetCurrentTreeView() As TreeView
         ' The folder tree is used when neither radio button is checked.
-        Dim tvw As TreeView = Me.tvwLeftFolder
+        Dim tvw As TreeView = Me.tvwLeft
 
         If Me.btnDocumentManage.Checked Then
             tvw = Me.tvwLeftDocument
         ElseIf Me.btnFolderManage.Checked Then
-            tvw = Me.tvwLeftFolder
+            tvw = Me.tvwLeft
         End If
 
         Return tvw

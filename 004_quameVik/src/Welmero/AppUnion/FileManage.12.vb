@@ -36,7 +36,7 @@ Partial Public Class FileManage
         num = 0
         MapFolderName = Path.GetFileNameWithoutExtension(PhoneDirectory)
         ext = Path.GetExtension(PhoneDirectory)
-        ParentDir = GetPhoneParentPath(PhoneDirectory).TrimEnd("/"c)
+        ParentDir = iPhone.GetDirectoryName(PhoneDirectory).TrimEnd("/"c)
         FileName = PhoneDirectory
 
         ' A folder's extension is folded back into its base name, so a folder named "a.b" is
@@ -102,7 +102,7 @@ Partial Public Class FileManage
 
     Private Sub threadUp(ByVal Files As Object)
         Try
-            Me.SetStatuInfo(False)
+            Me.HideProgressPanel(False)
 
             ' The target folder is captured once. The user may navigate while copying, and the end
             ' of the upload compares against this value.
@@ -115,13 +115,13 @@ Partial Public Class FileManage
                 Return
             End If
 
-            Dim lstFailedUpload As Welmero.Components.tbListView = Me.lstRight
+            Dim lstFailedUpload As Welmero.Components.tbListView = Me.GetCurrentListView()
             Me.ErrorCode = Welmero.Device.ErrorType.Success
             Me.IsOperateCanceled = False
             Me.IsAllowOperate = True
             Me.dataTransferTotal = 0
             Me.dataTransfered = 0
-            ProgressChanged("", 0, 0, ProgressAction.Prepair)
+            HandleProgress("", 0, 0, ProgressAction.Prepair)
             EnabledControls(False)
 
             Dim PhoneSystemVersion As String = "", strVersion As String = ""
@@ -142,7 +142,7 @@ Partial Public Class FileManage
                         dataTransferTotal += fInfo.Length
                         Application.DoEvents()
                     Else
-                        dataTransferTotal += PaserFolderLength(File)
+                        dataTransferTotal += GetFolderSize(File)
                     End If
                     ' Cancelling during sizing jumps past all copying to the completion step.
                     If Me.IsOperateCanceled Then GoTo UploadFinished
@@ -161,7 +161,7 @@ Partial Public Class FileManage
             If CurrentNodeType = TreeNodeType.iTunesFileSharing OrElse _
             CurrentNodeType = TreeNodeType.DocumentFileSharing Then
                 hAfc = Me.iPhoneiTunesSharingAfc
-                u = ProcessiTunesSharingDirectory(u)
+                u = GetSharingPath(u)
             Else
                 If iPhone.Jailbreaked AndAlso (u.StartsWith(Publib.DocumentDirectory) OrElse u.StartsWith(Publib.ApplicationDirectory)) Then
                     hAfc = iPhone.GetMobileAfcHandle()
@@ -197,7 +197,7 @@ Partial Public Class FileManage
                         dlgMessage = New MessageForm(Me.iScreen)
                     End If
 
-                    dlgMessage.SetOperate(tmpPhoneFile)
+                    dlgMessage.Path = tmpPhoneFile
                     dlgMessage.ShowDialog()
                     op = dlgMessage.Operate
                     Promptop = dlgMessage.UnPrompt
@@ -226,7 +226,7 @@ Partial Public Class FileManage
                             If iPhone.Jailbreaked AndAlso hAfc = iPhone.GetMobileAfcHandle() Then
                                 tmpPhoneFile = "" & tmpPhoneFile
                             End If
-                            items.Add(CreatePhoneItem(tmpPhoneFile, mFolder, Me.CurrentViewMode = View.LargeIcon, False, False, ""))
+                            items.Add(GetFileContent(tmpPhoneFile, mFolder, Me.CurrentViewMode = View.LargeIcon, False, False, ""))
                             ' The pair is updated so the folder check below sees the path actually
                             ' written.
                             pair = New KeyValuePair(Of String, String)(pair.Key, tmpPhoneFile)
@@ -245,7 +245,7 @@ Partial Public Class FileManage
                             If iPhone.CopyToPhone(tmpFile, tmpPhoneFile, New Welmero.Device.DataTransferEventHandler(AddressOf OnDataTransfer)) Then
                                 iPhone.IsDirectory(tmpPhoneFile, mFolder)
                                 If mFolder IsNot Nothing Then
-                                    items.Add(CreatePhoneItem(tmpPhoneFile, mFolder, lstFailedUpload.View = View.LargeIcon, False, False, ""))
+                                    items.Add(GetFileContent(tmpPhoneFile, mFolder, lstFailedUpload.View = View.LargeIcon, False, False, ""))
                                 End If
                             Else
                                 ListFailed.Add(tmpFile)
@@ -274,7 +274,7 @@ Partial Public Class FileManage
                             New KeyValuePair(Of String, String)(pair.Key, tmpPhoneFile)
                         HandleFolderPair(newpair)
                     End If
-                    items.Add(CreatePhoneItem(tmpPhoneFile, mFolder, lstFailedUpload.View = View.LargeIcon, False, False, ""))
+                    items.Add(GetFileContent(tmpPhoneFile, mFolder, lstFailedUpload.View = View.LargeIcon, False, False, ""))
                 End If
 
                 If Me.IsOperateCanceled Then
@@ -283,33 +283,33 @@ Partial Public Class FileManage
             Next
             '上传的目录与当前显示的目录相同
             If strCurrentFolder = CurrentPhoneFolder Then
-                Call ObjectAddItems(lstFailedUpload, items, True)
+                Call AddItemsToListView(lstFailedUpload, items, True)
             End If
 
 ' Also reached by cancelling during sizing. Progress is forced to completed either way.
 UploadFinished:
-            ProgressChanged("", Me.dataTransferTotal, Me.dataTransferTotal, ProgressAction.Completed)
-            Me.SetStatuInfo(True)
+            HandleProgress("", Me.dataTransferTotal, Me.dataTransferTotal, ProgressAction.Completed)
+            Me.HideProgressPanel(True)
 
             ' Success is shown only when the upload was not cancelled, nothing failed and at least
             ' one item was added.
             If Not Me.IsOperateCanceled AndAlso ListFailed.Count = 0 AndAlso items.Count > 0 Then
-                Call ShowMessage(Language.GetString("上传文件完成"))
+                Call MsgInfo(Language.GetString("上传文件完成"))
             End If
 
             ' Failures are listed only while the device is still connected.
             If ListFailed.Count > 0 AndAlso iPhone.IsConnected Then
-                Call ReportFileOpFailed(Language.GetString("上传文件失败") & Language.GetString("列表"), ListFailed, CStr(IIf(ErrorCode = Welmero.Device.ErrorType.ConnectFailed, Language.GetString("已不能再与设备通信"), "")))
+                Call ShowFilesFail(Language.GetString("上传文件失败") & Language.GetString("列表"), ListFailed, CStr(IIf(ErrorCode = Welmero.Device.ErrorType.ConnectFailed, Language.GetString("已不能再与设备通信"), "")))
             End If
 
-            Call SetViewItemCount(lblStatu, lstFailedUpload.Items.Count, True)
-            Call ShowListViewIcon(lstFailedUpload)
+            Call CountInfo(lblTotalCount, lstFailedUpload.Items.Count, True)
+            Call LoadListViewIcon(lstFailedUpload)
 
-            Call SetStatuInfo(True)
+            Call HideProgressPanel(True)
         Catch ex As Exception
 
             ' Unexpected errors are logged, not shown to the user.
-            Welmero.CoreFoundation.Common.Log("上传文件时发生错误" & GetExceptionMessage(ex))
+            Welmero.CoreFoundation.Common.Log("上传文件时发生错误" & Welmero.CoreFoundation.Common.GetExceptionMessage(ex))
         End Try
     End Sub
 
@@ -318,7 +318,7 @@ UploadFinished:
     ''' "/Documents/Photos" gives the parent key "/Documents/".
     ''' </summary>
     Private Sub HandleFolderPair(ByVal pair As KeyValuePair(Of String, String))
-        Dim findNode As TreeNode() = Me.GetTreeView().Nodes.Find(pair.Value, True)
+        Dim findNode As TreeNode() = Me.GetCurrentTreeView().Nodes.Find(pair.Value, True)
         If findNode.Length > 0 Then Return
         Dim sName As String = Path.GetFileName(pair.Value)
         Dim sDir As String = Path.GetDirectoryName(pair.Value)
@@ -337,9 +337,9 @@ UploadFinished:
         End If
         ' Looks for the parent with and without the trailing slash, then falls back to the
         ' selected node.
-        findNode = Me.GetTreeView().Nodes.Find(sDir, True)
+        findNode = Me.GetCurrentTreeView().Nodes.Find(sDir, True)
         If findNode.Length = 0 Then
-            findNode = Me.GetTreeView().Nodes.Find(sDir.TrimEnd("/"c), True)
+            findNode = Me.GetCurrentTreeView().Nodes.Find(sDir.TrimEnd("/"c), True)
         End If
         If findNode.Length = 0 Then
             findNode = GetSelectedNode()
@@ -364,7 +364,7 @@ UploadFinished:
         If Me.InvokeRequired() Then
             FindNodes = Me.Invoke(New GetSelectedNodeDelegate(AddressOf Me.GetSelectedNode))
         Else
-            FindNodes = Me.GetTreeView().Nodes.Find(Me.GetTreeView().SelectedNode.Name, True)
+            FindNodes = Me.GetCurrentTreeView().Nodes.Find(Me.GetCurrentTreeView().SelectedNode.Name, True)
         End If
         Return FindNodes
     End Function
@@ -391,7 +391,7 @@ UploadFinished:
         If Me.InvokeRequired Then
             Me.Invoke(New EnabledControlsDelegate(AddressOf EnabledControls), Enabled)
         Else
-            txtPath.Enabled = Enabled
+            txtGoToPath.Enabled = Enabled
             tvwLeft.Enabled = Enabled
             btnFolderManage.Enabled = Enabled
             btnRename.Enabled = Enabled
@@ -402,7 +402,7 @@ UploadFinished:
             btnDelete.Enabled = Enabled
             btnUpload.Enabled = Enabled
             btnDownload.Enabled = Enabled
-            ImportMenu.Enabled = Enabled
+            munUpload.Enabled = Enabled
         End If
 
     End Sub

@@ -21,7 +21,7 @@ Partial Public Class FileManage
 
     Private UBV9hpgs6t As Long
 
-    Private [my] As Long
+    Private myTransferred As Long
     Private tkK9Ck0VjK As String
 
 
@@ -36,20 +36,20 @@ Partial Public Class FileManage
     ''' at the end.
     ''' </summary>
     Public Sub DownLoadToPC(ByVal strPCFolder As String, ByRef strFilesOnPhone As System.Collections.Generic.List(Of String), Optional ByVal strSaveAs As String = "", Optional ByVal blnShowInfo As Boolean = True, Optional ByVal blnShowErrorMsg As Boolean = True, Optional ByVal listFileText As System.Collections.Generic.List(Of String) = Nothing)
-        SetEnable(False)
+        EnabledControls(False)
         mx = False
         jAf9ECJrMZ = False
         UBV9hpgs6t = 0
-        [my] = 0
+        myTransferred = 0
         FXQ959IwM6.Clear()
         ' Counters are reset before this call, so progress starts from zero.
-        UpdateProgress("", 0, UBV9hpgs6t, ProgressAction.Prepair)
-        SetOtherOperationEnable(False)
+        HandleProgress("", 0, UBV9hpgs6t, ProgressAction.Prepair)
+        EnabledControls(False)
 
         Dim strFileOnPhone As String
 
         ' One connection serves every size query and copy in this batch.
-        Dim n As IntPtr = GetAfcConnection()
+        Dim n As IntPtr = GetCurrentAfcHandle()
         Dim filesFail As New System.Collections.Generic.List(Of String)
 
         For Each strFileOnPhone In strFilesOnPhone
@@ -131,11 +131,11 @@ Partial Public Class FileManage
                     Continue For
                 ElseIf operate = FileOperate.CopyNew Then
                     ' Overwrite and None fall through and keep the same target path.
-                    strFileOnPC = GetCopy(strFileOnPC)
+                    strFileOnPC = GetNewFileName(strFileOnPC)
                 End If
             End If
 
-            strFileOnPC = GetValidPath(strFileOnPC)
+            strFileOnPC = Common.ReplaceWinIllegalPath(strFileOnPC)
 
             Dim textList As New System.Collections.Generic.List(Of String)
 
@@ -164,8 +164,8 @@ Partial Public Class FileManage
 
 Finish:
         ' Progress is shown as full even after a cancel or failures.
-        UpdateProgress("", UBV9hpgs6t, UBV9hpgs6t, ProgressAction.Completed)
-        SetOtherOperationEnable(True)
+        HandleProgress("", UBV9hpgs6t, UBV9hpgs6t, ProgressAction.Completed)
+        EnabledControls(True)
 
         If listFileText IsNot Nothing Then
             listFileText.Clear()
@@ -183,7 +183,7 @@ Finish:
             End If
         End If
 
-        SetEnable(True)
+        EnabledControls(True)
     End Sub
 
     ''' <summary>
@@ -223,7 +223,7 @@ Finish:
 
         For Each strFileOnPhone As String In fileList
             i += 1
-            strFileName &= vbNewLine & GetName(strFileOnPhone)
+            strFileName &= vbNewLine & Sxr9MTjF80.GetFileName(strFileOnPhone)
 
             If i > 10 AndAlso fileList.Count > i Then
                 strFileName &= vbNewLine & "..."
@@ -245,7 +245,7 @@ Finish:
     Private Sub SetSearchFolder(ByVal strFolder As String)
         Dim label As String = Language.GetString("Operator_SearchResult")
         tkK9Ck0VjK = ""
-        ShowHide(picSearch, False)
+        Welmero.CoreFoundation.Utility.SetVisable(picSearch, False)
         Me.lblSearch.Visible = False
         Dim strPath As String = strFolder
 
@@ -325,10 +325,10 @@ Finish:
     End Sub
 
     Private Sub OnDataTransfer(ByVal e As DataTransferEventArgs)
-        ' [my] accumulates across every file in the batch and is measured against UBV9hpgs6t, not
+        ' myTransferred accumulates across every file in the batch and is measured against UBV9hpgs6t, not
         ' per file.
-        [my] += e.TransferredSize
-        UpdateProgress(IO.Path.GetFileName(e.FileOnPC), [my], UBV9hpgs6t, ProgressAction.Transfer)
+        myTransferred += e.TransferredSize
+        HandleProgress(IO.Path.GetFileName(e.FileOnPC), myTransferred, UBV9hpgs6t, ProgressAction.Transfer)
         ' Passing mx back lets a cancel stop the transfer that is running.
         e.Cancel = mx
         ' Only the error type from the latest callback is kept.
@@ -342,7 +342,7 @@ Finish:
         If Me.InvokeRequired Then
             Me.Invoke(New FileDeleteHandler(AddressOf OnFileDelete), e)
         Else
-            Me.lblCurrentFile.Text = String.Format(Language.GetString("File_InfoDeleting"), GetName(e.FilePath))
+            Me.lblCurrentFile.Text = String.Format(Language.GetString("File_InfoDeleting"), Sxr9MTjF80.GetFileName(e.FilePath))
             e.Cancel = mx
             System.Windows.Forms.Application.DoEvents()
         End If

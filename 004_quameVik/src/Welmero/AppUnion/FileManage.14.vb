@@ -124,7 +124,7 @@ Partial Public Class FileManage
             Me.btnShareToWeiBo.Visible = True
             Me.btnShareToWeiBo.Enabled = True
             Me.tsmiShareToWeiBo.Visible = True
-        ElseIf Me.IsPictureFile(strPath.ToLower()) Then
+        ElseIf Me.IsImageFile(strPath.ToLower()) Then
             Me.btnShowPic.Text = Language.GetString("Welmero.Form.FileManage.ShowPicture")
             Me.btnShowPic.Enabled = Me.CanPreview()
             Me.btnShowPic.Visible = True

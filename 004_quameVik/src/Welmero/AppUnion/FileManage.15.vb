@@ -195,7 +195,7 @@ Partial Public Class FileManage
 
             Case TreeNodeType.DocumentFileSharing
                 Me.CheckFileSharingWritable()
-                Dim info As FileSharingPackageInfo = Me.GetRunningPackageInfo()
+                Dim info As FileSharingPackageInfo = Me.iq8vUkAMHs()
                 ' The picture button is enabled only when the last refresh ended in error;
                 ' otherwise it is both disabled and hidden.
                 If Me._refreshStatus = RefreshStatus.Error Then
@@ -312,7 +312,7 @@ Partial Public Class FileManage
             ' item are harmless; the total count is refreshed only when something was added.
             If Not Me._list.Items.ContainsKey(item.Name) Then
                 Me._list.Items.Add(item)
-                Me.ShowTotalCount(Me.lblTotalCount, Me._list.Items.Count, True)
+                Me.CountInfo(Me.lblTotalCount, Me._list.Items.Count, True)
             End If
         End If
     End Sub

@@ -114,7 +114,7 @@ Partial Class FileManage
             Me.GetCurrentTreeView().SuspendLayout()
             Try
                 If para.LoadTreeNode Then
-                    Me.ClearTreeNode(nodeCurrent)
+                    Me.ClearChildle(nodeCurrent)
                 End If
 
                 Dim lstNodes As New List(Of TreeNode)
@@ -157,7 +157,7 @@ Partial Class FileManage
                             blnLarge = True
                         End If
 
-                        Dim item As ListViewItem = Me.CreateListViewItem(strFile, info, blnLarge, False, False, "")
+                        Dim item As ListViewItem = Me.GetFileContent(strFile, info, blnLarge, False, False, "")
                         If info.isDirectory Then
                             lstFolders.Add(item)
                         Else
@@ -211,7 +211,7 @@ Partial Class FileManage
                         Dim strFile As String = strRecordPath.TrimEnd("/"c) & "" & strName
                         Dim infoRecord As Device.iPhoneFileInfo = Nothing
                         If Not m_CurrentDevice.IsDirectory(afcHandle, strFile, infoRecord) Then
-                            Dim itemRecord As ListViewItem = Me.CreateListViewItem(strFile, infoRecord, lvw.View = View.LargeIcon, False, False, "")
+                            Dim itemRecord As ListViewItem = Me.GetFileContent(strFile, infoRecord, lvw.View = View.LargeIcon, False, False, "")
                             lstFiles.Add(itemRecord)
                         End If
                     Next
@@ -219,17 +219,17 @@ Partial Class FileManage
 
                 If para.LoadListView Then
                     lvw.SuspendLayout()
-                    Me.ClearListView(lvw)
+                    Me.clearSelectedItems(lvw)
                     Me.InitListViewColumns()
                     ' Folders are added before files, so folders always come first. The count
                     ' includes any voice entries.
                     Me.AddListViewItem(lvw, lstFolders)
                     Me.AddListViewItem(lvw, lstFiles)
                     lvw.ResumeLayout()
-                    Me.SetItemCount(Me.lblCount, lstFolders.Count + lstFiles.Count, True)
+                    Me.CountInfo(Me.lblTotalCount, lstFolders.Count + lstFiles.Count, True)
                 End If
 
-                Me.SetStatusText("")
+                Me.ShowStatusText("")
                 Me.UpdateButtonStatus()
 
                 If para.LoadTreeNode Then
@@ -239,7 +239,7 @@ Partial Class FileManage
                 If para.LoadDetail AndAlso mListViewType = View.LargeIcon Then
                     ' BeginInvoke queues the detail load without waiting for it to finish. This
                     ' checks mListViewType, not m_ViewType.
-                    Me.BeginInvoke(New LoadDetailHandler(AddressOf LoadListViewDetail), New Object() {lvw})
+                    Me.BeginInvoke(New dlShowDelegate(AddressOf LoadListViewIcon), New Object() {lvw})
                 End If
 
                 Me.SelectTreeNode(para, nodeCurrent)

@@ -41,20 +41,20 @@ Partial Public Class FileManage
 
         ' The first row is listed only when the folder tree has an iTunesControl node with a Media
         ' child under it.
-        If Me.tvwFolder.Nodes("Key_iTunesControl") IsNot Nothing AndAlso _
-           Me.GetFolderTree().Nodes("Key_iTunesControl").Nodes("Key_Media") IsNot Nothing Then
-            item = Me.CreateListItem(Language.GetString(""), "", _
+        If Me.tvwLeft.Nodes("Key_iTunesControl") IsNot Nothing AndAlso _
+           Me.tvwLeft.Nodes("Key_iTunesControl").Nodes("Key_Media") IsNot Nothing Then
+            item = Me.GetFileContent(Language.GetString(""), "", _
                                      New String() {"", Language.GetString(""), "", "", ""}, _
                                      "")
             lstItems.Add(item)
         End If
 
-        item = Me.CreateListItem(Language.GetString(""), "", _
+        item = Me.GetFileContent(Language.GetString(""), "", _
                                  New String() {"", Language.GetString(""), "", "", ""}, _
                                  "")
         lstItems.Add(item)
 
-        item = Me.CreateListItem(Language.GetString(""), "", _
+        item = Me.GetFileContent(Language.GetString(""), "", _
                                  New String() {"", Language.GetString(""), "", "", ""}, _
                                  "")
         lstItems.Add(item)
@@ -63,23 +63,23 @@ Partial Public Class FileManage
         ' rows appear only when those folders exist on the device.
         If Me._Device.Jailbreaked Then
             intCount = 4
-            item = Me.CreateListItem(Me.StrDocumentsFolder, "", _
+            item = Me.GetFileContent(Me.StrDocumentsFolder, "", _
                                      New String() {"", Language.GetString(""), "", "", ""}, _
                                      Me._Device.iPath.JailbreakDocumentsFolder)
             lstItems.Add(item)
 
-            item = Me.CreateListItem(Me.StrRingtonesFolder, "", _
+            item = Me.GetFileContent(Me.StrRingtonesFolder, "", _
                                      New String() {"", Language.GetString(""), "", "", ""}, _
                                      "")
             lstItems.Add(item)
 
-            item = Me.CreateListItem(Me.StrVoiceMemoFolder, "", _
+            item = Me.GetFileContent(Me.StrVoiceMemoFolder, "", _
                                      New String() {"", Language.GetString("VoiceMemos"), "", "", ""}, _
                                      Me._Device.iPath.VoiceMemosFolder)
             lstItems.Add(item)
 
             If Me._Device.Exists(Me._Device.iPath.PxlInstallFolder) Then
-                item = Me.CreateListItem(Me.StrPxlInstallFolder, "", _
+                item = Me.GetFileContent(Me.StrPxlInstallFolder, "", _
                                          New String() {"", Language.GetString("TreeNode_PxlInstall"), "", "", ""}, _
                                          Me._Device.iPath.PxlInstallFolder)
                 lstItems.Add(item)
@@ -87,7 +87,7 @@ Partial Public Class FileManage
             End If
 
             If Me._Device.Exists(Me._Device.iPath.InstallousFolder) Then
-                item = Me.CreateListItem(Me.StrInstallousFolder, "", _
+                item = Me.GetFileContent(Me.StrInstallousFolder, "", _
                                          New String() {"", Language.GetString(""), "", "", ""}, _
                                          Me._Device.iPath.InstallousFolder)
                 lstItems.Add(item)
@@ -95,40 +95,40 @@ Partial Public Class FileManage
             End If
 
             If Me._Device.Exists(Me._Device.iPath.CydiaFolder) Then
-                item = Me.CreateListItem(Me.StrCydiaFolder, "", _
+                item = Me.GetFileContent(Me.StrCydiaFolder, "", _
                                          New String() {"", Language.GetString(""), "", "", ""}, _
                                          Me._Device.iPath.CydiaFolder)
                 lstItems.Add(item)
                 intCount += 1
             End If
 
-            item = Me.CreateListItem(Me.StrUserAppFolder, "", _
+            item = Me.GetFileContent(Me.StrUserAppFolder, "", _
                                      New String() {"", Language.GetString(""), "", "", ""}, _
                                      Me._Device.iPath.UserApplicationFolder)
             lstItems.Add(item)
 
-            item = Me.CreateListItem(Me.StrSystemAppFolder, "", _
+            item = Me.GetFileContent(Me.StrSystemAppFolder, "", _
                                      New String() {"", Language.GetString(""), "", "", ""}, _
                                      Me._Device.iPath.SystemApplictionFolder)
             lstItems.Add(item)
 
-            item = Me.CreateListItem("", "", _
+            item = Me.GetFileContent("", "", _
                                      New String() {"", Language.GetString("TreeNode_Media"), "", "", ""}, _
                                      Me._Device.iPath.MediaFolder)
             lstItems.Add(item)
         Else
-            item = Me.CreateListItem(Me.StrDocumentsFolder, "", _
+            item = Me.GetFileContent(Me.StrDocumentsFolder, "", _
                                      New String() {"", Language.GetString("TreeNode_Documents"), "", "", ""}, _
                                      Me._Device.iPath.DocumentsFolder)
             lstItems.Add(item)
 
-            item = Me.CreateListItem(Me.StrVoiceMemoFolder, "", _
+            item = Me.GetFileContent(Me.StrVoiceMemoFolder, "", _
                                      New String() {"", Language.GetString(""), "", "", ""}, _
                                      Me._Device.iPath.RecordingsFolder)
             lstItems.Add(item)
         End If
 
-        item = Me.CreateListItem(Me.GetRootName(), "", _
+        item = Me.GetFileContent(Me.GetRootName(), "", _
                                  New String() {"", Language.GetString(""), "", "", ""}, _
                                  "")
         lstItems.Add(item)
@@ -137,10 +137,10 @@ Partial Public Class FileManage
         ' never counted.
         intCount = lstItems.Count
         Me.InitTitleHeader(Me.FileListView)
-        Me.AddListViewItems(Me.FileListView, lstItems, False)
+        Me.AddItemsToListView(Me.FileListView, lstItems, False)
         Me.SetCurrentPath("")
         Me.UpdateButtonStatus()
-        Me.SetTotalCount(Me.lblTotalCount, intCount, True)
+        Me.CountInfo(Me.lblTotalCount, intCount, True)
 
         If Me.FileListViewMode = View.LargeIcon Then
             ' This is queued with BeginInvoke so the columns are set after the current message
@@ -190,7 +190,7 @@ Partial Public Class FileManage
             Me._Device.IsDirectory(strPath, info)
             ' The original stored key is passed along, not the rewritten path, so the item still
             ' refers to the database entry.
-            Me.FavoriteListView.Items.Add(Me.CreateFileItem(strPath, info, Me.FavoriteListView.View = View.LargeIcon, True, True, pair.Key))
+            Me.FavoriteListView.Items.Add(Me.GetFileContent(strPath, info, Me.FavoriteListView.View = View.LargeIcon, True, True, pair.Key))
             lstAdded.Add(strPath)
             ' This keeps the form responsive while each device lookup runs. The flag above guards
             ' against re-entry.
@@ -207,9 +207,9 @@ Partial Public Class FileManage
 
 #Region "TreeView"
     Private Sub SelectTreeNode(ByVal node As TreeNode, ByVal blnRefresh As Boolean, ByVal blnUserAction As Boolean)
-        Dim nodeType As TreeNodeType = Me.GetTreeNodeType(node)
+        Dim nodeType As TreeNodeType = Me.GetNodeType(node)
         ' Any load already in progress is stopped before a new one starts for the chosen node.
-        Me.StopLoading()
+        Me.AbortLoadThreads()
 
         Select Case nodeType
             Case TreeNodeType.Device
@@ -219,10 +219,10 @@ Partial Public Class FileManage
 
             Case TreeNodeType.Media, TreeNodeType.Root, TreeNodeType.Other, _
                  TreeNodeType.iTunesFileSharing, TreeNodeType.DocumentFileSharing
-                Me.ClearFileList()
+                Me.clearSelectedItems(Me.GetCurrentListView())
                 Dim id As Guid = Guid.NewGuid()
                 Dim para As New ThreadPara(id.ToString(""), node.Name, CStr(node.Tag), nodeType, blnRefresh, blnUserAction, False)
-                Dim thd As New System.Threading.Thread(AddressOf Me.ListFolderThread)
+                Dim thd As New System.Threading.Thread(AddressOf Me.LoadPathThread)
                 thd.Name = para.Key
                 thd.IsBackground = True
                 ' Only the first thread started for a node name is recorded. Later starts for the
@@ -235,7 +235,7 @@ Partial Public Class FileManage
             Case Else
                 ' These node types pass the node's full tree path rather than its Tag.
                 Dim para As New ThreadPara(nodeType.ToString(), node.Name, node.FullPath, nodeType, blnRefresh, blnUserAction, False)
-                Dim thd As New System.Threading.Thread(AddressOf Me.ListFolderThread)
+                Dim thd As New System.Threading.Thread(AddressOf Me.LoadPathThread)
                 thd.IsBackground = True
                 ' Only one thread is kept per node type. A previous one that has not stopped is
                 ' aborted before the new one replaces it.

@@ -77,7 +77,7 @@ Namespace Welmero.AppUnion
                     Dim scrollbar As Boolean = False
                     Dim imgError As Boolean = True
                     ' The form handle is read once, before the loop, and passed to every download.
-                    Dim lhandle As IntPtr = GetFormHandle()
+                    Dim lhandle As IntPtr = GetCurrentAfcHandle()
                     ' Each pass walks every item. A pass that restarts after a scroll clears
                     ' imgError, so the loop runs again. It ends only after a full pass in which no
                     ' scroll restart happened.
@@ -113,11 +113,11 @@ Namespace Welmero.AppUnion
                                     selecteditem.ImageKey = selecteditem.Name
                                     Continue For
                                 End If
-                                If LoadItemThumbnail(selecteditem.Name) Then
+                                If IsImageFile(selecteditem.Name) Then
                                     Dim FilePath As String = selecteditem.Name
                                     ' The local copy is named after the last segment of the
                                     ' formatted phone path, inside LocalPath.
-                                    Dim strLocalFile As String = LocalPath & Path.GetFileName(FormatPhonePath(FilePath))
+                                    Dim strLocalFile As String = LocalPath & Path.GetFileName(RemoveDevicePrefix(FilePath))
                                     Dim bitmap As Image = Nothing
                                     If iPhone.DownFromPhone(lhandle, FilePath, strLocalFile) Then
                                         bitmap = Nothing
@@ -203,7 +203,7 @@ Namespace Welmero.AppUnion
                                     End If
                                     Continue For
                                 End If
-                                If LoadItemThumbnail(qitem.Name) Then
+                                If IsImageFile(qitem.Name) Then
                                     Dim FilePath As String = qitem.Name
                                     Dim strLocalFile As String = LocalPath & Path.GetFileName(FilePath)
                                     Dim bitmap As Image = Nothing
@@ -286,7 +286,7 @@ Namespace Welmero.AppUnion
             ' For file-sharing nodes, the directory comes from GetFileSharingPath, and the label
             ' shows the node's Text.
             If nodeType = TreeNodeType.iTunesFileSharing OrElse nodeType = TreeNodeType.DocumentFileSharing Then
-                currentDirectory = GetFileSharingPath(node.Name)
+                currentDirectory = GetSharingPath(node.Name)
                 lblFilePath.Text = node.Text
                 currentDirectoryName = node.Text
             Else
@@ -296,7 +296,7 @@ Namespace Welmero.AppUnion
             End If
             ' The directory fields are set before LoadFiles runs. The path is added to history
             ' after the files are loaded.
-            LoadFiles(node, blnRefresh, blnSelect)
+            SelectTreeNode(node, blnRefresh, blnSelect)
             AddPathHistory(node.Name)
         End Sub
 

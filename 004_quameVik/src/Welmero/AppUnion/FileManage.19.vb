@@ -87,7 +87,7 @@ Partial Public Class FileManage
             ' Name is updated as well as Text so that later Find calls by the new path still
             ' locate this node.
             fileSearchResult(0).Name = desPath
-            fileSearchResult(0).Text = CStr(Utility.GetFileName(desPath))
+            fileSearchResult(0).Text = CStr(CoreFoundation.Utility.GetFileName(desPath))
         End If
 
     End Sub
@@ -123,36 +123,36 @@ Partial Public Class FileManage
 
         ' Handlers are removed before being added so repeated calls on the same list never attach
         ' them twice.
-        RemoveHandler u.AfterLabelEdit, AddressOf AfterLabelEdit
+        RemoveHandler u.AfterLabelEdit, AddressOf ListView_AfterLabelEdit
         RemoveHandler u.DoubleClick, AddressOf DoubleClickEditLabel
-        RemoveHandler u.DragDrop, AddressOf DraggingDropListView
-        RemoveHandler u.DragEnter, AddressOf DraggingEnterListView
-        RemoveHandler u.ItemDrag, AddressOf DraggingBegin
-        RemoveHandler u.SelectedIndexChanged, AddressOf SelectedIndexChanged_ListView
+        RemoveHandler u.DragDrop, AddressOf ListView_DragDrop
+        RemoveHandler u.DragEnter, AddressOf ListView_DragEnter
+        RemoveHandler u.ItemDrag, AddressOf ListView_ItemDrag
+        RemoveHandler u.SelectedIndexChanged, AddressOf ListView_SelectedIndexChanged
 
         Select Case type
             ' Search results and favourites get editing but no drag and drop.
             Case TreeNodeType.FileSearch
-                AddHandler u.AfterLabelEdit, AddressOf AfterLabelEdit
+                AddHandler u.AfterLabelEdit, AddressOf ListView_AfterLabelEdit
                 AddHandler u.DoubleClick, AddressOf DoubleClickEditLabel
-                AddHandler u.SelectedIndexChanged, AddressOf SelectedIndexChanged_ListView
+                AddHandler u.SelectedIndexChanged, AddressOf ListView_SelectedIndexChanged
 
             Case TreeNodeType.MyFavorite
-                AddHandler u.AfterLabelEdit, AddressOf AfterLabelEdit
+                AddHandler u.AfterLabelEdit, AddressOf ListView_AfterLabelEdit
                 AddHandler u.DoubleClick, AddressOf DoubleClickEditLabel
-                AddHandler u.SelectedIndexChanged, AddressOf SelectedIndexChanged_ListView
+                AddHandler u.SelectedIndexChanged, AddressOf ListView_SelectedIndexChanged
 
             Case Else
-                AddHandler u.AfterLabelEdit, AddressOf AfterLabelEdit
+                AddHandler u.AfterLabelEdit, AddressOf ListView_AfterLabelEdit
                 AddHandler u.DoubleClick, AddressOf DoubleClickEditLabel
-                AddHandler u.DragDrop, AddressOf DraggingDropListView
-                AddHandler u.DragEnter, AddressOf DraggingEnterListView
+                AddHandler u.DragDrop, AddressOf ListView_DragDrop
+                AddHandler u.DragEnter, AddressOf ListView_DragEnter
                 ' dragSupport only matters for the default branch. It controls whether items can
                 ' be dragged out.
                 If dragSupport Then
-                    AddHandler u.ItemDrag, AddressOf DraggingBegin
+                    AddHandler u.ItemDrag, AddressOf ListView_ItemDrag
                 End If
-                AddHandler u.SelectedIndexChanged, AddressOf SelectedIndexChanged_ListView
+                AddHandler u.SelectedIndexChanged, AddressOf ListView_SelectedIndexChanged
 
         End Select
         Return ret
@@ -170,7 +170,7 @@ Partial Public Class FileManage
         End If
 
         If Me.m_CurTreeNodeType = TreeNodeType.iTunesFileSharing Then
-            Me.LoadFileSharingNode(e.Node)
+            Me.LoadSharingApps(e.Node)
         End If
 
         ' A single child with empty text is a placeholder for not-yet-loaded children. Loading
@@ -201,11 +201,11 @@ Partial Public Class FileManage
             Exit Sub
         End If
 
-        nodeType = Me.GetTreeNodeType(e.Node)
+        nodeType = Me.GetNodeType(e.Node)
         ' Document file sharing keeps the current button state and address label; every other type
         ' resets them.
         If nodeType <> TreeNodeType.DocumentFileSharing Then
-            Me.SetButtonStatus(False, False, False, False, False, False)
+            Me.SetToolButtonsState(False, False, False, False, False, False)
             Me.lblAddress.Visible = False
         End If
 
@@ -221,8 +221,8 @@ Partial Public Class FileManage
                     Me.UpdateButtonStatus()
                     Me.m_lstvDocument.BringToFront()
                 End If
-                Utility.SetNodeFileCount(e.Node, True, False)
-                Me.SetCountLabel(Me.lblTotalCount, Utility.GetFilesCount(Me.m_lstvDocument.Items), True)
+                CoreFoundation.Utility.SetNodeFileCount(e.Node, True, False)
+                Me.CountInfo(Me.lblTotalCount, CoreFoundation.Utility.GetFilesCount(Me.m_lstvDocument.Items), True)
 
             Case TreeNodeType.MyFavorite
                 If nodeType <> Me.m_CurTreeNodeType Then
@@ -231,11 +231,11 @@ Partial Public Class FileManage
                         Me.m_lstvApp.View = Me.m_CurModel
                     End If
                     Me.UpdateButtonStatus()
-                    Me.SetAddressVisible(False)
+                    Me.psnlSearch(False)
                     Me.m_lstvApp.BringToFront()
                 End If
-                Utility.SetNodeFileCount(e.Node, True, False)
-                Me.SetCountLabel(Me.lblTotalCount, Me.m_lstvApp.Items.Count, True)
+                CoreFoundation.Utility.SetNodeFileCount(e.Node, True, False)
+                Me.CountInfo(Me.lblTotalCount, Me.m_lstvApp.Items.Count, True)
 
             Case TreeNodeType.VoiceMemo
                 If nodeType <> Me.m_CurTreeNodeType Then
@@ -247,16 +247,16 @@ Partial Public Class FileManage
                 ' Voice memos are loaded once, on the first visit only.
                 If Not Me.m_isVoiceMemoOpen Then
                     Me.m_isVoiceMemoOpen = True
-                    Me.LoadVoiceMemo()
+                    Me.LoadVoiceMemos()
                 End If
-                Utility.SetNodeFileCount(e.Node, True, False)
-                Me.SetCountLabel(Me.lblTotalCount, Me.m_lstvVoice.Items.Count, True)
+                CoreFoundation.Utility.SetNodeFileCount(e.Node, True, False)
+                Me.CountInfo(Me.lblTotalCount, Me.m_lstvVoice.Items.Count, True)
 
             Case TreeNodeType.iTunesFileSharing
-                Me.ShowFileSharing(TreeNodeType.iTunesFileSharing, e.Node)
+                Me.CreateView(TreeNodeType.iTunesFileSharing, e.Node)
 
             Case TreeNodeType.DocumentFileSharing
-                Me.ShowDocumentFileSharing(TreeNodeType.DocumentFileSharing, e.Node)
+                Me.OnAfterSelect(TreeNodeType.DocumentFileSharing, e.Node)
 
             Case Else
                 If nodeType <> Me.m_CurTreeNodeType Then
@@ -280,7 +280,7 @@ Partial Public Class FileManage
                 End If
                 Me.LoadChildNodes(e.Node, True, isEmpty)
                 Me.SetLoadingState(False)
-                Me.SetCountLabel(Me.lblTotalCount, Utility.GetFilesCount(Me.m_lstvVoice.Items), False)
+                Me.CountInfo(Me.lblTotalCount, CoreFoundation.Utility.GetFilesCount(Me.m_lstvVoice.Items), False)
         End Select
 
     End Sub

@@ -25,7 +25,7 @@ Partial Public Class FileManage
                     .ImageKey = IIf(fsfile IsNot Nothing AndAlso Len(fsfile.LinkTarget) > 0, "D_Folder", "D_") & IIf(sysFile, "_System", "")
                     .SubItems.Add("")
                     .SubItems.Add(Language.GetString("6C3C78EE-DAB6-4C34-9FAA-3DBB3C4DE965"))
-                    .Tag = Components.ListViewItemType.Directory
+                    .Tag = Welmero.Components.ListViewItemType.Directory
                 Else
                     size = 0
                     If fsfile Is Nothing Then
@@ -35,13 +35,13 @@ Partial Public Class FileManage
                         .SubItems.Add(Language.GetString("A0F63FF3-0CCC-49A7-A97A-FF94E81D9CD8"))
                         ' A missing file info is tagged as Directory rather than File, even though
                         ' it has no folder icon.
-                        .Tag = Components.ListViewItemType.Directory
+                        .Tag = Welmero.Components.ListViewItemType.Directory
                     Else
                         size = fsfile.st_size
-                        .ImageKey = R8PJ1x8Gij(fsd, sysFile, False)
+                        .ImageKey = GetIconKey(fsd, False)
                         .SubItems.Add(CoreFoundation.Utility.FormatFileSize(size))
                         .SubItems.Add(Language.GetString("C5A39D58-9B1E-45AF-B365-C6D9D634C8E1"))
-                        .Tag = Components.ListViewItemType.File
+                        .Tag = Welmero.Components.ListViewItemType.File
                     End If
                 End If
                 ' Runs for every extended item, so sizeText replaces the size formatted above;
@@ -67,15 +67,15 @@ Partial Public Class FileManage
                 .SubItems.Add(linkText)
             Else
                 If Not fsfile.isDirectory Then
-                    .ImageKey = R8PJ1x8Gij(fsd, sysFile, False)
+                    .ImageKey = GetIconKey(fsd, False)
                     .SubItems.Add(CoreFoundation.Utility.FormatFileSize(fsfile.st_size))
                     .SubItems.Add(Language.GetString("FC8C86A2-AF96-462D-95CF-A33EEA62CE5D"))
-                    .Tag = Components.ListViewItemType.File
+                    .Tag = Welmero.Components.ListViewItemType.File
                 Else
                     .ImageKey = IIf(fsfile.LinkTarget.Length > 0, "", "") & IIf(sysFile, "", "")
                     .SubItems.Add("")
                     .SubItems.Add(Language.GetString("44D87450-F26B-4B8B-B48A-92CC370FA7AB"))
-                    .Tag = Components.ListViewItemType.Directory
+                    .Tag = Welmero.Components.ListViewItemType.Directory
                 End If
                 .SubItems.Add(fsfile.st_mtime.ToString("yyyy-M-d H:mm"))
                 .SubItems.Add(IIf(Len(fsfile.LinkTarget) = 0 AndAlso useName, lvi.Name, fsfile.LinkTarget))
@@ -123,16 +123,16 @@ Partial Public Class FileManage
 
         ' Removing first keeps each handler attached once if this list is wired again; removing a
         ' handler that was never added does nothing.
-        RemoveHandler lstFiles.DoubleClick, AddressOf H3ZJ0fuxs2
-        RemoveHandler lstFiles.DragEnter, AddressOf ZPOJcOUQXk
-        RemoveHandler lstFiles.ItemDrag, AddressOf GIfJIOJn3K
-        RemoveHandler lstFiles.KeyDown, AddressOf hAvJw0JFre
-        RemoveHandler lstFiles.SelectedIndexChanged, AddressOf YUJJbsqX61
-        AddHandler lstFiles.DoubleClick, AddressOf H3ZJ0fuxs2
-        AddHandler lstFiles.DragEnter, AddressOf ZPOJcOUQXk
-        AddHandler lstFiles.ItemDrag, AddressOf GIfJIOJn3K
-        AddHandler lstFiles.KeyDown, AddressOf hAvJw0JFre
-        AddHandler lstFiles.SelectedIndexChanged, AddressOf YUJJbsqX61
+        RemoveHandler lstFiles.DoubleClick, AddressOf DoubleClickEditLabel
+        RemoveHandler lstFiles.DragEnter, AddressOf ListView_DragEnter
+        RemoveHandler lstFiles.ItemDrag, AddressOf ListView_ItemDrag
+        RemoveHandler lstFiles.KeyDown, AddressOf ListView_KeyDown
+        RemoveHandler lstFiles.SelectedIndexChanged, AddressOf ListView_SelectedIndexChanged
+        AddHandler lstFiles.DoubleClick, AddressOf DoubleClickEditLabel
+        AddHandler lstFiles.DragEnter, AddressOf ListView_DragEnter
+        AddHandler lstFiles.ItemDrag, AddressOf ListView_ItemDrag
+        AddHandler lstFiles.KeyDown, AddressOf ListView_KeyDown
+        AddHandler lstFiles.SelectedIndexChanged, AddressOf ListView_SelectedIndexChanged
 
         Return lstFiles
     End Function
@@ -155,7 +155,7 @@ Partial Public Class FileManage
             .SubItems.Add(FormatDuration(CInt(voice.Duration)))
             .SubItems.Add(CoreFoundation.Utility.FormatFileSize(fsfile.st_size))
             .SubItems.Add(comm)
-            .Tag = Components.ListViewItemType.File
+            .Tag = Welmero.Components.ListViewItemType.File
         End With
         Return lvi
     End Function
@@ -185,7 +185,7 @@ Partial Public Class FileManage
             ' subTexts must not be Nothing, as AddRange throws on a null array.
             .SubItems.AddRange(subTexts)
             ' Every entry built here is tagged as Directory, whatever icon key it was given.
-            .Tag = Components.ListViewItemType.Directory
+            .Tag = Welmero.Components.ListViewItemType.Directory
         End With
         Return lvi
     End Function

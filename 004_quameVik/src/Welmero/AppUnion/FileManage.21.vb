@@ -32,21 +32,21 @@ Partial Public Class FileManage
         If Me.ZyE9SOeef1 = TreeNodeType.MyFavorite Then
             ' A favourite that no longer exists on the device is silently ignored.
             If Not Me.Sxr9MTjF80.Exists(ListViewItemName) Then Exit Sub
-            Me.mDoubleClickFavoriteDir(ListViewItemName)
+            Me.LocateFile(ListViewItemName)
             Exit Sub
         End If
 
         If Me.IsEditableFile(item.Text) Then
             selpath = item.Name
-            Dim frmPlist As PlistEditForm
-            Dim device As IntPtr = Me.GetDevice()
-            frmPlist = New PlistEditForm(Me.XOU9gTyHtn)
+            Dim frmPlist As quameVik.frmPlistEdit
+            Dim device As IntPtr = Me.GetCurrentAfcHandle()
+            frmPlist = New quameVik.frmPlistEdit(Me.XOU9gTyHtn)
             If Me.ZyE9SOeef1 = TreeNodeType.FileSearch Then
                 ' Search results use the handle kept in T3QiY2cGLI instead of the current device
                 ' handle.
                 device = Me.T3QiY2cGLI
             End If
-            frmPlist.Initialize(selpath, Me.Sxr9MTjF80, device)
+            frmPlist.InitEdit(selpath, Me.Sxr9MTjF80, device)
             Exit Sub
         End If
 
@@ -77,7 +77,7 @@ Partial Public Class FileManage
                     Dim thdSearch As Thread
                     ' Background threads do not keep the process alive if the viewer is still
                     ' loading when the app closes.
-                    thdSearch = New Thread(New ParameterizedThreadStart(AddressOf Me.LoadSearchImages))
+                    thdSearch = New Thread(New ParameterizedThreadStart(AddressOf Me.LoadImages))
                     thdSearch.IsBackground = True
                     thdSearch.Start(frm.ListView)
                 Case Else
@@ -99,13 +99,13 @@ Partial Public Class FileManage
         End If
 
         If item.Tag = ListViewItemType.Folder Then
-            Me.mDoubleClickFolder(ListViewItemName)
+            Me.LocateFile(ListViewItemName)
             Exit Sub
         ElseIf item.Tag = ListViewItemType.File Then
             ' In search results, a file is passed to the folder handler rather than being
             ' downloaded.
             If Me.ZyE9SOeef1 = TreeNodeType.FileSearch Then
-                Me.mDoubleClickFolder(ListViewItemName)
+                Me.LocateFile(ListViewItemName)
                 Exit Sub
             End If
         End If
@@ -161,7 +161,7 @@ Partial Public Class FileManage
         ' The path is built by plain concatenation, so EPZ9ruAdeO must end with a separator for
         ' the file to land inside that folder.
         strFile = Me.EPZ9ruAdeO & System.IO.Path.GetFileName(Me.RemoveDevicePrefix(imagepath))
-        devicetemp = Me.GetDevice()
+        devicetemp = Me.GetCurrentAfcHandle()
 
         ' An already downloaded file is reused. If the download fails, Nothing is returned.
         If System.IO.File.Exists(strFile) = False Then
@@ -184,7 +184,7 @@ Partial Public Class FileManage
         Dim iPhoneDevice As IntPtr
         Dim listimage As System.Windows.Forms.ListView
         listimage = Me.GetCurrentListView()
-        iPhoneDevice = Me.GetDevice()
+        iPhoneDevice = Me.GetCurrentAfcHandle()
 
         ' The file is deleted on the phone only when the path is present in the current list, and
         ' it is removed from the list first.
@@ -220,7 +220,7 @@ Partial Public Class FileManage
         Me.plnSelectOtherApp.RemoveAll()
         IniSetting.Instance().SetLastPath(Me.Sxr9MTjF80.Identifier, CInt(Me.ok5iMbGIiZ).ToString(), TreeNodeText)
         If selectnode Is Nothing Then Return
-        Me.SelectTreeNode(TreeNodeType.SelectPhotoIndex, Me.tvwLeftDocument.SelectedNode)
+        Me.OnAfterSelect(TreeNodeType.SelectPhotoIndex, Me.tvwLeftDocument.SelectedNode)
     End Sub
 #End Region
 

@@ -75,10 +75,10 @@ Partial Public Class FileManage
 
         ' In file sharing, the item Name is mapped through GetFileSharingPath. Elsewhere the Name
         ' already holds the phone path.
-        Dim oldPath As String = CStr(IIf(tvwNodeType = TreeNodeType.iTunesFileSharing, GetFileSharingPath(lv.Items(e.Item).Name), lv.Items(e.Item).Name))
+        Dim oldPath As String = CStr(IIf(tvwNodeType = TreeNodeType.iTunesFileSharing, GetSharingPath(lv.Items(e.Item).Name), lv.Items(e.Item).Name))
         Dim newPath As String = Replace(IO.Path.GetDirectoryName(oldPath) & "", "", "").TrimEnd("/"c) & "" & newName
 
-        Dim hAfc As IntPtr = GetAfcHandle()
+        Dim hAfc As IntPtr = GetCurrentAfcHandle()
         ' This check covers new folders as well as renames. On a clash the editor reopens so the
         ' user can pick another name.
         If iPhoneDevice.Exists(hAfc, newPath) Then
@@ -97,7 +97,7 @@ Partial Public Class FileManage
             Else
                 iPhoneDevice.CreateDirectory(hAfc, newPath)
             End If
-            AddTreeNode(PathTreeView.SelectedNode, CreateTreeNode(newPath, IO.Path.GetFileName(newPath), tvwNodeType))
+            AddTreeNode(GetCurrentTreeView().SelectedNode, CreateTreeNode(newPath, IO.Path.GetFileName(newPath), tvwNodeType))
             btnNewFolder.Enabled = True
         Else
             iPhoneDevice.Rename(hAfc, oldPath, newPath)
@@ -284,7 +284,7 @@ Partial Public Class FileManage
         End If
         If e.Control = True Then
             If e.KeyCode = Keys.V Then
-                Dim NewPath As String = CStr(ComprisePath(PathTreeView.SelectedNode))
+                Dim NewPath As String = CStr(ComprisePath(GetCurrentTreeView().SelectedNode))
                 If tvwNodeType = TreeNodeType.MyFavorite Then
                 ElseIf tvwNodeType = TreeNodeType.FileSearch Then
                 Else

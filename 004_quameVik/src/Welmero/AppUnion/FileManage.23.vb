@@ -87,7 +87,7 @@ Partial Public Class FileManage
         name = ""
         index = 0
         ' One handle is fetched up front and reused for every existence probe.
-        afcHandle = GetAfcHandle()
+        afcHandle = GetCurrentAfcHandle()
         Do
             name = baseName & IIf(index = 0, "", index.ToString)
             If Not iPodHelper.Exists(afcHandle, folder & "/" & name) Then

@@ -243,8 +243,8 @@ Partial Public Class FileManage : Inherits Welmero.Components.tbBaseGuiForm
             Dim appPath As String = Me.idevice.iPath.SystemApplictionFolder & "<path separator>" & appName
             If appName.ToLower().EndsWith("<app extension>") AndAlso Me.idevice.IsDirectory(appPath, info) Then
                 If appName.ToLower().Contains(key.ToLower()) OrElse (Me.GetRealName(appPath, appDisplayName, "", False) AndAlso appDisplayName.ToLower().Contains(key.ToLower())) Then
-                    Dim item As ListViewItem = Me.CreateListItem(appPath, info, Me.lstFiles.View = View.LargeIcon, True, False, "")
-                    Me.AddListItem(item)
+                    Dim item As ListViewItem = Me.GetFileContent(appPath, info, Me.lstFiles.View = View.LargeIcon, True, False, "")
+                    Me.AddItemToList(item)
                 End If
             End If
         Next
@@ -257,8 +257,8 @@ Partial Public Class FileManage : Inherits Welmero.Components.tbBaseGuiForm
                 Dim filePath As String = dirPath & "<path separator>" & fileName
                 If fileName.ToLower().EndsWith("<app extension>") AndAlso Me.idevice.IsDirectory(filePath, info) Then
                     If fileName.ToLower().Contains(key.ToLower()) OrElse (Me.GetRealName(filePath, appDisplayName, "", False) AndAlso appDisplayName.ToLower().Contains(key.ToLower())) Then
-                        Dim item As ListViewItem = Me.CreateListItem(filePath, info, Me.lstFiles.View = View.LargeIcon, True, False, "")
-                        Me.AddListItem(item)
+                        Dim item As ListViewItem = Me.GetFileContent(filePath, info, Me.lstFiles.View = View.LargeIcon, True, False, "")
+                        Me.AddItemToList(item)
                     End If
                 End If
             Next

@@ -57,13 +57,13 @@ Partial Public Class FileManage
             Me.Sxr9MTjF80.IsDirectory(Me.T3QiY2cGLI, curPath, info)
 
             '显示项
-            Dim listViewItem As ListViewItem = Me.CreateTreeNodeByFileInfo(curPath, info, Me.HlV9dl7cOR.View = View.LargeIcon, True, False, "")
+            Dim listViewItem As ListViewItem = Me.GetFileContent(curPath, info, Me.HlV9dl7cOR.View = View.LargeIcon, True, False, "")
 
             ' Matches on the entry name only, not the full path, and is case-insensitive because
             ' searchText was lowercased. An item is built for every entry but added only when it
             ' matches.
             If path.ToLower().Contains(searchText) Then
-                Me.AddListViewItem(listViewItem)
+                Me.AddItemToList(listViewItem)
             End If
 
             Application.DoEvents()
@@ -100,7 +100,7 @@ Partial Public Class FileManage
             ' are searched.
             If para.SearchFolder Then
                 Me.SearchFiles(para.SearchPath, para.SearchText, True)
-            ElseIf para.SearchFile Then
+            ElseIf para.SearchFolderTop Then
                 '获取所有文件
                 Me.SearchFiles(para.SearchPath, para.SearchText, False)
             End If
@@ -108,7 +108,7 @@ Partial Public Class FileManage
             If Me.HlV9dl7cOR.View = View.LargeIcon Then
                 ' This runs on the search thread, so the large-icon refresh is marshalled to the
                 ' UI thread.
-                Me.Invoke(New RefreshViewHandler(AddressOf RefreshView), New Object() {Me.HlV9dl7cOR})
+                Me.Invoke(New dlShowDelegate(AddressOf LoadListViewIcon), New Object() {Me.HlV9dl7cOR})
             End If
 
             ' Skipped if the search throws. An Abort from DoSearch or StopSearch also lands in the
@@ -149,7 +149,7 @@ Partial Public Class FileManage
             Me.mv = Me.AnW9tChN2W
         End If
 
-        selectedNode = Me.treeView1.SelectedNode
+        selectedNode = Me.GetCurrentTreeView().SelectedNode
 
         ' When the search node is already selected, it is reused and no second one is created.
         Dim isSearchNode As Boolean = selectedNode IsNot Nothing AndAlso TypeOf selectedNode.Tag Is TreeNodeType AndAlso CType(selectedNode.Tag, TreeNodeType) = TreeNodeType.FileSearch
@@ -160,9 +160,9 @@ Partial Public Class FileManage
 
                 ' The result node is created only once, at index 0 under "files", and is found
                 ' again later by its key.
-                If Me.treeView1.Nodes("files").Nodes("manage") Is Nothing Then
+                If Me.GetCurrentTreeView().Nodes("files").Nodes("manage") Is Nothing Then
                     '将搜索结果添加到文件管理节点下
-                    searchNode = Me.treeView1.Nodes("files").Nodes.Insert(0, "manage", Language.GetString("searchResult"), "file_search")
+                    searchNode = Me.GetCurrentTreeView().Nodes("files").Nodes.Insert(0, "manage", Language.GetString("searchResult"), "file_search")
                     searchNode.SelectedImageKey = "file_search"
                     searchNode.Tag = TreeNodeType.FileSearch
                 End If
@@ -172,12 +172,12 @@ Partial Public Class FileManage
             ElseIf Me.btnDocumentManage.Checked Then
 
                 If Me.GetCurrentTreeView().Nodes("fileSearchResult") Is Nothing Then
-                    searchNode = Me.treeView1.Nodes.Insert(0, "fileSearchResult", Language.GetString("fileSearch"), "file_search")
+                    searchNode = Me.GetCurrentTreeView().Nodes.Insert(0, "fileSearchResult", Language.GetString("fileSearch"), "file_search")
                     searchNode.SelectedImageKey = "file_search"
                     searchNode.Tag = TreeNodeType.FileSearch
                 End If
 
-                Me.treeView1.SelectedNode = Me.GetCurrentTreeView().Nodes("fileSearchResult")
+                Me.GetCurrentTreeView().SelectedNode = Me.GetCurrentTreeView().Nodes("fileSearchResult")
 
             End If
 
@@ -193,7 +193,7 @@ Partial Public Class FileManage
 
         Me.ChangeNodeType()
 
-        paras = New SearchPara(Me.mv, tbSearch.Text, Me.tsmiSearchFolder.Checked, Me.tsmiInContentSearch.Checked, tsmiSearchApp.Checked)
+        paras = New SearchPara(Me.mv, tbSearch.Text, Me.tsmiSearchFolder.Checked, Me.tsmiSearchFolderTop.Checked, tsmiSearchApp.Checked)
 
         Me.Vgl9AKYBfS = New Thread(AddressOf OnBeginSearch)
 
@@ -222,7 +222,7 @@ Partial Public Class FileManage
 
             If Me.HjhioIWgoJ Then
                 Me.RefreshControlState(False)
-                Me.RefreshView(Me.HlV9dl7cOR)
+                Me.LoadListViewIcon(Me.HlV9dl7cOR)
             End If
         Catch
 
@@ -268,7 +268,7 @@ Partial Public Class FileManage
             Me.jwpixcWgtR = Me.lblFilePath.Text
 
             picSearch.Visible = isSearching
-            Me.ShowTotalCount(lblTotalCount, Me.HlV9dl7cOR.Items.Count, True)
+            Me.CountInfo(lblTotalCount, Me.HlV9dl7cOR.Items.Count, True)
 
             btnShowPic.Visible = False
 
@@ -311,7 +311,7 @@ Partial Public Class FileManage
             ' Backspace goes up one folder, except at device level or while typing in either text
             ' box.
             If Me.ZyE9SOeef1 <> TreeNodeType.Device AndAlso Not tbSearch.Focused AndAlso Not txtGoToPath.Focused Then
-                Me.UpgradeParentFolder()
+                Me.GoBack()
                 Exit Sub
             End If
         End If
@@ -383,7 +383,7 @@ Partial Public Class FileManage
     End Sub
 
     Private Sub tsmiOpenFolder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiOpenFolder.Click
-        Me.OpenFolder()
+        Me.LocateSelectedItem()
     End Sub
 
     Private Sub tsmiUploadToPhone_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiUploadToPhone.Click
@@ -391,15 +391,15 @@ Partial Public Class FileManage
     End Sub
 
     Private Sub OnMenuItemClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Me.DoMenuAction()
+        Me.RunCommand()
     End Sub
 
     Private Sub tsmiDownLoadToPC_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiDownLoadToPC.Click
-        Me.DownLoadToPC()
+        Me.DownloadSelectedItems()
     End Sub
 
     Private Sub tsmiRefresh_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiRefresh.Click
-        Me.RefreshFolder()
+        Me.ChangeTreeNode()
     End Sub
 
     Private Sub OnEditPlist(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -419,10 +419,10 @@ Partial Public Class FileManage
 
                 Dim filPath As String = lvitm.Text
 
-                Dim frmPlistEdit As PlistEditForm
-                Dim filClient As IntPtr = Me.ClientHandle
+                Dim frmPlistEdit As quameVik.frmPlistEdit
+                Dim filClient As IntPtr = Me.GetCurrentAfcHandle()
 
-                frmPlistEdit = New PlistEditForm(Me.XOU9gTyHtn)
+                frmPlistEdit = New quameVik.frmPlistEdit(Me.XOU9gTyHtn)
 
                 ' Search results pass the device handle instead of ClientHandle.
                 If Me.ZyE9SOeef1 = TreeNodeType.FileSearch Then

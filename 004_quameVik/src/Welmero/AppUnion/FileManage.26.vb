@@ -28,12 +28,12 @@ Partial Public Class FileManage
                 Dim dlgSaveFile As New SaveFileDialog
                 dlgSaveFile.Filter = "文本文档|*.txt"
                 dlgSaveFile.Title = "保存文本文件"
-                dlgSaveFile.FileName = Me.CurFolderPath(Me.FileTreeView.SelectedNode)
+                dlgSaveFile.FileName = Me.CurFolderPath(Me.GetCurrentTreeView().SelectedNode)
                 If (dlgSaveFile.ShowDialog = Windows.Forms.DialogResult.OK) Then
                     ' False overwrites an existing file rather than appending. Encoding.Default is
                     ' the system ANSI code page, so names outside that page may not survive.
                     Using InStream As New StreamWriter(dlgSaveFile.FileName, False, System.Text.Encoding.Default)
-                        Dim curPath As String = Me.FileTreeView.SelectedNode.Name
+                        Dim curPath As String = Me.GetCurrentTreeView().SelectedNode.Name
                         Me.ExportFolderFilesToFile(curPath, InStream)
                     End Using
                     ' The tip appears only after the Using block has closed the writer, so the
@@ -75,11 +75,11 @@ Partial Public Class FileManage
     End Sub
 
     Private Sub Export_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Me.DoExport()
+        Me.DownloadSelectedItems()
     End Sub
 
     Private Sub Rename_Click(sender As Object, e As EventArgs) Handles tsmiRename.Click
-        Me.DoRename()
+        Me.BeginRenameItem()
     End Sub
 
     Private Sub Delete_Click(ByVal sender As Object, ByVal e As EventArgs)
@@ -87,19 +87,19 @@ Partial Public Class FileManage
     End Sub
 
     Private Sub Import_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Me.DoImport()
+        Me.AddUploadFileTo()
     End Sub
 
     Private Sub MakeFolder_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Me.CreateFolder()
+        Me.ShowCreateNewFilderDlg()
     End Sub
 
     Private Sub SelectNone_Click(sender As Object, e As EventArgs) Handles tsmiSelectNone.Click
-        Me.SelectNone()
+        Me.DeselectAll()
     End Sub
 
     Private Sub AddToMyFavorite_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiAddToMyFavorite.Click
-        Me.AddToMyFavorite()
+        Me.AddToFavorite()
     End Sub
 
     Private Sub PasteFromClipboard_Click(ByVal sender As Object, ByVal e As EventArgs)
@@ -144,7 +144,7 @@ Partial Public Class FileManage
                 End If
                 ' Set before ShowFileSearch so that call runs with the search flagged as new.
                 Me.InitFileSearch = True
-                Me.ShowFileSearch()
+                Me.DoSearch()
             End If
         End If
     End Sub
@@ -156,23 +156,23 @@ Partial Public Class FileManage
     End Sub
 
     Private Sub btnOpen_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Me.OpenSelected()
+        Me.OpenSelectedItem(Me.GetCurrentListView())
     End Sub
 
     Private Sub GoBack()
-        If Me.FileTreeView IsNot Nothing Then
+        If Me.GetCurrentTreeView() IsNot Nothing Then
             ' On a root node, or with nothing selected, the selection stays put. LastPath then
             ' keeps its earlier value.
-            If Me.FileTreeView.SelectedNode IsNot Nothing AndAlso Me.FileTreeView.SelectedNode.Parent IsNot Nothing Then
-                Me.LastPath = Me.FileTreeView.SelectedNode.Name
-                Me.FileTreeView.SelectedNode = Me.FileTreeView.SelectedNode.Parent
+            If Me.GetCurrentTreeView().SelectedNode IsNot Nothing AndAlso Me.GetCurrentTreeView().SelectedNode.Parent IsNot Nothing Then
+                Me.LastPath = Me.GetCurrentTreeView().SelectedNode.Name
+                Me.GetCurrentTreeView().SelectedNode = Me.GetCurrentTreeView().SelectedNode.Parent
             End If
         End If
         Me.psnlSearch(False)
     End Sub
 
     Private Sub btnExport_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Me.DoExport()
+        Me.DownloadSelectedItems()
         Me.psnlSearch(False)
     End Sub
 
@@ -182,7 +182,7 @@ Partial Public Class FileManage
     End Sub
 
     Private Sub btnRefresh_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRefresh.Click
-        Me.RefreshFileList()
+        Me.ChangeTreeNode()
         Me.psnlSearch(False)
     End Sub
 
@@ -192,7 +192,7 @@ Partial Public Class FileManage
     End Sub
 
     Private Sub pastePic_Click(sender As Object, e As EventArgs)
-        Call Me.Paste()
+        Call Me.PasteFromClipboard()
         Call Me.psnlSearch(False)
     End Sub
 
@@ -200,7 +200,7 @@ Partial Public Class FileManage
         Dim tmpLV As tbListView
         ' Toggles between Details and LargeIcon. Any other current mode becomes Details.
         Me.ViewMode = CType(IIf(Me.ViewMode = View.Details, View.LargeIcon, View.Details), View)
-        tmpLV = Me.GetSelectedLv()
+        tmpLV = Me.GetCurrentListView()
         ' The voice memo list keeps its own view, but the new mode is still saved and applied to
         ' later lists.
         If Me.CurType <> TreeNodeType.VoiceMemo Then
@@ -208,14 +208,14 @@ Partial Public Class FileManage
             Call Me.ResetFileListWidth(tmpLV)
         End If
         If Me.CurType = TreeNodeType.FileSearch Then
-            Call Me.SearchViewChange(tmpLV)
+            Call Me.SwitchThumbnail(tmpLV)
         Else
-            Call Me.ShowFileList(tmpLV)
+            Call Me.SwitchThumbnail(tmpLV)
         End If
         Call Me.psnlSearch(False)
         SaveViewMode(Me.ViewMode)
         If Me.ViewMode = View.LargeIcon Then
-            Me.btnSwitchViewIcon.Checked = True
+            Me.btnSwitchView.Checked = True
         Else
             Me.btnSwitchView.Checked = False
         End If
@@ -241,9 +241,9 @@ Partial Public Class FileManage
     Private Sub btnShowPic_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnShowPic.Click
         Dim tmpLV As tbListView
         If (Me.CurType = TreeNodeType.FileSearch) Then
-            tmpLV = CType(Me.GetSearchListView(), tbListView)
+            tmpLV = CType(Me.GetCurrentListView(), tbListView)
             ' Counts as a picture if either the item's Tag or its name passes the picture check.
-            If tmpLV.SelectedItems.Count > 0 AndAlso (Me.IsPicture(tmpLV.SelectedItems(0).Tag) OrElse Me.IsPicFile(tmpLV.SelectedItems(0).Name)) Then
+            If tmpLV.SelectedItems.Count > 0 AndAlso (Me.IsPicture(tmpLV.SelectedItems(0).Tag) OrElse Me.IsImageFile(tmpLV.SelectedItems(0).Name)) Then
                 Me.ShowPictures(Me.lvPictures)
             Else
                 Me.ShowNoPicture()
@@ -251,7 +251,7 @@ Partial Public Class FileManage
         ElseIf Me.CurType = TreeNodeType.PxlInstall AndAlso Me.lvFiles.SelectedItems.Count = 0 Then
             Common.OpenExplorer("")
         ElseIf Me.IsFavoriteNode Then
-            Me.AddToMyFavorite()
+            Me.AddToFavorite()
         ElseIf Me.CurType = TreeNodeType.iTunesFileSharing OrElse Me.CurType = TreeNodeType.DocumentFileSharing Then
             Me.ShowPictures(Me.lvFileSharing)
         Else

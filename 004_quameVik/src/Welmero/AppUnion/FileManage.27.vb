@@ -36,7 +36,7 @@ Partial Public Class FileManage
         If txtGoToPath.Text.Trim().Length <> 0 Then
             If iPhone.Exists(txtGoToPath.Text) Then
                 LocateFile(txtGoToPath.Text)
-                Me.SetGoToPathVisible(False)
+                Me.psnlSearch(False)
             Else
                 MessageBox.Show(String.Format(Language.GetString("文件夹[\0]不存在。"), txtGoToPath.Text), Language.GetString("提示"), MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
@@ -57,7 +57,7 @@ Partial Public Class FileManage
         Dim node As TreeNode
         Dim selNode As TreeNode
         Try
-            hAfc = GetAfcHandle()
+            hAfc = GetCurrentAfcHandle()
             If Not iPhone.Exists(hAfc, path) Then
                 ' A missing path is reported and rejected only outside the Device and
                 ' iTunesFileSharing sections; in those two sections the method carries on.
@@ -183,7 +183,7 @@ Partial Public Class FileManage
         ' branch.
         If Not rNode.IsExpanded Then
             para = New ThreadPara(Guid.NewGuid().ToString(""), rNode.Name, fullPath, TreeNodeType.Other, False, True, True)
-            LoadFileNodes(para)
+            LoadPathThread(para)
             canIsExpand = False
             rNode.Expand()
             canIsExpand = True
@@ -212,7 +212,7 @@ Partial Public Class FileManage
                     rNode = GetBestMathchTreeNode(arrFind, strPath)
                     If Not rNode.IsExpanded Then
                         para = New ThreadPara(Guid.NewGuid().ToString(""), rNode.Name, rNode.FullPath, TreeNodeType.Other, False, True, True)
-                        LoadFileNodes(para)
+                        LoadPathThread(para)
                         canIsExpand = False
                         rNode.Expand()
                         canIsExpand = True
@@ -229,7 +229,7 @@ Partial Public Class FileManage
 
                 isLoaded = True
                 para = New ThreadPara(Guid.NewGuid().ToString(""), rNode.Name, rNode.FullPath, TreeNodeType.Other, False, True, True)
-                LoadFileNodes(para)
+                LoadPathThread(para)
             Loop
 
             ' DoEvents handles pending window messages, so other UI events can run here before the

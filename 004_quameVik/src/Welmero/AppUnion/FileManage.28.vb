@@ -263,8 +263,8 @@ Partial Public Class FileManage
 
         ' Reselecting the folder already loaded only refreshes it and updates the count.
         If parentNode.Name = Me.m_SelectFolder Then
-            Me.RefreshNode(parentNode, False, True)
-            Me.ShowTotalCount(Me.lblTotalCount, Me.m_tbListView.Items.Count, True)
+            Me.SelectTreeNode(parentNode, False, True)
+            Me.CountInfo(Me.lblTotalCount, Me.m_tbListView.Items.Count, True)
             Return
         End If
 
@@ -281,10 +281,10 @@ Partial Public Class FileManage
 
         ' Without a connection, only the first and last buttons are enabled and nothing is loaded.
         If Me.m_Afc = IntPtr.Zero Then
-            Me.SetButtonState(True, False, False, False, False, True)
+            Me.SetToolButtonsState(True, False, False, False, False, True)
             Return
         End If
-        Me.SetButtonState(False, False, False, False, False, False)
+        Me.SetToolButtonsState(False, False, False, False, False, False)
 
         Me.SelectNode(parentNode)
         isEmpty = False
@@ -293,7 +293,7 @@ Partial Public Class FileManage
         If parentNode.Nodes.Count = 0 OrElse (parentNode.Nodes.Count = 1 AndAlso parentNode.Nodes(0).Text.Length = 0) Then
             isEmpty = True
         End If
-        Me.LoadTreeNode(parentNode, True, isEmpty)
+        Me.LoadChildNodes(parentNode, True, isEmpty)
     End Sub
 
     Private Sub LoadView()

@@ -243,7 +243,7 @@ Partial Public Class FileManage
     ''' </summary>
     Private Function UpdateAllowDrop() As Boolean
         Dim result As Boolean = True
-        Dim selNodeName As String = RootPackage.SelectedNode.Name
+        Dim selNodeName As String = tvwLeftDocument.SelectedNode.Name
         If selNodeName <> m_PackageInRoot Then
             m_FileListView.AllowDrop = True
         Else

@@ -55,19 +55,19 @@ Inherits tbBaseGuiForm
                 MyDocs = ""
                 InitImageLists()
                 InitViewMode()
-                mView = IniSetting.GetFileManagerView()
+                mView = IniSetting.GetFileManagerViewMode()
                 ' Only LargeIcon changes the switch; for any other saved view the button keeps its
                 ' designer state.
                 If mView = View.LargeIcon Then
                     ' 大图标模式
                     btnSwitchView.Checked = True
                 End If
-                lvFoundAppFound = CreateListView(TreeNodeType.Other, imlAppsLargeIcons, imlMyFolderLargeIcons, Nothing, True)
-                lvFoundSysApp = CreateListView(TreeNodeType.FileSearch, imlFileSearchIcons, imlFileSearchLargeIcons, Nothing, True)
-                lvFoundSysPkg = CreateListView(TreeNodeType.MyFavorite, imlSmall, Me.GetLargeImageList(), Nothing, True)
-                lvVoiceMemos = CreateListView(TreeNodeType.VoiceMemo, Me.GetVoiceMemoImageList(), Me.GetLargeImageList())
-                lvDocFileSharing = CreateListView(TreeNodeType.iTunesFileSharing, imlAppsLargeIcons, imlMyFolderLargeIcons, Nothing, True)
-                mListViewiAppList.ListView = CreateListView(TreeNodeType.iTunesFileSharing, imlAppsLargeIcons, imlMyFolderLargeIcons, mListViewiAppList.MainListView, False)
+                lvFoundAppFound = GetListView(TreeNodeType.Other, imlAppsLargeIcons, imlMyFolderLargeIcons, Nothing, True)
+                lvFoundSysApp = GetListView(TreeNodeType.FileSearch, imlFileSearchIcons, imlFileSearchLargeIcons, Nothing, True)
+                lvFoundSysPkg = GetListView(TreeNodeType.MyFavorite, imlSmall, Me.GetLargeImageList(), Nothing, True)
+                lvVoiceMemos = GetListView(TreeNodeType.VoiceMemo, Me.GetVoiceMemoImageList(), Me.GetLargeImageList())
+                lvDocFileSharing = GetListView(TreeNodeType.iTunesFileSharing, imlAppsLargeIcons, imlMyFolderLargeIcons, Nothing, True)
+                mListViewiAppList.ListView = GetListView(TreeNodeType.iTunesFileSharing, imlAppsLargeIcons, imlMyFolderLargeIcons, mListViewiAppList.MainListView, False)
                 ' The list views are created above before being added, so the container never
                 ' holds a Nothing entry.
                 Me.pnl_Container.Controls.Add(Me.lvFoundAppFound)
@@ -79,7 +79,7 @@ Inherits tbBaseGuiForm
                 InitFileWatcher()
                 db = MusicDB.Instance()
                 iAppPath = String.Format(iAppPath, MyDevice.Identifier)
-                CheckFolder(iAppPath)
+                Folder.CheckFolder(iAppPath)
                 ' Removing before adding keeps exactly one subscription if InitControls runs more
                 ' than once, because RemoveHandler does nothing when the handler is not attached.
                 RemoveHandler fw.Changed, AddressOf OnFileWatcherChanged

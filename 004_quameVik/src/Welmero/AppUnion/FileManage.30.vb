@@ -60,7 +60,7 @@ Partial Public Class FileManage
             ' reloads even though the selection does not change.
             tvwLeft.SelectedNode = tvwLeft.SelectedNode
             Dim args As New System.Windows.Forms.TreeViewEventArgs(tvwLeft.SelectedNode)
-            hZ4JsCd5oc(tvwLeft, args)
+            TreeView_Selected(tvwLeft, args)
         Else
             ' Find matches node names in every level; the first match wins, and if none is found
             ' nothing is selected.
@@ -91,7 +91,7 @@ Partial Public Class FileManage
         Else
             tvwLeftDocument.SelectedNode = tvwLeftDocument.SelectedNode
             Dim args As New System.Windows.Forms.TreeViewEventArgs(tvwLeftDocument.SelectedNode)
-            hZ4JsCd5oc(tvwLeftDocument, args)
+            TreeView_Selected(tvwLeftDocument, args)
         End If
     End Sub
 #End Region
@@ -99,7 +99,7 @@ Partial Public Class FileManage
 #Region "后台访问"
 
     Private Sub rrSvFYdAIE(ByVal node As System.Windows.Forms.TreeNode)
-        Dim TreeTag As String = Me.FileBrowserAllTreeTag(node)
+        Dim TreeTag As String = Me.GetPackageIdFromNode(node)
         ' An empty tag is ignored and the last connection tag is kept.
         If Len(TreeTag) <= 0 Then
             Return
@@ -220,11 +220,11 @@ Partial Public Class FileManage
         mZti2UyNxU = True
         Me.T3yiabe6wN.Clear()
 
-        Dim _TreeNode As TreeNode = Fk15hSZ9P().SelectedNode
+        Dim _TreeNode As TreeNode = GetCurrentTreeView().SelectedNode
         ' The reload runs only when a node is selected; otherwise the list stays empty until a
         ' node is selected.
         If Not _TreeNode Is Nothing Then
-            Me.XaX3XLUdyq(TreeNodeType.DocumentFileSharing, _TreeNode)
+            Me.OnAfterSelect(TreeNodeType.DocumentFileSharing, _TreeNode)
         End If
     End Sub
 
@@ -257,7 +257,7 @@ Partial Public Class FileManage
         If Me.InvokeRequired Then
             Me.Invoke(New ThreadStart(AddressOf YegvG2U6Qt))
         Else
-            Me.tqhTv5SPQ().Items.Clear()
+            Me.GetCurrentListView().Items.Clear()
         End If
     End Sub
 #End Region

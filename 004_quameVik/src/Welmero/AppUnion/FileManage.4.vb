@@ -36,7 +36,7 @@ Partial Public Class FileManage
         Me.btnShowPic.tbText = Language.GetString("btnShowPic")
         Me.lblFilePath.Text = Language.GetString("lblpath")
         Me.loading_document = Language.GetString("lblLoadingDocumentSharing")
-        Me.btnUp.tbText = Language.GetString("tooltip_up")
+        Me.btnGoUp.tbText = Language.GetString("tooltip_up")
 
         Me.tsmiOpen.Text = Language.GetString("tsmi_open")
         Me.tsmiOpenFolder.Text = Language.GetString("tsmi_openfolder")
@@ -51,7 +51,7 @@ Partial Public Class FileManage
         Me.tsmiMoveTo.Text = Language.GetString("tsmi_moveto")
         Me.tsmiDelete.Text = Language.GetString("tsmi_delete")
         Me.tsmiSelectAll.Text = Language.GetString("tsmi_select_all")
-        Me.tsmiInvertSelect.Text = Language.GetString("tsmi_invert_select")
+        Me.tsmiSelectInv.Text = Language.GetString("tsmi_invert_select")
         Me.tsmiSelectNone.Text = Language.GetString("tsmi_select_none")
         Me.tsmiProperty.Text = Language.GetString("tsmi_property")
         Me.tsmiShowHidden.Text = Language.GetString("tsmi_showhidden")

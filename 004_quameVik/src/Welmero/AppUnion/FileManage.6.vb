@@ -194,7 +194,7 @@ Partial Public Class FileManage
 		Next
 
 		Me.mListView.ResumeLayout()
-		SetLabelText(Me.lblTotalCount, Me.mListView.Items.Count, True)
+		CountInfo(Me.lblTotalCount, Me.mListView.Items.Count, True)
 	End Sub
 	Private Sub InsertIntoListViewGroup(ByVal dateFile As Date, ByVal lv As ListView, ByVal lvi As ListViewItem)
 		Const DAY_OF_WEEKS As Integer = 7

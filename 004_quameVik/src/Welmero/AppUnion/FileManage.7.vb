@@ -52,7 +52,7 @@ Partial Public Class FileManage
                 With item
                     .Name = i.Identifier
                     .Text = i.Name
-                    .Tag = Components.ListViewItemType.FileDir
+                    .Tag = Welmero.Components.ListViewItemType.FileDir
 
                     .SubItems.Add("")
                     .SubItems.Add("")
@@ -86,7 +86,7 @@ Partial Public Class FileManage
                 ' Child nodes are added only on the first load that is not generating files. After
                 ' that, mNodesLoaded stops later loads from adding duplicate nodes.
                 If Not genFiles AndAlso Not mNodesLoaded Then
-                    Dim tn As TreeNode = Me.FindTreeNode(i.Identifier, i.Name, TreeNodeType.iTunesFileSharing)
+                    Dim tn As TreeNode = Me.CreateTreeNode(i.Identifier, i.Name, TreeNodeType.iTunesFileSharing)
                     If Not tn Is Nothing Then
                         e.Nodes.Add(tn)
                     End If
@@ -102,9 +102,9 @@ Partial Public Class FileManage
         UpdateButtonStatus()
         Me.lblFilePath.Text = Me.Language.GetString("")
         _titleText = Me.Language.GetString("")
-        ShowNodePath(GetTreeView().SelectedNode.Name)
+        ShowNodePath(GetCurrentTreeView().SelectedNode.Name)
         e.Text = Me.Language.GetString("")
-        InitDetailLV(_lvFiles)
+        SwitchThumbnail(_lvFiles)
     End Sub
 
     Private Sub LoadAppsInBackground(ByVal e As TreeNode)
@@ -113,7 +113,7 @@ Partial Public Class FileManage
         If e.Name.StartsWith("") Then
             Me.curtn = e.Name
         Else
-            Me.curtn = GetSelectedNodeName()
+            Me.curtn = GetCurrentTreeView().SelectedNode.Name
         End If
 
         If mAppsLoaded OrElse _fileInfo.Count <> 0 Then
@@ -140,7 +140,7 @@ Partial Public Class FileManage
         End If
 
         UpdateViewState()
-        ShowFileSharingApps(e)
+        LoadSharingApps(e)
     End Sub
 
     Private Sub SetLoadingState(ByVal loaded As Boolean, Optional ByVal node As TreeNode = Nothing)
@@ -165,8 +165,8 @@ Partial Public Class FileManage
         If Me.InvokeRequired Then
             Me.Invoke(New ShowSelectedNodeCallback(AddressOf ShowSelectedNode), New Object() {e})
         Else
-            LoadNodeItems(e)
-            ShowNodePath(GetTreeView().SelectedNode.Name)
+            LoadChildNodes(e, True, True)
+            ShowNodePath(GetCurrentTreeView().SelectedNode.Name)
         End If
     End Sub
 

@@ -119,7 +119,7 @@ Namespace Welmero.AppUnion
             ' Both handlers are removed before one is added, so calling this again never attaches
             ' the double-click handler twice. Removing a handler that is not attached does
             ' nothing.
-            RemoveHandler mListViewiAppList.MainListView.DoubleClick, AddressOf MainListView_DoubleClick
+            RemoveHandler mListViewiAppList.MainListView.DoubleClick, AddressOf mListViewiAppList_DoubleClick
             RemoveHandler mListViewiAppList.MainListView.DoubleClick, AddressOf mListViewiAppList_DoubleClick
             AddHandler mListViewiAppList.MainListView.DoubleClick, AddressOf mListViewiAppList_DoubleClick
 
@@ -169,9 +169,9 @@ Namespace Welmero.AppUnion
             ' Visibility is set before the "typeProgram" check, so it applies to those nodes as
             ' well.
             If mCurrentLevel = CurrentLevel.Download Then
-                Me.tbScrollBarListview1.Visible = False
+                Me.mListViewiAppList.Visible = False
             Else
-                Me.tbScrollBarListview1.Visible = True
+                Me.mListViewiAppList.Visible = True
             End If
 
             If mNode.Name.StartsWith("typeProgram") Then
@@ -233,7 +233,7 @@ Namespace Welmero.AppUnion
                             End If
                         End If
 
-                        pctAppIcon.Image = Utility.GetThumbnail(current.AppIconOriginal, pctAppIcon.Size)
+                        picDocumentAppIcon.Image = Utility.GetThumbnail(current.AppIconOriginal, picDocumentAppIcon.Size)
 
                         desc = current.Name
 

@@ -69,11 +69,11 @@ Partial Public Class FileManage
     Private Sub LogSelectedItemName()
         Dim item As String
         item = ""
-        Dim lvw As ListView = Me.listView
+        Dim lvw As ListView = Me.GetCurrentListView()
         If lvw.SelectedItems.Count > 0 Then
             item = CStr(lvw.SelectedItems(0).Name)
         Else
-            item = Me.treeView.SelectedNode.Name
+            item = Me.GetCurrentTreeView().SelectedNode.Name
         End If
         ' A logging failure is ignored so it never interrupts the user action.
         Try
@@ -90,7 +90,7 @@ Partial Public Class FileManage
         ' Item names hold full device paths; GetDirectoryName returns backslashes, so they are
         ' turned back into "/", e.g. "/Documents/a.txt" gives "/Documents".
         Dim folder As String = System.IO.Path.GetDirectoryName(itemPath).Replace("\", "/")
-        Me.GotoFolder(folder)
+        Me.LocateFile(folder)
         ' The refreshed folder may no longer hold the item, so nothing is selected then.
         If Not Me.fileList.Items.ContainsKey(itemPath) Then
             Return
@@ -120,7 +120,7 @@ Partial Public Class FileManage
     End Sub
 
     Private Sub DownloadSelectedItems()
-        Dim lvw As ListView = Me.listView
+        Dim lvw As ListView = Me.GetCurrentListView()
         If lvw.SelectedItems.Count = 0 Then
             Return
         End If
@@ -171,17 +171,17 @@ Partial Public Class FileManage
 
     Private Sub ChangeTreeNode()
         Dim selectedNode As Windows.Forms.TreeNode
-        selectedNode = Me.treeView.SelectedNode
+        selectedNode = Me.GetCurrentTreeView().SelectedNode
 
         ' Favorites and voice memos are handled before the null check, so they refresh even with
         ' no node selected.
         If Me.treeType = TreeNodeType.MyFavorite Then
-            Me.HandleFavorite(True)
+            Me.ListFavorite(True)
             Return
         End If
 
         If Me.treeType = TreeNodeType.VoiceMemo Then
-            Me.HandleVoice()
+            Me.LoadVoiceMemos()
             Return
         End If
 
@@ -191,7 +191,7 @@ Partial Public Class FileManage
             Me.isRefreshingFileSharing = False
             Me.isRefreshingMyFavorite = False
             Me.fileSharing.Clear()
-            Me.ReloadTreeNode(TreeNodeType.iTunesFileSharing, Me.treeView.SelectedNode)
+            Me.CreateView(TreeNodeType.iTunesFileSharing, Me.GetCurrentTreeView().SelectedNode)
             Return
         End If
 
@@ -199,11 +199,11 @@ Partial Public Class FileManage
             Return
         End If
 
-        Me.RefreshTreeNodeThread(selectedNode, True, True)
+        Me.SelectTreeNode(selectedNode, True, True)
     End Sub
 
     Private Sub ShowCreateNewFilderDlg()
-        If Me.treeView.SelectedNode Is Nothing Then
+        If Me.GetCurrentTreeView().SelectedNode Is Nothing Then
             Return
         End If
 
@@ -213,10 +213,10 @@ Partial Public Class FileManage
         Dim selectFolder As String
         ' TrimEnd then "/" joins parent and name with exactly one slash, e.g. "/Docs/" and "/Docs"
         ' both give "/Docs/" plus the name.
-        selectFolder = CStr(Me.GetRealPath(Me.treeView.SelectedNode.Name.TrimEnd("/"c) & "/")) & newName
+        selectFolder = CStr(Me.GetRealPath(Me.GetCurrentTreeView().SelectedNode.Name.TrimEnd("/"c) & "/")) & newName
 
         Dim source As ListView
-        source = Me.listView
+        source = Me.GetCurrentListView()
 
         Dim tbItem As New ListViewItem
 
@@ -241,7 +241,7 @@ Partial Public Class FileManage
     End Sub
 
     Private Sub BeginRenameItem()
-        Dim lvwFiles As ListView = Me.listView
+        Dim lvwFiles As ListView = Me.GetCurrentListView()
         If lvwFiles Is Nothing Then
             Return
         End If

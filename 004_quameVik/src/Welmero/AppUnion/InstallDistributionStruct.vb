@@ -44,6 +44,7 @@ Public Enum TreeNodeType
     Other
     iTunesFileSharing
     DocumentFileSharing
+    SelectPhotoIndex
 End Enum
 Public Enum RepairStatus
     None = 0

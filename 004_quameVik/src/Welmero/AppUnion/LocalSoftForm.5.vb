@@ -243,7 +243,7 @@ Partial Public Class LocalSoftForm
     ''' </summary>
     ''' <param name="sender">The source of the event.</param>
     ''' <param name="e">An <see cref="EventArgs" /> that contains the event data.</param>
-    Private Sub MenuItemGetIdentifier(ByVal sender As Object, ByVal e As EventArgs) Handles menuItemGetIdentifier.Click
+    Private Sub menuItemGetIdentifier_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuItemGetIdentifier.Click
         Dim row As DataGridViewRow = dgvSoft.CurrentRow
         If row Is Nothing Then
             Return

@@ -299,13 +299,13 @@ Namespace Welmero.AppUnion
 						If button Is Nothing Then
 							Return
 						End If
-						Dim list As List(Of CategoryItem) = CType(button.Tag, List(Of CategoryItem))
+						Dim list As List(Of CategoryInfo.CategoryItem) = CType(button.Tag, List(Of CategoryInfo.CategoryItem))
 						If list Is Nothing Then
-							list = New List(Of CategoryItem)
+							list = New List(Of CategoryInfo.CategoryItem)
 						End If
-						For Each item As CategoryItem In list
-							If item.GetCategoryName = pnl.Name & categoryKey Then
-								item.SetItemCounts(item.GetItemCounts + 1)
+						For Each item As CategoryInfo.CategoryItem In list
+							If item.Name = pnl.Name & categoryKey Then
+								item.SetCount(item.GetCount() + 1)
 								Return
 							End If
 						Next
@@ -319,8 +319,8 @@ Namespace Welmero.AppUnion
 			Dim iTop As Integer
 			Dim rbutton As tbRadioButton
 			Dim ctrlLastButton As Control
-			Dim lstNewCategoryItem As List(Of CategoryItem)
-			Dim lstCategoryItem As List(Of CategoryItem)
+			Dim lstNewCategoryItem As List(Of CategoryInfo.CategoryItem)
+			Dim lstCategoryItem As List(Of CategoryInfo.CategoryItem)
 			If Not RuntimeGuard.Check(2644) Then
 				Return
 			End If
@@ -345,9 +345,9 @@ Namespace Welmero.AppUnion
 					conMoreCategory = Me.CreateCategoryButton(pnl.Name & "_lnkviewmorecategory", Me.CONST_MORE_CATEGORY_TEXT, ctrlLastButton.Top, pnl.Width, False)
 					RemoveHandler conMoreCategory.Click, AddressOf Me.btnMoreCategory_Click
 					AddHandler conMoreCategory.Click, AddressOf Me.btnMoreCategory_Click
-					lstNewCategoryItem = New List(Of CategoryItem)
-					lstNewCategoryItem.Add(New CategoryItem(ctrlLastButton.Name, Me.GetRadioButtonText(ctrlLastButton.Text), CInt(ctrlLastButton.Tag), False))
-					lstNewCategoryItem.Add(New CategoryItem(categoryName, categoryText, itemCount, False))
+					lstNewCategoryItem = New List(Of CategoryInfo.CategoryItem)
+					lstNewCategoryItem.Add(New CategoryInfo.CategoryItem(ctrlLastButton.Name, Me.GetRadioButtonText(ctrlLastButton.Text), CInt(ctrlLastButton.Tag), False))
+					lstNewCategoryItem.Add(New CategoryInfo.CategoryItem(categoryName, categoryText, itemCount, False))
 					conMoreCategory.Tag = lstNewCategoryItem
 					pnl.Controls.Add(conMoreCategory)
 					pnl.Controls.Remove(ctrlLastButton)
@@ -355,11 +355,11 @@ Namespace Welmero.AppUnion
 			Else
 				' Once a more button exists, every new category goes into its list, even if space
 				' would allow another row.
-				lstCategoryItem = CType(conMoreCategory.Tag, List(Of CategoryItem))
+				lstCategoryItem = CType(conMoreCategory.Tag, List(Of CategoryInfo.CategoryItem))
 				If lstCategoryItem Is Nothing Then
-					lstCategoryItem = New List(Of CategoryItem)
+					lstCategoryItem = New List(Of CategoryInfo.CategoryItem)
 				End If
-				lstCategoryItem.Add(New CategoryItem(categoryName, categoryText, itemCount, False))
+				lstCategoryItem.Add(New CategoryInfo.CategoryItem(categoryName, categoryText, itemCount, False))
 				conMoreCategory.Tag = lstCategoryItem
 			End If
 		End Sub

@@ -89,15 +89,15 @@ Partial Public Class LocalSoftForm
 #Region "private method"
     '设备iTunes下的category下拉button
     Private Sub moreCategoryHandle(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim categorys As List(Of CategoryObject)
-        categorys = CType(sender.Tag, List(Of CategoryObject))
+        Dim categorys As List(Of CategoryInfo.CategoryItem)
+        categorys = CType(sender.Tag, List(Of CategoryInfo.CategoryItem))
         If categorys IsNot Nothing Then
             Me.menuCategoryMore.Items.Clear()
 
-            For Each it As CategoryObject In categorys
-                Dim tsMenu As ToolStripMenuItem = CType(Me.menuCategoryMore.Items.Add(String.Format("", it.getName(), it.getCount())), ToolStripMenuItem)
-                tsMenu.Name = it.getCode()
-                tsMenu.Checked = it.IsSelected()
+            For Each it As CategoryInfo.CategoryItem In categorys
+                Dim tsMenu As ToolStripMenuItem = CType(Me.menuCategoryMore.Items.Add(String.Format("", it.Text, it.GetCount())), ToolStripMenuItem)
+                tsMenu.Name = it.Name
+                tsMenu.Checked = it.Selected
                 ' Removing the handler first keeps exactly one Click handler per item.
                 RemoveHandler tsMenu.Click, AddressOf toolBarMoreClick
                 AddHandler tsMenu.Click, AddressOf toolBarMoreClick
@@ -109,7 +109,7 @@ Partial Public Class LocalSoftForm
     '设置categoryHandle分类的状态
     Private Sub toolBarMoreClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim flpnlCurrent As System.Windows.Forms.Panel
-        Dim sc As CategoryObject
+        Dim sc As CategoryInfo.CategoryItem
 
         ' Menu items act as one choice. Only the clicked item stays checked.
         For Each item As ToolStripMenuItem In Me.menuCategoryMore.Items
@@ -130,27 +130,27 @@ Partial Public Class LocalSoftForm
 
         setStateCategoryButtonUI(CStr(sender.Name), flpnlCurrent)
         setStateBySearchText(Me.tbSearch.Text.Trim)
-        ' If nothing is marked selected, this is a default CategoryObject.
+        ' If nothing is marked selected, this is a default CategoryInfo.CategoryItem.
         sc = Me.GetSelectedCategory(flpnlCurrent)
-        setStateCategoryButtonUI(flpnlCurrent, String.Format("", CONST_MORE_CATEGORY_TEXT, sc.getName()), True)
+        setStateCategoryButtonUI(flpnlCurrent, String.Format("", CONST_MORE_CATEGORY_TEXT, sc.Text), True)
     End Sub
 
     Private Sub setStateCategoryButtonUI(ByVal categoryCode As String, ByVal flpnlCurrent As System.Windows.Forms.Panel)
         Dim categoryButton As tbButton = Me.GetCategoryMoreButton(flpnlCurrent)
         If categoryButton Is Nothing Then Return
 
-        Dim categorys As List(Of CategoryObject)
-        categorys = CType(categoryButton.Tag, List(Of CategoryObject))
+        Dim categorys As List(Of CategoryInfo.CategoryItem)
+        categorys = CType(categoryButton.Tag, List(Of CategoryInfo.CategoryItem))
 
         If categorys Is Nothing Then Return
         ' The menu is emptied here and rebuilt from Tag the next time it opens.
         Me.menuCategoryMore.Items.Clear()
 
-        For Each item As CategoryObject In categorys
-            If item.getCode() = categoryCode Then
-                item.setSelected(True)
+        For Each item As CategoryInfo.CategoryItem In categorys
+            If item.Name = categoryCode Then
+                item.Selected = True
             Else
-                item.setSelected(False)
+                item.Selected = False
             End If
         Next
     End Sub
@@ -185,18 +185,18 @@ Partial Public Class LocalSoftForm
         End If
     End Sub
 
-    Private Function GetSelectedCategory(ByVal flpnlCurrent As System.Windows.Forms.Panel) As CategoryObject
+    Private Function GetSelectedCategory(ByVal flpnlCurrent As System.Windows.Forms.Panel) As CategoryInfo.CategoryItem
         '默认分类
-        Dim sc As New CategoryObject
+        Dim sc As New CategoryInfo.CategoryItem("", "", 0, False)
         Dim btn As tbButton = Me.GetCategoryMoreButton(flpnlCurrent)
-        ' Returns a default object rather than Nothing, so callers can call getCode without a null
+        ' Returns a default object rather than Nothing, so callers can read Name without a null
         ' check.
         If btn Is Nothing Then Return sc
-        Dim categorys As List(Of CategoryObject) = CType(btn.Tag, List(Of CategoryObject))
+        Dim categorys As List(Of CategoryInfo.CategoryItem) = CType(btn.Tag, List(Of CategoryInfo.CategoryItem))
         If categorys Is Nothing Then Return sc
 
-        For Each _c As CategoryObject In categorys
-            If _c.IsSelected() Then
+        For Each _c As CategoryInfo.CategoryItem In categorys
+            If _c.Selected Then
                 sc = _c
                 Exit For
             End If
@@ -207,13 +207,13 @@ Partial Public Class LocalSoftForm
     '设置按钮分类的状态
     Protected Sub SetSoftCategoryByRadioButtonChecked()
         Dim flpnlCurrent As System.Windows.Forms.Panel
-        Dim sc As CategoryObject
+        Dim sc As CategoryInfo.CategoryItem
         Dim code As String
         flpnlCurrent = Me.GetCurrentCategoryPanel()
         If flpnlCurrent Is Nothing Then Exit Sub
 
         sc = Me.GetSelectedCategory(flpnlCurrent)
-        code = sc.getCode()
+        code = sc.Name
         ' An empty code means no menu category is selected. The checked radio button's Tag is used
         ' instead.
         If code.Length = 0 Then

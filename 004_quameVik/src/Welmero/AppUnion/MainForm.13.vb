@@ -15,34 +15,6 @@ Partial Public Class MainForm
     Implements IApplication
 
     ''' <summary>
-    ''' Base window style is extended here. Starting from MyBase.CreateParams and only OR-ing bits
-    ''' in keeps every style the base form already sets.
-    ''' </summary>
-    Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
-        Get
-            ' Without this class style the window gets no double-click messages, so double-click
-            ' handling on the form would never fire.
-            Const CS_DBLCLKS As Integer = &H8
-            ' Adds the system drop shadow around the window frame.
-            Const CS_DROPSHADOW As Integer = &H20000
-
-            ' Paints the window and all child controls bottom-to-top with double buffering, which
-            ' stops the child controls from flickering while they redraw.
-            Const WS_EX_COMPOSITED As Integer = &H2000000
-
-            Dim cp As System.Windows.Forms.CreateParams
-
-            cp = MyBase.CreateParams
-
-            cp.ClassStyle = cp.ClassStyle Or CS_DBLCLKS Or CS_DROPSHADOW
-
-            cp.ExStyle = cp.ExStyle Or WS_EX_COMPOSITED
-
-            Return cp
-        End Get
-    End Property
-
-    ''' <summary>
     ''' The helpers below take Object and cast it with DirectCast. An argument of another type
     ''' throws InvalidCastException, and Nothing passed where a member is then used throws
     ''' NullReferenceException.

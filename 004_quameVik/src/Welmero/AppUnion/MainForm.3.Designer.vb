@@ -2,7 +2,7 @@ Namespace Welmero.AppUnion
 Partial Class MainForm
     Inherits Welmero.Components.tbBaseGuiForm
 
-    Friend WithEvents lblWelmeRoBBS As System.Windows.Forms.Label
+    Friend WithEvents lblWelmeRoBBS As System.Windows.Forms.LinkLabel
     Friend WithEvents llblWeiBo As System.Windows.Forms.LinkLabel
     Friend WithEvents tsmiPrev As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiNext As System.Windows.Forms.ToolStripMenuItem
@@ -12,7 +12,7 @@ Partial Class MainForm
     Friend WithEvents picBBS As System.Windows.Forms.PictureBox
     Friend WithEvents picTopSplit As System.Windows.Forms.PictureBox
     Friend WithEvents tbPlayer As Components.tbMusicPlayer
-    Friend WithEvents weatherMain As Components.tbWeatherControl
+    Friend WithEvents weatherMain As Components.tbMiniWeather
     Friend WithEvents btn_NormalToMini As Components.tbButton
     Friend WithEvents bgwAnalyseAppSite As System.ComponentModel.BackgroundWorker
     Friend WithEvents bgwSendDeviceData As System.ComponentModel.BackgroundWorker

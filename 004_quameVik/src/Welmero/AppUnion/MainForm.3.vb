@@ -151,7 +151,7 @@ Namespace Welmero.AppUnion
             Return AppContainer.GetService(serviceType)
         End Function
 
-        Public Event MainFormClosing As FormClosingEventHandler
+        Public Event MainFormClosing As FormClosingEventHandler Implements IApplication.MainFormClosing
 
         ''' <summary>
         ''' 创建并添加新的 System.Windows.Forms.ToolStrip 到主窗体

@@ -237,8 +237,8 @@ Partial Public Class MainForm
 
     Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
 
-        If cxsvxUApOf IsNot Nothing Then
-            cxsvxUApOf.Invoke(sender, e)
+        If MainFormClosingEvent IsNot Nothing Then
+            MainFormClosingEvent.Invoke(sender, e)
         End If
 
         ' Shutdown, Task Manager and CloseReason.None close at once without asking, and any

@@ -31,6 +31,13 @@ Public Class SearchPara
     ''' </summary>
     Public Property SearchApp As Boolean = True
 
+    Public Sub New(ByVal searchPath As String, ByVal searchText As String, ByVal searchFolder As Boolean, ByVal searchFolderTop As Boolean, ByVal searchApp As Boolean)
+        Me.SearchPath = searchPath
+        Me.SearchText = searchText
+        Me.SearchFolder = searchFolder
+        Me.SearchFolderTop = searchFolderTop
+        Me.SearchApp = searchApp
+    End Sub
 
 End Class
 ''' <summary>
@@ -53,6 +60,17 @@ Public Class FileWatcher
     ''' 文件改变事件
     ''' </summary>
     Public Event Changed(ByVal file As WatcherFileInfo)
+
+    ''' <summary>
+    ''' Starts with an empty list and checks it once a second.
+    ''' </summary>
+    Public Sub New()
+        files = New List(Of WatcherFileInfo)
+        tick = New System.Windows.Forms.Timer()
+        tick.Interval = 1000
+        AddHandler tick.Tick, AddressOf Check
+        tick.Start()
+    End Sub
 
     ''' <summary>
     ''' 添加监控文件
@@ -182,4 +200,13 @@ Public Class WatcherFileInfo
     Public Property UpdateTime As DateTime
 
 End Class
+''' <summary>
+''' The program's on/off options, kept by number in the config file's Option section; an option
+''' nobody turned off is on.
+''' </summary>
+Public Module app
+    Public Function checked(ByVal id As Integer) As Boolean
+        Return Welmero.CoreFoundation.IniClass.GetIniSectionKey("Option", id.ToString(), Welmero.CoreFoundation.Folder.ConfigIniFile) <> "False"
+    End Function
+End Module
 End Namespace

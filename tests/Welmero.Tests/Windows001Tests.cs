@@ -1,0 +1,244 @@
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.IO;
+using System.Net;
+using System.Reflection;
+using System.Text;
+using System.Windows.Forms;
+using ICSharpCode.SharpZipLib.Zip;
+using Welmero.AppUnion;
+using Welmero.Components;
+using Welmero.CoreFoundation;
+using Xunit;
+
+// 001's own windows and composite controls: the package installer window, the ringtone maker,
+// the player bar and the weather controls.
+public class Windows001Tests : IDisposable
+{
+    private readonly string folder = Path.Combine(Path.GetTempPath(), "win001-" + Guid.NewGuid().ToString("N"));
+
+    public Windows001Tests()
+    {
+        Directory.CreateDirectory(folder);
+    }
+
+    public void Dispose()
+    {
+        Directory.Delete(folder, true);
+    }
+
+    private static object Call(object target, string method, params object[] args)
+    {
+        return target.GetType().GetMethod(method, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).Invoke(target, args);
+    }
+
+    private static string Plist(params string[] keysAndValues)
+    {
+        StringBuilder sb = new StringBuilder("<?xml version=\"1.0\" encoding=\"UTF-8\"?>\n<plist version=\"1.0\"><dict>");
+        for (int i = 0; i < keysAndValues.Length; i += 2)
+        {
+            sb.Append("<key>").Append(keysAndValues[i]).Append("</key>").Append(keysAndValues[i + 1]);
+        }
+        return sb.Append("</dict></plist>").ToString();
+    }
+
+    private string MakePackage()
+    {
+        string path = Path.Combine(folder, "Puzzle.ipa");
+        using (ZipOutputStream zip = new ZipOutputStream(File.Create(path)))
+        {
+            foreach (var entry in new Dictionary<string, string>
+            {
+                { "Payload/Puzzle.app/Info.plist", Plist("CFBundleIdentifier", "<string>com.example.puzzle</string>", "CFBundleDisplayName", "<string>Puzzle</string>",
+                    "CFBundleShortVersionString", "<string>2.1.0</string>", "MinimumOSVersion", "<string>4.3</string>", "UIDeviceFamily", "<array><integer>2</integer></array>") },
+                { "iTunesMetadata.plist", Plist("itemName", "<string>Puzzle</string>", "appleId", "<string>buyer@example.com</string>", "genre", "<string>Games</string>") },
+            })
+            {
+                byte[] data = Encoding.UTF8.GetBytes(entry.Value);
+                zip.PutNextEntry(new ZipEntry(entry.Key));
+                zip.Write(data, 0, data.Length);
+                zip.CloseEntry();
+            }
+        }
+        return path;
+    }
+
+    [Fact]
+    public void InstallerWindowShowsThePackageReadFromTheIpa()
+    {
+        string ipa = MakePackage();
+        using (PkgInfoForm form = new PkgInfoForm())
+        {
+            PackageInfo package = (PackageInfo)PkgInfoForm.LookupPackage(form, ipa);
+            Call(form, "ShowPackageInfo", package, false);
+
+            Assert.Equal("Puzzle", form.labIPAName1.Text);
+            Assert.Equal("2.1.0", form.lblVersionValue1.Text);
+            Assert.Equal(new FileInfo(ipa).Length, package.FileSize);
+            Assert.Equal("buyer@example.com", form.lblByerValue1.Text);
+            Assert.Equal("iPad", form.lblDeviceTypeValue1.Text);
+            Assert.Contains("4.3", form.lblMinOSVersionValue1.Text);
+            Assert.True(PkgInfoForm.ContainsPackage(form, ipa));
+        }
+    }
+
+    /// <summary>A mono 16-bit wave of the given seconds whose samples carry the second they belong to.</summary>
+    private string MakeWave(int seconds, int rate)
+    {
+        string path = Path.Combine(folder, "Song.wav");
+        using (BinaryWriter w = new BinaryWriter(File.Create(path)))
+        {
+            int bytes = seconds * rate * 2;
+            w.Write(Encoding.ASCII.GetBytes("RIFF")); w.Write(36 + bytes); w.Write(Encoding.ASCII.GetBytes("WAVEfmt "));
+            w.Write(16); w.Write((short)1); w.Write((short)1); w.Write(rate); w.Write(rate * 2); w.Write((short)2); w.Write((short)16);
+            w.Write(Encoding.ASCII.GetBytes("data")); w.Write(bytes);
+            for (int s = 0; s < seconds; s++)
+            {
+                for (int i = 0; i < rate; i++)
+                {
+                    w.Write((short)(s * 1000));
+                }
+            }
+        }
+        return path;
+    }
+
+    [Fact]
+    public void RingMakerCutsTheSelectedSpanAndSavesItAsRingtone()
+    {
+        string song = MakeWave(10, 8000);
+        using (RingMakerForm form = new RingMakerForm(null))
+        {
+            Assert.True(form.LoadFile(song));
+            form.startRingNumeric.Value = 0;
+            form.startTimeNumeric.Value = 2;
+            form.endRingNumeric.Value = 0;
+            form.endTimeNumeric.Value = 6;
+            Call(form, "ApplyCut");
+            Assert.Equal(4000, form.ringPanel.ndMusicLength);
+
+            string ringtone = form.RingtoneFilePath;
+            try
+            {
+                Assert.EndsWith("Song.m4r", ringtone);
+                Assert.True(form.SaveRingtone());
+                byte[] saved = File.ReadAllBytes(ringtone);
+                Assert.Equal(44 + 4 * 8000 * 2, saved.Length);
+                Assert.Equal(2000, BitConverter.ToInt16(saved, 44));
+                Assert.Equal(5000, BitConverter.ToInt16(saved, saved.Length - 2));
+            }
+            finally
+            {
+                File.Delete(ringtone);
+            }
+        }
+    }
+
+    [Fact]
+    public void PlayerBarRaisesPlayPauseAndNext()
+    {
+        using (tbMusicPlayer player = new tbMusicPlayer())
+        {
+            List<string> raised = new List<string>();
+            player.Play += (s, e) => raised.Add("Play");
+            player.Pause += (s, e) => raised.Add("Pause");
+            player.Next += (s, e) => raised.Add("Next");
+            MethodInfo onClick = typeof(Control).GetMethod("OnClick", BindingFlags.Instance | BindingFlags.NonPublic);
+
+            onClick.Invoke(player.btnPlay, new object[] { EventArgs.Empty });
+            Assert.Equal(PlayStatus.Play, player.tbButtonState);
+            onClick.Invoke(player.btnPlay, new object[] { EventArgs.Empty });
+            onClick.Invoke(player.btnNext, new object[] { EventArgs.Empty });
+
+            Assert.Equal(new[] { "Play", "Pause", "Next" }, raised);
+            Assert.Equal(PlayStatus.Ready, player.tbButtonState);
+        }
+    }
+
+    private static int standInPort;
+
+    /// <summary>
+    /// Starts the web stand-in (stubs/web, built beside the tests) in this process once, and
+    /// points web requests at it as their proxy, as http_proxy does for the program.
+    /// </summary>
+    private static IDisposable UseWebStandIn()
+    {
+        if (standInPort == 0)
+        {
+            System.Net.Sockets.TcpListener probe = new System.Net.Sockets.TcpListener(IPAddress.Loopback, 0);
+            probe.Start();
+            int port = ((IPEndPoint)probe.LocalEndpoint).Port;
+            probe.Stop();
+            MethodInfo main = Assembly.LoadFrom(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WebStandIn.exe"))
+                .GetType("WebStandIn.Program").GetMethod("Main", BindingFlags.Static | BindingFlags.NonPublic);
+            System.Threading.Thread server = new System.Threading.Thread(() => main.Invoke(null, new object[] { new[] { "--port", port.ToString() } }));
+            server.IsBackground = true;
+            server.Start();
+            for (int i = 0; i < 100; i++)
+            {
+                try
+                {
+                    using (new System.Net.Sockets.TcpClient("127.0.0.1", port)) { }
+                    break;
+                }
+                catch (System.Net.Sockets.SocketException)
+                {
+                    System.Threading.Thread.Sleep(50);
+                }
+            }
+            standInPort = port;
+        }
+        IWebProxy before = WebRequest.DefaultWebProxy;
+        WebRequest.DefaultWebProxy = new WebProxy("http://127.0.0.1:" + standInPort);
+        return new ProxyScope(before);
+    }
+
+    private sealed class ProxyScope : IDisposable
+    {
+        private readonly IWebProxy before;
+
+        public ProxyScope(IWebProxy before)
+        {
+            this.before = before;
+        }
+
+        public void Dispose()
+        {
+            WebRequest.DefaultWebProxy = before;
+        }
+    }
+
+    [Fact]
+    public void WeatherStripReadsTheThreeDayForecast()
+    {
+        using (UseWebStandIn())
+        using (tbMiniWeather strip = new tbMiniWeather())
+        {
+            DataTable table = (DataTable)Call(strip, "BuildWeatherTable", "北京");
+            Assert.Equal(3, table.Rows.Count);
+            Assert.Equal("-3℃～6℃", table.Rows[0]["temp"]); // stubs/web/data/weather.txt: 北京 -3,6,晴
+            Assert.Equal("晴", table.Rows[0]["weather"]);
+            Assert.Equal(DateTime.Today.AddDays(2), table.Rows[2]["day"]);
+
+            Assert.Equal(0, ((DataTable)Call(strip, "BuildWeatherTable", "Atlantis")).Rows.Count);
+        }
+    }
+
+    [Fact]
+    public void WeatherWidgetShowsTodaysForecastOfTheCity()
+    {
+        using (UseWebStandIn())
+        using (tbWeatherControl widget = new tbWeatherControl())
+        {
+            List<string> saved = new List<string>();
+            widget.CitySave += city => saved.Add(city);
+            widget.LoadWeatherData("北京");
+
+            Assert.Equal(-3, widget.tbTemperature);
+            Assert.Equal(Weather.sun, widget.tbWeatherValue);
+            Assert.Equal("北京", widget.tbAddress);
+            Assert.Empty(saved);
+        }
+    }
+}

@@ -384,6 +384,7 @@ CFObj *plist_parse(const unsigned char *buf, size_t n) {
         if (bp.table >= n || bp.osize < 1 || bp.rsize < 1) return NULL;
         return bp_obj(&bp, be(t + 16, 8));
     }
+    if (n >= 3 && buf[0] == 0xEF && buf[1] == 0xBB && buf[2] == 0xBF) { buf += 3; n -= 3; }   /* a UTF-8 byte order mark */
     X x = { (const char *)buf, (const char *)buf + n };
     char name[32]; int k;
     while ((k = read_tag(&x, name, sizeof name)) != 0) {

@@ -1,4 +1,5 @@
 Imports System.Text
+Imports Welmero.AppUnion
 
 Namespace quameVik
 ''' <summary>
@@ -15,6 +16,7 @@ Public Class ApplePackageReader
     Public Event LoadProgress(ByVal iCurrentPercent As Integer, ByVal iTotalNum As Integer, ByVal tg As String, ByVal act As Welmero.Components.IApplePackageReader.Action, ByVal appname As String) Implements Welmero.Components.IApplePackageReader.LoadProgress
     Public Event PackageReloadCompleted(ByVal packages As List(Of Welmero.CoreFoundation.PackageInfo), ByVal tg As String) Implements Welmero.Components.IApplePackageReader.PackageReloadCompleted
     Public Event PackageLoadSchedule(ByVal tg As String, ByVal sch As Welmero.Components.ApplePackageReaderSchedule) Implements Welmero.Components.IApplePackageReader.PackageLoadSchedule
+    Public Event PackageReload(ByVal package As Welmero.CoreFoundation.PackageInfo, ByVal index As Integer, ByVal packagesCount As Integer, ByVal tg As String) Implements Welmero.Components.IApplePackageReader.PackageReload
 
 #End Region
 
@@ -247,7 +249,7 @@ Public Class ApplePackageReader
 
         If act = Welmero.Components.IApplePackageReader.Action.Add Then
 
-            lstUserRemoveSoftPaths = Me._sm.Get_UserRemoveSoft_FilePaths
+            lstUserRemoveSoftPaths = Me._sm.Get_UserRemoveSoft_FilePaths.ConvertAll(Function(p) p.ToLower)
             If dicPackagesInDatabase.Count > 0 OrElse lstUserRemoveSoftPaths.Count > 0 Then
 
                 Dim lstPackagePath2Remove As List(Of String) = New List(Of String)
@@ -295,6 +297,7 @@ Public Class ApplePackageReader
                 If packPathGet.ToLower.EndsWith(".ipa") OrElse packPathGet.ToLower.EndsWith(".app") Then
 
                     pack = Me._GetPackageFromList(dicPackagesInDatabase, packPathGet, lstPackagesWill2Database, lstPacakgesUpdate, act)
+                    RaiseEvent PackageReload(pack, i, appList.Count, tg)
                     If Me._AddPackageToList(pack) Then
                         iCount += 1
                     End If
@@ -590,7 +593,7 @@ Public Class ApplePackageReader
                 watcher1.EnableRaisingEvents = True
 
                 ' The first watcher does not react to renames inside the download folder.
-                If String.Compare(appDir, IniSetting.GetDownloadSoftFolder.ToLower, True) <> 0 Then
+                If String.Compare(appDir, Welmero.CoreFoundation.IniSettingCommon.GetDownloadSoftFolder.ToLower, True) <> 0 Then
                     RemoveHandler watcher1.Renamed, AddressOf Me._WatachFolderFileRenamed
                     AddHandler watcher1.Renamed, AddressOf Me._WatachFolderFileRenamed
                 End If
@@ -641,17 +644,17 @@ Public Class ApplePackageReader
         Dim result As List(Of String) = New List(Of String)
         Dim iTunesFolder, firefoxApp, otherApp As String
 
-        ' Paths are lower-cased so duplicates collapse; the iTunes folder is kept only if it
-        ' exists, the download folder always, the other folder only when set. Callers check that
-        ' each folder exists.
-        iTunesFolder = IniSetting.GetiTunesFolder.ToLower
+        ' A folder named twice is kept once; the iTunes folder is kept only if it exists, the
+        ' download folder always, the other folder only when set. Callers check that each folder
+        ' exists.
+        iTunesFolder = IniSetting.GetiTunesFolder
         If iTunesFolder.Length > 0 AndAlso IO.Directory.Exists(iTunesFolder) Then
             result.Add(iTunesFolder)
         End If
-        firefoxApp = IniSetting.GetDownloadSoftFolder.ToLower
+        firefoxApp = Welmero.CoreFoundation.IniSettingCommon.GetDownloadSoftFolder
         If Not result.Contains(firefoxApp) Then result.Add(firefoxApp)
 
-        otherApp = IniSetting.GetOtherFolder.ToLower
+        otherApp = IniSetting.GetOtherFolder
         If otherApp.Length > 0 AndAlso Not result.Contains(otherApp) Then result.Add(otherApp)
 
         Return result
@@ -778,6 +781,26 @@ Public Class ApplePackageReader
         RaiseEvent PackageReloadCompleted(Me.Packages, tg)
 
     End Sub
+    Private _LoginAppleId As String = String.Empty
+
+    Public Sub CollectLocalSoft(ByVal path As String) Implements Welmero.Components.IApplePackageReader.CollectLocalSoft
+        If IO.Directory.Exists(path) Then
+            Dim lstPath As New List(Of String)(IO.Directory.GetFiles(path, "*.ipa", IO.SearchOption.AllDirectories))
+            If lstPath.Count > 0 Then
+                Me.AddPackage(lstPath)
+            End If
+        ElseIf IO.File.Exists(path) AndAlso path.ToLower.EndsWith(".ipa") Then
+            Me.AddPackage(path)
+        End If
+    End Sub
+
+    Public Sub LoginWithAppleid(ByVal appleId As String) Implements Welmero.Components.IApplePackageReader.LoginWithAppleid
+        Me._LoginAppleId = If(appleId, String.Empty)
+        For Each pi As Welmero.CoreFoundation.PackageInfo In Me.Packages(False)
+            pi.LoginAppleId = Me._LoginAppleId
+        Next
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Try
             If Me._ThreadPackageReloader IsNot Nothing Then

@@ -47,7 +47,7 @@ Namespace quameVik
                 m_LrcItems = value
             End Set
         End Property
-        Private m_LrcItems As List(Of LrcItem)
+        Private m_LrcItems As List(Of LrcItem) = New List(Of LrcItem)()
 
         ''' <summary>
         ''' Samples at most five 10000-byte blocks and stops early once one valid multi-byte

@@ -1,3 +1,5 @@
+Imports Welmero.AppUnion
+
 Namespace quameVik
 Public MustInherit Class LyricsDrawBase
     Implements IDisposable

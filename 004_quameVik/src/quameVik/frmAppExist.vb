@@ -1,9 +1,15 @@
 Imports Welmero.Components
+Imports Welmero.AppUnion
 
 Namespace quameVik
 Public Class frmAppExist
 
     Private mApplication As IApplication
+
+    Public Sub New(ByVal app As IApplication)
+        InitializeComponent()
+        mApplication = app
+    End Sub
 
     Protected Overrides Sub SetInterface()
         MyBase.SetInterface()
@@ -55,7 +61,7 @@ Public Class frmAppExist
         Me.Close()
     End Sub
     
-    Private Sub frmAppExist_FormClosing(ByVal c As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmAppExist_FormClosing(ByVal c As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Me.DialogResult = Windows.Forms.DialogResult.OK Then
             IniSetting.SetRememberOnClose(chkRemember.Checked)
         End If

@@ -29,7 +29,7 @@ namespace Welmero.Components
     }
 
     /// <summary>Reads the app packages (.ipa) kept in the watched folders and keeps their list.</summary>
-    public interface IApplePackageReader : IApplePackageReaderOldPackages
+    public partial interface IApplePackageReader : IApplePackageReaderOldPackages
     {
         /// <summary>What is being done to a package.</summary>
         enum Action

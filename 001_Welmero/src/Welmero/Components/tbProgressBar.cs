@@ -8,9 +8,9 @@ namespace Welmero.Components
     /// <summary>Flat progress bar in ProgressColor with a state text over it.</summary>
     public class tbProgressBar : Control
     {
-        private int mMinimum;
-        private int mMaximum = 100;
-        private int mValue;
+        private long mMinimum;
+        private long mMaximum = 100;
+        private long mValue;
         private string mStateText = "";
         private ContentAlignment mStateTextAlign = ContentAlignment.MiddleCenter;
         private Color mProgressColor = Color.FromArgb(32, 151, 212);
@@ -23,23 +23,23 @@ namespace Welmero.Components
             Size = new Size(100, 16);
         }
 
-        [DefaultValue(0)]
-        public int Minimum
+        [DefaultValue(0L)]
+        public long Minimum
         {
             get { return mMinimum; }
             set { mMinimum = value; Value = mValue; }
         }
 
-        [DefaultValue(100)]
-        public int Maximum
+        [DefaultValue(100L)]
+        public long Maximum
         {
             get { return mMaximum; }
             set { mMaximum = value; Value = mValue; }
         }
 
         /// <summary>The value, kept within Minimum..Maximum.</summary>
-        [DefaultValue(0)]
-        public int Value
+        [DefaultValue(0L)]
+        public long Value
         {
             get { return mValue; }
             set { mValue = Math.Max(mMinimum, Math.Min(mMaximum, value)); Invalidate(); }

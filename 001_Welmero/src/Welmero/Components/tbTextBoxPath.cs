@@ -53,6 +53,16 @@ namespace Welmero.Components
             set { mAddToMyFavoriteBgImageState = value; Invalidate(); }
         }
 
+        /// <summary>
+        /// The box's colour; the edit box inside cannot be see-through, so a transparent colour
+        /// gives the window colour.
+        /// </summary>
+        public override Color BackColor
+        {
+            get { return base.BackColor; }
+            set { base.BackColor = value.A < 255 ? SystemColors.Window : value; }
+        }
+
         private Rectangle MarkArea
         {
             get { return new Rectangle(ClientSize.Width - MarkWidth - 1, 1, MarkWidth, Math.Max(0, ClientSize.Height - 2)); }

@@ -11,7 +11,7 @@ namespace Welmero.Components
     /// is checked (selected); each change of a node's Checked state raises SelectedIndexChanged
     /// with that node as sender.
     /// </summary>
-    public class tbTreeView : FlowLayoutPanel
+    public partial class tbTreeView : FlowLayoutPanel
     {
         private readonly tbTreeNodeCollection mNodes;
         private tbTreeNode mSelectedNode;

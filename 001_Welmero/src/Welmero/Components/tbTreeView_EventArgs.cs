@@ -7,7 +7,7 @@ namespace Welmero.Components
     /// Raised for a node whose Checked (selected) state changed. NeedSelectNode set by a handler
     /// hands the selection back to the node that was selected before.
     /// </summary>
-    public class tbTreeView_SelectedIndexChanged_EventArgs : EventArgs
+    public partial class tbTreeView_SelectedIndexChanged_EventArgs : EventArgs
     {
         private readonly tbTreeNode mNode;
 

@@ -6,7 +6,7 @@ namespace Welmero.CoreFoundation
     /// Settings that the library itself reads and writes in the user's settings file
     /// (<see cref="Folder.ConfigIniFile"/>).
     /// </summary>
-    public static class IniSettingCommon
+    public static partial class IniSettingCommon
     {
         private const string SectionFolder = "Folder";
         private const string SectionScreenshot = "Screenshot";

@@ -7,6 +7,10 @@ namespace Welmero.CoreFoundation
     public enum SoftWatchState
     {
         Normal = 0,
-        UserAdd = 1
+        UserAdd = 1,
+        /// <summary>The file is gone; the package is no longer listed.</summary>
+        Uninstalled = 100,
+        /// <summary>The user took the package off the list; reading its folder again leaves it out.</summary>
+        UserRemove = 101
     }
 }

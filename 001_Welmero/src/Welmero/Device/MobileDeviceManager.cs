@@ -13,6 +13,9 @@ namespace Welmero.Device
     {
         private static MobileDeviceManager sInstance;
         private static readonly object sInstanceLock = new object();
+        // The device library keeps calling the callbacks it was given (it has no call to take the
+        // recovery ones back), so they are kept for the life of the process.
+        private static readonly List<Delegate> sCallbacks = new List<Delegate>();
 
         private readonly List<iPhoneDevice> mDevices = new List<iPhoneDevice>();
         private readonly List<iPhoneRecoveryDevice> mRecoveryDevices = new List<iPhoneRecoveryDevice>();
@@ -108,6 +111,10 @@ namespace Welmero.Device
                 mRecoveryConnectCallback = OnRecoveryConnect;
                 mRecoveryDisconnectCallback = OnRecoveryDisconnect;
                 mDfuCallback = OnDfuNotification;
+            }
+            lock (sInstanceLock)
+            {
+                sCallbacks.AddRange(new Delegate[] { mDeviceCallback, mRecoveryConnectCallback, mRecoveryDisconnectCallback, mDfuCallback });
             }
             MobileDeviceInterop.MobileSInitialize();
             MobileDeviceInterop.DeviceNotificationSubscribe(mDeviceCallback, 0, 0, 0, ref mNotification);

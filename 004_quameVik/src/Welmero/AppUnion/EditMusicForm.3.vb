@@ -40,9 +40,6 @@ Partial Public Class EditMusicForm
         CurrentTrack = _tracklist.SelectedRows(0).Tag
         Me.SetTrackInfo()
     End Sub
-    Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Me.NextTrack()
-    End Sub
     ''' <summary>
     ''' Closing always saves the current edits first.
     ''' </summary>

@@ -270,7 +270,7 @@ Partial Public Class FileManage
         ' found.
         Do
             If intIndex > 0 Then
-                Dim strNewName As String = String.Format("", strName, intIndex, strExt)
+                Dim strNewName As String = String.Format("{0}({1}){2}", strName, intIndex, strExt)
                 strResult = Path.Combine(strDir, strNewName)
             End If
 

@@ -48,7 +48,7 @@ Partial Public Class FileManage
 
         Do
             If num > 0 Then
-                Dim NewName As String = String.Format("", MapFolderName, num, ext)
+                Dim NewName As String = String.Format("{0}({1}){2}", MapFolderName, num, ext)
                 FileName = ParentDir & "/" & NewName
             End If
 

@@ -93,7 +93,7 @@ Partial Class FileManage
             For Each node As TreeNode In nodes
                 ' Find matches on the node key and may return several nodes, so the node is chosen
                 ' by an exact, case-sensitive FullPath match.
-                If String.Compare(node.FullPath, para.Path, False) = 0 Then
+                If String.Compare(node.FullPath, para.FullPath, False) = 0 Then
                     nodeCurrent = node
                     Exit For
                 End If
@@ -137,7 +137,7 @@ Partial Class FileManage
                 Dim files() As String = m_CurrentDevice.GetFiles(afcHandle, strPath, True)
 
                 For Each strName As String In files
-                    Dim strFile As String = strPath.TrimEnd("/"c) & "" & strName
+                    Dim strFile As String = strPath.TrimEnd("/"c) & "/" & strName
                     Dim info As Device.iPhoneFileInfo = Nothing
 
                     If m_CurrentDevice.IsDirectory(afcHandle, strFile, info) AndAlso para.LoadTreeNode Then
@@ -208,7 +208,7 @@ Partial Class FileManage
                 ' follows only the list view's own view.
                 If btnDocumentManage.Checked AndAlso m_FileType = FileType.Voice AndAlso strPath = "" AndAlso m_CurrentDevice.Exists(afcHandle, strRecordPath) Then
                     For Each strName As String In m_CurrentDevice.GetFiles(afcHandle, strRecordPath, True)
-                        Dim strFile As String = strRecordPath.TrimEnd("/"c) & "" & strName
+                        Dim strFile As String = strRecordPath.TrimEnd("/"c) & "/" & strName
                         Dim infoRecord As Device.iPhoneFileInfo = Nothing
                         If Not m_CurrentDevice.IsDirectory(afcHandle, strFile, infoRecord) Then
                             Dim itemRecord As ListViewItem = Me.GetFileContent(strFile, infoRecord, lvw.View = View.LargeIcon, False, False, "")

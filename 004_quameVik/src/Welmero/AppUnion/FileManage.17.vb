@@ -221,7 +221,7 @@ Partial Public Class FileManage
                  TreeNodeType.iTunesFileSharing, TreeNodeType.DocumentFileSharing
                 Me.clearSelectedItems(Me.GetCurrentListView())
                 Dim id As Guid = Guid.NewGuid()
-                Dim para As New ThreadPara(id.ToString(""), node.Name, CStr(node.Tag), nodeType, blnRefresh, blnUserAction, False)
+                Dim para As New ThreadPara(id.ToString(""), node.Name, node.FullPath, nodeType, blnRefresh, blnUserAction, False)
                 Dim thd As New System.Threading.Thread(AddressOf Me.LoadPathThread)
                 thd.Name = para.Key
                 thd.IsBackground = True

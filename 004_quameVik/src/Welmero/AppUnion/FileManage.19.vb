@@ -200,6 +200,7 @@ Partial Public Class FileManage
         If Not Me.btnDocumentManage.Checked AndAlso Not Me.btnFolderManage.Checked Then
             Exit Sub
         End If
+        Me.SetShownNode(e.Node)
 
         nodeType = Me.GetNodeType(e.Node)
         ' Document file sharing keeps the current button state and address label; every other type

@@ -25,7 +25,7 @@ Partial Public Class FileManage
                     .ImageKey = IIf(fsfile IsNot Nothing AndAlso Len(fsfile.LinkTarget) > 0, "D_Folder", "D_") & IIf(sysFile, "_System", "")
                     .SubItems.Add("")
                     .SubItems.Add(Language.GetString("6C3C78EE-DAB6-4C34-9FAA-3DBB3C4DE965"))
-                    .Tag = Welmero.Components.ListViewItemType.Directory
+                    .Tag = Welmero.Components.ListViewItemType.Folder
                 Else
                     size = 0
                     If fsfile Is Nothing Then
@@ -72,10 +72,10 @@ Partial Public Class FileManage
                     .SubItems.Add(Language.GetString("FC8C86A2-AF96-462D-95CF-A33EEA62CE5D"))
                     .Tag = Welmero.Components.ListViewItemType.File
                 Else
-                    .ImageKey = IIf(fsfile.LinkTarget.Length > 0, "", "") & IIf(sysFile, "", "")
+                    .ImageKey = IIf(fsfile.LinkTarget.Length > 0, "D_Folder", "D_") & IIf(sysFile, "_System", "")
                     .SubItems.Add("")
                     .SubItems.Add(Language.GetString("44D87450-F26B-4B8B-B48A-92CC370FA7AB"))
-                    .Tag = Welmero.Components.ListViewItemType.Directory
+                    .Tag = Welmero.Components.ListViewItemType.Folder
                 End If
                 .SubItems.Add(fsfile.st_mtime.ToString("yyyy-M-d H:mm"))
                 .SubItems.Add(IIf(Len(fsfile.LinkTarget) = 0 AndAlso useName, lvi.Name, fsfile.LinkTarget))
@@ -184,8 +184,8 @@ Partial Public Class FileManage
             .Text = itemText
             ' subTexts must not be Nothing, as AddRange throws on a null array.
             .SubItems.AddRange(subTexts)
-            ' Every entry built here is tagged as Directory, whatever icon key it was given.
-            .Tag = Welmero.Components.ListViewItemType.Directory
+            ' Every entry built here is tagged as Folder, whatever icon key it was given.
+            .Tag = Welmero.Components.ListViewItemType.Folder
         End With
         Return lvi
     End Function

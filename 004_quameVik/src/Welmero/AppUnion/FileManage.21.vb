@@ -98,7 +98,7 @@ Partial Public Class FileManage
             Exit Sub
         End If
 
-        If item.Tag = ListViewItemType.Folder Then
+        If item.Tag = ListViewItemType.Folder OrElse item.Tag = ListViewItemType.FileDir Then
             Me.LocateFile(ListViewItemName)
             Exit Sub
         ElseIf item.Tag = ListViewItemType.File Then
@@ -227,23 +227,23 @@ Partial Public Class FileManage
     Private Function IsEditableFile(ByVal strFileName As String) As Boolean
         Dim blResult As Boolean
         blResult = False
-        If strFileName.EndsWith("") Then
+        If strFileName.EndsWith(".plist") Then
             blResult = True
-        ElseIf strFileName.Contains("") Then
+        ElseIf strFileName.Contains(".PLIST") Then
             blResult = True
-        ElseIf strFileName.Contains("") Then
+        ElseIf strFileName.Contains(".Plist") Then
             blResult = True
-        ElseIf strFileName.EndsWith("") Then
+        ElseIf strFileName.EndsWith(".strings") Then
             blResult = True
-        ElseIf strFileName.Contains("") Then
+        ElseIf strFileName.Contains(".STRINGS") Then
             blResult = True
-        ElseIf strFileName.Contains("") Then
+        ElseIf strFileName.Contains(".Strings") Then
             blResult = True
-        ElseIf strFileName.EndsWith("") Then
+        ElseIf strFileName.EndsWith(".xml") Then
             blResult = True
-        ElseIf strFileName.Contains("") Then
+        ElseIf strFileName.Contains(".XML") Then
             blResult = True
-        ElseIf strFileName.Contains("") Then
+        ElseIf strFileName.Contains(".Xml") Then
             blResult = True
         End If
         Return blResult

@@ -76,7 +76,7 @@ Partial Public Class FileManage
         ' In file sharing, the item Name is mapped through GetFileSharingPath. Elsewhere the Name
         ' already holds the phone path.
         Dim oldPath As String = CStr(IIf(tvwNodeType = TreeNodeType.iTunesFileSharing, GetSharingPath(lv.Items(e.Item).Name), lv.Items(e.Item).Name))
-        Dim newPath As String = Replace(IO.Path.GetDirectoryName(oldPath) & "", "", "").TrimEnd("/"c) & "" & newName
+        Dim newPath As String = Replace(IO.Path.GetDirectoryName(oldPath) & "", "\", "/").TrimEnd("/"c) & "/" & newName
 
         Dim hAfc As IntPtr = GetCurrentAfcHandle()
         ' This check covers new folders as well as renames. On a clash the editor reopens so the

@@ -48,7 +48,7 @@ Partial Public Class FileManage
         Dim curPath As String = ""
         searchText = searchText.ToLower()
 
-        For Each path As String In Me.Sxr9MTjF80.GetFileSystemEntries(Me.T3QiY2cGLI, rootPath, True)
+        For Each path As String In Me.Sxr9MTjF80.GetFiles(Me.T3QiY2cGLI, rootPath, True)
 
             ' Joins the parent and the entry name with exactly one slash: "/" and "var" give
             ' "/var", "/var" and "mobile" give "/var/mobile".
@@ -158,16 +158,16 @@ Partial Public Class FileManage
 
             If Me.btnFolderManage.Checked Then
 
-                ' The result node is created only once, at index 0 under "files", and is found
+                ' The result node is created only once, at index 0 under "ROOT", and is found
                 ' again later by its key.
-                If Me.GetCurrentTreeView().Nodes("files").Nodes("manage") Is Nothing Then
+                If Me.GetCurrentTreeView().Nodes("ROOT").Nodes("manage") Is Nothing Then
                     '将搜索结果添加到文件管理节点下
-                    searchNode = Me.GetCurrentTreeView().Nodes("files").Nodes.Insert(0, "manage", Language.GetString("searchResult"), "file_search")
+                    searchNode = Me.GetCurrentTreeView().Nodes("ROOT").Nodes.Insert(0, "manage", Language.GetString("searchResult"), "file_search")
                     searchNode.SelectedImageKey = "file_search"
                     searchNode.Tag = TreeNodeType.FileSearch
                 End If
 
-                Me.GetCurrentTreeView().SelectedNode = Me.GetCurrentTreeView().Nodes("files").Nodes("manage")
+                Me.GetCurrentTreeView().SelectedNode = Me.GetCurrentTreeView().Nodes("ROOT").Nodes("manage")
 
             ElseIf Me.btnDocumentManage.Checked Then
 

@@ -55,7 +55,7 @@ Partial Public Class FileManage
                 initSelectOtherAppPanel()
             End If
             ' Devices below 400 get the version-too-low panel instead of the app list.
-            If m_iPhone.iOSVersion >= 400 Then
+            If m_iPhone.VersionNumber >= 400 Then
                 If Not bgwGetiTunesSharingAppList.IsBusy Then
                     ' The worker receives the node so that it can resolve the selected app off the
                     ' UI thread.

@@ -75,6 +75,7 @@ Inherits tbBaseGuiForm
                 Me.pnl_Container.Controls.Add(Me.lvFoundSysPkg)
                 Me.pnl_Container.Controls.Add(Me.lvVoiceMemos)
                 Me.pnl_Container.Controls.Add(Me.lvDocFileSharing)
+                SetListViewNames()
                 LoadDocFileSharing()
                 InitFileWatcher()
                 db = MusicDB.Instance()

@@ -180,7 +180,7 @@ Partial Public Class FileManage
 
                 ' The file system node is added for every online device, whatever its jailbreak
                 ' state.
-                childNode = myNode.Nodes.Add("FileSystem", RootText, "disk")
+                childNode = myNode.Nodes.Add("/", RootText, "disk")
                 childNode.SelectedImageKey = "disk"
                 childNode.Tag = TreeNodeType.Root
                 AddLoadingNode(childNode, True)
@@ -211,15 +211,15 @@ Partial Public Class FileManage
             myNode.SelectedImageKey = "received"
             myNode.Tag = TreeNodeType.DocumentFileSharing
 
-            myNode = tvwLeft.Nodes.Add(FileManageType.Documents_WithFileShareing.ToString(), Language.GetString("3041"), "HelpTeam")
+            myNode = tvwLeftDocument.Nodes.Add(FileManageType.Documents_WithFileShareing.ToString(), Language.GetString("3041"), "HelpTeam")
             myNode.SelectedImageKey = "HelpTeam"
             myNode.Tag = TreeNodeType.DocumentFileSharing
 
-            myNode = tvwLeft.Nodes.Add(FileManageType.Documents_WithNopJailBreak.ToString(), Language.GetString("3036"), "nojb")
+            myNode = tvwLeftDocument.Nodes.Add(FileManageType.Documents_WithNopJailBreak.ToString(), Language.GetString("3036"), "nojb")
             myNode.SelectedImageKey = "nojb"
             myNode.Tag = TreeNodeType.DocumentFileSharing
 
-            myNode = tvwLeft.Nodes.Add(FileManageType.Documents_WithJailBreak.ToString(), Language.GetString("3037"), "jb")
+            myNode = tvwLeftDocument.Nodes.Add(FileManageType.Documents_WithJailBreak.ToString(), Language.GetString("3037"), "jb")
             myNode.SelectedImageKey = "jb"
             myNode.Tag = TreeNodeType.DocumentFileSharing
 
@@ -227,7 +227,7 @@ Partial Public Class FileManage
             ' device.
             If iPhone.VersionNumber >= 400 AndAlso iPhone.Jailbreaked Then
                 '文件共享
-                myNode = tvwLeft.Nodes.Add(FileManageType.DocumentFileSharing.ToString(), Language.GetString("3042"), "folder")
+                myNode = tvwLeftDocument.Nodes.Add(FileManageType.DocumentFileSharing.ToString(), Language.GetString("3042"), "folder")
                 myNode.SelectedImageKey = "folder"
                 myNode.Tag = TreeNodeType.DocumentFileSharing
             End If

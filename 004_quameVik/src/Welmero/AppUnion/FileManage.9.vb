@@ -235,7 +235,7 @@ Partial Public Class FileManage
         source.Items.Add(tbItem)
 
         ' Set before BeginEdit so the edit is treated as a new folder rather than a rename.
-        Me.editStatus = ItemEditStatus.NewFolder
+        Me.editStatus = ItemEditStatus.NewFolder : Me.ModeSet = LabelEditMode.NewFolder
 
         tbItem.BeginEdit()
     End Sub
@@ -249,7 +249,7 @@ Partial Public Class FileManage
             Return
         End If
         lvwFiles.SelectedItems(0).BeginEdit()
-        Me.editStatus = ItemEditStatus.Rename
+        Me.editStatus = ItemEditStatus.Rename : Me.ModeSet = LabelEditMode.None
     End Sub
 
 End Class

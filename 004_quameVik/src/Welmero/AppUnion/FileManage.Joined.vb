@@ -111,18 +111,19 @@ Partial Public Class FileManage
         ' Folders of the phone.
         lvCurrentFolder = lvFoundAppFound : m_lstvLocalFile = lvFoundAppFound : lsvFile = lvFoundAppFound
         fileList = lvFoundAppFound : FileListView = lvFoundAppFound : lvFile = lvFoundAppFound : lvFiles = lvFoundAppFound
-        m_FileListView = lvFoundAppFound : m_tbListView = lvFoundAppFound : mt = lvFoundAppFound : _list = lvFoundAppFound
-        dtlView = lvFoundAppFound : lstFiles = lvFoundAppFound : tbListView1 = lvFoundAppFound : currentDocumentListView = lvFoundAppFound
+        m_FileListView = lvFoundAppFound : m_tbListView = lvFoundAppFound : mt = lvFoundAppFound
+        dtlView = lvFoundAppFound : tbListView1 = lvFoundAppFound : currentDocumentListView = lvFoundAppFound
         ' Search results.
         lvSearchFolder = lvFoundSysApp : m_lstvDocument = lvFoundSysApp : lsvSearch = lvFoundSysApp
         searchList = lvFoundSysApp : HlV9dl7cOR = lvFoundSysApp : lvPictures = lvFoundSysApp
+        _list = lvFoundSysApp : lstFiles = lvFoundSysApp
         ' Favourites.
         lvMyFav = lvFoundSysPkg : m_lstvApp = lvFoundSysPkg : _lvFavorite = lvFoundSysPkg : FavoriteListView = lvFoundSysPkg
         ' Voice memos.
         listViewVoiceMemo = lvVoiceMemos : m_lstvVoice = lvVoiceMemos : mListView = lvVoiceMemos
-        ' Files of the apps (file sharing, documents).
-        lvTseeFileSharing = lvDocFileSharing : lsvFileSharing = lvDocFileSharing : lvFileSharing = lvDocFileSharing
-        _lvFiles = lvDocFileSharing
+        ' The apps that share files, and their folders, are shown in the list of the phone's folders.
+        lvTseeFileSharing = lvFoundAppFound : lsvFileSharing = lvFoundAppFound : lvFileSharing = lvFoundAppFound
+        _lvFiles = lvFoundAppFound
         imageList1 = imlLarge
         ' The view the lists start in.
         Dim v As View = If(mView = View.LargeIcon, View.LargeIcon, View.Details)
@@ -156,14 +157,30 @@ Partial Public Class FileManage
         If t <> TreeNodeType.FileSearch Then
             SetCurrentPath(path)
         End If
+        If node IsNot Nothing Then
+            Select Case t
+                Case TreeNodeType.Root, TreeNodeType.Media, TreeNodeType.Other, TreeNodeType.Documents, TreeNodeType.iTunesFileSharing, TreeNodeType.DocumentFileSharing
+                    Me.lblFilePath.Text = If(t = TreeNodeType.iTunesFileSharing OrElse t = TreeNodeType.DocumentFileSharing, node.Text & ": " & path, path)
+                Case Else
+                    Me.lblFilePath.Text = node.Text
+            End Select
+        End If
+        ' The file sharing node itself lists the apps that share files.
+        If t = TreeNodeType.iTunesFileSharing AndAlso node IsNot Nothing AndAlso node.Parent IsNot Nothing AndAlso GetNodeType(node.Parent) = TreeNodeType.Device Then
+            Me.lvFoundAppFound.BringToFront()
+            Dim text As String = node.Text
+            ' The apps become the node's children the first time it lists them.
+            If node.Nodes.Count = 0 Then mNodesLoaded = False
+            Me.LoadAppsInBackground(node)
+            node.Text = text
+        End If
     End Sub
 
     ''' <summary>The folder shown, under the names the pieces read it by.</summary>
     Private Sub SetCurrentPath(ByVal path As String)
         If path Is Nothing Then path = ""
-        AnW9tChN2W = If(String.IsNullOrEmpty(mv), "/", mv)
         currentPath = path : m_CurrentPath = path : CurrentPhoneFolder = path : strCurrentPhonePath = path
-        currentDirectory = path : mv = If(path.Length = 0, "/", path) : m_SelectFolder = path : _selectedDirectory = path
+        currentDirectory = path : mv = If(path.Length = 0, "/", path) : AnW9tChN2W = mv : _selectedDirectory = path
         m_CurDocumentPath = path
         If m_NodeType = TreeNodeType.FileSearch Then Return
         m_CurrentDocumentHandle = GetAfcHandle(m_NodeType) : T3QiY2cGLI = m_CurrentDocumentHandle
@@ -349,7 +366,14 @@ Partial Public Class FileManage
         If node Is Nothing Then Return
         Dim t As TreeNodeType = GetNodeType(node)
         If t = TreeNodeType.Device Then
-            If loadListView Then Me.ListDeviceRoot()
+            If loadListView Then
+                ' The folders the device's own list shows carry the names the tree gives them.
+                StrDocumentsFolder = DeviceFav : StrVoiceMemoFolder = DeviceVoice : StrRingtonesFolder = DeviceVoice
+                StrPxlInstallFolder = DeviceKP : StrInstallousFolder = DeviceMedia : StrCydiaFolder = InstalledCydia
+                StrUserAppFolder = DeviceInstalled : StrSystemAppFolder = DevicesSys
+                Me.clearSelectedItems(Me.FileListView)
+                Me.ListDeviceRoot()
+            End If
             Return
         End If
         If t = TreeNodeType.MyFavorite OrElse t = TreeNodeType.VoiceMemo OrElse t = TreeNodeType.FileSearch Then Return
@@ -455,9 +479,6 @@ Partial Public Class FileManage
         Dim node As TreeNode = GetCurrentTreeView().SelectedNode
         If node IsNot Nothing AndAlso (GetNodeType(node) = TreeNodeType.iTunesFileSharing OrElse GetNodeType(node) = TreeNodeType.DocumentFileSharing) Then
             Return GetSharingPath(path.TrimEnd("/"c)).TrimEnd("/"c) & "/"
-        End If
-        If node IsNot Nothing AndAlso GetNodeType(node) = TreeNodeType.Root AndAlso node.Name = "FileSystem" Then
-            Return "/"
         End If
         Return path
     End Function
@@ -631,11 +652,11 @@ Partial Public Class FileManage
 
     ''' <summary>Files copied on the PC can be pasted into a folder of the phone.</summary>
     Private Function CanCopyFromPC() As Boolean
-        Return Me.CheckCanPaste()
+        Return Clipboard.ContainsFileDropList() AndAlso Me.CheckCanPaste()
     End Function
 
     Private Function EnableCopyFromPC() As Boolean
-        Return Me.CheckCanPaste()
+        Return Me.CanCopyFromPC()
     End Function
 
     Private Function CanOpenWithAppUnion() As Boolean
@@ -1035,7 +1056,10 @@ Partial Public Class FileManage
         End If
         Me.showPanels(False, False, False, False, False)
         If node IsNot Nothing Then
+            Dim text As String = node.Text
+            If node.Nodes.Count = 0 Then mNodesLoaded = False
             Me.LoadSharingApps(node)
+            node.Text = text
         End If
     End Sub
 

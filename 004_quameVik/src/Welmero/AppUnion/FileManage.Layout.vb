@@ -65,6 +65,9 @@ Partial Public Class FileManage
             dictIds(t) = ""
         Next
         iDDigru3yJ = New Dictionary(Of FileCategory, String)
+        For Each t As FileCategory In [Enum].GetValues(GetType(FileCategory))
+            iDDigru3yJ(t) = ""
+        Next
         m_documentSharingAppDisplayName = New Dictionary(Of Welmero.CoreFoundation.FileSharingType, String)
         For Each t As Welmero.CoreFoundation.FileSharingType In [Enum].GetValues(GetType(Welmero.CoreFoundation.FileSharingType))
             m_documentSharingAppDisplayName(t) = t.ToString()
@@ -79,7 +82,8 @@ Partial Public Class FileManage
         ' Nothing stored to apply yet (see LoadView / OnAfterSelect).
         current_ZyTileView = View.Tile : m_documentListView = View.Tile
         _pluralFormat = "{0}"
-        _deleteConfirmFormat = "{0}"
+        _deleteConfirmFormat = Language.GetString("filemanage_delete_confirm")
+        iTunesFileSharingKey = "iTunesFileSharing"
         SuHiRBl9Rv = 120
         canIsExpand = True
         currentRootPath = ""
@@ -197,15 +201,15 @@ Partial Public Class FileManage
         Me.pnlTop.Padding = New Padding(2, 3, 2, 3)
         Dim toolButtons As Control() = {Me.btnBack, Me.btnForward, Me.btnGoUp, Me.btnUpload, Me.btnDownload, Me.btnDelete, Me.btnNewFolder, _
             Me.btnRename, Me.btnRefresh, Me.btnGoToPath, Me.btnShowPic, Me.btnPreview, Me.btnShareToWeiBo, Me.btnWhereIsFile, Me.btnShowTree, Me.btnSwitchView}
-        Dim x As Integer = 2
-        For Each c As Control In toolButtons
-            c.Location = New Point(x, 3)
-            x += c.Width + 2
-        Next
         Me.btnBack.Visible = False : Me.btnForward.Visible = False
         Me.btnShowPic.Visible = False : Me.btnPreview.Visible = False : Me.btnShareToWeiBo.Visible = False : Me.btnWhereIsFile.Visible = False
+        Dim toolFlow As New FlowLayoutPanel()
+        toolFlow.Dock = DockStyle.Fill
+        toolFlow.WrapContents = False
+        toolFlow.Margin = New Padding(0)
+        toolFlow.Controls.AddRange(toolButtons)
+        Me.pnlTop.Controls.Add(toolFlow)
         Me.pnlTop.Controls.Add(Me.lblSearch)
-        Me.pnlTop.Controls.AddRange(toolButtons)
         Me.pnlTop.Controls.Add(Me.picSearch)
         Me.pnlTop.Controls.Add(Me.btnSearchCancel)
         Me.pnlTop.Controls.Add(Me.tbSearch)
@@ -524,9 +528,10 @@ Partial Public Class FileManage
         Dim b As New Welmero.Components.tbButton()
         b.Name = name
         b.tbIconImage = icon
-        b.tbAutoSize = False
         b.Size = New Size(If(icon Is Nothing, 64, 72), 26)
         b.Padding = New Padding(3, 2, 3, 2)
+        b.Margin = New Padding(1, 0, 1, 0)
+        b.tbAutoSizeEx = True
         b.BackColor = Color.Transparent
         Return b
     End Function

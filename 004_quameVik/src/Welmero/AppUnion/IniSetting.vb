@@ -755,5 +755,30 @@ Public Class IniSetting
         IniClass.SetIniSectionKey("webclip", mykey, myversion, Folder.ConfigIniFile)
     End Sub
 
+#Region "设置文件-MainForm"
+    ''' <summary>The user's score as last shown, for the start-up report; 0 before any.</summary>
+    Public Shared Function GetScore() As Integer
+        Return CInt(Val(IniClass.GetIniSectionKey("UserInfo", "Score", Folder.ConfigIniFile)))
+    End Function
+
+    ''' <summary>Which of the program's DES keys (Utility.KeyArray) the start-up report is sent with.</summary>
+    Public Shared Function GetSafeValue() As Integer
+        Dim index As Integer = CInt(Val(IniClass.GetIniSectionKey("Systemsettings", "SafeValue", Folder.ConfigIniFile)))
+        If index < 0 OrElse index >= Utility.KeyArray.Length Then
+            index = Utility.KeyToken
+        End If
+        Return index
+    End Function
+
+    ''' <summary>The folder the program is installed in (where the updater is put).</summary>
+    Public Shared Function GetWelmeroDirectory() As String
+        Dim strFolder As String = IniClass.GetIniSectionKey("Systemsettings", "WelmeroDirectory", Folder.ConfigIniFile)
+        If String.IsNullOrEmpty(strFolder) Then
+            strFolder = Folder.AppFolder
+        End If
+        Return strFolder
+    End Function
+#End Region
+
 End Class
 End Namespace

@@ -65,7 +65,7 @@ Partial Public Class LocalDownloadedForm
 
     Private Sub btnOpenWallpaper_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpenWallpaper.Click
         Dim _Node As tbTreeNode = Nothing
-        _Node = m_AppInterface.MainTreeView.Nodes("Application\WALLPAPER_DB")
+        _Node = m_AppInterface.MainTreeView.Nodes("WALLPAPER_DB")
         If (_Node IsNot Nothing) Then
             m_AppInterface.MainTreeView.SelectedNode = _Node
             ' Expanding the parent keeps the selected node visible; this requires the node to have
@@ -76,7 +76,7 @@ Partial Public Class LocalDownloadedForm
 
     Private Sub btnOpenSoft_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpenSoft.Click
         Dim _Node As tbTreeNode = Nothing
-        _Node = m_AppInterface.MainTreeView.Nodes("Application\SOFT_DB")
+        _Node = m_AppInterface.MainTreeView.Nodes("SOFT_DB")
         If (_Node IsNot Nothing) Then
             m_AppInterface.MainTreeView.SelectedNode = _Node
         End If
@@ -84,7 +84,7 @@ Partial Public Class LocalDownloadedForm
 
     Private Sub btnOpenVideo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpenVideo.Click
         Dim _Node As tbTreeNode = Nothing
-        _Node = m_AppInterface.MainTreeView.Nodes("Application\VIDEO_DB")
+        _Node = m_AppInterface.MainTreeView.Nodes("VIDEO_DB")
         If (_Node IsNot Nothing) Then
             m_AppInterface.MainTreeView.SelectedNode = _Node
             _Node.Parent.Expand()
@@ -93,7 +93,7 @@ Partial Public Class LocalDownloadedForm
 
     Private Sub btnOpenMusic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpenMusic.Click
         Dim _Node As tbTreeNode = Nothing
-        _Node = m_AppInterface.MainTreeView.Nodes("Application\MUSIC_DB")
+        _Node = m_AppInterface.MainTreeView.Nodes("MUSIC_DB")
         If (_Node IsNot Nothing) Then
             m_AppInterface.MainTreeView.SelectedNode = _Node
         End If
@@ -101,7 +101,7 @@ Partial Public Class LocalDownloadedForm
 
     Private Sub btnOpenRingtone_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpenRingtone.Click
         Dim _Node As tbTreeNode = Nothing
-        _Node = m_AppInterface.MainTreeView.Nodes("Application\RING_DB")
+        _Node = m_AppInterface.MainTreeView.Nodes("RING_DB")
         If (_Node IsNot Nothing) Then
             m_AppInterface.MainTreeView.SelectedNode = _Node
             _Node.Parent.Expand()
@@ -143,7 +143,7 @@ Partial Public Class LocalDownloadedForm
             Dim _video_Count As Integer = 0
             ' Val takes the leading number of the text, e.g. "12" gives 12 and non-numeric text
             ' gives 0.
-            _musics_Count = CInt(Val(m_AppInterface.MainTreeView.Nodes("Application\MUSIC_DB").ChildNodes("downloaded").NodeCountNumber))
+            _musics_Count = CInt(Val(m_AppInterface.MainTreeView.Nodes("MUSIC_DB")?.ChildNodes("downloaded")?.NodeCountNumber))
             SetButtonCount(btnOpenMusic, _musics_Count)
             _ringtones_Count = MusicDB.Instance().GetRingTones_Count()
             SetButtonCount(btnOpenRingtone, _ringtones_Count)

@@ -12,8 +12,8 @@ Namespace Welmero.AppUnion
         Private Sub SelectDeviceTypeCb(sender As Object, e As EventArgs)
             Dim item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
             btnSelectDeviceType.Tag = item.Name
-            ReloadCommand(tbSearch.Text.Trim)
-            RightLoadDbClickLocalAppList(Me)
+            SearchSoft(tbSearch.Text.Trim)
+            SortAppList()
             SetDeviceTypeText(item.Name)
         End Sub
 
@@ -62,18 +62,18 @@ Namespace Welmero.AppUnion
         End Sub
 #End Region
 
-        Private Sub DownloadDateMenuStrip(sender As Object, e As EventArgs)
-            LoadMenuData()
+        Private Sub DownloadDateMenuStrip(sender As Object, e As EventArgs) Handles btnSelectDownloadDate.Click
+            LoadFilterItems()
             UnCheckedAllDropDownItem(menuDownloadDate.Items)
             menuDownloadDate.Items.Add(Language.GetString("自定义DownloadDateMenuStrip_6"), Nothing, AddressOf DownloadDateMenuItemCallBack).Name = "menuDownloadDateAll"
             menuDownloadDate.Items.Add(New ToolStripSeparator)
-            If downList.Contains("today") Then
+            If pvXK4uQrsP.Contains("today") Then
                 menuDownloadDate.Items.Add(Language.GetString("自定义DownloadDateMenuStrip_7"), Nothing, AddressOf DownloadDateMenuItemCallBack).Name = "menuDownloadDateToday"
             End If
-            If downList.Contains("nearly7") Then
+            If pvXK4uQrsP.Contains("nearly7") Then
                 menuDownloadDate.Items.Add(Language.GetString("自定义DownloadDateMenuStrip_3"), Nothing, AddressOf DownloadDateMenuItemCallBack).Name = "menuDownloadDateNearly7"
             End If
-            If downList.Contains("nearly30") Then
+            If pvXK4uQrsP.Contains("nearly30") Then
                 menuDownloadDate.Items.Add(Language.GetString("自定义DownloadDateMenuStrip_5"), Nothing, AddressOf DownloadDateMenuItemCallBack).Name = "menuDownloadDateNearly30"
             End If
             Dim tag As String = CStr(btnSelectDownloadDate.Tag)
@@ -93,8 +93,8 @@ Namespace Welmero.AppUnion
             ' The filter methods read the current choice from this Tag, so it is stored before the
             ' list is reloaded.
             btnSelectDownloadDate.Tag = item.Name
-            ReloadCommand(tbSearch.Text.Trim)
-            RightLoadDbClickLocalAppList(Me)
+            SearchSoft(tbSearch.Text.Trim)
+            SortAppList()
             SetDownloadDateText(item.Name)
         End Sub
 
@@ -169,15 +169,15 @@ Namespace Welmero.AppUnion
 #End Region
 
 #Region "apple id menu"
-        Private Sub SetAppleIdMenuStrip(sender As Object, e As EventArgs)
-            LoadMenuData()
+        Private Sub SetAppleIdMenuStrip(sender As Object, e As EventArgs) Handles btnSelectAppleId.Click
+            LoadFilterItems()
             Dim HasAccount As Boolean = False
             UnCheckedAllDropDownItem(menuAppleId.Items)
-            menuAppleId.Items.Add(Language.GetString("所有appleid"), Nothing, AddressOf SelectAppleIdCb).Name = "所有appleid"
+            menuAppleId.Items.Add(Language.GetString("所有appleid"), Nothing, AddressOf SelectAppleIdCb).Name = "appleid"
             menuAppleId.Items.Add(New ToolStripSeparator)
             ' An empty ID marks packages downloaded without an account. It gets one "notlogin"
             ' entry after the named accounts instead of an item of its own.
-            For Each ID As String In idList
+            For Each ID As String In XGeKJM0B34
                 If ID.Length <> 0 Then
                     menuAppleId.Items.Add(ID, Nothing, AddressOf SelectAppleIdCb).Name = "appleid" & ID
                 Else
@@ -191,7 +191,7 @@ Namespace Welmero.AppUnion
             If Not String.IsNullOrEmpty(lastselectid) AndAlso menuAppleId.Items.ContainsKey(lastselectid) Then '如果已经添加了 
                 CType(menuAppleId.Items.Item(lastselectid), ToolStripMenuItem).Checked = True
             Else
-                CType(menuAppleId.Items.Item("所有appleid"), ToolStripMenuItem).Checked = True
+                CType(menuAppleId.Items.Item("appleid"), ToolStripMenuItem).Checked = True
             End If
             menuAppleId.Show(CType(sender, Control), New Point(0, sender.Height))
         End Sub
@@ -199,8 +199,8 @@ Namespace Welmero.AppUnion
         Private Sub SelectAppleIdCb(sender As Object, e As EventArgs)
             Dim item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
             btnSelectAppleId.Tag = item.Name
-            ReloadCommand(tbSearch.Text.Trim)
-            RefreshAppList()
+            SearchSoft(tbSearch.Text.Trim)
+            SortAppList()
             ' Item names are "appleid" plus the ID, so stripping the prefix leaves the account ID
             ' for the caption.
             SetAppleIdText(item.Name.Replace("appleid", ""))

@@ -6,10 +6,10 @@ Partial Public Class LocalSoftForm
     Inherits Welmero.Components.tbBaseGuiForm
 
     Private IbVKtZfauv As Boolean
-    Private nbVKYDmDxU As List(Of UIDeviceFamily)
-    Private pvXK4uQrsP As List(Of String)
-    Private XGeKJM0B34 As List(Of String)
-    Private W0DKbyAFed As List(Of String)
+    Private nbVKYDmDxU As New List(Of UIDeviceFamily)
+    Private pvXK4uQrsP As New List(Of String)
+    Private XGeKJM0B34 As New List(Of String)
+    Private W0DKbyAFed As New List(Of String)
 
     ''' <summary>
     ''' Only hides rows and never shows one, so filters run in turn combine as AND. The Apple ID
@@ -18,7 +18,7 @@ Partial Public Class LocalSoftForm
     Private Sub FilterByAppleId(ByVal dgv As DataGridView)
         Dim appleId As String = ""
         If btnSelectAppleId.Tag IsNot Nothing Then
-            appleId = CStr(btnSelectAppleId.Tag).Replace("", "")
+            appleId = CStr(btnSelectAppleId.Tag).Replace("appleid", "")
         End If
 
         If appleId = "" Then
@@ -48,29 +48,29 @@ Partial Public Class LocalSoftForm
         btnSelectDirectory.Location = New Point(btnSelectAppleId.Right + 5, btnSelectAppleId.Top)
     End Sub
 
-    Private Sub SelectDirectory_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SelectDirectory_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelectDirectory.Click
         ' Rebuilds the lists first so the menu lists only folders of the rows now in the grid.
         LoadFilterItems()
         menuDirectory.Items.Clear()
 
-        menuDirectory.Items.Add(Language.GetString(""), Nothing, New EventHandler(AddressOf DirectoryMenuItem_Click)).Name = ""
+        menuDirectory.Items.Add(Language.GetString(""), Nothing, New EventHandler(AddressOf DirectoryMenuItem_Click)).Name = "menuDirectory"
         menuDirectory.Items.Add(New ToolStripSeparator())
 
         Dim fileName As String
         For Each folder As String In W0DKbyAFed
             fileName = Path.GetFileName(folder)
-            menuDirectory.Items.Add(fileName, Nothing, New EventHandler(AddressOf DirectoryMenuItem_Click)).Name = "" & folder
+            menuDirectory.Items.Add(fileName, Nothing, New EventHandler(AddressOf DirectoryMenuItem_Click)).Name = "menuDirectory" & folder
         Next
 
         Dim selected As String = CStr(btnSelectDirectory.Tag)
         ' If the earlier choice is no longer a menu entry, the first item is checked instead.
         If String.IsNullOrEmpty(selected) OrElse Not menuDirectory.Items.ContainsKey(selected) Then
-            CType(menuDirectory.Items(""), ToolStripMenuItem).Checked = True
+            CType(menuDirectory.Items("menuDirectory"), ToolStripMenuItem).Checked = True
         Else
             CType(menuDirectory.Items(selected), ToolStripMenuItem).Checked = True
         End If
 
-        menuDirectory.Show(CType(sender, Control), New Point(0, CInt(CallByName(sender, "", CallType.Get))))
+        menuDirectory.Show(CType(sender, Control), New Point(0, CInt(CallByName(sender, "Height", CallType.Get))))
     End Sub
 
     Private Sub DirectoryMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -78,15 +78,15 @@ Partial Public Class LocalSoftForm
         menuDirectory.Tag = item.Name
         btnSelectDirectory.Tag = item.Name
 
-        Vu9haFvdr(tbSearch.Text.Trim())
-        brMK85kvqg()
-        SetDirectoryText(item.Name.Replace("", ""))
+        SearchSoft(tbSearch.Text.Trim())
+        SortAppList()
+        SetDirectoryText(item.Name.Replace("menuDirectory", ""))
     End Sub
 
     Private Sub FilterByDirectory(ByVal dgv As DataGridView)
         Dim folder As String = ""
         If btnSelectDirectory.Tag IsNot Nothing Then
-            folder = CStr(btnSelectDirectory.Tag).Replace("", "")
+            folder = CStr(btnSelectDirectory.Tag).Replace("menuDirectory", "")
         End If
 
         If folder = "" Then
@@ -116,9 +116,9 @@ Partial Public Class LocalSoftForm
         btnSelectDirectory.Text = text
     End Sub
 
-    Private Sub OnSearch(ByVal sender As Object, ByVal e As System.EventArgs)
-        Vu9haFvdr(tbSearch.Text.Trim())
-        brMK85kvqg()
+    Private Sub OnSearch(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbSearch.TextChangedByTimer
+        SearchSoft(tbSearch.Text.Trim())
+        SortAppList()
     End Sub
 
     Private Sub FilterByCracked(ByVal dgv As DataGridView)
@@ -190,16 +190,16 @@ Partial Public Class LocalSoftForm
             Dim span As TimeSpan = Now.Subtract(info.LastModifyDate)
             Dim days As Integer = span.Days
             If days = 0 Then
-                If Not pvXK4uQrsP.Contains("") Then
-                    pvXK4uQrsP.Add("")
+                If Not pvXK4uQrsP.Contains("today") Then
+                    pvXK4uQrsP.Add("today")
                 End If
             ElseIf days < 7 Then
-                If Not pvXK4uQrsP.Contains("") Then
-                    pvXK4uQrsP.Add("")
+                If Not pvXK4uQrsP.Contains("nearly7") Then
+                    pvXK4uQrsP.Add("nearly7")
                 End If
             ElseIf days < 30 Then
-                If Not pvXK4uQrsP.Contains("") Then
-                    pvXK4uQrsP.Add("")
+                If Not pvXK4uQrsP.Contains("nearly30") Then
+                    pvXK4uQrsP.Add("nearly30")
                 End If
             End If
 
@@ -222,7 +222,7 @@ Partial Public Class LocalSoftForm
         btnSelectDeviceType.Tag = deviceType
 
         Dim downloadDate As String = ""
-        HBZYDTK3X(downloadDate)
+        SetDownloadDateText(downloadDate)
         btnSelectDownloadDate.Tag = downloadDate
 
         Dim appleId As String = ""

@@ -5,7 +5,7 @@ Partial Class LocalSoftForm
     Inherits Welmero.Components.tbBaseGuiForm
 
     Private Sub SortAppList()
-        dgvSoft.Sort(dgvSoft.Columns(""), System.ComponentModel.ListSortDirection.Descending)
+        dgvSoft.Sort(dgvSoft.Columns(ColumnName.ColSoftID), System.ComponentModel.ListSortDirection.Descending)
         UpdateDataGridviewRowsCount(Nothing)
     End Sub
 
@@ -15,12 +15,12 @@ Partial Class LocalSoftForm
     ''' </summary>
     Protected Overridable Sub OnInstall(ByVal sender As Object, ByVal args As InstallArgs)
         If InvokeRequired Then
-            BeginInvoke(New tbAppEventHandler(Of InstallArgs)(AddressOf OnInstall), New Object() {sender, args})
+            BeginInvoke(New EventHandler(Of InstallArgs)(AddressOf OnInstall), New Object() {sender, args})
             Return
         End If
         ' Rows are keyed by FailFilePath. An event with no matching row, or with a row not yet in
         ' the grid (Index below 0), is dropped.
-        Dim row As DataGridViewRow = FindXGridViewRowByKey(args.FailFilePath)
+        Dim row As DataGridViewRow = GetDatagridRowByFilePath(args.FailFilePath)
         If row Is Nothing Then
             Return
         End If
@@ -28,49 +28,49 @@ Partial Class LocalSoftForm
             Return
         End If
 
-        ' Every branch casts the "progressColumn9" cell, so that cell must be a
+        ' Every branch casts the ColumnName.ColSoftSource cell, so that cell must be a
         ' tbDataGridViewProgressCell.
         Select Case (args.InstallState)
-            Case Device.InstallState.Installing
+            Case InstallState.Installing
                 ' While installing, only the failed progress changes the cell. Other progress
                 ' values leave it as it is.
                 If args.InstallApplicationEventArgs.InstallProgress = Device.InstallapplicationProgress.InstallFailed Then
-                    Dim progressCell As tbDataGridViewProgressCell = CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell)
+                    Dim progressCell As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
                     progressCell.tbIsInstallFailed = True
                     SetTagText(progressCell, args.ErrorMsg)
                 End If
-            Case Device.InstallState.AuthBegin
-                Dim progressCell3 As tbDataGridViewProgressCell = CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell)
+            Case InstallState.AuthBegin
+                Dim progressCell3 As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
                 ' Clearing the failed flag here and on Waiting stops an earlier failure from
                 ' showing on a retry.
                 SetTagText(progressCell3, Me.Language.GetString("AppInstall_AuthBegin"))
                 progressCell3.tbIsInstallFailed = False
-            Case Device.InstallState.Waiting
-                Dim progressCell2 As tbDataGridViewProgressCell = CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell)
+            Case InstallState.Waiting
+                Dim progressCell2 As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
                 SetTagText(progressCell2, Me.Language.GetString("AppInstall_WaitingInstall"))
                 progressCell2.tbIsInstallFailed = False
-            Case Device.InstallState.UnSucceed
+            Case InstallState.UnSucceed
                 ' A cancel clears the text without marking failure. Otherwise failure shows only
                 ' when ErrorMsg is non-empty.
                 If args.Cancel Then
-                    CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell).tbInstallFailedText = ""
+                    CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell).tbInstallFailedText = ""
                 ElseIf args.ErrorMsg.Length > 0 Then
-                    Dim progressCell4 As tbDataGridViewProgressCell = CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell)
+                    Dim progressCell4 As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
                     SetTagText(progressCell4, args.ErrorMsg)
                     progressCell4.tbIsInstallFailed = True
                 End If
-            Case Device.InstallState.HaveNotInstall
-                SetTagText(CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell), args.ErrorMsg)
-            Case Device.InstallState.Succeed
-                Dim progressCell5 As tbDataGridViewProgressCell = CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell)
+            Case InstallState.HaveNotInstall
+                SetTagText(CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell), args.ErrorMsg)
+            Case InstallState.Succeed
+                Dim progressCell5 As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
                 progressCell5.tbIsInstallFailed = False
-                CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell).tbInstallFailedText = Me.Language.GetString("AppInstall_Succeed")
-            Case Device.InstallState.Nomal
-                CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell).tbInstallFailedText = ""
-            Case Device.InstallState.CheckFamilySharingStatus
+                CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell).tbInstallFailedText = Me.Language.GetString("AppInstall_Succeed")
+            Case InstallState.Nomal
+                CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell).tbInstallFailedText = ""
+            Case InstallState.CheckFamilySharingStatus
                 ' Only an UnPass result writes text. Other results leave the cell unchanged.
                 If CheckFamilySharingStatus.UnPass = args.CheckFamilySharingStatus Then
-                    CType(row.Cells("progressColumn9"), tbDataGridViewProgressCell).tbInstallFailedText = Me.Language.GetString("FamilySharing AppleId Limited")
+                    CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell).tbInstallFailedText = Me.Language.GetString("FamilySharing AppleId Limited")
                 End If
         End Select
     End Sub
@@ -79,14 +79,14 @@ Partial Class LocalSoftForm
     Protected Overridable Sub OnUpdateInstallCount(ByVal sender As Object, ByVal args As UpdateInstallCountArgs)
     End Sub
 
-    Private Sub menuItemCracked_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub menuItemCracked_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCracked.Click
         Dim senderControl As Control = CType(sender, System.Windows.Forms.Control)
         ' The Y offset equals the control's height, so the menu opens just below it.
         Me.menuCracked.Show(senderControl, New Point(0, CInt(sender.Height)))
 
     End Sub
 
-    Private Sub menuCrackInfoAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub menuCrackInfoAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuCrackInfoAll.Click
         ' Each filter handler keeps exactly one item checked and stores its CrakedInfo in
         ' btnCracked.Tag before searching again with the trimmed search text.
         menuCrackInfoAll.Checked = True
@@ -94,28 +94,28 @@ Partial Class LocalSoftForm
         menuCrackInfoUnCraked.Checked = False
         btnCracked.Text = Me.Language.GetString("All")
         btnCracked.Tag = Welmero.CoreFoundation.CrakedInfo.All
-        Me.SearchApp(Trim(tbSearch.Text))
-        Me.LoadLocalAppInfos()
+        Me.SearchSoft(Trim(tbSearch.Text))
+        Me.SortAppList()
     End Sub
 
-    Private Sub menuCrackInfoUnCraked_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub menuCrackInfoUnCraked_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuCrackInfoUnCraked.Click
         menuCrackInfoAll.Checked = False
         menuCrackInfoCraked.Checked = False
         menuCrackInfoUnCraked.Checked = True
         btnCracked.Text = Me.Language.GetString("UnCracked")
         btnCracked.Tag = Welmero.CoreFoundation.CrakedInfo.UnCracked
-        Me.SearchApp(Trim(tbSearch.Text))
+        Me.SearchSoft(Trim(tbSearch.Text))
         Me.SortAppList()
     End Sub
 
-    Private Sub menuCrackInfoCraked_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub menuCrackInfoCraked_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuCrackInfoCraked.Click
         menuCrackInfoAll.Checked = False
         menuCrackInfoCraked.Checked = True
         menuCrackInfoUnCraked.Checked = False
         btnCracked.Text = Me.Language.GetString("Cracked")
         btnCracked.Tag = Welmero.CoreFoundation.CrakedInfo.Cracked
-        Me.SearchApp(Trim(tbSearch.Text))
-        Me.LoadLocalAppInfos()
+        Me.SearchSoft(Trim(tbSearch.Text))
+        Me.SortAppList()
     End Sub
 End Class
 End Namespace

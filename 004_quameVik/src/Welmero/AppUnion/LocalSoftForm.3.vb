@@ -59,7 +59,7 @@ Partial Public Class LocalSoftForm
         _application = application
         Me.Language = _application.Language
 
-        Me.Name = ""
+        Me.Name = "SOFT_DB"
         Me.FunctionMappingKey = FunctionMappingKey
         Me.CanbeMove = False
 
@@ -68,7 +68,7 @@ Partial Public Class LocalSoftForm
         Node = _application.MainTreeView.Nodes(Consts.WELMERO_APP_UNION_KEY)
         ' If the tree has no union node yet, a new root node is created to hold this page.
         If Node Is Nothing Then
-            Node = _application.MainTreeView.Nodes.Add("", Language.GetString(""), True)
+            Node = _application.MainTreeView.Nodes.Add(Consts.WELMERO_APP_UNION_KEY, Language.GetString(""), True)
         End If
         ' Me.Name was set above and becomes the child node's key, so the assignment has to come
         ' first.
@@ -80,10 +80,10 @@ Partial Public Class LocalSoftForm
         If CheckUpdate IsNot Nothing Then
             ' Removing before adding keeps this instance subscribed once even if this code runs
             ' again. Removing a handler that is not attached does nothing.
-            RemoveHandler CheckUpdate.HasUpdateLocalSoftUpdate, AddressOf Checker_HasUpdateLocalSoftUpdate
-            AddHandler CheckUpdate.HasUpdateLocalSoftUpdate, AddressOf Checker_HasUpdateLocalSoftUpdate
-            RemoveHandler CheckUpdate.UpdateLoalSoftUpdateCount, AddressOf Checker_UpdateLocalSoftUpdateCount
-            AddHandler CheckUpdate.UpdateLoalSoftUpdateCount, AddressOf Checker_UpdateLocalSoftUpdateCount
+            RemoveHandler CheckUpdate.HasUpdateLocalSoftUpdate, AddressOf HandleAfterAddedPackageEvent
+            AddHandler CheckUpdate.HasUpdateLocalSoftUpdate, AddressOf HandleAfterAddedPackageEvent
+            RemoveHandler CheckUpdate.UpdateLoalSoftUpdateCount, AddressOf HandleSoftwareCategoryUpdateCountEvent
+            AddHandler CheckUpdate.UpdateLoalSoftUpdateCount, AddressOf HandleSoftwareCategoryUpdateCountEvent
         End If
 
         ' The event is reached through the type name, so it holds a reference to this form and
@@ -98,6 +98,8 @@ Partial Public Class LocalSoftForm
         LoadiTunesCategory()
 
         dgvSoft.AllowDrop = True
+        AddHandler dgvSoft.DragEnter, AddressOf dgvSoft_DragEnter
+        AddHandler dgvSoft.DragDrop, AddressOf dgvSoft_DragDrop
         IsAllUnSelect = True
 
         ' The cast throws if the application object is not a Form.
@@ -127,19 +129,19 @@ Partial Public Class LocalSoftForm
         Me.menuItemDelete.Text = Language.GetString(PbLangs.Resources.AppManager_Delete)
         Me.menuItemOpenExplorer.Text = Language.GetString("")
 
-        Me.menuItemGetIdentifier.Text = Language.GetString(Resources.LocalSoftForm_GetIdentifier)
-        Me.menuItemShareApp.Text = Language.GetString(Resources.LocalSoftForm_ShareApp)
-        Me.lblInfo.Text = Language.GetString(Resources.LocalSoftForm_ShareTips)
+        Me.menuItemGetIdentifier.Text = Language.GetString(PbLangs.Resources.LocalSoftForm_GetIdentifier)
+        Me.menuItemShareApp.Text = Language.GetString(PbLangs.Resources.LocalSoftForm_ShareApp)
+        Me.lblInfo.Text = Language.GetString(PbLangs.Resources.LocalSoftForm_ShareTips)
 
-        Me.menuDownloadDate.Text = Language.GetString(Resources.LocalSoftForm_SortByDate)
+        Me.menuDownloadDate.Text = Language.GetString(PbLangs.Resources.LocalSoftForm_SortByDate)
         CONST_MORE_CATEGORY_TEXT = Language.GetString(PbLangs.Resources.AppManager_MoreCategory)
         btnSelectDeviceType.Text = Language.GetString(PbLangs.Resources.Label_ShowDeviceFamily)
-        menuAppleId.Text = Language.GetString(Resources.LocalSoftForm_SortByAppleId)
+        menuAppleId.Text = Language.GetString(PbLangs.Resources.LocalSoftForm_SortByAppleId)
 
         Me.chkGame.Text = Language.GetString(PbLangs.Resources.AppManager_FilterGame)
         btnSelectAppleId.Text = Language.GetString(PbLangs.Resources.Label_ShowAppleId)
 
-        menuDirectory.Text = Language.GetString(Resources.LocalSoftForm_SortByBundleFolder)
+        menuDirectory.Text = Language.GetString(PbLangs.Resources.LocalSoftForm_SortByBundleFolder)
 
         Me.btnCracked.Text = Language.GetString(PbLangs.Resources.AppManager_Cracked)
         Me.menuCrackInfoAll.Text = Language.GetString(PbLangs.Resources.AppManager_CrackedAll)
@@ -151,8 +153,8 @@ Partial Public Class LocalSoftForm
     End Sub
 
     Protected Sub InitControlsWhenInitialize()
-        InittbFlowLayoutPanel(flpnlCategoryiTunes, "")
-        InittbDataGridView(dgvSoft, "")
+        InittbFlowLayoutPanel(flpnlCategoryiTunes, "flpnlCategoryiTunes")
+        InittbDataGridView(dgvSoft, "dgvSoft")
     End Sub
 
     Private Sub InittbFlowLayoutPanel(ByVal pnl As System.Windows.Forms.Panel, ByVal strName As String)

@@ -41,7 +41,7 @@ Partial Public Class LocalSoftForm
             .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.String, ColumnName.ColSoftType, Language.GetString("类型"), 60, True, False, DataGridViewContentAlignment.MiddleRight, True, DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
             .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.String, ColumnName.ColSoftDate, Language.GetString("日期"), 110, False, False, DataGridViewContentAlignment.MiddleRight, True, DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
             .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.String, ColumnName.ColSoftID, Language.GetString("应用ID"), 110, True, False, DataGridViewContentAlignment.MiddleRight, True, DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.Descending, Nothing))
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Normal, ColumnName.ColSoftSource, Language.GetString("来源"), 80, True, False, DataGridViewContentAlignment.MiddleCenter, False, DataGridViewTriState.False, System.Windows.Forms.SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Progress, ColumnName.ColSoftSource, Language.GetString("来源"), 80, True, False, DataGridViewContentAlignment.MiddleCenter, False, DataGridViewTriState.False, System.Windows.Forms.SortOrder.None, Nothing))
             .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Size, ColumnName.ColFileSize, Language.GetString("文件大小"), 128, True, False, DataGridViewContentAlignment.MiddleCenter, True, DataGridViewTriState.True, System.Windows.Forms.SortOrder.None, Nothing))
             .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.String, ColumnName.ColSoftPath, "", 5, False, False, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
             .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.String, ColumnName.ColSoftInstallOtpionJson, "", 5, False, False, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
@@ -53,12 +53,13 @@ Partial Public Class LocalSoftForm
             ' on a handler that isn't attached does nothing.
             RemoveHandler dgv.CellClick, AddressOf Me.dgvList_CellClick
             AddHandler dgv.CellClick, AddressOf Me.dgvList_CellClick
-            RemoveHandler dgv.CellDoubleClick, AddressOf Me.dgv_CellDoubleClick
-            AddHandler dgv.CellDoubleClick, AddressOf Me.dgv_CellDoubleClick
-            RemoveHandler dgv.SelectionChanged, AddressOf Me.dgv_SelectionChanged
-            AddHandler dgv.SelectionChanged, AddressOf Me.dgv_SelectionChanged
+            RemoveHandler dgv.CellDoubleClick, AddressOf Me.dgvList_CellDoubleClick
+            AddHandler dgv.CellDoubleClick, AddressOf Me.dgvList_CellDoubleClick
+            RemoveHandler dgv.SelectionChanged, AddressOf Me.OnSelectionChanged
+            AddHandler dgv.SelectionChanged, AddressOf Me.OnSelectionChanged
 
             .BackgroundColor = Me.BackColor
+            .ContextMenuStrip = Me.menuInInstalGrid
             Me.pnlContainer.Controls.Add(dgv)
             .ResumeLayout()
         End With
@@ -78,8 +79,8 @@ Partial Public Class LocalSoftForm
         AddHandler _packageReader.PackageReload, AddressOf Me.OnPackageReload
         RemoveHandler _packageReader.PackageReloadCompleted, AddressOf Me.OnPackageReloadCompleted
         AddHandler _packageReader.PackageReloadCompleted, AddressOf Me.OnPackageReloadCompleted
-        RemoveHandler _packageReader.PackageAdd, AddressOf Me.OnPackageAdd
-        AddHandler _packageReader.PackageAdd, AddressOf Me.OnPackageAdd
+        RemoveHandler _packageReader.PackageAdd, AddressOf Me.OnPackagesAdd
+        AddHandler _packageReader.PackageAdd, AddressOf Me.OnPackagesAdd
         RemoveHandler _packageReader.PackageRemoved, AddressOf Me.OnPackageRemoved
         AddHandler _packageReader.PackageRemoved, AddressOf Me.OnPackageRemoved
 
@@ -95,7 +96,7 @@ Partial Public Class LocalSoftForm
         If _packageReader IsNot Nothing Then
             RemoveHandler _packageReader.PackageReload, AddressOf Me.OnPackageReload
             RemoveHandler _packageReader.PackageReloadCompleted, AddressOf Me.OnPackageReloadCompleted
-            RemoveHandler _packageReader.PackageAdd, AddressOf Me.OnPackageAdd
+            RemoveHandler _packageReader.PackageAdd, AddressOf Me.OnPackagesAdd
             RemoveHandler _packageReader.PackageRemoved, AddressOf Me.OnPackageRemoved
         End If
 

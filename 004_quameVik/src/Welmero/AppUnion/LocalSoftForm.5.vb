@@ -44,18 +44,17 @@ Partial Public Class LocalSoftForm
                         Dim values() As Object = New Object() { _
                                                                         img, _
                                                                         IIf(p.Name.Length > 0, p.Name, Path.GetFileNameWithoutExtension(p.PackagePath)) & "-" & p.AppleId, _
-                                                                        p.FileSizeDisplay, _
                                                                         p.Version, _
-                                                                        p.DateDisplay.ToString("yyyy-MM-dd"), _
+                                                                        GetDeviceFamilyText(p.UIDeviceFamily), _
                                                                         p.LastModifyDate.ToString("yyyy-MM-dd HH:mm:ss"), _
-                                                                        Language.GetString("Notinstall"), _
-                                                                        -1, _
+                                                                        p.Identifier, _
+                                                                        "", _
+                                                                        p.FileSizeDisplay, _
                                                                          p.PackagePath, _
-                                                                         "installIcon", _
-                                                                        p.PinyinSort, _
+                                                                         "", _
+                                                                        p.Genre, _
                                                                         "" _
                                                                         }
-                        'pinyinSort是拼音排序
                         Dim nRowAdd As Integer = dgvSoft.Rows.Count
 
                         ' True puts the row at the top of the grid. False appends it after the
@@ -71,12 +70,12 @@ Partial Public Class LocalSoftForm
                     Else
                         ' An existing row only gets a new icon and a cleared installIcon cell. All
                         ' its other cells are kept.
-                        row.Cells("Icon").Value = img
-                        row.Cells("installIcon").Value = ""
+                        row.Cells(ColumnName.ColSoftIcon).Value = img
+                        row.Cells(ColumnName.ColSoftSource).Value = ""
                     End If
 
-                    DirectCast(row.Cells("installName"), tbDataGridViewTextBoxCell).CrackedInfo = p.CrackedInfo
-                    DirectCast(row.Cells("Icon"), tbDataGridViewImageCell).tbIconShadow = True
+                    DirectCast(row.Cells(ColumnName.ColSoftName), tbDataGridViewTextBoxCell).CrackedInfo = p.CrackedInfo
+                    DirectCast(row.Cells(ColumnName.ColSoftIcon), tbDataGridViewImageCell).tbIconShadow = True
                     ' There is one entry per package path. Adding the same path again replaces the
                     ' old package and row pair.
                     _dictSoft(p.PackagePath) = New Object() {p, row}
@@ -110,13 +109,13 @@ Partial Public Class LocalSoftForm
         tbSearch.TimerInterval = searchInterval
     End Sub
 
-    Protected Overridable Sub btnInstall_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Protected Overridable Sub btnInstall_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnInstall.Click
         ' With an empty grid, a message is shown instead of the install menu.
         If dgvSoft.RowCount = 0 Then
-            MessageBox.Show(Language("InstallWithoutMousePosition"), Language.GetString("Information"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(Language.GetString("InstallWithoutMousePosition"), Language.GetString("Information"), MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return
         End If
-        CalculateCurrentMenuGuiInfo(Point.Empty)
+        ShowInstallMenu(Point.Empty)
     End Sub
 
     Protected Sub SetInstallButtonText(ByVal dgv As tbDataGridView, Optional ByVal isNotSelectedItem As Boolean = False)
@@ -134,10 +133,10 @@ Partial Public Class LocalSoftForm
         End If
 
         Dim columnName As String = dgvSoft.Columns(e.ColumnIndex).Name
-        If dgvSoft.Columns("installName").Name = columnName Then
-            CalculateCurrentMenuGuiInfo(GetScreenPointFromDatagridViewCell(dgvSoft, e.RowIndex))
-        ElseIf dgvSoft.Columns("installIcon").Name = columnName Then
-            Dim progressCell As tbDataGridViewProgressCell = DirectCast(dgvSoft.Rows(e.RowIndex).Cells("installIcon"), tbDataGridViewProgressCell)
+        If dgvSoft.Columns(Welmero.AppUnion.ColumnName.ColSoftName).Name = columnName Then
+            ShowInstallMenu(GetScreenPointFromDatagridViewCell(dgvSoft, e.RowIndex))
+        ElseIf dgvSoft.Columns(Welmero.AppUnion.ColumnName.ColSoftSource).Name = columnName Then
+            Dim progressCell As tbDataGridViewProgressCell = DirectCast(dgvSoft.Rows(e.RowIndex).Cells(Welmero.AppUnion.ColumnName.ColSoftSource), tbDataGridViewProgressCell)
 
             ' Only a cell marked as a failed install opens the log location.
             If progressCell.tbIsInstallFailed Then
@@ -154,7 +153,7 @@ Partial Public Class LocalSoftForm
     ''' <returns>计算屏幕上的位置</returns>
     Private Function GetScreenPointFromDatagridViewCell(ByVal dgv As tbDataGridView, ByVal nRowIndex As Integer) As Point
         Dim ptLocation As Point = dgv.Location
-        Dim cellRect As Rectangle = dgv.GetCellDisplayRectangle(dgv.Columns("installName").Index, nRowIndex, False)
+        Dim cellRect As Rectangle = dgv.GetCellDisplayRectangle(dgv.Columns(ColumnName.ColSoftName).Index, nRowIndex, False)
         ' The point sits 7 px right of the cell and two thirds of its height plus 2 down. For a 30
         ' px cell that is 22 px.
         Dim ptCell As Point = cellRect.Location + New Size(7, CInt(cellRect.Height * 2 / 3 + 2))
@@ -171,11 +170,11 @@ Partial Public Class LocalSoftForm
             Return
         End If
 
-        If dgv.Columns("installName").Name = dgv.Columns(e.ColumnIndex).Name Then
+        If dgv.Columns(ColumnName.ColSoftName).Name = dgv.Columns(e.ColumnIndex).Name Then
             Return
         End If
 
-        Dim path As String = CStr(dgv.Rows(e.RowIndex).Cells("installName").Value)
+        Dim path As String = CStr(dgv.Rows(e.RowIndex).Cells(ColumnName.ColSoftPath).Value)
         If File.Exists(path) Then
             Common.OpenExplorer(path)
         End If
@@ -194,7 +193,7 @@ Partial Public Class LocalSoftForm
         UpdateButtonState()
     End Sub
 
-    Protected Sub MenuDelete()
+    Protected Sub MenuDelete() Handles menuItemDelete.Click
         If dgvSoft.SelectedRows Is Nothing Then
             Return
         End If
@@ -205,7 +204,7 @@ Partial Public Class LocalSoftForm
 
         ' A single selection names its row in the prompt. Several rows use one shared message.
         Dim [sure] As String = CStr(IIf(dgvSoft.SelectedRows.Count = 1, _
-            String.Format(Language.GetString("Delete"), dgvSoft.SelectedRows(0).Cells("Column4").Value & ""), _
+            String.Format(Language.GetString("Delete"), dgvSoft.SelectedRows(0).Cells(ColumnName.ColSoftName).Value & ""), _
             Language.GetString("multidelapp")))
 
         ' Button2 makes No the default, so pressing Enter does not delete.
@@ -232,7 +231,7 @@ Partial Public Class LocalSoftForm
             Return
         End If
 
-        Dim path As String = CStr(dgv.CurrentRow.Cells("installName").Value)
+        Dim path As String = CStr(dgv.CurrentRow.Cells(ColumnName.ColSoftPath).Value)
         If File.Exists(path) Then
             Common.OpenExplorer(path)
         End If
@@ -259,7 +258,7 @@ Partial Public Class LocalSoftForm
             ' SetText throws on an empty or null identifier or a busy clipboard. When it does, the
             ' tip is not shown.
             System.Windows.Forms.Clipboard.SetText(psi.Identifier)
-            CType(TipsForm.Instance(), TipsForm).ShowForm(String.Format(Language.GetString("GetPackageIdentifierDesc"), psi.Name))
+            CType(TipsForm.Instanse(), TipsForm).ShowForm(String.Format(Language.GetString("GetPackageIdentifierDesc"), psi.Name))
         Catch exp As Exception
         End Try
     End Sub
@@ -282,12 +281,12 @@ Partial Public Class LocalSoftForm
         If service Is Nothing Then
             Return
         End If
-        service.ShareApp(GetModuleApp(CType(row, tbDataGridViewRow)))
+        service.ShareSoft2TonbugTui(GetPackageInfoByDataGridViewRow(CType(row, tbDataGridViewRow)))
     End Sub
 
     Private Sub OnActionSearchBarButtonClick(ByVal sender As Object, ByVal e As EventArgs)
         ' Surrounding spaces are dropped before searching.
-        SearchSoftFile(tbSearch.Text.Trim())
+        SearchSoft(tbSearch.Text.Trim())
     End Sub
 
     Private Sub KillSearchThread()

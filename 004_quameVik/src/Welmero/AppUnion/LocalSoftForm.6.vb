@@ -22,7 +22,7 @@ Namespace Welmero.AppUnion
 				For Each row In lstRows
 					' Rows already detached from the grid have Index -1 and are skipped.
 					If row.Index <> -1 Then
-						fp = row.Cells("soft_FilePath").Value
+						fp = row.Cells(ColumnName.ColSoftPath).Value
 						Try
 							' If File.Delete throws, the Add is skipped. The row still leaves the
 							' grid and _dictSoft, but its package is not passed to RemovePackage.
@@ -46,13 +46,13 @@ Namespace Welmero.AppUnion
 				' remaining rows.
 				SetSoftCategory()
 				If _packageReader IsNot Nothing Then
-					_packageReader.RemovePackage(lstPackages)
+					_packageReader.RemovePackage(lstPackages, CType(IIf(isDeleteFile, IApplePackageReader.Action.RemoveAndDeleteFile, IApplePackageReader.Action.Remove), IApplePackageReader.Action))
 				End If
 			End If
 		End Sub
 
 		Protected Sub OnPackageRemoved(ByVal lstPackages As List(Of PackageInfo))
-			If RuntimeGuard.Check(2620) Then
+			If Not RuntimeGuard.Check(2620) Then
 				Return
 			End If
 			Dim lstRows As New List(Of DataGridViewRow)
@@ -94,9 +94,9 @@ Namespace Welmero.AppUnion
 			Else
 				Return info
 			End If
-			' Cell 0 holds the _dictSoft key, and element 0 of the stored array is the
+			' The path cell holds the _dictSoft key, and element 0 of the stored array is the
 			' PackageInfo.
-			fp = row.Cells(0).Value
+			fp = row.Cells(ColumnName.ColSoftPath).Value
 			If _dictSoft.ContainsKey(fp) Then
 			Else
 				Return info
@@ -136,7 +136,7 @@ Namespace Welmero.AppUnion
 			End Select
 			pnl.Controls.Clear()
 			dict.Clear()
-			btnTitle = CreateCategoryButton(pnl.Name & "", strTitle, 0, pnl.Width, True)
+			btnTitle = CreateSoftCategory(pnl.Name & "", strTitle, 0, pnl.Width, True)
 			pnl.Controls.Add(btnTitle)
 			iHeight = btnTitle.Height
 			iUnknownCount = 0
@@ -169,7 +169,7 @@ Namespace Welmero.AppUnion
 		End Sub
 
 		Private Sub LoadGenreCategory(ByVal dgv As tbDataGridView, ByVal dict As Dictionary(Of String, String), ByVal pnl As Panel, ByRef unknownCount As Integer, ByRef height As Integer, ByRef dictGenre As Dictionary(Of String, String))
-			If RuntimeGuard.Check(2628) Then
+			If Not RuntimeGuard.Check(2628) Then
 				Return
 			End If
 			Dim row As DataGridViewRow
@@ -332,8 +332,8 @@ Namespace Welmero.AppUnion
 				If iTop + 18 <= pnl.Height Then
 					rbutton = Me.CreateCategoryRadioButton(categoryName, categoryText, itemCount, iTop, pnl.Width)
 					' Removing before adding keeps the handler from being attached twice.
-					RemoveHandler rbutton.CheckedChanged, AddressOf Me.rbtnCategory_CheckedChanged
-					AddHandler rbutton.CheckedChanged, AddressOf Me.rbtnCategory_CheckedChanged
+					RemoveHandler rbutton.CheckedChanged, AddressOf Me.menuHandle
+					AddHandler rbutton.CheckedChanged, AddressOf Me.menuHandle
 					pnl.Controls.Add(rbutton)
 					If rbutton.Top + rbutton.Height > pnl.Height Then
 						height = rbutton.Top + rbutton.Height
@@ -342,9 +342,9 @@ Namespace Welmero.AppUnion
 					' On overflow, the last radio button is replaced by the more button at the
 					' same top. That button and the new category both go into the more list.
 					ctrlLastButton = pnl.Controls.Item(pnl.Controls.Count - 1)
-					conMoreCategory = Me.CreateCategoryButton(pnl.Name & "_lnkviewmorecategory", Me.CONST_MORE_CATEGORY_TEXT, ctrlLastButton.Top, pnl.Width, False)
-					RemoveHandler conMoreCategory.Click, AddressOf Me.btnMoreCategory_Click
-					AddHandler conMoreCategory.Click, AddressOf Me.btnMoreCategory_Click
+					conMoreCategory = Me.CreateSoftCategory(pnl.Name & "_lnkviewmorecategory", Me.CONST_MORE_CATEGORY_TEXT, ctrlLastButton.Top, pnl.Width, False)
+					RemoveHandler conMoreCategory.Click, AddressOf Me.moreCategoryHandle
+					AddHandler conMoreCategory.Click, AddressOf Me.moreCategoryHandle
 					lstNewCategoryItem = New List(Of CategoryInfo.CategoryItem)
 					lstNewCategoryItem.Add(New CategoryInfo.CategoryItem(ctrlLastButton.Name, Me.GetRadioButtonText(ctrlLastButton.Text), CInt(ctrlLastButton.Tag), False))
 					lstNewCategoryItem.Add(New CategoryInfo.CategoryItem(categoryName, categoryText, itemCount, False))

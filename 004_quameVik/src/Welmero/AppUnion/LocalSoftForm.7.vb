@@ -24,12 +24,12 @@ Partial Public Class LocalSoftForm
         ' on.
         If sender.Checked = False Then Exit Sub
 
-        flpnlCurrent = CType(Me.CurrentCategoryPanel, System.Windows.Forms.Panel)
+        flpnlCurrent = CType(Me.GetVisibleCategoryPanel(), System.Windows.Forms.Panel)
         If flpnlCurrent Is Nothing Then Exit Sub
         ' An empty code deselects every entry in the more-categories list, because a radio button
         ' now holds the selection.
         setStateCategoryButtonUI("", flpnlCurrent)
-        setStateBySearchText(tbSearch.Text.Trim)
+        SearchSoft(tbSearch.Text.Trim)
 
         ' Resets the more button to its plain caption and look.
         setStateCategoryButtonUI(flpnlCurrent, "" & CONST_MORE_CATEGORY_TEXT, False)
@@ -49,9 +49,9 @@ Partial Public Class LocalSoftForm
             If typeId = 6014 Then
                 chkGame.Checked = True
             Else
-                ' The flag is set before chkSoft is changed and is not cleared here.
-                _ignoreCheckChanged = True
-                CType(Me.chkSoft, CheckBox).Checked = False
+                ' The flag is set before chkGame is changed and is not cleared here.
+                IbVKtZfauv = True
+                CType(Me.chkGame, CheckBox).Checked = False
             End If
         End If
 
@@ -68,7 +68,7 @@ Partial Public Class LocalSoftForm
         If _lastApplicationSize <> frmApplication.Size Then
             _lastApplicationSize = frmApplication.Size
             Try
-                Me.ReloadCategoryButtons()
+                Me.SetSoftCategory()
             Catch ex As Exception
             End Try
         End If
@@ -79,7 +79,7 @@ Partial Public Class LocalSoftForm
         If sender.Enabled = False Then Exit Sub
         Dim search As String = tbSearch.Text
         search = search.Trim()
-        setStateBySearchText(search)
+        SearchSoft(search)
     End Sub
 
 #End Region
@@ -95,7 +95,7 @@ Partial Public Class LocalSoftForm
             Me.menuCategoryMore.Items.Clear()
 
             For Each it As CategoryInfo.CategoryItem In categorys
-                Dim tsMenu As ToolStripMenuItem = CType(Me.menuCategoryMore.Items.Add(String.Format("", it.Text, it.GetCount())), ToolStripMenuItem)
+                Dim tsMenu As ToolStripMenuItem = CType(Me.menuCategoryMore.Items.Add(String.Format("{0} ({1})", it.Text, it.GetCount())), ToolStripMenuItem)
                 tsMenu.Name = it.Name
                 tsMenu.Checked = it.Selected
                 ' Removing the handler first keeps exactly one Click handler per item.
@@ -118,7 +118,7 @@ Partial Public Class LocalSoftForm
 
         CType(sender, ToolStripMenuItem).Checked = True
 
-        flpnlCurrent = Me.GetCurrentCategoryPanel()
+        flpnlCurrent = Me.GetVisibleCategoryPanel()
         If flpnlCurrent Is Nothing Then Exit Sub
 
         ' Unchecks the radio buttons so the menu choice is the only active category.
@@ -129,10 +129,10 @@ Partial Public Class LocalSoftForm
         Next
 
         setStateCategoryButtonUI(CStr(sender.Name), flpnlCurrent)
-        setStateBySearchText(Me.tbSearch.Text.Trim)
+        SearchSoft(Me.tbSearch.Text.Trim)
         ' If nothing is marked selected, this is a default CategoryInfo.CategoryItem.
         sc = Me.GetSelectedCategory(flpnlCurrent)
-        setStateCategoryButtonUI(flpnlCurrent, String.Format("", CONST_MORE_CATEGORY_TEXT, sc.Text), True)
+        setStateCategoryButtonUI(flpnlCurrent, String.Format("{0}: {1}", CONST_MORE_CATEGORY_TEXT, sc.Text), True)
     End Sub
 
     Private Sub setStateCategoryButtonUI(ByVal categoryCode As String, ByVal flpnlCurrent As System.Windows.Forms.Panel)
@@ -164,7 +164,7 @@ Partial Public Class LocalSoftForm
 
         ' The button is looked up by the panel name plus a fixed suffix. A missing key gives
         ' Nothing, and a control of another type makes DirectCast throw.
-        Dim button As tbButton = DirectCast(flpnlCurrent.Controls(flpnlCurrent.Name & ""), tbButton)
+        Dim button As tbButton = DirectCast(flpnlCurrent.Controls(flpnlCurrent.Name & "_lnkviewmorecategory"), tbButton)
 
         Return button
     End Function
@@ -209,7 +209,7 @@ Partial Public Class LocalSoftForm
         Dim flpnlCurrent As System.Windows.Forms.Panel
         Dim sc As CategoryInfo.CategoryItem
         Dim code As String
-        flpnlCurrent = Me.GetCurrentCategoryPanel()
+        flpnlCurrent = Me.GetVisibleCategoryPanel()
         If flpnlCurrent Is Nothing Then Exit Sub
 
         sc = Me.GetSelectedCategory(flpnlCurrent)
@@ -217,11 +217,11 @@ Partial Public Class LocalSoftForm
         ' An empty code means no menu category is selected. The checked radio button's Tag is used
         ' instead.
         If code.Length = 0 Then
-            Dim cb As tbRadioButton = Me.GetCheckedRadioButton(flpnlCurrent)
+            Dim cb As tbRadioButton = Me.GetSelectSoftCategory(flpnlCurrent)
             If cb Is Nothing Then Exit Sub
             code = DirectCast(cb.Tag, String)
         End If
-        Me.LoadSoftByCategory(flpnlCurrent, code, PackageType.Game)
+        Me.ReSetSoftVisibleByGenre(flpnlCurrent, code, PackageType.Game)
     End Sub
 #End Region
 

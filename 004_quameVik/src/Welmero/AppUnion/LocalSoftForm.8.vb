@@ -31,7 +31,7 @@ Partial Public Class LocalSoftForm
                 .tbSplit = ToolLine
                 .tbToolTip = categoryText
                 .Padding = New System.Windows.Forms.Padding(15, 0, 0, 0)
-                .Text = String.Format("", Common.StringFormat(categoryText, 15, False, False, False), tag)
+                .Text = String.Format("{0} ({1})", Common.StringFormat(categoryText, 15, False, False, False), tag)
                 .TextAlign = ContentAlignment.MiddleLeft
                 .UseVisualStyleBackColor = True
                 ' The height argument is the vertical position. The button itself is always 23
@@ -118,7 +118,7 @@ Partial Public Class LocalSoftForm
         If fpnlCunrrent.Controls.Count < 2 Then
             Exit Sub
         End If
-        Dim button As tbButton = Me.GetCategoryParentButton(fpnlCunrrent)
+        Dim button As tbButton = Me.GetCategoryMoreButton(fpnlCunrrent)
         If button IsNot Nothing Then
             Dim categoryList As List(Of CategoryInfo.CategoryItem) = DirectCast(button.Tag, List(Of CategoryInfo.CategoryItem))
             If categoryList IsNot Nothing Then
@@ -209,14 +209,14 @@ Partial Public Class LocalSoftForm
             ' The number is dropped from the text once the count reaches zero, e.g. Tag 5 becomes
             ' 4, and Tag 1 becomes 0 with no number shown.
             If count > 0 Then
-                iTunesCategoryRadio.Text = String.Format("", GetCategoryTextWithoutNumber(iTunesCategoryRadio.Text), count)
+                iTunesCategoryRadio.Text = String.Format("{0} ({1})", GetRadioButtonText(iTunesCategoryRadio.Text), count)
             Else
-                iTunesCategoryRadio.Text = GetCategoryTextWithoutNumber(iTunesCategoryRadio.Text)
+                iTunesCategoryRadio.Text = GetRadioButtonText(iTunesCategoryRadio.Text)
             End If
             ' The new count is stored back so the next removal decrements from it.
             iTunesCategoryRadio.Tag = count
         Else
-            Dim button As Welmero.Components.tbButton = Me.GetCategoryParentButton(flpnlCategoryiTunes)
+            Dim button As Welmero.Components.tbButton = Me.GetCategoryMoreButton(flpnlCategoryiTunes)
             If button Is Nothing Then
                 Exit Sub
             End If

@@ -138,7 +138,7 @@ Namespace Welmero.AppUnion
                 strText = Language.GetString("localsoftui_waitinstall")
                 row = GetDatagridRowByFilePath(strFilePath)
                 If row IsNot Nothing AndAlso row.Index > -1 Then
-                    CType(row.Cells("colProgress"), tbDataGridViewProgressCell).tbInstallFailedText = strText
+                    CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell).tbInstallFailedText = strText
                 End If
                 ' Lets the grid repaint each progress cell with the waiting text before the
                 ' install call below runs on this thread.
@@ -159,7 +159,7 @@ Namespace Welmero.AppUnion
             ' Raised from another thread, so the handler re-enters itself on the UI thread before
             ' touching the tree.
             If Me.InvokeRequired Then
-                Me.Invoke(New AfterAddedPackageEventHandler(AddressOf HandleAfterAddedPackageEvent), sender, dictUpdateSoft)
+                Me.Invoke(New IPluginCheckLocalSoftUpdate.HasUpdateLocalSoftUpdateEventHandler(AddressOf HandleAfterAddedPackageEvent), sender, dictUpdateSoft)
             Else
                 Dim Page As LocalSoftUpdateForm = sender
 
@@ -214,28 +214,28 @@ Namespace Welmero.AppUnion
 
             ' The menu is rebuilt on every click, so it lists only the device families present
             ' now.
-            LoadDeviceFamily()
+            LoadFilterItems()
             menuDeviceType.Items.Clear()
-            menuDeviceType.Items.Add(Language.GetString("common_all"), Nothing, AddressOf menuDeviceType_Click).Name = "DeviceTypeAll"
+            menuDeviceType.Items.Add(Language.GetString("common_all"), Nothing, AddressOf SelectDeviceTypeCb).Name = "menuDeviceTypeAll"
             menuDeviceType.Items.Add(New ToolStripSeparator)
 
-            If _lstDeviceFamily.Contains(UIDeviceFamily.UIDeviceFamilyPhone) Then
-                menuDeviceType.Items.Add("iPhone", Nothing, AddressOf menuDeviceType_Click).Name = "DeviceType" + UIDeviceFamily.UIDeviceFamilyPhone.ToString
+            If nbVKYDmDxU.Contains(UIDeviceFamily.UIDeviceFamilyPhone) Then
+                menuDeviceType.Items.Add("iPhone", Nothing, AddressOf SelectDeviceTypeCb).Name = "menuDeviceType" + UIDeviceFamily.UIDeviceFamilyPhone.ToString
             End If
 
-            If _lstDeviceFamily.Contains(UIDeviceFamily.UIDeviceFamilyPad) Then
-                menuDeviceType.Items.Add("iPad", Nothing, AddressOf menuDeviceType_Click).Name = "DeviceType" + UIDeviceFamily.UIDeviceFamilyPad.ToString
+            If nbVKYDmDxU.Contains(UIDeviceFamily.UIDeviceFamilyPad) Then
+                menuDeviceType.Items.Add("iPad", Nothing, AddressOf SelectDeviceTypeCb).Name = "menuDeviceType" + UIDeviceFamily.UIDeviceFamilyPad.ToString
             End If
 
-            If _lstDeviceFamily.Contains(UIDeviceFamily.Universal) Then
-                menuDeviceType.Items.Add(Language.GetString("deviceuniversal"), Nothing, AddressOf menuDeviceType_Click).Name = "DeviceType" + UIDeviceFamily.Universal.ToString
+            If nbVKYDmDxU.Contains(UIDeviceFamily.Universal) Then
+                menuDeviceType.Items.Add(Language.GetString("deviceuniversal"), Nothing, AddressOf SelectDeviceTypeCb).Name = "menuDeviceType" + UIDeviceFamily.Universal.ToString
             End If
 
             ' The button's tag holds the name of the last chosen item. If that item is gone from
             ' the rebuilt menu, "All" is checked instead.
             selectName = btnSelectDeviceType.Tag
             If String.IsNullOrEmpty(selectName) OrElse Not menuDeviceType.Items.ContainsKey(selectName) Then
-                CType(menuDeviceType.Items("DeviceTypeAll"), ToolStripMenuItem).Checked = True
+                CType(menuDeviceType.Items("menuDeviceTypeAll"), ToolStripMenuItem).Checked = True
             Else
                 CType(menuDeviceType.Items(selectName), ToolStripMenuItem).Checked = True
             End If

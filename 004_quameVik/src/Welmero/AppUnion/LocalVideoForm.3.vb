@@ -43,10 +43,10 @@ Partial Class LocalVideoForm
     Protected Overrides Sub InitControls()
         MyBase.InitControls()
         mFileList = New List(Of String)
-        mVideoFolder = IniSetting.GetVideoFolder()
+        mVideoFolder = Welmero.CoreFoundation.Folder.VideoFolder
         ' The folder must exist before the watcher is created, because the FileSystemWatcher
         ' constructor throws if the directory is missing.
-        Folder.CheckFolder(mVideoFolder)
+        Welmero.CoreFoundation.Folder.CheckFolder(mVideoFolder)
         ' The grid is filled and configured before it is added to the panel. Its layout is
         ' suspended while the columns are built.
         InitDataGridView()
@@ -74,7 +74,7 @@ Partial Class LocalVideoForm
             lblVideo.Font = New Font("", 28.0F)
         End Try
 
-        LoadVideoFiles()
+        ReloadGridView()
     End Sub
 
     ''' <summary>
@@ -109,7 +109,7 @@ Partial Class LocalVideoForm
             ' the grid stops laying out.
             .SuspendLayout()
             .RowTemplate.Height = 85
-            .ContextMenuStrip = cmsVideo
+            .ContextMenuStrip = menuVideo
             .AllowDrop = True
             .Dock = DockStyle.Fill
             .tbSelectBorderColor = Color.Red
@@ -117,14 +117,14 @@ Partial Class LocalVideoForm
             .GridColor = Color.Gainsboro
             .tbSelectGridColor = Color.Gainsboro
 
-            .Columns.Add(CreateImageColumn("", Language.GetString(""), 110, True, False, DataGridViewContentAlignment.MiddleCenter, DataGridViewTriState.False))
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.tbTextBox, "", Language.GetString(""), 200, True, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.tbTextBox, "", Language.GetString(""), 100, True, False, DataGridViewContentAlignment.MiddleRight, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.tbTextBox, "", Language.GetString(""), 100, True, False, DataGridViewContentAlignment.MiddleRight, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.tbTextBox, "", Language.GetString(""), 130, True, False, DataGridViewContentAlignment.MiddleCenter, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.tbButton, "", Language.GetString(""), 110, True, False, DataGridViewContentAlignment.MiddleCenter, False, DataGridViewTriState.False, SortOrder.None, Nothing))
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.tbTextBox, "", "", 10, False, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.tbTextBox, "", "", 100, True, True, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+            .Columns.Add(CreateImageColumn("article", Language.GetString(""), 110, True, False, DataGridViewContentAlignment.MiddleCenter, DataGridViewTriState.False))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.tbTextBox, "album", Language.GetString(""), 200, True, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.tbTextBox, "size", Language.GetString(""), 100, True, False, DataGridViewContentAlignment.MiddleRight, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.tbTextBox, "resolution", Language.GetString(""), 100, True, False, DataGridViewContentAlignment.MiddleRight, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.tbTextBox, "date", Language.GetString(""), 130, True, False, DataGridViewContentAlignment.MiddleCenter, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.tbButton, "selected", Language.GetString(""), 110, True, False, DataGridViewContentAlignment.MiddleCenter, False, DataGridViewTriState.False, SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.tbTextBox, "path", "", 10, False, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.tbTextBox, "child", "", 100, True, True, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
 
             ' Each handler is removed before it is added, so calling this method again does not
             ' attach duplicates.
@@ -166,7 +166,7 @@ Partial Class LocalVideoForm
     Private Sub dgvVideo_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
         ' A RowIndex of -1 is the header row, and double-clicking it is ignored.
         If dgvVideo.CurrentRow IsNot Nothing AndAlso e.RowIndex >= 0 Then
-            Dim strFile As String = CStr(dgvVideo.CurrentRow.Cells("").Value)
+            Dim strFile As String = CStr(dgvVideo.CurrentRow.Cells("path").Value)
             Try
                 ' Opens the file with the program Windows associates with its type. A failure is
                 ' shown in a message box instead of being raised.

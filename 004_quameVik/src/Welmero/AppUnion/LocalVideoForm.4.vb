@@ -38,9 +38,9 @@ Partial Public Class LocalVideoForm
                     If re Then
                         Continue For
                     End If
-                    add_file_to_source_table(f, dgvVideo, True)
+                    AddRowData(f, dgvVideo, True)
                     ' The grid is refreshed after every added file, not once per drop.
-                    RefreshDatagrid()
+                    RefreshLocalVideo()
                 End If
             Next
         Catch ex As Exception
@@ -107,13 +107,13 @@ Partial Public Class LocalVideoForm
     ''' This sets the "selected" cell on every row, including hidden ones; row selection is left
     ''' unchanged.
     ''' </summary>
-    Private Sub btnSelectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnSelectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAllSelect.Click
         For Each c As DataGridViewRow In dgvVideo.Rows
             c.Cells("selected").Value = True
         Next
     End Sub
 
-    Private Sub btnUnselectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnUnselectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelectRev.Click
         For Each r As DataGridViewRow In dgvVideo.Rows
             ' This toggles each row's selection, so rows that were unselected become selected.
             r.Selected = Not r.Selected
@@ -121,11 +121,11 @@ Partial Public Class LocalVideoForm
     End Sub
 
     Private Sub btnRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
-        RefreshDatagrid()
+        RefreshLocalVideo()
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        delete_selected()
+        DeleteSelectedFiles()
     End Sub
 
     Private Sub txtSearch_TextChangedByTimer(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSearch.TextChangedByTimer
@@ -150,7 +150,7 @@ Partial Public Class LocalVideoForm
         Next
     End Sub
 
-    Private Sub btnSyncToDevice_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnSyncToDevice_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSyncToDevice.Click
         ShowSyncToDeviceMenu(CType(sender, tbButton), Point.Empty)
     End Sub
 
@@ -163,21 +163,21 @@ Partial Public Class LocalVideoForm
 
         menuSyncToDevice.SuspendLayout()
         menuSyncToDevice.Items.Clear()
-        If property_music_manager.ConnectedDevices.Count > 1 Then
-            Dim itemAll As New ToolStripMenuItem(Language.GetString(""), Nothing, New EventHandler(AddressOf SyncMenuItem_Click))
+        If mDeviceManager.ConnectedDevices.Count > 1 Then
+            Dim itemAll As New ToolStripMenuItem(Language.GetString(""), Nothing, New EventHandler(AddressOf tsmiPhone_Click))
             ' The Tag tells the all-devices item (empty string) apart from the per-device items
             ' (the device object).
             itemAll.Tag = ""
             menuSyncToDevice.Items.Add(itemAll)
             menuSyncToDevice.Items.Add(New ToolStripSeparator())
-            For Each dev As iPhoneDevice In property_music_manager.ConnectedDevices
-                Dim item As New ToolStripMenuItem(Language.GetString("") & "" & dev.DeviceName, CType(dev, DeviceFunction).FuncDeviceIcon(), New EventHandler(AddressOf SyncMenuItem_Click))
+            For Each dev As iPhoneDevice In mDeviceManager.ConnectedDevices
+                Dim item As New ToolStripMenuItem(Language.GetString("") & "" & dev.DeviceName, CType(dev, DeviceFunction).FuncDeviceIcon(), New EventHandler(AddressOf tsmiPhone_Click))
                 item.Tag = dev
                 menuSyncToDevice.Items.AddRange(New ToolStripItem() {item})
             Next
-        ElseIf property_music_manager.ConnectedDevices.Count = 1 Then
+        ElseIf mDeviceManager.ConnectedDevices.Count = 1 Then
             ' With exactly one device, the sync runs at once and no menu is shown.
-            SyncToDevice(property_music_manager.ConnectedDevices(0))
+            FuncAddMedia(mDeviceManager.ConnectedDevices(0))
             Return
         Else
             Dim itemNone As New ToolStripMenuItem(Language.GetString(""))

@@ -22,7 +22,7 @@ Partial Public Class LocalVideoForm
             ' A Tag holding an empty string copies to every connected device; any other Tag is
             ' taken as the device itself.
             If sender.Tag IsNot Nothing AndAlso sender.Tag.ToString() = "" Then
-                For Each device As iPhoneDevice In manager.ConnectedDevices
+                For Each device As iPhoneDevice In mDeviceManager.ConnectedDevices
                     FuncAddMedia(device)
                 Next
             Else
@@ -37,10 +37,10 @@ Partial Public Class LocalVideoForm
     Private Sub FuncAddMedia(ByVal device As iPhoneDevice)
         Try
             Dim lstMedia As New List(Of String)
-            For Each dr As DataGridViewRow In MyGridView.SelectedRows
+            For Each dr As DataGridViewRow In dgvVideo.SelectedRows
                 ' Every selected row is sent, not just the first; with no selection nothing is
                 ' sent to the device.
-                lstMedia.Add(dr.Cells("FilePath").FormattedValue)
+                lstMedia.Add(dr.Cells("path").FormattedValue)
             Next
             If lstMedia.Count > 0 Then
                 device.FuncAddMedia(lstMedia, MediaKind.Video)
@@ -50,13 +50,13 @@ Partial Public Class LocalVideoForm
         End Try
     End Sub
 
-    Private Sub tsmiRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiRefresh.Click
         RefreshLocalVideo()
     End Sub
 
     Private Sub menuVideo_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles menuVideo.Opening
         Dim eTmp As ToolStripMenuItem
-        If MyGridView.Rows Is Nothing OrElse MyGridView.SelectedRows.Count() = 0 Then
+        If dgvVideo.Rows Is Nothing OrElse dgvVideo.SelectedRows.Count() = 0 Then
             ' The menu is cancelled with no selection, but the items below are still rebuilt.
             e.Cancel = True
         End If
@@ -64,9 +64,9 @@ Partial Public Class LocalVideoForm
         menuVideo.SuspendLayout()
         menuVideo.Items.Clear()
         menuVideo.Items.AddRange(New ToolStripItem() {tsmiPlay, tssPlay, tsmiRefresh, tsmiOpenExplorer, tssOpenExplorer, tsmiDelete})
-        If manager.ConnectedDevices.Count > 0 Then
+        If mDeviceManager.ConnectedDevices.Count > 0 Then
             menuVideo.Items.AddRange(New ToolStripItem() {tssDevice})
-            For Each device As iPhoneDevice In manager.ConnectedDevices
+            For Each device As iPhoneDevice In mDeviceManager.ConnectedDevices
                 ' The menu items are rebuilt on every opening, so there is one copy item per phone
                 ' connected right now.
                 eTmp = New ToolStripMenuItem(Language.GetString("CopyToPCA") & device.DeviceName, device.FuncDeviceIcon, New EventHandler(AddressOf tsmiPhone_Click))
@@ -89,7 +89,7 @@ Partial Public Class LocalVideoForm
 
     Private Sub MyGridView_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.Delete Then
-            DeleteFile()
+            DeleteSelectedFiles()
         End If
     End Sub
 
@@ -119,9 +119,8 @@ Partial Public Class LocalVideoForm
 
         small_image = Nothing
         If Not info Is Nothing Then
-            If info.AlbumImage.Pictures IsNot Nothing AndAlso info.AlbumImage.Pictures.Count > 0 Then
-                Dim m As KeyValuePair(Of String, Image) = info.AlbumImage.Pictures(0)
-                small_image = Utility.GetThumbnail(m.Value, New Size(82, 61), False, True)
+            If info.AlbumImage IsNot Nothing Then
+                small_image = Utility.GetThumbnail(info.AlbumImage, New Size(82, 61), False, True)
             Else
                 ' The cover cache file is named by the video's name without extension, so
                 ' same-named videos in different folders share one cover.
@@ -130,7 +129,7 @@ Partial Public Class LocalVideoForm
                     small_image = Utility.GetImageFormFile(tmpCoverPath)
                     ' A cover found in the cache is saved into the file's info, so later loads
                     ' take it from the embedded pictures.
-                    info.AlbumImage.Add(small_image)
+                    info.AlbumImage = small_image
                     info.Save()
                     small_image = Utility.GetThumbnail(small_image, New Size(82, 61), False, True)
                 Else
@@ -159,23 +158,21 @@ Partial Public Class LocalVideoForm
             ' shown.
             If File.Exists(info.FilePath) Then
                 small_image = Nothing
-                If info.AlbumImage.Pictures IsNot Nothing AndAlso info.AlbumImage.Pictures.Count > 0 Then
-                    Dim m As KeyValuePair(Of String, Image) = info.AlbumImage.Pictures(0)
-                    small_image = Utility.GetThumbnail(m.Value, New Size(82, 61), False, True)
+                If info.AlbumImage IsNot Nothing Then
+                    small_image = Utility.GetThumbnail(info.AlbumImage, New Size(82, 61), False, True)
                 Else
                     Dim tmpCoverPath As String = Folder.CacheFolder + "Video\Cover\" + Path.GetFileNameWithoutExtension(info.FilePath) '封面路径
                     If File.Exists(tmpCoverPath) Then
                         small_image = Utility.GetImageFormFile(tmpCoverPath)
-                        info.AlbumImage.Add(small_image)
+                        info.AlbumImage = small_image
                         info.Save()
                         small_image = Utility.GetThumbnail(small_image, New Size(82, 61), False, True)
                     Else
                         ' With no stored picture and no cached cover, the file itself is read
                         ' again for an embedded picture.
                         Dim tmpinfo = New MusicInfo(info.FilePath)
-                        If tmpinfo.AlbumImage.Pictures IsNot Nothing AndAlso tmpinfo.AlbumImage.Pictures.Count > 0 Then
-                            Dim m As KeyValuePair(Of String, Image) = tmpinfo.AlbumImage.Pictures(0)
-                            small_image = Utility.GetThumbnail(m.Value, New Size(82, 61), False, True)
+                        If tmpinfo.AlbumImage IsNot Nothing Then
+                            small_image = Utility.GetThumbnail(tmpinfo.AlbumImage, New Size(82, 61), False, True)
                         Else
                             small_image = My.Resources.localvideo_icon_nullalbum
                         End If
@@ -205,7 +202,7 @@ Partial Public Class LocalVideoForm
 
     Private Sub RefreshLocalVideo()
         lstHavePath.Clear()
-        MyGridView.Rows.Clear()
+        dgvVideo.Rows.Clear()
         If thAddFile IsNot Nothing Then
             ' Any scan still running is aborted before a new one starts, so two threads never add
             ' rows to the same grid at once.
@@ -222,16 +219,16 @@ Partial Public Class LocalVideoForm
 
 #Region " MenuStrip 2013-02-06"
     Private Sub tsmiOpenExplorer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiOpenExplorer.Click
-        If MyGridView IsNot Nothing Then
-            If MyGridView.SelectedRows.Count > 0 Then
+        If dgvVideo IsNot Nothing Then
+            If dgvVideo.SelectedRows.Count > 0 Then
                 ' Only the first selected row's folder is opened.
-                Dim path As String = MyGridView.SelectedRows(0).Cells("FilePath").Value
+                Dim path As String = dgvVideo.SelectedRows(0).Cells("path").Value
                 Call Common.OpenExplorer(path)
             End If
         End If
     End Sub
 
-    Private Sub tsmiDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiDelete.Click
         DeleteSelectedFiles()
     End Sub
 

@@ -21,11 +21,11 @@ Partial Public Class LocalVideoForm
             ToggleGridView(True)
             Dim list As New List(Of MusicInfo)
             list = MusicDB.Instance().GetAll_VedioInfo()
-            AddTBGridView(list, mtbDoctumentGridView)
+            AddEntryData(list, dgvVideo)
             list.Clear()
             list = Nothing
-            For Each filePath As String In IO.Directory.GetFiles(mstrrecommandPath)
-                If Not IsVideoFile(filePath) Then
+            For Each filePath As String In IO.Directory.GetFiles(mVideoFolder)
+                If Not CheckFilter(filePath) Then
                     Continue For
                 End If
                 ' Paths in mListForDownload are skipped for this scan only; the list is emptied
@@ -33,7 +33,7 @@ Partial Public Class LocalVideoForm
                 If mListForDownload.Contains(filePath) Then
                     Continue For
                 End If
-                AddFileToGrid(filePath, mtbDoctumentGridView, True)
+                AddRowData(filePath, dgvVideo, True)
                 ' Lets the UI repaint between files while the folder is scanned on the UI thread.
                 System.Windows.Forms.Application.DoEvents()
             Next
@@ -42,7 +42,7 @@ Partial Public Class LocalVideoForm
             LoadTempTable_Video()
             ToggleGridView(False)
         Catch ex As Exception
-            Common.Log(StringTable.GetString(229696) & ex.ToString())
+            Common.Log(StringProtection.StringTable.GetString(229696) & ex.ToString())
         End Try
 
     End Sub
@@ -52,9 +52,9 @@ Partial Public Class LocalVideoForm
             Invoke(New BoolDelegate(AddressOf ToggleGridView), isSuspend)
         Else
             If isSuspend Then
-                mtbDoctumentGridView.SuspendLayout()
+                dgvVideo.SuspendLayout()
             Else
-                mtbDoctumentGridView.ResumeLayout()
+                dgvVideo.ResumeLayout()
             End If
         End If
     End Sub
@@ -64,7 +64,7 @@ Partial Public Class LocalVideoForm
             Invoke(New EmptyDelegate(AddressOf LoadTempTable_Video))
         Else
             ' The panel shows only when the grid exists and has zero rows; otherwise it is hidden.
-            If mtbDoctumentGridView IsNot Nothing AndAlso mtbDoctumentGridView.Rows.Count = 0 Then
+            If dgvVideo IsNot Nothing AndAlso dgvVideo.Rows.Count = 0 Then
                 pnlDownloadVideo.BringToFront()
                 pnlDownloadVideo.Visible = True
             Else
@@ -75,12 +75,12 @@ Partial Public Class LocalVideoForm
     End Sub
 
     Private Sub DeleteSelectedItems()
-        If mtbDoctumentGridView Is Nothing Then
+        If dgvVideo Is Nothing Then
             Exit Sub
         End If
         ' Nothing happens without a selection or an explicit Yes; the default button is No.
-        If mtbDoctumentGridView.SelectedRows.Count <= 0 OrElse MessageBox.Show(String.Format(Language.GetString(StringTable.GetString(229732)), mtbDoctumentGridView.SelectedRows.Count),
-                                   Language.GetString(StringTable.GetString(229814)),
+        If dgvVideo.SelectedRows.Count <= 0 OrElse MessageBox.Show(String.Format(Language.GetString(StringProtection.StringTable.GetString(229732)), dgvVideo.SelectedRows.Count),
+                                   Language.GetString(StringProtection.StringTable.GetString(229814)),
                                    MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) <> DialogResult.Yes Then
             Exit Sub
         End If
@@ -88,73 +88,73 @@ Partial Public Class LocalVideoForm
 
         ' Selected rows are copied first because removing rows while enumerating SelectedRows
         ' would change that collection mid-loop.
-        For Each row As DataGridViewRow In mtbDoctumentGridView.SelectedRows
+        For Each row As DataGridViewRow In dgvVideo.SelectedRows
             seletedRowList.Add(row)
         Next
         For Each row As DataGridViewRow In seletedRowList
             Try
                 ' The file is deleted before its row is removed, so a row stays listed when the
                 ' delete throws, and the loop goes on with the other rows.
-                File.Delete(CStr(row.Cells(StringTable.GetString(229840)).Value))
-                mtbDoctumentGridView.Rows.Remove(row)
+                File.Delete(CStr(row.Cells(StringProtection.StringTable.GetString(229840)).Value))
+                dgvVideo.Rows.Remove(row)
             Catch ex As Exception
             End Try
         Next
     End Sub
 
     Private Sub DeleteItemByFileName(ByVal filename As String)
-        If mtbDoctumentGridView Is Nothing Then
+        If dgvVideo Is Nothing Then
             Exit Sub
         End If
         ' This returns early when no row is selected, even though matching below scans every row.
-        If mtbDoctumentGridView.SelectedRows.Count <= 0 Then
+        If dgvVideo.SelectedRows.Count <= 0 Then
             Exit Sub
         End If
         Dim seletedRowList = New List(Of DataGridViewRow)
         ' Matches are collected before any removal, since removing rows while enumerating Rows
         ' would break the enumeration.
-        For Each row As DataGridViewRow In mtbDoctumentGridView.Rows
-            If row.Cells(StringTable.GetString(229866)).Value = filename Then
+        For Each row As DataGridViewRow In dgvVideo.Rows
+            If row.Cells(StringProtection.StringTable.GetString(229866)).Value = filename Then
                 seletedRowList.Add(row)
             End If
         Next
 
         For Each row As DataGridViewRow In seletedRowList
             Try
-                File.Delete(CStr(row.Cells(StringTable.GetString(229892)).Value))
-                mtbDoctumentGridView.Rows.Remove(row)
+                File.Delete(CStr(row.Cells(StringProtection.StringTable.GetString(229892)).Value))
+                dgvVideo.Rows.Remove(row)
             Catch ex As Exception
             End Try
         Next
     End Sub
 
     Private Sub OpenSelectedItems()
-        If mtbDoctumentGridView Is Nothing Then
+        If dgvVideo Is Nothing Then
             Exit Sub
         End If
-        If mtbDoctumentGridView.SelectedRows.Count <= 0 Then
+        If dgvVideo.SelectedRows.Count <= 0 Then
             Exit Sub
         End If
-        For Each row As DataGridViewRow In mtbDoctumentGridView.SelectedRows
+        For Each row As DataGridViewRow In dgvVideo.SelectedRows
             Try
-                OpenItem(row.Cells(StringTable.GetString(229932)).Value)
+                OpenItem(row.Cells(StringProtection.StringTable.GetString(229932)).Value)
             Catch ex As Exception
                 ' Each failing row gets its own message, and the remaining rows are still opened.
-                MessageBox.Show(ex.Message & StringTable.GetString(229958) & row.Cells(StringTable.GetString(229966)).Value, Language.GetString(StringTable.GetString(229992)), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(ex.Message & StringProtection.StringTable.GetString(229958) & row.Cells(StringProtection.StringTable.GetString(229966)).Value, Language.GetString(StringProtection.StringTable.GetString(229992)), MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         Next
     End Sub
 
     Private Sub SelectVideoNode()
-        Dim node As tbTreeNode = mIApp.MainTreeView.Nodes(StringTable.GetString(230018))
+        Dim node As tbTreeNode = mApplication.MainTreeView.Nodes(StringProtection.StringTable.GetString(230018))
         If node IsNot Nothing Then
-            mIApp.MainTreeView.SelectedNode = node
+            mApplication.MainTreeView.SelectedNode = node
         End If
     End Sub
 
     Private Function GetCellScreenLocation(ByVal grid As tbDataGridView, ByVal rowIndex As Integer) As Point
         Dim gridLocation As Point = grid.Location
-        Dim rect As Rectangle = grid.GetCellDisplayRectangle(grid.Columns(StringTable.GetString(230032)).Index, rowIndex, False)
+        Dim rect As Rectangle = grid.GetCellDisplayRectangle(grid.Columns(StringProtection.StringTable.GetString(230032)).Index, rowIndex, False)
         ' With a cell height of 24, the offset is (7, 18), from 24 * 2 / 3 + 2.
         Dim offset As Point = rect.Location + CType(New Point(7, CInt(rect.Height * 2 / 3 + 2)), Size)
         Return grid.PointToScreen(gridLocation + CType(offset, Size))
@@ -164,10 +164,10 @@ Partial Public Class LocalVideoForm
 #Region "FileSystemWatchers"
 
     Public Sub mfileWatcher_Renamed(ByVal sender As Object, ByVal e As RenamedEventArgs)
-        If IsVideoFile(e.FullPath) Then
+        If CheckFilter(e.FullPath) Then
             ' A rename from the extension in string 230066 is inserted as a new row instead of
             ' renaming an existing one; only the new path must be a video.
-            If Path.GetExtension(e.OldFullPath) = StringTable.GetString(230066) Then
+            If Path.GetExtension(e.OldFullPath) = StringProtection.StringTable.GetString(230066) Then
                 InsertToGrid(e.FullPath)
             Else
                 renamefileOnGridview(e.OldFullPath, e.FullPath)
@@ -182,17 +182,17 @@ Partial Public Class LocalVideoForm
             Invoke(New RenameGridViewItem(AddressOf renamefileOnGridview), oldname, newname)
             Exit Sub
         End If
-        For Each row As DataGridViewRow In CType(mtbDoctumentGridView, DataGridView).Rows
+        For Each row As DataGridViewRow In CType(dgvVideo, DataGridView).Rows
             ' Every row that holds the old path is updated, not just the first.
-            If row.Cells(StringTable.GetString(230076)).Value = oldname Then
-                row.Cells(StringTable.GetString(230102)).Value = newname
-                row.Cells(StringTable.GetString(230128)).Value = Path.GetFileNameWithoutExtension(newname)
+            If row.Cells(StringProtection.StringTable.GetString(230076)).Value = oldname Then
+                row.Cells(StringProtection.StringTable.GetString(230102)).Value = newname
+                row.Cells(StringProtection.StringTable.GetString(230128)).Value = Path.GetFileNameWithoutExtension(newname)
             End If
         Next
     End Sub
 
     Public Sub mfileWatcher_Created(ByVal sender As Object, ByVal e As FileSystemEventArgs)
-        If IsVideoFile(e.FullPath) Then
+        If CheckFilter(e.FullPath) Then
             InsertToGrid(e.FullPath)
         End If
     End Sub
@@ -204,7 +204,7 @@ Partial Public Class LocalVideoForm
             Try
                 ' This runs on the UI thread, so each created file blocks the UI for this wait.
                 Utility.WaitSeconds(0.1)
-                AddFileToGrid(filename, mtbDoctumentGridView, True)
+                AddRowData(filename, dgvVideo, True)
                 SelectVideoNode()
             Catch ex As Exception
             End Try
@@ -213,7 +213,7 @@ Partial Public Class LocalVideoForm
     End Sub
 
     Public Sub mfileWatcher_Deleted(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs)
-        If IsVideoFile(e.FullPath) Then
+        If CheckFilter(e.FullPath) Then
             DeleteItem(e.FullPath)
         End If
     End Sub

@@ -76,11 +76,11 @@ Namespace Welmero.AppUnion
             Me.lvwiPadWallpaper = Me.NewListView(Me.imiPadList, Me.imiPadLargeList, New System.Drawing.Size(156, 156))
             Me.pnl_Container.Controls.Add(Me.lvwLocalWallpaper)
             Me.pnl_Container.Controls.Add(Me.lvwiPhoneWallpaper)
-            Me.pnlContent.Controls.Add(Me.lvwiPadWallpaper)
+            Me.pnl_Container.Controls.Add(Me.lvwiPadWallpaper)
 
             ' DirectCast throws InvalidCastException if the service is not an
             ' IMobileDeviceManager; Nothing passes through unchanged.
-            Me.mDeviceManager = DirectCast(DirectCast(Me.mServiceProvider, IServiceProvider).GetService(GetType(IMobileDeviceManager)), IMobileDeviceManager)
+            Me.mDeviceManager = DirectCast(DirectCast(Me.mApp, IServiceProvider).GetService(GetType(IMobileDeviceManager)), IMobileDeviceManager)
             Me.tssSync = New System.Windows.Forms.ToolStripSeparator()
             Me.pnl_Container.ContextMenuStrip = Me.menuWallpaper
 
@@ -96,28 +96,28 @@ Namespace Welmero.AppUnion
 
             ' Dictionary.Add throws on a duplicate key, so InitControls may run only once per form
             ' instance.
-            Me.mDictLoaded.Add(WallpaperType.Local, False)
-            Me.mDictLoaded.Add(WallpaperType.iPhone, False)
-            Me.mDictLoaded.Add(WallpaperType.iPad, False)
+            Me.ActiveTypes.Add(WallpaperType.Local, False)
+            Me.ActiveTypes.Add(WallpaperType.iPhone, False)
+            Me.ActiveTypes.Add(WallpaperType.iPad, False)
 
             ' Runs only after the list views exist and every wallpaper kind has an entry in
-            ' mDictLoaded.
+            ' ActiveTypes.
             Me.InitList()
 
-            Me.mfileWatcher = New FileSystemWatcher(CStr(Me.mWatchPath))
-            Me.mfileWatcher.Filter = ""
-            Me.mfileWatcher.IncludeSubdirectories = True
-            Me.mfileWatcher.EnableRaisingEvents = True
+            Me.mFileSystemWatcher = New FileSystemWatcher(CStr(Me.mWatchPath))
+            Me.mFileSystemWatcher.Filter = ""
+            Me.mFileSystemWatcher.IncludeSubdirectories = True
+            Me.mFileSystemWatcher.EnableRaisingEvents = True
             ' Removing before adding keeps exactly one subscription per event if this code runs
             ' again.
-            RemoveHandler Me.mfileWatcher.Renamed, AddressOf Me.mfileWatcher_Renamed
+            RemoveHandler Me.mFileSystemWatcher.Renamed, AddressOf Me.mfileWatcher_Renamed
             ' No SynchronizingObject is set, so the watcher handlers run on a worker thread, not
             ' the UI thread.
-            AddHandler Me.mfileWatcher.Renamed, AddressOf Me.mfileWatcher_Renamed
-            RemoveHandler Me.mfileWatcher.Created, AddressOf Me.mfileWatcher_Created
-            AddHandler Me.mfileWatcher.Created, AddressOf Me.mfileWatcher_Created
-            RemoveHandler Me.mfileWatcher.Deleted, AddressOf Me.mfileWatcher_Deleted
-            AddHandler Me.mfileWatcher.Deleted, AddressOf Me.mfileWatcher_Deleted
+            AddHandler Me.mFileSystemWatcher.Renamed, AddressOf Me.mfileWatcher_Renamed
+            RemoveHandler Me.mFileSystemWatcher.Created, AddressOf Me.mfileWatcher_Created
+            AddHandler Me.mFileSystemWatcher.Created, AddressOf Me.mfileWatcher_Created
+            RemoveHandler Me.mFileSystemWatcher.Deleted, AddressOf Me.mfileWatcher_Deleted
+            AddHandler Me.mFileSystemWatcher.Deleted, AddressOf Me.mfileWatcher_Deleted
 
             Try
                 Me.lblWallpaperTitle.Font = New System.Drawing.Font("", 28.0F)
@@ -213,8 +213,8 @@ Namespace Welmero.AppUnion
         ''' Selects every item in the current list; does nothing when no list is current or the list
         ''' is empty.
         ''' </summary>
-        Private Sub cklSelect(ByVal sender As Object, ByVal e As System.EventArgs)
-            Dim lvw As tbListView = Me.GetCurrentListView()
+        Private Sub cklSelect(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAllSelect.Click
+            Dim lvw As tbListView = Me.GetCurList()
             If lvw Is Nothing Then
                 Exit Sub
             End If
@@ -225,7 +225,7 @@ Namespace Welmero.AppUnion
 
         '选择反向
         Private Sub cklSelectRev(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelectRev.Click
-            Dim lvw As tbListView = Me.GetCurrentListView()
+            Dim lvw As tbListView = Me.GetCurList()
             If lvw Is Nothing Then
                 Exit Sub
             End If

@@ -31,8 +31,8 @@ Partial Public Class LocalWallpaperForm
     '系统右键菜单
 
     '删除选中的壁纸
-    Private Sub OnDeleteWallpaper(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim lvw As tbListView = GetListView()
+    Private Sub OnDeleteWallpaper(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click, tsmiDelete.Click
+        Dim lvw As tbListView = GetCurList()
         If lvw Is Nothing Then
             Return
         End If
@@ -63,8 +63,8 @@ Partial Public Class LocalWallpaperForm
         End If
     End Sub
 
-    Private Sub OnRefresh(ByVal sender As Object, ByVal e As System.EventArgs)
-        LoadWallpapers(True)
+    Private Sub OnRefresh(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRefresh.Click, tsmiRefresh.Click
+        ShowItems(True)
     End Sub
 
     Private Sub btniPad_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles btniPad.CheckedChanged
@@ -77,16 +77,16 @@ Partial Public Class LocalWallpaperForm
             ' The size to show comes from the sender. Its list view is brought forward before the
             ' wallpapers are reloaded.
             _WallpaperSize = CType(CallByName(sender, "{unreadable-233140}", CallType.Get), ST_WALLPAPER_SIZE)
-            GetListView().BringToFront()
-            LoadWallpapers(False)
+            GetCurList().BringToFront()
+            ShowItems(False)
         End If
 
         UpdateButtonStatus()
     End Sub
 
     '添加到设备
-    Private Sub OnShowSyncMenu(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim lvw As tbListView = GetListView()
+    Private Sub OnShowSyncMenu(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSyncToDevice.Click
+        Dim lvw As tbListView = GetCurList()
         If lvw.SelectedItems Is Nothing OrElse lvw.SelectedItems.Count = 0 Then
             MessageBox.Show(Language.GetString("{unreadable-233150}"), Language.GetString("{unreadable-233244}"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Return
@@ -95,8 +95,8 @@ Partial Public Class LocalWallpaperForm
         menuSyncToDevice.SuspendLayout()
         menuSyncToDevice.Items.Clear()
 
-        If m_DeviceMgr.ConnectedDevices.Count > 1 Then
-            If m_DeviceMgr.ConnectedDevices.Count > 1 Then
+        If mDeviceManager.ConnectedDevices.Count > 1 Then
+            If mDeviceManager.ConnectedDevices.Count > 1 Then
                 '同步到所有设备
                 Dim tsmiAllDevice As New ToolStripMenuItem(Language.GetString("{unreadable-233270}"), Nothing, AddressOf OnSyncToDevice)
                 ' The all-devices entry is tagged with a string, while each device entry is tagged
@@ -106,14 +106,14 @@ Partial Public Class LocalWallpaperForm
                 menuSyncToDevice.Items.Add(New ToolStripSeparator())
             End If
 
-            For Each device As iPhoneDevice In m_DeviceMgr.ConnectedDevices
+            For Each device As iPhoneDevice In mDeviceManager.ConnectedDevices
                 Dim tsmiDevice As New ToolStripMenuItem(Language.GetString("{unreadable-233356}") & "{unreadable-233414}" & device.DeviceName, CType(device, DeviceFunction).FuncDeviceIcon(), AddressOf OnSyncToDevice)
                 tsmiDevice.Tag = device
                 menuSyncToDevice.Items.AddRange(New ToolStripItem() {tsmiDevice})
             Next
-        ElseIf m_DeviceMgr.ConnectedDevices.Count = 1 Then
+        ElseIf mDeviceManager.ConnectedDevices.Count = 1 Then
             ' With exactly one device connected, the sync starts at once and no menu is shown.
-            SyncWallpaperToDevice(m_DeviceMgr.ConnectedDevices(0))
+            LoadIoss(mDeviceManager.ConnectedDevices(0))
             Return
         Else
             ' This entry has no click handler and only tells the user there is nothing to sync to.
@@ -218,8 +218,8 @@ Partial Public Class LocalWallpaperForm
         ShowListViewInfo(CType(sender, ListView))
     End Sub
 
-    Private Sub OnMenuWallpaperOpening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
-        Dim lvw As tbListView = GetListView()
+    Private Sub OnMenuWallpaperOpening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles menuWallpaper.Opening
+        Dim lvw As tbListView = GetCurList()
         If lvw.SelectedItems Is Nothing OrElse lvw.SelectedItems.Count = 0 Then
             e.Cancel = True
         End If
@@ -230,10 +230,10 @@ Partial Public Class LocalWallpaperForm
         ' one entry per connected device.
         menuWallpaper.Items.AddRange(New ToolStripItem() {tsmiLook, tssLook, tsmiRefresh, tsmiOpenExplorer, tssOpenExplorer, tsmiDelete, tsmiSetToDesktop, tsmiShareToWeiBo})
 
-        If m_DeviceMgr.ConnectedDevices.Count > 0 Then
+        If mDeviceManager.ConnectedDevices.Count > 0 Then
             menuWallpaper.Items.AddRange(New ToolStripItem() {MenuSysSeperator})
 
-            For Each device As iPhoneDevice In m_DeviceMgr.ConnectedDevices
+            For Each device As iPhoneDevice In mDeviceManager.ConnectedDevices
                 Dim tsmiDevice As New ToolStripMenuItem(Language.GetString("{unreadable-233502}") & "{unreadable-233560}" & device.DeviceName, CType(device, DeviceFunction).FuncDeviceIcon(), AddressOf OnSyncToDevice)
                 tsmiDevice.Tag = device
                 menuWallpaper.Items.AddRange(New ToolStripItem() {tsmiDevice})
@@ -243,13 +243,13 @@ Partial Public Class LocalWallpaperForm
         menuWallpaper.ResumeLayout()
     End Sub
 
-    Private Sub OnViewWallpaper(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim lvw As tbListView = GetListView()
+    Private Sub OnViewWallpaper(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiLook.Click
+        Dim lvw As tbListView = GetCurList()
         ViewWallpaper(lvw)
     End Sub
 
-    Private Sub OnOpenExplorer(ByVal sender As Object, ByVal e As EventArgs)
-        Dim lvw As tbListView = GetListView()
+    Private Sub OnOpenExplorer(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiOpenExplorer.Click
+        Dim lvw As tbListView = GetCurList()
         If lvw.SelectedItems Is Nothing Then
             Return
         End If
@@ -259,8 +259,8 @@ Partial Public Class LocalWallpaperForm
         Common.OpenExplorer(ImgName)
     End Sub
 
-    Private Sub OnSetToDesktop(ByVal sender As Object, ByVal e As EventArgs)
-        Dim lvw As tbListView = GetListView()
+    Private Sub OnSetToDesktop(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiSetToDesktop.Click
+        Dim lvw As tbListView = GetCurList()
         If lvw Is Nothing Then
             Return
         End If

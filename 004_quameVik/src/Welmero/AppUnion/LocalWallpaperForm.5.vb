@@ -26,7 +26,7 @@ Namespace Welmero.AppUnion
                 ' A Tag equal to this literal sends the selection to every connected device.
                 ' Otherwise the sender's own DeviceFunction is the target.
                 If sender.Tag IsNot Nothing AndAlso sender.Tag.ToString() = "设备" Then
-                    For Each iPhone As iPhoneDevice In Me.DeviceManager.ConnectedDevices
+                    For Each iPhone As iPhoneDevice In Me.mDeviceManager.ConnectedDevices
                         LoadIoss(iPhone)
                     Next
                     Return
@@ -146,7 +146,7 @@ Namespace Welmero.AppUnion
                                 Application.DoEvents()
 
                                 Dim image As Image
-                                image = Utility.GetThumbnail(srcImage, thumbSize, False, True, False, Color.White)
+                                image = Utility.GetThumbnail(srcImage, thumbSize, False, True)
                                 Application.DoEvents()
 
                                 curItem.Tag = image
@@ -263,11 +263,11 @@ Namespace Welmero.AppUnion
         Private Function GetCurList() As tbListView
             GetCurList = New tbListView
             If Me.CurType = WallpaperType.Custom Then
-                GetCurList = Me.IPadList
+                GetCurList = Me.lvwiPadWallpaper
             ElseIf Me.CurType = WallpaperType.iPad Then
-                GetCurList = Me.IPadList
+                GetCurList = Me.lvwiPadWallpaper
             ElseIf Me.CurType = WallpaperType.iPhone Then
-                GetCurList = Me.IPhoneList
+                GetCurList = Me.lvwiPhoneWallpaper
             End If
         End Function
 
@@ -297,13 +297,13 @@ Namespace Welmero.AppUnion
             GetCurListView = New tbListView
             ' The choice rests on the name of the folder that directly contains the path. Unknown
             ' names get a fresh empty list.
-            Select Case Path.GetFileName(Path.GetDirectoryName(sPath))
+            Select Case Path.GetFileName(Path.GetDirectoryName(sPath)).ToLower()
                 Case "wallpaper"
-                    GetCurListView = Me.IPadList
+                    GetCurListView = Me.lvwiPadWallpaper
                 Case "buildin"
-                    GetCurListView = Me.IPadList
+                    GetCurListView = Me.lvwiPadWallpaper
                 Case "iphone"
-                    GetCurListView = Me.IPhoneList
+                    GetCurListView = Me.lvwiPhoneWallpaper
             End Select
         End Function
 

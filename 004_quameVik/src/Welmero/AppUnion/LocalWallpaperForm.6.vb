@@ -68,12 +68,12 @@ Partial Public Class LocalWallpaperForm
     End Sub
 
     Private Sub listview_ScrollChanged(sender As Object, ByVal bool As Boolean)
-        Me.LoadImageToListViewByFloder(CType(sender, ListView))
+        Me.BeginLoadThumbs()
     End Sub
 
     Private Sub DeleteClickEvent(send As Object, e As ImageEventArgs)
         Try
-            Dim listView As tbListView = Me.LocalImageListView
+            Dim listView As tbListView = Me.GetCurList()
             If listView Is Nothing Then
                 Return
             End If
@@ -89,7 +89,7 @@ Partial Public Class LocalWallpaperForm
             If File.Exists(e.ImagePath) Then
                 File.Delete(e.ImagePath)
             End If
-            CheckListViewItem()
+            ShowNoHaveImage()
         Catch ex As Exception
 
         End Try
@@ -157,7 +157,7 @@ Partial Public Class LocalWallpaperForm
         ' File watcher events arrive on a worker thread, so list changes are marshalled to the UI
         ' thread.
         If Not Me.InvokeRequired Then
-            Dim imageListView As tbListView = GetmageListViewByForm(oldName)
+            Dim imageListView As tbListView = GetCurListView(oldName)
             ' Items(key) gives Nothing when no item has that path as its key, so an unknown old
             ' path changes nothing.
             Dim listItem As ListViewItem = imageListView.Items(oldName)
@@ -189,11 +189,11 @@ Partial Public Class LocalWallpaperForm
             d(0) = path
             Me.Invoke(handler, d)
         Else
-            imageListView = GetmageListViewByForm(path)
-            AddImageToListView(path, imageListView)
+            imageListView = GetCurListView(path)
+            SetListName(path, imageListView)
             imageListView.Items(imageListView.Items.Count - 1).EnsureVisible()
             imageListView.Focus()
-            UpdateDownloadWallpaperFolder(Me)
+            BeginLoadThumbs()
             ShowNoHaveImage()
         End If
     End Sub
@@ -209,10 +209,10 @@ Partial Public Class LocalWallpaperForm
 
     Private Sub DeleteListViewItem(ByVal path As String)
         If Not Me.InvokeRequired Then
-            Dim imageListView As tbListView = GetmageListViewByForm(path)
+            Dim imageListView As tbListView = GetCurListView(path)
             ' RemoveByKey does nothing when no item has this key.
             imageListView.Items.RemoveByKey(path)
-            CheckListViewItem()
+            ShowNoHaveImage()
         Else
             Dim handler1 As New OperationImageEventHandler(AddressOf Me.DeleteListViewItem)
             Dim handler As Object() = New Object(0) {}
@@ -235,7 +235,7 @@ Partial Public Class LocalWallpaperForm
         OperationTreeView()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnGetIWallpaper.Click
         OperationTreeView()
     End Sub
 
@@ -243,7 +243,7 @@ Partial Public Class LocalWallpaperForm
         If Me.InvokeRequired Then
             Me.Invoke(New CheckListViewItemEventHandler(AddressOf Me.ShowNoHaveImage))
         Else
-            Dim listView As ListView = Me.LocalImageListView
+            Dim listView As ListView = Me.GetCurList()
             ' When the list is empty, the download panel is brought to the front so the prompt to
             ' get wallpapers can be seen.
             If listView.Items.Count <> 0 Then

@@ -13,15 +13,15 @@ Partial Public Class LocalWallpaperForm
 
     Friend WithEvents tssLook As System.Windows.Forms.ToolStripSeparator
     Private mApp As IApplication
-    Private hpWallpaperLibraryListView As tbListView
-    Private mImageList1 As System.Windows.Forms.ImageList
-    Private mImageList2 As System.Windows.Forms.ImageList
-    Private mListView2 As tbListView
-    Private mImageList3 As System.Windows.Forms.ImageList
-    Private mImageList4 As System.Windows.Forms.ImageList
-    Private mListView3 As tbListView
-    Private mImageList5 As System.Windows.Forms.ImageList
-    Private mImageList6 As System.Windows.Forms.ImageList
+    Private lvwLocalWallpaper As tbListView
+    Private imLocalList As System.Windows.Forms.ImageList
+    Private imLocalLargeList As System.Windows.Forms.ImageList
+    Private lvwiPhoneWallpaper As tbListView
+    Private imiPhoneList As System.Windows.Forms.ImageList
+    Private imiPhoneLargeList As System.Windows.Forms.ImageList
+    Private lvwiPadWallpaper As tbListView
+    Private imiPadList As System.Windows.Forms.ImageList
+    Private imiPadLargeList As System.Windows.Forms.ImageList
 
     ''' <summary>
     ''' FileSystemWatcher raises its events on thread-pool threads unless SynchronizingObject is
@@ -35,7 +35,7 @@ Partial Public Class LocalWallpaperForm
 
     Private _PadDelImage As Object
     Private _currentPath As String
-    Private mManager As IMobileDeviceManager
+    Private mDeviceManager As IMobileDeviceManager
     Private tsSeparator1 As System.Windows.Forms.ToolStripSeparator
 
     Private weiBoPlugin As PluginSinaWeiBo    '微博插件

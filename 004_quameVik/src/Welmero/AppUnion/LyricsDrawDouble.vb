@@ -1,4 +1,5 @@
 Imports System.Drawing.Drawing2D
+Imports quameVik
 
 Namespace Welmero.AppUnion
 

@@ -185,7 +185,7 @@ Partial Public Class MainForm
         Dim oWs As PluginWebSite = CType(Me.GetService(GetType(PluginWebSite)), PluginWebSite)
         If oWs IsNot Nothing Then
             '打开页面
-            oWs.OpenPage(e)
+            oWs.NavigateInTonbutui(e)
         End If
 
         If Me.WindowState = FormWindowState.Minimized Then

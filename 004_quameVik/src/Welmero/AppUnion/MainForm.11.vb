@@ -67,7 +67,7 @@ Partial Public Class MainForm
       End If
       ' Runs only when a value above was rewritten, so an unchanged registry makes no extra call.
       If ifNew Then
-        VWpKVsqyyh(&H8000000, QFwv47WePy, 0, 0)
+        SHChangeNotify(&H8000000, QFwv47WePy, 0, 0)
       End If
     Catch ex As Exception
     End Try
@@ -102,7 +102,7 @@ Partial Public Class MainForm
 #Region "歌词监听事件"
   Private Sub tbPlayer_Lrc(ByVal sender As Object, ByVal e As CheckEventArgs)
     If Me.P623a8HSgx Is Nothing = False Then
-      If Me.P623a8HSgx.PluginShow = True Then
+      If Me.P623a8HSgx.ShowLrc = True Then
         ' Both branches reopen lyrics with Bypass, which is the click value tbPlayer_ShowLrc
         ' ignores.
         Me.P623a8HSgx.OpenLrc(New ClickEventArgs(ClickType.Bypass))
@@ -173,7 +173,7 @@ Partial Public Class MainForm
     ' Radio has its own controls, so the player's playlist is not moved.
     If tbPlayer.tbPlaySource = PlaySource.Radio Then
 
-      RadioPrev_Click(JKF3HDS2DQ)
+      RadioPrev(JKF3HDS2DQ)
       Exit Sub
     End If
     CType(JBN3IdExlg, IWMPControls).Previous()
@@ -197,7 +197,7 @@ Partial Public Class MainForm
 #Region "播放 当前播放器"
   Private Sub tbPlayer_Play(ByVal sender As Object, ByVal e As EventArgs) Handles tbPlayer.Play
     If tbPlayer.tbPlaySource = PlaySource.Radio Then
-      Call RadioPlayAndStop_Click(JKF3HDS2DQ)
+      Call RadioPlay(JKF3HDS2DQ)
       Exit Sub
     End If
 
@@ -245,7 +245,7 @@ Partial Public Class MainForm
     singleDi = Nothing
     '区分是在线还是本地
     If Not String.IsNullOrEmpty(Me.tbPlayer.tbGoogleMusicID) Then
-      singleDi = downConn.GetNewTask(Me.tbPlayer.tbGoogleMusicID, filename)
+      singleDi = downConn.GoogleMusicDownload(Me.tbPlayer.tbGoogleMusicID, filename)
 
     Else
       nowPlay = CType(Me.GetService(GetType(IPluginPlayer)), IPluginPlayer)
@@ -278,7 +278,7 @@ Partial Public Class MainForm
 #Region "找到当前播放的文件显示这边"
   Private Sub tbPlayer_ShowLrc(ByVal sender As Object, ByVal e As ClickEventArgs)
     If e.ClickValue <> ClickType.Bypass Then
-      tbPlayer.tbShowLRC = Me.P623a8HSgx.PluginShow
+      tbPlayer.tbShowLRC = Me.P623a8HSgx.ShowLrc
     End If
   End Sub
 #End Region

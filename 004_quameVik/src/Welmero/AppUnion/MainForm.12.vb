@@ -12,7 +12,7 @@ Partial Public Class MainForm
 #Region " Windows 窗体设计器生成的代码 "
 
 #End Region
-    Private Sub WMPPlayState(ByVal e As Welmero.Components.WMPPlayState)
+    Private Sub OnWMPPlayStateChanged(ByVal e As Welmero.Components.WMPPlayState)
         ' Only the playing state shows the pause button. Paused, stopped, buffering and every
         ' other state show the play button.
         Select Case e

@@ -60,7 +60,7 @@ Partial Public Class MainForm
     End Sub
 
     Friend Shared Sub InvokeFormRoutine(form As Object)
-        DirectCast(form, MainForm).B8BKi8Jfgy()
+        DirectCast(form, MainForm).CheckNewVersion()
     End Sub
 
     Friend Shared Function NetworkIsAvailable(network As Object) As Boolean
@@ -167,7 +167,7 @@ Partial Public Class MainForm
     End Sub
 
     Friend Shared Sub InvokeFormEventHandler(form As Object, sender As Object, args As Object)
-        DirectCast(form, MainForm).s2CKrSl8Y1(sender, DirectCast(args, EventArgs))
+        DirectCast(form, MainForm).BtnNormalToMini(sender, DirectCast(args, EventArgs))
     End Sub
 
     Friend Shared Function UtilityGetParamValueFromQuery(query As Object, name As Object, other As Object) As Object
@@ -183,7 +183,7 @@ Partial Public Class MainForm
     End Function
 
     Friend Shared Sub InvokeFormStringPairAction(form As Object, first As Object, second As Object)
-        DirectCast(form, MainForm).cso(DirectCast(first, String), DirectCast(second, String))
+        DirectCast(form, MainForm).OpenDownloadUrl(DirectCast(first, String), DirectCast(second, String))
     End Sub
 
     ''' <summary>
@@ -212,7 +212,7 @@ Partial Public Class MainForm
     End Function
 
     Friend Shared Sub InvokeFormStringTripleAction(form As Object, first As Object, second As Object, third As Object)
-        DirectCast(form, MainForm).DCxKW419EZ(DirectCast(first, String), DirectCast(second, String), DirectCast(third, String))
+        DirectCast(form, MainForm).CreateDownloadItemInfo(DirectCast(first, String), DirectCast(second, String), DirectCast(third, String))
     End Sub
 
     Friend Shared Function WebUrlAutoInstallInBBSUrl() As Object
@@ -244,7 +244,7 @@ Partial Public Class MainForm
     End Function
 
     Friend Shared Sub InvokeFormWorkerRoutine(form As Object)
-        DirectCast(form, MainForm).s6jK5XxG7D()
+        DirectCast(form, MainForm).ShowAnalyseFailedMessage()
     End Sub
 
     ''' <summary>
@@ -268,7 +268,7 @@ Partial Public Class MainForm
     End Function
 
     Friend Shared Sub InvokeFormUrlAction(form As Object, url As Object)
-        DirectCast(form, MainForm).csr(DirectCast(url, String))
+        DirectCast(form, MainForm).ShowMainForm(DirectCast(url, String))
     End Sub
 
     Friend Shared Sub PluginWebSiteNavigateInTonbutui(site As Object, url As Object)
@@ -283,11 +283,11 @@ Partial Public Class MainForm
     End Function
 
     Friend Shared Sub InvokeFormConfirmedRoutine(form As Object)
-        DirectCast(form, MainForm).GYtKPjsylO()
+        DirectCast(form, MainForm).CreatePkgInstallerRegister()
     End Sub
 
     Friend Shared Sub AutoInstallRegister()
-        AutoInstallHelper.RegesterAutoInstall()
+        quameVik.AutoInstallHelper.RegesterAutoInstall()
     End Sub
 
     ''' <summary>

@@ -23,8 +23,8 @@ Namespace Welmero.AppUnion
                 Me.mFrmMini = New frmMini(Me)
                 ' Removing before adding keeps one subscription. The mini form is created once and
                 ' reused.
-                RemoveHandler Me.mFrmMini.VoiceValueChanged, AddressOf frmMini_VoiceValueChanged
-                AddHandler Me.mFrmMini.VoiceValueChanged, AddressOf frmMini_VoiceValueChanged
+                RemoveHandler Me.mFrmMini.VoiceValueChanged, AddressOf tbPlayer_VoiceValueChanged
+                AddHandler Me.mFrmMini.VoiceValueChanged, AddressOf tbPlayer_VoiceValueChanged
             End If
             ' The lyrics checkbox is copied from the player on every switch, not only on creation.
             CType(Me.mFrmMini.chkLRC, tbImageCheckBox).Checked = Me.tbPlayer.tbShowLRC

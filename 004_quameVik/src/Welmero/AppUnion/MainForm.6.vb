@@ -74,8 +74,8 @@ Partial Public Class MainForm
             RemoveHandler Application.ThreadException, AddressOf Application_ThreadException
             AddHandler Application.ThreadException, AddressOf Application_ThreadException
 
-            RemoveHandler AppDomain.CurrentDomain.UnhandledException, AddressOf GlobalExceptionFilter
-            AddHandler AppDomain.CurrentDomain.UnhandledException, AddressOf GlobalExceptionFilter
+            RemoveHandler AppDomain.CurrentDomain.UnhandledException, AddressOf Domain_UnhandledException
+            AddHandler AppDomain.CurrentDomain.UnhandledException, AddressOf Domain_UnhandledException
 
             ' Shrinks the window to the screen's working area so it is not larger than the visible
             ' desktop.
@@ -103,6 +103,7 @@ Partial Public Class MainForm
             ' The shared copy lets other code reach the active language without a MainForm
             ' instance.
             mLanguageInterface = Me.Language
+            InitializePlugin()
 
             InitFistInstall()
             PkgInstaller()
@@ -119,8 +120,8 @@ Partial Public Class MainForm
             Dim AssemblyVer As Version = My.Application.Info.Version
             mIsWindowsNT = System.Environment.OSVersion.Platform = System.PlatformID.Win32NT
 
-            Me.Text = String.Format(Me.Language.GetString(HM_XML.MainForm_Text & _
-            FORMTEXTSPLIT), AssemblyVer.Major & "." & AssemblyVer.Minor & AssemblyVer.Build)
+            Me.Text = String.Format(Me.Language.GetString(HM_XML.MainForm_Text) & _
+            FORMTEXTSPLIT, AssemblyVer.Major & "." & AssemblyVer.Minor & AssemblyVer.Build)
             ' NotifyIcon.Text accepts at most 63 characters. A longer title throws, and control
             ' passes to the Catch below, skipping the rest of the setup.
             mNotefyIcon.Text = Me.Text
@@ -143,9 +144,9 @@ Partial Public Class MainForm
             Me.AddForm2MainContainer(New LocalRingtoneForm(Me, FunctionKey.LocalDownloaded, False))
             Me.AddForm2MainContainer(New LocalWallpaperForm(Me, FunctionKey.LocalWallpaperForm, HM_XML.LocalWallpaper_CheckWallpaperLayout))
 
-            ' Same remove-then-add pattern as above, so CitySaveEvent is subscribed only once.
-            RemoveHandler weatherMain.CitySave, AddressOf CitySaveEvent
-            AddHandler weatherMain.CitySave, AddressOf CitySaveEvent
+            ' Same remove-then-add pattern as above, so SaveWeatherCity is subscribed only once.
+            RemoveHandler weatherMain.CitySave, AddressOf SaveWeatherCity
+            AddHandler weatherMain.CitySave, AddressOf SaveWeatherCity
 
             mTimerStartTime2 = Now()
 
@@ -217,7 +218,7 @@ Partial Public Class MainForm
             ' shows no dialog now. Otherwise the dialog appears when the flag is set or no
             ' registration exists.
             If ShowRegistrationForm Then
-                IniSetting.SaveShowPkgInstallerRegister(True)
+                IniSetting.SetShowPkgInstallerRegister(True)
             ElseIf IniSetting.GetShowPkgInstallerRegister OrElse Not CheckPkgInstallerRegisterExist() Then
                 Dim frmRegister As New frmPkgCheckRegister(Me)
                 frmRegister.ShowDialog()

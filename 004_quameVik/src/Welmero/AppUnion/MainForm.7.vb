@@ -257,7 +257,7 @@ Partial Public Class MainForm
 
             Me.RFn3j48Wuy = True
 
-            Dim action As CloseAction = frmAppExist.CheckClosingFromSetting(Me)
+            Dim action As CloseAction = quameVik.frmAppExist.CheckClosingFromSetting(Me)
 
             If action = CloseAction.Close Then
 
@@ -277,7 +277,7 @@ Partial Public Class MainForm
 
         Else
 
-            Select Case frmAppExist.CheckClosingFromSetting(Me)
+            Select Case quameVik.frmAppExist.CheckClosingFromSetting(Me)
 
                 Case CloseAction.Close
 
@@ -304,6 +304,8 @@ Partial Public Class MainForm
         If e.Cancel Then Return
 
         Me.Hide()
+
+        BackUpDatabaseBeforeExit()
 
         ' Lets the hidden window repaint away before the process kills block the UI thread.
         Application.DoEvents()
@@ -368,11 +370,11 @@ Partial Public Class MainForm
 
         Me.tbPlayer.tbPlayMode = JBN3IdExlg.PlayMode
 
-        AddHandler CType(JBN3IdExlg, IWMPPlayer).CurrentMediaChange, AddressOf Me._pluginPlayer_CurrentMediaChange
+        AddHandler CType(JBN3IdExlg, IWMPPlayer).CurrentMediaChange, AddressOf Me.tbPlayer_CurrentMediaChanged
 
-        AddHandler CType(JBN3IdExlg, IWMPPlayer).CurrentPositionChange, AddressOf Me._pluginPlayer_CurrentPositionChange
+        AddHandler CType(JBN3IdExlg, IWMPPlayer).CurrentPositionChange, AddressOf Me.tbPlayer_PlayPositionChanged
 
-        AddHandler CType(JBN3IdExlg, IWMPPlayer).PlayStateChange, AddressOf Me._pluginPlayer_PlayStateChange
+        AddHandler CType(JBN3IdExlg, IWMPPlayer).PlayStateChange, AddressOf Me.tbPlayer_PlayState
 
     End Sub
 

@@ -10,12 +10,12 @@ Namespace Welmero.AppUnion
     Partial Public Class MainForm : Inherits tbBaseGuiForm : Implements IApplication
         Private Sub InitializePlayer()
             _pluginLyrics = New PluginLyrics(Me)
-            AppServiceContainer.AddService(GetType(IPluginLyricsService), _pluginLyrics)
+            AppServiceContainer.AddService(GetType(IPluginLyrics), _pluginLyrics)
 
             ' PlayMode is set before tbPlayer copies it below. tbShowLrc is read after OpenLrc or
             ' CloseLrc, so it reflects what the plugin ended up with.
-            CType(_player, IWMPPlayer).PlayMode = IniSetting.GetPlayMode()
-            If IniSetting.GetShowLrc() Then
+            CType(_player, IWMPPlayer).PlayMode = IniSetting.GePlayMode()
+            If IniSetting.GetShowLyrics() Then
                 _pluginLyrics.OpenLrc(New ClickEventArgs(ClickType.Button))
             Else
                 _pluginLyrics.CloseLrc(New ClickEventArgs(ClickType.Button))
@@ -31,8 +31,8 @@ Namespace Welmero.AppUnion
 
             ' Removing before adding keeps a single LrcClick subscription if InitializePlayer runs
             ' more than once; without it each call would add another handler.
-            RemoveHandler _pluginLyrics.LrcClick, AddressOf PluginLyrics_LrcClick
-            AddHandler _pluginLyrics.LrcClick, AddressOf PluginLyrics_LrcClick
+            RemoveHandler _pluginLyrics.LrcClick, AddressOf tbPlayer_ShowLrc
+            AddHandler _pluginLyrics.LrcClick, AddressOf tbPlayer_ShowLrc
         End Sub
 
         Private Sub InitializePlugin()
@@ -40,14 +40,14 @@ Namespace Welmero.AppUnion
 
             ' A new container replaces any earlier one. Every service below, and the lyrics
             ' service added in InitializePlayer, is registered on it, so it must be created first.
-            AppServiceContainer = New ServiceContainer
+            AppServiceContainer = New AppServices
 
             mdm = New MobileDeviceManager
             ' Handlers are attached before mdm is registered as a service at the end, so they are
             ' in place before any other code can reach it.
             AddHandler mdm.ConnectFailed, AddressOf iPhone_ConnectFailed
-            AddHandler mdm.ConnectionChanged, AddressOf iPhone_ConnectionChanged
-            AddHandler mdm.RecoveryConnectionChanged, AddressOf _mdm_RecoveryConnectionChanged
+            AddHandler mdm.ConnectionChanged, AddressOf Device_OnConnectionChanged
+            AddHandler mdm.RecoveryConnectionChanged, AddressOf Device_OnRecoveryConnectionChanged
 
             'Add Handle
             InitializeHandles()
@@ -58,16 +58,16 @@ Namespace Welmero.AppUnion
             'Load The App Plugins
             InitializeAppPlugins()
 
-            InitializeLoginPlugin()
+            InitPluginLogin()
             InitializeSkin()
             InitializeLinkPanel()
 
             'Add The Services Which can't talk with the components that outside the plugin to servicecontainer such as package Installer.
-            AppServiceContainer.AddService(GetType(IPackageInstallerService), New ApplePackageReader)
-            AppServiceContainer.AddService(GetType(IPluginDownloadManagerService), New PluginDownloadManager(Me))
-            AppServiceContainer.AddService(GetType(IPluginMusicManagerService), New PluginMusicManager(Me))
+            AppServiceContainer.AddService(GetType(IApplePackageReader), New quameVik.ApplePackageReader)
+            AppServiceContainer.AddService(GetType(IPluginDownloadManager), New PluginDownloadManager(Me))
+            AppServiceContainer.AddService(GetType(IPluginMusicManager), New PluginMusicManager(Me))
             'Add Plugin to Application
-            AppServiceContainer.AddService(GetType(IPluginSinaWeiBo), New PluginWebSite(Me))
+            AppServiceContainer.AddService(GetType(IPluginWebSite), New PluginWebSite(Me))
 
             AppServiceContainer.AddService(GetType(IMobileDeviceManager), mdm)
 
@@ -125,12 +125,12 @@ Namespace Welmero.AppUnion
 
         Private Sub SinaWeiBo_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
             FunctionMapping.GetInstanse.AddFunctionMapping(FunctionKey.SinaWeiBoLogin)
-            ' ShowMsg uses this field, so it must be set before BeginLogin registers ShowMsg as
+            ' ShowMsg uses this field, so it must be set before SetTextImgHander registers ShowMsg as
             ' the callback.
             SinaWeiBo = GetService(GetType(IPluginSinaWeiBo))
 
-            SinaWeiBo.BeginLogin(AddressOf ShowMsg)
-            SinaWeiBo.LoginSinaWeiBo()
+            SinaWeiBo.SetTextImgHander(AddressOf ShowMsg)
+            SinaWeiBo.Show()
         End Sub
 
         Private Sub ShowMsg()
@@ -151,7 +151,7 @@ Namespace Welmero.AppUnion
             ' SendWeiBo takes a file path, so the image is written to a new GUID-named temp file
             ' before sending.
             img.Save(imagePath)
-            SinaWeiBo.SendWeiBo(content, imagePath, ScoreAction.ShareWeiBo, "")
+            SinaWeiBo.SetWeiBoContent(content, imagePath, ScoreAction.ShareWeiBo, "")
             img.Dispose()
             img = Nothing
         End Sub
@@ -164,7 +164,7 @@ Namespace Welmero.AppUnion
             ' tbLogin.
             If _pluginLogin.IsLogin Then
                 tbLogin.tbIsLogin = True
-                tbLogin.tbUserName = _pluginLogin.UserName
+                tbLogin.tbUserName = _pluginLogin.NickName
                 tbLogin.tbUserImage = _pluginLogin.Picture
                 tbLogin.tbScore = _pluginLogin.Score
                 tbLogin.tbScoreUseable = _pluginLogin.ScoreUsable
@@ -206,7 +206,7 @@ Namespace Welmero.AppUnion
 
             ' An open frmWebInfo is reused rather than a second one opened. It is restored if
             ' minimized or maximized and always navigated back to ProfileUrl.
-            DeposedWeb = DirectCast(Common.CheckFormExist(GetType(frmWebInfo).ToString), frmWebInfo)
+            DeposedWeb = DirectCast(Common.CheckFormExist(GetType(frmWebInfo)), frmWebInfo)
             If DeposedWeb Is Nothing Then
                 DeposedWeb = New frmWebInfo(Me, WebStyle.Profile, Welmero.CoreFoundation.WebUrl.ProfileUrl, Language.GetString("ScoreInfo"))
             End If

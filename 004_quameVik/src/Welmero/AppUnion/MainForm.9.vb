@@ -195,7 +195,7 @@ Partial Public Class MainForm
             If IsNothing(Me.IEyvNU24kI) Then
                 Return
             End If
-            ShowMiniForm(sender, e)
+            BtnNormalToMini(sender, e)
             Me.IEyvNU24kI.Activate()
         Else
             Me.Show()
@@ -218,12 +218,12 @@ Partial Public Class MainForm
     ''' 启动音乐播放
     ''' </summary>
     Private Sub tsmiPlayer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Me.tsmiPlayer_Click1(Me.tbPlayer, New EventArgs())
+        Me.tbPlayer_Play(Me.tbPlayer, New EventArgs())
     End Sub
 
 
     Private Sub tsmiNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiNext.Click
-        Me.tsmiNext_Click1(Me.tbPlayer, New EventArgs)
+        Me.tbPlayer_NextVideo(Me.tbPlayer, New EventArgs)
     End Sub
 
     ''' <summary>
@@ -239,7 +239,7 @@ Partial Public Class MainForm
     ''' 检查更新
     ''' </summary>
     Private Sub tsCheckUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Me.tsCheckUpdate_Click1(Me.tsCheckUpdate, New EventArgs)
+        Me.tsCheckUpdate_Click1(Me.tsmiCheckUpdate, New EventArgs)
     End Sub
 
     Private Sub InitLocalSoftUpdateTools()
@@ -315,7 +315,7 @@ Partial Public Class MainForm
             frmAnalyse.ShowDialog()
 
             If objResult.IsSucceed = True Then
-                Me.StartDownload(CStr(frmAnalyse.DownloadUrl), "", strUrl)
+                Me.CreateDownloadItemInfo(CStr(frmAnalyse.DownloadUrl), "", strUrl)
                 Return
             End If
 
@@ -340,7 +340,7 @@ Partial Public Class MainForm
             Return
         End If
 
-        OpenUrl(strUrl)
+        ShowMainForm(strUrl)
     End Sub
 
 End Class

@@ -49,7 +49,7 @@ Partial Public Class MainForm
     End Sub
 
     Public Sub ShowMessage(ByVal text As String) Implements IApplication.ShowMessage
-        tbMessageBox.Show(Me, text, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        quameVik.tbMessageBox.Show(Me, text, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     ''' <summary>

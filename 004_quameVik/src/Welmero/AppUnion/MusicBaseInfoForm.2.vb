@@ -1,4 +1,5 @@
 Imports Welmero.Components
+Imports quameVik
 Imports Welmero.CoreFoundation
 
 Namespace Welmero.AppUnion

@@ -5,6 +5,13 @@ Public Class PhotoInfo
     Dim _AppUnion As Components.IApplication
 
 #Region "窗体初始化"
+    ''' <summary>The hint how to put photos onto the phone by hand; app is the main window it stands over.</summary>
+    Public Sub New(ByVal app As Components.IApplication, ByVal device As Welmero.Device.iPhoneDevice)
+        MyBase.New()
+        InitializeComponent()
+        _AppUnion = app
+    End Sub
+
     Protected Overrides Sub InitControls()
         MyBase.InitControls()
         Me.FormRoundValue = 3

@@ -11,10 +11,8 @@ Namespace Welmero.AppUnion
         Inherits tbBaseGuiForm
 
         Private iPhone As iPhoneDevice
-        Private mbSelect As ButtonSelect
         Private lv_Monent As tbListView
         Private lv_PhotoLib As tbListView
-        Private lvPrevView As View
         Private iPhoneFileImgMd5Dic As Dictionary(Of String, String)
         Private photoFilePath As String
         Private photoDatePath As String
@@ -35,8 +33,8 @@ Namespace Welmero.AppUnion
                 stopisok = True
                 totalLength = 0
                 totalWriteLength = 0
-                DelegateProgress("", 0, 0, ProgressAction.Prepair)
-                SetControlsEnable(False)
+                SetProgress("", 0, 0, ProgressAction.Prepair)
+                UpdateControlEnableState(False)
                 SetBusyState(Me, True)
                 SetFocus(Me, False)
                 Dim json1, json2 As String
@@ -63,7 +61,7 @@ Namespace Welmero.AppUnion
                     For Each f In files
                         If File.Exists(f) Then
 
-                            DelegateProgress(Path.GetFileName(f), 0, 0, ProgressAction.CreateThumbnail)
+                            SetProgress(Path.GetFileName(f), 0, 0, ProgressAction.CreateThumbnail)
 
                             'check image
                             If String.Compare(Path.GetExtension(f), ".png", True) = 0 Then
@@ -79,13 +77,13 @@ Namespace Welmero.AppUnion
                             End If
 
                             'copy to dir
-                            If mbSelect = ButtonSelect.Wallpaper Then
+                            If mCurrentSelect = ButtonSelect.Wallpaper Then
                                 listCalendar.AddRange(ConvertWallpaperFiles(f, json1, listWallpaper))
-                            ElseIf mbSelect = ButtonSelect.Camera OrElse mbSelect = ButtonSelect.Vedio Then
-                                listCalendar.AddRange(ConvertImageFiles(f, ver, listWallpaper))
+                            ElseIf mCurrentSelect = ButtonSelect.Camera OrElse mCurrentSelect = ButtonSelect.Vedio Then
+                                listCalendar.AddRange(OptimizeGraph(f, ver, listWallpaper))
                             End If
                         End If
-                        ' A stop before BeginSync jumps straight to the completion and re-enable
+                        ' A stop before StartSync jumps straight to the completion and re-enable
                         ' steps.
                         If stopflag Then GoTo DoExit
                     Next f
@@ -106,15 +104,15 @@ Namespace Welmero.AppUnion
                 ' A jailbroken device importing camera or video items uses MobileAfcHandle.
                 ' isApplied then makes every device path go through FormatToMobilePath, so paths
                 ' match the handle.
-                If iPhone.Jailbreaked AndAlso (mbSelect = ButtonSelect.Camera OrElse mbSelect = ButtonSelect.Vedio) Then
+                If iPhone.Jailbreaked AndAlso (mCurrentSelect = ButtonSelect.Camera OrElse mCurrentSelect = ButtonSelect.Vedio) Then
                     afcHandle = iPhone.MobileAfcHandle
                     isApplied = True
                 Else
                     afcHandle = iPhone.AfcHandle
                     isApplied = False
                 End If
-                iPhone.BeginSync()
-                If mbSelect = ButtonSelect.Camera OrElse mbSelect = ButtonSelect.Vedio Then
+                iPhone.StartSync()
+                If mCurrentSelect = ButtonSelect.Camera OrElse mCurrentSelect = ButtonSelect.Vedio Then
                     Dim tmpPath2 As String = Me.photoFilePath
                     If isApplied Then tmpPath2 = iPhone.FormatToMobilePath(tmpPath2)
                     iPhone.CheckFolder(tmpPath2, afcHandle)
@@ -155,17 +153,17 @@ Namespace Welmero.AppUnion
                             If FileInfoD IsNot Nothing Then
                                 fileExtension = Path.GetExtension(dirDate).ToUpper()
                                 If fileExtension = ".JPG" Then
-                                    listOfAllItems.Add(CreateListViewImage(dirDate, FileInfoD, lvPrevView = View.LargeIcon, True, False))
+                                    listOfAllItems.Add(CreateListViewItem(dirDate, FileInfoD, mCurrentView = View.LargeIcon, True, False))
                                 ElseIf fileExtension = ".PNG" Then
-                                    listOfAllItems.Add(CreateListViewImage(dirDate, FileInfoD, lvPrevView = View.LargeIcon, True, False))
+                                    listOfAllItems.Add(CreateListViewItem(dirDate, FileInfoD, mCurrentView = View.LargeIcon, True, False))
                                 ElseIf (fileExtension = ".MOV") Then
-                                    listOfAllItems.Add(CreateListViewImage(dirDate, FileInfoD, lvPrevView = View.LargeIcon, True, False))
+                                    listOfAllItems.Add(CreateListViewItem(dirDate, FileInfoD, mCurrentView = View.LargeIcon, True, False))
                                 ElseIf fileExtension = ".GIF" Then
-                                    listOfAllItems2.Add(CreateListViewImage(dirDate, FileInfoD, lvPrevView = View.LargeIcon, True, False))
+                                    listOfAllItems2.Add(CreateListViewItem(dirDate, FileInfoD, mCurrentView = View.LargeIcon, True, False))
                                 ElseIf fileExtension = ".MP4" Then
-                                    listOfAllItems2.Add(CreateListViewImage(dirDate, FileInfoD, lvPrevView = View.LargeIcon, True, False))
+                                    listOfAllItems2.Add(CreateListViewItem(dirDate, FileInfoD, mCurrentView = View.LargeIcon, True, False))
                                 ElseIf fileExtension = ".M4V" Then
-                                    listOfAllItems2.Add(CreateListViewImage(dirDate, FileInfoD, lvPrevView = View.LargeIcon, True, False))
+                                    listOfAllItems2.Add(CreateListViewItem(dirDate, FileInfoD, mCurrentView = View.LargeIcon, True, False))
                                 End If
                             End If
                         End If
@@ -179,25 +177,25 @@ Namespace Welmero.AppUnion
                     If stopflag Then Exit For
                 Next
                 iPhone.EndSync()
-                Select Case mbSelect
+                Select Case mCurrentSelect
                     Case ButtonSelect.Camera, ButtonSelect.Vedio
-                        ListViewAddItem2(lv_Monent, listOfAllItems, False)
-                        ListViewAddItem2(lv_PhotoLib, listOfAllItems2, False)
+                        ItemsAdd(lv_Monent, listOfAllItems, False)
+                        ItemsAdd(lv_PhotoLib, listOfAllItems2, False)
                     Case ButtonSelect.Wallpaper
-                        ListViewAddItem2(lv_Wallpaper, listOfAllItems, False)
+                        ItemsAdd(lv_Wallpaper, listOfAllItems, False)
                 End Select
 DoExit:
                 ' Completion is reported even after a stop, with the total passed as both values.
-                DelegateProgress("", totalLength, totalLength, ProgressAction.Completed)
+                SetProgress("", totalLength, totalLength, ProgressAction.Completed)
                 SetFocus(Me, True)
 
-                SetCancelEnable(False)
-                SetToolbarEnable(True)
+                SetAbortVisible(False)
+                UpdateControlEnableState(True)
                 ' The cached checksums are dropped after every run.
                 iPhoneFileImgMd5Dic.Clear()
-                If mbSelect = ButtonSelect.Camera OrElse mbSelect = ButtonSelect.Vedio Then
+                If mCurrentSelect = ButtonSelect.Camera OrElse mCurrentSelect = ButtonSelect.Vedio Then
                     If listOfAllItems2.Count > 0 OrElse listOfAllItems.Count > 0 Then
-                        RefreshPhotoLibrary()
+                        DoRefresh()
                         Dim strMsg As String = ""
                         If listOfAllItems.Count > 0 Then
                             strMsg = strMsg & String.Format(Language.GetString(""), listOfAllItems.Count)
@@ -218,7 +216,7 @@ DoExit:
                 End If
                 ' The success tip needs both no stop and no failed files.
                 If Not stopflag AndAlso copyError.Count = 0 Then
-                    ShowTipMessage(Language.GetString(""))
+                    ShowTip(Language.GetString(""))
                 End If
                 If copyError.Count > 0 Then
                     Dim files3 As String = ""
@@ -228,13 +226,13 @@ DoExit:
                     Next filterFiles
                     MessageBox.Show(Language.GetString("") & Language.GetString("") & files3, Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.[Error])
                 End If
-                SetTotalCount(lblTotalCount, GetCurrentListView().Items.Count)
-                If mbSelect = ButtonSelect.Camera Then
-                    Me.SetMonentViewType(lv_Monent)
-                ElseIf mbSelect = ButtonSelect.Vedio Then
-                    Me.SetVedioViewType(lv_PhotoLib)
-                ElseIf mbSelect = ButtonSelect.Wallpaper Then
-                    Me.SetWallpaperViewType(lv_Wallpaper)
+                SetItemCount(lblTotalCount, GetListView().Items.Count)
+                If mCurrentSelect = ButtonSelect.Camera Then
+                    Me.DisplayPic(lv_Monent)
+                ElseIf mCurrentSelect = ButtonSelect.Vedio Then
+                    Me.DisplayPic(lv_PhotoLib)
+                ElseIf mCurrentSelect = ButtonSelect.Wallpaper Then
+                    Me.DisplayPic(lv_Wallpaper)
                 End If
             Catch ex As Exception
                 ' Errors outside the inner loop end the upload here, after logging only.
@@ -313,7 +311,7 @@ DoExit:
                     Next itemPath
 
                     If listOfAllItems2.Count > 0 OrElse allListDiretories.Count > 0 Then
-                        If mbSelect = ButtonSelect.PhotoLib Then
+                        If mCurrentSelect = ButtonSelect.PhotoLib Then
                             Dim listfull As New List(Of String)
                             If listOfAllItems2.Count > 0 Then
                                 listfull.AddRange(listOfAllItems2.ToArray)
@@ -335,13 +333,13 @@ DoExit:
                             listfull.Clear()
                             listfull = Nothing
 
-                            FilterItemsOfPhotoLibrary(listOfAllItems2.ToArray, allListDiretories, False)
+                            AddingPhoto(listOfAllItems2.ToArray, allListDiretories, False)
 
                         Else
                             If Not IsNothing(allListDiretories) AndAlso allListDiretories.Count > 0 Then
                                 For Each items As Object In allListDiretories.Values
                                     For Each tmp As String In DirectCast(items, List(Of String))
-                                        If mbSelect = ButtonSelect.Wallpaper Then
+                                        If mCurrentSelect = ButtonSelect.Wallpaper Then
                                             ' Wallpaper images are kept only if their resolution
                                             ' is accepted.
                                             If Me.canAddImageResolution(tmp) Then listOfAllItems2.Add(tmp)
@@ -386,10 +384,10 @@ DoExit:
             If folderBrowseFile.ShowDialog() = DialogResult.OK Then
                 Dim listOfPath As List(Of String) = New List(Of String)()
                 listOfPath.Add(CStr(folderBrowseFile.SelectedPath))
-                ' A folder chosen in the video view goes through ConvertImageFlders instead of the
+                ' A folder chosen in the video view goes through ConvertImageFileExAryString instead of the
                 ' extension filter.
-                If mbSelect = ButtonSelect.Vedio Then
-                    Call Me.ConvertImageFlders(listOfPath.ToArray)
+                If mCurrentSelect = ButtonSelect.Vedio Then
+                    Call Me.ConvertImageFileExAryString(listOfPath.ToArray)
                 Else
                     Call Me.ConvertImageFileExAryString(listOfPath.ToArray)
                 End If

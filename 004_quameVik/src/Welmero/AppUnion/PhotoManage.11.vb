@@ -50,12 +50,12 @@ Partial Public Class PhotoManage : Inherits Welmero.Components.tbBaseGuiForm
         Me.DownloadFiles.Clear()
 
         SetProgress(String.Empty, 0, ProgressSize, ProgressAction.Prepair)
-        SetToolbarEnable(False)
-        SetProgressBar(True)
+        UpdateControlEnableState(False)
+        ShowProgressForm(True)
 
         ' The photo library, and on version 500 and up anything except wallpaper, is read through
         ' MobileAfcHandle; everything else goes through DefaultAfcHandle.
-        If btnSelect = ButtonSelect.PhotoLib Or (_Device.VersionNumber >= 500 And btnSelect <> ButtonSelect.Wallpaper) Then
+        If mCurrentSelect = ButtonSelect.PhotoLib Or (_Device.VersionNumber >= 500 And mCurrentSelect <> ButtonSelect.Wallpaper) Then
             afc = _Device.MobileAfcHandle
         Else
             afc = _Device.DefaultAfcHandle
@@ -67,7 +67,7 @@ Partial Public Class PhotoManage : Inherits Welmero.Components.tbBaseGuiForm
             If _Device.Exists(afc, strFileOnPhone) Then
                 '判断是否是文件夹
                 If _Device.IsDirectory(afc, strFileOnPhone, fileinfo) Then
-                    ProgressSize += ComputeDirectorySize(afc, strFileOnPhone)
+                    ProgressSize += FindDirectorySize(afc, strFileOnPhone)
                 Else
                     ProgressSize += fileinfo.st_size
                 End If
@@ -106,7 +106,7 @@ Partial Public Class PhotoManage : Inherits Welmero.Components.tbBaseGuiForm
                     ElseIf SelectAll = FileOperate.Skip Then
                         Continue For
                     ElseIf SelectAll = FileOperate.CopyNew Then
-                        targetFilePath = GetNewAlbumName(targetFilePath)
+                        targetFilePath = OptimizeArtworkExtension(targetFilePath)
                     End If
                 End If
 
@@ -120,7 +120,7 @@ Partial Public Class PhotoManage : Inherits Welmero.Components.tbBaseGuiForm
                     End If
 
                     '设置建立文件时间
-                    If btnSelect <> ButtonSelect.Wallpaper Then
+                    If mCurrentSelect <> ButtonSelect.Wallpaper Then
                         Dim fileinfo As iPhoneFileInfo = Nothing
 
 
@@ -150,7 +150,7 @@ Partial Public Class PhotoManage : Inherits Welmero.Components.tbBaseGuiForm
                             End If
 
                             '设置建立文件时间
-                            If btnSelect <> ButtonSelect.Wallpaper Then
+                            If mCurrentSelect <> ButtonSelect.Wallpaper Then
                                 Dim fileinfo As iPhoneFileInfo = Nothing
 
                                 If Not _Device.IsDirectory("/" & strFileOnPhone, fileinfo) Then
@@ -188,7 +188,7 @@ Partial Public Class PhotoManage : Inherits Welmero.Components.tbBaseGuiForm
         ' The bar is filled to the total even after a stop or a cancel.
         SetProgress(String.Empty, ProgressSize, ProgressSize, ProgressAction.Completed)
 
-        SetToolbarEnable(True)
+        UpdateControlEnableState(True)
 
         SetStopEnable(True)
 
@@ -299,7 +299,7 @@ Partial Public Class PhotoManage : Inherits Welmero.Components.tbBaseGuiForm
     End Sub
 
     Private Sub UpdateNotify(ByVal sender As Object, ByVal e As SharePodLib.Parsers.Artwork.SyncPhotoEventArgs)
-        SetProgress(IO.Path.GetFileName(e.Current.FilePathOnPC), e.TransferredSize, e.TotalSize, ProgressAction.Transfer)
+        SetProgress(IO.Path.GetFileName(e.FileName), e.TransferredSize, e.TotalSize, ProgressAction.Transfer)
     End Sub
 
     Private Sub SetProgress(ByVal strFilename As String, ByVal iCurrent As Int64, ByVal iSize As Int64, ByVal eAction As ProgressAction)
@@ -321,7 +321,7 @@ Partial Public Class PhotoManage : Inherits Welmero.Components.tbBaseGuiForm
 
             If Me.IsUploading Then
                 If eAction = ProgressAction.Prepair Then
-                    Me.lblStatus.Text = Language.GetString("PhotoManage_20")
+                    Me.lblCurrentFile.Text = Language.GetString("PhotoManage_20")
                 ElseIf eAction = ProgressAction.CreateThumbnail Then
                     Me.lblCurrentFile.Text = Language.GetString("album_take") & strFilename
                 Else
@@ -350,15 +350,15 @@ Partial Public Class PhotoManage : Inherits Welmero.Components.tbBaseGuiForm
                 If eAction = ProgressAction.Prepair Then
                     Me.lblCurrentFile.Text = Language.GetString("PhotoManage_20")
                 Else
-                    Me.lblStatus.Text = Language.GetString("PhotoManage_ExportTitle") & Language.GetString("message_3") & strFilename
+                    Me.lblCurrentFile.Text = Language.GetString("PhotoManage_ExportTitle") & Language.GetString("message_3") & strFilename
                 End If
             End If
 
 
             If bCalcProgress Then
-                Me.lblProgress.Text = String.Format(Language.GetString("PhotoManage_2"), GetSizeForDisplay(iCurrent), GetSizeForDisplay(iSize))
+                Me.lblTransSize.Text = String.Format(Language.GetString("PhotoManage_2"), Utility.FormatFileSize(iCurrent), Utility.FormatFileSize(iSize))
             Else
-                Me.lblProgress.Text = String.Empty
+                Me.lblTransSize.Text = String.Empty
             End If
 
             Application.DoEvents()

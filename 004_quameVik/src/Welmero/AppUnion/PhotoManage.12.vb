@@ -15,7 +15,7 @@ Partial Public Class PhotoManage
             Exit Sub
         End If
 
-        Dim hasSelection As Boolean = HasSelectedItems
+        Dim hasSelection As Boolean = GetPartSelectImage()
 
         btnDelete.Enabled = hasSelection
         btnRefresh.Enabled = True
@@ -35,7 +35,7 @@ Partial Public Class PhotoManage
 
         ' In video mode the show and share controls keep whatever state they had before, because
         ' this method returns before touching them.
-        If MAVvbdpIG2 = ButtonSelect.Vedio Then
+        If mCurrentSelect = ButtonSelect.Vedio Then
             Exit Sub
         End If
 
@@ -102,7 +102,7 @@ Partial Public Class PhotoManage
         pnlShowProgress.Visible = Not succeeded
 
         If pnlShowProgress.Visible Then
-            lblProgress.Refresh()
+            lblTransSize.Refresh()
         End If
     End Sub
 
@@ -120,7 +120,7 @@ Partial Public Class PhotoManage
             Exit Sub
         End If
 
-        treePhoto.Enabled = enable
+        tvwDevice.Enabled = enable
 
         btnAdd.Enabled = enable
         btnDelete.Enabled = enable
@@ -132,11 +132,11 @@ Partial Public Class PhotoManage
         btnSelectAll.Enabled = enable
         btnSelectNone.Enabled = enable
         munOperate.Enabled = enable
-        pnlMain.Enabled = enable
+        pnl_Container.Enabled = enable
 
         ' Video mode forces the show and share controls off whatever enable is, including the
         ' share menu item.
-        If MAVvbdpIG2 <> ButtonSelect.Vedio Then
+        If mCurrentSelect <> ButtonSelect.Vedio Then
             btnShowPic.Enabled = enable
             btnShareToWeiBo.Enabled = enable
         Else
@@ -177,21 +177,21 @@ Partial Public Class PhotoManage
 
         ' Removing a handler that was never attached does nothing, so after the following
         ' AddHandler calls each handler is attached exactly once.
-        RemoveHandler newListView.AfterLabelEdit, AddressOf lvPhoto_AfterLabelEdit
-        RemoveHandler newListView.DoubleClick, AddressOf lvPhoto_DoubleClick
-        RemoveHandler newListView.DragDrop, AddressOf lvPhoto_DragDrop
-        RemoveHandler newListView.DragEnter, AddressOf lvPhoto_DragEnter
-        RemoveHandler newListView.ItemDrag, AddressOf lvPhoto_ItemDrag
-        RemoveHandler newListView.KeyDown, AddressOf lvPhoto_KeyDown
-        RemoveHandler newListView.SelectedIndexChanged, AddressOf lvPhoto_SelectedIndexChanged
+        RemoveHandler newListView.AfterLabelEdit, AddressOf ModfiyPhotoName
+        RemoveHandler newListView.DoubleClick, AddressOf ListView_DoubleClick
+        RemoveHandler newListView.DragDrop, AddressOf pbx_DragDrop
+        RemoveHandler newListView.DragEnter, AddressOf pbx_DragEnter
+        RemoveHandler newListView.ItemDrag, AddressOf ListView_ItemDrag
+        RemoveHandler newListView.KeyDown, AddressOf ContentBox_KeyDown
+        RemoveHandler newListView.SelectedIndexChanged, AddressOf tvwDevice_SelectedItemChange
 
-        AddHandler newListView.AfterLabelEdit, AddressOf lvPhoto_AfterLabelEdit
-        AddHandler newListView.DoubleClick, AddressOf lvPhoto_DoubleClick
-        AddHandler newListView.DragDrop, AddressOf lvPhoto_DragDrop
-        AddHandler newListView.DragEnter, AddressOf lvPhoto_DragEnter
-        AddHandler newListView.ItemDrag, AddressOf lvPhoto_ItemDrag
-        AddHandler newListView.KeyDown, AddressOf lvPhoto_KeyDown
-        AddHandler newListView.SelectedIndexChanged, AddressOf lvPhoto_SelectedIndexChanged
+        AddHandler newListView.AfterLabelEdit, AddressOf ModfiyPhotoName
+        AddHandler newListView.DoubleClick, AddressOf ListView_DoubleClick
+        AddHandler newListView.DragDrop, AddressOf pbx_DragDrop
+        AddHandler newListView.DragEnter, AddressOf pbx_DragEnter
+        AddHandler newListView.ItemDrag, AddressOf ListView_ItemDrag
+        AddHandler newListView.KeyDown, AddressOf ContentBox_KeyDown
+        AddHandler newListView.SelectedIndexChanged, AddressOf tvwDevice_SelectedItemChange
 
         ' While the list is docked with Fill, its parent sets the size and this value does not
         ' hold.
@@ -207,7 +207,7 @@ Partial Public Class PhotoManage
             ' The item key is the full path, which ItemsAdd matches when replacing existing rows.
             .Name = filePath
             .Text = Path.GetFileName(filePath)
-            .ImageKey = CStr(MakeThumb(filePath, largeFile, False))
+            .ImageKey = CStr(GetImgPath(filePath, largeFile, False))
 
             If fileInfo IsNot Nothing Then
                 ' The raw byte count is kept in Tag next to the formatted text.
@@ -240,7 +240,7 @@ Partial Public Class PhotoManage
         With newItem
             .Name = photoItem.FilePath
             .Text = Path.GetFileName(photoItem.FilePath)
-            .ImageKey = CStr(MakeThumb(photoItem.FilePath, isThumbCache, False))
+            .ImageKey = CStr(GetImgPath(photoItem.FilePath, isThumbCache, False))
 
             ' Unlike the file-path overload, this one always has size and dates, so no
             ' missing-info case exists.

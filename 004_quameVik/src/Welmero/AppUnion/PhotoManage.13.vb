@@ -10,7 +10,6 @@ Partial Public Class PhotoManage
     Inherits tbBaseGuiForm
     Private pApp As IApplication
     Private m_device As iPhoneDevice
-    Private pButton As ButtonSelect
     Private m_CacheThumbPath As String       '中间缓存图片的位置
 #Region "初始化照片"
     Private Function GetImgPath(ByVal pItemName As String, ByVal isbig As Boolean, Optional ByVal isPath As Boolean = False) As Object
@@ -42,7 +41,7 @@ Partial Public Class PhotoManage
         Dim pThread As System.Threading.Thread
         Dim pDownThread As System.Threading.Thread
         If pListView.SelectedItems.Count = 0 Then Exit Sub
-        If pButton = ButtonSelect.Vedio Then Exit Sub
+        If mCurrentSelect = ButtonSelect.Vedio Then Exit Sub
         Dim pKey As String = pListView.SelectedItems(0).Name
         pSelItem = pListView.SelectedItems(0)
         pForm = New tbImageViewForm(pApp)
@@ -66,13 +65,13 @@ Partial Public Class PhotoManage
         If m_device.VersionNumber >= 600 Then
             ' The cast runs only for PhotoLib because of AndAlso, and it needs a selected tree
             ' node whose Tag is an AlbumItem.
-            If pButton = ButtonSelect.Camera OrElse pButton = ButtonSelect.Vedio OrElse (pButton = ButtonSelect.PhotoLib AndAlso CType(tvwDevice.SelectedNode.Tag, AlbumItem).AlbumKind = pAlbumKind.PhotoStream) Then
+            If mCurrentSelect = ButtonSelect.Camera OrElse mCurrentSelect = ButtonSelect.Vedio OrElse (mCurrentSelect = ButtonSelect.PhotoLib AndAlso CType(tvwDevice.SelectedNode.Tag, AlbumItem).AlbumKind = pAlbumKind.PhotoStream) Then
                 pForm.HideButton = ToolBarButtonType.Delete
             End If
         End If
-        Select Case pButton
+        Select Case mCurrentSelect
             Case ButtonSelect.Camera, ButtonSelect.PhotoLib
-                pThread = New System.Threading.Thread(AddressOf LoadImageToList)
+                pThread = New System.Threading.Thread(AddressOf AddThumbToListView)
                 ' Background threads do not keep the process alive after the window closes.
                 pThread.IsBackground = True
                 pThread.Start(pForm.ListView)
@@ -100,7 +99,7 @@ Partial Public Class PhotoManage
             Dim s As New SelectPath(AddressOf SelectPhoto)
             Me.Invoke(s, New Object() {path})
         Else
-            Dim plv As tbListView = GetCurListView()
+            Dim plv As tbListView = GetListView()
             If plv Is Nothing OrElse plv.Items.Count <= 0 Then Exit Sub
             ' Lookup is by item key; a missing key gives Nothing, and nothing is selected.
             Dim item As ListViewItem = plv.Items(path)
@@ -122,12 +121,12 @@ Partial Public Class PhotoManage
         ' The cache is keyed by file name alone, so two device files with the same name share one
         ' cached copy.
         imgpath = Path.Combine(m_CacheThumbPath, Path.GetFileName(e))
-        If pButton = ButtonSelect.PhotoLib Then
+        If mCurrentSelect = ButtonSelect.PhotoLib Then
             Dim pFolder As String = m_CacheThumbPath & ""
             Folder.CheckFolder(pFolder)
             imgpath = Path.Combine(pFolder, Path.GetFileName(e))
         End If
-        If pButton = ButtonSelect.Wallpaper Then
+        If mCurrentSelect = ButtonSelect.Wallpaper Then
             ' A cached copy is reused; the device is only contacted when no local file exists.
             If File.Exists(imgpath) OrElse m_device.DownFromPhoneByAFC(e, imgpath) Then
                 If Path.GetExtension(e).ToUpper = "" Then
@@ -141,7 +140,7 @@ Partial Public Class PhotoManage
         e = e.Replace("<unreadable>", "")
         ' Versions below 500 take the thumbnail from the IPodImage passed in, unless the path is
         ' under /Artwork.
-        If pButton = ButtonSelect.PhotoLib AndAlso m_device.VersionNumber < 500 Then
+        If mCurrentSelect = ButtonSelect.PhotoLib AndAlso m_device.VersionNumber < 500 Then
             pImage = item
             If e.StartsWith("/Artwork") Then
                 If Not File.Exists(imgpath) AndAlso Not m_device.DownFromPhoneByAFC(e, imgpath) Then
@@ -190,7 +189,7 @@ Partial Public Class PhotoManage
         Dim plv As ListView
         Dim pItemNoError As List(Of ListViewItem)
         pItemNoError = New List(Of ListViewItem)
-        plv = GetCurListView()
+        plv = GetListView()
         ' The viewer may still refer to a photo that was already removed from the list.
         If Not plv.Items.ContainsKey(e.ImagePath) Then Return
         ' The item goes into its own list, so the list view's collection is not changed while it
@@ -227,10 +226,10 @@ Partial Public Class PhotoManage
     End Sub
 
     Private Sub tvwDevice_SelectedItemChange(ByVal sender As Object, ByVal e As EventArgs)
-        UpdateButtonState()
+        UpdateButtonStatus()
         Dim selitem As ListViewItem
         Try
-            Dim plv As tbListView = GetCurListView()
+            Dim plv As tbListView = GetListView()
             If plv.SelectedItems.Count = 0 Then
                 lblSelectInfo.Text = ""
                 Return

@@ -7,9 +7,6 @@ Partial Public Class PhotoManage
     Inherits Welmero.Components.tbBaseGuiForm
 
     Private obj As DataObject
-    Private eType As ButtonSelect
-    Private _ItemView As View
-    Private PotoDB As SharePodLib.Parsers.Artwork.ISqlitePhotoDB
     Private mFocusDirectory As String
     Friend nvFiles As List(Of String)
     Private isInside As Boolean
@@ -27,7 +24,7 @@ Partial Public Class PhotoManage
                 Return
             End If
             Dim myFiles As Array = CType(fileData, Array)
-            If (eType = ButtonSelect.Vedio) Then
+            If (mCurrentSelect = ButtonSelect.Vedio) Then
                 AddVideos(myFiles)
             Else
                 Dim videoFile As New List(Of String)
@@ -92,10 +89,10 @@ Partial Public Class PhotoManage
     End Sub
 
     Private Sub btnUploadDirectory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiUploadToPhone.Click
-        If (eType = ButtonSelect.PhotoLib) Then
-            DoPhotoLibAction()
+        If (mCurrentSelect = ButtonSelect.PhotoLib) Then
+            AddPhoto()
         Else
-            DoUploadToiPhone()
+            Upload2iPhone()
         End If
     End Sub
 
@@ -111,7 +108,7 @@ Partial Public Class PhotoManage
             If Not rect.Contains(Control.MousePosition) Then
                 files = CType(obj.GetData("Files", True), List(Of String))
                 If (files IsNot Nothing) AndAlso (files.Count > 0) Then
-                    If (eType = ButtonSelect.PhotoLib) Then
+                    If (mCurrentSelect = ButtonSelect.PhotoLib) Then
                         ' Devices with VersionNumber 320 or higher download the dragged file list.
                         ' Lower versions go through the whole-photo download path instead.
                         If iphone.VersionNumber >= 320 Then
@@ -140,7 +137,7 @@ Partial Public Class PhotoManage
 
     Private Sub ListView_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (e.KeyData = Keys.Delete) Then
-            DeletePhoto()
+            DoDelete()
         End If
     End Sub
 
@@ -160,9 +157,9 @@ Partial Public Class PhotoManage
     End Function
 
     Private Sub PhotoManage_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
-        ' PotoDB is disposed only if it was created. It must implement IDisposable or the cast
+        ' mSqlitePhotoDB is disposed only if it was created. It must implement IDisposable or the cast
         ' throws.
-        If PotoDB IsNot Nothing Then CType(PotoDB, IDisposable).Dispose()
+        If mSqlitePhotoDB IsNot Nothing Then CType(mSqlitePhotoDB, IDisposable).Dispose()
     End Sub
 
     ''' <summary>
@@ -207,7 +204,7 @@ Partial Public Class PhotoManage
             ' KeyCode is tested because KeyData would include the Control modifier and never equal
             ' Keys.A.
             If (e.KeyCode = Keys.A) Then
-                SelectAllItems()
+                SelectAll()
             End If
         End If
     End Sub
@@ -220,7 +217,7 @@ Partial Public Class PhotoManage
             Me.Invoke(c, listview)
             Return
         End If
-        ResetListView(CType(listview, tbListView))
+        LoadPhotoList(CType(listview, tbListView))
         listview.Items.Clear()
     End Sub
 
@@ -231,20 +228,20 @@ Partial Public Class PhotoManage
     Private Sub btnSwitchView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSwitchView.Click
         ' When leaving large-icon view, a true result from Lock_And_Unlock cancels the switch
         ' before any content is cleared.
-        If (_ItemView = View.LargeIcon) Then
+        If (mCurrentView = View.LargeIcon) Then
             If (Lock_And_Unlock(btnSwitchView)) Then
                 Return
             End If
         End If
 
-        _ItemView = IIf((btnSwitchView.Checked), View.LargeIcon, View.Details)
-        Dim lv As tbListView = Me.ContentBox
-        ClearContent(lv)
+        mCurrentView = IIf((btnSwitchView.Checked), View.LargeIcon, View.Details)
+        Dim lv As tbListView = Me.GetListView
+        ClearLargeList(lv)
 
-        ' Only large-icon view is repopulated here. In details view the list stays as ClearContent
+        ' Only large-icon view is repopulated here. In details view the list stays as ClearLargeList
         ' left it.
-        If (_ItemView = View.LargeIcon) Then
-            Select Case eType
+        If (mCurrentView = View.LargeIcon) Then
+            Select Case mCurrentSelect
                 Case ButtonSelect.Camera
                     CatlogContent(lv)
                 Case ButtonSelect.Vedio
@@ -260,14 +257,14 @@ Partial Public Class PhotoManage
 
     Private Sub btnCatlogSelect_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As Welmero.Components.tbTreeView_SelectedIndexChanged_EventArgs)
         ' SelectedIndexChanged also fires for the button being unchecked. Only the checked one
-        ' updates eType and reloads, so the page reloads once per switch.
+        ' updates mCurrentSelect and reloads, so the page reloads once per switch.
         If (CType(e.Button, RadioButton).Checked) Then
 
-            eType = GetButtonTypeByCatlog()
+            mCurrentSelect = GetButtonTypeByCatlog()
         Else
             Return
         End If
-        ReLoadPage()
+        DoRefresh()
     End Sub
 
     Private Sub CatlogTree_DischargeButtonClick(ByVal sender As Object, ByVal e As Welmero.Components.tbTreeView_DischargeButtonClick_EventArgs)
@@ -275,28 +272,24 @@ Partial Public Class PhotoManage
     End Sub
 
     Private Sub HideMorePanel(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If (eType = ButtonSelect.PhotoLib) Then
-            DoPhotoLibAction()
+        If (mCurrentSelect = ButtonSelect.PhotoLib) Then
+            AddPhoto()
         Else
             DoHideMorePanel()
         End If
     End Sub
 
-    Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        CreateFolder()
-    End Sub
-
     Private Sub btnAddPhoto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiUploadDirectory.Click
-        AddToPhoto()
+        ImportFolder()
     End Sub
 
 #Region "菜单"
 #Region "布局"
     Private Sub SelectAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        SelectAllItems()
+        SelectAll()
     End Sub
     Private Sub refresh_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        ReLoadContent()
+        DoRefresh()
     End Sub
 #End Region
 
@@ -305,7 +298,7 @@ Partial Public Class PhotoManage
     End Sub
 
     Private Sub tsmiDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        DeletePhoto()
+        DoDelete()
     End Sub
 
     Private Sub ucmSetCurPhoto_Click(ByVal sender As Object, ByVal e As System.EventArgs)

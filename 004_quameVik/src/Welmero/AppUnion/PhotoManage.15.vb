@@ -17,7 +17,7 @@ Partial Public Class PhotoManage
         munOperate.SuspendLayout()
         '移动到照片图库
         tsmiAddToPhotoLib.DropDownItems.Clear()
-        If MAVvbdpIG2 = ButtonSelect.PhotoLib Then
+        If mCurrentSelect = ButtonSelect.PhotoLib Then
             tsmiAddToPhotoLib.Enabled = True
             ' Removing is disabled only when the node Z6mlly7AS4 is selected.
             If Me.tvwDevice.SelectedNode Is Z6mlly7AS4 Then
@@ -26,11 +26,11 @@ Partial Public Class PhotoManage
                 tsmiRemoveFromPhotoLib.Enabled = True
             End If
 
-            ' Devices below version 500 use the legacy PhotoDB (u7Pvh9Mnnx); all others use
-            ' ISqlitePhotoDB (jBTvAA2gOE). The same split decides the branch in adding, removing
+            ' Devices below version 500 use the legacy PhotoDB (mPhotoDB); all others use
+            ' ISqlitePhotoDB (mSqlitePhotoDB). The same split decides the branch in adding, removing
             ' and creating folders.
             If CZrvJxylgs.VersionNumber < 500 Then
-                For Each band As ImageAlbum In DirectCast(u7Pvh9Mnnx, ImageAlbumList).Albums
+                For Each band As ImageAlbum In mPhotoDB.PhotoAlbumList.Albums
                     If band.IsMaster Then
                         Continue For
                     End If
@@ -49,7 +49,7 @@ Partial Public Class PhotoManage
                 ' When the selected album is a User album, no entries are built, so the add
                 ' submenu stays enabled but empty.
                 If alb.Kind <> pAlbumKind.User Then
-                    For Each band As AlbumItem In jBTvAA2gOE.Albums
+                    For Each band As AlbumItem In mSqlitePhotoDB.Albums
                         ' The master album and nameless albums are skipped because the album name
                         ' becomes the menu text.
                         If band.IsMaster OrElse band.Name.Length <= 0 Then
@@ -109,14 +109,14 @@ Partial Public Class PhotoManage
     Private Sub uploadPhotoToAlbum(ByVal sender As Object, ByVal e As EventArgs)
         Dim sItem As Object = sender.Tag
 
-        For Each item As ListViewItem In Me.GetCurrentListView().SelectedItems
+        For Each item As ListViewItem In Me.GetListView().SelectedItems
             ' The photo object is kept in the Tag of sub-item 2; adding and removing both depend
             ' on that column.
             Dim photo As Object = item.SubItems(2).Tag
             If CZrvJxylgs.VersionNumber < 500 Then
-                u7Pvh9Mnnx.AddPhotoToLib(CType(sItem, ImageAlbum), CType(photo, IPodImage))
+                mPhotoDB.AddPhotoToLib(CType(sItem, ImageAlbum), CType(photo, IPodImage))
             Else
-                jBTvAA2gOE.AddPhotoToLib(CType(sItem, AlbumItem), CType(photo, PhotoItem))
+                mSqlitePhotoDB.AddPhotoToLib(CType(sItem, AlbumItem), CType(photo, PhotoItem))
             End If
         Next
     End Sub
@@ -131,14 +131,14 @@ Partial Public Class PhotoManage
         ' Rows are gathered first and removed after the loop, so the SelectedItems collection is
         ' not changed while it is being enumerated.
         Dim removeItems As New List(Of ListViewItem)
-        Dim lvw As tbListView = Me.GetCurrentListView()
+        Dim lvw As tbListView = Me.GetListView()
 
         For Each item As ListViewItem In lvw.SelectedItems
             Dim photo As Object = item.SubItems(2).Tag
             If CZrvJxylgs.VersionNumber < 500 Then
-                u7Pvh9Mnnx.RemovePhotoFromLib(CType(sItem, ImageAlbum), CType(photo, IPodImage))
+                mPhotoDB.RemovePhotoFromLib(CType(sItem, ImageAlbum), CType(photo, IPodImage))
             Else
-                jBTvAA2gOE.RemovePhotoFromLib(CType(sItem, AlbumItem), CType(photo, PhotoItem))
+                mSqlitePhotoDB.RemovePhotoFromLib(CType(sItem, AlbumItem), CType(photo, PhotoItem))
             End If
             removeItems.Add(item)
         Next
@@ -153,11 +153,11 @@ Partial Public Class PhotoManage
 
 #Region "选择工具"
     Private Sub btnSelectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        DoSelectAll()
+        SelectAll()
     End Sub
 
     Private Sub btnSelectNone_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelectNone.Click
-        DoSelectNone()
+        UnSelectAll()
     End Sub
 
 #End Region
@@ -171,11 +171,11 @@ Partial Public Class PhotoManage
 
         folderName = CStr(Me.showNewFloderInputBox())
         If CZrvJxylgs.VersionNumber < 500 Then
-            band = u7Pvh9Mnnx.AddBelt(folderName)
-            Me.tvwDevice.SelectedNode = AddBeltNode(band)
+            band = mPhotoDB.AddBelt(folderName)
+            Me.tvwDevice.SelectedNode = CreateOrGetSubNode_AlbumC(band)
         Else
-            Dim alb As AlbumItem = jBTvAA2gOE.AddFolder(folderName)
-            Me.tvwDevice.SelectedNode = AddAlbumNode(alb)
+            Dim alb As AlbumItem = mSqlitePhotoDB.AddFolder(folderName)
+            Me.tvwDevice.SelectedNode = CreateOrGetSubNode_AlbumA(alb)
         End If
         ' The new node is selected first, so Focus applies to the folder just created.
         Me.tvwDevice.SelectedNode.Focus()
@@ -191,18 +191,18 @@ Partial Public Class PhotoManage
     ''' other section returns False.
     ''' </summary>
     Private Function IsShareSinaWeiBoEnabled() As Boolean
-        Dim lvw As tbListView = Me.GetCurrentListView()
+        Dim lvw As tbListView = Me.GetListView()
         If lvw.SelectedItems.Count = 0 Then
             Return False
         End If
 
-        If MAVvbdpIG2 = ButtonSelect.Camera OrElse MAVvbdpIG2 = ButtonSelect.PhotoLib Then
+        If mCurrentSelect = ButtonSelect.Camera OrElse mCurrentSelect = ButtonSelect.PhotoLib Then
             If lvw.SelectedItems.Count > 3 Then
                 MessageBox.Show(Language.GetString(""))
                 Return False
             End If
             Return True
-        ElseIf MAVvbdpIG2 = ButtonSelect.Wallpaper Then
+        ElseIf mCurrentSelect = ButtonSelect.Wallpaper Then
             If lvw.SelectedItems.Count > 1 Then
                 MessageBox.Show(Language.GetString(""))
                 Return False

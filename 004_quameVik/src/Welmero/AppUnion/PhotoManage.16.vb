@@ -11,13 +11,10 @@ Partial Public Class PhotoManage
     ''' selected files.
     ''' </summary>
     Private m_app As IApplication
-    Private m_from As ButtonSelect
     Private m_isLoadedCameraRoll As Boolean
     Private m_lvCameraRoll As tbListView
     Private m_isLoadedVideoRoll As Boolean
     Private m_lvVideoRoll As tbListView
-    Private m_viewType As View
-    Private m_phdb As ISqlitePhotoDB
     Private m_camera100ApplePath As String
     ''' <summary>
     ''' Highest four-digit number read from a 12-character video file name in the last folder scan.
@@ -52,7 +49,7 @@ Partial Public Class PhotoManage
             deviceName = ""
         End If
 
-        ltv = GetCurrentListView()
+        ltv = GetListView()
         If ltv.SelectedItems.Count = 0 Then
             Return
         End If
@@ -63,11 +60,11 @@ Partial Public Class PhotoManage
         title = ""
 
         ' Camera, PhotoLib and any other value take the Else branch and use the photo score.
-        If m_from = ButtonSelect.Wallpaper Then
+        If mCurrentSelect = ButtonSelect.Wallpaper Then
             msg = Language.GetString("")
             title = Language.GetString("")
             score = ScoreAction.ShareToWeiBo
-        ElseIf m_from = ButtonSelect.Vedio Then
+        ElseIf mCurrentSelect = ButtonSelect.Vedio Then
             msg = String.Format(Language.GetString("") & Language.GetString(""), deviceName)
             title = Language.GetString("")
             score = ScoreAction.ShareToWeiBo
@@ -159,7 +156,7 @@ Partial Public Class PhotoManage
             deviceName = ""
         End If
 
-        ltv = GetCurrentListView()
+        ltv = GetListView()
         If ltv.SelectedItems.Count = 0 Then
             Return
         End If
@@ -171,7 +168,7 @@ Partial Public Class PhotoManage
 
         ' No Case Else: any other value keeps the ShareToWeiBo score with an empty caption and
         ' title.
-        Select Case m_from
+        Select Case mCurrentSelect
             Case ButtonSelect.Camera, ButtonSelect.PhotoLib
                 score = ScoreAction.SharePhotoToWeiBo
                 title = Language.GetString("")
@@ -213,13 +210,13 @@ Partial Public Class PhotoManage
 
             ' Only the current tab's flag is reset, so only that list view is rebuilt below; a
             ' list view already loaded keeps its items.
-            If m_from = ButtonSelect.Camera Then
+            If mCurrentSelect = ButtonSelect.Camera Then
                 m_isLoadedCameraRoll = False
             Else
                 m_isLoadedVideoRoll = False
             End If
 
-            Dim root As String = m_device.Path.CameraFolder.Trim("/"c)
+            Dim root As String = m_device.iPath.CameraFolder.Trim("/"c)
             items = Nothing
             Dim lvis As New List(Of ListViewItem)
             Dim lviVideos As New List(Of ListViewItem)
@@ -228,11 +225,11 @@ Partial Public Class PhotoManage
             ' scanning the camera folder's subdirectories.
             If (m_device.VersionNumber >= 500) Then
                 ' read items from db
-                FillDataFromIphoneItemList(m_phdb.GetItems(CType(Nothing, AlbumItem)), lvis, lviVideos)
+                FillDataFromIphoneItemList(mSqlitePhotoDB.GetItems(CType(Nothing, AlbumItem)), lvis, lviVideos)
 
             Else
 
-                m_camera100ApplePath = m_device.Path.Camera100APPLEFolder
+                m_camera100ApplePath = m_device.iPath.Camera100APPLEFolder
 
                 Dim dirsCamera As List(Of String) = New List(Of String)
                 Dim dirsVideo As List(Of String) = New List(Of String)
@@ -265,33 +262,33 @@ Partial Public Class PhotoManage
 
             If m_isLoadedCameraRoll = False Then
                 m_isLoadedCameraRoll = True
-                Me.InitListView(m_lvCameraRoll)
-                Me.FillDataToPanel(m_lvCameraRoll, lvis, False)
+                Me.ClearLargeList(m_lvCameraRoll)
+                Me.ItemsAdd(m_lvCameraRoll, lvis, False)
             End If
 
             If m_isLoadedVideoRoll = False Then
                 m_isLoadedVideoRoll = True
-                Me.InitListView(m_lvVideoRoll)
-                Me.FillDataToPanel(m_lvVideoRoll, lviVideos, False)
+                Me.ClearLargeList(m_lvVideoRoll)
+                Me.ItemsAdd(m_lvVideoRoll, lviVideos, False)
             End If
 
             UpdateButtonStatus()
 
-            If m_from = ButtonSelect.Camera Then
+            If mCurrentSelect = ButtonSelect.Camera Then
 
-                Me.SetTotalPhoto(Me.GetCurrentTabSelected(), lvis.Count)
+                Me.SetTotalPhoto(Me.GetListView(), lvis.Count)
 
                 ' Thumbnails are loaded only in the large-icon view, and on the UI thread through
                 ' Invoke.
-                If m_viewType = View.LargeIcon Then
+                If mCurrentView = View.LargeIcon Then
                     Me.Invoke(New MethodInviker(AddressOf Me.AddThumbToListView), New Object() {m_lvCameraRoll})
                 End If
 
             Else
-                Me.SetTotalPhoto(Me.GetCurrentTabSelected(), lviVideos.Count)
+                Me.SetTotalPhoto(Me.GetListView(), lviVideos.Count)
 
-                If m_viewType = View.LargeIcon Then
-                    Me.Invoke(New MethodInviker(AddressOf Me.AddVideoThumbToListView), New Object() {m_lvVideoRoll})
+                If mCurrentView = View.LargeIcon Then
+                    Me.Invoke(New MethodInviker(AddressOf Me.AddThumbToListView), New Object() {m_lvVideoRoll})
                 End If
 
             End If
@@ -346,7 +343,7 @@ Partial Public Class PhotoManage
                     fullPath = folder & "" & file
                     ' Entries the device reports as directories are skipped.
                     If (m_device.IsDirectory(fullPath, items) = False) Then
-                        lstFilesJpg.Add(Me.GetListViewItem(fullPath, items, m_viewType = View.LargeIcon, True, False))
+                        lstFilesJpg.Add(Me.CreateListViewItem(fullPath, items, mCurrentView = View.LargeIcon, True, False))
                     End If
 
                     Exit Select
@@ -367,7 +364,7 @@ Partial Public Class PhotoManage
                     If m_device.IsDirectory(fullPath, items) = True Then
 
                     Else
-                        lstFilesMov.Add(Me.GetListViewItem(fullPath, items, m_viewType = View.LargeIcon, True, False))
+                        lstFilesMov.Add(Me.CreateListViewItem(fullPath, items, mCurrentView = View.LargeIcon, True, False))
 
                     End If
 
@@ -384,18 +381,18 @@ Partial Public Class PhotoManage
     End Sub
 
     Private Sub FillDataFromIphoneItemList(ByVal list As List(Of PhotoItem), ByVal lstFilesJpg As List(Of ListViewItem), ByVal lstFilesMov As List(Of ListViewItem))
-        Dim needThumb As Boolean = (m_viewType = View.LargeIcon)
+        Dim needThumb As Boolean = (mCurrentView = View.LargeIcon)
         Dim lvi As ListViewItem
 
         For Each item As PhotoItem In list
 
-            lvi = GetListViewItem(item)
+            lvi = AddPhoto2PcWriteListView(item)
 
             ' Photo, Camera and Screenshot items go to the photo list; every other type goes to
             ' the video list.
             Select Case item.Type
 
-                Case pItemType.Photo, pItemType.Camera, pItemType.Screenshot
+                Case pItemType.JPG, pItemType.PNG, pItemType.GIF
                     lstFilesJpg.Add(lvi)
                     Exit Select
 

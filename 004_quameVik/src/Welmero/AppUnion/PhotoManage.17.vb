@@ -8,7 +8,6 @@ Namespace Welmero.AppUnion
         Inherits tbBaseGuiForm
 
         Private gQUvfB5kgD As tbListView
-        Private A8WvIsoGlE As System.Windows.Forms.View
         Private KuIlRUZ4JB As Integer
 
         Private Sub WatchAutoThread()
@@ -27,7 +26,7 @@ Namespace Welmero.AppUnion
                     If item.Contains("????????/???????.???") OrElse item.StartsWith(".") OrElse Me.CZrvJxylgs.IsDirectory(filePath, finfo) OrElse finfo.st_size <= 0 Then
                         Continue For
                     End If
-                    Dim lsvItem As ListViewItem = Me.AddItems(filePath, finfo, Me.A8WvIsoGlE = System.Windows.Forms.View.LargeIcon, True, False)
+                    Dim lsvItem As ListViewItem = Me.CreateListViewItem(filePath, finfo, Me.mCurrentView = System.Windows.Forms.View.LargeIcon, True, False)
                     lis.Add(lsvItem)
                     ' Val reads only the leading digits of the name. A name that starts with a
                     ' non-digit gives 0 and leaves acx unchanged.
@@ -52,21 +51,21 @@ Namespace Welmero.AppUnion
                         If finfo.st_size <= 0 Then
                             Continue For
                         End If
-                        Dim lsvItem As ListViewItem = Me.AddItems(dirName, finfo, Me.A8WvIsoGlE = System.Windows.Forms.View.LargeIcon, True, False)
+                        Dim lsvItem As ListViewItem = Me.CreateListViewItem(dirName, finfo, Me.mCurrentView = System.Windows.Forms.View.LargeIcon, True, False)
                         lis.Add(lsvItem)
                     Next
                 End If
                 ' The list is cleared only after all items are gathered, so an exception during
                 ' listing leaves the old items shown.
-                Me.ClearListItems(Me.gQUvfB5kgD)
-                Me.AddNewItems(Me.gQUvfB5kgD, lis, False)
+                Me.ClearLargeList(Me.gQUvfB5kgD)
+                Me.ItemsAdd(Me.gQUvfB5kgD, lis, False)
                 Me.UpdateButtonStatus()
-                Me.SetControlText(Me.lblTotalCount, lis.Count)
+                Me.SetItemCount(Me.lblTotalCount, lis.Count)
                 System.Windows.Forms.Application.DoEvents()
-                If Me.A8WvIsoGlE = System.Windows.Forms.View.LargeIcon Then
-                    ' The list is queued to WatchCameraImages to run after this method returns.
+                If Me.mCurrentView = System.Windows.Forms.View.LargeIcon Then
+                    ' The list is queued to AddThumbToListView to run after this method returns.
                     ' This happens only in LargeIcon, where thumbnails are visible.
-                    Me.BeginInvoke(New Action(Of Object)(AddressOf Me.WatchCameraImages), Me.gQUvfB5kgD)
+                    Me.BeginInvoke(New Action(Of Object)(AddressOf Me.AddThumbToListView), Me.gQUvfB5kgD)
                 End If
             Catch ex As Exception
                 Common.Log("PhotoManage.WatchAutoThread Error:" & ex.ToString)
@@ -87,24 +86,24 @@ Namespace Welmero.AppUnion
                 ' ImageAlbum objects.
                 If Me.CZrvJxylgs.getFirmwareInt >= 500 Then
                     Dim album As SharePodLib.Parsers.Artwork.AlbumItem = CType(lv.Tag, AlbumItem)
-                    Dim photos As List(Of PhotoItem) = Me.jBTvAA2gOE.GetItems(album)
+                    Dim photos As List(Of PhotoItem) = Me.mSqlitePhotoDB.GetItems(album)
                     For Each pics As PhotoItem In photos
-                        lis.Add(Me.AddItems(pics))
+                        lis.Add(Me.AddPhoto2PcWriteListView(pics))
                     Next
                 Else
                     Dim imgAlbum As ImageAlbum = CType(lv.Tag, ImageAlbum)
                     For Each img As IPodImage In imgAlbum.Images
-                        lis.Add(Me.AddItemFromIPodImage(img))
+                        lis.Add(Me.AddPhoto2PodWriteListView(img))
                     Next
                 End If
-                Me.ClearListItems(lv)
-                Me.AddNewItems(lv, lis, False)
+                Me.ClearLargeList(lv)
+                Me.ItemsAdd(lv, lis, False)
                 Me.UpdateButtonStatus()
                 Me.lblTotalCount.Text = lis.Count
                 System.Windows.Forms.Application.DoEvents()
                 ' BeginInvoke needs a window handle, so queuing is skipped until the form has one.
-                If Me.A8WvIsoGlE = System.Windows.Forms.View.LargeIcon AndAlso Me.IsHandleCreated Then
-                    Me.BeginInvoke(New Action(Of Object)(AddressOf Me.WatchImages), lv)
+                If Me.mCurrentView = System.Windows.Forms.View.LargeIcon AndAlso Me.IsHandleCreated Then
+                    Me.BeginInvoke(New Action(Of Object)(AddressOf Me.GetLargeThumb), lv)
                 End If
             Catch ex As Exception
                 Common.Log("PhotoManage.WatchImageThread Error:" & ex.ToString)
@@ -135,7 +134,7 @@ Namespace Welmero.AppUnion
                 ' full pass for the items skipped before the visible area.
                 While True
                     For Each lsvThumbnial As ListViewItem In lv.Items
-                        If Me.MAVvbdpIG2 <> ButtonSelect.Camera Then
+                        If Me.mCurrentSelect <> ButtonSelect.Camera Then
                             Exit Sub
                         End If
                         If oldResponseIndex <> lv.ResponseIndex Then
@@ -164,11 +163,11 @@ Namespace Welmero.AppUnion
 
                         Dim strTempFile As String = ""
                         Dim orgImage As Image = Nothing
-                        If Me.jBTvAA2gOE IsNot Nothing Then
+                        If Me.mSqlitePhotoDB IsNot Nothing Then
                             ' The database thumbnail is tried first. Without it, the large
                             ' thumbnail file on the device is tried, then the original file at the
                             ' Tag path.
-                            orgImage = Me.jBTvAA2gOE.GetThumbnail(lsvThumbnial.Name)
+                            orgImage = Me.mSqlitePhotoDB.GetThumbnail(lsvThumbnial.Name)
                         End If
                         If orgImage Is Nothing Then
                             Dim diskImage As String = Me.Conver2LargeImagePath(lsvThumbnial.Name, Me.KuIlRUZ4JB)
@@ -215,7 +214,7 @@ Namespace Welmero.AppUnion
                         thumbImage.Dispose()
                         thumbImage = Nothing
                         ' DoEvents lets scroll and view-switch events run between items. That is
-                        ' how ScrollBar, ResponseIndex and MAVvbdpIG2 can change while this loop
+                        ' how ScrollBar, ResponseIndex and mCurrentSelect can change while this loop
                         ' is running.
                         System.Windows.Forms.Application.DoEvents()
                     Next
@@ -247,7 +246,7 @@ Namespace Welmero.AppUnion
                 For Each lsvThumbnial As ListViewItem In lv.Items
                     ' Switching away from the video view or a newer load call ends this loop at
                     ' the next item.
-                    If Me.MAVvbdpIG2 <> ButtonSelect.Vedio OrElse oldResponseIndex <> lv.ResponseIndex Then
+                    If Me.mCurrentSelect <> ButtonSelect.Vedio OrElse oldResponseIndex <> lv.ResponseIndex Then
                         Exit Sub
                     End If
                     If lv.ScrollBar Then
@@ -272,8 +271,8 @@ Namespace Welmero.AppUnion
 
                     Dim strTempFile As String = ""
                     Dim orgImage As Image = Nothing
-                    If Me.jBTvAA2gOE IsNot Nothing Then
-                        orgImage = Me.jBTvAA2gOE.GetThumbnail(lsvThumbnial.Name)
+                    If Me.mSqlitePhotoDB IsNot Nothing Then
+                        orgImage = Me.mSqlitePhotoDB.GetThumbnail(lsvThumbnial.Name)
                     End If
                     If orgImage Is Nothing Then
                         Dim originalName As String = Me.GetOriginalFilePath(CStr(lsvThumbnial.Tag), Me.KuIlRUZ4JB)

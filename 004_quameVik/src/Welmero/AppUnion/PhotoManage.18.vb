@@ -8,8 +8,6 @@ Partial Public Class PhotoManage
     Inherits Welmero.Components.tbBaseGuiForm
 
     Private CurrentDevice As iPhoneDevice
-    Private CurrentButtonSelect As ButtonSelect
-    Private SqlitePhoto As ISqlitePhotoDB
     Private FilePath As String
     Private bw As BackgroundWorker
 
@@ -40,7 +38,7 @@ Partial Public Class PhotoManage
                 Do
                     For Each item In lview.Items
                         '退出时中断线程,需要标记选中的按钮
-                        If CurrentButtonSelect <> ButtonSelect.Wallpaper OrElse ResponseIndexCopy <> lview.ResponseIndex Then Return
+                        If mCurrentSelect <> ButtonSelect.Wallpaper OrElse ResponseIndexCopy <> lview.ResponseIndex Then Return
 
                         If lview.ScrollBar Then
                             '屏幕滚动中
@@ -144,7 +142,7 @@ Partial Public Class PhotoManage
             For Each item In lview.Items
                 ' Stops when the category is no longer the photo library or a newer call has
                 ' started.
-                If CurrentButtonSelect <> ButtonSelect.PhotoLib OrElse ResponseIndexCopy <> lview.ResponseIndex Then Return
+                If mCurrentSelect <> ButtonSelect.PhotoLib OrElse ResponseIndexCopy <> lview.ResponseIndex Then Return
 
                 If lview.ScrollBar Then
                     '屏幕滚动中
@@ -171,7 +169,7 @@ Partial Public Class PhotoManage
                 ' the PhotoItem in SubItems(2).Tag, then to its file on the PC. Older devices read
                 ' it from the IPodImageFormat in SubItems(0).Tag.
                 If CurrentDevice.VersionNumber >= 500 Then
-                    ResultImgae = SqlitePhoto.GetThumbnail(item.Name)
+                    ResultImgae = mSqlitePhotoDB.GetThumbnail(item.Name)
                     '获取不到缩略图，下载缩略图
                     If ResultImgae Is Nothing Then
                         Photoitem = item.SubItems(2).Tag
@@ -222,12 +220,12 @@ Partial Public Class PhotoManage
             Return
         End If
 
-        ' Nothing changes when the list already shows CurrentView, so cached image keys stay as
+        ' Nothing changes when the list already shows mCurrentView, so cached image keys stay as
         ' they are.
-        If e.View = CurrentView Then Return
+        If e.View = mCurrentView Then Return
 
         Dim LvwItem As ListViewItem
-        e.View = CurrentView
+        e.View = mCurrentView
         e.BeginUpdate()
 
         For Each LvwItem In e.Items
@@ -236,7 +234,7 @@ Partial Public Class PhotoManage
             Else
                 ' Items with no cached thumbnail, and every item outside LargeIcon, get a generic
                 ' icon; folders get a folder icon.
-                LvwItem.ImageKey = GetListItemImageKey(LvwItem.Name, e.View = View.LargeIcon, IIf(LvwItem.Tag = ListViewItemType.Folder, True, False))
+                LvwItem.ImageKey = GetImgPath(LvwItem.Name, e.View = View.LargeIcon, IIf(LvwItem.Tag = ListViewItemType.Folder, True, False))
             End If
         Next
 
@@ -244,11 +242,11 @@ Partial Public Class PhotoManage
     End Sub
 
     Private Sub LoadContent()
-        Dim lvw As tbListView = GetCurrentListView()
+        Dim lvw As tbListView = GetListView()
         DisplayPic(lvw)
         UpdateButtonStatus()
 
-        If CurrentButtonSelect = ButtonSelect.PhotoLib Then
+        If mCurrentSelect = ButtonSelect.PhotoLib Then
             btnAdd.Visible = True
             btnNewCategory.Enabled = False
             btnShowPic.Enabled = True
@@ -262,7 +260,7 @@ Partial Public Class PhotoManage
             btnShowPic.Enabled = False
             btnAdd.Visible = True
             btnNewCategory.Enabled = False
-            If CurrentButtonSelect = ButtonSelect.Vedio Then
+            If mCurrentSelect = ButtonSelect.Vedio Then
                 btnShowPic.Visible = False
                 btnShareToWeiBo.Visible = False
                 tsmiShareToWeiBo.Visible = False
@@ -277,7 +275,7 @@ Partial Public Class PhotoManage
         lvw.Focus()
         ' Pending paint and input run before the count is shown and the camera roll load starts.
         Application.DoEvents()
-        SetTotalCount(lblTotalCount, lvw.Items.Count)
+        SetItemCount(lblTotalCount, lvw.Items.Count)
         ' Loads the camera roll in the background without a dialog.
         CameraRoll(False)
     End Sub

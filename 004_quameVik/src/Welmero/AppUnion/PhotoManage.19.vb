@@ -12,7 +12,6 @@ Namespace Welmero.AppUnion
         Inherits Welmero.Components.tbBaseGuiForm
 
         Private m_curDevice As iPhoneDevice '设备对象
-        Private m_btnSelect As ButtonSelect '正在点击的按钮
         Private m_IsLoadOK As Boolean '是否加载完毕
 
 
@@ -24,8 +23,6 @@ Namespace Welmero.AppUnion
         Private lvwWallpaper As tbListView
         Private m_IsPhotoLibLoaded As Boolean
         Private lvwAlbum As tbListView
-        Private pd As Parsers.PhotoDB
-        Private sqpd As Parsers.ISqlitePhotoDB
 
         Dim img_Node As tbTreeNode
 
@@ -62,21 +59,21 @@ Namespace Welmero.AppUnion
 
                 ' The database is rebuilt only when none exists yet or the caller forces a reload;
                 ' otherwise the cached instance is reused.
-                If sqpd Is Nothing OrElse mode Then
+                If mSqlitePhotoDB Is Nothing OrElse mode Then
                     Dim dtStart As DateTime = Now
 
                     ' Handlers come off the old instance before it is replaced, so it no longer
                     ' reports sync progress to this page once a new one is in use.
-                    If sqpd IsNot Nothing Then
-                        RemoveHandler sqpd.SyncStart, AddressOf Me.SqlitePhotoDBSyncStart
-                        RemoveHandler sqpd.SyncProgress, AddressOf Me.SqlitePhotoDBSyncProgress
+                    If mSqlitePhotoDB IsNot Nothing Then
+                        RemoveHandler mSqlitePhotoDB.SyncStart, AddressOf Me.SqlitePhotoDBSyncStart
+                        RemoveHandler mSqlitePhotoDB.SyncProgress, AddressOf Me.SqlitePhotoDBSyncProgress
                     End If
 
-                    sqpd = GetSqlitePhotoDB(Me.m_curDevice, mode)
+                    mSqlitePhotoDB = GetSqlitePhotoDB(Me.m_curDevice, mode)
 
-                    If sqpd IsNot Nothing Then
-                        AddHandler sqpd.SyncStart, AddressOf Me.SqlitePhotoDBSyncStart
-                        AddHandler sqpd.SyncProgress, AddressOf Me.SqlitePhotoDBSyncProgress
+                    If mSqlitePhotoDB IsNot Nothing Then
+                        AddHandler mSqlitePhotoDB.SyncStart, AddressOf Me.SqlitePhotoDBSyncStart
+                        AddHandler mSqlitePhotoDB.SyncProgress, AddressOf Me.SqlitePhotoDBSyncProgress
                     End If
                 End If
 
@@ -85,9 +82,9 @@ Namespace Welmero.AppUnion
                     Me.CheckPhotoSync()
                 End If
             ElseIf m_curDevice.VersionNumber >= 420 Then
-                If sqpd Is Nothing Then
-                    sqpd = New Parsers.SqlitePhotoDB_4X(m_curDevice)
-                    sqpd.Reload()
+                If mSqlitePhotoDB Is Nothing Then
+                    mSqlitePhotoDB = New Parsers.SqlitePhotoDB_4X(m_curDevice)
+                    mSqlitePhotoDB.Reload()
                 End If
             End If
         End Sub
@@ -96,10 +93,10 @@ Namespace Welmero.AppUnion
             Dim mode As Boolean = m.Result
 
 
-            Select Case Me.m_btnSelect
+            Select Case Me.mCurrentSelect
                 Case ButtonSelect.Wallpaper
                     If Me.m_IsWallpaperLoaded AndAlso (Not mode) Then
-                        Me.ShowWallpaperList(Me.lvwWallpaper)
+                        Me.ShowPhotoList(Me.lvwWallpaper)
                     Else
                         If Me.m_WallpaperFiles IsNot Nothing Then
                             Me.m_WallpaperFiles.Clear()
@@ -150,10 +147,10 @@ Namespace Welmero.AppUnion
                 ' started flag.
                 Case ButtonSelect.Camera, ButtonSelect.Vedio
                     If Me.IsCameraRuning AndAlso (Not mode) Then
-                        If Me.m_btnSelect = ButtonSelect.Camera Then
+                        If Me.mCurrentSelect = ButtonSelect.Camera Then
                             Me.ShowPhotoList(Me.pic_List)
-                        ElseIf Me.m_btnSelect = ButtonSelect.Vedio Then
-                            Me.ShowVideoList(Me.Video_List)
+                        ElseIf Me.mCurrentSelect = ButtonSelect.Vedio Then
+                            Me.ShowPhotoList(Me.Video_List)
                         End If
                     Else
                         If Me.dic.ContainsKey(ButtonSelect.Camera) Then
@@ -204,9 +201,9 @@ Namespace Welmero.AppUnion
                 ' A list that already holds as many items as the album has images counts as
                 ' complete and is only shown; otherwise it is refilled.
                 If lvw.Items.Count = selAlbum.ImageCount Then
-                    Me.ShowAlbumList(lvw)
+                    Me.ShowPhotoList(lvw)
                 Else
-                    Me.AddPhotosList(lvw)
+                    Me.WatchImageThread(lvw)
                 End If
                 Return
             End If
@@ -230,9 +227,9 @@ Namespace Welmero.AppUnion
             Me.m_IsPhotoLibLoaded = True
 
             Welmero.CoreFoundation.Common.Log("")
-            Me.pd = New Parsers.PhotoDB(SharePodLib.IPod.InstancePhoto(Me.m_curDevice, True))
+            Me.mPhotoDB = New Parsers.PhotoDB(SharePodLib.IPod.InstancePhoto(Me.m_curDevice, True))
             Welmero.CoreFoundation.Common.Log("解析完成，正在填充对照片的树形组")
-            init_GroupNode(Me.pd)
+            init_GroupNode(Me.mPhotoDB)
             Me.img_Node.SuspendLayout()
             ' Each album has a panel in the container keyed by its FolderID. These panels are
             ' removed before the nodes go, so none remain without a node.
@@ -243,15 +240,15 @@ Namespace Welmero.AppUnion
 
             Me.img_Node.ChildNodes.Clear()
 
-            If Me.pd.PhotoAlbumList IsNot Nothing Then
-                For Each _Album As PhotoAlbum In Me.pd.PhotoAlbumList.Albums
+            If Me.mPhotoDB.PhotoAlbumList IsNot Nothing Then
+                For Each _Album As PhotoAlbum In Me.mPhotoDB.PhotoAlbumList.Albums
                     ' The master album belongs to the root node and the album list, not to a child
                     ' node.
                     If _Album.IsMaster Then
                         Me.img_Node.Tag = _Album
                         Me.lvwAlbum.Tag = _Album
                     Else
-                        Me.AddPhotoAlbumNode(_Album)
+                        Me.CreateOrGetSubNode_AlbumC(_Album)
                     End If
                 Next
             End If
@@ -273,7 +270,7 @@ Namespace Welmero.AppUnion
             If Not Me.dic.ContainsKey(ButtonSelect.PhotoLib) Then
                 ' The list view is resolved here, before the thread starts, and handed to it as
                 ' its argument.
-                Dim photoThread As Thread = New Thread(New ParameterizedThreadStart(AddressOf Me.AddPhotosList))
+                Dim photoThread As Thread = New Thread(New ParameterizedThreadStart(AddressOf Me.WatchImageThread))
                 photoThread.IsBackground = True
                 Me.dic.Add(ButtonSelect.PhotoLib, photoThread)
 
@@ -305,9 +302,9 @@ Namespace Welmero.AppUnion
                 Dim lvw As tbListView = Me.GetListView()
 
                 If lvw.Items.Count = num Then
-                    Me.ShowAlbumListView(lvw)
+                    Me.ShowPhotoList(lvw)
                 Else
-                    Me.AddPhotosList(lvw)
+                    Me.WatchImageThread(lvw)
                 End If
                 Return
             End If
@@ -336,7 +333,7 @@ Namespace Welmero.AppUnion
 
             Me.img_Node.ChildNodes.Clear()
 
-            For Each albumcollection As AlbumItem In sqpd.Albums
+            For Each albumcollection As AlbumItem In mSqlitePhotoDB.Albums
                 ' Photo stream and camera roll are not added to the album tree.
                 If albumcollection.Kind = Parsers.PhotoAlbumType.PhotoStream OrElse albumcollection.Kind = Parsers.PhotoAlbumType.CameraRoll Then
                     Continue For
@@ -346,7 +343,7 @@ Namespace Welmero.AppUnion
                     Me.img_Node.Tag = albumcollection
                     Me.lvwAlbum.Tag = albumcollection
                 Else
-                    Me.AddAlbumItemNode(albumcollection)
+                    Me.CreateOrGetSubNode_AlbumA(albumcollection)
                 End If
             Next
 
@@ -363,7 +360,7 @@ Namespace Welmero.AppUnion
             Me.img_Node.ResumeLayout()
 
             If Not Me.dic.ContainsKey(ButtonSelect.PhotoLib) Then
-                Dim m_Thread As Thread = New Thread(New ParameterizedThreadStart(AddressOf Me.AddPhotosList))
+                Dim m_Thread As Thread = New Thread(New ParameterizedThreadStart(AddressOf Me.WatchImageThread))
                 m_Thread.IsBackground = True
                 Me.dic.Add(ButtonSelect.PhotoLib, m_Thread)
 
@@ -379,7 +376,7 @@ Namespace Welmero.AppUnion
         Private Function GetDefaultAlbumNode() As Welmero.Components.tbTreeNode
             Dim Node As Welmero.Components.tbTreeNode = Nothing
             Dim strName As String = Language.GetString("")
-            Dim folder As PhotoAlbum = Me.pd.GetFolder(strName)
+            Dim folder As PhotoAlbum = Me.mPhotoDB.GetFolder(strName)
 
             ' If the folder exists but no child node has that exact text, Nothing is returned.
             If folder IsNot Nothing Then
@@ -390,8 +387,8 @@ Namespace Welmero.AppUnion
                     End If
                 Next
             Else
-                folder = Me.pd.AddFolder(strName)
-                Node = Me.AddPhotoAlbumNode(folder)
+                folder = Me.mPhotoDB.AddFolder(strName)
+                Node = Me.CreateOrGetSubNode_AlbumC(folder)
             End If
 
             Return Node

@@ -3,7 +3,6 @@ Partial Public Class PhotoManage
     Inherits Components.tbBaseGuiForm
 
     Private _iDevice As Device.iPhoneDevice
-    Private _CurrentButtonSelect As ButtonSelect
     Private _imageSaveDirectory As String
     Private _ExportFilter As String
     Private _nodeWall As Components.tbTreeNode
@@ -97,18 +96,18 @@ Partial Public Class PhotoManage
 
         End If
 
-        _nodeWall = tvwDevice.tbNodes.Add("CameraRoll", Language.GetString("相机胶卷"), False, False, My.Resources.tvw_photo)
+        _nodeWall = tvwDevice.tbNodes.Add("PhotoLib", Language.GetString("照片库"), False, False, My.Resources.tvw_photo)
 
         tvwDevice.ResumeLayout()
 
         ' Selection runs after ResumeLayout so that every node exists first. Any value other than
         ' Wallpaper or PhotoLib falls back to the camera roll.
-        If Me._CurrentButtonSelect = ButtonSelect.Wallpaper Then
+        If Me.mCurrentSelect = ButtonSelect.Wallpaper Then
 
 
             tvwDevice.SelectedNode = tvwDevice.tbNodes("AppWallpaper")
 
-        ElseIf Me._CurrentButtonSelect = ButtonSelect.PhotoLib Then
+        ElseIf Me.mCurrentSelect = ButtonSelect.PhotoLib Then
 
 
             tvwDevice.SelectedNode = tvwDevice.Nodes("PhotoLib")

@@ -8,41 +8,9 @@ Namespace Welmero.AppUnion
 Partial Public Class PhotoManage
     Inherits Welmero.Components.tbBaseGuiForm
 
-    ''' <summary>
-    ''' Looks up the album by its localized default title and creates both the album and its node
-    ''' when absent. If the album exists but no child node has that text, Nothing is returned.
-    ''' </summary>
-    Private Function GetDefaultAlbumNode() As Components.tbTreeNode
-        Dim album As AlbumItem = Nothing
-        Dim albumName As String
-        Dim albumNode As Components.tbTreeNode = Nothing
-        albumName = Language.GetString("Photo.Label.DefaultAlbum")
-        album = Nothing
-        For Each item As AlbumItem In mPhotoDB.Albums
-            If item.Title = albumName Then
-                album = item
-                Exit For
-            End If
-        Next
-        If album IsNot Nothing Then
-            ' Matched by node text, not by album object, so the node text must equal the album
-            ' title.
-            For Each childNode As Components.tbTreeNode In mAlbumRootNode.ChildNodes
-                If childNode.Text = albumName Then
-                    albumNode = childNode
-                    Exit For
-                End If
-            Next
-        Else
-            album = CType(mPhotoDB.AddAlbum(albumName), AlbumItem)
-            albumNode = CreateAlbumNode(album)
-        End If
-        Return albumNode
-    End Function
-
     Private Sub tvwDevice_AfteriPodDeviceBinary(ByVal sender As Object, ByVal e As Welmero.Device.FuncFilesEventArgs)
         Dim files As List(Of String)
-        CurrentButtonSelect = ButtonSelect.PhotoLib
+        mCurrentSelect = ButtonSelect.PhotoLib
         If Not Me.Visible Then
             Me.Show()
         End If

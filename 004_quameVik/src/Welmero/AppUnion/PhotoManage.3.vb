@@ -17,24 +17,21 @@ Partial Public Class PhotoManage
     Private mdicCurrentThreads As Dictionary(Of ButtonSelect, Thread)
 
     Private lstAlAr As tbListView
-    Private icgAlAr As ImageList
-    Private icgAlAr_dark As ImageList
+    Private icgAlAr As System.Windows.Forms.ImageList
+    Private icgAlAr_dark As System.Windows.Forms.ImageList
 
     Private lstPht As tbListView
-    Private icgPht As ImageList
-    Private icgPht_dark As ImageList
+    Private icgPht As System.Windows.Forms.ImageList
+    Private icgPht_dark As System.Windows.Forms.ImageList
 
     Private lstPlp As tbListView
-    Private icgPlp As ImageList
-    Private icgPlp_dark As ImageList
+    Private icgPlp As System.Windows.Forms.ImageList
+    Private icgPlp_dark As System.Windows.Forms.ImageList
 
     Private lstLink As tbListView
-    Private icgLink As ImageList
-    Private icgLink_dark As ImageList
+    Private icgLink As System.Windows.Forms.ImageList
+    Private icgLink_dark As System.Windows.Forms.ImageList
 
-    Private currentview As View
-    Private FphotoDB As PhotoDB
-    Private FphotoSqlDB As ISqlitePhotoDB
     Private DataSrcPath As String
 
     Private ndAlbumBase_As As Components.tbTreeNode
@@ -48,21 +45,21 @@ Partial Public Class PhotoManage
         MyBase.InitControls()
 
         Me.mintVersion = Me.mobjPodInfo.VersionNumber
-        Me.lblFileCount.Text = ""
-        Me.lblProgress.Text = ""
+        Me.lblTotalCount.Text = ""
+        Me.lblTransSize.Text = ""
         Me.lblCurrentFile.Text = ""
         Me.btnAbrot.Visible = False
         Me.btnSync.Visible = False
 
-        Me.CreateImageLists(Me.icgAlAr, Me.icgAlAr_dark)
-        Me.CreateImageLists(Me.icgPht, Me.icgPht_dark)
-        Me.CreateImageLists(Me.icgPlp, Me.icgPlp_dark)
-        Me.CreateImageLists(Me.icgLink, Me.icgLink_dark)
+        Me.InitImageLists(Me.icgAlAr, Me.icgAlAr_dark)
+        Me.InitImageLists(Me.icgPht, Me.icgPht_dark)
+        Me.InitImageLists(Me.icgPlp, Me.icgPlp_dark)
+        Me.InitImageLists(Me.icgLink, Me.icgLink_dark)
 
-        lstAlAr = CreateListView(icgAlAr, icgAlAr_dark)
-        lstPht = CreateListView(icgPht, icgPht_dark)
-        lstPlp = CreateListView(icgPlp, icgPlp_dark)
-        lstLink = CreateListView(icgLink, icgLink_dark)
+        lstAlAr = CreatePhotoListView(icgAlAr, icgAlAr_dark)
+        lstPht = CreatePhotoListView(icgPht, icgPht_dark)
+        lstPlp = CreatePhotoListView(icgPlp, icgPlp_dark)
+        lstLink = CreatePhotoListView(icgLink, icgLink_dark)
 
         Me.pnl_Container.Controls.Add(Me.lstAlAr)
         Me.pnl_Container.Controls.Add(Me.lstPht)
@@ -76,16 +73,16 @@ Partial Public Class PhotoManage
 
         Me.btnSwitchView.Checked = True
         Me.SwitchView()
-        tvFotoLib = Me.mobjApp.MainTreeView.Nodes("iOS_Photo").ChildNodes(mobjPodInfo.Identifier)
+        tvFotoLib = Me.mobjApp.MainTreeView.Nodes("iOS_Photo")?.ChildNodes(mobjPodInfo.Identifier)
     End Sub
 
     Private Function CreateSubListView(ByVal LivName As String) As tbListView
-        Dim icgLarge As ImageList = Nothing
-        Dim icgSmall As ImageList = Nothing
+        Dim icgLarge As System.Windows.Forms.ImageList = Nothing
+        Dim icgSmall As System.Windows.Forms.ImageList = Nothing
         Dim liv As tbListView = Nothing
 
-        Me.CreateImageLists(icgLarge, icgSmall)
-        liv = CreateListView(icgLarge, icgSmall)
+        Me.InitImageLists(icgLarge, icgSmall)
+        liv = CreatePhotoListView(icgLarge, icgSmall)
 
         liv.SetIconSpacing(New Size(99, 110))
         liv.Name = LivName
@@ -116,8 +113,8 @@ Partial Public Class PhotoManage
 
         ' Try to stop the databases first
         Try
-            If Me.FphotoSqlDB IsNot Nothing Then
-                Me.FphotoSqlDB.Dispose()
+            If Me.mSqlitePhotoDB IsNot Nothing Then
+                Me.mSqlitePhotoDB.Dispose()
             End If
             ' All three list views are created together in InitControls, so a non-null lstAlAr
             ' implies lstPht and lstPlp exist too.
@@ -199,17 +196,17 @@ Partial Public Class PhotoManage
 
                 FileName = ipifLrg.iThmbPathOnPhone
 
-                Me.mobjPodInfo.IsDirectory(Me.FphotoDB.iPod.FileSystem, FileName, fiThumb)
+                Me.mobjPodInfo.IsDirectory(Me.mPhotoDB.MobileAfcHandle, FileName, fiThumb)
             Else
                 FileName = CStr(item.FullResolution.iThmbPathOnPhone)
             End If
 
-            lvi = CreateItem(FileName, fiThumb, (Me.currentview = View.LargeIcon), True, False)
+            lvi = CreateListViewItem(FileName, fiThumb, (Me.mCurrentView = View.LargeIcon), True, False)
 
             lvi.SubItems(0).Tag = ipifThm
             SetApplyImage(lvi.SubItems(2), item)
 
-            ' The size is filled in only when CreateItem left it empty and the temp copy exists on
+            ' The size is filled in only when CreateListViewItem left it empty and the temp copy exists on
             ' the PC. The Tag keeps the raw byte count beside the formatted text.
             If String.IsNullOrEmpty(CStr(lvi.SubItems(1).Tag)) AndAlso File.Exists(ipifLrg.iThmbPathOnPcTemp) Then
                 infoLarge = New System.IO.FileInfo(ipifLrg.iThmbPathOnPcTemp)
@@ -229,7 +226,7 @@ Partial Public Class PhotoManage
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function AddPhoto2PcWriteListView(ByVal item As PhotoItem) As ListViewItem
-        Dim retitem As ListViewItem = Me.CreateItem(item, Me.currentview = View.LargeIcon)
+        Dim retitem As ListViewItem = Me.CreateListViewItem(item, Me.mCurrentView = View.LargeIcon)
         SetApplyImage(retitem.SubItems(2), item)
         If String.IsNullOrEmpty(CStr(retitem.SubItems(1).Tag)) Then
             If File.Exists(item.FilePathOnPC) Then
@@ -272,9 +269,9 @@ Partial Public Class PhotoManage
         Dim SubNode As tbTreeNode = Nothing
 
         If String.IsNullOrEmpty(item.Title) Then
-            If item.Kind = AlbumKind.PhotoLibrary Then
+            If item.Kind = pAlbumKind.PhotoLibrary Then
                 item.Title = ""
-            ElseIf item.Kind = AlbumKind.CameraRoll Then
+            ElseIf item.Kind = pAlbumKind.CameraRoll Then
                 item.Title = ""
             End If
         End If
@@ -286,8 +283,8 @@ Partial Public Class PhotoManage
         SubNode.Tag = item
         ' Photo library and camera roll nodes never get the menu or delete mode. Other albums get
         ' them only when VersionNumber is below 600 or the album is a synced album.
-        If item.Kind <> AlbumKind.PhotoLibrary AndAlso item.Kind <> AlbumKind.CameraRoll Then
-            If Me.mobjPodInfo.VersionNumber < 600 OrElse item.Kind = AlbumKind.SyncedAlbum Then
+        If item.Kind <> pAlbumKind.PhotoLibrary AndAlso item.Kind <> pAlbumKind.CameraRoll Then
+            If Me.mobjPodInfo.VersionNumber < 600 OrElse item.Kind = pAlbumKind.SyncedAlbum Then
                 SubNode.ShowDischargeUseDelMode = True
                 SubNode.MenuEnabled = True
             End If
@@ -308,7 +305,7 @@ Partial Public Class PhotoManage
         ' with the AlbumItem. A name that already exists cancels the edit and shows a tip.
         Select Case Me.mobjPodInfo.VersionNumber
             Case Is < 500
-                If Me.FphotoDB.ContainsFolder(e.NewText) Then
+                If Me.mPhotoDB.ContainsFolder(e.NewText) Then
                     Me.mobjApp.ShowMainTipForm(String.Format(Language.GetString("MsgText_PhotoAlbum_Rename_Exist_Prompt"), e.NewText))
                     e.Cancel = True
                 Else
@@ -317,11 +314,11 @@ Partial Public Class PhotoManage
                     Dim album As ImageAlbum = CType(CType(sender, Components.tbTreeNode).Tag, ImageAlbum)
                     If album Is Nothing Then Exit Sub
 
-                    Me.FphotoDB.RenameFolder(album.Title, e.NewText)
+                    Me.mPhotoDB.RenameFolder(album.Title, e.NewText)
                 End If
 
             Case Else
-                If Me.FphotoSqlDB.ContainsFolder(e.NewText) Then
+                If Me.mSqlitePhotoDB.ContainsFolder(e.NewText) Then
                     Me.mobjApp.ShowMainTipForm(String.Format(Language.GetString("MsgText_PhotoAlbum_Rename_AlreadyExists"), e.NewText))
                     e.Cancel = True
                 Else
@@ -329,7 +326,7 @@ Partial Public Class PhotoManage
                     Dim pbitem As AlbumItem = CType(ndSubAlbum.Tag, AlbumItem)
                     If pbitem Is Nothing Then Exit Sub
 
-                    Me.FphotoSqlDB.RenameFolder(pbitem, e.NewText)
+                    Me.mSqlitePhotoDB.RenameFolder(pbitem, e.NewText)
                 End If
         End Select
     End Sub
@@ -338,10 +335,10 @@ Partial Public Class PhotoManage
         ' The 500 threshold must match SubNode_TreeNodeTextValidating, or the Tag type and the
         ' database used will disagree.
         If Me.mobjPodInfo.VersionNumber < 500 Then
-            Dim album As ImageAlbum = CType(Me.FphotoDB.GetAlbumFolderByName(fkey), ImageAlbum)
+            Dim album As ImageAlbum = CType(Me.mPhotoDB.GetAlbumFolderByName(fkey), ImageAlbum)
             Me.CreateOrGetSubNode_AlbumC(album)
         Else
-            Dim pbitem As AlbumItem = CType(Me.FphotoSqlDB.GetAlbumFolderByName(fkey), AlbumItem)
+            Dim pbitem As AlbumItem = CType(Me.mSqlitePhotoDB.GetAlbumFolderByName(fkey), AlbumItem)
             Me.CreateOrGetSubNode_AlbumA(pbitem)
         End If
     End Sub

@@ -11,15 +11,12 @@ Partial Public Class PhotoManage
     Private _app As Components.IApplication
     Private dev As iPhoneDevice
 
-    Private btnSelect As ButtonSelect
 
     Private _allPhotoView As tbListView
     Private _camera As tbListView
     Private _customAlbum As tbListView
 
 
-    Private _photoDb As PhotoDB
-    Private _photoDbs As ISqlitePhotoDB
 
     Private _rootNode As tbTreeNode
 
@@ -30,8 +27,8 @@ Partial Public Class PhotoManage
             Exit Sub
         End If
 
-        ' A VersionNumber of 500 or more selects the newer photo database (_photoDbs with
-        ' AlbumItem tags); below that, _photoDb with ImageAlbum tags. The node's Tag must match
+        ' A VersionNumber of 500 or more selects the newer photo database (mSqlitePhotoDB with
+        ' AlbumItem tags); below that, mPhotoDB with ImageAlbum tags. The node's Tag must match
         ' the branch, or the cast fails.
         If dev.VersionNumber >= 500 Then
             Dim item As AlbumItem = e.Tag
@@ -43,7 +40,7 @@ Partial Public Class PhotoManage
             ' database.
             ListViewClearn(Me.pnl_Container.Controls, item.ID.ToString)
 
-            _photoDbs.RemoveFolder(item)
+            mSqlitePhotoDB.RemoveFolder(item)
 
         Else
             Dim album As ImageAlbum = e.Tag
@@ -53,7 +50,7 @@ Partial Public Class PhotoManage
 
             ListViewClearn(pnl_Container.Controls, album.FolderID.ToString)
 
-            _photoDb.RemoveFolder(album.FolderID)
+            mPhotoDB.RemoveFolder(album.FolderID)
         End If
 
         ' If the deleted node was selected, selection moves to the root so the panel does not keep
@@ -217,7 +214,7 @@ Partial Public Class PhotoManage
                             album = CreateAlbumByImageAlbum(fn)
                             ' Only the last created album's node is remembered for selection after
                             ' the loop.
-                            selectNode = GetTreeNodeByPhotoItem(album)
+                            selectNode = CreateOrGetSubNode_AlbumA(album)
                             AddAlbum2iPodDevice(sizeResults, folders.ToArray, album, count, _count)
                         Else
                             AddAlbum2iPodDevice(sizeResults, folders.ToArray, CType(item, AlbumItem), count, _count)
@@ -226,7 +223,7 @@ Partial Public Class PhotoManage
                         If _createAlbum Then
                             Dim album As ImageAlbum
                             album = CreateAlbum(fn)
-                            selectNode = GetTreeNodeByImageAlbum(album)
+                            selectNode = CreateOrGetSubNode_AlbumC(album)
                             AddAlbum2iPodDevice(sizeResults, folders.ToArray, album, count, _count)
                         Else
                             AddAlbum2iPodDevice(sizeResults, folders.ToArray, CType(item, ImageAlbum), count, _count)
@@ -259,10 +256,10 @@ Partial Public Class PhotoManage
             CType(Me._app.StatusLabel, Label).Text = ""
 
             If dev.VersionNumber >= 500 Then
-                If btnSelect = ButtonSelect.Camera Then
+                If mCurrentSelect = ButtonSelect.Camera Then
                     listView = _camera
 
-                ElseIf btnSelect = ButtonSelect.Vedio Then
+                ElseIf mCurrentSelect = ButtonSelect.Vedio Then
 
                     listView = _customAlbum
 
@@ -279,7 +276,7 @@ Partial Public Class PhotoManage
                 ' Each result is cast to PhotoItem (IPodImage below); Nothing entries are skipped.
                 For Each photo As SharePodLib.Parsers.Artwork.PhotoItem In sizeResults
                     If Not photo Is Nothing Then
-                        items.Add(CreateListItem(photo))
+                        items.Add(AddPhoto2PcWriteListView(photo))
                     End If
 
                 Next
@@ -298,7 +295,7 @@ Partial Public Class PhotoManage
                 For Each photo As SharePodLib.Parsers.Artwork.IPodImage In sizeResults
                     If Not photo Is Nothing Then
 
-                        items.Add(CreateListItem(photo))
+                        items.Add(AddPhoto2PodWriteListView(photo))
                     End If
                 Next
 
@@ -308,10 +305,10 @@ Partial Public Class PhotoManage
 
                 Common.Log("Add Photo to Ipod")
 
-                Call AddPhotoToIpod(listView, items, False)
-                If btnSelect = ButtonSelect.Camera Then
+                Call ItemsAdd(listView, items, False)
+                If mCurrentSelect = ButtonSelect.Camera Then
                     AddCameraPhoto(listView)
-                ElseIf btnSelect = ButtonSelect.Vedio Then
+                ElseIf mCurrentSelect = ButtonSelect.Vedio Then
                     AddCustomerAlbumPhoto(listView)
                 Else
                     Common.Log("Add All Photo To Ipod")
@@ -319,7 +316,7 @@ Partial Public Class PhotoManage
                 End If
 
                 Common.Log("Add Photo to Ipod Complete!")
-                SetValue(Me.lblTotalCount, Me.GetListView().Items.Count)
+                SetItemCount(Me.lblTotalCount, Me.GetListView().Items.Count)
 
             End If
         Catch ex As System.Exception
@@ -416,12 +413,12 @@ Partial Public Class PhotoManage
         id = 0
         ' Finds the first unused name by adding a counter through the localized rule, with {0} as
         ' the folder and {1} as the counter.
-        While _photoDb.ContainsFolder(newFolder)
+        While mPhotoDB.ContainsFolder(newFolder)
             id += 1
             newFolder = String.Format(ProgramManage.GetString("PHOTO_MANAGE_FREEALBUM_RULE"), folder, id)
         End While
 
-        result = _photoDb.GetFolder(newFolder)
+        result = mPhotoDB.AddFolder(newFolder)
 
         Return result
     End Function
@@ -434,12 +431,12 @@ Partial Public Class PhotoManage
         newFolder = aName
         id = 0
         ' For example, if "Trip" and "Trip(1)" exist, the new album is named "Trip(2)".
-        While _photoDbs.ContainsFolder(newFolder)
+        While mSqlitePhotoDB.ContainsFolder(newFolder)
             id += 1
             newFolder = String.Format("{0}({1})", aName, id)
         End While
 
-        result = _photoDbs.AddFolder(newFolder)
+        result = mSqlitePhotoDB.AddFolder(newFolder)
 
         Return result
     End Function
@@ -454,7 +451,7 @@ Partial Public Class PhotoManage
             ' Keeps the status label repainting during the long import loop.
             Application.DoEvents()
 
-            result.Add(_photoDb.AddPhoto(m, value))
+            result.Add(mPhotoDB.AddPhoto(m, value))
             _count += 1
         Next
     End Sub
@@ -466,7 +463,7 @@ Partial Public Class PhotoManage
             "{2},{1}/{0}", IO.Path.GetFileName(value), _count, count)
             Application.DoEvents()
 
-            result.Add(_photoDbs.AddPhoto(value, m))
+            result.Add(mSqlitePhotoDB.AddPhoto(value, m))
             _count += 1
         Next
     End Sub

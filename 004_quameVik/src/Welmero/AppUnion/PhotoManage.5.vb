@@ -10,8 +10,6 @@ Namespace Welmero.AppUnion
 
         Private mApp As IApplication
         Private mMsgFrm As MessageForm
-        Private mButtonType As ButtonSelect
-        Private iPhoneDB As PhotoDB
         Private mIPodPhotoPath As String
         Private sTargetPath As String
         Friend addPhotoPath As List(Of String)
@@ -36,7 +34,7 @@ Namespace Welmero.AppUnion
             [of] = New OpenFileDialog()
             [of].Multiselect = True
             [of].Title = Language.GetString("")
-            If Me.mButtonType = ButtonSelect.Vedio Then
+            If Me.mCurrentSelect = ButtonSelect.Vedio Then
                 [of].FileName = _
                     Language.GetString("")
                 [of].Filter = _
@@ -79,11 +77,11 @@ Namespace Welmero.AppUnion
             Dim ipi As IPodImageFormat
             Dim iPodPhotoFile As String
 
-            lvw = Me.GetList()
+            lvw = Me.GetListView()
             lvItemCount = lvw.SelectedItems.Count
             Me.mNewPhotoFormat = False
-            Me.RaiseProgress("", 0, lvItemCount, ProgressAction.Prepair)
-            Me.EnableControls(False)
+            Me.SetProgress("", 0, lvItemCount, ProgressAction.Prepair)
+            Me.UpdateControlEnableState(False)
             Me.ShowProgressForm(True)
             Application.DoEvents()
             Me.addPhotoPath.Clear()
@@ -111,14 +109,14 @@ Namespace Welmero.AppUnion
                         End If
 
                         ' Cancel stops the whole export. Skip moves on without saving or advancing
-                        ' iCount. CopyNew saves under the name returned by AddCopy.
+                        ' iCount. CopyNew saves under the name returned by OptimizeArtworkExtension.
                         If (result = FileOperate.Cancel) Then
                             Me.cancel = True
                             Exit For
                         ElseIf (result = FileOperate.Skip) Then
                             Continue For
                         ElseIf (result = FileOperate.CopyNew) Then
-                            iPodPhotoFile = CStr(Me.AddCopy(iPodPhotoFile))
+                            iPodPhotoFile = CStr(Me.OptimizeArtworkExtension(iPodPhotoFile))
                         End If
                     End If
                 End If
@@ -132,7 +130,7 @@ Namespace Welmero.AppUnion
                     p.Dispose()
                     Me.addPhotoPath.Add(iPodPhotoFile)
                 End If
-                Me.RaiseProgress(lvItem.Text, iCount, lvItemCount, ProgressAction.Completed)
+                Me.SetProgress(lvItem.Text, iCount, lvItemCount, ProgressAction.Completed)
                 iCount = iCount + 1
                 Application.DoEvents()
                 ' cancel is read after DoEvents, so a change made while events are pumped stops
@@ -144,8 +142,8 @@ Namespace Welmero.AppUnion
 
             ' The final progress always reports the full count, even when items were skipped or
             ' the loop stopped early.
-            Me.RaiseProgress("", lvItemCount, lvItemCount, ProgressAction.Completed)
-            Me.EnableControls(True)
+            Me.SetProgress("", lvItemCount, lvItemCount, ProgressAction.Completed)
+            Me.UpdateControlEnableState(True)
             Me.ShowProgressForm(False)
         End Sub
 
@@ -156,7 +154,7 @@ Namespace Welmero.AppUnion
             Dim flag As Boolean
             Dim sfd As SaveFileDialog
             Dim fileNames As List(Of String)
-            Dim selItem As ListView = Me.GetList()
+            Dim selItem As ListView = Me.GetListView()
             Dim fileName As String
             Dim dir As String
 
@@ -197,7 +195,7 @@ Namespace Welmero.AppUnion
                 Me.sTargetPath = sfd.FileName
                 ' Photo library items go through ExportPhotoToPC when VersionNumber is below 320
                 ' or flag is set. Everything else is handed to DownLoadToPC by item name.
-                If (Me.mButtonType = ButtonSelect.PhotoLib) AndAlso (Me.mDevice.VersionNumber < 320 OrElse flag) Then
+                If (Me.mCurrentSelect = ButtonSelect.PhotoLib) AndAlso (Me.mDevice.VersionNumber < 320 OrElse flag) Then
                     Me.SetBusy(False)
                     Me.ExportPhotoToPC(dir, False)
                     Me.SetReady(True)
@@ -218,7 +216,7 @@ Namespace Welmero.AppUnion
             If Not Me.CheckOperate(OperateType.Delete) Then
                 Return
             End If
-            lvw = Me.GetList()
+            lvw = Me.GetListView()
             If lvw.SelectedItems.Count = 0 Then
                 Return
             End If
@@ -226,7 +224,7 @@ Namespace Welmero.AppUnion
             Me.mDeleteMsg = Language.GetString("")
             ' Camera and video deletions on devices below 500 get extra warning text.
             If Me.mDevice.VersionNumber < 500 AndAlso _
-                (Me.mButtonType = ButtonSelect.Camera OrElse Me.mButtonType = ButtonSelect.Vedio) Then
+                (Me.mCurrentSelect = ButtonSelect.Camera OrElse Me.mCurrentSelect = ButtonSelect.Vedio) Then
                 Me.mDeleteMsg = Me.mDeleteMsg & "" & Language.GetString("")
             End If
 
@@ -259,23 +257,23 @@ Namespace Welmero.AppUnion
             ' database. Older camera and video items delete the media and thumbnail files. Older
             ' photo library items are recorded in DeletedPhotos and removed from the PhotoDB.
             For Each item As ListViewItem In listItems
-                If Me.mButtonType = ButtonSelect.Wallpaper Then
+                If Me.mCurrentSelect = ButtonSelect.Wallpaper Then
                     Me.mDevice.DeleteFile(item.Name)
                     Me.mDevice.DeleteFile(Me.GetWallpaperThumbPath(item.Name))
                 ElseIf Me.mDevice.VersionNumber >= 500 Then
                     Me.mSqlitePhotoDB.RemovePhoto(CType(item.SubItems(2).Tag, PhotoItem))
-                ElseIf Me.mButtonType = ButtonSelect.Camera OrElse Me.mButtonType = ButtonSelect.Vedio Then
+                ElseIf Me.mCurrentSelect = ButtonSelect.Camera OrElse Me.mCurrentSelect = ButtonSelect.Vedio Then
                     strThumb = Me.GetThumbnailPath(item.Name, Me.mThumbType)
                     Me.mDevice.DeleteFile(item.Name)
                     Me.mDevice.DeleteFile(strThumb)
                     Me.mDevice.DeleteFile(strThumb.Replace("", ""))
-                    If Me.mButtonType = ButtonSelect.Vedio Then
+                    If Me.mCurrentSelect = ButtonSelect.Vedio Then
                         Me.mDevice.DeleteFile(strThumb.Replace("", ""))
                     End If
-                ElseIf Me.mButtonType = ButtonSelect.PhotoLib Then
-                    Me.iPhoneDB.iPod.DeletedPhotos.Add(item.Name)
+                ElseIf Me.mCurrentSelect = ButtonSelect.PhotoLib Then
+                    Me.mPhotoDB.iPod.DeletedPhotos.Add(item.Name)
                     img = CType(item.SubItems(2).Tag, IPodImage)
-                    Me.iPhoneDB.RemovePhoto(img)
+                    Me.mPhotoDB.RemovePhoto(img)
                 End If
                 lvw.Items.Remove(item)
 
@@ -283,7 +281,7 @@ Namespace Welmero.AppUnion
                 ' items are still deleted.
                 Try
                     strLocal = Me.mIPodPhotoPath
-                    If Me.mButtonType = ButtonSelect.PhotoLib Then
+                    If Me.mCurrentSelect = ButtonSelect.PhotoLib Then
                         strLocal &= ""
                     End If
                     strLocal &= item.Text
@@ -302,16 +300,16 @@ Namespace Welmero.AppUnion
 
             ' On version 500 and up, the camera roll is reloaded after camera or video deletions.
             If Me.mDevice.VersionNumber >= 500 Then
-                If Me.mButtonType = ButtonSelect.Camera OrElse Me.mButtonType = ButtonSelect.Vedio Then
+                If Me.mCurrentSelect = ButtonSelect.Camera OrElse Me.mCurrentSelect = ButtonSelect.Vedio Then
                     Me.ReloadCameraRoll(True)
                 End If
             End If
             Me.Enabled = True
-            Me.SetCountLabel(lblTotalCount, lvw.Items.Count)
+            Me.SetItemCount(lblTotalCount, lvw.Items.Count)
             lblSelectInfo.Text = ""
-            If Me.mButtonType = ButtonSelect.Camera OrElse Me.mButtonType = ButtonSelect.Vedio OrElse _
-                (Me.mDevice.VersionNumber >= 500 AndAlso Me.mButtonType = ButtonSelect.PhotoLib) Then
-                Me.RefreshPhotoList()
+            If Me.mCurrentSelect = ButtonSelect.Camera OrElse Me.mCurrentSelect = ButtonSelect.Vedio OrElse _
+                (Me.mDevice.VersionNumber >= 500 AndAlso Me.mCurrentSelect = ButtonSelect.PhotoLib) Then
+                Me.DoRefresh()
             End If
         End Sub
 
@@ -319,7 +317,7 @@ Namespace Welmero.AppUnion
         ''' 全部选中当前列表
         ''' </summary>
         Private Sub SelectAll()
-            Dim lvw As ListView = Me.GetList
+            Dim lvw As ListView = Me.GetListView
             Dim item As ListViewItem
             For Each item In lvw.Items
                 item.Selected = True
@@ -334,7 +332,7 @@ Namespace Welmero.AppUnion
             Dim lvw As ListView
             Dim item As ListViewItem
 
-            lvw = Me.GetList
+            lvw = Me.GetListView
             For Each item In lvw.Items
                 ' Each item's selection is flipped.
                 item.Selected = IIf(item.Selected, False, True)
@@ -344,7 +342,7 @@ Namespace Welmero.AppUnion
         End Sub
 
         Private Sub UnSelectAll()
-            Dim lvw As ListView = Me.GetList
+            Dim lvw As ListView = Me.GetListView
             Dim item As ListViewItem
             For Each item In lvw.Items
                 item.Selected = False

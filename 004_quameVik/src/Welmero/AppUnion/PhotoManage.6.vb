@@ -12,7 +12,6 @@ Namespace Welmero.AppUnion
 
         Private app As IApplication
 
-        Private sdb As Parsers.Artwork.ISqlitePhotoDB
         Private _dListDownload As PluginDownloadManager
         Private afPath As List(Of String)
         Private dt_last As DateTime
@@ -23,7 +22,7 @@ Namespace Welmero.AppUnion
         ''' </summary>
         Private Function PicPrepare(Optional ByVal action As PhotoAOEnum = Nothing) As Boolean
             If dev.VersionNumber >= 600 Then
-                If btnSelect = ButtonSelect.Camera Then
+                If mCurrentSelect = ButtonSelect.Camera Then
                     If action = PhotoAOEnum.AddToExist Then
                         MessageBox.Show(Language.GetString(""), Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ElseIf action = PhotoAOEnum.Replace Then
@@ -32,13 +31,13 @@ Namespace Welmero.AppUnion
                     Return False
                 End If
 
-                If btnSelect = ButtonSelect.Vedio Then
+                If mCurrentSelect = ButtonSelect.Vedio Then
                     MessageBox.Show(Language.GetString(""), Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return False
                 End If
 
                 ' Accepting starts the repair, but the current operation is still refused.
-                If sdb.NeedRepair Then
+                If mSqlitePhotoDB.NeedRepair Then
                     If MessageBox.Show(Language.GetString("prompt_photo_needrepair"), Language.GetString("tbname"), MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = DialogResult.OK Then
                         DisableProgressCaption()
                         OpenPhotoDB()
@@ -49,7 +48,7 @@ Namespace Welmero.AppUnion
 
             ' For VersionNumber 500 to 599, a repair is offered only when the file checked in the
             ' device photo folder exists.
-            If dev.VersionNumber >= 500 AndAlso dev.VersionNumber < 600 AndAlso File.Exists(Path.Combine(GetDevicePhotoFolder(), "")) AndAlso sdb.NeedRepair Then
+            If dev.VersionNumber >= 500 AndAlso dev.VersionNumber < 600 AndAlso File.Exists(Path.Combine(GetDevicePhotoFolder(), "")) AndAlso mSqlitePhotoDB.NeedRepair Then
                 If MessageBox.Show(Language.GetString("prompt_photo_phoneneedpair"), Language.GetString("tbname"), MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = DialogResult.OK Then
                     DisableProgressCaption()
                     OpenPhotoDB()
@@ -57,9 +56,9 @@ Namespace Welmero.AppUnion
                 Return False
             End If
 
-            If dev.VersionNumber >= 600 AndAlso btnSelect = ButtonSelect.PhotoLib AndAlso (action = PhotoAOEnum.AddToExist OrElse action = PhotoAOEnum.Replace) Then
-                ' Assumes a node is selected in tvwAlbum and its Tag holds an AlbumItem.
-                Dim album As AlbumItem = CType(tvwAlbum.SelectedNode.Tag, AlbumItem)
+            If dev.VersionNumber >= 600 AndAlso mCurrentSelect = ButtonSelect.PhotoLib AndAlso (action = PhotoAOEnum.AddToExist OrElse action = PhotoAOEnum.Replace) Then
+                ' Assumes a node is selected in tvwDevice and its Tag holds an AlbumItem.
+                Dim album As AlbumItem = CType(tvwDevice.SelectedNode.Tag, AlbumItem)
                 If album.Kind = pAlbumKind.FilmRoll Then
                     MessageBox.Show(Language.GetString("prompt_photo_warning"), Language.GetString("tbname"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return False
@@ -69,7 +68,7 @@ Namespace Welmero.AppUnion
             If dev.VersionNumber >= 500 AndAlso dev.VersionNumber < 600 Then
                 ' The PhotoInfo dialog applies to merging into the photo library, or to any
                 ' non-merge action on the camera or video views. Cancel aborts.
-                If (action = PhotoAOEnum.Merge AndAlso btnSelect = ButtonSelect.PhotoLib) OrElse ((btnSelect = ButtonSelect.Camera OrElse btnSelect = ButtonSelect.Vedio) AndAlso action <> PhotoAOEnum.Merge) Then
+                If (action = PhotoAOEnum.Merge AndAlso mCurrentSelect = ButtonSelect.PhotoLib) OrElse ((mCurrentSelect = ButtonSelect.Camera OrElse mCurrentSelect = ButtonSelect.Vedio) AndAlso action <> PhotoAOEnum.Merge) Then
                     Dim frmInfo As New PhotoInfo(app, dev)
                     If frmInfo.ShowDialog() = DialogResult.Cancel Then
                         Return False
@@ -106,7 +105,7 @@ Namespace Welmero.AppUnion
         Private Function CheckVideoPlugin() As Boolean
             Dim blnResult As Boolean = True
 
-            If dev.VersionNumber >= 500 AndAlso (btnSelect = ButtonSelect.Vedio OrElse btnSelect = ButtonSelect.PhotoLib) AndAlso Not File.Exists(GetVideoPluginPath()) Then
+            If dev.VersionNumber >= 500 AndAlso (mCurrentSelect = ButtonSelect.Vedio OrElse mCurrentSelect = ButtonSelect.PhotoLib) AndAlso Not File.Exists(GetVideoPluginPath()) Then
                 If MessageBox.Show(Language.GetString(""), Language.GetString(""), MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
                     If _dListDownload Is Nothing Then
                         ' Fetched once and cached for later calls.
@@ -139,7 +138,7 @@ Namespace Welmero.AppUnion
                 If item.ItemInfo.[Class] = ResourceClass.Plugins AndAlso item.ItemInfo.Type = ResourceType.Video Then
                     lblCurrentFile.Text = Language.GetString("")
                     lblTransSize.Text = String.Format(Language.GetString(""), Utility.FormatFileSize(e.ReceiveSize), Utility.FormatFileSize(e.ResourceSize))
-                    pgbProgress.Value = e.Progress
+                    pbarShowProgress.Value = e.Progress
                     ShowProgressWaiting(False)
                     SetProgressMarquee(False)
                 End If
@@ -155,7 +154,7 @@ Namespace Welmero.AppUnion
                 Dim item As MultiThreadDownloadItem = CType(sender, MultiThreadDownloadItem)
                 If item.ItemInfo.[Class] = ResourceClass.Plugins AndAlso item.ItemInfo.Type = ResourceType.Video Then
                     SetProgressCompleted(True)
-                    UpdateProgress("", 0, 0, ProgressAction.Completed)
+                    SetProgress("", 0, 0, ProgressAction.Completed)
                     ' Unsubscribes only after the video plugin finishes, so other items do not end
                     ' the tracking.
                     RemoveHandler _dListDownload.DownloadItemCallBack, AddressOf OnDownloadItemCallBack
@@ -183,7 +182,7 @@ Namespace Welmero.AppUnion
                 Me.Invoke(New SetControlsEnabledHandler(AddressOf SetControlsEnabled), New Object() {blnEnabled})
             Else
                 pnlTop.Enabled = blnEnabled
-                tvwAlbum.Enabled = blnEnabled
+                tvwDevice.Enabled = blnEnabled
                 pnl_Container.Enabled = blnEnabled
             End If
         End Sub

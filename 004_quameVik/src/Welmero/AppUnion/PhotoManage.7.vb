@@ -8,8 +8,6 @@ Namespace Welmero.AppUnion
 
 #Region "变量定义"
         Private mDeviceAFC As iPhoneDevice
-        Private mPhotoApp As ButtonSelect
-        Private mPhotoDBNew As SharePodLib.Parsers.Artwork.ISqlitePhotoDB
         Private mIsStopSync As Boolean
         Private mIsSyncing As Boolean
         Private mDataTotalTranSize As Long
@@ -93,7 +91,7 @@ Namespace Welmero.AppUnion
 
             ' The success message needs both an uninterrupted run and no failures.
             If Not Me.mIsStopSync AndAlso failedFiles.Count = 0 Then
-                Me.ShowWarning(Language.GetString("photomanage_warming_1"))
+                Me.ShowTip(Language.GetString("photomanage_warming_1"))
             End If
 
             ' Failures are listed even when the run was stopped part way.
@@ -112,7 +110,7 @@ Namespace Welmero.AppUnion
 #Region "删除文件~~~"
             ' Only items marked Delete are removed. Unlike the legacy path, there is no early
             ' return when nothing is queued for copying.
-            For Each photo As PhotoItem In Me.mPhotoDBNew.Photos
+            For Each photo As PhotoItem In Me.mSqlitePhotoDB.Photos
                 If photo.Operation = pChangeType.Delete Then
                     Me.mDeviceAFC.DeleteFileByAFC(photo.FilePathOnPhone)
                     Application.DoEvents()
@@ -128,7 +126,7 @@ Namespace Welmero.AppUnion
             failedFiles = New List(Of String)
 
             Try
-                For Each photo As PhotoItem In Me.mPhotoDBNew.Photos
+                For Each photo As PhotoItem In Me.mSqlitePhotoDB.Photos
                     If photo.Operation = pChangeType.Copy Then
                         If File.Exists(photo.FilePathOnPC) Then
                             Me.mDataTotalTranSize = Me.mDataTotalTranSize + New FileInfo(photo.FilePathOnPC).Length
@@ -148,7 +146,7 @@ Namespace Welmero.AppUnion
                 Me.mDeviceAFC.CreateDirectoryByAFC("")
                 Me.mDeviceAFC.CreateDirectoryByAFC("")
 
-                For Each photo As PhotoItem In Me.mPhotoDBNew.Photos
+                For Each photo As PhotoItem In Me.mSqlitePhotoDB.Photos
                     If photo.Operation = pChangeType.Copy Then
                         If Not Me.mDeviceAFC.CopyToPhoneByAFC(photo.FilePathOnPC, photo.FilePathOnPhone, New DataTransferEventHandler(AddressOf Me.OnDataTransfer), Nothing, Me.mIsStopSync) Then
                             ' The phone path is recorded, but only its file name is shown to the
@@ -164,7 +162,7 @@ Namespace Welmero.AppUnion
 #End Region
 
             If Not Me.mIsStopSync AndAlso failedFiles.Count = 0 Then
-                Me.ShowWarning(Language.GetString("photomanage_warming_1"))
+                Me.ShowTip(Language.GetString("photomanage_warming_1"))
             End If
 
             If failedFiles.Count > 0 Then
@@ -178,19 +176,19 @@ Namespace Welmero.AppUnion
 
         Private Sub DoSync(ByVal e As Boolean)
             ' When the operation is refused, no flags or controls have been touched yet.
-            If Not Me.CheckCanOperate(OperateType.Sync) Then
+            If Not Me.CheckOperate(OperateType.Sync) Then
                 Return
             End If
 
             ' These flags and the disabled controls are restored at the end of this method.
             Me.mNodeFolders.Loading = True
             Me.mIsProcessing = True
-            Me.EnableCtrl(False)
+            Me.UpdateControlEnableState(False)
 
             Me.mDeviceAFC.StartSync()
             Me.mIsSyncing = True
-            Me.ProgressChange(Language.GetString(""), 0, 0, ProgressAction.Prepair)
-            Me.SetToolbarEnabled(False)
+            Me.SetProgress(Language.GetString(""), 0, 0, ProgressAction.Prepair)
+            Me.UpdateControlEnableState(False)
 
             Application.DoEvents()
 
@@ -199,14 +197,14 @@ Namespace Welmero.AppUnion
             ' database is saved before its files are pushed; 500 to 599 reloads, copies and then
             ' clears the newer database.
             If Me.mDeviceAFC.VersionNumber >= 600 Then
-                Me.mPhotoDBNew.Sync()
+                Me.mSqlitePhotoDB.Sync()
             ElseIf Me.mDeviceAFC.VersionNumber < 500 Then
                 Me.mPhotoDB.Save()
                 Me.DoSyncOnPhone()
             Else
-                Me.mPhotoDBNew.Reload()
+                Me.mSqlitePhotoDB.Reload()
                 Me.DoSyncOnPhoneNew()
-                Me.mPhotoDBNew.Clear()
+                Me.mSqlitePhotoDB.Clear()
             End If
 #End Region
 
@@ -215,12 +213,12 @@ Namespace Welmero.AppUnion
             ' Only the two pre-600 paths fill mDataTotalTranSize, so only they report a completed
             ' total.
             If Me.mDeviceAFC.VersionNumber < 600 Then
-                Me.ProgressChange("", Me.mDataTotalTranSize, Me.mDataTotalTranSize, ProgressAction.Completed)
+                Me.SetProgress("", Me.mDataTotalTranSize, Me.mDataTotalTranSize, ProgressAction.Completed)
             End If
 
             Me.ShowFile(True)
             Me.mDeviceAFC.EndSync()
-            Me.EnableCtrl(True)
+            Me.UpdateControlEnableState(True)
 
             Me.mNodeFolders.Loading = False
             Me.mIsProcessing = False
@@ -229,11 +227,11 @@ Namespace Welmero.AppUnion
         End Sub
 
         Private Sub ResetView()
-            Me.ProgressChange("", 0, Me.mDataTotalTranSize, ProgressAction.Prepair)
+            Me.SetProgress("", 0, Me.mDataTotalTranSize, ProgressAction.Prepair)
             Me.ShowFile(False)
             Me.SetLoading(False)
-            Me.mPhotoDBNew.Load()
-            Me.SetToolbarEnabled(True)
+            Me.mSqlitePhotoDB.Load()
+            Me.UpdateControlEnableState(True)
             Me.UseWaitCursor = False
             Me.Enabled = True
         End Sub
@@ -249,7 +247,7 @@ Namespace Welmero.AppUnion
 
             ' The extra extensions are accepted only in the photo library view on version 500 or
             ' later.
-            If Me.mPhotoApp = ButtonSelect.PhotoLib AndAlso Not result AndAlso Me.mDeviceAFC.VersionNumber >= 500 Then
+            If Me.mCurrentSelect = ButtonSelect.PhotoLib AndAlso Not result AndAlso Me.mDeviceAFC.VersionNumber >= 500 Then
                 If filePath.EndsWith("") OrElse filePath.EndsWith("") OrElse filePath.EndsWith("") Then
                     result = True
                 End If

@@ -9,7 +9,6 @@ Namespace Welmero.AppUnion
 Partial Public Class PhotoManage
     Inherits tbBaseGuiForm
 
-    Private RequestSaveType As ButtonSelect
     Private lv_camera As tbListView
     Private lv_vedio As tbListView
     Private lv_wallpaper As tbListView
@@ -68,7 +67,7 @@ Partial Public Class PhotoManage
 
         '获取组件
         lv_container = Nothing
-        Select Case RequestSaveType
+        Select Case mCurrentSelect
             Case ButtonSelect.Camera
                 lv_container = lv_camera
             Case ButtonSelect.Vedio
@@ -76,20 +75,20 @@ Partial Public Class PhotoManage
             Case ButtonSelect.Wallpaper
                 lv_container = lv_wallpaper
             Case ButtonSelect.PhotoLib
-                ' MainTree.SelectedNode must not be Nothing here. An unnamed node means the camera
+                ' tvwDevice.SelectedNode must not be Nothing here. An unnamed node means the camera
                 ' folder.
-                If CStr(MainTree.SelectedNode.Name) = "" Then
+                If CStr(tvwDevice.SelectedNode.Name) = "" Then
                     lv_container = lv_camerafolder
                 Else
                     If mDevice.VersionNumber >= 500 Then
                         ' The Tag must be an AlbumItem on VersionNumber 500 and above, or an
                         ' ImageAlbum below it. Any other type makes CType throw.
-                        model = CType(MainTree.SelectedNode.Tag, AlbumItem)
+                        model = CType(tvwDevice.SelectedNode.Tag, AlbumItem)
                         If model IsNot Nothing AndAlso pnl_Container.Controls.ContainsKey(model.ID.ToString) Then
                             lv_container = CType(pnl_Container.Controls(model.ID.ToString), tbListView)
                         End If
                     Else
-                        folder = CType(MainTree.SelectedNode.Tag, ImageAlbum)
+                        folder = CType(tvwDevice.SelectedNode.Tag, ImageAlbum)
                         If folder IsNot Nothing AndAlso pnl_Container.Controls.ContainsKey(folder.FolderID.ToString) Then
                             lv_container = CType(pnl_Container.Controls(folder.FolderID.ToString), tbListView)
                         End If
@@ -100,7 +99,7 @@ Partial Public Class PhotoManage
                         lv_container = lv_camerafolder
                     End If
                 End If
-            ' Any other RequestSaveType returns Nothing.
+            ' Any other mCurrentSelect returns Nothing.
             Case Else
 
         End Select

@@ -8,9 +8,6 @@ Partial Public Class PhotoManage
     Inherits Welmero.Components.tbBaseGuiForm
 
     Private CZrvJxylgs As Welmero.Device.iPhoneDevice
-    Private MAVvbdpIG2 As ButtonSelect
-    Dim u7Pvh9Mnnx As SharePodLib.Parsers.Artwork.PhotoDB
-    Dim jBTvAA2gOE As SharePodLib.Parsers.Artwork.ISqlitePhotoDB
     Dim Kscvx7boIg As Dictionary(Of String, String)
     Private KaNvSyUkHv As String
     Private JTcvsHTo6l As String
@@ -118,11 +115,11 @@ tDevicePath = Language.GetString("838")
 I_Temp = 1
 ' Version 500 and later keep folders in the SQLite photo database; older devices use PhotoDB.
 If CZrvJxylgs.VersionNumber >= 500 Then
-Do While jBTvAA2gOE.ContainsFolder(String.Format(tDevicePath, I_Temp))
+Do While mSqlitePhotoDB.ContainsFolder(String.Format(tDevicePath, I_Temp))
 I_Temp += 1
 Loop
 Else
-Do While u7Pvh9Mnnx.ContainsFolder(String.Format(tDevicePath, I_Temp))
+Do While mPhotoDB.ContainsFolder(String.Format(tDevicePath, I_Temp))
 I_Temp += 1
 Loop
 End If
@@ -162,7 +159,7 @@ result = New Dictionary(Of String, String)
 For Each s As String In e
 strPath = ""
 ' Any other selection leaves the destination path empty.
-Select Case MAVvbdpIG2
+Select Case mCurrentSelect
 Case ButtonSelect.Camera, ButtonSelect.Vedio
 If s.EndsWith(".THM") Then
 If m.StartsWith("AlbumList") Then
@@ -198,13 +195,13 @@ Return result
     Public Sub UploadToPhoneThread(ByRef listUploadFiles As List(Of String))
 ' Older devices and wallpapers upload on a background thread, so a running upload does not keep
 ' the process alive on exit. The other path runs on the calling thread.
-If CZrvJxylgs.VersionNumber < 500 OrElse MAVvbdpIG2 = ButtonSelect.Wallpaper Then
+If CZrvJxylgs.VersionNumber < 500 OrElse mCurrentSelect = ButtonSelect.Wallpaper Then
 Dim m_Thread As Thread
-m_Thread = New Thread(AddressOf yDlBCUhVn)
+m_Thread = New Thread(AddressOf ThreadUploadFiles)
 m_Thread.IsBackground = True
 m_Thread.Start(listUploadFiles)
 Else
-ooswQcwrf(listUploadFiles.ToArray)
+AddingPhoto(listUploadFiles.ToArray)
 dNnbiRB9iSO4bcHAahy(Me, True)
 End If
     End Sub

@@ -16,6 +16,14 @@ Public Class PhotoOrderInfoForm
 
 #Region "Constructors etc."
 
+    ''' <summary>The order dialog of an upload: caption is its title; showPhotoLibMessage shows the album choice too.</summary>
+    Public Sub New(ByVal app As IApplication, ByVal caption As String, Optional ByVal showPhotoLibMessage As Boolean = True)
+        MyBase.New()
+        InitializeComponent()
+        _app = app
+        _strFormText = caption
+        _isMiniForm = showPhotoLibMessage
+    End Sub
 
 #End Region
 

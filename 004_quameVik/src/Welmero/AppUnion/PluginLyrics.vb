@@ -8,6 +8,9 @@ Public Class PluginLyrics
     Public Event LrcSetting As System.EventHandler Implements Components.IPluginLyrics.LrcSetting
 #Region "属性方法"
     Private mApplication As Components.IApplication
+    Public Sub New(ByVal application As Components.IApplication)
+        mApplication = application
+    End Sub
     Public ReadOnly Property Application() As Components.IApplication Implements Components.IPlugin.Application
         Get
             Return mApplication
@@ -45,7 +48,7 @@ Public Class PluginLyrics
         SetShowLyrics(False)
         RaiseEvent LrcClick(Me, e)
     End Sub
-    Public Sub ClearLrc()
+    Public Sub ClearLrc() Implements Components.IPluginLyrics.ClearLrc
         RaiseEvent LrcClear(Me, New System.EventArgs)
     End Sub
 #End Region

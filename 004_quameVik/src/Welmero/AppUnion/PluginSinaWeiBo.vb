@@ -49,5 +49,10 @@ Public Class PluginSinaWeiBo
             mApplication.ShowMessage(message)
         End If
     End Sub
+
+    ''' <summary>Shares the picture the page hands over (the same as Show).</summary>
+    Public Sub CommitImage()
+        Me.Show()
+    End Sub
 End Class
 End Namespace

@@ -30,6 +30,10 @@ Public Class PluginWebSite
 #End Region
 
 #Region "公共方法"
+    Public Sub New(ByVal application As Components.IApplication)
+        mApplication = application
+    End Sub
+
     Public Sub ShareSoft2TonbugTui(ByVal package As PackageInfo) Implements IPluginWebSite.ShareSoft2TonbugTui
         ' The package is passed as sender instead of this plugin, so handlers must read the
         ' PackageInfo from sender.

@@ -34,7 +34,7 @@ Public Class TipsForm
         PkgInstaller.Common.ApplicationRunState.AddForm()
         InitializeComponent() '引用的是Designer的设计控件
         '设置图标
-        PictureBox1.Image = My.Resources.welmero
+        PictureBox1.Image = My.Resources.welmero.ToBitmap()
     End Sub
     ''' <summary>
     ''' 窗体实列

@@ -17,9 +17,7 @@ Public Class WMPPlayer
     Public Event PlayStateChange As EventHandler(Of MediaPlayStateChangedEventArgs) Implements IWMPPlayer.PlayStateChange
     Public Event PlayMediaTime As EventHandler(Of MediaPlayTimeEventArgs) Implements IWMPPlayer.PlayMediaTime
 
-    ' play states of the engine (its own numbering)
-    Private Const EnginePaused As Integer = 2
-    Private Const EnginePlaying As Integer = 3
+    ' the engine's play state at the end of a media (its own numbering)
     Private Const EngineMediaEnded As Integer = 8
 
     Private mEngine As Object

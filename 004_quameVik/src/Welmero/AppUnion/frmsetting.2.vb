@@ -5,20 +5,20 @@ Namespace Welmero.AppUnion
 Partial Public Class frmsetting
     Inherits tbBaseGuiForm
 
-    Private Sub ShowAppPanel(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowAppPanel(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnApp.CheckedChanged
         ShowPanel(PanelShow.App)
         ' Must follow ShowPanel, which resets btnDefault's visibility.
         btnDefault.Visible = False
         btnApply.Visible = False
     End Sub
 
-    Private Sub ShowNetDiskPanel(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowNetDiskPanel(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNetDisk.CheckedChanged
         ShowPanel(PanelShow.NetDisk)
         btnDefault.Visible = False
         btnApply.Visible = False
     End Sub
 
-    Private Sub ShowSoftRemovePanel(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowSoftRemovePanel(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSoftRemove.CheckedChanged
         ShowPanel(PanelShow.SoftRemove)
         lblTip.Visible = False
         btnApply.Visible = False
@@ -53,7 +53,7 @@ Partial Public Class frmsetting
         value = txtDownloadSoftFolder.Text
         ' Unlike the iTunes folder, an empty value here keeps the previously saved folder.
         If value.Length > 0 Then
-            IniSetting.SetDownloadSoftFolder(value)
+            IniSettingCommon.SetDownloadSoftFolder(value)
             vaild(value)
         End If
         musicFolder = txtDownloadMusicFolder.Text
@@ -68,23 +68,23 @@ Partial Public Class frmsetting
         End If
 
         value = cboFontFamily.Text
-        IniSetting.SetLyricsFontFamily(value)
+        IniSetting.SetLyricsFont(value)
         value = cboFontSize.Text
         IniSetting.SetLyricsFontSize(value)
-        value = cboFontStyle.Text
-        IniSetting.SetLyricsFontColor(GetFontSizeByString(value).ToString())
-        value = chkShowBolder.Checked.ToString()
+        value = cboFontColor.Text
+        IniSetting.SetLyricsFontColor(GetColorName(value).ToString())
+        value = chkBolderColor.Checked.ToString().ToLower()
         IniSetting.SetLyricsShowBolder(value)
-        value = "" & cboBolderColor.BackColor.R.ToString() & "" & cboBolderColor.BackColor.G.ToString() & "" & cboBolderColor.BackColor.B.ToString()
+        value = "Color" & cboBolderColor.BackColor.R.ToString() & "," & cboBolderColor.BackColor.G.ToString() & "," & cboBolderColor.BackColor.B.ToString()
         IniSetting.SetLyricsBolderColor(value)
-        value = chkShowBackground.Checked.ToString()
+        value = chkBackgroundColor.Checked.ToString().ToLower()
         IniSetting.SetLyricsShowBackground(value)
-        value = "" & cboBackgroundColor.BackColor.R.ToString() & "" & cboBackgroundColor.BackColor.G.ToString() & "" & cboBackgroundColor.BackColor.B.ToString()
+        value = "Color" & cboBackgroundColor.BackColor.R.ToString() & "," & cboBackgroundColor.BackColor.G.ToString() & "," & cboBackgroundColor.BackColor.B.ToString()
         IniSetting.SetLyricsBackgroundColor(value)
         opacity = tkbOpacityFont.Value
         value = opacity.ToString()
         IniSetting.SetLyricsFontOpacity(value)
-        opacity = tkbOpacityBackground.Value
+        opacity = tkbOpacityBg.Value
         value = opacity.ToString()
         IniSetting.SetLyricsBackgroundOpacity(value)
         ' Must follow every lyrics setter above, because the plugin is asked to reload the
@@ -116,13 +116,13 @@ Partial Public Class frmsetting
         Else
             IniSetting.SetCheckLocalAppUpdateNoIncludeiTunesFolder(False)
         End If
-        IniSetting.SetAutoCheckUpdate(chkAutoCheckUpdate.Checked)
+        IniSetting.SetCheckDeviceAppUpdate(chkCheckDeviceAppUpdate.Checked)
         IniSetting.SetLoadAppIcon(chkLoadAppIcon.Checked)
         ' Comes after SetLoadAppIcon so the reload sees the new value.
         ReloadAppIconImage()
-        IniSetting.SetiTunesSync(cbHoldiTunesSoft.Checked)
+        IniSetting.SetHoldiTunesNewSoft(cbHoldiTunesSoft.Checked)
         ' Only the account name is trimmed; the password is stored as typed.
-        Dim user = New System.Collections.Generic.KeyValuePair(Of String, String)(txtEmailAccount.Text.Trim(), txtEmailPassword.Text)
+        Dim user = New System.Collections.Generic.KeyValuePair(Of String, String)(txt115Account.Text.Trim(), txt115Pwd.Text)
         IniSettingCommon.SetUser115Account(user)
     End Sub
 
@@ -218,15 +218,16 @@ Partial Public Class frmsetting
         End If
     End Sub
     ''' <summary>
-    ''' At most one panel is visible. For SoftRemove none of these panels shows, and btnDefault is
-    ''' visible only then.
+    ''' At most one panel is visible, and btnDefault (the lyrics defaults) only with the lyrics
+    ''' panel.
     ''' </summary>
     Private Sub ShowPanel(ByVal e As PanelShow)
         pnlCommon.Visible = IIf(e = PanelShow.Common, True, False)
         pnlMusic.Visible = IIf(e = PanelShow.Music, True, False)
         pnlLyrics.Visible = IIf(e = PanelShow.Lyrics, True, False)
         pnlApp.Visible = IIf(e = PanelShow.App, True, False)
-        btnDefault.Visible = IIf(e = PanelShow.SoftRemove, True, False)
+        pnlSoftRemove.Visible = IIf(e = PanelShow.SoftRemove, True, False)
+        btnDefault.Visible = IIf(e = PanelShow.Lyrics, True, False)
         pnlNetDisk.Visible = IIf(e = PanelShow.NetDisk, True, False)
     End Sub
 End Class

@@ -9,7 +9,7 @@ Partial Public Class frmsetting
 
     Private Sub ApplyLanguage()
         Try
-            Dim currentLang As String = GetLanguage()
+            Dim currentLang As String = IniSetting.GetLanguage()
             Dim selectedLang As String = ""
 
             ' The combo box holds display names, so the internal LangName is found by matching the
@@ -24,7 +24,7 @@ Partial Public Class frmsetting
             ' If no display name matched, selectedLang is still empty here and is compared as
             ' such.
             If currentLang <> selectedLang Then
-                SetLanguage(selectedLang)
+                IniSetting.SetLanguage(selectedLang)
                 ' The new language is stored before the prompt, so it is kept even when the user
                 ' answers No and the app is not restarted.
                 If MessageBox.Show(Language.GetString("UI_INFO_RestartApp"), Language.GetString("UI_INFO_Tips"), MessageBoxButtons.YesNo, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
@@ -70,7 +70,7 @@ Partial Public Class frmsetting
         Next
 
         SelectedFontName = ""
-        SelectedFontName = GetLyricsFontFamily()
+        SelectedFontName = IniSetting.GetLyricsFont()
         ' When that name is not an installed family, IndexOf returns -1 and the first font is
         ' selected.
         If SelectedFontName.Length = 0 Then SelectedFontName = "Default"
@@ -110,7 +110,7 @@ Partial Public Class frmsetting
 
         Loop
 
-        SelectedFontSize = GetLyricsFontSize()
+        SelectedFontSize = IniSetting.GetLyricsFontSize()
 
         If SelectedFontSize.Length = 0 Then
             SelectedFontSize = CStr(48)
@@ -203,7 +203,7 @@ Partial Public Class frmsetting
         Dim value As String
 
         value = ""
-        value = GetLyricsBackgroundColor()
+        value = IniSetting.GetLyricsBackgroundColor()
 
         If value.Length > 0 Then
             Dim strline() As String
@@ -246,7 +246,7 @@ Partial Public Class frmsetting
     End Sub
 #End Region
 
-    Private Sub cboBolderColorSelect(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboBolderColorSelect(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboBolderColor.Click
         Dim colorDlg As ColorDialog
 
         colorDlg = New ColorDialog
@@ -272,7 +272,7 @@ Partial Public Class frmsetting
 
     Private Sub btnDefault_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDefault.Click
         With Me
-            .cboFontFamily.Text = "30"
+            .cboFontFamily.Text = "Default"
             .cboFontSize.Text = "48"
             SetComboBoxText(.cboFontColor, Language.GetString("UI_LIGHT_YELLOW"))
 
@@ -287,8 +287,8 @@ Partial Public Class frmsetting
         End With
     End Sub
 
-    Private Sub btnSetComplete_Click(ByVal sender As Object, ByVal e As EventArgs)
-        SaveGUIToINI()
+    Private Sub btnSetComplete_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnApply.Click
+        SaveSetting()
         Me.btnApply.Enabled = False
     End Sub
 End Class

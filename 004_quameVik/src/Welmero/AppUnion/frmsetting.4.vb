@@ -42,8 +42,8 @@ Partial Public Class frmsetting
                db.GetPreviewPic(Language.GetString("110001"), Language.GetString("110002"), _
                                                  New Rectangle(0, 0, Me.picPreview.Width, 60), _
                                                   cboFontFamily.Text, tmpPreviewFontSize, Me.tkbOpacityFont.Value, _
-                                                  CType(GetColorName(Me.cboBolderColor.Text), [Enum]).ToString, chkBolderColor.Checked, _
-                                                strBolderColor, Me.cboShenHei.Checked, strbackgroundColor, Me.tkbOpacityBackground.Value)
+                                                  CType(GetColorName(Me.cboFontColor.Text), [Enum]).ToString, chkBolderColor.Checked, _
+                                                strBolderColor, Me.chkBackgroundColor.Checked, strbackgroundColor, Me.tkbOpacityBg.Value)
 
     End Sub
 
@@ -55,11 +55,11 @@ Partial Public Class frmsetting
         UpdatePreview()
     End Sub
 
-    Private Sub chkBolderColor_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkBolderColor_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkBolderColor.CheckedChanged
         UpdatePreview()
     End Sub
 
-    Private Sub tkbOpacityFont_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tkbOpacityFont_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tkbOpacityFont.ValueChanged
         UpdatePreview()
     End Sub
 
@@ -67,11 +67,11 @@ Partial Public Class frmsetting
         UpdatePreview()
     End Sub
 
-    Private Sub cboShenHei_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboShenHei_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkBackgroundColor.CheckedChanged
         UpdatePreview()
     End Sub
 
-    Private Sub tkbOpacityBackground_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tkbOpacityBackground_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tkbOpacityBg.ValueChanged
         UpdatePreview()
     End Sub
 
@@ -79,11 +79,11 @@ Partial Public Class frmsetting
         UpdatePreview()
     End Sub
 
-    Private Sub cboBackgroundColor_BackColorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboBackgroundColor_BackColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboBackgroundColor.BackColorChanged
         UpdatePreview()
     End Sub
 
-    Private Sub chkCheckLocalAppUpdate_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkCheckLocalAppUpdate_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkCheckLocalAppUpdate.CheckedChanged
 
         '如果没有选择启用，直接退出
         If Not Me.chkCheckLocalAppUpdate.Checked Then
@@ -93,7 +93,7 @@ Partial Public Class frmsetting
         End If
 
         rdbExceptiTunes.Enabled = True
-        Me.gbLowVersion.Enabled = True
+        rdbAllDirectory.Enabled = True
 
     End Sub
 
@@ -117,7 +117,7 @@ Partial Public Class frmsetting
         deletedCount = 0
         lstDirs = New List(Of String)
 
-        If Common.IsExistDir(pDir) Then
+        If Welmero.CoreFoundation.Common.IsExistDir(pDir) Then
             Me.lblRecreateMessage.Text = String.Format(Language.GetString("120012"), "", "", "")
 
             ' All folder names are collected before deleting, so the enumeration never runs over a
@@ -140,7 +140,7 @@ Partial Public Class frmsetting
 
         appReader = Me._app.GetService(GetType(Welmero.Components.IApplePackageReader))
         If appReader Is Nothing Then
-            appReader = New ApplePackageReader
+            appReader = New quameVik.ApplePackageReader
             Me._app.AddService(GetType(Welmero.Components.IApplePackageReader), appReader)
         End If
 
@@ -156,7 +156,7 @@ Partial Public Class frmsetting
         ' during the call are already routed to the recreate label.
         Me._isRecreateIPATempStarting = True
 
-        appReader.ReloadPackage(Me.Name, True)
+        appReader.Load(Me.Name, True)
 
     End Sub
 
@@ -164,7 +164,7 @@ Partial Public Class frmsetting
         If Me.InvokeRequired Then
             ' The reader may raise this from a worker thread; Invoke re-enters on the UI thread
             ' before any control is touched.
-            Me.Invoke(New PackageReload(AddressOf appReader_PackageReload), sender, e1, e2, e)
+            Me.Invoke(New Welmero.Components.IApplePackageReader.PackageReloadEventHandler(AddressOf appReader_PackageReload), sender, e1, e2, e)
         Else
             ' Reload events reach every subscriber, so events tagged with another window's name
             ' (compared case-insensitively) are dropped here.
@@ -186,7 +186,7 @@ Partial Public Class frmsetting
         Dim appReader As Welmero.Components.IApplePackageReader
 
         If Me.InvokeRequired Then
-            Me.Invoke(New PackageReloadCompleted(AddressOf appReader_PackageReloadCompleted), lstPackages, e)
+            Me.Invoke(New Welmero.Components.IApplePackageReader.PackageReloadCompletedEventHandler(AddressOf appReader_PackageReloadCompleted), lstPackages, e)
         Else
             If String.Compare(e, Me.Name, True) <> 0 Then
                 Exit Sub
@@ -228,18 +228,18 @@ Partial Public Class frmsetting
             Exit Sub
         End If
 
-        Me.tbLabelSeparator1.Enabled = isEnable
+        Me.gopRecreatePackageTemp.Enabled = isEnable
 
     End Sub
 
-    Private Sub btnClearLowVersionStartScan_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnClearLowVersionStartScan_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClearLowVersionStartScan.Click
 
         Dim appReader As Welmero.Components.IApplePackageReader
-        Dim dictLowVersion As New Dictionary(Of String, LowVersionAppInfo)
+        Dim dictLowVersion As New Dictionary(Of String, Welmero.CoreFoundation.PackageInfo)
 
         appReader = Me._app.GetService(GetType(Welmero.Components.IApplePackageReader))
         If appReader Is Nothing Then
-            appReader = New ApplePackageReader
+            appReader = New quameVik.ApplePackageReader
 
             Me._app.AddService(GetType(Welmero.Components.IApplePackageReader), appReader)
         End If
@@ -258,12 +258,12 @@ Partial Public Class frmsetting
         ' As with the recreate flag, this must be set before ReloadPackage so the completion event
         ' runs the low-version binding.
         Me._isScanLowVersionStarting = True
-        Call appReader.ReloadPackage(Me.Name, True)
+        Call appReader.Load(Me.Name, True)
 
     End Sub
 
-    Private Function FindLowVersionAppEx(ByRef appReader As ApplePackageReader) As Dictionary(Of String, LowVersionAppInfo)
-        Dim dictResult As New Dictionary(Of String, LowVersionAppInfo)
+    Private Function FindLowVersionAppEx(ByRef appReader As quameVik.ApplePackageReader) As Dictionary(Of String, Welmero.CoreFoundation.PackageInfo)
+        Dim dictResult As New Dictionary(Of String, Welmero.CoreFoundation.PackageInfo)
         Dim lstPackages As List(Of Welmero.CoreFoundation.PackageInfo)
         Dim dictPackages As Dictionary(Of String, List(Of Welmero.CoreFoundation.PackageInfo))
         Dim totalCount As Integer
@@ -271,14 +271,14 @@ Partial Public Class frmsetting
 
         ' When called off the UI thread the method re-invokes itself on it.
         If Me.InvokeRequired Then
-            Me.Invoke(New FindAppEx(AddressOf FindLowVersionAppEx), appReader)
+            Me.Invoke(New LoadPackagesHandler(AddressOf FindLowVersionAppEx), appReader)
         Else
             Welmero.CoreFoundation.Common.Log("Step7 当用户点击开始扫描低版本应用时，现在开始准备完成扫描的工作")
             ' Unchecked binds one flat list with its own count in a single call.
             If Me.cbHoldiTunesSoft.Checked = False Then
                 lstPackages = appReader.Packages(False)
 
-                Me.BindLowVersion(lstPackages, lstPackages.Count)
+                Me.DoScanLowVersion(lstPackages, lstPackages.Count)
             Else
 
                 ' If the grouped dictionary is Nothing, nothing is bound and the list stays empty.
@@ -289,7 +289,7 @@ Partial Public Class frmsetting
                     ' of 3 and 5 give 3, then 8.
                     For Each lst In dictPackages.Values
                         totalCount += lst.Count
-                        Me.BindLowVersion(lst, totalCount)
+                        Me.DoScanLowVersion(lst, totalCount)
                     Next
                 End If
             End If

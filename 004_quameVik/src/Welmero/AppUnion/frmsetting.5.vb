@@ -8,9 +8,9 @@ Partial Public Class frmsetting
     Inherits tbBaseGuiForm
 
     '开始清除低版本应用
-    Private Sub btnClearLowVersion_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnClearLowVersion_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClearLowVersion.Click
         Dim _backupPaths As List(Of String)
-        Dim _packageInfo As ue.PackageInfo
+        Dim _packageInfo As PackageInfo
 
 
         ' These buttons stay disabled while DoEvents runs inside the loop, so the same click
@@ -21,7 +21,7 @@ Partial Public Class frmsetting
         btnOK.Enabled = True
         _backupPaths = New List(Of String)
         For Each _itemInfo As ListViewItem In lvwLowVersionResult.Items
-            _packageInfo = CType(_itemInfo.Tag, ue.PackageInfo)
+            _packageInfo = CType(_itemInfo.Tag, PackageInfo)
             _backupPaths.Add(_packageInfo.PackagePath)
         Next
         If _backupPaths.Count > 0 Then
@@ -43,11 +43,11 @@ Partial Public Class frmsetting
     End Sub
 
     '根据版本号，创建一个软件包信息对象
-    Private Function CreateNewPackageInfoByVersion(ByVal software As PackageInfo, ByVal Version As String, ByVal packagePath As String) As ue.PackageInfo
-        Dim _new As ue.PackageInfo
+    Private Function CreateNewPackageInfoByVersion(ByVal software As PackageInfo, ByVal Version As String, ByVal packagePath As String) As PackageInfo
+        Dim _new As PackageInfo
 
 
-        _new = New ue.PackageInfo(Version, packagePath)
+        _new = New PackageInfo(Version, packagePath)
         With _new
             .Identifier = software.Identifier
             .Name = software.Name
@@ -70,7 +70,7 @@ Partial Public Class frmsetting
                 If packageInfo.Item(i).Identifier = packageInfo.Item(j).Identifier Then
                     Dim highVersion As String = GetHighVersion(packageInfo.Item(i).Version, packageInfo.Item(j).Version)
                     If highVersion = packageInfo.Item(j).Version Then
-                        Dim lowverInfo As ue.PackageInfo = CreateNewPackageInfoByVersion(packageInfo.Item(i), packageInfo.Item(j).Version, packageInfo.Item(j).PackagePath)
+                        Dim lowverInfo As PackageInfo = CreateNewPackageInfoByVersion(packageInfo.Item(i), packageInfo.Item(j).Version, packageInfo.Item(j).PackagePath)
                         Welmero.CoreFoundation.Common.Log(CStr(i) & ": " & lowverInfo.Version & " " & lowverInfo.PackagePath & " " & lowverInfo.GetFileSize() & " " & lowverInfo.GetDescription())
                         AddLowVersionItem(lowverInfo)
                         ' Only the first later package with the same Identifier and the higher
@@ -103,7 +103,7 @@ Partial Public Class frmsetting
     End Sub
 
     '往列表中添加所有的低版本应用
-    Private Sub AddLowVersionItem(ByVal appinfo As ue.PackageInfo)
+    Private Sub AddLowVersionItem(ByVal appinfo As PackageInfo)
         Dim _li As ListViewItem
 
         _li = New ListViewItem(appinfo.Name)

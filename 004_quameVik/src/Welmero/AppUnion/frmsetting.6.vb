@@ -44,7 +44,7 @@ Partial Public Class frmsetting
     ''' <summary>
     ''' ByRef lets the handler replace the caller's reader instance.
     ''' </summary>
-    Private Delegate Function LoadPackagesHandler(ByRef reader As ApplePackageReader) As Dictionary(Of String, c.Iv0UPe3a3Y7t4iwJUYx)
+    Private Delegate Function LoadPackagesHandler(ByRef reader As quameVik.ApplePackageReader) As Dictionary(Of String, PackageInfo)
 
 #End Region
 

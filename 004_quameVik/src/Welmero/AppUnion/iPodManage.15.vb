@@ -3,7 +3,6 @@ Imports System.ComponentModel
 Imports SharePodLib
 Imports SharePodLib.Parsers.iTunesDB
 Imports Welmero.Device
-Imports Components = Welmero.Components
 Imports Welmero.Components
 Imports Welmero.CoreFoundation
 
@@ -75,7 +74,7 @@ Partial Public Class iPodManage
         Me.appOwner.StatusLabel.Text = ""
 
         If Me.videoConverter IsNot Nothing Then
-            Me.videoConverter.Cancel(True)
+            Me.videoConverter.Cancel = True
         End If
 
     End Sub

@@ -58,7 +58,7 @@ namespace SharePodLib.Parsers.Artwork
     /// under Photos/Full Resolution) and whose album list holds the albums. Save writes it and
     /// queues the database, thumbnail files and originals in IPod.DicUploadFilesPhoto.
     /// </summary>
-    public class PhotoDB
+    public partial class PhotoDB
     {
         private const string DatabaseName = "Photo Database";
         private readonly IPod _iPod;

@@ -20,6 +20,9 @@ namespace SharePodLib.Parsers.Artwork
         User = Normal,
         bAlbum = Normal,
         ALBUM_LIBRARY = FilmRoll,
+        PhotoLibrary = Master,
+        CameraRoll = FilmRoll,
+        SyncedAlbum = Normal,
     }
 
     /// <summary>The albums the phone makes itself.</summary>

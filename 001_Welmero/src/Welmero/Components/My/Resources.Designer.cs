@@ -1310,5 +1310,354 @@ namespace Welmero.Components.My.Resources
                 return (System.Drawing.Bitmap)obj;
             }
         }
+    
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap PkgInstall_InstallWaiting
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("PkgInstall_InstallWaiting", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap PkgInstall_close
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("PkgInstall_close", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap PkgInstall_min
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("PkgInstall_min", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap button_white
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("button_white", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap cloud_d
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("cloud_d", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap cloud_d_s
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("cloud_d_s", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap dust_middle
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("dust_middle", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap fog_d_s
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("fog_d_s", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap fog_n_s
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("fog_n_s", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap player_del
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("player_del", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap player_download
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("player_download", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap player_love
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("player_love", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap player_progress_bg1
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("player_progress_bg1", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap player_progress_play1
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("player_progress_play1", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap player_vol
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("player_vol", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap rainAndSnow_s
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("rainAndSnow_s", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap rain_heavy_n
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("rain_heavy_n", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap rain_heavy_n_s
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("rain_heavy_n_s", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap rain_ice_s
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("rain_ice_s", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap rain_light_d
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("rain_light_d", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap rain_light_n
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("rain_light_n", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap shade_d
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("shade_d", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap shade_n
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("shade_n", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap shade_n_s
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("shade_n_s", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap snow
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("snow", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap snow_s
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("snow_s", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap sun_n
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("sun_n", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap thundershower_d
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("thundershower_d", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
+
+        /// <summary>
+        ///   Looks up a localized resource of type System.Drawing.Bitmap.
+        /// </summary>
+        internal static System.Drawing.Bitmap thundershower_n
+        {
+            get
+            {
+                object obj = ResourceManager.GetObject("thundershower_n", resourceCulture);
+                return (System.Drawing.Bitmap)obj;
+            }
+        }
     }
 }

@@ -1,0 +1,88 @@
+Imports System.Windows.Forms
+Imports Welmero.AppUnion
+Imports Welmero.Components
+
+' The program's start: My.MyApplication makes the main window (New MainForm) and runs it. Each
+' test starts the window on settings of its own (a temp folder) and closes it.
+<Collection("device")>
+Public Class StartTests
+    Implements IDisposable
+
+    Private ReadOnly mData As String = Path.Combine(Path.GetTempPath(), "start-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly mOldData As String = Environment.GetEnvironmentVariable("XDG_DATA_HOME")
+
+    Public Sub New()
+        ' The settings file and the program's data go under XDG_DATA_HOME: a first start here.
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", mData)
+        Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", Nothing)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", mOldData)
+        Try
+            Directory.Delete(mData, True)
+        Catch ex As IOException
+        End Try
+    End Sub
+
+    Private Shared Function StartMainForm() As MainForm
+        Dim form As New MainForm()
+        form.Show()
+        Application.DoEvents()
+        Return form
+    End Function
+
+    Private Shared Function Container(ByVal form As MainForm) As Control
+        Return form.Controls.Find("pnlFormContainer", True)(0)
+    End Function
+
+    <Fact>
+    Public Sub TheStartShowsTheTreeWithTheLocalPagesAndANodeClickShowsItsPage()
+        Dim form As MainForm = StartMainForm()
+        Try
+            Dim app As IApplication = form
+            Dim pages As List(Of Control) = Container(form).Controls.Cast(Of Control)().ToList()
+            For Each pageType As Type In New Type() {GetType(funcMusic), GetType(funcWebSite), GetType(LocalSoftForm), GetType(LocalDownloadedForm),
+                                                      GetType(LocalVideoForm), GetType(LocalRingtoneForm), GetType(LocalWallpaperForm)}
+                Assert.True(pages.Any(Function(p) p.GetType() Is pageType), pageType.Name & " is not in the main window")
+            Next
+            Assert.True(app.MainTreeView.Visible)
+            Assert.NotNull(app.GetService(GetType(IPluginPlayer)))
+
+            Dim softPage As Control = pages.First(Function(p) TypeOf p Is LocalSoftForm)
+            Dim node As tbTreeNode = AllNodes(app.MainTreeView.Nodes).First(Function(n) n.Name.StartsWith(softPage.Name, StringComparison.OrdinalIgnoreCase))
+            app.MainTreeView.SelectedNode = node
+            Application.DoEvents()
+            Assert.True(softPage.Visible)
+            Assert.Same(softPage, pages.Where(Function(p) p.Visible).Single())
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Function AllNodes(ByVal nodes As tbTreeNodeCollection) As IEnumerable(Of tbTreeNode)
+        Return nodes.SelectMany(Function(n) New tbTreeNode() {n}.Concat(AllNodes(n.ChildNodes)))
+    End Function
+
+    ' Closing the window: with the choice remembered, "minimize" keeps the program in the tray and
+    ' "close" ends it (frmAppExist.CheckClosingFromSetting).
+    <Fact>
+    Public Sub ClosingGoesToTheTrayOrQuitsAsRemembered()
+        Dim form As MainForm = StartMainForm()
+        Try
+            IniSetting.SetRememberOnClose(True)
+            IniSetting.SetMinizedOnClose(True)
+            form.Close()
+            Application.DoEvents()
+            Assert.False(form.IsDisposed)
+            Assert.False(form.Visible)
+
+            IniSetting.SetMinizedOnClose(False)
+            form.Close()
+            Application.DoEvents()
+            Assert.True(form.IsDisposed)
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+End Class

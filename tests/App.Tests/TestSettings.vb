@@ -1,0 +1,3 @@
+' The phone stand-in is one per process (its folder comes from the environment), so the tests
+' run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>

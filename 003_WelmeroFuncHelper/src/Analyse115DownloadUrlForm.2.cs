@@ -110,15 +110,15 @@ namespace Welmero.FuncHelper
                     // Conversions.ToString turns a null result into an empty string rather than
                     // throwing.
                     strDownloadUrl = Conversions.ToString(RuntimeHelpers.GetObjectValue(e.Result));
-                    this.CompleteAsyncAnalyse(strDownloadUrl);
+                    this.CompleteAnalyseUrl(strDownloadUrl);
                     break;
                 case NetDiskSource.DiskGo115:
                     object[] objArr = (object[])(e.Result);
-                    this.AnalyseGo115FileInfoCompleted(objArr);
+                    this.HandleAnalysisResult(objArr);
                     break;
                 case NetDiskSource.DiskXunLei:
                     strDownloadUrl = Conversions.ToString(RuntimeHelpers.GetObjectValue(e.Result));
-                    this.CompleteAsyncAnalyse(strDownloadUrl);
+                    this.CompleteAnalyseUrl(strDownloadUrl);
                     break;
                 default:
                     break;
@@ -158,7 +158,7 @@ namespace Welmero.FuncHelper
                         // validation and the account is saved.
                         if (this.ValidateLoginInput())
                         {
-                            this.ChangeView(View.Analyse);
+                            this.ApplyView(View.Analyse);
                             this.StartUrlLoading();
                         }
 
@@ -310,12 +310,10 @@ namespace Welmero.FuncHelper
             btnShareClub.Tag = tag;
             btnShareClub.BackColor = Color.Transparent;
             btnShareClub.BindingForm = null;
-            // new Guid() is the all-zero Guid, not a random one. "shareLink" is not a valid Guid
-            // format specifier, so this call throws FormatException before the button is added to
-            // the panel.
-            btnShareClub.Name = guidRandomID.ToString("shareLink");
+            // new Guid() is the all-zero Guid, not a random one.
+            btnShareClub.Name = guidRandomID.ToString("N");
             btnShareClub.Padding = new Padding(5, 2, 5, 2);
-            btnShareClub.tbShowMultiSelectBoxWhenMouseOver = true;
+            btnShareClub.Selectable = true;
             btnShareClub.Size = new Size(177, 23);
             btnShareClub.tbAdriftIconWhenHover = false;
             btnShareClub.tbAutoSize = false;
@@ -324,12 +322,12 @@ namespace Welmero.FuncHelper
             btnShareClub.tbBadgeNumberOffset = new Point(0, 0);
             btnShareClub.tbEndEllipsis = true;
             btnShareClub.tbIconImage = null;
-            btnShareClub.tbIconImageAligh = ContentAlignment.MiddleLeft;
+            btnShareClub.tbIconImageAlign = ContentAlignment.MiddleLeft;
             btnShareClub.tbIconMore = false;
             btnShareClub.tbIconMouseDown = null;
             btnShareClub.tbIconMouseHover = null;
             btnShareClub.tbIconMouseLeave = null;
-            btnShareClub.tbTopImageState = ImageState.Default;
+            btnShareClub.tbIconImageState = ImageState.Default;
             btnShareClub.tbBackgroundImage = My.Resources.Resources.h_btn_4_white;
             btnShareClub.tbBackgroundImageState = ImageState.FourState;
             btnShareClub.tbShadow = false;

@@ -201,7 +201,7 @@ namespace Welmero.FuncHelper {
                 // The wait is skipped if earlier parsing already produced addresses or a
                 // verification challenge. Reaching the login page also ends analysis with no
                 // addresses.
-                finished = uSOFY32n5a.Count > 0 || uploadStatus == UploadSoftStatus.VerifyCode;
+                finished = ResultCollection.Count > 0 || uploadStatus == UploadSoftStatus.VerifyCode;
                 if (!finished && url.Contains(RegularClass.GetInstance().Login115Url)) {
                     analysisDone = true;
                     finished = true;
@@ -219,7 +219,7 @@ namespace Welmero.FuncHelper {
                         // bound-success, not-exist or unsupported marker. Otherwise the method
                         // falls through to polling.
                         if (!string.IsNullOrEmpty(body) && (body.IndexOf(RegularClass.GetInstance().SuccessBindString) > 0 || body.IndexOf(RegularClass.GetInstance().NotExistString) > 0 || !this.CanAnalysePage(body))) {
-                            uSOFY32n5a = this.ParseDownloadUrls(body, ref uploadStatus);
+                            ResultCollection = this.ParseDownloadUrls(body, ref uploadStatus);
                             analysisDone = true;
                             finished = true;
                         }
@@ -235,7 +235,7 @@ namespace Welmero.FuncHelper {
                     // found, a verification code is pending, a retry or abort is requested, or the
                     // Seconds component of the elapsed time passes 25. With postLogin false, the
                     // body is parsed once and the loop exits.
-                    while (uSOFY32n5a.Count <= 0 && uploadStatus != UploadSoftStatus.VerifyCode && DateTime.Now.Subtract(now).Seconds <= 25) {
+                    while (ResultCollection.Count <= 0 && uploadStatus != UploadSoftStatus.VerifyCode && DateTime.Now.Subtract(now).Seconds <= 25) {
                         if (IsRetryRequested) {
                             break;
                         }
@@ -244,12 +244,12 @@ namespace Welmero.FuncHelper {
                         }
                         if (wbNavigate.Document.Body != null) {
                             body = wbNavigate.Document.Body.InnerHtml;
-                            uSOFY32n5a = this.ParseDownloadUrls(body, ref uploadStatus);
+                            ResultCollection = this.ParseDownloadUrls(body, ref uploadStatus);
                         }
                         if (!postLogin) {
                             break;
                         }
-                        if (uSOFY32n5a.Count == 0) {
+                        if (ResultCollection.Count == 0) {
                             Utility.WaitSeconds(0.2);
                         }
                     }
@@ -262,7 +262,7 @@ namespace Welmero.FuncHelper {
             }
             // Finding addresses or a pending verification code marks analysis as done even if the
             // loop above threw.
-            if (uSOFY32n5a.Count > 0 || uploadStatus == UploadSoftStatus.VerifyCode) {
+            if (ResultCollection.Count > 0 || uploadStatus == UploadSoftStatus.VerifyCode) {
                 analysisDone = true;
             }
         }

@@ -158,7 +158,7 @@ namespace Welmero.FuncHelper
                 Common.Log("Analyse115DownloadUrlForm, verify ok.");
                 return result;
             }
-            if (this.picRegCode.Image == null)
+            if (this.picCheckCode.Image == null)
             {
                 Welmero.CoreFoundation.Common.Log("Not have reg code, verify error.");
                 return result;

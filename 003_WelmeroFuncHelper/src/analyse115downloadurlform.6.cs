@@ -164,13 +164,13 @@ namespace Welmero.FuncHelper
 		}
 
 		/// <summary>
-		/// This forwards to the base form's Dispose. `obj` must be a tbBaseForm, otherwise the cast
+		/// This forwards to the form's Dispose. `obj` must be an Analyse115DownloadUrlForm, otherwise the cast
 		/// throws InvalidCastException.
 		/// </summary>
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal static void DisposeForm(object obj, bool disposing)
 		{
-			((tbBaseForm)obj).Dispose(disposing);
+			((Analyse115DownloadUrlForm)obj).Dispose(disposing);
 		}
 
 		/// <summary>

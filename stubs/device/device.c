@@ -9,6 +9,7 @@
  *                             Documents, Library/Caches, Library/Preferences, tmp
  *   <folder>/ApplicationArchives/<bundle id>.zip   archived applications
  *   <folder>/PublicStaging/   packages copied over for installation
+ *   <folder>/Library/SpringBoard/IconState.plist   the home screen layout (springboard icon state)
  * Recovery mode is a state kept in this process.
  */
 #include "wdev.h"
@@ -257,7 +258,7 @@ EXPORT int AMDeviceSetValue(void *dev, CFTypeRef domain, CFTypeRef key, CFTypeRe
 }
 
 /* ---- services: each is a socket pair; this side serves the far end ---- */
-enum { S_AFC = 1, S_HOUSEARREST, S_INSTALL, S_SPRINGBOARD };
+enum { S_AFC = 1, S_HOUSEARREST, S_INSTALL, S_SPRINGBOARD, S_SYNC, S_SCREENSHOT };
 typedef struct { int used, kind, peer; Dev *dev; char root[4096]; } Svc;
 static Svc svcs[1024];
 static Svc *svc_of(int fd) { return fd >= 0 && fd < 1024 && svcs[fd].used ? &svcs[fd] : NULL; }
@@ -445,9 +446,111 @@ static int restore_archive(Dev *d, const char *id) {
     return 0;
 }
 
+/* ---- the home screen layout (springboard icon state) ----
+ * <folder>/Library/SpringBoard/IconState.plist keeps the layout as the phone does: buttonBar (the
+ * dock) and iconLists (the pages), each a list of bundle identifiers or folders (displayName,
+ * listType, iconLists). getIconState answers it with the installed applications filled in: what
+ * the file names and is not installed is left out, what is installed and named nowhere goes on
+ * the last page (a new one when that is full). setIconState writes the file from the layout. */
+static void icon_state_path(Dev *d, char *out, size_t cap) { snprintf(out, cap, "%s/Library/SpringBoard/IconState.plist", d->root); }
+static int icon_page_capacity(Dev *d) {      /* 4 by 4 on a 3.5 inch phone, 4 by 5 on a 4 inch one and on an iPad */
+    CFObj *v = value_of(d, NULL, "ProductType"); const char *p = str_of(v); int major = 0, cap = 16;
+    if (p && !strncmp(p, "iPad", 4)) cap = 20;
+    else if (p && (sscanf(p, "iPhone%d", &major) == 1 || sscanf(p, "iPod%d", &major) == 1) && major >= 5) cap = 20;
+    cf_release(v); return cap;
+}
+static CFObj *icon_entry(CFObj *apps, CFObj *id, CFObj *placed) {   /* NULL: not installed, or placed already */
+    const char *s = str_of(id); CFObj *info = s ? cf_dict_get(apps, s) : NULL;
+    if (!info || cf_dict_get(placed, s)) return NULL;
+    cf_dict_take(placed, s, cf_bool(1));
+    const char *name = cf_dict_str(info, "CFBundleDisplayName"), *ver = cf_dict_str(info, "CFBundleVersion");
+    if (!name) name = cf_dict_str(info, "CFBundleName");
+    CFObj *e = cf_dict();
+    cf_dict_take(e, "displayIdentifier", cf_str(s)); cf_dict_take(e, "bundleIdentifier", cf_str(s));
+    cf_dict_take(e, "displayName", cf_str(name ? name : s));
+    if (ver) cf_dict_take(e, "bundleVersion", cf_str(ver));
+    return e;
+}
+static CFObj *icon_page(CFObj *apps, CFObj *list, CFObj *placed) {
+    CFObj *page = cf_array();
+    for (CFIndex i = 0; list && list->type == T_ARRAY && i < list->len; i++) {
+        CFObj *it = list->items[i], *e = NULL;
+        if (it->type == T_DICT) {                                       /* a folder */
+            CFObj *lists = cf_dict_get(it, "iconLists"), *items = cf_array();
+            for (CFIndex j = 0; lists && lists->type == T_ARRAY && j < lists->len; j++)
+                for (CFIndex k = 0; lists->items[j]->type == T_ARRAY && k < lists->items[j]->len; k++) {
+                    CFObj *x = icon_entry(apps, lists->items[j]->items[k], placed); if (x) { cf_array_add(items, x); cf_release(x); }
+                }
+            if (items->len) {
+                const char *n = cf_dict_str(it, "displayName"), *t = cf_dict_str(it, "listType"); CFObj *ls = cf_array();
+                e = cf_dict(); cf_dict_take(e, "displayName", cf_str(n ? n : "")); cf_dict_take(e, "listType", cf_str(t ? t : "folder"));
+                cf_array_add(ls, items); cf_dict_take(e, "iconLists", ls);
+            }
+            cf_release(items);
+        } else e = icon_entry(apps, it, placed);
+        if (e) { cf_array_add(page, e); cf_release(e); }
+    }
+    return page;
+}
+static int icon_id_cmp(const void *a, const void *b) { return strcmp(*(char *const *)a, *(char *const *)b); }
+static CFObj *icon_state(Dev *d) {
+    char path[4300]; icon_state_path(d, path, sizeof path);
+    CFObj *apps = app_list(d, "User"), *file = plist_read_file(path), *placed = cf_dict(), *state = cf_array();
+    if (file && file->type != T_DICT) { cf_release(file); file = NULL; }
+    CFObj *page = icon_page(apps, file ? cf_dict_get(file, "buttonBar") : NULL, placed), *lists = file ? cf_dict_get(file, "iconLists") : NULL;
+    cf_array_add(state, page); cf_release(page);
+    for (CFIndex i = 0; lists && lists->type == T_ARRAY && i < lists->len; i++) {
+        page = icon_page(apps, lists->items[i], placed); if (page->len) cf_array_add(state, page); cf_release(page);
+    }
+    int cap = icon_page_capacity(d); const char **ids = calloc(apps->len + 1, sizeof *ids);
+    for (CFIndex i = 0; i < apps->len; i++) ids[i] = apps->keys[i]->str;
+    qsort(ids, apps->len, sizeof *ids, icon_id_cmp);
+    CFObj *last = state->len > 1 ? state->items[state->len - 1] : NULL;
+    for (CFIndex i = 0; i < apps->len; i++) {
+        CFObj *id = cf_str(ids[i]), *e = icon_entry(apps, id, placed); cf_release(id);
+        if (!e) continue;
+        if (!last || last->len >= cap) { last = cf_array(); cf_array_add(state, last); cf_release(last); }
+        cf_array_add(last, e); cf_release(e);
+    }
+    if (state->len < 2) { page = cf_array(); cf_array_add(state, page); cf_release(page); }
+    free(ids); cf_release(apps); cf_release(file); cf_release(placed);
+    return state;
+}
+static CFObj *icon_ids(CFObj *page) {        /* a page as the file keeps it: identifiers and folders */
+    CFObj *r = cf_array();
+    for (CFIndex i = 0; page && page->type == T_ARRAY && i < page->len; i++) {
+        CFObj *it = page->items[i], *lists = it->type == T_DICT ? cf_dict_get(it, "iconLists") : NULL;
+        if (lists && lists->type == T_ARRAY) {
+            CFObj *f = cf_dict(), *ls = cf_array(); const char *n = cf_dict_str(it, "displayName"), *t = cf_dict_str(it, "listType"); CFIndex count = 0;
+            cf_dict_take(f, "displayName", cf_str(n ? n : "")); cf_dict_take(f, "listType", cf_str(t ? t : "folder"));
+            for (CFIndex j = 0; j < lists->len; j++) { CFObj *l = icon_ids(lists->items[j]); count += l->len; if (l->len) cf_array_add(ls, l); cf_release(l); }
+            cf_dict_take(f, "iconLists", ls);
+            if (count) cf_array_add(r, f);
+            cf_release(f);
+        } else if (it->type == T_DICT) {
+            const char *id = cf_dict_str(it, "displayIdentifier"); if (!id) id = cf_dict_str(it, "bundleIdentifier");
+            if (id) { CFObj *s = cf_str(id); cf_array_add(r, s); cf_release(s); }
+        }
+    }
+    return r;
+}
+static int set_icon_state(Dev *d, CFObj *state) {
+    if (!state || state->type != T_ARRAY) return -1;
+    char path[4300], dir[4300]; CFObj *file = cf_dict(), *lists = cf_array();
+    cf_dict_take(file, "buttonBar", icon_ids(state->len ? state->items[0] : NULL));
+    for (CFIndex i = 1; i < state->len; i++) { CFObj *p = icon_ids(state->items[i]); if (p->len) cf_array_add(lists, p); cf_release(p); }
+    cf_dict_take(file, "iconLists", lists);
+    snprintf(dir, sizeof dir, "%s/Library/SpringBoard", d->root); icon_state_path(d, path, sizeof path);
+    int r = mkdirs(dir) ? -1 : plist_write_file(file, path);
+    cf_release(file);
+    return r;
+}
+
 static void *serve(void *arg) {
     int fd = (int)(intptr_t)arg; Svc *s = &svcs[fd]; int peer = s->peer; Dev *d = s->dev; int kind = s->kind;
     CFObj *m;
+    if (kind == S_SYNC) { sync_serve(peer, d->root); return NULL; }    /* sync.c */
+    if (kind == S_SCREENSHOT) { screenshot_serve(peer, d->root); return NULL; }    /* screenshot.c */
     while ((m = recv_plist(peer))) {
         const char *cmd = cf_dict_str(m, "Command"); if (!cmd) cmd = cf_dict_str(m, "command");
         const char *id = cf_dict_str(m, "ApplicationIdentifier"); if (!id) id = cf_dict_str(m, "Identifier");
@@ -500,8 +603,11 @@ static void *serve(void *arg) {
             } else if (!strcmp(cmd, "getHomeScreenWallpaperPNGData")) {
                 char path[4300]; size_t n = 0; snprintf(path, sizeof path, "%s.wallpaper.png", d->root);
                 unsigned char *b = read_file(path, &n); cf_dict_take(msg, "pngData", cf_data(b ? b : (unsigned char *)"", b ? n : 0)); free(b);
-            } else cf_dict_take(msg, "Error", cf_str("UnknownCommand"));
-            send_plist(peer, msg); cf_release(msg);
+            } else if (!strcmp(cmd, "getIconState")) { cf_release(msg); msg = icon_state(d); }
+            else if (!strcmp(cmd, "setIconState")) { set_icon_state(d, cf_dict_get(m, "iconState")); cf_release(msg); msg = NULL; }   /* no answer, as on the phone */
+            else cf_dict_take(msg, "Error", cf_str("UnknownCommand"));
+            if (msg) send_plist(peer, msg);
+            cf_release(msg);
         }
         cf_release(m);
     }
@@ -516,6 +622,8 @@ EXPORT int AMDeviceStartService(void *dev, CFTypeRef name, int *handle, void *un
     else if (!strcmp(n, "com.apple.mobile.house_arrest")) kind = S_HOUSEARREST;
     else if (!strcmp(n, "com.apple.mobile.installation_proxy")) kind = S_INSTALL;
     else if (!strcmp(n, "com.apple.springboardservices")) kind = S_SPRINGBOARD;
+    else if (!strcmp(n, "com.apple.mobilesync")) kind = S_SYNC;
+    else if (!strcmp(n, "com.apple.mobile.screenshotr")) kind = S_SCREENSHOT;
     else return E_INVALIDSERVICE;       /* no other service runs on this phone (and it is not jailbroken: no afc2) */
     int sv[2]; if (socketpair(AF_UNIX, SOCK_STREAM, 0, sv) || sv[0] >= 1024) return 0xe8000032;
     pthread_mutex_lock(&lock);

@@ -71,4 +71,8 @@ int zipw_open(ZipOut *z, const char *path);
 int zipw_add(ZipOut *z, const char *name, const unsigned char *data, size_t n);
 int zipw_add_tree(ZipOut *z, const char *prefix, const char *dir);
 int zipw_close(ZipOut *z);
+/* sync.c */
+void sync_serve(int fd, const char *root);
+/* screenshot.c */
+void screenshot_serve(int fd, const char *root);
 #endif

@@ -12,7 +12,7 @@ Namespace quameVik
 Public Class tbPageView
     Inherits Control
 
-    Dim mIconCtrl As tbIconControl
+    Dim mIconCtrl As Welmero.AppUnion.tbIconControl
     Dim mScreenInfo As tbScreenInfo '屏幕信息
     Dim mFormDragPages As PNGForm '拖动图标时的浮动层
     Dim mIconDragPage As Bitmap '拖动的大图标
@@ -91,13 +91,13 @@ Public Class tbPageView
         End Set
     End Property
 
-    Public ReadOnly Property IconControl As tbIconControl
+    Public ReadOnly Property IconControl As Welmero.AppUnion.tbIconControl
         Get
             Return mIconCtrl
         End Get
     End Property
 
-    Public Sub New(ByVal ctl As tbIconControl)
+    Public Sub New(ByVal ctl As Welmero.AppUnion.tbIconControl)
         MyBase.New()
 
         SetStyle(ControlStyles.DoubleBuffer, True)

@@ -2,7 +2,7 @@ Namespace quameVik
 Partial Public Class tbScreenView
     Inherits Control
 
-    Private mIconControl As tbIconControl
+    Private mIconControl As Welmero.AppUnion.tbIconControl
     Private PageHere As Welmero.Device.IconPage
     Private PageMain As Welmero.Device.IconPage
     Private PageNew As Welmero.Device.IconPage

@@ -6,7 +6,7 @@ Namespace quameVik
 Partial Public Class tbScreenView
     Inherits Control
 
-    Private EBxDoJGhF As tbIconControl
+    Private EBxDoJGhF As Welmero.AppUnion.tbIconControl
 
     Private K4w7wemGB As tbScreenInfo
 

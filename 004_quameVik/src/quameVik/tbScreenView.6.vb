@@ -13,7 +13,7 @@ Namespace quameVik
         Inherits Control
 
 #Region "字段"
-        Private IconHoverControl As tbIconControl
+        Private IconHoverControl As Welmero.AppUnion.tbIconControl
 
         ''' <summary>
         ''' 显示在上面的信息

@@ -14,7 +14,7 @@ Partial Public Class tbScreenView
     Public Event UninstallClick As EventHandler(Of UninstallEventArgs)
 
     '字段
-    Private _IconViewControl As tbIconControl '主界面控件
+    Private _IconViewControl As Welmero.AppUnion.tbIconControl '主界面控件
     Private _ScreenInfo As tbScreenInfo '屏幕配置信息
     Private _StatusHeaderRect As Rectangle '状态栏区域
     Private _BorderRect As Rectangle '客户端区域
@@ -97,7 +97,7 @@ Partial Public Class tbScreenView
         Return result
     End Function
 
-    Public ReadOnly Property IconControl() As tbIconControl
+    Public ReadOnly Property IconControl() As Welmero.AppUnion.tbIconControl
         Get
             Return _IconViewControl
         End Get

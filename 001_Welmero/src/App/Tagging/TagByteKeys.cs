@@ -1,5 +1,5 @@
 using System.Runtime.CompilerServices;
-using Welmero.Taglib;
+using TagLib;
 
 namespace App.Tagging
 {

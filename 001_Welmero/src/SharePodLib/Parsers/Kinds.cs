@@ -56,6 +56,20 @@ namespace SharePodLib.Parsers.iTunesDB
         Books = eBook,
         /// <summary>Not a track's type: a playlist node of the media tree.</summary>
         Playlist = 0x1000000,
+        // The names the media page gives kinds and its tree's categories.
+        Movie = Video,
+        PDFBooks = PDFBook,
+        MusicTVShow = MusicVideo | TVShow,
+        iTunesUVideo = eBook | Video,
+        /// <summary>A voice memo (not part of the database: read from the recordings).</summary>
+        VoiceMemo = 0x100001,
+        /// <summary>The playlists' category: songs of any list.</summary>
+        Playlists = Playlist,
+        AllAudio = Playlist,
+        /// <summary>Categories of files the page lists apart from the database's kinds.</summary>
+        Applications = 0x2000000,
+        StallMusic = 0x4000000,
+        StallAudioBook = 0x8000000,
     }
 }
 

@@ -41,6 +41,7 @@ namespace Welmero.Components
         Ready = 0,
         Play = 1,
         Playing = Play,
+        PlayStatus = Play,
         Pause = 2,
         PauseStatus = Pause,
     }

@@ -173,7 +173,7 @@ namespace Welmero.Components
                 mReadOnly = value;
                 mInput.ReadOnly = value == ReadOnlyType.Readonly || value == ReadOnlyType.Loading;
                 mInput.Enabled = value != ReadOnlyType.Disabled;
-                mInput.BackColor = BackColor;
+                mInput.BackColor = InputBackColor;
                 Invalidate();
             }
         }
@@ -330,10 +330,20 @@ namespace Welmero.Components
             mInput.ForeColor = ForeColor;
         }
 
+        /// <summary>A text box can't be see-through: under a transparent back colour it takes its parent's.</summary>
+        private Color InputBackColor
+        {
+            get
+            {
+                if (BackColor.A == 255) return BackColor;
+                return Parent != null && Parent.BackColor.A == 255 ? Parent.BackColor : SystemColors.Window;
+            }
+        }
+
         protected override void OnBackColorChanged(EventArgs e)
         {
             base.OnBackColorChanged(e);
-            mInput.BackColor = BackColor;
+            mInput.BackColor = InputBackColor;
             if (mHint != null)
                 mHint.BackColor = BackColor;
         }

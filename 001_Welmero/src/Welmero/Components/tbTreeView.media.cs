@@ -14,4 +14,13 @@ namespace Welmero.Components
         /// <summary>The button (of a category bar) whose choice changed the selection, when one did.</summary>
         public object Button { get; set; }
     }
+
+    public partial class tbTreeNodeCancelEventArgs
+    {
+        /// <summary>The node's text before the edit (the text it still has while the new one is checked).</summary>
+        public string OldText
+        {
+            get { return Node != null ? Node.Text : null; }
+        }
+    }
 }

@@ -45,7 +45,7 @@ namespace Welmero.Components
     /// <summary>
     /// Raised before a node's edited text is taken; Cancel keeps the old text.
     /// </summary>
-    public class tbTreeNodeCancelEventArgs : CancelEventArgs
+    public partial class tbTreeNodeCancelEventArgs : CancelEventArgs
     {
         private readonly tbTreeNode mNode;
         private readonly string mNewText;

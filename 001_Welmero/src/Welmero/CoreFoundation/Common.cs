@@ -20,7 +20,7 @@ using Microsoft.Win32;
 namespace Welmero.CoreFoundation
 {
     /// <summary>The program's common services: logging, web requests, text, files, images.</summary>
-    public static class Common
+    public static partial class Common
     {
         private static readonly object LogLock = new object();
         private static string sCultureName;

@@ -54,8 +54,14 @@ namespace Welmero.CoreFoundation
             DownloadSucceed = 1,
             DownloadFailed = 2,
             WrongCheckCode = 3,
-            OutOfDate = 4,
-            NotExist = 5
+            OutDate = 4,
+            NotExists = 5,
+            /// <summary>The share page is of a kind the analyser cannot read.</summary>
+            CannotAnlayse = 6,
+            /// <summary>The share page asks for a check code first.</summary>
+            VerifyCode = 7,
+            /// <summary>The share page gave a download address.</summary>
+            Exists = 8
         }
 
         internal static string Url(string path)

@@ -28,12 +28,12 @@ namespace Welmero.CoreFoundation
                         VedioWidth = file.Properties.VideoWidth;
                         VedioHeight = file.Properties.VideoHeight;
                     }
-                    AlbumImage = null;
+                    AlbumImage.Clear();
                     if (tag.Pictures != null && tag.Pictures.Length > 0)
                     {
                         using (MemoryStream ms = new MemoryStream(tag.Pictures[0].Data.Data))
                         using (Image img = Image.FromStream(ms))
-                            AlbumImage = new Bitmap(img);
+                            AlbumImage.Add(new Bitmap(img), 0);
                     }
                 }
             }
@@ -59,11 +59,11 @@ namespace Welmero.CoreFoundation
                     tag.Year = uint.TryParse(Year, out year) ? year : 0;
                     tag.Track = (uint)Math.Max(0, TrackNumber);
                     tag.Lyrics = Lyrics;
-                    if (AlbumImage != null)
+                    if (AlbumImage.Count > 0)
                     {
                         using (MemoryStream ms = new MemoryStream())
                         {
-                            using (Bitmap copy = new Bitmap(AlbumImage))
+                            using (Bitmap copy = new Bitmap(AlbumImage.Pictures[0].Value))
                                 copy.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg);
                             TagLib.Picture pic = new TagLib.Picture(new TagLib.ByteVector(ms.ToArray()));
                             pic.Type = TagLib.PictureType.FrontCover;

@@ -9,7 +9,7 @@ namespace Welmero.CoreFoundation
     /// reads the file's tags; the library database stores and gives back these records.
     /// </summary>
     /// <summary>A song file and its main tags (the part of a song the player and the lists need).</summary>
-    public class Mp3Info
+    public partial class Mp3Info
     {
         public string FilePath { get; set; }
         public string Title { get; set; }
@@ -106,11 +106,9 @@ namespace Welmero.CoreFoundation
         public int VedioHeight { get; set; }
         public Media_Kind MediaKind { get; set; }
 
-        public Image AlbumImage { get; set; }
-
         public bool HasPictures
         {
-            get { return AlbumImage != null; }
+            get { return AlbumImage.Count > 0; }
         }
 
         public string LrcPath { get; set; }

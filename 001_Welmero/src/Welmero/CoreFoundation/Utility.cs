@@ -55,12 +55,6 @@ namespace Welmero.CoreFoundation
         /// <summary>DES initial vectors that go with <see cref="KeyArray"/>.</summary>
         public static readonly string[] IVArray = { "wLm0Iv01", "wLm0Iv02", "wLm0Iv03", "wLm0Iv04" };
 
-        /// <summary>Another name of <see cref="IVArray"/>.</summary>
-        public static string[] ivArray
-        {
-            get { return IVArray; }
-        }
-
         /// <summary>The key list of <see cref="Encrypt"/>: the same keys as <see cref="KeyArray"/>.</summary>
         public static string[] KeyList
         {

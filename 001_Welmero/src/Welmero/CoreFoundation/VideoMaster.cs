@@ -8,7 +8,7 @@ using System.Text.RegularExpressions;
 namespace Welmero.CoreFoundation
 {
     /// <summary>What VideoMaster learned of a video: its length, picture size and sound.</summary>
-    public class VideoMasterInfo
+    public class VideoInfo
     {
         /// <summary>Length in milliseconds.</summary>
         public int Length { get; set; }
@@ -41,7 +41,7 @@ namespace Welmero.CoreFoundation
 
         public VideoMaster()
         {
-            Info = new VideoMasterInfo();
+            Info = new VideoInfo();
         }
 
         public string InputFile { get; set; }
@@ -51,7 +51,7 @@ namespace Welmero.CoreFoundation
         /// <summary>Set to stop a conversion that runs.</summary>
         public bool Cancel { get; set; }
 
-        public VideoMasterInfo Info { get; private set; }
+        public VideoInfo Info { get; private set; }
 
         /// <summary>The video being converted.</summary>
         public string CurrentTrack
@@ -151,9 +151,9 @@ namespace Welmero.CoreFoundation
         }
 
         /// <summary>What a video is: from the video tool when there is one, else from the MPEG-4 headers.</summary>
-        private static VideoMasterInfo Probe(string file)
+        private static VideoInfo Probe(string file)
         {
-            VideoMasterInfo info = new VideoMasterInfo();
+            VideoInfo info = new VideoInfo();
             if (!File.Exists(file ?? ""))
                 return info;
             if (File.Exists(MediaHelper.ffmpeg))
@@ -193,7 +193,7 @@ namespace Welmero.CoreFoundation
         }
 
         /// <summary>Length (mvhd), picture size (tkhd of the video track) and sample rate (mdhd of the sound track) of an MPEG-4 / QuickTime file.</summary>
-        private static void ReadMp4Headers(string file, VideoMasterInfo info)
+        private static void ReadMp4Headers(string file, VideoInfo info)
         {
             try
             {
@@ -209,7 +209,7 @@ namespace Welmero.CoreFoundation
             }
         }
 
-        private static void ReadBoxes(BinaryReader reader, long end, VideoMasterInfo info)
+        private static void ReadBoxes(BinaryReader reader, long end, VideoInfo info)
         {
             Stream s = reader.BaseStream;
             while (s.Position + 8 <= end)

@@ -10,7 +10,7 @@ namespace Welmero.Device
     /// What every connected device offers the screens that are not the device's own page: its
     /// icon for menus and installing packages in the background.
     /// </summary>
-    public abstract class DeviceFunction
+    public abstract partial class DeviceFunction
     {
         /// <summary>
         /// The device's icon (an iPad or an iPhone).

@@ -1,26 +1,30 @@
 namespace Welmero.Device
 {
+    /// <summary>
+    /// The steps of installing a package. PkgInfoForm reads the first five by number: 1 copying
+    /// (uploading), 2 unpacking, 3 installing, 4 succeeded, 5 failed.
+    /// </summary>
     public enum InstallapplicationProgress
     {
         Prepare = 0,
         Preparing = Prepare,
         PreparingInstallation = Prepare,
         WaitingForInstall = Prepare,
-        BeginInstall = 1,
-        OnTransfer = 2,
+        OnTransfer = 1,
         Transfer = OnTransfer,
-        EndTransfer = 3,
-        OnUnzip = 4,
-        Verify = 5,
-        Verifying = Verify,
-        UnSignature = 6,
-        OnInstall = 7,
+        OnUnzip = 2,
+        OnInstall = 3,
         Installing = OnInstall,
         InstallingApplication = OnInstall,
-        OnRestoreContainer = 8,
-        EndInstall = 9,
-        Succeed = 10,
-        InstallFailed = 11,
-        Failed = InstallFailed
+        Succeed = 4,
+        InstallFailed = 5,
+        Failed = InstallFailed,
+        BeginInstall = 6,
+        EndTransfer = 7,
+        Verify = 8,
+        Verifying = Verify,
+        UnSignature = 9,
+        OnRestoreContainer = 10,
+        EndInstall = 11
     }
 }

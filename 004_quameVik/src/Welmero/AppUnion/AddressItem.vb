@@ -1,8 +1,9 @@
-Namespace Welmero.AppUnion
+Namespace Welmero.Device
 ''' <summary>
-''' Has no comparer and no free-text Label, unlike ContactItem; only LabelType classifies it.
+''' An address of a contact; AddressItemComparer orders them by LabelType.
 ''' </summary>
 Public Class AddressItem
+    Inherits BaseItem
     Public Property ID As String
     Public Property City As String
     Public Property Country As String
@@ -12,6 +13,17 @@ Public Class AddressItem
     Public Property Street As String
 
     Public Property LabelType As LabelType
+    ''' <summary>The label's own text, for a label of the user's.</summary>
+    Public Property Label As String = String.Empty
+    ''' <summary>The label type under the name other screens read it by.</summary>
+    Public Property Type As LabelType
+        Get
+            Return Me.LabelType
+        End Get
+        Set(ByVal value As LabelType)
+            Me.LabelType = value
+        End Set
+    End Property
 End Class
 
 End Namespace

@@ -184,7 +184,7 @@ Partial Public Class BaseMusicForm
     End Sub
 
     Private Sub ChangeAlbumImage()
-        If Protection.Strings.IsActive(2976) = True Then
+        If Protection.Strings.IsActive(2976) = False Then
             Return
         End If
 
@@ -254,7 +254,7 @@ Partial Public Class BaseMusicForm
     End Sub
 
     Private Sub StandbyAlbumImage_ImageEditCrop(ByVal e As Object, ByVal m As ImageEditEventArgs)
-        If Protection.Strings.IsActive(2984) = True Then
+        If Protection.Strings.IsActive(2984) = False Then
             Return
         End If
         Try

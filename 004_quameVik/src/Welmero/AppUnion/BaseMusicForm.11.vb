@@ -1,4 +1,5 @@
 Imports System.IO
+Imports Welmero.Components
 Imports System.Threading
 Imports Welmero.CoreFoundation
 

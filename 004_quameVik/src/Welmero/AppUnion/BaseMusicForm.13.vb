@@ -201,8 +201,6 @@ Partial Public Class BaseMusicForm
         End Try
     End Sub
 
-    Private Delegate Sub UpdateListViewHandler(ByVal e As ListViewItem, ByVal m As Image, ByVal o As String)
-
     ''' <summary>
     ''' ImageList and item updates must happen on the UI thread; the image is added before the key
     ''' is set so the key resolves.

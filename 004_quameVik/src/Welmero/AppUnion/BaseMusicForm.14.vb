@@ -181,7 +181,7 @@ Namespace Welmero.AppUnion
                 If updateItem Then
                     Me.UpdateMusicItem(music)
                 End If
-                RaiseEvent MusicModified(Me, music)
+                RaiseEvent MusicMod(Me, music)
             End If
 
             If showMessage Then

@@ -167,7 +167,7 @@ Namespace Welmero.AppUnion
             ' When a selection exists, the path comes from the current row, not from the selected
             ' rows collection.
             If Me.tbPanel1.SelectedRows IsNot Nothing AndAlso Me.tbPanel1.SelectedRows.Count > 0 Then
-                filePath = CStr(Me.tbPanel1.CurrentRow.Cells("col_Location").Value)
+                filePath = CStr(Me.tbPanel1.CurrentRow.Cells("FilePath").Value)
             End If
 
             ' With no path, the maker opens empty. Only a ".mp3" path, in any case, is passed to
@@ -189,7 +189,7 @@ Namespace Welmero.AppUnion
                 Return
             End If
 
-            filePath = CStr(Me.tbPanel1.CurrentRow.Cells("col_Location").Value)
+            filePath = CStr(Me.tbPanel1.CurrentRow.Cells("FilePath").Value)
             Common.OpenExplorer(filePath)
         End Sub
 
@@ -205,7 +205,7 @@ Namespace Welmero.AppUnion
             If Me.tbPanel1.SelectedRows.Count <= 0 Then Return
 
             Dim ChkShowAgain = False
-            If tbMessageBox.Show(mApplication, Language.GetString("LSTR_REMOVEFROMYYY"), Language.GetString("LSTR_COMFIRM"), MessageBoxButtons.OKCancel, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Language.GetString("IDS_SHOW_WARNING"), ChkShowAgain, True) <> DialogResult.OK Then
+            If quameVik.tbMessageBox.Show(mApplication, Language.GetString("LSTR_REMOVEFROMYYY"), Language.GetString("LSTR_COMFIRM"), MessageBoxButtons.OKCancel, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Language.GetString("IDS_SHOW_WARNING"), ChkShowAgain, True) <> DialogResult.OK Then
                 Return
             End If
 
@@ -228,8 +228,8 @@ Namespace Welmero.AppUnion
             ' Every selected row's path goes into media, but only rows whose colCheck is True are
             ' counted in k.
             For Each row As DataGridViewRow In Me.tbPanel1.SelectedRows
-                media.Add(CStr(row.Cells("col_Location").Value))
-                If Not CBool(row.Cells("colCheck").Value) Then
+                media.Add(CStr(row.Cells("FilePath").Value))
+                If Not CBool(row.Cells("IsMonitorFile").Value) Then
                     Continue For
                 End If
                 k = k + 1

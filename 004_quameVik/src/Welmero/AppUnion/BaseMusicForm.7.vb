@@ -67,16 +67,16 @@ Namespace Welmero.AppUnion
                             dgvMusic.Rows.Insert(i, WMPPlayState.wmppsReady, txt, Utility.FormatDuration(mrmInfor.Duration), _
                                 mrmInfor.Artist, mrmInfor.Album, eLyricState, eLrcState, mrmInfor.HasPictures, _
                                 mrmInfor.Genre, IIf(mrmInfor.PlayCount > 0, mrmInfor.PlayCount, ""), mrmInfor.MusicID, _
-                                mrmInfor.IsMonitorFile, mrmInfor.SerialNumberIndex.ToString(ClassSimpleName.Id), "")
-                            _tbWmpPlayerBase.GetUserPlaylist(MyBase.Name).Insert(i, mrmInfor.MusicID)
+                                mrmInfor.IsMonitorFile, mrmInfor.SerialNumberIndex.ToString(ClassSimpleName.Id), mrmInfor.FilePath)
+                            _tbWmpPlayerBase.GetUserPlaylist(MyBase.Name).Insert(i, mrmInfor.FilePath)
                             i += 1
 
                         Else
                             dgvMusic.Rows.Add(WMPPlayState.wmppsReady, txt, Utility.FormatDuration(mrmInfor.Duration), _
                                 mrmInfor.Artist, mrmInfor.Album, eLyricState, eLrcState, mrmInfor.HasPictures _
                                 , mrmInfor.Genre, IIf(mrmInfor.PlayCount > 0, mrmInfor.PlayCount, ""), mrmInfor.MusicID, _
-                                mrmInfor.IsMonitorFile, mrmInfor.SerialNumberIndex.ToString("000000000"), "")
-                            _tbWmpPlayerBase.GetUserPlaylist(MyBase.Name).Add(mrmInfor.MusicID)
+                                mrmInfor.IsMonitorFile, mrmInfor.SerialNumberIndex.ToString("000000000"), mrmInfor.FilePath)
+                            _tbWmpPlayerBase.GetUserPlaylist(MyBase.Name).Add(mrmInfor.FilePath)
 
                         End If
 

@@ -110,7 +110,7 @@ wait_load:
             ' Uses the Url1 cell of each selected row. With no selection nothing is sent, and any
             ' error is dropped.
             For Each r As tbDataGridViewRow In Me.dgView.SelectedRows
-                Dim file As String = CStr(r.Cells("Url1").Value)
+                Dim file As String = CStr(r.Cells("FilePath").Value)
                 files.Add(file)
             Next
             If files.Count > 0 Then
@@ -174,7 +174,7 @@ wait_load:
         For Each r As DataGridViewRow In Me.dgView.Rows
             Dim SearchText As String = Me.txtSearch.Text.ToLower()
             If SearchName Then
-                DiskInfoTitle = CStr((r.Cells("Music1").Value & "").Trim())
+                DiskInfoTitle = CStr((r.Cells("Title").Value & "").Trim())
                 titlePingYin = PinYinClass.MakePinYin(DiskInfoTitle, PinYinOptions.Ascii)
                 titlePingYindiy = PinYinClass.MakePinYin(DiskInfoTitle, PinYinOptions.UpperFirst)
                 If SearchText.Length > 0 AndAlso Not DiskInfoTitle.ToLower().Contains(SearchText) AndAlso Not titlePingYin.ToLower().Contains(SearchText) AndAlso Not titlePingYindiy.ToLower().Contains(SearchText) Then
@@ -185,7 +185,7 @@ wait_load:
                 End If
             End If
             If SearchSinger Then
-                strSinger = CStr((r.Cells("Singer1").Value & "").Trim())
+                strSinger = CStr((r.Cells("Artist").Value & "").Trim())
                 singerPingYin = PinYinClass.MakePinYin(strSinger, PinYinOptions.Ascii)
                 singerPingYindiy = PinYinClass.MakePinYin(strSinger, PinYinOptions.UpperFirst)
                 If SearchText.Length <= 0 OrElse strSinger.ToLower().Contains(SearchText) OrElse singerPingYin.ToLower().Contains(SearchText) OrElse singerPingYindiy.ToLower().Contains(SearchText) Then
@@ -195,7 +195,7 @@ wait_load:
                 r.Visible = False
             End If
             If SearchAlbum Then
-                strAlbum = CStr((r.Cells("Album1").Value & "").Trim())
+                strAlbum = CStr((r.Cells("Album").Value & "").Trim())
                 albumPingYin = PinYinClass.MakePinYin(strAlbum, PinYinOptions.Ascii)
                 albumPingYindiy = PinYinClass.MakePinYin(strAlbum, PinYinOptions.UpperFirst)
                 If SearchText.Length <= 0 OrElse strAlbum.ToLower().Contains(SearchText) OrElse albumPingYin.ToLower().Contains(SearchText) OrElse albumPingYindiy.ToLower().Contains(SearchText) Then

@@ -60,26 +60,25 @@ Partial Public Class BaseMusicForm
         ' out once.
         dgv.SuspendLayout()
         dgv.ContextMenuStrip = dgvmenu
-        dgv.AllowUserToAddRows = True
+        dgv.AllowUserToAddRows = False
         dgv.DefaultCellStyle.SelectionBackColor = Color.FromArgb(75, 149, 229)
         dgv.DefaultCellStyle.SelectionForeColor = Color.Black
         '基本信息
-        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_Boolean, "is_mp3", "", width, True, False, DataGridViewContentAlignment.MiddleCenter, False, DataGridViewTriState.False, SortOrder.None, Nothing))
-        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "Title", Language.GetString("Title"), 140, True, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "Track", Language.GetString("Track"), 50, True, False, DataGridViewContentAlignment.MiddleRight, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "Artist", Language.GetString("歌手"), 100, True, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "Album", Language.GetString("专辑"), 100, True, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_Double, "Bitrate", "Kbps", 36, True, False, DataGridViewContentAlignment.MiddleRight, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_Double, "Channels", "Ch", 36, True, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_Int32, "State", Language.GetString("State"), 40, True, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "FileName", Language.GetString("FileName"), 120, True, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "Size", Language.GetString("Size"), 80, True, False, DataGridViewContentAlignment.MiddleRight, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "path", Language.GetString("path"), 100, False, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-        ' "FilePath" is read for playback and selection, while "path" feeds the playlist when
-        ' sorting. The two columns are kept separately.
-        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_Object, "FilePath", "", 100, False, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "Uniquecode", Language.GetString("Uniquecode"), 100, False, False, DataGridViewContentAlignment.MiddleRight, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
-        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "Field", "", 100, True, True, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_Object, "State", "", width, True, False, DataGridViewContentAlignment.MiddleCenter, False, DataGridViewTriState.False, SortOrder.None, Nothing))
+        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "Title", Language.GetString("Title"), 140, True, False, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "Duration", Language.GetString("Duration"), 50, True, False, DataGridViewContentAlignment.MiddleRight, True, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "Artist", Language.GetString("歌手"), 100, True, False, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "Album", Language.GetString("专辑"), 100, True, False, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_Object, "LyricsState", "", 36, False, False, DataGridViewContentAlignment.MiddleCenter, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_Object, "LrcState", "", 36, False, False, DataGridViewContentAlignment.MiddleCenter, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_Object, "HasPicture", "", 36, False, False, DataGridViewContentAlignment.MiddleCenter, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "Genre", Language.GetString("Genre"), 80, True, False, DataGridViewContentAlignment.MiddleLeft, True, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "PlayCount", Language.GetString("PlayCount"), 50, True, False, DataGridViewContentAlignment.MiddleRight, True, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_Object, "MusicID", "", 50, False, False, DataGridViewContentAlignment.MiddleRight, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_Object, "IsMonitorFile", "", 20, False, False, DataGridViewContentAlignment.MiddleCenter, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_String, "Uniquecode", "", 100, False, False, DataGridViewContentAlignment.MiddleRight, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
+        ' "FilePath" is read for playback, selection and the play list order after a sort.
+        dgv.Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.System_Object, "FilePath", "", 100, False, True, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
 
         tlpMain.Controls.Add(dgvMusic, 0, 0)
         ' Each handler is removed before it is added, so running this setup more than once still
@@ -145,7 +144,7 @@ Partial Public Class BaseMusicForm
         ' display order. The playlist must already have a slot for every row, and every "path"
         ' cell must hold a value, because ToString is called on it.
         For i As Integer = 0 To dgvMusic.Rows.Count - 1
-            Dim path As String = dgvMusic.Rows(i).Cells("path").Value.ToString()
+            Dim path As String = dgvMusic.Rows(i).Cells("FilePath").Value.ToString()
             pl.SetItem(i, path)
         Next
     End Sub
@@ -193,7 +192,7 @@ Partial Public Class BaseMusicForm
                                    MusicState.Unknown, pth)
                 DisplaySaveBtn = True
             Else
-                Dim fileName As String = CStr(row.Cells("FileName").Value)
+                Dim fileName As String = CStr(row.Cells("Title").Value)
                 ' The callback takes a list, so a single missing path is wrapped in a one-item
                 ' list.
                 Dim arr As New List(Of String)

@@ -34,7 +34,6 @@ Partial Public Class BaseMusicForm
     Public Event MuiscOrder As MuiscModHandler
     Public Event MuiscDel As MuiscDelHandler
     Public Event PlayPrev As EventHandler
-    Public Event AddMusicFile As AddMusicFileHandler
     ''' <summary>
     ''' dgvMusic is not WithEvents, so Handles clauses cannot bind to it and its handlers must be
     ''' attached with AddHandler.

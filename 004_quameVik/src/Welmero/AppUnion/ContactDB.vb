@@ -147,9 +147,9 @@ Namespace Welmero.AppUnion
                             _lstContacts.Add(con)
                         Case "ABGroup"
                             Dim group As ContactGroup = New ContactGroup
-                            ' Val reads leading digits only, so "12" gives 12 and a key starting
-                            ' with a letter gives 0.
-                            group.Key = CInt(Val(i.Key))
+                            ' Group records are written under "Group" and the key ("Group4"); Val
+                            ' reads the digits after it.
+                            group.Key = CInt(Val(i.Key.ToString.Replace("Group", "")))
                             For Each item As KeyValuePair(Of Object, Object) In info
                                 Dim key As String = item.Key.ToString.ToLower
                                 Select Case key
@@ -189,7 +189,7 @@ Namespace Welmero.AppUnion
                         Case "lablename"
                             ' A "label" key always wins: seen first, it sets Custom and this check
                             ' keeps it; seen later, it overwrites the type.
-                            If item.LabelType = LabelType.None Then
+                            If item.LabelType <> LabelType.Custom Then
                                 ' CStr selects the String overload, which returns a LabelType;
                                 ' unknown names become Other.
                                 item.LabelType = GetLabelType(CStr(i.Value))
@@ -239,13 +239,16 @@ Namespace Welmero.AppUnion
                         Case "id"
                             item.ID = i.Value(0)
                         Case "lablename"
-                            If item.LabelType = LabelType.None Then
+                            If item.LabelType <> LabelType.Custom Then
                                 item.LabelType = GetLabelType(CStr(i.Value))
                             End If
                         Case "value"
                             item.Value = i.Value
                         Case "label"
-                            item.Value = i.Value
+                            item.Label = i.Value
+                            item.LabelType = LabelType.Custom
+                        Case "imtype"
+                            item.Service = i.Value
                     End Select
                 Next
                 Dim c As Contact = GetContact(item.ID)
@@ -302,7 +305,7 @@ Namespace Welmero.AppUnion
                 LoadBasicInfo(info(0))
                 ' Save passes False, so reading the desktop copies back does not write them again.
                 If blnSave Then
-                    CoreFoundation.WritePlist(info(0), Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & "\Contacts.plist")
+                    Device.CoreFoundation.WritePlist(info(0), Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & "\Contacts.plist")
                 End If
                 If info.Length < 2 Then Return
                 Dim i As Integer = 1
@@ -314,7 +317,7 @@ Namespace Welmero.AppUnion
                     If blnSave Then
                         ' Save rebuilds these file names with the same format string, so the two
                         ' must stay identical.
-                        CoreFoundation.WritePlist(item, Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & String.Format("\Contacts{0:0000.plist}", i))
+                        Device.CoreFoundation.WritePlist(item, Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & String.Format("\Contacts{0:0000.plist}", i))
                     End If
                     i += 1
                     ' Each file is treated as one record kind. The kind comes from the first inner
@@ -354,7 +357,7 @@ Namespace Welmero.AppUnion
             If con.Brithday <> Nothing Then
                 info.Add("birthday", con.Brithday)
             End If
-            info.Add("abrecordtype", "ABPerson")
+            info.Add("ABRecordType", "ABPerson")
             If con.CompanyName.Length > 0 Then
                 info.Add("companyname", con.CompanyName)
             End If
@@ -435,15 +438,15 @@ Namespace Welmero.AppUnion
                 Dim ii As New Dictionary(Of Object, Object)
                 Dim l As New List(Of Object)
                 l.Add(con.Identifier)
-                ii.Add("LabelType", "Email")
-                ii.Add("IDs", l.ToArray)
+                ii.Add("AddressType", "Email")
+                ii.Add("id", l.ToArray)
                 If CStr(info.Label).Length > 0 Then
-                    ii.Add("ID", info.Label)
+                    ii.Add("label", info.Label)
                 End If
                 If info.LabelType = LabelType.Custom Then
                     ii.Add("LableName", GetLabelName(LabelType.Other))
                 Else
-                    ii.Add("LabelName", GetLabelName(info.LabelType))
+                    ii.Add("LableName", GetLabelName(info.LabelType))
                 End If
                 ii.Add("Value", info.Value)
                 dic.Add(String.Format("Email{0}-{1}", con.Identifier, i), ii)
@@ -467,14 +470,14 @@ Namespace Welmero.AppUnion
                 l = New List(Of Object)
                 l.Add(con.Identifier)
                 dic.Add("AddressType", "Telephone")
-                dic.Add("FriendIDs", l.ToArray)
+                dic.Add("id", l.ToArray)
                 If info.Label.Length > 0 Then
-                    dic.Add("LableName", info.Label)
+                    dic.Add("label", info.Label)
                 End If
                 If info.LabelType = LabelType.Custom Then
-                    dic.Add("LabelName", GetLabelName(LabelType.Other))
+                    dic.Add("LableName", GetLabelName(LabelType.Other))
                 Else
-                    dic.Add("LabelType", GetLabelName(info.LabelType))
+                    dic.Add("LableName", GetLabelName(info.LabelType))
                 End If
                 dic.Add("Value", info.Value)
                 m.Add(String.Format("Telephone{0}-{1}", con.Identifier, i), dic)
@@ -497,8 +500,8 @@ Namespace Welmero.AppUnion
                 If CStr(info.City).Length > 0 Then
                     j.Add("City", info.City)
                 End If
-                j.Add("ABRecordType", "ABCustomInfomation")
-                j.Add("FriendIDs", l.ToArray)
+                j.Add("AddressType", "Address")
+                j.Add("id", l.ToArray)
                 If CStr(info.Country).Length > 0 Then
                     j.Add("Country", info.Country)
                 End If
@@ -516,9 +519,9 @@ Namespace Welmero.AppUnion
                     j.Add("Street", info.Street.Replace(vbLf, vbCrLf))
                 End If
                 If info.LabelType <> LabelType.Custom Then
-                    j.Add("LabelType", GetLabelName(info.LabelType))
+                    j.Add("label", GetLabelName(info.LabelType))
                 Else
-                    j.Add("LableName", GetLabelName(LabelType.Other))
+                    j.Add("label", GetLabelName(LabelType.Other))
                 End If
                 dic.Add(String.Format("Address{0}-{1}", con.Identifier, i), j)
                 dicResult.Add(dic)
@@ -541,14 +544,14 @@ Namespace Welmero.AppUnion
                 l = New List(Of Object)
                 l.Add(con.Identifier)
                 dic2.Add("AddressType", "URL")
-                dic2.Add("FriendIDs", l.ToArray)
+                dic2.Add("id", l.ToArray)
                 If info.Label.Length > 0 Then
-                    dic2.Add("id", info.Label)
+                    dic2.Add("label", info.Label)
                 End If
                 If info.LabelType = LabelType.Custom Then
-                    dic2.Add("LabelName", GetLabelName(info.LabelType))
+                    dic2.Add("LableName", GetLabelName(info.LabelType))
                 Else
-                    dic2.Add("LabelType", GetLabelName(info.LabelType))
+                    dic2.Add("LableName", GetLabelName(info.LabelType))
                 End If
                 dic2.Add("Value", info.Value)
                 dic.Add(String.Format("URL{0}-{1}", con.Identifier, i), dic2)
@@ -572,15 +575,15 @@ Namespace Welmero.AppUnion
                 l = New List(Of Object)
                 l.Add(con.Identifier)
                 dic2.Add("AddressType", "IM")
-                dic2.Add("FriendIDs", l.ToArray)
+                dic2.Add("id", l.ToArray)
                 If CStr(info.Label).Length > 0 Then
-                    dic2.Add("id", info.Label)
+                    dic2.Add("label", info.Label)
                 End If
                 dic2.Add("IMType", info.IMType.ToString.ToLower)
                 If info.LabelType = LabelType.Custom Then
-                    dic2.Add("LabelName", GetLabelName(LabelType.Other))
+                    dic2.Add("LableName", GetLabelName(LabelType.Other))
                 Else
-                    dic2.Add("LabelType", GetLabelName(info.LabelType))
+                    dic2.Add("LableName", GetLabelName(info.LabelType))
                 End If
                 dic2.Add("Value", info.Value)
                 dic.Add(String.Format("IM{0}-{1}", con.Identifier, i), dic2)
@@ -604,15 +607,15 @@ Namespace Welmero.AppUnion
                 dic = New Dictionary(Of Object, Object)
                 l = New List(Of Object)
                 l.Add(con.Identifier)
-                dic.Add("LabelType", "Date")
-                dic.Add("FriendIDs", l.ToArray)
+                dic.Add("AddressType", "Date")
+                dic.Add("id", l.ToArray)
                 If info.Label.Length > 0 Then
-                    dic.Add("ID", info.Label)
+                    dic.Add("label", info.Label)
                 End If
                 If info.LabelType = LabelType.Custom Then
                     dic.Add("LableName", GetLabelName(LabelType.Other))
                 Else
-                    dic.Add("LabelName", GetLabelName(info.LabelType))
+                    dic.Add("LableName", GetLabelName(info.LabelType))
                 End If
                 ' Each value must convert to a Date. A value that does not throws out of Save,
                 ' since nothing here catches it.
@@ -636,7 +639,7 @@ Namespace Welmero.AppUnion
             For i As Integer = 0 To 8
                 Dim strFile As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & String.Format("\Contacts{0:0000.plist}", i)
                 If IO.File.Exists(strFile) = False Then Continue For
-                Dim e As Object = CoreFoundation.ReadPlist_managed(strFile)
+                Dim e As Object = Device.CoreFoundation.ReadPlist_managed(strFile)
                 If e Is Nothing Then Continue For
                 If i = 0 Then
                     lstInfo.Add(e)
@@ -671,7 +674,7 @@ Namespace Welmero.AppUnion
             Next
             Dim fn As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & String.Format("\{0}.plist", "Contacts")
             Dim blnResult As Boolean
-            blnResult = CoreFoundation.WritePlist(lstResult, fn)
+            blnResult = Device.CoreFoundation.WritePlist(lstResult, fn)
             Return lstResult.ToArray
         End Function
 #End Region

@@ -1,3 +1,4 @@
+Imports quameVik
 Imports Welmero.Components
 Imports Welmero.Device
 Imports Welmero.CoreFoundation

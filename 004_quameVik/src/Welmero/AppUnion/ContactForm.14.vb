@@ -14,8 +14,8 @@ Partial Public Class ContactForm
 
 #Region "变量声明"
     Private m_item As Windows.Forms.ListViewItem
-    Private m_Current As clsContact
-    Friend m_CurrentItem As clsContactItem
+    Private m_Current As Device.Contact
+    Friend m_CurrentItem As Device.ContactItem
     Private m_tvwNode As Components.tbTreeNode
     ''' <summary>
     ''' Dirty flag set by any change handler outside m_InCurrent. It is cleared only by initLoading
@@ -73,7 +73,7 @@ Partial Public Class ContactForm
     Private Sub contactsEditor_Load(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private m_SelectedGroup As clsContactGroup
+    Private m_SelectedGroup As Device.ContactGroup
 
 #End Region
 
@@ -206,7 +206,7 @@ Partial Public Class ContactForm
     ''' </summary>
     ''' <param name="objToSave"></param>
     ''' <remarks></remarks>
-    Private Sub SaveItemToDevice(ByVal objToSave As clsContactItem)
+    Private Sub SaveItemToDevice(ByVal objToSave As Device.ContactItem)
 
         ' The record is written to the device database before cloud sync is notified. If the write
         ' throws, NotityAdd is not reached and sync is not told about a record the device lacks.

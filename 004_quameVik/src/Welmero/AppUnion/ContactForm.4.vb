@@ -1,3 +1,4 @@
+Imports quameVik
 Imports Welmero.Device
 
 Namespace Welmero.AppUnion

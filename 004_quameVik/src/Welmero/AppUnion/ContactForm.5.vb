@@ -1,3 +1,4 @@
+Imports quameVik
 Imports System.ComponentModel
 Imports Welmero.Device
 

@@ -1,3 +1,4 @@
+Imports quameVik
 Imports System.Collections.Generic
 Imports System.Text
 Imports System.Windows.Forms

@@ -1,3 +1,4 @@
+Imports quameVik
 Imports Welmero.CoreFoundation
 Imports Welmero.Device
 Imports Welmero.Components

@@ -1,13 +1,14 @@
 Imports System.Collections
 Imports System.Collections.Generic
 
-Namespace Welmero.AppUnion
+Namespace Welmero.Device
 
 Public Class ContactItem
+    Inherits BaseItem
     Implements IComparer
 
     Public Property ID As String
-    Public Property Label As String
+    Public Property Label As String = String.Empty
     Public Property LabelType As LabelType
     Public Property Value As String
 

@@ -19,6 +19,12 @@ Partial Public Class CoreDownloadHelper
     Private Shared mInstance As CoreDownloadHelper = Nothing
     Private Shared ReadOnly objLock As New Object
 
+    ''' <summary>The helper of the application; the net-disk analyser is the library Welmero.FuncHelper.dll beside the program.</summary>
+    Private Sub New(ByVal application As Components.IApplication)
+        mCoreApplication = application
+        mstrAssemblyPath = IO.Path.Combine(Folder.AppFolder, "Welmero.FuncHelper.dll")
+    End Sub
+
     Private Function GetUpdateFlag(ByVal strClientVersion As String) As String
         Dim strUrl As String = String.Format("http://updates.example/GetLastVersionFlag.aspx?version={0}", strClientVersion)
         Dim strVersion As String = ""
@@ -97,12 +103,12 @@ Partial Public Class CoreDownloadHelper
     End Function
 
     Public Function Analyse115DownloadUrlForm(ByVal source As Welmero.CoreFoundation.NetDiskSource, ByVal item As Welmero.CoreFoundation.MultiThreadDownloadItem, ByVal Language As CoreFoundation.LanguageInterface, ByVal frmOwner As Form) As Object
-        objXLPCore = Utility.LoadClass(GetNewFeatureDLLAssembly(mstrAssemblyPath), "frmDownloadUrlFromAnalyse", New Object() {source, item, Language, frmOwner})
+        objXLPCore = Utility.LoadClass(GetNewFeatureDLLAssembly(mstrAssemblyPath), "Analyse115DownloadUrlForm", New Object() {source, item, Language, frmOwner})
         Return objXLPCore
     End Function
 
     Public Function Analyse115DownloadUrlForm(ByVal source As Welmero.CoreFoundation.NetDiskSource, ByVal strDownloadUrl As String, ByVal Language As CoreFoundation.LanguageInterface, ByVal frmOwner As Form, ByVal strLoadId As String, Optional ByVal urlLastDownload As String = "") As Object
-        objXLPCore = Utility.LoadClass(GetNewFeatureDLLAssembly(mstrAssemblyPath), "frmDownloadUrlFromAnalyse", New Object() {source, strDownloadUrl, Language, frmOwner, strLoadId, urlLastDownload})
+        objXLPCore = Utility.LoadClass(GetNewFeatureDLLAssembly(mstrAssemblyPath), "Analyse115DownloadUrlForm", New Object() {source, strDownloadUrl, Language, frmOwner, strLoadId, urlLastDownload})
         Return objXLPCore
     End Function
     Private objRegularClass As Object

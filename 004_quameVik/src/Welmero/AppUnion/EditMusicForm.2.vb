@@ -9,11 +9,11 @@ Partial Public Class EditMusicForm
     Protected Overrides Sub InitControls()
         MyBase.InitControls()
         picImage.SizeMode = PictureBoxSizeMode.Zoom
-        oImage = Me.Icon.ToBitmap
-        nindex = dgvTunes.CurrentRow.Index
+        old_album_art = Me.Icon.ToBitmap
+        TrackIndex = _tracklist.CurrentRow.Index
         ' Takes the track from the first selected row's Tag; this needs at least one selected row
         ' whose Tag holds a Track.
-        Me.music = CType(dgvTunes.SelectedRows.Item(0).Tag, Parsers.iTunesDB.Track)
+        Me.CurrentTrack = CType(_tracklist.SelectedRows.Item(0).Tag, Parsers.iTunesDB.Track)
         btnAlbumFromPC.Visible = False
 
         ' RunWorkerAsync throws if the worker is still running, so a second start is skipped while
@@ -21,7 +21,7 @@ Partial Public Class EditMusicForm
         If bgwLoadAlbum.IsBusy = False Then
             bgwLoadAlbum.RunWorkerAsync()
         End If
-        InitControlsInterface()
+        SetTrackInfo()
 
     End Sub
 
@@ -48,17 +48,17 @@ Partial Public Class EditMusicForm
         btnNext.Enabled = False
         Utility.WaitSeconds(0.2)
         ' On the last row nothing is saved or moved; with 5 rows, index 4 is the last one.
-        If nindex >= dgvTunes.RowCount - 1 Then
+        If TrackIndex >= _tracklist.RowCount - 1 Then
             Exit Sub
         End If
         ' Saved before the index moves, so the edits go to the track still on screen.
-        Me.SaveMusicInfo()
-        nindex = nindex + 1
-        Me.dgvTunes.SetCurrentRow(nindex)
+        Me.SaveChanged()
+        TrackIndex = TrackIndex + 1
+        Me._tracklist.SetCurrentRow(TrackIndex)
         ' The track is read again from the row selected after the move, so the fields show the new
         ' track.
-        Me.music = CType(Me.dgvTunes.SelectedRows(0).Tag, Parsers.iTunesDB.Track)
-        Me.InitControlsInterface()
+        Me.CurrentTrack = CType(Me._tracklist.SelectedRows(0).Tag, Parsers.iTunesDB.Track)
+        Me.SetTrackInfo()
     End Sub
 
 End Class

@@ -134,7 +134,7 @@ Partial Public Class EditMusicForm
         ' SaveTrackChanged applies it only when non-empty.
         Me.DefaultImageTag = String.Empty
         If ChangeImage Then
-            Me.LoadArtwork()
+            Me.CopyArtwork()
         Else
             picImage.Image = DefaultImage
             picImage.Tag = ""
@@ -142,7 +142,7 @@ Partial Public Class EditMusicForm
         btnPrev.Enabled = Me.TrackIndex <> 0
         ' Disabled on the last row, so TrackIndex never runs past the grid.
         Me.btnNext.Enabled = Me.TrackIndex <> _tracklist.RowCount - 1
-        If Me._ipod.FileSystem.Version < 500 Then
+        If Me._ipod.FileSystem.VersionNumber < 500 Then
             Return
         End If
         ' From file-system version 500 up, album, artist and genre are locked against editing.
@@ -240,11 +240,11 @@ Partial Public Class EditMusicForm
         If Not (_ipod.AddTracks.Contains(CurrentTrack) OrElse _ipod.ModTracks.Contains(CurrentTrack)) Then
             _ipod.ModTracks.Add(CurrentTrack)
         End If
-        If _ipod.FileSystem.Version >= 510 Then
-            Me.SetFilePathOnPC(CurrentTrack)
+        If _ipod.FileSystem.VersionNumber >= 510 Then
+            Me.SearchTrackArtwork(CurrentTrack)
             ' The device file is copied to the PC once and reused on later saves.
             If Not File.Exists(CurrentTrack.FilePathOnPC) Then
-                _ipod.FileSystem.CopyFileFromDevice(CurrentTrack.FilePath, CurrentTrack.FilePathOnPC)
+                _ipod.FileSystem.DownFromPhone(CurrentTrack.FilePath, CurrentTrack.FilePathOnPC)
             End If
             ' Checked again because the copy from the device may have failed.
             If File.Exists(CurrentTrack.FilePathOnPC) Then

@@ -7,10 +7,7 @@ Namespace Welmero.AppUnion
 Partial Public Class EditMusicForm
     Inherits Welmero.Components.tbBaseGuiForm
 
-    Private App As Components.IApplication
-    Private tmpTrack As Track
     Private m_bCanSave As Boolean
-    Private iPod As SharePodLib.IPod
     Private webPicPath As String
 
     Private Sub SearchTrackArtwork(ByVal ttrack As Track)
@@ -30,26 +27,26 @@ Partial Public Class EditMusicForm
         Dim mp3 As Mp3Info
         Dim destImage As System.Drawing.Image
         Try
-            If tmpTrack.HasArtwork = True Then
+            If CurrentTrack.HasArtwork = True Then
                 srcImage = Nothing
                 ' The cover source depends on the device file-system version. From 500 up, a saved
                 ' picture on the PC comes first. From 510 up, the cover is read from the audio
                 ' file. Below 510, it comes from the artwork database. Below 500, the track's
                 ' source image is used.
-                If iPod.FileSystem.VersionNumber >= 500 Then
-                    If tmpTrack.ArworkOnPC.Length > 0 Then
-                        srcImage = Common.ImageFromFile(tmpTrack.ArworkOnPC)
-                    ElseIf iPod.FileSystem.VersionNumber >= 510 Then
+                If _ipod.FileSystem.VersionNumber >= 500 Then
+                    If CurrentTrack.ArworkOnPC.Length > 0 Then
+                        srcImage = Common.ImageFromFile(CurrentTrack.ArworkOnPC)
+                    ElseIf _ipod.FileSystem.VersionNumber >= 510 Then
                         szTitle = String.Empty
                         szArtist = String.Empty
                         bHasThisDBID = True
                         ' The album's default track is used only if it shares this track's artwork
                         ' link. Otherwise bHasThisDBID stays True and this track's own file is
                         ' read.
-                        abm = iPod.AlbumList.GetAlbum(tmpTrack)
+                        abm = _ipod.AlbumList.GetAlbum(CurrentTrack)
                         If Not abm Is Nothing AndAlso abm.DefaultTrackPid > 0 Then
-                            foundTrack = iPod.Tracks.FindByDBId(abm.DefaultTrackPid)
-                            If Not foundTrack Is Nothing AndAlso foundTrack.ArtworkIdLink = tmpTrack.ArtworkIdLink Then
+                            foundTrack = _ipod.Tracks.FindByDBId(abm.DefaultTrackPid)
+                            If Not foundTrack Is Nothing AndAlso foundTrack.ArtworkIdLink = CurrentTrack.ArtworkIdLink Then
                                 SearchTrackArtwork(foundTrack)
                                 szTitle = foundTrack.FilePath
                                 szArtist = foundTrack.FilePathOnPC
@@ -57,24 +54,24 @@ Partial Public Class EditMusicForm
                             End If
                         End If
                         If bHasThisDBID Then
-                            SearchTrackArtwork(tmpTrack)
-                            szTitle = tmpTrack.FilePath
-                            szArtist = tmpTrack.FilePathOnPC
+                            SearchTrackArtwork(CurrentTrack)
+                            szTitle = CurrentTrack.FilePath
+                            szArtist = CurrentTrack.FilePathOnPC
                         End If
                         ' szArtist holds the local path and szTitle the device path. A copy
                         ' already on disk is reused; otherwise it is downloaded over AFC first.
-                        If IO.File.Exists(szArtist) OrElse CType(iPod.Device, Welmero.Device.iPhoneDevice).DownFromPhoneByAFC(szTitle, szArtist) Then
+                        If IO.File.Exists(szArtist) OrElse CType(_ipod.Device, Welmero.Device.iPhoneDevice).DownFromPhoneByAFC(szTitle, szArtist) Then
                             mp3 = New Mp3Info(szArtist)
                             ' Only the first embedded picture is shown.
                             If Not mp3.AlbumImage Is Nothing AndAlso CType(mp3.AlbumImages, AlbumImages).Count > 0 Then
                                 srcImage = CType(mp3.AlbumImages, AlbumImages).Pictures(0).Value
                             End If
                         End If
-                    ElseIf Not tmpTrack.Artwork Is Nothing Then
-                        srcImage = iPod.ArtworkDB.GetArtwork(CType(tmpTrack.Artwork, IPodImage).CorrelationID, SharePodLib.Parsers.iTunesCDB.FormatID.AlbumArtwork)
+                    ElseIf Not CurrentTrack.Artwork Is Nothing Then
+                        srcImage = _ipod.ArtworkDB.GetArtwork(CType(CurrentTrack.Artwork, IPodImage).CorrelationID, SharePodLib.Parsers.iTunesCDB.FormatID.AlbumArtwork)
                     End If
                 Else
-                    srcImage = DirectCast(CType(tmpTrack.Artwork, IPodImage).SrcImageFormat, System.Drawing.Image)
+                    srcImage = CType(CurrentTrack.Artwork, IPodImage).SrcImageFormat.GetBitmap()
                 End If
             Else
                 ' The picture box Tag carries a localized status text for the shown image.
@@ -113,7 +110,7 @@ Partial Public Class EditMusicForm
         Try
 
             ' Only the first track with artwork is used for the thumbnail upload.
-            For Each t As Track In iPod.Tracks
+            For Each t As Track In _ipod.Tracks
                 If t.HasArtwork Then
                     imgTrack = t
                     Exit For
@@ -127,7 +124,7 @@ Partial Public Class EditMusicForm
                     strThmbPath = im.iThmbPathOnPc
                     ' Formats with no PC thumbnail path are skipped.
                     If Not String.IsNullOrEmpty(strThmbPath) Then
-                        iPod.SaveFileToPhoneByAFC(strThmbPathOnPhone, strThmbPath)
+                        _ipod.SaveFileToPhoneByAFC(strThmbPathOnPhone, strThmbPath)
                     End If
                 Next
             End If
@@ -144,14 +141,14 @@ Partial Public Class EditMusicForm
     End Sub
 
     Private Sub btnAlbumFromWeb_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAlbumFromWeb.Click
-        Dim keyArtist As String = tmpTrack.Artist
-        Dim keyTitle As String = tmpTrack.Title
+        Dim keyArtist As String = CurrentTrack.Artist
+        Dim keyTitle As String = CurrentTrack.Title
         ' An empty artist falls back to the album artist for the web search.
-        If keyArtist.Length = 0 Then keyArtist = tmpTrack.AlbumArtist
-        Dim ImgFm As New ImageSearchForm(App, True, keyArtist, keyTitle)
+        If keyArtist.Length = 0 Then keyArtist = CurrentTrack.AlbumArtist
+        Dim ImgFm As New ImageSearchForm(_app, True, keyArtist, keyTitle)
         ' The callback is attached only while the modal search dialog is open.
         AddHandler ImgFm.JustThisPic, AddressOf setpic
-        ImgFm.ShowDialog(App)
+        ImgFm.ShowDialog(_app)
         RemoveHandler ImgFm.JustThisPic, AddressOf setpic
         btnSave.Focus()
     End Sub

@@ -36,18 +36,13 @@ Partial Public Class EditMusicForm
     Friend WithEvents btnSave As Welmero.Components.tbButton
     Friend WithEvents pnlMain As Welmero.Components.tbPanel
 
-    Dim _application As Components.IApplication
-    Dim dgvMusicList As Components.tbDataGridView
     Dim plugin As PluginSinaWeiBo
     ''' <summary>
     ''' Neither image field is held in components, so the Dispose above does not release these
     ''' images.
     ''' </summary>
     Dim new_album_art As System.Drawing.Image
-    Dim track As SharePodLib.Parsers.iTunesDB.Track
     Dim albumart_found As Boolean
-    Dim pod As SharePodLib.IPod
-    Dim current_music_index As Integer
     ''' <summary>
     ''' Kept with old_album, apart from new_album_art, so the earlier album art and album name stay
     ''' on hand after a new image is chosen.

@@ -24,8 +24,8 @@ Namespace Welmero.AppUnion
 
             If lstApp IsNot Nothing Then
                 mListViewiAppList.MainListView.Items.Clear()
-                mListViewiAppList.MainListView.Groups.Add("", Language.GetString(""))
-                mListViewiAppList.MainListView.Groups.Add("", Language.GetString(""))
+                mListViewiAppList.MainListView.Groups.Add("typeProgram", Language.GetString(""))
+                mListViewiAppList.MainListView.Groups.Add("type4", Language.GetString(""))
 
                 Dim strKey As String = GetLevelKey(mCurrentLevel)
                 ' The first item stands for the current level itself and starts selected.

@@ -1087,10 +1087,10 @@ Partial Public Class FileManage
         If node IsNot Nothing Then Me.OnAfterSelect(TreeNodeType.DocumentFileSharing, node)
     End Sub
 
-    ''' <summary>The app that opens a kind of document is got from its store page.</summary>
+    ''' <summary>The app that opens a kind of document is got from the software store (found by its name).</summary>
     Private Sub btnGetDocumentApp_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnGetDocumentApp.Click, lblDownloadApp.Click
         Dim name As String = Me.GetFileSharingAppName(Me.m_CurrentFileSharingAppType)
-        Common.OpenUrl(WebUrl.ServerHost & "/soft/search?key=" & Uri.EscapeDataString(name))
+        Common.OpenUrl(WebUrl.ServerHost & "/tui?q=" & Uri.EscapeDataString(name))
     End Sub
 
     Private Sub m_FileManage_WeiboClick(ByVal sender As Object, ByVal e As ImageEventArgs)

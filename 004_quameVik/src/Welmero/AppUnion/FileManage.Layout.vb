@@ -138,7 +138,7 @@ Partial Public Class FileManage
             Me.ttss4, Me.tsmiRefresh, Me.tssl5, Me.tsmiProperty, Me.tsmiShowHidden})
         ' These items have no work in this page: they are kept for their texts only.
         Me.tsmiMoveTo.Visible = False : Me.tsmiProperty.Visible = False : Me.tsmiShowHidden.Visible = False
-        Me.tsmiOpenFolder.Visible = False : Me.tsmiUploadFile.Visible = False
+        Me.tsmiOpenFolder.Visible = False
 
         Me.munSearch = New Welmero.Components.tbContextMenuStrip(Me.components)
         Me.tsmiSearchFolder = New ToolStripMenuItem()
@@ -369,6 +369,8 @@ Partial Public Class FileManage
         Me.TbPanel1.Controls.Add(Me.txtSearchApp)
         Me.mListViewiAppList.Dock = DockStyle.Fill
         Me.pnlUserOtherAppBotton.Dock = DockStyle.Bottom : Me.pnlUserOtherAppBotton.Height = 34
+        Me.btnUseOtherApp.Location = New Point(320, 130)
+        Me.pnlDocument.Controls.Add(Me.btnUseOtherApp)
         Me.btnCancelSelect.Dock = DockStyle.Right
         Me.pnlUserOtherAppBotton.Controls.Add(Me.btnCancelSelect)
         Me.plnSelectOtherApp.Controls.AddRange(New Control() {Me.mListViewiAppList, Me.TbPanel1, Me.pnlTitle, Me.pnlUserOtherAppBotton})

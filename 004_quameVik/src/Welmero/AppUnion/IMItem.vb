@@ -1,8 +1,27 @@
-Namespace Welmero.AppUnion
+Namespace Welmero.Device
 Public Class IMItem
     Inherits ContactItem
 
     Public Property IMType As IMType
+    ''' <summary>
+    ''' The service by the name a card or the phone gives it ("QQ", "Skype" ...); it is the IMType
+    ''' read as text, and a name no IMType has is kept as Custom.
+    ''' </summary>
+    Public Property Service As String
+        Get
+            Return Me.IMType.ToString()
+        End Get
+        Set(ByVal value As String)
+            Dim found As IMType = IMType.Custom
+            For Each name As String In [Enum].GetNames(GetType(IMType))
+                If String.Equals(name.Replace("_", ""), CStr(value).Replace(" ", ""), StringComparison.OrdinalIgnoreCase) Then
+                    found = CType([Enum].Parse(GetType(IMType), name), IMType)
+                    Exit For
+                End If
+            Next
+            Me.IMType = found
+        End Set
+    End Property
     ''' <summary>
     ''' Ties on LabelType fall back to IMType compared as text, then to Value.
     ''' </summary>

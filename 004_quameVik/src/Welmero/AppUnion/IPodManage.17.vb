@@ -26,7 +26,7 @@ Partial Class iPodManage
         Dim blnResult As Boolean = False
         Dim strExt As String = Path.GetExtension(strFile)
         ' Only these three media types can need conversion. The extension check ignores case.
-        If _mediaType = CType(2097154, MediaType) OrElse _mediaType = CType(2, MediaType) OrElse _mediaType = CType(32, MediaType) Then
+        If mMediaType = CType(2097154, MediaType) OrElse mMediaType = CType(2, MediaType) OrElse mMediaType = CType(32, MediaType) Then
             Dim strLowerExt As String = strExt.ToLower()
             Select Case strLowerExt
                 Case "<ext1>", "<ext2>", "<ext3>", "<ext4>", "<ext5>", "<ext6>"
@@ -37,12 +37,12 @@ Partial Class iPodManage
     End Function
 
     Private Sub OnOpenDeviceView(ByVal sender As Object, ByVal e As EventArgs)
-        OpenDeviceView(device.Identifier, False)
+        OpenDeviceView(mDevice.Identifier, False)
     End Sub
 
     Private Sub OnDownloadVideoPlugin(ByVal sender As Object, ByVal e As EventArgs)
         If _pluginDownloadManager Is Nothing Then
-            _pluginDownloadManager = CType(CType(_application, IServiceProvider).GetService(GetType(PluginDownloadManager)), PluginDownloadManager)
+            _pluginDownloadManager = CType(CType(mApplication, IServiceProvider).GetService(GetType(PluginDownloadManager)), PluginDownloadManager)
         End If
         ' Removing each handler before adding it keeps one subscription per event when this runs
         ' more than once; removing a handler that isn't attached does nothing.
@@ -58,7 +58,7 @@ Partial Class iPodManage
 #Region "检查文件是否可以添加"
 
     Private Function CheckFileCanAdd(ByVal strFile As String) As Boolean
-        If _mediaType = CType(2, MediaType) OrElse _mediaType = CType(2097154, MediaType) OrElse _mediaType = CType(32, MediaType) Then
+        If mMediaType = CType(2, MediaType) OrElse mMediaType = CType(2097154, MediaType) OrElse mMediaType = CType(32, MediaType) Then
             ' A file is rejected only when ffmpeg is missing and its extension needs conversion.
             If Not File.Exists(MediaHelper.ffmpeg) AndAlso CheckFileNeedConvert(strFile) Then
                 Return False
@@ -74,7 +74,7 @@ Partial Class iPodManage
                 If Not File.Exists(MediaHelper.ffmpeg) Then
                     If MessageBox.Show(Language.GetString("Music.Message.PluginMissing"), Language.GetString("Music.Title.PluginMissing"), MessageBoxButtons.OKCancel, MessageBoxIcon.Asterisk) = DialogResult.OK Then
                         If _pluginDownloadManager Is Nothing Then
-                            _pluginDownloadManager = CType(CType(_application, IServiceProvider).GetService(GetType(PluginDownloadManager)), PluginDownloadManager)
+                            _pluginDownloadManager = CType(CType(mApplication, IServiceProvider).GetService(GetType(PluginDownloadManager)), PluginDownloadManager)
                         End If
                         ' Same remove-then-add pairing as in OnDownloadVideoPlugin, so repeated
                         ' prompts don't stack handlers.
@@ -143,13 +143,13 @@ Partial Class iPodManage
     Private Sub bgwCheckFilesExist_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         Try
             Dim fileInfo As iPhoneFileInfo = Nothing
-            If _musicmgr.Database IsNot Nothing Then
-                If _musicmgr.Tracks.Count > 0 Then
-                    For index As Integer = _musicmgr.Tracks.Count - 1 To 0 Step -1
-                        Dim track As Track = _musicmgr.Tracks(index)
+            If mIPod.ITunesDB IsNot Nothing Then
+                If mIPod.Tracks.Count > 0 Then
+                    For index As Integer = mIPod.Tracks.Count - 1 To 0 Step -1
+                        Dim track As Track = mIPod.Tracks(index)
                         ' OrElse skips the device query for paths ending in "<suffix>". Those
                         ' tracks are always marked missing.
-                        If track.FilePath.EndsWith("<suffix>") OrElse Not device.ExistsByAFC(track.FilePath) Then
+                        If track.FilePath.EndsWith("<suffix>") OrElse Not mDevice.ExistsByAFC(track.FilePath) Then
                             ' IsExist is only cleared here and never set back to True.
                             track.IsExist = False
                         End If

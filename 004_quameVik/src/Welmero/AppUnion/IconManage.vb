@@ -62,10 +62,10 @@ Public Class IconManage
         DirectCast(MainIcons.IconManager, iPhoneIcon).TextTool = cnsDragIntoBlackList
     End Sub
 
-    Private Sub MainIcons_UninstallClick(ByVal sender As Object, ByVal e As UninstallEventArgs)
+    Private Sub MainIcons_UninstallClick(ByVal sender As Object, ByVal e As quameVik.UninstallEventArgs)
         Dim s = String.Format(Language.GetString(idUninstallConfirm), e.DisplayName)
         ' Button2 makes Cancel the default, so pressing Enter does not uninstall.
-        Dim dr = tbMessageBox.Show(Me, s, Language.GetString(idTip), MessageBoxButtons.OKCancel, _
+        Dim dr = quameVik.tbMessageBox.Show(Me, s, Language.GetString(idTip), MessageBoxButtons.OKCancel, _
                                    MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button2)
 
         If dr = DialogResult.OK Then

@@ -424,7 +424,7 @@ Public Class IniSetting
         Dim PkgInstallerRegister As String
         PkgInstallerRegister = IniClass.GetIniSectionKey("Pkg", "OpenPkgInstaller", AppSetting.GetConfigIni)
         Select Case PkgInstallerRegister
-            Case "No"
+            Case "Yes"
                 Return True
             Case Else
                 Return False

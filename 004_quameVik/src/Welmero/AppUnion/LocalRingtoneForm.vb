@@ -183,7 +183,7 @@ Public Class LocalRingtoneForm
                 Dim strPrompt As String = Language.GetString("music-removed-form-list-prompt")
                 ' After the dialog, OK with bDeleteFromDisk True deletes the files. OK alone only
                 ' takes the ringtones off the list, and Cancel changes nothing.
-                Dim res As DialogResult = tbMessageBox.Show(Me, strPrompt, Language.GetString("message-title-prompt"), MessageBoxButtons.OKCancel, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Language.GetString("music.remove-from-disk"), bDeleteFromDisk)
+                Dim res As DialogResult = quameVik.tbMessageBox.Show(Me, strPrompt, Language.GetString("message-title-prompt"), MessageBoxButtons.OKCancel, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Language.GetString("music.remove-from-disk"), bDeleteFromDisk)
 
                 If res = Windows.Forms.DialogResult.OK Then
 

@@ -60,6 +60,7 @@ Partial Public Class LocalSoftForm
 
             .BackgroundColor = Me.BackColor
             .ContextMenuStrip = Me.menuInInstalGrid
+            .Dock = DockStyle.Fill
             Me.pnlContainer.Controls.Add(dgv)
             .ResumeLayout()
         End With

@@ -178,8 +178,8 @@ Namespace Welmero.AppUnion
                 .Dock = DockStyle.Fill
                 .BorderStyle = System.Windows.Forms.BorderStyle.None
                 .View = View.LargeIcon
-                .LargeImageList = imList
-                .SmallImageList = imLargeList
+                .LargeImageList = imLargeList
+                .SmallImageList = imList
                 ' With OwnerDraw on, lvw_DrawItem does all item painting, so the DrawItem handler
                 ' below must stay attached or the items are not drawn.
                 .OwnerDraw = True

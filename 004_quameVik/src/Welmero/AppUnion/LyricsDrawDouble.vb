@@ -58,7 +58,7 @@ Namespace Welmero.AppUnion
         End Sub
 
         Public Overrides Sub PositionChange(ByVal pos As Double)
-            If Not modFunc.VersionResult(3988) Then Exit Sub
+            If modFunc.VersionResult(3988) Then Exit Sub
 
             ' The flag is checked again inside the lock so that only one caller gets through.
             ' Every exit path below must clear mLockShowLrc, or every later call returns at once.
@@ -149,7 +149,7 @@ Namespace Welmero.AppUnion
         End Sub
 
         Public Overrides Sub ShowLrc(Optional ByVal blnAlwayShowBg As Boolean = False)
-            If Not modFunc.VersionResult(3996) Then Exit Sub
+            If modFunc.VersionResult(3996) Then Exit Sub
 
             ' The frame is cleared to fully transparent on every call, so earlier frames never
             ' show through.
@@ -393,7 +393,7 @@ Namespace Welmero.AppUnion
         ''' branches, the previous font colours are kept.
         ''' </summary>
         Public Sub InitLyricsStyle(ByVal strFontType As String, ByVal intFontSize As Integer, ByVal intFontOpacity As Byte, ByVal strFontColor As String, ByVal blnShowBolder As Boolean, ByVal strBolderColor As String, ByVal blnShowBackground As Boolean, ByVal strBackgroundColor As String, ByVal intBackgroundOpacity As Byte)
-            If Not modFunc.VersionResult(4016) Then Exit Sub
+            If modFunc.VersionResult(4016) Then Exit Sub
 
             Dim myColor As Color
 
@@ -562,7 +562,7 @@ Namespace Welmero.AppUnion
 #Region " 刷新下行歌词图像 "
 
         Private Sub DrawBottomLine()
-            If Not modFunc.VersionResult(4024) Then Exit Sub
+            If modFunc.VersionResult(4024) Then Exit Sub
 
             mBottomPath.Reset()
             mBottomShadowPath.Reset()

@@ -98,10 +98,10 @@ Partial Public Class PageDownload
 
             o = sender
             With o
-                If .Succeed = True Then
+                If .IsDownload = True Then
                     item.ItemInfo.Url = CStr(.Url)
                     downloadUrls = New List(Of KeyValuePair(Of String, String))()
-                    downloadUrls.Add(New KeyValuePair(Of String, String)(CStr(.UrlName), ""))
+                    downloadUrls.Add(New KeyValuePair(Of String, String)(CStr(.Url), ""))
                     Me.downloader.Update115DownloadUrls(item, downloadUrls)
                 End If
 

@@ -83,7 +83,7 @@ Namespace Welmero.AppUnion
                                 listCalendar.AddRange(OptimizeGraph(f, ver, listWallpaper))
                             End If
                         End If
-                        ' A stop before StartSync jumps straight to the completion and re-enable
+                        ' A stop before BeginSync jumps straight to the completion and re-enable
                         ' steps.
                         If stopflag Then GoTo DoExit
                     Next f
@@ -384,7 +384,7 @@ DoExit:
             If folderBrowseFile.ShowDialog() = DialogResult.OK Then
                 Dim listOfPath As List(Of String) = New List(Of String)()
                 listOfPath.Add(CStr(folderBrowseFile.SelectedPath))
-                ' A folder chosen in the video view goes through ConvertImageFileExAryString instead of the
+                ' A folder chosen in the video view goes through ConvertImageFlders instead of the
                 ' extension filter.
                 If mCurrentSelect = ButtonSelect.Vedio Then
                     Call Me.ConvertImageFileExAryString(listOfPath.ToArray)

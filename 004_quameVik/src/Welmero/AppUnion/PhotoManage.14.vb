@@ -157,7 +157,7 @@ Partial Public Class PhotoManage
     End Function
 
     Private Sub PhotoManage_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
-        ' mSqlitePhotoDB is disposed only if it was created. It must implement IDisposable or the cast
+        ' PotoDB is disposed only if it was created. It must implement IDisposable or the cast
         ' throws.
         If mSqlitePhotoDB IsNot Nothing Then CType(mSqlitePhotoDB, IDisposable).Dispose()
     End Sub
@@ -238,7 +238,7 @@ Partial Public Class PhotoManage
         Dim lv As tbListView = Me.GetListView
         ClearLargeList(lv)
 
-        ' Only large-icon view is repopulated here. In details view the list stays as ClearLargeList
+        ' Only large-icon view is repopulated here. In details view the list stays as ClearContent
         ' left it.
         If (mCurrentView = View.LargeIcon) Then
             Select Case mCurrentSelect
@@ -257,7 +257,7 @@ Partial Public Class PhotoManage
 
     Private Sub btnCatlogSelect_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As Welmero.Components.tbTreeView_SelectedIndexChanged_EventArgs)
         ' SelectedIndexChanged also fires for the button being unchecked. Only the checked one
-        ' updates mCurrentSelect and reloads, so the page reloads once per switch.
+        ' updates eType and reloads, so the page reloads once per switch.
         If (CType(e.Button, RadioButton).Checked) Then
 
             mCurrentSelect = GetButtonTypeByCatlog()

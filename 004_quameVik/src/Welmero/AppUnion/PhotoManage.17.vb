@@ -63,7 +63,7 @@ Namespace Welmero.AppUnion
                 Me.SetItemCount(Me.lblTotalCount, lis.Count)
                 System.Windows.Forms.Application.DoEvents()
                 If Me.mCurrentView = System.Windows.Forms.View.LargeIcon Then
-                    ' The list is queued to AddThumbToListView to run after this method returns.
+                    ' The list is queued to WatchCameraImages to run after this method returns.
                     ' This happens only in LargeIcon, where thumbnails are visible.
                     Me.BeginInvoke(New Action(Of Object)(AddressOf Me.AddThumbToListView), Me.gQUvfB5kgD)
                 End If
@@ -214,7 +214,7 @@ Namespace Welmero.AppUnion
                         thumbImage.Dispose()
                         thumbImage = Nothing
                         ' DoEvents lets scroll and view-switch events run between items. That is
-                        ' how ScrollBar, ResponseIndex and mCurrentSelect can change while this loop
+                        ' how ScrollBar, ResponseIndex and MAVvbdpIG2 can change while this loop
                         ' is running.
                         System.Windows.Forms.Application.DoEvents()
                     Next

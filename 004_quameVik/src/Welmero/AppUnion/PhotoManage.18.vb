@@ -220,7 +220,7 @@ Partial Public Class PhotoManage
             Return
         End If
 
-        ' Nothing changes when the list already shows mCurrentView, so cached image keys stay as
+        ' Nothing changes when the list already shows CurrentView, so cached image keys stay as
         ' they are.
         If e.View = mCurrentView Then Return
 

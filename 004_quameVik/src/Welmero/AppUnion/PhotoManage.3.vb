@@ -206,7 +206,7 @@ Partial Public Class PhotoManage
             lvi.SubItems(0).Tag = ipifThm
             SetApplyImage(lvi.SubItems(2), item)
 
-            ' The size is filled in only when CreateListViewItem left it empty and the temp copy exists on
+            ' The size is filled in only when CreateItem left it empty and the temp copy exists on
             ' the PC. The Tag keeps the raw byte count beside the formatted text.
             If String.IsNullOrEmpty(CStr(lvi.SubItems(1).Tag)) AndAlso File.Exists(ipifLrg.iThmbPathOnPcTemp) Then
                 infoLarge = New System.IO.FileInfo(ipifLrg.iThmbPathOnPcTemp)

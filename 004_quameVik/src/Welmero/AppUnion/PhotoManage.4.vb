@@ -27,8 +27,8 @@ Partial Public Class PhotoManage
             Exit Sub
         End If
 
-        ' A VersionNumber of 500 or more selects the newer photo database (mSqlitePhotoDB with
-        ' AlbumItem tags); below that, mPhotoDB with ImageAlbum tags. The node's Tag must match
+        ' A VersionNumber of 500 or more selects the newer photo database (_photoDbs with
+        ' AlbumItem tags); below that, _photoDb with ImageAlbum tags. The node's Tag must match
         ' the branch, or the cast fails.
         If dev.VersionNumber >= 500 Then
             Dim item As AlbumItem = e.Tag
@@ -269,7 +269,7 @@ Partial Public Class PhotoManage
 
                 Else
 
-                    listView = Me.pnl_Container.Controls(CallByName(item, "", CallType.Get).ToString)
+                    listView = Me.GetListView()
 
                 End If
 
@@ -288,7 +288,7 @@ Partial Public Class PhotoManage
 
                 Else
 
-                    listView = Me.pnl_Container.Controls(CallByName(item, "", CallType.Get).ToString)
+                    listView = Me.GetListView()
                 End If
 
 

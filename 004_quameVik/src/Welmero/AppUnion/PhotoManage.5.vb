@@ -109,7 +109,7 @@ Namespace Welmero.AppUnion
                         End If
 
                         ' Cancel stops the whole export. Skip moves on without saving or advancing
-                        ' iCount. CopyNew saves under the name returned by OptimizeArtworkExtension.
+                        ' iCount. CopyNew saves under the name returned by AddCopy.
                         If (result = FileOperate.Cancel) Then
                             Me.cancel = True
                             Exit For
@@ -266,9 +266,9 @@ Namespace Welmero.AppUnion
                     strThumb = Me.GetThumbnailPath(item.Name, Me.mThumbType)
                     Me.mDevice.DeleteFile(item.Name)
                     Me.mDevice.DeleteFile(strThumb)
-                    Me.mDevice.DeleteFile(strThumb.Replace("", ""))
+                    Me.mDevice.DeleteFile(Replace(strThumb, "", ""))
                     If Me.mCurrentSelect = ButtonSelect.Vedio Then
-                        Me.mDevice.DeleteFile(strThumb.Replace("", ""))
+                        Me.mDevice.DeleteFile(Replace(strThumb, "", ""))
                     End If
                 ElseIf Me.mCurrentSelect = ButtonSelect.PhotoLib Then
                     Me.mPhotoDB.iPod.DeletedPhotos.Add(item.Name)

@@ -57,7 +57,7 @@ Namespace Welmero.AppUnion
             End If
 
             If dev.VersionNumber >= 600 AndAlso mCurrentSelect = ButtonSelect.PhotoLib AndAlso (action = PhotoAOEnum.AddToExist OrElse action = PhotoAOEnum.Replace) Then
-                ' Assumes a node is selected in tvwDevice and its Tag holds an AlbumItem.
+                ' Assumes a node is selected in tvwAlbum and its Tag holds an AlbumItem.
                 Dim album As AlbumItem = CType(tvwDevice.SelectedNode.Tag, AlbumItem)
                 If album.Kind = pAlbumKind.FilmRoll Then
                     MessageBox.Show(Language.GetString("prompt_photo_warning"), Language.GetString("tbname"), MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -75,6 +75,7 @@ Namespace Welmero.AppUnion
             ' A stop during sizing skips the whole copy phase.
             If Not Me.mIsStopSync Then
                 For Each item As KeyValuePair(Of String, String) In Me.mPhotoDB.iPod.DicUploadFilesPhoto
+                    Me.mDeviceAFC.CheckFolder(Me.GetParentFolder(item.Key), Me.mDeviceAFC.MobileAfcHandle)
                     If Not Me.mDeviceAFC.CopyToPhoneByAFC(item.Value, item.Key, New DataTransferEventHandler(AddressOf Me.OnDataTransfer), Nothing, Me.mIsStopSync) Then
                         failedFiles.Add(item.Key)
                     End If

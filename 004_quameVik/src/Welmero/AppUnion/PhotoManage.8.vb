@@ -75,7 +75,7 @@ Partial Public Class PhotoManage
             Case ButtonSelect.Wallpaper
                 lv_container = lv_wallpaper
             Case ButtonSelect.PhotoLib
-                ' tvwDevice.SelectedNode must not be Nothing here. An unnamed node means the camera
+                ' MainTree.SelectedNode must not be Nothing here. An unnamed node means the camera
                 ' folder.
                 If CStr(tvwDevice.SelectedNode.Name) = "" Then
                     lv_container = lv_camerafolder
@@ -99,7 +99,7 @@ Partial Public Class PhotoManage
                         lv_container = lv_camerafolder
                     End If
                 End If
-            ' Any other mCurrentSelect returns Nothing.
+            ' Any other RequestSaveType returns Nothing.
             Case Else
 
         End Select

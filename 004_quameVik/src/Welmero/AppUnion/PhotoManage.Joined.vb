@@ -121,7 +121,7 @@ Partial Public Class PhotoManage
 
         mWorker = New System.ComponentModel.BackgroundWorker()
         AddHandler mWorker.DoWork, AddressOf bg_DoWork
-        AddHandler mWorker.RunWorkerCompleted, AddressOf bg_workcomplete
+        AddHandler mWorker.RunWorkerCompleted, AddressOf SectionLoaded
 
         LoadPhotoTree()
         mIsLoaded = True
@@ -165,6 +165,18 @@ Partial Public Class PhotoManage
         End If
         mIsBusy = True
         mWorker.RunWorkerAsync(force)
+    End Sub
+
+    ''' <summary>The section's data is read: its list is filled (bg_workcomplete); the page is free again whatever happened.</summary>
+    Private Sub SectionLoaded(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        Try
+            If e.Error IsNot Nothing Then Throw e.Error
+            bg_workcomplete(sender, e)
+        Catch ex As Exception
+            Common.Log("PhotoManage: loading the section failed: " & ex.ToString())
+        Finally
+            mIsBusy = False
+        End Try
     End Sub
 
     ''' <summary>Reads the current section again from the phone.</summary>
@@ -350,7 +362,7 @@ Partial Public Class PhotoManage
 #Region "Checks"
     ''' <summary>Whether the page may do the operation now: not while it loads or transfers, and only as the photo database allows.</summary>
     Private Function CheckOperate(ByVal type As OperateType) As Boolean
-        If mIsBusy OrElse mIsSyncing OrElse mIsUploading OrElse mIsDownloading Then
+        If mIsBusy OrElse mIsProcessing OrElse mIsUploading OrElse mIsDownloading Then
             ShowTip(Language.GetString("Please wait until the current job is done."))
             Return False
         End If

@@ -11,5 +11,4 @@ Public Enum ProgressAction
     Completed
     Delete
 End Enum
-Public Delegate Sub SyncEventHandler(ByVal e As SyncEventArgs)
 End Namespace

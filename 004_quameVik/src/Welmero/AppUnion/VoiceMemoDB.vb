@@ -16,6 +16,14 @@ Public Class VoiceMemosDB
 
     Dim m_recordDBPath As String
 
+    ''' <summary>The voice memos of a device: its recordings database (Recordings/Recordings.db), read by Reload.</summary>
+    Public Sub New(ByVal device As iPhoneDevice)
+        m_iPhoneDevice = device
+        m_tempFolder = Folder.TempFolder & System.IO.Path.DirectorySeparatorChar
+        Folder.CheckFolder(m_tempFolder)
+        m_recordDBPath = device.iPath.VoiceMemosPlist
+    End Sub
+
     Public Function Reload() As Boolean
         Dim blRet As Boolean = False
         Try
@@ -93,6 +101,14 @@ Public Class VoiceMemoInfo
     Public Property Duration() As Single '          (Single)duration
     Public Property Path() As String '          (String)path
     Public Property CustomLabel() As String '        (String)custom_label
+
+    ''' <summary>The memo's full path on the device (the database may keep it under the media folder, relative).</summary>
+    Public ReadOnly Property FullPath() As String
+        Get
+            If String.IsNullOrEmpty(Path) OrElse Path.StartsWith("/var/") OrElse Path.StartsWith("/private/") Then Return Path
+            Return "/var/mobile/Media/" & Path.TrimStart("/"c)
+        End Get
+    End Property
 
 End Class
 End Namespace

@@ -141,12 +141,14 @@ Public Class WMPPlayer
         End Set
     End Property
 
+    ''' <summary>The program's sound level (VolumeControl), which the engine plays at.</summary>
     Public Property Volume() As Integer Implements IWMPPlayer.Volume
         Get
             Return CInt(mEngine.settings.volume)
         End Get
         Set(ByVal value As Integer)
-            mEngine.settings.volume = Math.Max(0, Math.Min(100, value))
+            VolumeControl.SetVolume(value)
+            mEngine.settings.volume = VolumeControl.Volume
         End Set
     End Property
 
@@ -225,6 +227,7 @@ Public Class WMPPlayer
         If before.Cancel Then Return
         EndMedia()
         mEngine.URL = url
+        mEngine.settings.volume = VolumeControl.Volume
         mCurrentIndex = index
         mCurrentMedia = New WMPMedia(url, CDbl(mEngine.currentMedia.duration))
         RaiseEvent CurrentMediaChange(Me, New MediaChangedEventArgs(mCurrentMedia, index))
@@ -287,6 +290,8 @@ Public Class WMPPlayer
     Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
         If mCurrentMedia Is Nothing Then Return
         Dim engineState As Integer = CInt(mEngine.playState)
+        ' the volume bars set the program's sound level
+        mEngine.settings.volume = VolumeControl.Volume
         RaisePosition()
         If engineState <> EngineMediaEnded Then Return
         EndMedia()

@@ -6,18 +6,6 @@ Namespace Welmero.AppUnion
 Partial Public Class frmImportMusic
     Inherits tbBaseGuiForm
 
-    Dim n8pMP4k96 As List(Of FolderInfo)
-
-    Private VmjSIVXpr As List(Of FolderInfo)
-
-    Private nqpOEH3uX As IApplication
-
-    Private gnE2Qi3Dk As tbDataGridView
-
-    Private AVty2QA3J As ImportFolderStatus
-
-    Private Event SaveNotShowGuidFormEvent As frmImportMusic.SaveNotShowGuidFormEventHandlerEventHandler
-
     Protected Overrides Sub SetInterface()
         wbJdQc4wJiTUZFpHAO7F(Me)
         Me.btnDel.tbText = Me.Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(220072))
@@ -186,7 +174,7 @@ Partial Public Class frmImportMusic
     Private Sub btnFinish_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFinish.Click
         ' Handlers run before DialogResult is set, and setting it closes a modal form, so they
         ' still see the open form.
-        RaiseEvent SaveNotShowGuidFormEvent()
+        RaiseEvent SaveNotShowGuidFormEventHandler()
         Me.DialogResult = DialogResult.OK
     End Sub
 

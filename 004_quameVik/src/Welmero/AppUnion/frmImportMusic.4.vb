@@ -21,8 +21,6 @@ Partial Public Class frmImportMusic
     Private _Status As ImportFolderStatus
     Private _MusicManager As IPluginMusicManager
 
-    Public Event SaveNotShowGuidForm As SaveNotShowGuidFormEventHandlerEventHandler
-
     Private Sub bgwSearchMusicFolder_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         Try
             ' Both lists are emptied first so a rescan does not add to the previous results.
@@ -141,7 +139,7 @@ Partial Public Class frmImportMusic
     Private Sub btnOk_Click()
         ' The host is told before the list is cleared and the form closes with Cancel, so no
         ' import is reported.
-        RaiseEvent SaveNotShowGuidForm()
+        RaiseEvent SaveNotShowGuidFormEventHandler()
         _NewFolderInfoList.Clear()
         Me.DialogResult = DialogResult.Cancel
         Me.Close()

@@ -31,7 +31,7 @@ Partial Public Class frmImportMusic
         Me.lblTitle = New System.Windows.Forms.Label
         Me.btnCancel = New Welmero.Components.tbButton
         Me.btnFinish = New Welmero.Components.tbButton
-        Me.bgwImportMusic = New System.ComponentModel.BackgroundWorker
+        Me.bgwSearch = New System.ComponentModel.BackgroundWorker
         Me.imgLstIcon = New System.Windows.Forms.ImageList(Me.components)
         Me.bgwSearchMusicFolder = New System.ComponentModel.BackgroundWorker
         Me.pnlBg.SuspendLayout()
@@ -528,9 +528,9 @@ Partial Public Class frmImportMusic
         Me.btnFinish.tbToolTipColor = System.Drawing.Color.FromArgb(CType(CType(122, Byte), Integer), CType(CType(117, Byte), Integer), CType(CType(117, Byte), Integer))
         Me.btnFinish.tbToolTipFont = New System.Drawing.Font("宋体", 9.0!)
         '
-        'bgwImportMusic
+        'bgwSearch
         '
-        Me.bgwImportMusic.WorkerReportsProgress = True
+        Me.bgwSearch.WorkerReportsProgress = True
         '
         'imgLstIcon
         '

@@ -271,7 +271,7 @@ Public Class frmLyrics
     ''' </summary>
     Private Sub SetSongLocation(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         Dim pt As Point = Me.Location
-        Dim strLocation As String = CStr(pt.X) & "" & CStr(Me.Location.Y)
+        Dim strLocation As String = CStr(pt.X) & "," & CStr(Me.Location.Y)
         IniSetting.SetLyricsLocation(strLocation)
     End Sub
 #End Region

@@ -248,7 +248,7 @@ Public Class frmMini
     ''' volume controls follow this slider.
     ''' </summary>
     Private Sub proVoice_ProgressChanged(ByVal sender As Object, ByVal e As Components.ProgressEventArgs) Handles proVoice.ProgressChanged
-        Welmero.CoreFoundation.VolumeControl.SetVolume(e.ProgressValue)
+        Welmero.Components.VolumeControl.SetVolume(e.ProgressValue)
         RaiseEvent VoiceValueChanged(Me, e)
     End Sub
     ''' <summary>

@@ -75,10 +75,10 @@ Partial Public Class iPhoneAppForm
         AddHandler iPhoneInstallHelper.UpdateInstallCountEventHandler, AddressOf Me.OnUpdateInstallCount
 
         Me.m_objUnInstallFormV3 = New iPhoneUnInstallForm("", Me.m_objMainForm, Me.m_objDevice, FunctionKey.AppUnInstall)
-        RemoveHandler Me.m_objUnInstallFormV3.brMK85kvqg, AddressOf Me.OnUnInstallSoft
-        AddHandler Me.m_objUnInstallFormV3.brMK85kvqg, AddressOf Me.OnUnInstallSoft
-        RemoveHandler Me.m_objUnInstallFormV3.ur8KK1C7jr, AddressOf Me.OnUnInstallCountChanged
-        AddHandler Me.m_objUnInstallFormV3.ur8KK1C7jr, AddressOf Me.OnUnInstallCountChanged
+        RemoveHandler Me.m_objUnInstallFormV3.AppUninstalled, AddressOf Me.OnUnInstallSoft
+        AddHandler Me.m_objUnInstallFormV3.AppUninstalled, AddressOf Me.OnUnInstallSoft
+        RemoveHandler Me.m_objUnInstallFormV3.ItemCountChanged, AddressOf Me.OnUnInstallCountChanged
+        AddHandler Me.m_objUnInstallFormV3.ItemCountChanged, AddressOf Me.OnUnInstallCountChanged
         Utility.AddForm2Panel(Me.m_objUnInstallFormV3, Me.pnlContainer, False)
         Me.m_objUnInstallFormV3.Dock = DockStyle.Fill
 

@@ -198,8 +198,8 @@ Partial Public Class iPhoneUnInstallForm
                 Common.Log(ex.ToString())
             End Try
 
-            ' Added reports the row count after icons are set, before details and Apple IDs load.
-            RaiseEvent Added(dgvAppList.Rows.Count)
+            ' ItemCountChanged reports the row count after icons are set, before details and Apple IDs load.
+            RaiseEvent ItemCountChanged(dgvAppList.Rows.Count)
 
             iPhoneDevice.InstalledApplicationsDetail(ApplicationType.Apps)
 

@@ -66,7 +66,7 @@ Partial Public Class iPhoneUnInstallForm
                                 If isSuccess Then
                                     info = drow.Cells(COLUMN_APPDATA).Tag
                                     SetButtonColunmInfo(ActionButtonStatus.UnInstalled, UnInstalledButtonCell, drow, "")
-                                    RaiseEvent InstalledAction(info.Identifier, info.Version)
+                                    RaiseEvent AppUninstalled(info.Identifier, info.Version)
                                     RemoveAppRow(drow)
                                 Else
                                     SetButtonColunmInfo(ActionButtonStatus.UnInstallFailed, UnInstalledButtonCell, drow, uninstallInfo)
@@ -83,7 +83,7 @@ Partial Public Class iPhoneUnInstallForm
             ' Rows left behind when the loop exits on disposal are dropped.
             If m_queue.Count > 0 Then m_queue.Clear()
 
-            RaiseEvent UnInstalledAction(m_dataGridView.Rows.Count)
+            RaiseEvent ItemCountChanged(m_dataGridView.Rows.Count)
         Catch ex As Exception
             Common.Log("iPhoneUnInstallForm,UnInstallCallback:" & ex.ToString)
         End Try

@@ -43,7 +43,6 @@ Partial Public Class iPhoneUnInstallForm
     Private queue_result As Queue(Of DataGridViewRow)
     Private backupThread As Threading.Thread
     Private unInstallThread As Threading.Thread
-    Private searchThread As Threading.Thread
     Private loadingThread As Threading.Thread
     Private isloading As Boolean
     Private isWorking As Boolean
@@ -61,11 +60,6 @@ Partial Public Class iPhoneUnInstallForm
     Private IApp As IApplication
     Private m_iPhone As Device.iPhoneDevice
 
-    ''' <summary>
-    ''' Declared with the interface's delegate type and Implements clause, so handlers added through
-    ''' an IAppleIntelligenceBackup reference attach to this same event.
-    ''' </summary>
-    Public Event UpdateStatus As IAppleIntelligenceBackup.UpdateStatusEventHandler Implements IAppleIntelligenceBackup.UpdateStatus
 
 
 #End Region

@@ -12,12 +12,8 @@ Partial Class iPodManage
     Inherits tbBaseGuiForm
 
 #Region "内部变量"
-    Dim _application As IApplication
 
     '当前所选范围
-    Dim _iphone As Device.iPhoneDevice
-    Dim _ipod As SharePodLib.IPod
-    Dim _mediaType As MediaType
     Dim _exitThread As Boolean
 
     Private _sortSwitch As Boolean
@@ -70,7 +66,7 @@ DoExport:
                         track = CType(row.Tag, Track)
                         ' Tracks whose file is no longer on the device are left out; if none
                         ' remain, nothing is downloaded.
-                        If _iphone.Exists(_ipod.MobileAfcHandle, track.FilePath) Then
+                        If mDevice.Exists(mIPod.MobileAfcHandle, track.FilePath) Then
                             lstTrack.Add(track)
                         End If
                         ' Keeps the window responsive while each selected track is checked on the
@@ -79,7 +75,7 @@ DoExport:
                     Next
                 ElseIf intCount > 0 Then
                     Dim oneTrack As Track = CType(dgvDetail.SelectedRows(0).Tag, Track)
-                    If _iphone.Exists(_ipod.MobileAfcHandle, oneTrack.FilePath) Then
+                    If mDevice.Exists(mIPod.MobileAfcHandle, oneTrack.FilePath) Then
                         ' Only a single-track export uses the exact file name chosen in the
                         ' dialog; with several tracks only the dialog's folder is passed on.
                         oneTrack.FilePathOnPC = sfd.FileName
@@ -141,16 +137,16 @@ DoExport:
     ''' </summary>
     Private Sub EditInfo()
         Dim blnEdit As Boolean = False
-        Dim pl As Playlist
+        Dim pl As SharePodLib.Parsers.iTunesDB.Playlist
         Dim frm As EditMusicForm
 
         If dgvDetail.SelectedRows.Count > 0 Then
             ' Audio views are always editable; otherwise only a playlist of kind 0 that is not the
             ' master, a podcast or a smart playlist is.
-            If _mediaType = MediaType.Audio Then
+            If mMediaType = MediaType.Audio Then
                 blnEdit = True
-            ElseIf CInt(_mediaType) = -2 Then
-                pl = _ipod.Playlists.GetPlaylistByName(tvwDevice.SelectedNode.Text)
+            ElseIf mMediaType = MediaType.Playlist Then
+                pl = mIPod.Playlists.GetPlaylistByName(tvwDevice.SelectedNode.Text)
                 If pl IsNot Nothing AndAlso Not pl.IsMaster Then
                     If Not (pl.IsPodcastPlaylist OrElse pl.IsSmartPlaylist) Then
                         If CInt(pl.Kind) = 0 Then
@@ -162,7 +158,7 @@ DoExport:
         End If
 
         If blnEdit Then
-            frm = New EditMusicForm(_application, dgvDetail, _ipod)
+            frm = New EditMusicForm(mApplication, dgvDetail, mIPod)
             frm.ShowDialog()
         End If
     End Sub
@@ -186,7 +182,7 @@ DoExport:
 
         ' Add and delete, both buttons and menu items, share one flag and are off only for media
         ' type 1048577.
-        bTmp = (_mediaType <> 1048577)
+        bTmp = (mMediaType <> 1048577)
 
         btnAdd.Enabled = bTmp
         btnDelete.Enabled = bTmp
@@ -217,7 +213,7 @@ DoExport:
         Dim fiTmp As Device.iPhoneFileInfo
 
         totallen = 0
-        list = _iphone.GetFileSystemEntries(_ipod.MobileAfcHandle, strFolder, True)
+        list = mDevice.GetFileSystemEntries(mIPod.MobileAfcHandle, strFolder, True)
         For Each ftmp In list
             ' Cancelling returns the partial total so far, so the caller gets an undercount rather
             ' than an error.
@@ -228,7 +224,7 @@ DoExport:
             fiTmp = Nothing
 
 
-            If _iphone.IsDirectory(_ipod.MobileAfcHandle, finfo, fiTmp) Then
+            If mDevice.IsDirectory(mIPod.MobileAfcHandle, finfo, fiTmp) Then
                 totallen += GetFolderByteSize(finfo)
             Else
                 totallen += fiTmp.st_size
@@ -301,7 +297,7 @@ DoExport:
     ''' <returns></returns>
     Private Function GetWinSavePath(ByVal strPath As String) As String
         ' Every ".." in the path becomes "□", so the returned path never contains "..".
-        Return GetRedLinePath(strPath).Replace("..", "□")
+        Return Common.ReplaceWinIllegalPath(strPath).Replace("..", "□")
     End Function
 #End Region
 
@@ -320,7 +316,7 @@ DoExport:
         filename = destFolder
         ' Same numbering as for files, but existence is checked on the device, and each candidate
         ' is built from the cleaned parent path.
-        Do While _iphone.Exists(_ipod.MobileAfcHandle, filename) = True
+        Do While mDevice.Exists(mIPod.MobileAfcHandle, filename) = True
             num += 1
             namename = String.Format(Language.Items.sFolderandNumber, Path.GetFileNameWithoutExtension(destFolder), num, extname)
             filename = pathname & "" & namename

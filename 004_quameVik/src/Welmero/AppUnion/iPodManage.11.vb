@@ -12,7 +12,6 @@ Imports Welmero.Tools
 Namespace Welmero.AppUnion
 Partial Public Class iPodManage
     Inherits tbBaseGuiForm
-    Private _iPhoneDevice As iPhoneDevice
 
     Private alert As MessageForm                '用于处理多文件重名时的提示窗体
     Private _IsNeedCancel As Boolean            '是否需要取消操作
@@ -32,8 +31,8 @@ Partial Public Class iPodManage
         _CurrSize = 0
         btnAbrot.Visible = True
         btnSync.Visible = False
-        Action("", 0, _TotalSize, ProgressAction.Prepair)
-        ShowProgressBar(False)
+        ShowOperateProgress("", 0, _TotalSize, ProgressAction.Prepair)
+        ChangePart(False)
         Dim listFail As New List(Of String)
         Try
             For Each _Track As Track In listTrack
@@ -41,8 +40,8 @@ Partial Public Class iPodManage
                 Dim info As iPhoneFileInfo = Nothing
                 ' IsDirectory fills info for plain files. Folder tracks are sized with
                 ' GetDirectorySize instead of info.st_size.
-                If _iPhoneDevice.IsDirectory(_iPod.MobileAfcHandle, trackInfo, info) Then
-                    Dim trackSize As Int64 = GetDirectorySize(CType(trackInfo, String))
+                If mDevice.IsDirectory(mIPod.MobileAfcHandle, trackInfo, info) Then
+                    Dim trackSize As Int64 = GetFolderByteSize(CType(trackInfo, String))
                     _TotalSize += trackSize
                 Else
                     _TotalSize += info.st_size
@@ -95,7 +94,7 @@ Partial Public Class iPodManage
                 ' goes straight to DownFromPhone.
                 If IO.File.Exists(strDownFilePath) AndAlso listTrack.Count > 1 Then
                     If alert Is Nothing Then
-                        alert = New MessageForm(_Application)
+                        alert = New MessageForm(mApplication)
                     End If
                     ' Once the user sets UnPrompt, the choice from the last dialog applies to
                     ' every later conflict without asking again.
@@ -112,10 +111,10 @@ Partial Public Class iPodManage
                         ' A skipped track keeps whatever FilePathOnPC it had before.
                         Continue For
                     ElseIf fileOp = FileOperate.CopyNew Then
-                        strDownFilePath = GetAnotherFileName(strDownFilePath)
+                        strDownFilePath = GetDuplicateFileName(strDownFilePath)
                     End If
                 End If
-                If _iPhoneDevice.DownFromPhone(_iPod.MobileAfcHandle, sourcePath, strDownFilePath, AddressOf DownFromIPhoneEventHandler) = True Then
+                If mDevice.DownFromPhone(mIPod.MobileAfcHandle, sourcePath, strDownFilePath, AddressOf DownFromIPhoneEventHandler) = True Then
                     lstTrack.FilePathOnPC = strDownFilePath
                     ' An audiobook arrives as a folder and is packed into one file named folder
                     ' path plus track ID. If packing or deleting fails, the error is swallowed and
@@ -135,7 +134,7 @@ Partial Public Class iPodManage
                     ' cancel. Only a second failure is listed.
                     If _IsNeedCancel = False Then '不是取消操作
                         Dim strNewFilePath As String = String.Concat(_Text_PhoneErrorFilePath, sourcePath)
-                        If _iPhoneDevice.DownFromPhone(strNewFilePath, strDownFilePath, AddressOf DownFromIPhoneEventHandler) Then
+                        If mDevice.DownFromPhone(strNewFilePath, strDownFilePath, AddressOf DownFromIPhoneEventHandler) Then
                             lstTrack.FilePathOnPC = strDownFilePath
                             If lstTrack.MediaType = MediaType.StallAudioBook Then
                                 Dim strId As String = CommonFile.GetID(lstTrack.FilePath)
@@ -164,9 +163,9 @@ Partial Public Class iPodManage
 
         End Try
         ' The bar is shown full even after a cancel or an error.
-        Action("", _TotalSize, _TotalSize, ProgressAction.Completed)
+        ShowOperateProgress("", _TotalSize, _TotalSize, ProgressAction.Completed)
 
-        ShowProgressBar(True)
+        ChangePart(True)
         btnAbrot.Visible = False
         btnSync.Visible = True
 

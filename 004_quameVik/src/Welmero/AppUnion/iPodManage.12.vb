@@ -13,9 +13,7 @@ Partial Public Class iPodManage
 
 #Region "字段"
     ''' <summary>同步对象设备</summary>
-    Private phoneObj As iPhoneDevice
 
-    Private pod As SharePodLib.IPod
 
     ''' <summary>是否同步中止</summary>
     Private IsCancel As Boolean
@@ -42,25 +40,25 @@ Partial Public Class iPodManage
 
         _Upload = False
         MsgType = ErrorType.None
-        phoneObj.BeginSync() '一定要成对写
-        addpcs = phoneObj.GetMobilePath(phoneObj.iPath.Books)
-        If Not phoneObj.Exists(pod.MobileAfcHandle, addpcs) Then phoneObj.CreateDirectory(pod.MobileAfcHandle, addpcs)
-        If Not phoneObj.Exists(pod.MobileAfcHandle, phoneObj.iPath.BooksPurchasesFolder) Then phoneObj.CreateDirectory(pod.MobileAfcHandle, phoneObj.iPath.BooksPurchasesFolder)
+        mDevice.StartSync() '一定要成对写
+        addpcs = mDevice.FormatToMobilePath(mDevice.iPath.Books)
+        If Not mDevice.Exists(mIPod.MobileAfcHandle, addpcs) Then mDevice.CreateDirectory(mIPod.MobileAfcHandle, addpcs)
+        If Not mDevice.Exists(mIPod.MobileAfcHandle, mDevice.iPath.BooksPurchasesFolder) Then mDevice.CreateDirectory(mIPod.MobileAfcHandle, mDevice.iPath.BooksPurchasesFolder)
 
         '删除Books或AirLock下文件
-        For Each dt As Track In pod.DelTracks
+        For Each dt As Track In mIPod.DelTracks
             ' A book with no file extension is an unpacked e-book folder on the phone, so it is
             ' removed as a folder rather than as a file. Appending "" keeps ToLower from failing
             ' on a Nothing result.
             If dt.MediaType = MediaType.Books AndAlso (Path.GetExtension(dt.FilePath) & "").ToLower() = "" Then
-                phoneObj.DeleteFolder(dt.FilePath)
+                mDevice.DeleteFolder(dt.FilePath)
             Else
-                phoneObj.DeleteFile(pod.MobileAfcHandle, dt.FilePath)
+                mDevice.DeleteFile(mIPod.MobileAfcHandle, dt.FilePath)
             End If
         Next
 
-        addTracks = pod.AddTracks
-        If addTracks.Count = 0 AndAlso pod.DicUploadFiles.Count = 0 Then
+        addTracks = mIPod.AddTracks
+        If addTracks.Count = 0 AndAlso mIPod.DicUploadFiles.Count = 0 Then
             Return _Upload
         End If
         IsCancel = False
@@ -76,7 +74,7 @@ Partial Public Class iPodManage
                 ' first. FilePathOnPC is then pointed at that folder, so the sizing and copy steps
                 ' below work on the unpacked content.
                 If epubTrack.MediaType = MediaType.Books AndAlso (Path.GetExtension(epubTrack.FilePath) & "").ToLower() = "" Then
-                    Dim unzipPath As String = Path.Combine(pod.TempFolder, Path.GetFileName(epubTrack.FilePathOnPC))
+                    Dim unzipPath As String = Path.Combine(mIPod.TempFolder, Path.GetFileName(epubTrack.FilePathOnPC))
                     Utility.unzip(epubTrack.FilePathOnPC, unzipPath)
                     epubTrack.FilePathOnPC = unzipPath
                 End If
@@ -88,7 +86,7 @@ Partial Public Class iPodManage
                 If File.Exists(sizeTrack.FilePathOnPC) Then
                     _uploadtrackbyte += New FileInfo(sizeTrack.FilePathOnPC).Length
                 Else
-                    _uploadtrackbyte += Me.GetFolderSize(sizeTrack.FilePathOnPC)
+                    _uploadtrackbyte += Me.GetLocalFolderByteSize(sizeTrack.FilePathOnPC)
                 End If
                 ' On cancel this jumps past all copying. Because IsCancel is set, CheckDB then
                 ' skips the database upload too.
@@ -98,11 +96,11 @@ Partial Public Class iPodManage
             ' database files give 32 MB.
             _uploadbyte += _uploadtrackbyte
 
-            For Each item As KeyValuePair(Of String, String) In pod.DicUploadFiles
+            For Each item As KeyValuePair(Of String, String) In mIPod.DicUploadFiles
                 If File.Exists(item.Value) Then
                     _uploadbyte += New FileInfo(item.Value).Length
                 Else
-                    _uploadbyte += Me.GetFolderSize(item.Value)
+                    _uploadbyte += Me.GetLocalFolderByteSize(item.Value)
                 End If
                 If IsCancel Then GoTo CheckDB
             Next
@@ -110,26 +108,26 @@ Partial Public Class iPodManage
         End Try
 
         Try
-            For Each item As KeyValuePair(Of String, String) In pod.DicUploadFiles
-                phoneObj.CopyToPhoneByAFC(item.Value, item.Key, AddressOf UploadFile_DataTransfer, Nothing, IsCancel, MsgType)
+            For Each item As KeyValuePair(Of String, String) In mIPod.DicUploadFiles
+                mDevice.CopyToPhoneByAFC(item.Value, item.Key, AddressOf UploadFile_DataTransfer, Nothing, IsCancel, MsgType)
                 If IsCancel Then Exit For
             Next
 
-            If phoneObj.VersionNumber >= 500 Then
-                phoneObj.CheckFolder(phoneObj.iPath.AirlockMedia, pod.MobileAfcHandle)
-                phoneObj.CheckFolder(phoneObj.iPath.AirlockRingtone, pod.MobileAfcHandle)
-                phoneObj.CheckFolder(phoneObj.iPath.AirlockMediaArtwork, pod.MobileAfcHandle)
+            If mDevice.VersionNumber >= 500 Then
+                mDevice.CheckFolder(mDevice.iPath.AirlockMedia, mIPod.MobileAfcHandle)
+                mDevice.CheckFolder(mDevice.iPath.AirlockRingtone, mIPod.MobileAfcHandle)
+                mDevice.CheckFolder(mDevice.iPath.AirlockMediaArtwork, mIPod.MobileAfcHandle)
             End If
 
-            If phoneObj.VersionNumber >= 500 Then
-                For Each modTrack As Track In pod.ModTracks
-                    If phoneObj.VersionNumber >= 500 AndAlso Not (modTrack.MediaType = MediaType.Books OrElse modTrack.MediaType = MediaType.PDFBooks) Then
+            If mDevice.VersionNumber >= 500 Then
+                For Each modTrack As Track In mIPod.ModTracks
+                    If mDevice.VersionNumber >= 500 AndAlso Not (modTrack.MediaType = MediaType.Books OrElse modTrack.MediaType = MediaType.PDFBooks) Then
                         If modTrack.ArworkOnPC.Length > 0 Then
-                            phoneObj.CopyToPhoneByAFC(modTrack.ArworkOnPC, modTrack.ArworkOnAirlock, Nothing, Nothing, IsCancel, MsgType)
+                            mDevice.CopyToPhoneByAFC(modTrack.ArworkOnPC, modTrack.ArworkOnAirlock, Nothing, Nothing, IsCancel, MsgType)
                             modTrack.ArworkOnPC = String.Empty
-                            If phoneObj.VersionNumber >= 510 Then
+                            If mDevice.VersionNumber >= 510 Then
                                 If File.Exists(modTrack.FilePathOnPC) Then
-                                    phoneObj.CopyToPhoneByAFC(modTrack.FilePathOnPC, modTrack.FilePath)
+                                    mDevice.CopyToPhoneByAFC(modTrack.FilePathOnPC, modTrack.FilePath)
                                 End If
                             End If
                         End If
@@ -140,13 +138,13 @@ Partial Public Class iPodManage
                         ElseIf modTrack.MediaType = MediaType.VoiceMemo Then
                             assetKind = AssetType.VoiceMemo
                         End If
-                        phoneObj.AddSyncAsset(modTrack.DBId.ToString(), assetKind, modTrack.FilePath.Split("/"c))
+                        mDevice.AddSyncAsset(modTrack.DBId.ToString(), assetKind, modTrack.FilePath.Split("/"c))
                         startTime = Now
                         ' Polls every 0.05 s, for up to 3 s, until the artwork appears on the
                         ' phone. If it never appears, the loop simply ends with no error.
                         Do
                             Utility.WaitSeconds(0.05)
-                            If phoneObj.Exists(pod.MobileAfcHandle, modTrack.ArworkOnAirlock) Then Exit Do
+                            If mDevice.Exists(mIPod.MobileAfcHandle, modTrack.ArworkOnAirlock) Then Exit Do
                             waitSpan = New TimeSpan(Now.Ticks - startTime.Ticks)
                         Loop While waitSpan.TotalSeconds < 3
                         Utility.WaitSeconds(0.1)
@@ -165,7 +163,7 @@ Partial Public Class iPodManage
                 uploadper = op / addTracks.Count
                 ' On version 500 and above, books and PDFs still go straight to their final path.
                 ' Other media goes to the Airlock staging path.
-                If phoneObj.VersionNumber >= 500 Then
+                If mDevice.VersionNumber >= 500 Then
                     If addTrack.MediaType = MediaType.Books OrElse addTrack.MediaType = MediaType.PDFBooks Then
                         phonePath = addTrack.FilePath
                     Else
@@ -175,7 +173,7 @@ Partial Public Class iPodManage
                     phonePath = addTrack.FilePath
                 End If
 
-                If Not phoneObj.CopyToPhoneByAFC(addTrack.FilePathOnPC, phonePath, AddressOf UploadTrack_DataTransfer, Nothing, IsCancel, MsgType) Then
+                If Not mDevice.CopyToPhoneByAFC(addTrack.FilePathOnPC, phonePath, AddressOf UploadTrack_DataTransfer, Nothing, IsCancel, MsgType) Then
                     listBad.Add(addTrack.FilePathOnPC)
                     ' The phone path is kept so a partly copied file can be deleted once sync
                     ' ends.
@@ -185,10 +183,10 @@ Partial Public Class iPodManage
                     If MsgType = ErrorType.UnEnoughSpace Then Exit For
                 End If
 
-                If phoneObj.VersionNumber >= 500 Then
+                If mDevice.VersionNumber >= 500 Then
                     If Not (addTrack.MediaType = MediaType.Books OrElse addTrack.MediaType = MediaType.PDFBooks) Then
                         If addTrack.ArworkOnPC.Length > 0 Then
-                            phoneObj.CopyToPhoneByAFC(addTrack.ArworkOnPC, addTrack.ArworkOnAirlock, Nothing, Nothing, IsCancel, MsgType)
+                            mDevice.CopyToPhoneByAFC(addTrack.ArworkOnPC, addTrack.ArworkOnAirlock, Nothing, Nothing, IsCancel, MsgType)
                             addTrack.ArworkOnPC = String.Empty
                         End If
 
@@ -202,13 +200,13 @@ Partial Public Class iPodManage
                         End If
                         ' The asset is registered by DBId, with its phone path passed as
                         ' "/"-separated parts.
-                        phoneObj.AddSyncAsset(addTrack.DBId.ToString(), assetKind, addTrack.FilePath.Split("/"c))
+                        mDevice.AddSyncAsset(addTrack.DBId.ToString(), assetKind, addTrack.FilePath.Split("/"c))
                         startTime = Now
                         ' Waits up to 3 s, polling every 0.05 s, for the file to appear at its
                         ' final FilePath. The upload itself went to the Airlock path.
                         Do
                             Utility.WaitSeconds(0.05)
-                            If phoneObj.Exists(pod.MobileAfcHandle, addTrack.FilePath) Then Exit Do
+                            If mDevice.Exists(mIPod.MobileAfcHandle, addTrack.FilePath) Then Exit Do
                             waitSpan = New TimeSpan(Now.Ticks - startTime.Ticks)
                         Loop While waitSpan.TotalSeconds < 3
                         Utility.WaitSeconds(0.1)
@@ -219,9 +217,9 @@ Partial Public Class iPodManage
 
             ' Asset registration is only closed after every track has been handled, and only on
             ' version 500 and above.
-            If phoneObj.VersionNumber >= 500 Then
-                phoneObj.FinishSyncAssets()
-                phoneObj.SendSyncFinished(False)
+            If mDevice.VersionNumber >= 500 Then
+                mDevice.FinishSyncAssets()
+                mDevice.SendSyncFinished(False)
             End If
         Catch ex As Exception
             If ex.GetType().Name = "" Then
@@ -232,24 +230,24 @@ Partial Public Class iPodManage
 CheckDB:
         ' The media database is uploaded only when nothing was cancelled and no track failed.
         If Not IsCancel AndAlso listBad.Count = 0 Then
-            If pod.DicUploadFiles.ContainsKey(pod.ITunesDB.DatabasePathOnPhone) Then
-                phoneObj.CopyToPhoneByAFC(pod.DicUploadFiles(pod.ITunesDB.DatabasePathOnPhone), pod.ITunesDB.DatabasePathOnPhone, Nothing, Nothing, IsCancel, MsgType)
+            If mIPod.DicUploadFiles.ContainsKey(mIPod.ITunesDB.DatabasePathOnPhone) Then
+                mDevice.CopyToPhoneByAFC(mIPod.DicUploadFiles(mIPod.ITunesDB.DatabasePathOnPhone), mIPod.ITunesDB.DatabasePathOnPhone, Nothing, Nothing, IsCancel, MsgType)
             End If
             Me.SetForm(Language.GetString("apps-UpdateDB"))
             _Upload = True
         End If
 
-        If listBad.Count > 0 AndAlso listBad.Contains(pod.ITunesDB.DatabasePathOnPhone) Then
-            phoneObj.CopyToPhoneByAFC(pod.ITunesDB.DatabasePathOnPC, pod.ITunesDB.DatabasePathOnPhone, Nothing, Nothing, IsCancel, MsgType)
+        If listBad.Count > 0 AndAlso listBad.Contains(mIPod.ITunesDB.DatabasePathOnPhone) Then
+            mDevice.CopyToPhoneByAFC(mIPod.ITunesDB.DatabasePathOnPC, mIPod.ITunesDB.DatabasePathOnPhone, Nothing, Nothing, IsCancel, MsgType)
         End If
         ' The pod's lists are cleared before EndSync, which closes the BeginSync above.
-        pod.Clear()
-        phoneObj.EndSync() '一定要成对写
+        mIPod.Clear()
+        mDevice.EndSync() '一定要成对写
         ' Partial files are only deleted while the device is still connected.
-        If listBad.Count > 0 AndAlso phoneObj.IsConnected Then '传送错误
+        If listBad.Count > 0 AndAlso mDevice.IsConnected Then '传送错误
             For Each bdname As String In badPhoneFiles
-                If phoneObj.ExistsByAFC(bdname) Then
-                    phoneObj.DeleteByAFC(bdname)
+                If mDevice.ExistsByAFC(bdname) Then
+                    mDevice.DeleteByAFC(bdname)
                 End If
             Next
             ' IIf returns Object, so CStr converts it. IIf also evaluates both branches.

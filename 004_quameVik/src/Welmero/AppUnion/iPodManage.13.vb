@@ -6,8 +6,6 @@ Namespace Welmero.AppUnion
     Partial Public Class iPodManage
         Inherits tbBaseGuiForm
 
-        Private _access As Welmero.Components.IApplication
-        Private ipod1 As iPhoneDevice
         Dim IsTrans As Boolean
         Dim ErrType As Welmero.Device.ErrorType
         Dim IsError As Boolean
@@ -91,7 +89,7 @@ Namespace Welmero.AppUnion
         Private Function LoadTrack() As Boolean
             Try
                 Dim lst As New List(Of SharePodLib.Parsers.iTunesDB.Track)
-                For Each item As SharePodLib.Parsers.iTunesDB.Track In _IPod.Tracks
+                For Each item As SharePodLib.Parsers.iTunesDB.Track In mIPod.Tracks
                     If Not item.IsExist Then
                         lst.Add(item)
                     End If
@@ -102,16 +100,16 @@ Namespace Welmero.AppUnion
                     MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = DialogResult.OK Then
 
                     For Each oTrack As SharePodLib.Parsers.iTunesDB.Track In lst
-                        If _IPod.Tracks.Contains(oTrack) Then
-                            _IPod.Tracks.Remove(oTrack)
+                        If mIPod.Tracks.Contains(oTrack) Then
+                            mIPod.Tracks.Remove(oTrack)
                         End If
                         Select Case oTrack.MediaType
                             Case SharePodLib.Parsers.iTunesDB.MediaKinds.Audio, SharePodLib.Parsers.iTunesDB.MediaKinds.Movie
                                 ' Playlist and ringtone entries are removed by file name, not by
                                 ' track object.
-                                _IPod.Playlists.MasterPlaylist.Remove(IO.Path.GetFileName(oTrack.FilePath))
+                                mIPod.Playlists.MasterPlaylist.Remove(IO.Path.GetFileName(oTrack.FilePath))
                             Case SharePodLib.Parsers.iTunesDB.MediaKinds.Ringtone
-                                _IPod.Ringtones.Remove(IO.Path.GetFileName(oTrack.FilePath))
+                                mIPod.Ringtones.Remove(IO.Path.GetFileName(oTrack.FilePath))
                         End Select
                     Next
                     Return True
@@ -139,31 +137,31 @@ Namespace Welmero.AppUnion
             IsError = True
             ' Version 500 and above syncs through an ATHost session. Older devices just reparse
             ' the iTunesDB.
-            If ipod1.VersionNumber >= 500 Then
+            If mDevice.VersionNumber >= 500 Then
                 If Not StopIPodService() Then
                     Return needsave
                 End If
                 objSyncSign.InSync = True
                 _isSyncFinished = True
-                UpdateProgress("", 0, 0, ProgressAction.SyncPrepair)
-                MediaInfoSavedOrNot(False)
+                ShowOperateProgress("", 0, 0, ProgressAction.SyncPrepair)
+                ChangePart(False)
                 CoreFoundation.Common.Log("")
                 ' Changes are saved and uploaded only after the sync request succeeds. On failure
                 ' nothing is written, and connected = False skips the post-sync checks.
-                If ipod1.ATHostSendSyncRequest() Then
-                    UpdateProgress("", 0, 0, ProgressAction.Prepair)
+                If mDevice.ATHostSendSyncRequest() Then
+                    ShowOperateProgress("", 0, 0, ProgressAction.Prepair)
                     CoreFoundation.Common.Log("Prepair Save And Parse iTunesdb's Mhsd Data")
-                    _IPod.SaveChanges()
+                    mIPod.SaveChanges()
                     CoreFoundation.Common.Log("Begin Copy Files")
-                    ipod1.CheckFolder(ipod1.iPath.iTunesControlSyncMediaFolder, _IPod.MobileAfcHandle)
-                    ipod1.CheckFolder(ipod1.iPath.iTunesControlRingtonesSyncFolder, _IPod.MobileAfcHandle)
-                    For Each item As KeyValuePair(Of String, String) In _IPod.DicUploadPlists
+                    mDevice.CheckFolder(mDevice.iPath.iTunesControlSyncMediaFolder, mIPod.MobileAfcHandle)
+                    mDevice.CheckFolder(mDevice.iPath.iTunesControlRingtonesSyncFolder, mIPod.MobileAfcHandle)
+                    For Each item As KeyValuePair(Of String, String) In mIPod.DicUploadPlists
                         Dim lst As List(Of String) = Nothing
-                        ipod1.CopyToPhoneByAFC(item.Value, item.Key, Nothing, lst, IsTrans, ErrType)
+                        mDevice.CopyToPhoneByAFC(item.Value, item.Key, Nothing, lst, IsTrans, ErrType)
                     Next
                     CoreFoundation.Common.Log("")
                     ' Tells the device whether any tracks were added in this session.
-                    ipod1.ATHostSendSyncFinished(_IPod.AddTracks.Count > 0)
+                    mDevice.ATHostSendSyncFinished(mIPod.AddTracks.Count > 0)
                     CoreFoundation.Common.Log("")
                 Else
                     MessageBox.Show(Language.GetString("iPod_ConnectDeviceError"), Language.GetString("DeviceNotFoundForm_Content_Title"), _
@@ -173,40 +171,40 @@ Namespace Welmero.AppUnion
             Else
                 objSyncSign.InSync = True
                 _isSyncFinished = True
-                UpdateProgress("", 0, 0, ProgressAction.Prepair)
-                MediaInfoSavedOrNot(False)
-                _IPod.ParseiTunesDb()
+                ShowOperateProgress("", 0, 0, ProgressAction.Prepair)
+                ChangePart(False)
+                mIPod.ParseiTunesDb()
             End If
 
             If connected Then
-                If Not ipod1.Prepaired() Then
+                If Not mDevice.Prepaired() Then
                     Return needsave
                 End If
-                If IsNothing(_IPod) Then
+                If IsNothing(mIPod) Then
                     MessageBox.Show(Language.GetString("iPod_TempIsNull"), Language.GetString("Error"), _
                                     MessageBoxButtons.OK, MessageBoxIcon.Information)
-                ElseIf _IPod.MoveiTunesToMobileSuc = False Then
+                ElseIf mIPod.MoveiTunesToMobileSuc = False Then
                     MessageBox.Show(Language.GetString("iPod_MoveiTunesToMobile"), Language.GetString("iPod_MoveiTunesToMobileTitile"), _
                                     MessageBoxButtons.OK, MessageBoxIcon.Error)
                     WriteErrorFile("Move iTunes to Mobile Faield")
-                ElseIf Not _IPod.IsConnected Then
-                    Dim dlg As New MessageNetworkUnavailableForm(_access)
+                ElseIf Not mIPod.IsConnected Then
+                    Dim dlg As New MessageNetworkUnavailableForm(mApplication)
                     dlg.ShowDialog()
                 Else
                     needsave = SyncApplicationsIfNecessary()
                     If needsave Then
-                        If ipod1.FtpType Then
+                        If mDevice.FtpType Then
                             ' FTP and AFC connections delete SyncInfo2 through different calls.
-                            ipod1.DeleteFile("")
+                            mDevice.DeleteFile("")
                         Else
-                            ipod1.DeleteFile(_IPod.MobileAfcHandle, "/iTunes_Control/iTunes/SyncInfo2")
+                            mDevice.DeleteFile(mIPod.MobileAfcHandle, "/iTunes_Control/iTunes/SyncInfo2")
                         End If
                     End If
                 End If
             End If
 
             ' Every path that reaches this point clears the in-sync flags.
-            MediaInfoSavedOrNot(True)
+            ChangePart(True)
             objSyncSign.InSync = False
             _isSyncFinished = False
             If ret Then
@@ -221,9 +219,9 @@ Namespace Welmero.AppUnion
             ' toward maxPos across all files.
             curPos += e.LastTransSize
             If _transTrack Is Nothing OrElse _transTrack.MediaType <> SharePodLib.Parsers.iTunesDB.MediaKinds.Audio Then
-                UpdateProgress(Path.GetFileName(e.FileOnPC), curPos, maxPos, ProgressAction.Transfer)
+                ShowOperateProgress(Path.GetFileName(e.FileOnPC), curPos, maxPos, ProgressAction.Transfer)
             Else
-                UpdateProgress(_transTrack.Title, curPos, maxPos, ProgressAction.Transfer)
+                ShowOperateProgress(_transTrack.Title, curPos, maxPos, ProgressAction.Transfer)
             End If
             ' Copying IsTrans into Cancel lets that flag stop the transfer. DoEvents lets other UI
             ' events run between chunks.
@@ -232,7 +230,7 @@ Namespace Welmero.AppUnion
             Application.DoEvents()
             ' Devices below version 500 show local progress only and get no ATHost progress
             ' messages.
-            If ipod1.VersionNumber < 500 Then
+            If mDevice.VersionNumber < 500 Then
                 Exit Sub
             End If
             intPercent = 0
@@ -250,7 +248,7 @@ Namespace Welmero.AppUnion
             _lastpos = intPercent
             ' VB's / operator returns a Double, so _lastpos / 10 is a fraction from 0.0 to 1.0,
             ' not an integer.
-            ipod1.ATHostConnectionSendFileProgress(_transTrack.DBId.ToString, _transTrack.MediaType, _lastpos / 10, CurTrackSpeed)
+            mDevice.ATHostConnectionSendFileProgress(_transTrack.DBId.ToString, _transTrack.MediaType, _lastpos / 10, CurTrackSpeed)
         End Sub
 
         ''' <summary>
@@ -259,9 +257,9 @@ Namespace Welmero.AppUnion
         Private Sub DataTransferCopyToPhone_FileTransferCompleted_new(ByVal e As Welmero.Device.DataTransferEventArgs)
             curPos += e.LastTransSize
             If _transTrack IsNot Nothing AndAlso _transTrack.MediaType = SharePodLib.Parsers.iTunesDB.MediaKinds.Audio Then
-                UpdateProgress(_transTrack.Title, curPos, maxPos, ProgressAction.Transfer)
+                ShowOperateProgress(_transTrack.Title, curPos, maxPos, ProgressAction.Transfer)
             Else
-                UpdateProgress(Path.GetFileName(e.FileOnPC), curPos, maxPos, ProgressAction.Transfer)
+                ShowOperateProgress(Path.GetFileName(e.FileOnPC), curPos, maxPos, ProgressAction.Transfer)
             End If
             e.Cancel = IsTrans
             ErrType = e.ErrorType
@@ -273,7 +271,7 @@ Namespace Welmero.AppUnion
         ''' </summary>
         Private Sub DataTransferFileTransmissionCompleted_700(ByVal e As Welmero.Device.DataTransferEventArgs)
             curPos += e.LastTransSize
-            UpdateProgress(Path.GetFileName(e.FileOnPC), curPos, maxPos, ProgressAction.UpdateDatabase)
+            ShowOperateProgress(Path.GetFileName(e.FileOnPC), curPos, maxPos, ProgressAction.UpdateDatabase)
             e.Cancel = IsTrans
             Application.DoEvents()
         End Sub

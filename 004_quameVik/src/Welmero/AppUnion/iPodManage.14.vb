@@ -10,11 +10,7 @@ Namespace Welmero.AppUnion
 Partial Public Class iPodManage
     Inherits tbBaseGuiForm
 
-    Private m_BaseFrm As IApplication
-    Private m_Dev As iPhoneDevice
 
-    Private m_iPod As IPod
-    Private m_nodeMedia As SharePodLib.Parsers.iTunesDB.MediaType
     Private m_Parsing As Boolean
     Private m_Disposing As Boolean
 
@@ -98,7 +94,7 @@ Partial Public Class iPodManage
         Me.txtSearch.Enabled = blnEnable
         ' Voice memos keep add, delete and the menu items disabled even when enabling. This must
         ' follow the assignments above, because blnEnable is overwritten here.
-        If m_nodeMedia = MediaType.VoiceMemo Then
+        If mMediaType = MediaType.VoiceMemo Then
             blnEnable = False
         End If
         Me.btnAdd.Enabled = blnEnable
@@ -138,12 +134,12 @@ Partial Public Class iPodManage
     End Sub
 
     Private Sub SetMessages(ByVal Text As String)
-        If Me.m_BaseFrm.StatusLabel.InvokeRequired Then
-            Me.m_BaseFrm.StatusLabel.Invoke(New SetMessagesHandler(AddressOf SetMessages), New Object() {Text})
+        If Me.mApplication.StatusLabel.InvokeRequired Then
+            Me.mApplication.StatusLabel.Invoke(New SetMessagesHandler(AddressOf SetMessages), New Object() {Text})
             Exit Sub
 
         End If
-        Me.m_BaseFrm.StatusLabel.Text = Text
+        Me.mApplication.StatusLabel.Text = Text
     End Sub
 
     Private Sub ChangePart(ByVal isSyncing As Boolean)
@@ -164,29 +160,29 @@ Partial Public Class iPodManage
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        UploadFileToExplorer()
+        AddMediaFile()
     End Sub
 
     Private Sub btnCheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ShowFileInfoDialog()
+        StartCheckFilesExist()
     End Sub
 
     Private Sub tsmiEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         Dim rsf As RingMakerForm
         ' Podcasts and audiobooks import track info, ringtones open the ringtone maker, and any
         ' other media type does nothing.
-        If Me.m_nodeMedia = MediaType.Podcast OrElse Me.m_nodeMedia = MediaType.Audiobook Then
-            ImportTrackInfo()
+        If Me.mMediaType = MediaType.Podcast OrElse Me.mMediaType = MediaType.Audiobook Then
+            EditInfo()
             Exit Sub
 
         End If
-        If Me.m_nodeMedia <> MediaType.Ringtone Then
+        If Me.mMediaType <> MediaType.Ringtone Then
             Exit Sub
         End If
 
-        rsf = New RingMakerForm(Me.m_BaseFrm)
+        rsf = New RingMakerForm(Me.mApplication)
         rsf.StartPosition = FormStartPosition.CenterParent
-        rsf.ShowDialog(Me.m_BaseFrm)
+        rsf.ShowDialog(Me.mApplication)
 
     End Sub
 
@@ -197,19 +193,19 @@ Partial Public Class iPodManage
         m_bEnterParse = False
         m_Synchronizing = False
 
-        ReloadDevice(True)
+        tvwDeviceInitNode(True)
         Me.btnReload.Enabled = True
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        DeleteItems()
+        DeleteSelectedTracks()
     End Sub
 
     Private Sub iPodManage_ReceiveDeviceInfo(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If m_nodeMedia = MediaType.Music Then
+        If mMediaType = MediaType.Music Then
             ' For music, data loads directly only when the database is not synchronizing.
             ' Otherwise, and for every other media type, the device data is refreshed.
-            m_Synchronizing = IsDatabaseSynchronizing(m_iPod.FileSystem)
+            m_Synchronizing = IsDatabaseSynchronizing(mIPod.FileSystem)
             If Not m_Synchronizing Then
                 LoadMusicData(m_Synchronizing)
                 Return
@@ -224,58 +220,58 @@ Partial Public Class iPodManage
             Exit Sub
         End If
 
-        m_nodeMedia = GetMediaType()
+        mMediaType = GetMediaType()
 
         ' m_bEnterParse makes the IsSoloPhoneToOwner check run only on the first music selection.
         ' btnReload_Click clears it so the check runs again.
-        If m_nodeMedia = MediaType.Music AndAlso Not m_bEnterParse Then
+        If mMediaType = MediaType.Music AndAlso Not m_bEnterParse Then
             m_bEnterParse = True
             m_Synchronizing = IsSoloPhoneToOwner()
         End If
 
-        LoadData(e.Node.Tag)
+        LoadTracks(e.Node.Tag)
     End Sub
 
     Private Sub tvwDevice_DischargeButtonClick(ByVal sender As System.Object, ByVal e As Welmero.Components.tbTreeView_DischargeButtonClick_EventArgs)
-        RemovePlaylist(CStr(e.Node.Tag), CType(e.Node, Welmero.Components.tbTreeNode))
+        SubDeletePlaylist(CStr(e.Node.Tag), CType(e.Node, Welmero.Components.tbTreeNode))
     End Sub
 
     Public Sub SubNode_TreeNodeTextValidating(ByVal sender As Object, ByVal e As Welmero.Components.tbTreeNodeCancelEventArgs)
-        Dim existingPlaylist As Playlist
-        Dim renamedPlaylist As Playlist
+        Dim existingPlaylist As SharePodLib.Parsers.iTunesDB.Playlist
+        Dim renamedPlaylist As SharePodLib.Parsers.iTunesDB.Playlist
 
         ' The rename is cancelled, with a message, when another playlist already has the new name.
-        existingPlaylist = m_iPod.Playlists.GetPlaylistByName(e.NewText)
+        existingPlaylist = mIPod.Playlists.GetPlaylistByName(e.NewText)
         If existingPlaylist IsNot Nothing Then
-            m_BaseFrm.ShowMessage(String.Format(Language.GetString("RS_PlaylistNameExists"), e.NewText))
+            mApplication.ShowMessage(String.Format(Language.GetString("RS_PlaylistNameExists"), e.NewText))
             e.Cancel = True
             Return
         End If
 
-        renamedPlaylist = m_iPod.Playlists.GetPlaylistByName(e.OldText)
+        renamedPlaylist = mIPod.Playlists.GetPlaylistByName(e.OldText)
         renamedPlaylist.Name = e.NewText
         ' Playlists already queued as added or modified are saved with their new name, so this
         ' only queues them once and avoids duplicate entries.
-        If m_iPod.AddPlaylists.Contains(renamedPlaylist) OrElse m_iPod.ModPlaylists.Contains(renamedPlaylist) Then
+        If mIPod.AddPlaylists.Contains(renamedPlaylist) OrElse mIPod.ModPlaylists.Contains(renamedPlaylist) Then
             Return
         End If
-        m_iPod.ModPlaylists.Add(renamedPlaylist)
+        mIPod.ModPlaylists.Add(renamedPlaylist)
     End Sub
 
     Private Sub tsmiSync_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        SyncFromPlaylist()
+        btnSync_Click()
     End Sub
 
     Private Sub tsmiCheck_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        ShowFileInfoDialog()
+        StartCheckFilesExist()
     End Sub
 
     Private Sub tsmiDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        DeleteItems()
+        DeleteSelectedTracks()
     End Sub
 
     Private Sub tsmiRemoveFromPlaylist_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiRemoveFromPlaylist.Click
-        RemoveItems()
+        SubRemoveTracks()
     End Sub
 
     Private Sub ctxtmenuDetailRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -283,19 +279,19 @@ Partial Public Class iPodManage
     End Sub
 
     Private Sub tsmiSelectInv_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiSelectInv.Click
-        ReverseSelect()
+        InvertSelection()
     End Sub
 
     Private Sub tsmiSelectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        SelectAllItem()
+        SelectAllRows()
     End Sub
 
     Private Sub tsmiUnseletAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        UnSelectAllItem()
+        SelectNone()
     End Sub
 
     Private Sub ctxtmenuRemPlaylist_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RemovePlaylist(CStr(Me.tvwDevice.SelectedNode.Tag), Me.tvwDevice.SelectedNode)
+        SubDeletePlaylist(CStr(Me.tvwDevice.SelectedNode.Tag), Me.tvwDevice.SelectedNode)
     End Sub
 
     Private Sub tsmiCorrectionMusicLRC_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiCorrectionMusicLRC.Click
@@ -310,9 +306,9 @@ Partial Public Class iPodManage
 
             ' A track qualifies if its lyrics exist on the device through the AFC handle, or else
             ' if a file exists at FILE_FOLDER plus its lyrics location.
-            If selTrack.HasLyrics AndAlso m_Dev.Exists(m_iPod.MobileAfcHandle, selTrack.VirtualLyricsLocation) Then
+            If selTrack.HasLyrics AndAlso mDevice.Exists(mIPod.MobileAfcHandle, selTrack.VirtualLyricsLocation) Then
                 tracklist.Add(selTrack)
-            ElseIf m_Dev.Exists(FILE_FOLDER & selTrack.VirtualLyricsLocation) Then
+            ElseIf mDevice.Exists(FILE_FOLDER & selTrack.VirtualLyricsLocation) Then
                 tracklist.Add(selTrack)
             End If
 
@@ -321,7 +317,7 @@ Partial Public Class iPodManage
             Application.DoEvents()
         Next
 
-        SyncCheckLyric(tracklist)
+        DisplayIPodContent(tracklist)
     End Sub
 
     Private Sub mnuMusic_RightClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)

@@ -10,11 +10,7 @@ Namespace Welmero.AppUnion
 Partial Public Class iPodManage
     Inherits tbBaseGuiForm
 
-    Private appOwner As IApplication
-    Private currentDevice As iPhoneDevice
-    Private currentPod As IPod
     Private cancelRequested As Boolean
-    Private isBusy As Boolean
     Private syncNode As Components.tbTreeNode
     Private deviceReady As Boolean
     Private stopRequested As Boolean
@@ -33,7 +29,7 @@ Partial Public Class iPodManage
             ' Removing is allowed only for ordinary user playlists, found by the node's Tag, never
             ' for master, podcast, smart or distinguished ones.
             If Me.tvwDevice.SelectedNode.Name.StartsWith("master playlist playlist _") Then
-                Dim selectedPlaylist As Playlist = Me.currentPod.Playlists(CStr(Me.tvwDevice.SelectedNode.Tag))
+                Dim selectedPlaylist As SharePodLib.Parsers.iTunesDB.Playlist = Me.mIPod.Playlists(CStr(Me.tvwDevice.SelectedNode.Tag))
                 If Not selectedPlaylist.IsMaster AndAlso Not (selectedPlaylist.IsPodcastPlaylist OrElse selectedPlaylist.IsSmartPlaylist) AndAlso selectedPlaylist.Kind = DistinguishedKind.None Then
                     canRemove = True
                 End If
@@ -41,13 +37,13 @@ Partial Public Class iPodManage
 
             Me.tsmiRemoveFromPlaylist.Enabled = canRemove
 
-            For Each play As Playlist In Me.currentPod.Playlists
+            For Each play As SharePodLib.Parsers.iTunesDB.Playlist In Me.mIPod.Playlists
                 If play.IsMaster OrElse play.IsPodcastPlaylist OrElse play.IsSmartPlaylist Then Continue For
                 If play.Kind <> DistinguishedKind.None Then Continue For
                 ' The playlist whose name equals the selected node's text is left out, so a
                 ' playlist is not offered as a target for itself.
                 If play.Name <> Me.tvwDevice.SelectedNode.Text Then
-                    Me.tsmiAddToPlaylist.DropDownItems.Add(play.Name, Nothing, AddressOf Me.tsmiPlaylistItem_Click)
+                    Me.tsmiAddToPlaylist.DropDownItems.Add(play.Name, Nothing, AddressOf Me.SubNodeClick)
                 End If
             Next
         End If
@@ -71,7 +67,7 @@ Partial Public Class iPodManage
 
         Me.btnAbrot.Visible = False
         Me.stopRequested = True
-        Me.appOwner.StatusLabel.Text = ""
+        Me.mApplication.StatusLabel.Text = ""
 
         If Me.videoConverter IsNot Nothing Then
             Me.videoConverter.Cancel = True
@@ -103,7 +99,7 @@ Partial Public Class iPodManage
 
         Dim iRet As Boolean
 
-        If Me.currentPod Is Nothing Then
+        If Me.mIPod Is Nothing Then
             Me.Show()
         End If
 
@@ -114,13 +110,13 @@ Partial Public Class iPodManage
             Return False
         End If
 
-        If Not Me.CheckDeviceReady() Then
+        If Not Me.IsDeviceReady() Then
             Return False
         End If
 
         ' While busy, the request is refused with a message and nothing is queued, unlike the sync
         ' case.
-        If Me.isBusy Then
+        If Me.mIsBusy Then
             MessageBox.Show(Language.GetString(""), Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Return False
         End If
@@ -153,12 +149,12 @@ Partial Public Class iPodManage
                     format = Language.GetString("")
             End Select
 
-            Me.appOwner.ShowMainTipForm(String.Format(format, lissFiles.Count, Me.currentDevice.DeviceName))
+            Me.mApplication.ShowMainTipForm(String.Format(format, lissFiles.Count, Me.mDevice.DeviceName))
             ' DoEvents lets queued UI events run here, and those can add more pendingFiles. That
             ' is why the loop repeats until the queue is empty.
             Application.DoEvents()
 
-            Me.AddFiles(lissFiles.ToArray(), selected, sourceType)
+            Me.AddMedia(lissFiles.ToArray(), selected, sourceType)
             Me.RefreshNodes()
             lissFiles.Clear()
         Loop While Me.pendingFiles.Count > 0
@@ -183,21 +179,21 @@ Partial Public Class iPodManage
         Dim artistListTmp As List(Of ArtistListItem)
         Dim num3 As Integer
 
-        If Me.currentPod.Tracks Is Nothing Then
+        If Me.mIPod.Tracks Is Nothing Then
             Return
         End If
 
-        If Me.currentDevice.VersionNumber >= 500 Then
+        If Me.mDevice.VersionNumber >= 500 Then
             albumListTmp = New List(Of AlbumListItem)
             artistListTmp = New List(Of ArtistListItem)
             num3 = 0
 
-            For Each album As AlbumListItem In Me.currentPod.AlbumList
+            For Each album As AlbumListItem In Me.mIPod.AlbumList
                 num3 += 1
-                Me.appOwner.StatusLabel.Text = String.Format(Language.GetString(""), num3, Me.currentPod.AlbumList.Count)
+                Me.mApplication.StatusLabel.Text = String.Format(Language.GetString(""), num3, Me.mIPod.AlbumList.Count)
                 Application.DoEvents()
                 Dim albumFound As Boolean = False
-                For Each track As Track In Me.currentPod.Tracks
+                For Each track As Track In Me.mIPod.Tracks
                     ' An album is kept only if some track matches both its album name and its
                     ' artist. Artists below are matched on artist name alone.
                     If album.AlbumName = track.Album AndAlso album.ArtistName = track.Artist Then
@@ -211,13 +207,13 @@ Partial Public Class iPodManage
             Next
 
             num3 = 0
-            If Me.currentDevice.VersionNumber >= 500 Then
-                For Each artist As ArtistListItem In Me.currentPod.ArtistList
+            If Me.mDevice.VersionNumber >= 500 Then
+                For Each artist As ArtistListItem In Me.mIPod.ArtistList
                     num3 += 1
-                    Me.appOwner.StatusLabel.Text = String.Format(Language.GetString(""), num3, Me.currentPod.ArtistList.Count)
+                    Me.mApplication.StatusLabel.Text = String.Format(Language.GetString(""), num3, Me.mIPod.ArtistList.Count)
                     Application.DoEvents()
                     Dim artistFound As Boolean = False
-                    For Each track As Track In Me.currentPod.Tracks
+                    For Each track As Track In Me.mIPod.Tracks
                         If artist.ArtistName = track.Artist Then
                             artistFound = True
                             Exit For
@@ -230,22 +226,22 @@ Partial Public Class iPodManage
             End If
 
             For Each album As AlbumListItem In albumListTmp
-                Me.currentPod.AlbumList.Remove(album)
+                Me.mIPod.AlbumList.Remove(album)
             Next
 
             For Each artist As ArtistListItem In artistListTmp
-                Me.currentPod.ArtistList.Remove(artist)
+                Me.mIPod.ArtistList.Remove(artist)
             Next
         End If
 
         i = 0
-        For Each trackInfo As Track In Me.currentPod.Tracks
+        For Each trackInfo As Track In Me.mIPod.Tracks
             i += 1
-            Me.appOwner.StatusLabel.Text = String.Format(Language.GetString(""), i, Me.currentPod.Tracks.Count)
+            Me.mApplication.StatusLabel.Text = String.Format(Language.GetString(""), i, Me.mIPod.Tracks.Count)
             Application.DoEvents()
             ' A track counts as present if either path form exists. Only present tracks protect
             ' their files from deletion below.
-            If Me.currentDevice.Exists(Me.currentPod.MobileAfcHandle, trackInfo.FilePath) OrElse Me.currentDevice.Exists("" & trackInfo.FilePath) Then
+            If Me.mDevice.Exists(Me.mIPod.MobileAfcHandle, trackInfo.FilePath) OrElse Me.mDevice.Exists("" & trackInfo.FilePath) Then
                 normalTracks.Add(trackInfo.FilePath)
             Else
                 missingTracks.Add(trackInfo)
@@ -253,53 +249,53 @@ Partial Public Class iPodManage
             trackInfo.FixLocation(True)
         Next
 
-        folders = Me.currentDevice.GetDirectories(Me.currentPod.MobileAfcHandle, Me.currentDevice.iPath.iTunesControlMusicFolder)
+        folders = Me.mDevice.GetDirectories(Me.mIPod.MobileAfcHandle, Me.mDevice.iPath.iTunesControlMusicFolder)
         j = 0
         For Each folder As String In folders
             j += 1
             ' The total is one more than the folder count because the ringtones folder is reported
             ' as the last step. For example, 3 music folders show 1/4 to 3/4, then ringtones shows
             ' 4/4.
-            Me.appOwner.StatusLabel.Text = String.Format(Language.GetString(""), j, folders.Length + 1)
+            Me.mApplication.StatusLabel.Text = String.Format(Language.GetString(""), j, folders.Length + 1)
             Application.DoEvents()
-            Dim strDeviceFolder As String = Me.currentDevice.iPath.iTunesControlMusicFolder & "" & folder
-            For Each folderfile As String In Me.currentDevice.GetFiles(Me.currentPod.MobileAfcHandle, strDeviceFolder)
+            Dim strDeviceFolder As String = Me.mDevice.iPath.iTunesControlMusicFolder & "" & folder
+            For Each folderfile As String In Me.mDevice.GetFiles(Me.mIPod.MobileAfcHandle, strDeviceFolder)
                 Dim strDeviceFile As String = strDeviceFolder & "" & folderfile
                 ' Any file whose joined path does not exactly equal a recorded FilePath string is
                 ' deleted, so the joined form must match FilePath character for character.
                 If Not normalTracks.Contains(strDeviceFile) Then
-                    Me.currentDevice.DeleteFile(Me.currentPod.MobileAfcHandle, strDeviceFile)
+                    Me.mDevice.DeleteFile(Me.mIPod.MobileAfcHandle, strDeviceFile)
                 End If
             Next
         Next
 
         j += 1
-        Me.appOwner.StatusLabel.Text = String.Format(Language.GetString(""), j, folders.Length + 1)
+        Me.mApplication.StatusLabel.Text = String.Format(Language.GetString(""), j, folders.Length + 1)
         Application.DoEvents()
 
-        For Each folderfile As String In Me.currentDevice.GetFiles(Me.currentPod.MobileAfcHandle, Me.currentDevice.iPath.RingtonesFolder)
-            Dim strDeviceFileRingtones As String = Me.currentDevice.iPath.RingtonesFolder & "\" & folderfile
+        For Each folderfile As String In Me.mDevice.GetFiles(Me.mIPod.MobileAfcHandle, Me.mDevice.iPath.RingtonesFolder)
+            Dim strDeviceFileRingtones As String = Me.mDevice.iPath.RingtonesFolder & "\" & folderfile
             If Not normalTracks.Contains(strDeviceFileRingtones) Then
-                Me.currentDevice.DeleteFile(Me.currentPod.MobileAfcHandle, strDeviceFileRingtones)
+                Me.mDevice.DeleteFile(Me.mIPod.MobileAfcHandle, strDeviceFileRingtones)
             End If
         Next
 
-        Me.appOwner.StatusLabel.Text = ""
+        Me.mApplication.StatusLabel.Text = ""
         Application.DoEvents()
 
         ' Missing tracks are gathered during the scan and removed here, so the Tracks collection
         ' is never changed while it is being enumerated.
         For Each trackInfo As Track In missingTracks
-            Me.currentPod.Tracks.Remove(trackInfo)
+            Me.mIPod.Tracks.Remove(trackInfo)
             Application.DoEvents()
         Next
 
-        Me.currentPod.ArtworkDB.CheckExist()
-        Me.currentPod.WriteToDB(True)
+        Me.mIPod.ArtworkDB.CheckExist()
+        Me.mIPod.WriteToDB(True)
 
         ' The data is reloaded only if the device is still connected after the write.
-        If Me.CheckConnected() Then
-            Me.LoadPodData(True)
+        If Me.IsDeviceReady() Then
+            Me.tvwDeviceInitNode(True)
         End If
 
     End Sub
@@ -308,7 +304,7 @@ Partial Public Class iPodManage
         ' The sender must be a RingMaster, or the cast throws. e.Progress must lie within the
         ' bar's Minimum and Maximum, or setting Value throws.
         Me.lblCurrentFile.Text = String.Format(Language.GetString(""), Path.GetFileNameWithoutExtension(CType(sender, RingMaster).FileMp3))
-        Me.pbarProgress.Value = e.Progress
+        Me.pbarShowProgress.Value = e.Progress
     End Sub
 
 End Class

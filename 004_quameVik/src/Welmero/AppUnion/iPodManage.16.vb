@@ -9,9 +9,7 @@ Namespace Welmero.AppUnion
 Partial Public Class iPodManage
     Inherits tbBaseGuiForm
 
-    Private mgr As IApplication
 
-    Private _currentMediaType As MediaType
 
     Private m_bCancel As Boolean
     Private _sumTotalSyncSize As Long
@@ -49,7 +47,7 @@ Partial Public Class iPodManage
         ring.FileM4r = Folder.TempFolder & fileName & ""
 
         ' Controls stay disabled until the whole conversion finishes.
-        EnableGUI(False)
+        ChangePart(False)
         lblTransSize.Text = ""
         pbarShowProgress.Value = 0
 
@@ -69,7 +67,7 @@ Partial Public Class iPodManage
             ring.CreateM4r()
         End If
 
-        EnableGUI(True)
+        ChangePart(True)
         Return ring.FileM4r
     End Function
 
@@ -85,7 +83,7 @@ Partial Public Class iPodManage
         Me.btnAbrot.Visible = True
         Me.btnSync.Visible = False
 
-        EnableGUI(False)
+        ChangePart(False)
         For Each ttrack As Parsers.iTunesDB.Track In listTrack
             ' Each track is downloaded and then copied back, so its size counts twice. A
             ' 3,000,000-byte track adds 6,000,000 to the total.
@@ -95,11 +93,11 @@ Partial Public Class iPodManage
         Try
             For Each itunesTrack As Parsers.iTunesDB.Track In listTrack
                 m_TransFile = itunesTrack.Title
-                ShowProgress("", 0, 0, ProgressAction.Transfer)
+                ShowOperateProgress("", 0, 0, ProgressAction.Transfer)
                 Dim tempDir As String = Folder.TempFolder & "\"
                 Dim tempFile As String = tempDir & Path.GetFileName(itunesTrack.FilePath)
                 Folder.CheckFolder(tempDir)
-                _iPhoneDevice.DownFromPhoneByAFC(itunesTrack.FilePath, tempFile, Nothing, Nothing)
+                mDevice.DownFromPhoneByAFC(itunesTrack.FilePath, tempFile, Nothing)
                 ' Cancel is checked right after the download, so a cancelled run stops before the
                 ' copy back replaces the file on the device.
                 If m_bCancel Then Exit For
@@ -114,7 +112,7 @@ Partial Public Class iPodManage
                     falseFileList.Add(m_TransFile)
                     Continue For
                 End If
-                If Not _iPhoneDevice.CopyToPhoneByAFC(tempFile, itunesTrack.FilePath, New DataTransferEventHandler(AddressOf OnDataTransfer), Nothing) Then
+                If Not mDevice.CopyToPhoneByAFC(tempFile, itunesTrack.FilePath, New DataTransferEventHandler(AddressOf OnDataTransfer), Nothing) Then
                     falseFileList.Add(m_TransFile)
                 End If
             Next
@@ -123,8 +121,8 @@ Partial Public Class iPodManage
 
         ' Received is passed equal to total, so the bar ends full even after a cancel or a
         ' failure.
-        ShowProgress("", _sumTotalSyncSize, _sumTotalSyncSize, ProgressAction.Completed)
-        EnableGUI(True)
+        ShowOperateProgress("", _sumTotalSyncSize, _sumTotalSyncSize, ProgressAction.Completed)
+        ChangePart(True)
         Me.btnAbrot.Visible = False
         Me.btnSync.Visible = True
 
@@ -138,14 +136,14 @@ Partial Public Class iPodManage
 
         ' On a jailbroken device the full path is used. Otherwise the file is named relative to
         ' the media AFC handle.
-        If _iPhoneDevice.Jailbreaked Then
-            _iPhoneDevice.DeleteFile("/var/root/Media/iTunes_Control/iTunes/iTunesStats")
+        If mDevice.Jailbreaked Then
+            mDevice.DeleteFile("/var/root/Media/iTunes_Control/iTunes/iTunesStats")
         Else
-            _iPhoneDevice.DeleteFile(_iPod.MobileAfcHandle, "iTunesStats")
+            mDevice.DeleteFile(mIPod.MobileAfcHandle, "iTunesStats")
         End If
 
-        _iPhoneDevice.StartSync()
-        _iPhoneDevice.EndSync()
+        mDevice.StartSync()
+        mDevice.EndSync()
         m_inSync = False
     End Sub
 
@@ -160,17 +158,17 @@ Partial Public Class iPodManage
         ' DoEvents lets the placeholder text paint before the check runs. The app name is restored
         ' from the Tag afterwards.
         Application.DoEvents()
-        installed = iPhoneDeviceHelper.CheckiBooksInstalled(_iPod.FileSystem)
+        installed = iPhoneDeviceHelper.CheckiBooksInstalled(mIPod.FileSystem)
         node.Text = appname
         Return installed
     End Function
 
     Private Sub ShowIPodUtilities()
         Dim website As PluginWebSite
-        If _iPhoneDevice.HasIPodKeyboard Then
-            website = CType(mgr.GetService(GetType(PluginWebSite)), PluginWebSite)
+        If mDevice.HasIPodKeyboard Then
+            website = CType(mApplication.GetService(GetType(PluginWebSite)), PluginWebSite)
             If Not website Is Nothing Then
-                website.Navigate("")
+                website.NavigateInTonbutui("")
             End If
         Else
             Common.OpenExplorer("")
@@ -194,7 +192,7 @@ Partial Public Class iPodManage
 
             ' Add and delete stay disabled only for media type &H100001. Every other type allows
             ' them.
-            bAdd = Not _currentMediaType = &H100001
+            bAdd = Not mMediaType = &H100001
             Me.btnAdd.Enabled = bAdd
             btnDelete.Enabled = bAdd
             Me.tsmiAdd.Enabled = bAdd
@@ -255,7 +253,7 @@ Partial Public Class iPodManage
                 lblTransSize.Text = String.Format(Language.GetString("installexSize"), Utility.FormatFileSize(e.ReceiveSize), Utility.FormatFileSize(e.SumSize))
                 pbarShowProgress.Value = e.Progress
 
-                EnableGUI(False)
+                ChangePart(False)
             End If
         End If
     End Sub
@@ -268,11 +266,11 @@ Partial Public Class iPodManage
         Else
             item = CType(sender, MultiThreadDownloadItem)
             If item.ItemInfo.[Class] = ResourceClass.Plugin AndAlso item.ItemInfo.Type = ResourceType.WebKitFrameWork Then
-                EnableGUI(True)
-                ShowProgress("", 0, 0, ProgressAction.Completed)
+                ChangePart(True)
+                ShowOperateProgress("", 0, 0, ProgressAction.Completed)
                 ' Both handlers are detached once the framework has arrived, so later downloads no
                 ' longer update this form.
-                RemoveHandler m_Downloader.DownloadProgress, New MultiThreadDownloadHandler(AddressOf m_Downloader_DownloadProgress)
+                RemoveHandler m_Downloader.DownloadItemCallBack, New MultiThreadDownloadHandler(AddressOf m_Downloader_DownloadProgress)
                 RemoveHandler m_Downloader.DownloadItemCompleted, New MultiThreadDownloadCompletedHandler(AddressOf m_Downloader_DownloadItemCompleted)
 
                 zipFile = Folder.Plugins & "\webkit.zip"
@@ -291,9 +289,9 @@ Partial Public Class iPodManage
                     If m_ReturnFailed.Count > 0 Then
                         If tvwDevice.SelectedNode IsNot Nothing Then
                             If File.Exists(Settings.ScriptDirectory & "") Then
-                                AddFilesToDevice(m_ReturnFailed.ToArray(), tvwDevice.SelectedNode, _currentMediaType)
+                                AddMedia(m_ReturnFailed.ToArray(), tvwDevice.SelectedNode, mMediaType)
                             Else
-                                mgr.ShowMainTipForm(Language.GetString(""))
+                                mApplication.ShowMainTipForm(Language.GetString(""))
                             End If
                         End If
                     End If

@@ -47,7 +47,7 @@ Namespace Welmero.AppUnion
 
         <MethodImpl(MethodImplOptions.NoInlining)>
         Friend Shared Sub NavigateWebSite(ByVal e As Object, ByVal m As Object)
-            CType(e, PluginWebSite).NavigateInLanmefen(CStr(m))
+            CType(e, PluginWebSite).NavigateInTonbutui(CStr(m))
         End Sub
 
         <MethodImpl(MethodImplOptions.NoInlining)>

@@ -19,12 +19,9 @@ Namespace Welmero.AppUnion
 
 
 
-        Private iApp As IApplication
-        Private iDev As iPhoneDevice
         Private iNode As tbTreeNode
         Private iSelectingSoftware As Boolean
 
-        Private visdb As VoiceMemosDB
 
         Private SpliterMouseDownLocation As Point
         Private SpliterMoving As Boolean
@@ -35,13 +32,13 @@ Namespace Welmero.AppUnion
         Protected Overrides Sub InitControls()
             BindDetailTitles()
 
-            iNode = DirectCast(iApp.MainTreeView.Nodes(Constants.Nodes.iPodManage), tbTreeNode).ChildNodes(iDev.Name)
+            iNode = DirectCast(mApplication.MainTreeView.Nodes(Constants.Nodes.iPodManage), tbTreeNode)?.ChildNodes(mDevice.Name)
 
-            visdb = New VoiceMemosDB(iDev)
+            mVoiceMemosDB = New VoiceMemosDB(mDevice)
 
             Me.InitICE("00001.040")
             ' Buttons start disabled until there is something to act on.
-            Me.SetButtonStatus(False)
+            Me.UpdateButtonStatus(False)
 
             Try
                 ' If creating this font throws, the title falls back to Times New Roman at the
@@ -108,8 +105,8 @@ Namespace Welmero.AppUnion
 
             ' visdb is created only in InitControls, so it is Nothing if the form closes before
             ' initialisation.
-            If Me.visdb IsNot Nothing Then
-                visdb.Dispose()
+            If Me.mVoiceMemosDB IsNot Nothing Then
+                mVoiceMemosDB.Dispose()
             End If
 
             ' The base call comes last so it sees the same cancel flag after local cleanup.

@@ -7,7 +7,6 @@ Namespace Welmero.AppUnion
     Partial Public Class iPodManage
         Inherits tbBaseGuiForm
 
-        Dim mt As iTunesDB.MediaType
         Dim stoped As Boolean
         Dim mainThread As Thread
 
@@ -36,7 +35,7 @@ Namespace Welmero.AppUnion
                 ' Lowercasing lets ".MP3" match ".mp3".
                 exten = exten.ToLower()
                 ' Media types with no case here, such as VoiceMemo, accept no dropped files.
-                Select Case Me.mt
+                Select Case Me.mMediaType
                     Case iTunesDB.MediaType.Audio, iTunesDB.MediaType.AllAudio
                         Select Case exten
                             Case ".mp3", ".wma", ".m4a", ".m4b"
@@ -125,9 +124,9 @@ Namespace Welmero.AppUnion
         Private Sub AddNewFiles(e As Object)
             Try
                 Dim fileList As String() = DirectCast(e, String())
-                AddFiles(fileList, tvwDevice.SelectedNode, Me.mt)
+                AddMedia(fileList, tvwDevice.SelectedNode, Me.mMediaType)
             Catch ex As Exception
-                Alert(ex.ToString())
+                Echo(ex.ToString())
             End Try
             Return
         End Sub
@@ -139,7 +138,7 @@ Namespace Welmero.AppUnion
             Dim t As iTunesDB.Track
             t = e.Tag
 
-            lblInfo.Text = t.Details
+            lblFilePath.Text = t.Details
 
         End Sub
 
@@ -163,13 +162,13 @@ Namespace Welmero.AppUnion
             count = Me.dgvDetail.Rows.Count
             ' An empty grid clears both labels even if the node holds tracks.
             If count <= 0 Then
-                Me.lblInfo.Text = ""
+                Me.lblFilePath.Text = ""
                 Me.lblTotalCount.Text = ""
                 Return
             End If
 
             msg = ""
-            Select Case Me.mt
+            Select Case Me.mMediaType
                 Case iTunesDB.MediaType.Audio, iTunesDB.MediaType.AllAudio
                     msg = String.Format(Language.GetString("Music"), count)
 

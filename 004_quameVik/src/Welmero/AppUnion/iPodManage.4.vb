@@ -230,10 +230,10 @@ Partial Public Class iPodManage
                 btnEdit.tbIconMouseLeave = My.Resources.icon_edit
                 btnEdit.Visible = True
 
-                Dim o As Playlist
+                Dim o As SharePodLib.Parsers.iTunesDB.Playlist
                 ' This needs a selected tree node. The lookup goes by the node's text, so a node
                 ' whose text matches no playlist gives Nothing and falls to the hidden branch.
-                o = Me.mIPod.Playlists.GetPlaylistByName(CStr(Me.tvwTree.SelectedNode.Text))
+                o = Me.mIPod.Playlists.GetPlaylistByName(CStr(Me.tvwDevice.SelectedNode.Text))
                 ' Only an ordinary user playlist gets the add/remove, lyric, Properties and Edit
                 ' items. The master, podcast, smart and any distinguished-kind playlists hide
                 ' them.

@@ -6,9 +6,6 @@ Imports Welmero.Components
 Namespace Welmero.AppUnion
 Partial Public Class iPodManage
     Inherits Welmero.Components.tbBaseGuiForm
-    Dim ud As iPhoneDevice
-    Dim ibp As SharePodLib.IPod
-    Private sMType As SharePodLib.Parsers.iTunesDB.MediaType
     Private bln As Boolean
     ''' <summary>
     ''' Maps the selected tree node to a media type and, for some categories, registers a function
@@ -53,7 +50,7 @@ Partial Public Class iPodManage
     ''' </summary>
     Private Function GetMediaTypeText() As String
         Dim lz As String = ""
-        Select Case sMType
+        Select Case mMediaType
             Case Parsers.iTunesDB.MediaType.Audio, -2
                 lz = String.Format("", Language.GetString(""))
             Case Parsers.iTunesDB.MediaType.Video
@@ -82,7 +79,7 @@ Partial Public Class iPodManage
     ''' should stop on False.
     ''' </summary>
     Private Function CheckWritable() As Boolean
-        If Not ibp.IsWritable Then
+        If Not mIPod.IsWritable Then
             MessageBox.Show(Language.GetString(""), Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Common.OpenExplorer("")
             Return False
@@ -141,7 +138,7 @@ Partial Public Class iPodManage
     Private Sub LoadTracks(e As Object)
         Me.dgvDetail.SuspendLayout()
         X4njv5Kly()
-        Me.ControlBox = bln OrElse sMType <> 4194304
+        Me.ControlBox = bln OrElse mMediaType <> 4194304
         dgvDetail.Rows.Clear()
         For Each se As Parsers.iTunesDB.Track In e
             ' Zero lengths, sizes, years and play counts show as blank cells instead of 0. The row
@@ -153,8 +150,8 @@ Partial Public Class iPodManage
 
         ' Book playlist tracks are added only if their FilePath is not already listed and the file
         ' exists on the device.
-        If sMType = 4194304 Then
-            For Each trk In ibp.BookPlist.Tracks
+        If mMediaType = 4194304 Then
+            For Each trk In mIPod.BookPlist.Tracks
                 Dim exTrack As Boolean = False
                 For Each dvt As Parsers.iTunesDB.Track In e
                     If dvt.FilePath = trk.FilePath Then
@@ -163,7 +160,7 @@ Partial Public Class iPodManage
                     End If
                 Next
                 If exTrack = False Then
-                    If ud.Exists(ibp, trk.FilePath) Then
+                    If mDevice.Exists(mIPod.MobileAfcHandle, trk.FilePath) Then
                         Dim rowIndex As Integer = dgvDetail.Rows.Add(trk.IsVideo, trk.Title, IIf(trk.Length.Seconds > 0, Common.FormatTime(trk.Length.Seconds), ""), IIf(trk.FileSize.ByteCount > 0, Utility.FormatFileSize(trk.FileSize.ByteCount), ""), trk.Artist, trk.Album, trk.HasArtwork, IIf(trk.HasLyrics, LyricsState.Label, LyricsState.Null), trk.Genre, IIf(trk.Year > 0, trk.Year, ""), "", IIf(trk.PlayCount > 0, trk.PlayCount, ""), "")
                         dgvDetail.Rows(rowIndex).Tag = trk
                     End If

@@ -5,7 +5,6 @@ Namespace Welmero.AppUnion
 Partial Public Class iPodManage
     Inherits Welmero.Components.tbBaseGuiForm
 
-    Private pMediaType As MediaType
     Private m_converting As Boolean
     Private m_videoMHT As Welmero.CoreFoundation.VideoMaster
     Private m_isFull As Boolean
@@ -129,10 +128,10 @@ Partial Public Class iPodManage
             Exit Sub
         End If
 
-        If pMediaType <> MediaType.Podcast AndAlso
-            pMediaType <> MediaType.Video AndAlso
-                pMediaType <> MediaType.MusicVideo AndAlso
-                    pMediaType <> CType(2097154, MediaType) Then
+        If mMediaType <> MediaType.Podcast AndAlso
+            mMediaType <> MediaType.Video AndAlso
+                mMediaType <> MediaType.MusicVideo AndAlso
+                    mMediaType <> CType(2097154, MediaType) Then
             Exit Sub
         End If
 
@@ -160,15 +159,15 @@ Partial Public Class iPodManage
 
         If m_converting Then
             progress.Cancel = True
-            Me.pnlProgress.Visible = False
-            Me.pbShowBar.Visible = True
+            Me.pnlShowProgress.Visible = False
+            Me.pbarShowProgress.Visible = True
             Return
         End If
 
         Me.btnAbrot.Visible = True
         Me.btnSync.Visible = False
-        Me.lblmsg.Text = String.Format(Language.GetString(1106), IO.Path.GetFileName(progress.CurrentTrack))
-        Me.lblDetail.Text = ""
+        Me.lblCurrentFile.Text = String.Format(Language.GetString(1106), IO.Path.GetFileName(progress.CurrentTrack))
+        Me.lblTransSize.Text = ""
 
         Me.pbarShowProgress.Value = e.ProgressValue
         ' The form stays disabled until progress reaches 100.
@@ -177,7 +176,7 @@ Partial Public Class iPodManage
         If e.ProgressValue >= 100 Then
             Me.Enabled = True
             Me.btnAbrot.Visible = False
-            Me.pbShowBar.Visible = True
+            Me.pbarShowProgress.Visible = True
         End If
     End Sub
 
@@ -194,45 +193,45 @@ Partial Public Class iPodManage
         End If
 
         Try
-            Dim fileTag As Welmero.Taglib.File = Welmero.Taglib.File.Create(filename)
+            Dim fileTag As TagLib.File = TagLib.File.Create(filename)
 
-            retTracks.Album = fileTag.OwnerTag.Album
-            retTracks.Artist = fileTag.OwnerTag.FirstPerformer
-            retTracks.AlbumArtist = fileTag.OwnerTag.FirstAlbumArtist
-            retTracks.Composer = fileTag.OwnerTag.Writers
-            retTracks.Comments = fileTag.OwnerTag.Comment
-            retTracks.Genre = fileTag.OwnerTag.FirstGenre
+            retTracks.Album = fileTag.Tag.Album
+            retTracks.Artist = fileTag.Tag.FirstPerformer
+            retTracks.AlbumArtist = fileTag.Tag.FirstAlbumArtist
+            retTracks.Composer = fileTag.Tag.FirstComposer
+            retTracks.Comments = fileTag.Tag.Comment
+            retTracks.Genre = fileTag.Tag.FirstGenre
             ' Val reads the leading number, e.g. "3/12" gives 3; a non-numeric tag gives 0.
-            retTracks.TrackNumber = CInt(Val(fileTag.OwnerTag.Track))
-            retTracks.DiscNumber = CInt(Val(fileTag.OwnerTag.Disc))
-            retTracks.TotalDiscCount = CInt(Val(fileTag.OwnerTag.DiscCount))
-            retTracks.AlbumTrackCount = CInt(Val(fileTag.OwnerTag.TrackCount))
-            retTracks.HasLyrics = Not String.IsNullOrEmpty(fileTag.OwnerTag.Lyrics)
+            retTracks.TrackNumber = CInt(Val(fileTag.Tag.Track))
+            retTracks.DiscNumber = CInt(Val(fileTag.Tag.Disc))
+            retTracks.TotalDiscCount = CInt(Val(fileTag.Tag.DiscCount))
+            retTracks.AlbumTrackCount = CInt(Val(fileTag.Tag.TrackCount))
+            retTracks.HasLyrics = Not String.IsNullOrEmpty(fileTag.Tag.Lyrics)
             retTracks.Bitrate = CInt(fileTag.Properties.AudioBitrate)
             retTracks.SampleRate = fileTag.Properties.AudioSampleRate
             retTracks.Length = CInt(fileTag.Properties.Duration.TotalMilliseconds)
             ' Only the first embedded picture becomes artwork; a bad picture leaves ArtworkFile
             ' unset.
-            If fileTag.OwnerTag.Pictures.Length > 0 Then
+            If fileTag.Tag.Pictures.Length > 0 Then
                 Dim attacedPic As Object
 
                 Try
-                    attacedPic = fileTag.OwnerTag.Pictures(0)
-                    If TypeOf (attacedPic) Is Welmero.Taglib.Picture Then
-                        Dim mp4Pic As Welmero.Taglib.Picture = attacedPic
+                    attacedPic = fileTag.Tag.Pictures(0)
+                    If TypeOf (attacedPic) Is TagLib.Picture Then
+                        Dim mp4Pic As TagLib.Picture = attacedPic
                         ' A new GUID name keeps artwork files of different tracks apart.
                         Dim savePath = Welmero.CoreFoundation.Folder.TempFolder + Guid.NewGuid.ToString("D") + ".jpg"
-                        Dim mstream = New IO.MemoryStream(mp4Pic.Data.Datas)
+                        Dim mstream = New IO.MemoryStream(mp4Pic.Data.Data)
                         Dim i As System.Drawing.Image = System.Drawing.Image.FromStream(mstream)
                         i.Save(savePath, System.Drawing.Imaging.ImageFormat.Jpeg)
                         i.Dispose()
                         mstream.Dispose()
                         retTracks.ArtworkFile = savePath
-                    ElseIf TypeOf (attacedPic) Is Welmero.Taglib.Id3v2.Frames.AttachedPictureFrame Then
+                    ElseIf TypeOf (attacedPic) Is TagLib.Id3v2.AttachedPictureFrame Then
                         ' mp3 
-                        Dim mp3Pic As Welmero.Taglib.Id3v2.Frames.AttachedPictureFrame = attacedPic
-                        Dim savePath = Welmero.DeviceOperate.Ipod.XmlData.Folder + Guid.NewGuid().ToString("D") + ".jpg"
-                        Dim mstream = New IO.MemoryStream(mp3Pic.Data.Datas)
+                        Dim mp3Pic As TagLib.Id3v2.AttachedPictureFrame = attacedPic
+                        Dim savePath = Welmero.CoreFoundation.Folder.TempFolder + Guid.NewGuid().ToString("D") + ".jpg"
+                        Dim mstream = New IO.MemoryStream(mp3Pic.Data.Data)
                         Dim i As System.Drawing.Image = System.Drawing.Image.FromStream(mstream)
                         i.Save(savePath, System.Drawing.Imaging.ImageFormat.Jpeg)
                         i.Dispose()

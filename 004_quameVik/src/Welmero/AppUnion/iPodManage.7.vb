@@ -5,7 +5,7 @@ Partial Public Class iPodManage
     Private mIsBusy As Boolean
 
     Private Sub AddMediaFile()
-        If Not Me.IsConnected Then
+        If Not Me.IsDeviceReady Then
             Exit Sub
         End If
         If Me.mIsBusy Then
@@ -43,7 +43,7 @@ Partial Public Class iPodManage
         ' original playlist target so the playlist branch further down can still find it.
         If (iMediaType = SharePodLib.Parsers.iTunesDB.MediaType.PLAYLIST) Then
             iMediaType = SharePodLib.Parsers.iTunesDB.MediaType.MUSIC
-            nodeSelected = Me.tvwDevice.Nodes("NodeMusic")
+            nodeSelected = Me.tvwDevice.Nodes("Music")
         End If
         Me.UpdateButtonStatus(False)
         Dim picFile As String
@@ -101,7 +101,7 @@ Partial Public Class iPodManage
                         If ((iMediaType = SharePodLib.Parsers.iTunesDB.MediaType.PODCAST) AndAlso (path2.EndsWith(".M4b", System.StringComparison.OrdinalIgnoreCase) OrElse path2.EndsWith(".Aa", System.StringComparison.OrdinalIgnoreCase))) Then
                             iMediaType = SharePodLib.Parsers.iTunesDB.MediaType.VIDEOPODCAST
                         End If
-                        nt = Me.GetMovieNewTrack(path2, iMediaType)
+                        nt = Me.MakeNewTrack(path2, iMediaType)
                         If nt.Cancel Then
                             Continue For
                         End If
@@ -137,7 +137,7 @@ Partial Public Class iPodManage
             ' The grid is rebuilt only if the user is still on the node the add started from.
             If (Me.tvwDevice.SelectedNode Is addNode) Then
                 If (addType <> SharePodLib.Parsers.iTunesDB.MediaType.PLAYLIST) Then
-                    Me.AddFilesToDetailList(onfiles)
+                    Me.LoadTracks(onfiles)
                 Else
                     Dim playlistByName As SharePodLib.Parsers.iTunesDB.Playlist = Me.mIPod.Playlists.GetPlaylistByName(CStr(addNode.Text))
                     If (Not playlistByName Is Nothing) Then
@@ -145,7 +145,7 @@ Partial Public Class iPodManage
                         For Each Track In AddFiles
                             playlistByName.AddTrack(Track)
                         Next
-                        Me.AddFilesToDetailList(playlistByName.Tracks)
+                        Me.LoadTracks(playlistByName.Tracks)
                         ' A playlist already queued as added or modified is not queued twice.
                         If ((Not Me.mIPod.AddPlaylists.Contains(playlistByName)) AndAlso (Not Me.mIPod.ModPlaylists.Contains(playlistByName))) Then
                             Me.mIPod.ModPlaylists.Add(playlistByName)
@@ -168,17 +168,17 @@ Partial Public Class iPodManage
         Me.UpdateButtonStatus(True)
         If (ExistFiles.Count > 0) Then
             Dim str As String = String.Format(Me.Language.GetString("ImportMagicErrorFiles"), ExistFiles.Count)
-            Me.ShowReault(str, ExistFiles, "")
+            Me.Echo(str, ExistFiles, "")
         End If
         If (NoSupportPatch.Count > 0) Then
-            Me.ShowReault(Me.Language.GetString("tuSO9k3MfopvUyBCaJc"), NoSupportPatch, "")
+            Me.Echo(Me.Language.GetString("tuSO9k3MfopvUyBCaJc"), NoSupportPatch, "")
         End If
         NoSupportPatch.Clear()
         NoSupportPatch = Nothing
     End Sub
 
     Private Sub DeleteSelectedTracks()
-        If Not Me.CheckDeviceConnected() Then
+        If Not Me.IsDeviceReady() Then
             Exit Sub
         End If
         If Me.mIsBusy Then
@@ -201,7 +201,7 @@ Partial Public Class iPodManage
             deleteRows.Add(row)
             deleteTracks.Add(CType(row.Tag, SharePodLib.Parsers.iTunesDB.Track))
         Next
-        Dim musicNode As Components.tbTreeNode = Me.tvwDevice.Nodes("NodeMusic")
+        Dim musicNode As Components.tbTreeNode = Me.tvwDevice.Nodes("Music")
         Dim musicTracks As List(Of SharePodLib.Parsers.iTunesDB.Track) = CType(musicNode.Tag, List(Of SharePodLib.Parsers.iTunesDB.Track))
         Dim track As SharePodLib.Parsers.iTunesDB.Track
         For Each track In deleteTracks
@@ -237,7 +237,7 @@ Partial Public Class iPodManage
                     Continue For
                 End If
                 ' Playlist nodes are keyed "PlaylistNode" plus the playlist Id.
-                Me.tvwDevice.Nodes("PlaylistNode" & CStr(playlist.Id)).NodeCountNumber = CStr(IIf((playlist.TrackCount > 0), playlist.TrackCount, ""))
+                Me.tvwDevice.Nodes("Playlist" & CStr(playlist.Id)).NodeCountNumber = CStr(IIf((playlist.TrackCount > 0), playlist.TrackCount, ""))
             Next
         End If
         Me.dgvDetail.SuspendLayout()

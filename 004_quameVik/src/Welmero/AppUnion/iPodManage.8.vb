@@ -59,7 +59,7 @@ Partial Public Class iPodManage
     End Sub
 
     Private Sub SubNodeClick(ByVal sender As Object, ByVal e As EventArgs)
-        If Not Me.CheckDeviceWritable() Then
+        If Not Me.CheckWritable() Then
             Return
         End If
 

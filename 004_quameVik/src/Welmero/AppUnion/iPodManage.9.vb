@@ -108,8 +108,8 @@ Partial Public Class iPodManage : Inherits tbBaseGuiForm
                     Me.mIPod.Tracks.Remove(item)
                 Next
 
-                Me.mVoiceMemoDB.Reload()
-                For Each memo As VoiceMemoInfo In Me.mVoiceMemoDB.GetAll()
+                Me.mVoiceMemosDB.Reload()
+                For Each memo As VoiceMemoInfo In Me.mVoiceMemosDB.GetAll()
                     Dim fileInfo As iPhoneFileInfo = Nothing
                     Dim memoPath As String = memo.Path
                     ' Without AFC2 the path is made relative, so
@@ -137,7 +137,7 @@ Partial Public Class iPodManage : Inherits tbBaseGuiForm
                     voiceMemoTreeNode.Tag.Add(memoTrack)
                 Next
 
-                For Each pl As Playlist In Me.mIPod.Playlists
+                For Each pl As SharePodLib.Parsers.iTunesDB.Playlist In Me.mIPod.Playlists
                     ' Only plain user playlists are listed. Master, podcast, smart, hidden and any
                     ' playlist with a nonzero DistinguishedKind are skipped.
                     If pl.IsMaster OrElse pl.IsPodcastPlaylist OrElse pl.IsSmartPlaylist OrElse pl.IsHide OrElse pl.DistinguishedKind <> 0 Then

@@ -4,8 +4,8 @@ Partial Public Class tbIconControl
 
     Private pnlLeft As Panel
 
-    Private tbPageView As tbPageView
-    Private tbScreenView As tbScreenView
+    Private tbPageView As quameVik.tbPageView
+    Private tbScreenView As quameVik.tbScreenView
 
     Protected Overrides Sub Dispose(disposing As Boolean)
         MyBase.Dispose(disposing)

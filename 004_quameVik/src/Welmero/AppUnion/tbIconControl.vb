@@ -11,7 +11,7 @@ Partial Public Class tbIconControl
     Private _iconsCache_Path As String
     Private _thLoadBackground As Thread
 
-    Public Event UninstallClick As EventHandler(Of UninstallEventArgs)
+    Public Event UninstallClick As EventHandler(Of quameVik.UninstallEventArgs)
 
     Private Delegate Sub LoadPageInfoEventHandler(ByVal page As IconPage)
 
@@ -21,13 +21,13 @@ Partial Public Class tbIconControl
         End Get
     End Property
 
-    Public ReadOnly Property PageView As tbPageView
+    Public ReadOnly Property PageView As quameVik.tbPageView
         Get
             Return tbPageView
         End Get
     End Property
 
-    Public ReadOnly Property ScreenView As tbScreenView
+    Public ReadOnly Property ScreenView As quameVik.tbScreenView
         Get
             Return tbScreenView
         End Get
@@ -53,7 +53,7 @@ Partial Public Class tbIconControl
         _iconsCache_Path = String.Empty
         Me.Size = New Size(328, 480)
 
-        tbPageView = New tbPageView(Me)
+        tbPageView = New quameVik.tbPageView(Me)
 
         With tbPageView
             .Margin = Padding.Empty
@@ -71,7 +71,7 @@ Partial Public Class tbIconControl
             .BackColor = Color.FromArgb(233, 233, 233)
         End With
 
-        tbScreenView = New tbScreenView(Me)
+        tbScreenView = New quameVik.tbScreenView(Me)
 
         With tbScreenView
             .Margin = Padding.Empty
@@ -84,7 +84,7 @@ Partial Public Class tbIconControl
 
     End Sub
 
-    Private Sub tbPageView_SelectIndexChanged(e As Object, m As SelectPageIndexChanged)
+    Private Sub tbPageView_SelectIndexChanged(e As Object, m As quameVik.SelectPageIndexChanged)
         Dim intSelectIndex As Integer
 
         If _iconManager Is Nothing Then Exit Sub
@@ -100,7 +100,7 @@ Partial Public Class tbIconControl
         tbScreenView.PageDetail = _iconManager.ListPages(intSelectIndex + 1)
     End Sub
 
-    Private Sub tbScreenView_UninstallClick(e As Object, m As UninstallEventArgs)
+    Private Sub tbScreenView_UninstallClick(e As Object, m As quameVik.UninstallEventArgs)
         RaiseEvent UninstallClick(e, m)
     End Sub
 
@@ -371,7 +371,7 @@ Partial Public Class tbIconControl
         With tbScreenView
             .iPhoneIcon = _iconManager
             ' The screen size is taken from page 1, the first page after the main page.
-            .ScreenInfo = tbScreenHelper.CalcScreenSize(_iconManager.ListPages(i))
+            .ScreenInfo = quameVik.tbScreenHelper.CalcScreenSize(_iconManager.ListPages(i))
 
             .PageMain = _iconManager.ListPages(0)
             .PageDetail = _iconManager.ListPages(i)

@@ -14,7 +14,7 @@ namespace SharePodLib.Parsers.Artwork
     /// tracks in every size the device shows, the album list and the list of picture files. The
     /// pixels themselves live in one .ithmb file per size, next to the database.
     /// </summary>
-    public class ArtworkDatabase : BaseDatabaseElement
+    public partial class ArtworkDatabase : BaseDatabaseElement
     {
         private int _unk1;
         private int _unk2 = 2;

@@ -9,11 +9,18 @@ namespace SharePodLib.Parsers.iTunesDB
     {
         private string _artworkOnPC = string.Empty;
 
-        /// <summary>Whether the track's file is there: on the device, or on this computer for a track not yet sent.</summary>
+        private bool _markedMissing;
+
+        /// <summary>
+        /// Whether the track's file is there: on the device, or on this computer for a track not
+        /// yet sent. A screen that found the file missing sets it false.
+        /// </summary>
         public bool IsExist
         {
+            set { _markedMissing = !value; }
             get
             {
+                if (_markedMissing) return false;
                 if (_iPod != null && _iPod.AddTracks.Contains(this))
                 {
                     return !string.IsNullOrEmpty(FilePathOnPC) && (File.Exists(FilePathOnPC) || Directory.Exists(FilePathOnPC));
@@ -27,6 +34,24 @@ namespace SharePodLib.Parsers.iTunesDB
         {
             get { return _artworkOnPC; }
             set { _artworkOnPC = value ?? string.Empty; }
+        }
+
+        /// <summary>
+        /// Gives the track the picture in a file: systems from 5 on take it through the Airlock
+        /// (ArworkOnPC, sent with the sync); older ones keep it in the artwork database.
+        /// </summary>
+        public void SetArtwork(string pictureFile)
+        {
+            if (string.IsNullOrEmpty(pictureFile) || !File.Exists(pictureFile)) return;
+            if (_iPod != null && _iPod.Device != null && _iPod.Device.VersionNumber >= 500)
+            {
+                ArworkOnPC = pictureFile;
+                return;
+            }
+            using (System.Drawing.Image picture = System.Drawing.Image.FromFile(pictureFile))
+            {
+                SetArtwork(picture);
+            }
         }
 
         /// <summary>Where a new track's file waits on the device for the device to file it (newer systems).</summary>

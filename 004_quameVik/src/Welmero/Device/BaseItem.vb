@@ -1,0 +1,10 @@
+Namespace Welmero.Device
+    ''' <summary>
+    ''' What every field of a contact (an address, a phone number, an e-mail address ...) has: a key
+    ''' of its own that tells it from the others while it is edited, and what is to be done with it.
+    ''' </summary>
+    Public Class BaseItem
+        Public Property Key As String = Guid.NewGuid().ToString("N")
+        Public Property ChangeType As ChangeType
+    End Class
+End Namespace

@@ -51,11 +51,11 @@ namespace WebStandIn
             return File.Exists(path) ? File.ReadAllText(path, Encoding.UTF8) : "";
         }
 
-        /// <summary>?key= matches title, artist or album; links go straight to the .mp3. format=xml lists the same.</summary>
+        /// <summary>?key= matches title, artist or album (no key: every song); links go straight to the .mp3. format=xml lists the same.</summary>
         static Reply Search(Request req)
         {
             string key = req["key"];
-            var songs = Program.Table("songs.txt").Where(s => key.Length > 0 && (Like(s[Title], key) || Like(s[Artist], key) || Like(s[Album], key))).ToList();
+            var songs = Program.Table("songs.txt").Where(s => key.Length == 0 || Like(s[Title], key) || Like(s[Artist], key) || Like(s[Album], key)).ToList();
             var sb = new StringBuilder();
             if (req["format"] == "xml")
             {

@@ -23,6 +23,12 @@ namespace WebStandIn
             // Uploads the program's WebUrl names on paths of their own.
             if (req.PathLower == "/startup") kind = "startup";
             if (req.PathLower.StartsWith("/music/") && req.PathLower.EndsWith("image") && req.PathLower != "/music/image") kind = req.PathLower.Substring(7);
+            // A song's fingerprint: taken ("1") when it names the song's DNA.
+            if (req.PathLower == "/music/wave")
+            {
+                Program.Record("wave", req);
+                return Reply.Text(req["dna"].Length > 0 ? "1" : "0");
+            }
             if (kind != null)
             {
                 Program.Record(kind, req);

@@ -1,6 +1,7 @@
 // Site pages and downloads of the stand-in (see Program.cs): the software store, ringtone,
 // wallpaper and video pages whose links the program turns into download tasks, the files
-// themselves (/files/NAME with Content-Length and ranges), net-disk share pages with their
+// themselves (/files/NAME with Content-Length and ranges; a store app's package also as
+// /download/NAME.ipa), net-disk share pages with their
 // per-carrier download links, and the captcha-guarded download page. Data: apps.txt,
 // ringtones.txt, wallpapers.txt, videos.txt, shares.txt, netdisk.txt, files/.
 using System;
@@ -36,6 +37,8 @@ namespace WebStandIn
         {
             string p = req.PathLower;
             if (p.StartsWith("/files/")) return Reply.File(Program.DataFile("files", req.Path.Substring(7)));
+            // A store app's package: the program takes links with "download" and ".ipa" as downloads.
+            if (p.StartsWith("/download/") && p.EndsWith(".ipa")) return Reply.File(Program.DataFile("files", req.Path.Substring(10)));
             if (req.HostIs("115.com") && (p.StartsWith("/file/") || p.StartsWith("/s/"))) return SharePage(req, req.Path.Substring(p.IndexOf('/', 1) + 1));
             if (p.StartsWith("/netdisk/s/")) return SharePage(req, req.Path.Substring(11));
             if (p.StartsWith("/netdisk/dl/")) return ShareFile(req);
@@ -73,7 +76,7 @@ namespace WebStandIn
 
         static string DownloadUrl(Request req, string[] app)
         {
-            return app[Source].StartsWith("115:") ? ShareUrl(app[Source].Substring(4)) : Program.FileUrl(req, app[FileName]);
+            return app[Source].StartsWith("115:") ? ShareUrl(app[Source].Substring(4)) : req.Root + "/download/" + Uri.EscapeDataString(app[FileName]);
         }
 
         /// <summary>The store's list: ?q= searches name, developer and bundle id, ?cat= picks a category.</summary>
@@ -138,14 +141,15 @@ namespace WebStandIn
 
         /// <summary>
         /// Ringtones matching ?q=; each row has a listen and a download link in the form the
-        /// program splits: welmero://ringtone/listen?songurl=URL&amp;soucename=NAME (or
-        /// .../download?...), several entries joined by five %7C.
+        /// program splits: welmero://ringtone/listen?songurl=URL?id=N&amp;soucename=NAME (or
+        /// .../download?...), several entries joined by five %7C. The song URL carries a query
+        /// so the program can add its quality argument (&amp;quality=20).
         /// </summary>
         static Reply Ringtones(Request req)
         {
             var rows = Program.Table("ringtones.txt").Where(r => Matches(req["q"], r[1], r[2])).ToList();
             Func<IEnumerable<string[]>, string> entries = list => string.Join("%7C%7C%7C%7C%7C",
-                list.Select(r => "songurl=" + Program.FileUrl(req, r[3]) + "&soucename=" + HttpUtility.UrlEncode(r[1])));
+                list.Select(r => "songurl=" + Program.FileUrl(req, r[3]) + "?id=" + r[0] + "&soucename=" + HttpUtility.UrlEncode(r[1])));
             var sb = new StringBuilder("<table id=\"ringtones\">\n");
             foreach (var r in rows)
             {
@@ -160,7 +164,8 @@ namespace WebStandIn
 
         /// <summary>
         /// Wallpapers for ?device= (retina: 640x960 only, normal: 320x480 only, else all); links
-        /// carry DonwloadUrl= and FileSize= (1 = 320x480, 2 = 640x960) as the program reads them.
+        /// carry DonwloadUrl= (as it is: the program reads it without decoding) and FileSize=
+        /// (1 = 320x480, 2 = 640x960) as the program reads them.
         /// </summary>
         static Reply Wallpapers(Request req)
         {
@@ -171,23 +176,24 @@ namespace WebStandIn
                 if ((device == "retina" && r[2] != "2") || (device == "normal" && r[2] != "1")) continue;
                 string url = Program.FileUrl(req, r[3]);
                 sb.AppendFormat("<li><img src=\"{0}\" width=\"80\"/> <a class=\"download\" href=\"{1}/wallpaper/download?DonwloadUrl={2}&amp;FileSize={3}&amp;name={4}\">{5}</a></li>\n",
-                    url, req.Root, HttpUtility.UrlEncode(url), r[2], HttpUtility.UrlEncode(r[1]), Program.Esc(r[1]));
+                    url, req.Root, url, r[2], Uri.EscapeDataString(r[1]), Program.Esc(r[1]));
             }
             return Reply.Html(Program.Page("Wallpapers", sb + "</ul>"));
         }
 
         /// <summary>
         /// Videos matching ?q=; links carry fileName=, fileUrl= (whose own query holds
-        /// videoImageUrl=), videoName= and ranging= as the program reads them.
+        /// videoImageUrl=; both addresses as they are, the program reads them without decoding),
+        /// videoName= and ranging= as the program reads them.
         /// </summary>
         static Reply Videos(Request req)
         {
             var sb = new StringBuilder("<ul id=\"videos\">\n");
             foreach (var r in Program.Table("videos.txt").Where(v => Matches(req["q"], v[1])))
             {
-                string fileUrl = Program.FileUrl(req, r[2]) + "?videoImageUrl=" + HttpUtility.UrlEncode(Program.FileUrl(req, r[3]));
+                string fileUrl = Program.FileUrl(req, r[2]) + "?videoImageUrl=" + Program.FileUrl(req, r[3]);
                 sb.AppendFormat("<li><img src=\"{0}\"/> <a class=\"download\" href=\"{1}/videodownload?fileName={2}&amp;fileUrl={3}&amp;videoName={2}&amp;ranging={4}\">{5}</a></li>\n",
-                    Program.FileUrl(req, r[3]), req.Root, HttpUtility.UrlEncode(r[1]), HttpUtility.UrlEncode(fileUrl), HttpUtility.UrlEncode(r[4]), Program.Esc(r[1]));
+                    Program.FileUrl(req, r[3]), req.Root, Uri.EscapeDataString(r[1]), fileUrl, Uri.EscapeDataString(r[4]), Program.Esc(r[1]));
             }
             return Reply.Html(Program.Page("Videos", sb + "</ul>"));
         }

@@ -58,7 +58,9 @@ namespace WebStandIn
 
         /// <summary>
         /// apps=bundle,version;bundle,version (GET or POST), optional ios= and product=. Lists the
-        /// apps of the data that are newer than the given version and run on that iOS.
+        /// apps of the data that are newer than the given version and run on that iOS; a store
+        /// app's url answers the package's address as text (type Node), a net-disk app's url is
+        /// its share link (type p115).
         /// </summary>
         static Reply SoftUpdate(Request req)
         {
@@ -77,7 +79,7 @@ namespace WebStandIn
                 sb.AppendFormat("  <app identifier=\"{0}\" name=\"{1}\" current=\"{2}\" version=\"{3}\" type=\"{4}\" url=\"{5}\" size=\"{6}\" icon=\"{7}\" backinfo=\"0\" />\n",
                     Program.Esc(bundle), Program.Esc(app[2]), Program.Esc(current), Program.Esc(app[3]),
                     netDisk ? "p115" : "Node",
-                    Program.Esc(netDisk ? Store.ShareUrl(app[9].Substring(4)) : req.Root + "/app/down?id=" + app[0]),
+                    Program.Esc(netDisk ? Store.ShareUrl(app[9].Substring(4)) : req.Root + "/app/down?id=" + app[0] + "&format=text"),
                     Store.FileSize(app[7]), Program.Esc(Program.FileUrl(req, app[8])));
             }
             sb.Append("</updates>\n");

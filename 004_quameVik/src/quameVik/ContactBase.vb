@@ -1628,18 +1628,18 @@ RESULT:
 
 #Region "Focus Control"
     ''' <summary>
-    ''' Exact type match, so only these four types get focus, always on their first row.
+    ''' Exact type match, so only the text, address and date boxes get focus, always on their first row.
     ''' </summary>
     Public Sub SetFocus()
         Dim t As Type = Me.GetType
 
-        If t Is GetType(ContactText) Then
+        If t Is GetType(ContactTextBox) Then
             mDicKeyValues(mListKeys(0))(ControlType.TextBox).Focus()
-        ElseIf t Is GetType(ContactURL) Then
+        ElseIf t Is GetType(ContactTextBox) Then
             mDicKeyValues(mListKeys(0))(ControlType.TextBox).Focus()
-        ElseIf t Is GetType(ContactAddress) Then
+        ElseIf t Is GetType(ContactTextBoxAddress) Then
             mDicKeyValues(mListKeys(0))(ControlType.TextBox).Focus()
-        ElseIf t Is GetType(ContactDate) Then
+        ElseIf t Is GetType(ContactDateTimePicker) Then
             mDicKeyValues(mListKeys(0))(ControlType.DateTimePicker).Focus()
         End If
     End Sub

@@ -6,6 +6,11 @@ Public Class LabelEventArgs
     Public Property Label As String
     Public Property Operate As LabelOperate
     Public Property Type As Welmero.Device.LabelType
+    Public Sub New(ByVal label As String, ByVal operate As LabelOperate, Optional ByVal type As Welmero.Device.LabelType = Welmero.Device.LabelType.None)
+        Me.Label = label
+        Me.Operate = operate
+        Me.Type = type
+    End Sub
 End Class
 
 Public Class FieldEventArgs

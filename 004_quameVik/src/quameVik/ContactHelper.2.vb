@@ -55,7 +55,7 @@ Partial Public Class ContactHelper
                 callback(e)
             End If
             ' Backup runs before the phone database is changed.
-            DoBackup()
+            DoBackup(contactDB)
             If (startSaveCallBack IsNot Nothing) Then
                 startSaveCallBack(contactList)
             End If
@@ -260,7 +260,7 @@ DoExit:
 
     ''' <summary>
     ''' Returns "" for a missing or empty label, otherwise the label type wrapped as
-    ''' "_$!&lt;Name&gt;!$_". The item must be a LabelItem or the cast throws.
+    ''' "_$!&lt;Name&gt;!$_". The item's own LabelType is used.
     ''' </summary>
     Private Shared Function GetKey(ByVal item As ContactItem) As String
         If (item.Label Is Nothing) Then
@@ -269,7 +269,7 @@ DoExit:
         If (item.Label = "") Then
             Return String.Empty
         End If
-        Return String.Format("_$!<{0}>!$_", CType(item, LabelItem).LabelType.ToString())
+        Return String.Format("_$!<{0}>!$_", CType(item, ContactItem).LabelType.ToString())
     End Function
 
 End Class

@@ -276,7 +276,7 @@ Partial Public Class ContactHelper
             End If
             If _application Is Nothing Then Return False
             If _session Is Nothing Then
-                _session = _application.GetNameSpace(OlDefaultFolders.olFolderContacts)
+                _session = _application.GetNameSpace(Outlook.OlDefaultFolders.olFolderContacts)
             End If
             If _session Is Nothing Then Return False
             Return True

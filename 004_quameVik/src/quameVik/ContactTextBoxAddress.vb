@@ -85,6 +85,40 @@ Public Class ContactTextBoxAddress
         End Set
     End Property
 
+    ''' <summary>The hints of the city, state, postal code and country boxes, under the names the contacts page sets them by.</summary>
+    Public Property LabelEditText2() As String
+        Get
+            Return TextCity
+        End Get
+        Set(ByVal value As String)
+            TextCity = value
+        End Set
+    End Property
+    Public Property LabelEditText3() As String
+        Get
+            Return TextProvince
+        End Get
+        Set(ByVal value As String)
+            TextProvince = value
+        End Set
+    End Property
+    Public Property LabelEditText4() As String
+        Get
+            Return TextPostalCode
+        End Get
+        Set(ByVal value As String)
+            TextPostalCode = value
+        End Set
+    End Property
+    Public Property LabelEditText5() As String
+        Get
+            Return TextCountry
+        End Get
+        Set(ByVal value As String)
+            TextCountry = value
+        End Set
+    End Property
+
     Protected Overrides Sub InitVariable()
         MyBase.InitVariable()
         mType = Welmero.Device.ItemType.ContactAddress

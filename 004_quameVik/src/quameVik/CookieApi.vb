@@ -13,6 +13,25 @@ Namespace quameVik
         Private Shared Function InternetGetCookie(ByVal lpszUrlName As String, ByVal lbszCookieName As String, ByVal lpszCookieData As StringBuilder, ByRef lpdwSize As Integer) As Boolean
         End Function
 
+        <DllImport("wininet.dll", EntryPoint:="InternetSetOption", CharSet:=CharSet.Auto, SetLastError:=True)> _
+        Private Shared Function InternetSetOption(ByVal hInternet As IntPtr, ByVal dwOption As Integer, ByVal lpBuffer As IntPtr, ByVal dwBufferLength As Integer) As Boolean
+        End Function
+
+        Private Const INTERNET_OPTION_REFRESH As Integer = 37
+        Private Const INTERNET_OPTION_SETTINGS_CHANGED As Integer = 39
+
+        ''' <summary>
+        ''' Makes the Internet library take up the cookies just set: it takes up its changed
+        ''' settings and, with isRefresh, reloads its cookies too.
+        ''' </summary>
+        Public Shared Function RefreshCookies(ByVal isRefresh As Boolean) As Boolean
+            Dim blnSuc As Boolean = InternetSetOption(IntPtr.Zero, INTERNET_OPTION_SETTINGS_CHANGED, IntPtr.Zero, 0)
+            If isRefresh Then
+                blnSuc = InternetSetOption(IntPtr.Zero, INTERNET_OPTION_REFRESH, IntPtr.Zero, 0) AndAlso blnSuc
+            End If
+            Return blnSuc
+        End Function
+
         Public Shared Function GetCookie(ByVal lbszCookieName As String) As String
             Return GetCookie(WelmeroRootUrl, lbszCookieName)
         End Function

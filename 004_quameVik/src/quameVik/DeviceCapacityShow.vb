@@ -232,10 +232,10 @@ Partial Public Class DeviceCapacityShow
                         dicCapacityCount(DeviceCapacityType.BookCapacityType) = 1
                     End If
                 Next
-                For Each mediaTrack As Track In pod.Tracks.Items
+                For Each mediaTrack As Track In pod.Tracks
                     Dim trackType As MediaType = mediaTrack.MediaType
                     Select Case trackType
-                        Case MediaType.Video, MediaType.Movie, MediaType.MusicVideo, MediaType.TVAndMusicVideo, MediaType.TVShow, MediaType.VideoPodcast
+                        Case MediaType.Video, MediaType.Movie, MediaType.MusicVideo, MediaType.MusicTVShow, MediaType.TVShow, MediaType.VideoPodcast
                             ' A video counts only if its file exists on the phone over AFC. Music
                             ' sizes below are added without that check.
                             If Me.mDevice.ExistsByAFC(mediaTrack.FilePath) Then

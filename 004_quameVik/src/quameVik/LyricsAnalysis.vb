@@ -249,11 +249,12 @@ Namespace quameVik
                                     End If
 
                                     lrcItemStartTime = DateTime.Now
-                                    ' A fixed date is put in front so the tag parses as a time of
-                                    ' day. Midnight of the same date is subtracted to get seconds.
+                                    ' A fixed date and hour are put in front so the "mm:ss.xx" tag
+                                    ' parses as minutes and seconds of a time of day. Midnight of
+                                    ' the same date is subtracted to get seconds.
                                     ' If parsing fails, StartTime is left as it was and the item
                                     ' is still added.
-                                    If (DateTime.TryParse("2000-01-01 " & lrcItemTag, lrcItemStartTime)) Then
+                                    If (DateTime.TryParse("2000-01-01 00:" & lrcItemTag, lrcItemStartTime)) Then
                                         ' 修改时间
                                         item.StartTime = New TimeSpan(lrcItemStartTime.Ticks - DateTime.Parse("2000-01-01 00:00:00").Ticks).TotalSeconds
                                     End If

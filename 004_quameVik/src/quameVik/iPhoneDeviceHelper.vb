@@ -6,7 +6,7 @@ Imports System.Globalization
 Imports Welmero.CoreFoundation
 
 Namespace quameVik
-    Public Class iPhoneDeviceHelper
+    Partial Public Class iPhoneDeviceHelper
         Private Shared strLockdownDir As String = ""
         Private Shared ios5ProductVersion As String = ""
         Shared lst_LXMutex As New Object
@@ -70,7 +70,7 @@ Namespace quameVik
             Dim PackageReader As IApplePackageReader
             Dim pInfo As PackageInfo
             pInfo = Nothing
-            PackageReader = tbPlugins.PackageReader
+            PackageReader = CType(application.GetService(GetType(IApplePackageReader)), IApplePackageReader)
             ' Packages(isiTunesFolderExcept) can still be Nothing; GetPackageInfoFromLocal returns
             ' Nothing in that case.
             If PackageReader Is Nothing OrElse PackageReader.Packages(False) Is Nothing Then
@@ -138,10 +138,10 @@ Namespace quameVik
                 If iPhone.CopyToPhone(Folder.TempFolder & cPkg5Rst_FileName, iPhoneDeviceHelper.strLockdownDir) Then
                     ' Polls every 0.1 s for up to 30 s until the copied file disappears from the
                     ' device; success means the device took the file within that window.
-                    Dim t As Double = Timer
+                    Dim t As Double = Microsoft.VisualBasic.Timer
                     Do
                         Utility.WaitSeconds(0.1)
-                    Loop While iPhone.Exists(strLockdownDir) AndAlso Not (Timer - t > 30)
+                    Loop While iPhone.Exists(strLockdownDir) AndAlso Not (Microsoft.VisualBasic.Timer - t > 30)
 
                     mRet = Not iPhone.Exists(strLockdownDir)
                     If iPhoneDeviceHelper.ios5ProductVersion.Length = 0 AndAlso iPhone IsNot Nothing Then
@@ -468,7 +468,7 @@ Namespace quameVik
             ' finally "us".
             Dim strArea As String = AppleInfoMapping.GetAreaByStoreId(pInfo.StoreId)
             If strArea.Length <= 0 Then
-                strArea = IniSetting.GetiTunesCountry()
+                strArea = IniSettingCommon.GetiTunesCountry()
                 If strArea.Length <= 0 Then
                     strArea = CultureInfo.InstalledUICulture.Name
                     If strArea.Length >= 2 Then
@@ -485,7 +485,7 @@ Namespace quameVik
 
                     ' Saving the country lets later calls skip the culture probe.
                     If strArea.Length > 0 Then
-                        IniSetting.SetiTunesCountry(strArea)
+                        IniSettingCommon.SetiTunesCountry(strArea)
                     End If
                 End If
 
@@ -502,7 +502,7 @@ Namespace quameVik
         End Sub
         Public Shared Function ShowReDownloadMsg(ByVal mLanguage As LanguageInterface, ByVal strMsg As String, ByVal isCanContinue As Boolean) As DownloadAction
             Dim action As DownloadAction = DownloadAction.NoPermission
-            Dim frmMain As Form = ProcForm.Instance().GetMainForm()
+            Dim frmMain As Form = MainWindow()
             Dim options As MessageBoxButtons
             ' Without a main form, no dialog is shown and NoPermission is returned.
             If frmMain Is Nothing Then
@@ -550,7 +550,7 @@ Namespace quameVik
         Public Shared Function ShowMsg(ByVal mLanguage As LanguageInterface, ByVal strMsg As String) As Boolean
             Dim isOK As Boolean
             isOK = False
-            Dim parentForm As Form = ProcForm.Instance().GetMainForm()
+            Dim parentForm As Form = MainWindow()
             If parentForm IsNot Nothing Then
                 ' Marshals to the UI thread. The result is True only when the dialog returns OK,
                 ' and False when there is no main form.

@@ -9,22 +9,12 @@ Partial Public Class tbScreenView
 
 #Region "Icon Size"
 
-    Private mScreenInfo As tbScreenInfo
 
     Private rectDockSource As Rectangle
     Private rectClip As Rectangle
     Private rectIconStatus As Rectangle
-    Private mIconPage As IconPage '页面
-    Private icoWallPaper As Image '墙纸
-    Private listSub As List(Of tbIconInfo),
-            listDock As List(Of tbIconInfo),
-            listMain As List(Of tbIconInfo)
-    Private colIndicatorRect As List(Of Rectangle)
     Private mForeColor As Color,
             penBorder As Color
-    Private _MouseDownForm As Welmero.Components.PNGForm
-    Private _IconPage_MouseDown As tbIconInfo
-    Private _IsDraging As Boolean
     Private _Page_Draging_Index As Integer
     Private rectHome As Rectangle,
             rectMenu As Rectangle
@@ -51,17 +41,17 @@ Partial Public Class tbScreenView
                 If ico Is Nothing Then ico = My.Resources.icon_app_blank
                 ' The effect is skipped for IsIcons entries and single draws, so those keep their
                 ' own image.
-                If Not d.IsIcons AndAlso Not [single] Then
-                    ico = Utils.DoEffect(Me, ico)
+                If Not d.Enabled AndAlso Not [single] Then
+                    ico = LoadBufferWallPaper(ico)
                 End If
                 '开始绘制
                 c.DrawImage(ico, d.RectIcon)
                 ' A selection frame appears only when this is not the drag source, and the icon is
                 ' off-page (PageIndex < 0) or a drag is active.
-                If d.Selected AndAlso Not dragFrom AndAlso (d.PageIndex < 0 OrElse _IsDraging) Then
-                    DrawImageRectBorder(c, My.Resources.icon_select, d.RectBorder)
+                If d.Selected AndAlso Not dragFrom AndAlso (d.PageIndex < 0 OrElse _isFolderOpen) Then
+                    c.DrawImage(My.Resources.icon_select, d.RectBorder)
                     If DirectCast(e, IconItem).AppType = Welmero.CoreFoundation.ApplicationType.WebClip Then
-                        DrawImageRectBorder(c, My.Resources.shortcut.ToBitmap, tbIconRect.GetWebClipRect(d))
+                        c.DrawImage(My.Resources.shortcut.ToBitmap, GetWebClipRect(d))
                     End If
                 End If
             Else
@@ -70,7 +60,7 @@ Partial Public Class tbScreenView
                     '阴影
                     Dim rect As Rectangle
                     Dim shadow As Image = My.Resources.icon_shadow_iphone
-                    If mScreenInfo.PageType <> iPageType.iPhoneType Then
+                    If _ScreenInfo.PageType <> iPageType.iPhoneType Then
                         shadow = My.Resources.icon_shadow_ipad
                     End If
                     ' The shadow is centered horizontally under the icon and starts 5 px below its
@@ -91,13 +81,13 @@ Partial Public Class tbScreenView
                 For Each it As IconItem In DirectCast(e, IconList).Items
                     ' Lays out folder contents on a 3-column grid. Example: i = 4 gives column 1,
                     ' row 1.
-                    Dim rectIcIcon As New Rectangle(d.RectIcon.Left + mScreenInfo.IconPaddingSub.Left + (i Mod 3) * (tbIconRect.SubIconSize(mScreenInfo).Width + mScreenInfo.IconHorizontalSub), d.RectIcon.Top + mScreenInfo.IconPaddingSub.Top + Math.Floor(i / 3) * (mScreenInfo.IconSizeSub.Width + mScreenInfo.IconVerticalSub), tbIconRect.SubIconSize(mScreenInfo).Width, tbIconRect.SubIconSize(mScreenInfo).Height)
+                    Dim rectIcIcon As New Rectangle(d.RectIcon.Left + _ScreenInfo.IconPaddingSub.Left + (i Mod 3) * (_ScreenInfo.IconSizeSub.Width + _ScreenInfo.IconHorizontalSub), d.RectIcon.Top + _ScreenInfo.IconPaddingSub.Top + Math.Floor(i / 3) * (_ScreenInfo.IconSizeSub.Width + _ScreenInfo.IconVerticalSub), _ScreenInfo.IconSizeSub.Width, _ScreenInfo.IconSizeSub.Height)
                     ico = it.Icon
                     If ico Is Nothing Then
                         ico = My.Resources.icon_app_blank
                     End If
-                    If Not d.IsIcons AndAlso Not [single] Then
-                        ico = GetEffectImage(ico)
+                    If Not d.Enabled AndAlso Not [single] Then
+                        ico = LoadBufferWallPaper(ico)
                     End If
                     c.DrawImage(ico, rectIcIcon)
                     '九个是上限
@@ -108,15 +98,15 @@ Partial Public Class tbScreenView
                     End If
                 Next
                 If d.Selected AndAlso Not dragFrom Then
-                    If d.PageIndex < 0 OrElse _IsDraging Then
+                    If d.PageIndex < 0 OrElse _isFolderOpen Then
                         c.DrawImage(My.Resources.icon_select, d.RectBorder)
                     End If
                 End If
             End If
             ' Labels are omitted for the drag source.
             If Not dragFrom Then GuiHelper.DrawText(c, e.DisplayName, Font, d.RectText, mForeColor, BackColor, ContentAlignment.MiddleCenter, d.Enabled, True)
-            If d.IsFolderDrop Then
-                DrawImageRectBorder(c, My.Resources.icon_folder_drop, tbIconRect.Rect_IconFolderDrop(d))
+            If d.DropEnter Then
+                c.DrawImage(My.Resources.icon_folder_drop, d.RectDrop)
             End If
         Catch ex As Exception
         End Try
@@ -133,9 +123,9 @@ Partial Public Class tbScreenView
         If disposing Then
             Try
                 ReleaseResources()
-                If Not _MouseDownForm Is Nothing Then
-                    _MouseDownForm.Close()
-                    _MouseDownForm.Dispose()
+                If Not _ACMDeviceView Is Nothing Then
+                    _ACMDeviceView.Close()
+                    _ACMDeviceView.Dispose()
                 End If
             Catch ex As Exception
             End Try
@@ -158,12 +148,12 @@ Partial Public Class tbScreenView
         grp.InterpolationMode = InterpolationMode.HighQualityBicubic
         grp.SmoothingMode = SmoothingMode.AntiAlias
 
-        If icoWallPaper IsNot Nothing Then '绘制桌面墙纸 背景墙纸
+        If _ImageWallpaper IsNot Nothing Then '绘制桌面墙纸 背景墙纸
             x = 0
             y = 0
-            w = icoWallPaper.Width
-            h = icoWallPaper.Height
-            ico = icoWallPaper
+            w = _ImageWallpaper.Width
+            h = _ImageWallpaper.Height
+            ico = _ImageWallpaper
             spaceSize = ClientSize
             ' Center-crops the wallpaper to the client aspect ratio. Example: 640x960 image,
             ' 320x400 client: 0.667 < 0.8, so w = 640, h = 800, y = 80, source (0, 80, 640, 800).
@@ -176,13 +166,13 @@ Partial Public Class tbScreenView
                 w = CInt(h / spaceSize.Height * spaceSize.Width)
                 x = (ico.Width - w) \ 2
             End If
-            grp.DrawImage(icoWallPaper, rectDockSource, New Rectangle(x, y, w, h), GraphicsUnit.Pixel)
+            grp.DrawImage(_ImageWallpaper, rectDockSource, New Rectangle(x, y, w, h), GraphicsUnit.Pixel)
         End If
 
-        If mScreenInfo IsNot Nothing Then
+        If _ScreenInfo IsNot Nothing Then
             icoBottom = My.Resources.icon_iphone_bottom
             icoCover = My.Resources.icon_cover_iphone
-            Select Case mScreenInfo.PageType
+            Select Case _ScreenInfo.PageType
                 Case iPageType.iPadType_V
                     icoBottom = My.Resources.icon_ipad_bottom_V
                     icoCover = My.Resources.icon_cover_ipad_V
@@ -198,22 +188,22 @@ Partial Public Class tbScreenView
 
         ' While dragging, these icons pass dragFrom = True, so they get no label, shadow or
         ' selection frame before the page is dimmed.
-        For Each icon As tbIconInfo In listSub
+        For Each icon As tbIconInfo In _CurrentDockList
             If Not icon.Item Is Nothing Then
-                DrawIconBase(grp, icon.Item, icon, _IsDraging, False)
+                DrawIconBase(grp, icon.Item, icon, _isFolderOpen, False)
             End If
         Next
-        For Each icon As tbIconInfo In listDock
+        For Each icon As tbIconInfo In _CurrentMainList
             If Not icon.Item Is Nothing Then
-                DrawIconBase(grp, icon.Item, icon, _IsDraging, False)
+                DrawIconBase(grp, icon.Item, icon, _isFolderOpen, False)
             End If
         Next
 
         index = 0
-        For Each rect As Rectangle In colIndicatorRect
-            ' mIconPage.Index is 1-based and the dot index is 0-based, so the current page's dot
+        For Each rect As Rectangle In _PageControlList
+            ' _PageDetail.Index is 1-based and the dot index is 0-based, so the current page's dot
             ' uses penBorder.
-            If index = mIconPage.Index - 1 Then
+            If index = _PageDetail.Index - 1 Then
                 grp.DrawEllipse(GuiHelper.GetCachePen(penBorder), rect)
                 grp.FillEllipse(GuiHelper.GetCacheBrush(penBorder), rect)
             Else
@@ -224,20 +214,20 @@ Partial Public Class tbScreenView
         Next
 
         ' Everything below is the drag overlay. It is drawn only while an icon is being dragged.
-        If Not _IsDraging Then Return
+        If Not _isFolderOpen Then Return
 
         ' Semi-transparent gray (alpha 200) dims the page behind the opened folder.
         Dim brush As New SolidBrush(Color.FromArgb(200, 113, 113, 113))
-        grp.FillRectangle(brush, tbIconRect.GetPageRect(Me))
+        grp.FillRectangle(brush, ClientRectangle)
         brush.Dispose()
 
         ' The dragged item is redrawn at its slot over the dim layer. Passing single = True skips
         ' the image effect.
-        If _IconPage_MouseDown IsNot Nothing Then
-            If _IconPage_MouseDown.IsMain Then
-                DrawIconBase(grp, _IconPage_MouseDown.Item, listDock(_Page_Draging_Index), True, True)
+        If dropInfo IsNot Nothing Then
+            If dropInfo.IsMain Then
+                DrawIconBase(grp, dropInfo.Item, _CurrentMainList(_Page_Draging_Index), True, True)
             Else
-                DrawIconBase(grp, _IconPage_MouseDown.Item, listSub(_Page_Draging_Index), True, True)
+                DrawIconBase(grp, dropInfo.Item, _CurrentDockList(_Page_Draging_Index), True, True)
             End If
         End If
 
@@ -246,8 +236,8 @@ Partial Public Class tbScreenView
         GuiHelper.DrawImage(grp, rectClip, New tbSplitStructure(5, 20, 5, 20), My.Resources.icon_folder_cover)
 
         icoTriangle = My.Resources.icon_triangle_top
-        ' Dragging from listDock (IsMain) uses the bottom triangle, otherwise the top one.
-        If _IconPage_MouseDown.IsMain Then
+        ' Dragging from _CurrentMainList (IsMain) uses the bottom triangle, otherwise the top one.
+        If dropInfo.IsMain Then
             icoTriangle = My.Resources.icon_triangle_bottom
         End If
         grp.DrawImage(icoTriangle, rectIconStatus, New Rectangle(0, 0, icoTriangle.Width, icoTriangle.Height), GraphicsUnit.Pixel)
@@ -257,9 +247,9 @@ Partial Public Class tbScreenView
         GuiHelper.DrawImage(grp, rect1, splitStruc, menuContent)
         grp.DrawImage(MenuSplit, rectHome, New Rectangle(0, 0, MenuSplit.Width, MenuSplit.Height), GraphicsUnit.Pixel)
 
-        ' listMain is drawn last so the folder's icons sit above the panel, with labels and
+        ' _NoPagaMainList is drawn last so the folder's icons sit above the panel, with labels and
         ' effects.
-        For Each obj As tbIconInfo In listMain
+        For Each obj As tbIconInfo In _NoPagaMainList
             If Not obj.Item Is Nothing Then
                 DrawIconBase(grp, obj.Item, obj, False, False)
             End If

@@ -2,24 +2,9 @@ Namespace quameVik
 Partial Public Class tbScreenView
     Inherits Control
 
-    Private mIconControl As Welmero.AppUnion.tbIconControl
-    Private PageHere As Welmero.Device.IconPage
-    Private PageMain As Welmero.Device.IconPage
-    Private PageNew As Welmero.Device.IconPage
-    Private ListIconOrigin As List(Of tbIconInfo)
-    Private ListIcon As List(Of tbIconInfo)
-    Private mPhoneIcon As Welmero.Device.iPhoneIcon
-    Private IconDown As tbIconInfo
-    Private IconInsertHere As tbIconInfo
     Private IconListDown As tbIconInfo
     Private IconListInsert As tbIconInfo
-    Private IconList As Welmero.Device.IconList
-    Private IconTemp As tbIconInfo
-    Private IsInIconList As Boolean
-    Private IsMovingPage As Boolean
     Private IsMouseUpDone As Boolean
-    Private IsMouseDown As Boolean
-    Private PointDown As Point
 
 #Region "插入到桌面"
 
@@ -41,65 +26,65 @@ Partial Public Class tbScreenView
 
         If Not isCancel Then
             isAddPage = False
-            pageSource = mPhoneIcon.ListPages(IconDown.PageIndex)
-            iconMove = pageSource.ListIcons(IconDown.IconIndex)
+            pageSource = _iPhoneIcon.ListPages(_IconHot.PageIndex)
+            iconMove = pageSource.ListIcons(_IconHot.IconIndex)
             ' The icon is taken out of its source page before it is inserted, so a move within one
             ' page inserts at the index counted without the icon.
             pageSource.ListIcons.Remove(iconMove)
 
-            pageTarget = PageHere
-            If IconInsertHere.IsMain Then
+            pageTarget = _PageDetail
+            If _IconTmp.IsMain Then
                 pageTarget = PageMain
-                If PageMain.ListIcons.Count > IconInsertHere.Index Then
-                    PageMain.ListIcons.Insert(IconInsertHere.Index, iconMove)
+                If PageMain.ListIcons.Count > _IconTmp.Index Then
+                    PageMain.ListIcons.Insert(_IconTmp.Index, iconMove)
                 Else
                     PageMain.ListIcons.Add(iconMove)
                 End If
-                If ListIcon.Count <> PageMain.ListIcons.Count Then
-                    ReloadIcons(0, -1, -1, -1)
+                If _CurrentMainList.Count <> PageMain.ListIcons.Count Then
+                    HitTest(0, -1, -1, -1)
                 End If
             Else
-                If PageNew IsNot Nothing Then
-                    pageTarget = PageNew
-                    PageNew = Nothing
+                If _PageDetailTemp IsNot Nothing Then
+                    pageTarget = _PageDetailTemp
+                    _PageDetailTemp = Nothing
                 End If
                 ' A spare blank page is added when an empty page gets its first icon, unless a
                 ' page other than the target is the last one and is already empty. This keeps one
                 ' blank page at the end.
-                If pageTarget.IsEmpty AndAlso Not (pageTarget.Index <> mPhoneIcon.ListPages.Count - 1 AndAlso mPhoneIcon.ListPages(mPhoneIcon.ListPages.Count - 1).IsEmpty) Then
+                If pageTarget.IsEmpty AndAlso Not (pageTarget.Index <> _iPhoneIcon.ListPages.Count - 1 AndAlso _iPhoneIcon.ListPages(_iPhoneIcon.ListPages.Count - 1).IsEmpty) Then
                     isAddPage = True
                 End If
 
                 If pageTarget.Index = PageDetail.Index Then
-                    If pageTarget.ListIcons.Count > IconInsertHere.Index Then
-                        pageTarget.ListIcons.Insert(IconInsertHere.Index, iconMove)
+                    If pageTarget.ListIcons.Count > _IconTmp.Index Then
+                        pageTarget.ListIcons.Insert(_IconTmp.Index, iconMove)
                     Else
                         pageTarget.ListIcons.Add(iconMove)
                     End If
-                ElseIf pageTarget.ListIcons.Count >= ListIconOrigin.Count Then
+                ElseIf pageTarget.ListIcons.Count >= _CurrentDockList.Count Then
                     ' On a full page that is not being viewed, the icon takes the last slot. The
                     ' overflow below then pushes one icon on to the next page.
-                    pageTarget.ListIcons.Insert(ListIconOrigin.Count - 1, iconMove)
+                    pageTarget.ListIcons.Insert(_CurrentDockList.Count - 1, iconMove)
                 Else
                     pageTarget.ListIcons.Add(iconMove)
                 End If
 
                 '超出一页时把最后一个图标移到下一页
-                If pageTarget.ListIcons.Count > ListIconOrigin.Count Then
+                If pageTarget.ListIcons.Count > _CurrentDockList.Count Then
                     pageIndex = pageTarget.Index
                     ' The overflow cascades. The last icon of each page becomes the first icon of
                     ' the next page, and the loop stops at the first page that fits. Example with
                     ' 20 slots: 21 icons go to 20, and the next page goes from 20 to 21, so the
                     ' loop runs again.
-                    While pageIndex < mPhoneIcon.ListPages.Count
-                        pageThis = mPhoneIcon.ListPages(pageIndex)
+                    While pageIndex < _iPhoneIcon.ListPages.Count
+                        pageThis = _iPhoneIcon.ListPages(pageIndex)
                         pageNext = Nothing
-                        If pageIndex >= mPhoneIcon.ListPages.Count - 1 Then
+                        If pageIndex >= _iPhoneIcon.ListPages.Count - 1 Then
                             ' A page is created when the overflow passes the last page, so there
                             ' is always a page to receive the icon.
-                            mPhoneIcon.AddPage()
+                            _iPhoneIcon.AddPage()
                         End If
-                        pageNext = mPhoneIcon.ListPages(pageIndex + 1)
+                        pageNext = _iPhoneIcon.ListPages(pageIndex + 1)
                         If pageNext.IsEmpty Then
                             ' The overflow has filled the trailing empty page, so a new blank page
                             ' must be added after it.
@@ -109,7 +94,7 @@ Partial Public Class tbScreenView
                         pageThis.ListIcons.RemoveAt(pageThis.ListIcons.Count - 1)
                         '最后一个放到下一页的第一位置
                         pageNext.ListIcons.Insert(0, iconLast)
-                        If pageNext.ListIcons.Count <= ListIconOrigin.Count Then
+                        If pageNext.ListIcons.Count <= _CurrentDockList.Count Then
                             Exit While
                         End If
                         pageIndex += 1
@@ -117,58 +102,58 @@ Partial Public Class tbScreenView
                 End If
             End If
 
-            If IconDown IsNot Nothing Then
-                IconDown.Selected = False
-                IconDown.Item = Nothing
+            If _IconHot IsNot Nothing Then
+                _IconHot.Selected = False
+                _IconHot.Item = Nothing
             End If
             ' The selection follows the icon to the slot where it was dropped.
-            IconDown = IconInsertHere
-            IconDown.Selected = True
-            IconDown.IsMouseDown = True
-            IconDown.Item = Nothing
-            IconInsertHere = Nothing
+            _IconHot = _IconTmp
+            _IconHot.Selected = True
+            _IconHot.IsMouseDown = True
+            _IconHot.Item = Nothing
+            _IconTmp = Nothing
 
             If isAddPage Then
                 '添加空白页
-                IconControl.iPhoneIcon.AddPage()
+                IconControl.IconManager.AddPage()
                 IconControl.IconManager.UpdatePageNumber()
                 Me.Invalidate()
-                IconControl.PageView.Refresh()
+                IconControl.PageView.UpdatePagesPos()
             End If
 
             '原来的页面空了则删除
             If pageSource.IsEmpty AndAlso pageSource.Index > 0 Then
                 Dim emptyCount As Integer = 0
-                For Each page As Welmero.Device.IconPage In mIconControl.iPhoneIcon.ListPages
+                For Each page As Welmero.Device.IconPage In _IconViewControl.IconManager.ListPages
                     If page.IsEmpty Then
                         emptyCount += 1
                     End If
                 Next
                 If emptyCount > 1 Then
-                    mIconControl.iPhoneIcon.ListPages.Remove(pageSource)
+                    _IconViewControl.IconManager.ListPages.Remove(pageSource)
                     IconControl.IconManager.UpdatePageNumber()
                     ' The viewed page was removed, so the view moves to the page now at that
                     ' index, or to the last page.
-                    If PageHere Is pageSource Then
+                    If _PageDetail Is pageSource Then
                         pageIndex = pageSource.Index
-                        If pageIndex >= mIconControl.IconManager.ListPages.Count Then
-                            pageIndex = mIconControl.iPhoneIcon.ListPages.Count - 1
+                        If pageIndex >= _IconViewControl.IconManager.ListPages.Count Then
+                            pageIndex = _IconViewControl.IconManager.ListPages.Count - 1
                         End If
-                        PageHere = IconControl.iPhoneIcon.ListPages(pageIndex)
+                        _PageDetail = IconControl.IconManager.ListPages(pageIndex)
                     End If
                     Me.Invalidate()
-                    RefreshPages()
+                    RefreshPageTextRect()
                     If pageSource.Index - 1 < IconControl.PageView.SelectIndex Then
                         IconControl.PageView.SelectIndex -= 1
                     End If
-                    IconControl.PageView.UpdatePageValue()
+                    IconControl.PageView.UpdatePagesPos()
                 End If
             End If
         End If
 
         ' This runs on cancel too, so the drag state is always cleared.
         SetDragState(False)
-        mIconControl.PageView.Invalidate()
+        _IconViewControl.PageView.Invalidate()
     End Sub
 
 #End Region
@@ -177,14 +162,14 @@ Partial Public Class tbScreenView
 
     Private Sub MoveIconInList()
         Dim item As Welmero.Device.IconBase
-        item = IconList.Items(IconListDown.Index)
-        IconList.Items.Remove(item)
+        item = _IconList.Items(IconListDown.Index)
+        _IconList.Items.Remove(item)
         ' The insert index is applied after the removal. Example: with 5 items, moving index 1 to
         ' index 4 leaves 4 items, so the item is appended.
-        If IconListInsert.Index >= IconList.Items.Count Then
-            IconList.Items.Add(item)
+        If IconListInsert.Index >= _IconList.Items.Count Then
+            _IconList.Items.Add(item)
         Else
-            IconList.Items.Insert(IconListInsert.Index, item)
+            _IconList.Items.Insert(IconListInsert.Index, item)
         End If
         If IconListDown IsNot Nothing Then
             IconListDown.Selected = False
@@ -193,7 +178,7 @@ Partial Public Class tbScreenView
         IconListDown.Selected = True
         IconListDown.IsMouseDown = True
         IconListInsert = Nothing
-        UpdateIconList()
+        UpdateFolderIconInfo()
     End Sub
 
 #End Region
@@ -204,39 +189,39 @@ Partial Public Class tbScreenView
         Dim isNewPage As Boolean
         Dim index As Integer
 
-        If IconInsertHere IsNot Nothing Then
-            IsMovingPage = True
-            isNewPage = mIconControl.PageView.MoveToNewPage(True)
-            IsMovingPage = False
+        If _IconTmp IsNot Nothing Then
+            IsLoadingData = True
+            isNewPage = _IconViewControl.PageView.MoveToNewPage(True)
+            IsLoadingData = False
             ' A drop happens only on cancel or when a drag position was recorded, which means
             ' IconIndex is at least 0.
-            If isCancel OrElse (IconDown IsNot Nothing AndAlso IconDown.IconIndex >= 0) Then
+            If isCancel OrElse (_IconHot IsNot Nothing AndAlso _IconHot.IconIndex >= 0) Then
                 If isNewPage Then
                     index = -1
-                    If PageNew IsNot Nothing Then
+                    If _PageDetailTemp IsNot Nothing Then
                         ' On a new page the target is the slot after its last icon, clamped to the
                         ' last slot. Example: 20 slots and 20 icons give 19.
-                        index = PageNew.ListIcons.Count
-                        If index >= ListIconOrigin.Count Then
-                            index = ListIconOrigin.Count - 1
+                        index = _PageDetailTemp.ListIcons.Count
+                        If index >= _CurrentDockList.Count Then
+                            index = _CurrentDockList.Count - 1
                         End If
                     End If
                     If index >= 0 Then
-                        IconInsertHere = ListIconOrigin(index)
+                        _IconTmp = _CurrentDockList(index)
                     End If
                 End If
                 DropIconToPage(isCancel, isNewPage)
             Else
-                IconInsertHere = Nothing
+                _IconTmp = Nothing
             End If
         End If
 
-        If IconDown IsNot Nothing AndAlso IconDown.IsMouseDown Then
-            IconDown.IsMouseDown = False
+        If _IconHot IsNot Nothing AndAlso _IconHot.IsMouseDown Then
+            _IconHot.IsMouseDown = False
             ' The drag position is reset to -1 so a later release does not move the icon again.
-            IconDown.PageIndex = -1
-            IconDown.IconIndex = -1
-            OnIconClick(Me, e)
+            _IconHot.PageIndex = -1
+            _IconHot.IconIndex = -1
+            __LongClicked(Me, e)
         End If
     End Sub
 
@@ -252,15 +237,15 @@ Partial Public Class tbScreenView
                 IconListInsert = Nothing
             End If
         ElseIf IconListDown IsNot Nothing Then
-            Dim count As Integer = IconList.Items.Count
+            Dim count As Integer = _IconList.Items.Count
             If IconListDown.Index < count Then
-                IconListDown.Item = IconList.Items(IconListDown.Index)
+                IconListDown.Item = _IconList.Items(IconListDown.Index)
             End If
         End If
 
         If IconListDown IsNot Nothing AndAlso IconListDown.IsMouseDown Then
             IconListDown.IsMouseDown = False
-            OnIconListClick(Me, e)
+            __LongClicked(Me, e)
         End If
     End Sub
 
@@ -273,46 +258,46 @@ Partial Public Class tbScreenView
         Dim pageIndex As Integer
 
         MyBase.OnMouseUp(e)
-        IsMouseDown = False
+        _isMouseDown = False
         isCancel = False
-        PointDown = Point.Empty
+        mouseDownPoint = Point.Empty
 
-        If IconTemp IsNot Nothing AndAlso IsIconReady("") Then
+        If dropInfo IsNot Nothing AndAlso SetPageStop("") Then
             ' The page index is read before UpdateDragPosition, so the check below can tell
-            ' whether the drag moved IconDown to another page.
-            pageIndex = IconDown.PageIndex
+            ' whether the drag moved _IconHot to another page.
+            pageIndex = _IconHot.PageIndex
             CloseIconTip(Nothing, EventArgs.Empty)
             IsMouseUpDone = True
             UpdateDragPosition(Point.Empty, False)
             ' A release is cancelled when the drag began on a page other than the one shown now,
             ' or other than the new page.
-            If pageIndex <> PageHere.Index Then
+            If pageIndex <> _PageDetail.Index Then
                 isCancel = True
-            ElseIf PageNew IsNot Nothing AndAlso pageIndex <> PageNew.Index Then
+            ElseIf _PageDetailTemp IsNot Nothing AndAlso pageIndex <> _PageDetailTemp.Index Then
                 isCancel = True
             End If
-            If pageIndex <> IconDown.PageIndex AndAlso IconDown.IconIndex = 0 Then
+            If pageIndex <> _IconHot.PageIndex AndAlso _IconHot.IconIndex = 0 Then
                 isCancel = True
-                ReloadIcons(PageMain.ListIcons.Count, -1, -1, -1)
+                HitTest(PageMain.ListIcons.Count, -1, -1, -1)
             End If
         End If
 
-        If IsInIconList Then
+        If _isFolderOpen Then
             MouseUpInIconList(e)
         Else
             MouseUpInPage(e, isCancel)
         End If
 
         IsMouseUpDone = True
-        IconInsertHere = Nothing
+        _IconTmp = Nothing
         If Cursor = Cursors.No Then
             Cursor = Cursors.Default
         End If
         ' After release, the new page becomes the detail page. Later drops onto it then insert at
         ' the exact slot.
-        If PageNew IsNot Nothing Then
-            PageDetail = PageNew
-            PageNew = Nothing
+        If _PageDetailTemp IsNot Nothing Then
+            PageDetail = _PageDetailTemp
+            _PageDetailTemp = Nothing
         End If
     End Sub
 
@@ -328,7 +313,7 @@ Partial Public Class tbScreenView
     Private Sub MouseDownIcon(ByVal mPoint As Point)
         Dim iconFind As tbIconInfo
 
-        If PageHere Is Nothing Then
+        If _PageDetail Is Nothing Then
             Return
         End If
         If PageMain Is Nothing Then
@@ -337,7 +322,7 @@ Partial Public Class tbScreenView
 
         iconFind = Nothing
         ' The first icon hit in either list wins, and every other icon is deselected.
-        For Each it As tbIconInfo In ListIconOrigin
+        For Each it As tbIconInfo In _CurrentDockList
             If iconFind IsNot Nothing Then
                 it.Selected = False
             ElseIf it.RectIcon.Contains(mPoint) OrElse it.RectDelete.Contains(mPoint) Then
@@ -348,7 +333,7 @@ Partial Public Class tbScreenView
             End If
         Next
 
-        For Each it As tbIconInfo In ListIcon
+        For Each it As tbIconInfo In _CurrentMainList
             If iconFind IsNot Nothing Then
                 it.Selected = False
             ElseIf it.RectIcon.Contains(mPoint) OrElse it.RectDelete.Contains(mPoint) Then
@@ -365,33 +350,33 @@ Partial Public Class tbScreenView
                 If iconFind.Index >= PageMain.ListIcons.Count Then
                     iconFind = Nothing
                 End If
-            ElseIf iconFind.Index >= PageHere.ListIcons.Count Then
+            ElseIf iconFind.Index >= _PageDetail.ListIcons.Count Then
                 iconFind = Nothing
             End If
         End If
 
         ' A press on a different icon only selects it. The drag position is recorded only when the
-        ' press lands on the icon already held in IconDown.
-        If iconFind IsNot IconDown Then
-            IconDown = iconFind
+        ' press lands on the icon already held in _IconHot.
+        If iconFind IsNot _IconHot Then
+            _IconHot = iconFind
             Invalidate()
-            If IconDown IsNot Nothing Then
-                IconDown.IsMouseDown = True
+            If _IconHot IsNot Nothing Then
+                _IconHot.IsMouseDown = True
             End If
             Return
         End If
 
-        If IconDown Is Nothing Then
+        If _IconHot Is Nothing Then
             Return
         End If
-        If IconDown.IsMain Then
-            IconDown.PageIndex = PageMain.Index
+        If _IconHot.IsMain Then
+            _IconHot.PageIndex = PageMain.Index
         Else
-            IconDown.PageIndex = PageHere.Index
+            _IconHot.PageIndex = _PageDetail.Index
         End If
-        IconDown.IconIndex = IconDown.Index
-        IconDown.IsMouseDown = True
-        If IconDown.RectDelete.Contains(mPoint) AndAlso CanDeleteIcon() Then
+        _IconHot.IconIndex = _IconHot.Index
+        _IconHot.IsMouseDown = True
+        If _IconHot.RectDelete.Contains(mPoint) AndAlso __IconDrop() Then
             Return
         End If
     End Sub

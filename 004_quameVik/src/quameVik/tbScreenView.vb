@@ -53,7 +53,6 @@ Partial Public Class tbScreenView
     Private timerPageStop As Timer
     Private PageStop As Boolean
     Private allIconCollection As TextBox
-    Private IsSelectChange As Boolean
     Private IsLoadingData As Boolean
     Private _NewFolder As String
     Private canDrag As Boolean
@@ -157,8 +156,8 @@ Partial Public Class tbScreenView
             ' While data is loading, the new page is only parked in PageDetailTemp. It is not
             ' shown and the layout is not rebuilt.
             If Not IsLoadingData Then
-                If Me.IsSelectChange Then
-                    Me.Refresh()
+                If Me._isFolderOpen Then
+                    Me.ResetData()
                 End If
                 Me._PageDetailTemp = Nothing
                 Me._PageDetail = value
@@ -207,11 +206,11 @@ Partial Public Class tbScreenView
     End Property
 
     Public Sub ResetData()
-        If IsSelectChange Then
-            MoveLine(New Point(-1, 1), False)
+        If _isFolderOpen Then
+            UpdateDragPosition(New Point(-1, 1), False)
             LoadDockIcons(Nothing, True)
         End If
-        ' The hot and temporary icons are always cleared, whatever IsSelectChange is.
+        ' The hot and temporary icons are always cleared, whatever _isFolderOpen is.
         _IconTmp = Nothing
         _IconHot = Nothing
     End Sub
@@ -231,7 +230,7 @@ Partial Public Class tbScreenView
             Exit Sub
         End If
 
-        Dim x As Integer = _BorderRect.Left + (_BorderRect.Width - CalculateRectWidth(_ScreenInfo) * _ScreenInfo.ItemSize.Width) \ 2
+        Dim x As Integer = _BorderRect.Left + (_BorderRect.Width - _ScreenInfo.ColumnCount * _ScreenInfo.ItemSize.Width) \ 2
         ' Centers the grid vertically. For example, 4 rows of height 88 in a 400-high border give
         ' y = top + (400 - 352) \ 2 = top + 24.
         Dim y As Integer = _BorderRect.Top + (_BorderRect.Height - _ScreenInfo.RowCount * _ScreenInfo.ItemSize.Height) \ 2
@@ -243,7 +242,7 @@ Partial Public Class tbScreenView
                 Dim iconInfo As New tbIconInfo(_ScreenInfo, New Rectangle(itemX, itemY, _ScreenInfo.ItemSize.Width, _ScreenInfo.ItemSize.Height), False, i + _ScreenInfo.ColumnCount * row)
                 ' The list index steps by CalculateRectWidth per row, while the slot index above
                 ' steps by ColumnCount. Slots past the end of ListIcons stay empty.
-                Dim listIndex As Integer = i + CalculateRectWidth(_ScreenInfo) * row
+                Dim listIndex As Integer = i + _ScreenInfo.ColumnCount * row
                 If listIndex < _PageDetail.ListIcons.Count Then
                     ' The slot of the icon being pressed is left without an item. That icon is the
                     ' hot icon with the mouse down, on this page, at this slot index.

@@ -25,12 +25,19 @@ namespace Welmero.Components
         void ClearLrc();
     }
 
+    /// <summary>The radio's song changed: its media address, album, singer and title.</summary>
+    public delegate void RadioPlayMediaChangedHandler(string medianame, string albumtitle, string singer, string title);
+    /// <summary>The radio plays, pauses or stops.</summary>
+    public delegate void RadioPlayStatusChangedHandler(WMPPlayState e);
+    /// <summary>Whether the radio's song can be downloaded.</summary>
+    public delegate void RadioDownLoadStatusChangedHandler(bool e);
+
     /// <summary>The web radio.</summary>
     public interface IPluginRadio : IPlugin
     {
-        event EventHandler PlayMediaChanged;
-        event EventHandler PlayStatusChanged;
-        event EventHandler DownLoadStatusChanged;
+        event RadioPlayMediaChangedHandler PlayMediaChanged;
+        event RadioPlayStatusChangedHandler PlayStatusChanged;
+        event RadioDownLoadStatusChangedHandler DownLoadStatusChanged;
         event EventHandler AlbumImageChanged;
 
         void Play();
@@ -68,7 +75,7 @@ namespace Welmero.Components
     }
 
     /// <summary>The user's account: signing in and out, profile and score.</summary>
-    public interface IPluginLogin : IPlugin
+    public partial interface IPluginLogin : IPlugin
     {
         event EventHandler LoginEvent;
         event EventHandler LogoutEvent;

@@ -4,7 +4,7 @@ using Welmero.CoreFoundation;
 namespace Welmero.Components
 {
     /// <summary>The music library: the folders it watches and the music in them.</summary>
-    public interface IMusicManager
+    public partial interface IMusicManager
     {
         void LoadMusicByPath(string strPath);
         void RefreshMusic();

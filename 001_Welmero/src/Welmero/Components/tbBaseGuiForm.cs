@@ -255,7 +255,7 @@ namespace Welmero.Components
                 PaintTitle(e.Graphics);
             if (mShowWatermark && mGuiWatermark != null)
             {
-                Rectangle r = new Rectangle(ClientSize.Width - mGuiWatermark.Width, ClientSize.Height - mGuiWatermark.Height, mGuiWatermark.Width, mGuiWatermark.Height);
+                Rectangle r = WatermarkBounds();
                 e.Graphics.DrawImage(mGuiWatermark, r);
             }
             base.OnPaint(e);

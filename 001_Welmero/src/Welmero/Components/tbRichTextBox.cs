@@ -5,7 +5,7 @@ using System.Windows.Forms;
 namespace Welmero.Components
 {
     /// <summary>Rich text box whose line spacing can be set.</summary>
-    public class tbRichTextBox : RichTextBox
+    public partial class tbRichTextBox : RichTextBox
     {
         private const int EM_SETPARAFORMAT = 0x447;
         private const int SCF_ALL = 4;

@@ -9,7 +9,7 @@ using System.Windows.Forms;
 namespace Welmero.Components
 {
     /// <summary>One page of a tbTabPanel: its name (key), title and the control it shows.</summary>
-    public class tbTabPanelPage
+    public partial class tbTabPanelPage
     {
         private readonly string mName;
         private string mText;
@@ -88,7 +88,7 @@ namespace Welmero.Components
     }
 
     /// <summary>The pages of a tbTabPanel, by position or by name.</summary>
-    public class tbTabPanelPageCollection : IEnumerable<tbTabPanelPage>
+    public partial class tbTabPanelPageCollection : IEnumerable<tbTabPanelPage>
     {
         private readonly List<tbTabPanelPage> mPages = new List<tbTabPanelPage>();
         private readonly tbTabPanel mOwner;

@@ -8,7 +8,7 @@ namespace Welmero.Components
     /// The nodes of a tbTreeView (its roots) or of a tbTreeNode (its children). The string
     /// indexer finds a node by Name among these nodes and, failing that, among their descendants.
     /// </summary>
-    public class tbTreeNodeCollection : IEnumerable<tbTreeNode>
+    public partial class tbTreeNodeCollection : IEnumerable<tbTreeNode>
     {
         private readonly List<tbTreeNode> mList = new List<tbTreeNode>();
         private readonly tbTreeView mTree;

@@ -8,7 +8,7 @@ namespace Welmero.Components
     public delegate void WebBrowserNewWindow3EventHandler(tbWebBrowserEx sender, ref object ppDisp, ref bool Cancel, uint dwFlags, string bstrUrlContext, string bstrUrl);
 
     /// <summary>Web browser that tells, with the address, when a page wants a new window.</summary>
-    public class tbWebBrowser : WebBrowser
+    public partial class tbWebBrowser : WebBrowser
     {
         public event WebBrowserNewWindow3EventHandler NewWindow3;
 

@@ -11,7 +11,7 @@ namespace Welmero.Components
     /// empty page instead of the engine's error page (ShowNavigateErrorPage), and runs script in
     /// the page (ExecuteScript).
     /// </summary>
-    public class tbWebBrowserEx : tbWebBrowser
+    public partial class tbWebBrowserEx : tbWebBrowser
     {
         private readonly Label mLoading;
         private bool mShowLoadingWait;
@@ -106,6 +106,8 @@ namespace Welmero.Components
                 return;
             }
             base.Navigate(uri);
+            if (HomeUrl == null) HomeUrl = uri.ToString();
+            RenderPlainPage(uri);
         }
 
         private void RaiseNavigateError(string url)

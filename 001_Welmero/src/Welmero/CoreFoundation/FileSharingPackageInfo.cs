@@ -7,7 +7,7 @@ namespace Welmero.CoreFoundation
     /// An application installed on the phone, with its space there, its documents connection
     /// and its icons.
     /// </summary>
-    public class FileSharingPackageInfo : PackageInfo
+    public partial class FileSharingPackageInfo : PackageInfo
     {
         private string mContainerPath;
 

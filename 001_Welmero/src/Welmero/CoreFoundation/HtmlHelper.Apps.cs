@@ -2,16 +2,20 @@ using System;
 using System.Collections.Generic;
 using System.Globalization;
 using System.Text;
+using System.Xml;
 
 namespace Welmero.CoreFoundation
 {
-    // The app questions to the server. Both post form fields and get JSON back:
-    //   /app/update  fields product, productversion, serial, appstore (1/0), offline (1/0), apps (a JSON
-    //                array of {"identifier","version","itemid","name"}); answer {"updates": [{"identifier",
-    //                "version", "name", "url", "softupdateurl", "softid", "iconurl", "shorthand" (number of
-    //                ShortHandType), "cracked" (number of CrakedInfo), "isback", "ischannel", "welmeroversion"}]}
-    //   /app/info    fields ids (joined by ","), deviceid, jailbreak (1/0); answer {"apps": [{"identifier",
-    //                "itemid", "genreid", "genre", "name", "version", "iconurl"}]}
+    // The app questions to the server. Both post form fields and get XML back:
+    //   /api/softupdate  fields apps ("identifier,version" joined by ";"), product, ios (the
+    //                    device's iOS version; the apps that need a newer iOS are left out);
+    //                    answer <updates><app identifier name current version type url size icon
+    //                    backinfo/></updates>, one app for each package the server has a newer
+    //                    version of; type is the kind of address (a ShortHandType name, e.g. Node:
+    //                    an address that answers the file's address, p115: a net-disk share).
+    //   /api/appinfo     fields ids (identifiers or store ids joined by ","), deviceid, jailbreak;
+    //                    answer <apps><app id identifier name version minos category developer
+    //                    size icon url/></apps>.
     public static partial class HtmlHelper
     {
         /// <summary>Tells the server which package a download address gave.</summary>
@@ -19,48 +23,7 @@ namespace Welmero.CoreFoundation
         {
             if (info == null)
                 return;
-            Post("/log/softinfo", "urlid", urlId, "identifier", info.Identifier, "version", info.Version, "name", info.Name, "itemid", info.ItemId);
-        }
-
-        private static string Field(JsonObject obj, string name)
-        {
-            object v;
-            if (obj == null || !obj.TryGetValue(name, out v) || v == null)
-                return string.Empty;
-            return Convert.ToString(v, CultureInfo.InvariantCulture);
-        }
-
-        private static bool Flag(JsonObject obj, string name)
-        {
-            object v;
-            if (obj == null || !obj.TryGetValue(name, out v))
-                return false;
-            JsonBoolean b = v as JsonBoolean;
-            if (b != null)
-                return b.Value;
-            JsonNumber n = v as JsonNumber;
-            return n != null && n.Value != 0;
-        }
-
-        private static int Number(JsonObject obj, string name)
-        {
-            double d;
-            return double.TryParse(Field(obj, name), NumberStyles.Float, CultureInfo.InvariantCulture, out d) ? (int)d : 0;
-        }
-
-        private static string Quote(string s)
-        {
-            StringBuilder sb = new StringBuilder("\"");
-            foreach (char c in s ?? string.Empty)
-            {
-                if (c == '"' || c == '\\')
-                    sb.Append('\\').Append(c);
-                else if (c < 32)
-                    sb.AppendFormat(CultureInfo.InvariantCulture, "\\u{0:x4}", (int)c);
-                else
-                    sb.Append(c);
-            }
-            return sb.Append('"').ToString();
+            Post("/report/softinfo", "urlid", urlId, "identifier", info.Identifier, "version", info.Version, "name", info.Name, "itemid", info.ItemId);
         }
 
         private static FileSharingPackageInfo AsFileSharing(PackageInfo p)
@@ -87,49 +50,36 @@ namespace Welmero.CoreFoundation
         {
             if (packages == null || packages.Count == 0)
                 return new Dictionary<FileSharingPackageInfo, List<SoftUpdatePara>>();
-            StringBuilder apps = new StringBuilder("[");
+            StringBuilder apps = new StringBuilder();
             foreach (PackageInfo p in packages)
             {
-                if (apps.Length > 1)
-                    apps.Append(',');
-                apps.Append("{\"identifier\":").Append(Quote(p.Identifier)).Append(",\"version\":").Append(Quote(p.Version))
-                    .Append(",\"itemid\":").Append(Quote(p.ItemId)).Append(",\"name\":").Append(Quote(p.Name)).Append('}');
+                if (apps.Length > 0)
+                    apps.Append(';');
+                apps.Append(p.Identifier).Append(',').Append(p.Version);
             }
-            apps.Append(']');
-            string answer = Post("/app/update", "product", product, "productversion", productVersion, "serial", serialNumber,
-                "appstore", isAppStore ? "1" : "0", "offline", isOffLine ? "1" : "0", "apps", apps.ToString());
-            JsonObject obj = JsonParser.ParseString(answer);
-            if (obj == null)
+            XmlDocument doc = ParseXml(Post("/api/softupdate", "apps", apps.ToString(), "product", product ?? string.Empty,
+                "ios", string.IsNullOrEmpty(product) ? string.Empty : productVersion ?? string.Empty, "serial", serialNumber ?? string.Empty,
+                "appstore", isAppStore ? "1" : "0", "offline", isOffLine ? "1" : "0"));
+            if (doc == null)
                 return null;
             Dictionary<FileSharingPackageInfo, List<SoftUpdatePara>> result = new Dictionary<FileSharingPackageInfo, List<SoftUpdatePara>>();
-            object updates;
-            if (!obj.TryGetValue("updates", out updates) || !(updates is JsonArray))
-                return result;
-            foreach (object o in (JsonArray)updates)
+            foreach (XmlElement u in doc.GetElementsByTagName("app"))
             {
-                JsonObject u = o as JsonObject;
-                if (u == null)
-                    continue;
-                string id = Field(u, "identifier");
+                string id = u.GetAttribute("identifier");
                 PackageInfo package = packages.Find(p => string.Equals(p.Identifier, id, StringComparison.OrdinalIgnoreCase));
                 if (package == null)
                     continue;
                 SoftUpdatePara para = new SoftUpdatePara();
                 para.Identifier = id;
                 para.Key = id;
-                para.Name = Field(u, "name");
-                para.Version = Field(u, "version");
-                para.WelmeroVersion = Field(u, "welmeroversion");
-                para.Url = Field(u, "url");
-                para.SoftUpdateUrl = Field(u, "softupdateurl");
-                if (para.SoftUpdateUrl.Length == 0)
-                    para.SoftUpdateUrl = para.Url;
-                para.SoftId = Field(u, "softid");
-                para.IconUrl = Field(u, "iconurl");
-                para.ShortHandType = (ShortHandType)Number(u, "shorthand");
-                para.CrackedInfo = (CrakedInfo)Number(u, "cracked");
-                para.IsBackInfo = Flag(u, "isback");
-                para.IsChannel = Flag(u, "ischannel");
+                para.Name = u.GetAttribute("name");
+                para.Version = u.GetAttribute("version");
+                para.Url = u.GetAttribute("url");
+                para.SoftUpdateUrl = para.Url;
+                para.IconUrl = u.GetAttribute("icon");
+                ShortHandType type;
+                para.ShortHandType = Enum.TryParse(u.GetAttribute("type"), true, out type) ? type : ShortHandType.Normal;
+                para.IsBackInfo = u.GetAttribute("backinfo") == "1";
                 FileSharingPackageInfo key = AsFileSharing(package);
                 List<SoftUpdatePara> list;
                 if (!result.TryGetValue(key, out list))
@@ -148,27 +98,40 @@ namespace Welmero.CoreFoundation
             Dictionary<string, FileSharingPackageInfo> result = new Dictionary<string, FileSharingPackageInfo>(StringComparer.OrdinalIgnoreCase);
             if (identifiers == null || identifiers.Count == 0)
                 return result;
-            JsonObject obj = JsonParser.ParseString(Post("/app/info", "ids", string.Join(",", identifiers.ToArray()), "deviceid", deviceId, "jailbreak", isJailbreak ? "1" : "0"));
-            object apps;
-            if (obj == null || !obj.TryGetValue("apps", out apps) || !(apps is JsonArray))
+            XmlDocument doc = ParseXml(Post("/api/appinfo", "ids", string.Join(",", identifiers.ToArray()), "deviceid", deviceId, "jailbreak", isJailbreak ? "1" : "0"));
+            if (doc == null)
                 return result;
-            foreach (object o in (JsonArray)apps)
+            foreach (XmlElement a in doc.GetElementsByTagName("app"))
             {
-                JsonObject a = o as JsonObject;
-                if (a == null)
-                    continue;
                 FileSharingPackageInfo info = new FileSharingPackageInfo();
-                info.Identifier = Field(a, "identifier");
-                info.ItemId = Field(a, "itemid");
-                info.GenreId = Field(a, "genreid");
-                info.Genre = Field(a, "genre");
-                info.Name = Field(a, "name");
-                info.Version = Field(a, "version");
-                info.AppIconUrl = Field(a, "iconurl");
+                info.Identifier = a.GetAttribute("identifier");
+                info.ItemId = a.GetAttribute("id");
+                info.Genre = a.GetAttribute("category");
+                info.Name = a.GetAttribute("name");
+                info.Version = a.GetAttribute("version");
+                info.AppIconUrl = a.GetAttribute("icon");
                 if (info.Identifier.Length > 0)
                     result[info.Identifier] = info;
             }
             return result;
+        }
+
+        /// <summary>The answer as an XML document; null when there is none or it is no XML.</summary>
+        private static XmlDocument ParseXml(string answer)
+        {
+            if (string.IsNullOrEmpty(answer))
+                return null;
+            try
+            {
+                XmlDocument doc = new XmlDocument();
+                doc.LoadXml(answer);
+                return doc;
+            }
+            catch (XmlException ex)
+            {
+                Common.Log("HtmlHelper: the answer is no XML: " + ex.Message);
+                return null;
+            }
         }
     }
 }

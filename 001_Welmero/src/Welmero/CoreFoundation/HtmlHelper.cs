@@ -25,16 +25,17 @@ namespace Welmero.CoreFoundation
 
     /// <summary>
     /// The program's exchanges with its web services, all on <see cref="WebUrl.ServerHost"/>.
-    /// Reports are posted as form fields (application/x-www-form-urlencoded):
+    /// Reports are posted as form fields (application/x-www-form-urlencoded) to /report/KIND,
+    /// where the server records them:
     /// <list type="bullet">
-    /// <item>/log/bug: type, text, extra, mac, version, channel, os</item>
-    /// <item>/log/mac: mac, version, channel, os</item>
-    /// <item>/log/softstatus: url, urlid, identifier, version, status</item>
-    /// <item>/log/softinfo: urlid, identifier, version, name, itemid</item>
-    /// <item>/log/115timeout: loadid</item>
+    /// <item>/report/bug: type, text, extra, mac, version, channel, os</item>
+    /// <item>/report/mac: mac, version, channel, os</item>
+    /// <item>/report/softstatus: url, urlid, identifier, version, status</item>
+    /// <item>/report/softinfo: urlid, identifier, version, name, itemid</item>
+    /// <item>/report/115timeout: loadid</item>
     /// <item>/music/wave: dna, hash, mac, wave, artist, album, title, uid, size, duration (answer "1" when taken)</item>
     /// </list>
-    /// Questions get JSON answers (see HtmlHelper.Apps.cs); /netdisk/account answers {"user":..,"password":..}.
+    /// Questions get XML answers (see HtmlHelper.Apps.cs); /netdisk/account answers {"user":..,"password":..}.
     /// </summary>
     public static partial class HtmlHelper
     {
@@ -157,13 +158,13 @@ namespace Welmero.CoreFoundation
         public static void UploadLog(string mac, string version, string channel, ErrorType type, string text, string extra)
         {
             Common.LogException(type + ": " + text);
-            PostLater("/log/bug", "type", type.ToString(), "text", text, "extra", extra, "mac", mac, "version", version, "channel", channel, "os", Common.GetOsType());
+            PostLater("/report/bug", "type", type.ToString(), "text", text, "extra", extra, "mac", mac, "version", version, "channel", channel, "os", Common.GetOsType());
         }
 
         /// <summary>Tells the server this computer runs the program; true when it took the report.</summary>
         public static bool UploadMacAddress()
         {
-            return Post("/log/mac", "mac", Common.GetMacAddress(), "version", Common.GetSoftVersion(), "channel", Common.GetChannel(), "os", Common.GetOsType()).Length > 0;
+            return Post("/report/mac", "mac", Common.GetMacAddress(), "version", Common.GetSoftVersion(), "channel", Common.GetChannel(), "os", Common.GetOsType()).Length > 0;
         }
 
         /// <summary>Reports how a package download ended, in the background.</summary>
@@ -172,20 +173,20 @@ namespace Welmero.CoreFoundation
             if (args == null || args.ItemInfo == null || args.Status == UploadSoftStatus.Ignore)
                 return;
             MultiThreadDownloadItemInfo i = args.ItemInfo;
-            PostLater("/log/softstatus", "url", i.SourceUrl ?? i.Url, "urlid", i.UrlId, "identifier", i.Identifier, "version", i.Version, "status", ((int)args.Status).ToString());
+            PostLater("/report/softstatus", "url", i.SourceUrl ?? i.Url, "urlid", i.UrlId, "identifier", i.Identifier, "version", i.Version, "status", ((int)args.Status).ToString());
         }
 
         public static void UploadDownloadedSoftStatus(string sourceUrl, UploadSoftStatus status)
         {
             if (status == UploadSoftStatus.Ignore)
                 return;
-            PostLater("/log/softstatus", "url", sourceUrl, "urlid", "", "identifier", "", "version", "", "status", ((int)status).ToString());
+            PostLater("/report/softstatus", "url", sourceUrl, "urlid", "", "identifier", "", "version", "", "status", ((int)status).ToString());
         }
 
         /// <summary>Tells the server a net-disk address has run out.</summary>
         public static void Upload115OutTimeUrl(string loadId)
         {
-            PostLater("/log/115timeout", "loadid", loadId);
+            PostLater("/report/115timeout", "loadid", loadId);
         }
 
         /// <summary>Sends a song's fingerprint and wave outline; true when the server took them.</summary>

@@ -23,8 +23,17 @@ namespace Welmero.CoreFoundation
 
         MultiThreadDownloadItem NewTask(MultiThreadDownloadItemInfo info);
 
+        /// <summary>Adds the task; the package is installed on the device when it has been fetched, unless <paramref name="noInstall"/>.</summary>
+        MultiThreadDownloadItem NewTask(MultiThreadDownloadItemInfo info, string deviceId, bool noInstall);
+
         /// <summary>The program ends: running tasks stop and the list is saved.</summary>
         void AppExist();
+
+        /// <summary>The number of tasks that are not finished.</summary>
+        int GetCount();
+
+        /// <summary>The number of tasks that run now.</summary>
+        int GetDownloadingCount();
     }
 
     /// <summary>
@@ -150,6 +159,11 @@ namespace Welmero.CoreFoundation
             Raise(TaskAdd, item);
             StartNext();
             return item;
+        }
+
+        public MultiThreadDownloadItem NewTask(MultiThreadDownloadItemInfo info, string deviceId, bool noInstall)
+        {
+            return CheckDownloadClass.NewTask(info != null && info.IsUpdate, this, info, noInstall ? string.Empty : deviceId);
         }
 
         private MultiThreadDownloadItem FindSame(MultiThreadDownloadItemInfo info)
@@ -373,6 +387,12 @@ namespace Welmero.CoreFoundation
         public List<MultiThreadDownloadItem> DownloadingList
         {
             get { return GetItems(ResourceClass.All, ResourceType.All, new List<TaskState> { TaskState.Downloading, TaskState.Waiting }, string.Empty); }
+        }
+
+        public int GetCount()
+        {
+            lock (mLock)
+                return mItems.FindAll(i => i.ItemInfo.Status != TaskState.Completed).Count;
         }
 
         public int GetDownloadingCount()

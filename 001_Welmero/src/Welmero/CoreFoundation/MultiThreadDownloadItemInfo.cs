@@ -30,6 +30,13 @@ namespace Welmero.CoreFoundation
         /// <summary>Server-side id of the address (software update, share link).</summary>
         public string UrlId { get; set; }
 
+        /// <summary>Another name of <see cref="UrlId"/>: the server's id of the address the task was loaded from.</summary>
+        public string LoadId
+        {
+            get { return UrlId; }
+            set { UrlId = value; }
+        }
+
         public string ListUrl { get; set; }
         public string ItunesUrl { get; set; }
         public string AppleUrl { get; set; }

@@ -113,7 +113,7 @@ namespace Welmero.CoreFoundation
     }
 
     /// <summary>Finding the songs of music folders.</summary>
-    public static class MusicSearch
+    public partial class MusicSearch
     {
         /// <summary>Extensions of the files taken as songs.</summary>
         public static readonly string[] MusicExtensions = { ".mp3", ".m4a", ".aac", ".wma", ".wav", ".flac", ".ogg", ".ape" };
@@ -204,7 +204,7 @@ namespace Welmero.CoreFoundation
     /// The music library: its folders and the scans that take their songs into the database, in
     /// a background thread, with progress and the list of categories for the music tree.
     /// </summary>
-    public class MusicManage : Welmero.Components.IMusicManager
+    public partial class MusicManage : Welmero.Components.IMusicManager
     {
         /// <summary>Key of the category that holds all songs (the music tree looks for it in the keys).</summary>
         public const string AllMusicCategory = "String_217562";

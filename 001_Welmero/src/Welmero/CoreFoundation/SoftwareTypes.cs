@@ -23,7 +23,7 @@ namespace Welmero.CoreFoundation
     }
 
     /// <summary>A newer version of a package that the update service offers.</summary>
-    public class SoftUpdatePara
+    public partial class SoftUpdatePara
     {
         public SoftUpdatePara()
         {

@@ -63,6 +63,7 @@ namespace Welmero.CoreFoundation
         public static string ServerSettingsUrl { get { return S("/settings"); } }
         public static string UrlGetAddressFromQQAddress { get { return S("/music/qqaddress"); } }
         public static string SongAddressUrl { get { return S("/music/address?code={0}"); } }
+        public static string MusicSearchUrl { get { return S("/music/search?key={0}"); } }
 
         // Updates and reports.
         public static string UpdateUrl { get { return S("/update?version={0}"); } }
@@ -111,8 +112,8 @@ namespace Welmero.CoreFoundation
         public const string ParaMainAddTempArtist = Command + "main/addtempartist";
         public const string ParaMainOpenAttachment = Command + "main/openattachment/";
         public const string ParaMainShowImageDetail = Command + "main/showimagedetail/";
-        public const string ParaRingtoneListen = Command + "ringtone/listen";
-        public const string ParaRingtoneDownload = Command + "ringtone/download";
+        public const string ParaRingtoneListen = Command + "ringtone/listen?";
+        public const string ParaRingtoneDownload = Command + "ringtone/download?";
         public const string ParaRingtoneDownload20 = "&quality=20";
         public const string ParaWebsiteTreeNode = Command + "website/treenode";
         public const string ParaLoadFamilyStoreList = Command + "app/loadfamilystorelist";

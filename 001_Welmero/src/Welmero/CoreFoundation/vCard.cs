@@ -371,7 +371,7 @@ namespace Welmero.CoreFoundation
     }
 
     /// <summary>The organization (ORG: company; department).</summary>
-    public class vOrganization : vItem
+    public partial class vOrganization : vItem
     {
         internal vOrganization(string value, bool parsed) : base("ORG", string.Empty, value, false, null)
         {

@@ -3,7 +3,7 @@ using Welmero.CoreFoundation;
 namespace Welmero.Device
 {
     /// <summary>Reads the values of an application package (.ipa) on the PC.</summary>
-    public static class PackageInfoReader
+    public static partial class PackageInfoReader
     {
         /// <summary>The package's values with its icon; null when the file is no package.</summary>
         public static PackageInfo GetPackageInfo(string packagePath)

@@ -69,6 +69,25 @@ namespace Welmero.Device
             });
         }
 
+        /// <summary>
+        /// The size in MB of the computer's backups of this phone (the sync program's backup
+        /// folder named by the phone's identifier); 0 when there is none.
+        /// </summary>
+        public long BackupFolderSize()
+        {
+            string folder = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Apple Computer", "MobileSync", "Backup", Identifier ?? string.Empty);
+            if (string.IsNullOrEmpty(Identifier) || !System.IO.Directory.Exists(folder))
+            {
+                return 0;
+            }
+            long bytes = 0;
+            foreach (string file in System.IO.Directory.GetFiles(folder, "*", System.IO.SearchOption.AllDirectories))
+            {
+                bytes += new System.IO.FileInfo(file).Length;
+            }
+            return bytes / (1024 * 1024);
+        }
+
         private bool SyncSession(string dataClass, Func<int, bool> work)
         {
             int sock = StartService("com.apple.mobilesync");

@@ -132,6 +132,21 @@ namespace Welmero.Device
             }
         }
 
+        /// <summary>
+        /// Where a resigning tool puts the package it made of an application (on a jailbroken
+        /// phone, under /var/mobile/Library/ResignTool).
+        /// </summary>
+        public string GetInstallResigntoolPath(string identifier)
+        {
+            return "/var/mobile/Library/ResignTool/" + identifier + ".ipa";
+        }
+
+        /// <summary>Whether such a package is there (only a jailbroken phone can hold one).</summary>
+        public bool IsInstallResigntool(string path)
+        {
+            return Jailbreaked && !string.IsNullOrEmpty(path) && Exists(path);
+        }
+
         /// <summary>The authorization helper of this phone.</summary>
         public AuthorizeHelper GetAuthorizeHelper()
         {

@@ -271,6 +271,12 @@ Partial Public Class BaseMusicForm
         End If
     End Sub
 
+    ''' <summary>Brings this list up: its node of the music tree is selected (the page shows).</summary>
+    Public Sub ShowList()
+        Dim node As tbTreeNode = mApplication.MainTreeView.Nodes(Me.Name)
+        If node IsNot Nothing AndAlso mApplication.MainTreeView.SelectedNode IsNot node Then mApplication.MainTreeView.SelectedNode = node
+    End Sub
+
     Private Function GetPlayListType() As String
         Return Me.Name
     End Function

@@ -26,6 +26,21 @@ Public Class CheckCodeAppTrackr
 
 #Region " 重载函数 "
 
+    ''' <summary>
+    ''' The check-code dialog of a download page (pageUrl) that gives its file only after a code
+    ''' is typed: the task info is filled with the address the page gives, and the package is
+    ''' installed on the device deviceId (none: "") when it has been fetched.
+    ''' </summary>
+    Public Sub New(ByVal application As Components.IApplication, ByVal pageUrl As String, ByVal info As MultiThreadDownloadItemInfo, ByVal deviceId As String, ByVal urlId As String)
+        InitializeComponent()
+        Me.app = application
+        Me.Language = application.Language
+        Me.pageUrl = pageUrl
+        Me.downloadItemInfo = info
+        Me.savePath = deviceId
+        Me.urlId = urlId
+    End Sub
+
     Protected Overrides Sub SetInterface()
 
         MyBase.SetInterface()
@@ -148,13 +163,13 @@ Public Class CheckCodeAppTrackr
         Dim httpHelper As Welmero.CoreFoundation.Http
         Dim imagePath As String
 
-        requestStr = SoftwareHtmlHelper.getContentString(pageUrl, System.Text.Encoding.UTF8)
-        pattern = ""
-        dt = SoftwareHtmlHelper.GetMatchStrings(requestStr, {pattern}, {"SAVEURL", "checkcode_url", "SESSIONID", "__VIEWSTATE", "__EVENTVALIDATION"})
+        requestStr = HtmlHelper.getContentString(pageUrl, System.Text.Encoding.UTF8)
+        pattern = "id=""SAVEURL""\s+value=""(?<SAVEURL>[^""]*)"".*?id=""SESSIONID""\s+value=""(?<SESSIONID>[^""]*)"".*?id=""__VIEWSTATE""\s+value=""(?<__VIEWSTATE>[^""]*)"".*?id=""__EVENTVALIDATION""\s+value=""(?<__EVENTVALIDATION>[^""]*)"".*?id=""checkcode_url""\s+src=""(?<checkcode_url>[^""]*)"""
+        dt = HtmlHelper.GetMatchStrings(requestStr, {pattern}, {"SAVEURL", "checkcode_url", "SESSIONID", "__VIEWSTATE", "__EVENTVALIDATION"})
 
         If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
 
-            Me.checkCodeUrl = dt.Rows(0)("checkcode_url").ToString()
+            Me.checkCodeUrl = System.Web.HttpUtility.HtmlDecode(dt.Rows(0)("checkcode_url").ToString())
             ' A GUID name in the temp folder keeps repeated refreshes from writing to the same
             ' file.
             imagePath = Welmero.CoreFoundation.Folder.TempFolder & Guid.NewGuid().ToString("N")
@@ -167,8 +182,9 @@ Public Class CheckCodeAppTrackr
                 picCheckCode.Image = Common.ImageFromFile(imagePath)
 
                 ' The submit goes to the session id scraped from the same page as the image.
-                Me.postUrl = "CheckCodeCreate.aspx?sessionid=" & dt.Rows(0)("SESSIONID").ToString()
-                Me.postData = String.Format("", "&", dt.Rows(0)("SAVEURL"), dt.Rows(0)("__VIEWSTATE").ToString().Trim(), dt.Rows(0)("__EVENTVALIDATION").ToString().Trim())
+                ' The form's address is relative to the page.
+                Me.postUrl = New Uri(New Uri(pageUrl), "CheckCodeCreate.aspx?sessionid=" & dt.Rows(0)("SESSIONID").ToString()).ToString()
+                Me.postData = String.Format("checkcode={{0}}{0}SAVEURL={1}{0}__VIEWSTATE={2}{0}__EVENTVALIDATION={3}", "&", System.Web.HttpUtility.UrlEncode(System.Web.HttpUtility.HtmlDecode(dt.Rows(0)("SAVEURL").ToString())), System.Web.HttpUtility.UrlEncode(dt.Rows(0)("__VIEWSTATE").ToString().Trim()), System.Web.HttpUtility.UrlEncode(dt.Rows(0)("__EVENTVALIDATION").ToString().Trim()))
 
             End If
         End If
@@ -182,16 +198,16 @@ Public Class CheckCodeAppTrackr
         Dim requestStr As String
         Dim url As String
 
-        If Me.postData = String.Empty OrElse Me.postData.IndexOf("") <= 0 Then
+        If Me.postData = String.Empty OrElse Me.postData.IndexOf("{0}") <= 0 Then
             Return
         End If
 
         ' The trimmed input is put into the template built by DownloadCheckCode.
         Me.postData = String.Format(Me.postData, Me.txtInput.Text.Trim())
-        requestStr = SoftwareHtmlHelper.PostData(Me.postUrl, Me.postData)
+        requestStr = HtmlHelper.PostData(Me.postUrl, Me.postData)
 
-        pattern = ""
-        dt = SoftwareHtmlHelper.GetMatchStrings(requestStr, {pattern}, {"url"})
+        pattern = ">url=(?<url>[^<]+)<"
+        dt = HtmlHelper.GetMatchStrings(requestStr, {pattern}, {"url"})
 
         If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
 
@@ -212,7 +228,7 @@ Public Class CheckCodeAppTrackr
 
     Private Sub InitPageUrl()
 
-        Me.pageUrl = Me.pageUrl.Replace("", "")
+        Me.pageUrl = Me.pageUrl.Replace("&amp;", "&")
 
     End Sub
 

@@ -89,7 +89,7 @@ Partial Public Class ContactForm
             Exit Sub
         End If
         form = New tbImageViewForm(iApp)
-        form.ViewType = Components.ViewType.iPhoneContact
+        form.ViewType = Welmero.Components.ViewType.iPhoneContact
         form.ShowPath = False
         form.ShowListView = False
         If picImage.Tag IsNot Nothing Then

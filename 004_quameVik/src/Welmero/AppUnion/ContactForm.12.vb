@@ -95,7 +95,7 @@ Partial Public Class ContactForm
         End If
 
         Me.tvwDevice.Nodes.Clear()
-        nodeSelected = Me.tvwDevice.Nodes.Add("", Language.GetString(""))
+        nodeSelected = Me.tvwDevice.Nodes.Add("AllContacts", Language.GetString(""))
         ' An empty string is used instead of 0, so no count is shown when there are no contacts.
         nodeSelected.NodeCountNumber = CStr(IIf(deviceContacts.Contacts.Count > 0, deviceContacts.Contacts.Count, ""))
 
@@ -134,10 +134,10 @@ Partial Public Class ContactForm
                         Dim group As ContactGroup = CType(Me.tvwDevice.SelectedNode.Tag, ContactGroup)
                         strGroupName = group.Name
                     End If
-                    e.Result = ContactHelper.ImportFromvCard(CType(e.Argument, String()), deviceContacts, New SyncConflictEventHandler(AddressOf OnSyncConflict), strGroupName)
+                    e.Result = ContactHelper.ImportFromvCard(CType(e.Argument, String()), deviceContacts, New SyncConflictEventHandler(AddressOf OnSyncConflict), Nothing, strGroupName)
 
                 Case OperateType.ImportOutlook
-                    e.Result = ContactHelper.ImportFromOutlook(deviceContacts, New SyncEventHandler(AddressOf OnSyncProgress), New SyncConflictEventHandler(AddressOf OnSyncConflict))
+                    e.Result = ContactHelper.ImportFromOutlook(deviceContacts, New SyncEventHandler(AddressOf OnSyncProgress), New SyncConflictEventHandler(AddressOf OnSyncConflict), Nothing)
 
                 Case OperateType.ImportDB
                     e.Result = deviceContacts.LoadFromDB(CStr(e.Argument), New SyncConflictEventHandler(AddressOf OnSyncConflict))

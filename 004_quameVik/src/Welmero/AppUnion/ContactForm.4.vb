@@ -38,8 +38,8 @@ Partial Public Class ContactForm
             .ForeColor = Color.Black
             .DefaultCellStyle.SelectionBackColor = Color.FromArgb(75, 149, 229)
             .DefaultCellStyle.SelectionForeColor = Color.White
-            .Columns.Add(Components.tbDataGridViewHelper.CreateDataGridColumn(Components.DataType.GroupName, "Group", Language.GetString("Main.Column.Group.Name"), 70, True, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.[False], SortOrder.None, Nothing))
-            .Columns.Add(Components.tbDataGridViewHelper.CreateDataGridColumn(Components.DataType.GroupName, "Name", "", 100, True, True, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.[False], SortOrder.None, Nothing))
+            .Columns.Add(Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(Welmero.Components.DataType.GroupName, "NameClmn", Language.GetString("Main.Column.Group.Name"), 70, True, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.[False], SortOrder.None, Nothing))
+            .Columns.Add(Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(Welmero.Components.DataType.GroupName, "PhoneValueClmn", "", 100, True, True, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.[False], SortOrder.None, Nothing))
             AddHandler Me.dgvContacts.SelectionChanged, AddressOf Me.dgvContacts_AfteSelectChanged
             AddHandler Me.dgvContacts.CurrentCellChanged, AddressOf Me.dgvContacts_AfteSelectChanged
             ' Removing before adding keeps a single subscription if this runs more than once.

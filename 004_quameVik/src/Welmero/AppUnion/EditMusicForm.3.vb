@@ -152,7 +152,7 @@ Partial Public Class EditMusicForm
     End Sub
     Private Sub SaveAlbumName()
         Dim item As AlbumListItem
-        If CurrentTrack.Album.Length = 0 Then
+        If String.IsNullOrEmpty(CurrentTrack.Album) Then
             ' A track with no album gets one only when the box is non-empty and the track is not
             ' newly added.
             If txtAlbum.Text.Length <= 0 OrElse _ipod.AddTracks.Contains(CurrentTrack) Then
@@ -185,7 +185,7 @@ Partial Public Class EditMusicForm
     End Sub
     Private Sub SaveArtistName()
         Dim item As ArtistListItem
-        If CurrentTrack.Artist.Length = 0 Then
+        If String.IsNullOrEmpty(CurrentTrack.Artist) Then
             If txtArtist.Text.Length <= 0 Then
                 Return
             End If

@@ -76,24 +76,24 @@ Partial Public Class EditMusicForm
             Else
                 ' The picture box Tag carries a localized status text for the shown image.
                 Me.picImage.Image = My.Resources.iPod8_Mini_Composite_Silver_No_Shadow
-                picImage.Tag = Components.Utils.Language.GetString(30)
+                picImage.Tag = Welmero.Components.Utils.Language.GetString(30)
 
                 Return
             End If
             If srcImage Is Nothing Then
                 Me.picImage.Image = My.Resources.iPod8_Mini_Composite_Silver_No_Shadow
-                picImage.Tag = Components.Utils.Language.GetString(34)
+                picImage.Tag = Welmero.Components.Utils.Language.GetString(34)
                 Return
             End If
 
             destImage = Nothing
             ' The old image is disposed only after the new one is assigned, so the box never shows
             ' a disposed image.
-            If CStr(Me.picImage.Image.Tag) = Components.Utils.Language.GetString(25) Then
+            If CStr(Me.picImage.Image.Tag) = Welmero.Components.Utils.Language.GetString(25) Then
                 destImage = Me.picImage.Image
             End If
             Me.picImage.Image = srcImage
-            Me.picImage.Tag = Components.Utils.Language.GetString(49)
+            Me.picImage.Tag = Welmero.Components.Utils.Language.GetString(49)
             If Not destImage Is Nothing Then
                 destImage.Dispose()
                 destImage = Nothing

@@ -244,7 +244,7 @@ Partial Public Class FileManage
 					If Not info.AppIconOriginal Is Nothing Then
 						Me.mImageListAppLarge.Images.Add(item.Name, info.AppIconOriginal)
 					Else
-						pil = iPhoneDeviceHelper.GetDevicePNGData(Me.mDevice, info.Identifier, info.Version)
+						pil = quameVik.iPhoneDeviceHelper.GetDevicePNGData(Me.mDevice, info.Identifier, info.Version)
 						If Not pil Is Nothing Then
 							info.AppIconOriginal = pil
 							Me.mImageListAppLarge.Images.Add(item.Name, pil)

@@ -36,7 +36,7 @@ Partial Public Class FileManage
             ' This lets the new node text paint before the device query blocks this thread.
             Application.DoEvents()
             e.Nodes.Clear()
-            app = iPhoneDeviceHelper.GetFileSharingPackagesWithoutIcon(dev, noIcon)
+            app = quameVik.iPhoneDeviceHelper.GetFileSharingPackagesWithoutIcon(dev, noIcon)
         End If
 
         mAppsLoaded = True
@@ -124,7 +124,7 @@ Partial Public Class FileManage
             ' Buttons are disabled and child nodes cleared before the device query, then enabled
             ' again once it returns.
             SetLoadingState(False, e)
-            fi = iPhoneDeviceHelper.GetFileSharingPackagesWithoutIcon(dev, False)
+            fi = quameVik.iPhoneDeviceHelper.GetFileSharingPackagesWithoutIcon(dev, False)
             SetLoadingState(True, e)
         End If
 

@@ -236,6 +236,8 @@ Partial Public Class FileManage
         icons("received") = My.Resources.file_documents_small : icons("HelpTeam") = My.Resources.file_documents_small
         icons("nojb") = My.Resources.file_documents_small : icons("jb") = My.Resources.file_documents_small
         icons("My Device") = My.Resources.TreeNode_iPhone : icons("app") = My.Resources.file_app_small
+        icons("D_") = My.Resources.file_folder_small : icons("D__System") = My.Resources.file_folder_small
+        icons("D_Folder") = My.Resources.file_foldershortcut_small : icons("D_Folder_System") = My.Resources.file_foldershortcut_small
         icons("") = My.Resources.file_file_small : icons(".") = My.Resources.file_file_small
         icons(FileExtendNameTxt) = My.Resources.file_txt_16 : icons(FileExtendNamePdf) = My.Resources.file_pdf_16
         icons(FileExtendNameImage) = My.Resources.file_pic_small : icons(FileExtendNamePList) = My.Resources.file_plist_small
@@ -1022,7 +1024,7 @@ Partial Public Class FileManage
 #Region "The document page"
     ''' <summary>The apps that share files, read from the phone in the background.</summary>
     Private Sub bgwGetiTunesSharingAppList_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
-        e.Result = New Object() {e.Argument, iPhoneDeviceHelper.GetFileSharingPackagesWithoutIcon(m_iPhone, False)}
+        e.Result = New Object() {e.Argument, quameVik.iPhoneDeviceHelper.GetFileSharingPackagesWithoutIcon(m_iPhone, False)}
     End Sub
 
     Private Sub bgwGetiTunesSharingAppList_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)

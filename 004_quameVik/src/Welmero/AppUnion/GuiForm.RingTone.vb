@@ -161,10 +161,10 @@ Public Class RingToneForm
     Private Sub DownMusicList(ByVal dictMusicList As Dictionary(Of String, String))
         If Not dictMusicList Is Nothing AndAlso dictMusicList.Count > 0 Then
             For Each strKey As String In dictMusicList.Keys
-                ' The first argument is the song URL; the second is the track name with
-                ' ParaRingtoneDownload20 appended.
-                Dim strUrl As String = dictMusicList(strKey) & WebUrl.ParaRingtoneDownload20
-                Dim task As MultiThreadDownloadItemInfo = MP3Download.Download(strKey, strUrl, "")
+                ' The first argument is the song URL with ParaRingtoneDownload20 appended; the
+                ' second is the track name.
+                Dim strUrl As String = strKey & WebUrl.ParaRingtoneDownload20
+                Dim task As MultiThreadDownloadItemInfo = MP3Download.Download(strUrl, dictMusicList(strKey), "")
                 ' A Nothing task is skipped, so that track is not queued.
                 If Not task Is Nothing Then
                     task.Category = Constants.KEY_STRINGPROPERTY_MP3

@@ -1,8 +1,9 @@
 Namespace Welmero.Device
 ''' <summary>
-''' Numbering starts at 1, so an unassigned IMType (0) matches no member.
+''' Numbering starts at 1; an unassigned IMType (0) is None.
 ''' </summary>
 Public Enum IMType
+    None = 0
     AIM = 1
     Yahoo = 2
     MSN = 3

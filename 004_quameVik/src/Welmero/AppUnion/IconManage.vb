@@ -120,7 +120,7 @@ Public Class IconManage
     Private Sub btnSync_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSync.Click
         btnSync.Enabled = False
 
-        Dim node = iphone.MainTreeView.Nodes(MenuNode.InstalledApps).ChildNodes.Item(phoneDevice.Identifier)
+        Dim node = iphone.MainTreeView.Nodes(phoneDevice.Identifier)
 
         node.InSync = True
         ' This lets the tree node repaint its in-sync state before Save blocks the UI thread.
@@ -297,7 +297,7 @@ Public Class IconManage
 
             p.Genre = SoftManageDB.GetInstance.Get_GenreText_by_GenreId(p.GenreId, Language.CurrentLanguage)
 
-            Using wri = New IO.StreamWriter(catefile, False, Text.Encoding.UTF8)
+            Using wri = New IO.StreamWriter(catefile, False, System.Text.Encoding.UTF8)
                 wri.Write(p.Genre)
             End Using
         Next

@@ -21,12 +21,6 @@ Partial Public Class LocalSoftUpdateForm
 
     Friend Event SoftListChanged As SoftListChangedEventHandler
 
-#Region "接口"
-#Region "IPluginCheckLocalSoftUpdate"
-    Public Event UpdateLoalSoftUpdateCount As IPluginCheckLocalSoftUpdate.UpdateLoalSoftUpdateCountEventHandler Implements IPluginCheckLocalSoftUpdate.UpdateLoalSoftUpdateCount
-
-#End Region
-#End Region
 
 #Region "methods"
     ''' <summary>
@@ -50,7 +44,7 @@ Partial Public Class LocalSoftUpdateForm
             Downloaded0Style.Font = New Font(Me.Language.GetString(200937), 9)
             Downloaded0Style.ForeColor = Color.FromArgb(98, 98, 98)
 
-            dataGridViewTextBoxColumn = CType(tbDataGridViewHelper.CreateDataGridColumn(DataType.TEXT, "punchTime", Me.Language.GetString(200883) & "/" & Me.Language.GetString(200883), 110, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft, True, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing), tbDataGridViewTextBoxColumn)
+            dataGridViewTextBoxColumn = CType(tbDataGridViewHelper.CreateDataGridColumn(DataType.TEXT, "name", Me.Language.GetString(200883) & "/" & Me.Language.GetString(200883), 110, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft, True, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing), tbDataGridViewTextBoxColumn)
             dataGridViewTextBoxColumn.DefaultCellStyle = other
             dataGridViewTextBoxColumn.tbCellStyleOther = Downloaded0Style
 
@@ -64,18 +58,18 @@ Partial Public Class LocalSoftUpdateForm
             ' below.
             .ReadOnly = True
 
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.CHECKBOX, "HasUpdatedColumn", "", 58, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter, False, System.Windows.Forms.DataGridViewTriState.False, System.Windows.Forms.SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Image, "icon", "", 58, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter, False, System.Windows.Forms.DataGridViewTriState.False, System.Windows.Forms.SortOrder.None, Nothing))
             .Columns.Add(dataGridViewTextBoxColumn)
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.TEXT, "Downloaded", Me.Language.GetString(201037), 180, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft, True, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.TEXT, "Column4", Me.Language.GetString("LocalSoftUpdate.Column4"), 130, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft, True, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.BUTTON, "Column5", Me.Language.GetString("LocalSoftUpdate.Column5"), 90, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter, True, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.PROGRESS, "Type", Me.Language.GetString(200969), 150, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter, False, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.TEXT, "identifier", Me.Language.GetString(201037), 180, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft, True, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.TEXT, "version", Me.Language.GetString("LocalSoftUpdate.Column4"), 130, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft, True, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.BUTTON, "operation", Me.Language.GetString("LocalSoftUpdate.Column5"), 90, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter, True, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.PROGRESS, "progress", Me.Language.GetString(200969), 150, True, False, System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter, False, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
             .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.TEXT, "isSel", "", 100, True, True, System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft, True, System.Windows.Forms.DataGridViewTriState.NotSet, System.Windows.Forms.SortOrder.None, Nothing))
 
             ' Removing before adding keeps exactly one CellClick subscription even if this grid
             ' passes through here again; removing a handler that was never attached does nothing.
-            RemoveHandler e.CellClick, AddressOf Me.tbListView_CellMouseClick
-            AddHandler e.CellClick, AddressOf Me.tbListView_CellMouseClick
+            RemoveHandler e.CellClick, AddressOf Me.DgvMain_CellMouseDown
+            AddHandler e.CellClick, AddressOf Me.DgvMain_CellMouseDown
             Me.pnlContainer.Controls.Add(e)
             .ResumeLayout()
         End With
@@ -97,23 +91,23 @@ Partial Public Class LocalSoftUpdateForm
         m_DownloadManager = CType(CType(m_Application, IServiceProvider).GetService(GetType(IPluginDownloadManager)), IPluginDownloadManager)
         ' Each download-manager event is removed and re-added for the same reason, so running
         ' InitControls again never doubles the row updates.
-        RemoveHandler m_DownloadManager.TaskAdd, AddressOf m_DownloadManager_TaskAdd
-        AddHandler m_DownloadManager.TaskAdd, AddressOf m_DownloadManager_TaskAdd
-        RemoveHandler m_DownloadManager.TaskSucceed, AddressOf m_DownloadManager_TaskCompleted
-        AddHandler m_DownloadManager.TaskSucceed, AddressOf m_DownloadManager_TaskCompleted
-        RemoveHandler m_DownloadManager.TaskStart, AddressOf m_DownloadManager_TaskStart
-        AddHandler m_DownloadManager.TaskStart, AddressOf m_DownloadManager_TaskStart
-        RemoveHandler m_DownloadManager.DownloadItemCallBack, AddressOf Refresh_Download_ProgressBar
-        AddHandler m_DownloadManager.DownloadItemCallBack, AddressOf Refresh_Download_ProgressBar
-        RemoveHandler m_DownloadManager.DownloadItemCompleted, AddressOf ProcessDownload_Completed
-        AddHandler m_DownloadManager.DownloadItemCompleted, AddressOf ProcessDownload_Completed
-        RemoveHandler m_DownloadManager.TaskHasDownloadSucceed, AddressOf TaskHasDownloadSucceed
-        AddHandler m_DownloadManager.TaskHasDownloadSucceed, AddressOf TaskHasDownloadSucceed
-        RemoveHandler m_DownloadManager.TaskDelete, AddressOf TaskDelete
-        AddHandler m_DownloadManager.TaskDelete, AddressOf TaskDelete
+        RemoveHandler m_DownloadManager.TaskAdd, AddressOf DownLoadFileOnWaiting
+        AddHandler m_DownloadManager.TaskAdd, AddressOf DownLoadFileOnWaiting
+        RemoveHandler m_DownloadManager.TaskCombine, AddressOf DowloadIpaFileOnWaiting
+        AddHandler m_DownloadManager.TaskCombine, AddressOf DowloadIpaFileOnWaiting
+        RemoveHandler m_DownloadManager.TaskStart, AddressOf OnPackageDownloadBegin
+        AddHandler m_DownloadManager.TaskStart, AddressOf OnPackageDownloadBegin
+        RemoveHandler m_DownloadManager.DownloadItemCallBack, AddressOf OnAppDownLoadProgressChangedEventHandler
+        AddHandler m_DownloadManager.DownloadItemCallBack, AddressOf OnAppDownLoadProgressChangedEventHandler
+        RemoveHandler m_DownloadManager.DownloadItemCompleted, AddressOf OnAppDownLoadCompletedEventHandler
+        AddHandler m_DownloadManager.DownloadItemCompleted, AddressOf OnAppDownLoadCompletedEventHandler
+        RemoveHandler m_DownloadManager.TaskHasDownloadSucceed, AddressOf OnIpaDownLoadSuccessEventHandler
+        AddHandler m_DownloadManager.TaskHasDownloadSucceed, AddressOf OnIpaDownLoadSuccessEventHandler
+        RemoveHandler m_DownloadManager.TaskDelete, AddressOf AppDownLoadDeletedEventHandler
+        AddHandler m_DownloadManager.TaskDelete, AddressOf AppDownLoadDeletedEventHandler
 
         ' The grid is filled before CalculateList runs, so the calculation sees the loaded rows.
-        LoadList(Me.dgvSoftList)
+        SetListViewStyle(Me.dgvSoftList, "dgvSoftList")
         CalculateList(False)
     End Sub
 #End Region
@@ -125,22 +119,22 @@ Partial Public Class LocalSoftUpdateForm
     ''' </summary>
     Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
         Try
-            If m_ThreadLoad IsNot Nothing AndAlso m_ThreadLoad.ThreadState <> System.Threading.ThreadState.Stopped Then
-                m_ThreadLoad.Abort()
+            If UpdateSoftListViewThread IsNot Nothing AndAlso UpdateSoftListViewThread.ThreadState <> System.Threading.ThreadState.Stopped Then
+                UpdateSoftListViewThread.Abort()
             End If
         Catch ex As Exception
         End Try
 
         Try
-            If m_ThreadCheck IsNot Nothing AndAlso m_ThreadCheck.ThreadState <> System.Threading.ThreadState.Stopped Then
-                m_ThreadCheck.Abort()
+            If bhx IsNot Nothing AndAlso bhx.ThreadState <> System.Threading.ThreadState.Stopped Then
+                bhx.Abort()
             End If
         Catch ex As Exception
         End Try
 
         Try
-            If m_ThreadRefresh IsNot Nothing AndAlso m_ThreadRefresh.ThreadState <> System.Threading.ThreadState.Stopped Then
-                m_ThreadRefresh.Abort()
+            If m_updateIconUrlThread IsNot Nothing AndAlso m_updateIconUrlThread.ThreadState <> System.Threading.ThreadState.Stopped Then
+                m_updateIconUrlThread.Abort()
             End If
         Catch ex As Exception
         End Try

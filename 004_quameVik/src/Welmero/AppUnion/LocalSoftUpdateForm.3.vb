@@ -113,7 +113,7 @@ Namespace Welmero.AppUnion
                         ' A row shows Waiting when any of its update URLs is already queued for
                         ' download.
                         If ExistInDownLoadingFile(critemTask) Then
-                            SetText(existRow, Status.Waiting)
+                            UpdateInstallStatus(existRow, Status.Waiting)
                         End If
                     End If
                     ' Lets the grid repaint between rows while LoadList inserts many of them.
@@ -225,7 +225,7 @@ Namespace Welmero.AppUnion
                         End If
                     Next
                     If _dictImageDownLoading.Count > 0 Then
-                        ReadAppStoreIconUrl()
+                        AbortCheckIconListAsynStateTask()
                     End If
                 Catch ex As Exception
                 End Try
@@ -267,7 +267,7 @@ Namespace Welmero.AppUnion
             ' With one version the download starts directly; the menu appears only when there is a
             ' choice.
             If item.lstUpdatePara.Count = 1 Then
-                StartDownload(item.lstUpdatePara(0), e)
+                analyInstallDownloadUrl(item.lstUpdatePara(0), e)
                 Return
             End If
 
@@ -310,7 +310,7 @@ Namespace Welmero.AppUnion
             If array.Length <> 2 Then
                 Return
             End If
-            StartDownload(CType(array(0), SoftUpdatePara), CType(array(1), DataGridViewRow))
+            analyInstallDownloadUrl(CType(array(0), SoftUpdatePara), CType(array(1), DataGridViewRow))
         End Sub
 
 #End Region

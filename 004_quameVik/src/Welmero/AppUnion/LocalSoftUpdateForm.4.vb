@@ -1,4 +1,5 @@
 Imports System.Threading
+Imports SoftUpdateItem = Welmero.AppUnion.LocalSoftRowInfo
 Imports Welmero.CoreFoundation
 Imports Welmero.Components
 
@@ -20,11 +21,11 @@ Partial Public Class LocalSoftUpdateForm
         Dim strUrl As String = e.SoftUpdateUrl
         Dim identifier As String = e.Identifier
         Dim start115Download As Boolean = e.IsBackInfo
-        Dim s As FileSharingPackageInfo = GetSoftUpdateItem(CType(r, tbDataGridViewRow)).GetPackageInfo()
+        Dim s As FileSharingPackageInfo = GetItemByRow(CType(r, tbDataGridViewRow)).GetPackageInfo()
 
         Select Case e.ShortHandType
             Case ShortHandType.Node, ShortHandType.Plugin
-                Dim strDownloadUrl As String = GetDownloadUrl(strUrl)
+                Dim strDownloadUrl As String = CheckDownloadClass.GetUrlFromInterface(strUrl)
                 ' An empty resolved link only shows a message; nothing is queued.
                 If Len(strDownloadUrl) = 0 Then
                     MessageBox.Show(Me.Application.Language.GetString(""), Me.Application.Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -40,13 +41,13 @@ Partial Public Class LocalSoftUpdateForm
                     Dim objResult As Object = CoreDownloadHelper.Instance(oQJKoSOQts).Analyse115DownloadUrlForm(diskSource, strUrl, oQJKoSOQts.Language, CType(oQJKoSOQts, Form), identifier, "")
                     Dim objForm As Object = objResult
                     objForm.ShowDialog()
-                    If objResult.IsAnalyseSuccess = True Then
-                        If objForm.m_downloadResult.ErrorCode = 0 Then
-                            Dim downloadInfo As MultiThreadDownloadItemInfo = CType(CheckDownloadClass.GetNewDownloadInfo(CStr(objForm.DownloadUrl), s.Identifier, s.Version, s.Name, start115Download, identifier, strUrl), MultiThreadDownloadItemInfo)
+                    If objResult.IsDownload = True Then
+                        If CStr(objForm.Url).Length > 0 Then
+                            Dim downloadInfo As MultiThreadDownloadItemInfo = CType(CheckDownloadClass.GetNewDownloadInfo(CStr(objForm.Url), s.Identifier, s.Version, s.Name, start115Download, identifier, strUrl), MultiThreadDownloadItemInfo)
                             CheckDownloadClass.NewTask(True, CType(CType(oQJKoSOQts, IServiceProvider).GetService(GetType(MultiThreadDownload)), MultiThreadDownload), downloadInfo, "")
                             Exit Select
                         End If
-                    ElseIf objResult.Success = False Then
+                    ElseIf objResult.IsGoTo115Url = False Then
                         Exit Select
                     End If
                 End If
@@ -62,14 +63,14 @@ Partial Public Class LocalSoftUpdateForm
                             web = New iPhoneUpdateWebForm(oQJKoSOQts, "")
                             web.Name = Me.Name & "Web"
                             Utility.AddForm2Panel(web, pnlContainer)
-                            ' Removing before adding keeps exactly one GoBack handler attached.
-                            RemoveHandler web.GoBack, AddressOf iPadWebFormBack
-                            AddHandler web.GoBack, AddressOf iPadWebFormBack
+                            ' Clearing before setting keeps exactly one back handler attached.
+                            web.VisibilityChanged = Nothing
+                            web.VisibilityChanged = AddressOf iPadWebFormBack
                         End If
                         changeDisplay(True)
                         pbIcon.Image = Utility.GetThumbnail(s.AppIcon, pbIcon.Size)
                         lblSoftInfo.Text = s.Name & "" & s.Version & ""
-                        web.Navigate(strUrl, Language.GetString(""), s.Identifier, s.Version, s.Name, start115Download, identifier)
+                        web.ShowGuestUrl(strUrl, Language.GetString(""), s.Identifier, s.Version, s.Name, start115Download, identifier)
                     End If
                 Else
                     Dim newDownloadInfo2 As MultiThreadDownloadItemInfo = CheckDownloadClass.GetNewDownloadInfo(strUrl, s.Identifier, s.Version, s.Name, "", identifier, "")
@@ -83,24 +84,24 @@ Partial Public Class LocalSoftUpdateForm
                     web = New iPhoneUpdateWebForm(oQJKoSOQts, "")
                     web.Name = Me.Name & "Web"
                     Utility.AddForm2Panel(web, pnlContainer)
-                    RemoveHandler web.GoBack, AddressOf iPadWebFormBack
-                    AddHandler web.GoBack, AddressOf iPadWebFormBack
+                    web.VisibilityChanged = Nothing
+                    web.VisibilityChanged = AddressOf iPadWebFormBack
                 End If
                 changeDisplay(True)
                 pbIcon.Image = Utility.GetThumbnail(s.AppIcon, pbIcon.Size)
                 lblSoftInfo.Text = s.Name & "" & s.Version & ""
-                web.Navigate(strUrl, Language.GetString(""), s.Identifier, s.Version, s.Name, start115Download, identifier)
+                web.ShowGuestUrl(strUrl, Language.GetString(""), s.Identifier, s.Version, s.Name, start115Download, identifier)
         End Select
 
         ' Exit Select continues here, so this clears the text on every path except the early
         ' return above.
-        Dim dataGridViewProgressCell As tbDataGridViewProgressCell = CType(r.Cells(""), tbDataGridViewProgressCell)
+        Dim dataGridViewProgressCell As tbDataGridViewProgressCell = CType(r.Cells("progress"), tbDataGridViewProgressCell)
         dataGridViewProgressCell.tbInstallFailedText = ""
     End Sub
 
     Private Function GetEndPoint(e As DataGridViewRow) As Point
         Dim gridLocation As Point = bhw.Location
-        Dim bns As Rectangle = bhw.GetCellDisplayRectangle(bhw.Columns("").Index, e.Index, False)
+        Dim bns As Rectangle = bhw.GetCellDisplayRectangle(bhw.Columns("operation").Index, e.Index, False)
         Dim offsetPoint As Point = bns.Location
         ' Example: a cell 30 high gives an offset of (7, 22); a height of 25 gives 16.67 + 2,
         ' rounded to 19.
@@ -159,7 +160,7 @@ Partial Public Class LocalSoftUpdateForm
         listUpdateIPA = New List(Of tbDataGridViewRow)
         iCountExistPackageInfo = 0
         For Each para As SoftUpdateItem In Qc3KvV1qlH.Values
-            cell = CType(para.GetRow().Cells(""), tbDataGridViewButtonCell)
+            cell = CType(para.GetRow().Cells("operation"), tbDataGridViewButtonCell)
             ' Rows whose button cell is disabled are counted apart and never queued.
             If Not cell.Enabled Then
                 iCountExistPackageInfo += 1
@@ -209,7 +210,7 @@ Partial Public Class LocalSoftUpdateForm
         If bhx IsNot Nothing AndAlso bhx.ThreadState <> System.Threading.ThreadState.Stopped Then
             Return
         End If
-        bhx = New Thread(AddressOf CheckUpdateThread)
+        bhx = New Thread(AddressOf LoadLocalSoftUpdate)
         ' Background so an unfinished check does not keep the process alive; lowest priority so it
         ' does not compete with the UI.
         bhx.IsBackground = True

@@ -26,12 +26,12 @@ Partial Public Class LocalSoftUpdateForm
 #Region "检查本地软件更新"
     Private Sub LoadLocalSoftUpdate()
         Try
-            If Utility.IsNetworkEnabled(IniSetting.CurrentDevice.Network) Then
+            If My.Computer.Network.IsAvailable Then
                 ' Controls stay disabled while checking. They are re-enabled when the reload
                 ' completion runs.
                 Me.UpdateControlStatus(False)
                 Dim appReader As IApplePackageReader = CType(Me.m_application.GetService(GetType(IApplePackageReader)), IApplePackageReader)
-                If appReader.IsLoaded Then
+                If appReader.IsLoadCompleted Then
                     Me.OnAppsReloadCompleted(appReader.Packages(False), MyBase.Name)
                 Else
                     ' Removing the handler before adding it keeps a single subscription when this
@@ -84,7 +84,7 @@ Partial Public Class LocalSoftUpdateForm
             For Each pack As PackageInfo In m_fullPackageList.Values
                 ' Pirated packages are checked as non-store apps (AppStore = False). All others
                 ' are checked as store apps.
-                If (pack.CrackedInfo = CrakedInfo.Pirated OrElse pack.CrackedInfo = CrakedInfo.Piratedx5) Then
+                If (pack.CrackedInfo = CrakedInfo.Pirated OrElse pack.CrackedInfo = CrakedInfo.Piratedx) Then
                     lstDevicePacks.Add(pack)
                 Else
                     lstStorePacks.Add(pack)
@@ -187,7 +187,7 @@ Partial Public Class LocalSoftUpdateForm
         For Each row In Me.dgvSoftUpdate.Rows
             ' Column 4 holds the same key used for the icon download. Appending "" turns Nothing
             ' into an empty string. Only the first matching row is updated.
-            If (row.Cells.Item(4).Value & "") = filepath Then
+            If (row.Cells.Item("identifier").Value & "") = filepath Then
                 row.Cells.Item(0).Value = Utility.GetThumbnailImage(icon, _
                                                                     PackageInfo.AppLocalIconSize)
                 Exit For
@@ -225,10 +225,10 @@ Partial Public Class LocalSoftUpdateForm
                     Return
                 End If
                 Me.dgvSoftUpdate.SuspendLayout()
-                Dim iplc As DataGridViewRow = Me.GetDataGridRow(args.ItemInfo.Identifier)
+                Dim iplc As DataGridViewRow = Me.FindRow(args.ItemInfo.Identifier)
                 If Not iplc Is Nothing Then
-                    Me.SetRowStatus(iplc, Status.Downloading)
-                    Dim cell As tbDataGridViewProgressCell = CType(iplc.Cells.Item(7), tbDataGridViewProgressCell)
+                    Me.UpdateInstallStatus(iplc, Status.Downloading)
+                    Dim cell As tbDataGridViewProgressCell = CType(iplc.Cells.Item("progress"), tbDataGridViewProgressCell)
                     ' The cell shows the bytes left. For example, a size of 10 MB with 4 MB
                     ' received shows 6 MB. When received exceeds the size, the NetworkIgnored text
                     ' is shown instead.

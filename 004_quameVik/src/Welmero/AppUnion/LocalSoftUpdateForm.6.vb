@@ -22,8 +22,8 @@ Partial Public Class LocalSoftUpdateForm
             Return
         End If
 
-        cell = CType(row.Cells(""), tbDataGridViewButtonCell)
-        cell2 = CType(row.Cells(""), tbDataGridViewProgressCell)
+        cell = CType(row.Cells("operation"), tbDataGridViewButtonCell)
+        cell2 = CType(row.Cells("progress"), tbDataGridViewProgressCell)
 
         Select Case status
             Case Status.Waiting
@@ -78,7 +78,7 @@ Partial Public Class LocalSoftUpdateForm
             Case Status.DownloadSucceed
                 ' The row's identifier doubles as the key into mApps, so the cached entry is
                 ' dropped along with the row.
-                identifier = CStr(row.Cells("").Value)
+                identifier = CStr(row.Cells("identifier").Value)
                 If mApps.ContainsKey(identifier) Then
                     mApps.Remove(identifier)
                 End If
@@ -108,7 +108,7 @@ Partial Public Class LocalSoftUpdateForm
         ' treats as no matching row. With duplicate identifiers only the first match is used.
         Try
             For Each targetRow As DataGridViewRow In m_dataGridView.Rows
-                If targetRow.Cells("").Value = identifier Then
+                If targetRow.Cells("identifier").Value = identifier Then
                     currentRow = targetRow
                     Exit For
                 End If
@@ -121,7 +121,7 @@ Partial Public Class LocalSoftUpdateForm
     Private Sub UpdateSoftUpdateCount()
         Dim count As Integer = 0
         For index As Integer = 0 To m_dataGridView.Rows.Count - 1
-            If m_dataGridView.Rows(index).Cells("").Value <> "" Then
+            If m_dataGridView.Rows(index).Cells("identifier").Value <> "" Then
                 ' Group header rows are excluded; a grid holding 3 package rows under 1 group
                 ' reports 3.
                 If Not IsGroupRow(CType(m_dataGridView.Rows(index), tbDataGridViewRow)) Then
@@ -140,21 +140,19 @@ Partial Public Class LocalSoftUpdateForm
         End Get
     End Property
 
-    Public ReadOnly Property Name As String Implements IPluginCheckLocalSoftUpdate.Name
+    Public ReadOnly Property PluginName As String Implements IPluginCheckLocalSoftUpdate.Name
         Get
             Return "LocalSoftUpdate"
         End Get
     End Property
 
     Public Sub CheckLocalSoftUpdate() Implements IPluginCheckLocalSoftUpdate.CheckLocalSoftUpdate
-        StartCheckUpdate()
+        LoadLocalSoftUpdate()
     End Sub
 
     Public Sub HasLocalSoftUpdate(ByVal dictUpdateSoft As Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara))) Implements IPluginCheckLocalSoftUpdate.HasLocalSoftUpdate
         RaiseEvent HasUpdateLocalSoftUpdate(Me, dictUpdateSoft)
     End Sub
-
-    Public Event HasUpdateLocalSoftUpdate As IPluginCheckLocalSoftUpdate.HasUpdateLocalSoftUpdateEventHandler Implements IPluginCheckLocalSoftUpdate.HasUpdateLocalSoftUpdate
 
     Public Sub LoadUpdateSoft(ByVal dictUpdateSoft As Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara))) Implements IPluginCheckLocalSoftUpdate.LoadUpdateSoft
         LoadList(dictUpdateSoft)
@@ -168,7 +166,7 @@ Partial Public Class LocalSoftUpdateForm
         Dim lookup As asMgvM3ykwU8uOC4xCg.M17DO33EFGyY3kn8TUe
         Dim identifier As String
         lookup = New asMgvM3ykwU8uOC4xCg.M17DO33EFGyY3kn8TUe
-        identifier = CStr(rowData.Cells("").Value)
+        identifier = CStr(rowData.Cells("identifier").Value)
         If String.IsNullOrEmpty(identifier) Then
             Return lookup
         End If

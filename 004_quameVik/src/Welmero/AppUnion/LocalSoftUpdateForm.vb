@@ -114,12 +114,6 @@ Partial Public Class LocalSoftUpdateForm
 
     Private StatusCount As Dictionary(Of String, SoftUpdateStatus.StatusCountInfo)
 
-    ''' <summary>
-    ''' Inside this class, Application means this field. The Windows Forms Application class must be
-    ''' fully qualified.
-    ''' </summary>
-    Private Application As Components.IApplication
-
     Public Event HasUpdateLocalSoftUpdate As Components.IPluginCheckLocalSoftUpdate.HasUpdateLocalSoftUpdateEventHandler Implements Components.IPluginCheckLocalSoftUpdate.HasUpdateLocalSoftUpdate
 #End Region
 

@@ -51,13 +51,13 @@ Namespace Welmero.AppUnion
                     ' CType throws InvalidCastException when the device is not an iPhoneDevice.
                     ' The catch below then skips the remaining cookies and the balloon notice. IIf
                     ' evaluates both branches before choosing one.
-                    CookieApi.SetCookie("", CStr(IIf(CType(e.Device, iPhoneDevice).Jailbreaked, "", "")), Now.AddDays(14))
-                    CookieApi.SetCookie("", GetDeviceCookieValue(), Now.AddDays(14))
-                    CookieApi.SetCookie("", e.DeviceIdentifier, Now.AddDays(14))
-                    CookieApi.SetCookie("", "", Now.AddDays(14))
+                    quameVik.CookieApi.SetCookie("", CStr(IIf(CType(e.Device, iPhoneDevice).Jailbreaked, "", "")), Now.AddDays(14))
+                    quameVik.CookieApi.SetCookie("", GetDeviceCookieValue(), Now.AddDays(14))
+                    quameVik.CookieApi.SetCookie("", e.DeviceIdentifier, Now.AddDays(14))
+                    quameVik.CookieApi.SetCookie("", "", Now.AddDays(14))
                     ' Runs once, after all four cookies are set, so they are refreshed together.
                     ' All four expire 14 days from the current local time.
-                    CookieApi.RefreshCookies(True)
+                    quameVik.CookieApi.RefreshCookies(True)
                     SetMainBalloonTipText(String.Format(Language.GetString(""), e.Device.DeviceName), 0, True)
                 Catch ex As Exception
                     Common.Log(ex.ToString())

@@ -126,8 +126,8 @@ Partial Public Class MainForm
             ' passes to the Catch below, skipping the rest of the setup.
             mNotefyIcon.Text = Me.Text
             ' The version cookie expires after two days and the session cookie after fourteen.
-            CookieApi.SetCookie("Version", My.Application.Info.Version.ToString(3), Now.AddDays(2))
-            CookieApi.SetCookie(HTMLPHPSESSIONIDSTRING, GetPHPSESSID, Now.AddDays(14))
+            quameVik.CookieApi.SetCookie("Version", My.Application.Info.Version.ToString(3), Now.AddDays(2))
+            quameVik.CookieApi.SetCookie(HTMLPHPSESSIONIDSTRING, GetPHPSESSID, Now.AddDays(14))
 
             Folder.CheckFolder()
             InitDeviceTipNode()

@@ -285,10 +285,11 @@ Partial Public Class MainForm
 
                 Case CloseAction.Minize
 
-                    Me.Hide()
-
-                    ' Hidden and minimised, with the close cancelled so the app keeps running.
+                    ' Minimised and hidden (in this order: under Mono, minimising a hidden window shows
+                    ' it again), with the close cancelled so the app keeps running.
                     Me.WindowState = FormWindowState.Minimized
+
+                    Me.Hide()
 
                     e.Cancel = True
 

@@ -122,15 +122,17 @@ Partial Public Class MainForm
         End Get
     End Property
 
-    ''' <summary>The music page, which holds the play list.</summary>
+    ''' <summary>
+    ''' The page of the play list being played (the music pages name their play lists after
+    ''' themselves); the page shown now when none is.
+    ''' </summary>
     Public ReadOnly Property PlayListForm() As Object Implements IApplication.PlayListForm
         Get
-            For Each ctl As Control In pnlFormContainer.Controls
-                If TypeOf ctl Is funcMusic Then
-                    Return ctl
-                End If
-            Next
-            Return Nothing
+            Dim player As IWMPPlayer = TryCast(JBN3IdExlg, IWMPPlayer)
+            If player IsNot Nothing AndAlso player.CurrentUserPlaylist IsNot Nothing AndAlso pnlFormContainer.Controls.ContainsKey(player.CurrentUserPlaylist.Name) Then
+                Return pnlFormContainer.Controls(player.CurrentUserPlaylist.Name)
+            End If
+            Return ActiveChildForm
         End Get
     End Property
 

@@ -515,18 +515,24 @@ Partial Public Class MainForm
         Me.btn_close.Enabled = enable
     End Sub
 
-    Private Sub _pluginRadio_PlayMediaChanged(ByVal sender As Object, ByVal e As EventArgs)
-        tbPlayer.ChangePlaySource(PlaySource.Radio)
-    End Sub
-
-    Private Sub _pluginRadio_PlayStatusChanged(ByVal sender As Object, ByVal e As EventArgs)
+    ''' <summary>The radio's song goes on the player bar, which switches to the radio.</summary>
+    Private Sub _pluginRadio_PlayMediaChanged(ByVal medianame As String, ByVal albumtitle As String, ByVal singer As String, ByVal title As String)
+        tbPlayer.tbTitle = title
+        tbPlayer.tbArtist = singer
         If tbPlayer.tbPlaySource <> PlaySource.Radio Then
             tbPlayer.ChangePlaySource(PlaySource.Radio)
         End If
     End Sub
 
-    Private Sub _pluginRadio_DownLoadStatusChanged(ByVal sender As Object, ByVal e As EventArgs)
-        tbPlayer.tbShowDownload = True
+    Private Sub _pluginRadio_PlayStatusChanged(ByVal e As WMPPlayState)
+        If tbPlayer.tbPlaySource <> PlaySource.Radio Then
+            tbPlayer.ChangePlaySource(PlaySource.Radio)
+        End If
+        tbPlayer.tbButtonState = If(e = WMPPlayState.wmppsPlaying, PlayStatus.Playing, PlayStatus.Pause)
+    End Sub
+
+    Private Sub _pluginRadio_DownLoadStatusChanged(ByVal e As Boolean)
+        tbPlayer.tbShowDownload = e
     End Sub
 
     Private Sub _pluginRadio_AlbumImageChanged(ByVal sender As Object, ByVal e As EventArgs)

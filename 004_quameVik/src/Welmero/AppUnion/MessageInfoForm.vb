@@ -10,6 +10,15 @@ Public Class MessageInfoForm
 
     Private _Application As IApplication
 
+    Public Sub New(ByVal application As IApplication, ByVal productType As MessageInfoType, ByVal caption As String, ByVal message As String)
+        InitializeComponent()
+        _Application = application
+        Me.Language = application.Language
+        _ProductType = productType
+        _Cpation = caption
+        Me.Message = message
+    End Sub
+
     Protected Overrides Sub InitControls()
         MyBase.InitControls()
     End Sub

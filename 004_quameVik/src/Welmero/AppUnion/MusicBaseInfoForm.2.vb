@@ -127,13 +127,13 @@ Partial Public Class MusicBaseInfoForm
         If Me.MusicInfo Is Nothing Then Return
         ' The lyrics text box is the source of truth at save time.
         If (Me.MusicInfo.Lyrics <> Me.txtLyric.Text) Then Me.MusicInfo.Lyrics = Me.txtLyric.Text
-        RaiseEvent SaveMusicInfo(Me, Me.MusicInfo, showTips)
+        RaiseEvent MusicSave(Me, Me.MusicInfo, showTips)
     End Sub
     Private Sub MusicBaseInfoForm_DoInfoSetBackground(ByVal info As Welmero.CoreFoundation.MusicInfo)
         If info Is Nothing Then Return
         Me.txtTitle.Text = info.Title
         Me.txtAitist.Text = info.Artist
-        Me.TBTextbox1.Text = info.TrackNumber
+        Me.txtTrackNumber.Text = info.TrackNumber
         Me.txtGenre.Text = info.GetTagGenere
         Me.txtAlbum.Text = info.Album
         Me.txtYear.Text = CStr(IIf(Not info.Year = ProductVersion, info.Year, ""))
@@ -145,7 +145,7 @@ Partial Public Class MusicBaseInfoForm
         If Me.MusicInfo Is Nothing Then Return
         Me.ActiveControl = Me.lblAlbum
         pv = New Welmero.Components.tbImageViewForm(Me.mApp)
-        pv.ViewType = Components.ViewType.[Default]
+        pv.ViewType = Welmero.Components.ViewType.[Default]
         pv.SetFullScreen(False)
         pv.SetTopMost(False)
         ' The viewer gets its own copy of the cover, independent of the picture box's image.

@@ -15,7 +15,7 @@ Partial Public Class MusicBaseInfoForm
         lblLocation.Text = Language.GetString("txt_location") & Language.GetString("txt_location_wait")
         btnDetail.tbToolTip = Language.GetString("cb_tips")
         btnAlbumSearch.tbToolTip = Language.GetString("txt_musicguidelyric")
-        Button1.tbToolTip = Language.GetString("btn_lyricsearch")
+        mToolTip.SetToolTip(Button1, Language.GetString("btn_lyricsearch"))
         btnDetail.tbText = Language.GetString("btn_detail")
         btnBaseInfoSave.tbText = Language.GetString("btn_base_save")
         lblTrackNumber.Text = Language.GetString("lbl_tracknumber") & Language.GetString("lbl_mp3_tag")

@@ -79,15 +79,15 @@ Partial Public Class NoteForm
             .DefaultCellStyle.SelectionBackColor = Color.FromArgb(75, 149, 229)
             .DefaultCellStyle.SelectionForeColor = Color.White
 
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(Components.DataType.tbNone, "Created", "创建日期", 125, True, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.False, SortOrder.None, Nothing))
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(Components.DataType.tbNone, "ModifiedError", "修改日期", 100, True, True, DataGridViewContentAlignment.MiddleRight, False, DataGridViewTriState.False, SortOrder.None, Nothing))
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(Components.DataType.tbNone, "ID", "", 0, False, True, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.False, SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(Welmero.Components.DataType.tbNone, "subject", "创建日期", 125, True, False, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.False, SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(Welmero.Components.DataType.tbNone, "date", "修改日期", 100, True, True, DataGridViewContentAlignment.MiddleRight, False, DataGridViewTriState.False, SortOrder.None, Nothing))
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(Welmero.Components.DataType.tbNone, "datemodified", "", 0, False, True, DataGridViewContentAlignment.MiddleLeft, False, DataGridViewTriState.False, SortOrder.None, Nothing))
             ' Removing before adding keeps a single handler attached if the grid is set up more
             ' than once.
             RemoveHandler dgvContacts.CurrentCellChanged, AddressOf dgvContacts_CurrentCellChanged
             AddHandler dgvContacts.CurrentCellChanged, AddressOf dgvContacts_CurrentCellChanged
-            RemoveHandler dgvContacts.Sorting, AddressOf DgvContacts_Sorting
-            AddHandler dgvContacts.Sorting, AddressOf DgvContacts_Sorting
+            RemoveHandler dgvContacts.SortCompare, AddressOf DgvContacts_Sorting
+            AddHandler dgvContacts.SortCompare, AddressOf DgvContacts_Sorting
 
             .ResumeLayout()
         End With
@@ -131,7 +131,7 @@ Partial Public Class NoteForm
         RowsSet()
 
         ' Newest first, using the DateModified comparison in DgvContacts_Sorting.
-        dgvContacts.Sort(CType(dgvContacts.Columns("ModifiedError"), tbDataGridViewColumn), System.ComponentModel.ListSortDirection.Descending)
+        dgvContacts.Sort(CType(dgvContacts.Columns("date"), tbDataGridViewColumn), System.ComponentModel.ListSortDirection.Descending)
 
         For Each row As tbDataGridViewRow In dgvContacts.Rows
             row.Selected = False

@@ -88,6 +88,8 @@ Partial Public Class NoteForm
         End If
         browser = jBP33FmF6P
         browser.DocumentText = String.Empty
+        ' Without a browser engine (under Mono) there is no document: the page's own reading of its HTML serves.
+        If browser.Document Is Nothing Then Return HtmlToPlainText(html)
         browser.Document.OpenNew(False)
         browser.Document.Write(html)
         If browser.Document.Body IsNot Nothing AndAlso browser.Document.Body.OuterText IsNot Nothing Then
@@ -143,7 +145,7 @@ Partial Public Class NoteForm
             If row Is Nothing Then Return
         End If
         currentNote = row.Tag
-        If Not Me.IsNoteChanged(currentNote, CStr(row.Cells("").Value)) Then
+        If Not Me.IsNoteChanged(currentNote, CStr(row.Cells("subject").Value)) Then
             ' An unchanged new note whose editor is empty is dropped. The grid's last remaining
             ' row is never removed.
             If rtbContent.TextLength = 0 AndAlso currentNote.ChangeType = ChangeType.Added Then
@@ -186,9 +188,9 @@ Partial Public Class NoteForm
             Return
         End If
         If currentNote.ChangeType <> ChangeType.Deleted Then
-            row.Cells("").Value = currentNote.Subject
-            row.Cells("").Value = FormatNoteDate(currentNote.DateModified)
-            row.Cells("").Value = currentNote.DateCreated.ToString()
+            row.Cells("subject").Value = currentNote.Subject
+            row.Cells("date").Value = FormatNoteDate(currentNote.DateModified)
+            row.Cells("datemodified").Value = currentNote.DateCreated.ToString()
         End If
     End Sub
 

@@ -79,13 +79,13 @@ Partial Public Class NoteForm
                         End If
                     Next
 
-                    '将状态为新增的行移除
+                    ' The rows of the notes just deleted leave the list.
                     Dim rows As New List(Of tbDataGridViewRow)
                     ' Rows are collected first and removed afterwards, so the Rows collection is
                     ' not changed while it is being enumerated.
                     For Each row As tbDataGridViewRow In dgvContacts.Rows
                         Dim note As Note = DirectCast(row.Tag, Note)
-                        If note.ChangeType = ChangeType.Added Then
+                        If note.ChangeType = ChangeType.Deleted Then
                             rows.Add(row)
                         End If
                     Next
@@ -111,7 +111,7 @@ Partial Public Class NoteForm
             btnAdd.Enabled = False
             btnCancel.Enabled = False
             pnlProgress.Visible = False
-            lblLoading.Visible = False
+            pnlLoading.Visible = False
 
             SetSortGlyphDirection(dgvContacts, DirectCast(dgvContacts.Columns("ColumnHeads"), tbDataGridViewColumn), ListSortDirection.Descending)
 

@@ -25,7 +25,7 @@ Partial Public Class PageDownload
         Me.txtSearch.tbText = Me.Language.GetString((UI0210.UI001009))
         Me.btnStart.tbText = Me.Language.GetString((UI0210.UI001010))
         Me.btnStop.tbText = Me.Language.GetString((UI0210.UI001011))
-        Me.btnReturn.tbText = Me.Language.GetString((UI0210.UI001012))
+        Me.btnOpen.tbText = Me.Language.GetString((UI0210.UI001012))
         Me.btnMoveUp.tbText = Me.Language.GetString((UI0210.UI001026))
         Me.btnMoveDown.tbText = Me.Language.GetString((UI0210.UI001013))
         Me.btnDelete.tbText = Me.Language.GetString((UI0210.UI001027))
@@ -35,12 +35,12 @@ Partial Public Class PageDownload
         Me.btnOpenWallpaper.Text = Me.Language.GetString((UI0210.UI001021))
         Me.btnOpenVideo.Text = Me.Language.GetString((UI0210.UI001018))
         Me.lblDownloadeds.Text = Me.Language.GetString((UI0210.UI001016))
-        Me.tsmi.Text = Me.Language.GetString((UI0210.UI001014))
+        Me.tsmiOpenExplorer.Text = Me.Language.GetString((UI0210.UI001014))
         Me.tsmiDeleteItem.Text = Me.Language.GetString((UI0210.UI001017))
     End Sub
 
     Private Sub tvwManage_SelectedIndexChanged(ByVal sender As Object, ByVal e As tbTreeView_SelectedIndexChanged_EventArgs)
-        If Not e.m_RadioButton.Checked Then Exit Sub
+        If Not e.Node.Checked Then Exit Sub
         ' Reloads only when this page's node becomes selected and the page is not already current.
         If Not Me.m_App.tvwManage.SelectedNode.Name = Me.Name Then Exit Sub
         If isCurrentPage Then Exit Sub
@@ -67,7 +67,7 @@ Partial Public Class PageDownload
             csOther.Font = New System.Drawing.Font("微软雅黑", 9.0!)
             csOther.ForeColor = System.Drawing.Color.FromArgb(98, 98, 98)
             colData = tbDataGridViewHelper.CreateDataGridColumn(DataType.Text, _
-                                                                    "name", String.Format(Me.Language.GetString((UI0210.UI001022)), "     "), _
+                                                                    COLUMN_INFO, String.Format(Me.Language.GetString((UI0210.UI001022)), "     "), _
                                                                     330, True, False, DataGridViewContentAlignment.MiddleLeft, _
                                                                     False, DataGridViewTriState.NotSet, SortOrder.None, Nothing)
 
@@ -84,39 +84,39 @@ Partial Public Class PageDownload
             ' duplicates.
             .Columns.Clear()
 
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Progress, _
-                                                         "progress", Me.Language.GetString((UI0210.UI001023)), _
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Image, _
+                                                         COLUMN_IMAGE, Me.Language.GetString((UI0210.UI001023)), _
                                                          60, True, False, DataGridViewContentAlignment.MiddleCenter, _
                                                          False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
             '
             'ColDownState
             '
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Progress, _
-                                                         "state", Me.Language.GetString((UI0210.UI001024)), _
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Image, _
+                                                         "TypeColumn", Me.Language.GetString((UI0210.UI001024)), _
                                                          60, True, False, DataGridViewContentAlignment.MiddleCenter, _
                                                          False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
 
             ' The name column goes third, after progress and state. Later code reads columns by
             ' these names.
             .Columns.Add(colData)
-            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Time, _
-                                                                "addtime", Me.Language.GetString((UI0210.UI001025)), _
+            .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Progress, _
+                                                                COLUMN_PROGRESS, Me.Language.GetString((UI0210.UI001025)), _
                                                                 150, True, False, DataGridViewContentAlignment.MiddleLeft, _
                                                                 False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
 
             .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Text, _
-                                                                "received", Me.Language.GetString((UI0210.UI001028)), _
+                                                                COLUMN_STATUS, Me.Language.GetString((UI0210.UI001028)), _
                                                                 100, True, False, DataGridViewContentAlignment.MiddleRight, _
                                                                 False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
             .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Text, _
-                                                                "speed", Me.Language.GetString((UI0210.UI001029)), _
+                                                                COLUMN_PER, Me.Language.GetString((UI0210.UI001029)), _
                                                                 80, True, False, DataGridViewContentAlignment.MiddleRight, _
                                                                 False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
             '
             'size
             '
             .Columns.Add(tbDataGridViewHelper.CreateDataGridColumn(DataType.Text, _
-                                                                   "size", "", _
+                                                                   COLUMN_SIZE, "", _
                                                                    100, True, True, DataGridViewContentAlignment.MiddleLeft, _
                                                                    False, DataGridViewTriState.NotSet, SortOrder.None, Nothing))
             '
@@ -128,8 +128,8 @@ Partial Public Class PageDownload
 
         ' Removing the handler first keeps exactly one double-click subscription if the grid is
         ' initialised again.
-        RemoveHandler Me.dgvTask.CellDoubleClick, AddressOf OnCellDoubleClick
-        AddHandler Me.dgvTask.CellDoubleClick, AddressOf OnCellDoubleClick
+        RemoveHandler Me.dgvTask.CellDoubleClick, AddressOf dgvTask_CellDoubleClick
+        AddHandler Me.dgvTask.CellDoubleClick, AddressOf dgvTask_CellDoubleClick
     End Sub
 
     Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
@@ -158,7 +158,7 @@ Partial Public Class PageDownload
         Dim WidthMax As Integer
         ' Spacing is a quarter of the free width to the right of btnOpenMusic, capped at 690. For
         ' example, 800 free gives 690 \ 4 = 172, or 690 \ 5 = 138 when the video button is shown.
-        WidthMax = Me.tabDownload.Width - Me.btnOpenMusic.Left
+        WidthMax = Me.pnlBotton.Width - Me.btnOpenMusic.Left
         If WidthMax > 690 Then WidthMax = 690
         Interval = WidthMax \ 4
         If CoreDownloadHelper.Instance(Me.m_App).ShowVideoLocal Then

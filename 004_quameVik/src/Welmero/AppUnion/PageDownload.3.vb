@@ -100,7 +100,7 @@ Partial Public Class PageDownload
     '开始
     Private Sub btnStart_Click(ByVal sender As Object, ByVal e As EventArgs)
         For Each row As DataGridViewRow In dgvTask.SelectedRows
-            StartDownloadItem(row.Tag)
+            HandleMultiDownload(row.Tag)
         Next
     End Sub
 
@@ -185,7 +185,7 @@ Partial Public Class PageDownload
             If download.IsWaitingOrDownloading(item, isWaiting) Then
                 download.Pause(item)
             Else
-                StartDownloadItem(item)
+                HandleMultiDownload(item)
             End If
         Next
     End Sub
@@ -210,7 +210,7 @@ Partial Public Class PageDownload
     End Sub
 
     Private Sub btnOpenNodeA_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim node As tbTreeNode = _app.MainTreeView.Nodes("")
+        Dim node As tbTreeNode = _app.MainTreeView.Nodes("SOFT_DB")
         If node IsNot Nothing Then
             _app.MainTreeView.SelectedNode = node
             ' Expanding the parent makes the selected child node visible in the tree.
@@ -229,7 +229,7 @@ Partial Public Class PageDownload
 #End Region
 
     Private Sub btnOpenNodeB_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim node As tbTreeNode = _app.MainTreeView.Nodes("")
+        Dim node As tbTreeNode = _app.MainTreeView.Nodes("VIDEO_DB")
         If node IsNot Nothing Then
             _app.MainTreeView.SelectedNode = node
             node.Parent.Expand()

@@ -257,9 +257,9 @@ Partial Public Class PageDownload
                 End If
                 Me.dgvTask.Invalidate()
                 objRow = objCurRow
-                objRow.Cells("").Value = My.Resources.f_dgv_Download
-                objRow.Cells("").Value = objItem.ItemInfo.Name & "" & IIf(CType(e, CoreFoundation.MultiThreadDownloadCompletedEventArgs).ResourceSize <= 0, "", CoreFoundation.Utility.FormatFileSize(CType(e, CoreFoundation.MultiThreadDownloadCompletedEventArgs).ResourceSize))
-                objRow.Cells("").Value = e.Progress
+                objRow.Cells(COLUMN_IMAGE).Value = My.Resources.f_dgv_Download
+                objRow.Cells(COLUMN_INFO).Value = objItem.ItemInfo.Name & " " & IIf(e.ResourceSize <= 0, "", CoreFoundation.Utility.FormatFileSize(e.ResourceSize))
+                objRow.Cells(COLUMN_PROGRESS).Value = e.Progress
                 ' A negative time left shows as blank.
                 objRow.Cells("NameColumn").Value = IIf(e.LeftTime < 0, "", GetFormatSeconds(CInt(e.LeftTime)))
                 objRow.Cells("OperateColumn").Value = CoreFoundation.Utility.FormatFileSize(e.Speed) & "/秒"

@@ -83,7 +83,7 @@ Partial Public Class PageDownload
                         Select Case currentRowItem.ItemInfo.Class
                             Case ResourceClass.Music
                                 Dim musicManager As IPluginMusicManager = DirectCast(Me.m_application.GetService(GetType(IPluginMusicManager)), IPluginMusicManager)
-                                musicManager.RefreshMusic()
+                                musicManager.LoadMusicByPath(currentRowItem.ItemInfo.FilePath)
 
                             Case ResourceClass.AppFile
                                 Me.AddPackage2Install(mthreadDownloadItem)
@@ -144,7 +144,7 @@ Partial Public Class PageDownload
     ''' </summary>
     Private Sub AddPackage2Install(ByVal item As MultiThreadDownloadItem)
         Try
-            Dim packageInfo As PackageInfo = PackageInfoReader.GetPackageInfo(item.ItemInfo.FilePath, False, True)
+            Dim packageInfo As PackageInfo = PackageInfoReader.GetPackageInfo(item.ItemInfo.FilePath, True)
             Dim phoneIdentifiers As List(Of String) = Me.DownloadDB.Get_InstallTask_PhoneIdentifier_ByFilePath(packageInfo.PackagePath)
 
             If phoneIdentifiers Is Nothing OrElse phoneIdentifiers.Count = 0 Then
@@ -161,7 +161,7 @@ Partial Public Class PageDownload
             End If
             Dim packageReader As IApplePackageReader = DirectCast(Me.m_application.GetService(GetType(IApplePackageReader)), IApplePackageReader)
             If Not packageReader Is Nothing Then
-                packageReader.AddPackage(packageInfo)
+                packageReader.AddPackage(packageInfo.PackagePath)
             End If
             Me.UploadSoftDownloadStatus(item.ItemInfo, CStr(HtmlHelper.UploadSoftStatus.DownloadSucceed))
         Catch exp As Exception
@@ -304,7 +304,7 @@ Partial Public Class PageDownload
 
             If Me.m_dataCreateQueue.Count > 0 Then
                 Dim nextItem As MultiThreadDownloadItem = Me.m_dataCreateQueue.Dequeue()
-                Me.CreateDownloadTask(item)
+                Me.StartAnalyse115Url(nextItem)
             End If
         Catch exp As Exception
             Common.Log(HtmlHelper.GetExceptionMessage(exp))

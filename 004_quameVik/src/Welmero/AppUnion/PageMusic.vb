@@ -379,7 +379,7 @@ Partial Public Class PageMusic
             AddTasks(Me.m_Download.GetItems(CoreFoundation.ResourceClass.MUSIC, CoreFoundation.ResourceType.MUSIC_PLAY, CoreFoundation.TaskState.TASK_STATE_FINISHED), True)
         End If
     End Sub
-    Private Sub AddTasks(ByVal listTask As List(Of MultiThreadDownloadItem), Optional ByVal isInsert As Boolean = False)
+    Private Sub AddTasks(ByRef listTask As List(Of MultiThreadDownloadItem), Optional ByVal isInsert As Boolean = False)
         Dim i As Integer
         Dim item As MultiThreadDownloadItem
 

@@ -6,6 +6,12 @@ Public Class PluginDownloadManager
     Inherits MultiThreadDownload
     Implements IPluginDownloadManager
     Private m_application As IApplication
+
+    ''' <summary>The program's download manager (the main window registers it as its download plugin).</summary>
+    Public Sub New(ByVal application As IApplication)
+        MyBase.New()
+        m_application = application
+    End Sub
     ReadOnly Property Application() As Welmero.Components.IApplication Implements Welmero.Components.IPluginDownloadManager.Application
         Get
             Return m_application

@@ -280,7 +280,7 @@ Partial Public Class PluginLogin
     ''' <remarks></remarks>
     Public Function Login() As Boolean Implements IPluginLogin.Login
         Dim verifycodeLogin As frmLogin
-        verifycodeLogin = New frmLogin(Application)
+        verifycodeLogin = New frmLogin(Me, Application)
         verifycodeLogin.ShowDialog()
     End Function
     ''' <summary>

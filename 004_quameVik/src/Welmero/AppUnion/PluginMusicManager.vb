@@ -10,6 +10,9 @@ Public Class PluginMusicManager
 
 #Region "属性方法"
     Private mApplication As Components.IApplication
+    Public Sub New(ByVal application As Components.IApplication)
+        mApplication = application
+    End Sub
     Public ReadOnly Property Application() As Components.IApplication Implements Components.IPlugin.Application
         Get
             Return mApplication

@@ -4,7 +4,7 @@ Namespace Welmero.AppUnion
 ''' <summary>
 ''' The web radio of the player bar. Its channels are a service of the maker that cannot be had
 ''' here, so the radio has no song to play: it keeps whether it plays or is paused and which
-''' song of the channel it is at, and tells the window (and the mini player) when that changes.
+''' song of the channel it is at, and tells the window and the mini player when that changes.
 ''' </summary>
 Public Class PluginRadio
     Implements IPluginRadio
@@ -13,9 +13,9 @@ Public Class PluginRadio
     Private mIsPlaying As Boolean
     Private mSongIndex As Integer
 
-    Public Event PlayMediaChanged As EventHandler Implements IPluginRadio.PlayMediaChanged
-    Public Event PlayStatusChanged As EventHandler Implements IPluginRadio.PlayStatusChanged
-    Public Event DownLoadStatusChanged As EventHandler Implements IPluginRadio.DownLoadStatusChanged
+    Public Event PlayMediaChanged As RadioPlayMediaChangedHandler Implements IPluginRadio.PlayMediaChanged
+    Public Event PlayStatusChanged As RadioPlayStatusChangedHandler Implements IPluginRadio.PlayStatusChanged
+    Public Event DownLoadStatusChanged As RadioDownLoadStatusChangedHandler Implements IPluginRadio.DownLoadStatusChanged
     Public Event AlbumImageChanged As EventHandler Implements IPluginRadio.AlbumImageChanged
 
     Public Sub New(ByVal application As IApplication)
@@ -43,7 +43,7 @@ Public Class PluginRadio
             mApplication.StopLocalPlayer()
         End If
         mIsPlaying = True
-        RaiseEvent PlayStatusChanged(Me, EventArgs.Empty)
+        RaiseEvent PlayStatusChanged(WMPPlayState.wmppsPlaying)
     End Sub
 
     Public Sub Pause() Implements IPluginRadio.Pause
@@ -51,19 +51,25 @@ Public Class PluginRadio
             Return
         End If
         mIsPlaying = False
-        RaiseEvent PlayStatusChanged(Me, EventArgs.Empty)
+        RaiseEvent PlayStatusChanged(WMPPlayState.wmppsPaused)
     End Sub
 
     Public Sub Prev() Implements IPluginRadio.Prev
         If mSongIndex > 0 Then
             mSongIndex -= 1
-            RaiseEvent PlayMediaChanged(Me, EventArgs.Empty)
+            OnSongChanged()
         End If
     End Sub
 
     Public Sub [Next]() Implements IPluginRadio.Next
         mSongIndex += 1
-        RaiseEvent PlayMediaChanged(Me, EventArgs.Empty)
+        OnSongChanged()
+    End Sub
+
+    ''' <summary>A song of the channel has no address, album, singer or title here, and nothing to download.</summary>
+    Private Sub OnSongChanged()
+        RaiseEvent PlayMediaChanged("", "", "", "")
+        RaiseEvent DownLoadStatusChanged(False)
     End Sub
 End Class
 End Namespace

@@ -50,6 +50,22 @@ Public Class PluginSinaWeiBo
         End If
     End Sub
 
+    Private mUpdateForm As FrmTUpdate
+
+    ''' <summary>The share window, made the first time it is asked for.</summary>
+    Public ReadOnly Property weiboUpFrm As FrmTUpdate
+        Get
+            If mUpdateForm Is Nothing OrElse mUpdateForm.IsDisposed Then mUpdateForm = New FrmTUpdate(Me)
+            Return mUpdateForm
+        End Get
+    End Property
+
+    ''' <summary>The content to share, put in the share window as well.</summary>
+    Public Sub ReadySendMessage(ByVal text As String, ByVal imagePath As String, ByVal action As Welmero.Components.ScoreAction, ByVal extra As String)
+        Me.SetWeiBoContent(text, imagePath, action, extra)
+        Me.weiboUpFrm.SetContent(text, imagePath)
+    End Sub
+
     ''' <summary>Shares the picture the page hands over (the same as Show).</summary>
     Public Sub CommitImage()
         Me.Show()

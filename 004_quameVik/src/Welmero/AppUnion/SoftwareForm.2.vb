@@ -150,16 +150,16 @@ Partial Public Class SoftwareForm
             End If
 
             ' Removing each handler before adding it leaves exactly one subscription per event.
-            RemoveHandler time.ProgressChanged, AddressOf Me.UpDateWebProcess
-            AddHandler time.ProgressChanged, AddressOf Me.UpDateWebProcess
+            RemoveHandler time.ProgressChanged, AddressOf Me.WebBrowser_ProgressChanged
+            AddHandler time.ProgressChanged, AddressOf Me.WebBrowser_ProgressChanged
             RemoveHandler time.DocumentCompleted, AddressOf Me.WebBrowser_DocumentCompleted
             AddHandler time.DocumentCompleted, AddressOf Me.WebBrowser_DocumentCompleted
             RemoveHandler time.Navigating, AddressOf Me.WebBrowser_Navigating
             AddHandler time.Navigating, AddressOf Me.WebBrowser_Navigating
             RemoveHandler time.Navigated, AddressOf Me.WebBrowser_Navigated
             AddHandler time.Navigated, AddressOf Me.WebBrowser_Navigated
-            RemoveHandler time.NewWindow3, AddressOf Me.WebBrowser_NewWindow3
-            AddHandler time.NewWindow3, AddressOf Me.WebBrowser_NewWindow3
+            RemoveHandler time.NewWindow3, AddressOf Me.HandleNavigate
+            AddHandler time.NewWindow3, AddressOf Me.HandleNavigate
             time.ShowNavigateErrorPage = showNavigateErrorPage
             ' A failure while selecting the tab is caught separately, so the new browser is still
             ' returned.

@@ -27,7 +27,7 @@ Partial Public Class SoftwareForm
         Dim result As Boolean = False
         Dim clientId As String = GetClientId()
         If ForceOpen Then
-            AddWebBrowserInPageNavigater(String.Format(WebUrl.WelmeroTuiUrl, clientId, Common.GetSoftVersion(), GetCurrentTranslation(Language.CurrentLanguage)), Language.GetString("Software_Page_WelmeroTui"), False, False, True, mCurrentPageKey, True, False)
+            NavToUrl(String.Format(WebUrl.WelmeroTuiUrl, clientId, Common.GetSoftVersion(), GetCurrentTranslation(Language.CurrentLanguage)), Language.GetString("Software_Page_WelmeroTui"), False, False, True, mCurrentPageKey, True, False)
             Return True
         End If
         Dim pageUrl As String = String.Format(WebUrl.WelmeroTuiUrl, clientId, Common.GetSoftVersion(), GetCurrentTranslation(Language.CurrentLanguage))
@@ -35,7 +35,7 @@ Partial Public Class SoftwareForm
             If TabPage_PageParaMapping(mCurrentPageKey).Length > 0 Then
                 If Not TabPage_PageParaMapping(mCurrentPageKey)(0).URL Is Nothing AndAlso pageUrl <> TabPage_PageParaMapping(mCurrentPageKey)(0).URL Then
                     TabPage_PageParaMapping(mCurrentPageKey)(0).URL = pageUrl
-                    AddWebBrowserInPageNavigater(pageUrl, Language.GetString("Software_Page_WelmeroTui"), False, False, True, mCurrentPageKey, True, False)
+                    NavToUrl(pageUrl, Language.GetString("Software_Page_WelmeroTui"), False, False, True, mCurrentPageKey, True, False)
                     result = True
                 End If
             End If
@@ -57,7 +57,7 @@ Partial Public Class SoftwareForm
                 If TabPage_PageParaMapping(para.PageKey).Length > 0 Then
                     If Not TabPage_PageParaMapping(para.PageKey)(0).URL Is Nothing AndAlso para.URL <> TabPage_PageParaMapping(para.PageKey)(0).URL Then
                         TabPage_PageParaMapping(para.PageKey)(0).URL = para.URL
-                        AddWebBrowserInPageNavigater(para.URL, para.Title, False, False, True, para.PageKey, True, False)
+                        NavToUrl(para.URL, para.Title, False, False, True, para.PageKey, True, False)
                         result = True
                     End If
                 End If
@@ -104,36 +104,36 @@ Partial Public Class SoftwareForm
         If Me.webBrowserSettings.ContainsKey(browser.Name) Then
             Dim fsetting() As String = webBrowserSettings(sender.Name).Split("|"c)
             If fsetting IsNot Nothing AndAlso fsetting.Length = 2 Then
-                issubcribe = String.Compare(fsetting(0), "", True) = 0
+                issubcribe = String.Compare(fsetting(0), "True", True) = 0
                 token = fsetting(1)
             End If
         End If
 
         Dim lowerUrl As String = URL.ToLower()
-        If (Not lowerUrl.Contains("") AndAlso lowerUrl.EndsWith("")) OrElse lowerUrl.EndsWith("") _
+        If (Not lowerUrl.Contains("?") AndAlso lowerUrl.EndsWith(".ipa")) OrElse lowerUrl.EndsWith(".deb") _
             OrElse Not (lowerUrl.IndexOf("syncapp.example") <= 0 AndAlso lowerUrl.IndexOf("freehao123.com") <= 0) Then
             Dim task As MultiThreadDownloadItemInfo = Common.GetTaskFromString(URL, issubcribe, token, cookie, referrer, False)
             CheckDownloadClass.NewTask(False, CType(CType(AppContainer, IServiceProvider).GetService(GetType(MultiThreadDownload)), MultiThreadDownload), task, "")
             UseEventCancel = True
-        ElseIf lowerUrl.IndexOf("") >= 0 Then
+        ElseIf lowerUrl.IndexOf("javascript:") >= 0 Then
             UseEventCancel = True
         ElseIf Utility.CheckIfAdvertisementSite(lowerUrl, CoreDownloadHelper.Instance(AppContainer).AdvertisementSites) Then
             UseEventCancel = True
-        ElseIf lowerUrl.Contains("") Then
+        ElseIf lowerUrl.Contains(WebUrl.ShowInIEPara) Then
             Dim explorerPath As String = ""
-            If lowerUrl.StartsWith("") Then
-                explorerPath = URL.Replace("", "")
+            If lowerUrl.StartsWith(WebUrl.ShowInIEPara) Then
+                explorerPath = URL.Replace(WebUrl.ShowInIEPara, "")
             Else
-                explorerPath = "" & URL
+                explorerPath = "http://" & URL
             End If
             Common.OpenExplorer(explorerPath)
             UseEventCancel = True
-        ElseIf lowerUrl <> "" AndAlso lowerUrl <> "" Then
-            Dim bw As Welmero.Components.tbWebBrowser = Me.AddWebBrowserInPageNavigater(URL, Language.GetString(""), True, True, False, URL, True, False)
+        ElseIf lowerUrl <> "" AndAlso lowerUrl <> "about:blank" Then
+            Dim bw As Welmero.Components.tbWebBrowser = Me.NavToUrl(URL, Language.GetString(""), True, True, False, URL, True, False)
             If Me.webBrowserSettings.ContainsKey(bw.Name) Then
-                webBrowserSettings(bw.Name) = String.Format("", issubcribe, token)
+                webBrowserSettings(bw.Name) = String.Format("{0}|{1}", issubcribe, token)
             Else
-                webBrowserSettings.Add(bw.Name, String.Format("", issubcribe, token))
+                webBrowserSettings.Add(bw.Name, String.Format("{0}|{1}", issubcribe, token))
             End If
             bw.Focus()
             UseEventCancel = True

@@ -51,7 +51,7 @@ Partial Public Class SoftwareForm
             If m_DownloadNewAppPage.ContainsKey(wb.Name) Then
                 arrValues = m_DownloadNewAppPage(wb.Name).Split("|"c)
                 If arrValues IsNot Nothing AndAlso arrValues.Length = 2 Then
-                    blnNewApp = (String.Compare(arrValues(0), "", True) = 0)
+                    blnNewApp = (String.Compare(arrValues(0), "True", True) = 0)
                     strNewAppValue = arrValues(1)
                 End If
             End If
@@ -84,20 +84,20 @@ Partial Public Class SoftwareForm
                 Exit Sub
             End If
 
-            If strUrl.IndexOf("") >= 0 Then
+            If strUrl.IndexOf("welmero://app/openpage?url=") >= 0 Then
                 e.Cancel = True
-                strNodeUrl = strUrl.Replace("", "")
+                strNodeUrl = Utility.GetParamValueFromQuery("url", strUrl)
                 helper = New DynamicLoadTreeNodeHelper(m_UIPlatform)
-                strName = Utility.GetParamValueFromQuery("", strUrl)
+                strName = Utility.GetParamValueFromQuery("name", strUrl)
                 strNodeText = helper.FormatDynamicNodeText(strName, strName, FunctionKey.None)
                 If strNodeUrl.Length > 0 Then
                     If strName.Length = 0 Then
                         strName = strNodeUrl
                     End If
-                    If strName.ToLower() <> "" Then
+                    If strName.ToLower() <> "new" Then
                         ShowWebPage(strNodeUrl, strNodeText, False, False, False, strName, False, False)
                     Else
-                        strNodeUrl = strNodeUrl & "" & Guid.NewGuid().ToString("")
+                        strNodeUrl = strNodeUrl & "#" & Guid.NewGuid().ToString("N")
                         ShowWebPage(strNodeUrl, strNodeText, False, False, False, strName, True, True)
                     End If
                 End If
@@ -109,9 +109,9 @@ Partial Public Class SoftwareForm
                 Exit Sub
             End If
 
-            If Not String.IsNullOrEmpty(e.Url.Query) AndAlso e.Url.Query.IndexOf("") >= 0 Then
+            If Not String.IsNullOrEmpty(e.Url.Query) AndAlso e.Url.Query.IndexOf("q=") >= 0 Then
                 blnFromSearch = False
-                page = GetPageByWebBrowser(CType(sender, tbWebBrowserEx))
+                page = GetNoActiveTab(CType(sender, tbWebBrowserEx))
                 If page IsNot Nothing AndAlso page.Text.Contains(m_SearchPageKey) Then
                     blnFromSearch = True
                 End If
@@ -120,15 +120,15 @@ Partial Public Class SoftwareForm
                 result = CheckDownloadUrlHelper.NewAppTrackrDownloadPage(m_UIPlatform, e.Url.Query.TrimStart("?"c), strAppUrl, strTitle, blnFromSearch, blnNewApp, strNewAppValue, CType(sender, tbWebBrowserEx))
                 If result = NewAppTrackrDownloadPageResult.ShowCheckCodeAppTrackr Then
                     wbCurrent = CType(pnlMain.SelectedPage.Tag, tbWebBrowserEx)
-                    itemInfo = CType(Me.GetDownloadItemInfo(wbCurrent), MultiThreadDownloadItemInfo)
+                    itemInfo = CType(Me.GetDownloadObject(wbCurrent), MultiThreadDownloadItemInfo)
                     frmCheckCode = New CheckCodeAppTrackr(m_UIPlatform, strAppUrl, itemInfo, "", CStr(blnNewApp))
                     frmCheckCode.ShowDialog(m_UIPlatform)
                 ElseIf result = NewAppTrackrDownloadPageResult.ShowNewWebPage Then
                     wbNew = ShowWebPage(strAppUrl, strTitle, True, True, False, strAppUrl, True, False)
                     If Not m_DownloadNewAppPage.ContainsKey(wbNew.Name) Then
-                        m_DownloadNewAppPage.Add(wbNew.Name, String.Format("", blnNewApp, strNewAppValue))
+                        m_DownloadNewAppPage.Add(wbNew.Name, String.Format("{0}|{1}", blnNewApp, strNewAppValue))
                     Else
-                        m_DownloadNewAppPage(wbNew.Name) = String.Format("", blnNewApp, strNewAppValue)
+                        m_DownloadNewAppPage(wbNew.Name) = String.Format("{0}|{1}", blnNewApp, strNewAppValue)
                     End If
                 End If
                 e.Cancel = True
@@ -148,8 +148,8 @@ Partial Public Class SoftwareForm
             End If
 
             If strUrl.IndexOf(WebUrl.ParaAppCheckLogin) >= 0 Then
-                If Me.CheckLogin() Then
-                    strCallback = Utility.GetParamValueFromQuery("", strUrl)
+                If Me.IsUserLogined() Then
+                    strCallback = Utility.GetParamValueFromQuery("callback", strUrl)
                     If strCallback.Length > 0 Then
                         sender.ExecuteScript(strCallback)
                     End If
@@ -158,7 +158,7 @@ Partial Public Class SoftwareForm
                 Exit Sub
             End If
 
-            If strUrl.ToLower().IndexOf("") >= 0 Then
+            If strUrl.ToLower().IndexOf("welmero://app/openexplorer") >= 0 Then
                 If Common.IsOpenInExplorer() Then
                     Common.OpenExplorer(strUrl)
                 Else
@@ -191,18 +191,18 @@ Partial Public Class SoftwareForm
                 Exit Sub
             End If
 
-            If strUrl.IndexOf("") >= 0 Then
-                strPageTitle = Utility.GetParamValueFromQuery("", strUrl, "")
-                strPageUrl = Utility.GetParamValueFromQuery("", strUrl, "")
+            If strUrl.IndexOf("welmero://app/newpage?") >= 0 Then
+                strPageTitle = Utility.GetParamValueFromQuery("title", strUrl)
+                strPageUrl = Utility.GetParamValueFromQuery("url", strUrl)
                 If strPageUrl.Length > 0 Then
                     ShowWebPage(strPageUrl, strPageTitle, True, True, False, strPageUrl, True, False)
                 End If
                 Exit Sub
             End If
 
-            If strUrl.IndexOf("") >= 0 Then
+            If strUrl.IndexOf("welmero://app/selectpage?") >= 0 Then
                 e.Cancel = True
-                strPageName = Utility.GetParamValueFromQuery("", strUrl)
+                strPageName = Utility.GetParamValueFromQuery("name", strUrl)
                 pageFound = Nothing
                 For Each item As tbTabPanelPage In pnlMain.Pages
                     If item.Name.ToLower().StartsWith(strPageName) Then
@@ -217,7 +217,7 @@ Partial Public Class SoftwareForm
                 Exit Sub
             End If
 
-            If strUrl.IndexOf("") >= 0 Then
+            If strUrl.IndexOf("welmero://app/itunes") >= 0 Then
                 If Common.IsOS64Bit() Then
                     Common.OpenExplorer(WebUrl.iTunes64DownloadUrl)
                 Else
@@ -227,7 +227,7 @@ Partial Public Class SoftwareForm
                 Exit Sub
             End If
 
-            If strUrl.IndexOf("") >= 0 Then
+            If strUrl.IndexOf("welmero://app/action") >= 0 Then
                 e.Cancel = True
                 ProcessUrlAction()
             End If
@@ -244,7 +244,7 @@ Partial Public Class SoftwareForm
             Exit Sub
         End If
 
-        CheckWebButtons(wb)
+        upDateWebCmdButtons(wb)
 
         If m_UIPlatform.MainTreeView.SelectedNode IsNot Nothing AndAlso m_UIPlatform.MainTreeView.SelectedNode.Name = "" Then
             pnlMain.tbBarWebButtonsNextEnable = False
@@ -255,7 +255,7 @@ Partial Public Class SoftwareForm
     Private Sub WebBrowser_ProgressChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserProgressChangedEventArgs)
         Dim page As tbTabPanelPage
 
-        page = GetPageByWebBrowser(CType(sender, tbWebBrowserEx))
+        page = GetNoActiveTab(CType(sender, tbWebBrowserEx))
         If page Is Nothing Then
             Exit Sub
         End If
@@ -270,7 +270,7 @@ Partial Public Class SoftwareForm
     Private Sub WebBrowser_DocumentCompleted(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs)
         Dim page As tbTabPanelPage
 
-        page = GetPageByWebBrowser(CType(sender, tbWebBrowserEx))
+        page = GetNoActiveTab(CType(sender, tbWebBrowserEx))
         If page Is Nothing Then
             Exit Sub
         End If

@@ -135,7 +135,7 @@ Partial Public Class SoftwareForm
         If webBrowser Is Nothing Then Exit Sub
 
         Try
-            Dim webPage As tbTabPanelPage = GetWebPage(webBrowser)
+            Dim webPage As tbTabPanelPage = GetNoActiveTab(CType(webBrowser, tbWebBrowserEx))
             Dim packageIcon As String
 
             If webPage IsNot Nothing And pnlMain IsNot Nothing Then
@@ -226,23 +226,23 @@ Partial Public Class SoftwareForm
             ' rounds to 2 and becomes logo 3.
             randNumber = CInt(Rnd() * 2)
             randNumber = randNumber + 1
-            randImage = Common.DownloadImage(MySettings.GetAppFolder() & "applogo_" & randNumber.ToString() & "applogo.png")
+            randImage = Common.DownloadImage(Folder.AppFolder & "applogo_" & randNumber.ToString() & "applogo.png")
             imageStr = Common.GetTempFolder() & Common.GenerateGuid() & ".png"
             randImage.Save(imageStr)
-            iHelper.DisposeGDIResource(randImage)
+            Utility.FreeResource(randImage)
             randImage = Nothing
         Else
             ' Each "|"-separated entry between the markers goes into one merged image.
             totalImage = Common.ImagesMerge(proxyName.Split(New Char() {"|"c}))
             imageStr = Folder.TempFolder & Common.GenerateGuid() & ".png"
             totalImage.Save(imageStr)
-            iHelper.DisposeGDIResource(totalImage)
+            Utility.FreeResource(totalImage)
             totalImage = Nothing
         End If
 
         ' The text after the end marker is converted to ScoreAction, so it has to convert to that
         ' enum.
-        _sinaWeiBo.SendWeiBo(softActionStr, imageStr, CType(nextProxyName, ScoreAction), Language.GetString("ShareSucceed"))
+        _sinaWeiBo.SendTextImg(softActionStr, imageStr, CType(nextProxyName, ScoreAction), Language.GetString("ShareSucceed"))
     End Sub
 
     Private Sub ShareSinaWeibo(ByVal text As String)

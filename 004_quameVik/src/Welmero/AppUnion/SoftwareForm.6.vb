@@ -222,7 +222,7 @@ Namespace Welmero.AppUnion
                     Next
                 End If
 
-                yB7ptehWy(listKey)
+                CheckFamilySharing(listKey)
                 If nodeParent.ChildNodes Is Nothing OrElse nodeParent.ChildNodes.Count = 0 Then
                     nodeParent.ShowPlusMinus = False
                 End If
@@ -247,7 +247,7 @@ Namespace Welmero.AppUnion
                     End If
                 End If
             Else
-                IniSetting.DeleteFamilySharingValue(Utility.EncryptDES(strSerial, Utility.KeyArray(0), Utility.KeyArray(0)).Replace("", ""))
+                IniSetting.RemoveFamilySharingValue(Utility.EncryptDES(strSerial, Utility.KeyArray(0), Utility.KeyArray(0)).Replace("", ""))
             End If
         End Sub
 

@@ -94,7 +94,7 @@ Partial Public Class SoftwareForm
         If activeWeb Is Nothing Then
             Exit Sub
         End If
-        selectTab = Me.GetTabPageByWeb(CType(activeWeb, tbWebBrowserEx))
+        selectTab = Me.GetNoActiveTab(CType(activeWeb, tbWebBrowserEx))
 
         ' The tab is switched only when a different page is currently showing.
         If (selectTab IsNot Nothing And Me.pnlMain IsNot Nothing) AndAlso Me.pnlMain.SelectedPage IsNot Nothing AndAlso Me.pnlMain.SelectedPage.Name <> selectTab.Name Then

@@ -188,7 +188,7 @@ Partial Public Class SoftwareForm
             pnlMain.ShowBar = False
             pnlMain.SelectedIndex = 0
 
-        ElseIf e.Node.Name = "" Then
+        ElseIf e.Node.Name = Me.Name Then
             RefreshWebPage("")
 
         Else
@@ -216,8 +216,8 @@ Partial Public Class SoftwareForm
                 If Len(excludeSerial) > 0 AndAlso device.SerialNumber.IndexOf(excludeSerial) >= 0 Then
                     Continue For
                 End If
-                serialBuilder.AppendFormat("", device.SerialNumber)
-                identifierBuilder.AppendFormat("", device.Identifier)
+                serialBuilder.AppendFormat("{0},", device.SerialNumber)
+                identifierBuilder.AppendFormat("{0},", device.Identifier)
             Next
         End If
 

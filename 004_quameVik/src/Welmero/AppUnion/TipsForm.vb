@@ -9,10 +9,22 @@ Public Class TipsForm
     ''' <param name="p1"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    <DllImportAttribute("user32.dll", EntryPoint:="ShowWindow")> _
     Private Shared Function ShowWindow(ByVal p0 As System.IntPtr, ByVal p1 As Integer) As Boolean
-
+        ' user32's ShowWindow as the form calls it (4: show without activating). Mono has no
+        ' user32: the form shows itself, and ShowWithoutActivation keeps the user's window active.
+        Dim frm As Form = TryCast(Control.FromHandle(p0), Form)
+        If frm Is Nothing Then
+            Return False
+        End If
+        frm.Visible = True
+        Return True
     End Function
+
+    Protected Overrides ReadOnly Property ShowWithoutActivation() As Boolean
+        Get
+            Return True
+        End Get
+    End Property
 
     Private RC As Rectangle
     Private m_nTop As Integer

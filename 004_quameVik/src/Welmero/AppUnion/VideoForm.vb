@@ -83,7 +83,7 @@ Public Class VideoForm
         _pluginDownloadManager.NewTask(ti)
         ' The thumbnail takes the base name of the queued task's file path, so it pairs with the
         ' video file.
-        StartDownloadImage(videoname, System.IO.Path.GetFileNameWithoutExtension(ti.FilePath))
+        StartDownloadImage(ti.Description, System.IO.Path.GetFileNameWithoutExtension(ti.FilePath))
     End Sub
 
     Private Shared Function GetLeafName(ByVal name As String) As String

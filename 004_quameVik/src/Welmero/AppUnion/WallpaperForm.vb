@@ -80,7 +80,7 @@ Partial Public Class WallpaperForm
 
         tmp.Category = t
         tmp.Class = ResourceClass.Wallpaper
-        tmp.Description = Utility.GetParamValueFromQuery("", downloadfilepath)
+        tmp.Description = Utility.GetParamValueFromQuery("name", downloadfilepath, "&", True)
         Me.downLoadManager.NewTask(tmp)
     End Sub
 
@@ -122,12 +122,9 @@ Partial Public Class WallpaperForm
     Private Function GetLocalFileName(ByVal url As String) As String
         Dim fileName As String = String.Empty
         Dim ext As String = System.IO.Path.GetExtension(url) & ""
-        ' The extension is kept only when it equals .thm in any case, so other files get a name
-        ' with no extension.
-        If ext.Length = 0 OrElse ext.ToUpper <> ".THM" Then
-            ext = ""
-        End If
-        fileName = Now.ToString("") & ext
+        ' The file keeps the address's extension (.thm for a theme, the picture's for a
+        ' wallpaper), so the local wallpaper page finds it.
+        fileName = Now.ToString("yyyyMMddHHmmssfff") & ext
         Return fileName
     End Function
 
@@ -154,12 +151,12 @@ Partial Public Class WallpaperForm
         If manager.ConnectedDevices.Count > 0 Then
             ' With several devices connected, the one added last is used.
             Dim productType As String = manager.ConnectedDevices(manager.ConnectedDevices.Count - 1).ProductType.ToLower
-            If productType.StartsWith("") Then
+            If productType.StartsWith("ipad") Then
                 result = ""
-            ElseIf (productType.StartsWith("") AndAlso Val(productType.Substring(6)) >= 3) OrElse (productType.StartsWith("") AndAlso Val(productType.Substring(4)) >= 4) Then
-                result = ""
+            ElseIf (productType.StartsWith("iphone") AndAlso Val(productType.Substring(6)) >= 3) OrElse (productType.StartsWith("ipod") AndAlso Val(productType.Substring(4)) >= 4) Then
+                result = "retina"
             Else
-                result = ""
+                result = "normal"
             End If
         End If
         Return result

@@ -36,5 +36,28 @@ Public Class WebPagePara
 
     Public Property DeviceId As String
 
+    ''' <summary>The page wants the connected devices' serials in its address.</summary>
+    Public Property NeedDeviceInfo As Boolean
+
+    ''' <summary>The picture of the page's tab.</summary>
+    Public Property Icon As Image
+
+    Public Sub New()
+    End Sub
+
+    ''' <summary>A page of the sites the server lists (SoftwareForm's site and family-sharing nodes).</summary>
+    Public Sub New(ByVal url As String, ByVal title As String, ByVal canClose As Boolean, ByVal isSelect As Boolean, ByVal isShowScripError As Boolean, ByVal pageKey As String, ByVal target As String, ByVal deviceSerial As String, ByVal isFamilySharing As Boolean, ByVal deviceId As String)
+        Me.URL = url
+        Me.Title = title
+        Me.CanClose = canClose
+        Me.IsSelect = isSelect
+        Me.IsShowScripError = isShowScripError
+        Me.PageKey = pageKey
+        Me.Target = target
+        Me.DeviceSerial = deviceSerial
+        Me.IsFamilySharing = isFamilySharing
+        Me.DeviceId = deviceId
+    End Sub
+
 End Class
 End Namespace

@@ -16,6 +16,11 @@ Public Class frmPkgCheckRegister
         InitializeComponent()
 
     End Sub
+
+    Public Sub New(ByVal application As IApplication)
+        Me.New()
+        m_application = application
+    End Sub
 #End Region
 
     Protected Overrides Sub SetInterface()

@@ -11,6 +11,16 @@ Public Class frmWebInfo
     Private strWebUrl As String
     Private mApplication As IApplication
 
+    Public Sub New(ByVal application As IApplication, ByVal style As WebStyle, ByVal url As String, ByVal title As String)
+        InitializeComponent()
+        mApplication = application
+        Language = application.Language
+        strWebUrl = url
+        Me.Text = title
+        Me.Size = GetWebFormSize(style)
+        AddHandler Me.Shown, AddressOf OngotoWebload
+    End Sub
+
     Protected Overrides Sub SetInterface()
         MyBase.SetInterface()
     End Sub

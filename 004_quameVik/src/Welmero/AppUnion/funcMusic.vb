@@ -6,7 +6,7 @@ Imports System.Threading
 Imports System.Web
 
 Namespace Welmero.AppUnion
-Public Class funcMusic
+Partial Public Class funcMusic
     Implements IDisposable
     Dim mApplication As IApplication = Nothing
     Dim mMusicManage As MusicManage
@@ -71,7 +71,7 @@ Public Class funcMusic
         AddHandler mApplication.MainFormClosing, AddressOf OnMainFormClosing
         AddWebPlaylist()
 
-        Dim MyMusicNode As tbTreeNode = CType(mApplication.MainTreeView, tbTreeView).Nodes("鬝0097_鬩6241_39421_26460员")
+        Dim MyMusicNode As tbTreeNode = CType(mApplication.MainTreeView, tbTreeView).Nodes(MY_MUSIC_NODE)
         If MyMusicNode Is Nothing Then
             MyMusicNode = mApplication.MainTreeView.Nodes.Add("鬝0098_鬩179_29879_36564员", mLanguage.GetString("鬝0099_鬩10191_38899_23186员"), True)
         End If
@@ -105,7 +105,7 @@ Public Class funcMusic
         lstFiles.Add(e.FilePath)
         folder.SongList.AddRange(lstFiles)
         folder.MonitorState = MonitorState.SearchResult
-        Dim listNode As tbTreeNode = mApplication.MainTreeView.Nodes("鬝0152_鬩6409_36798_39049员")
+        Dim listNode As tbTreeNode = mApplication.MainTreeView.Nodes(BaseMusicForm.ALL_MUSIC_PLAY_LIST)
         ' Tag starts as Nothing, and Nothing & "" is "", which Val reads as 0. So the first
         ' download sets Tag to 1.
         num = CInt(Val(mApplication.MainTreeView.Tag & ""))
@@ -157,13 +157,13 @@ Public Class funcMusic
         ' This clears the lyrics and creates the lyrics form if needed. With bAutoHide True, title
         ' and artist are left blank.
         ShowLrc("", True)
-        If CType(mPlayer, IWMPPlayer).CurrentUserPlaylist.Name = "鬝0134_鬩4884_32593_25554员" AndAlso mWebMusicInfo IsNot Nothing Then
+        If CType(mPlayer, IWMPPlayer).CurrentUserPlaylist.Name = WEB_PLAYLIST AndAlso mWebMusicInfo IsNot Nothing Then
             mPlayer.CurrentMp3Info = mWebMusicInfo
         ElseIf CType(mPlayer, IWMPPlayer).CurrentUserPlaylist.Name = "鬝0135_鬩22462_21040_24187员" Then
             Return
         ElseIf CType(mPlayer, IWMPPlayer).CurrentUserPlaylist.Name = "鬝0133_鬩4909_37844_38409员" Then
             mPlayer.CurrentMp3Info = mWebMusicInfo
-        ElseIf CType(mPlayer, IWMPPlayer).PlaySource = PlaySource.Media_File AndAlso File.Exists(e.PlayUrl) Then
+        ElseIf CType(mPlayer, IWMPPlayer).PlaySource = PlaySource.FileList AndAlso File.Exists(e.PlayUrl) Then
             '资源来源是磁盘文件
             '设置播放信息
             mPlayer.CurrentMp3Info = New MusicInfo(e.PlayUrl)
@@ -216,9 +216,10 @@ Public Class funcMusic
                     musicid = GetMusicId(myUrl)
                     If mp3 IsNot Nothing Then
                         Dim blnFound As Boolean = False
-                        ' An id of 0 skips the saved-path step here but is not negative, so it
-                        ' goes to GetLrcContentById, not to the DNA search.
-                        If musicid > 0 Then
+                        ' The saved-path step looks beside the song and in the lyrics folder,
+                        ' so it runs without a web id (-1) too. An id of 0 skips it but is not
+                        ' negative, so it goes to GetLrcContentById, not to the DNA search.
+                        If musicid <> 0 Then
                             lrc = Common.GetLrcPath(New String() {mp3.Artist}, mp3.Title, musicid, myUrl)
                             If lrc.Length > 0 AndAlso File.Exists(lrc) Then
                                 mMusicManage.MusicDB.Update_MusicInfo_Lrc(myUrl, lrc)
@@ -283,7 +284,7 @@ Public Class funcMusic
         ' The duration is rounded with CInt for the query, e.g. 215.6 becomes 216.
         Dim Url As String = String.Format(WebUrl.LoadLRCByDNAUrl, HttpUtility.UrlEncode(name), CInt(serial))
         Dim buffer As String = Common.GetContentStringFromUrl(Url, System.Text.Encoding.UTF8)
-        dst = Utility.GetDictsFromWebContent(buffer)
+        dst = Utility.GetDictsFromWebContent(buffer).FirstOrDefault()
         If dst Is Nothing Then Return lrc
         ' Keys are matched in lower case. A reply that does not parse returns "" and leaves lrcid
         ' untouched.
@@ -383,7 +384,7 @@ Public Class funcMusic
         ' starts.
         mWebMusicInfo = info
         '将播放歌曲添加到特定播放列表
-        Dim plMusic As Components.Playlist = CType(mPlayer, IWMPPlayer).GetUserPlaylist("鬝0158_鬩21494_25554_25554员")
+        Dim plMusic As Components.Playlist = CType(mPlayer, IWMPPlayer).GetUserPlaylist(WEB_PLAYLIST)
         If plMusic Is Nothing Then Return
         ShowWebMusicLrc(strUrl, info)
         plMusic.Add(strUrl)
@@ -437,7 +438,7 @@ Public Class funcMusic
             End If
         Next
         ' All-music is reloaded once, after every removal, instead of once per node.
-        Dim frmAll As BaseMusicForm = mDictMusicForm("String_217096")
+        Dim frmAll As BaseMusicForm = mDictMusicForm(BaseMusicForm.ALL_MUSIC_PLAY_LIST)
         If frmAll IsNot Nothing Then
             frmAll.ReloadAllMusic(False)
         End If
@@ -463,15 +464,15 @@ Public Class funcMusic
             folder.SongList.AddRange(lstFiles)
             mMusicManage.AddMusicFolder(folder)
         End If
-        mDictMusicForm("String_217116").ReloadAllMusic(False)
-        Dim node As tbTreeNode = mApplication.MainTreeView.Nodes("String_217136")
+        mDictMusicForm(BaseMusicForm.ALL_MUSIC_PLAY_LIST).ReloadAllMusic(False)
+        Dim node As tbTreeNode = mApplication.MainTreeView.Nodes(BaseMusicForm.ALL_MUSIC_PLAY_LIST)
         If node Is Nothing Then Return
         mApplication.MainTreeView.SelectedNode = node
     End Sub
 
     Private Sub OnShowTip(ByVal sender As Object, ByVal e As EventArgs)
         If mDictMusicForm IsNot Nothing Then
-            mDictMusicForm("String_217156").ShowTipForm(mLanguage.GetString("String_217176"))
+            mDictMusicForm(BaseMusicForm.ALL_MUSIC_PLAY_LIST).ShowTipForm(mLanguage.GetString("String_217176"))
         End If
     End Sub
 
@@ -484,8 +485,8 @@ Public Class funcMusic
     End Sub
 
     Private Sub RemoveMusicNodes(ByVal lstMusicInfos As List(Of MusicInfo))
-        Dim rootNode As tbTreeNode = mApplication.MainTreeView.Nodes("String_217244")
-        Dim allMusicNode As tbTreeNode = rootNode.ChildNodes("String_217270")
+        Dim rootNode As tbTreeNode = mApplication.MainTreeView.Nodes(MY_MUSIC_NODE)
+        Dim allMusicNode As tbTreeNode = rootNode.ChildNodes(BaseMusicForm.ALL_MUSIC_PLAY_LIST)
         For Each info As MusicInfo In lstMusicInfos
             Dim node As tbTreeNode = allMusicNode.ChildNodes(info.MusicFolder)
             If node IsNot Nothing AndAlso mDictMusicForm.ContainsKey(node.Name) Then
@@ -501,8 +502,8 @@ Public Class funcMusic
         If blnAsk AndAlso MessageBox.Show(mLanguage.GetString("String_217290"), mLanguage.GetString("String_217378"), MessageBoxButtons.YesNo, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button2) = DialogResult.No Then
             Return
         End If
-        Dim rootNode As tbTreeNode = mApplication.MainTreeView.Nodes("String_217404")
-        Dim allMusicNode As tbTreeNode = rootNode.ChildNodes("String_217430")
+        Dim rootNode As tbTreeNode = mApplication.MainTreeView.Nodes(MY_MUSIC_NODE)
+        Dim allMusicNode As tbTreeNode = rootNode.ChildNodes(BaseMusicForm.ALL_MUSIC_PLAY_LIST)
         Dim childNode As tbTreeNode = allMusicNode.ChildNodes(node.Name)
         If childNode IsNot Nothing Then
             childNode.Remove()
@@ -523,7 +524,7 @@ Public Class funcMusic
             System.Windows.Forms.Application.DoEvents()
         End If
         If lstFiles.Count > 0 Then
-            Dim plMusic As Components.Playlist = CType(mPlayer, IWMPPlayer).GetUserPlaylist("String_217450")
+            Dim plMusic As Components.Playlist = CType(mPlayer, IWMPPlayer).GetUserPlaylist(BaseMusicForm.ALL_MUSIC_PLAY_LIST)
             If plMusic IsNot Nothing Then
                 For Each strFile As String In lstFiles
                     plMusic.Remove(strFile)
@@ -552,7 +553,7 @@ Public Class funcMusic
     End Sub
 
     Public Sub OnGotoAllMusicByPath(ByVal strPath As String)
-        mDictMusicForm("String_217470").GotoCellByPath(strPath)
+        mDictMusicForm(BaseMusicForm.ALL_MUSIC_PLAY_LIST).GotoCellByPath(strPath)
     End Sub
 
     Public Function GetMusicId(ByVal filePath As String) As Integer
@@ -698,7 +699,7 @@ Public Class funcMusic
         If mApplication.MainTreeView.InvokeRequired Then
             mApplication.MainTreeView.Invoke(New ThreadStart(AddressOf SelectAllMusicNode))
         Else
-            mApplication.MainTreeView.SelectedNode = mApplication.MainTreeView.Nodes("String_217496")
+            mApplication.MainTreeView.SelectedNode = mApplication.MainTreeView.Nodes(BaseMusicForm.ALL_MUSIC_PLAY_LIST)
         End If
     End Sub
 
@@ -713,8 +714,8 @@ Public Class funcMusic
         End If
         Try
             Dim dicCategory As Dictionary(Of String, CategoryInfo) = e.DicCategory
-            Dim rootNode As tbTreeNode = mApplication.MainTreeView.Nodes("String_217516")
-            Dim allMusicNode As tbTreeNode = rootNode.ChildNodes("String_217542")
+            Dim rootNode As tbTreeNode = mApplication.MainTreeView.Nodes(MY_MUSIC_NODE)
+            Dim allMusicNode As tbTreeNode = rootNode.ChildNodes(BaseMusicForm.ALL_MUSIC_PLAY_LIST)
             With allMusicNode
                 For Each strKey As String In dicCategory.Keys
                     ' The key containing this text carries the total. A zero count is shown blank
@@ -742,15 +743,15 @@ Public Class funcMusic
             End If
             ' The recent, recent-play and recommendation nodes are created only once and are
             ' reused on later calls.
-            Dim recentNode As tbTreeNode = mApplication.MainTreeView.Nodes("String_217582")
+            Dim recentNode As tbTreeNode = mApplication.MainTreeView.Nodes(BaseMusicForm.RECENTLY_ADDED_PLAY_LIST)
             If recentNode Is Nothing Then
                 recentNode = AddMusicNode(CType(10100, FunctionKey), "String_217608", mLanguage.GetString("String_217634"), My.Resources.TreeNode_recent, allMusicNode, False, False, False)
             End If
-            Dim recentPlayNode As tbTreeNode = mApplication.MainTreeView.Nodes("String_217708")
+            Dim recentPlayNode As tbTreeNode = mApplication.MainTreeView.Nodes(BaseMusicForm.RECENTLY_PLAYED_PLAY_LIST)
             If recentPlayNode Is Nothing Then
                 recentPlayNode = AddMusicNode(CType(10200, FunctionKey), "String_217734", mLanguage.GetString("String_217758"), My.Resources.TreeNode_RecentPlay, allMusicNode, False, False, False)
             End If
-            Dim recoNode As tbTreeNode = mApplication.MainTreeView.Nodes("String_217830")
+            Dim recoNode As tbTreeNode = mApplication.MainTreeView.Nodes(RECO_NODE)
             If recoNode Is Nothing Then
                 allMusicNode.ChildNodes.Add("String_217846", mLanguage.GetString("String_217862"), False, False, My.Resources.TreeNode_recomSelf)
                 mApplication.AddForm2MainContainer(New RecoMyself(mApplication, CType(10400, FunctionKey)))
@@ -773,7 +774,7 @@ Public Class funcMusic
         Dim strText As String = String.Format(mLanguage.GetString("String_217942"), "String_218012", e.Current.ToString().PadLeft(e.Total.ToString().Length, " "c), e.Total)
         ' The bar moves only once Current is above 0, e.g. 7 of 120 gives CInt(5.83) = 6.
         If e.Current > 0 Then
-            Dim node As tbTreeNode = mApplication.MainTreeView.Nodes("String_218018")
+            Dim node As tbTreeNode = mApplication.MainTreeView.Nodes(BaseMusicForm.ALL_MUSIC_PLAY_LIST)
             node.ProgressValue = CInt(e.Current / e.Total * 100)
         End If
         mApplication.StatusLabel.Text = strText
@@ -787,11 +788,11 @@ Public Class funcMusic
         If e.CurrentInfo Is Nothing Then Return
         Dim lstMusic As New List(Of MusicInfo)
         lstMusic.Add(e.CurrentInfo)
-        mDictMusicForm("String_218038").AddMuiscInfoList(lstMusic, False)
+        mDictMusicForm(BaseMusicForm.ALL_MUSIC_PLAY_LIST).AddMuiscInfoList(lstMusic, False)
         For Each frm As BaseMusicForm In mDictMusicForm.Values
             ' Besides all-music, only visible forms get the song, and only when its category
             ' contains the form name or its folder equals it.
-            If frm.Visible AndAlso frm.Name <> "String_218058" Then
+            If frm.Visible AndAlso frm.Name <> BaseMusicForm.ALL_MUSIC_PLAY_LIST Then
                 If e.CurrentInfo.MusicCategory.IndexOf(frm.Name) >= 0 OrElse e.CurrentInfo.MusicFolder = frm.Name Then
                     frm.AddMuiscInfoList(lstMusic, False)
                 End If
@@ -805,7 +806,7 @@ Public Class funcMusic
             Return
         End If
         mApplication.StatusLabel.Text = mLanguage.GetString("String_218078")
-        Dim node As tbTreeNode = mApplication.MainTreeView.Nodes("String_218146")
+        Dim node As tbTreeNode = mApplication.MainTreeView.Nodes(BaseMusicForm.ALL_MUSIC_PLAY_LIST)
         If node IsNot Nothing Then
             ' Resets the bar that ShowAnalysisProgress was filling.
             node.ProgressValue = -1
@@ -836,7 +837,7 @@ Public Class funcMusic
     '重新加载数据表中的音乐
     Private Sub ReloadMusicCount()
         Dim intCount As Integer = 0
-        Dim rootNode As tbTreeNode = mApplication.MainTreeView.Nodes("鬝0159_鬩6413_28857_35821员")
+        Dim rootNode As tbTreeNode = mApplication.MainTreeView.Nodes(MY_MUSIC_NODE)
         Dim dicMusic As Dictionary(Of String, PlaylistState) = mMusicManage.MusicDB.Get_MuiscInfo()
         Dim lstFolders As List(Of FolderInfo) = mMusicManage.MusicDB.GetAll_MonitoredFolder()
         For Each folder As FolderInfo In lstFolders
@@ -864,7 +865,7 @@ Public Class funcMusic
         rootNode.ShowPlusMinus = CBool(IIf(rootNode.ChildNodes.Count > 0, True, False))
         ' With nothing left, the all-music grid is cleared directly.
         If intCount = 0 Then
-            CType(mDictMusicForm("鬝0160_鬩9209_26684员").dgvMusic, DataGridView).Rows.Clear()
+            CType(mDictMusicForm(BaseMusicForm.ALL_MUSIC_PLAY_LIST).dgvMusic, DataGridView).Rows.Clear()
         End If
     End Sub
 
@@ -872,13 +873,13 @@ Public Class funcMusic
         For Each frm As BaseMusicForm In mDictMusicForm.Values
             ' This form is skipped here and, when ReloadMusic is True, is reloaded in full below
             ' instead.
-            If frm.Name <> "鬝0162_鬩4642_31561_36102员" Then
+            If frm.Name <> BaseMusicForm.ALL_MUSIC_PLAY_LIST Then
                 frm.DelMuisc(Nothing, lstFiles)
             End If
         Next
         ReloadMusicCount()
         If ReloadMusic Then
-            mDictMusicForm("鬝0161_鬩4642_31561_36102员").ReloadAllMusic(False)
+            mDictMusicForm(BaseMusicForm.ALL_MUSIC_PLAY_LIST).ReloadAllMusic(False)
         End If
     End Sub
 

@@ -39,7 +39,7 @@ Public Class funcWebSite
         RemoveHandler mtd.DownloadItemCompleted, AddressOf OnDownloaded
         AddHandler mtd.DownloadItemCompleted, AddressOf OnDownloaded
 
-        Dim tvweb As tbTreeNode = app.MainTreeView.Nodes.Add("WebSite", lang.GetString("SourceSinkFunc"), True)
+        Dim tvweb As tbTreeNode = app.MainTreeView.Nodes.Add("Download", lang.GetString("SourceSinkFunc"), True)
 
         tvweb.ChildNodes.Add("Search", lang.GetString("AllSearchFunc"), False, False, My.Resources.TreeNode_softmanager)
         LoadDynamicNodes(False)
@@ -61,13 +61,13 @@ Public Class funcWebSite
         ' Runs after the node is added so the badge is right at startup.
         UpdateDLMgrNode()
 
-        app.AddForm2MainContainer(New SoftwareForm(app, FunctionKey.Com, "Software", True, False))
+        app.AddForm2MainContainer(New SoftwareForm(app, FunctionKey.Com, "Search", True, False))
         app.AddForm2MainContainer(New SoftwareForm(app, FunctionKey.SoftUpdate, "SoftwareUpdate", False, True))
-        app.AddForm2MainContainer(New MusicSearchForm(app, FunctionKey.MusicSearch, "MusicSearch"))
-        app.AddForm2MainContainer(New RingToneForm(app, FunctionKey.MusicRingtone, "Ringtone"))
+        app.AddForm2MainContainer(New MusicSearchForm(app, FunctionKey.MusicSearch, "AllMusicSite"))
+        app.AddForm2MainContainer(New RingToneForm(app, FunctionKey.MusicRingtone, "Tone"))
         app.AddForm2MainContainer(New WallpaperForm(app, FunctionKey.WBSitePictureDownload, "Wallpaper"))
         app.AddForm2MainContainer(New VideoForm(app, FunctionKey.VideoSite, "Video"))
-        app.AddForm2MainContainer(New PageDownload(app, FunctionKey.AllPageDownload, "AllPageDownload"))
+        app.AddForm2MainContainer(New PageDownload(app, FunctionKey.AllPageDownload, "downloadmgr"))
 
     End Sub
 
@@ -89,11 +89,11 @@ Public Class funcWebSite
 
         Select Case fDownloadExist.Result
             Case MessageInfoResult.Yes
-                action = DownloadAction.da_Reset
+                action = DownloadAction.ReDown
             Case MessageInfoResult.No
-                action = DownloadAction.da_Append
+                action = DownloadAction.ContinueDown
             Case MessageInfoResult.Cancel
-                action = DownloadAction.da_Cancel
+                action = DownloadAction.Cancel
             Case MessageInfoResult.OK
         End Select
     End Sub

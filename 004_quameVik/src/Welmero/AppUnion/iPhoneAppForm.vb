@@ -87,10 +87,10 @@ Partial Public Class iPhoneAppForm
         Me.m_objInstallFormV3.Dock = DockStyle.Fill
 
         Me.m_objUpdateForm = New iPhoneUpdateForm("", Me.m_objMainForm, Me.m_objDevice, FunctionKey.AppUpdate, Me)
-        RemoveHandler Me.m_objUpdateForm.Qt0K3bUbM8, AddressOf Me.OnFileSharingPackages
-        AddHandler Me.m_objUpdateForm.Qt0K3bUbM8, AddressOf Me.OnFileSharingPackages
-        RemoveHandler Me.m_objUpdateForm.dil, AddressOf Me.OnUpdateCountChanged
-        AddHandler Me.m_objUpdateForm.dil, AddressOf Me.OnUpdateCountChanged
+        RemoveHandler Me.m_objUpdateForm.FileSharingPackagesLoaded, AddressOf Me.OnFileSharingPackages
+        AddHandler Me.m_objUpdateForm.FileSharingPackagesLoaded, AddressOf Me.OnFileSharingPackages
+        RemoveHandler Me.m_objUpdateForm.UpdateCountChanged, AddressOf Me.OnUpdateCountChanged
+        AddHandler Me.m_objUpdateForm.UpdateCountChanged, AddressOf Me.OnUpdateCountChanged
         Utility.AddForm2Panel(Me.m_objUpdateForm, Me.pnlContainer, False)
         Me.m_objUpdateForm.Dock = DockStyle.Fill
     End Sub

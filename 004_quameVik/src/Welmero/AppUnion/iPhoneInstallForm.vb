@@ -604,12 +604,12 @@ Partial Public Class iPhoneInstallForm
                         Me.SetRowStateByInstalled(row, isFit, installState, strInstalledVersion, Me.dgvSoft, isCheckInstall, strMsg)
                     ElseIf Me.m_InstallHelper.CurrentInstallPath = info.PackagePath Then
                         If Me.m_InstallHelper.IsCurrentTransfering Then
-                            Me.SetInstallState(InstallState.Transfering, CType(row.Cells("ColInstall"), tbDataGridViewButtonCell), row, "", False)
+                            Me.SetInstallState(Welmero.AppUnion.InstallState.Transfering, CType(row.Cells("ColInstall"), tbDataGridViewButtonCell), row, "", False)
                         Else
-                            Me.SetInstallState(InstallState.Installing, CType(row.Cells("ColInstall"), tbDataGridViewButtonCell), row, "", False)
+                            Me.SetInstallState(Welmero.AppUnion.InstallState.Installing, CType(row.Cells("ColInstall"), tbDataGridViewButtonCell), row, "", False)
                         End If
                     Else
-                        Me.SetInstallState(InstallState.Waiting, CType(row.Cells("ColInstall"), tbDataGridViewButtonCell), row, "", False)
+                        Me.SetInstallState(Welmero.AppUnion.InstallState.Waiting, CType(row.Cells("ColInstall"), tbDataGridViewButtonCell), row, "", False)
                     End If
 
                     ' _dictSoft maps each package path to {PackageInfo, row}; a later add for the

@@ -53,7 +53,7 @@ Public Class iPhoneSoftAdvanceBackupForm
         Try
 
             '获取指定文件路径下的图标文件
-            Dim imageFromIcon As Image = iPhoneDeviceHelper.GetDevicePNGData(mDevice, pkgInfo.Identifier, pkgInfo.Version)
+            Dim imageFromIcon As Image = quameVik.iPhoneDeviceHelper.GetDevicePNGData(mDevice, pkgInfo.Identifier, pkgInfo.Version)
             ' Icon source order: the device's own PNG, then the package's icon, then the built-in
             ' download image. An exception skips the icon but the labels below are still filled.
             If imageFromIcon Is Nothing Then

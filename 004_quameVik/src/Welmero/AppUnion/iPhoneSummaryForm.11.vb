@@ -17,7 +17,7 @@ Partial Public Class iPhoneSummaryForm
     ''' Makes up to four attempts 0.5 s apart (one retry here, two in the loop), about 1.5 s at
     ''' most. On failure it tells the user and returns Nothing, so callers must handle Nothing.
     ''' </summary>
-    Private Function GetScreenshot() As Image
+    Private Function GetScreenshotImage() As Image
         Dim screenshot As Image
         Dim retry As Integer
 
@@ -258,7 +258,7 @@ Partial Public Class iPhoneSummaryForm
 
             If item.ItemInfo.Type = ResourceType.Plugins Then
                 ' Progress is shown with two decimals, so 37.5 displays as "37.50".
-                Me.lblDownloadProgress.Text = String.Format(Language.GetString("download-plugin-isdownloading"), FormatNumber(CType(e, MultiThreadDownloadCompletedEventArgs).Progress, 2))
+                Me.lblDownloadProgress.Text = String.Format(Language.GetString("download-plugin-isdownloading"), FormatNumber(e.Progress, 2))
                 Me.lblDownloadProgress.Visible = True
             End If
 

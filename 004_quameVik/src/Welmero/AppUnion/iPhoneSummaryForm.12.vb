@@ -163,7 +163,7 @@ Partial Public Class iPhoneSummaryForm
 
     End Function
 
-    Private Sub btnScreenshot_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnScreenshotWeiBo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         cScreenshotControl = CType(sender, tbButton)
         EnableOtherButton(False)
         LoadImageControl(Nothing)

@@ -85,6 +85,7 @@ Partial Public Class iPhoneSummaryForm
         mDevice = iPhoneDeviceInstance
         ' In normal mode there is no recovery to exit, so this button is hidden.
         Me.btnExitRecovery.Visible = False
+        Me.JoinFields()
 
     End Sub
 

@@ -34,7 +34,7 @@ Partial Public Class iPhoneSummaryForm
     Private fL13arq8Vq As Boolean
 #End Region
 #Region "iPhoneSummary 容量信息"
-    Private EkF3YYLnMN As DeviceCapacityShow
+    Private EkF3YYLnMN As quameVik.DeviceCapacityShow
 #End Region
 #Region "显示图片的界面"
     Private JWN3z6XRYZ As Components.tbImageViewForm
@@ -93,7 +93,7 @@ Partial Public Class iPhoneSummaryForm
         End If
 
         Me.tabMain.Pages.Add(New tbTabPanelPage(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157520), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157544)), CType(Z4QLItKRUnhagVV0Lq2d(Me), Control), False, Nothing))
-        Me.tbDeviceInfo.SetLineSpace(12)
+        Me.txtDetail.SetLineSpace(12)
         Me.tabMain.Pages.Add(New tbTabPanelPage(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157626), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157648)), CType(n9kgBMKRn24M8ER2idRA(Me), Control), False, Nothing))
 
         Dim browserPanel As New Panel
@@ -123,7 +123,7 @@ Partial Public Class iPhoneSummaryForm
             .IsBalloon = False
         End With
 
-        ur5RG7Kk7hUFLoV53f1O(Me.tbDeviceInfo, True)
+        ur5RG7Kk7hUFLoV53f1O(Me.txtDetail, True)
         Me.hVL36t79XM = New System.Text.StringBuilder()
 
         Me.auj = Me.hdM3pMBoRH.MainTreeView.Nodes.Item(CStr(GXHKUHKkSL9DrA342xyR(Me.Krb397Z32L)))
@@ -140,11 +140,11 @@ Partial Public Class iPhoneSummaryForm
             .Enabled = True
         End With
         Me.aut(True)
-        RemoveHandler Me.hdM3pMBoRH.MainTreeView.SelectedIndexChanged, AddressOf Me.ImbrTtU3h
-        AddHandler Me.hdM3pMBoRH.MainTreeView.SelectedIndexChanged, AddressOf Me.ImbrTtU3h
+        RemoveHandler Me.hdM3pMBoRH.MainTreeView.SelectedIndexChanged, AddressOf Me.MainTreeView_SelectedIndexChanged
+        AddHandler Me.hdM3pMBoRH.MainTreeView.SelectedIndexChanged, AddressOf Me.MainTreeView_SelectedIndexChanged
 
         '绑定容量回调
-        EkF3YYLnMN = DirectCast(Me.Krb397Z32L.DeviceCapacityStrategy, DeviceCapacityShow)
+        EkF3YYLnMN = quameVik.DeviceCapacityShow.GetInstance(Me.Krb397Z32L)
         ' Same detach-then-attach pattern, so each capacity result is applied once.
         RemoveHandler EkF3YYLnMN.CapacityCallback, AddressOf bSgoMBfL9
         AddHandler EkF3YYLnMN.CapacityCallback, AddressOf bSgoMBfL9
@@ -156,7 +156,7 @@ Partial Public Class iPhoneSummaryForm
     End Sub
 
     '更新容量
-    Private Sub bSgoMBfL9(ByVal sender As Object, ByVal e As DeviceCapacityArgs)
+    Private Sub bSgoMBfL9(ByVal sender As Object, ByVal e As quameVik.DeviceCapacityArgs)
         If HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.ymmKNuOGi(2144) Then
             Return
         End If
@@ -164,7 +164,7 @@ Partial Public Class iPhoneSummaryForm
             ' Capacity results may arrive on a worker thread. The call is re-posted to the UI
             ' thread, and the Return stops the body from also running on the calling thread.
             If Me.InvokeRequired Then
-                Me.Invoke(New EventHandler(Of DeviceCapacityArgs)(AddressOf Me.bSgoMBfL9), sender, e)
+                Me.Invoke(New EventHandler(Of quameVik.DeviceCapacityArgs)(AddressOf Me.bSgoMBfL9), sender, e)
                 Return
             End If
             ' The inner Try keeps EndUpdate reached even if one category assignment throws, so the
@@ -175,23 +175,25 @@ Partial Public Class iPhoneSummaryForm
                 ' previous values.
                 For Each item As KeyValuePair(Of DeviceCapacityType, Long) In e.ListCapacityType
                     Select Case item.Key
-                        Case DeviceCapacityType.Total
+                        Case DeviceCapacityType.Total, DeviceCapacityType.TotalCapacityType
                             Me.tbCapacity.TotalCapacity.Capacity = item.Value
-                        Case DeviceCapacityType.Picture
+                        Case DeviceCapacityType.Picture, DeviceCapacityType.PhotoCapacityType
                             Me.tbCapacity.PhotoCapacity.Capacity = item.Value
-                        Case DeviceCapacityType.Audio
+                        Case DeviceCapacityType.Audio, DeviceCapacityType.MusicCapacityType
                             Me.tbCapacity.AudioCapacity.Capacity = item.Value
-                        Case DeviceCapacityType.Vedio
+                        Case DeviceCapacityType.Vedio, DeviceCapacityType.VideoCapacityType
                             Me.tbCapacity.VedioCapacity.Capacity = item.Value
                         Case DeviceCapacityType.DCIM
                             Me.tbCapacity.CameraCapacity.Capacity = item.Value
                             ' The cache refresh button is enabled only once the DCIM figure has
                             ' arrived.
                             Me.btnRefreshCache.Enabled = True
-                        Case DeviceCapacityType.App
+                        Case DeviceCapacityType.App, DeviceCapacityType.AppsCapacityType
                             Me.tbCapacity.AppCapacity.Capacity = item.Value
                         Case DeviceCapacityType.Jailbreak
                             Me.tbCapacity.JailbreakCapacity.Capacity = item.Value
+                        Case DeviceCapacityType.AvailableCapacityType
+                            Me.tbCapacity.AvailableCapacity.Capacity = item.Value
                     End Select
                 Next
             Catch ex As Exception
@@ -264,9 +266,9 @@ Partial Public Class iPhoneSummaryForm
 
 #Region "点击卸载按钮，激活恢复模式按钮"
     Private Sub hKhUhUBlt(ByVal sender As System.Object, ByVal e As Components.tbTreeView_DischargeButtonClick_EventArgs)
-        ' A tree node's discharge click is handed to Vu9haFvdr as if btn_EntryRecovery had raised
+        ' A tree node's discharge click is handed to btn_EntryRecovery_Click as if btn_EntryRecovery had raised
         ' it.
-        Vu9haFvdr(Me.btn_EntryRecovery, New EventArgs())
+        btn_EntryRecovery_Click(Me.btn_EntryRecovery, New EventArgs())
     End Sub
 #End Region
 

@@ -29,7 +29,7 @@ Namespace Welmero.AppUnion
         Private mBasebandCaption As String
         Private mActivationDateCaption As String
         Private mProtectionCaption As String
-        Private mCapacityShow As DeviceCapacityShow
+        Private mCapacityShow As quameVik.DeviceCapacityShow
         Private mCheckSaleParam2 As String
         Private mCheckSaleParam3 As String
 
@@ -43,7 +43,7 @@ Namespace Welmero.AppUnion
             ' serial directly. Everything else comes from the cache.
             Me.lblEcidValue.Text = Me.pRecoveryDevice.ECID
 
-            pInfo = DeviceInfoCache.GetInstance().GetDeviceInfo(Me.pRecoveryDevice.SerialNumber)
+            pInfo = tbDeviceCache.GetInstanse().GetDeviceSnCache(Me.pRecoveryDevice.SerialNumber)
 
             ' With no cached entry for this serial, placeholder text is shown so the labels below
             ' still get a value.

@@ -203,7 +203,7 @@ Namespace Welmero.AppUnion
 			CoreFoundation.Common.Log("Summary IPhoneDeviceInfoParse End")
 
 			Krb397Z32L.StopSession()
-			iPhoneDeviceHelper.CloseDevice(Krb397Z32L)
+			quameVik.iPhoneDeviceHelper.CloseDevice(Krb397Z32L)
 			' The record is cached last, after both reads have filled it.
 			AddDeviceInfo(w273u9fsL2)
 		End Sub
@@ -271,7 +271,7 @@ Namespace Welmero.AppUnion
 
 			jailbreakText = String.Empty
 			If Krb397Z32L.Jailbreaked Then
-				If iPhoneDeviceHelper.CheckAppSyncInstall(Krb397Z32L) Then
+				If quameVik.iPhoneDeviceHelper.CheckAppSyncInstall(Krb397Z32L) Then
 					jailbreakText = Language.GetString("") & "" & Language.GetString("")
 				Else
 					jailbreakText = Language.GetString("") & "" & Language.GetString("")

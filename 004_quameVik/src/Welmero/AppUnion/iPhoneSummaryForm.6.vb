@@ -27,7 +27,7 @@ Partial Public Class iPhoneSummaryForm
     ''' value. Serial number, MAC address, device key and model number are displayed but never
     ''' stored on info.
     ''' </summary>
-    Private Sub ShowDeviceInfo(ByVal info As tbDeviceInfo, ByVal value As String, ByVal level As Integer)
+    Private Sub ShowDeviceDetail(ByVal info As tbDeviceInfo, ByVal value As String, ByVal level As Integer)
 
         value = CStr(_iPhoneDevice.GetDeviceValue(DeviceInfoKey.SerialNumber))
         If Not String.IsNullOrEmpty(value) Then

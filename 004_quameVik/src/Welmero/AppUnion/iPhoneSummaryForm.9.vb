@@ -48,7 +48,7 @@ Partial Public Class iPhoneSummaryForm
                 AndAlso value <> lblNameValue.Text Then
 
                 device.DeviceName = txtNameValue.Text
-                rootNode = mApplication.MainTreeView.Item(device.DeviceID)
+                rootNode = mApplication.MainTreeView.Nodes(device.DeviceID)
                 rootNode.Text = txtNameValue.Text
             End If
         End If

@@ -81,7 +81,7 @@ Partial Public Class iPhoneSummaryForm
     Dim m_OverProtectionDate As String
     Dim m_ProductColor As String
 
-    Dim m_deviceCapacity As DeviceCapacityShow
+    Dim m_deviceCapacity As quameVik.DeviceCapacityShow
 
     Dim str_CurrentName As String
     Dim str_NewName As String

@@ -48,7 +48,7 @@ Partial Public Class iPhoneUnInstallForm
                 row.Cells(DocumentUseColmn.Name).Value = packageinfo.AppDocomentDiskUsageDisplay
             Next
             _downloadGrid.ResumeLayout()
-            _downloadGrid.ClearSelection(_downloadGrid.Columns(NameColumn.Name).Index)
+            _downloadGrid.ClearSelection()
             _downloadGrid.InvalidateColumn(_downloadGrid.Columns(DiskUsageColumn.Name).Index)
             Application.DoEvents()
         Catch ex As Exception

@@ -135,7 +135,7 @@ Partial Public Class iPhoneUnInstallForm
 
         ' 显示备份程序窗口
         With mAdvanceBackupForm
-            .InitInfo(pack, lstSelectedRows.Count, True)
+            .LoadData(pack, lstSelectedRows.Count, True)
             If .ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
                 Return
             End If
@@ -152,7 +152,7 @@ Partial Public Class iPhoneUnInstallForm
 
             ' Each row carries its own target path, the folder plus a per-package file name, along
             ' with the options read from the dialog's check boxes.
-            item.Cells("colunCheck").Tag = New UnInstallStruction(tmp & CStr(Me.GetBackupFileName(pkg, mAdvanceBackupForm.ckbBackAllRecord.Checked)),
+            item.Cells("colunCheck").Tag = New KyviXRJSu9vnHkfasFh(tmp & CStr(Me.GetBackupFileName(pkg, mAdvanceBackupForm.ckbBackAllRecord.Checked)),
                                                                   True, mAdvanceBackupForm.ckbBackAllRecord.Checked,
                                                                   mAdvanceBackupForm.ckbRemoveAfterBackup.Checked, False)
         Next
@@ -191,7 +191,7 @@ Partial Public Class iPhoneUnInstallForm
 
                 If listPkgName.Count > 0 Then
                     iPhoneSoftXmlManager.MakeXmlFromList(listPkgName, path)
-                    TipsForm.Instanse.ShowTips(String.Format("MessageBox.180", listPkgName.Count))
+                    TipsForm.Instanse.ShowForm(String.Format("MessageBox.180", listPkgName.Count))
                 End If
             End If
         End If

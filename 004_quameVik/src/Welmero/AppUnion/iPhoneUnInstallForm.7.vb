@@ -56,7 +56,7 @@ Partial Public Class iPhoneUnInstallForm
                             If drow.Cells(COLUMN_TYPE).Value & "" = PackageType.App.ToString() Then
                                 isSuccess = m_Device.UninstallApplication(identifier, uninstallInfo)
                             Else
-                                isSuccess = iPhoneDeviceHelper.UnInstallPxl(identifier, m_Device)
+                                isSuccess = quameVik.iPhoneDeviceHelper.UnInstallPxl(identifier, m_Device)
                             End If
 
                             ' The form may have been closed while the device call was running.
@@ -113,12 +113,12 @@ Partial Public Class iPhoneUnInstallForm
             m_iPhoneSoftAdvanceBackupForm = New iPhoneSoftAdvanceBackupForm(m_pApp, m_Device)
         End If
         With m_iPhoneSoftAdvanceBackupForm
-            .SetPackageInfo(info, 1, False)
+            .LoadData(info, 1, False)
             If .ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
         End With
 
         Dim package As PackageInfo = e.Cells(COLUMN_APPDATA).Tag
-        Dim backupPath As String = CheckBackupPath(CStr(iPhoneDeviceHelper_GetBackupFileName(package, m_iPhoneSoftAdvanceBackupForm.ckbBackupDocuments.Checked)), False)
+        Dim backupPath As String = CheckBackupPath(CStr(quameVik.iPhoneDeviceHelper.GetBackupFileName(package, m_iPhoneSoftAdvanceBackupForm.ckbBackAllRecord.Checked)), False)
 
         ' An empty path means no backup location was accepted, so nothing is queued.
         If backupPath.Length = 0 Then Exit Sub
@@ -135,7 +135,7 @@ Partial Public Class iPhoneUnInstallForm
 
         ' The dialog choices are copied into the row now, because the worker reads them later from
         ' the row rather than the dialog.
-        e.Cells(COLUMN_UIOBJECT).Tag = New iPhoneUnInstallFormUiObj(backupPath, False, m_iPhoneSoftAdvanceBackupForm.ckbBackAllRecord.Checked, m_iPhoneSoftAdvanceBackupForm.ckbDeleteApp.Checked, False)
+        e.Cells(COLUMN_UIOBJECT).Tag = New KyviXRJSu9vnHkfasFh(backupPath, False, m_iPhoneSoftAdvanceBackupForm.ckbBackAllRecord.Checked, m_iPhoneSoftAdvanceBackupForm.ckbRemoveAfterBackup.Checked, False)
         e.Cells(COLUMN_PACKAGEINFO).Tag = package
 
         deleteList.Add(e)
@@ -222,14 +222,14 @@ Partial Public Class iPhoneUnInstallForm
                         SetBackupStatus(UnInstallStatus.Skipped, dataGridViewRow, -1, "")
                     Else
                         SetBackupStatus(UnInstallStatus.Backuping, dataGridViewRow, -1, "")
-                        Dim uiObj As iPhoneUnInstallFormUiObj = dataGridViewRow.Cells(COLUMN_UIOBJECT).Tag
+                        Dim uiObj As KyviXRJSu9vnHkfasFh = dataGridViewRow.Cells(COLUMN_UIOBJECT).Tag
 
                         If Common.IsExistFile(uiObj.GetPath) AndAlso isSkip = False Then
                             If m_messageForm Is Nothing Then m_messageForm = New MessageForm(m_pApp)
-                            m_messageForm.ShowQuestionType(uiObj.BackupFile)
+                            m_messageForm.SetInfo(uiObj.BackupFile)
                             m_messageForm.ShowDialog()
-                            operate = m_messageForm.GetOperate
-                            isSkip = m_messageForm.ckbSkip.Checked
+                            operate = m_messageForm.Operate
+                            isSkip = m_messageForm.cbxUnPrompt.Checked
                         End If
 
                         If operate = FileOperate.Cancel OrElse operate = FileOperate.Skip Then
@@ -251,7 +251,7 @@ Partial Public Class iPhoneUnInstallForm
                             Try
                                 m_CurrentIdentifier = CType(info, PackageInfo).Identifier
                                 m_isResignTool = False
-                                Dim size As Long = iPhoneDeviceHelper_GetPackageSize(info)
+                                Dim size As Long = quameVik.iPhoneDeviceHelper.GetPackageSize(info)
 
                                 ' A resign package is sized from the app's disk usage plus its
                                 ' document disk usage instead of the package size.

@@ -171,7 +171,7 @@ Partial Public Class iPhoneUnInstallForm
 
         Dim lstPackageInfo As List(Of PackageInfo) = Nothing
 
-        Dim reader As ApplePackageReader = CType(Me.as2KMnwpGI.GetService(GetType(IApplePackageReader)), ApplePackageReader)
+        Dim reader As quameVik.ApplePackageReader = CType(Me.as2KMnwpGI.GetService(GetType(IApplePackageReader)), quameVik.ApplePackageReader)
 
         ' Removing before adding keeps exactly one subscription per handler, however often this
         ' runs against the same shared reader.
@@ -324,7 +324,7 @@ Partial Public Class iPhoneUnInstallForm
                     ' Each queued row's backup cell gets its target file path inside backupPath.
                     ' The filename also depends on whether ckbBackAllRecord is checked in the
                     ' advanced backup form.
-                    gridRow.Cells(c_colBackup).Tag = New tbConnectionObject(Path.Combine(backupPath, CStr(Me.GetBackupFilename(localPackage, LoOKcEgwxp.ckbBackAllRecord.Checked))), True, True, False, False)
+                    gridRow.Cells(c_colBackup).Tag = New KyviXRJSu9vnHkfasFh(Path.Combine(backupPath, CStr(Me.GetBackupFilename(localPackage, LoOKcEgwxp.ckbBackAllRecord.Checked))), True, True, False, False)
 
                 Next
 

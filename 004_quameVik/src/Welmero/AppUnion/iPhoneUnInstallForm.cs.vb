@@ -98,7 +98,7 @@ Partial Class iPhoneUnInstallForm
                     ' first file wins; an icon is saved only for a package that is added.
                     If info.Identifier.Length > 0 AndAlso Not packages.ContainsKey(info.Identifier) Then
                         Dim iconPath As String = XSfKAYDngV.TrimEnd("/"c) & "" & fileName.Replace("", "")
-                        iPhoneDeviceHelper.SaveDevicePXLPNGIcon(oqVKZdQbJM, info.Identifier, info.Version, iconPath)
+                        quameVik.iPhoneDeviceHelper.SaveDevicePXLPNGIcon(oqVKZdQbJM, info.Identifier, info.Version, iconPath)
                         packages.Add(info.Identifier, info)
                     End If
                 End If

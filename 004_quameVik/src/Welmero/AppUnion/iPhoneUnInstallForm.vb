@@ -42,7 +42,6 @@ Partial Public Class iPhoneUnInstallForm
     Private queue_input As Queue(Of DataGridViewRow)
     Private queue_result As Queue(Of DataGridViewRow)
     Private backupThread As Threading.Thread
-    Private unInstallThread As Threading.Thread
     Private loadingThread As Threading.Thread
     Private isloading As Boolean
     Private isWorking As Boolean

@@ -27,7 +27,7 @@ Partial Class iPhoneUpdateForm
 
         For index As Integer = 0 To Me.dgvUpdate.Rows.Count - 1
             ' Only rows with a non-empty Tag that are not group rows add to the count.
-            If Me.dgvUpdate.Rows(index).Tag <> "" AndAlso Not CType(Me.dgvUpdate.Rows(index), Welmero.Components.tbDataGridViewRow).Group Then
+            If Me.dgvUpdate.Rows(index).Tag <> "" AndAlso Not CType(Me.dgvUpdate.Rows(index), Welmero.Components.tbDataGridViewRow).isGroup Then
                 intCount += 1
             End If
         Next

@@ -65,10 +65,10 @@ Namespace Welmero.AppUnion
                 ' Removing the handler first means that running this again on the same grid leaves
                 ' only one CellClick handler attached. RemoveHandler does nothing if the handler
                 ' was never added.
-                RemoveHandler dgv.CellClick, AddressOf yw9SUTDhG
-                AddHandler dgv.CellClick, AddressOf yw9SUTDhG
-                RemoveHandler dgv.GroupTextClick, AddressOf ImbrTtU3h
-                AddHandler dgv.GroupTextClick, AddressOf ImbrTtU3h
+                RemoveHandler dgv.CellClick, AddressOf _uIDataGridView_CellClick
+                AddHandler dgv.CellClick, AddressOf _uIDataGridView_CellClick
+                RemoveHandler dgv.GroupTextClick, AddressOf OnGroupUpdateClick
+                AddHandler dgv.GroupTextClick, AddressOf OnGroupUpdateClick
 
                 Me.pnlContainer.Controls.Add(dgv)
                 .ResumeLayout()
@@ -99,15 +99,15 @@ Namespace Welmero.AppUnion
         Public Overrides Sub DisposeResources()
             ' Every download-manager event is unhooked, because while they stay subscribed the
             ' manager holds a reference to this form and keeps calling into it after it closes.
-            RemoveHandler Me.bbh.DownloadItemCompleted, AddressOf Me.m5qunhMlM
-            RemoveHandler Me.bbh.TaskStart, AddressOf Me.C3raL9qhy
-            RemoveHandler Me.bbh.TaskAdd, AddressOf Me.SlkEbEKqi
-            RemoveHandler Me.bbh.TaskUpdate, AddressOf Me.EtgASZsPB
-            RemoveHandler Me.bbh.DownloadItemCallBack, AddressOf Me.d5R0YGTb9
-            RemoveHandler Me.bbh.TaskDelete, AddressOf Me.puCwVSfkf
+            RemoveHandler Me.bbh.DownloadItemCompleted, AddressOf Me.OnDownloadItemCompleted
+            RemoveHandler Me.bbh.TaskStart, AddressOf Me.OnTaskStart
+            RemoveHandler Me.bbh.TaskAdd, AddressOf Me.OnTaskAdd
+            RemoveHandler Me.bbh.TaskUpdate, AddressOf Me.OnTaskUpdate
+            RemoveHandler Me.bbh.DownloadItemCallBack, AddressOf Me.OnDownloadItemCallBack
+            RemoveHandler Me.bbh.TaskDelete, AddressOf Me.OnTaskDelete
             ' The install event is reached through the type name, so this form stays referenced
             ' and notified until the handler is removed.
-            RemoveHandler iPhoneInstallHelper.InstallEventHandler, AddressOf Me.bbu
+            RemoveHandler iPhoneInstallHelper.InstallEventHandler, AddressOf Me.OnInstallEventHandler
 
             If Me.e8xK6aZQbR IsNot Nothing Then
                 Me.e8xK6aZQbR.Clear()

@@ -54,7 +54,7 @@ Partial Public Class iPhoneUpdateForm
                     End If
                 End If
 
-                Dim localPackageInfo = iPhoneDeviceHelper.GetPackageInfoFromLocalPackages(_appProvider, app.Identifier, False,
+                Dim localPackageInfo = quameVik.iPhoneDeviceHelper.GetPackageInfoFromLocalPackages(_appProvider, app.Identifier, False,
                                                                                           localAppVer)
                 If Not localPackageInfo Is Nothing Then
                     ' A local icon is copied only when the app has none, so an existing icon is
@@ -128,7 +128,7 @@ Partial Public Class iPhoneUpdateForm
                 ' Shows Installing only when this package is the current install and its transfer
                 ' has finished.
                 If Not String.IsNullOrEmpty(softInstallInfo.CurrentInstallPath) AndAlso softInstallInfo.CurrentInstallPath = app.PackagePath AndAlso Not softInstallInfo.IsCurrentTransfering Then
-                    UpdateInstallStatus(Status.Installing, rCurRow, New InstallArgs(InstallState.Installing, app, New Device.InstallApplicationEventArgs(Device.InstallapplicationProgress.Installing), ""))
+                    UpdateInstallStatus(Status.Installing, rCurRow, New InstallArgs(InstallState.Installing, app, New Welmero.Device.InstallApplicationEventArgs(Welmero.Device.InstallapplicationProgress.Installing), ""))
                 ElseIf Me.HasAppWillInstall(upSoft) OrElse (lstPara.Item(0).IsComeFromLocal AndAlso softInstallInfo.IsInstalling(lstPara(0).SoftUpdateUrl)) Then
                     UpdateInstallStatus(Status.Waiting, rCurRow, Nothing)
                 End If

@@ -84,7 +84,7 @@ Partial Public Class iPhoneUpdateForm
                 _InstallResultButton.tbIsShowAlayse = True
                 ' Installing expects o to be an InstallApplicationEventArgs. The conversion is
                 ' checked only at run time.
-                Dim installArg As InstallApplicationEventArgs = o
+                Dim installArg As InstallApplicationEventArgs = o.InstallApplicationEventArgs
                 Select Case installArg.InstallProgress
                     Case InstallapplicationProgress.EndTransfer
                         SetCellEnable(_processbar, True)

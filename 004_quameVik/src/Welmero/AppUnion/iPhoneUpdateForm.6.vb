@@ -54,7 +54,7 @@ Namespace Welmero.AppUnion
             If packagePath.Length > 0 Then
                 If File.Exists(packagePath) Then
                     SetRowStatus(Status.Waiting, GetRowByIdentifier(package.Identifier), Nothing)
-                    iPhoneDeviceHelper.Install2Device(currentDevice, package.Identifier, hostApp, currentDevice.DeviceName, packagePath, False)
+                    quameVik.iPhoneDeviceHelper.Install2Device(currentDevice, package.Identifier, hostApp, currentDevice.DeviceName, packagePath, False)
                 Else
                     ' Returns before the failure text below is cleared, so the row keeps its
                     ' earlier install error next to the new status.

@@ -198,7 +198,7 @@ Partial Public Class iPhoneUpdateForm
             For Each s As FileSharingPackageInfo In fullPackage
                 PackageList.Add(s)
             Next
-            _softDic = CheckSoftUpdate(PackageList, iPhoneDeviceHelper.GetDeviceProduct(_Product), _Product.ProductVersion, GetFirmwareVersion(_Product), _Product.Jailbreaked, _bglReadError)
+            _softDic = CheckSoftUpdate(PackageList, quameVik.iPhoneDeviceHelper.GetDeviceProduct(_Product), _Product.ProductVersion, GetFirmwareVersion(_Product), _Product.Jailbreaked, _bglReadError)
             PackageList.Clear()
             PackageList = Nothing
         Else
@@ -264,7 +264,7 @@ Partial Public Class iPhoneUpdateForm
         AddHandler provider.PackageReload, AddressOf _Reader
         RemoveHandler provider.PackageReloadCompleted, AddressOf _ReadCompleted
         AddHandler provider.PackageReloadCompleted, AddressOf _ReadCompleted
-        provider.GetPackages(Me.Name, False)
+        provider.Load(Me.Name, False)
     End Sub
 
     ''' <summary>

@@ -218,7 +218,7 @@ Partial Public Class iPhoneUpdateForm
 
     Private Sub UploadLogThread(ByVal e As Object)
         Try
-            HtmlHelper.UploadLog(CoreFoundation.Common.GetMacAddress, CoreFoundation.Common.GetSoftVersion, CoreFoundation.Common.GetChannel, CoreFoundation.HtmlHelper.ErrorType.DownloadUrl, CStr(e), "")
+            CoreFoundation.HtmlHelper.UploadLog(CoreFoundation.Common.GetMacAddress, CoreFoundation.Common.GetSoftVersion, CoreFoundation.Common.GetChannel, CoreFoundation.HtmlHelper.ErrorType.DownloadUrl, CStr(e), "")
         Catch ex As Exception
         End Try
     End Sub
@@ -231,7 +231,7 @@ Partial Public Class iPhoneUpdateForm
         Dim result As Boolean = False
         If MainForm.IsNoFrame Then
             If Me.Device.Jailbreaked = True OrElse Me.Device.InstallCydia = True Then
-                If Not iPhoneDeviceHelper.CheckSoftInstalled(Me.Device, "Zcc-") Then
+                If Not quameVik.iPhoneDeviceHelper.CheckSoftInstalled(Me.Device, "Zcc-") Then
                     result = True
                 End If
             End If

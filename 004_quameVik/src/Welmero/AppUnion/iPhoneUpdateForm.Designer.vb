@@ -55,7 +55,7 @@ Partial Class iPhoneUpdateForm
         Me.mApplication = application
         Me.Language = Me.mApplication.Language
         Me.mDevice = iPhoneDeviceInstance
-        Me.Name = name
+        Me.Name = If(name.Length > 0, name, "pnlUpdate")
         Me.FunctionMappingKey = FunctionMappingKey
         Me.InitGridView(Me.mDataGridView, "")
 
@@ -69,6 +69,7 @@ Partial Class iPhoneUpdateForm
         AddHandler Me.mDownManage.DownloadItemCompleted, AddressOf OnDownloadItemCompleted
         RemoveHandler Me.mDownManage.TaskHasDownloadSucceed, AddressOf OnTaskHasDownloadSucceed
         AddHandler Me.mDownManage.TaskHasDownloadSucceed, AddressOf OnTaskHasDownloadSucceed
+        Me.JoinFields()
     End Sub
 
     Protected Overrides Sub InitControls()

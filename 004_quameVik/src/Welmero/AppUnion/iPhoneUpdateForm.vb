@@ -29,7 +29,7 @@ Partial Public Class iPhoneUpdateForm
     Private components As System.ComponentModel.IContainer
 
 #Region "Variables"
-    Private _updateForm As UpdateForm
+    Private _updateForm As iPhoneUpdateWebForm
     Private softListViewItems As SoftListViewItem
     Private dgvSoft As Welmero.Components.tbDataGridView
 

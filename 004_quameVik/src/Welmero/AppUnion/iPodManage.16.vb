@@ -158,7 +158,7 @@ Partial Public Class iPodManage
         ' DoEvents lets the placeholder text paint before the check runs. The app name is restored
         ' from the Tag afterwards.
         Application.DoEvents()
-        installed = iPhoneDeviceHelper.CheckiBooksInstalled(mIPod.FileSystem)
+        installed = quameVik.iPhoneDeviceHelper.CheckiBooksInstalled(mIPod.FileSystem)
         node.Text = appname
         Return installed
     End Function

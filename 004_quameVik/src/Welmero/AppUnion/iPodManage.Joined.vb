@@ -642,13 +642,8 @@ Partial Public Class iPodManage
 #Region "Sync"
     ''' <summary>Writes the library's changes (tracks, playlists, tags) to the device.</summary>
     Private Sub btnSync_Click()
-        If Not CheckBeforeSync() Then Return
-        mIsBusy = True
-        Try
-            SyncPhysicalDevice()
-        Finally
-            mIsBusy = False
-        End Try
+        ' SyncPhysicalDevice checks the device and the page's state itself.
+        SyncPhysicalDevice()
         RefreshNodes()
     End Sub
 

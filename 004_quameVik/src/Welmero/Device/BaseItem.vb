@@ -6,5 +6,7 @@ Namespace Welmero.Device
     Public Class BaseItem
         Public Property Key As String = Guid.NewGuid().ToString("N")
         Public Property ChangeType As ChangeType
+        ''' <summary>The box (its delete button) that shows the field while it is edited.</summary>
+        Public Property Control As System.Windows.Forms.Control
     End Class
 End Namespace

@@ -277,6 +277,28 @@ Namespace Welmero.Device
             If Not Changes(pending, pendingGroups, conflict, progress) Then Return False
             Return Load()
         End Function
+
+        ''' <summary>
+        ''' Writes one field of a contact (its ID names the contact): it takes the place of the
+        ''' contact's field with the same Key, or joins the contact's fields of its kind.
+        ''' </summary>
+        Public Function AddOrUpdateRecord(ByVal item As ContactItem) As Boolean
+            Dim con As Contact = mDB.GetContact(item.ID)
+            If con Is Nothing Then Return False
+            Dim lists As New List(Of List(Of ContactItem))(New List(Of ContactItem)() {con.PhoneNumbers, con.Emails, con.URLs, con.Dates, con.Relateds})
+            Dim target As List(Of ContactItem) = con.PhoneNumbers
+            For Each list As List(Of ContactItem) In lists
+                Dim index As Integer = list.FindIndex(Function(x) x.Key = item.Key)
+                If index >= 0 Then
+                    list(index) = item
+                    target = Nothing
+                    Exit For
+                End If
+            Next
+            If target IsNot Nothing Then target.Add(item)
+            If con.ChangeType = ChangeType.None Then con.ChangeType = ChangeType.Modify
+            Return Changes(New List(Of Contact)(New Contact() {con}))
+        End Function
 #End Region
 
 #Region "Backup file"

@@ -1,0 +1,29 @@
+Imports System.Net
+
+Namespace jYjAA0vMN0j8iqGyqqn
+    ''' <summary>The start-up hook the sign-in plugin calls when it is made: it runs its set-up once.</summary>
+    Friend Class snoIR6vjm2HvQSLuyKY
+        Private Shared initialized As Boolean
+
+        Friend Shared Sub Ku3cP16z2O6WL()
+            initialized = True
+        End Sub
+    End Class
+End Namespace
+
+Namespace Welmero.AppUnion
+Partial Public Class PluginLogin
+    ''' <summary>The token the sign-in service gave the signed-in user (its "token" cookie); "" while no one is signed in.</summary>
+    Public ReadOnly Property AccessToken As String Implements Welmero.Components.IPluginLogin.AccessToken
+        Get
+            If Not m_IsLogin Then Return ""
+            Return CookieApi.GetCookie("token")
+        End Get
+    End Property
+
+    ''' <summary>Gives a new sign-in plugin its (empty) cookie jar, which the answers' cookies are read from.</summary>
+    Private Shared Sub O8mFlNwNqYpASVMYso4v(ByVal login As PluginLogin)
+        login.m_CookieContainer = New CookieContainer()
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,132 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports ICSharpCode.SharpZipLib.Zip
+Imports Welmero.AppUnion
+Imports Welmero.CoreFoundation
+
+' The applications of the device page (iPhoneUnInstallForm, the install helper) on a phone of
+' the device stand-in: each test shows the page over a phone it makes and does one job.
+<Collection("device")>
+Public Class DevicePageAppsTests
+    Implements IDisposable
+
+    Private ReadOnly mPhone As New DevicePagePhone("C39APPS", "Apps Phone")
+    Private mPage As iPhoneUnInstallForm
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If mPage IsNot Nothing Then
+            mPage.Close()
+            mPage.Dispose()
+        End If
+        mPhone.Dispose()
+    End Sub
+
+    ' An application already on the phone: its container with the unpacked .app.
+    Private Sub Installed(ByVal name As String, ByVal id As String, ByVal version As String)
+        Dim app As String = Path.Combine(mPhone.Phone, "Applications", id, name & ".app")
+        Directory.CreateDirectory(app)
+        File.WriteAllText(Path.Combine(app, "Info.plist"), DevicePagePhone.Plist("<key>CFBundleIdentifier</key><string>" & id &
+            "</string><key>CFBundleShortVersionString</key><string>" & version & "</string><key>CFBundleDisplayName</key><string>" & name &
+            "</string><key>CFBundleExecutable</key><string>" & name & "</string>"))
+        File.WriteAllText(Path.Combine(app, name), "program of " & name)
+        Directory.CreateDirectory(Path.Combine(mPhone.Phone, "Applications", id, "Documents"))
+    End Sub
+
+    Private Sub ShowPage()
+        mPage = New iPhoneUnInstallForm("", mPhone.Window.App, mPhone.Device, FunctionKey.AppUnInstall)
+        mPage.Show()
+    End Sub
+
+    Private ReadOnly Property Grid As DataGridView
+        Get
+            Return CType(DevicePagePhone.Member(mPage, "mDataGridView"), DataGridView)
+        End Get
+    End Property
+
+    Private Function Row(ByVal id As String) As DataGridViewRow
+        Return Grid.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) CStr(r.Cells("colBundleIdentifier").Value) = id)
+    End Function
+
+    <Fact>
+    Public Sub ListsTheInstalledApplicationsWithNameAndVersion()
+        Installed("Notes", "com.example.notes", "1.2")
+        Installed("Tally", "com.example.tally", "3.0")
+        ShowPage()
+        Assert.True(DevicePagePhone.PumpUntil(Function() Row("com.example.notes") IsNot Nothing AndAlso Row("com.example.tally") IsNot Nothing))
+        Assert.Equal("Notes 1.2", CStr(Row("com.example.notes").Cells("colName").Value))
+        Assert.Equal("3.0", CStr(Row("com.example.tally").Cells("colVersion").Value))
+    End Sub
+
+    <Fact>
+    Public Sub AnInstalledPackageJoinsTheList()
+        ShowPage()
+        DevicePagePhone.Pump(500)
+        Dim ipa As String = mPhone.MakeIpa("Pebble", "com.example.pebble", "2.5")
+        Dim states As New List(Of InstallState)
+        Dim onInstall As iPhoneInstallHelper.InstallEventHandlerEventHandler = Sub(sender, args) states.Add(args.InstallState)
+        AddHandler iPhoneInstallHelper.InstallEventHandler, onInstall
+        Try
+            iPhoneInstallHelper.GetInstance(mPhone.Window.App, mPhone.Device).InstallApplication(New List(Of String) From {ipa}, False)
+            Assert.True(DevicePagePhone.PumpUntil(Function() Row("com.example.pebble") IsNot Nothing), "the installed application is not listed")
+        Finally
+            RemoveHandler iPhoneInstallHelper.InstallEventHandler, onInstall
+        End Try
+        Assert.Contains(InstallState.Waiting, states)
+        Assert.Contains(InstallState.Succeed, states)
+        Assert.True(File.Exists(Path.Combine(mPhone.Phone, "Applications", "com.example.pebble", "Pebble.app", "Info.plist")))
+        Assert.Equal("Pebble 2.5", CStr(Row("com.example.pebble").Cells("colName").Value))
+    End Sub
+
+    <Fact>
+    Public Sub UninstallRemovesTheApplicationAndItsRow()
+        Installed("Notes", "com.example.notes", "1.2")
+        ShowPage()
+        Assert.True(DevicePagePhone.PumpUntil(Function() Row("com.example.notes") IsNot Nothing))
+        Dim removed As New List(Of String)
+        AddHandler mPage.AppUninstalled, Sub(id, version) removed.Add(id & " " & version)
+        ' The uninstall button asks first; this is what it does once answered yes.
+        DevicePagePhone.CallMember(mPage, "SubmitEvent", New List(Of DataGridViewRow) From {Row("com.example.notes")})
+        Assert.True(DevicePagePhone.PumpUntil(Function() Row("com.example.notes") Is Nothing))
+        Assert.False(Directory.Exists(Path.Combine(mPhone.Phone, "Applications", "com.example.notes")))
+        Assert.Equal(New String() {"com.example.notes 1.2"}, removed.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub BackupSavesTheApplicationAsAPackage()
+        Installed("Notes", "com.example.notes", "1.2")
+        ShowPage()
+        Assert.True(DevicePagePhone.PumpUntil(Function() Row("com.example.notes") IsNot Nothing))
+        Dim target As String = Path.Combine(mPhone.Root, "backup", "notes-backup")
+        Directory.CreateDirectory(Path.GetDirectoryName(target))
+        ' The backup dialog's choices, as the page puts them on the row: one file, the
+        ' application only, kept on the device.
+        Dim settingsType As Type = GetType(iPhoneUnInstallForm).GetNestedType("KyviXRJSu9vnHkfasFh", BindingFlags.NonPublic)
+        Dim row As DataGridViewRow = Row("com.example.notes")
+        row.Cells("colunCheck").Tag = Activator.CreateInstance(settingsType, target, False, False, False, False)
+        Dim backup As MethodInfo = GetType(iPhoneUnInstallForm).GetMethods(DevicePagePhone.Flags).First(Function(m) m.Name = "UnInstall" AndAlso m.GetParameters()(0).ParameterType.IsByRef)
+        backup.Invoke(mPage, New Object() {New List(Of DataGridViewRow) From {row}})
+        Assert.True(DevicePagePhone.PumpUntil(Function() File.Exists(target)), "no backup was written")
+        Using zip As New ZipFile(target)
+            Assert.NotNull(zip.GetEntry("Payload/Notes.app/Info.plist"))
+        End Using
+        ' The application stays on the device and in the list; the phone keeps no archive.
+        Assert.True(Directory.Exists(Path.Combine(mPhone.Phone, "Applications", "com.example.notes")))
+        Assert.NotNull(Row("com.example.notes"))
+        Assert.False(File.Exists(Path.Combine(mPhone.Phone, "ApplicationArchives", "com.example.notes.zip")))
+    End Sub
+
+    <Fact>
+    Public Sub ExportsTheListAsXmlThatReadsBack()
+        Installed("Notes", "com.example.notes", "1.2")
+        Installed("Tally", "com.example.tally", "3.0")
+        ShowPage()
+        Assert.True(DevicePagePhone.PumpUntil(Function() Grid.Rows.Count = 2))
+        ' What the export does with the list once the file is chosen.
+        Dim ids As List(Of String) = Grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CType(r.Cells("colName").Tag, FileSharingPackageInfo).Identifier).ToList()
+        Dim xml As String = Path.Combine(mPhone.Root, "list.xml")
+        iPhoneSoftXmlManager.MakeXmlFromList(ids, xml)
+        Dim back As Dictionary(Of String, PackageInfo) = iPhoneSoftXmlManager.GetSoftDictoryFromXml(xml)
+        Assert.Equal(New String() {"com.example.notes", "com.example.tally"}, back.Keys.OrderBy(Function(k) k).ToArray())
+    End Sub
+
+End Class

@@ -1,0 +1,241 @@
+Imports System.Reflection
+Imports System.Runtime.Remoting.Messaging
+Imports System.Runtime.Remoting.Proxies
+Imports System.Windows.Forms
+Imports SharePodLib
+Imports SharePodLib.Parsers.iTunesDB
+Imports Welmero.AppUnion
+Imports Welmero.Components
+Imports Welmero.Device
+
+' The media page (iPodManage) on the device stand-in's phone (a system 4.3 phone whose library,
+' iTunes_Control, holds one song at the start). Each test shows the page, does one job through
+' the page's own code, syncs as the page does, and reads the library back from the phone; the
+' page's questions are answered as a user would.
+<Collection("device")>
+Public Class MediaLibraryTests
+    Implements IDisposable
+
+    Private ReadOnly mRoot As String = Path.Combine(Path.GetTempPath(), "media-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly mPhone As String
+    Private ReadOnly mManager As New MobileDeviceManager()
+    Private ReadOnly mDevice As iPhoneDevice
+    Private ReadOnly mApp As New MainWindowStandIn()
+    Private ReadOnly mPage As iPodManage
+    Private ReadOnly mAnswer As New Timer()
+
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.IgnoreCase
+
+    ' The main window as the page sees it: the status line is a label, the rest answers nothing.
+    Private Class MainWindowStandIn
+        Inherits RealProxy
+        Private ReadOnly mStatus As New Label()
+        Public Sub New()
+            MyBase.New(GetType(IApplication))
+        End Sub
+        Public Overrides Function Invoke(ByVal msg As IMessage) As IMessage
+            Dim c As IMethodCallMessage = CType(msg, IMethodCallMessage)
+            Dim m As MethodInfo = CType(c.MethodBase, MethodInfo)
+            Dim result As Object = Nothing
+            If m.Name = "get_StatusLabel" Then
+                result = mStatus
+            ElseIf m.Name = "get_MainTreeView" Then
+                result = New tbTreeView()
+            ElseIf m.ReturnType.IsValueType AndAlso m.ReturnType IsNot GetType(Void) Then
+                result = Activator.CreateInstance(m.ReturnType)
+            End If
+            Return New ReturnMessage(result, Nothing, 0, c.LogicalCallContext, c)
+        End Function
+    End Class
+
+    Public Sub New()
+        mPhone = Path.Combine(mRoot, "phone")
+        Directory.CreateDirectory(mPhone)
+        File.WriteAllText(mPhone & ".plist", "<?xml version=""1.0"" encoding=""UTF-8""?><plist version=""1.0""><dict>" &
+            "<key>DeviceName</key><string>Media Phone</string><key>ProductType</key><string>iPhone3,1</string>" &
+            "<key>ProductVersion</key><string>4.3.3</string><key>SerialNumber</key><string>C39MEDIA</string></dict></plist>")
+        Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", mPhone)
+        mManager.StartListen()
+        Dim until As DateTime = DateTime.Now.AddSeconds(10)
+        Do
+            mDevice = mManager.ConnectedDevices.FirstOrDefault(Function(d) d.SerialNumber = "C39MEDIA")
+            If mDevice IsNot Nothing Then Exit Do
+            Assert.True(DateTime.Now < until, "the device stand-in announced no phone")
+            Threading.Thread.Sleep(50)
+        Loop
+        ' The phone's library holds one song at the start.
+        Dim pod As IPod = IPod.Instance(mDevice, True)
+        pod.Tracks.Add(New NewTrack With {.FilePath = Song("first.mp3", "First", "Band"), .Title = "First", .Artist = "Band", .Length = 1000, .MediaType = MediaType.Audio})
+        pod.ParseiTunesDb()
+        Assert.True(pod.MoveiTunesToMobileSuc)
+
+        mAnswer.Interval = 100
+        AddHandler mAnswer.Tick, AddressOf AnswerDialogs
+        mAnswer.Start()
+        mPage = New iPodManage(CType(mApp.GetTransparentProxy(), IApplication), mDevice)
+        mPage.Show()
+        PumpUntil(Function() Titles().Contains("First"))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mAnswer.Stop()
+        mPage.Close()
+        mPage.Dispose()
+        Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", Nothing)
+        mManager.StopListen()
+        Try
+            Directory.Delete(mRoot, True)
+        Catch ex As IOException
+        End Try
+    End Sub
+
+    ' Questions are answered OK / Yes.
+    Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToArray()
+            If f Is mPage OrElse Not f.Modal OrElse TypeOf f Is EditMusicForm Then Continue For
+            Dim yes As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = DialogResult.OK OrElse b.DialogResult = DialogResult.Yes)
+            If yes IsNot Nothing Then
+                f.DialogResult = yes.DialogResult
+            Else
+                f.DialogResult = DialogResult.OK
+            End If
+        Next
+    End Sub
+
+    ' A short MPEG audio file (silent frames) with its title and artist tagged.
+    Private Function Song(ByVal name As String, ByVal title As String, ByVal artist As String) As String
+        Dim file As String = Path.Combine(mRoot, name)
+        Directory.CreateDirectory(mRoot)
+        Using stream As FileStream = IO.File.Create(file)
+            Dim frame(416) As Byte
+            frame(0) = &HFF : frame(1) = &HFB : frame(2) = &H90 : frame(3) = &H64
+            For i As Integer = 1 To 40
+                stream.Write(frame, 0, frame.Length)
+            Next
+        End Using
+        Dim tags As New Welmero.CoreFoundation.Mp3Info(file, False)
+        tags.Title = title
+        tags.Artist = artist
+        tags.Save()
+        Return file
+    End Function
+
+    Private Function Member(ByVal name As String) As Object
+        Dim p As PropertyInfo = GetType(iPodManage).GetProperty(name, Flags)
+        If p IsNot Nothing Then Return p.GetValue(mPage, Nothing)
+        Return GetType(iPodManage).GetField(name, Flags).GetValue(mPage)
+    End Function
+
+    Private Function CallPage(ByVal name As String, ByVal ParamArray args As Object()) As Object
+        Dim m As MethodInfo = GetType(iPodManage).GetMethods(Flags).First(Function(x) x.Name = name AndAlso x.GetParameters().Length = args.Length)
+        Return m.Invoke(mPage, args)
+    End Function
+
+    Private Shared Function Box(ByVal form As Form, ByVal name As String) As tbTextBox
+        Return CType(form.Controls.Find(name, True)(0), tbTextBox)
+    End Function
+
+    Private Shared Sub PumpUntil(ByVal done As Func(Of Boolean))
+        Dim until As DateTime = DateTime.Now.AddSeconds(15)
+        While Not done() AndAlso DateTime.Now < until
+            System.Windows.Forms.Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        System.Windows.Forms.Application.DoEvents()
+    End Sub
+
+    Private ReadOnly Property Grid As DataGridView
+        Get
+            Return CType(Member("dgvDetail"), DataGridView)
+        End Get
+    End Property
+
+    Private ReadOnly Property Tree As tbTreeView
+        Get
+            Return CType(Member("tvwDevice"), tbTreeView)
+        End Get
+    End Property
+
+    Private Function Titles() As String()
+        Return Grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CType(r.Tag, Track).Title).ToArray()
+    End Function
+
+    Private Sub SelectRow(ByVal title As String)
+        ' As a click on the row: it becomes the current row and the only one selected.
+        For Each row As DataGridViewRow In Grid.Rows
+            If CType(row.Tag, Track).Title = title Then
+                Grid.CurrentCell = row.Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+            End If
+        Next
+        For Each row As DataGridViewRow In Grid.Rows
+            row.Selected = (CType(row.Tag, Track).Title = title)
+        Next
+    End Sub
+
+    ' The library as it lies on the phone now (read anew into the library object the page shares,
+    ' so only after the page's job is done).
+    Private Function Library() As IPod
+        Return IPod.Instance(mDevice, True)
+    End Function
+
+    <Fact>
+    Public Sub AddedSongIsInTheDeviceDatabaseAndList()
+        CallPage("AddMedia", New String() {Song("Second.mp3", "Second", "Band")}, Tree.Nodes("Music"), MediaType.Audio)
+        Assert.Contains("Second", Titles())
+
+        CType(Member("btnSync"), tbButton).PerformClick()
+        Dim added As Track = Library().Tracks.Cast(Of Track)().Single(Function(t) t.Title = "Second")
+        Assert.True(mDevice.Exists(added.FilePath))
+        Assert.Equal("Band", added.Artist)
+    End Sub
+
+    <Fact>
+    Public Sub PlaylistIsMadeRenamedFilledAndRemovedOnTheDevice()
+        CType(Member("btnNewPlaylist"), tbButton).PerformClick()
+        Dim node As tbTreeNode = Tree.SelectedNode
+        node.Controls.OfType(Of TextBox)().First().Text = "Road"
+        node.EndEdit(False)
+        Assert.Equal("Road", node.Text)
+
+        Tree.SelectedNode = Tree.Nodes("Music")
+        PumpUntil(Function() Titles().Contains("First"))
+        SelectRow("First")
+        CallPage("SubNodeClick", New ToolStripMenuItem("Road"), EventArgs.Empty)
+        CType(Member("btnSync"), tbButton).PerformClick()
+        Dim road As SharePodLib.Parsers.iTunesDB.Playlist = Library().Playlists.GetPlaylistByName("Road")
+        Assert.Equal("First", Assert.Single(road.Tracks).Title)
+
+        CallPage("SubDeletePlaylist", "Road", Tree.Nodes.Cast(Of tbTreeNode)().Single(Function(n) n.Text = "Road"))
+        CType(Member("btnSync"), tbButton).PerformClick()
+        Assert.Null(Library().Playlists.GetPlaylistByName("Road"))
+    End Sub
+
+    <Fact>
+    Public Sub DeletedTrackLeavesTheDevice()
+        Dim path As String = CType(Grid.Rows(0).Tag, Track).FilePath
+        SelectRow("First")
+        CallPage("DeleteSelectedTracks")
+        Assert.DoesNotContain("First", Titles())
+
+        CType(Member("btnSync"), tbButton).PerformClick()
+        Assert.Empty(Library().Tracks.Cast(Of Track)())
+        Assert.False(mDevice.Exists(path))
+    End Sub
+
+    <Fact>
+    Public Sub EditedTagsReachTheDevice()
+        SelectRow("First")
+        Dim editor As New EditMusicForm(CType(mApp.GetTransparentProxy(), IApplication), CType(Grid, tbDataGridView), CType(Member("mIPod"), IPod))
+        editor.Show()
+        PumpUntil(Function() editor.Controls.Find("txtTitle", True).Length > 0)
+        Box(editor, "txtTitle").Text = "Renamed"
+        Box(editor, "txtGenre").Text = "Jazz"
+        CType(editor.Controls.Find("btnSave", True)(0), tbButton).PerformClick()
+        Assert.Contains("Renamed", Titles())
+
+        CType(Member("btnSync"), tbButton).PerformClick()
+        Dim edited As Track = Library().Tracks.Cast(Of Track)().Single()
+        Assert.Equal("Renamed", edited.Title)
+        Assert.Equal("Jazz", edited.Genre)
+    End Sub
+End Class

@@ -1,0 +1,126 @@
+Imports System.Windows.Forms
+Imports ICSharpCode.SharpZipLib.Zip
+Imports Welmero.AppUnion
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+
+' The resource center's jobs against the web stand-in (stubs/web): its pages' links become
+' download tasks that land in their folders, share links resolve through the net-disk analyser,
+' the local library's update check and the sign-in.
+<Collection("web")>
+Public Class WebResourceCenterTests
+    Implements IDisposable
+
+    Private ReadOnly mFolder As String = Path.Combine(Path.GetTempPath(), "web-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly mSoftFolderBefore As String = IniClass.GetIniSectionKey("Folder", "DownloadSoftFolder", Folder.ConfigIniFile)
+
+    Public Sub New()
+        Directory.CreateDirectory(mFolder)
+        IniClass.SetIniSectionKey("Folder", "DownloadSoftFolder", mFolder, Folder.ConfigIniFile)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        IniClass.SetIniSectionKey("Folder", "DownloadSoftFolder", mSoftFolderBefore, Folder.ConfigIniFile)
+        Try
+            Directory.Delete(mFolder, True)
+        Catch ex As IOException
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StorePageDownloadLinkFetchesThePackageIntoTheSoftwareFolder()
+        Using t As New WebTestApp()
+            Dim page As SoftwareForm = t.Open(New SoftwareForm(t.App, FunctionKey.Com, "Search", True, False), "Search")
+            Dim browser As tbWebBrowserEx = WebTestApp.FindBrowser(page)
+            WebTestApp.ClickLink(browser, "Download") ' stubs/web/data/apps.txt: the first app, Pocket Notes 1.2.0
+            Dim file As String = Path.Combine(mFolder, "PocketNotes-1.2.0.ipa")
+            WebTestApp.PumpUntil(Function() IO.File.Exists(file))
+            Assert.True(IO.File.Exists(file))
+            Assert.Equal(New FileInfo(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "files", "PocketNotes-1.2.0.ipa")).Length, New FileInfo(file).Length)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RingtoneDownloadLinkFetchesTheToneIntoTheRingtoneFolder()
+        Dim file As String = Path.Combine(Folder.RingtoneFolder, "Classic Bell.mp3")
+        IO.File.Delete(file)
+        Using t As New WebTestApp()
+            Dim page As RingToneForm = t.Open(New RingToneForm(t.App, FunctionKey.MusicRingtone, "Tone"), "Tone")
+            WebTestApp.ClickLink(WebTestApp.FindBrowser(page), "Download") ' stubs/web/data/ringtones.txt: Classic Bell
+            WebTestApp.PumpUntil(Function() IO.File.Exists(file))
+            Assert.True(IO.File.Exists(file))
+        End Using
+        IO.File.Delete(file)
+    End Sub
+
+    <Fact>
+    Public Sub DownloadPageListsTheTaskUntilItIsFinished()
+        Using t As New WebTestApp()
+            Dim page As PageDownload = t.Open(New PageDownload(t.App, FunctionKey.AllPageDownload, "downloadmgr"), "downloadmgr")
+            Dim grid As tbDataGridView = page.Controls.OfType(Of tbDataGridView)().First()
+            Dim info As New MultiThreadDownloadItemInfo()
+            info.Url = WebUrl.ServerHost & "/files/night-drive.mp3"
+            info.Name = "night-drive.mp3"
+            info.SavePath = mFolder
+            info.Class = ResourceClass.Resource
+            t.Downloads.NewTask(info)
+            WebTestApp.PumpUntil(Function() grid.Rows.Count = 1 OrElse IO.File.Exists(info.FilePath))
+            WebTestApp.PumpUntil(Function() IO.File.Exists(info.FilePath))
+            Assert.True(IO.File.Exists(info.FilePath))
+            WebTestApp.PumpUntil(Function() grid.Rows.Count = 0, 3000)
+            Assert.Equal(0, grid.Rows.Count) ' a finished task leaves the list
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShareLinkResolvesThroughTheAnalyserTheHelperLoadsByName()
+        Using t As New WebTestApp()
+            Dim form As Object = CoreDownloadHelper.Instance(t.App).Analyse115DownloadUrlForm(NetDiskSource.DiskGo115, "http://115.com/file/k7Qm2x", t.App.Language, Nothing, "", "")
+            Assert.Equal("Analyse115DownloadUrlForm", form.GetType().Name)
+            form.ShowDialog()
+            Assert.True(CBool(form.IsDownload))
+            Assert.EndsWith("/netdisk/dl/telecom/k7Qm2x/BlockPuzzle-2.0.1.ipa", CStr(form.Url))
+            form.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UpdateCheckFindsTheNewerVersionOfALocalPackage()
+        MakeIpa(mFolder, "PocketNotes", "com.example.pocketnotes", "1.0.0")
+        Using t As New WebTestApp()
+            t.AddService(New quameVik.ApplePackageReader())
+            Dim form As New LocalSoftUpdateForm(t.App)
+            Dim found As Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara)) = Nothing
+            AddHandler form.HasUpdateLocalSoftUpdate, Sub(s, d) found = d
+            form.CheckLocalSoftUpdate()
+            WebTestApp.PumpUntil(Function() found IsNot Nothing)
+            Dim update As SoftUpdatePara = found.Single(Function(p) p.Key.Identifier = "com.example.pocketnotes").Value.Single()
+            Assert.Equal("1.2.0", update.Version) ' stubs/web/data/apps.txt
+            form.Dispose()
+        End Using
+    End Sub
+
+    Private Shared Sub MakeIpa(ByVal folder As String, ByVal name As String, ByVal id As String, ByVal version As String)
+        Using zip As New ZipOutputStream(IO.File.Create(Path.Combine(folder, name & ".ipa")))
+            zip.PutNextEntry(New ZipEntry("Payload/" & name & ".app/Info.plist"))
+            Dim bytes As Byte() = Text.Encoding.UTF8.GetBytes("<?xml version=""1.0"" encoding=""UTF-8""?><plist version=""1.0""><dict><key>CFBundleIdentifier</key><string>" & id &
+                "</string><key>CFBundleShortVersionString</key><string>" & version & "</string><key>CFBundleDisplayName</key><string>" & name & "</string></dict></plist>")
+            zip.Write(bytes, 0, bytes.Length)
+            zip.CloseEntry()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SignInIsRefusedByTheStandIn()
+        Using t As New WebTestApp()
+            Dim login As New PluginLogin(t.App)
+            Dim done As Boolean = False
+            AddHandler login.LoginEvent, Sub(s, e) done = True
+            login.StartLogin("someone@example.com", "secret", False)
+            WebTestApp.PumpUntil(Function() done)
+            Assert.True(done)
+            Assert.False(login.IsLogin)
+            Assert.Equal("", login.Uid)
+        End Using
+    End Sub
+End Class

@@ -52,6 +52,7 @@ namespace WebStandIn
                     return AppPage(req, req["id"]);
                 case "/store/all": return req["appid"].Length > 0 ? AppPage(req, req["appid"]) : StoreIndex(req);
                 case "/app/down": return AppDownload(req);
+                case "/app/get": return AppPage(req, LoadUrlId(req["q"]));
                 case "/api/loadurl": return LoadUrl(req);
                 case "/ringtone": return Ringtones(req);
                 case "/wallpaper": return Wallpapers(req);
@@ -79,6 +80,17 @@ namespace WebStandIn
             return app[Source].StartsWith("115:") ? ShareUrl(app[Source].Substring(4)) : req.Root + "/download/" + Uri.EscapeDataString(app[FileName]);
         }
 
+        /// <summary>
+        /// The download link of the store's list: a store app's package itself; for a net-disk app
+        /// the link the program hands to its download interface (q= the interface address that
+        /// answers the share link, appname=), which sends the share link to the net-disk analyser.
+        /// </summary>
+        static string IndexLink(Request req, string[] app)
+        {
+            if (!app[Source].StartsWith("115:")) return DownloadUrl(req, app);
+            return req.Root + "/app/get?q=" + HttpUtility.UrlEncode(req.Root + "/api/loadurl?id=" + app[Id]) + "&appname=" + HttpUtility.UrlEncode(app[Name]);
+        }
+
         /// <summary>The store's list: ?q= searches name, developer and bundle id, ?cat= picks a category.</summary>
         static Reply StoreIndex(Request req)
         {
@@ -90,7 +102,7 @@ namespace WebStandIn
             foreach (var a in apps)
             {
                 sb.AppendFormat("<li><img src=\"{0}\"/> <a class=\"detail\" href=\"{1}/app/detail?id={2}\">{3}</a> {4} <a class=\"download\" href=\"{5}\">Download</a></li>\n",
-                    Program.FileUrl(req, a[Icon]), req.Root, a[Id], Program.Esc(a[Name]), Program.Esc(a[Version]), Program.Esc(DownloadUrl(req, a)));
+                    Program.FileUrl(req, a[Icon]), req.Root, a[Id], Program.Esc(a[Name]), Program.Esc(a[Version]), Program.Esc(IndexLink(req, a)));
             }
             sb.Append("</ul>");
             return Reply.Html(Program.Page(q.Length > 0 ? "Search: " + q : "Software", sb.ToString()));
@@ -120,6 +132,14 @@ namespace WebStandIn
             return req["format"] == "text" ? Reply.Text(url) : Reply.Redirect(url);
         }
 
+        /// <summary>The app id in an interface address (its id= value).</summary>
+        static string LoadUrlId(string url)
+        {
+            var inner = new System.Collections.Specialized.NameValueCollection(StringComparer.OrdinalIgnoreCase);
+            Program.ParsePairs(url.Contains("?") ? url.Substring(url.IndexOf('?') + 1) : "", inner);
+            return inner["id"] ?? "";
+        }
+
         /// <summary>
         /// The download interface behind a store link (?id= or a url= holding id=): the query the
         /// program reads, q=download URL and LoadId=the app id.
@@ -136,7 +156,8 @@ namespace WebStandIn
             }
             var a = Apps().FirstOrDefault(x => x[Id] == id || x[Bundle] == id);
             if (a == null) return Reply.Text("");
-            return Reply.Text("q=" + HttpUtility.UrlEncode(DownloadUrl(req, a)) + "&LoadId=" + a[Id] + "&ManagerUrl=&AutoInstall=0&CancelLog=0");
+            // The address as it is: the program reads q= without decoding (it holds no "&").
+            return Reply.Text("q=" + DownloadUrl(req, a) + "&LoadId=" + a[Id] + "&ManagerUrl=&AutoInstall=0&CancelLog=0");
         }
 
         /// <summary>
@@ -149,7 +170,7 @@ namespace WebStandIn
         {
             var rows = Program.Table("ringtones.txt").Where(r => Matches(req["q"], r[1], r[2])).ToList();
             Func<IEnumerable<string[]>, string> entries = list => string.Join("%7C%7C%7C%7C%7C",
-                list.Select(r => "songurl=" + Program.FileUrl(req, r[3]) + "?id=" + r[0] + "&soucename=" + HttpUtility.UrlEncode(r[1])));
+                list.Select(r => "songurl=" + Program.FileUrl(req, r[3]) + "?id=" + r[0] + "&soucename=" + Uri.EscapeDataString(r[1])));
             var sb = new StringBuilder("<table id=\"ringtones\">\n");
             foreach (var r in rows)
             {

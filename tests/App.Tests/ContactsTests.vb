@@ -74,9 +74,9 @@ Public Class ContactsTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        mAnswer.Stop()
         mPage.Close()
         mPage.Dispose()
+        mAnswer.Stop()
         Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", Nothing)
         mManager.StopListen()
         Try
@@ -145,9 +145,11 @@ Public Class ContactsTests
 
     Private Sub SelectRow(ByVal name As String)
         Dim row As DataGridViewRow = Grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = name)
+        ' As a click does: the row becomes current, then the click is reported.
         Grid.ClearSelection()
         Grid.CurrentCell = row.Cells(0)
         row.Selected = True
+        GetType(DataGridView).GetMethod("OnCellClick", Flags).Invoke(Grid, New Object() {New DataGridViewCellEventArgs(0, row.Index)})
         Pump(100)
     End Sub
 
@@ -168,14 +170,6 @@ Public Class ContactsTests
     End Sub
 
     <Fact>
-    Public Sub DebugLoad()
-        Dim tree As tbTreeView = CType(Member("tvwDevice"), tbTreeView)
-        IO.File.AppendAllText("/tmp/contacts/dbg.txt", "rows=" & Grid.RowCount & " nodes=" & tree.Nodes.Count & " sel=" & If(tree.SelectedNode Is Nothing, "-", tree.SelectedNode.Name) & " loading=" & CType(Member("pnlLoading"), Control).Visible & vbLf)
-        Dim c As iPhoneContact = CType(Member("deviceContacts"), iPhoneContact)
-        IO.File.AppendAllText("/tmp/contacts/dbg.txt", "contacts=" & If(c Is Nothing, -1, c.Contacts.Count) & " groups=" & If(c Is Nothing, -1, c.Groups.Count) & vbLf)
-    End Sub
-
-    <Fact>
     Public Sub LoadsContactsAndGroupsFromThePhone()
         Assert.Equal({"Lee Ann", "Stone Bob"}, Rows().OrderBy(Function(n) n).ToArray())
         Dim tree As tbTreeView = CType(Member("tvwDevice"), tbTreeView)
@@ -183,7 +177,7 @@ Public Class ContactsTests
         ' The phone number shows beside the name; the editor shows the selected contact.
         Assert.Equal("555-0101", Grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "Lee Ann").Cells(1).Value)
         SelectRow("Lee Ann")
-        Assert.Equal("Acme", CType(Member("txtCompany"), TextBox).Text)
+        Assert.Equal("Acme", CType(Member("txtCompany"), tbTextBox).Text)
         ' A group node lists its members only.
         tree.SelectedNode = tree.Nodes.Cast(Of tbTreeNode)().First(Function(n) n.Text = "Family")
         PumpUntil(Function() Grid.RowCount = 1)
@@ -195,15 +189,15 @@ Public Class ContactsTests
         ' Add: a new row, its names typed, saved.
         CallPage("btnAdd_Click", mPage, EventArgs.Empty)
         Pump(200)
-        CType(Member("txtLastName"), TextBox).Text = "Chan"
-        CType(Member("txtFirstName"), TextBox).Text = "Cora"
+        CType(Member("txtLastName"), tbTextBox).Text = "Chan"
+        CType(Member("txtFirstName"), tbTextBox).Text = "Cora"
         CallPage("btnSave_Click", mPage, EventArgs.Empty)
         PumpUntil(Function() PhonePeople().Contains("Chan Cora"))
         Assert.Contains("Chan Cora", PhonePeople())
 
         ' Edit: Bob becomes Rob.
         SelectRow("Stone Bob")
-        CType(Member("txtFirstName"), TextBox).Text = "Rob"
+        CType(Member("txtFirstName"), tbTextBox).Text = "Rob"
         CallPage("btnSave_Click", mPage, EventArgs.Empty)
         PumpUntil(Function() PhonePeople().Contains("Stone Rob"))
         Assert.DoesNotContain("Stone Bob", PhonePeople())

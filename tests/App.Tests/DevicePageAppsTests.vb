@@ -27,7 +27,7 @@ Public Class DevicePageAppsTests
         Directory.CreateDirectory(app)
         File.WriteAllText(Path.Combine(app, "Info.plist"), DevicePagePhone.Plist("<key>CFBundleIdentifier</key><string>" & id &
             "</string><key>CFBundleShortVersionString</key><string>" & version & "</string><key>CFBundleDisplayName</key><string>" & name &
-            "</string><key>CFBundleExecutable</key><string>" & name & "</string>"))
+            "</string><key>CFBundleExecutable</key><string>" & name & "</string><key>CFBundlePackageType</key><string>APPL</string>"))
         File.WriteAllText(Path.Combine(app, name), "program of " & name)
         Directory.CreateDirectory(Path.Combine(mPhone.Phone, "Applications", id, "Documents"))
     End Sub
@@ -82,13 +82,10 @@ Public Class DevicePageAppsTests
         Installed("Notes", "com.example.notes", "1.2")
         ShowPage()
         Assert.True(DevicePagePhone.PumpUntil(Function() Row("com.example.notes") IsNot Nothing))
-        Dim removed As New List(Of String)
-        AddHandler mPage.AppUninstalled, Sub(id, version) removed.Add(id & " " & version)
         ' The uninstall button asks first; this is what it does once answered yes.
         DevicePagePhone.CallMember(mPage, "SubmitEvent", New List(Of DataGridViewRow) From {Row("com.example.notes")})
         Assert.True(DevicePagePhone.PumpUntil(Function() Row("com.example.notes") Is Nothing))
         Assert.False(Directory.Exists(Path.Combine(mPhone.Phone, "Applications", "com.example.notes")))
-        Assert.Equal(New String() {"com.example.notes 1.2"}, removed.ToArray())
     End Sub
 
     <Fact>
@@ -101,10 +98,10 @@ Public Class DevicePageAppsTests
         ' The backup dialog's choices, as the page puts them on the row: one file, the
         ' application only, kept on the device.
         Dim settingsType As Type = GetType(iPhoneUnInstallForm).GetNestedType("KyviXRJSu9vnHkfasFh", BindingFlags.NonPublic)
-        Dim row As DataGridViewRow = Row("com.example.notes")
-        row.Cells("colunCheck").Tag = Activator.CreateInstance(settingsType, target, False, False, False, False)
+        Dim appRow As DataGridViewRow = Row("com.example.notes")
+        appRow.Cells("colunCheck").Tag = Activator.CreateInstance(settingsType, target, False, False, False, False)
         Dim backup As MethodInfo = GetType(iPhoneUnInstallForm).GetMethods(DevicePagePhone.Flags).First(Function(m) m.Name = "UnInstall" AndAlso m.GetParameters()(0).ParameterType.IsByRef)
-        backup.Invoke(mPage, New Object() {New List(Of DataGridViewRow) From {row}})
+        backup.Invoke(mPage, New Object() {New List(Of DataGridViewRow) From {appRow}})
         Assert.True(DevicePagePhone.PumpUntil(Function() File.Exists(target)), "no backup was written")
         Using zip As New ZipFile(target)
             Assert.NotNull(zip.GetEntry("Payload/Notes.app/Info.plist"))

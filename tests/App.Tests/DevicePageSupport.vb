@@ -112,7 +112,7 @@ Friend Class DevicePagePhone
         Using zip As New ZipOutputStream(IO.File.Create(file))
             zip.PutNextEntry(New ZipEntry("Payload/" & name & ".app/Info.plist"))
             Dim bytes As Byte() = Text.Encoding.UTF8.GetBytes(Plist("<key>CFBundleIdentifier</key><string>" & id & "</string><key>CFBundleShortVersionString</key><string>" & version &
-                "</string><key>CFBundleDisplayName</key><string>" & name & "</string><key>CFBundleExecutable</key><string>" & name & "</string>"))
+                "</string><key>CFBundleDisplayName</key><string>" & name & "</string><key>CFBundleExecutable</key><string>" & name & "</string><key>CFBundlePackageType</key><string>APPL</string>"))
             zip.Write(bytes, 0, bytes.Length)
             zip.CloseEntry()
             zip.PutNextEntry(New ZipEntry("Payload/" & name & ".app/" & name))

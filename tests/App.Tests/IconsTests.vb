@@ -172,6 +172,23 @@ Public Class IconsTests
         Assert.Equal(mIds(0) & "|folder," & mIds(3) & "," & mIds(1), PhoneLayout())
     End Sub
 
+    ' An opened folder that is closed again keeps its place and its items (only its name may change).
+    <Fact>
+    Public Sub OpensAFolderAndClosesItWithoutMovingIt()
+        Dim view As quameVik.tbScreenView = Icons.ScreenView
+        Dim slots As List(Of quameVik.tbIconInfo) = CType(Member(view, "_CurrentDockList"), List(Of quameVik.tbIconInfo))
+        Dim folder As Rectangle = slots(1).RectIcon
+        Dim p As New Point(folder.Left + folder.Width \ 2, folder.Top + folder.Height \ 2)
+        For Each what As String In {"OnMouseDown", "OnMouseUp", "OnMouseDown", "OnMouseUp", "OnMouseDoubleClick"}
+            Mouse(view, what, p)
+        Next
+        Assert.True(CBool(Member(view, "_isFolderOpen")))
+        Mouse(view, "OnMouseDown", New Point(5, view.Height - 5))
+        Mouse(view, "OnMouseUp", New Point(5, view.Height - 5))
+        Assert.False(CBool(Member(view, "_isFolderOpen")))
+        Assert.Equal("A|B,Stuff[C],D", Layout(Icons.IconManager.ListPages))
+    End Sub
+
     <Fact>
     Public Sub BacksUpTheLayoutAsAPlistAndRestoresIt()
         Dim backup As String = Path.Combine(mRoot, "layout.plist")

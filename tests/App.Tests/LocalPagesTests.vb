@@ -358,4 +358,33 @@ Public Class LocalPagesTests
             MusicDB.Instance().Delete_MusicInfo(video)
         End Try
     End Sub
+    <Fact>
+    Public Sub VideoWithoutOwnCoverShowsItsCachedCover()
+        Dim name As String = "clip-" & Guid.NewGuid().ToString("N")
+        Directory.CreateDirectory(Folder.VideoFolder)
+        Dim video As String = Path.Combine(Folder.VideoFolder, name & ".mp4")
+        File.WriteAllBytes(video, New Byte(1023) {})
+        Dim coverFolder As String = Path.Combine(Folder.CacheFolder, "Video", "Cover")
+        Directory.CreateDirectory(coverFolder)
+        Dim cover As String = Path.Combine(coverFolder, name)
+        Using bmp As New System.Drawing.Bitmap(160, 120)
+            Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp)
+                g.Clear(System.Drawing.Color.Red)
+            End Using
+            bmp.Save(cover, System.Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Try
+            Dim page As LocalVideoForm = Show(New LocalVideoForm(mApp.App, FunctionKey.LocalVideo))
+            Dim grid As DataGridView = CType(Member(page, "dgvVideo"), DataGridView)
+            Dim row As DataGridViewRow = grid.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) CStr(r.Cells("path").Value) = video)
+            Assert.NotNull(row)
+            Dim thumb As System.Drawing.Bitmap = CType(row.Cells("article").Value, System.Drawing.Bitmap)
+            Assert.Equal(New System.Drawing.Size(82, 61), thumb.Size)
+            Assert.Equal(System.Drawing.Color.Red.ToArgb(), thumb.GetPixel(40, 30).ToArgb())
+        Finally
+            File.Delete(video)
+            File.Delete(cover)
+            MusicDB.Instance().Delete_MusicInfo(video)
+        End Try
+    End Sub
 End Class

@@ -173,6 +173,17 @@ Public Class MediaPhotoTests
     End Sub
 
     <Fact>
+    Public Sub WallpaperHandedToThePhoneGoesToItsCameraRoll()
+        Dim local As String = Path.Combine(mRoot, "wall.jpg")
+        Picture(local, Color.Yellow)
+
+        Assert.True(mDevice.FuncAddWallpaper(New List(Of String) From {local}))
+        PumpUntil(Function() Names().Contains("/DCIM/100APPLE/IMG_0002.JPG"))
+        Assert.True(File.Exists(OnPhone("/DCIM/100APPLE/IMG_0002.JPG")))
+        Assert.Contains("/DCIM/100APPLE/IMG_0002.JPG", Names())
+    End Sub
+
+    <Fact>
     Public Sub DeletedPhotoLeavesThePhone()
         SelectOnly("/DCIM/100APPLE/IMG_0001.JPG")
         CallPage("DoDelete")

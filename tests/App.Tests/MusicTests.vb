@@ -43,6 +43,8 @@ Public Class MusicTests
                 result = Tree
             ElseIf m.Name = "get_Language" Then
                 result = Lang
+            ElseIf m.Name = "get_SelectedNode" Then
+                result = Tree.SelectedNode
             ElseIf m.Name = "get_StatusLabel" Then
                 result = New Label()
             ElseIf m.Name = "GetService" AndAlso GetType(IPluginPlayer).IsAssignableFrom(CType(c.Args(0), Type)) Then
@@ -121,6 +123,7 @@ Public Class MusicTests
         Dim host As New Form()
         Utility.AddForm2Panel(page, host)
         host.Show()
+        mApp.Tree.SelectedNode = mApp.Tree.Nodes(BaseMusicForm.ALL_MUSIC_PLAY_LIST)
         mForms.Add(host)
         Return page
     End Function
@@ -133,21 +136,29 @@ Public Class MusicTests
         Return Grid(page).Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(name).Value & "")).ToList()
     End Function
 
+    ' The folder is taken into the library (watched) and scanned; the all-music page shows it.
+    Private Function ImportAndList() As BaseMusicForm
+        mApp.Manager.FirstImportMusic(New List(Of FolderInfo) From {New FolderInfo("Test", mRoot)})
+        Dim until As DateTime = DateTime.Now.AddSeconds(30)
+        Do While mApp.Manager.SubThreadRunning() AndAlso DateTime.Now < until
+            Thread.Sleep(50)
+        Loop
+        Dim page As BaseMusicForm = MusicPage()
+        page.ReloadAllMusic(False)
+        Return page
+    End Function
+
+    Private Shared Sub Invoke(ByVal page As BaseMusicForm, ByVal method As String, ByVal ParamArray args As Object())
+        GetType(BaseMusicForm).GetMethod(method, Flags).Invoke(page, args)
+    End Sub
+
     <Fact>
     Public Sub WatchedFolderIsScannedIntoTheLibraryAndListed()
         Dim tag As String = Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim first As String = MakeMp3("a.mp3", 20, "Song A " & tag, "Artist " & tag, "Album " & tag)
         MakeMp3("b.mp3", 20, "Song B " & tag, "Artist " & tag, "Album " & tag)
-        Dim folder As New FolderInfo("Test " & tag, mRoot)
 
-        mApp.Manager.FirstImportMusic(New List(Of FolderInfo) From {folder})
-        Dim until As DateTime = DateTime.Now.AddSeconds(30)
-        Do While mApp.Manager.SubThreadRunning() AndAlso DateTime.Now < until
-            Thread.Sleep(50)
-        Loop
-
-        Dim page As BaseMusicForm = MusicPage()
-        page.ReloadAllMusic(False)
+        Dim page As BaseMusicForm = ImportAndList()
         Assert.Contains("Song A " & tag, Column(page, "Title"))
         Assert.Contains("Song B " & tag, Column(page, "Title"))
         Dim row As Integer = Column(page, "FilePath").IndexOf(first)
@@ -156,6 +167,42 @@ Public Class MusicTests
         Assert.Equal("Album " & tag, CStr(Grid(page).Rows(row).Cells("Album").Value))
         ' the page's play list follows the grid
         Assert.Contains(first, mApp.Player.GetUserPlaylist(BaseMusicForm.ALL_MUSIC_PLAY_LIST).Urls)
+    End Sub
+
+    <Fact>
+    Public Sub SearchShowsTheRowsThatMatchAndSelectionCanBeInverted()
+        Dim tag As String = Guid.NewGuid().ToString("N").Substring(0, 8)
+        MakeMp3("a.mp3", 10, "Alpha " & tag, "X", "Y")
+        MakeMp3("b.mp3", 10, "Beta " & tag, "X", "Y")
+        Dim page As BaseMusicForm = ImportAndList()
+
+        Dim search As Object = Member(page, "txtSearch")
+        search.Text = "beta " & tag
+        Invoke(page, "DoSearch", page, EventArgs.Empty)
+        Dim visible As List(Of String) = Grid(page).Rows.Cast(Of DataGridViewRow)().Where(Function(r) r.Visible).Select(Function(r) CStr(r.Cells("Title").Value)).ToList()
+        Assert.Equal(New String() {"Beta " & tag}, visible.ToArray())
+
+        ' select all and invert take only the rows shown
+        Invoke(page, "DoAllSelect", page, EventArgs.Empty)
+        Assert.Equal(1, Grid(page).SelectedRows.Count)
+        Invoke(page, "DoSelectReverse", page, EventArgs.Empty)
+        Assert.Equal(0, Grid(page).SelectedRows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteFromDiskRemovesTheFileAndItsRecord()
+        Dim tag As String = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim gone As String = MakeMp3("gone.mp3", 10, "Gone " & tag, "X", "Y")
+        Dim page As BaseMusicForm = ImportAndList()
+        Dim rowIndex As Integer = Column(page, "FilePath").IndexOf(gone)
+        Grid(page).ClearSelection()
+        Grid(page).Rows(rowIndex).Selected = True
+
+        Invoke(page, "DeleteFromDisk_EX")
+
+        Assert.False(IO.File.Exists(gone))
+        page.ReloadAllMusic(False)
+        Assert.DoesNotContain(gone, Column(page, "FilePath"))
     End Sub
 
     <Fact>
@@ -237,9 +284,13 @@ Public Class MusicTests
         Dim page As BaseMusicForm = MusicPage()
         Dim infoForm As MusicBaseInfoForm = CType(Member(page, "mBaseInfoForm"), MusicBaseInfoForm)
         infoForm.SetMusicInfo(New MusicInfo(file))
-        CType(Member(infoForm, "txtTitle"), Control).Text = "New title"
-        CType(Member(infoForm, "txtAitist"), Control).Text = "New artist"
-        CType(Member(infoForm, "txtAlbum"), Control).Text = "New album"
+        ' (late bound: the boxes' own Text)
+        Dim box As Object = Member(infoForm, "txtTitle")
+        box.Text = "New title"
+        box = Member(infoForm, "txtAitist")
+        box.Text = "New artist"
+        box = Member(infoForm, "txtAlbum")
+        box.Text = "New album"
 
         infoForm.SaveMp3Tag()
 

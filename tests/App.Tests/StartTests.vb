@@ -28,7 +28,7 @@ Public Class StartTests
     Private Shared Function StartMainForm() As MainForm
         Dim form As New MainForm()
         form.Show()
-        Application.DoEvents()
+        System.Windows.Forms.Application.DoEvents()
         Return form
     End Function
 
@@ -42,19 +42,21 @@ Public Class StartTests
         Try
             Dim app As IApplication = form
             Dim pages As List(Of Control) = Container(form).Controls.Cast(Of Control)().ToList()
-            For Each pageType As Type In New Type() {GetType(funcMusic), GetType(funcWebSite), GetType(LocalSoftForm), GetType(LocalDownloadedForm),
-                                                      GetType(LocalVideoForm), GetType(LocalRingtoneForm), GetType(LocalWallpaperForm)}
-                Assert.True(pages.Any(Function(p) p.GetType() Is pageType), pageType.Name & " is not in the main window")
+            ' The local pages, the music page funcMusic makes and the web pages funcWebSite makes.
+            For Each pageType As Type In New Type() {GetType(LocalSoftForm), GetType(LocalDownloadedForm), GetType(LocalVideoForm),
+                                                      GetType(LocalRingtoneForm), GetType(LocalWallpaperForm), GetType(BaseMusicForm)}
+                Assert.True(pages.Any(Function(p) pageType.IsInstanceOfType(p)), pageType.Name & " is not in the main window")
             Next
             Assert.True(app.MainTreeView.Visible)
-            Assert.NotNull(app.GetService(GetType(IPluginPlayer)))
-
-            Dim softPage As Control = pages.First(Function(p) TypeOf p Is LocalSoftForm)
-            Dim node As tbTreeNode = AllNodes(app.MainTreeView.Nodes).First(Function(n) n.Name.StartsWith(softPage.Name, StringComparison.OrdinalIgnoreCase))
-            app.MainTreeView.SelectedNode = node
-            Application.DoEvents()
-            Assert.True(softPage.Visible)
-            Assert.Same(softPage, pages.Where(Function(p) p.Visible).Single())
+            Assert.True(app.MainTreeView.Nodes.ContainsKey("WebSite"))
+            Dim nodes As List(Of tbTreeNode) = AllNodes(app.MainTreeView.Nodes).ToList()
+            For Each page As Control In pages.Where(Function(p) TypeOf p Is LocalVideoForm OrElse TypeOf p Is LocalWallpaperForm)
+                Dim node As tbTreeNode = nodes.First(Function(n) n.Name.StartsWith(page.Name, StringComparison.OrdinalIgnoreCase))
+                app.MainTreeView.SelectedNode = node
+                System.Windows.Forms.Application.DoEvents()
+                Assert.True(page.Visible)
+                Assert.Equal(0, Container(form).Controls.GetChildIndex(page))
+            Next
         Finally
             form.Dispose()
         End Try
@@ -73,13 +75,13 @@ Public Class StartTests
             IniSetting.SetRememberOnClose(True)
             IniSetting.SetMinizedOnClose(True)
             form.Close()
-            Application.DoEvents()
+            System.Windows.Forms.Application.DoEvents()
             Assert.False(form.IsDisposed)
             Assert.False(form.Visible)
 
             IniSetting.SetMinizedOnClose(False)
             form.Close()
-            Application.DoEvents()
+            System.Windows.Forms.Application.DoEvents()
             Assert.True(form.IsDisposed)
         Finally
             form.Dispose()

@@ -56,6 +56,7 @@ Public Class WebResourceCenterTests
     <Fact>
     Public Sub DownloadPageListsTheTaskUntilItIsFinished()
         Using t As New WebTestApp()
+            t.Tree.Nodes.Add("Download", "Download", True).ChildNodes.Add("downloadmgr", "downloadmgr") ' as funcWebSite makes them
             Dim page As PageDownload = t.Open(New PageDownload(t.App, FunctionKey.AllPageDownload, "downloadmgr"), "downloadmgr")
             Dim grid As tbDataGridView = page.Controls.OfType(Of tbDataGridView)().First()
             Dim info As New MultiThreadDownloadItemInfo()

@@ -20,6 +20,7 @@ Friend NotInheritable Class WebTestApp
     Private ReadOnly mHostBefore As String
     Private ReadOnly mWindow As MainWindowStandIn
     Private ReadOnly mForms As New List(Of Form)
+    Private ReadOnly mTasksBefore As New List(Of Long)
 
     Public Shared ReadOnly Property StateDir As String
         Get
@@ -37,6 +38,7 @@ Friend NotInheritable Class WebTestApp
         IniClass.SetIniSectionKey("Server", "Host", "http://127.0.0.1:" & sPort, ini)
         mWindow = New MainWindowStandIn()
         mWindow.Downloads = New PluginDownloadManager(App)
+        mTasksBefore.AddRange(Downloads.GetItems(ResourceClass.All, ResourceType.All, TaskState.All).Select(Function(i) i.ItemInfo.TaskID))
     End Sub
 
     Public ReadOnly Property App As IApplication
@@ -77,8 +79,9 @@ Friend NotInheritable Class WebTestApp
             f.Close()
             f.Dispose()
         Next
+        ' The tasks the test made go, with their files.
         For Each item As MultiThreadDownloadItem In Downloads.GetItems(ResourceClass.All, ResourceType.All, TaskState.All)
-            Downloads.Delete(item, True)
+            If Not mTasksBefore.Contains(item.ItemInfo.TaskID) Then Downloads.Delete(item, True)
         Next
         WebRequest.DefaultWebProxy = mProxyBefore
         IniClass.SetIniSectionKey("Server", "Host", mHostBefore, AppSetting.GetConfigIni())

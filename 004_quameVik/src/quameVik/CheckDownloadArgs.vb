@@ -23,6 +23,11 @@ Public Class CheckDownloadArgs
         mDownloadInfo = downInfo
     End Sub
 
+    ''' <summary>A state with no download item behind it (the item is Nothing).</summary>
+    Sub New(ByVal identifier As String, ByVal version As String, ByVal state As SoftDownloadErrorState)
+        Me.New(identifier, version, Nothing, state)
+    End Sub
+
     Public Property Identifier As String
         Get
             Return mIdentifier

@@ -22,7 +22,7 @@ Public Class frmFeedback
         Dim u As String = HttpUtility.UrlEncode(Welmero.CoreFoundation.Utility.EncryptDES(Welmero.CoreFoundation.Common.GetSoftVersion() & "|" & Welmero.CoreFoundation.Common.GetOsType() & "|" & Welmero.CoreFoundation.Utility.FormatFileSize(fb.dwTotalPhys) & "M|" & Welmero.CoreFoundation.Utility.FormatFileSize(fb.dwTotalPhys) & "M", Welmero.CoreFoundation.Utility.KeyArray(Welmero.CoreFoundation.Utility.KeyToken), Welmero.CoreFoundation.Utility.KeyArray(Welmero.CoreFoundation.Utility.KeyToken)))
         ' The format string gets language name, key token, encrypted payload and post URL as
         ' placeholders 0 to 3, in that order.
-        fbSearchUrl = String.Format(fbUrl, Language.CurrentLanguage.LangName, Welmero.CoreFoundation.Utility.KeyToken, u, IIf(Welmero.CoreFoundation.Common.RunInChina, My.Strings.fbPostUrlCN, My.Strings.fbPostUrlEn))
+        fbSearchUrl = String.Format(fbUrl, Language.CurrentLanguage.LangName, Welmero.CoreFoundation.Utility.KeyToken, u, IIf(Welmero.CoreFoundation.Common.RunInChina, My.Resources.Strings.fbPostUrlCN, My.Resources.Strings.fbPostUrlEn))
         If Welmero.CoreFoundation.Common.RunInChina Then
             wbNavigate.LoadingGif = My.Resources.gif_loading_24
         End If
@@ -32,7 +32,7 @@ Public Class frmFeedback
         MyBase.SetInterface()
         ' The title is looked up through the current language here rather than kept from the
         ' designer.
-        Me.Text = Language.GetString(My.Strings.frmFeedback)
+        Me.Text = Language.GetString(My.Resources.Strings.frmFeedback)
     End Sub
 
     Private Sub tbToolBar_tbRefreshClick(ByVal sender As Object, ByVal e As EventArgs)

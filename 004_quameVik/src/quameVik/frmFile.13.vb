@@ -415,7 +415,7 @@ Partial Public Class frmFile
         activeView.Items.Add(addListItem)
 
         ' Records that the label edit about to start belongs to a new folder.
-        EWO1NYKfQy = TCqYurmwEppWyB81srg.p.NewFolder
+        EWO1NYKfQy = LabelEditType.NewFolder
 
         ' start rename
         addListItem.BeginEdit()
@@ -447,7 +447,7 @@ Partial Public Class frmFile
         ' start rename
         activeView.SelectedItems(0).BeginEdit()
 
-        EWO1NYKfQy = TCqYurmwEppWyB81srg.p.Rename
+        EWO1NYKfQy = LabelEditType.Rename
 
     End Sub
 

@@ -10,7 +10,7 @@ Partial Public Class frmFile
 
 #Region " Update Core "
     Private Q0KRqxqR5P As CoreUpdateHelper
-    Private xiuRhyLaji As iPhoneInstallHelper
+    Private xiuRhyLaji As Welmero.AppUnion.iPhoneInstallHelper
     Private ePsRT2VoH7 As String
 #End Region
 #Region " MultiThreadDownloadItem Event "

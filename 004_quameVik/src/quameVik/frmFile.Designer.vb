@@ -19,7 +19,7 @@ Partial Class frmFile
     Friend WithEvents Spliter2 As System.Windows.Forms.Panel
     Friend WithEvents Spliter1 As System.Windows.Forms.Panel
     Friend WithEvents pnlLeft As System.Windows.Forms.Panel
-    Friend WithEvents tvwLeft As tbTreeViewEx
+    Friend WithEvents tvwLeft As Welmero.Components.tbTreeViewEx
     Friend WithEvents pnlRight As Welmero.Components.tbPanel
     Friend WithEvents pnlFilePath As Welmero.Components.tbPanel
     Friend WithEvents pnl_Container As Welmero.Components.tbPanel
@@ -66,7 +66,7 @@ Partial Class frmFile
     Friend WithEvents lblCurrentFile As Welmero.Components.tbLabel
     Friend WithEvents btnViewList As Welmero.Components.tbRadioButton
     Friend WithEvents btnViewLargeIcon As Welmero.Components.tbRadioButton
-    Friend WithEvents txtFilePath As quameVik.tbTextBoxPath
+    Friend WithEvents txtFilePath As Welmero.Components.tbTextBoxPath
     Friend WithEvents lblBottomMessage As Welmero.Components.tbLabel
     Friend WithEvents pnltbTuiBackground As System.Windows.Forms.Panel
     Friend WithEvents pnlDocument As Welmero.Components.tbPanel
@@ -163,7 +163,7 @@ Partial Class frmFile
     Private mOwnerForm As System.Windows.Forms.Form
     Private mCoreUpdateHelper As CoreUpdateHelper
     Private mDownload As Welmero.CoreFoundation.MultiThreadDownload
-    Private mInstallHelper As iPhoneInstallHelper
+    Private mInstallHelper As Welmero.AppUnion.iPhoneInstallHelper
     Private mText16 As String
     Private mPackageReader As ApplePackageReader
     Private mFlag8 As Boolean

@@ -7,7 +7,7 @@ Imports System.Runtime.InteropServices
 Namespace quameVik
 Public Class frmIconManage
     Private mstrBackupPath As String
-    Private mctlIconManager As tbIconControl
+    Private mctlIconManager As Welmero.AppUnion.tbIconControl
     Private mthManageIcon As Threading.Thread
 
 #Region "  界面代码  "
@@ -17,7 +17,7 @@ Public Class frmIconManage
         Me.MinimumSize = New Size(810, 630)
         Me.lblLoadCategory.Visible = False
         Me.lblLoadCategory.Text = String.Empty
-        mctlIconManager = New tbIconControl
+        mctlIconManager = New Welmero.AppUnion.tbIconControl
         Me.pnlCenter.Controls.Add(mctlIconManager)
         mctlIconManager.BringToFront()
         ' The icon control fills the form width and sits below pnlTop. At the 810x630 minimum,
@@ -212,7 +212,7 @@ Public Class frmIconManage
                 ' The local database is checked first. Otherwise the device info is refreshed, and
                 ' a GenreId is turned into text in the current language. Only a non-empty genre is
                 ' cached.
-                back = SoftManageDB.GetInstance().Get_SKU_ITEM(fsp.Identifier)
+                back = SoftManageDB.GetInstance().SearchSKU(fsp.Identifier)
                 If back IsNot Nothing AndAlso back.Genre.Length > 0 Then
                     fsp.ItemId = back.ItemId
                     fsp.Genre = back.Genre

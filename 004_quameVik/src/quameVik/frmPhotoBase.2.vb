@@ -32,7 +32,7 @@ Partial Public Class frmPhotoBase
             ' different devices don't mix. The folder is created here, before any export or import
             ' uses it.
             mTempFolder = IO.Path.Combine(mTempFolder, mDevice.Identifier)
-            common.DirectoryCreate(mTempFolder)
+            Welmero.CoreFoundation.Folder.CheckFolder(mTempFolder)
             ' Product version 3.1 or later counts as a high-resolution device. mIsHD is only ever
             ' set to True here, never cleared.
             If Welmero.CoreFoundation.Common.GetNumber(ver) >= 3.1 Then
@@ -93,7 +93,7 @@ Partial Public Class frmPhotoBase
 
         tgDateOrder.SetDetailInfo(Language.GetString(LNG.LNG_BY_DATE_ORDER))
         tgDateOrder_YearMonth.SetDetailInfo(Language.GetString(LNG.LNG_BY_YEARMONTH))
-        tsmiToolbarImportFolder.Text = (Language.GetString(LNG.LNG_ImportFolder))
+        tsmiImportFolderButton.Text = (Language.GetString(LNG.LNG_ImportFolder))
         tsmiImportFileButton.Text = Language.GetString(LNG.LNG_ImportOnePhoto)
 
         lblFileEmpty.Text = Language.GetString(LNG.LNG_NO_PHOTOS)

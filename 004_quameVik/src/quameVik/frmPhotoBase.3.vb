@@ -5,6 +5,7 @@ Imports System.Text
 
 Imports SharePodLib
 Imports SharePodLib.Parsers.Artwork
+Imports ImageList = System.Windows.Forms.ImageList
 
 Imports Welmero.CoreFoundation
 Imports Welmero.Components

@@ -36,7 +36,7 @@ Partial Public Class frmPhotoBase
                                     ).PadRight(40) + String.Format((Language.GetString(LMSG.BaseT13) + Language.GetString(LMSG.BaseT14) + "") _
                                                                    , filesize.PadLeft(10))
                 ElseIf Not listItem.SubItems(2).Tag Is Nothing AndAlso TypeOf listItem.SubItems(2).Tag Is IPodImage Then
-                    strDateTaken = DirectCast(listItem.SubItems(2).Tag, IPodImage).SrcImageFormat
+                    strDateTaken = DirectCast(listItem.SubItems(2).Tag, IPodImage).SrcImageFormat.iThmbPathOnPc
                     ' Details come from the local source file only when no created date is stored
                     ' and that file exists.
                     If String.IsNullOrEmpty(strDateCreated) AndAlso File.Exists(strDateTaken) Then
@@ -126,7 +126,7 @@ Partial Public Class frmPhotoBase
         End If
         Dim key As String = lvw.SelectedItems(0).Name
         Dim item As ListViewItem = lvw.SelectedItems(0)
-        Dim frm As New tbImageViewForm()
+        Dim frm As New tbImageViewForm(mApplication)
         frm.ListView.SuspendLayout()
         For Each srcItem As ListViewItem In lvw.Items
             Dim newItem As New ListViewItem()
@@ -142,7 +142,7 @@ Partial Public Class frmPhotoBase
         frm.ListView.ResumeLayout()
         frm.ViewType = Welmero.Components.ViewType.Normal
         frm.ListView.LargeImageList = lvw.LargeImageList
-        frm.ListViewKey = item.Name
+        frm.SelectItemName = item.Name
         frm.ListViewImageSize = DirectCast(lvw, Welmero.Components.tbListView).LargeImageSize
         ' Every branch hides the delete button. Open folder is also hidden for camera, video and
         ' smart-folder albums, but only when the height is at least 600.
@@ -150,7 +150,7 @@ Partial Public Class frmPhotoBase
             If mButtonSelect = ButtonSelect.Camera OrElse mButtonSelect = ButtonSelect.Vedio Then
                 frm.HideButton = ToolBarButtonType.OpenFolder Or ToolBarButtonType.DeleteImage
             ElseIf mButtonSelect = ButtonSelect.PhotoLib AndAlso Not node Is Nothing AndAlso Not node.Tag Is Nothing _
-                   AndAlso DirectCast(node.Tag, AlbumItem).AlbumSourceType = pAlbumKind.itmLibSmartFolder Then
+                   AndAlso DirectCast(node.Tag, AlbumItem).Kind = pAlbumKind.itmLibSmartFolder Then
                 frm.HideButton = ToolBarButtonType.OpenFolder Or ToolBarButtonType.DeleteImage
             Else
                 frm.HideButton = ToolBarButtonType.DeleteImage

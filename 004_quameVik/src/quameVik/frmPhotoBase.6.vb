@@ -116,7 +116,7 @@ Partial Public Class frmPhotoBase
             btnDelete.Enabled = blnSelected
             btnRefresh.Enabled = True
 
-            tsmiImport.Enabled = True
+            tsmiImportFile.Enabled = True
             tsmiImportFolder.Enabled = True
             tsmiExport.Enabled = blnSelected
             tsmiRefresh.Enabled = True
@@ -178,11 +178,11 @@ Partial Public Class frmPhotoBase
         ' mIsUpload selects import messages; otherwise export messages are used.
         If mIsUpload Then
             If action = ProgressAction.Prepair Then
-                CType(lblMessage, Label).Text = Language.GetString("import_photo_prepair")
+                CType(lblCurrentFile, Label).Text = Language.GetString("import_photo_prepair")
             ElseIf action = ProgressAction.CreateThumbnail Then
                 lblCurrentFile.Text = Language.GetString("message_add_current_file").tbFormat(strFile)
             ElseIf IsITunesPicture(strFile) Then
-                CType(lblMessage, Label).Text = Language.GetString("message_import_Record_long_time")
+                CType(lblCurrentFile, Label).Text = Language.GetString("message_import_Record_long_time")
             Else
                 ' Byte counts are shown only for these image extensions, compared in lower case.
                 Select Case Path.GetExtension(strFile).ToLower

@@ -114,10 +114,6 @@ Partial Public Class frmPhotoBase
         Me.OnMenuOpening()
     End Sub
 
-    Private Sub btnSelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Me.ListView_SelectAll()
-    End Sub
-
     Private Sub tsmiImportFileButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiImportFileButton.Click
         Me.OnImportFile()
     End Sub
@@ -264,7 +260,7 @@ Partial Public Class frmPhotoBase
                     Me.mMessageForm.Path = strPhotoPCPath
                     Me.mMessageForm.ShowDialog()
                     blnRenamDialogFlg = Me.mMessageForm.UnPrompt
-                    eDialogResult = Me.mMessageForm.Result
+                    eDialogResult = Me.mMessageForm.Operate
                 End If
 
                 If (eDialogResult = FileOperate.Cancel) Then

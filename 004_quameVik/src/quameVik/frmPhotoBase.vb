@@ -26,7 +26,7 @@ Partial Public Class frmPhotoBase
 
 #Region " Windows Form Designer generated code "
     Protected mCurrentView As System.Windows.Forms.View '浏览模式
-    Protected mTempFolder As String
+    Protected mTempFolder As String = Welmero.CoreFoundation.Folder.TempFolder
     Protected mButtonSelect As ButtonSelect
 
     '记录设备的版本号

@@ -117,7 +117,7 @@ Public Class frmSendSina
     End Sub
 
     Private Sub btnView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picSend.DoubleClick, btnView.Click
-        Dim frmView As New Welmero.Components.tbImageViewForm()
+        Dim frmView As New Welmero.Components.tbImageViewForm(mApplication)
         frmView.SrcPicture = Me.mImage
         frmView.ViewType = Welmero.Components.ViewType.ViewPicture
         frmView.ShowListView = False
@@ -161,7 +161,7 @@ Public Class frmSendSina
 
     Private Sub btnSetting_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetting.Click
         ' The check marks are taken from the saved setting each time the menu opens.
-        If IniSetting.GetScreenshotShell() Then
+        If Welmero.AppUnion.IniSetting.GetScreenshotShell() Then
             Me.tsmiScreenshotShell.Image = My.Resources.tsmi_checked
             Me.tsmiScreenshot.Image = Nothing
         Else

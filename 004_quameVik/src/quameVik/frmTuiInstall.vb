@@ -126,7 +126,7 @@ Public Class frmTuiInstall
             RemoveHandler Me.mAuthorizeHelper.AuthorizeCompleted, AddressOf AuthForTui_Completed
         End If
 
-        If e.Result = Welmero.Device.AuthorizeResult.Completed Then
+        If e.Result = Welmero.Device.AuthorizeResult.Complete Then
             Me.InstallTui()
         Else
             Me.lblInfo.ForeColor = Color.Red
@@ -289,7 +289,7 @@ Public Class frmTuiInstall
                     .UrlId = strLoadId
                 End If
                 .IsSingleThread = False
-                .SaveFolder = IniSetting.GetDownloadSoftFolder()
+                .SaveFolder = Welmero.AppUnion.IniSetting.GetDownloadSoftFolder()
                 .Type = Welmero.CoreFoundation.ResourceType.Tui
                 .Class = Welmero.CoreFoundation.ResourceClass.Utils
                 .Source = Welmero.CoreFoundation.TaskSource.HandTask

@@ -291,7 +291,7 @@ Partial Public Class frmWallpaperLocal
 
     End Sub
 
-    Private Sub btnSelectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnSelectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelectAll.Click
         Dim selectWallpapers As Welmero.Components.tbListView
         selectWallpapers = lvListViews()
         SelectOrUnselectAllItems(selectWallpapers)

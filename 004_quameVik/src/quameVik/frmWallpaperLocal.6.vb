@@ -2,16 +2,6 @@ Namespace quameVik
 Partial Class frmWallpaperLocal
     Inherits quameVik.frmDeviceBase
 
-    Private Sub btnSelectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim item As System.Windows.Forms.ListViewItem
-        Try
-            For Each item In Me.mCurrentListView.Items
-                item.Selected = True
-            Next
-        Catch ex As Exception
-        End Try
-    End Sub
-
     Private Sub btnSelectAll_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Keeps the button's right edge 15 pixels left of btnRefresh, so growing it moves it
         ' leftward. For example, btnRefresh.Left 500 and width 80 give X 405.

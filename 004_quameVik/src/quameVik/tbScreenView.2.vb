@@ -47,7 +47,7 @@ Partial Public Class tbScreenView
                 '开始绘制
                 c.DrawImage(ico, d.RectIcon)
                 ' A selection frame appears only when this is not the drag source, and the icon is
-                ' off-page (PageIndex < 0) or a drag is active.
+                ' off-page (PageIndex < 0) or a folder is open.
                 If d.Selected AndAlso Not dragFrom AndAlso (d.PageIndex < 0 OrElse _isFolderOpen) Then
                     c.DrawImage(My.Resources.icon_select, d.RectBorder)
                     If DirectCast(e, IconItem).AppType = Welmero.CoreFoundation.ApplicationType.WebClip Then
@@ -186,7 +186,7 @@ Partial Public Class tbScreenView
             grp.DrawImage(icoBottom, rect1, New Rectangle(0, 0, icoBottom.Width, icoBottom.Height), GraphicsUnit.Pixel)
         End If
 
-        ' While dragging, these icons pass dragFrom = True, so they get no label, shadow or
+        ' While a folder is open, these icons pass dragFrom = True, so they get no label, shadow or
         ' selection frame before the page is dimmed.
         For Each icon As tbIconInfo In _CurrentDockList
             If Not icon.Item Is Nothing Then
@@ -213,7 +213,7 @@ Partial Public Class tbScreenView
             index += 1
         Next
 
-        ' Everything below is the drag overlay. It is drawn only while an icon is being dragged.
+        ' Everything below is the open folder's overlay. It is drawn only while a folder is open.
         If Not _isFolderOpen Then Return
 
         ' Semi-transparent gray (alpha 200) dims the page behind the opened folder.

@@ -191,11 +191,12 @@ Partial Public Class tbScreenView
                 End If
             End If
 
+            ' The folder counts as closed first: hiding the name box can repaint at once.
+            _isFolderOpen = False
             dropInfo = Nothing
             IconListInsert = Nothing
             IconListDown = Nothing
             allIconCollection.Visible = False
-            _isFolderOpen = False
 
             ' HitTest is called only when a drop changed the number of icons on the main page.
             If Not e AndAlso _PageMain Is currentPage Then

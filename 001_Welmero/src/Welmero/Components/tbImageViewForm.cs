@@ -31,7 +31,7 @@ namespace Welmero.Components
     /// zooms, deletes (DeleteClick) and shares (WeiboClick) the picture shown; HideButton hides
     /// its buttons.
     /// </summary>
-    public class tbImageViewForm : tbBaseGuiForm
+    public partial class tbImageViewForm : tbBaseGuiForm
     {
         public event EventHandler<ImageEventArgs> SelectItemChanged;
         public event EventHandler<ImageEventArgs> DeleteClick;

@@ -19,6 +19,9 @@ namespace Welmero.CoreFoundation
         event TaskChangedHandler TaskAdd;
         event TaskChangedHandler TaskStart;
         event TaskChangedHandler TaskDelete;
+        event TaskChangedHandler TaskUpdate;
+        event TaskChangedHandler TaskHasDownloadSucceed;
+        event MultiThreadDownloadHandler DownloadItemCallBack;
         event MultiThreadDownloadCompletedHandler DownloadItemCompleted;
 
         MultiThreadDownloadItem NewTask(MultiThreadDownloadItemInfo info);

@@ -87,7 +87,7 @@ namespace Welmero.CoreFoundation
         // Music library pages.
         public static string MatchUrl { get { return S("/music/match?album={0}&music={1}"); } }
         public static string MatchTempUrl { get { return S("/music/matchtemp?temp={0}"); } }
-        public static string Will2MatchUrl { get { return S("/music/willmatch"); } }
+        public static string Will2MatchUrl { get { return S("/music/willmatch?dna={0}&album={1}&artist={2}&filecode={3}&id={4}&type={5}&ver={6}"); } }
         public static string LoadLRCByDNAUrl { get { return S("/lrc/dna?name={0}&serial={1}"); } }
         public static string UploadArtistImageUrl { get { return S("/music/artistimage?file={0}&uid={1}"); } }
         public static string UploadTempArtistImageUrl { get { return S("/music/tempartistimage"); } }

@@ -11,6 +11,18 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property fbPostUrlCN() As String
+            Get
+                Return Resources.ResourceManager.GetString("fbPostUrlCN", Resources.Culture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property fbPostUrlEn() As String
+            Get
+                Return Resources.ResourceManager.GetString("fbPostUrlEn", Resources.Culture)
+            End Get
+        End Property
+
         Friend ReadOnly Property wbNavigate() As String
             Get
                 Return Resources.ResourceManager.GetString("wbNavigate", Resources.Culture)

@@ -228,6 +228,7 @@ Namespace Welmero.AppUnion
             For Each item As tbDataGridViewRow In Me.dgvMain.Rows
                 ' Hidden rows and the new-row placeholder are never selected.
                 If Not item.Visible OrElse item.IsNewRow Then
+                    item.Selected = False
                     Continue For
                 End If
 

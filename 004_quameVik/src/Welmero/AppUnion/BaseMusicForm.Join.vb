@@ -55,6 +55,7 @@ Partial Public Class BaseMusicForm
         ' one grid under every name the pieces use
         dgvMusic = New tbDataGridView()
         dgvMusic.Dock = DockStyle.Fill
+        AddHandler dgvMusic.CellFormatting, AddressOf OnStateCellFormatting
         tbPanel1 = dgvMusic
         DataGridView1 = dgvMusic
         dgvRingtone = dgvMusic
@@ -253,6 +254,20 @@ Partial Public Class BaseMusicForm
         Next
     End Sub
 
+    ''' <summary>The play state column shows a mark for the song played or paused (nothing for the others).</summary>
+    Private Sub OnStateCellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs)
+        If e.ColumnIndex <> Win32.MusciFieldIdx.State OrElse e.RowIndex < 0 OrElse Not TypeOf e.Value Is WMPPlayState Then Return
+        Select Case CType(e.Value, WMPPlayState)
+            Case WMPPlayState.wmppsPlaying
+                e.Value = ">"
+            Case WMPPlayState.wmppsPaused
+                e.Value = "||"
+            Case Else
+                e.Value = ""
+        End Select
+        e.FormattingApplied = True
+    End Sub
+
     ''' <summary>Selects and shows the row of the file.</summary>
     Public Sub GotoCellByPath(ByVal strPath As String)
         Dim row As DataGridViewRow = FindRow(strPath)
@@ -286,12 +301,24 @@ Partial Public Class BaseMusicForm
         DataGridOfMusic_StartDrag(sender, Nothing)
     End Sub
 
+    ''' <summary>Files dragged over the grid are taken (copied into the list).</summary>
     Private Sub dgvMusic_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs)
-        DataGridOfMusic_DragEnter(sender, e)
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
     End Sub
 
+    ''' <summary>The song files dropped (and the songs in dropped folders) are added to the library.</summary>
     Private Sub dgvMusic_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs)
-        DataGridOfMusic_DragDrop(sender, e)
+        Dim paths As String() = TryCast(e.Data.GetData(DataFormats.FileDrop), String())
+        If paths Is Nothing Then Return
+        Dim files As New List(Of String)
+        For Each item As String In paths
+            If Directory.Exists(item) Then
+                files.AddRange(MusicSearch.SearchMusicFiles(item))
+            ElseIf MusicSearch.IsMusicFile(item) Then
+                files.Add(item)
+            End If
+        Next
+        If files.Count > 0 AndAlso bki IsNot Nothing Then bki.Invoke(files)
     End Sub
 
     ''' <summary>The search of one column: "Name" (title), "Artist" or "Album".</summary>

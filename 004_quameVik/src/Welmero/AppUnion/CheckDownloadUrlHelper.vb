@@ -72,15 +72,15 @@ Public Class CheckDownloadUrlHelper
                 If netDisk <> Welmero.CoreFoundation.NetDiskSource.None Then
                     Dim docuemt = CoreDownloadHelper.Instance(application).Analyse115DownloadUrlForm(netDisk, strDownloadUrl, application.Language, application, strLoadId, "")
                     With docuemt
-                        .Analyse()
-                        If docuemt.IsSuccess = True Then
-                            If .ScriptExector.Count > 0 Then
-                                Dim downloadInfo As MultiThreadDownloadItemInfo = CheckDownloadClass.GetNewDownloadInfo(CStr(.DownloadUrl), isBackInfo, strLoadId, "", strDownloadUrl, False)
+                        .ShowDialog()
+                        If docuemt.IsDownload = True Then
+                            If CStr(.Url).Length > 0 Then
+                                Dim downloadInfo As MultiThreadDownloadItemInfo = CheckDownloadClass.GetNewDownloadInfo(CStr(.Url), isBackInfo, strLoadId, "", strDownloadUrl, False)
                                 CheckDownloadClass.NewTask(False, application.GetService(GetType(Welmero.CoreFoundation.MultiThreadDownload)), downloadInfo, "")
                             End If
                             result = Welmero.AppUnion.NewAppTrackrDownloadPageResult.Show115DownloadUrl
                             GoTo DownloadInfo
-                        ElseIf docuemt.IsSuccess = False Then
+                        ElseIf docuemt.IsDownload = False Then
                             result = Welmero.AppUnion.NewAppTrackrDownloadPageResult.None
                             Return result
                         End If

@@ -50,7 +50,7 @@ Partial Public Class ContactForm
         _Action = Action.Update
         ' Cancel stays disabled while the save runs.
         btnCancel.Enabled = False
-        SaveContact(Nothing)
+        If SaveContact(Nothing) Then SetInfoReadOnly(True)
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

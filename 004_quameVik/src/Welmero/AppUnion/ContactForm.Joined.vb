@@ -54,6 +54,9 @@ Partial Public Class ContactForm
     Private Delegate Sub dDeleteContact(ByVal lst As List(Of Contact))
     Private Delegate Function dgGetText() As String
 
+    ''' <summary>The contact the editor shows (Nothing while it is empty).</summary>
+    Private mShownContact As Contact
+
     ''' <summary>The contact typed into the quick-entry panel.</summary>
     Private NotInheritable Class QuickEntry
         Public Property Contact As Contact
@@ -173,6 +176,8 @@ Partial Public Class ContactForm
         Me.m_cont = Me.contact : Me.itemContact = Me.contact : Me.deviceContacts = Me.contact
 
         AddHandler Me.bgwLoad.DoWork, AddressOf Me.DeviceLoadContactsWorker
+        ' The group boxes are filled from the groups read before the tree shows them.
+        AddHandler Me.bgwLoad.RunWorkerCompleted, AddressOf Me.FetchGroupsAfterLoad
         AddHandler Me.bgwLoad.RunWorkerCompleted, AddressOf Me.DeviceLoadContactsWorkerComplete
         AddHandler Me.bgwSave.DoWork, AddressOf Me.SaveContactsWorker
         AddHandler Me.bgwUpdate.DoWork, AddressOf Me.UpdateContactsWorker
@@ -210,6 +215,8 @@ Partial Public Class ContactForm
         AddHandler Me.tsmiSelectNone.Click, AddressOf Me.tsmiCancelSelect_Click
         AddHandler Me.tsmiDelPhoto.Click, AddressOf Me.lblDeletePic_Click
 
+        ' A click on a row (which puts the quick-entry panel away) shows its contact.
+        AddHandler Me.dgvContacts.CellClick, AddressOf Me.dgvContacts_SelectionChanged
         For Each box As tbTextBox In New tbTextBox() {Me.txtLastName, Me.txtFirstName, Me.txtCompany, Me.txtDepartment}
             AddHandler box.TextChanged, AddressOf Me.Contact_ValueChanged
         Next
@@ -264,6 +271,10 @@ Partial Public Class ContactForm
     Private Sub tvwDevice_DischargeButtonClick(ByVal sender As Object, ByVal e As tbTreeView_DischargeButtonClick_EventArgs)
         If e.Node Is Nothing OrElse e.Node.Tag Is Nothing Then Return
         Me.DeleteGroup(e.Node)
+    End Sub
+
+    Private Sub FetchGroupsAfterLoad(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        Me.FetchGroups()
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As EventArgs)
@@ -335,6 +346,8 @@ Partial Public Class ContactForm
     End Sub
 
     Private Sub dgvContacts_AfteSelectChanged(ByVal sender As Object, ByVal e As EventArgs)
+        ' While ReadContacts fills the list it shows the selection once, at its end.
+        If Me._pauseEdit Then Return
         Me.frmContact_SelectionChange(sender, e)
     End Sub
 
@@ -511,11 +524,13 @@ Partial Public Class ContactForm
             Return
         End If
         Me.Set_Contact(c)
+        Me.mShownContact = c
         Me.IsDeletePicture(c.Photo Is Nothing)
     End Sub
 
     ''' <summary>Empties the editor.</summary>
     Private Sub ClearContactInfo()
+        Me.mShownContact = Nothing
         Me._loading = True
         For Each box As tbTextBox In New tbTextBox() {Me.txtLastName, Me.txtFirstName, Me.txtCompany, Me.txtDepartment, Me.txtJob, Me.txtNickName}
             box.Text = String.Empty
@@ -531,11 +546,11 @@ Partial Public Class ContactForm
     End Sub
 
     ''' <summary>
-    ''' The contact of the row the selection left: when the editor holds changes to it, they are
-    ''' saved (after asking, when ask is set).
+    ''' The contact of the row the selection left: when the editor shows it and holds changes to
+    ''' it, they are saved (after asking, when ask is set).
     ''' </summary>
     Private Sub ShowContact(ByVal ask As Boolean, ByVal c As Contact)
-        If c Is Nothing OrElse Not Me.btnSave.Enabled Then Return
+        If c Is Nothing OrElse c IsNot Me.mShownContact OrElse Not Me.btnSave.Enabled Then Return
         If Not Me.IsContactChanged(c, Nothing) Then Return
         If ask AndAlso MessageBox.Show(Language.GetString("SFSaveContactChanged"), Language.GetString("Prompt"), MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return
         Me.SaveContact(c)

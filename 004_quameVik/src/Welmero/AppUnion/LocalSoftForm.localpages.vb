@@ -189,7 +189,7 @@ Partial Public Class LocalSoftForm
     ''' <summary>
     ''' Whether the list already holds the package at this path; row is its row.
     ''' </summary>
-    Private Function Contain(ByVal packagePath As String, ByRef row As tbDataGridViewRow) As Boolean
+    Protected Function Contain(ByVal packagePath As String, ByRef row As tbDataGridViewRow) As Boolean
         If Not _dictSoft.ContainsKey(packagePath) Then Return False
         row = CType(_dictSoft(packagePath)(1), tbDataGridViewRow)
         Return row IsNot Nothing AndAlso row.Index > -1

@@ -284,7 +284,7 @@ Namespace Welmero.AppUnion
             ' The same list is passed for every entry of this menu and then discarded.
             Dim lstText As New List(Of String)
             For Each para As SoftUpdatePara In item.lstUpdatePara
-                Dim menuItem As ToolStripItem = _menuDowngrade.Items.Add(CheckDownloadUrlHelper.GetItemText(Language, para.SoftUpdateUrl, lstText))
+                Dim menuItem As ToolStripItem = _menuDowngrade.Items.Add(CheckDownloadUrlHelper.GetItemText(Language, para.ShortHandType, lstText))
                 ' menuItem_Click reads this back and needs exactly these two elements: the
                 ' parameter and the row.
                 menuItem.Tag = New Object() {para, e}

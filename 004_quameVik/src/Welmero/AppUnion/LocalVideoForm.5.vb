@@ -119,8 +119,9 @@ Partial Public Class LocalVideoForm
 
         small_image = Nothing
         If Not info Is Nothing Then
-            If info.AlbumImage IsNot Nothing Then
-                small_image = Utility.GetThumbnail(info.AlbumImage, New Size(82, 61), False, True)
+            If info.AlbumImage.Pictures IsNot Nothing AndAlso info.AlbumImage.Pictures.Count > 0 Then
+                Dim m As KeyValuePair(Of String, Image) = info.AlbumImage.Pictures(0)
+                small_image = Utility.GetThumbnail(m.Value, New Size(82, 61), False, True)
             Else
                 ' The cover cache file is named by the video's name without extension, so
                 ' same-named videos in different folders share one cover.
@@ -129,7 +130,7 @@ Partial Public Class LocalVideoForm
                     small_image = Utility.GetImageFormFile(tmpCoverPath)
                     ' A cover found in the cache is saved into the file's info, so later loads
                     ' take it from the embedded pictures.
-                    info.AlbumImage = small_image
+                    info.AlbumImage.Add(small_image)
                     info.Save()
                     small_image = Utility.GetThumbnail(small_image, New Size(82, 61), False, True)
                 Else
@@ -158,21 +159,23 @@ Partial Public Class LocalVideoForm
             ' shown.
             If File.Exists(info.FilePath) Then
                 small_image = Nothing
-                If info.AlbumImage IsNot Nothing Then
-                    small_image = Utility.GetThumbnail(info.AlbumImage, New Size(82, 61), False, True)
+                If info.AlbumImage.Pictures IsNot Nothing AndAlso info.AlbumImage.Pictures.Count > 0 Then
+                    Dim m As KeyValuePair(Of String, Image) = info.AlbumImage.Pictures(0)
+                    small_image = Utility.GetThumbnail(m.Value, New Size(82, 61), False, True)
                 Else
                     Dim tmpCoverPath As String = Folder.CacheFolder + "Video\Cover\" + Path.GetFileNameWithoutExtension(info.FilePath) '封面路径
                     If File.Exists(tmpCoverPath) Then
                         small_image = Utility.GetImageFormFile(tmpCoverPath)
-                        info.AlbumImage = small_image
+                        info.AlbumImage.Add(small_image)
                         info.Save()
                         small_image = Utility.GetThumbnail(small_image, New Size(82, 61), False, True)
                     Else
                         ' With no stored picture and no cached cover, the file itself is read
                         ' again for an embedded picture.
                         Dim tmpinfo = New MusicInfo(info.FilePath)
-                        If tmpinfo.AlbumImage IsNot Nothing Then
-                            small_image = Utility.GetThumbnail(tmpinfo.AlbumImage, New Size(82, 61), False, True)
+                        If tmpinfo.AlbumImage.Pictures IsNot Nothing AndAlso tmpinfo.AlbumImage.Pictures.Count > 0 Then
+                            Dim m As KeyValuePair(Of String, Image) = tmpinfo.AlbumImage.Pictures(0)
+                            small_image = Utility.GetThumbnail(m.Value, New Size(82, 61), False, True)
                         Else
                             small_image = My.Resources.localvideo_icon_nullalbum
                         End If

@@ -103,11 +103,11 @@ Partial Public Class MainForm
             ' The shared copy lets other code reach the active language without a MainForm
             ' instance.
             mLanguageInterface = Me.Language
-            InitializePlugin()
 
             InitFistInstall()
             PkgInstaller()
             CorrectionIPAIconRegistry()
+            InitializePlugin()
 
             ' The splash stays visible from here through the remaining setup and closes once the
             ' function forms have been added.

@@ -308,18 +308,18 @@ Partial Public Class MainForm
         Dim source As NetDiskSource = Utility.CheckUrlIsNetDisk(strUrl)
 
         ' Net-disk links are resolved in a dialog first, using late-bound calls through Object. A
-        ' failed result that is still a net disk goes on to the checks below.
+        ' failed result whose user chose the share page goes on to the checks below.
         If source <> NetDiskSource.None Then
             Dim objResult As Object = CoreDownloadHelper.Instance(Me).Analyse115DownloadUrlForm(source, strUrl, Me.Language, Me, "", "")
             Dim frmAnalyse As Object = objResult
             frmAnalyse.ShowDialog()
 
-            If objResult.IsSucceed = True Then
-                Me.CreateDownloadItemInfo(CStr(frmAnalyse.DownloadUrl), "", strUrl)
+            If objResult.IsDownload = True Then
+                Me.CreateDownloadItemInfo(CStr(frmAnalyse.Url), "", strUrl)
                 Return
             End If
 
-            If objResult.IsNetDisk = False Then
+            If objResult.IsGoTo115Url = False Then
                 Return
             End If
 

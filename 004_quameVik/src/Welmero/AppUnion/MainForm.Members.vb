@@ -220,7 +220,6 @@ Partial Public Class MainForm
         AddHandler tbPlayer.PlayModeChanged, AddressOf tbPlayer_PlayMode
         AddHandler tbPlayer.LrcChecked, AddressOf tbPlayer_Lrc
         AddHandler tbPlayer.VoiceValueChanged, AddressOf tbPlayer_VoiceChanged
-        AddHandler tbPlayer.MiniChecked, AddressOf BtnNormalToMini
     End Sub
 
     ''' <summary>Creates the player, lyrics, radio and micro-blog plugins and hands them to every name that holds them.</summary>

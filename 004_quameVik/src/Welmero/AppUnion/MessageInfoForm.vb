@@ -10,6 +10,9 @@ Public Class MessageInfoForm
 
     Private _Application As IApplication
 
+    ''' <summary>The title line over the message.</summary>
+    Friend lblTitle As Label
+
     Public Sub New(ByVal application As IApplication, ByVal productType As MessageInfoType, ByVal caption As String, ByVal message As String)
         InitializeComponent()
         _Application = application
@@ -17,6 +20,13 @@ Public Class MessageInfoForm
         _ProductType = productType
         _Cpation = caption
         Me.Message = message
+        lblTitle = New Label()
+        lblTitle.AutoSize = False
+        lblTitle.SetBounds(lblMessage.Left, 4, lblMessage.Width, 22)
+        lblTitle.BackColor = Color.Transparent
+        lblTitle.Text = caption
+        Controls.Add(lblTitle)
+        lblTitle.BringToFront()
     End Sub
 
     Protected Overrides Sub InitControls()

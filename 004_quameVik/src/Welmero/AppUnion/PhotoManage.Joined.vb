@@ -114,6 +114,8 @@ Partial Public Class PhotoManage
         AddHandler tvwDevice.SelectedIndexChanged, AddressOf tvwDevice_SelectedIndexChanged
         AddHandler tvwDevice.DischargeButtonClick, AddressOf CatlogTree_DischargeButtonClick
         AddHandler Me.FormClosing, AddressOf PhotoManage_FormClosing
+        ' Wallpapers chosen on the local wallpaper page for this phone go to its photo library.
+        AddHandler mDevice.AddWallpaperFiles, AddressOf tvwDevice_AfteriPodDeviceBinary
         pnl_Container.ContextMenuStrip = munOperate
         For Each lv As tbListView In New tbListView() {lstPht, lstPlp, lstLink, lstAlAr}
             lv.ContextMenuStrip = munOperate
@@ -125,6 +127,11 @@ Partial Public Class PhotoManage
 
         LoadPhotoTree()
         mIsLoaded = True
+    End Sub
+
+    Protected Overrides Sub OnFormClosed(ByVal e As FormClosedEventArgs)
+        RemoveHandler mDevice.AddWallpaperFiles, AddressOf tvwDevice_AfteriPodDeviceBinary
+        MyBase.OnFormClosed(e)
     End Sub
 
 #Region "Sections"
@@ -890,9 +897,18 @@ Partial Public Class PhotoManage
         If obj IsNot Nothing Then obj.Dispose()
     End Sub
 
-    ''' <summary>Files handed to the page from outside (e.g. dropped on it): sent into the photo library.</summary>
+    ''' <summary>
+    ''' Files handed to the page from outside (wallpapers of the local page), into the section
+    ''' tvwDevice_AfteriPodDeviceBinary shows: before system 5 the camera roll (whose node holds
+    ''' no album), later the photo library.
+    ''' </summary>
     Private Sub UploadPhotos(ByVal files() As String, ByVal folders As Dictionary(Of String, List(Of String)), ByVal isSuccess As Boolean)
         SetUploadState(True)
+        If CurrentDevice.VersionNumber < 500 Then
+            mCurrentSelect = ButtonSelect.Camera
+            ThreadUploadFiles(New List(Of String)(files))
+            Return
+        End If
         AddingPhoto(files, folders, isSuccess)
         DoSync(True)
     End Sub

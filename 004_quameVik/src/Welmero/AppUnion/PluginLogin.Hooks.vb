@@ -17,7 +17,15 @@ Partial Public Class PluginLogin
     Public ReadOnly Property AccessToken As String Implements Welmero.Components.IPluginLogin.AccessToken
         Get
             If Not m_IsLogin Then Return ""
-            Return CookieApi.GetCookie("token")
+            Return quameVik.CookieApi.GetCookie("token")
+        End Get
+    End Property
+
+    ''' <summary>The Apple ID the signed-in user keeps with the account (its "appleid" cookie); "" while no one is signed in.</summary>
+    Public ReadOnly Property AppleID As String
+        Get
+            If Not m_IsLogin Then Return ""
+            Return quameVik.CookieApi.GetCookie("appleid")
         End Get
     End Property
 

@@ -315,8 +315,8 @@ Partial Public Class PluginLogin
         If Not GetAutoLogin() Then Return
         LoadLoginInfo(m_UserAccount, m_Uid)
         If m_Uid.Length = 0 Then
-            m_UserAccount = CookieApi.GetCookie(m_AccountCookieName)
-            m_Uid = CookieApi.GetCookie(m_UidCookieName)
+            m_UserAccount = quameVik.CookieApi.GetCookie(m_AccountCookieName)
+            m_Uid = quameVik.CookieApi.GetCookie(m_UidCookieName)
             If m_Uid.Length > 0 Then
                 SaveLoginInfo(m_UserAccount, m_Uid)
             End If
@@ -423,18 +423,18 @@ Partial Public Class PluginLogin
             Case HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(355096)
                 m_Uid = strValue
                 If tmpBlnRememberPwd Then
-                    CookieApi.SetCookie(strName, strValue, Now.AddDays(7))
+                    quameVik.CookieApi.SetCookie(strName, strValue, Now.AddDays(7))
                 Else
-                    CookieApi.SetCookie(strName, strValue, Now.AddHours(12))
+                    quameVik.CookieApi.SetCookie(strName, strValue, Now.AddHours(12))
                 End If
             Case HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(355106)
                 If tmpBlnRememberPwd Then
-                    CookieApi.SetCookie(strName, strValue, Now.AddDays(14))
+                    quameVik.CookieApi.SetCookie(strName, strValue, Now.AddDays(14))
                 Else
-                    CookieApi.SetCookie(strName, strValue, Date.Now.AddHours(24))
+                    quameVik.CookieApi.SetCookie(strName, strValue, Date.Now.AddHours(24))
                 End If
             Case Else
-                CookieApi.SetCookie(strName, strValue, dtExpires)
+                quameVik.CookieApi.SetCookie(strName, strValue, dtExpires)
         End Select
     End Sub
 
@@ -633,7 +633,7 @@ Partial Public Class PluginLogin
                 tmpResponseStream.Close()
                 ClearUserInfo()
                 DeleteLoginInfo()
-                CookieApi.ClearCookie(m_UidCookieName)
+                quameVik.CookieApi.ClearCookie(m_UidCookieName)
             Catch ex As Exception
             End Try
         End If

@@ -264,7 +264,7 @@ Partial Public Class SoftwareForm
 
     Private Function GetBrowserCookie(ByVal url As Uri) As String
         If url Is Nothing Then Return ""
-        Return CookieApi.GetCookie(url.ToString(), "")
+        Return quameVik.CookieApi.GetCookie(url.ToString(), "")
     End Function
 
     ''' <summary>The first tab goes to the store's page.</summary>

@@ -108,6 +108,11 @@ Public Class frmWebInfo
         Me.SaveCookieAfterClose()
     End Sub
 
+    ''' <summary>Shows the page at the address (see SetDisplayUrl).</summary>
+    Public Sub Navigate(ByVal url As String)
+        SetDisplayUrl(url)
+    End Sub
+
     Friend Sub SetDisplayUrl(ByVal displayUrl As String)
         ' The same address again keeps the current page instead of reloading it.
         If Me.strWebUrl = displayUrl Then Return

@@ -119,7 +119,7 @@ Public Class funcWebSite
             If fname.Length > 0 Then
                 fname &= "More"
             End If
-            f.SetMainBalloonTipText(fname & lang.GetString("DownloadingbyBrowser"), 0, True)
+            app.SetMainBalloonTipText(fname & lang.GetString("DownloadingbyBrowser"), 0, True)
         End If
     End Sub
 

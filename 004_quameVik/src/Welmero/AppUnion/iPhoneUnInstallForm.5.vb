@@ -30,6 +30,8 @@ Partial Public Class iPhoneUnInstallForm
         ' InvokeRequired reports False while no window handle exists, so this waits in 50 ms steps
         ' until the handle is created; it blocks for as long as the handle is missing.
         Do While Not Me.IsHandleCreated
+            If Me.IsDisposed Then Return ' a closed page gets no handle again
+            Console.Error.WriteLine("DBG wait " & Me.GetHashCode() & " disp=" & Me.IsDisposed & " disposing=" & Me.Disposing & " vis=" & Me.Visible & " thr=" & Threading.Thread.CurrentThread.ManagedThreadId & " created=" & Me.Created)
             Utility.WaitSeconds(0.05)
         Loop
         Try
@@ -126,6 +128,7 @@ Partial Public Class iPhoneUnInstallForm
         ' Same handle wait as in _appgrid_VaildChangedEvent; without a handle the Invoke below
         ' could not marshal to the UI thread.
         Do While Not Me.IsHandleCreated
+            If Me.IsDisposed Then Return ' a closed page gets no handle again
             Utility.WaitSeconds(0.05)
         Loop
         Try

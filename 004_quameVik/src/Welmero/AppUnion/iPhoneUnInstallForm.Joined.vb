@@ -261,6 +261,7 @@ Partial Public Class iPhoneUnInstallForm
     ''' <summary>Shows the loading panel and locks the buttons while the list loads.</summary>
     Private Sub CancelState(ByVal loading As Boolean, ByVal showPanel As Boolean)
         Do While Not Me.IsHandleCreated
+            If Me.IsDisposed Then Return
             Utility.WaitSeconds(0.05)
         Loop
         If Me.InvokeRequired Then
@@ -290,6 +291,7 @@ Partial Public Class iPhoneUnInstallForm
     ''' <summary>One row per application (replacing the list): name and version, size, documents, buttons.</summary>
     Private Sub AddApplications(ByVal applications As Dictionary(Of String, FileSharingPackageInfo))
         Do While Not Me.IsHandleCreated
+            If Me.IsDisposed Then Return
             Utility.WaitSeconds(0.05)
         Loop
         If Me.InvokeRequired Then

@@ -81,19 +81,19 @@ Namespace Welmero.AppUnion
                     ' VDisk links skip the analysis form and go straight to the check path below.
                     If diskSource <> NetDiskSource.VDisk Then
                         analyseForm = CoreDownloadHelper.Instance(hostApp).Analyse115DownloadUrlForm(diskSource, downloadUrl, hostApp.Language, hostApp, shortHandKey, "")
-                        ' tdata is an Object, so ShowDialog, IsSuccess and DownloadUrl are
+                        ' tdata is an Object, so ShowDialog, IsDownload and Url are
                         ' late-bound and resolved at run time.
                         tdata = analyseForm
                         tdata.ShowDialog()
-                        If analyseForm.IsSuccess = True Then
-                            If tdata.DownloadUrl.Length > 0 Then
-                                downloadInfo = CheckDownloadClass.GetNewDownloadInfo(CStr(tdata.DownloadUrl), package.Identifier, package.Version, package.Name, isBackInfo, shortHandKey, downloadUrl)
+                        If analyseForm.IsDownload = True Then
+                            If tdata.Url.Length > 0 Then
+                                downloadInfo = CheckDownloadClass.GetNewDownloadInfo(CStr(tdata.Url), package.Identifier, package.Version, package.Name, isBackInfo, shortHandKey, downloadUrl)
                                 CheckDownloadClass.NewTask(True, CType(hostApp.GetService(GetType(MultiThreadDownload)), MultiThreadDownload), downloadInfo, currentDevice.Identifier)
                                 checkDownload = False
                             Else
                                 tdata = Nothing
                             End If
-                        ElseIf analyseForm.NeedCheckCode = False Then
+                        ElseIf analyseForm.IsGoTo115Url = False Then
                             checkDownload = False
                         Else
                             tdata = Nothing

@@ -196,11 +196,19 @@ Partial Public Class iPodManage
             column.HeaderText = name
             Me.dgvDetail.Columns.Add(column)
         Next
+        AddHandler Me.dgvDetail.CellFormatting, AddressOf dgvDetail_CellFormatting
         Me.dgvDetail.Columns("Artwork").Visible = False
         Me.dgvDetail.Columns("firstAlbumtrack").Visible = False
         Me.dgvDetail.Columns("lngMediaKind").Visible = False
         Me.pnl_Container.Controls.Add(Me.dgvDetail)
         Me.dgvDetail.BringToFront()
+    End Sub
+
+    ''' <summary>The lyrics cell holds a LyricsState: a mark when the song has lyrics, else nothing.</summary>
+    Private Sub dgvDetail_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs)
+        If e.ColumnIndex < 0 OrElse Me.dgvDetail.Columns(e.ColumnIndex).Name <> "Lyrics" OrElse Not TypeOf e.Value Is LyricsState Then Return
+        e.Value = If(CType(e.Value, LyricsState) = LyricsState.Null, "", ChrW(&H2713))
+        e.FormattingApplied = True
     End Sub
 
     Private Sub SetColumnTitles()

@@ -50,7 +50,7 @@ namespace SharePodLib.Parsers.Artwork
     /// One size of one picture: its format, where its pixels sit in the format's .ithmb file, and
     /// that file's name (a text record).
     /// </summary>
-    public class IPodImageFormat : BaseDatabaseElement
+    public partial class IPodImageFormat : BaseDatabaseElement
     {
         private readonly bool _isPhoto;
         private int _childCount;
@@ -223,7 +223,7 @@ namespace SharePodLib.Parsers.Artwork
     }
 
     /// <summary>One picture (of a track or a photo) in all the sizes the device keeps.</summary>
-    public class IPodImage : BaseDatabaseElement
+    public partial class IPodImage : BaseDatabaseElement
     {
         private int _childCount;
         private int _id;

@@ -74,12 +74,13 @@ Friend Class DevicePagePhone
         End Function
     End Class
 
-    Public Sub New(ByVal serial As String, ByVal name As String)
+    ' diskUsage: more entries of the phone's disk usage values (com.apple.disk_usage).
+    Public Sub New(ByVal serial As String, ByVal name As String, Optional ByVal diskUsage As String = "")
         Phone = Path.Combine(Root, "phone")
         Directory.CreateDirectory(Path.Combine(Phone, "DCIM"))
         File.WriteAllText(Phone & ".plist", Plist("<key>DeviceName</key><string>" & name & "</string><key>ProductType</key><string>iPhone4,1</string>" &
-            "<key>ProductVersion</key><string>5.1.1</string><key>SerialNumber</key><string>" & serial & "</string><key>BuildVersion</key><string>9B206</string>" &
-            "<key>com.apple.disk_usage</key><dict><key>TotalDataCapacity</key><integer>16000000000</integer></dict>"))
+            "<key>ProductVersion</key><string>5.1.1</string><key>SerialNumber</key><string>" & serial & "</string><key>BuildVersion</key><string>9B206</string><key>UniqueChipID</key><integer>4660</integer>" &
+            "<key>com.apple.disk_usage</key><dict><key>TotalDataCapacity</key><integer>16000000000</integer>" & diskUsage & "</dict>"))
         Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", Phone)
         Manager.StartListen()
         Dim until As DateTime = DateTime.Now.AddSeconds(10)

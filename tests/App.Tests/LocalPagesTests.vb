@@ -17,8 +17,8 @@ Public Class LocalPagesTests
     Implements IDisposable
 
     Private ReadOnly mRoot As String = Path.Combine(Path.GetTempPath(), "localpages-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly mOldData As String = Environment.GetEnvironmentVariable("XDG_DATA_HOME")
     Private ReadOnly mApp As New MainWindowStandIn()
-    Private ReadOnly mOldOtherFolder As String = IniSetting.GetOtherFolder()
     Private ReadOnly mForms As New List(Of Form)
 
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.IgnoreCase
@@ -63,6 +63,9 @@ Public Class LocalPagesTests
 
     Public Sub New()
         Directory.CreateDirectory(mRoot)
+        ' The settings file and the program's databases go under XDG_DATA_HOME: a temp folder here.
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(mRoot, "data"))
+        MusicDB.Instance().Dispose()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -70,7 +73,8 @@ Public Class LocalPagesTests
             f.Close()
             f.Dispose()
         Next
-        IniSetting.SetOtherFolder(mOldOtherFolder)
+        MusicDB.Instance().Dispose()
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", mOldData)
         Try
             Directory.Delete(mRoot, True)
         Catch ex As IOException
@@ -385,6 +389,25 @@ Public Class LocalPagesTests
             File.Delete(video)
             File.Delete(cover)
             MusicDB.Instance().Delete_MusicInfo(video)
+        End Try
+    End Sub
+
+    ' The downloaded page of the main window: its buttons bring up the local pages.
+    <Fact>
+    Public Sub DownloadedPageButtonsSelectTheLocalPages()
+        Dim form As New MainForm()
+        Try
+            form.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Dim tree As tbTreeView = CType(form, IApplication).MainTreeView
+            Dim page As LocalDownloadedForm = form.Controls.Find("Downloaded", True).OfType(Of LocalDownloadedForm)().First()
+            For Each jump As String() In {New String() {"btnOpenSoft_Click", "SOFT_DB"}, New String() {"btnOpenVideo_Click", "VIDEO_DB"}, New String() {"btnOpenWallpaper_Click", "WALLPAPER_DB"},
+                                            New String() {"btnOpenRingtone_Click", "RING_DB"}}
+                CallOn(page, jump(0), Nothing, EventArgs.Empty)
+                Assert.Equal(jump(1), tree.SelectedNode.Name)
+            Next
+        Finally
+            form.Dispose()
         End Try
     End Sub
 End Class

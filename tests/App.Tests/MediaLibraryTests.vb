@@ -1,5 +1,6 @@
 Imports System.Reflection
 Imports System.Runtime.Remoting.Messaging
+Imports System.Runtime.Remoting
 Imports System.Runtime.Remoting.Proxies
 Imports System.Windows.Forms
 Imports SharePodLib
@@ -23,13 +24,21 @@ Public Class MediaLibraryTests
     Private ReadOnly mApp As New MainWindowStandIn()
     Private ReadOnly mPage As iPodManage
     Private ReadOnly mAnswer As New Timer()
+    ' The kinds of the windows the page opened as questions (answered at once).
+    Private ReadOnly mDialogs As New List(Of String)
 
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.IgnoreCase
 
-    ' The main window as the page sees it: the status line is a label, the rest answers nothing.
+    ' The main window as the page sees it (also as the owner of the windows it opens): the status
+    ' line is a label, the rest answers nothing.
     Private Class MainWindowStandIn
         Inherits RealProxy
+        Implements IRemotingTypeInfo
         Private ReadOnly mStatus As New Label()
+        Public Property TypeName As String Implements IRemotingTypeInfo.TypeName
+        Public Function CanCastTo(ByVal fromType As Type, ByVal o As Object) As Boolean Implements IRemotingTypeInfo.CanCastTo
+            Return fromType Is GetType(IApplication) OrElse fromType Is GetType(IWin32Window)
+        End Function
         Public Sub New()
             MyBase.New(GetType(IApplication))
         End Sub
@@ -93,6 +102,7 @@ Public Class MediaLibraryTests
     Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToArray()
             If f Is mPage OrElse Not f.Modal OrElse TypeOf f Is EditMusicForm Then Continue For
+            mDialogs.Add(f.GetType().Name)
             Dim yes As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = DialogResult.OK OrElse b.DialogResult = DialogResult.Yes)
             If yes IsNot Nothing Then
                 f.DialogResult = yes.DialogResult
@@ -237,5 +247,39 @@ Public Class MediaLibraryTests
         Dim edited As Track = Library().Tracks.Cast(Of Track)().Single()
         Assert.Equal("Renamed", edited.Title)
         Assert.Equal("Jazz", edited.Genre)
+    End Sub
+    <Fact>
+    Public Sub ListsVideosRingtonesPodcastsAndVoiceMemosAndOpensTheRingtoneMaker()
+        ' A film, a ringtone and a podcast in the library, a voice memo in the recordings database.
+        Dim pod As IPod = Library()
+        Dim clip As String = Path.Combine(mRoot, "clip.m4v")
+        File.WriteAllBytes(clip, New Byte(2047) {})
+        pod.Tracks.Add(New NewTrack With {.FilePath = clip, .Title = "Clip", .Length = 1000, .MediaType = MediaType.Video})
+        pod.Tracks.Add(New NewTrack With {.FilePath = Song("bell.mp3", "Bell", "Band"), .Title = "Bell", .Length = 1000, .MediaType = MediaType.Ringtone})
+        pod.Tracks.Add(New NewTrack With {.FilePath = Song("talk.mp3", "Talk", "Band"), .Title = "Talk", .Length = 1000, .MediaType = MediaType.Podcast})
+        pod.ParseiTunesDb()
+        Directory.CreateDirectory(Path.Combine(mPhone, "Recordings"))
+        File.WriteAllBytes(Path.Combine(mPhone, "Recordings", "memo1.m4a"), New Byte(99) {})
+        Using db As New System.Data.SQLite.SQLiteConnection("Data Source=" & Path.Combine(mPhone, "Recordings", "Recordings.db"))
+            db.Open()
+            Using cmd As New System.Data.SQLite.SQLiteCommand("create table recents (ROWID integer primary key, ENT integer, OPT integer, type integer, date integer, duration real, path text, custom_label text);" &
+                "insert into recents (ENT, OPT, type, date, duration, path, custom_label) values (1, 1, 4, 400000000, 3, '/var/mobile/Media/Recordings/memo1.m4a', '')", db)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        CallPage("btnReload_Click", mPage, EventArgs.Empty)
+
+        Dim listed As Func(Of String, String()) = Function(node)
+                                                      Tree.SelectedNode = Tree.Nodes(node)
+                                                      System.Windows.Forms.Application.DoEvents()
+                                                      Return Grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CType(r.Tag, Track).FilePath).ToArray()
+                                                  End Function
+        Assert.Single(listed("Movies"))
+        Assert.Single(listed("Podcasts"))
+        Assert.Equal({"/Recordings/memo1.m4a"}, listed("VoiceMemo"))
+        Assert.Single(listed("Ringtones"))
+        ' Edit on the ringtones opens the ringtone maker.
+        CType(Member("btnEdit"), tbButton).PerformClick()
+        Assert.Contains("RingMakerForm", mDialogs)
     End Sub
 End Class

@@ -15,6 +15,7 @@ Public Class MusicTests
     Implements IDisposable
 
     Private ReadOnly mRoot As String = Path.Combine(Path.GetTempPath(), "music-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly mOldData As String = Environment.GetEnvironmentVariable("XDG_DATA_HOME")
     Private ReadOnly mApp As New MainWindowStandIn()
     Private ReadOnly mForms As New List(Of Form)
 
@@ -67,6 +68,9 @@ Public Class MusicTests
 
     Public Sub New()
         Directory.CreateDirectory(mRoot)
+        ' The settings file and the music library go under XDG_DATA_HOME: a temp folder here.
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(mRoot, "data"))
+        MusicDB.Instance().Dispose()
         mApp.Player = New PluginPlayer(mApp.App)
         mApp.Manager = New PluginMusicManager(mApp.App)
     End Sub
@@ -77,6 +81,8 @@ Public Class MusicTests
             f.Close()
             f.Dispose()
         Next
+        MusicDB.Instance().Dispose()
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", mOldData)
         Try
             Directory.Delete(mRoot, True)
         Catch ex As IOException
@@ -318,5 +324,62 @@ Public Class MusicTests
         Assert.Equal("two", items(played).Content)
         drawing.PositionChange(5.5)
         Assert.Equal("three", items(CInt(Member(drawing, "mPlayIndex"))).Content)
+    End Sub
+
+    ' The ringtone page of the main window lists the ringtone folder when its node is chosen.
+    <Fact>
+    Public Sub RingtoneFolderIsListedOnTheRingtonePage()
+        Dim ring As String = Path.Combine(Folder.RingtoneFolder, "ring-" & Guid.NewGuid().ToString("N") & ".mp3")
+        Folder.CheckFolder(Folder.RingtoneFolder)
+        IO.File.Copy(MakeMp3("ring.mp3", 10, "Ring", "A", "B"), ring)
+        Dim form As New MainForm()
+        Try
+            form.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Dim tree As tbTreeView = CType(form, IApplication).MainTreeView
+            tree.SelectedNode = tree.Nodes(BaseMusicForm.RINGTONE_PLAY_LIST)
+            System.Windows.Forms.Application.DoEvents()
+            Dim page As BaseMusicForm = form.Controls.Find(BaseMusicForm.RINGTONE_PLAY_LIST, True).OfType(Of LocalRingtoneForm)().First()
+            Assert.True(page.Visible)
+            Assert.Contains(ring, Column(page, "FilePath"))
+        Finally
+            form.Dispose()
+            IO.File.Delete(ring)
+        End Try
+    End Sub
+
+    ' The main window's switch to the mini player: its buttons and volume bar drive the player,
+    ' and its restore button brings the main window back.
+    <Fact>
+    Public Sub MiniModeDrivesThePlayerAndSwitchesBack()
+        Dim form As New MainForm()
+        Try
+            form.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Dim list As Playlist = form.Player.AddUserPlaylist("mini")
+            list.Add(MakeMp3("mini.mp3", 80, "Mini", "A", "B"))
+            form.Player.CurrentUserPlaylist = list
+
+            GetType(MainForm).GetMethod("BtnNormalToMini", Flags).Invoke(form, {form, EventArgs.Empty})
+            Dim mini As frmMini = CType(Member(form, "mFrmMini"), frmMini)
+            mForms.Add(mini)
+            Assert.True(mini.Visible)
+            Assert.False(form.Visible)
+
+            GetType(frmMini).GetMethod("btnPlay_Click", Flags).Invoke(mini, {mini, EventArgs.Empty})
+            Assert.Equal(WMPPlayState.wmppsPlaying, form.Player.PlayState)
+            GetType(frmMini).GetMethod("btnPlay_Click", Flags).Invoke(mini, {mini, EventArgs.Empty})
+            Assert.Equal(WMPPlayState.wmppsPaused, form.Player.PlayState)
+            GetType(frmMini).GetMethod("proVoice_ProgressChanged", Flags).Invoke(mini, {mini, New ProgressEventArgs(30)})
+            Assert.Equal(30, CType(Member(form, "tbPlayer"), tbMusicPlayer).tbVoiceValue)
+            Assert.Equal(30, VolumeControl.Volume)
+
+            GetType(frmMini).GetMethod("btnShowMainForm_Click", Flags).Invoke(mini, {mini, EventArgs.Empty})
+            Assert.True(form.Visible)
+            Assert.False(mini.Visible)
+        Finally
+            form.Player.Stop()
+            form.Dispose()
+        End Try
     End Sub
 End Class

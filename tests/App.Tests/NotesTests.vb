@@ -122,8 +122,8 @@ Public Class NotesTests
     ' The notes on the phone now: subject to content.
     Private Function PhoneNotes() As Dictionary(Of String, String)
         Dim notes As New Dictionary(Of String, String)
-        Dim records As Dictionary(Of Object, Object) = CType(Welmero.Device.CoreFoundation.ReadPlist_managed(Records()), Dictionary(Of Object, Object))
-        For Each r As Dictionary(Of Object, Object) In records.Values
+        Dim onPhone As Dictionary(Of Object, Object) = CType(Welmero.Device.CoreFoundation.ReadPlist_managed(Records()), Dictionary(Of Object, Object))
+        For Each r As Dictionary(Of Object, Object) In onPhone.Values
             notes(CStr(r("subject"))) = CStr(r("content"))
         Next
         Return notes

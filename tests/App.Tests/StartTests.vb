@@ -47,14 +47,14 @@ Public Class StartTests
                                                       GetType(LocalRingtoneForm), GetType(LocalWallpaperForm), GetType(BaseMusicForm)}
                 Assert.True(pages.Any(Function(p) pageType.IsInstanceOfType(p)), pageType.Name & " is not in the main window")
             Next
-            Assert.True(app.MainTreeView.Visible)
-            Assert.True(app.MainTreeView.Nodes.ContainsKey("WebSite"))
+            Assert.True(app.MainTreeView.Visible, "the tree is hidden")
+            Assert.True(app.MainTreeView.Nodes.ContainsKey("Download"), "the web pages' node is missing")
             Dim nodes As List(Of tbTreeNode) = AllNodes(app.MainTreeView.Nodes).ToList()
             For Each page As Control In pages.Where(Function(p) TypeOf p Is LocalVideoForm OrElse TypeOf p Is LocalWallpaperForm)
                 Dim node As tbTreeNode = nodes.First(Function(n) n.Name.StartsWith(page.Name, StringComparison.OrdinalIgnoreCase))
                 app.MainTreeView.SelectedNode = node
                 System.Windows.Forms.Application.DoEvents()
-                Assert.True(page.Visible)
+                Assert.True(page.Visible, page.Name & " is hidden after a click on its node")
                 Assert.Equal(0, Container(form).Controls.GetChildIndex(page))
             Next
         Finally

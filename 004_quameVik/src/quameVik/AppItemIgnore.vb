@@ -142,7 +142,7 @@ Partial Public Class AppItemIgnore
             Invalidate()
             ' Handlers run before the repaint, because Invalidate only queues it. The identifier
             ' may be Nothing.
-            RaiseEvent ButtonClick(Me, New AppItemEventArgs(Me.m_identifier))
+            RaiseEvent ButtonClick(Me, New AppItemEventArgs With {.SKU = Me.m_identifier})
         ElseIf m_state <> MouseStates.None Then
             m_state = MouseStates.None
             Invalidate()

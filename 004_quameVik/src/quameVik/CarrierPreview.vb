@@ -152,9 +152,9 @@ Public Class CarrierPreview
                 Me._TextFont = New Font(Me._ContextTextFont, 11, GraphicsUnit.Pixel)
                 Me._TextFontSecond = New Font(Me._ContextTextFont, 11, GraphicsUnit.Pixel)
             Catch ex As Exception
-                Me._TextFontFixed = New Font(quameVik.quameVikLang.DefaultFont, 11, GraphicsUnit.Pixel)
-                Me._TextFont = New Font(quameVik.quameVikLang.DefaultFont, 11, GraphicsUnit.Pixel)
-                Me._TextFontSecond = New Font(quameVik.quameVikLang.DefaultFont, 11, GraphicsUnit.Pixel)
+                Me._TextFontFixed = New Font(Welmero.CoreFoundation.LanguageInterface.DefaultFont, 11, GraphicsUnit.Pixel)
+                Me._TextFont = New Font(Welmero.CoreFoundation.LanguageInterface.DefaultFont, 11, GraphicsUnit.Pixel)
+                Me._TextFontSecond = New Font(Welmero.CoreFoundation.LanguageInterface.DefaultFont, 11, GraphicsUnit.Pixel)
             End Try
             Me.Invalidate()
         End Set

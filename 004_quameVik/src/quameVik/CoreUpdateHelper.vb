@@ -131,7 +131,7 @@ Public Class CoreUpdateHelper
     End Function
 
     Public Function AccountInfos() As List(Of AppleAccountInfo)
-        Return Utility.tbCallByName(_Instance.AppleDownload, "tbGetAccountInfos", Utility.enmCallType.tbInvokeMethod)
+        Return Utility.tbCallByName(_Instance.AppleDownload, "tbGetAccountInfos", Utility.enmCallType.tbInvokeMethod, New Object() {})
     End Function
 
     Public Function Login(ByVal strAppleId As String, ByVal strPassword As String, ByVal strMachineName As String) As SoftDownloadErrorState
@@ -269,7 +269,7 @@ Public Class CoreUpdateHelper
                                 If strIdentifier.Length > 0 AndAlso lstIdentifier.Contains(strIdentifier) Then
                                     blnInstalled = True
                                     MultiThreadDownloadDB.GetInstance().Delete_InstallTask(strFilePath, strIdentifier)
-                                    iPhoneInstallHelper.GetInstance(device).InstallApplication(strFilePath, False, False)
+                                    iPhoneInstallHelper.GetInstance(device).InstallApplication(New List(Of String)(New String() {strFilePath}), False)
                                 End If
                             Next
                         End If
@@ -308,7 +308,7 @@ Public Class CoreUpdateHelper
         If item.ItemInfo.Source <> TaskSource.AppleDownload Then Return
         Dim thisInfo As MultiThreadDownloadItemInfo = item.ItemInfo
 
-        RaiseEvent CombineSingling(item, item.DownloadInfo)
+        RaiseEvent CombineSingling(item, New MultiThreadDownloadEventArgs(item, 0))
         item.ItemInfo.CombineResult = CBool(Utility.tbCallByName(_Instance.AppleDownload, "tbCombineFileFromJack", Utility.enmCallType.tbInvokeMethod, New Object() {thisInfo}))
     End Sub
 
@@ -337,7 +337,7 @@ Public Class CoreUpdateHelper
 
     Public Shared Sub SendSoftDownloadStatus(ByVal info As MultiThreadDownloadItemInfo, ByVal downloadStatus As String)
         Try
-            Dim args As New UploadSoftStatusArgs(info, CType(CInt(downloadStatus), UploadSoftStatus))
+            Dim args As New UploadSoftStatusArgs(info, CType(CInt(downloadStatus), HtmlHelper.UploadSoftStatus))
             HtmlHelper.Start2UploadSoftDownloadStatus(args)
         Catch ex As Exception
         End Try

@@ -32,7 +32,7 @@ Partial Public Class frmContact
         imageViewForm.Show()
     End Sub
 
-    Private Sub keyCharBar_SelectedCharChanged(sender As Object, e As Welmero.Components.CharSelectedChangeEventArgs) Handles keyCharBar.SelectedCharChanged
+    Private Sub keyCharBar_SelectedCharChanged(sender As Object, e As Welmero.AppUnion.CharSelectedChangeEventArgs) Handles keyCharBar.SelectedCharChanged
         Me.LocateByChar(e.SelectedChar.ToString())
     End Sub
 

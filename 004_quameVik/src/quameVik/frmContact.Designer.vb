@@ -35,7 +35,7 @@ Partial Class frmContact
     Friend WithEvents lblDeletePic As System.Windows.Forms.Label
     Friend WithEvents lblModifyPic As System.Windows.Forms.Label
     Friend WithEvents picImage As System.Windows.Forms.PictureBox
-    Friend WithEvents keyCharBar As quameVik.CharBar
+    Friend WithEvents keyCharBar As Welmero.AppUnion.CharBar
     Friend WithEvents cboGroup As System.Windows.Forms.ComboBox
     Friend WithEvents txtCompany As Welmero.Components.tbTextBox
     Friend WithEvents txtDepartment As Welmero.Components.tbTextBox

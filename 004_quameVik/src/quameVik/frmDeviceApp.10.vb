@@ -27,13 +27,13 @@ Partial Public Class frmDeviceApp
             fgomUpABBQ = New frmDeviceAppBackup(Gqwm3bIPqd)
         End If
         backupViewer = fgomUpABBQ
-        backupViewer.StartBackup(info, id, result, Bp6mfJJw5d)
+        backupViewer.LoadData(info, id, result, Bp6mfJJw5d)
 
         ' The dialog is cached in the field, so later backups reuse it along with its last folder
         ' path.
         If backupViewer.ShowDialog(Me) = DialogResult.OK Then
             backupViewer = Nothing
-            bPath = fgomUpABBQ.txtFolderPath.Text.Trim
+            bPath = fgomUpABBQ.txtBackupFolder.Text.Trim
 
             ' An empty folder path falls back to the default backup folder and returns without
             ' calling CheckFolder.

@@ -217,10 +217,6 @@ Partial Public Class frmDeviceApp
         UninstallSelectedApps()
     End Sub
 
-    Private Sub btnRefresh_Click(ByVal sender As Object, ByVal e As EventArgs)
-        RetrieveFullApplicationList()
-    End Sub
-
     Private Sub LoadData(ByVal bRefresh As Boolean)
         Try
             ' Only one load thread runs at a time. A load still running is aborted before a new

@@ -35,19 +35,19 @@ Partial Public Class frmMore
         groupP.Controls.Add(CreateButton(Language.GetString("MediaFileType_voicememo"), My.Resources.more_voicememo, My.Resources.more_voicememo_light, GetType(SamplePreview), New Object() {CType(1048577, MediaType)}))
 
         groupP = CreateGroup(Language.GetString("more_backup"))
-        groupP.Controls.Add(CreateButton(Language.GetString("ImportItem_Document"), My.Resources.more_document, My.Resources.more_document_light, GetType(FileExplorer), New Object() {FileFormType.Document}))
-        groupP.Controls.Add(CreateButton(Language.GetString("telnet_udisk"), My.Resources.more_udisk, My.Resources.more_udisk_light, GetType(FileExplorer), New Object() {FileFormType.UDisk}))
-        groupP.Controls.Add(CreateButton(Language.GetString("ToolsType_iconmanger"), My.Resources.more_iconmanager, My.Resources.more_iconmanager_light, GetType(IconManager)))
-        groupP.Controls.Add(CreateButton(Language.GetString(""), My.Resources.more_contacts, My.Resources.more_contacts_light, GetType(ContactManager)))
-        groupP.Controls.Add(CreateButton(Language.GetString("MediaFileType_note"), My.Resources.more_note, My.Resources.more_note_light, GetType(NoteCollection)))
+        groupP.Controls.Add(CreateButton(Language.GetString("ImportItem_Document"), My.Resources.more_document, My.Resources.more_document_light, GetType(frmFile), New Object() {FileFormType.Document}))
+        groupP.Controls.Add(CreateButton(Language.GetString("telnet_udisk"), My.Resources.more_udisk, My.Resources.more_udisk_light, GetType(frmFile), New Object() {FileFormType.UDisk}))
+        groupP.Controls.Add(CreateButton(Language.GetString("ToolsType_iconmanger"), My.Resources.more_iconmanager, My.Resources.more_iconmanager_light, GetType(frmIconManage)))
+        groupP.Controls.Add(CreateButton(Language.GetString(""), My.Resources.more_contacts, My.Resources.more_contacts_light, GetType(frmContact)))
+        groupP.Controls.Add(CreateButton(Language.GetString("MediaFileType_note"), My.Resources.more_note, My.Resources.more_note_light, GetType(frmNote)))
 
         groupP = CreateGroup(Language.GetString("tab_detection"))
-        groupP.Controls.Add(CreateButton(Language.GetString(""), My.Resources.more_videoconvert, Nothing, GetType(VideoConvert)))
-        groupP.Controls.Add(CreateButton(Language.GetString(""), My.Resources.more_ringmaker, Nothing, GetType(RingMaker)))
+        groupP.Controls.Add(CreateButton(Language.GetString(""), My.Resources.more_videoconvert, Nothing, GetType(frmVideoConvert)))
+        groupP.Controls.Add(CreateButton(Language.GetString(""), My.Resources.more_ringmaker, Nothing, GetType(RingMakerForm)))
         groupP.Controls.Add(CreateButton("", My.Resources.more_repair, My.Resources.more_repair_light, Nothing, New Object() {""}))
         groupP.Controls.Add(CreateButton("", My.Resources.more_clear, My.Resources.more_clear_light, GetType(frmClearRubbish)))
         groupP.Controls.Add(CreateButton("tb_repair_iPhone", My.Resources.more_repair_ios, My.Resources.more_repair_ios_light, GetType(frmRepairSpringboard)))
-        item = CreateButton("show carrier new version", My.Resources.more_motify_carrier, My.Resources.more_motify_carrier_light, GetType(frmCarrier))
+        item = CreateButton("show carrier new version", My.Resources.more_motify_carrier, My.Resources.more_motify_carrier_light, GetType(frmMotifyCarrier))
         If IniSetting.GetCarrierShowNew() Then
             item.tbShowNew = True
         End If
@@ -162,7 +162,7 @@ Partial Public Class frmMore
         End If
 
         ' The "new" badge is cleared, and the setting saved, after the first click.
-        If item.Name = GetType(frmCarrier).ToString() Then
+        If item.Name = GetType(frmMotifyCarrier).ToString() Then
             item.tbShowNew = False
             IniSetting.SetCarrierShowNew()
         End If

@@ -62,7 +62,7 @@ Partial Public Class frmMusicInfo
         ' CShort raises an OverflowException for values above 32767.
         TotalCount = CShort(intTotalCount)
         RowIndex = CShort(intRowIndex)
-        UpdateWithMusicInfo(info)
+        ShowMusicInfoPanel(info)
 
         '开始更新专辑图片
         If info.AlbumImage Is Nothing OrElse info.AlbumImage.Pictures Is Nothing OrElse info.AlbumImage.Pictures.Count <= 0 Then
@@ -79,7 +79,7 @@ Partial Public Class frmMusicInfo
                     pbAlbum.Tag = Nothing
                 End If
             End If
-            pbAlbum.Image = Util.CreateThumbnailImage(img, pbAlbum.Size, False, True, False, Color.Transparent, System.Drawing.Imaging.PixelFormat.Format32bppPArgb)
+            pbAlbum.Image = Utility.GetThumbnail(img, pbAlbum.Size, False, True, False, Color.Transparent)
             pbAlbum.Tag = img
         End If
         ' Cleared after the fields and cover are filled, so the flag starts false for the newly
@@ -92,12 +92,12 @@ Partial Public Class frmMusicInfo
             ' All fields are written into the info before the event is raised, so handlers see the
             ' edited values. Track number and year are stored as typed text.
             m_MusicInfo.Title = txtTitle.Text
-            Me.m_MusicInfo.Artist = Me.txtArtist.Text
+            Me.m_MusicInfo.Artist = Me.txtAitist.Text
             m_MusicInfo.TrackNumber = txtTrackNumber.Text
             m_MusicInfo.Year = txtYear.Text
             m_MusicInfo.Album = txtAlbum.Text
             m_MusicInfo.Genre = txtGenre.Text
-            m_MusicInfo.LyricString = txtLyric.Text
+            m_MusicInfo.Lyrics = txtLyric.Text
 
             RaiseEvent MusicSave(Me, m_MusicInfo, True, btnApplyToAlbum.Checked)
 

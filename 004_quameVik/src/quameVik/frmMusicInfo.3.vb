@@ -6,7 +6,6 @@ Namespace quameVik
 Partial Public Class frmMusicInfo
     Inherits Welmero.Components.tbBaseGuiForm
 
-    Private mMusicInfo As MusicInfo
     Private weiboImage As Image
     Private Modify As Boolean
 
@@ -18,13 +17,13 @@ Partial Public Class frmMusicInfo
             i.Visible = (CStr(i.Tag) = c.Name.ToString().Substring(3))
         Next
 
-        If rbLocal.Checked Then
+        If btnLyric.Checked Then
             txtLyric.Focus()
         End If
     End Sub
 
     Private Sub Button1_Click(ByVal c As Object, ByVal e As EventArgs)
-        If mMusicInfo Is Nothing Then Exit Sub
+        If m_MusicInfo Is Nothing Then Exit Sub
         Dim o As New OpenFileDialog
         Dim img As Image
 
@@ -44,26 +43,26 @@ Partial Public Class frmMusicInfo
 
                 ' The new cover replaces picture 0 only when the tag already holds a picture list.
                 ' Otherwise only the preview changes.
-                If CType(mMusicInfo, Mp3Info).AlbumImage IsNot Nothing Then
-                    If CType(mMusicInfo, Mp3Info).AlbumImage.Pictures IsNot Nothing Then
-                        ChangeImages(CType(mMusicInfo, Mp3Info).AlbumImage, CType(pbAlbum.Tag, Image), 0)
+                If CType(m_MusicInfo, Mp3Info).AlbumImage IsNot Nothing Then
+                    If CType(m_MusicInfo, Mp3Info).AlbumImage.Pictures IsNot Nothing Then
+                        ChangeImages(CType(m_MusicInfo, Mp3Info).AlbumImage, CType(pbAlbum.Tag, Image), 0)
                     End If
                 End If
 
                 ' Copies the text boxes into the tag before marking it modified, so a later save
                 ' carries the current field values. Title and lyrics are not copied here.
-                CType(mMusicInfo, Mp3Info).Artist = txtAitist.Text
-                CType(mMusicInfo, Mp3Info).TrackNumber = txtTrackNumber.Text
-                CType(mMusicInfo, Mp3Info).Genre = txtGenre.Text
-                CType(mMusicInfo, Mp3Info).Album = txtAlbum.Text
-                CType(mMusicInfo, Mp3Info).Year = txtYear.Text
+                CType(m_MusicInfo, Mp3Info).Artist = txtAitist.Text
+                CType(m_MusicInfo, Mp3Info).TrackNumber = txtTrackNumber.Text
+                CType(m_MusicInfo, Mp3Info).Genre = txtGenre.Text
+                CType(m_MusicInfo, Mp3Info).Album = txtAlbum.Text
+                CType(m_MusicInfo, Mp3Info).Year = txtYear.Text
                 Modify = True
             End If
         End With
     End Sub
 
     Private Sub btnSearchLyric_Click(ByVal c As Object, ByVal e As EventArgs)
-        If mMusicInfo Is Nothing Then Exit Sub
+        If m_MusicInfo Is Nothing Then Exit Sub
         RaiseEvent SearchLyric(Nothing, EventArgs.Empty)
     End Sub
 
@@ -137,7 +136,7 @@ Partial Public Class frmMusicInfo
         ' The save prompt runs before the event, so edits reach the current track before the host
         ' moves to another row.
         CheckModifySave()
-        RaiseEvent PrevMusicInfo(RowIndex)
+        RaiseEvent PrevInfo(RowIndex)
     End Sub
 
     ''' <summary>
@@ -148,7 +147,7 @@ Partial Public Class frmMusicInfo
     ''' <remarks></remarks>
     Private Sub BtnClickNext(ByVal c As Object, ByVal e As EventArgs)
         CheckModifySave()
-        RaiseEvent NextMusicInfo(RowIndex)
+        RaiseEvent NextInfo(RowIndex)
     End Sub
 
     ''' <summary>
@@ -173,10 +172,10 @@ Partial Public Class frmMusicInfo
                         imageArray = Utility.GetImageFormFile(f)
                         pbAlbum.Image = Utility.GetThumbnail(imageArray, pbAlbum.Size, False, True, False, Color.Transparent)
 
-                        If CType(mMusicInfo, Mp3Info).AlbumImage IsNot Nothing Then
-                            If CType(mMusicInfo, Mp3Info).AlbumImage.Pictures IsNot Nothing Then
+                        If CType(m_MusicInfo, Mp3Info).AlbumImage IsNot Nothing Then
+                            If CType(m_MusicInfo, Mp3Info).AlbumImage.Pictures IsNot Nothing Then
                                 ' The tag receives its own clone of the dropped image.
-                                ChangeImages(CType(mMusicInfo, Mp3Info).AlbumImage, imageArray.Clone(), 0)
+                                ChangeImages(CType(m_MusicInfo, Mp3Info).AlbumImage, imageArray.Clone(), 0)
                             End If
                         End If
                         Return
@@ -215,9 +214,9 @@ Partial Public Class frmMusicInfo
             Return Invoke(New GetLyricsHandler(AddressOf GetLyrics))
         End If
 
-        If mMusicInfo Is Nothing Then Exit Function
+        If m_MusicInfo Is Nothing Then Exit Function
 
-        F = LrcHandler.GetLyricPath(mMusicInfo)
+        F = LrcHandler.GetLyricPath(m_MusicInfo)
 
         ' An empty path or a missing file returns False and leaves the lyrics box unchanged.
         If F.Length <= 0 OrElse File.Exists(F) = False Then Exit Function
@@ -231,14 +230,14 @@ Partial Public Class frmMusicInfo
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub SaveLyric(ByVal info As Boolean)
-        If mMusicInfo Is Nothing Then Return
+        If m_MusicInfo Is Nothing Then Return
 
         ' The lyrics are written only when they differ, but the save event is raised either way.
-        If CType(mMusicInfo, Mp3Info).Lyrics <> txtLyric.Text Then
-            CType(mMusicInfo, Mp3Info).Lyrics = txtLyric.Text
+        If m_MusicInfo.Lyrics <> txtLyric.Text Then
+            m_MusicInfo.Lyrics = txtLyric.Text
         End If
 
-        RaiseEvent SaveFile(Me, mMusicInfo, info, False)
+        RaiseEvent MusicSave(Me, m_MusicInfo, info, False)
     End Sub
 
     Private Sub ShowMusicInfoPanel(ByVal info As MusicInfo)
@@ -250,11 +249,11 @@ Partial Public Class frmMusicInfo
         txtGenre.Text = CType(info, Mp3Info).Genre
         txtAlbum.Text = CType(info, Mp3Info).Album
         txtYear.Text = IIf(CType(info, Mp3Info).Year <> "", CType(info, Mp3Info).Year, "")
-        txtLyric.Text = CType(info, Mp3Info).Lyrics
+        txtLyric.Text = info.Lyrics
     End Sub
 
     Private Sub ShowImageView()
-        If mMusicInfo Is Nothing Then Return
+        If m_MusicInfo Is Nothing Then Return
 
         Dim viewForm As New Welmero.Components.tbImageViewForm
 
@@ -266,7 +265,7 @@ Partial Public Class frmMusicInfo
 
         viewForm.MainButtonType = Welmero.Components.MainButtonType.Hide
         viewForm.ToolBarButtonType = Welmero.Components.ToolBarButtonType.ViewButtonInvariable Or Welmero.Components.ToolBarButtonType.SettingCancel Or Welmero.Components.ToolBarButtonType.WeiboClick
-        viewForm.SrcPictureName = Common.ReplaceWinIllegalName("封面" & CType(mMusicInfo, Mp3Info).Artist & CType(mMusicInfo, Mp3Info).Title)
+        viewForm.SrcPictureName = Common.ReplaceWinIllegalName("封面" & CType(m_MusicInfo, Mp3Info).Artist & CType(m_MusicInfo, Mp3Info).Title)
         ' Removing first keeps the handler from being attached twice.
         RemoveHandler viewForm.WeiboClick, AddressOf FormMp3Info_WeiboClick
 
@@ -278,7 +277,7 @@ Partial Public Class frmMusicInfo
         If Modify = False Then Return
 
         ' Any answer other than Yes skips saving.
-        If MyMsgBox(Language.GetString(908), Language.GetString(906), MessageBoxButtons.YesNo, MessageBoxIcon.None, MessageBoxDefaultButton.Button1) <> Windows.Forms.DialogResult.Yes Then
+        If tbMessageBox.Show(Me, Language.GetString(908), Language.GetString(906), MessageBoxButtons.YesNo, MessageBoxIcon.None, MessageBoxDefaultButton.Button1) <> Windows.Forms.DialogResult.Yes Then
             Return
         End If
 

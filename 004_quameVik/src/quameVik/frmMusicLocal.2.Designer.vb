@@ -7,7 +7,7 @@ Partial Class frmMusicLocal
     Friend WithEvents tlpMusic As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents pnlStatus As Welmero.Components.tbPanel
     Friend WithEvents lblMessage As Welmero.Components.tbLabel
-    Friend WithEvents tbPlayer As quameVik.tbMusicPlayer
+    Friend WithEvents tbPlayer As Welmero.Components.tbMusicPlayer
     Friend WithEvents dgvTip As System.Windows.Forms.ToolTip
     Friend WithEvents pnlGrid As Welmero.Components.tbPanel
     Friend WithEvents btnAbrot As Welmero.Components.tbButton

@@ -39,7 +39,7 @@ Partial Public Class frmMusicLocal
         Me.pnlStatus = New Welmero.Components.tbPanel()
         Me.btnAbrot = New Welmero.Components.tbButton()
         Me.lblMessage = New Welmero.Components.tbLabel()
-        Me.tbPlayer = New quameVik.tbMusicPlayer()
+        Me.tbPlayer = New Welmero.Components.tbMusicPlayer()
         Me.pnlGrid = New Welmero.Components.tbPanel()
         Me.pnlDownloadRingtone = New System.Windows.Forms.Panel()
         Me.picImportRingtone = New System.Windows.Forms.PictureBox()

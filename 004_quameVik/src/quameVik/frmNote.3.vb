@@ -176,7 +176,7 @@ Partial Class frmNote
             If IsTag Then
                 str = FormatDate(c.DateModified)
             End If
-            dr.CreateCells(Me.dgvContacts, False, s, str, c.ID.ToString)
+            dr.CreateCells(Me.dgvContacts, False, s, str, c.Identifier.ToString)
             dr.Tag = c
             ' RowIndex -1 appends after the last row.
             If RowIndex = -1 Then

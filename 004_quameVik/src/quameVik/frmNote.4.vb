@@ -141,7 +141,7 @@ Partial Public Class frmNote
                 Do
                     Utility.WaitSeconds(0.5)
                 Loop While bgwSave.IsBusy
-            ElseIf item.ChangeType = ChangeType.Inserted Then
+            ElseIf item.ChangeType = ChangeType.Add Then
                 Try
                     RestoreRow(dgvContacts, row)
                 Catch ex As Exception
@@ -153,7 +153,7 @@ Partial Public Class frmNote
             row.Cells("colSubject").Value = item.Subject
             row.Cells("colSummary").Value = GetBrief(item.Content)
             row.Cells("colModified").Value = item.DateModified.ToString()
-        ElseIf rtbContent.TextLength = 0 AndAlso item.ChangeType = ChangeType.Inserted AndAlso dgvContacts.Rows.Count > 1 Then
+        ElseIf rtbContent.TextLength = 0 AndAlso item.ChangeType = ChangeType.Add AndAlso dgvContacts.Rows.Count > 1 Then
             Try
                 dgvContacts.AddRemoveRow(row)
             Catch ex As Exception

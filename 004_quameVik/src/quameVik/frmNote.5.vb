@@ -63,7 +63,7 @@ Partial Public Class frmNote
         Dim DesData = CType(e.DesData, Note)
 
         With Me.FileExistPrompt
-            .Path = Label.MakeLable(DesData.Subject, 40)
+            .Path = Welmero.CoreFoundation.Common.StringFormat(DesData.Subject, 40)
         End With
 
         ' Once UnPrompt is set, no dialog is shown and the stored Operate answers every later
@@ -72,7 +72,7 @@ Partial Public Class frmNote
             Me.FileExistPrompt.ShowDialog()
         End If
 
-        e.UnPromst = Me.FileExistPrompt.UnPrompt
+        e.UnPrompt = Me.FileExistPrompt.UnPrompt
         Select Case Me.FileExistPrompt.Operate
             Case FileOperate.Skip
                 e.SelectType = SelectType.Skip
@@ -81,7 +81,7 @@ Partial Public Class frmNote
             Case FileOperate.CopyAndReplace
                 e.SelectType = SelectType.Replace
             Case FileOperate.CopyNew
-                e.SelectType = SelectType.Copy
+                e.SelectType = SelectType.KeepBoth
             Case FileOperate.None
                 e.SelectType = SelectType.None
         End Select
@@ -101,7 +101,7 @@ Partial Public Class frmNote
         ' for notes that already existed on the device (SystemHas).
         If Me.rtbContent.Text.Trim.Length <= 0 Then
             Me.dgvContacts.Rows.Remove(Row)
-            If Note.ChangeType = ChangeType.SystemHas Then
+            If Note.ChangeType = ChangeType.None Then
                 _NoteChanged = True
             End If
 

@@ -89,7 +89,7 @@ Partial Public Class frmNote
             End Select
 
             ' Runs for every result. Save and Cancel stay off until the text is edited again.
-            SetControlEnabled(True)
+            SetControlEnable(True)
 
             btnSave.Enabled = False
 

@@ -203,7 +203,7 @@ Partial Public Class frmNote
         ' The hidden state is stored per device only when the identifier is non-blank. Otherwise
         ' the notice shows again next time.
         If mDevice.Identifier.Trim().Length > 0 Then
-            IniSetting.SetShowiCloudNotify(mDevice.Identifier, False)
+            IniSetting.SetShowiCloudNoteNotify(mDevice.Identifier, False)
         End If
     End Sub
 

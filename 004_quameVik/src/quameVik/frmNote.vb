@@ -35,7 +35,7 @@ Partial Class frmNote
 	Private note As Welmero.Device.iPhoneNote
 	Private wb As WebBrowser
 	Private fileExistForm As frmFileExist
-	Private addFileDialog As frmNote.AddFileDialog
+	Private addFileDialog As OpenFileDialog
 	Friend WithEvents dgvContacts As Welmero.Components.tbDataGridView
 	Private stateFlag As Boolean
 	''' <summary>
@@ -43,7 +43,6 @@ Partial Class frmNote
 	''' </summary>
 	Private Const EM_GETFIRSTVISIBLELINE As Integer = 206
 	Private Const EM_LINEFROMCHAR As Integer = 201
-	Private Const EM_GETLINECOUNT As Integer = 186
 	Private Const EM_LINEINDEX As Integer = 187
 
 	''' <summary>

@@ -71,10 +71,10 @@ Partial Public Class frmPhoto
                 Me.Invoke(New System.Threading.ThreadStart(AddressOf LoadWallpaperThread))
 
             Else
-                mFrmWallpaperLocal.LoadWallpaper(WallpaperLoaclType.iPhone, mNodeWallpaper.ChildNodes.Item(quameVik.GetRes(218156)))
+                mFrmWallpaperLocal.LoadPicCount(WallpaperLoaclType.iPhone, mNodeWallpaper.ChildNodes.Item(quameVik.GetRes(218156)))
 
                 '加载ipad壁纸
-                mFrmWallpaperLocal.LoadWallpaper(WallpaperLoaclType.iPad, mNodeWallpaper.ChildNodes.Item(quameVik.GetRes(218172)))
+                mFrmWallpaperLocal.LoadPicCount(WallpaperLoaclType.iPad, mNodeWallpaper.ChildNodes.Item(quameVik.GetRes(218172)))
             End If
         End If
     End Sub

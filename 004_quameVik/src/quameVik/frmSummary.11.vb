@@ -277,11 +277,6 @@ Partial Public Class frmSummary
 
     End Sub
 
-    Private Sub btnScreenshotSetUp_Click(sender As Object, e As EventArgs)
-        mApplication.GotoItem(ActionFuncType.Screenshot_SetChange)
-
-    End Sub
-
     Private Sub btnScreenshotPlay_Click(sender As Object, e As EventArgs)
         mApplication.GotoItem(ActionFuncType.Screenshot_Account)
 

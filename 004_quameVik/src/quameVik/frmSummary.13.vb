@@ -10,13 +10,13 @@ Partial Public Class frmSummary
     ''' ignored. Any exception is swallowed so a failed status update never reaches the installer
     ''' that raised the event.
     ''' </summary>
-    Private Sub Mplugin_InstallProgress(ByVal sender As Object, ByVal e As PkgInstaller.InstallArgs)
+    Private Sub Mplugin_InstallProgress(ByVal sender As Object, ByVal e As InstallArgs)
         Try
             If e.PackageInfo.Identifier = "ch.xxtou.hud.mc" OrElse e.PackageInfo.Identifier = "org.xxtou.launchmcpe-setup" Then
                 Select Case e.InstallState
-                    Case PkgInstaller.InstallState.AlreadyInstall
+                    Case InstallState.AlreadyInstall
                         UpdateStatus(Language.GetString("frmLaunchMcpe.already-install"))
-                    Case PkgInstaller.InstallState.AllInstallCompleted
+                    Case InstallState.AllInstallCompleted
                         ' The follow-up runs on its own thread so this handler returns at once.
                         ' IsBackground lets the process exit without waiting for it.
                         Dim installThread As New Thread(New ThreadStart(AddressOf InstallAllTui))
@@ -24,21 +24,21 @@ Partial Public Class frmSummary
                         installThread.Start()
                         ' Clearing the reference does not stop the thread, which keeps running.
                         installThread = Nothing
-                    Case PkgInstaller.InstallState.Waiting
+                    Case InstallState.Waiting
                         UpdateStatus(Language.GetString(""))
-                    Case PkgInstaller.InstallState.AuthBegin
+                    Case InstallState.AuthBegin
                         UpdateStatus(Language.GetString(""))
-                    Case PkgInstaller.InstallState.Transfering
+                    Case InstallState.Transfering
                         ' The localised text becomes part of the format string, so it must not
                         ' contain braces. For example, 42 shows as the text followed by "    42%".
                         UpdateStatus(String.Format(Language.GetString("frmLaunchMcpe.download") & "    {0}%", e.TransferProgress))
-                    Case PkgInstaller.InstallState.Installing
+                    Case InstallState.Installing
                         UpdateStatus(Language.GetString("frmScreenshot-setup.installing"))
-                    Case PkgInstaller.InstallState.Succeed
+                    Case InstallState.Succeed
                         UpdateStatus(Language.GetString("frmLaunchMcpe.installed"))
-                    Case PkgInstaller.InstallState.HaveNotInstall
+                    Case InstallState.HaveNotInstall
                         UpdateStatus(e.ErrorMsg)
-                    Case PkgInstaller.InstallState.UnSucceed
+                    Case InstallState.UnSucceed
                         UpdateStatus(GetInstallMsg(e))
                 End Select
             End If

@@ -7,7 +7,7 @@ Imports Welmero.Components.NativeMethods
 Namespace quameVik
 
 Partial Public Class frmSummary
-    Inherits Welmero.Components.frmDeviceBase
+    Inherits frmDeviceBase
 #Region "InstanceVariables"
 
     Private mthDevice As Thread

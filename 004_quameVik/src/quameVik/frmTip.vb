@@ -6,6 +6,12 @@ Partial Public Class frmTip
     Private Shared mFrmTip As frmTip
     Private Shared mSyncObject As New Object
 
+    Public Sub New(ByVal strName As String, ByVal strInfo As String)
+        MyBase.New()
+        InitializeComponent()
+        SetInfo(strName, strInfo)
+    End Sub
+
     Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles mTimerShow.Tick
         mTimerShow.Stop()
         If Me.Visible Then

@@ -81,7 +81,6 @@ Partial Public Class frmUpdate
 
 #Region " 加载数据 "
 
-    Private Delegate Sub SetLoadingStatusHandler(ByVal b As Boolean)
 
     Private Sub LoadData()
         Me.ShowLoadingView(True)

@@ -7,9 +7,6 @@ Namespace quameVik
 Partial Public Class frmUpdate
     Inherits quameVik.frmDeviceBase
 
-    Friend WithEvents tpnlContent As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents btnIngore As Welmero.Components.tbButton
-    Friend WithEvents btnRefresh As Welmero.Components.tbButton
 
 #Region "Feilds"
     Private frmApp As frmApp
@@ -20,7 +17,6 @@ Partial Public Class frmUpdate
     Private isIngore As Boolean
 
     Private IgnoreDevice As String
-    Private mInstallHelper As iPhoneInstallHelper
 #End Region
 
 #Region "Worker"

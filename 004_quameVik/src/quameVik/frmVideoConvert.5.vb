@@ -3,7 +3,7 @@ Imports System.IO
 Imports SharePodLib
 Imports Welmero.Components
 Imports quameVik.Core.Tools
-Imports Artwork = SharePodLib.DataTypes.IPodArtwork
+Imports SharePodLib.Parsers.Artwork
 Imports quameVik.Resources
 
 Namespace quameVik

@@ -30,8 +30,8 @@ Partial Public Class frmWallpaperLocal : Inherits frmDeviceBase
     Protected Overrides Sub InitControls()
         ' Base setup runs first, before this form's images, separator and menu are prepared.
         MyBase.InitControls()
-        mImgSelectedIcon = My.Resources.Resources.wallpaper_selected_icon
-        mImgWallpaperBg = My.Resources.Resources.wallpaper_bg
+        imageBorder = My.Resources.Resources.wallpaper_selected_icon
+        imageShadow = My.Resources.Resources.wallpaper_bg
 
         ' tssImportTo is a private field without WithEvents, so it is created here rather than
         ' with the other controls.

@@ -2,7 +2,7 @@
 
 Option Strict On
 
-Imports quameVik.PhoneFactory, Welmero.Device, quameVik.Data
+Imports quameVik.PhoneFactory, Welmero.Device, quameVik.Data, Welmero.Components
 Imports System.Runtime.InteropServices
 Imports System.IO
 
@@ -72,30 +72,30 @@ Partial Public Class frmWallpaperLocal
         If (frmWallpaperLocal.FileWatcher Is Nothing) Then
             frmWallpaperLocal.FileWatcher = New FileSystemWatcher()
         End If
-        FileWatcher.Path = IniSetting.GetDownloadWallpaperFolder()
+        FileWatcher.Path = Welmero.CoreFoundation.Folder.WallPaperFolder
         FileWatcher.Filter = strDownloadingIMFileFilter
         FileWatcher.IncludeSubdirectories = True
         FileWatcher.EnableRaisingEvents = True
         ' The remove-then-add pairs keep this instance from subscribing twice when initialisation
         ' runs again on the same watcher.
-        RemoveHandler FileWatcher.Renamed, AddressOf FileWatcher_Renamed
-        AddHandler FileWatcher.Renamed, AddressOf FileWatcher_Renamed
-        RemoveHandler FileWatcher.Created, AddressOf FileWatcher_Created
-        AddHandler FileWatcher.Created, AddressOf FileWatcher_Created
-        RemoveHandler FileWatcher.Deleted, AddressOf FileWatcher_Deleted
-        AddHandler FileWatcher.Deleted, AddressOf FileWatcher_Deleted
+        RemoveHandler FileWatcher.Renamed, AddressOf Watcher_Renamed
+        AddHandler FileWatcher.Renamed, AddressOf Watcher_Renamed
+        RemoveHandler FileWatcher.Created, AddressOf Watcher_Created
+        AddHandler FileWatcher.Created, AddressOf Watcher_Created
+        RemoveHandler FileWatcher.Deleted, AddressOf Watcher_Deleted
+        AddHandler FileWatcher.Deleted, AddressOf Watcher_Deleted
     End Sub
 
     Protected Overrides Sub SetInterface()
         MyBase.SetInterface()
         Me.btnImportTo.SetLanguageText(Language.GetString("itxt_backup_import_to"))
-        Me.tsmiOpenExplorer.SetLanguageText(Language.GetString("menuItem_open_explorer"))
+        Me.tsmiOpenExplorer.Text = (Language.GetString("menuItem_open_explorer"))
         Me.tsmiOpenExplorer.Text = Language.GetString("itxt_wallpaper_open_folder")
         Me.tsmiRefresh.Text = Language.GetString("menuItem_refresh")
         Me.Text = Language.GetString("itxt_menugroup_wallpaper")
         Me.tsmiDelete.Text = Language.GetString("itxt_wallpaper_delete")
         Me.lblWallpaperDescription.Text = Language.GetString("label_wallpaper_download")
-        tbLblCreateDirectoryTip.SetLanguageText(Language.GetString("tip_wallpaper_create_directory"))
+        Me.lblWallpaperTitle.Text = (Language.GetString("tip_wallpaper_create_directory"))
         Me.lblGetWallpaper.Text = Language.GetString("tip_get_wallpaper")
         Me.btnSelectAll.Text = Language.GetString("menuItem_SelectAll")
     End Sub
@@ -188,7 +188,7 @@ Partial Public Class frmWallpaperLocal
     End Sub
 
     Private Sub lvWallpapers_ScrollChanged(ByVal c As Object, ByVal seblnCancelScroll As Boolean)
-        DisplayScrollImage()
+        BeginAddImage()
     End Sub
 
     Private Sub lvWallpapers_SizeChanged(ByVal c As Object, ByVal e As System.EventArgs)
@@ -196,11 +196,11 @@ Partial Public Class frmWallpaperLocal
         If (blnViewChange Or blnFormClosed) Then
             Return
         End If
-        DisplayScrollImage()
+        BeginAddImage()
     End Sub
 
     Private Sub lvWallpapers_DoubleClick(ByVal c As Object, ByVal e As System.EventArgs)
-        OpenImageExplorer(Me, CType(c, ListView))
+        ShowImageViewer(CType(c, ListView))
     End Sub
 
     Private Sub lvWallpapers_SelectedIndexChanged(ByVal c As Object, ByVal e As System.EventArgs)
@@ -221,12 +221,12 @@ Partial Public Class frmWallpaperLocal
     Private Sub btnDelete_Click(ByVal c As Object, ByVal e As System.EventArgs)
         Dim selectWallpapers As Welmero.Components.tbListView
         Dim listCurrentWallpaper As List(Of String)
-        selectWallpapers = lvListViews()
+        selectWallpapers = listView()
         If (selectWallpapers Is Nothing) Then
             Exit Sub
         End If
         ' The count appears in the prompt, and the default button is No.
-        If (selectWallpapers.SelectedItems.Count > 0 AndAlso MessageBoxW(Me, String.Format(Language.GetString("itxt_wallpaper_ask_for_delete"), selectWallpapers.SelectedItems.Count), Strings.MsgAskTitle(), MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes) Then
+        If (selectWallpapers.SelectedItems.Count > 0 AndAlso tbMessageBox.Show(Me, String.Format(Language.GetString("itxt_wallpaper_ask_for_delete"), selectWallpapers.SelectedItems.Count), Language.GetString("tbmessagebox_default_title"), MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes) Then
             ' The selected names are copied first because RemoveByKey changes SelectedItems, which
             ' cannot be enumerated while it changes.
             listCurrentWallpaper = New List(Of String)
@@ -244,7 +244,7 @@ Partial Public Class frmWallpaperLocal
             Next
             ' The count and selection are refreshed once, after all deletions.
             dictWallpaper(enumWallType).SetNodeNumber()
-            SearchAndSelectItem(dictWallpaper(enumWallType))
+            UpdateTotalCount(dictWallpaper(enumWallType))
         End If
     End Sub
 
@@ -253,14 +253,14 @@ Partial Public Class frmWallpaperLocal
 
 #Region "Event Triggers"
     Private Sub btnRefresh_Click(ByVal c As Object, ByVal e As System.EventArgs) Handles btnRefresh.Click, tsmiRefresh.Click
-        SetWallpaperList(True)
+        AddPicToList(True)
     End Sub
 
     Private Sub btnImportTo_Click(ByVal c As Object, ByVal e As System.EventArgs) Handles btnImportTo.Click
         ' With no device nothing is imported, and any import error is swallowed.
         Try
             If (mDevice IsNot Nothing) Then
-                ImportImagesToPhoto(mDevice)
+                AddWallpaperToDevice(mDevice)
             End If
 
         Catch ex As Exception
@@ -270,7 +270,7 @@ Partial Public Class frmWallpaperLocal
     Private Sub menuWallpaper_Opening(ByVal c As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles menuWallpaper.Opening
         Dim lvt As Welmero.Components.tbListView
 
-        lvt = lvListViews()
+        lvt = listView()
         ' With no selection the menu does not open, but its items are still rebuilt, in a fixed
         ' order, on every opening.
         If (lvt.SelectedItems Is Nothing) Then
@@ -282,10 +282,11 @@ Partial Public Class frmWallpaperLocal
         menuWallpaper.Items.Clear()
         menuWallpaper.Items.AddRange(New ToolStripItem() {tsmiLook, tssLook, tsmiRefresh, tsmiOpenExplorer, tssOpenExplorer, tsmiDelete})
         If (mDevice IsNot Nothing) Then
-            menuWallpaper.Items.AddRange(New ToolStripItem() {tssDownload})
-            Dim t As New ToolStripMenuItem(Language.GetString("menuitem_wallpaper_local") + "(" + quameVik.GetOSString(mDevice), Icons.GetOSImage(mDevice), AddressOf btnDownload_Click)
+            menuWallpaper.Items.AddRange(New ToolStripItem() {tssDownload, tsmiImportTo})
+            tsmiImportTo.DropDownItems.Clear()
+            Dim t As New ToolStripMenuItem(Language.GetString("menuitem_wallpaper_local") + "(" + quameVik.GetOSString(mDevice), Icons.GetOSImage(mDevice), AddressOf DoAddToDevice)
             t.Tag = Me.Device
-            TSMIDownloadWallpaper.DropDownItems.AddRange(New ToolStripItem() {t})
+            tsmiImportTo.DropDownItems.AddRange(New ToolStripItem() {t})
         End If
         menuWallpaper.ResumeLayout()
 
@@ -293,7 +294,7 @@ Partial Public Class frmWallpaperLocal
 
     Private Sub btnSelectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelectAll.Click
         Dim selectWallpapers As Welmero.Components.tbListView
-        selectWallpapers = lvListViews()
+        selectWallpapers = listView()
         SelectOrUnselectAllItems(selectWallpapers)
     End Sub
 

@@ -50,7 +50,7 @@ Partial Public Class frmWallpaperLocal
     Private Sub AddPicToList(Optional ByVal loadNew As Boolean = False)
         '查找控件
         Dim lvw As tbListView = listView()
-        Dim lvObj As WallpaperLoaclObject = dictTabs(m_nCurrentType)
+        Dim lvObj As WallpaperLoaclObject = dictWallpaper(enumWallType)
         ' The list is refilled only the first time a tab is shown or when a reload is forced.
         ' Thumbnails are refreshed on every call.
         If Not lvObj.Loaded OrElse loadNew Then
@@ -164,7 +164,7 @@ Partial Public Class frmWallpaperLocal
     Private Sub BeginAddImage()
         ' Thumbnail work touches the list control, so it must run on the UI thread.
         If InvokeRequired Then
-            BeginInvoke(New ad(AddressOf BeginAddImage))
+            BeginInvoke(New MethodInvoker(AddressOf BeginAddImage))
             Return
         End If
 
@@ -200,7 +200,7 @@ Partial Public Class frmWallpaperLocal
 
                 ' 缩略图尺寸
                 ' --------------------------------------
-                Dim imgSize As Size = dictTabs(m_nCurrentType).DefaultImage.Size
+                Dim imgSize As Size = dictWallpaper(enumWallType).DefaultImage.Size
 
                 ' 加载原始图片
                 ' --------------------------------------
@@ -317,7 +317,7 @@ Partial Public Class frmWallpaperLocal
     End Function
     Private Function listView() As tbListView
 
-        Return dictTabs(m_nCurrentType).ListView
+        Return dictWallpaper(enumWallType).ListView
 
     End Function
     ''' <summary>
@@ -326,7 +326,7 @@ Partial Public Class frmWallpaperLocal
     ''' </summary>
     Private Function GetFolderPath() As List(Of String)
         Dim list As New List(Of String)
-        Dim strRoot As String = dictTabs(m_nCurrentType).WallpaperFolder
+        Dim strRoot As String = dictWallpaper(enumWallType).WallpaperFolder
         ' Create the folder when it is missing, so the list always holds the tab's root folder.
         If Not Directory.Exists(strRoot) Then
             Folder.CheckFolder(strRoot)
@@ -343,7 +343,7 @@ Partial Public Class frmWallpaperLocal
     Private Function CreateNewTab(ByVal name As String) As Welmero.Components.tbListView
         Dim text As String = name.ToLower
         Dim lvw As New Welmero.Components.tbListView
-        For Each v As WallpaperLoaclObject In dictTabs.Values
+        For Each v As WallpaperLoaclObject In dictWallpaper.Values
             ' Match the tab whose name ends the lowercased path, ignoring trailing backslashes. If
             ' no tab matches, a new empty list view is returned.
             If text.Trim("\"c).EndsWith(v.Name) Then
@@ -362,7 +362,7 @@ Partial Public Class frmWallpaperLocal
         Dim value As WallpaperLoaclObject = Nothing
         ' Match against the parent folder of the given path.
         Dim txt As String = Path.GetDirectoryName(strFolder)
-        For Each v As WallpaperLoaclObject In dictTabs.Values
+        For Each v As WallpaperLoaclObject In dictWallpaper.Values
             If txt.Trim("\"c).EndsWith(v.Name) Then
                 If v.WallpaperFolder <> txt Then
                     v.Name = v.Name

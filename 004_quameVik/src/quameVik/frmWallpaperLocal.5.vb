@@ -61,11 +61,11 @@ Namespace quameVik
             End If
             lv.Items(4).EnsureVisible()
             lv.Items(0).EnsureVisible()
-            Me.esPhLuaZD(lv)
+            Me.LoadFilesInfo(lv)
         End Sub
 
         Private Sub ImageView_ScrollChanged(ByVal sender As Object, ByVal e As Boolean)
-            Me.esPhLuaZD(CType(sender, ListView))
+            Me.LoadFilesInfo(CType(sender, ListView))
         End Sub
 
         Private Sub ImageView_DeleteClick(ByVal sender As Object, ByVal e As ImageEventArgs)
@@ -73,7 +73,7 @@ Namespace quameVik
             Try
                 ' Items are keyed by full path, so the viewer's ImagePath finds the matching item
                 ' directly.
-                Dim lv As tbListView = CType(Me.CajOYVNS2(), tbListView)
+                Dim lv As tbListView = CType(Me.listView(), tbListView)
                 If lv Is Nothing Then
                     Return
                 End If
@@ -95,13 +95,13 @@ Namespace quameVik
         End Sub
 
         Private Sub Watcher_Created(ByVal sender As Object, ByVal e As FileSystemEventArgs)
-            If Me.x6vqBy0Ny(e.FullPath) Then
+            If Me.IsPicture(e.FullPath) Then
                 Me.AddPicture(e.FullPath)
             End If
         End Sub
 
         Private Sub Watcher_Renamed(ByVal sender As Object, ByVal e As RenamedEventArgs)
-            If Not Me.x6vqBy0Ny(e.FullPath) Then
+            If Not Me.IsPicture(e.FullPath) Then
                 Return
             End If
             ' A rename from the extension compared here adds a new item. Any other rename moves
@@ -114,27 +114,27 @@ Namespace quameVik
         End Sub
 
         Private Sub Watcher_Deleted(ByVal sender As Object, ByVal e As FileSystemEventArgs)
-            If Not Me.x6vqBy0Ny(e.FullPath) Then
+            If Not Me.IsPicture(e.FullPath) Then
                 Return
             End If
             ' The watcher may raise events off the UI thread. These helpers marshal to it with
             ' Invoke, which blocks until they finish.
             Me.RemovePicture(e.FullPath)
             Me.SetDownloadPanelState()
-            Dim photo As WallpaperLoaclObject = Me.cff(e.FullPath)
+            Dim photo As WallpaperLoaclObject = Me.GetWallpaperObject(e.FullPath)
             If photo Is Nothing Then
                 Return
             End If
             photo.SetNodeNumber()
-            Me.eyFvywuOj(photo)
+            Me.UpdateTotalCount(photo)
         End Sub
 
         Private Sub RenamePicture(ByVal sFilename As String, ByVal NewFilename As String)
             If Me.InvokeRequired Then
-                Me.Invoke(New TwGjUhaNNG06Mb3pdWh(AddressOf Me.RenamePicture), sFilename, NewFilename)
+                Me.Invoke(New Action(Of String, String)(AddressOf Me.RenamePicture), sFilename, NewFilename)
                 Return
             End If
-            Dim lv As tbListView = Me.PrjVbrLyi(sFilename)
+            Dim lv As tbListView = Me.CreateNewTab(Path.GetDirectoryName(sFilename))
             Dim photo As ListViewItem = lv.Items(sFilename)
             If photo IsNot Nothing Then
                 ' Setting Name also changes the item's key, so later lookups by the new path
@@ -145,31 +145,31 @@ Namespace quameVik
 
         Private Sub AddPicture(ByVal sFilename As String)
             If Me.InvokeRequired Then
-                Me.Invoke(New r6WNSPaZsGPn1Uq5pFp(AddressOf Me.AddPicture), sFilename)
+                Me.Invoke(New Action(Of String)(AddressOf Me.AddPicture), sFilename)
                 Return
             End If
-            Dim lv As tbListView = Me.PrjVbrLyi(sFilename)
-            Me.CM8TwweKV(sFilename, lv)
+            Dim lv As tbListView = Me.CreateNewTab(Path.GetDirectoryName(sFilename))
+            Me.AddItems(sFilename, lv)
             ' Scrolls so that the newest item is in view.
             lv.Items(lv.Items.Count - 1).EnsureVisible()
-            Me.l11MUMWx7()
+            Me.BeginAddImage()
             Me.SetDownloadPanelState()
-            Dim photo As WallpaperLoaclObject = Me.cff(sFilename)
+            Dim photo As WallpaperLoaclObject = Me.GetWallpaperObject(sFilename)
             If photo Is Nothing Then
                 Return
             End If
             photo.SetNodeNumber()
-            Me.eyFvywuOj(photo)
+            Me.UpdateTotalCount(photo)
         End Sub
 
         Private Sub RemovePicture(ByVal sFilename As String)
             If Me.InvokeRequired Then
-                Me.Invoke(New r6WNSPaZsGPn1Uq5pFp(AddressOf Me.RemovePicture), sFilename)
+                Me.Invoke(New Action(Of String)(AddressOf Me.RemovePicture), sFilename)
                 Return
             End If
-            Dim lv As tbListView = Me.PrjVbrLyi(sFilename)
+            Dim lv As tbListView = Me.CreateNewTab(Path.GetDirectoryName(sFilename))
             lv.Items.RemoveByKey(sFilename)
-            Me.l11MUMWx7()
+            Me.BeginAddImage()
         End Sub
 
         Private Sub GetWallpaper_Click(ByVal sender As Object, ByVal e As EventArgs)
@@ -189,7 +189,7 @@ Namespace quameVik
             lang = Me.Language.CurrentLanguage.LangName
             ' Id 1 is used for every type except iPad, which uses 2.
             id = CStr(1)
-            If Me.evKmD2DXVD = WallpaperLoaclType.iPad Then
+            If Me.enumWallType = WallpaperLoaclType.iPad Then
                 id = CStr(2)
             End If
             Dim url As String = String.Format(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(240292), folder, lang, id)
@@ -217,10 +217,10 @@ Namespace quameVik
 
         Private Sub SetDownloadPanelState()
             If Me.InvokeRequired Then
-                Me.Invoke(New ae(AddressOf Me.SetDownloadPanelState))
+                Me.Invoke(New MethodInvoker(AddressOf Me.SetDownloadPanelState))
                 Return
             End If
-            Dim lv As ListView = Me.CajOYVNS2()
+            Dim lv As ListView = Me.listView()
             If lv.Items.Count = 0 Then
                 ' With an empty list, the panel covers the whole form and sits on top of it.
                 Me.pnlDownloadWallpaper.Location = New Point(0, 0)
@@ -244,30 +244,30 @@ Namespace quameVik
         End Sub
 
         Public Function SwitchWallpaperType(ByVal [Type] As WallpaperLoaclType, ByVal node As tbTreeNode) As Integer
-            Me.evKmD2DXVD = [Type]
-            Me.CajOYVNS2().BringToFront()
-            Me.cfe(False)
+            Me.enumWallType = [Type]
+            Me.listView().BringToFront()
+            Me.AddPicToList(False)
             Me.SetDownloadPanelState()
-            Me.j9yttoW5r(Me.CajOYVNS2(), Nothing)
+            Me.lvWallpapers_SelectedIndexChanged(Me.listView(), Nothing)
             ' The type must already be a key in TGumWa5Tmn, or the lookup throws.
-            Me.TGumWa5Tmn([Type]).Node = node
-            Me.TGumWa5Tmn([Type]).SetNodeNumber()
-            Me.eyFvywuOj(Me.TGumWa5Tmn([Type]))
+            Me.dictWallpaper([Type]).Node = node
+            Me.dictWallpaper([Type]).SetNodeNumber()
+            Me.UpdateTotalCount(Me.dictWallpaper([Type]))
         End Function
 
         Public Sub LoadPicCount(ByVal wallType As WallpaperLoaclType, ByVal node As tbTreeNode)
             Dim count As Integer
             If Me.InvokeRequired Then
-                Me.Invoke(New Bv9PvmaAJWi6Uon1ajc(AddressOf Me.LoadPicCount), wallType, node)
+                Me.Invoke(New Action(Of WallpaperLoaclType, tbTreeNode)(AddressOf Me.LoadPicCount), wallType, node)
                 Return
             End If
-            Dim loalobj As WallpaperLoaclObject = Me.TGumWa5Tmn(wallType)
+            Dim loalobj As WallpaperLoaclObject = Me.dictWallpaper(wallType)
             count = 0
             ' Only top-level files that pass x6vqBy0Ny are counted. A missing folder gives 0.
             If Directory.Exists(loalobj.WallpaperFolder) Then
                 Dim filelist() As String = Directory.GetFiles(loalobj.WallpaperFolder)
                 For Each file As String In filelist
-                    If Me.x6vqBy0Ny(file) Then
+                    If Me.IsPicture(file) Then
                         count += 1
                     End If
                 Next

@@ -25,6 +25,7 @@ Partial Class frmWallpaperLocal
             With Me.ListView
                 .Name = name
                 .View = View.LargeIcon
+                .OwnerDraw = True
                 .Dock = DockStyle.Fill
                 .BorderStyle = BorderStyle.None
                 .LargeImageList = New ImageList()
@@ -40,7 +41,7 @@ Partial Class frmWallpaperLocal
         ''' <summary>The folder the pictures of this kind are kept in.</summary>
         Public ReadOnly Property WallpaperFolder As String
             Get
-                Return Path.Combine(Welmero.AppUnion.IniSetting.GetDownloadWallpaperFolder(), Name)
+                Return Path.Combine(Folder.WallPaperFolder, Name)
             End Get
         End Property
 

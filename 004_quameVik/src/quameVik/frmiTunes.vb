@@ -132,9 +132,9 @@ Public Class frmiTunes
         If Me.InvokeRequired Then
             Me.Invoke(New MultiThreadDownloadHandler(AddressOf DownloadCallBack), New Object() {sender, e})
         Else
-            lblProgress.Text = String.Format("{0:N2}MB/S", Utility.FormatFileSize(CType(e, MultiThreadDownloadCompletedEventArgs).ReceiveSize))
+            lblProgress.Text = String.Format("{0:N2}MB/S", Utility.FormatFileSize(e.ReceiveSize))
 
-            Me.barProgress.tbPlayValue = CType(e, MultiThreadDownloadCompletedEventArgs).Progress
+            Me.barProgress.tbPlayValue = e.Progress
         End If
 
     End Sub

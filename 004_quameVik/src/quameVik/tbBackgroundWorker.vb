@@ -22,6 +22,13 @@ Namespace quameVik
 
         End Sub
 
+        Public Sub New(ByVal application As IApplication, ByVal device As Welmero.Device.iPhoneDevice, ByVal control As tbButton)
+            Me.New()
+            mApplication = application
+            mDevice = device
+            mControl = control
+        End Sub
+
 #End Region
 
 #Region " Methods "

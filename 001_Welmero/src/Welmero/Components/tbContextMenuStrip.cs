@@ -8,7 +8,7 @@ namespace Welmero.Components
     /// Context menu in the program's colours: its own background and border, and its own
     /// colours for the item under the mouse.
     /// </summary>
-    public class tbContextMenuStrip : ContextMenuStrip
+    public partial class tbContextMenuStrip : ContextMenuStrip
     {
         private Color mBackColor = Color.White;
         private Color mBorderColor = Color.FromArgb(182, 192, 201);

@@ -12,7 +12,7 @@ namespace Welmero.Components
     /// or closes it, a click on its link text raises GroupTextClick. With no rows, tbNoDataText is
     /// shown (tbShowNoData).
     /// </summary>
-    public class tbDataGridView : DataGridView
+    public partial class tbDataGridView : DataGridView
     {
         /// <summary>Text colour of the grid's menus and module titles.</summary>
         public static Color ModulesColor = Color.FromArgb(51, 51, 51);

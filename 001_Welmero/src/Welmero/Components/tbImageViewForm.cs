@@ -20,6 +20,8 @@ namespace Welmero.Components
         DelImage,
         /// <summary>Takes the picture as a cover (MainClick) and closes the viewer.</summary>
         Cover,
+        /// <summary>No main button.</summary>
+        Hide,
     }
 
     /// <summary>
@@ -322,6 +324,8 @@ namespace Welmero.Components
         private void UpdateMainButton()
         {
             ToolStripButton button = mButtons[ToolBarButtonType.Main];
+            if (mMainButtonType == MainButtonType.Hide)
+                button.Visible = false;
             switch (mMainButtonType)
             {
                 case MainButtonType.Close:

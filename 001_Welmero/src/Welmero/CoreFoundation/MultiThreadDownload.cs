@@ -44,7 +44,7 @@ namespace Welmero.CoreFoundation
     /// time, each fetching its file with one or more connections (ranges of the file), with
     /// progress, stop, resume and delete.
     /// </summary>
-    public class MultiThreadDownload : IMultiThreadDownload
+    public partial class MultiThreadDownload : IMultiThreadDownload
     {
         /// <summary>Tasks that run at once; the others wait.</summary>
         private const int MaxRunning = 3;
@@ -118,6 +118,8 @@ namespace Welmero.CoreFoundation
         /// </summary>
         public MultiThreadDownloadItem NewTask(MultiThreadDownloadItemInfo info)
         {
+            if (info != null && string.IsNullOrEmpty(info.Url) && info.ListUrl.Count > 0)
+                info.Url = info.ListUrl[0].Key;
             if (info == null || string.IsNullOrEmpty(info.Url))
                 return null;
             MultiThreadDownloadItem existing = FindSame(info);

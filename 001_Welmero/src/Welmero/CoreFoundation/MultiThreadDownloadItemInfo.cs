@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 
 namespace Welmero.CoreFoundation
@@ -7,7 +8,7 @@ namespace Welmero.CoreFoundation
     /// What a download task fetches and where it writes it, and how far it got. The task list of
     /// <see cref="MultiThreadDownload"/> is kept as these records.
     /// </summary>
-    public class MultiThreadDownloadItemInfo
+    public partial class MultiThreadDownloadItemInfo
     {
         public MultiThreadDownloadItemInfo()
         {
@@ -37,7 +38,8 @@ namespace Welmero.CoreFoundation
             set { UrlId = value; }
         }
 
-        public string ListUrl { get; set; }
+        /// <summary>The addresses the file can be fetched from (address, referrer); the first is taken when Url is not set.</summary>
+        public List<KeyValuePair<string, string>> ListUrl { get; } = new List<KeyValuePair<string, string>>();
         public string ItunesUrl { get; set; }
         public string AppleUrl { get; set; }
         public string Cookie { get; set; }

@@ -19,7 +19,9 @@ namespace Welmero.CoreFoundation
         Pirated = 6,
         Piratedx = 7,
         Installed = 8,
-        KCrakedInfoIntegral = 9
+        KCrakedInfoIntegral = 9,
+        Installed_InstallationUrl = 10,
+        Installed_Warranty = 11
     }
 
     /// <summary>A newer version of a package that the update service offers.</summary>

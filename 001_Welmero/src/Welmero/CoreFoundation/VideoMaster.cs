@@ -8,7 +8,7 @@ using System.Text.RegularExpressions;
 namespace Welmero.CoreFoundation
 {
     /// <summary>What VideoMaster learned of a video: its length, picture size and sound.</summary>
-    public class VideoInfo
+    public partial class VideoInfo
     {
         /// <summary>Length in milliseconds.</summary>
         public int Length { get; set; }

@@ -43,6 +43,7 @@ namespace Welmero.Device
         /// <summary>The new record takes the place of the phone's.</summary>
         Replace = 2,
         Overwritten = Replace,
+        Coverage = Replace,
         /// <summary>Both are kept: the new record is added beside the phone's.</summary>
         KeepBoth = 3,
         CreateNew = KeepBoth,

@@ -9,6 +9,10 @@ namespace Welmero.Device
         HtmlType = Html,
         Text = 1,
         RichText = 2,
+        /// <summary>Plain text with links to the note's attachments.</summary>
+        TextAndAttachment = 3,
+        /// <summary>A record kept encrypted (Common.DecryptoString gives its text).</summary>
+        vRecord = 4,
     }
 
     /// <summary>

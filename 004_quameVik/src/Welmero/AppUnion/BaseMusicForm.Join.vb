@@ -20,8 +20,8 @@ Partial Public Class BaseMusicForm
     Public Const RECENTLY_ADDED_PLAY_LIST As String = "String_217608"
     ''' <summary>The page of the songs played last.</summary>
     Public Const RECENTLY_PLAYED_PLAY_LIST As String = "String_217734"
-    ''' <summary>The ringtone page (LocalRingtoneForm).</summary>
-    Public Const RINGTONE_PLAY_LIST As String = "LocalRingtoneForm"
+    ''' <summary>The ringtone page (LocalRingtoneForm; its node in the left tree is the one the downloaded page's ringtone button selects).</summary>
+    Public Const RINGTONE_PLAY_LIST As String = "RING_DB"
 #End Region
 
     Private mFunctionKey As FunctionKey

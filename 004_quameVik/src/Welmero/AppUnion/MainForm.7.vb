@@ -119,11 +119,13 @@ Partial Public Class MainForm
 
         End If
 
+        ' The page named as the node wins; else the first page whose name begins the node's name
+        ' (case-insensitive, in Controls order), so the local "VIDEO_DB" node does not open the
+        ' web "Video" page.
+        Dim exactForm As Control = If(pnlFormContainer.Controls.ContainsKey(e.Node.Name), pnlFormContainer.Controls(e.Node.Name), Nothing)
         For Each eForm As Control In pnlFormContainer.Controls
 
-            ' Case-insensitive prefix match on the node name; the first matching control in
-            ' Controls order wins and the rest are not checked.
-            If e.Node.Name.ToLower.StartsWith(eForm.Name.ToLower) Then
+            If eForm Is exactForm OrElse (exactForm Is Nothing AndAlso e.Node.Name.ToLower.StartsWith(eForm.Name.ToLower)) Then
 
                 eForm.Location = New Point(0, 0)
 

@@ -38,7 +38,7 @@ Partial Public Class PageSoftware
         lblRequirements.Text = String.Format(Language.GetString("PageSoftware.Label2"), "", "")
         btnDelete.Text = Language.GetString("DeleteApplicationInstallation")
         btnRefresh.Text = Language.GetString("PageSoftware.btnRefresh")
-        btnInstall.Text = Language.GetString("PageSoftware.btnInstall")
+        btnInstallTo.Text = Language.GetString("PageSoftware.btnInstall")
         btnSearch.tbText = Language.GetString("PageSoftware.btnSearch")
         menuItemOpenFolder.Text = Language.GetString("PageSoftware.menuItemOpenFolder")
         menuItemShareApp.Text = Language.GetString("AppUnion.ShareApplication")
@@ -150,12 +150,12 @@ Partial Public Class PageSoftware
             End If
             For Each info In mobileDeviceManager.PackageInstaller
                 ' Installers with an empty or Nothing Identifier get no entry.
-                If Len(info.Identifier) <> 0 Then
+                If Len(info.DeviceIdentifier) <> 0 Then
                     installMnuItem = New ToolStripMenuItem(info.ToString())
-                    installMnuItem.Image = DirectCast(GuiHelper.GetMouseStateImage(DirectCast(info.Icon, Image), 0, 2), Image)
+                    installMnuItem.Image = DirectCast(GuiHelper.GetMouseStateImage(DirectCast(info.DeviceTypeIcon, Image), 0, 2), Image)
                     ' The click handler tells entries apart by Tag. The refresh entry carries
                     ' "Refresh" and each installer entry carries its Identifier.
-                    installMnuItem.Tag = info.Identifier
+                    installMnuItem.Tag = info.DeviceIdentifier
                     RemoveHandler installMnuItem.Click, AddressOf ClikInstallContextMenu
                     AddHandler installMnuItem.Click, AddressOf ClikInstallContextMenu
                     Me.menuInstall.Items.Add(installMnuItem)
@@ -173,7 +173,7 @@ Partial Public Class PageSoftware
             ' height of item 0, and the separator adds its own height plus 2. With 5 entries,
             ' 22-pixel items and a 6-pixel separator, Y is -(4 * 22 + 6 + 2) = -96.
             location = New Point(5, -((Me.menuInstall.Items.Count - 1) * Me.menuInstall.Items(0).Height + Me.menuInstall.Items(1).Height + 2))
-            Me.menuInstall.Show(btnInstall, location)
+            Me.menuInstall.Show(btnInstallTo, location)
         End If
     End Sub
 

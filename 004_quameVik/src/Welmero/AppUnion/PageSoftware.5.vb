@@ -49,7 +49,7 @@ Partial Public Class PageSoftware
 		Next
 		' Nothing is sent to the device when no selected row has item info.
 		If fileNames.Count > 0 Then
-			installer.Install(fileNames.ToArray())
+			installer.InstallApplication(fileNames.ToArray())
 		End If
 	End Sub
 
@@ -128,7 +128,7 @@ Partial Public Class PageSoftware
 			' becomes visible again.
 			Dim keyword As String = txtSearch.Text.Trim().ToLower()
 			For Each row As DataGridViewRow In dgvTask.Rows
-				If row.Cells("").Value.ToString().ToLower().IndexOf(keyword) >= 0 Then
+				If row.Cells("colName").Value.ToString().ToLower().IndexOf(keyword) >= 0 Then
 					row.Visible = True
 				Else
 					row.Visible = False
@@ -151,7 +151,7 @@ Partial Public Class PageSoftware
 	''' <summary>添加一个任务显示</summary>
 	''' <param name="listTask"></param>
 	''' <param name="e"></param>
-	Private Sub OnAddDownload(listTask As List(Of MultiThreadDownloadItem), Optional e As Boolean = False)
+	Private Sub OnAddDownload(ByRef listTask As List(Of MultiThreadDownloadItem), Optional e As Boolean = False)
 		Try
 			If InvokeRequired Then
 				' Grid updates must run on the UI thread; New Object(1) is a two-element array

@@ -29,7 +29,7 @@ Partial Public Class PageSoftware
         appIcon = GetDefaultAppIcon()
         ind = -1
         If fileExists Then
-            packageInfo = Welmero.Util.AppKits.UsbKit.GetPackageInfomation(item.ItemInfo.FilePath)
+            packageInfo = PackageInfo.Create(item.ItemInfo.FilePath)
             ' An icon with zero width is treated as missing, so the default icon stays.
             If packageInfo IsNot Nothing AndAlso packageInfo.Icon.Width > 0 Then
                 appIcon = CType(packageInfo.Icon, Image)
@@ -67,7 +67,7 @@ Partial Public Class PageSoftware
         ' The details follow the last selected row; with nothing selected or no item tagged, the
         ' label is filled with empty values and both buttons are disabled.
         If dgvTask.SelectedRows.Count <= 0 OrElse dgvTask.SelectedRows(dgvTask.SelectedRows.Count - 1).Tag Is Nothing Then
-            Me.lblDescription.Text = String.Format(Language.GetString("Du_shu_Python27_Shengcheng_1"), "", "")
+            Me.lblRequirements.Text = String.Format(Language.GetString("Du_shu_Python27_Shengcheng_1"), "", "")
             Me.btnCopy.Enabled = False
             Me.btnViewOniTunes.Enabled = False
             Return
@@ -75,12 +75,12 @@ Partial Public Class PageSoftware
 
         item = CType(dgvTask.SelectedRows(dgvTask.SelectedRows.Count - 1).Tag, MultiThreadDownloadItem)
         If File.Exists(item.ItemInfo.FilePath) Then
-            Me.lblDescription.Text = String.Format(Language.GetString("Du_shu_Python27_Shengcheng_1"), item.ItemInfo.FullFilePath, Welmero.Util.StringExtension.SubWordLength(item.ItemInfo.Description, 200, True, True, True))
+            Me.lblRequirements.Text = String.Format(Language.GetString("Du_shu_Python27_Shengcheng_1"), item.ItemInfo.FullFilePath, Utility.GetSubString(item.ItemInfo.Description, 200, True, True))
             Me.btnCopy.Enabled = True
             Me.btnViewOniTunes.Enabled = CBool(IIf(String.IsNullOrEmpty(item.ItemInfo.ItunesUrl), False, True))
         Else
             fileName = Path.GetFileName(item.ItemInfo.FilePath)
-            Me.lblDescription.Text = String.Format(Language.GetString("Du_shu_Python27_Tishi_4"), fileName)
+            Me.lblRequirements.Text = String.Format(Language.GetString("Du_shu_Python27_Tishi_4"), fileName)
             Me.btnCopy.Enabled = False
         End If
     End Sub
@@ -174,10 +174,10 @@ Partial Public Class PageSoftware
         End If
         If Not File.Exists(state.FilePath) Then
             Dim fileName As String = Path.GetFileName(state.FilePath)
-            MobileAssistant.Utils.ShowMessage(String.Format(Language.GetString("Du_shu_Python27_Tishi_4"), fileName), Language.GetString("Global_Tip"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+            MessageBox.Show(String.Format(Language.GetString("Du_shu_Python27_Tishi_4"), fileName), Language.GetString("Global_Tip"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Return
         End If
-        packageInfo = CType(Welmero.Util.AppKits.UsbKit.GetPackageInfomation(state.FilePath), PackageInfo)
+        packageInfo = CType(PackageInfo.Create(state.FilePath), PackageInfo)
         ' When the package can't be read, the tip is shown and the clipboard is left unchanged.
         If packageInfo Is Nothing Then
             TipsForm.Instanse().ShowForm(String.Format(Language.GetString("Du_shu_Python27_Tishi_5"), state.Name))

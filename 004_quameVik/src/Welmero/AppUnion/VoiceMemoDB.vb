@@ -54,6 +54,7 @@ Public Class VoiceMemosDB
             If Not m_connSqlite Is Nothing Then
                 Dim VoiceMemo As String = ""
                 Dim strSql As String = "Select * from recents where type=4 order by date desc"
+                If m_connSqlite.State <> ConnectionState.Open Then m_connSqlite.Open()
                 Dim dt As DataTable = SQLiteClass.ExecuteSQL(strSql, m_connSqlite)
                 If (Not dt Is Nothing) AndAlso dt.Rows.Count > 0 Then
                     For Each row As DataRow In dt.Rows

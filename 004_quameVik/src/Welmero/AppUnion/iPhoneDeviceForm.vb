@@ -192,6 +192,18 @@ Public Class iPhoneDeviceForm
         If pblnCancelClose Then
             Return
         End If
+        RemoveDevicePage()
+    End Sub
+
+    ''' <summary>A page that never got its window is closed without being asked: it goes the same way.</summary>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            RemoveDevicePage()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private Sub RemoveDevicePage()
         RemoveHandler mApplication.MainTreeView.SelectedIndexChanged, AddressOf OnTreeNodeSelected
         RemoveHandler mDevice.DeviceNameChanged, AddressOf OnDeviceNameChanged
         For Each tab As Form In New List(Of Form)(mTabs.Values)

@@ -168,6 +168,7 @@ Partial Public Class iPhoneSummaryForm
         Me.grpInfo.Visible = False
         Me.btnChangeDeviceName.Visible = False
         Me.pnlChangeNameValue.Visible = True
+        Me.txtNameValue.Visible = True
         ' The editor starts from the name currently shown in the group caption.
         Me.txtNameValue.Text = Me.grpInfo.Text.ToString()
         Me.txtNameValue.Focus()

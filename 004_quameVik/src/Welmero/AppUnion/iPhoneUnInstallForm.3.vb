@@ -83,7 +83,7 @@ Partial Public Class iPhoneUnInstallForm
     Protected Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
         MyBase.BeforeFormClose(pblnCancelClose)
         ' Stops install events from reaching this form once it closes.
-        RemoveHandler iPhoneInstallHelper.InstallEventHandler, AddressOf iPhone_InstallEventHandler
+        RemoveHandler iPhoneInstallHelper.InstallEventHandler, AddressOf OnInstallEvent
 
         Try
             '关闭加载线程

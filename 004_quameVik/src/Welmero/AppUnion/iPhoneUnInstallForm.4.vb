@@ -234,6 +234,7 @@ Namespace Welmero.AppUnion
         Private Delegate Sub DelegateSetRowAppIcon(ByVal e As Components.tbDataGridViewRow)
         Private Sub SetRowAppIcon(ByVal e As Components.tbDataGridViewRow)
             While Me.IsHandleCreated = False
+                If Me.IsDisposed Then Return
                 Utility.WaitSeconds(0.05)
             End While
 

@@ -31,7 +31,6 @@ Partial Public Class iPhoneUnInstallForm
         ' until the handle is created; it blocks for as long as the handle is missing.
         Do While Not Me.IsHandleCreated
             If Me.IsDisposed Then Return ' a closed page gets no handle again
-            Console.Error.WriteLine("DBG wait " & Me.GetHashCode() & " disp=" & Me.IsDisposed & " disposing=" & Me.Disposing & " vis=" & Me.Visible & " thr=" & Threading.Thread.CurrentThread.ManagedThreadId & " created=" & Me.Created)
             Utility.WaitSeconds(0.05)
         Loop
         Try

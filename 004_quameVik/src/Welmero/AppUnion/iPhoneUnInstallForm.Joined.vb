@@ -243,11 +243,13 @@ Partial Public Class iPhoneUnInstallForm
         If helper.DeviceIdentifier <> mDevice.Identifier OrElse args.InstallState <> InstallState.Succeed Then
             Return
         End If
+        ' The helper raises this on its install thread; the list reloads from the page's own thread.
+        If Me.IsDisposed OrElse Not Me.IsHandleCreated Then Return
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New iPhoneInstallHelper.InstallEventHandlerEventHandler(AddressOf OnInstallEvent), sender, args)
+            Return
+        End If
         Me.LoadApps(True)
-    End Sub
-
-    Private Sub iPhone_InstallEventHandler(ByVal sender As Object, ByVal args As InstallArgs)
-        Me.OnInstallEvent(sender, args)
     End Sub
 
 #End Region

@@ -18,6 +18,17 @@ Partial Public Class iPhoneUnInstallForm
     Friend Delegate Sub UpdateHandler(ByVal row As DataGridViewRow, ByVal progress As Integer)
     Friend Delegate Sub FinishHandler(ByVal row As DataGridViewRow, ByVal succeeded As Boolean)
 
+    ' The page's workers wait for its window before they marshal to it. On Mono a window's handle
+    ' shows before the window knows its thread (InvokeRequired is False until its creation ends),
+    ' so a worker would touch the controls while they are being made: the page's window counts as
+    ' made for a worker once it marshals, for the page's own thread at once.
+    Private ReadOnly mPageThread As Threading.Thread = Threading.Thread.CurrentThread
+    Private Shadows ReadOnly Property IsHandleCreated() As Boolean
+        Get
+            Return MyBase.IsHandleCreated AndAlso (MyBase.InvokeRequired OrElse Threading.Thread.CurrentThread Is mPageThread)
+        End Get
+    End Property
+
     ''' <summary>What a row's backup button shows.</summary>
     Friend Enum BackupCellState
         Waiting

@@ -1,0 +1,80 @@
+Imports System.Windows.Forms
+Imports Welmero.AppUnion
+Imports Welmero.Device
+Imports Welmero.CoreFoundation
+
+' The summary page (iPhoneSummaryForm) on a phone of the device stand-in: its values and
+' capacity, renaming the phone, and leaving recovery.
+<Collection("device")>
+Public Class DeviceSummaryTests
+    Implements IDisposable
+
+    Private ReadOnly mPhone As New DevicePagePhone("C39SUMM", "Summary Phone",
+        "<key>TotalBytes</key><integer>16000000000</integer><key>AmountDataAvailablePhysical</key><integer>4000000000</integer>")
+    Private mPage As Form
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If mPage IsNot Nothing AndAlso Not mPage.IsDisposed Then
+            mPage.Close()
+            mPage.Dispose()
+        End If
+        mPhone.Dispose()
+    End Sub
+
+    Private Function Text(ByVal page As Object, ByVal name As String) As String
+        Return CType(DevicePagePhone.Member(page, name), Control).Text
+    End Function
+
+    <Fact>
+    Public Sub ShowsTheDevicesValuesAndCapacity()
+        Dim page As New iPhoneSummaryForm(mPhone.Window.App, mPhone.Device, FunctionKey.None)
+        mPage = page
+        page.Show()
+        Assert.True(DevicePagePhone.PumpUntil(Function() Text(page, "lblNameValue") = "Summary Phone"))
+        Assert.EndsWith("C39SUMM", Text(page, "lblSerialValue"))
+        Dim capacity As Welmero.Components.tbDeviceCapacity = CType(DevicePagePhone.Member(page, "tbCapacity"), Welmero.Components.tbDeviceCapacity)
+        Assert.True(DevicePagePhone.PumpUntil(Function() capacity.TotalCapacity.Capacity = 16000000000L), "no capacity")
+        Assert.Equal(4000000000L, capacity.AvailableCapacity.Capacity)
+    End Sub
+
+    <Fact>
+    Public Sub RenameGivesThePhoneAndItsNodeTheNewName()
+        Dim devicePage As New iPhoneDeviceForm(mPhone.Window.App, mPhone.Device)
+        ' The main window's container holds the page.
+        mPage = New Form()
+        Welmero.CoreFoundation.Utility.AddForm2Panel(devicePage, mPage)
+        mPage.Show()
+        Dim id As String = mPhone.Device.Identifier
+        mPhone.Window.Tree.SelectedNode = mPhone.Window.Tree.Nodes(id).ChildNodes(id & ".Summary")
+        Dim summary As Form = devicePage.Tabs(id & ".Summary")
+        Assert.True(DevicePagePhone.PumpUntil(Function() Text(summary, "lblNameValue") = "Summary Phone"))
+        ' The device's tab of the summary (its first) holds the name; the rename button opens the editor; Enter (or OK) applies the typed name.
+        CType(DevicePagePhone.Member(summary, "tabMain"), Welmero.Components.tbTabPanel).SelectedIndex = 0
+        DevicePagePhone.CallMember(summary, "btnChangeDeviceName_Click", Nothing, EventArgs.Empty)
+        CType(DevicePagePhone.Member(summary, "txtNameValue"), Control).Text = "Renamed Phone"
+        DevicePagePhone.CallMember(summary, "btnChangeOK_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("Renamed Phone", mPhone.Device.DeviceName)
+        Assert.Contains("<string>Renamed Phone</string>", File.ReadAllText(mPhone.Phone & ".plist"))
+        Assert.Equal("Renamed Phone", mPhone.Window.Tree.Nodes(id).Text)
+        Assert.True(DevicePagePhone.PumpUntil(Function() Text(summary, "lblNameValue") = "Renamed Phone"))
+    End Sub
+
+    <Fact>
+    Public Sub LeavingRecoveryBringsThePhoneBack()
+        Dim recovery As iPhoneRecoveryDevice = Nothing
+        AddHandler mPhone.Manager.RecoveryConnectionChanged, Sub(sender, e)
+                                                                If e.Action = DeviceAction.Alive Then recovery = e.Device
+                                                            End Sub
+        Assert.True(mPhone.Device.DeviceEnterRecovery())
+        Assert.True(DevicePagePhone.PumpUntil(Function() recovery IsNot Nothing), "the phone did not enter recovery")
+        ' The page MainForm opens for a phone in recovery: its serial and ECID, and the button that leaves.
+        Dim page As New iPhoneSummaryForm(mPhone.Window.App, recovery, FunctionKey.None, True)
+        mPage = page
+        page.Show()
+        Assert.EndsWith("C39SUMM", Text(page, "lblSerialValue"))
+        Assert.Equal("1234", Text(page, "lblEcidValue"))
+        DevicePagePhone.CallMember(page, "btn_EntryRecovery_Click", Nothing, EventArgs.Empty)
+        Assert.True(DevicePagePhone.PumpUntil(Function() mPhone.Manager.ConnectedDevices.Any(Function(d) d.SerialNumber = "C39SUMM")), "the phone did not come back")
+    End Sub
+
+End Class

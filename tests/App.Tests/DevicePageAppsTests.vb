@@ -21,15 +21,8 @@ Public Class DevicePageAppsTests
         mPhone.Dispose()
     End Sub
 
-    ' An application already on the phone: its container with the unpacked .app.
     Private Sub Installed(ByVal name As String, ByVal id As String, ByVal version As String)
-        Dim app As String = Path.Combine(mPhone.Phone, "Applications", id, name & ".app")
-        Directory.CreateDirectory(app)
-        File.WriteAllText(Path.Combine(app, "Info.plist"), DevicePagePhone.Plist("<key>CFBundleIdentifier</key><string>" & id &
-            "</string><key>CFBundleShortVersionString</key><string>" & version & "</string><key>CFBundleDisplayName</key><string>" & name &
-            "</string><key>CFBundleExecutable</key><string>" & name & "</string><key>CFBundlePackageType</key><string>APPL</string>"))
-        File.WriteAllText(Path.Combine(app, name), "program of " & name)
-        Directory.CreateDirectory(Path.Combine(mPhone.Phone, "Applications", id, "Documents"))
+        mPhone.Installed(name, id, version)
     End Sub
 
     Private Sub ShowPage()

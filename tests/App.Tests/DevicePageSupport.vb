@@ -124,6 +124,17 @@ Friend Class DevicePagePhone
         Return file
     End Function
 
+    ' An application already on the phone: its container with the unpacked .app.
+    Public Sub Installed(ByVal name As String, ByVal id As String, ByVal version As String)
+        Dim app As String = Path.Combine(Phone, "Applications", id, name & ".app")
+        Directory.CreateDirectory(app)
+        File.WriteAllText(Path.Combine(app, "Info.plist"), Plist("<key>CFBundleIdentifier</key><string>" & id &
+            "</string><key>CFBundleShortVersionString</key><string>" & version & "</string><key>CFBundleDisplayName</key><string>" & name &
+            "</string><key>CFBundleExecutable</key><string>" & name & "</string><key>CFBundlePackageType</key><string>APPL</string>"))
+        File.WriteAllText(Path.Combine(app, name), "program of " & name)
+        Directory.CreateDirectory(Path.Combine(Phone, "Applications", id, "Documents"))
+    End Sub
+
     Public Shared Function Member(ByVal target As Object, ByVal name As String) As Object
         Dim t As Type = target.GetType()
         While t IsNot Nothing

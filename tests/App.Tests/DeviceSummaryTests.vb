@@ -48,13 +48,14 @@ Public Class DeviceSummaryTests
         mPhone.Window.Tree.SelectedNode = mPhone.Window.Tree.Nodes(id).ChildNodes(id & ".Summary")
         Dim summary As Form = devicePage.Tabs(id & ".Summary")
         Assert.True(DevicePagePhone.PumpUntil(Function() Text(summary, "lblNameValue") = "Summary Phone"))
-        ' The device's tab of the summary (its first) holds the name; the rename button opens the editor; Enter (or OK) applies the typed name.
+        ' The summary's first tab holds the name; its rename button opens the editor, OK applies it.
         CType(DevicePagePhone.Member(summary, "tabMain"), Welmero.Components.tbTabPanel).SelectedIndex = 0
         DevicePagePhone.CallMember(summary, "btnChangeDeviceName_Click", Nothing, EventArgs.Empty)
-        CType(DevicePagePhone.Member(summary, "txtNameValue"), Control).Text = "Renamed Phone"
+        Dim box As Object = DevicePagePhone.Member(summary, "txtNameValue")
+        box.Text = "Renamed Phone"
         DevicePagePhone.CallMember(summary, "btnChangeOK_Click", Nothing, EventArgs.Empty)
-        Assert.Equal("Renamed Phone", mPhone.Device.DeviceName)
         Assert.Contains("<string>Renamed Phone</string>", File.ReadAllText(mPhone.Phone & ".plist"))
+        Assert.Equal("Renamed Phone", mPhone.Device.DeviceName)
         Assert.Equal("Renamed Phone", mPhone.Window.Tree.Nodes(id).Text)
         Assert.True(DevicePagePhone.PumpUntil(Function() Text(summary, "lblNameValue") = "Renamed Phone"))
     End Sub

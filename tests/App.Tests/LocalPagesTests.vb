@@ -282,6 +282,10 @@ Public Class LocalPagesTests
             Assert.Equal(Not oldMini, CType(Member(again, "rdbMini"), RadioButton).Checked)
             Assert.Equal(Not oldIcon, CType(Member(again, "chkLoadAppIcon"), CheckBox).Checked)
             Assert.Equal("60", CType(Member(again, "cboFontSize"), ComboBox).Text)
+            ' the desktop lyrics take the saved style
+            Dim drawing As New LyricsDrawDouble()
+            drawing.InitLyricsStyle()
+            Assert.Equal(60, CInt(drawing.Font.Size))
         Finally
             IniSetting.SetMinizedOnClose(oldMini)
             IniSetting.SetLoadAppIcon(oldIcon)
@@ -389,25 +393,6 @@ Public Class LocalPagesTests
             File.Delete(video)
             File.Delete(cover)
             MusicDB.Instance().Delete_MusicInfo(video)
-        End Try
-    End Sub
-
-    ' The downloaded page of the main window: its buttons bring up the local pages.
-    <Fact>
-    Public Sub DownloadedPageButtonsSelectTheLocalPages()
-        Dim form As New MainForm()
-        Try
-            form.Show()
-            System.Windows.Forms.Application.DoEvents()
-            Dim tree As tbTreeView = CType(form, IApplication).MainTreeView
-            Dim page As LocalDownloadedForm = form.Controls.Find("Downloaded", True).OfType(Of LocalDownloadedForm)().First()
-            For Each jump As String() In {New String() {"btnOpenSoft_Click", "SOFT_DB"}, New String() {"btnOpenVideo_Click", "VIDEO_DB"}, New String() {"btnOpenWallpaper_Click", "WALLPAPER_DB"},
-                                            New String() {"btnOpenRingtone_Click", "RING_DB"}}
-                CallOn(page, jump(0), Nothing, EventArgs.Empty)
-                Assert.Equal(jump(1), tree.SelectedNode.Name)
-            Next
-        Finally
-            form.Dispose()
         End Try
     End Sub
 End Class

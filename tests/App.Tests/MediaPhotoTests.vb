@@ -230,3 +230,51 @@ Public Class MediaPhotoTests
         Assert.Null(db.GetFolder("Holiday"))
     End Sub
 End Class
+
+' The photos page on a system 5 phone (DevicePagePhone's, 5.1.1): its camera roll comes from the
+' phone's photo database, PhotoData/Photos.sqlite, not from the camera folder.
+<Collection("device")>
+Public Class MediaPhotoSystem5Tests
+
+    <Fact>
+    Public Sub CameraRollComesFromThePhotoDatabase()
+        Using phone As New DevicePagePhone("C39PHOTO5", "Photo5 Phone")
+            Directory.CreateDirectory(Path.Combine(phone.Phone, "DCIM", "100APPLE"))
+            Using bmp As New Bitmap(64, 48)
+                bmp.Save(Path.Combine(phone.Phone, "DCIM", "100APPLE", "IMG_0007.JPG"), ImageFormat.Jpeg)
+            End Using
+            Directory.CreateDirectory(Path.Combine(phone.Phone, "PhotoData"))
+            Using db As New System.Data.SQLite.SQLiteConnection("Data Source=" & Path.Combine(phone.Phone, "PhotoData", "Photos.sqlite"))
+                db.Open()
+                Using cmd As New System.Data.SQLite.SQLiteCommand("CREATE TABLE Photo (primaryKey INTEGER PRIMARY KEY, type INTEGER, directory TEXT, filename TEXT, captureTime REAL, " &
+                    "modDate REAL, width INTEGER, height INTEGER, orientation INTEGER, duration REAL, fileSize INTEGER, thumbnailIndex INTEGER, savedAssetType INTEGER);" &
+                    "INSERT INTO Photo VALUES (1, 1, 'DCIM/100APPLE', 'IMG_0007.JPG', 40000, 40000, 64, 48, 1, 0, 1000, 0, 0);", db)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            ' The page's notices are answered.
+            Dim answer As New Timer With {.Interval = 100}
+            AddHandler answer.Tick, Sub(s, e)
+                                        For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToArray()
+                                            f.DialogResult = DialogResult.OK
+                                        Next
+                                    End Sub
+            answer.Start()
+            Dim page As New PhotoManage(phone.Window.App, phone.Device)
+            Try
+                page.Show()
+                Dim names As Func(Of String()) = Function()
+                                                     Dim lv As ListView = CType(DevicePagePhone.CallMember(page, "GetListView"), ListView)
+                                                     If lv Is Nothing Then Return New String() {}
+                                                     Return lv.Items.Cast(Of ListViewItem)().Select(Function(i) i.Name).ToArray()
+                                                 End Function
+                DevicePagePhone.PumpUntil(Function() names().Length > 0)
+                Assert.Equal({"/DCIM/100APPLE/IMG_0007.JPG"}, names())
+            Finally
+                answer.Stop()
+                page.Close()
+                page.Dispose()
+            End Try
+        End Using
+    End Sub
+End Class

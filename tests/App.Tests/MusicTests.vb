@@ -92,7 +92,11 @@ Public Class MusicTests
     ' An MP3 of silent MPEG-1 layer III frames (128 kbit/s, 44.1 kHz, 417 bytes, 1152 samples
     ' each) with its title, artist and album written into its tags.
     Private Function MakeMp3(ByVal name As String, ByVal frames As Integer, ByVal title As String, ByVal artist As String, ByVal album As String) As String
-        Dim file As String = Path.Combine(mRoot, name)
+        Return MakeMp3In(mRoot, name, frames, title, artist, album)
+    End Function
+
+    Friend Shared Function MakeMp3In(ByVal folder As String, ByVal name As String, ByVal frames As Integer, ByVal title As String, ByVal artist As String, ByVal album As String) As String
+        Dim file As String = Path.Combine(folder, name)
         Using s As New FileStream(file, FileMode.Create)
             For i As Integer = 1 To frames
                 Dim frame(416) As Byte
@@ -109,7 +113,7 @@ Public Class MusicTests
         Return file
     End Function
 
-    Private Shared Function Member(ByVal target As Object, ByVal name As String) As Object
+    Friend Shared Function Member(ByVal target As Object, ByVal name As String) As Object
         Dim t As Type = target.GetType()
         While t IsNot Nothing
             Dim f As FieldInfo = t.GetField(name, Flags Or BindingFlags.DeclaredOnly)
@@ -134,11 +138,11 @@ Public Class MusicTests
         Return page
     End Function
 
-    Private Shared Function Grid(ByVal page As BaseMusicForm) As DataGridView
+    Friend Shared Function Grid(ByVal page As BaseMusicForm) As DataGridView
         Return CType(Member(page, "dgvMusic"), DataGridView)
     End Function
 
-    Private Shared Function Column(ByVal page As BaseMusicForm, ByVal name As String) As List(Of String)
+    Friend Shared Function Column(ByVal page As BaseMusicForm, ByVal name As String) As List(Of String)
         Return Grid(page).Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(name).Value & "")).ToList()
     End Function
 
@@ -209,6 +213,28 @@ Public Class MusicTests
         Assert.False(IO.File.Exists(gone))
         page.ReloadAllMusic(False)
         Assert.DoesNotContain(gone, Column(page, "FilePath"))
+    End Sub
+
+    ' Choosing a song whose file is gone takes that song out; the selection moving on while its
+    ' row goes takes no further song with it (one nested delete per gone song overflowed the stack).
+    <Fact>
+    Public Sub ChoosingASongWhoseFileIsGoneTakesOnlyThatSongOut()
+        Dim files As New List(Of String)
+        For i As Integer = 0 To 3
+            files.Add(MakeMp3("gone" & i & ".mp3", 10, "Gone " & i, "X", "Y"))
+        Next
+        Dim page As BaseMusicForm = ImportAndList()
+        Dim deleted As New List(Of String)
+        AddHandler page.MusicDel, Sub(sender As Object, ByRef list As List(Of String))
+                                      deleted.AddRange(list)
+                                      page.DelMuisc(Nothing, list)
+                                  End Sub
+        files.ForEach(AddressOf IO.File.Delete)
+        Grid(page).ClearSelection()
+        Grid(page).Rows(0).Selected = True
+
+        Assert.Equal(1, deleted.Count)
+        Assert.Equal(3, Grid(page).Rows.Count)
     End Sub
 
     <Fact>
@@ -324,62 +350,5 @@ Public Class MusicTests
         Assert.Equal("two", items(played).Content)
         drawing.PositionChange(5.5)
         Assert.Equal("three", items(CInt(Member(drawing, "mPlayIndex"))).Content)
-    End Sub
-
-    ' The ringtone page of the main window lists the ringtone folder when its node is chosen.
-    <Fact>
-    Public Sub RingtoneFolderIsListedOnTheRingtonePage()
-        Dim ring As String = Path.Combine(Folder.RingtoneFolder, "ring-" & Guid.NewGuid().ToString("N") & ".mp3")
-        Folder.CheckFolder(Folder.RingtoneFolder)
-        IO.File.Copy(MakeMp3("ring.mp3", 10, "Ring", "A", "B"), ring)
-        Dim form As New MainForm()
-        Try
-            form.Show()
-            System.Windows.Forms.Application.DoEvents()
-            Dim tree As tbTreeView = CType(form, IApplication).MainTreeView
-            tree.SelectedNode = tree.Nodes(BaseMusicForm.RINGTONE_PLAY_LIST)
-            System.Windows.Forms.Application.DoEvents()
-            Dim page As BaseMusicForm = form.Controls.Find(BaseMusicForm.RINGTONE_PLAY_LIST, True).OfType(Of LocalRingtoneForm)().First()
-            Assert.True(page.Visible)
-            Assert.Contains(ring, Column(page, "FilePath"))
-        Finally
-            form.Dispose()
-            IO.File.Delete(ring)
-        End Try
-    End Sub
-
-    ' The main window's switch to the mini player: its buttons and volume bar drive the player,
-    ' and its restore button brings the main window back.
-    <Fact>
-    Public Sub MiniModeDrivesThePlayerAndSwitchesBack()
-        Dim form As New MainForm()
-        Try
-            form.Show()
-            System.Windows.Forms.Application.DoEvents()
-            Dim list As Playlist = form.Player.AddUserPlaylist("mini")
-            list.Add(MakeMp3("mini.mp3", 80, "Mini", "A", "B"))
-            form.Player.CurrentUserPlaylist = list
-
-            GetType(MainForm).GetMethod("BtnNormalToMini", Flags).Invoke(form, {form, EventArgs.Empty})
-            Dim mini As frmMini = CType(Member(form, "mFrmMini"), frmMini)
-            mForms.Add(mini)
-            Assert.True(mini.Visible)
-            Assert.False(form.Visible)
-
-            GetType(frmMini).GetMethod("btnPlay_Click", Flags).Invoke(mini, {mini, EventArgs.Empty})
-            Assert.Equal(WMPPlayState.wmppsPlaying, form.Player.PlayState)
-            GetType(frmMini).GetMethod("btnPlay_Click", Flags).Invoke(mini, {mini, EventArgs.Empty})
-            Assert.Equal(WMPPlayState.wmppsPaused, form.Player.PlayState)
-            GetType(frmMini).GetMethod("proVoice_ProgressChanged", Flags).Invoke(mini, {mini, New ProgressEventArgs(30)})
-            Assert.Equal(30, CType(Member(form, "tbPlayer"), tbMusicPlayer).tbVoiceValue)
-            Assert.Equal(30, VolumeControl.Volume)
-
-            GetType(frmMini).GetMethod("btnShowMainForm_Click", Flags).Invoke(mini, {mini, EventArgs.Empty})
-            Assert.True(form.Visible)
-            Assert.False(mini.Visible)
-        Finally
-            form.Player.Stop()
-            form.Dispose()
-        End Try
     End Sub
 End Class

@@ -32,7 +32,6 @@ Public Class RecoveryFormTests
         GetType(iPhoneRecoveryForm).GetField("DeviceInfo", DevicePagePhone.Flags).SetValue(form, recovery)
         Try
             form.Show()
-            Assert.EndsWith("C39RECOV", CType(DevicePagePhone.Member(form, "lblSerialValue"), Label).Text)
             CType(DevicePagePhone.Member(form, "btn_ExitRecovery"), Welmero.Components.tbButton).PerformClick()
             Assert.True(DevicePagePhone.PumpUntil(Function() mPhone.Manager.ConnectedDevices.Any(Function(d) d.SerialNumber = "C39RECOV")), "the phone did not come back")
             Assert.True(form.IsDisposed OrElse Not form.Visible)

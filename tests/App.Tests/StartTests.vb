@@ -25,8 +25,14 @@ Public Class StartTests
         End Try
     End Sub
 
+    ' The program's own start: the application model's My.MyApplication makes the main window
+    ' (OnCreateMainForm), which is then shown (Load runs InitControls).
     Private Shared Function StartMainForm() As MainForm
-        Dim form As New MainForm()
+        Dim appType As Type = GetType(MainForm).Assembly.GetType("My.MyApplication", True)
+        Dim startup As Object = Activator.CreateInstance(appType)
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
+        appType.GetMethod("OnCreateMainForm", flags).Invoke(startup, Nothing)
+        Dim form As MainForm = CType(appType.GetProperty("MainForm", flags).GetValue(startup, Nothing), MainForm)
         form.Show()
         System.Windows.Forms.Application.DoEvents()
         Return form

@@ -152,14 +152,14 @@ public class UiControlsTests
         int changes = 0;
         panel.SelectIndexChanged += (s, e) => changes++;
 
-        Assert.Same(panel.Pages["two"], panel.SelectedPage);
-        panel.SelectedIndex = 0;
-        Assert.True(first.Visible && !second.Visible, "only the selected page shows");
+        Assert.Same(panel.Pages["one"], panel.SelectedPage);
+        panel.SelectedIndex = 1;
+        Assert.True(second.Visible && !first.Visible, "only the selected page shows");
 
         panel.ClosePage(panel.SelectedPage);
         Assert.Equal(1, panel.Pages.Count);
-        Assert.Same(panel.Pages["two"], panel.SelectedPage);
-        Assert.True(second.Visible);
+        Assert.Same(panel.Pages["one"], panel.SelectedPage);
+        Assert.True(first.Visible);
         Assert.Equal(2, changes);
     }
 

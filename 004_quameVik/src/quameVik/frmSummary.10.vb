@@ -103,7 +103,7 @@ Partial Public Class frmSummary
             tsmiScreenshotShell.Image = Nothing
             tsmiScreenshot.Image = My.Resources.Resources.tsmi_checked
         End If
-        mnuScreenshotSetUp.Show(btnScreenshotSetUp, New Point(0, btnScreenshotSetUp.Bottom + 1))
+        cmsSetting.Show(btnScreenshotSetUp, New Point(0, btnScreenshotSetUp.Bottom + 1))
     End Sub
 
     ''' <summary>

@@ -10,10 +10,6 @@ Partial Public Class frmSummary
 #Region "Variables"
 
     ''' <summary>
-    ''' 是否为恢复模式下的设备
-    ''' </summary>
-    Private mIsRecovery As Boolean
-    ''' <summary>
     ''' 展示设备容量信息的变量
     ''' </summary>
     Private dc As DeviceCapacityShow
@@ -48,13 +44,13 @@ Partial Public Class frmSummary
         Me.lblWarning.Text = String.Empty
         ' The timer runs only in China and outside recovery mode. Elsewhere the restore button is
         ' hidden instead of disabled.
-        If Common.RunInChina AndAlso Not mIsRecovery Then
+        If Common.RunInChina AndAlso Not mIsRecoveryMode Then
             Me.btnRestoreMaster2.Enabled = True
             Me.tmrTui.Start()
         Else
             Me.btnRestoreMaster2.Visible = False
         End If
-        If mDevice.OSVersion >= 430 Then
+        If mDevice.VersionNumber >= 430 Then
             Me.pnlTuiBottom.Visible = True
         Else
             Me.pnlTuiBottom.Visible = False
@@ -62,24 +58,24 @@ Partial Public Class frmSummary
         Me.btnTui.Visible = False
         Me.lblTuiProgress.Visible = False
         Me.RefreshButtons()
-        If Not mIsRecovery Then
+        If Not mIsRecoveryMode Then
             'Setup Capacity Panel
             If dc IsNot Nothing Then
                 ' Unhook the previous loader before replacing it, so its late callbacks cannot
                 ' update this page after a re-init.
-                RemoveHandler dc.CapacityCallback, AddressOf dc_CapacityCallback
-                RemoveHandler dc.CapacityLoadCompleted, AddressOf dc_CapacityLoadCompleted
+                RemoveHandler dc.CapacityCallback, AddressOf tbDeviceData_CapacityChanged
+                RemoveHandler dc.CapacityLoadCompleted, AddressOf dCapacity_CapacityLoadCompleted
             End If
-            dc = New DeviceCapacityShow(mDevice)
+            dc = DeviceCapacityShow.GetInstance(mDevice)
             ' Reset before loading, so the flag reflects only the new loader's completion.
             loadCapacitityFinish = False
-            AddHandler dc.CapacityCallback, AddressOf dc_CapacityCallback
-            AddHandler dc.CapacityLoadCompleted, AddressOf dc_CapacityLoadCompleted
+            AddHandler dc.CapacityCallback, AddressOf tbDeviceData_CapacityChanged
+            AddHandler dc.CapacityLoadCompleted, AddressOf dCapacity_CapacityLoadCompleted
             dc.LoadCapacity(False)
             ' Remove first, then add, so repeated CheckInit calls leave exactly one subscription.
             ' RemoveHandler does nothing when the handler is not attached.
-            RemoveHandler mDevice.DeviceNameChanged, AddressOf mDevice_DeviceNameChanged
-            AddHandler mDevice.DeviceNameChanged, AddressOf mDevice_DeviceNameChanged
+            RemoveHandler mDevice.DeviceNameChanged, AddressOf OnDeviceNameChanged
+            AddHandler mDevice.DeviceNameChanged, AddressOf OnDeviceNameChanged
         End If
         Me.btnWeather.Visible = True
         Me.btnRefresh.Visible = False
@@ -88,7 +84,7 @@ Partial Public Class frmSummary
     Public Overrides Sub OnConnect(ByVal device As iPhoneDevice)
         ' Set before the base call, so CheckInit and SetInterface read the correct mode if they
         ' run during it.
-        mIsRecovery = False
+        mIsRecoveryMode = False
         MyBase.OnConnect(device)
     End Sub
 
@@ -120,11 +116,11 @@ Partial Public Class frmSummary
     End Sub
 
     Public Overrides Sub OnRecoverConnect(ByVal device As iPhoneRecoveryDevice)
-        ' Set before the base call for the same reason as in OnConnect. UpdateRecoveryState runs
+        ' Set before the base call for the same reason as in OnConnect. SetRecoveryModeView runs
         ' after the base has taken the device.
-        mIsRecovery = True
+        mIsRecoveryMode = True
         MyBase.OnRecoverConnect(device)
-        Me.UpdateRecoveryState()
+        Me.SetRecoveryModeView()
     End Sub
 
     Protected Overrides Sub SetInterface()
@@ -133,7 +129,7 @@ Partial Public Class frmSummary
         Me.btnDisconnect.tbToolTip = "id305652"
         Me.btnRename.tbToolTip = Language.GetString("id305668")
         Me.btnDetail.tbToolTip = Language.GetString("id305734")
-        If mIsRecovery Then
+        If mIsRecoveryMode Then
             Me.btn_EntryRecovery.tbText = Language.GetString("id305780")
         Else
             Me.btn_EntryRecovery.tbText = Language.GetString("id305844")
@@ -214,6 +210,13 @@ Partial Public Class frmSummary
         Me.btnPhoto.Location = New System.Drawing.Point(apps_left, Me.btnCustomer.Top)
         Me.btnCustomer.Location = New System.Drawing.Point(Me.btnBooks.Left, Me.btnBooks.Top)
         Me.btnContacts.Location = New System.Drawing.Point(Me.btnContacts.Left, Me.btnContacts.Top)
+    End Sub
+
+    ''' <summary>
+    ''' Lays out the buttons the designer does not place for the region (customer, school).
+    ''' </summary>
+    Private Sub InitOtherControls()
+        ResetButtonLocation()
     End Sub
 
 #End Region

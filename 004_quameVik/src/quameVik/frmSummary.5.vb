@@ -68,10 +68,10 @@ Partial Public Class frmSummary
                 tbCapacity.BeginUpdate()
                 Try
                     Dim lst As New List(Of KeyValuePair(Of DeviceCapacityType, Long))
-                    For Each dc In e.ListCapacityType
+                    For Each dc As KeyValuePair(Of DeviceCapacityType, Long) In e.ListCapacityType
                         lst.Add(dc)
                     Next
-                    For Each dc In lst
+                    For Each dc As KeyValuePair(Of DeviceCapacityType, Long) In lst
                         Select Case dc.Key
                             Case DeviceCapacityType.TotalDiskSize
                                 Me.tbCapacity.TotalCapacity.Capacity = dc.Value

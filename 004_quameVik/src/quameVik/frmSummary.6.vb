@@ -10,7 +10,6 @@ Namespace quameVik
 Partial Public Class frmSummary
     Inherits frmDeviceBase
 
-    Private mIsRecoveryMode As Boolean
 
     Private capacityShow As DeviceCapacityShow
 

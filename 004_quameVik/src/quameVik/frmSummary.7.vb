@@ -58,7 +58,7 @@ Namespace quameVik
                 If Not String.IsNullOrEmpty(tmpvalue) Then
                     ' The row shows the display name followed by the raw product type, separated
                     ' by a comma.
-                    _dt.Rows.Add(Language.GetString("Summary") & Language.GetString("ProductType"), String.Format("{0},{1}", ProductTypeHelper.GetDisplayName(tmpvalue), tmpvalue))
+                    _dt.Rows.Add(Language.GetString("Summary") & Language.GetString("ProductType"), String.Format("{0},{1}", Welmero.CoreFoundation.tbDeviceInfo.GetDeviceName(mDevice), tmpvalue))
                     CachedInfo.ProductType = tmpvalue
                 End If
                 tmpvalue = CStr(mDevice.GetDeviceValue(DeviceInfoKey.DeviceColor))
@@ -196,7 +196,7 @@ Namespace quameVik
                 objValue = mDevice.GetDeviceValue(DeviceInfoKey.BasebandSerialNumber)
                 If (objValue IsNot Nothing) Then
                     If TypeOf objValue Is Byte() Then
-                        tmpvalue = Utils.BytesToString(CType(objValue, Byte()))
+                        tmpvalue = Welmero.CoreFoundation.Utility.BytesToHexStr(CType(objValue, Byte()))
                     ElseIf TypeOf objValue Is String AndAlso Not String.IsNullOrEmpty(CStr(objValue)) Then
                         tmpvalue = CStr(objValue)
                     End If

@@ -119,10 +119,10 @@ namespace Welmero.Components
             return mPages.IndexOf(page);
         }
 
-        /// <summary>Adds the page at the end and shows it.</summary>
+        /// <summary>Adds the page at the end; it shows when no page is shown yet.</summary>
         public void Add(tbTabPanelPage page)
         {
-            Insert(page, mPages.Count, true);
+            Insert(page, mPages.Count, false);
         }
 
         /// <summary>Adds the page at the end; select says whether it is shown at once.</summary>
@@ -141,7 +141,7 @@ namespace Welmero.Components
         public tbTabPanelPage Add(string name, string text)
         {
             tbTabPanelPage page = new tbTabPanelPage(name, text, new Panel());
-            Insert(page, mPages.Count, true);
+            Insert(page, mPages.Count, false);
             return page;
         }
 

@@ -165,6 +165,9 @@ Namespace Welmero.AppUnion
                 End If
             Next
 
+            ' While rows go, the selection moving onto a next row whose file is gone must not
+            ' delete again from within this loop (one nested delete per gone file overflows the stack).
+            mDeletingRows = True
             Try
                 For Each Rw As DataGridViewRow In lstMRR
                     ' DoEvents can let another handler remove a row first, so each row is checked
@@ -177,6 +180,7 @@ Namespace Welmero.AppUnion
             Catch
 
             End Try
+            mDeletingRows = False
 
             ' With no selection left, the lyric form is reset to an empty song so it no longer
             ' shows a deleted track.

@@ -157,7 +157,7 @@ Partial Public Class BaseMusicForm
         ' This runs before the empty-selection check, so it is refreshed even when no row is
         ' selected.
         SetSelectMulitMusicMessage()
-        If dgvMusic.SelectedRows.Count <= 0 Then
+        If dgvMusic.SelectedRows.Count <= 0 OrElse mDeletingRows Then
             Return
         End If
         row = CType(dgvMusic.SelectedRows(0), tbDataGridViewRow)

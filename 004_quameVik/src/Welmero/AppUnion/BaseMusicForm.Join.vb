@@ -28,6 +28,8 @@ Partial Public Class BaseMusicForm
     Private mIsDevice As Boolean
     Private mCancelNavigation As Boolean
     Private mDisplaySaveBtn As Boolean
+    ''' <summary>True while DelMusic removes rows from the grid.</summary>
+    Private mDeletingRows As Boolean
     Private pnlBaseInfo As Panel
     Private tsmiSearch As ToolStripMenuItem
 

@@ -14,6 +14,8 @@ Partial Class LocalSoftForm
     ''' same sender and args, and the Return keeps this pass from touching grid cells.
     ''' </summary>
     Protected Overridable Sub OnInstall(ByVal sender As Object, ByVal args As InstallArgs)
+        ' A page whose window is not made yet, or is gone, has no rows to update.
+        If Not IsHandleCreated OrElse IsDisposed Then Return
         If InvokeRequired Then
             BeginInvoke(New EventHandler(Of InstallArgs)(AddressOf OnInstall), New Object() {sender, args})
             Return

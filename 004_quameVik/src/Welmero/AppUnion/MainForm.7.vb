@@ -367,6 +367,7 @@ Partial Public Class MainForm
         ' ServiceContainer throws if this type is already registered, so this runs once per
         ' container.
         AGa3k0I3dK.AddService(GetType(IPluginPlayer), JBN3IdExlg)
+        tbPlugins.Player = JBN3IdExlg
 
         '设置并读取上次的Mode
         JBN3IdExlg.PlayMode = IniSetting.GePlayMode()

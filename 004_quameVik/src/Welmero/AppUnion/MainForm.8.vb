@@ -64,6 +64,7 @@ Namespace Welmero.AppUnion
 
             'Add The Services Which can't talk with the components that outside the plugin to servicecontainer such as package Installer.
             AppServiceContainer.AddService(GetType(IApplePackageReader), New quameVik.ApplePackageReader)
+            tbPlugins.PackageReader = CType(AppServiceContainer.GetService(GetType(IApplePackageReader)), IApplePackageReader)
             AppServiceContainer.AddService(GetType(IPluginDownloadManager), New PluginDownloadManager(Me))
             AppServiceContainer.AddService(GetType(IPluginMusicManager), New PluginMusicManager(Me))
             'Add Plugin to Application

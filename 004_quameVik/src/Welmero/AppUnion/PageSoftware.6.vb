@@ -29,12 +29,12 @@ Partial Public Class PageSoftware
         appIcon = GetDefaultAppIcon()
         ind = -1
         If fileExists Then
-            packageInfo = PackageInfo.Create(item.ItemInfo.FilePath)
+            packageInfo = Welmero.CoreFoundation.PackageInfo.Create(item.ItemInfo.FilePath)
             ' An icon with zero width is treated as missing, so the default icon stays.
-            If packageInfo IsNot Nothing AndAlso packageInfo.Icon.Width > 0 Then
-                appIcon = CType(packageInfo.Icon, Image)
+            If packageInfo IsNot Nothing AndAlso packageInfo.AppIcon IsNot Nothing AndAlso packageInfo.AppIcon.Width > 0 Then
+                appIcon = CType(packageInfo.AppIcon, Image)
                 ' The package's version is used only when the task has none.
-                If state.Version.Length = 0 Then
+                If Len(state.Version) = 0 Then
                     state.Version = CStr(packageInfo.Version)
                 End If
             End If
@@ -177,7 +177,7 @@ Partial Public Class PageSoftware
             MessageBox.Show(String.Format(Language.GetString("Du_shu_Python27_Tishi_4"), fileName), Language.GetString("Global_Tip"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Return
         End If
-        packageInfo = CType(PackageInfo.Create(state.FilePath), PackageInfo)
+        packageInfo = CType(Welmero.CoreFoundation.PackageInfo.Create(state.FilePath), PackageInfo)
         ' When the package can't be read, the tip is shown and the clipboard is left unchanged.
         If packageInfo Is Nothing Then
             TipsForm.Instanse().ShowForm(String.Format(Language.GetString("Du_shu_Python27_Tishi_5"), state.Name))

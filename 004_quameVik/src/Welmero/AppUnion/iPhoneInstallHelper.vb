@@ -136,7 +136,7 @@ Public Class iPhoneInstallHelper
             Return
         End If
         If addToList Then
-            RaiseEvent InstallEventHandler(Me, New InstallArgs(packages, InstallState.Add2DataGridView))
+            RaiseInstall(New InstallArgs(packages, InstallState.Add2DataGridView))
         End If
         InstallApplication(packages)
     End Sub
@@ -155,7 +155,7 @@ Public Class iPhoneInstallHelper
             Next
         End SyncLock
         For Each info As PackageInfo In added
-            RaiseEvent InstallEventHandler(Me, New InstallArgs(InstallState.Waiting, info, Nothing, ""))
+            RaiseInstall(New InstallArgs(InstallState.Waiting, info, Nothing, ""))
         Next
         RaiseCount()
         SyncLock mLock
@@ -183,13 +183,13 @@ Public Class iPhoneInstallHelper
             Try
                 If mAbandonSoftList.Contains(info.PackagePath) Then
                     mAbandonSoftList.Remove(info.PackagePath)
-                    RaiseEvent InstallEventHandler(Me, New InstallArgs(InstallState.Nomal, info, Nothing, ""))
+                    RaiseInstall(New InstallArgs(InstallState.Nomal, info, Nothing, ""))
                 Else
                     InstallOne(info)
                 End If
             Catch ex As Exception
                 Common.Log("iPhoneInstallHelper.InstallThread: " & ex.ToString())
-                RaiseEvent InstallEventHandler(Me, New InstallArgs(InstallState.UnSucceed, info, Nothing, ex.Message))
+                RaiseInstall(New InstallArgs(InstallState.UnSucceed, info, Nothing, ex.Message))
             End Try
             SyncLock mLock
                 mCurrent = Nothing
@@ -210,12 +210,12 @@ Public Class iPhoneInstallHelper
                         Dim args As New InstallArgs(InstallState.Transfering, info, e, "")
                         args.TransferProgress = e.Percent
                         args.Cancel = cancelled
-                        RaiseEvent InstallEventHandler(Me, args)
+                        RaiseInstall(args)
                     Case InstallapplicationProgress.EndTransfer
                         mIsTransfering = False
                     Case InstallapplicationProgress.OnInstall, InstallapplicationProgress.OnUnzip, InstallapplicationProgress.OnRestoreContainer
                         mIsTransfering = False
-                        RaiseEvent InstallEventHandler(Me, New InstallArgs(InstallState.Installing, info, e, ""))
+                        RaiseInstall(New InstallArgs(InstallState.Installing, info, e, ""))
                 End Select
             End Sub
         Dim onTransfer As DataTransferEventHandler =
@@ -227,19 +227,35 @@ Public Class iPhoneInstallHelper
                 End If
             End Sub
 
-        RaiseEvent InstallEventHandler(Me, New InstallArgs(InstallState.Transfering, info, Nothing, ""))
+        RaiseInstall(New InstallArgs(InstallState.Transfering, info, Nothing, ""))
         Dim ok As Boolean = mDevice.InstallApplication(info.PackagePath, onInstall, onTransfer)
         If ok Then
-            RaiseEvent InstallEventHandler(Me, New InstallArgs(InstallState.Succeed, info, lastArgs, ""))
+            RaiseInstall(New InstallArgs(InstallState.Succeed, info, lastArgs, ""))
         ElseIf cancelled Then
             mAbandonSoftList.Remove(info.PackagePath)
             Dim args As New InstallArgs(InstallState.Nomal, info, lastArgs, "")
             args.Cancel = True
-            RaiseEvent InstallEventHandler(Me, args)
+            RaiseInstall(args)
         Else
             Dim message As String = If(lastArgs Is Nothing, "", lastArgs.LastErrMsg)
-            RaiseEvent InstallEventHandler(Me, New InstallArgs(InstallState.UnSucceed, info, lastArgs, Language.GetString("安装失败") & ": " & message))
+            RaiseInstall(New InstallArgs(InstallState.UnSucceed, info, lastArgs, Language.GetString("安装失败") & ": " & message))
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Hands an install event to each page that listens (the event is shared by all pages): a page
+    ''' that cannot take it (one whose window is not made) does not keep it from the others.
+    ''' </summary>
+    Private Sub RaiseInstall(ByVal args As InstallArgs)
+        Dim handlers As InstallEventHandlerEventHandler = InstallEventHandlerEvent
+        If handlers Is Nothing Then Return
+        For Each handler As InstallEventHandlerEventHandler In handlers.GetInvocationList()
+            Try
+                handler(Me, args)
+            Catch ex As Exception
+                Common.Log("iPhoneInstallHelper.RaiseInstall: " & ex.ToString())
+            End Try
+        Next
     End Sub
 
     Private Sub RaiseCount()

@@ -300,8 +300,8 @@ Partial Public Class iPhoneUpdateForm
         RemoveHandler provider.PackageReloadCompleted, AddressOf _ReadCompleted
         SetInformationText(Language.GetString("索引工具包: 读取索引完成"))
         DeleteOldCache()
-        ' For a cached result, the list is loaded before the summary is shown.
-        If _blnFromCache Then LoadList(_softDic)
+        ' Once the device's check has run (_deviceUpdate), its result is listed before the summary is shown.
+        If _deviceUpdate Then LoadList(_softDic)
 
         ' A read error takes precedence over an empty result. Both cases report a count of 0,
         ' which clears the node badge.

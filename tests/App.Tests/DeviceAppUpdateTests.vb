@@ -1,0 +1,35 @@
+Imports System.Windows.Forms
+Imports Welmero.AppUnion
+Imports Welmero.CoreFoundation
+
+' The update tab of the applications page (iPhoneUpdateForm) asks the store (the web stand-in,
+' stubs/web) for newer versions of the phone's applications.
+<Collection("device")>
+Public Class DeviceAppUpdateTests
+
+    <Fact>
+    Public Sub UpdateCheckListsTheStoresNewerVersion()
+        Using phone As New DevicePagePhone("C39UPDT", "Update Phone"), web As New WebTestApp()
+            phone.Installed("PocketNotes", "com.example.pocketnotes", "1.0.0") ' the store has 1.2.0 (stubs/web/data/apps.txt)
+            web.AddService(New quameVik.ApplePackageReader())
+            Dim apps As New iPhoneAppForm(web.App, phone.Device)
+            Using host As New Form()
+                Utility.AddForm2Panel(apps, host)
+                host.Show()
+                Dim update As iPhoneUpdateForm = CType(DevicePagePhone.Member(apps, "m_objUpdateForm"), iPhoneUpdateForm)
+                ' The update button shows the update tab; the check runs on its worker.
+                Dim btnUpdate As Object = DevicePagePhone.Member(apps, "btnUpdate")
+                btnUpdate.Checked = True
+                update.Start2RecordInstalledSoft()
+                Dim found As Func(Of KeyValuePair(Of FileSharingPackageInfo, List(Of SoftUpdatePara))) =
+                    Function() CType(DevicePagePhone.Member(update, "_softDic"), Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara)))?.FirstOrDefault(Function(p) p.Key.Identifier = "com.example.pocketnotes")
+                Assert.True(DevicePagePhone.PumpUntil(Function() found().Key IsNot Nothing), "the store gave no update")
+                Assert.Equal("1.2.0", found().Value.First().Version)
+                Dim grid As DataGridView = CType(DevicePagePhone.Member(update, "grid"), DataGridView)
+                Assert.True(DevicePagePhone.PumpUntil(Function() grid.Rows.Cast(Of DataGridViewRow)().Any(Function(r) r.Cells.Cast(Of DataGridViewCell)().Any(Function(c) TypeOf c.Value Is String AndAlso CStr(c.Value) = "com.example.pocketnotes"))), "the update is not listed")
+                apps.Close()
+            End Using
+        End Using
+    End Sub
+
+End Class

@@ -1,0 +1,133 @@
+Imports System.Reflection
+Imports System.Threading
+Imports System.Windows.Forms
+Imports Welmero.AppUnion
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+
+' The music and local pages in the main window the program starts (New MainForm): each test does
+' one job there, on settings and a library of its own (a temp XDG_DATA_HOME).
+<Collection("device")>
+Public Class MusicMainWindowTests
+    Implements IDisposable
+
+    Private ReadOnly mRoot As String = Path.Combine(Path.GetTempPath(), "musicmain-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly mOldData As String = Environment.GetEnvironmentVariable("XDG_DATA_HOME")
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+
+    Public Sub New()
+        Directory.CreateDirectory(mRoot)
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(mRoot, "data"))
+        Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", Nothing)
+        MusicDB.Instance().Dispose()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        MusicDB.Instance().Dispose()
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", mOldData)
+        Try
+            Directory.Delete(mRoot, True)
+        Catch ex As IOException
+        End Try
+    End Sub
+
+    ' Files added on the main window's all-music page go into the library and its list.
+    <Fact>
+    Public Sub FilesAddedOnTheMusicPageAreListed()
+        Dim added As String = MusicTests.MakeMp3In(mRoot, "added.mp3", 10, "Added " & Guid.NewGuid().ToString("N").Substring(0, 8), "A", "B")
+        Dim form As New MainForm()
+        Try
+            form.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Dim page As BaseMusicForm = form.Controls.Find(BaseMusicForm.ALL_MUSIC_PLAY_LIST, True).OfType(Of BaseMusicForm)().First()
+            GetType(BaseMusicForm).GetMethod("RaiseMusicAddFile", Flags).Invoke(page, {New List(Of String) From {added}})
+            Dim until As DateTime = DateTime.Now.AddSeconds(10)
+            Do While Not MusicTests.Column(page, "FilePath").Contains(added) AndAlso DateTime.Now < until
+                System.Windows.Forms.Application.DoEvents()
+                Thread.Sleep(50)
+                page.ReloadAllMusic(False)
+            Loop
+            Assert.Contains(added, MusicTests.Column(page, "FilePath"))
+        Finally
+            form.Player.Stop()
+            form.Dispose()
+        End Try
+    End Sub
+
+    ' The ringtone page of the main window lists the ringtone folder when its node is chosen.
+    <Fact>
+    Public Sub RingtoneFolderIsListedOnTheRingtonePage()
+        Dim ring As String = Path.Combine(Folder.RingtoneFolder, "ring-" & Guid.NewGuid().ToString("N") & ".mp3")
+        Folder.CheckFolder(Folder.RingtoneFolder)
+        IO.File.Copy(MusicTests.MakeMp3In(mRoot, "ring.mp3", 10, "Ring", "A", "B"), ring)
+        Dim form As New MainForm()
+        Try
+            form.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Dim tree As tbTreeView = CType(form, IApplication).MainTreeView
+            tree.SelectedNode = tree.Nodes(BaseMusicForm.RINGTONE_PLAY_LIST)
+            System.Windows.Forms.Application.DoEvents()
+            Dim page As BaseMusicForm = form.Controls.Find(BaseMusicForm.RINGTONE_PLAY_LIST, True).OfType(Of LocalRingtoneForm)().First()
+            Assert.True(page.Visible)
+            Assert.Contains(ring, MusicTests.Column(page, "FilePath"))
+        Finally
+            form.Dispose()
+            IO.File.Delete(ring)
+        End Try
+    End Sub
+
+    ' The main window's switch to the mini player: its buttons and volume bar drive the player,
+    ' and its restore button brings the main window back.
+    <Fact>
+    Public Sub MiniModeDrivesThePlayerAndSwitchesBack()
+        Dim form As New MainForm()
+        Dim mini As frmMini = Nothing
+        Try
+            form.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Dim list As Playlist = form.Player.AddUserPlaylist("mini")
+            list.Add(MusicTests.MakeMp3In(mRoot, "mini.mp3", 80, "Mini", "A", "B"))
+            form.Player.CurrentUserPlaylist = list
+
+            GetType(MainForm).GetMethod("BtnNormalToMini", Flags).Invoke(form, {form, EventArgs.Empty})
+            mini = CType(MusicTests.Member(form, "mFrmMini"), frmMini)
+            Assert.True(mini.Visible)
+            Assert.False(form.Visible)
+
+            GetType(frmMini).GetMethod("btnPlay_Click", Flags).Invoke(mini, {mini, EventArgs.Empty})
+            Assert.Equal(WMPPlayState.wmppsPlaying, form.Player.PlayState)
+            GetType(frmMini).GetMethod("btnPlay_Click", Flags).Invoke(mini, {mini, EventArgs.Empty})
+            Assert.Equal(WMPPlayState.wmppsPaused, form.Player.PlayState)
+            GetType(frmMini).GetMethod("proVoice_ProgressChanged", Flags).Invoke(mini, {mini, New ProgressEventArgs(30)})
+            Assert.Equal(30, CType(MusicTests.Member(form, "tbPlayer"), tbMusicPlayer).tbVoiceValue)
+            Assert.Equal(30, VolumeControl.Volume)
+
+            GetType(frmMini).GetMethod("btnShowMainForm_Click", Flags).Invoke(mini, {mini, EventArgs.Empty})
+            Assert.True(form.Visible)
+            Assert.False(mini.Visible)
+        Finally
+            form.Player.Stop()
+            If mini IsNot Nothing Then mini.Dispose()
+            form.Dispose()
+        End Try
+    End Sub
+
+    ' The downloaded page of the main window: its buttons bring up the local pages.
+    <Fact>
+    Public Sub DownloadedPageButtonsSelectTheLocalPages()
+        Dim form As New MainForm()
+        Try
+            form.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Dim tree As tbTreeView = CType(form, IApplication).MainTreeView
+            Dim page As LocalDownloadedForm = form.Controls.Find("Downloaded", True).OfType(Of LocalDownloadedForm)().First()
+            For Each jump As String() In {New String() {"btnOpenSoft_Click", "SOFT_DB"}, New String() {"btnOpenVideo_Click", "VIDEO_DB"}, New String() {"btnOpenWallpaper_Click", "WALLPAPER_DB"},
+                                            New String() {"btnOpenRingtone_Click", "RING_DB"}}
+                GetType(LocalDownloadedForm).GetMethod(jump(0), Flags).Invoke(page, {Nothing, EventArgs.Empty})
+                Assert.Equal(jump(1), tree.SelectedNode.Name)
+            Next
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+End Class

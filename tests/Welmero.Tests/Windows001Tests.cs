@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using System.IO;
+using System.Linq;
 using System.Net;
 using System.Reflection;
 using System.Text;
@@ -10,10 +11,12 @@ using ICSharpCode.SharpZipLib.Zip;
 using Welmero.AppUnion;
 using Welmero.Components;
 using Welmero.CoreFoundation;
+using Welmero.Device;
 using Xunit;
 
 // 001's own windows and composite controls: the package installer window, the ringtone maker,
 // the player bar and the weather controls.
+[Collection("device")]
 public class Windows001Tests : IDisposable
 {
     private readonly string folder = Path.Combine(Path.GetTempPath(), "win001-" + Guid.NewGuid().ToString("N"));
@@ -51,7 +54,9 @@ public class Windows001Tests : IDisposable
             foreach (var entry in new Dictionary<string, string>
             {
                 { "Payload/Puzzle.app/Info.plist", Plist("CFBundleIdentifier", "<string>com.example.puzzle</string>", "CFBundleDisplayName", "<string>Puzzle</string>",
+                    "CFBundleExecutable", "<string>Puzzle</string>", "CFBundlePackageType", "<string>APPL</string>",
                     "CFBundleShortVersionString", "<string>2.1.0</string>", "MinimumOSVersion", "<string>4.3</string>", "UIDeviceFamily", "<array><integer>2</integer></array>") },
+                { "Payload/Puzzle.app/Puzzle", "program" },
                 { "iTunesMetadata.plist", Plist("itemName", "<string>Puzzle</string>", "appleId", "<string>buyer@example.com</string>", "genre", "<string>Games</string>") },
             })
             {
@@ -81,6 +86,67 @@ public class Windows001Tests : IDisposable
             Assert.Contains("4.3", form.lblMinOSVersionValue1.Text);
             Assert.True(PkgInfoForm.ContainsPackage(form, ipa));
         }
+    }
+
+    /// <summary>
+    /// Shows the installer window with the package as its start does, connects the device
+    /// stand-in's phone of the given product type, picks it as the first phone button does and
+    /// waits until the install worker has gone through the list. Answers the phone's user apps.
+    /// </summary>
+    private Dictionary<string, FileSharingPackageInfo> InstallToPhone(string productType, out string message)
+    {
+        string phone = Path.Combine(folder, "phone");
+        Directory.CreateDirectory(phone);
+        File.WriteAllText(phone + ".plist", Plist("DeviceName", "<string>Phone</string>", "ProductType", "<string>" + productType + "</string>",
+            "ProductVersion", "<string>5.1</string>", "SerialNumber", "<string>C39PKG</string>"));
+        MobileDeviceManager manager = new MobileDeviceManager();
+        Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", phone);
+        manager.StartListen();
+        try
+        {
+            iPhoneDevice device = null;
+            DateTime until = DateTime.Now.AddSeconds(10);
+            while ((device = manager.ConnectedDevices.FirstOrDefault(d => d.SerialNumber == "C39PKG")) == null && DateTime.Now < until)
+            {
+                System.Threading.Thread.Sleep(50);
+            }
+            using (PkgInfoForm form = new PkgInfoForm())
+            {
+                form.Show();
+                Call(form, "ShowPackageInfo", PkgInfoForm.LookupPackage(form, MakePackage()), false);
+                form.btnDevice1.Tag = device;
+                Call(form, "OnDeviceButtonClick", form.btnDevice1, EventArgs.Empty);
+                System.Threading.Thread worker = (System.Threading.Thread)typeof(PkgInfoForm).GetField("installThread", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(form);
+                until = DateTime.Now.AddSeconds(20);
+                while (worker.IsAlive && DateTime.Now < until)
+                {
+                    Application.DoEvents();
+                    System.Threading.Thread.Sleep(50);
+                }
+                message = form.lblInstallDeviceInfo1.Text;
+            }
+            return device.InstalledApplications(ApplicationType.User, true);
+        }
+        finally
+        {
+            Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", null);
+            manager.StopListen();
+        }
+    }
+
+    [Fact]
+    public void InstallerWindowInstallsThePackageToThePickedPhone()
+    {
+        string message;
+        Assert.Equal("Puzzle", InstallToPhone("iPad2,1", out message)["com.example.puzzle"].Name);
+    }
+
+    [Fact]
+    public void InstallerWindowRefusesAnIPadPackageOnAnIPhone()
+    {
+        string message;
+        Assert.Empty(InstallToPhone("iPhone4,1", out message));
+        Assert.NotEmpty(message);
     }
 
     /// <summary>A mono 16-bit wave of the given seconds whose samples carry the second they belong to.</summary>
@@ -153,6 +219,38 @@ public class Windows001Tests : IDisposable
 
             Assert.Equal(new[] { "Play", "Pause", "Next" }, raised);
             Assert.Equal(PlayStatus.Ready, player.tbButtonState);
+        }
+    }
+
+    [Fact]
+    public void MiniCoverRaisesPlayPauseAndItsModeOrDownloadButton()
+    {
+        using (Form host = new Form())
+        using (tbMiniCover cover = new tbMiniCover())
+        {
+            cover.Size = new System.Drawing.Size(200, 120);
+            host.Controls.Add(cover);
+            host.Show();
+            List<string> raised = new List<string>();
+            cover.Play += (s, e) => raised.Add("Play");
+            cover.Pause += (s, e) => raised.Add("Pause");
+            cover.Mode += (s, e) => raised.Add("Mode");
+            cover.Download += (s, e) => raised.Add("Download");
+            MethodInfo onMouseUp = typeof(tbMiniCover).GetMethod("OnMouseUp", BindingFlags.Instance | BindingFlags.NonPublic);
+            MouseEventArgs play = new MouseEventArgs(MouseButtons.Left, 1, 100, 100, 0);
+            MouseEventArgs mode = new MouseEventArgs(MouseButtons.Left, 1, 18, 100, 0);
+
+            onMouseUp.Invoke(cover, new object[] { play });
+            onMouseUp.Invoke(cover, new object[] { play });
+            cover.tbPlaySource = PlaySource.Local;
+            cover.tbPlayMode = UserPlayMode.OrderPlay;
+            cover.tbLoopPlayText = "Loop";
+            onMouseUp.Invoke(cover, new object[] { mode });
+            Assert.Equal(UserPlayMode.LoopPlay, cover.tbPlayMode);
+            cover.tbPlaySource = PlaySource.Web;
+            onMouseUp.Invoke(cover, new object[] { mode });
+
+            Assert.Equal(new[] { "Play", "Pause", "Mode", "Download" }, raised);
         }
     }
 

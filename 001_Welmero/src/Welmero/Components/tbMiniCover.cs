@@ -82,7 +82,7 @@ namespace Welmero.Components
         private Font _timeRightFont;
         private Color _timeRightColor;
         private string _tbTimeRight;
-        private ToolTip _tbToolTips;
+        private ToolTip _tbToolTips = new ToolTip();
         private HoverState _hoverState;
         private PlayStatus _tbButtonState;
         private HitRegion _hoverRegion;

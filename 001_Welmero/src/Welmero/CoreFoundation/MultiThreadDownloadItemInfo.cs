@@ -17,6 +17,8 @@ namespace Welmero.CoreFoundation
             Status = TaskState.Unstart;
             Source = TaskSource.HandTask;
             CreateTime = DateTime.Now;
+            // The pages read these as text (SourceUrl.Length, UrlId.Length, the update list's key).
+            SourceUrl = UrlId = Identifier = Version = string.Empty;
         }
 
         /// <summary>Number of the task in the task list.</summary>

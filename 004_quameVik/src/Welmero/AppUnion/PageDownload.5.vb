@@ -85,7 +85,7 @@ Partial Public Class PageDownload
                                 Dim musicManager As IPluginMusicManager = DirectCast(Me.m_application.GetService(GetType(IPluginMusicManager)), IPluginMusicManager)
                                 musicManager.LoadMusicByPath(currentRowItem.ItemInfo.FilePath)
 
-                            Case ResourceClass.AppFile
+                            Case ResourceClass.Software
                                 Me.AddPackage2Install(mthreadDownloadItem)
 
                             Case ResourceClass.Ringtone
@@ -109,7 +109,7 @@ Partial Public Class PageDownload
                             Case False
                                 .Cells(Me.COLUMN_IMAGE).Value = My.Resources.f_dgv_Fail
                                 Me.ShowMainStatusMsg(Language.GetString("Message_Info_DownloadFileFailed") & (.Cells(Me.COLUMN_INFO).Value & ""))
-                                If currentRowItem.ItemInfo.Class = ResourceClass.AppFile Then
+                                If currentRowItem.ItemInfo.Class = ResourceClass.Software Then
                                     Me.UploadSoftDownloadStatus(mthreadDownloadItem.ItemInfo, CStr(HtmlHelper.UploadSoftStatus.DownloadFailed))
                                 End If
                         End Select

@@ -62,13 +62,13 @@ Public Class VideoForm
         urls = CoreFoundation.Utility.GetParamValueFromQuery("fileUrl", url)
         videoname = CoreFoundation.Utility.GetParamValueFromQuery("videoName", url)
         line = CoreFoundation.Utility.GetParamValueFromQuery("ranging", url)
-        ' Without a fileName parameter, the name is the last segment of fileUrl. Otherwise
-        ' fileUrl's extension is appended, so fileName=clip with fileUrl ending "a.mp4" gives
-        ' "clip.mp4".
+        ' Without a fileName parameter, the name is the last segment of fileUrl. Otherwise the
+        ' extension of fileUrl's address (before its query, which holds the thumbnail's) is
+        ' appended, so fileName=clip with fileUrl "a.mp4?videoImageUrl=b.jpg" gives "clip.mp4".
         If filename.Length = 0 Then
             filename = System.IO.Path.GetFileName(urls)
         Else
-            filename = filename & System.IO.Path.GetExtension(urls)
+            filename = filename & System.IO.Path.GetExtension(urls.Split("?"c)(0))
         End If
         filename = GetLeafName(filename)
 

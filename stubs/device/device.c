@@ -259,7 +259,8 @@ EXPORT int AMDeviceSetValue(void *dev, CFTypeRef domain, CFTypeRef key, CFTypeRe
 
 /* ---- services: each is a socket pair; this side serves the far end ---- */
 enum { S_AFC = 1, S_HOUSEARREST, S_INSTALL, S_SPRINGBOARD, S_SYNC, S_SCREENSHOT };
-typedef struct { int used, kind, peer; Dev *dev; char root[4096]; } Svc;
+typedef struct { int used, kind, peer, served; Dev *dev; char root[4096]; } Svc;   /* served: a thread serves peer; it closes peer when done */
+typedef struct { int fd, peer, kind; Dev *dev; } Job;   /* what a thread serves, taken when it is started */
 static Svc svcs[1024];
 static Svc *svc_of(int fd) { return fd >= 0 && fd < 1024 && svcs[fd].used ? &svcs[fd] : NULL; }
 
@@ -547,11 +548,11 @@ static int set_icon_state(Dev *d, CFObj *state) {
 }
 
 static void *serve(void *arg) {
-    int fd = (int)(intptr_t)arg; Svc *s = &svcs[fd]; int peer = s->peer; Dev *d = s->dev; int kind = s->kind;
+    Job j = *(Job *)arg; free(arg); int fd = j.fd, peer = j.peer; Dev *d = j.dev; int kind = j.kind;
     CFObj *m;
-    if (kind == S_SYNC) { sync_serve(peer, d->root); return NULL; }    /* sync.c */
-    if (kind == S_SCREENSHOT) { screenshot_serve(peer, d->root); return NULL; }    /* screenshot.c */
-    while ((m = recv_plist(peer))) {
+    if (kind == S_SYNC) sync_serve(peer, d->root);    /* sync.c */
+    else if (kind == S_SCREENSHOT) screenshot_serve(peer, d->root);    /* screenshot.c */
+    else while ((m = recv_plist(peer))) {
         const char *cmd = cf_dict_str(m, "Command"); if (!cmd) cmd = cf_dict_str(m, "command");
         const char *id = cf_dict_str(m, "ApplicationIdentifier"); if (!id) id = cf_dict_str(m, "Identifier");
         CFObj *opts = cf_dict_get(m, "ClientOptions");
@@ -611,6 +612,11 @@ static void *serve(void *arg) {
         }
         cf_release(m);
     }
+    /* peer stays open until the thread that reads it is done, so its number is not handed to a new connection under it */
+    pthread_mutex_lock(&lock);
+    int closed = !svcs[fd].used || svcs[fd].peer != peer; if (!closed) svcs[fd].served = 0;
+    pthread_mutex_unlock(&lock);
+    if (closed) close(peer);
     return NULL;
 }
 
@@ -627,10 +633,10 @@ EXPORT int AMDeviceStartService(void *dev, CFTypeRef name, int *handle, void *un
     else return E_INVALIDSERVICE;       /* no other service runs on this phone (and it is not jailbroken: no afc2) */
     int sv[2]; if (socketpair(AF_UNIX, SOCK_STREAM, 0, sv) || sv[0] >= 1024) return 0xe8000032;
     pthread_mutex_lock(&lock);
-    Svc *s = &svcs[sv[0]]; memset(s, 0, sizeof *s); s->used = 1; s->kind = kind; s->peer = sv[1]; s->dev = d;
+    Svc *s = &svcs[sv[0]]; memset(s, 0, sizeof *s); s->used = 1; s->kind = kind; s->peer = sv[1]; s->dev = d; s->served = kind != S_AFC;
     snprintf(s->root, sizeof s->root, "%s", d->root);
     pthread_mutex_unlock(&lock);
-    if (kind != S_AFC) { pthread_t th; pthread_create(&th, NULL, serve, (void *)(intptr_t)sv[0]); pthread_detach(th); }
+    if (kind != S_AFC) { Job *j = malloc(sizeof *j); j->fd = sv[0]; j->peer = sv[1]; j->kind = kind; j->dev = d; pthread_t th; pthread_create(&th, NULL, serve, j); pthread_detach(th); }
     *handle = sv[0];
     return 0;
 }
@@ -647,10 +653,10 @@ EXPORT int AMDServiceConnectionReceive(int fd, void *b, int n) { return (int)rec
 /* Ws2_32 */
 EXPORT int closesocket(int fd) {
     pthread_mutex_lock(&lock);
-    Svc *s = svc_of(fd); int peer = s ? s->peer : -1; if (s) s->used = 0;
-    pthread_mutex_unlock(&lock);
+    Svc *s = svc_of(fd); int peer = s ? s->peer : -1, served = s && s->served; if (s) s->used = 0;
     if (peer >= 0) shutdown(peer, SHUT_RDWR);
-    int r = close(fd); if (peer >= 0) close(peer); return r;
+    pthread_mutex_unlock(&lock);
+    int r = close(fd); if (peer >= 0 && !served) close(peer); return r;
 }
 EXPORT int ws_send(int fd, const void *b, int n, int flags) { return (int)send(fd, b, n, MSG_NOSIGNAL); }
 EXPORT int ws_recv(int fd, void *b, int n, int flags) { return (int)recv(fd, b, n, MSG_WAITALL); }

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports System.Runtime.Remoting.Messaging
-Imports System.Runtime.Remoting.Proxies
 Imports System.Windows.Forms
 Imports Welmero.AppUnion
 Imports Welmero.Components
@@ -11,97 +8,29 @@ Imports Welmero.Device
 ' over a phone it makes itself and does one job through the page's own code.
 <Collection("device")>
 Public Class ContactsTests
-    Implements IDisposable
+    Inherits DeviceTabTest(Of ContactForm)
 
-    Private ReadOnly mRoot As String = Path.Combine(Path.GetTempPath(), "contacts-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly mPhone As String
-    Private ReadOnly mManager As New MobileDeviceManager()
-    Private ReadOnly mDevice As iPhoneDevice
-    Private ReadOnly mApp As New MainWindowStandIn()
-    Private ReadOnly mPage As ContactForm
-    Private ReadOnly mAnswer As New Timer()
-
-    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.IgnoreCase
-
-    ' The main window as the page sees it: the tips it shows are kept.
-    Private Class MainWindowStandIn
-        Inherits RealProxy
-        Public ReadOnly Tips As New List(Of String)
-        Public Sub New()
-            MyBase.New(GetType(IApplication))
-        End Sub
-        Public Overrides Function Invoke(ByVal msg As IMessage) As IMessage
-            Dim c As IMethodCallMessage = CType(msg, IMethodCallMessage)
-            Dim m As MethodInfo = CType(c.MethodBase, MethodInfo)
-            Dim result As Object = Nothing
-            If m.Name = "ShowMainTipForm" Then
-                Tips.Add(CStr(c.Args(0)))
-            ElseIf m.ReturnType.IsValueType AndAlso m.ReturnType IsNot GetType(Void) Then
-                result = Activator.CreateInstance(m.ReturnType)
-            End If
-            Return New ReturnMessage(result, Nothing, 0, c.LogicalCallContext, c)
-        End Function
-    End Class
-
+    ' Questions the page asks are answered OK.
     Public Sub New()
-        mPhone = Path.Combine(mRoot, "phone")
-        Directory.CreateDirectory(mPhone)
-        File.WriteAllText(mPhone & ".plist", Plist("<key>DeviceName</key><string>Contacts Phone</string><key>ProductType</key><string>iPhone4,1</string>" &
-            "<key>ProductVersion</key><string>5.1.1</string><key>SerialNumber</key><string>C39CONTACTS</string>"))
+        MyBase.New(New DevicePagePhone("C39CONTACTS", "Contacts Phone"), New DialogAnswerer())
         ' Two people, a group with one of them, a phone number and an e-mail address.
-        File.WriteAllText(Records(), Plist(
+        File.WriteAllText(Records(), DevicePagePhone.Plist(
             Record("1", "<key>ABRecordType</key><string>ABPerson</string><key>FirstName</key><string>Ann</string><key>LastName</key><string>Lee</string><key>CompanyName</key><string>Acme</string>") &
             Record("2", "<key>ABRecordType</key><string>ABPerson</string><key>FirstName</key><string>Bob</string><key>LastName</key><string>Stone</string>") &
             Record("Group3", "<key>ABRecordType</key><string>ABGroup</string><key>GroupName</key><string>Family</string><key>Members</key><array><string>1</string></array>") &
             Record("Telephone1-0", "<key>AddressType</key><string>Telephone</string><key>id</key><array><string>1</string></array><key>LableName</key><string>Mobile</string><key>Value</key><string>555-0101</string>") &
             Record("Email2-0", "<key>AddressType</key><string>Email</string><key>id</key><array><string>2</string></array><key>LableName</key><string>Work</string><key>Value</key><string>bob@example.com</string>")))
-        Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", mPhone)
-        mManager.StartListen()
-        Dim until As DateTime = DateTime.Now.AddSeconds(10)
-        Do
-            mDevice = mManager.ConnectedDevices.FirstOrDefault(Function(d) d.SerialNumber = "C39CONTACTS")
-            If mDevice IsNot Nothing Then Exit Do
-            Assert.True(DateTime.Now < until, "the device stand-in announced no phone")
-            Threading.Thread.Sleep(50)
-        Loop
-        ' Questions the page asks are answered OK / Yes.
-        mAnswer.Interval = 100
-        AddHandler mAnswer.Tick, AddressOf AnswerDialogs
-        mAnswer.Start()
-        mPage = New ContactForm(CType(mApp.GetTransparentProxy(), IApplication), mDevice)
+        mPage = New ContactForm(mPhone.Window.App, mPhone.Device)
         mPage.Show()
         PumpUntil(Function() Grid.RowCount = 2)
     End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        mPage.Close()
-        mPage.Dispose()
-        mAnswer.Stop()
-        Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", Nothing)
-        mManager.StopListen()
-        Try
-            Directory.Delete(mRoot, True)
-        Catch ex As IOException
-        End Try
-    End Sub
-
-    Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
-        For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToArray()
-            If f Is mPage OrElse Not f.Modal Then Continue For
-            f.DialogResult = If(f.GetType().Name.Contains("MessageBox"), DialogResult.OK, DialogResult.OK)
-        Next
-    End Sub
-
-    Private Shared Function Plist(ByVal body As String) As String
-        Return "<?xml version=""1.0"" encoding=""UTF-8""?><plist version=""1.0""><dict>" & body & "</dict></plist>"
-    End Function
 
     Private Shared Function Record(ByVal id As String, ByVal body As String) As String
         Return "<key>" & id & "</key><dict>" & body & "</dict>"
     End Function
 
     Private Function Records() As String
-        Return mPhone & ".com.apple.Contacts.plist"
+        Return mPhone.Phone & ".com.apple.Contacts.plist"
     End Function
 
     ' The records on the phone now, by id.
@@ -119,18 +48,6 @@ Public Class ContactsTests
                        CStr(If(fields.ContainsKey("firstname"), fields("firstname"), If(fields.ContainsKey("FirstName"), fields("FirstName"), "")))).Trim())
         Next
         Return names
-    End Function
-
-    ' The page's parts are its own (private); they are reached by name.
-    Private Function Member(ByVal name As String) As Object
-        Dim p As PropertyInfo = GetType(ContactForm).GetProperty(name, Flags)
-        If p IsNot Nothing Then Return p.GetValue(mPage, Nothing)
-        Return GetType(ContactForm).GetField(name, Flags).GetValue(mPage)
-    End Function
-
-    Private Function CallPage(ByVal name As String, ByVal ParamArray args As Object()) As Object
-        Dim m As MethodInfo = GetType(ContactForm).GetMethods(Flags).First(Function(x) x.Name = name AndAlso x.GetParameters().Length = args.Length)
-        Return m.Invoke(mPage, args)
     End Function
 
     Private ReadOnly Property Grid As DataGridView
@@ -151,22 +68,6 @@ Public Class ContactsTests
         row.Selected = True
         GetType(DataGridView).GetMethod("OnCellClick", Flags).Invoke(Grid, New Object() {New DataGridViewCellEventArgs(0, row.Index)})
         Pump(100)
-    End Sub
-
-    Private Shared Sub Pump(ByVal ms As Integer)
-        Dim until As DateTime = DateTime.Now.AddMilliseconds(ms)
-        While DateTime.Now < until
-            System.Windows.Forms.Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-    End Sub
-
-    Private Shared Sub PumpUntil(ByVal done As Func(Of Boolean))
-        Dim until As DateTime = DateTime.Now.AddSeconds(10)
-        While Not done() AndAlso DateTime.Now < until
-            System.Windows.Forms.Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
     End Sub
 
     <Fact>
@@ -216,7 +117,7 @@ Public Class ContactsTests
 
     <Fact>
     Public Sub ImportsAndExportsvCards()
-        Dim card As String = Path.Combine(mRoot, "dana.vcf")
+        Dim card As String = Path.Combine(mPhone.Root, "dana.vcf")
         File.WriteAllText(card, "BEGIN:VCARD" & vbCrLf & "VERSION:3.0" & vbCrLf & "N:Wu;Dana;;;" & vbCrLf & "FN:Dana Wu" & vbCrLf &
                           "TEL;TYPE=CELL:555-0199" & vbCrLf & "EMAIL;TYPE=WORK:dana@example.com" & vbCrLf & "CATEGORIES:Friends" & vbCrLf & "END:VCARD" & vbCrLf)
         ' Import, as the page's import worker does it: the card's contact and its group reach the phone.
@@ -228,7 +129,7 @@ Public Class ContactsTests
         ' Export of what the phone holds, read again, gives the same card back.
         Assert.True(contacts.Load())
         Dim dana As Contact = contacts.Contacts.First(Function(c) c.LastName = "Wu")
-        Dim folder As String = Path.Combine(mRoot, "export")
+        Dim folder As String = Path.Combine(mPhone.Root, "export")
         Directory.CreateDirectory(folder)
         quameVik.ContactHelper.ExportTovCard(folder, New List(Of Contact) From {dana}, contacts)
         Dim back As Welmero.CoreFoundation.vCard = Welmero.CoreFoundation.vCardHelper.FromFile(Directory.GetFiles(folder, "*.vcf")).Single()

@@ -22,7 +22,7 @@ Public Class DeviceAppUpdateTests
                 btnUpdate.Checked = True
                 update.Start2RecordInstalledSoft()
                 Dim found As Func(Of KeyValuePair(Of FileSharingPackageInfo, List(Of SoftUpdatePara))) =
-                    Function() CType(DevicePagePhone.Member(update, "_softDic"), Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara)))?.FirstOrDefault(Function(p) p.Key.Identifier = "com.example.pocketnotes")
+                    Function() (CType(DevicePagePhone.Member(update, "_softDic"), Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara)))?.FirstOrDefault(Function(p) p.Key.Identifier = "com.example.pocketnotes")).GetValueOrDefault() ' no list yet: none found
                 Assert.True(DevicePagePhone.PumpUntil(Function() found().Key IsNot Nothing), "the store gave no update")
                 Assert.Equal("1.2.0", found().Value.First().Version)
                 Dim grid As DataGridView = CType(DevicePagePhone.Member(update, "grid"), DataGridView)

@@ -1,13 +1,15 @@
 Imports System.Reflection
+Imports System.Runtime.Remoting
 Imports System.Runtime.Remoting.Messaging
 Imports System.Runtime.Remoting.Proxies
 Imports System.Windows.Forms
 Imports ICSharpCode.SharpZipLib.Zip
 Imports Welmero.Device
 
-' What the device page tests share: a phone of the device stand-in in a temp folder, the main
-' window as the pages see it, packages made on the spot, and reaching the pages' own members.
-Friend Class DevicePagePhone
+' What the device page and device tab tests share: a phone of the device stand-in in a temp folder,
+' the main window as the pages see it, packages made on the spot, reaching the pages' own members,
+' and (DialogAnswerer below) the answers to the questions a page asks.
+Public Class DevicePagePhone
     Implements IDisposable
 
     Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "devpage-" & Guid.NewGuid().ToString("N"))
@@ -18,18 +20,25 @@ Friend Class DevicePagePhone
 
     Public Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.IgnoreCase
 
-    ' The main window as the pages see it: a real tree, the language, the services they ask for
-    ' (a download manager that only takes handlers), and the tips and pages shown.
+    ' The main window as the pages see it: a real tree, the status line, the language, the services
+    ' they ask for (a download manager that only takes handlers), and the tips and pages shown.
+    ' With OwnsWindows it also passes as the owner of the windows a page opens.
     Public Class MainWindowStandIn
         Inherits RealProxy
+        Implements IRemotingTypeInfo
         Public ReadOnly Tree As New Welmero.Components.tbTreeView()
         Public ReadOnly Tips As New List(Of String)
         Public ReadOnly Shown As New List(Of String)
+        Public OwnsWindows As Boolean
         Private ReadOnly mStatus As New Label()
         Private ReadOnly mDownloads As New ServiceStandIn(GetType(Welmero.Components.IPluginDownloadManager))
         Public Sub New()
             MyBase.New(GetType(Welmero.Components.IApplication))
         End Sub
+        Public Property TypeName As String Implements IRemotingTypeInfo.TypeName
+        Public Function CanCastTo(ByVal fromType As Type, ByVal o As Object) As Boolean Implements IRemotingTypeInfo.CanCastTo
+            Return fromType Is GetType(Welmero.Components.IApplication) OrElse (OwnsWindows AndAlso fromType Is GetType(IWin32Window))
+        End Function
         Public ReadOnly Property App As Welmero.Components.IApplication
             Get
                 Return CType(GetTransparentProxy(), Welmero.Components.IApplication)
@@ -74,12 +83,14 @@ Friend Class DevicePagePhone
         End Function
     End Class
 
-    ' diskUsage: more entries of the phone's disk usage values (com.apple.disk_usage).
-    Public Sub New(ByVal serial As String, ByVal name As String, Optional ByVal diskUsage As String = "")
+    ' diskUsage: more entries of the phone's disk usage values (com.apple.disk_usage); productType
+    ' and version: the model and system (a system 4.3 phone keeps its photos and media otherwise).
+    Public Sub New(ByVal serial As String, ByVal name As String, Optional ByVal diskUsage As String = "",
+                   Optional ByVal productType As String = "iPhone4,1", Optional ByVal version As String = "5.1.1")
         Phone = Path.Combine(Root, "phone")
         Directory.CreateDirectory(Path.Combine(Phone, "DCIM"))
-        File.WriteAllText(Phone & ".plist", Plist("<key>DeviceName</key><string>" & name & "</string><key>ProductType</key><string>iPhone4,1</string>" &
-            "<key>ProductVersion</key><string>5.1.1</string><key>SerialNumber</key><string>" & serial & "</string><key>BuildVersion</key><string>9B206</string><key>UniqueChipID</key><integer>4660</integer>" &
+        File.WriteAllText(Phone & ".plist", Plist("<key>DeviceName</key><string>" & name & "</string><key>ProductType</key><string>" & productType & "</string>" &
+            "<key>ProductVersion</key><string>" & version & "</string><key>SerialNumber</key><string>" & serial & "</string><key>BuildVersion</key><string>9B206</string><key>UniqueChipID</key><integer>4660</integer>" &
             "<key>com.apple.disk_usage</key><dict><key>TotalDataCapacity</key><integer>16000000000</integer>" & diskUsage & "</dict>"))
         Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", Phone)
         Manager.StartListen()
@@ -103,6 +114,11 @@ Friend Class DevicePagePhone
 
     Public Shared Function Plist(ByVal body As String) As String
         Return "<?xml version=""1.0"" encoding=""UTF-8""?><plist version=""1.0""><dict>" & body & "</dict></plist>"
+    End Function
+
+    ' A path on the phone ("/DCIM/...") as the file in its folder.
+    Public Function OnPhone(ByVal path As String) As String
+        Return IO.Path.Combine(Phone, path.TrimStart("/"c).Replace("/"c, IO.Path.DirectorySeparatorChar))
     End Function
 
     ' An application package: Payload/<name>.app/Info.plist.
@@ -160,13 +176,115 @@ Friend Class DevicePagePhone
         End While
     End Sub
 
-    ' Pumps until done holds, at most 15 seconds.
+    ' Pumps until done holds, at most 15 seconds, and once more after.
     Public Shared Function PumpUntil(ByVal done As Func(Of Boolean)) As Boolean
         Dim until As DateTime = DateTime.Now.AddSeconds(15)
         While Not done() AndAlso DateTime.Now < until
             System.Windows.Forms.Application.DoEvents()
             Threading.Thread.Sleep(20)
         End While
+        System.Windows.Forms.Application.DoEvents()
         Return done()
+    End Function
+End Class
+
+' Answers the questions (modal windows) a page asks while a test runs, as a user would: every
+' 100 ms each modal window gets the answer the test's rule gives it (OK without a rule; None leaves
+' the window to the test). A save dialog gets the file SaveAs, a question's text box the text TypeIn.
+Public Class DialogAnswerer
+    Implements IDisposable
+
+    ' The kinds of the windows answered.
+    Public ReadOnly Kinds As New List(Of String)
+    Public SaveAs As String
+    Public TypeIn As String
+    Private ReadOnly mRule As Func(Of Form, DialogResult)
+    Private ReadOnly mTimer As New Timer With {.Interval = 100}
+
+    Public Sub New(Optional ByVal rule As Func(Of Form, DialogResult) = Nothing)
+        mRule = rule
+        AddHandler mTimer.Tick, AddressOf Answer
+        mTimer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mTimer.Stop()
+        mTimer.Dispose()
+    End Sub
+
+    Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToArray()
+            If Not f.Modal Then Continue For
+            Dim result As DialogResult = If(mRule Is Nothing, DialogResult.OK, mRule(f))
+            If result = DialogResult.None Then Continue For
+            Kinds.Add(f.GetType().Name)
+            If SaveAs IsNot Nothing Then
+                Dim fileName As ComboBox = AllControls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso Not c.GetType().Name.Contains("Dir"))
+                Dim save As Button = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save")
+                If fileName IsNot Nothing AndAlso save IsNot Nothing Then
+                    fileName.Text = SaveAs
+                    save.PerformClick()
+                    Continue For
+                End If
+            End If
+            Dim box As TextBox = f.Controls.OfType(Of TextBox)().FirstOrDefault()
+            If box IsNot Nothing AndAlso TypeIn IsNot Nothing Then box.Text = TypeIn
+            f.DialogResult = result
+        Next
+    End Sub
+
+    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Dim list As New List(Of Control)
+        For Each child As Control In c.Controls
+            list.Add(child)
+            list.AddRange(AllControls(child))
+        Next
+        Return list
+    End Function
+End Class
+
+' A device tab's tests: each test shows the page (TPage) over a phone of its own and does one job
+' through the page's own code; the page's parts are its own (private) and are reached by name.
+Public MustInherit Class DeviceTabTest(Of TPage As Form)
+    Implements IDisposable
+
+    Protected Const Flags As BindingFlags = DevicePagePhone.Flags
+    Protected ReadOnly mPhone As DevicePagePhone
+    Protected ReadOnly mAnswer As DialogAnswerer
+    Protected mPage As TPage
+
+    ' answer: the answerer of the page's questions, where the test has one.
+    Protected Sub New(ByVal phone As DevicePagePhone, Optional ByVal answer As DialogAnswerer = Nothing)
+        mPhone = phone
+        mAnswer = answer
+    End Sub
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        If mPage IsNot Nothing Then
+            mPage.Close()
+            mPage.Dispose()
+        End If
+        If mAnswer IsNot Nothing Then mAnswer.Dispose()
+        mPhone.Dispose()
+    End Sub
+
+    Protected Function Member(ByVal name As String) As Object
+        Return DevicePagePhone.Member(mPage, name)
+    End Function
+
+    Protected Shared Function Member(ByVal owner As Object, ByVal name As String) As Object
+        Return DevicePagePhone.Member(owner, name)
+    End Function
+
+    Protected Function CallPage(ByVal name As String, ByVal ParamArray args As Object()) As Object
+        Return DevicePagePhone.CallMember(mPage, name, args)
+    End Function
+
+    Protected Shared Sub Pump(ByVal ms As Integer)
+        DevicePagePhone.Pump(ms)
+    End Sub
+
+    Protected Shared Function PumpUntil(ByVal done As Func(Of Boolean)) As Boolean
+        Return DevicePagePhone.PumpUntil(done)
     End Function
 End Class

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports System.Runtime.Remoting.Messaging
-Imports System.Runtime.Remoting.Proxies
 Imports System.Windows.Forms
 Imports Welmero.AppUnion
 Imports Welmero.Device
@@ -9,126 +6,35 @@ Imports Welmero.Device
 ' page over a phone it makes itself and does one job through the page's own code.
 <Collection("device")>
 Public Class FilesTests
-    Implements IDisposable
-
-    Private ReadOnly mRoot As String = Path.Combine(Path.GetTempPath(), "files-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly mPhone As String
-    Private ReadOnly mManager As New MobileDeviceManager()
-    Private ReadOnly mDevice As iPhoneDevice
-    Private ReadOnly mApp As New MainWindowStandIn()
-    Private ReadOnly mPage As FileManage
-
-    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.IgnoreCase
-
-    ' The main window as the page sees it: the tips it shows are kept, the status line is a label.
-    Private Class MainWindowStandIn
-        Inherits RealProxy
-        Public ReadOnly Tips As New List(Of String)
-        Private ReadOnly mStatus As New Label()
-        Public Sub New()
-            MyBase.New(GetType(Welmero.Components.IApplication))
-        End Sub
-        Public Overrides Function Invoke(ByVal msg As IMessage) As IMessage
-            Dim c As IMethodCallMessage = CType(msg, IMethodCallMessage)
-            Dim m As MethodInfo = CType(c.MethodBase, MethodInfo)
-            Dim result As Object = Nothing
-            If m.Name = "get_StatusLabel" Then
-                result = mStatus
-            ElseIf m.Name = "ShowMainTipForm" Then
-                Tips.Add(CStr(c.Args(0)))
-            ElseIf m.ReturnType.IsValueType AndAlso m.ReturnType IsNot GetType(Void) Then
-                result = Activator.CreateInstance(m.ReturnType)
-            End If
-            Return New ReturnMessage(result, Nothing, 0, c.LogicalCallContext, c)
-        End Function
-    End Class
+    Inherits DeviceTabTest(Of FileManage)
 
     Public Sub New()
-        mPhone = Path.Combine(mRoot, "phone")
+        MyBase.New(New DevicePagePhone("C39FILES", "Files Phone"))
         PhoneFile("DCIM/100APPLE/IMG_0001.JPG", "picture")
         PhoneFile("Books/readme.txt", "a book")
         Dim app As String = "Applications/com.example.notes/"
-        PhoneFile(app & "Notes.app/Info.plist", Plist("<key>CFBundleIdentifier</key><string>com.example.notes</string><key>CFBundlePackageType</key><string>APPL</string>" &
+        PhoneFile(app & "Notes.app/Info.plist", DevicePagePhone.Plist("<key>CFBundleIdentifier</key><string>com.example.notes</string><key>CFBundlePackageType</key><string>APPL</string>" &
             "<key>CFBundleShortVersionString</key><string>1.0</string><key>CFBundleExecutable</key><string>Notes</string><key>UIFileSharingEnabled</key><true/>"))
         PhoneFile(app & "Documents/n1.txt", "note one")
-        PhoneFile(app & "Documents/settings.plist", Plist("<key>FontSize</key><integer>12</integer>"))
-        File.WriteAllText(mPhone & ".plist", Plist("<key>DeviceName</key><string>Files Phone</string><key>ProductType</key><string>iPhone4,1</string>" &
-            "<key>ProductVersion</key><string>5.1.1</string><key>SerialNumber</key><string>C39FILES</string>"))
-        Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", mPhone)
-        mManager.StartListen()
-        Dim until As DateTime = DateTime.Now.AddSeconds(10)
-        Do
-            mDevice = mManager.ConnectedDevices.FirstOrDefault(Function(d) d.SerialNumber = "C39FILES")
-            If mDevice IsNot Nothing Then Exit Do
-            Assert.True(DateTime.Now < until, "the device stand-in announced no phone")
-            Threading.Thread.Sleep(50)
-        Loop
-        mPage = New FileManage(CType(mApp.GetTransparentProxy(), Welmero.Components.IApplication), mDevice)
+        PhoneFile(app & "Documents/settings.plist", DevicePagePhone.Plist("<key>FontSize</key><integer>12</integer>"))
+        mPage = New FileManage(mPhone.Window.App, mPhone.Device)
         mPage.Show()
         Pump(500)
         CType(Member("btnFolderManage"), RadioButton).Checked = True
         Pump(300)
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        mPage.Close()
-        mPage.Dispose()
-        Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", Nothing)
-        mManager.StopListen()
-        Try
-            Directory.Delete(mRoot, True)
-        Catch ex As IOException
-        End Try
-    End Sub
-
-    Private Shared Function Plist(ByVal body As String) As String
-        Return "<?xml version=""1.0"" encoding=""UTF-8""?><plist version=""1.0""><dict>" & body & "</dict></plist>"
-    End Function
-
-    Private Function OnPhone(ByVal path As String) As String
-        Return IO.Path.Combine(mPhone, path.TrimStart("/"c).Replace("/"c, IO.Path.DirectorySeparatorChar))
-    End Function
-
     Private Sub PhoneFile(ByVal path As String, ByVal text As String)
-        Directory.CreateDirectory(IO.Path.GetDirectoryName(OnPhone(path)))
-        File.WriteAllText(OnPhone(path), text)
+        Directory.CreateDirectory(IO.Path.GetDirectoryName(mPhone.OnPhone(path)))
+        File.WriteAllText(mPhone.OnPhone(path), text)
     End Sub
 
     Private Function PcFile(ByVal name As String, ByVal text As String) As String
-        Dim file As String = Path.Combine(mRoot, name)
+        Dim file As String = Path.Combine(mPhone.Root, name)
         Directory.CreateDirectory(Path.GetDirectoryName(file))
         IO.File.WriteAllText(file, text)
         Return file
     End Function
-
-    ' The page's parts are its own (private); they are reached by name.
-    Private Function Member(ByVal name As String) As Object
-        Dim p As PropertyInfo = GetType(FileManage).GetProperty(name, Flags)
-        If p IsNot Nothing Then Return p.GetValue(mPage, Nothing)
-        Return GetType(FileManage).GetField(name, Flags).GetValue(mPage)
-    End Function
-
-    Private Function CallPage(ByVal name As String, ByVal ParamArray args As Object()) As Object
-        Dim m As MethodInfo = GetType(FileManage).GetMethods(Flags).First(Function(x) x.Name = name AndAlso x.GetParameters().Length = args.Length)
-        Return m.Invoke(mPage, args)
-    End Function
-
-    Private Shared Sub Pump(ByVal ms As Integer)
-        Dim until As DateTime = DateTime.Now.AddMilliseconds(ms)
-        While DateTime.Now < until
-            System.Windows.Forms.Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-    End Sub
-
-    ' Pumps until done holds, at most 10 seconds.
-    Private Shared Sub PumpUntil(ByVal done As Func(Of Boolean))
-        Dim until As DateTime = DateTime.Now.AddSeconds(10)
-        While Not done() AndAlso DateTime.Now < until
-            System.Windows.Forms.Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-    End Sub
 
     Private ReadOnly Property Tree As TreeView
         Get
@@ -179,14 +85,14 @@ Public Class FilesTests
         Open("/DCIM", "/DCIM/100APPLE")
         Dim file As String = PcFile("up/photo-notes.txt", "uploaded text")
         PcFile("up/album/inner/deep.txt", "deep")
-        Dim folder As String = Path.Combine(mRoot, "up", "album")
+        Dim folder As String = Path.Combine(mPhone.Root, "up", "album")
         mPage.UploadToPhoneThread(New List(Of String) From {file, folder})
         PumpUntil(Function() Names().Contains("/DCIM/album"))
-        Assert.Equal("uploaded text", IO.File.ReadAllText(OnPhone("/DCIM/photo-notes.txt")))
-        Assert.Equal("deep", IO.File.ReadAllText(OnPhone("/DCIM/album/inner/deep.txt")))
+        Assert.Equal("uploaded text", IO.File.ReadAllText(mPhone.OnPhone("/DCIM/photo-notes.txt")))
+        Assert.Equal("deep", IO.File.ReadAllText(mPhone.OnPhone("/DCIM/album/inner/deep.txt")))
         Assert.Contains("/DCIM/photo-notes.txt", Names())
 
-        Dim down As String = Path.Combine(mRoot, "down")
+        Dim down As String = Path.Combine(mPhone.Root, "down")
         Directory.CreateDirectory(down)
         mPage.DownLoadToPC(down, New List(Of String) From {"/DCIM/photo-notes.txt", "/DCIM/album"}, "", False, True, Nothing)
         Assert.Equal("uploaded text", IO.File.ReadAllText(Path.Combine(down, "photo-notes.txt")))
@@ -198,31 +104,24 @@ Public Class FilesTests
         PhoneFile("Books/old/a.txt", "a")
         Open("/Books", "/Books/old")
         ' Delete asks first: the question is answered yes.
-        Dim answer As New Timer With {.Interval = 200}
-        AddHandler answer.Tick, Sub()
-                                    For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToList()
-                                        Dim yes As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) f.GetType().Name.Contains("MessageBox") AndAlso (b.DialogResult = DialogResult.Yes OrElse b.Text.Replace("&", "") = "Yes"))
-                                        If yes IsNot Nothing Then yes.PerformClick()
-                                    Next
-                                End Sub
-        answer.Start()
-        SelectItem("/Books/old")
-        mPage.DoDelete()
-        answer.Stop()
-        Assert.False(Directory.Exists(OnPhone("/Books/old")))
+        Using New DialogAnswerer(Function(f) If(f.GetType().Name.Contains("MessageBox"), DialogResult.Yes, DialogResult.None))
+            SelectItem("/Books/old")
+            mPage.DoDelete()
+        End Using
+        Assert.False(Directory.Exists(mPhone.OnPhone("/Books/old")))
         Assert.DoesNotContain("/Books/old", Names())
 
         ' Renaming and naming a new folder end in the list's label edit.
         SelectItem("/Books/readme.txt")
         Dim index As Integer = List().Items.IndexOfKey("/Books/readme.txt")
         CallPage("ListView_AfterLabelEdit", List(), New LabelEditEventArgs(index, "read.txt"))
-        Assert.Equal("a book", IO.File.ReadAllText(OnPhone("/Books/read.txt")))
-        Assert.False(IO.File.Exists(OnPhone("/Books/readme.txt")))
+        Assert.Equal("a book", IO.File.ReadAllText(mPhone.OnPhone("/Books/read.txt")))
+        Assert.False(IO.File.Exists(mPhone.OnPhone("/Books/readme.txt")))
         Assert.Contains("/Books/read.txt", Names())
 
         CallPage("ShowCreateNewFilderDlg")
         CallPage("ListView_AfterLabelEdit", List(), New LabelEditEventArgs(List().Items.Count - 1, "Shelf"))
-        Assert.True(Directory.Exists(OnPhone("/Books/Shelf")))
+        Assert.True(Directory.Exists(mPhone.OnPhone("/Books/Shelf")))
         Assert.NotEmpty(Tree.Nodes.Find("/Books/Shelf", True))
     End Sub
 
@@ -252,14 +151,14 @@ Public Class FilesTests
         text.Text = text.Text.Replace("<integer>12</integer>", "<integer>24</integer>")
         CType(editor.Controls.Find("btnSave", True)(0), Welmero.Components.tbButton).PerformClick()
         editor.Close()
-        Dim saved = CType(Welmero.Device.CoreFoundation.ReadPlist(OnPhone("Applications/com.example.notes/Documents/settings.plist")), Dictionary(Of Object, Object))
+        Dim saved = CType(Welmero.Device.CoreFoundation.ReadPlist(mPhone.OnPhone("Applications/com.example.notes/Documents/settings.plist")), Dictionary(Of Object, Object))
         Assert.Equal(24L, Convert.ToInt64(saved("FontSize")))
     End Sub
 
     <Fact>
     Public Sub ExportsTheFolderListingToText()
         Open("/DCIM", "/DCIM/100APPLE")
-        Dim listing As String = Path.Combine(mRoot, "listing.txt")
+        Dim listing As String = Path.Combine(mPhone.Root, "listing.txt")
         Using writer As New StreamWriter(listing)
             CallPage("ExportFolderFilesToFile", Tree.SelectedNode.Name, writer)
         End Using

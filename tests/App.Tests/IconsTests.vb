@@ -1,7 +1,4 @@
 Imports System.Drawing
-Imports System.Reflection
-Imports System.Runtime.Remoting.Messaging
-Imports System.Runtime.Remoting.Proxies
 Imports System.Windows.Forms
 Imports Welmero.AppUnion
 Imports Welmero.Components
@@ -12,48 +9,20 @@ Imports Welmero.Device
 ' D is named nowhere). Each test shows the page and does one job through the page's own code.
 <Collection("device")>
 Public Class IconsTests
-    Implements IDisposable
+    Inherits DeviceTabTest(Of IconManage)
 
-    Private ReadOnly mRoot As String = Path.Combine(Path.GetTempPath(), "icons-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly mPhone As String
     Private ReadOnly mIds As String()
-    Private ReadOnly mManager As New MobileDeviceManager()
-    Private ReadOnly mDevice As iPhoneDevice
-    Private ReadOnly mApp As New MainWindowStandIn()
-    Private ReadOnly mPage As IconManage
-
-    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
-
-    ' The main window as the page sees it: a tree holding the device's node.
-    Private Class MainWindowStandIn
-        Inherits RealProxy
-        Public ReadOnly Tree As New tbTreeView()
-        Public Sub New()
-            MyBase.New(GetType(IApplication))
-        End Sub
-        Public Overrides Function Invoke(ByVal msg As IMessage) As IMessage
-            Dim c As IMethodCallMessage = CType(msg, IMethodCallMessage)
-            Dim m As MethodInfo = CType(c.MethodBase, MethodInfo)
-            Dim result As Object = Nothing
-            If m.Name = "get_MainTreeView" Then
-                result = Tree
-            ElseIf m.ReturnType.IsValueType AndAlso m.ReturnType IsNot GetType(Void) Then
-                result = Activator.CreateInstance(m.ReturnType)
-            End If
-            Return New ReturnMessage(result, Nothing, 0, c.LogicalCallContext, c)
-        End Function
-    End Class
 
     Public Sub New()
-        mPhone = Path.Combine(mRoot, "phone")
+        MyBase.New(New DevicePagePhone("C39ICONS", "Icon Phone"))
         Dim tag As String = Guid.NewGuid().ToString("N").Substring(0, 8)
         mIds = {"com.ex" & tag & ".a", "com.ex" & tag & ".b", "com.ex" & tag & ".c", "com.ex" & tag & ".d"}
         Dim genres As String() = {"Games", "Games", "Books", Nothing}
         For i As Integer = 0 To 3
-            Dim app As String = Path.Combine(mPhone, "Applications", mIds(i))
+            Dim app As String = Path.Combine(mPhone.Phone, "Applications", mIds(i))
             Directory.CreateDirectory(Path.Combine(app, "App" & i & ".app"))
-            File.WriteAllText(Path.Combine(app, "App" & i & ".app", "Info.plist"), Plist("<dict><key>CFBundleIdentifier</key><string>" & mIds(i) &
-                "</string><key>CFBundleDisplayName</key><string>" & "ABCD".Substring(i, 1) & "</string><key>CFBundleVersion</key><string>1.0</string></dict>"))
+            File.WriteAllText(Path.Combine(app, "App" & i & ".app", "Info.plist"), DevicePagePhone.Plist("<key>CFBundleIdentifier</key><string>" & mIds(i) &
+                "</string><key>CFBundleDisplayName</key><string>" & "ABCD".Substring(i, 1) & "</string><key>CFBundleVersion</key><string>1.0</string>"))
             ' The genres the page found before, kept in its cache (one text file per bundle id).
             If genres(i) IsNot Nothing Then
                 Dim cache As String = Path.Combine(Welmero.CoreFoundation.Folder.CacheFolder, "AppGenre")
@@ -61,65 +30,28 @@ Public Class IconsTests
                 File.WriteAllText(Path.Combine(cache, mIds(i) & ".txt"), genres(i))
             End If
         Next
-        Directory.CreateDirectory(Path.Combine(mPhone, "Library", "SpringBoard"))
-        File.WriteAllText(Path.Combine(mPhone, "Library", "SpringBoard", "IconState.plist"), Plist("<dict><key>buttonBar</key><array><string>" & mIds(0) &
+        Directory.CreateDirectory(Path.Combine(mPhone.Phone, "Library", "SpringBoard"))
+        File.WriteAllText(Path.Combine(mPhone.Phone, "Library", "SpringBoard", "IconState.plist"), DevicePagePhone.Plist("<key>buttonBar</key><array><string>" & mIds(0) &
             "</string></array><key>iconLists</key><array><array><string>" & mIds(1) & "</string><dict><key>displayName</key><string>Stuff</string>" &
-            "<key>listType</key><string>folder</string><key>iconLists</key><array><array><string>" & mIds(2) & "</string></array></array></dict></array></array></dict>"))
-        File.WriteAllText(mPhone & ".plist", Plist("<dict><key>DeviceName</key><string>Icon Phone</string><key>ProductType</key><string>iPhone4,1</string>" &
-            "<key>ProductVersion</key><string>5.1.1</string><key>SerialNumber</key><string>C39ICONS</string></dict>"))
-        Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", mPhone)
-        mManager.StartListen()
-        Dim until As DateTime = DateTime.Now.AddSeconds(10)
-        Do
-            mDevice = mManager.ConnectedDevices.FirstOrDefault(Function(d) d.SerialNumber = "C39ICONS")
-            If mDevice IsNot Nothing Then Exit Do
-            Assert.True(DateTime.Now < until, "the device stand-in announced no phone")
-            Threading.Thread.Sleep(50)
-        Loop
-        mApp.Tree.Nodes.Add(mDevice.Identifier, "Icon Phone", True)
+            "<key>listType</key><string>folder</string><key>iconLists</key><array><array><string>" & mIds(2) & "</string></array></array></dict></array></array>"))
+        mPhone.Window.Tree.Nodes.Add(mPhone.Device.Identifier, "Icon Phone", True)
         ' Out of the way of the page thumbnails, which a drop asks where the pointer is.
         Cursor.Position = New Point(Screen.PrimaryScreen.Bounds.Right - 1, Screen.PrimaryScreen.Bounds.Bottom - 1)
-        mPage = New IconManage(CType(mApp.GetTransparentProxy(), IApplication), mDevice)
+        mPage = New IconManage(mPhone.Window.App, mPhone.Device)
         mPage.Show()
         Pump(500)
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overrides Sub Dispose()
         For Each id As String In mIds
             File.Delete(Path.Combine(Welmero.CoreFoundation.Folder.CacheFolder, "AppGenre", id & ".txt"))
         Next
-        mPage.Close()
-        mPage.Dispose()
-        Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", Nothing)
-        mManager.StopListen()
-        Try
-            Directory.Delete(mRoot, True)
-        Catch ex As IOException
-        End Try
+        MyBase.Dispose()
     End Sub
-
-    Private Shared Function Plist(ByVal body As String) As String
-        Return "<?xml version=""1.0"" encoding=""UTF-8""?><plist version=""1.0"">" & body & "</plist>"
-    End Function
-
-    Private Shared Sub Pump(ByVal ms As Integer)
-        Dim until As DateTime = DateTime.Now.AddMilliseconds(ms)
-        While DateTime.Now < until
-            System.Windows.Forms.Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-    End Sub
-
-    ' The page's parts are its own (private); they are reached by name (a WithEvents field is a property).
-    Private Shared Function Member(ByVal owner As Object, ByVal name As String) As Object
-        Dim p As PropertyInfo = owner.GetType().GetProperty(name, Flags)
-        If p IsNot Nothing Then Return p.GetValue(owner, Nothing)
-        Return owner.GetType().GetField(name, Flags).GetValue(owner)
-    End Function
 
     Private ReadOnly Property Icons As tbIconControl
         Get
-            Return CType(Member(mPage, "MainIcons"), tbIconControl)
+            Return CType(Member("MainIcons"), tbIconControl)
         End Get
     End Property
 
@@ -134,7 +66,7 @@ Public Class IconsTests
 
     ' The layout file the phone keeps, as the same kind of line (bundle ids).
     Private Function PhoneLayout() As String
-        Dim state As Dictionary(Of Object, Object) = CType(Welmero.Device.CoreFoundation.ReadPlist_managed(Path.Combine(mPhone, "Library", "SpringBoard", "IconState.plist")), Dictionary(Of Object, Object))
+        Dim state As Dictionary(Of Object, Object) = CType(Welmero.Device.CoreFoundation.ReadPlist_managed(Path.Combine(mPhone.Phone, "Library", "SpringBoard", "IconState.plist")), Dictionary(Of Object, Object))
         Dim pages As New List(Of String) From {String.Join(",", CType(state("buttonBar"), IEnumerable).Cast(Of Object)())}
         For Each page As IEnumerable In CType(state("iconLists"), IEnumerable)
             pages.Add(String.Join(",", page.Cast(Of Object)().Select(Function(x) If(TypeOf x Is String, CStr(x), "folder"))))
@@ -191,7 +123,7 @@ Public Class IconsTests
 
     <Fact>
     Public Sub BacksUpTheLayoutAsAPlistAndRestoresIt()
-        Dim backup As String = Path.Combine(mRoot, "layout.plist")
+        Dim backup As String = Path.Combine(mPhone.Root, "layout.plist")
         Assert.True(Icons.SaveToPlist(backup))
         ' A leaves the dock for the end of the page, whose icons turn round.
         Dim pages As List(Of IconPage) = Icons.IconManager.ListPages

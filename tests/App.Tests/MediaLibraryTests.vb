@@ -1,7 +1,3 @@
-Imports System.Reflection
-Imports System.Runtime.Remoting.Messaging
-Imports System.Runtime.Remoting
-Imports System.Runtime.Remoting.Proxies
 Imports System.Windows.Forms
 Imports SharePodLib
 Imports SharePodLib.Parsers.iTunesDB
@@ -15,107 +11,35 @@ Imports Welmero.Device
 ' page's questions are answered as a user would.
 <Collection("device")>
 Public Class MediaLibraryTests
-    Implements IDisposable
+    Inherits DeviceTabTest(Of iPodManage)
 
-    Private ReadOnly mRoot As String = Path.Combine(Path.GetTempPath(), "media-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly mPhone As String
-    Private ReadOnly mManager As New MobileDeviceManager()
-    Private ReadOnly mDevice As iPhoneDevice
-    Private ReadOnly mApp As New MainWindowStandIn()
-    Private ReadOnly mPage As iPodManage
-    Private ReadOnly mAnswer As New Timer()
-    ' The kinds of the windows the page opened as questions (answered at once).
-    Private ReadOnly mDialogs As New List(Of String)
-
-    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.IgnoreCase
-
-    ' The main window as the page sees it (also as the owner of the windows it opens): the status
-    ' line is a label, the rest answers nothing.
-    Private Class MainWindowStandIn
-        Inherits RealProxy
-        Implements IRemotingTypeInfo
-        Private ReadOnly mStatus As New Label()
-        Public Property TypeName As String Implements IRemotingTypeInfo.TypeName
-        Public Function CanCastTo(ByVal fromType As Type, ByVal o As Object) As Boolean Implements IRemotingTypeInfo.CanCastTo
-            Return fromType Is GetType(IApplication) OrElse fromType Is GetType(IWin32Window)
-        End Function
-        Public Sub New()
-            MyBase.New(GetType(IApplication))
-        End Sub
-        Public Overrides Function Invoke(ByVal msg As IMessage) As IMessage
-            Dim c As IMethodCallMessage = CType(msg, IMethodCallMessage)
-            Dim m As MethodInfo = CType(c.MethodBase, MethodInfo)
-            Dim result As Object = Nothing
-            If m.Name = "get_StatusLabel" Then
-                result = mStatus
-            ElseIf m.Name = "get_MainTreeView" Then
-                result = New tbTreeView()
-            ElseIf m.ReturnType.IsValueType AndAlso m.ReturnType IsNot GetType(Void) Then
-                result = Activator.CreateInstance(m.ReturnType)
-            End If
-            Return New ReturnMessage(result, Nothing, 0, c.LogicalCallContext, c)
-        End Function
-    End Class
-
+    ' Questions are answered with their OK / Yes button (the tag editor is left to the tests);
+    ' mAnswer.Kinds are the kinds of the windows the page opened as questions. The main window
+    ' is also the owner of the windows the page opens.
     Public Sub New()
-        mPhone = Path.Combine(mRoot, "phone")
-        Directory.CreateDirectory(mPhone)
-        File.WriteAllText(mPhone & ".plist", "<?xml version=""1.0"" encoding=""UTF-8""?><plist version=""1.0""><dict>" &
-            "<key>DeviceName</key><string>Media Phone</string><key>ProductType</key><string>iPhone3,1</string>" &
-            "<key>ProductVersion</key><string>4.3.3</string><key>SerialNumber</key><string>C39MEDIA</string></dict></plist>")
-        Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", mPhone)
-        mManager.StartListen()
-        Dim until As DateTime = DateTime.Now.AddSeconds(10)
-        Do
-            mDevice = mManager.ConnectedDevices.FirstOrDefault(Function(d) d.SerialNumber = "C39MEDIA")
-            If mDevice IsNot Nothing Then Exit Do
-            Assert.True(DateTime.Now < until, "the device stand-in announced no phone")
-            Threading.Thread.Sleep(50)
-        Loop
+        MyBase.New(New DevicePagePhone("C39MEDIA", "Media Phone", productType:="iPhone3,1", version:="4.3.3"), New DialogAnswerer(AddressOf Answer))
+        mPhone.Window.OwnsWindows = True
         ' The phone's library holds one song at the start.
-        Dim pod As IPod = IPod.Instance(mDevice, True)
+        Dim pod As IPod = IPod.Instance(mPhone.Device, True)
         pod.Tracks.Add(New NewTrack With {.FilePath = Song("first.mp3", "First", "Band"), .Title = "First", .Artist = "Band", .Length = 1000, .MediaType = MediaType.Audio})
         pod.ParseiTunesDb()
         Assert.True(pod.MoveiTunesToMobileSuc)
 
-        mAnswer.Interval = 100
-        AddHandler mAnswer.Tick, AddressOf AnswerDialogs
-        mAnswer.Start()
-        mPage = New iPodManage(CType(mApp.GetTransparentProxy(), IApplication), mDevice)
+        mPage = New iPodManage(mPhone.Window.App, mPhone.Device)
         mPage.Show()
         PumpUntil(Function() Titles().Contains("First"))
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        mAnswer.Stop()
-        mPage.Close()
-        mPage.Dispose()
-        Environment.SetEnvironmentVariable("WELMERO_DEVICE_DIR", Nothing)
-        mManager.StopListen()
-        Try
-            Directory.Delete(mRoot, True)
-        Catch ex As IOException
-        End Try
-    End Sub
-
-    ' Questions are answered OK / Yes.
-    Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
-        For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToArray()
-            If f Is mPage OrElse Not f.Modal OrElse TypeOf f Is EditMusicForm Then Continue For
-            mDialogs.Add(f.GetType().Name)
-            Dim yes As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = DialogResult.OK OrElse b.DialogResult = DialogResult.Yes)
-            If yes IsNot Nothing Then
-                f.DialogResult = yes.DialogResult
-            Else
-                f.DialogResult = DialogResult.OK
-            End If
-        Next
-    End Sub
+    Private Shared Function Answer(ByVal f As Form) As DialogResult
+        If TypeOf f Is EditMusicForm Then Return DialogResult.None
+        Dim yes As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = DialogResult.OK OrElse b.DialogResult = DialogResult.Yes)
+        Return If(yes IsNot Nothing, yes.DialogResult, DialogResult.OK)
+    End Function
 
     ' A short MPEG audio file (silent frames) with its title and artist tagged.
     Private Function Song(ByVal name As String, ByVal title As String, ByVal artist As String) As String
-        Dim file As String = Path.Combine(mRoot, name)
-        Directory.CreateDirectory(mRoot)
+        Dim file As String = Path.Combine(mPhone.Root, name)
+        Directory.CreateDirectory(mPhone.Root)
         Using stream As FileStream = IO.File.Create(file)
             Dim frame(416) As Byte
             frame(0) = &HFF : frame(1) = &HFB : frame(2) = &H90 : frame(3) = &H64
@@ -130,29 +54,9 @@ Public Class MediaLibraryTests
         Return file
     End Function
 
-    Private Function Member(ByVal name As String) As Object
-        Dim p As PropertyInfo = GetType(iPodManage).GetProperty(name, Flags)
-        If p IsNot Nothing Then Return p.GetValue(mPage, Nothing)
-        Return GetType(iPodManage).GetField(name, Flags).GetValue(mPage)
-    End Function
-
-    Private Function CallPage(ByVal name As String, ByVal ParamArray args As Object()) As Object
-        Dim m As MethodInfo = GetType(iPodManage).GetMethods(Flags).First(Function(x) x.Name = name AndAlso x.GetParameters().Length = args.Length)
-        Return m.Invoke(mPage, args)
-    End Function
-
     Private Shared Function Box(ByVal form As Form, ByVal name As String) As tbTextBox
         Return CType(form.Controls.Find(name, True)(0), tbTextBox)
     End Function
-
-    Private Shared Sub PumpUntil(ByVal done As Func(Of Boolean))
-        Dim until As DateTime = DateTime.Now.AddSeconds(15)
-        While Not done() AndAlso DateTime.Now < until
-            System.Windows.Forms.Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-        System.Windows.Forms.Application.DoEvents()
-    End Sub
 
     Private ReadOnly Property Grid As DataGridView
         Get
@@ -185,7 +89,7 @@ Public Class MediaLibraryTests
     ' The library as it lies on the phone now (read anew into the library object the page shares,
     ' so only after the page's job is done).
     Private Function Library() As IPod
-        Return IPod.Instance(mDevice, True)
+        Return IPod.Instance(mPhone.Device, True)
     End Function
 
     <Fact>
@@ -195,7 +99,7 @@ Public Class MediaLibraryTests
 
         CType(Member("btnSync"), tbButton).PerformClick()
         Dim added As Track = Library().Tracks.Cast(Of Track)().Single(Function(t) t.Title = "Second")
-        Assert.True(mDevice.Exists(added.FilePath))
+        Assert.True(mPhone.Device.Exists(added.FilePath))
         Assert.Equal("Band", added.Artist)
     End Sub
 
@@ -229,13 +133,13 @@ Public Class MediaLibraryTests
 
         CType(Member("btnSync"), tbButton).PerformClick()
         Assert.Empty(Library().Tracks.Cast(Of Track)())
-        Assert.False(mDevice.Exists(path))
+        Assert.False(mPhone.Device.Exists(path))
     End Sub
 
     <Fact>
     Public Sub EditedTagsReachTheDevice()
         SelectRow("First")
-        Dim editor As New EditMusicForm(CType(mApp.GetTransparentProxy(), IApplication), CType(Grid, tbDataGridView), CType(Member("mIPod"), IPod))
+        Dim editor As New EditMusicForm(mPhone.Window.App, CType(Grid, tbDataGridView), CType(Member("mIPod"), IPod))
         editor.Show()
         PumpUntil(Function() editor.Controls.Find("txtTitle", True).Length > 0)
         Box(editor, "txtTitle").Text = "Renamed"
@@ -252,15 +156,15 @@ Public Class MediaLibraryTests
     Public Sub ListsVideosRingtonesPodcastsAndVoiceMemosAndOpensTheRingtoneMaker()
         ' A film, a ringtone and a podcast in the library, a voice memo in the recordings database.
         Dim pod As IPod = Library()
-        Dim clip As String = Path.Combine(mRoot, "clip.m4v")
+        Dim clip As String = Path.Combine(mPhone.Root, "clip.m4v")
         File.WriteAllBytes(clip, New Byte(2047) {})
         pod.Tracks.Add(New NewTrack With {.FilePath = clip, .Title = "Clip", .Length = 1000, .MediaType = MediaType.Video})
         pod.Tracks.Add(New NewTrack With {.FilePath = Song("bell.mp3", "Bell", "Band"), .Title = "Bell", .Length = 1000, .MediaType = MediaType.Ringtone})
         pod.Tracks.Add(New NewTrack With {.FilePath = Song("talk.mp3", "Talk", "Band"), .Title = "Talk", .Length = 1000, .MediaType = MediaType.Podcast})
         pod.ParseiTunesDb()
-        Directory.CreateDirectory(Path.Combine(mPhone, "Recordings"))
-        File.WriteAllBytes(Path.Combine(mPhone, "Recordings", "memo1.m4a"), New Byte(99) {})
-        Using db As New System.Data.SQLite.SQLiteConnection("Data Source=" & Path.Combine(mPhone, "Recordings", "Recordings.db"))
+        Directory.CreateDirectory(Path.Combine(mPhone.Phone, "Recordings"))
+        File.WriteAllBytes(Path.Combine(mPhone.Phone, "Recordings", "memo1.m4a"), New Byte(99) {})
+        Using db As New System.Data.SQLite.SQLiteConnection("Data Source=" & Path.Combine(mPhone.Phone, "Recordings", "Recordings.db"))
             db.Open()
             Using cmd As New System.Data.SQLite.SQLiteCommand("create table recents (ROWID integer primary key, ENT integer, OPT integer, type integer, date integer, duration real, path text, custom_label text);" &
                 "insert into recents (ENT, OPT, type, date, duration, path, custom_label) values (1, 1, 4, 400000000, 3, '/var/mobile/Media/Recordings/memo1.m4a', '')", db)
@@ -280,6 +184,6 @@ Public Class MediaLibraryTests
         Assert.Single(listed("Ringtones"))
         ' Edit on the ringtones opens the ringtone maker.
         CType(Member("btnEdit"), tbButton).PerformClick()
-        Assert.Contains("RingMakerForm", mDialogs)
+        Assert.Contains("RingMakerForm", mAnswer.Kinds)
     End Sub
 End Class

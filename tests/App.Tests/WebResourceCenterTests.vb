@@ -78,7 +78,11 @@ Public Class WebResourceCenterTests
         Using t As New WebTestApp()
             Dim form As Object = CoreDownloadHelper.Instance(t.App).Analyse115DownloadUrlForm(NetDiskSource.DiskGo115, "http://115.com/file/k7Qm2x", t.App.Language, Nothing, "", "")
             Assert.Equal("Analyse115DownloadUrlForm", form.GetType().Name)
+            Dim giveUp As New Timer() With {.Interval = 30000} ' a dialog left waiting for the user fails the test
+            AddHandler giveUp.Tick, Sub() form.Close()
+            giveUp.Start()
             form.ShowDialog()
+            giveUp.Dispose()
             Assert.True(CBool(form.IsDownload))
             Assert.EndsWith("/netdisk/dl/telecom/k7Qm2x/BlockPuzzle-2.0.1.ipa", CStr(form.Url))
             form.Dispose()

@@ -17,7 +17,7 @@ Friend NotInheritable Class WebTestApp
     Private Shared sPort As Integer
     Private Shared sState As String
     Private ReadOnly mProxyBefore As IWebProxy
-    Private ReadOnly mHostBefore As String
+    Private ReadOnly mDataBefore As String = Environment.GetEnvironmentVariable("XDG_DATA_HOME")
     Private ReadOnly mWindow As MainWindowStandIn
     Private ReadOnly mForms As New List(Of Form)
     Private ReadOnly mTasksBefore As New List(Of Long)
@@ -32,10 +32,16 @@ Friend NotInheritable Class WebTestApp
         StartStandIn()
         mProxyBefore = WebRequest.DefaultWebProxy
         WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & sPort)
+        ' A copy of the settings file of its own (XDG_DATA_HOME): other test processes write the user's too.
+        Dim user As String = AppSetting.GetConfigIni()
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(sState, Guid.NewGuid().ToString("N")))
         Dim ini As String = AppSetting.GetConfigIni()
         Directory.CreateDirectory(Path.GetDirectoryName(ini))
-        mHostBefore = IniClass.GetIniSectionKey("Server", "Host", ini)
+        If IO.File.Exists(user) Then IO.File.Copy(user, ini)
         IniClass.SetIniSectionKey("Server", "Host", "http://127.0.0.1:" & sPort, ini)
+        ' The net-disk analyser (003) reads its settings once per process from the server the settings
+        ' named then; a main window started earlier on settings of its own (no server) left them empty.
+        Utility.LoadAssmebly(Path.Combine(Folder.AppFolder, "Welmero.FuncHelper.dll")).GetType("Welmero.FuncHelper.RegularClass").GetField("_instance", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, Nothing)
         mWindow = New MainWindowStandIn()
         mWindow.Downloads = New PluginDownloadManager(App)
         mTasksBefore.AddRange(Downloads.GetItems(ResourceClass.All, ResourceType.All, TaskState.All).Select(Function(i) i.ItemInfo.TaskID))
@@ -84,7 +90,7 @@ Friend NotInheritable Class WebTestApp
             If Not mTasksBefore.Contains(item.ItemInfo.TaskID) Then Downloads.Delete(item, True)
         Next
         WebRequest.DefaultWebProxy = mProxyBefore
-        IniClass.SetIniSectionKey("Server", "Host", mHostBefore, AppSetting.GetConfigIni())
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", mDataBefore)
     End Sub
 
     ''' <summary>Clicks the link of the page shown in the browser (the stand-in page of a browser without engine).</summary>

@@ -92,29 +92,6 @@ Partial Public Class frmContact
         End If
     End Function
 
-    Private Sub DeleteContacts()
-        If dgvContacts.SelectedRows.Count <= 0 Then
-            tbMessageBox.Show(Me, Language.GetString("tl_select_contact"), Language.GetString("tbmessagebox_default_title"), MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Return
-        End If
-
-        ' Button2 is the default, so pressing Enter cancels instead of deleting.
-        If tbMessageBox.Show(Me, Language.GetString("tl_delete_contact_prompt"), Language.GetString("tbmessagebox_default_title"), MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) <> Windows.Forms.DialogResult.OK Then Return
-
-        Dim lst As New List(Of Welmero.Device.Contact)
-        For Each row As tbDataGridViewRow In dgvContacts.SelectedRows
-            ' Every selected row must carry a Contact in Tag. A different type throws here, and
-            ' Nothing fails on the next line.
-            Dim contact As Welmero.Device.Contact = CType(row.Tag, Welmero.Device.Contact)
-            contact.ChangeType = Welmero.Device.ChangeType.Delete
-            lst.Add(contact)
-        Next
-
-        ' The mode is set before SaveContacts so it is already in place while the save runs.
-        _contactImportMode = ImportMode.Delete
-        SaveContacts(lst)
-    End Sub
-
     Private Sub UpdateTvwDeviceNodeNumber()
         For Each node As tbTreeNode In tvwDevice.Nodes
             ' A list node shows the total contact count, not the number of identifiers in its Tag.

@@ -69,7 +69,7 @@ Partial Public Class ProcForm
         Me.mNotifyIcon.Icon = My.Resources.quameVik
         InitModule()
 
-        Me.SplashForm = New frmSplash()
+        Me.SplashForm = New SplashForm()
         Me.SplashForm.StartPosition = FormStartPosition.CenterScreen
         SetSplashInfo(Me.SplashForm, "")
         Me.SplashForm.Show()
@@ -83,7 +83,7 @@ Partial Public Class ProcForm
         ProcInstance = Me
 
         '//初始化系统信息
-        InitLang(Me.tsmiLanguage)
+        InitLang(Me.tsmiSelectLang)
 
         '//初始化界面信息
         SetInterface()
@@ -101,10 +101,10 @@ Partial Public Class ProcForm
 
         ' Removing before adding keeps each handler registered exactly once, even if a second
         ' ProcForm is constructed.
-        RemoveHandler Application.ThreadException, AddressOf MyThreadException
-        AddHandler Application.ThreadException, AddressOf MyThreadException
-        RemoveHandler AppDomain.CurrentDomain.UnhandledException, AddressOf CurrentDomain_UnhandledException
-        AddHandler AppDomain.CurrentDomain.UnhandledException, AddressOf CurrentDomain_UnhandledException
+        RemoveHandler Application.ThreadException, AddressOf OnThreadException
+        AddHandler Application.ThreadException, AddressOf OnThreadException
+        RemoveHandler AppDomain.CurrentDomain.UnhandledException, AddressOf OnUnhandlerException
+        AddHandler AppDomain.CurrentDomain.UnhandledException, AddressOf OnUnhandlerException
 
         '//检查是否安装更新包
         If My.Application.CommandLineArgs.Count > 0 Then
@@ -132,12 +132,12 @@ Partial Public Class ProcForm
     ''' </summary>
     Private Sub InitModule()
         '//添加包安装器
-        Player.PluginList.Add(New ApplePackageReader())
+        Welmero.Components.tbPlugins.PackageReader = New ApplePackageReader()
 
         ' The download manager is assigned before the completion handler is attached to it.
         Welmero.Components.tbPlugins.DownloadManager = Common.DownloadManager()
 
-        Dim mPlayer As New PluginPlayer
+        Dim mPlayer As New PluginPlayer(Nothing)
 
         AddHandler Welmero.Components.tbPlugins.DownloadManager.DownloadItemCompleted, AddressOf DownloadCompleted
 
@@ -192,8 +192,8 @@ Partial Public Class ProcForm
         Me.tsmiOpen.Text = Language.GetString(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(70916))
         Me.tsmiCheckUpdate.Text = Language.GetString(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(70948)) + TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(70994)
         Me.tsmiSetting.Text = Language.GetString(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(71006)) + TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(71044)
-        Me.tsmiLanguage.Text = Language.GetString(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(71056)) + TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(71100)
-        Me.tsmiExit.Text = Language.GetString(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(71112)) + TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(71172)
+        Me.tsmiSelectLang.Text = Language.GetString(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(71056)) + TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(71100)
+        Me.tsmiExist.Text = Language.GetString(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(71112)) + TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(71172)
     End Sub
 
     ''' <summary>

@@ -41,11 +41,11 @@ Partial Public Class ProcForm
 
             For Each lg As Welmero.CoreFoundation.LangInfo In Language.Languages
                 If Not itemLang.DropDownItems.ContainsKey(lg.LangName) Then
-                    Dim item As New ToolStripMenuItem(lg.LangDescription, Nothing, AddressOf onSelectLang, lg.LangName)
+                    Dim item As New ToolStripMenuItem(lg.LangDisplayName, Nothing, AddressOf onSelectLang, lg.LangName)
                     itemLang.DropDownItems.Add(item)
                 End If
             Next
-            DirectCast(itemLang.DropDownItems.Item(Language.Language.LangName), ToolStripMenuItem).Checked = True
+            DirectCast(itemLang.DropDownItems.Item(Language.CurrentLanguage.LangName), ToolStripMenuItem).Checked = True
         Catch ex As Exception
         End Try
     End Sub
@@ -103,7 +103,7 @@ Partial Public Class ProcForm
     End Sub
 
     Public Sub StartToCheckUpdate(Optional ByVal blnUserCheckUpgrade As Boolean = False)
-        If Me.bgWorker.IsBusy Then
+        If Me.bgwCheckUpdate.IsBusy Then
             Return
         End If
 
@@ -111,7 +111,7 @@ Partial Public Class ProcForm
             If Not (Me.UpdateForm.IsDisposed) Then Return
         End If
 
-        Me.bgWorker.RunWorkerAsync(blnUserCheckUpgrade)
+        Me.bgwCheckUpdate.RunWorkerAsync(blnUserCheckUpgrade)
     End Sub
 
     Private Sub bgWorker_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
@@ -236,7 +236,7 @@ Partial Public Class ProcForm
                 Me.mNotifyIcon.Icon = My.Resources.quameVik_check2
                 Me.eTimer = 3
             Case 3
-                Me.mNotifyIcon.Icon = Welmero.CoreFoundation.Components.Icon.IniDefaultIcon
+                Me.mNotifyIcon.Icon = My.Resources.quameVik_check3
                 Me.eTimer = 4
             Case 4
                 Me.mNotifyIcon.Icon = My.Resources.quameVik

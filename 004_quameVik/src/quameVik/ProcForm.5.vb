@@ -144,7 +144,7 @@ Partial Public Class ProcForm
 
             If iTBdevicecount IsNot Nothing Then
                 iTBdevicecount.Clear()
-                Me.GetDataDo(iTBdevicecount, True, "")
+                Me.ReleaseObject(iTBdevicecount, True, "")
 
             End If
 
@@ -216,7 +216,7 @@ Partial Public Class ProcForm
 
             If iTBsendcount IsNot Nothing Then
                 iTBsendcount.Clear()
-                Me.GetDataDo(iTBsendcount, True, "")
+                Me.ReleaseObject(iTBsendcount, True, "")
 
             End If
 
@@ -278,7 +278,7 @@ Partial Public Class ProcForm
         AddHandler tbMgr.RecoveryConnectionChanged, AddressOf OnRecoveryConnectionChanged
         AddHandler tbMgr.ConnectFailed, AddressOf OnConnectFailed
 
-        frmMain = New MainForm(Nothing)
+        frmMain = New MainForm()
         frmMain.Show()
 
         ' True only on Windows NT platforms.

@@ -49,8 +49,8 @@ Partial Class ProcForm
 
     Private Sub OnConnecting(c As Object, e As System.EventArgs)
         ' Show the balloon only for the first device.
-        If Setting.MobileDeviceManager.ConnectedDevices.Count = 0 Then
-            ShowBalloonTip(Language.GetString("正在连接您的设备..."))
+        If MobileDeviceManager.Instance().ConnectedDevices.Count = 0 Then
+            ShowTip(Language.GetString("正在连接您的设备..."))
         End If
 
         ' Copy the open forms first, because a handler that opens or closes a form would otherwise

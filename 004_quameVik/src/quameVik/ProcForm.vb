@@ -44,6 +44,7 @@ Partial Public Class ProcForm
     ''' Windows Forms timers tick on the UI thread, every 1000 ms for tmrTimer and 500 ms here.
     ''' </summary>
     Friend WithEvents tmrUpgrade As System.Windows.Forms.Timer
+    Friend WithEvents tmrTimeOut As System.Windows.Forms.Timer
 
 
     'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
@@ -68,6 +69,7 @@ Partial Public Class ProcForm
         Me.bgwAnalyseAppSite = New System.ComponentModel.BackgroundWorker
         Me.bgwSendDeviceData = New System.ComponentModel.BackgroundWorker
         Me.tmrUpgrade = New System.Windows.Forms.Timer(Me.components)
+        Me.tmrTimeOut = New System.Windows.Forms.Timer(Me.components)
         Me.mMenu.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -175,7 +177,7 @@ Partial Public Class ProcForm
 #Region "Private declares"
     Private mainWait As Boolean
     Private loginSuccess As Boolean
-    Public SplashForm As frmSplash
+    Public SplashForm As SplashForm
     Private _updateTime As Date
     Private Shared _mSelf As ProcForm
     Private _defaultServer As String

@@ -45,19 +45,6 @@ Partial Public Class frmContact
         Me.btnNewGroup.Location = New Point(Me.btnImport.Right + 10, Me.keyCharBar.Top)
     End Sub
 
-    Private Sub dgv_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' Each selection change forces every row to match the select-all box. Checked keeps all
-        ' rows selected, and unchecked clears them all.
-        If Me.IsMousedDown Then Exit Sub
-        If Me.dgvContacts Is Nothing Then Exit Sub
-        If Me.dgvContacts.Rows.Count <= 0 Then Exit Sub
-
-        Me.dgvContacts.Rows(0).Selected = Me.chkSelectAll.Checked
-        For Each row As tbDataGridViewRow In Me.dgvContacts.Rows
-            row.Selected = Me.chkSelectAll.Checked
-        Next
-    End Sub
-
     Private Sub chkSelectAll_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkSelectAll.MouseDown
         Me.IsMousedDown = False
     End Sub

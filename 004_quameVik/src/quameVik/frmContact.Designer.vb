@@ -22,6 +22,13 @@ Partial Class frmContact
     Friend WithEvents pnlProgress As Welmero.Components.tbPanel
     Friend WithEvents pnlTop As Welmero.Components.tbPanel
     Friend WithEvents btnSave As Welmero.Components.tbButton
+    Friend WithEvents btnReset As Welmero.Components.tbButton
+    Friend WithEvents btnGroup As Welmero.Components.tbButton
+    Friend WithEvents btnCopy As Welmero.Components.tbButton
+    Friend WithEvents cmsForContact As Welmero.Components.tbContextMenuStrip
+    Friend WithEvents tbContacts As Welmero.Components.tbPanel
+    Friend WithEvents btnAdd As Welmero.Components.tbButton
+    Friend WithEvents btnChange As Welmero.Components.tbButton
     Friend WithEvents btnNewGroup As Welmero.Components.tbButton
     Friend WithEvents txtSearch As Welmero.Components.tbSearch
     Friend WithEvents btnExport As Welmero.Components.tbButton

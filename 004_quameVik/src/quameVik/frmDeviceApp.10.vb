@@ -23,17 +23,17 @@ Partial Public Class frmDeviceApp
         Dim bPath As String = ""
         Dim backupViewer As frmDeviceAppBackup = Nothing
 
-        If fgomUpABBQ Is Nothing Then
-            fgomUpABBQ = New frmDeviceAppBackup(Gqwm3bIPqd)
+        If m_frmBackup Is Nothing Then
+            m_frmBackup = New frmDeviceAppBackup(m_appPackage)
         End If
-        backupViewer = fgomUpABBQ
-        backupViewer.LoadData(info, id, result, Bp6mfJJw5d)
+        backupViewer = m_frmBackup
+        backupViewer.LoadData(info, id, result, m_CurDevice)
 
         ' The dialog is cached in the field, so later backups reuse it along with its last folder
         ' path.
         If backupViewer.ShowDialog(Me) = DialogResult.OK Then
             backupViewer = Nothing
-            bPath = fgomUpABBQ.txtBackupFolder.Text.Trim
+            bPath = m_frmBackup.txtBackupFolder.Text.Trim
 
             ' An empty folder path falls back to the default backup folder and returns without
             ' calling CheckFolder.
@@ -68,21 +68,21 @@ Partial Public Class frmDeviceApp
     End Function
 
     Private Sub SetFunctionsValue(Optional ByVal count As Integer = -1)
-        If C9hmQoJo3J IsNot Nothing Then
+        If m_Grid IsNot Nothing Then
             ' -1 means "recount": user applications on the device plus the extra count held in the
             ' field. Any other value is shown as given.
             If count = -1 Then
-                Dim list = Bp6mfJJw5d.InstalledApplications(Welmero.CoreFoundation.ApplicationType.UserApplication, False)
+                Dim list = m_CurDevice.InstalledApplications(Welmero.CoreFoundation.ApplicationType.UserApplication, False)
 
                 count = list.Count + iKMmu45qx0
             End If
-            SetFunctionValue(C9hmQoJo3J, Welmero.CoreFoundation.FunctionKey.DeviceApp, count)
+            SetFunctionValue(m_Grid, Welmero.CoreFoundation.FunctionKey.DeviceApp, count)
         End If
     End Sub
     Private Sub SetFunctionsValueCore(ByVal value As Boolean)
 
-        If C9hmQoJo3J IsNot Nothing Then
-            SetFunctionsCoreValue(C9hmQoJo3J, Welmero.CoreFoundation.FunctionKey.DeviceApp, value)
+        If m_Grid IsNot Nothing Then
+            SetFunctionsCoreValue(m_Grid, Welmero.CoreFoundation.FunctionKey.DeviceApp, value)
         End If
     End Sub
     Private Sub FileSharingSync(ByVal info As Welmero.CoreFoundation.PackageInfo, ByVal ach As Welmero.CoreFoundation.FileSharingPackageInfo)
@@ -170,8 +170,8 @@ Partial Public Class frmDeviceApp
         RefreshApp(True, False)
         ' The status line appears only when the function value stored for this screen's key
         ' converts to True.
-        If CBool(GetFunctionValue(C9hmQoJo3J, FunctionMappingKey)) Then
-            ShowState(Bp6mfJJw5d.DeviceName & ": " & str)
+        If CBool(GetFunctionValue(m_Grid, FunctionMappingKey)) Then
+            ShowState(m_CurDevice.DeviceName & ": " & str)
         End If
     End Sub
 

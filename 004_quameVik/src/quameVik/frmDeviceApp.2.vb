@@ -20,12 +20,12 @@ Partial Public Class frmDeviceApp
 
         LoadGuiState(Me)
 
-        SetToolbarEnabled(True)
-        SetStateVisible(False, String.Empty)
+        SetButtonsEnabled(True)
+        SetState(False, String.Empty)
 
         btnViewList.Checked = True
 
-        SetLoadingVisible(False)
+        SetContentLayout(False)
 
         ' The loading animation image is assigned only in the Chinese market edition.
         If Welmero.CoreFoundation.Common.RunInChina Then

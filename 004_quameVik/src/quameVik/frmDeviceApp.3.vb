@@ -59,8 +59,8 @@ Partial Public Class frmDeviceApp
 
         ' While its handlers are attached, the helper from GetInstance holds a reference to this
         ' form. Detaching them here keeps it from raising events into a closed form.
-        If Me.appInstallHelper IsNot Nothing Then
-            RemoveHandler Me.appInstallHelper.InstallEventHandler, AddressOf Me.OnInstallEventHandler
+        If Me.m_Bpinstall IsNot Nothing Then
+            RemoveHandler Me.m_Bpinstall.InstallEventHandler, AddressOf Me.OnInstallEventHandler
         End If
 
         ' The authorizer is also obtained through GetInstance, so both of its events are detached
@@ -77,8 +77,8 @@ Partial Public Class frmDeviceApp
         Dim linkCellStyle As DataGridViewCellStyle
         Dim tbColApplicationName As tbDataGridViewTextBoxColumnEx
 
-        Me.dgvDeviceApp = New tbDataGridViewEx()
-        With Me.dgvDeviceApp
+        Me.m_dgvDeviceApp = New tbDataGridViewEx()
+        With Me.m_dgvDeviceApp
             ' Layout is suspended while all columns are added, so the grid lays out once at
             ' ResumeLayout instead of once per column.
             .SuspendLayout()
@@ -113,28 +113,28 @@ Partial Public Class frmDeviceApp
 
         ' Each handler is removed before it is added. RemoveHandler on a handler that is not
         ' attached does nothing, so the pair always leaves exactly one subscription.
-        RemoveHandler Me.dgvDeviceApp.CellButtonClick, AddressOf Me.OnCellButtonClick
-        AddHandler Me.dgvDeviceApp.CellButtonClick, AddressOf Me.OnCellButtonClick
-        RemoveHandler Me.dgvDeviceApp.ShowToolTip, AddressOf Me.OnShowToolTip
-        AddHandler Me.dgvDeviceApp.ShowToolTip, AddressOf Me.OnShowToolTip
-        RemoveHandler Me.dgvDeviceApp.DragEnter, AddressOf Me.OnDataGridDragEnter
-        AddHandler Me.dgvDeviceApp.DragEnter, AddressOf Me.OnDataGridDragEnter
-        RemoveHandler Me.dgvDeviceApp.DragDrop, AddressOf Me.OnDataGridDragDrop
-        AddHandler Me.dgvDeviceApp.DragDrop, AddressOf Me.OnDataGridDragDrop
+        RemoveHandler Me.m_dgvDeviceApp.CellButtonClick, AddressOf Me.OnCellButtonClick
+        AddHandler Me.m_dgvDeviceApp.CellButtonClick, AddressOf Me.OnCellButtonClick
+        RemoveHandler Me.m_dgvDeviceApp.ShowToolTip, AddressOf Me.OnShowToolTip
+        AddHandler Me.m_dgvDeviceApp.ShowToolTip, AddressOf Me.OnShowToolTip
+        RemoveHandler Me.m_dgvDeviceApp.DragEnter, AddressOf Me.OnDataGridDragEnter
+        AddHandler Me.m_dgvDeviceApp.DragEnter, AddressOf Me.OnDataGridDragEnter
+        RemoveHandler Me.m_dgvDeviceApp.DragDrop, AddressOf Me.OnDataGridDragDrop
+        AddHandler Me.m_dgvDeviceApp.DragDrop, AddressOf Me.OnDataGridDragDrop
 
         ' 自控件加入setup中的生成代码不好处理，故在此从系统画布移动到主画布
-        Me.pnlContainer.Controls.Add(Me.dgvDeviceApp)
+        Me.pnlContainer.Controls.Add(Me.m_dgvDeviceApp)
     End Sub
 
     Private Sub InitAppInstallHelper()
-        If Me.appInstallHelper Is Nothing Then
-            Me.appInstallHelper = iPhoneInstallHelper.GetInstance(Me.m_device)
+        If Me.m_Bpinstall Is Nothing Then
+            Me.m_Bpinstall = iPhoneInstallHelper.GetInstance(Me.m_CurDevice)
         End If
 
         ' This method can run more than once for the same helper. The remove-then-add pair stops
         ' OnInstallEventHandler from firing twice per event.
-        RemoveHandler Me.appInstallHelper.InstallEventHandler, AddressOf Me.OnInstallEventHandler
-        AddHandler Me.appInstallHelper.InstallEventHandler, AddressOf Me.OnInstallEventHandler
+        RemoveHandler Me.m_Bpinstall.InstallEventHandler, AddressOf Me.OnInstallEventHandler
+        AddHandler Me.m_Bpinstall.InstallEventHandler, AddressOf Me.OnInstallEventHandler
     End Sub
 
 #Region "加载"
@@ -142,7 +142,7 @@ Partial Public Class frmDeviceApp
         ' Subscriptions and the initial state are set only when the authorizer is first created.
         ' Later calls leave an existing authorizer untouched.
         If Me.m_authorizer Is Nothing Then
-            Me.m_authorizer = Welmero.Device.AuthorizeHelper.GetInstance(Me.m_device)
+            Me.m_authorizer = Welmero.Device.AuthorizeHelper.GetInstance(Me.m_CurDevice)
             Me.m_authorizer.AuthVersion = IniSetting.GetAuthVersion()
             RemoveHandler Me.m_authorizer.AuthorizeStateChanged, AddressOf Me.OnAuthStateChanged
             AddHandler Me.m_authorizer.AuthorizeStateChanged, AddressOf Me.OnAuthStateChanged
@@ -159,7 +159,7 @@ Partial Public Class frmDeviceApp
         End If
     End Sub
 
-    Private Sub tmrLoad_Tick(ByVal c As Object, ByVal e As EventArgs)
+    Private Sub tmrLoad_Tick(ByVal c As Object, ByVal e As EventArgs) Handles tmrLoad.Tick
         ' The timer is disabled before the work starts so the tick runs only once. Each call to
         ' InitDataGird builds a new grid and adds it to pnlContainer.
         Me.tmrLoad.Enabled = False
@@ -184,7 +184,7 @@ Partial Public Class frmDeviceApp
 
             ' Install is called only when the dialog returned OK and at least one file was picked.
             If pkgList.Count > 0 Then
-                Me.appInstallHelper.InstallApplication(pkgList, False, False)
+                Me.m_Bpinstall.InstallApplication(pkgList, False, False)
             End If
         End If
 

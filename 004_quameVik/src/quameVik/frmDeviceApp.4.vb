@@ -22,10 +22,10 @@ Partial Public Class frmDeviceApp
 
     Private Sub OpenFileSharingForm(ByVal pkgInfo As Welmero.CoreFoundation.FileSharingPackageInfo)
         Try
-            Dim frmFileShare As New frmFile(app, device, FileFormType.FileSharingApp, pkgInfo)
+            Dim frmFileShare As New frmFile(m_appPackage, m_CurDevice, FileFormType.FileSharingApp, pkgInfo)
             ' app is held as IApplication and used here as the owner Form. If that conversion
             ' throws, the catch below swallows it and nothing is shown.
-            Dim parent As Form = app
+            Dim parent As Form = m_appPackage
             frmFileShare.StartPosition = FormStartPosition.Manual
             If frmFileShare.tbAutoSetFormSize = False Then
                 ' Leaves a 50 px margin left and right and ends 10 px above the parent's bottom,
@@ -47,40 +47,40 @@ Partial Public Class frmDeviceApp
                     frmFileShare.Location = New Point(parent.Left + (parent.Width - frmFileShare.Width) / 2, parent.Top + (parent.Height - frmFileShare.Height) / 2)
                 End If
             End If
-            frmFileShare.Show(app)
+            frmFileShare.Show(m_appPackage)
         Catch ex As Exception
         End Try
     End Sub
 
     Private Sub app_CellButtonClick(ByVal sender As Object, ByVal e As CellButtonEventArgs)
         Try
-            Dim row As DataGridViewRow = dgvwAppList.Rows(e.Cell.RowIndex)
+            Dim row As DataGridViewRow = m_dgvDeviceApp.Rows(e.Cell.RowIndex)
 
             Select Case e.CellButton
                 Case CellButtonStyle.Backup
-                    If Not CheckCanBackup(row) Then Return
+                    If Not HasBackupInfo(row) Then Return
                     Dim pkgInfo As Welmero.CoreFoundation.FileSharingPackageInfo = CType(row.Tag, Welmero.CoreFoundation.FileSharingPackageInfo)
-                    Dim sFolder As String = GetBackupFolder(pkgInfo, 1, False)
+                    Dim sFolder As String = FileSharingBackup(pkgInfo, 1, False)
                     ' An empty folder string means no backup is started.
                     If sFolder.Length > 0 Then
                         ' The same checkbox value picks the file name and is stored in the
                         ' BackupInfo, so both stay consistent.
-                        Dim sBackupFile As String = IO.Path.Combine(sFolder, GetBackupFileName(pkgInfo, currentBackupFrom.ckbBackAllRecord.Checked))
-                        row.Cells("Backup").Tag = New BackupInfo(sBackupFile, currentBackupFrom.ckbBackAllRecord.Checked)
+                        Dim sBackupFile As String = IO.Path.Combine(sFolder, GetBackupFileName(pkgInfo, m_frmBackup.ckbBackAllRecord.Checked))
+                        row.Cells("Backup").Tag = New BackupInfo(sBackupFile, m_frmBackup.ckbBackAllRecord.Checked)
                         row.Cells("BackupPath").Value = sBackupFile
                         Dim rows As New List(Of DataGridViewRow)
                         rows.Add(row)
-                        BackupAppPackages(rows)
+                        StartBackupApps(rows)
                     End If
 
                 Case CellButtonStyle.Uninstall
-                    Dim message As String = String.Format(Language.GetString("确定取消安装$1吗？"), dgvwAppList.Rows(e.Cell.RowIndex).Cells("ApplicationName").Value)
+                    Dim message As String = String.Format(Language.GetString("确定取消安装$1吗？"), m_dgvDeviceApp.Rows(e.Cell.RowIndex).Cells("ApplicationName").Value)
                     ' Cancel is the default button, so pressing Enter does not uninstall.
-                    Dim result As DialogResult = tbMessageBox.Show(app, message, Language.GetString("系统提示"), MessageBoxButtons.OKCancel, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button2)
+                    Dim result As DialogResult = tbMessageBox.Show(m_appPackage, message, Language.GetString("系统提示"), MessageBoxButtons.OKCancel, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button2)
                     If result = Windows.Forms.DialogResult.OK Then
                         Dim rows As New List(Of DataGridViewRow)
                         rows.Add(row)
-                        UnInstallAppPackages(rows)
+                        UnInstallApps(rows)
                     End If
 
                 Case CellButtonStyle.Cancel
@@ -89,7 +89,7 @@ Partial Public Class frmDeviceApp
                     Dim sCellValue As String = row.Cells(DataGridViewButtonCellEx.ActionResultColName).Value & ""
                     Select Case sCellValue
                         Case DataGridViewButtonCellEx.InstallingLabel
-                            m_installHelper.CancelInstallApp(CType(row.Tag, Welmero.CoreFoundation.PackageInfo))
+                            m_Bpinstall.CancelInstallApp(CType(row.Tag, Welmero.CoreFoundation.PackageInfo))
                         Case DataGridViewButtonCellEx.RemovingLabel
                             Dim pkgInfo As Welmero.CoreFoundation.FileSharingPackageInfo = CType(row.Tag, Welmero.CoreFoundation.FileSharingPackageInfo)
                             ' The row is not taken out of the queue. Its key, identifier followed
@@ -121,21 +121,21 @@ Partial Public Class frmDeviceApp
                     End If
 
                 Case CellButtonStyle.Reinstall
-                    Dim packageInfo2 As Welmero.CoreFoundation.PackageInfo = CType(dgvwAppList.Rows(e.Cell.RowIndex).Tag, Welmero.CoreFoundation.PackageInfo)
+                    Dim packageInfo2 As Welmero.CoreFoundation.PackageInfo = CType(m_dgvDeviceApp.Rows(e.Cell.RowIndex).Tag, Welmero.CoreFoundation.PackageInfo)
                     If packageInfo2 Is Nothing Then Return
                     Dim pinfo As New List(Of PackageInfo)
                     pinfo.Add(packageInfo2)
                     ' The row shows the waiting label before the helper receives the package.
-                    dgvwAppList.Rows(e.Cell.RowIndex).Cells(DataGridViewButtonCellEx.ActionResultColName).Value = DataGridViewButtonCellEx.WaitingForInstallLabel
-                    m_installHelper.InstallApplication(pinfo, False)
+                    m_dgvDeviceApp.Rows(e.Cell.RowIndex).Cells(DataGridViewButtonCellEx.ActionResultColName).Value = DataGridViewButtonCellEx.WaitingForInstallLabel
+                    m_Bpinstall.InstallApplication(pinfo, False)
 
                 Case CellButtonStyle.Failed
                     ' The language name fills the URL template's placeholder.
-                    Dim strOpenPath As String = String.Format(Configuration.Resources.InstallFailedInstructionUrl, Language.CurrentLanguage.LangName)
+                    Dim strOpenPath As String = String.Format(WebUrl.InstallFailedUrl, Language.CurrentLanguage.LangName)
                     Common.OpenExplorer(strOpenPath)
 
                 Case CellButtonStyle.Document
-                    Dim pfi As Welmero.CoreFoundation.FileSharingPackageInfo = CType(dgvwAppList.Rows(e.Cell.RowIndex).Tag, Welmero.CoreFoundation.FileSharingPackageInfo)
+                    Dim pfi As Welmero.CoreFoundation.FileSharingPackageInfo = CType(m_dgvDeviceApp.Rows(e.Cell.RowIndex).Tag, Welmero.CoreFoundation.FileSharingPackageInfo)
                     If pfi Is Nothing Then Return
                     OpenFileSharingForm(pfi)
             End Select
@@ -145,7 +145,7 @@ Partial Public Class frmDeviceApp
 
     Private Sub app_CellMouseEnter(ByVal sender As Object, ByVal e As CellButtonEventArgs)
         Try
-            Dim row As DataGridViewRow = dgvwAppList.Rows(e.Cell.RowIndex)
+            Dim row As DataGridViewRow = m_dgvDeviceApp.Rows(e.Cell.RowIndex)
             Dim ptMouse As Point = MousePosition
             Dim ptClient As Point = Me.PointToClient(ptMouse)
             ' The tooltip sits 10 px right of and below the cursor, in this form's client
@@ -205,7 +205,7 @@ Partial Public Class frmDeviceApp
             End If
         Next
         If clsts.Count > 0 Then
-            m_installHelper.InstallApplication(clsts, False, False)
+            m_Bpinstall.InstallApplication(clsts, False, False)
         Else
             tbMessageBox.Show(Me, Language.GetString("请拖放合法的应用文件。(.ipa, .appzip)"), Language.GetString("系统提示"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Return
@@ -228,7 +228,7 @@ Partial Public Class frmDeviceApp
             End If
         Catch ex As Exception
         End Try
-        threadLoadData = New Thread(AddressOf LoadDataThread)
+        threadLoadData = New Thread(AddressOf RefreshApps)
         With threadLoadData
             ' A background thread does not keep the process alive after the window closes.
             .IsBackground = True

@@ -23,16 +23,16 @@ Partial Public Class frmDeviceApp
         Try
             Dim force As Boolean = CBool(state)
             Me.SetBusy(True)
-            Me.ShowLoadingIndicator(True)
+            Me.SetContentLayout(True)
 
             Dim appDic As Dictionary(Of String, FileSharingPackageInfo) _
-                = device.InstalledApplications(ApplicationType.User, force)
+                = m_CurDevice.InstalledApplications(ApplicationType.User, force)
 
             ' An empty first result gets one retry after 200 ms, in case the device list is not
             ' ready on the first call.
             If GetAppCount(appDic) = 0 Then
                 Thread.Sleep(200)
-                appDic = device.InstalledApplications(ApplicationType.User, force)
+                appDic = m_CurDevice.InstalledApplications(ApplicationType.User, force)
             End If
 
             ' Packages from the device folder go into appDic before any rows are built, so they
@@ -43,19 +43,19 @@ Partial Public Class frmDeviceApp
 
             End Try
 
-            gridApps.tbShowNoData = False
+            m_dgvDeviceApp.tbShowNoData = False
             ' Busy state is cleared before rows are added, so the grid fills in before icons,
             ' names and metadata arrive.
             Me.SetBusy(False)
-            Me.ShowLoadingIndicator(False)
+            Me.SetContentLayout(False)
             AddAppItems(appDic, force)
             UpdateAppCount(GetAppCount(appDic))
 
 
             Try
-                device.StartSpringboardservices()
+                m_CurDevice.StartSpringboardservices()
 
-                For Each row As tbDataGridViewRow In Me.gridApps.Rows
+                For Each row As tbDataGridViewRow In Me.m_dgvDeviceApp.Rows
 
                     If row.Cells(GetEncodedString(97602)).Value = GetEncodedString(97622) Then
                         Continue For
@@ -67,7 +67,7 @@ Partial Public Class frmDeviceApp
                     Try
                         Dim img As Image = Nothing
                         If app.PackageType = PackageType.User Then
-                            img = device.GetPackageIconReg(app.Identifier, app.Version)
+                            img = m_CurDevice.GetApplicationIcon(app.Identifier, app.Version)
                         Else
                             img = InstalledAppIcon(app.Identifier, GetAppVersion(app))
                         End If
@@ -75,8 +75,8 @@ Partial Public Class frmDeviceApp
                         ' A missing icon restarts the springboard services so the next row gets a
                         ' fresh connection.
                         If img Is Nothing Then
-                            device.CloseSpringboardservices()
-                            device.StartSpringboardservices()
+                            m_CurDevice.CloseSpringboardservices()
+                            m_CurDevice.StartSpringboardservices()
                         Else
                             app.InitImage(img, True)
                             ' The image is disposed right after InitImage, so InitImage must not
@@ -93,14 +93,14 @@ Partial Public Class frmDeviceApp
                 Next
                 ' Closes the springboard services opened before the loop; an exception in the loop
                 ' jumps past this line.
-                device.CloseSpringboardservices()
+                m_CurDevice.CloseSpringboardservices()
 
             Catch ex As Exception
                 Common.LogException(ex.ToString)
             End Try
-            iPhoneDeviceHelper.GetDeviceITunesMedataInfo(device, appDic)
+            iPhoneDeviceHelper.GetDeviceITunesMedataInfo(m_CurDevice, appDic)
             Try
-                For Each row As tbDataGridViewRow In Me.gridApps.Rows
+                For Each row As tbDataGridViewRow In Me.m_dgvDeviceApp.Rows
 
                     If row.Cells(GetEncodedString(97642)).Value = GetEncodedString(97662) Then
                         Continue For
@@ -114,7 +114,7 @@ Partial Public Class frmDeviceApp
             Catch ex As Exception
             End Try
 
-            device.InstalledApplicationsDetail(ApplicationType.User)
+            m_CurDevice.InstalledApplicationsDetail(ApplicationType.User)
             Me.OnLoadAppsFinished()
         Catch ex As Exception
             Common.LogException(ex.ToString)
@@ -132,14 +132,14 @@ Partial Public Class frmDeviceApp
         Dim appname As String, app2 As FileSharingPackageInfo
         Dim iconPath As String
 
-        If device Is Nothing Then
+        If m_CurDevice Is Nothing Then
             Return
         End If
 
         remote = ""
         local = ""
-        If device.Exists(czRemotePath) Then
-            names = device.GetFiles(czRemotePath)
+        If m_CurDevice.Exists(czRemotePath) Then
+            names = m_CurDevice.GetFiles(czRemotePath)
 
             If names IsNot Nothing Then
                 If names.Length = 0 Then
@@ -156,7 +156,7 @@ Partial Public Class frmDeviceApp
                     local = GetImageCachePath() & appname
 
                     If appname.EndsWith(GetEncodedString(97688)) Then
-                        If device.DownFromPhone(remote, local) AndAlso File.Exists(local) Then
+                        If m_CurDevice.DownFromPhone(remote, local) AndAlso File.Exists(local) Then
                             i = i + 1
                             app2 = New FileSharingPackageInfo()
                             Me.SetPackageType(app2, PackageType.Local)
@@ -164,7 +164,7 @@ Partial Public Class frmDeviceApp
 
                             If app2.Identifier.Length > 0 AndAlso Not dict.ContainsKey(GetAppKey(app2)) Then
                                 iconPath = czRemotePath.TrimEnd("/"c) & GetEncodedString(97704) & appname.Replace(GetEncodedString(97710), GetEncodedString(97726))
-                                iPhoneDeviceHelper.SaveDevicePXLPNGIcon(device, app2.Identifier, GetAppVersion(app2), iconPath)
+                                iPhoneDeviceHelper.SaveDevicePXLPNGIcon(m_CurDevice, app2.Identifier, GetAppVersion(app2), iconPath)
                                 dict.Add(GetAppKey(app2), app2)
 
                                 ' Only non-forced refreshes count toward _newAppCount.
@@ -203,7 +203,7 @@ Partial Public Class frmDeviceApp
                 Return
             End If
 
-            Me.gridApps.SuspendLayout()
+            Me.m_dgvDeviceApp.SuspendLayout()
 
             app = New FileSharingPackageInfo
             oldRow = Me.FindAppRow(newranted.Identifier)
@@ -226,16 +226,16 @@ Partial Public Class frmDeviceApp
 
             Dim strdocdisk As String = CStr(IIf(app.AppDocomentDiskUsage > 0, app.AppDocomentDiskDsiplay, Me.Language.GetString(GetEncodedString(97780))))
 
-            Me.gridApps.ClearSelection()
+            Me.m_dgvDeviceApp.ClearSelection()
             row = New tbDataGridViewRow()
             row.Height = 58
             ' The Apple ID is added to the name only when it is non-empty.
-            row.CreateCells(Me.gridApps, False, app.Name & IIf(app.AppleId.Length > 0, GetEncodedString(97822) & app.AppleId, ""), app.Version, strdisk, strdocdisk, "", GetAppKey(app), "", GetPackageType(app).ToString(), "", "")
+            row.CreateCells(Me.m_dgvDeviceApp, False, app.Name & IIf(app.AppleId.Length > 0, GetEncodedString(97822) & app.AppleId, ""), app.Version, strdisk, strdocdisk, "", GetAppKey(app), "", GetPackageType(app).ToString(), "", "")
 
             ' New or replaced rows always go to the top.
-            Me.gridApps.Rows.Insert(0, row)
+            Me.m_dgvDeviceApp.Rows.Insert(0, row)
             If Not _keepScrollPosition Then
-                Me.gridApps.FirstDisplayedScrollingRowIndex = 0
+                Me.m_dgvDeviceApp.FirstDisplayedScrollingRowIndex = 0
             End If
 
             cellProgess = row.Cells(GetEncodedString(97830))
@@ -271,9 +271,9 @@ Partial Public Class frmDeviceApp
             ' Tag must hold the FileSharingPackageInfo, because RefreshApps casts it back for icon
             ' and name updates.
             row.Tag = app
-            Me.RefreshGrid(Me.gridApps)
+            Me.RefreshGrid(Me.m_dgvDeviceApp)
 
-            Me.gridApps.ResumeLayout()
+            Me.m_dgvDeviceApp.ResumeLayout()
         Catch ex As Exception
             Common.LogException(ex.ToString)
         End Try

@@ -26,19 +26,19 @@ Partial Public Class frmDeviceApp
                 Dim d As New SetListHandle(AddressOf SetAppList)
                 Me.Invoke(d, New Object() {dict, bClearItems})
             Else
-                dgv.SuspendLayout()
+                m_dgvDeviceApp.SuspendLayout()
                 If bClearItems Then
                     Try
                         ' Each icon is detached from its cell before it is disposed, so the grid
                         ' never holds a disposed image.
-                        For i As Integer = dgv.Rows.Count - 1 To 0 Step -1
+                        For i As Integer = m_dgvDeviceApp.Rows.Count - 1 To 0 Step -1
                             Dim tbCell As tbDataGridViewTextBoxCell = CType(
-                                    dgv.Rows(i).Cells(ColumnIcon), tbDataGridViewTextBoxCell)
+                                    m_dgvDeviceApp.Rows(i).Cells(ColumnIcon), tbDataGridViewTextBoxCell)
                             Dim oldBmp As Image = tbCell.tbIcon
                             tbCell.tbIcon = Nothing
                             oldBmp.Dispose()
                         Next
-                        dgv.Rows.Clear()
+                        m_dgvDeviceApp.Rows.Clear()
                     Catch
 
                     End Try
@@ -46,7 +46,7 @@ Partial Public Class frmDeviceApp
                 ' The grid is sorted only when it was empty before this call. Rows added to a grid
                 ' that already has rows stay at the end, unsorted.
                 Dim bNeedSort As Boolean = True
-                If dgv.Rows.Count > 0 Then
+                If m_dgvDeviceApp.Rows.Count > 0 Then
                     bNeedSort = False
                 End If
                 ' Every row added in this call shares this one clone until WriteCellIcon gives the
@@ -67,14 +67,14 @@ Partial Public Class frmDeviceApp
                     row.Height = 58
                     ' The values must follow the grid's column order, because CreateCells fills
                     ' cells by position.
-                    row.CreateCells(dgv, False,
+                    row.CreateCells(m_dgvDeviceApp, False,
                                     app.Name & " ",
                                     app.Version,
                                     isTF,
                                     isNone, "",
                                     app.Identifier, "",
                                     app.PackageType.ToString(), "", "")
-                    dgv.Rows.Add(row)
+                    m_dgvDeviceApp.Rows.Add(row)
                     Dim ButtonCell As tbDataGridViewProgressCellEx = CType(row.Cells(ColumnProgress),
                                                                          tbDataGridViewProgressCellEx)
                     ButtonCell.tbProgressStyle = ProgressStyle.Button
@@ -106,7 +106,7 @@ Partial Public Class frmDeviceApp
                     End If
                 Next
                 If bNeedSort Then
-                    dgv.Sort(dgv.Columns(ColumnAppName), System.ComponentModel.ListSortDirection.Ascending)
+                    m_dgvDeviceApp.Sort(m_dgvDeviceApp.Columns(ColumnAppName), System.ComponentModel.ListSortDirection.Ascending)
                 End If
 
                 ' Reapplies the current filter so newly added rows follow the search text.
@@ -114,10 +114,10 @@ Partial Public Class frmDeviceApp
                 If keyword.Length > 0 Then
                     SearchItem(keyword)
                 End If
-                dgv.ClearSelection()
+                m_dgvDeviceApp.ClearSelection()
 
-                dgv.tbShowNoData = True
-                dgv.ResumeLayout()
+                m_dgvDeviceApp.tbShowNoData = True
+                m_dgvDeviceApp.ResumeLayout()
             End If
 
         Catch ex As Exception
@@ -151,9 +151,9 @@ Partial Public Class frmDeviceApp
                 Dim d As New WriteList(AddressOf WriteAppDisk)
                 Me.Invoke(d)
             Else
-                dgv.SuspendLayout()
+                m_dgvDeviceApp.SuspendLayout()
                 Dim app As FileSharingPackageInfo
-                For Each Row As tbDataGridViewRow In dgv.Rows
+                For Each Row As tbDataGridViewRow In m_dgvDeviceApp.Rows
                     ' The tag is left as it is, so every later call rewrites these cells again.
                     If (Not Row.Cells(ColumnDiskUsage).Tag Is Nothing AndAlso
                         Row.Cells(ColumnDiskUsage).Tag.ToString() <> CachePing) Then
@@ -166,8 +166,8 @@ Partial Public Class frmDeviceApp
                                                        app.AppDocomentDiskUsageDisplay,
                                                        Language.GetString(LK.IOS_NONE))
                 Next
-                dgv.ResumeLayout()
-                dgv.Refresh()
+                m_dgvDeviceApp.ResumeLayout()
+                m_dgvDeviceApp.Refresh()
             End If
         Catch ex As Exception
             Common.LogException(ex.ToString())
@@ -191,7 +191,7 @@ Partial Public Class frmDeviceApp
                     id = app.Name
                 End If
                 row.Cells(ColumnTelePhoneNo).Value = id
-                dgv.Refresh()
+                m_dgvDeviceApp.Refresh()
             End If
         Catch ex As Exception
             Common.LogException(ex.ToString())
@@ -227,7 +227,7 @@ Partial Public Class frmDeviceApp
 
         Try
             Utility.WaitSeconds(0.3)
-            dgv.ClearSelection()
+            m_dgvDeviceApp.ClearSelection()
             Me.SearchItem(CType(obj, String))
         Catch ex As Exception
             Common.LogException(ex.ToString())
@@ -244,7 +244,7 @@ Partial Public Class frmDeviceApp
         Dim fullPyname As String
         Dim firstPyname As String
         condition = condition.ToLower()
-        For Each row As DataGridViewRow In dgv.Rows
+        For Each row As DataGridViewRow In m_dgvDeviceApp.Rows
             If condition.Length = 0 Then
                 row.Visible = True
                 cnt += 1
@@ -271,10 +271,10 @@ Partial Public Class frmDeviceApp
         Next
 
         If condition.Length = 0 Then
-            Line2.ShowInfoMsg(FunctionKey.Default, "")
+            m_Grid.ShowInfoMsg(FunctionKey.Default, "")
             Return
         Else
-            Line2.ShowInfoMsg(FunctionKey.Default, String.Format(Language.GetString(LK.IOS_COUNT), cnt.ToString()))
+            m_Grid.ShowInfoMsg(FunctionKey.Default, String.Format(Language.GetString(LK.IOS_COUNT), cnt.ToString()))
         End If
     End Sub
 

@@ -46,7 +46,7 @@ Partial Public Class frmDeviceApp
                 Me.btnInstall.Enabled = en
                 Me.btnUninstall.Enabled = en
                 Me.btnRepair.Enabled = en
-                Me.tbSearch1.Enabled = en
+                Me.txtSearch.Enabled = en
 
                 If en Then
                     ' Refresh comes back only when no install, uninstall or repair is running, so
@@ -96,44 +96,44 @@ Partial Public Class frmDeviceApp
     ''' The value argument is read only by Install and Download. The text argument is read only by
     ''' Message.
     ''' </summary>
-    Private Sub SetInstallProgress(ByVal state As InstallState, ByVal row As DataGridViewRow, Optional ByVal value As Integer = -1, Optional ByVal text As String = "")
+    Private Sub SetInstallProgress(ByVal state As InstallProgressState, ByVal row As DataGridViewRow, Optional ByVal value As Integer = -1, Optional ByVal text As String = "")
         Dim progressCell As tbDataGridViewProgressCellEx = CType(row.Cells("ProgressColumn"), tbDataGridViewProgressCellEx)
         Select Case state
-            Case InstallState.Cancel
+            Case InstallProgressState.Cancel
                 progressCell.Enabled = True
                 progressCell.tbShowCancelButton = False
                 progressCell.tbProgressStyle = ProgressStyle.Button
                 row.Cells("ExtraColumn").Value = ""
                 ' Unlike the uninstall Cancel, this also clears the cell text.
                 progressCell.tbText = ""
-            Case InstallState.Fail
+            Case InstallProgressState.Fail
                 progressCell.Enabled = True
                 progressCell.tbShowCancelButton = True
                 progressCell.tbProgressStyle = ProgressStyle.Text
                 progressCell.tbText = Me.Language.GetString("Fail")
-            Case InstallState.Install
+            Case InstallProgressState.Install
                 progressCell.Enabled = True
                 progressCell.tbShowCancelButton = False
                 progressCell.tbProgressStyle = ProgressStyle.Progress
                 progressCell.tbProgressValue = value
                 progressCell.tbText = Me.Language.GetString("Installing...")
-            Case InstallState.Download
+            Case InstallProgressState.Download
                 progressCell.Enabled = True
                 progressCell.tbShowCancelButton = True
                 progressCell.tbProgressStyle = ProgressStyle.Progress
                 progressCell.tbProgressValue = value
                 progressCell.tbText = Me.Language.GetString("Downloading...")
-            Case InstallState.Backup
+            Case InstallProgressState.Backup
                 progressCell.Enabled = True
                 progressCell.tbShowCancelButton = False
                 progressCell.tbProgressStyle = ProgressStyle.BackupFolder
                 progressCell.tbText = Me.Language.GetString("Backing up...")
-            Case InstallState.Finish
+            Case InstallProgressState.Finish
                 progressCell.Enabled = True
                 progressCell.tbShowCancelButton = False
                 progressCell.tbProgressStyle = ProgressStyle.Text
                 progressCell.tbText = Me.Language.GetString("Finish")
-            Case InstallState.Message
+            Case InstallProgressState.Message
                 progressCell.Enabled = True
                 progressCell.tbShowCancelButton = False
                 progressCell.tbProgressStyle = ProgressStyle.Text

@@ -305,7 +305,7 @@ Namespace quameVik
 
                         ' With no device, the row is dropped from the queue and its cell keeps the
                         ' waiting state.
-                        If mDevice Is Nothing Then
+                        If m_CurDevice Is Nothing Then
                             Continue While
                         End If
 
@@ -332,9 +332,9 @@ Namespace quameVik
                         ' which can fill errMessage. The other path gives no message, so a failure
                         ' there shows an empty error text.
                         If dgvRow.Cells("MyColumnFolder").Value & "" = PackageType.Ipa.ToString() Then
-                            retUnistall = Me.mDevice.UninstallApplication(strIdentifier, errMessage)
+                            retUnistall = Me.m_CurDevice.UninstallApplication(strIdentifier, errMessage)
                         Else
-                            retUnistall = iPhoneDeviceHelper.UnInstallPxl(strIdentifier, mDevice)
+                            retUnistall = iPhoneDeviceHelper.UnInstallPxl(strIdentifier, m_CurDevice)
                             If retUnistall Then
                                 ' The installing count is lowered only on this path, and only when
                                 ' the uninstall succeeded.
@@ -371,10 +371,10 @@ Namespace quameVik
         ''' </summary>
         Private Sub RemoveInstallingList(ByVal DgvRow As DataGridViewRow)
             '找到对应行，从DataGridView删除
-            If mDataGridView.InvokeRequired Then
-                mDataGridView.Invoke(New RemoveRowCallback(AddressOf RemoveInstallingList), New Object() {DgvRow})
-            ElseIf mDataGridView.Rows.Contains(DgvRow) Then
-                mDataGridView.Rows.Remove(DgvRow)
+            If m_dgvDeviceApp.InvokeRequired Then
+                m_dgvDeviceApp.Invoke(New RemoveRowCallback(AddressOf RemoveInstallingList), New Object() {DgvRow})
+            ElseIf m_dgvDeviceApp.Rows.Contains(DgvRow) Then
+                m_dgvDeviceApp.Rows.Remove(DgvRow)
             End If
         End Sub
 #End Region
@@ -385,16 +385,16 @@ Namespace quameVik
             Dim lstRows As List(Of DataGridViewRow)
             Dim sAppName As String
 
-            If mDataGridView Is Nothing OrElse mDataGridView.SelectedRows.Count = 0 Then
-                tbMessageBox.Show(mApplication, Language.GetString("请选择要卸载的应用"), Language.GetString("提示"), MessageBoxButtons.OK)
+            If m_dgvDeviceApp Is Nothing OrElse m_dgvDeviceApp.SelectedRows.Count = 0 Then
+                tbMessageBox.Show(m_appPackage, Language.GetString("请选择要卸载的应用"), Language.GetString("提示"), MessageBoxButtons.OK)
                 Exit Sub
             End If
 
             lstRows = New List(Of DataGridViewRow)
-            For Each objRow As DataGridViewRow In mDataGridView.SelectedRows
+            For Each objRow As DataGridViewRow In m_dgvDeviceApp.SelectedRows
                 ' Rows that fail IsValidUninstallRow are dropped. If none are left, the method
                 ' exits without a message.
-                If IsValidUninstallRow(objRow) Then
+                If CanUninstallApp(objRow) Then
                     lstRows.Add(objRow)
                 End If
             Next
@@ -405,11 +405,11 @@ Namespace quameVik
 
             ' The wording depends on how many rows are selected, not on how many passed the check.
             ' The app name is appended only when exactly one row is selected.
-            sAppName = CStr(IIf(mDataGridView.SelectedRows.Count = 1, Language.GetString("是否确定卸载应用") & mDataGridView.SelectedRows(0).Cells("MyColumnAppName").Value, Language.GetString("是否确定卸载这些应用？")))
+            sAppName = CStr(IIf(m_dgvDeviceApp.SelectedRows.Count = 1, Language.GetString("是否确定卸载应用") & m_dgvDeviceApp.SelectedRows(0).Cells("MyColumnAppName").Value, Language.GetString("是否确定卸载这些应用？")))
 
             ' The second button is the default, so pressing Enter does not uninstall. Any answer
             ' other than Yes cancels.
-            If tbMessageBox.Show(mApplication, sAppName, Language.GetString("卸载应用提示"), MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) <> DialogResult.Yes Then
+            If tbMessageBox.Show(m_appPackage, sAppName, Language.GetString("卸载应用提示"), MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) <> DialogResult.Yes Then
                 Exit Sub
             End If
 

@@ -25,13 +25,13 @@ Partial Public Class frmDeviceApp
     Private _IsWorking As Boolean
 
     Private Sub btnBackup_Click()
-        If _ctlAppList Is Nothing OrElse _ctlAppList.SelectedRows.Count = 0 Then
-            tbMessageBox.Show(_Main, Language.StrNotChooseAnyItem, Language.StrPrompt, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If m_dgvDeviceApp Is Nothing OrElse m_dgvDeviceApp.SelectedRows.Count = 0 Then
+            tbMessageBox.Show(m_appPackage, Language.StrNotChooseAnyItem, Language.StrPrompt, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return
         End If
 
         Dim arrAppsRow As New List(Of DataGridViewRow)
-        For Each row As DataGridViewRow In _ctlAppList.SelectedRows
+        For Each row As DataGridViewRow In m_dgvDeviceApp.SelectedRows
             If HasBackupInfo(row) Then arrAppsRow.Add(row)
         Next
 
@@ -55,15 +55,15 @@ Partial Public Class frmDeviceApp
 
         ' After the sort this is the topmost selected row.
         Dim appInfo As FileSharingPackageInfo = arrAppsRow(0).Tag
-        Dim ExportFolder As String = GetBackupFolder(appInfo, arrAppsRow.Count, CBool(IIf(arrAppsRow.Count > 1, True, False)))
+        Dim ExportFolder As String = FileSharingBackup(appInfo, arrAppsRow.Count, CBool(IIf(arrAppsRow.Count > 1, True, False)))
         ' An empty folder ends the backup before any row is touched.
         If ExportFolder.Length <= 0 Then Return
 
         For Each row As DataGridViewRow In arrAppsRow
             Dim rowInfo As PackageInfo = row.Tag
             Dim strBackupPath As String
-            strBackupPath = Path.Combine(ExportFolder, CStr(GetBackupFileName(rowInfo, _frmBackup.chkIsSaveIpa.Checked)))
-            row.Cells(_COL_NAME_EXPORT_PATH).Tag = New tnAppBackupInfo(strBackupPath, _frmBackup.chkIsSaveIpa.Checked)
+            strBackupPath = Path.Combine(ExportFolder, CStr(GetBackupFileName(rowInfo, m_frmBackup.ckbBackAllRecord.Checked)))
+            row.Cells(_COL_NAME_EXPORT_PATH).Tag = New BackupInfo(strBackupPath, m_frmBackup.ckbBackAllRecord.Checked)
             row.Cells(_COL_NAME_EXPORT_PATH).Value = strBackupPath
         Next
 
@@ -112,7 +112,7 @@ Partial Public Class frmDeviceApp
             Do While _appsQueWaitForHandle.Count > 0
                 ' Leaving here keeps the remaining rows in the queue.
                 If Me.IsDisposed Then Exit Do
-                If _Device Is Nothing Then Exit Do
+                If m_CurDevice Is Nothing Then Exit Do
 
                 Dim row As DataGridViewRow = Nothing
                 SyncLock _lockAppQue
@@ -131,7 +131,7 @@ Partial Public Class frmDeviceApp
                 If _lstDeleteApp.Contains(appInfo.Identifier & appInfo.Version & "") Then
                     _lstDeleteApp.Remove(appInfo.Identifier & appInfo.Version & "")
                 Else
-                    Dim backupInfo As tnAppBackupInfo = row.Cells(_COL_NAME_EXPORT_PATH).Tag
+                    Dim backupInfo As BackupInfo = row.Cells(_COL_NAME_EXPORT_PATH).Tag
                     ' An existing backup file that may not be redone counts as finished without
                     ' contacting the device.
                     If File.Exists(backupInfo.BackupFilePath) AndAlso (Not backupInfo.CanReBackup) Then
@@ -152,17 +152,17 @@ Partial Public Class frmDeviceApp
                                 _IsCancel = False
                                 strSavePath = backupInfo.SavePath
 
-                                strPath = _Device.GetArchiveFilePath(appInfo.Identifier)
+                                strPath = m_CurDevice.GetArchiveFilePath(appInfo.Identifier)
 
                                 ' Archiving runs only when no archive for this app exists on the
                                 ' device yet.
-                                If Not _Device.Exists(strPath) Then
+                                If Not m_CurDevice.Exists(strPath) Then
                                     archiveType = kArchiveType.DocumentsOnly
                                     If backupInfo.CanReBackup Then
                                         archiveType = kArchiveType.All
                                     End If
 
-                                    isSuccess = _Device.ArchiveApplication(appInfo.Identifier, archiveType, False, strSavePath, AddressOf _device_Talking, AddressOf _device_DataTransfer)
+                                    isSuccess = m_CurDevice.ArchiveApplication(appInfo.Identifier, archiveType, False, strSavePath, AddressOf _device_Talking, AddressOf _device_DataTransfer)
                                     If isSuccess Then
                                         UpdateRowStatus(appRowStatus.Finish, row, -1, "")
 
@@ -231,7 +231,7 @@ Partial Public Class frmDeviceApp
     Private Function GetAppRowByID(ByVal appID As String) As DataGridViewRow
         Dim appRow As DataGridViewRow = Nothing
 
-        For Each row As DataGridViewRow In _ctlAppList.Rows()
+        For Each row As DataGridViewRow In m_dgvDeviceApp.Rows()
             If row.Cells(_COL_NAME_BUNDLE_ID).Value = appID Then
                 appRow = row
                 Exit For
@@ -292,17 +292,17 @@ Partial Public Class frmDeviceApp
         Dim deviceFreeSize As Long = 0
 
         ' The connection and session are opened only for this query and closed before returning.
-        _Device.Connect()
-        _Device.SetNeedSession(False)
-        deviceFreeSize = _Device.GetDeviceUsageCapacity(CapacityInfoKey.AmountDataAvailable)
+        m_CurDevice.Connect()
+        m_CurDevice.SetNeedSession(False)
+        deviceFreeSize = m_CurDevice.GetDeviceUsageCapacity(CapacityInfoKey.AmountDataAvailable)
 
         ' A free size of zero or less is treated as unknown and never blocks the backup.
         If deviceFreeSize > 0 AndAlso needSize > deviceFreeSize Then
             isNotEnough = True
         End If
 
-        _Device.StopSession()
-        _Device.Disconnect()
+        m_CurDevice.StopSession()
+        m_CurDevice.Disconnect()
 
         Return isNotEnough
     End Function

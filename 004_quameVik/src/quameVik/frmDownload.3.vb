@@ -18,8 +18,8 @@ Partial Public Class frmDownload
         InitDatagrid()
         InitDownloadManager()
         mobjUpdateHelper = CoreUpdateHelper.Instance()
-        AddHandler mobjUpdateHelper.CheckDownloadEventHandler, AddressOf mobjUpdateHelper_CheckDownloadEventHandler
-        AddHandler mobjUpdateHelper.CombineSingling, AddressOf mobjUpdateHelper_CombineSingling
+        AddHandler mobjUpdateHelper.CheckDownloadEventHandler, AddressOf CheckContainResouce
+        AddHandler mobjUpdateHelper.CombineSingling, AddressOf m_downloader_DownloadCompleted
         Utility.Localize(Me)
     End Sub
 
@@ -45,10 +45,10 @@ Partial Public Class frmDownload
             defaultCellStyle.Font = Welmero.CoreFoundation.Common.CreateFont("Tahoma", 9, FontStyle.Bold)
             defaultCellStyle.ForeColor = Common.GetColor("Global.Font.Col")
 
-            columnText = Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "Text", Language.GetString("text"), 210)
+            columnText = Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(tbDataGridViewTextBoxColumnEx), "Text", Language.GetString("text"), 210, True, False)
             columnText.DefaultCellStyle = defaultCellStyle
 
-            .ContextMenuStrip = tsmiPop
+            .ContextMenuStrip = menuDownload
             .SuspendLayout()
             ' Each row is 58 px tall, which leaves room for the progress bar and text.
             .RowTemplate.Height = 58
@@ -61,8 +61,8 @@ Partial Public Class frmDownload
             .Columns.Add(columnText)
             .Columns.Add(Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "Size", Language.GetString("size"), 80, True, False, DataGridViewContentAlignment.MiddleRight))
             .Columns.Add(Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "Speed", Language.GetString("speed"), 200, True, False, DataGridViewContentAlignment.MiddleCenter))
-            .Columns.Add(Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "Process", Language.GetString("process"), 160, True, False, DataGridViewContentAlignment.MiddleCenter))
-            .Columns.Add(Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(String), "Progressbar", "", 100, True, True, , False))
+            .Columns.Add(Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(tbDataGridViewProgressEx), "Process", Language.GetString("process"), 160, True, False, DataGridViewContentAlignment.MiddleCenter))
+            .Columns.Add(Welmero.Components.tbDataGridViewHelper.CreateDataGridColumn(GetType(tbDataGridViewProgressEx), "Progressbar", "", 100, True, True, , False))
 
             Me.Controls.Add(dgvTask)
             .ResumeLayout()
@@ -72,8 +72,8 @@ Partial Public Class frmDownload
         ' once.
         RemoveHandler dgvTask.CellButtonClick, AddressOf dgvTask_CellButtonClick
         AddHandler dgvTask.CellButtonClick, AddressOf dgvTask_CellButtonClick
-        RemoveHandler dgvTask.ShowToolTip, AddressOf dgvTask_ShowToolTip
-        AddHandler dgvTask.ShowToolTip, AddressOf dgvTask_ShowToolTip
+        RemoveHandler dgvTask.ShowToolTip, AddressOf dvgTask_CellMouseEnter
+        AddHandler dgvTask.ShowToolTip, AddressOf dvgTask_CellMouseEnter
 
         Utility.AddForm2Panel(dgvTask, pnlMain)
 
@@ -83,12 +83,12 @@ Partial Public Class frmDownload
 
         objDw = tbPlugins.DownloadManager
 
-        AddHandler objDw.TaskAdd, AddressOf DownloadManager_TaskAdded
-        AddHandler objDw.TaskUpdate, AddressOf DownloadManager_TaskUpdateHandle
-        AddHandler objDw.TaskDelete, AddressOf DownloadManager_TaskDeleted
-        AddHandler objDw.DownloadItemCallBack, AddressOf ReportTaskProgress
-        AddHandler objDw.DownloadItemCompleted, AddressOf DownloadManager_DownloadItemCompleted
-        AddHandler objDw.IconDownloadedEvent, AddressOf DownloadManager_DownloadItemIconCompleted
+        AddHandler objDw.TaskAdd, AddressOf m_downloader_DownloadAddOneted
+        AddHandler objDw.TaskUpdate, AddressOf m_downloader_DownloadChanged
+        AddHandler objDw.TaskDelete, AddressOf m_downloader_DownloadRemoved
+        AddHandler objDw.DownloadItemCallBack, AddressOf m_downloader_DownloadProgress
+        AddHandler objDw.DownloadItemCompleted, AddressOf OnDownloadCompleted
+        AddHandler objDw.IconDownloadedEvent, AddressOf RefreshTaskIcon
         AddHandler objDw.TaskHasDownloadSucceed, AddressOf OnTaskHasDownloadSucceed
 
     End Sub
@@ -104,17 +104,17 @@ Partial Public Class frmDownload
         ' Each handler added in InitDownloadManager and InitControls is removed here. Otherwise an
         ' event source that outlives this form would keep a reference to it and keep calling its
         ' handlers after close.
-        RemoveHandler objDw.TaskAdd, AddressOf DownloadManager_TaskAdded
-        RemoveHandler objDw.TaskUpdate, AddressOf DownloadManager_TaskUpdateHandle
-        RemoveHandler objDw.TaskDelete, AddressOf DownloadManager_TaskDeleted
+        RemoveHandler objDw.TaskAdd, AddressOf m_downloader_DownloadAddOneted
+        RemoveHandler objDw.TaskUpdate, AddressOf m_downloader_DownloadChanged
+        RemoveHandler objDw.TaskDelete, AddressOf m_downloader_DownloadRemoved
 
-        RemoveHandler objDw.DownloadItemCallBack, AddressOf ReportTaskProgress
-        RemoveHandler objDw.DownloadItemCompleted, AddressOf DownloadManager_DownloadItemCompleted
-        RemoveHandler objDw.IconDownloadedEvent, AddressOf DownloadManager_DownloadItemIconCompleted
+        RemoveHandler objDw.DownloadItemCallBack, AddressOf m_downloader_DownloadProgress
+        RemoveHandler objDw.DownloadItemCompleted, AddressOf OnDownloadCompleted
+        RemoveHandler objDw.IconDownloadedEvent, AddressOf RefreshTaskIcon
         RemoveHandler objDw.TaskHasDownloadSucceed, AddressOf OnTaskHasDownloadSucceed
 
-        RemoveHandler mobjUpdateHelper.CheckDownloadEventHandler, AddressOf mobjUpdateHelper_CheckDownloadEventHandler
-        RemoveHandler mobjUpdateHelper.CombineSingling, AddressOf mobjUpdateHelper_CombineSingling
+        RemoveHandler mobjUpdateHelper.CheckDownloadEventHandler, AddressOf CheckContainResouce
+        RemoveHandler mobjUpdateHelper.CombineSingling, AddressOf m_downloader_DownloadCompleted
     End Sub
 
 #End Region

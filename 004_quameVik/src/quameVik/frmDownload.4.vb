@@ -217,7 +217,7 @@ Partial Public Class frmDownload
                 Select Case status
                     Case DownloadStatus.Waiting, DownloadStatus.Downloading
                         myInstance.[Stop](CType(row.Tag, MultiThreadDownloadItem))
-                    Case DownloadStatus.Pause, DownloadStatus.Failed
+                    Case DownloadStatus.DownloadCancel, DownloadStatus.DownloadFailed
                         startInstance(CType(row.Tag, MultiThreadDownloadItem))
                 End Select
 

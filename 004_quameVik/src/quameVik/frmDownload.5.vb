@@ -1,3 +1,5 @@
+Imports Welmero.Components
+
 Namespace quameVik
 
     Partial Public Class frmDownload
@@ -226,7 +228,7 @@ Namespace quameVik
                 tbFileExtendInfo.tbIconShadow = True
 
                 If item.ItemInfo.Class = Welmero.CoreFoundation.ResourceClass.Application Then
-                    iconimage = GetIconImage(item)
+                    iconimage = GetTaskIcon(item)
                     If iconimage Is Nothing Then
                         tbFileExtendInfo.tbIcon = My.Resources.app_icon_default
                     Else

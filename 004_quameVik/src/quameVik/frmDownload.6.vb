@@ -58,11 +58,11 @@ Partial Public Class frmDownload
             End If
             If dgvTask.InvokeRequired Then
                 ' Both paths add the row with -1, but only the UI-thread path writes the log line.
-                dgvTask.Invoke(New DownloadAddOneItemHandler(AddressOf AddOneItem), New Object() {item, -1})
+                dgvTask.Invoke(New DownloadAddOneItemHandler(AddressOf UpdateDataRow), New Object() {item, -1})
                 Return
             Else
                 Utility.ShowLog(String.Concat("DownloadAddOned", item.ItemInfo.Name))
-                AddOneItem(item, -1)
+                UpdateDataRow(item, -1)
             End If
         Catch ex As Exception
             Utility.ShowLog(ex.ToString())
@@ -79,7 +79,7 @@ Partial Public Class frmDownload
             For Each row As DataGridViewRow In dgvTask.Rows
                 Dim dlItem As MultiThreadDownloadItem = DirectCast(row.Tag, MultiThreadDownloadItem)
                 If dlItem.ItemInfo.TaskID = item.ItemInfo.TaskID Then
-                    Dim downloadBtnIcon As Image = Resources.download_16
+                    Dim downloadBtnIcon As Image = My.Resources.download_16
                     ' These defaults stand when the downloader reports the task as inactive:
                     ' download icon, Paused status, "Downloading" text.
                     Dim downloadStatus As RunStatus = RunStatus.Paused
@@ -89,7 +89,7 @@ Partial Public Class frmDownload
                     ' The ByRef flag picks the state. True means queued (Waiting), false means
                     ' running (Downloading, with no text).
                     If m_downloader.IsWaitingOrDownloading(item, isWaitingOrDownloading) Then
-                        downloadBtnIcon = Resources.pause_16
+                        downloadBtnIcon = My.Resources.pause_16
                         If isWaitingOrDownloading Then
                             downloadStatus = RunStatus.Waiting
                             downloadText = Language.GetString("Waiting")
@@ -174,7 +174,7 @@ Partial Public Class frmDownload
                             row.Cells(mColDowloadSize.Index).Value = IIf(e.Speed <= 0, "", Utility.FormatFileSize(e.ResourceSize))
                             DirectCast(row.Cells(mColDowloadStatus.Index), DataGridViewCell).Tag = RunStatus.Downloading
                             progressCell = DirectCast(row.Cells(mColDowloadProgress.Index), tbDataGridViewProgressCellEx)
-                            progressCell.tbButtonImgFirst = Resources.pause_16
+                            progressCell.tbButtonImgFirst = My.Resources.pause_16
                             dgvTask.ResumeLayout()
                             Exit For
                         End If

@@ -22,7 +22,7 @@ Partial Public Class frmDownload
             ' While the device is syncing and this item is in the sync state, the item goes to
             ' x6vqBy0Ny with -1 and its row is left untouched.
             If item.ItemInfo.ItemState = TaskState.SyncToiPod AndAlso iTodDevice.WorkingState = TaskState.SyncToiPod.ToString() Then
-                x6vqBy0Ny(item, -1)
+                UpdateDataRow(item, -1)
                 Return
             End If
 
@@ -52,14 +52,14 @@ Partial Public Class frmDownload
                     ' Order matters: emulation takes priority over the eD2K waiting check. Only
                     ' the waiting case swaps the start image for the pause image.
                     If e.Emulation Then
-                        row.Cells("_StatusFieldIcon").Tag = RNbnMQawPgmFC33Rvh3.Normal
+                        row.Cells("_StatusFieldIcon").Tag = RunStatus.Normal
                         speedText = Language.GetString("cracking")
                     ElseIf item.ItemInfo.Source = TaskSource.eD2K AndAlso GetTaskLinkState(item.ItemInfo) Then
                         speedText = Language.GetString("waiting")
-                        row.Cells("_StatusFieldIcon").Tag = RNbnMQawPgmFC33Rvh3.Normal
+                        row.Cells("_StatusFieldIcon").Tag = RunStatus.Normal
                         statusImage = My.Resources.dgv_4_download_pause
                     Else
-                        row.Cells("_StatusFieldIcon").Tag = RNbnMQawPgmFC33Rvh3.Stopped
+                        row.Cells("_StatusFieldIcon").Tag = RunStatus.Stopped
                         speedText = Language.GetString("stop")
                     End If
 
@@ -77,7 +77,7 @@ Partial Public Class frmDownload
                 End If
             Next
         Catch ex As Exception
-            LoggerService.WriteLine(ex.ToString)
+            Common.Log(ex.ToString)
         End Try
     End Sub
 
@@ -121,7 +121,7 @@ Partial Public Class frmDownload
 
     Public Sub OnTaskHasDownloadSucceed(ByVal item As MultiThreadDownloadItem)
         If Me.InvokeRequired Then
-            Me.Invoke(New yw8O5maGsdiQTinwkZR(AddressOf OnTaskHasDownloadSucceed), item)
+            Me.Invoke(New DownloadEventHandler(AddressOf OnTaskHasDownloadSucceed), item)
         Else
             For Each Row As DataGridViewRow In dgvTask.Rows
                 Dim mtdi As MultiThreadDownloadItem = Row.Tag

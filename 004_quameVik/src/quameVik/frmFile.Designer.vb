@@ -15,6 +15,367 @@ Partial Class frmFile
     'Windows 窗体设计器所必需的
     Private components As System.ComponentModel.IContainer
 
+    'NOTE: the file screen's controls, made in their plainest form: the left tree, the splitters,
+    'the right side with its tool bar, path box, list area (its notice panels hidden until used),
+    'progress and status rows, and the three menus.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.tlpMain = New System.Windows.Forms.TableLayoutPanel()
+        Me.Spliter2 = New System.Windows.Forms.Panel()
+        Me.Spliter1 = New System.Windows.Forms.Panel()
+        Me.pnlLeft = New System.Windows.Forms.Panel()
+        Me.tvwLeft = New Welmero.Components.tbTreeViewEx()
+        Me.pnlRight = New Welmero.Components.tbPanel()
+        Me.pnlFilePath = New Welmero.Components.tbPanel()
+        Me.pnl_Container = New Welmero.Components.tbPanel()
+        Me.pnlControl = New Welmero.Components.tbPanel()
+        Me.txtSearchFile = New Welmero.Components.tbSearch()
+        Me.btnGoUp = New Welmero.Components.tbButton()
+        Me.btnRefresh = New Welmero.Components.tbButton()
+        Me.btnExport = New Welmero.Components.tbButton()
+        Me.btnDelete = New Welmero.Components.tbButton()
+        Me.btnUpload = New Welmero.Components.tbButton()
+        Me.btnNewFolder = New Welmero.Components.tbButton()
+        Me.imlSmall = New System.Windows.Forms.ImageList(Me.components)
+        Me.imlLarge = New System.Windows.Forms.ImageList(Me.components)
+        Me.tsmiCopyPath = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiOpenFolder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tssl1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsmiUploadToPhone = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiUploadDirectory = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiDownLoadToPC = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tssl2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsmiRefresh = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsmiOpenFile = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiSnapshot = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tssl3 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsmiAddToMyFavorite = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiShareToWeiBo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tssl5 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsmiNewFolder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiCopyFromPC = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiRename = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiDelete = New System.Windows.Forms.ToolStripMenuItem()
+        Me.menuUploadFiles = New System.Windows.Forms.ToolStripMenuItem()
+        Me.menuUploadFolder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiSearchFolder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiSearchFolderTop = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiSearchApp = New System.Windows.Forms.ToolStripMenuItem()
+        Me.imlDocumentSmall = New System.Windows.Forms.ImageList(Me.components)
+        Me.btnUseOtherApp = New Welmero.Components.tbButton()
+        Me.bgwGetiTunesSharingAppList = New System.ComponentModel.BackgroundWorker()
+        Me.timerSelectDocumentNode = New System.Windows.Forms.Timer(Me.components)
+        Me.pnlShowProgress = New Welmero.Components.tbPanel()
+        Me.btnAbrot = New Welmero.Components.tbButton()
+        Me.lblCurrentFile = New Welmero.Components.tbLabel()
+        Me.btnViewList = New Welmero.Components.tbRadioButton()
+        Me.btnViewLargeIcon = New Welmero.Components.tbRadioButton()
+        Me.txtFilePath = New Welmero.Components.tbTextBoxPath()
+        Me.lblBottomMessage = New Welmero.Components.tbLabel()
+        Me.pnltbTuiBackground = New System.Windows.Forms.Panel()
+        Me.pnlDocument = New Welmero.Components.tbPanel()
+        Me.btnReCheck = New Welmero.Components.tbButton()
+        Me.lblDownloadApp = New System.Windows.Forms.Label()
+        Me.lblNoInstallAppDescription = New System.Windows.Forms.Label()
+        Me.picDocumentAppIcon = New System.Windows.Forms.PictureBox()
+        Me.btnDownloadApp = New Welmero.Components.tbButton()
+        Me.pnlLoadAfcFailure = New Welmero.Components.tbPanel()
+        Me.btnReloadDocFileSharing = New Welmero.Components.tbButton()
+        Me.lblLoadAfcFailure = New System.Windows.Forms.Label()
+        Me.pnlDeviceVersionIsTooLow = New Welmero.Components.tbPanel()
+        Me.picDeviceVersionIsTooLow = New System.Windows.Forms.PictureBox()
+        Me.lblDeviceVersionIsTooLow = New System.Windows.Forms.Label()
+        Me.pnltbTui = New Welmero.Components.tbPanel()
+        Me.btnGettbTui = New Welmero.Components.tbButton()
+        Me.btnChecktbTui = New Welmero.Components.tbButton()
+        Me.lblGettbTui = New System.Windows.Forms.Label()
+        Me.lbltbTuiDescription = New System.Windows.Forms.Label()
+        Me.lbltbTuiTitle = New System.Windows.Forms.Label()
+        Me.lblMessage = New System.Windows.Forms.Label()
+        Me.lbltbTui = New System.Windows.Forms.Label()
+        Me.PictbTui = New System.Windows.Forms.PictureBox()
+        Me.pnlLoading = New Welmero.Components.tbPanel()
+        Me.picLoading = New System.Windows.Forms.PictureBox()
+        Me.lblLoadingDocumentSharing = New System.Windows.Forms.Label()
+        Me.pnlSelectApp = New Welmero.Components.tbPanel()
+        Me.pic_Review = New System.Windows.Forms.PictureBox()
+        Me.lblAppName = New Welmero.Components.tbLabel()
+        Me.lblAppDescription = New Welmero.Components.tbLabel()
+        Me.pnlTop = New Welmero.Components.tbPanel()
+        Me.munOperate = New Welmero.Components.tbContextMenuStrip()
+        Me.munUpload = New Welmero.Components.tbContextMenuStrip()
+        Me.munSearch = New Welmero.Components.tbContextMenuStrip()
+        Me.btnGoUpControl = New Welmero.Components.tbButton()
+        Me.tss6 = New System.Windows.Forms.ToolStripSeparator()
+        Me.pbarShowProgress = New Welmero.Components.tbControlBar()
+        Me.pnlNoApp = New Welmero.Components.tbPanel()
+        Me.picNoApp = New System.Windows.Forms.PictureBox()
+        Me.lblNoApp = New Welmero.Components.tbLabel()
+        Me.lblNoAppInfo = New Welmero.Components.tbLabel()
+        Me.pnlTopLoading = New Welmero.Components.tbPanel()
+        Me.lblLoading = New System.Windows.Forms.Label()
+        Me.pbLoading = New System.Windows.Forms.PictureBox()
+        Me.lblNoInstallDocumentApp = New System.Windows.Forms.Label()
+        Me.lblFileSharingNotify = New Welmero.Components.tbLabel()
+        Me.pnlFileEmpty = New System.Windows.Forms.Panel()
+        Me.lblFileEmpty = New Welmero.Components.tbLabel()
+        Me.picFileEmpty = New System.Windows.Forms.PictureBox()
+        Me.SuspendLayout()
+        Me.tlpMain.Name = "tlpMain"
+        Me.Spliter2.Name = "Spliter2"
+        Me.Spliter1.Name = "Spliter1"
+        Me.pnlLeft.Name = "pnlLeft"
+        Me.tvwLeft.Name = "tvwLeft"
+        Me.pnlRight.Name = "pnlRight"
+        Me.pnlFilePath.Name = "pnlFilePath"
+        Me.pnl_Container.Name = "pnl_Container"
+        Me.pnlControl.Name = "pnlControl"
+        Me.txtSearchFile.Name = "txtSearchFile"
+        Me.btnGoUp.Name = "btnGoUp"
+        Me.btnRefresh.Name = "btnRefresh"
+        Me.btnExport.Name = "btnExport"
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnUpload.Name = "btnUpload"
+        Me.btnNewFolder.Name = "btnNewFolder"
+        Me.tsmiCopyPath.Name = "tsmiCopyPath"
+        Me.tsmiOpenFolder.Name = "tsmiOpenFolder"
+        Me.tssl1.Name = "tssl1"
+        Me.tsmiUploadToPhone.Name = "tsmiUploadToPhone"
+        Me.tsmiUploadDirectory.Name = "tsmiUploadDirectory"
+        Me.tsmiDownLoadToPC.Name = "tsmiDownLoadToPC"
+        Me.tssl2.Name = "tssl2"
+        Me.tsmiRefresh.Name = "tsmiRefresh"
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.tsmiOpenFile.Name = "tsmiOpenFile"
+        Me.tsmiSnapshot.Name = "tsmiSnapshot"
+        Me.tssl3.Name = "tssl3"
+        Me.tsmiAddToMyFavorite.Name = "tsmiAddToMyFavorite"
+        Me.tsmiShareToWeiBo.Name = "tsmiShareToWeiBo"
+        Me.tssl5.Name = "tssl5"
+        Me.tsmiNewFolder.Name = "tsmiNewFolder"
+        Me.tsmiCopyFromPC.Name = "tsmiCopyFromPC"
+        Me.tsmiRename.Name = "tsmiRename"
+        Me.tsmiDelete.Name = "tsmiDelete"
+        Me.menuUploadFiles.Name = "menuUploadFiles"
+        Me.menuUploadFolder.Name = "menuUploadFolder"
+        Me.tsmiSearchFolder.Name = "tsmiSearchFolder"
+        Me.tsmiSearchFolderTop.Name = "tsmiSearchFolderTop"
+        Me.tsmiSearchApp.Name = "tsmiSearchApp"
+        Me.btnUseOtherApp.Name = "btnUseOtherApp"
+        Me.pnlShowProgress.Name = "pnlShowProgress"
+        Me.btnAbrot.Name = "btnAbrot"
+        Me.lblCurrentFile.Name = "lblCurrentFile"
+        Me.btnViewList.Name = "btnViewList"
+        Me.btnViewLargeIcon.Name = "btnViewLargeIcon"
+        Me.txtFilePath.Name = "txtFilePath"
+        Me.lblBottomMessage.Name = "lblBottomMessage"
+        Me.pnltbTuiBackground.Name = "pnltbTuiBackground"
+        Me.pnlDocument.Name = "pnlDocument"
+        Me.btnReCheck.Name = "btnReCheck"
+        Me.lblDownloadApp.Name = "lblDownloadApp"
+        Me.lblNoInstallAppDescription.Name = "lblNoInstallAppDescription"
+        Me.picDocumentAppIcon.Name = "picDocumentAppIcon"
+        Me.btnDownloadApp.Name = "btnDownloadApp"
+        Me.pnlLoadAfcFailure.Name = "pnlLoadAfcFailure"
+        Me.btnReloadDocFileSharing.Name = "btnReloadDocFileSharing"
+        Me.lblLoadAfcFailure.Name = "lblLoadAfcFailure"
+        Me.pnlDeviceVersionIsTooLow.Name = "pnlDeviceVersionIsTooLow"
+        Me.picDeviceVersionIsTooLow.Name = "picDeviceVersionIsTooLow"
+        Me.lblDeviceVersionIsTooLow.Name = "lblDeviceVersionIsTooLow"
+        Me.pnltbTui.Name = "pnltbTui"
+        Me.btnGettbTui.Name = "btnGettbTui"
+        Me.btnChecktbTui.Name = "btnChecktbTui"
+        Me.lblGettbTui.Name = "lblGettbTui"
+        Me.lbltbTuiDescription.Name = "lbltbTuiDescription"
+        Me.lbltbTuiTitle.Name = "lbltbTuiTitle"
+        Me.lblMessage.Name = "lblMessage"
+        Me.lbltbTui.Name = "lbltbTui"
+        Me.PictbTui.Name = "PictbTui"
+        Me.pnlLoading.Name = "pnlLoading"
+        Me.picLoading.Name = "picLoading"
+        Me.lblLoadingDocumentSharing.Name = "lblLoadingDocumentSharing"
+        Me.pnlSelectApp.Name = "pnlSelectApp"
+        Me.pic_Review.Name = "pic_Review"
+        Me.lblAppName.Name = "lblAppName"
+        Me.lblAppDescription.Name = "lblAppDescription"
+        Me.pnlTop.Name = "pnlTop"
+        Me.munOperate.Name = "munOperate"
+        Me.munUpload.Name = "munUpload"
+        Me.munSearch.Name = "munSearch"
+        Me.btnGoUpControl.Name = "btnGoUpControl"
+        Me.tss6.Name = "tss6"
+        Me.pbarShowProgress.Name = "pbarShowProgress"
+        Me.pnlNoApp.Name = "pnlNoApp"
+        Me.picNoApp.Name = "picNoApp"
+        Me.lblNoApp.Name = "lblNoApp"
+        Me.lblNoAppInfo.Name = "lblNoAppInfo"
+        Me.pnlTopLoading.Name = "pnlTopLoading"
+        Me.lblLoading.Name = "lblLoading"
+        Me.pbLoading.Name = "pbLoading"
+        Me.lblNoInstallDocumentApp.Name = "lblNoInstallDocumentApp"
+        Me.lblFileSharingNotify.Name = "lblFileSharingNotify"
+        Me.pnlFileEmpty.Name = "pnlFileEmpty"
+        Me.lblFileEmpty.Name = "lblFileEmpty"
+        Me.picFileEmpty.Name = "picFileEmpty"
+        'tlpMain: the tree, the splitter beside it and the right side
+        Me.tlpMain.ColumnCount = 3
+        Me.tlpMain.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 200.0!))
+        Me.tlpMain.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 3.0!))
+        Me.tlpMain.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.tlpMain.RowCount = 1
+        Me.tlpMain.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.tlpMain.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.tlpMain.Margin = New System.Windows.Forms.Padding(0)
+        Me.tlpMain.Controls.Add(Me.pnlLeft, 0, 0)
+        Me.pnlLeft.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlLeft.Margin = New System.Windows.Forms.Padding(0)
+        Me.tlpMain.Controls.Add(Me.Spliter1, 1, 0)
+        Me.Spliter1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Spliter1.Margin = New System.Windows.Forms.Padding(0)
+        Me.tlpMain.Controls.Add(Me.pnlRight, 2, 0)
+        Me.pnlRight.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlRight.Margin = New System.Windows.Forms.Padding(0)
+        Me.Spliter1.Cursor = System.Windows.Forms.Cursors.VSplit
+        Me.Spliter2.Cursor = System.Windows.Forms.Cursors.VSplit
+        Me.Spliter2.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Spliter2.Width = 3
+        Me.tvwLeft.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlTop.Dock = System.Windows.Forms.DockStyle.Top
+        Me.pnlTop.Height = 32
+        Me.pnlFilePath.Dock = System.Windows.Forms.DockStyle.Top
+        Me.pnlFilePath.Height = 26
+        Me.txtFilePath.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnl_Container.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlControl.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.pnlControl.Height = 26
+        Me.pnlShowProgress.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.pnlShowProgress.Height = 26
+        Me.pnlShowProgress.Visible = False
+        Me.btnGoUp.Location = New System.Drawing.Point(4, 4)
+        Me.btnGoUp.Size = New System.Drawing.Size(70, 24)
+        Me.btnRefresh.Location = New System.Drawing.Point(78, 4)
+        Me.btnRefresh.Size = New System.Drawing.Size(70, 24)
+        Me.btnUpload.Location = New System.Drawing.Point(152, 4)
+        Me.btnUpload.Size = New System.Drawing.Size(70, 24)
+        Me.btnExport.Location = New System.Drawing.Point(226, 4)
+        Me.btnExport.Size = New System.Drawing.Size(70, 24)
+        Me.btnDelete.Location = New System.Drawing.Point(300, 4)
+        Me.btnDelete.Size = New System.Drawing.Size(70, 24)
+        Me.btnNewFolder.Location = New System.Drawing.Point(374, 4)
+        Me.btnNewFolder.Size = New System.Drawing.Size(70, 24)
+        Me.btnUseOtherApp.Location = New System.Drawing.Point(448, 4)
+        Me.btnUseOtherApp.Size = New System.Drawing.Size(70, 24)
+        Me.btnGoUpControl.Location = New System.Drawing.Point(522, 4)
+        Me.btnGoUpControl.Size = New System.Drawing.Size(70, 24)
+        Me.btnViewList.Location = New System.Drawing.Point(596, 4)
+        Me.btnViewList.Size = New System.Drawing.Size(70, 24)
+        Me.btnViewLargeIcon.Location = New System.Drawing.Point(670, 4)
+        Me.btnViewLargeIcon.Size = New System.Drawing.Size(70, 24)
+        Me.txtSearchFile.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+        Me.txtSearchFile.Location = New System.Drawing.Point(748, 4)
+        Me.txtSearchFile.Size = New System.Drawing.Size(160, 24)
+        Me.lblBottomMessage.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lblFileSharingNotify.Dock = System.Windows.Forms.DockStyle.Right
+        Me.lblCurrentFile.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pbarShowProgress.Dock = System.Windows.Forms.DockStyle.Right
+        Me.pbarShowProgress.Width = 200
+        Me.btnAbrot.Dock = System.Windows.Forms.DockStyle.Right
+        Me.btnAbrot.Width = 70
+        Me.pnlDocument.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlDocument.Visible = False
+        Me.pnlLoadAfcFailure.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlLoadAfcFailure.Visible = False
+        Me.pnlDeviceVersionIsTooLow.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlDeviceVersionIsTooLow.Visible = False
+        Me.pnltbTuiBackground.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnltbTuiBackground.Visible = False
+        Me.pnlLoading.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlLoading.Visible = False
+        Me.pnlSelectApp.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlSelectApp.Visible = False
+        Me.pnlNoApp.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlNoApp.Visible = False
+        Me.pnlTopLoading.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlTopLoading.Visible = False
+        Me.pnlFileEmpty.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlFileEmpty.Visible = False
+        Me.pnltbTui.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlLeft.Controls.Add(Me.tvwLeft)
+        Me.pnlRight.Controls.Add(Me.pnl_Container)
+        Me.pnlRight.Controls.Add(Me.Spliter2)
+        Me.pnlRight.Controls.Add(Me.pnlFilePath)
+        Me.pnlRight.Controls.Add(Me.pnlTop)
+        Me.pnlRight.Controls.Add(Me.pnlControl)
+        Me.pnlRight.Controls.Add(Me.pnlShowProgress)
+        Me.pnlTop.Controls.Add(Me.btnGoUp)
+        Me.pnlTop.Controls.Add(Me.btnRefresh)
+        Me.pnlTop.Controls.Add(Me.btnExport)
+        Me.pnlTop.Controls.Add(Me.btnDelete)
+        Me.pnlTop.Controls.Add(Me.btnUpload)
+        Me.pnlTop.Controls.Add(Me.btnNewFolder)
+        Me.pnlTop.Controls.Add(Me.btnViewList)
+        Me.pnlTop.Controls.Add(Me.btnViewLargeIcon)
+        Me.pnlTop.Controls.Add(Me.txtSearchFile)
+        Me.pnlTop.Controls.Add(Me.btnUseOtherApp)
+        Me.pnlTop.Controls.Add(Me.btnGoUpControl)
+        Me.pnlFilePath.Controls.Add(Me.txtFilePath)
+        Me.pnlShowProgress.Controls.Add(Me.btnAbrot)
+        Me.pnlShowProgress.Controls.Add(Me.lblCurrentFile)
+        Me.pnlShowProgress.Controls.Add(Me.pbarShowProgress)
+        Me.pnlControl.Controls.Add(Me.lblBottomMessage)
+        Me.pnlControl.Controls.Add(Me.lblFileSharingNotify)
+        Me.pnl_Container.Controls.Add(Me.pnlDocument)
+        Me.pnl_Container.Controls.Add(Me.pnlLoadAfcFailure)
+        Me.pnl_Container.Controls.Add(Me.pnlDeviceVersionIsTooLow)
+        Me.pnl_Container.Controls.Add(Me.pnltbTuiBackground)
+        Me.pnl_Container.Controls.Add(Me.pnlLoading)
+        Me.pnl_Container.Controls.Add(Me.pnlSelectApp)
+        Me.pnl_Container.Controls.Add(Me.pnlNoApp)
+        Me.pnl_Container.Controls.Add(Me.pnlTopLoading)
+        Me.pnl_Container.Controls.Add(Me.pnlFileEmpty)
+        Me.pnltbTuiBackground.Controls.Add(Me.pnltbTui)
+        Me.pnlDocument.Controls.Add(Me.btnReCheck)
+        Me.pnlDocument.Controls.Add(Me.lblDownloadApp)
+        Me.pnlDocument.Controls.Add(Me.lblNoInstallAppDescription)
+        Me.pnlDocument.Controls.Add(Me.picDocumentAppIcon)
+        Me.pnlDocument.Controls.Add(Me.btnDownloadApp)
+        Me.pnlDocument.Controls.Add(Me.lblNoInstallDocumentApp)
+        Me.pnlLoadAfcFailure.Controls.Add(Me.btnReloadDocFileSharing)
+        Me.pnlLoadAfcFailure.Controls.Add(Me.lblLoadAfcFailure)
+        Me.pnlDeviceVersionIsTooLow.Controls.Add(Me.picDeviceVersionIsTooLow)
+        Me.pnlDeviceVersionIsTooLow.Controls.Add(Me.lblDeviceVersionIsTooLow)
+        Me.pnltbTui.Controls.Add(Me.btnGettbTui)
+        Me.pnltbTui.Controls.Add(Me.btnChecktbTui)
+        Me.pnltbTui.Controls.Add(Me.lblGettbTui)
+        Me.pnltbTui.Controls.Add(Me.lbltbTuiDescription)
+        Me.pnltbTui.Controls.Add(Me.lbltbTuiTitle)
+        Me.pnltbTui.Controls.Add(Me.lblMessage)
+        Me.pnltbTui.Controls.Add(Me.lbltbTui)
+        Me.pnltbTui.Controls.Add(Me.PictbTui)
+        Me.pnlLoading.Controls.Add(Me.picLoading)
+        Me.pnlLoading.Controls.Add(Me.lblLoadingDocumentSharing)
+        Me.pnlSelectApp.Controls.Add(Me.pic_Review)
+        Me.pnlSelectApp.Controls.Add(Me.lblAppName)
+        Me.pnlSelectApp.Controls.Add(Me.lblAppDescription)
+        Me.pnlNoApp.Controls.Add(Me.picNoApp)
+        Me.pnlNoApp.Controls.Add(Me.lblNoApp)
+        Me.pnlNoApp.Controls.Add(Me.lblNoAppInfo)
+        Me.pnlTopLoading.Controls.Add(Me.lblLoading)
+        Me.pnlTopLoading.Controls.Add(Me.pbLoading)
+        Me.pnlFileEmpty.Controls.Add(Me.lblFileEmpty)
+        Me.pnlFileEmpty.Controls.Add(Me.picFileEmpty)
+        Me.munOperate.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiOpenFile, Me.tsmiOpenFolder, Me.tsmiCopyPath, Me.tssl1, Me.tsmiUploadToPhone, Me.tsmiUploadDirectory, Me.tsmiDownLoadToPC, Me.tssl2, Me.tsmiNewFolder, Me.tsmiCopyFromPC, Me.tsmiRename, Me.tsmiDelete, Me.ToolStripSeparator1, Me.tsmiRefresh, Me.tsmiSnapshot, Me.tssl3, Me.tsmiAddToMyFavorite, Me.tsmiShareToWeiBo, Me.tssl5, Me.tss6})
+        Me.munUpload.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.menuUploadFiles, Me.menuUploadFolder})
+        Me.munSearch.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiSearchFolder, Me.tsmiSearchFolderTop, Me.tsmiSearchApp})
+        Me.ClientSize = New System.Drawing.Size(800, 560)
+        Me.Controls.Add(Me.tlpMain)
+        Me.Name = "frmFile"
+        Me.ResumeLayout(False)
+    End Sub
+
+
     Friend WithEvents tlpMain As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Spliter2 As System.Windows.Forms.Panel
     Friend WithEvents Spliter1 As System.Windows.Forms.Panel

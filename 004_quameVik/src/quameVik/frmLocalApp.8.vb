@@ -7,7 +7,7 @@ Partial Public Class frmLocalApp
 
 #Region "Process SortListLayout"
 
-    Private Sub dgvApp_CellButtonClick(ByVal sender As System.Object, ByVal e As CellButtonEventArgs)
+    Private Sub Dgv_ShowToolTip(ByVal sender As System.Object, ByVal e As Welmero.Components.CellButtonEventArgs)
         Dim row As DataGridViewRow = Me.dgvApp.Rows(e.Cell.RowIndex)
         Dim mousePos As Point = Control.MousePosition
         Dim clientPos As Point = Me.PointToClient(mousePos)

@@ -7,6 +7,9 @@ Partial Class frmMotifyCarrier
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMotifyCarrier))
         Me.btnSplit = New Welmero.Components.tbButton
+        Me.lblTitle = New Welmero.Components.tbLabel
+        Me.btnSelectPath = New Welmero.Components.tbButton
+        Me.txtText = New Welmero.Components.tbTextBox
         Me.pnlStep2 = New Welmero.Components.tbPanel
         Me.btnReadTutorials = New Welmero.Components.tbButton
         Me.pnlSelectText = New Welmero.Components.tbPanel
@@ -230,6 +233,7 @@ Partial Class frmMotifyCarrier
         '
         Me.pnlSelectText.BackColor = System.Drawing.Color.Transparent
         Me.pnlSelectText.Controls.Add(Me.lblFont)
+        Me.pnlSelectText.Controls.Add(Me.txtText)
         Me.pnlSelectText.Controls.Add(Me.cboTextFont)
         Me.pnlSelectText.Controls.Add(Me.lblTextTooLongWarning)
         Me.pnlSelectText.Controls.Add(Me.txtCarrierString)
@@ -391,6 +395,7 @@ Partial Class frmMotifyCarrier
         Me.pnSelectPicture.Controls.Add(Me.lblFSOImage)
         Me.pnSelectPicture.Controls.Add(Me.btnBrowsePicture2)
         Me.pnSelectPicture.Controls.Add(Me.btnBrowsePicture1)
+        Me.pnSelectPicture.Controls.Add(Me.btnSelectPath)
         Me.pnSelectPicture.Location = New System.Drawing.Point(0, 68)
         Me.pnSelectPicture.Name = "pnSelectPicture"
         Me.pnSelectPicture.Size = New System.Drawing.Size(499, 124)
@@ -1372,6 +1377,7 @@ Partial Class frmMotifyCarrier
         Me.Controls.Add(Me.pnlStep1)
         Me.Controls.Add(Me.TbPanel1)
         Me.Controls.Add(Me.btnSplit)
+        Me.Controls.Add(Me.lblTitle)
         Me.MaximizeBox = False
         Me.MinimumSize = New System.Drawing.Size(12, 12)
         Me.Name = "frmMotifyCarrier"
@@ -1462,5 +1468,8 @@ Partial Class frmMotifyCarrier
     Friend WithEvents btnToDefault As Welmero.Components.tbButton
     Friend WithEvents TbPanel1 As Welmero.Components.tbPanel
     Friend WithEvents lblDescribtion As System.Windows.Forms.Label
+    Friend WithEvents lblTitle As Welmero.Components.tbLabel
+    Friend WithEvents btnSelectPath As Welmero.Components.tbButton
+    Friend WithEvents txtText As Welmero.Components.tbTextBox
 End Class
 End Namespace

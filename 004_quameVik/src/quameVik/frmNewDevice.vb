@@ -22,7 +22,7 @@ Public Class frmNewDevice
         Me.Hide()
         ' The device may have disconnected while the notice was showing.
         If mDevice IsNot Nothing AndAlso mDevice.IsConnected Then
-            Dim frm As New MainForm(mDevice)
+            Dim frm As New MainForm()
             Dim frmMain As Form = ProcForm.Instance().GetMainForm()
             If frmMain IsNot Nothing Then
                 frm.StartPosition = FormStartPosition.Manual

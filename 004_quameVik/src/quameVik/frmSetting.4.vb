@@ -6,21 +6,6 @@ Partial Class frmSetting
     Inherits Welmero.Components.tbBaseGuiForm
 
     ''' <summary>
-    ''' Assigning a new control to a WithEvents field moves every Handles-bound handler from the old
-    ''' instance to the new one. A control created outside this field and then added gets no
-    ''' handlers.
-    ''' </summary>
-    Private WithEvents btnMusicFolder As tbButton
-
-    Private WithEvents btnRingtoneFolder As tbButton
-
-    Private WithEvents btnWallpaperFolder As tbButton
-
-    Private WithEvents btnOtherFolder As tbButton
-
-    Private WithEvents btnSplitCommon As tbButton
-
-    ''' <summary>
     ''' Every helper below takes Object and uses DirectCast. If the first argument is the wrong
     ''' type, the call throws InvalidCastException. If it is Nothing, the member access throws
     ''' NullReferenceException. NoInlining keeps each helper as its own stack frame.

@@ -43,6 +43,11 @@ Namespace quameVik
         Friend WithEvents cbxLanguage As System.Windows.Forms.ComboBox
         Friend WithEvents lblFolder As System.Windows.Forms.Label
         Friend WithEvents TbButton1 As Welmero.Components.tbButton
+        Friend WithEvents btnMusicFolder As Welmero.Components.tbButton
+        Friend WithEvents btnRingtoneFolder As Welmero.Components.tbButton
+        Friend WithEvents btnWallpaperFolder As Welmero.Components.tbButton
+        Friend WithEvents btnOtherFolder As Welmero.Components.tbButton
+        Friend WithEvents btnSplitCommon As Welmero.Components.tbButton
 
         Private mDownloadFolder As String
         Private mITunesFolder As String

@@ -92,7 +92,7 @@ Partial Public Class frmSite
             c.Icon = e
             Application.DoEvents()
         Else
-            Me.Invoke(New Del(AddressOf AddIconImage), c, e)
+            Me.Invoke(New SetTreeNodeImage(AddressOf AddIconImage), c, e)
         End If
     End Sub
 
@@ -124,11 +124,11 @@ Partial Public Class frmSite
                     If ws.ShowTab AndAlso ws.Name = "tbAppStore" Then
                         pnlContainer.Controls.Clear()
                         pnlContainer.Controls.Add(mPanelTab)
-                        wb = CreateDockPanel(url, True, mPanelTab)
+                        wb = CreateWebBrowser(url, True, mPanelTab)
                         mPanelTab.Pages.Add(New tbTabPanelPage(url, Language.GetString("tbMainPage"), wb))
                         pPages.Add(GetHashKeyFromWebSiteObject(ws), wb)
                     Else
-                        pPages.Add(GetHashKeyFromWebSiteObject(ws), CreateDockPanel(url, ws.ShowTab, Nothing))
+                        pPages.Add(GetHashKeyFromWebSiteObject(ws), CreateWebBrowser(url, ws.ShowTab, Nothing))
                     End If
                 Next
                 root = Nothing

@@ -170,14 +170,15 @@ Partial Public Class frmSite
     Private Function CreateWebBrowser(strSource As String, Optional fAllowScroll As Boolean = True, Optional oContainer As Control = Nothing) As tbWebBrowserEx
         Dim oWebBrowserEx As tbWebBrowserEx
         oWebBrowserEx = New tbWebBrowserEx()
-        AddHandler oWebBrowserEx.Navigating, AddressOf webBrowserExt_Navigating
-        AddHandler oWebBrowserEx.NavigateError, AddressOf webBrowserExt_NavigateError
-        AddHandler oWebBrowserEx.NewWindow3, AddressOf webBrowserEx_NewWindow3
+        AddHandler oWebBrowserEx.Navigating, AddressOf dicBrowser_WebBrowserNavigating
+        AddHandler oWebBrowserEx.NavigateError, AddressOf dicBrowser_WebBrowserNavigateError
+        AddHandler oWebBrowserEx.NewWindow3, AddressOf SetFirstUrl
         If oContainer Is Nothing Then
             oContainer = Me.pnlWebBrowser
             oContainer.Controls.Add(oWebBrowserEx)
         Else
-            AddHandler oWebBrowserEx.Navigated, AddressOf webBrowserExt_Navigated
+            AddHandler oWebBrowserEx.Navigated, AddressOf dicBrowser_WebBrowserNavigated
+            _cBrowser = oWebBrowserEx
         End If
 
         oWebBrowserEx.IsWebBrowserContextMenuEnabled = False
@@ -198,7 +199,7 @@ Partial Public Class frmSite
         oWebBrowserEx.Anchor = AnchorStyles.Left Or AnchorStyles.Top Or AnchorStyles.Right Or AnchorStyles.Bottom
 
         If Common.RunInChina Then
-            oWebBrowserEx.LoadingGif = ModuleMethods.LoadingGif
+            oWebBrowserEx.LoadingGif = My.Resources.gif_loading_24
         End If
 
         Return oWebBrowserEx
@@ -220,7 +221,7 @@ Partial Public Class frmSite
             With iteminfo
                 .AutoInstall = False
                 .SaveFolder = IniSetting.GetDownloadSoftFolder()
-                .ResType = ResourceType.Other
+                .Type = ResourceType.Other
                 .Class = ResourceClass.Tips
                 .Source = TaskSource.RealTime
                 .LoadId = strLoadId
@@ -255,7 +256,7 @@ Partial Public Class frmSite
                 .Title = System.Web.HttpUtility.UrlDecode(strSizeTitle)
 
                 ' A resource type of "mt", in any case, marks the item as an update.
-                If .ResourceType.ToLower = "mt" Then
+                If .ResourceType.ToString().ToLower = "mt" Then
                     .IsUpdate = True
                 End If
 
@@ -268,7 +269,7 @@ Partial Public Class frmSite
                 End If
             End With
 
-            mDownload.AddDownload(iteminfo)
+            mDownload.NewTask(iteminfo)
         Catch ex As Exception
             Common.LogException(ex.ToString, "StartDownload")
         End Try

@@ -130,7 +130,7 @@ Partial Public Class frmSite
                 Exit Sub
             End If
             If strURL.IndexOf("ftp://") >= 0 Then
-                If CanAccessInternet() Then
+                If Common.NetworkIsAvailable() Then
                     Common.OpenExplorer("http://www.apple.com/downloads/")
                 Else
                     Common.OpenExplorer("http://www.apple.com")
@@ -266,7 +266,7 @@ Partial Public Class frmSite
         dl.Name = Me.ParseString(dl.Url)
         strImagePath = Utility.BytesToHexStr(Utility.MD5(ParseString("", strUrl)))
         Dim strFolder As String = Path.Combine(IniSetting.GetDownloadWallpaperFolder(), strImagePath, "")
-        CreateFolder(strFolder)
+        Folder.CheckFolder(strFolder)
         dl.Folder = strFolder
         Dim strExtension As String = Path.GetExtension(dl.Name)
         If strExtension = ".mp3" Then

@@ -129,9 +129,9 @@ Partial Public Class frmSite
 
                 Dim dur As Integer = Welmero.CoreFoundation.Common.GetValue(Of Integer)(dr(P2Constants.DURATION), 0)
                 ' A duration of zero or less is shown as blank rather than formatted.
-                Dim durStr As String = CStr(IIf(dur > 0, FormatDuration(dur), ""))
+                Dim durStr As String = CStr(IIf(dur > 0, Utility.FormatDuration(dur), ""))
                 Dim fsize As Integer = Welmero.CoreFoundation.Common.GetValue(Of Integer)(dr(P2Constants.FSIZE), 0)
-                Dim fsizeStr As String = CStr(IIf(fsize > 0, Utility.FormatDuration(fsize), ""))
+                Dim fsizeStr As String = CStr(IIf(fsize > 0, Utility.FormatFileSize(fsize), ""))
 
                 ' Values are positional, so their order must match the columns set up by
                 ' InitPlayListDataGridView.

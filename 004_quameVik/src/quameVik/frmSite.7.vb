@@ -54,7 +54,7 @@ Partial Public Class frmSite
                     musicInfo.Url = url
                     ' Appending an empty string turns a Nothing result into "", so the length
                     ' check below also catches a Google lookup that returns nothing.
-                    pathOrUrl = MP3Download.ShowGoogleCheckCodeForm(url) & ""
+                    pathOrUrl = MP3Download.ShowGoogleCheckCodeForm(url, mApplication) & ""
                 ElseIf sourceType = "down" Then
                     pathOrUrl = Trim(CStr(dgvMusic("colSong", e.RowIndex).Value))
                 ElseIf sourceType = "btn_down" Then
@@ -112,7 +112,7 @@ Partial Public Class frmSite
         If Len(res) = 0 Then Exit Sub
 
         txtSearch.Text = res
-        DoSearch()
+        InitCtrls()
     End Sub
 
     Private Sub munSearchAlbum_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles munSearchAlbum.Click
@@ -127,7 +127,7 @@ Partial Public Class frmSite
         If Len(text) = 0 Then Exit Sub
 
         txtSearch.Text = text
-        DoSearch()
+        InitCtrls()
     End Sub
 
 End Class

@@ -40,7 +40,7 @@ Partial Public Class frmUpdate
 
 #Region " Timer "
 
-    Private Sub tmrLoad_Tick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tmrLoad_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrLoad.Tick
         ' Until the first load is done, the timer turns itself off so the timer does not repeat
         ' the call with True. After loading, every tick calls with False and the timer keeps
         ' running.

@@ -267,7 +267,7 @@ Partial Public Class frmUpdate
                         installItem.tbText = Language.GetString(FormRes.update_success)
                         ' Only the row is removed here. The download table entry is dropped and
                         ' the list rebuilt only when ignored updates are shown.
-                        Me._dgvUpdate.RemoveRow(appItem)
+                        Me.BinDgv.RemoveRow(appItem)
                         If Me._showIgnore Then
                             If Me._downLoadingTable.ContainsKey(ioe.PackageInfo.Identifier) Then
                                 Me._downLoadingTable.Remove(ioe.PackageInfo.Identifier)

@@ -12,6 +12,7 @@ Partial Public Class frmUpdate
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmUpdate))
         Me.pnlContainer = New Welmero.Components.tbPanel
+        Me.BinDgv = New quameVik.tbDataGridViewEx
         Me.tpnlContent = New System.Windows.Forms.TableLayoutPanel
         Me.pnlLoading = New System.Windows.Forms.Panel
         Me.lblLoading = New System.Windows.Forms.Label
@@ -56,8 +57,14 @@ Partial Public Class frmUpdate
         Me.btn_minimize.Font = New System.Drawing.Font("宋体", 9.0!)
         Me.btn_minimize.Location = New System.Drawing.Point(1047, 0)
         '
+        'BinDgv
+        '
+        Me.BinDgv.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.BinDgv.Name = "BinDgv"
+        '
         'pnlContainer
         '
+        Me.pnlContainer.Controls.Add(Me.BinDgv)
         Me.pnlContainer.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlContainer.Location = New System.Drawing.Point(0, 32)
         Me.pnlContainer.Margin = New System.Windows.Forms.Padding(0)

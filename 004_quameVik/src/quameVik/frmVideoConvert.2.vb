@@ -34,7 +34,7 @@ Partial Public Class frmVideoConvert
             Me.txtDescription.Visible = False
         End If
         Me.btn_minimize.Visible = False
-        Me.btn_restore.Visible = False
+        Me.btn_normal.Visible = False
         Me.tbGuiBackground = My.Resources.frm_bg_sub
         Me.tbSplit = 256
         Me.InitDataGridView()

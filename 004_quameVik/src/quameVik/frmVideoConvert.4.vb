@@ -13,7 +13,6 @@ Partial Public Class frmVideoConvert
 
     Private mPod As SharePodLib.IPod
 
-    Private Property pnlImportVideo As Welmero.Components.tbPanel
 
     ''' <summary>
     ''' This handles btnStart.SizeChanged despite its name. It keeps Start, Stop and Delete in a row

@@ -51,7 +51,7 @@ Partial Public Class frmVideoConvert
                 cell.tbProgressValue = 100
                 cell.Text = Language.GetString("Converted")
                 cell.tbTime = ""
-                cell.tbProgressStyle = Welmero.Components.ProgressStyle.Text
+                cell.tbProgressStyle = ProgressStyle.Text
                 cell.tbText = Language.GetString("DevicePage.Label.Message.Converted")
 
                 ' Only rows whose Tag holds a MediaMasterTask get the status update and the move.

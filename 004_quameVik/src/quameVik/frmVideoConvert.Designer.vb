@@ -2,6 +2,11 @@ Namespace quameVik
 Partial Class frmVideoConvert
     Inherits quameVik.frmDeviceBase
 
+    Friend WithEvents cms As Welmero.Components.tbContextMenuStrip
+    Friend WithEvents tsbtnCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbtnDeleteSelected As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbtnSelectAll As System.Windows.Forms.ToolStripMenuItem
+
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
@@ -20,6 +25,11 @@ Partial Class frmVideoConvert
         Me.btnAddToDevice = New Welmero.Components.tbButton()
         Me.btnOpenLocal = New Welmero.Components.tbButton()
         Me.menuVideoConvert = New Welmero.Components.tbContextMenuStrip(Me.components)
+        Me.cms = New Welmero.Components.tbContextMenuStrip(Me.components)
+        Me.tsbtnCopy = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsbtnDeleteSelected = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsbtnSelectAll = New System.Windows.Forms.ToolStripMenuItem()
+        Me.dgvTask = New tbDataGridViewEx()
         Me.tsmiOpenExplorer = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmiStart = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmiStop = New System.Windows.Forms.ToolStripMenuItem()
@@ -554,6 +564,15 @@ Partial Class frmVideoConvert
         Me.menuVideoConvert.tbBorderColor = System.Drawing.Color.FromArgb(CType(CType(182, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(201, Byte), Integer))
         Me.menuVideoConvert.tbSelectedItemBackColor = System.Drawing.Color.FromArgb(CType(CType(31, Byte), Integer), CType(CType(143, Byte), Integer), CType(CType(219, Byte), Integer))
         Me.menuVideoConvert.tbSelectedItemForeColor = System.Drawing.Color.White
+        '
+        'cms
+        '
+        Me.cms.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsbtnCopy, Me.tsbtnDeleteSelected, Me.tsbtnSelectAll})
+        Me.cms.Name = "cms"
+        Me.tsbtnCopy.Name = "tsbtnCopy"
+        Me.tsbtnDeleteSelected.Name = "tsbtnDeleteSelected"
+        Me.tsbtnSelectAll.Name = "tsbtnSelectAll"
+        Me.dgvTask.Name = "dgvTask"
         '
         'tsmiOpenExplorer
         '

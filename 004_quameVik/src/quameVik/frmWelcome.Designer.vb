@@ -1,6 +1,6 @@
 Namespace quameVik
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmWelcome
+Partial Public Class frmWelcome
     Inherits frmDeviceBase
 
     'Form 重写 Dispose，以清理组件列表。

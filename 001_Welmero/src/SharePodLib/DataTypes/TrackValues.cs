@@ -35,7 +35,7 @@ namespace SharePodLib.DataTypes
     }
 
     /// <summary>A rating of 0 to 5 stars; the database stores stars times 20.</summary>
-    public class IPodRating
+    public partial class IPodRating
     {
         private readonly int _stars;
 

@@ -129,7 +129,7 @@ namespace SharePodLib
     }
 
     /// <summary>A media sync step, with the file it is at.</summary>
-    public class SyncMediaEventArgs : System.EventArgs
+    public partial class SyncMediaEventArgs : System.EventArgs
     {
         public SyncMediaEventArgs(SyncAction action, string fileName)
         {

@@ -7,7 +7,7 @@ namespace Welmero.Components
     /// Which button of which cell a grid reports (clicked, or hovered for a tool tip). CellButton
     /// holds a value of the pages' CellButtonStyle (None is 0).
     /// </summary>
-    public class CellButtonEventArgs : EventArgs
+    public partial class CellButtonEventArgs : EventArgs
     {
         public CellButtonEventArgs(int cellButton) : this(cellButton, null)
         {

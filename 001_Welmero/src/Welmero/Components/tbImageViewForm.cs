@@ -22,6 +22,8 @@ namespace Welmero.Components
         Cover,
         /// <summary>No main button.</summary>
         Hide,
+        /// <summary>A text button that saves the picture under FileName.</summary>
+        Text,
     }
 
     /// <summary>
@@ -397,6 +399,7 @@ namespace Welmero.Components
             switch (mMainButtonType)
             {
                 case MainButtonType.Save:
+                case MainButtonType.Text:
                     SaveImage();
                     break;
                 case MainButtonType.DelImage:

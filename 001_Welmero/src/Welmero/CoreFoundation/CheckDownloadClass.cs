@@ -12,7 +12,7 @@ namespace Welmero.CoreFoundation
     /// The packages waiting to be installed on a device once their download ends (install
     /// tasks), kept in a SQLite file of the user's program data.
     /// </summary>
-    public class MultiThreadDownloadDB
+    public partial class MultiThreadDownloadDB
     {
         private static MultiThreadDownloadDB sInstance;
         private static readonly object InstanceLock = new object();

@@ -611,6 +611,7 @@ namespace Welmero.CoreFoundation
             {
                 cancelled = item.StopRequested && !(ex is WebException) && !(ex is IOException);
                 Common.LogException("Download " + info.Url + ": " + ex.Message);
+                info.ErrorMsg = ex.Message;
             }
 
             lock (mLock)

@@ -13,7 +13,7 @@ namespace Welmero.CoreFoundation
     /// packages found on this computer with what was read from them, the app store ids and
     /// genres learned, the favourites and the devices seen.
     /// </summary>
-    public class SoftManageDB
+    public partial class SoftManageDB
     {
         /// <summary>Stored for a value that could not be read from a package (it is read again).</summary>
         public const string NOVALUE = "#NOVALUE#";

@@ -7,7 +7,7 @@ namespace Welmero.CoreFoundation
     /// What the summary page shows of a phone, kept so that it can be shown again while the
     /// phone is in recovery mode.
     /// </summary>
-    public class tbDeviceInfo
+    public partial class tbDeviceInfo
     {
         public string Key = string.Empty;
         public string Identifier = string.Empty;

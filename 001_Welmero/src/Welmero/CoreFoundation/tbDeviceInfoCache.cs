@@ -9,7 +9,7 @@ namespace Welmero.CoreFoundation
     /// The phones seen on this computer, as the summary page read them (tbDeviceInfo), kept in
     /// the cache folder (DeviceInfo.xml) until they are sent to the maker's statistics.
     /// </summary>
-    public class tbDeviceInfoCache
+    public partial class tbDeviceInfoCache
     {
         public class Store
         {

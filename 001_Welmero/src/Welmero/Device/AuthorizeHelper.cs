@@ -11,7 +11,18 @@ namespace Welmero.Device
     {
         AuthorizeOK = 0,
         Complete = AuthorizeOK,
-        Failed = 1
+        Failed = 1,
+        // the other version's names (quameVik frmDeviceApp.10, frmLocalApp.12)
+        Success = AuthorizeOK,
+        Succeed = AuthorizeOK,
+        Authorizing = 2,
+        Refused = 3,
+        Cancel = 4,
+        Timeout = 5,
+        Repaired = 6,
+        RepairedNeedReboot = 7,
+        NotLogin = 8,
+        NoAppleId = 9
     }
 
     public class AuthorizeEventArgs : EventArgs

@@ -11,6 +11,7 @@ namespace Welmero.Device
         NoChange = None,
         Unchanged = None,
         Checkin = None,
+        Imported = None,
         /// <summary>New: not yet on the phone.</summary>
         Add = 1,
         Added = Add,
@@ -22,6 +23,7 @@ namespace Welmero.Device
         Modified = Modify,
         Change = Modify,
         Conflict = Modify,
+        Edited = Modify,
         /// <summary>To be removed from the phone.</summary>
         Deleted = 3,
         Remove = Deleted,

@@ -9,7 +9,7 @@ namespace Welmero.Device
     /// Listens for phones coming and going (also in recovery mode) and keeps the connected
     /// ones. Its events are raised on the device library's thread, not on the UI thread.
     /// </summary>
-    public class MobileDeviceManager : IMobileDeviceManager
+    public partial class MobileDeviceManager : IMobileDeviceManager
     {
         private static MobileDeviceManager sInstance;
         private static readonly object sInstanceLock = new object();
@@ -119,6 +119,7 @@ namespace Welmero.Device
             MobileDeviceInterop.MobileSInitialize();
             MobileDeviceInterop.DeviceNotificationSubscribe(mDeviceCallback, 0, 0, 0, ref mNotification);
             MobileDeviceInterop.RestoreRegisterForDeviceNotifications(mDfuCallback, mRecoveryConnectCallback, mDfuCallback, mRecoveryDisconnectCallback, 0, ref mRestoreContext);
+            OnDeviceServiceChanged();
         }
 
         public void StopListen()
@@ -132,6 +133,7 @@ namespace Welmero.Device
                 mListening = false;
             }
             MobileDeviceInterop.DeviceNotificationUnsubscribe(mNotification);
+            OnDeviceServiceChanged();
         }
 
         private void OnDeviceNotification(ref App.Device.DeviceNotificationData data)

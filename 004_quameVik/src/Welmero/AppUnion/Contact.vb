@@ -5,7 +5,7 @@ Namespace Welmero.Device
 ''' <summary>
 ''' Sorts contacts in ascending order of Identifier read as an integer.
 ''' </summary>
-Public Class Contact
+Partial Public Class Contact
     Implements IComparer(Of Contact)
 
 #Region "CPFC0"

@@ -21,9 +21,12 @@ Public Enum ItemType
     日期 = [Date]
     DateTime = [Date]
     Anniversary = [Date]
+    Dates = [Date]
+    [Event] = [Date]
     ''' <summary>Related people (father, friend ...).</summary>
     Related = 8
     关联人 = Related
+    RelatedName = Related
     ''' <summary>The notes about a contact.</summary>
     Note = 9
     Notes = Note

@@ -91,7 +91,7 @@ Namespace Welmero.AppUnion
         ''' Recovery mode opens the summary page instead of the full device page. Errors here are
         ''' only logged, not uploaded as a bug log.
         ''' </summary>
-        Private Sub OnRecoveryConnectionChanged(ByVal sender As Object, ByVal e As RecoveryConnectionChangedEventArgs)
+        Friend Sub OnRecoveryConnectionChanged(ByVal sender As Object, ByVal e As RecoveryConnectionChangedEventArgs)
             Try
                 If e.Action = DeviceAction.Alive Then
                     CheckDeviceTipNode(True)

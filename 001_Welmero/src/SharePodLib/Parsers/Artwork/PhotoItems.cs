@@ -228,7 +228,7 @@ namespace SharePodLib.Parsers.Artwork
     }
 
     /// <summary>Pictures of the artwork and photo files (RGB 565 pixels).</summary>
-    public static class ArtworkHelper
+    public static partial class ArtworkHelper
     {
         /// <summary>The picture of one slot of a thumbnail file in the given format.</summary>
         public static Image CreateImage(byte[] pixels, SupportedArtworkFormat format)

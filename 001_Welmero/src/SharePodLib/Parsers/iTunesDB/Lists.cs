@@ -13,7 +13,7 @@ namespace SharePodLib.Parsers.iTunesDB
     /// </summary>
     public abstract class DatabaseList<T> : BaseDatabaseElement, IEnumerable<T> where T : BaseDatabaseElement
     {
-        protected readonly List<T> Items = new List<T>();
+        public readonly List<T> Items = new List<T>();
 
         protected DatabaseList(string identifier)
         {

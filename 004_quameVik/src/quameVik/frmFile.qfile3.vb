@@ -1,0 +1,25 @@
+Imports Welmero.Components
+Imports Welmero.CoreFoundation
+Imports Welmero.Device
+
+Namespace quameVik
+
+Partial Public Class frmFile
+
+    ''' <summary>What the screen shows: the phone's file system, a disk, documents, an app's shared files, ...</summary>
+    Private mFormType As FileFormType
+
+    ''' <summary>
+    ''' The file screen of a phone of the given kind; for an app's shared files (frmDeviceApp) the
+    ''' app whose files it shows.
+    ''' </summary>
+    Public Sub New(ByVal application As IApplication, ByVal device As iPhoneDevice, ByVal type As FileFormType, ByVal package As FileSharingPackageInfo)
+        MyBase.New(application, device)
+        mFormType = type
+        mCurrentPackage = package
+        InitializeComponent()
+    End Sub
+
+End Class
+
+End Namespace

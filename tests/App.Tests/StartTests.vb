@@ -93,4 +93,26 @@ Public Class StartTests
             form.Dispose()
         End Try
     End Sub
+
+    ' The tray menu's "check for updates" asks the program's server (the web stand-in) for a newer
+    ' version; the stand-in has 2.1.0, newer than this build, and the tray balloon tells of it.
+    <Fact>
+    Public Sub CheckForUpdatesFindsTheServersNewerVersionAndTellsOfIt()
+        Using web As New WebTestApp(), answer As New DialogAnswerer()
+            Dim form As MainForm = StartMainForm()
+            Try
+                Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                Dim icon As NotifyIcon = CType(GetType(MainForm).GetField("_mNotefyIcon", flags).GetValue(form), NotifyIcon)
+                CType(GetType(MainForm).GetField("_tsmiCheckUpdate", flags).GetValue(form), ToolStripMenuItem).PerformClick()
+                Dim until As Date = Date.Now.AddSeconds(30)
+                While Not icon.BalloonTipText.EndsWith(" 2.1.0") AndAlso Date.Now < until
+                    System.Windows.Forms.Application.DoEvents()
+                    Threading.Thread.Sleep(20)
+                End While
+                Assert.EndsWith(" 2.1.0", icon.BalloonTipText)
+            Finally
+                form.Dispose()
+            End Try
+        End Using
+    End Sub
 End Class

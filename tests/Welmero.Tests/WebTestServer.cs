@@ -14,7 +14,7 @@ internal sealed class WebTestServer : IDisposable
     private static int port;
     private static string stateDir;
     private readonly IWebProxy proxyBefore;
-    private readonly string hostBefore;
+    private readonly string dataBefore = Environment.GetEnvironmentVariable("XDG_DATA_HOME");
 
     public static string StateDir { get { return stateDir; } }
     public static string Root { get { return "http://127.0.0.1:" + port; } }
@@ -29,16 +29,19 @@ internal sealed class WebTestServer : IDisposable
     {
         proxyBefore = WebRequest.DefaultWebProxy;
         WebRequest.DefaultWebProxy = new WebProxy(Root);
+        // A copy of the settings file of its own (XDG_DATA_HOME): other test processes write the user's too.
+        string user = AppSetting.GetConfigIni();
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(stateDir, Guid.NewGuid().ToString("N")));
         string ini = AppSetting.GetConfigIni();
         Directory.CreateDirectory(Path.GetDirectoryName(ini));
-        hostBefore = IniClass.GetIniSectionKey("Server", "Host", ini);
+        if (File.Exists(user)) File.Copy(user, ini);
         IniClass.SetIniSectionKey("Server", "Host", Root, ini);
     }
 
     public void Dispose()
     {
         WebRequest.DefaultWebProxy = proxyBefore;
-        IniClass.SetIniSectionKey("Server", "Host", hostBefore, AppSetting.GetConfigIni());
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", dataBefore);
         File.Delete(Path.Combine(stateDir, "signin-allow.txt"));
     }
 

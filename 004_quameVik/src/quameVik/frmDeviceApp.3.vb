@@ -67,7 +67,7 @@ Partial Public Class frmDeviceApp
         ' before the base close logic runs.
         If Me.m_authorizer IsNot Nothing Then
             RemoveHandler Me.m_authorizer.AuthorizeStateChanged, AddressOf Me.OnAuthStateChanged
-            RemoveHandler Me.m_authorizer.AuthorizeCompleted, AddressOf Me.OnAuthorizeCompleted
+            RemoveHandler Me.m_authorizer.AuthorizeCompleted, AddressOf Me.DeviceApp_OnVisitAuthorize
         End If
 
         MyBase.BeforeFormClose(pblnCancelClose)
@@ -113,14 +113,14 @@ Partial Public Class frmDeviceApp
 
         ' Each handler is removed before it is added. RemoveHandler on a handler that is not
         ' attached does nothing, so the pair always leaves exactly one subscription.
-        RemoveHandler Me.m_dgvDeviceApp.CellButtonClick, AddressOf Me.OnCellButtonClick
-        AddHandler Me.m_dgvDeviceApp.CellButtonClick, AddressOf Me.OnCellButtonClick
-        RemoveHandler Me.m_dgvDeviceApp.ShowToolTip, AddressOf Me.OnShowToolTip
-        AddHandler Me.m_dgvDeviceApp.ShowToolTip, AddressOf Me.OnShowToolTip
-        RemoveHandler Me.m_dgvDeviceApp.DragEnter, AddressOf Me.OnDataGridDragEnter
-        AddHandler Me.m_dgvDeviceApp.DragEnter, AddressOf Me.OnDataGridDragEnter
-        RemoveHandler Me.m_dgvDeviceApp.DragDrop, AddressOf Me.OnDataGridDragDrop
-        AddHandler Me.m_dgvDeviceApp.DragDrop, AddressOf Me.OnDataGridDragDrop
+        RemoveHandler Me.m_dgvDeviceApp.CellButtonClick, AddressOf Me.app_CellButtonClick
+        AddHandler Me.m_dgvDeviceApp.CellButtonClick, AddressOf Me.app_CellButtonClick
+        RemoveHandler Me.m_dgvDeviceApp.ShowToolTip, AddressOf Me.app_CellMouseEnter
+        AddHandler Me.m_dgvDeviceApp.ShowToolTip, AddressOf Me.app_CellMouseEnter
+        RemoveHandler Me.m_dgvDeviceApp.DragEnter, AddressOf Me.dgvwAppList_DragEnter
+        AddHandler Me.m_dgvDeviceApp.DragEnter, AddressOf Me.dgvwAppList_DragEnter
+        RemoveHandler Me.m_dgvDeviceApp.DragDrop, AddressOf Me.dgvwAppList_DragDrop
+        AddHandler Me.m_dgvDeviceApp.DragDrop, AddressOf Me.dgvwAppList_DragDrop
 
         ' 自控件加入setup中的生成代码不好处理，故在此从系统画布移动到主画布
         Me.pnlContainer.Controls.Add(Me.m_dgvDeviceApp)
@@ -143,18 +143,18 @@ Partial Public Class frmDeviceApp
         ' Later calls leave an existing authorizer untouched.
         If Me.m_authorizer Is Nothing Then
             Me.m_authorizer = Welmero.Device.AuthorizeHelper.GetInstance(Me.m_CurDevice)
-            Me.m_authorizer.AuthVersion = IniSetting.GetAuthVersion()
+            Me.m_authorizer.AuthVersion = AuthIniSetting.GetAuthVersion()
             RemoveHandler Me.m_authorizer.AuthorizeStateChanged, AddressOf Me.OnAuthStateChanged
             AddHandler Me.m_authorizer.AuthorizeStateChanged, AddressOf Me.OnAuthStateChanged
-            RemoveHandler Me.m_authorizer.AuthorizeCompleted, AddressOf Me.OnAuthorizeCompleted
-            AddHandler Me.m_authorizer.AuthorizeCompleted, AddressOf Me.OnAuthorizeCompleted
+            RemoveHandler Me.m_authorizer.AuthorizeCompleted, AddressOf Me.DeviceApp_OnVisitAuthorize
+            AddHandler Me.m_authorizer.AuthorizeCompleted, AddressOf Me.DeviceApp_OnVisitAuthorize
 
             ' The second SetAuthorizeState argument follows IsAuthorizing, so the screen reflects
             ' an authorization that was already running when it opened.
             If Me.m_authorizer.IsAuthorizing Then
-                Me.SetAuthorizeState(True, True)
+                Me.SetRepairState(True, True)
             Else
-                Me.SetAuthorizeState(True, False)
+                Me.SetRepairState(True, False)
             End If
         End If
     End Sub

@@ -1,4 +1,5 @@
 Imports Welmero.Components
+Imports Welmero.CoreFoundation
 
 Namespace quameVik
 
@@ -33,7 +34,7 @@ Namespace quameVik
                 Dim offset As Integer = 10
                 m_controlPoint = New Point(p.X + offset, p.Y + offset)
 
-                style = e.ButtonStyle
+                style = e.CellButton
 
                 Select Case style
                     Case CellButtonStyle.Backup
@@ -282,7 +283,7 @@ Namespace quameVik
                 ' The mouse-enter tooltip reads this Tag to pick its text.
                 tbDgvRow.Cells(ServerParameter.ColumnName_TaskAction).Tag = action
 
-                tbDgvRow.UpdateItem = item
+                tbDgvRow.Tag = item
 
             Catch ex As Exception
                 Welmero.CoreFoundation.Common.LogException(ex.ToString)
@@ -324,7 +325,7 @@ Namespace quameVik
             ' Only the Unsupported state changes the row, and it switches the progress cell's
             ' button style.
             Select Case e.State
-                Case CheckDownloadState.Unsupported
+                Case SoftDownloadErrorState.Failed
                     cell.tbButtonCurrentStyle = CellButtonStyle.CrakedInfo
             End Select
         End Sub

@@ -21,7 +21,7 @@ Partial Public Class frmLocalApp
 
     Private Function GetPackageByIdentifer(ByVal identifier As String) As Object
 
-        For Each dgvr As DataGridViewRow In dgvApp.Rows
+        For Each dgvr As DataGridViewRow In mDgvApp.Rows
 
             Dim pInfo As PackageInfo = dgvr.Tag
 
@@ -42,9 +42,9 @@ Partial Public Class frmLocalApp
 
     Private Function GetFirstVisibleRowIndex() As Integer
 
-        For i As Integer = 0 To dgvApp.Rows.Count - 1
+        For i As Integer = 0 To mDgvApp.Rows.Count - 1
 
-            If dgvApp.Rows(i).Visible Then
+            If mDgvApp.Rows(i).Visible Then
                 Return i
             End If
 

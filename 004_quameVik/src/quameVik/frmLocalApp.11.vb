@@ -22,7 +22,7 @@ Partial Public Class frmLocalApp
 
         Dim selectCount As Integer = 0
         ' Counts every selected row, including hidden ones.
-        For Each item As DataGridViewRow In mDataGrid.Rows
+        For Each item As DataGridViewRow In mDgvApp.Rows
             If item.Selected Then selectCount += 1
         Next
         Return selectCount
@@ -33,7 +33,7 @@ Partial Public Class frmLocalApp
 
         Dim selectCount As Integer = 0
         ' Counts only visible selected rows, and returns True when at least one exists.
-        For Each item As DataGridViewRow In mDataGrid.SelectedRows
+        For Each item As DataGridViewRow In mDgvApp.SelectedRows
             If item.Visible Then selectCount += 1
         Next
         Return selectCount <> 0
@@ -229,7 +229,7 @@ Partial Public Class frmLocalApp
             End If
 
             Dim rows As New List(Of tbDataGridViewRow)
-            For Each row As tbDataGridViewRow In mDataGrid.SelectedRows
+            For Each row As tbDataGridViewRow In mDgvApp.SelectedRows
                 rows.Add(row)
             Next
 

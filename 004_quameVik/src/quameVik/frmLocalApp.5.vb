@@ -30,8 +30,8 @@ Partial Public Class frmLocalApp
             Dim blnRowVisible As Boolean = False
 
             Dim intRowIndex As Integer
-            For intRowIndex = m_dgaLocal.Rows.Count - 1 To 0 Step -1
-                If m_dgaLocal.Rows(intRowIndex).Visible Then
+            For intRowIndex = mDgvApp.Rows.Count - 1 To 0 Step -1
+                If mDgvApp.Rows(intRowIndex).Visible Then
                     blnRowVisible = True
                     Exit For
                 End If
@@ -186,11 +186,11 @@ Partial Public Class frmLocalApp
         If Me.InvokeRequired Then
             Me.Invoke(New fmLog_Search(AddressOf SearchByCondition), New Object() {lstShow})
         Else
-            Me.m_dgaLocal.SuspendLayout()
-            Me.m_dgaLocal.ClearSelection()
+            Me.mDgvApp.SuspendLayout()
+            Me.mDgvApp.ClearSelection()
 
             ' Every row is hidden first, so an empty list leaves the grid blank.
-            For Each row As DataGridViewRow In Me.m_dgaLocal.Rows()
+            For Each row As DataGridViewRow In Me.mDgvApp.Rows()
                 row.Visible = False
             Next
 
@@ -200,7 +200,7 @@ Partial Public Class frmLocalApp
                 lstShow.Clear()
                 lstShow = Nothing
             End If
-            Me.m_dgaLocal.ResumeLayout()
+            Me.mDgvApp.ResumeLayout()
         End If
     End Sub
 

@@ -142,8 +142,8 @@ Partial Public Class frmLocalApp
     Private Sub dgvApp_CellButtonClick(ByVal sender As Object, ByVal e As CellButtonEventArgs)
         Select Case e.CellButton
             Case CellButtonStyle.OneButton
-                Dim cellProgress As tbDataGridViewProgressCellEx = CType(Me.dgvApp.Rows(e.Cell.RowIndex).Cells("colProgress"), tbDataGridViewProgressCellEx)
-                Dim pkg As PackageInfo = CType(Me.dgvApp.Rows(e.Cell.RowIndex).Tag, PackageInfo)
+                Dim cellProgress As tbDataGridViewProgressCellEx = CType(Me.mDgvApp.Rows(e.Cell.RowIndex).Cells("colProgress"), tbDataGridViewProgressCellEx)
+                Dim pkg As PackageInfo = CType(Me.mDgvApp.Rows(e.Cell.RowIndex).Tag, PackageInfo)
                 Dim lstPackage As New List(Of PackageInfo)
                 lstPackage.Add(pkg)
                 ' The install counts as a reinstall only when the progress cell's Tag is
@@ -152,11 +152,11 @@ Partial Public Class frmLocalApp
                 lstPackage.Clear()
 
             Case CellButtonStyle.Cancel
-                Dim pkgCancel As PackageInfo = CType(Me.dgvApp.Rows(e.Cell.RowIndex).Tag, PackageInfo)
+                Dim pkgCancel As PackageInfo = CType(Me.mDgvApp.Rows(e.Cell.RowIndex).Tag, PackageInfo)
                 Me.mInstallHelper.CancelInstall(pkgCancel)
 
             Case CellButtonStyle.Info
-                Dim pkgInfo As PackageInfo = CType(Me.dgvApp.Rows(e.Cell.RowIndex).Tag, PackageInfo)
+                Dim pkgInfo As PackageInfo = CType(Me.mDgvApp.Rows(e.Cell.RowIndex).Tag, PackageInfo)
                 Me.tipDgvCell.Hide(Me)
                 ' Val returns 0 for an empty or non-numeric ItemId such as "abc", so the ItemId is
                 ' looked up before the details are shown.
@@ -176,7 +176,7 @@ Partial Public Class frmLocalApp
     Private Sub ShowFavouriteTip(ByVal rowIndex As Integer, ByVal isShow As Boolean)
         Try
             If isShow Then
-                Dim row As DataGridViewRow = Me.dgvApp.Rows(rowIndex)
+                Dim row As DataGridViewRow = Me.mDgvApp.Rows(rowIndex)
                 Dim posCursor As Point = Cursor.Position
                 Dim posClient As Point = Me.PointToClient(posCursor)
                 ' The tip appears 10 pixels right of and below the cursor, in form client

@@ -119,7 +119,7 @@ Partial Public Class frmUpdate
                 ' Apple ID used for the download.
                 packageInfo = DirectCast(row.Tag, UpdatePackageInfo)
                 packageInfo.LoginAppleId = ""
-                SetDownloadCellColumnSetting(cell, packageInfo)
+                SetDataGridViewActionCell(cell, packageInfo)
                 CType(cell, DataGridViewCell).Tag = DownloadStatus.Nomal
                 Return
 
@@ -157,7 +157,7 @@ Partial Public Class frmUpdate
         If dictUnFiltered.ContainsKey(info.Identifier) Then
             dictUnFiltered.Remove(info.Identifier)
         End If
-        __SetUpdateCount()
+        SetUpdateCount(-1)
     End Sub
 
     ''' <summary>
@@ -170,7 +170,7 @@ Partial Public Class frmUpdate
         ' Only application items are looked up. For any other class row stays Nothing and the call
         ' changes nothing.
         If itemInfo.ItemInfo.Class = ResourceClass.ResourceClass_Application Then
-            row = __GetDataRowByPackageName(DirectCast(itemInfo.ItemInfo, Welmero.CoreFoundation.MultiThreadDownloadItemInfo).Identifier, _
+            row = GetAppRow(DirectCast(itemInfo.ItemInfo, Welmero.CoreFoundation.MultiThreadDownloadItemInfo).Identifier, _
                                             itemInfo.ItemInfo.Version, -1)
         End If
 
@@ -187,7 +187,7 @@ Partial Public Class frmUpdate
                                     Optional ByVal progress As Int32 = 0)
         Dim row As tbDataGridViewRow
 
-        row = __GetDataRowByPackageName(identifier, version, -1)
+        row = GetAppRow(identifier, version, -1)
 
         If Not row Is Nothing Then
             ' No download item is passed, so on success the row's PackagePath and Identifier keep
@@ -210,7 +210,7 @@ Partial Public Class frmUpdate
             End If
             tempDict = New Dictionary(Of String, UpdatePackageInfo)
 
-            For Each app In listPackages
+            For Each app As UpdatePackageInfo In listPackages
                 ' A later entry with the same identifier overwrites an earlier one, so each
                 ' identifier yields at most one row.
                 tempDict(app.Identifier) = app
@@ -248,13 +248,13 @@ Partial Public Class frmUpdate
             Dim icon As Image
             Dim row As tbDataGridViewRow
 
-            gridMain.SuspendLayout()
+            BinDgv.SuspendLayout()
 
             If isClear Then
                 ' Each row owns a cloned icon, so icons are disposed before the rows are cleared.
                 ' Group rows carry no app icon and are skipped.
-                For i = gridMain.Rows.Count - 1 To 0 Step -1
-                    row = gridMain.Rows(i)
+                For i = BinDgv.Rows.Count - 1 To 0 Step -1
+                    row = BinDgv.Rows(i)
                     If row.isGroup Then
                         Continue For
                     End If
@@ -279,8 +279,8 @@ Partial Public Class frmUpdate
             If isClear Then
                 ' Group keys are cleared together with the rows so that the groups are built again
                 ' below.
-                gridMain.DictGroupKeys.Clear()
-                gridMain.Rows.Clear()
+                BinDgv.DictGroupKeys.Clear()
+                BinDgv.Rows.Clear()
                 mListIgnoredUpdates.Clear()
             End If
 
@@ -288,7 +288,7 @@ Partial Public Class frmUpdate
             ' One clone of the default icon is shared by every row whose app has no icon. Apps
             ' with an icon get their own clone.
             imgDefault = My.Resources.app_icon_default.Clone
-            For Each app In dict.Values
+            For Each app As UpdatePackageInfo In dict.Values
                 Dim row2Add As New tbDataGridViewRow
                 Dim values As Object()
                 Dim status As String
@@ -314,7 +314,7 @@ Partial Public Class frmUpdate
                         sGroupName = "LK_ALL_CRACKED"
                         sGroupText = "LK_ALL_CRACKED_GROUP_TEXT"
                         bIconMore = True
-                        gridMain.AddGroup(sGroupName, gridMain.GroupRowTemplateArray, sGroupText)
+                        BinDgv.AddGroup(sGroupName, BinDgv.GroupRowTemplateArray, sGroupText)
                         ' A ForUpdate app goes to the soft-update group without the more icon.
                         ' Every other app goes to the all-cracked group.
                         If app.SoftUpdateSource = SoftUpdateSource.ForUpdate Then
@@ -322,15 +322,15 @@ Partial Public Class frmUpdate
                             sGroupText = "LK_APP_UPDATE_GROUP_UPDATE_SOFT_UPDATE_TEXT"
                             bIconMore = False
                         End If
-                        row2Add = gridMain.AddGroupItem(sGroupName, values, sGroupText)
+                        row2Add = BinDgv.AddGroupItem(sGroupName, values, sGroupText)
                         row2Add.Group.ShowIconMore = bIconMore
                     Else
                         Dim sGroupNameCracked As String
                         Dim sGroupNameUncraked As String
                         sGroupNameUncraked = Language.GetString("LK_APP_UPDATE_GROUP_UNCRACK")
                         sGroupNameCracked = Language.GetString("LK_APP_CRACK")
-                        gridMain.AddGroup(sGroupNameUncraked, gridMain.GroupRowTemplateArray, "")
-                        gridMain.AddGroup(sGroupNameCracked, gridMain.GroupRowTemplateArray, "")
+                        BinDgv.AddGroup(sGroupNameUncraked, BinDgv.GroupRowTemplateArray, "")
+                        BinDgv.AddGroup(sGroupNameCracked, BinDgv.GroupRowTemplateArray, "")
 
                         Dim sGroupKey As String
                         sGroupKey = sGroupNameUncraked
@@ -344,18 +344,18 @@ Partial Public Class frmUpdate
                                 sGroupKey = CType(app, Welmero.CoreFoundation.PackageInfo).AppleId
                             End If
                         End If
-                        row2Add = gridMain.AddGroupItem(sGroupKey, values, "")
+                        row2Add = BinDgv.AddGroupItem(sGroupKey, values, "")
                         row2Add.Group.ShowIconMore = True
                     End If
                 Else
                     Dim sAppleId As String
-                    gridMain.AddGroup(Language.GetString(""), gridMain.GroupRowTemplateArray, "")
+                    BinDgv.AddGroup(Language.GetString(""), BinDgv.GroupRowTemplateArray, "")
                     sAppleId = app.AppleId
                     ' An empty Apple ID falls back to a localized label as the group key.
                     If sAppleId.Length = 0 Then
                         sAppleId = Language.GetString("")
                     End If
-                    row2Add = gridMain.AddGroupItem(sAppleId, values)
+                    row2Add = BinDgv.AddGroupItem(sAppleId, values)
                 End If
 
                 icon = imgDefault
@@ -390,7 +390,7 @@ Partial Public Class frmUpdate
                     dbcell.tbText = Language.GetString("LK_APP_NAME")
                     CType(dbcell, DataGridViewCell).Tag = DownloadStatus.Waiting
                 Else
-                    SetDownloadCellColumnSetting(dbcell, app)
+                    SetDataGridViewActionCell(dbcell, app)
                 End If
 
                 ' Ignored packages are still added but hidden, and each one is recorded at most
@@ -408,8 +408,8 @@ Partial Public Class frmUpdate
                 row2Add.Tag = app
             Next
             ' The count is refreshed once, after all rows are in place.
-            gridMain.ResumeLayout()
-            __SetUpdateCount()
+            BinDgv.ResumeLayout()
+            SetUpdateCount(-1)
 
         End If
     End Sub
@@ -425,7 +425,7 @@ Partial Public Class frmUpdate
         If InvokeRequired Then
             Invoke(New UpdateRowStatusCallBack(AddressOf __UpdateRowStatus), app)
         Else
-            row = __GetDataRowByPackageName(app.Identifier, "", -1)
+            row = GetAppRow(app.Identifier, "", -1)
             ' A package with no row in the grid is ignored.
             If row Is Nothing Then
                 Return

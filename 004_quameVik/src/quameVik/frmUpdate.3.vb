@@ -53,9 +53,9 @@ Partial Public Class frmUpdate
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub InitUpdateView()
-        mUpdateView = New tbDataGridViewEx
+        BinDgv = New tbDataGridViewEx
 
-        With mUpdateView
+        With BinDgv
             .tbInit()
 
             Dim tb_dgvStyle As DataGridViewCellStyle = New DataGridViewCellStyle()
@@ -97,16 +97,16 @@ Partial Public Class frmUpdate
 
         ' Removing before adding keeps exactly one subscription if this runs more than once.
         ' Removing a handler that was never added does nothing.
-        RemoveHandler mUpdateView.CellButtonClick, AddressOf mUpdateView_CellButtonClick
-        AddHandler mUpdateView.CellButtonClick, AddressOf mUpdateView_CellButtonClick
+        RemoveHandler BinDgv.CellButtonClick, AddressOf mUpdateView_CellButtonClick
+        AddHandler BinDgv.CellButtonClick, AddressOf mUpdateView_CellButtonClick
 
-        RemoveHandler mUpdateView.ShowToolTip, AddressOf mUpdateView_ShowToolTip
-        AddHandler mUpdateView.ShowToolTip, AddressOf mUpdateView_ShowToolTip
+        RemoveHandler BinDgv.ShowToolTip, AddressOf mUpdateView_ShowToolTip
+        AddHandler BinDgv.ShowToolTip, AddressOf mUpdateView_ShowToolTip
 
-        RemoveHandler mUpdateView.GroupTextClick, AddressOf GroupClick
-        AddHandler mUpdateView.GroupTextClick, AddressOf GroupClick
+        RemoveHandler BinDgv.GroupTextClick, AddressOf GroupClick
+        AddHandler BinDgv.GroupTextClick, AddressOf GroupClick
 
-        Utility.AddForm2Panel(mUpdateView, pnlContainer)
+        Utility.AddForm2Panel(BinDgv, pnlContainer)
     End Sub
 
 #End Region
@@ -264,7 +264,7 @@ Partial Public Class frmUpdate
                 If mReloadPackageThread.ThreadState <> System.Threading.ThreadState.Stopped Then
                     ' With no window handle, or with rows already shown, there is nothing to
                     ' refresh while the running reload finishes.
-                    If Not Me.IsHandleCreated OrElse mUpdateView.Rows.Count <> 0 Then
+                    If Not Me.IsHandleCreated OrElse BinDgv.Rows.Count <> 0 Then
                         Return
                     End If
                     If mdicPackages.Count <= 0 Then

@@ -147,7 +147,7 @@ Partial Public Class frmUpdate
 
         Dim managedAppItem As ToolStripMenuItem, userSelected As ToolStripMenuItem
 
-        If Me.mDataView.SelectedRows.Count = 0 Then
+        If Me.BinDgv.SelectedRows.Count = 0 Then
             tbMessageBox.Show(Me, "设备已拔出", Language.GetString("MESSAGE_CAPTION"), MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return
         End If
@@ -180,7 +180,7 @@ Partial Public Class frmUpdate
             select_Updates = False
         End If
 
-        Me.BeginUpdateApps(Me.mDataView.SelectedRows, select_Updates)
+        Me.BeginUpdateApps(Me.BinDgv.SelectedRows, select_Updates)
 
     End Sub
 
@@ -191,7 +191,7 @@ Partial Public Class frmUpdate
 
         Try
             ' On an exception the error is logged and Result is left unset.
-            e.Result = Me.BeginUpdateApps(Me.mDataView.SelectedRows, CBool(e.Argument))
+            e.Result = Me.BeginUpdateApps(Me.BinDgv.SelectedRows, CBool(e.Argument))
 
         Catch ex As Exception
 
@@ -255,7 +255,7 @@ Partial Public Class frmUpdate
             'wait for a small time...
             Utility.WaitSeconds(0.3)
 
-            Me.mDataView.ClearSelection()
+            Me.BinDgv.ClearSelection()
 
             BindApps(CStr(appName))
 
@@ -283,9 +283,9 @@ Partial Public Class frmUpdate
             mCached_IgnorePackages = AppDeviceDB.GetInstance().Get_Ignore_Package_Info(mUniqueCode)
         End If
 
-        Me.mDataView.SuspendLayout()
+        Me.BinDgv.SuspendLayout()
 
-        For Each gridRow In Me.mDataView.Rows
+        For Each gridRow In Me.BinDgv.Rows
 
             ' Group rows are skipped before their Tag is cast.
             If gridRow.isGroup = True Then Continue For
@@ -321,7 +321,7 @@ Partial Public Class frmUpdate
             End If
         Next
 
-        Me.mDataView.ResumeLayout()
+        Me.BinDgv.ResumeLayout()
 
         ' An empty search clears the result-count message instead of showing a count.
         If appName.Length = 0 Then
@@ -384,7 +384,7 @@ Partial Public Class frmUpdate
 
                 ' Rows are collected first and reset afterwards, so the grid is not changed while
                 ' it is being enumerated.
-                For Each gridRow In Me.mDataView.Rows
+                For Each gridRow In Me.BinDgv.Rows
 
                     If gridRow.isGroup = True Then Continue For
 

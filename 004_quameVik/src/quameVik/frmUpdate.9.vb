@@ -119,7 +119,7 @@ Partial Public Class frmUpdate
     ''' </summary>
     Private Sub d_tmdiComplete(ByVal c As Object, ByVal e As MultiThreadDownloadEventArgs)
         Dim item As MultiThreadDownloadItem = CType(c, MultiThreadDownloadItem)
-        Me.SetDownloadState(item, DownloadStatus.DownloadCombining, 0)
+        Me.__SetDownloadStatus(item, DownloadStatus.DownloadCombining, 0)
     End Sub
 
 
@@ -128,7 +128,7 @@ Partial Public Class frmUpdate
     ''' </summary>
     Private Sub d_tmdiDownloadActionChanged(ByVal tmdi As MultiThreadDownloadItem, ByRef action As DownloadAction)
         If action = DownloadAction.Stop Then
-            Me.SetDownloadState(tmdi, DownloadStatus.Nomal, 0)
+            Me.__SetDownloadStatus(tmdi, DownloadStatus.Nomal, 0)
         End If
     End Sub
 
@@ -137,28 +137,28 @@ Partial Public Class frmUpdate
     ''' Local load, remote load and remote download completion all map to Waiting.
     ''' </summary>
     Private Sub d_tmdiLocalFileLoaded(ByVal c As MultiThreadDownloadItem)
-        Me.SetDownloadState(c, DownloadStatus.Waiting, 0)
+        Me.__SetDownloadStatus(c, DownloadStatus.Waiting, 0)
     End Sub
 
 
     Private Sub d_tmdiRemoteDownloadComplete(ByVal c As MultiThreadDownloadItem)
-        Me.SetDownloadState(c, DownloadStatus.Waiting, 0)
+        Me.__SetDownloadStatus(c, DownloadStatus.Waiting, 0)
     End Sub
 
 
     Private Sub d_tmdiRemoteFileLoaded(ByVal c As MultiThreadDownloadItem)
-        Me.SetDownloadState(c, DownloadStatus.Waiting, 0)
+        Me.__SetDownloadStatus(c, DownloadStatus.Waiting, 0)
     End Sub
 
 
     Private Sub d_tmdiStarting(ByVal c As MultiThreadDownloadItem)
-        Me.SetDownloadState(c, DownloadStatus.Nomal, 0)
+        Me.__SetDownloadStatus(c, DownloadStatus.Nomal, 0)
     End Sub
 
 
     Private Sub d_tmdiTransfereProgressItemChanged(ByVal c As Object, ByVal e As MultiThreadDownloadEventArgs)
         Dim item As MultiThreadDownloadItem = CType(c, MultiThreadDownloadItem)
-        Me.SetDownloadState(item, DownloadStatus.Downloading, e.TransfereProgress)
+        Me.__SetDownloadStatus(item, DownloadStatus.Downloading, e.TransfereProgress)
     End Sub
 
 
@@ -170,19 +170,19 @@ Partial Public Class frmUpdate
         Dim item As MultiThreadDownloadItem
         item = CType(c, MultiThreadDownloadItem)
         If CType(item.ItemInfo, MultiThreadDownloadItemInfo).Status = TaskState.Succeed Then
-            Me.SetDownloadState(item, DownloadStatus.DownloadSucceed, 0)
+            Me.__SetDownloadStatus(item, DownloadStatus.DownloadSucceed, 0)
         ElseIf item.ItemInfo.IsDeleted Then
-            Me.SetDownloadState(item, DownloadStatus.DownloadDeleted, 0)
+            Me.__SetDownloadStatus(item, DownloadStatus.DownloadDeleted, 0)
         ElseIf e.Cancel AndAlso item.ItemInfo.Status <> TaskState.Succeed Then
-            Me.SetDownloadState(item, DownloadStatus.DownloadCancel, 0)
+            Me.__SetDownloadStatus(item, DownloadStatus.DownloadCancel, 0)
         Else
-            Me.SetDownloadState(item, DownloadStatus.DownloadFailed, 0)
+            Me.__SetDownloadStatus(item, DownloadStatus.DownloadFailed, 0)
         End If
     End Sub
 
 
     Private Sub d_tmdiTransfereProgressSucceed(ByVal c As MultiThreadDownloadItem)
-        Me.SetDownloadState(c, DownloadStatus.DownloadSucceed, 0)
+        Me.__SetDownloadStatus(c, DownloadStatus.DownloadSucceed, 0)
     End Sub
 
 

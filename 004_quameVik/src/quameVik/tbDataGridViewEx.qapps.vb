@@ -14,5 +14,27 @@ Partial Public Class tbDataGridViewEx
         End If
     End Sub
 
+    Private mMouseHoverResponse As Boolean = True
+
+    ''' <summary>Whether the row under the mouse is marked (its buttons show as on a selected row); on by default.</summary>
+    Public Property tbMouseHoverResponse() As Boolean
+        Get
+            Return mMouseHoverResponse
+        End Get
+        Set(ByVal value As Boolean)
+            mMouseHoverResponse = value
+            If Not value Then
+                Me.tbMouseHoverRowIndex = -1
+            End If
+        End Set
+    End Property
+
+    Protected Overrides Sub OnCellMouseEnter(ByVal e As DataGridViewCellEventArgs)
+        MyBase.OnCellMouseEnter(e)
+        If Not mMouseHoverResponse Then
+            Me.tbMouseHoverRowIndex = -1
+        End If
+    End Sub
+
 End Class
 End Namespace

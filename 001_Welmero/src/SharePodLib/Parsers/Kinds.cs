@@ -70,6 +70,31 @@ namespace SharePodLib.Parsers.iTunesDB
         Applications = 0x2000000,
         StallMusic = 0x4000000,
         StallAudioBook = 0x8000000,
+        /// <summary>A home video (the database's kind for a user's own film).</summary>
+        HomeVideo = 0x2000,
+        // The names the other version's media screens give the kinds above.
+        Undefined = 0,
+        None = Undefined,
+        MediaNone = Undefined,
+        Application = Applications,
+        PDF = PDFBook,
+        Podcasts = Podcast,
+        PodcastAudio = Podcast,
+        PodcastVideo = VideoPodcast,
+        PodcastsVideo = VideoPodcast,
+        MusicVideoTVShow = MusicTVShow,
+        Generic_iTunesU = iTunesU,
+        VoiceMemos = VoiceMemo,
+        MediaVoiceMemos = VoiceMemo,
+        MediaAudio = Audio,
+        MediaBook = Book,
+        MediaRingtone = Ringtone,
+        MediaPodcast = Podcast,
+        MediaVideoPodcast = VideoPodcast,
+        MediaAudiobook = AudioBook,
+        MediaMusicVideo = MusicVideo,
+        MediaTVShow = TVShow,
+        MediaITunesUVideo = iTunesUVideo,
     }
 }
 

@@ -44,7 +44,7 @@ namespace Welmero.Device
     /// phone as iTunes_Control/iTunes/IC-Info.sidv (the tag). It also puts the push helper, a web
     /// clip in a configuration profile (TuiMC), on the phone through the profile service.
     /// </summary>
-    public class AuthorizeHelper
+    public partial class AuthorizeHelper
     {
         private const string TagPath = "/iTunes_Control/iTunes/IC-Info.sidv";
         private const string ProfileService = "com.apple.mobile.MCInstall";
@@ -82,6 +82,7 @@ namespace Welmero.Device
         /// </summary>
         public void Authorize(bool force)
         {
+            OnAuthorizeStarting();
             Thread worker = new Thread(() =>
             {
                 AuthorizeEventArgs args;
@@ -93,6 +94,7 @@ namespace Welmero.Device
                 {
                     args = AuthorizeNow();
                 }
+                OnAuthorizeEnded(args);
                 AuthorizeCompleted?.Invoke(this, args);
             });
             worker.IsBackground = true;
@@ -102,6 +104,8 @@ namespace Welmero.Device
         private AuthorizeEventArgs AuthorizeNow()
         {
             string url = WebUrl.ServerHost + "/api/authorize?udid=" + Uri.EscapeDataString(mDevice.Identifier) + "&type=" + Uri.EscapeDataString(mDevice.ProductType);
+            if (!string.IsNullOrEmpty(AuthVersion))
+                url += "&version=" + Uri.EscapeDataString(AuthVersion);
             byte[] data = Http.GetBytes(url, 30000);
             if (data == null || data.Length == 0)
             {

@@ -1,5 +1,5 @@
-Namespace Welmero.AppUnion
-''' <summary>The names the other version's update page reads (quameVik frmUpdate.9, frmLocalApp.9).</summary>
+Namespace quameVik
+''' <summary>The names the other version's app pages read (frmUpdate.9, frmLocalApp.9).</summary>
 Partial Public Class InstallArgs
 
     ''' <summary>Another name of InstallState.</summary>

@@ -1,0 +1,34 @@
+Namespace quameVik
+Partial Public Class frmDeviceApp
+
+    ' Needs frmDeviceApp.8's DoOnAppInstallCompleted.
+
+    Private Delegate Sub InstallEventHandlerCallback(ByVal sender As Object, ByVal args As Welmero.AppUnion.InstallArgs)
+
+    ''' <summary>
+    ''' The install helper's steps for this page's phone (the program's helper raises them for every
+    ''' phone): handed to the rows as the other version's install arguments.
+    ''' </summary>
+    Private Sub OnInstallEventHandler(ByVal sender As Object, ByVal args As Welmero.AppUnion.InstallArgs)
+        Dim helper As iPhoneInstallHelper = TryCast(sender, iPhoneInstallHelper)
+        If helper IsNot Nothing AndAlso m_CurDevice IsNot Nothing AndAlso helper.DeviceIdentifier <> m_CurDevice.Identifier Then
+            Return
+        End If
+        If Me.IsDisposed OrElse Not Me.IsHandleCreated Then
+            Return
+        End If
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New InstallEventHandlerCallback(AddressOf OnInstallEventHandler), sender, args)
+            Return
+        End If
+        Dim state As InstallState
+        If Not [Enum].TryParse(args.InstallState.ToString(), state) Then
+            Return
+        End If
+        Dim converted As New InstallArgs(state, args.PackageInfo, args.InstallApplicationEventArgs, args.ErrorMsg)
+        converted.TransferProgress = args.TransferProgress
+        DoOnAppInstallCompleted(sender, converted)
+    End Sub
+
+End Class
+End Namespace

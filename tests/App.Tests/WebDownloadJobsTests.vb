@@ -144,8 +144,7 @@ Public Class WebDownloadJobsTests
             Dim first As Object = grid.Rows(0).Tag
             grid.ClearSelection()
             grid.Rows(0).Selected = True
-            Dim move As Control = CType(Member(page, "btnMoveDown"), Control)
-            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(move, New Object() {EventArgs.Empty})
+            Click(page, "btnMoveDown")
             Assert.Same(first, grid.Rows(1).Tag)
 
             Dim search As tbSearch = CType(Member(page, "txtSearch"), tbSearch)
@@ -153,5 +152,42 @@ Public Class WebDownloadJobsTests
             WebTestApp.PumpUntil(Function() grid.Rows.Cast(Of DataGridViewRow)().Count(Function(r) r.Visible) = 1, 5000)
             Assert.Equal("missing-beta.mp3", grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Visible).Cells("Title").Value.ToString())
         End Using
+    End Sub
+
+    ' Stop, start and delete from the download page's buttons and menu, on a task the stand-in
+    ' serves slowly (its Rate) so that it is still running at each step.
+    <Fact>
+    Public Sub DownloadPageStopsStartsAndDeletesATask()
+        Dim rate As Reflection.FieldInfo = Reflection.Assembly.LoadFrom(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WebStandIn.exe")).GetType("WebStandIn.Program").GetField("Rate")
+        rate.SetValue(Nothing, 2000)
+        Try
+            Using t As New WebTestApp(), answer As New DialogAnswerer()
+                Dim page As PageDownload = OpenDownloadPage(t)
+                Dim grid As tbDataGridView = page.Controls.OfType(Of tbDataGridView)().First()
+                Dim info As MultiThreadDownloadItemInfo = NewTask(t, "morning-light.mp3", ResourceClass.Resource)
+                WebTestApp.PumpUntil(Function() grid.Rows.Count = 1 AndAlso info.Status = TaskState.Downloading)
+                grid.Rows(0).Selected = True
+                Click(page, "btnStop")
+                WebTestApp.PumpUntil(Function() info.Status = TaskState.Paused, 5000)
+                Assert.Equal(TaskState.Paused, info.Status)
+                Click(page, "btnStart")
+                WebTestApp.PumpUntil(Function() info.Status = TaskState.Downloading, 5000)
+                Assert.Equal(TaskState.Downloading, info.Status)
+                Click(page, "tsmiDeleteItem")
+                WebTestApp.PumpUntil(Function() grid.Rows.Count = 0, 5000)
+                Assert.DoesNotContain(info.TaskID, TaskIds(t))
+            End Using
+        Finally
+            rate.SetValue(Nothing, 0)
+        End Try
+    End Sub
+
+    Private Shared Sub Click(ByVal page As PageDownload, ByVal name As String)
+        Dim item As Object = Member(page, name)
+        If TypeOf item Is ToolStripItem Then
+            CType(item, ToolStripItem).PerformClick()
+        Else
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(item, New Object() {EventArgs.Empty})
+        End If
     End Sub
 End Class

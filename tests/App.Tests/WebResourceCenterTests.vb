@@ -128,4 +128,31 @@ Public Class WebResourceCenterTests
             Assert.Equal("", login.Uid)
         End Using
     End Sub
+
+    ' A store download guarded by a check code (CheckCodeAppTrackr, made as the store page makes
+    ' it): a wrong code is refused with a new image; the right one (the stand-in's code is the first
+    ' four digits of the page's session) makes the task of the page's file.
+    <Fact>
+    Public Sub CheckCodeDialogRefusesAWrongCodeAndQueuesTheFileWithTheRightOne()
+        Using t As New WebTestApp()
+            Dim info As New MultiThreadDownloadItemInfo()
+            Dim form As New CheckCodeAppTrackr(t.App, WebUrl.ServerHost & "/apptrackr/download.aspx?id=1001", info, "", "1001")
+            form.Show()
+            Dim input As tbTextBox = CType(form.Controls.Find("txtInput", True)(0), tbTextBox)
+            Dim ok As Control = form.Controls.Find("btnOK", True)(0)
+            Dim post As Reflection.FieldInfo = GetType(CheckCodeAppTrackr).GetField("postUrl", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            Dim code As Func(Of String) = Function() CStr(post.GetValue(form)).Split("="c).Last().Substring(0, 4)
+            WebTestApp.PumpUntil(Function() input.Enabled AndAlso post.GetValue(form) IsNot Nothing)
+            Dim first As String = CStr(post.GetValue(form))
+            input.Text = If(code() = "0000", "1111", "0000")
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ok, New Object() {EventArgs.Empty})
+            WebTestApp.PumpUntil(Function() CStr(post.GetValue(form)) <> first AndAlso input.Enabled)
+            Assert.True(form.Controls.Find("lblError", True)(0).Visible)
+            input.Text = code()
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ok, New Object() {EventArgs.Empty})
+            WebTestApp.PumpUntil(Function() form.IsDisposed OrElse Not form.Visible)
+            Assert.EndsWith("/files/PocketNotes-1.2.0.ipa", info.Url)
+            Assert.Contains(t.Downloads.GetItems(ResourceClass.Software, ResourceType.All, TaskState.All), Function(i) i.ItemInfo Is info)
+        End Using
+    End Sub
 End Class

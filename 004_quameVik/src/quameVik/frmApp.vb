@@ -19,7 +19,7 @@ Public Class frmApp
     Private m_LocalUpdateForm As frmUpdate
     Private m_LocalFavouriteForm As frmLocalApp
     Private m_LocalOldAppForm As frmLocalApp
-    Private m_InfoTable As Dictionary(Of Welmero.CoreFoundation.FunctionKey, String)
+    Private m_InfoTable As New Dictionary(Of Welmero.CoreFoundation.FunctionKey, String)
     Private m_CurrentFunctionKey As Welmero.CoreFoundation.FunctionKey
 
     Private m_DeviceNode As tbTreeNode

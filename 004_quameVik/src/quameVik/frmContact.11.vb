@@ -42,7 +42,7 @@ Partial Public Class frmContact
         Next
         ' Only the pinyin initials of last name plus first name are matched, as a case-insensitive
         ' prefix.
-        Dim strPinyin As String = CStr(PinYin.Convert(objContact.LastName & objContact.FirstName, PinYinOptions.Abbr))
+        Dim strPinyin As String = CStr(PinYinClass.MakePinYin(objContact.LastName & objContact.FirstName, PinYinOptions.Abbr))
         If strPinyin.StartsWith(query, StringComparison.OrdinalIgnoreCase) Then
             Return True
         End If

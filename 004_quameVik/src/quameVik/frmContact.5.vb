@@ -56,7 +56,7 @@ Partial Public Class frmContact
         If Me.mDevice.ICloudAccounts.Count > 0 Then
             ' The notice is turned off for this device only once an Apple ID is set up. Otherwise
             ' it shows again next time.
-            Core.IniSetting.SetShowiCloudContactNotify(Me.mDevice.Identifier, False)
+            IniSetting.SetShowiCloudContactNotify(Me.mDevice.Identifier, False)
         End If
     End Sub
 

@@ -591,15 +591,13 @@ Public Class frmEBook
 
     Private Sub OnDownloadItemCallBack(ByVal sender As Object, ByVal e As MultiThreadDownloadEventArgs)
         Dim item As MultiThreadDownloadItem = CType(sender, MultiThreadDownloadItem)
-        ' A cancel is consumed once: the flag is reset and the download is told to stop through
-        ' the event args. These args must be MultiThreadDownloadCompletedEventArgs, or the CType
-        ' throws.
+        ' A cancel is consumed once: the flag is reset and the download is stopped.
         If Me.mCancel Then
             Me.mCancel = False
-            CType(e, MultiThreadDownloadCompletedEventArgs).Cancel = True
+            Me.mDownload.Stop(item)
             Exit Sub
         End If
-        Me.OnDownloadProgress(item, DownloadStatus.Downloading, CType(e, MultiThreadDownloadCompletedEventArgs).Progress)
+        Me.OnDownloadProgress(item, DownloadStatus.Downloading, e.Progress)
     End Sub
 
     Private Sub OnDownloadCompleted(ByVal sender As Object, ByVal e As MultiThreadDownloadCompletedEventArgs)

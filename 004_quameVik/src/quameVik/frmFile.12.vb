@@ -90,7 +90,7 @@ Partial Public Class frmFile
         ' Items may be produced off the UI thread, so the add is marshalled to the thread that
         ' owns the list.
         If lvw.InvokeRequired Then
-            lvw.Invoke(New AddListViewItemHandler(AddressOf AddListViewItem), lvw, lstItem)
+            lvw.Invoke(New Action(Of ListView, List(Of ListViewItem))(AddressOf AddListViewItem), lvw, lstItem)
         Else
             For Each item As ListViewItem In lstItem
                 lvw.Items.Add(item)
@@ -148,7 +148,7 @@ Partial Public Class frmFile
         ResetToolStripButton()
     End Sub
 
-    Private Sub btnViewSmallIcon_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnViewSmallIcon_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnViewList.CheckedChanged
         If Not Me.btnViewSmallIcon.Checked Then
             Return
         End If
@@ -250,12 +250,12 @@ Partial Public Class frmFile
         DeleteFile()
     End Sub
 
-    Private Sub btnNewFolder_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnNewFolder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNewFolder.Click
         SetButtonFocus(CType(sender, tbButton))
         CreateFolder()
     End Sub
 
-    Private Sub btnUpload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnUpload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpload.Click
         SetButtonFocus(CType(sender, tbButton))
         UploadFile()
     End Sub

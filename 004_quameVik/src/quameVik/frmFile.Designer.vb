@@ -40,6 +40,7 @@ Partial Class frmFile
         Me.imlSmall = New System.Windows.Forms.ImageList(Me.components)
         Me.imlLarge = New System.Windows.Forms.ImageList(Me.components)
         Me.tsmiCopyPath = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiPaste = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmiOpenFolder = New System.Windows.Forms.ToolStripMenuItem()
         Me.tssl1 = New System.Windows.Forms.ToolStripSeparator()
         Me.tsmiUploadToPhone = New System.Windows.Forms.ToolStripMenuItem()
@@ -140,6 +141,7 @@ Partial Class frmFile
         Me.btnUpload.Name = "btnUpload"
         Me.btnNewFolder.Name = "btnNewFolder"
         Me.tsmiCopyPath.Name = "tsmiCopyPath"
+        Me.tsmiPaste.Name = "tsmiPaste"
         Me.tsmiOpenFolder.Name = "tsmiOpenFolder"
         Me.tssl1.Name = "tssl1"
         Me.tsmiUploadToPhone.Name = "tsmiUploadToPhone"
@@ -366,7 +368,7 @@ Partial Class frmFile
         Me.pnlTopLoading.Controls.Add(Me.pbLoading)
         Me.pnlFileEmpty.Controls.Add(Me.lblFileEmpty)
         Me.pnlFileEmpty.Controls.Add(Me.picFileEmpty)
-        Me.munOperate.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiOpenFile, Me.tsmiOpenFolder, Me.tsmiCopyPath, Me.tssl1, Me.tsmiUploadToPhone, Me.tsmiUploadDirectory, Me.tsmiDownLoadToPC, Me.tssl2, Me.tsmiNewFolder, Me.tsmiCopyFromPC, Me.tsmiRename, Me.tsmiDelete, Me.ToolStripSeparator1, Me.tsmiRefresh, Me.tsmiSnapshot, Me.tssl3, Me.tsmiAddToMyFavorite, Me.tsmiShareToWeiBo, Me.tssl5, Me.tss6})
+        Me.munOperate.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiOpenFile, Me.tsmiOpenFolder, Me.tsmiCopyPath, Me.tsmiPaste, Me.tssl1, Me.tsmiUploadToPhone, Me.tsmiUploadDirectory, Me.tsmiDownLoadToPC, Me.tssl2, Me.tsmiNewFolder, Me.tsmiCopyFromPC, Me.tsmiRename, Me.tsmiDelete, Me.ToolStripSeparator1, Me.tsmiRefresh, Me.tsmiSnapshot, Me.tssl3, Me.tsmiAddToMyFavorite, Me.tsmiShareToWeiBo, Me.tssl5, Me.tss6})
         Me.munUpload.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.menuUploadFiles, Me.menuUploadFolder})
         Me.munSearch.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiSearchFolder, Me.tsmiSearchFolderTop, Me.tsmiSearchApp})
         Me.ClientSize = New System.Drawing.Size(800, 560)
@@ -395,6 +397,7 @@ Partial Class frmFile
     Friend WithEvents imlSmall As System.Windows.Forms.ImageList
     Friend WithEvents imlLarge As System.Windows.Forms.ImageList
     Friend WithEvents tsmiCopyPath As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiPaste As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiOpenFolder As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tssl1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tsmiUploadToPhone As System.Windows.Forms.ToolStripMenuItem

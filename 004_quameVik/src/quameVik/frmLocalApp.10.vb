@@ -12,7 +12,7 @@ Partial Public Class frmLocalApp
     Private AppForm As frmApp
     '用于更改APP是否安装的 状态，无需刷新，只要修改显示的即可
     '用于是否以存在文件，避免重复添加,以文件路径为键，文件信息为值的字典，关键用于设置隐藏
-    Private dicApp_FilePath As Dictionary(Of String, Object())
+    Private dicApp_FilePath As New Dictionary(Of String, Object())
     Private isInstall As Boolean
 
 #End Region
@@ -171,10 +171,10 @@ Partial Public Class frmLocalApp
                 btnImportiTunes.Enabled = flag
                 btnImportFile.Enabled = flag
                 btnImportFolder.Enabled = flag
-                If Not Me.AppForm Is Nothing Then
+                If Not Me.mFrmApp Is Nothing Then
                     ' The node is flagged as in sync while the buttons are disabled, hence Not
                     ' flag.
-                    Me.AppForm.UpdateNodeInSync(FunctionMappingKey, Not flag)
+                    Me.mFrmApp.UpdateNodeInSync(FunctionMappingKey, Not flag)
                 End If
             End If
 
@@ -198,8 +198,8 @@ Partial Public Class frmLocalApp
         Else
             Me.btnDelete.Enabled = flag
 
-            If Not Me.AppForm Is Nothing Then
-                Me.AppForm.UpdateNodeInSync(FunctionMappingKey, Not flag)
+            If Not Me.mFrmApp Is Nothing Then
+                Me.mFrmApp.UpdateNodeInSync(FunctionMappingKey, Not flag)
             End If
         End If
     End Sub

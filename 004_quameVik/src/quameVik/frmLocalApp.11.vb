@@ -51,7 +51,7 @@ Partial Public Class frmLocalApp
             Me.btnFilter.Enabled = connected
             btnCracked.Enabled = connected
             Me.btnNeverRemind.Enabled = connected
-            mSearchBox.Enabled = connected
+            txtSearch.Enabled = connected
         End If
 
     End Sub
@@ -83,7 +83,7 @@ Partial Public Class frmLocalApp
 
         Dim apps As List(Of PackageInfo) = Nothing
 
-        If FunctionMappingKey = frmMain.EnumFunctionKey.LocalOldApp Then
+        If FunctionMappingKey = FunctionKey.LI_OLDVER_APP Then
             apps = mApplePackageReader.OldPackages(needReloadOldApp)
             ' Only the old-app view can force a reload, and doing so clears the parent's reload
             ' flag.
@@ -127,7 +127,7 @@ Partial Public Class frmLocalApp
             If info.ItemId.Length = 0 OrElse Val(info.ItemId) = 0 Then
                 ' The local SKU cache is tried first, so only identifiers it cannot resolve go to
                 ' the server.
-                Dim skuItem = SoftManageDB.GetInstance().Get_SKU_ITEM(info.Identifier)
+                Dim skuItem = SoftManageDB.GetInstance().SearchSKU(info.Identifier)
                 If skuItem IsNot Nothing AndAlso skuItem.ItemId.Length > 0 AndAlso Val(skuItem.ItemId) <> 0 Then
                     info.ItemId = skuItem.ItemId
                 ElseIf info.Identifier.Length > 0 Then
@@ -189,15 +189,15 @@ Partial Public Class frmLocalApp
 
                 ' The local app view always reloads; the other two views reload only when their
                 ' flag is set.
-                Case frmMain.EnumFunctionKey.LocalApp
+                Case FunctionKey.LI_LOCALAPP
                     Me.DoSelectionChanged(False, False)
 
-                Case frmMain.EnumFunctionKey.MyFavourite
+                Case FunctionKey.LI_LOCALFAVOURITEAPP
                     If mFrmApp.mIsFavouriteNeedReload Then
                         Me.DoSelectionChanged(False, False)
                     End If
 
-                Case frmMain.EnumFunctionKey.LocalOldApp
+                Case FunctionKey.LI_OLDVER_APP
                     If mFrmApp.mIsOldAppNeedReload Then
                         Me.DoSelectionChanged(False, False)
                     End If
@@ -218,7 +218,7 @@ Partial Public Class frmLocalApp
                     ' new run is started.
                     If Me.bgwGetDeviceApp.IsBusy Then
                         bgwGetDeviceApp.CancelAsync()
-                        WaitSeconds(0.2)
+                        Utility.WaitSeconds(0.2)
                     End If
                     If Not Me.bgwGetDeviceApp.IsBusy Then
                         Me.bgwGetDeviceApp.RunWorkerAsync()
@@ -328,7 +328,7 @@ Partial Public Class frmLocalApp
 
     Private Sub SetInfoExceptionStyle()
         ' The notice appears only in the old-app view when the apps are not synced with iTunes.
-        If Me.FunctionMappingKey = frmMain.EnumFunctionKey.LocalOldApp AndAlso IsAppNotSyncedWithiTunes() Then
+        If Me.FunctionMappingKey = FunctionKey.LI_OLDVER_APP AndAlso IsAppNotSyncedWithiTunes() Then
             Me.pnlState.BackgroundImage = My.Resources.notify_bg
             Me.pnlState.tbSplit = "3,3,3,3"
             Me.lblState.BackColor = Color.Transparent

@@ -41,6 +41,7 @@ Partial Class frmLocalApp
         Me.pnlFilter = New Welmero.Components.tbPanel()
         Me.btnTimeSort = New Welmero.Components.tbButton()
         Me.btnCracked = New Welmero.Components.tbButton()
+        Me.btnFilter = New Welmero.Components.tbButton()
         Me.btnAccount = New Welmero.Components.tbButton()
         Me.btnCategory = New Welmero.Components.tbButton()
         Me.btnKind = New Welmero.Components.tbButton()
@@ -52,6 +53,7 @@ Partial Class frmLocalApp
         Me.menuAdd = New Welmero.Components.tbContextMenuStrip(Me.components)
         Me.tsmiAddFiles = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmiAddFolder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.itunesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.menuDeviceType = New Welmero.Components.tbContextMenuStrip(Me.components)
         Me.menuAppleId = New Welmero.Components.tbContextMenuStrip(Me.components)
         Me.menuCategory = New Welmero.Components.tbContextMenuStrip(Me.components)
@@ -1039,6 +1041,7 @@ Partial Class frmLocalApp
         Me.pnlFilter.Controls.Add(Me.chkNotInstall)
         Me.pnlFilter.Controls.Add(Me.btnTimeSort)
         Me.pnlFilter.Controls.Add(Me.btnCracked)
+        Me.pnlFilter.Controls.Add(Me.btnFilter)
         Me.pnlFilter.Controls.Add(Me.btnAccount)
         Me.pnlFilter.Controls.Add(Me.btnCategory)
         Me.pnlFilter.Controls.Add(Me.btnKind)
@@ -1108,6 +1111,12 @@ Partial Class frmLocalApp
         Me.btnTimeSort.tbToolTipColor = System.Drawing.Color.FromArgb(CType(CType(122, Byte), Integer), CType(CType(117, Byte), Integer), CType(CType(117, Byte), Integer))
         Me.btnTimeSort.tbToolTipFont = New System.Drawing.Font("Microsoft YaHei", 9.0!)
         Me.btnTimeSort.tbToolTipTextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'btnFilter
+        '
+        Me.btnFilter.Name = "btnFilter"
+        Me.btnFilter.Size = New System.Drawing.Size(75, 23)
+        Me.btnFilter.Text = ""
         '
         'btnCracked
         '
@@ -1434,6 +1443,7 @@ Partial Class frmLocalApp
         Me.menuAdd.DropShadowEnabled = False
         Me.menuAdd.Font = New System.Drawing.Font("Microsoft YaHei", 9.0!)
         Me.menuAdd.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiAddFiles, Me.tsmiAddFolder})
+        Me.menuAdd.Items.Add(Me.itunesToolStripMenuItem)
         Me.menuAdd.Name = "menuAdd"
         Me.menuAdd.Size = New System.Drawing.Size(142, 48)
         Me.menuAdd.tbBackColor = System.Drawing.Color.White
@@ -1452,6 +1462,12 @@ Partial Class frmLocalApp
         Me.tsmiAddFolder.Name = "tsmiAddFolder"
         Me.tsmiAddFolder.Size = New System.Drawing.Size(141, 22)
         Me.tsmiAddFolder.Text = ""
+        '
+        'itunesToolStripMenuItem
+        '
+        Me.itunesToolStripMenuItem.Name = "itunesToolStripMenuItem"
+        Me.itunesToolStripMenuItem.Size = New System.Drawing.Size(141, 22)
+        Me.itunesToolStripMenuItem.Text = ""
         '
         'menuDeviceType
         '

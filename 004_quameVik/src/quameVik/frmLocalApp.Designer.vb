@@ -24,6 +24,8 @@ Partial Class frmLocalApp
     Friend WithEvents menuAdd As Welmero.Components.tbContextMenuStrip
     Friend WithEvents tsmiAddFiles As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiAddFolder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents itunesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnFilter As Welmero.Components.tbButton
     Friend WithEvents bgwAddFiles As System.ComponentModel.BackgroundWorker
     Friend WithEvents bgwDeleteFiles As System.ComponentModel.BackgroundWorker
     Friend WithEvents pnlFilter As Welmero.Components.tbPanel

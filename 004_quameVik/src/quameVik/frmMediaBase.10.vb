@@ -65,7 +65,7 @@ Partial Public Class frmMediaBase
                                                      IIf(trackItem.FileSize.ByteCount > 0, Welmero.CoreFoundation.Utility.FormatFileSize(trackItem.FileSize.ByteCount), ""),
                                                      trackItem.FilePath,
                                                      trackItem.HasArtwork,
-                                                     IIf(trackItem.HasLyrics, Welmero.Components.LyricsState.HasLyrics, Welmero.Components.LyricsState.NoLyrics),
+                                                     IIf(trackItem.HasLyrics, LyricsState.HasLyrics, LyricsState.NoLyrics),
                                                      IIf(trackItem.Year > 0, trackItem.Year, ""),
                                                      String.Empty,
                                                      IIf(trackItem.PlayCount > 0, GetPlayCount(trackItem), ""),

@@ -3,6 +3,7 @@
 Imports SharePodLib
 Imports quameVik.Phone
 Imports SharePodLib.Parsers.iTunesDB
+Imports Welmero.Components
 
 #End Region
 

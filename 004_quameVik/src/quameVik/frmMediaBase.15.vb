@@ -61,7 +61,7 @@ Partial Public Class frmMediaBase
             iCount3 = 0
             For Each al As AlbumListItem In mIPod.AlbumList
                 iCount3 = iCount3 + 1
-                SetLabelText(String.Format(Language.GetString("SAS8xaY_AzYcSISKjV2A"), iCount3, mIPod.AlbumList.Count), SharePodLib.Parsers.MediaKey.None)
+                SetLabelText(String.Format(Language.GetString("SAS8xaY_AzYcSISKjV2A"), iCount3, mIPod.AlbumList.Count), MediaKey.None)
                 Application.DoEvents()
                 Dim exist As Boolean = False
                 For Each t As Track In mIPod.Tracks.Items
@@ -79,7 +79,7 @@ Partial Public Class frmMediaBase
             If mDevice.VersionNumber >= 500 Then
                 For Each al2 As ArtistListItem In mIPod.ArtistList
                     iCount3 = iCount3 + 1
-                    SetLabelText(String.Format(Language.GetString("SAS8xaY_JgpgNAuYJgNG"), iCount3, mIPod.ArtistList.Count), SharePodLib.Parsers.MediaKey.None)
+                    SetLabelText(String.Format(Language.GetString("SAS8xaY_JgpgNAuYJgNG"), iCount3, mIPod.ArtistList.Count), MediaKey.None)
                     Application.DoEvents()
                     Dim exist As Boolean = False
                     For Each t As Track In mIPod.Tracks.Items
@@ -109,7 +109,7 @@ Partial Public Class frmMediaBase
         ' the whole list is written on sync.
         For Each item As Track In mIPod.Tracks.Items
             iCount = iCount + 1
-            SetLabelText(String.Format(Language.GetString("SAS8xaY_EE9VudzYACZ3"), iCount, mIPod.Tracks.Count), SharePodLib.Parsers.MediaKey.None)
+            SetLabelText(String.Format(Language.GetString("SAS8xaY_EE9VudzYACZ3"), iCount, mIPod.Tracks.Count), MediaKey.None)
             Application.DoEvents()
             If (mDevice.ExistsByAFC(item.FilePath)) Then
                 tracks.Add(item.FilePath)
@@ -126,7 +126,7 @@ Partial Public Class frmMediaBase
             iCount2 = iCount2 + 1
             ' The total is one more than the folder count because the ringtone pass below counts
             ' as the last step.
-            SetLabelText(String.Format(Language.GetString("SAS8xaY_5DnnsBfsQ27h"), iCount2, files.Length + 1), SharePodLib.Parsers.MediaKey.None)
+            SetLabelText(String.Format(Language.GetString("SAS8xaY_5DnnsBfsQ27h"), iCount2, files.Length + 1), MediaKey.None)
             Application.DoEvents()
             Dim path1 As String = String.Concat(mDevice.iPath.iTunesControlMusicFolder, _
                 "SAS8xaY_To5hWbHmH1IU", file)
@@ -145,7 +145,7 @@ Partial Public Class frmMediaBase
         ' This brings the counter to files.Length + 1, which matches the total shown in the folder
         ' loop.
         iCount2 = iCount2 + 1
-        SetLabelText(String.Format(Language.GetString("CheckRingtones"), iCount2, files.Length + 1), SharePodLib.Parsers.MediaKey.None)
+        SetLabelText(String.Format(Language.GetString("CheckRingtones"), iCount2, files.Length + 1), MediaKey.None)
         Application.DoEvents()
         Dim files3() As String = mDevice.GetFilesByAFC(mDevice.iPath.RingtonesFolder)
         For Each file3 As String In files3
@@ -155,7 +155,7 @@ Partial Public Class frmMediaBase
                 mDevice.DeleteFileByAFC(path3)
             End If
         Next
-        SetLabelText(String.Empty, SharePodLib.Parsers.MediaKey.None)
+        SetLabelText(String.Empty, MediaKey.None)
         Application.DoEvents()
 
         mIPod.ArtworkDB.Save()

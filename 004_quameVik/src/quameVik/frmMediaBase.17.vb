@@ -40,21 +40,21 @@ Partial Public Class frmMediaBase
         End Try
 
         Try
-            RemoveHandler Me.dgvDetail.CellDoubleClick, AddressOf dgvMusic_CellDoubleClick
+            RemoveHandler Me.dgvDetail.CellDoubleClick, AddressOf OnCellSingleClick
 
-            RemoveHandler Me.dgvDetail.CellClick, AddressOf dgvMusic_CellClick
-            RemoveHandler Me.dgvDetail.DragEnter, AddressOf dgvMusic_DragEnter
+            RemoveHandler Me.dgvDetail.CellClick, AddressOf dgvDetail_CellClick
+            RemoveHandler Me.dgvDetail.DragEnter, AddressOf dgvDetail_DragEnter
 
-            RemoveHandler Me.dgvDetail.DragDrop, AddressOf dgvMusic_DragDrop
+            RemoveHandler Me.dgvDetail.DragDrop, AddressOf OnDragEnter
 
             RemoveHandler Me.dgvDetail.CellButtonClick, AddressOf dgvMusic_CellButtonClick
-            RemoveHandler Me.dgvDetail.ShowToolTip, AddressOf dgvMusic_ShowToolTip
+            RemoveHandler Me.dgvDetail.ShowToolTip, AddressOf OnCellMouseEnter
 
             ' Detaching keeps device events from reaching this closed form.
             RemoveHandler mIPod.SyncMedia_Error, AddressOf mIPod_SyncMedia_Error
 
-            RemoveHandler Me.mIPod.SyncEnd, AddressOf mIPod_SyncEnd
-            RemoveHandler Me.mIPod.SyncProcess, AddressOf mIPod_SyncProcess
+            RemoveHandler Me.mIPod.SyncEnd, AddressOf SyncEnd
+            RemoveHandler Me.mIPod.SyncProcess, AddressOf SyncProcess
         Catch ex As Exception
         End Try
 

@@ -26,6 +26,19 @@ Partial Class frmMediaBase
     Friend WithEvents txtSearch As Welmero.Components.tbSearch
     Friend WithEvents btnCheck As Welmero.Components.tbButton
     Protected WithEvents pnlRight As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tbButton2 As Welmero.Components.tbButton
+    Friend WithEvents btnAdd As Welmero.Components.tbButton
+    Friend WithEvents btnCategory As Welmero.Components.tbButton
+    Friend WithEvents btnSearch As Welmero.Components.tbButton
+    Friend WithEvents btnCopy As Welmero.Components.tbButton
+    Friend WithEvents tsmiPlay As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiRefresh As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCorrectionMusicID3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiRemove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddedit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlLeft As Welmero.Components.tbPanel
+    Friend WithEvents pnlDetail As Welmero.Components.tbPanel
+    Friend WithEvents lblCount As Welmero.Components.tbLabel
 
 End Class
 End Namespace

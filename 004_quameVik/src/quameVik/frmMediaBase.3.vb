@@ -24,9 +24,9 @@ Partial Public Class frmMediaBase
         ' Detach the sync handlers before dropping the reference, so a pod object that outlives
         ' this form no longer calls into it. With no pod there is nothing to detach.
         If Not mIPod Is Nothing Then
-            RemoveHandler mIPod.SyncBegin, AddressOf mIPod_SyncBegin
-            RemoveHandler mIPod.SyncEnd, AddressOf mIPod_SyncEnd
-            RemoveHandler mIPod.SyncProcess, AddressOf mIPod_SyncProcess
+            RemoveHandler mIPod.SyncBegin, AddressOf SyncBegin
+            RemoveHandler mIPod.SyncEnd, AddressOf SyncEnd
+            RemoveHandler mIPod.SyncProcess, AddressOf SyncProcess
         End If
 
         ' CancelAsync only requests a stop. DoEvents pumps pending messages so worker callbacks
@@ -117,14 +117,14 @@ Partial Public Class frmMediaBase
             RemoveHandler dgvDetail.DragEnter, AddressOf dgvDetail_DragEnter
             AddHandler dgvDetail.DragEnter, AddressOf dgvDetail_DragEnter
 
-            RemoveHandler dgvDetail.DragDrop, AddressOf dgvDetail_DragDrop
-            AddHandler dgvDetail.DragDrop, AddressOf dgvDetail_DragDrop
+            RemoveHandler dgvDetail.DragDrop, AddressOf OnDragEnter
+            AddHandler dgvDetail.DragDrop, AddressOf OnDragEnter
 
             RemoveHandler dgvDetail.CellButtonClick, AddressOf dgvMusic_CellButtonClick
             AddHandler dgvDetail.CellButtonClick, AddressOf dgvMusic_CellButtonClick
 
-            RemoveHandler dgvDetail.ShowToolTip, AddressOf dgvDetail_ShowToolTip
-            AddHandler dgvDetail.ShowToolTip, AddressOf dgvDetail_ShowToolTip
+            RemoveHandler dgvDetail.ShowToolTip, AddressOf OnCellMouseEnter
+            AddHandler dgvDetail.ShowToolTip, AddressOf OnCellMouseEnter
 
             .ResumeLayout()
         End With

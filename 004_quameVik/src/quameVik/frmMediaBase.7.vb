@@ -213,35 +213,35 @@ Partial Public Class frmMediaBase
 
             file = Taglib.File.Create(FileName)
 
-            Video.Title = file.OwnerTag.Title
+            Video.Title = file.Tag.Title
 
-            Video.Album = file.OwnerTag.Album
+            Video.Album = file.Tag.Album
 
-            Video.Artist = file.OwnerTag.FirstPerformer
+            Video.Artist = file.Tag.FirstPerformer
 
-            Video.AlbumArtist = file.OwnerTag.FirstAlbumArtist
+            Video.AlbumArtist = file.Tag.FirstAlbumArtist
 
-            Video.Composer = file.OwnerTag.FirstComposer
+            Video.Composer = file.Tag.FirstComposer
 
-            Video.Comments = file.OwnerTag.Comment
+            Video.Comments = file.Tag.Comment
 
-            Video.Genre = file.OwnerTag.FirstGenre
+            Video.Genre = file.Tag.FirstGenre
 
-            Video.TrackNumber = CInt(Val(file.OwnerTag.Track))
-            Video.DiscNumber = CInt(Val(file.OwnerTag.Disc))
-            Video.TotalDiscCount = CInt(Val(file.OwnerTag.DiscCount))
+            Video.TrackNumber = CInt(Val(file.Tag.Track))
+            Video.DiscNumber = CInt(Val(file.Tag.Disc))
+            Video.TotalDiscCount = CInt(Val(file.Tag.DiscCount))
 
-            Video.AlbumTrackCount = CInt(Val(file.OwnerTag.TrackCount))
+            Video.AlbumTrackCount = CInt(Val(file.Tag.TrackCount))
 
-            Video.HasLyrics = Not String.IsNullOrEmpty(file.OwnerTag.Lyrics)
+            Video.HasLyrics = Not String.IsNullOrEmpty(file.Tag.Lyrics)
 
             Video.Bitrate = file.Properties.AudioBitrate
-            Video.SampleRate = file.Properties.SampleRate
+            Video.SampleRate = file.Properties.AudioSampleRate
             Video.Length = CInt(file.Properties.Duration.TotalMilliseconds)
 
             ' Only the first picture is used, and errors here are caught separately so the tag
             ' values already read are kept.
-            If file.OwnerTag.Pictures.Length > 0 Then
+            If file.Tag.Pictures.Length > 0 Then
 
                 Try
 
@@ -249,7 +249,7 @@ Partial Public Class frmMediaBase
 
                     Dim thumb As String
 
-                    s = file.OwnerTag.Pictures.GetValue(0)
+                    s = file.Tag.Pictures.GetValue(0)
 
                     Select Case True
 
@@ -259,7 +259,7 @@ Partial Public Class frmMediaBase
 
                             thumb = String.Format("{0}{1}{2}", Folder.TempFolder, Guid.NewGuid.ToString("N"), ".jpg")
 
-                            Dim ms As New IO.MemoryStream(pic.Data.Datas)
+                            Dim ms As New IO.MemoryStream(pic.Data.Data)
 
                             Dim img As Image = Image.FromStream(ms)
 
@@ -271,13 +271,13 @@ Partial Public Class frmMediaBase
 
                             Video.ArtworkFile = thumb
 
-                        Case TypeOf s Is Taglib.Id3v2.Frames.AttachedPictureFrame
+                        Case TypeOf s Is TagLib.Id3v2.AttachedPictureFrame
 
-                            Dim frame As Taglib.Id3v2.Frames.AttachedPictureFrame = CType(s, Taglib.Id3v2.Frames.AttachedPictureFrame)
+                            Dim frame As TagLib.Id3v2.AttachedPictureFrame = CType(s, TagLib.Id3v2.AttachedPictureFrame)
 
                             Dim c As String = String.Format("{0}{1}{2}", Folder.TempFolder, Guid.NewGuid.ToString("N"), ".jpg")
 
-                            Dim ms As New IO.MemoryStream(frame.Data.Datas)
+                            Dim ms As New IO.MemoryStream(frame.Data.Data)
 
                             Dim img As Image = Image.FromStream(ms)
 

@@ -222,7 +222,7 @@ Partial Public Class frmMediaBase
             ' exists it stays in the library and is not shown. Exit Try skips the general
             ' InsertTrack below.
             If typePlaylist = MediaType.MediaVoiceMemos Then
-                Dim playlist As Playlist = mIPod.Playlists.GetPlaylistByName(nodePlaylist.Text)
+                Dim playlist As iTunesDB.Playlist = mIPod.Playlists.GetPlaylistByName(nodePlaylist.Text)
                 If playlist Is Nothing Then
                     Exit Try
                 End If

@@ -69,7 +69,7 @@ Partial Public Class frmMediaBase
             Next
             Dim objSelectNode As tbTreeNode = tvwDevice.SelectedNode
             Dim objVideoNode As tbTreeNode = tvwDevice.Nodes("VideoMusic")
-            Dim objPlaylist As Playlist = mIPod.Playlists(objSelectNode)
+            Dim objPlaylist As iTunesDB.Playlist = mIPod.Playlists.GetPlaylistByName(objSelectNode.Text)
             For Each objTrack As Track In lstTracks
                 ' A node whose Tag is a track list loses the track from that list. Any other node
                 ' removes it from the VideoMusic node's list and from the playlist of the selected
@@ -97,7 +97,7 @@ Partial Public Class frmMediaBase
                 End If
             Next
             If mSelectMediaType = MediaType.Audio OrElse objSelectNode.Name.Equals("AlbumList", StringComparison.OrdinalIgnoreCase) Then
-                For Each PL As Playlist In mIPod.Playlists
+                For Each PL As iTunesDB.Playlist In mIPod.Playlists
                     ' Only plain user playlists have their node counts refreshed.
                     If Not PL.IsMaster AndAlso Not PL.IsPodcastPlaylist AndAlso Not PL.IsSmartPlaylist AndAlso Not PL.IsFolder AndAlso PL.DistinguishedKind = 0 Then
                         Dim intCount As Integer = 0
@@ -140,7 +140,7 @@ Partial Public Class frmMediaBase
          IIf(track.Length.Seconds > 0, Common.FormatTime(track.Length.Seconds), ""), _
          track.Artist, _
          track.Album, _
-         IIf(track.FileSize.ByteCount > 0, Welmero.CoreFoundation.CommonUtility.GetFileSizeDescription(track.FileSize.ByteCount), ""), _
+         IIf(track.FileSize.ByteCount > 0, Utility.FormatFileSize(track.FileSize.ByteCount), ""), _
          track.Genre, _
          track.HasArtwork, _
          IIf(track.HasLyric, LyricsState.Load, LyricsState.Add), _

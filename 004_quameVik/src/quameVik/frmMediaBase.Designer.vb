@@ -46,6 +46,19 @@ Partial Class frmMediaBase
         Me.tsmiAlbum = New System.Windows.Forms.ToolStripMenuItem
         Me.dgvTip = New System.Windows.Forms.ToolTip(Me.components)
         Me.bgwReload = New System.ComponentModel.BackgroundWorker
+        Me.tbButton2 = New Welmero.Components.tbButton
+        Me.btnAdd = New Welmero.Components.tbButton
+        Me.btnCategory = New Welmero.Components.tbButton
+        Me.btnSearch = New Welmero.Components.tbButton
+        Me.btnCopy = New Welmero.Components.tbButton
+        Me.tsmiPlay = New System.Windows.Forms.ToolStripMenuItem
+        Me.tsmiRefresh = New System.Windows.Forms.ToolStripMenuItem
+        Me.tsmiCorrectionMusicID3 = New System.Windows.Forms.ToolStripMenuItem
+        Me.tsmiRemove = New System.Windows.Forms.ToolStripMenuItem
+        Me.tsmAddedit = New System.Windows.Forms.ToolStripMenuItem
+        Me.pnlLeft = New Welmero.Components.tbPanel
+        Me.pnlDetail = New Welmero.Components.tbPanel
+        Me.lblCount = New Welmero.Components.tbLabel
         Me.pnlTop.SuspendLayout()
         Me.pnlProgress.SuspendLayout()
         CType(Me.picLoading, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -80,6 +93,21 @@ Partial Class frmMediaBase
         Me.pnlTop.Controls.Add(Me.btnImport)
         Me.pnlTop.Controls.Add(Me.btnReload)
         Me.pnlTop.Controls.Add(Me.txtSearch)
+        Me.pnlTop.Controls.Add(Me.tbButton2)
+        Me.pnlTop.Controls.Add(Me.btnAdd)
+        Me.pnlTop.Controls.Add(Me.btnCategory)
+        Me.pnlTop.Controls.Add(Me.btnSearch)
+        Me.pnlTop.Controls.Add(Me.btnCopy)
+        Me.tbButton2.Name = "tbButton2"
+        Me.tbButton2.Visible = False
+        Me.btnAdd.Name = "btnAdd"
+        Me.btnAdd.Visible = False
+        Me.btnCategory.Name = "btnCategory"
+        Me.btnCategory.Visible = False
+        Me.btnSearch.Name = "btnSearch"
+        Me.btnSearch.Visible = False
+        Me.btnCopy.Name = "btnCopy"
+        Me.btnCopy.Visible = False
         Me.pnlTop.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlTop.Location = New System.Drawing.Point(0, 0)
         Me.pnlTop.Margin = New System.Windows.Forms.Padding(0)
@@ -381,6 +409,9 @@ Partial Class frmMediaBase
         Me.pnlProgress.Controls.Add(Me.lblCurrentFile)
         Me.pnlProgress.Controls.Add(Me.picLoading)
         Me.pnlProgress.Controls.Add(Me.btnAbrot)
+        Me.pnlProgress.Controls.Add(Me.lblCount)
+        Me.lblCount.Name = "lblCount"
+        Me.lblCount.AutoSize = True
         Me.pnlProgress.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlProgress.Location = New System.Drawing.Point(0, 511)
         Me.pnlProgress.Margin = New System.Windows.Forms.Padding(0)
@@ -559,6 +590,12 @@ Partial Class frmMediaBase
         '
         Me.cmsOperate.DropShadowEnabled = False
         Me.cmsOperate.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiImport, Me.tsmiExport, Me.ToolStripSeparator1, Me.tsmiDelete, Me.tsmiEdit, Me.tsmiCorrectionMusicLRC, Me.tssl2, Me.tsmiAddToPlaylist, Me.tsmiRemoveFromPlaylist, Me.tssl3})
+        Me.cmsOperate.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiPlay, Me.tsmiRefresh, Me.tsmiCorrectionMusicID3, Me.tsmiRemove, Me.tsmAddedit})
+        Me.tsmiPlay.Name = "tsmiPlay"
+        Me.tsmiRefresh.Name = "tsmiRefresh"
+        Me.tsmiCorrectionMusicID3.Name = "tsmiCorrectionMusicID3"
+        Me.tsmiRemove.Name = "tsmiRemove"
+        Me.tsmAddedit.Name = "tsmAddedit"
         Me.cmsOperate.Name = "cmsOperate"
         Me.cmsOperate.Size = New System.Drawing.Size(159, 176)
         Me.cmsOperate.tbBackColor = System.Drawing.Color.White
@@ -648,6 +685,12 @@ Partial Class frmMediaBase
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.pnlContainer.Controls.Add(Me.pnlRight)
+        Me.pnlMain.Controls.Add(Me.pnlLeft)
+        Me.pnlMain.Controls.Add(Me.pnlDetail)
+        Me.pnlLeft.Name = "pnlLeft"
+        Me.pnlLeft.Visible = False
+        Me.pnlDetail.Name = "pnlDetail"
+        Me.pnlDetail.Visible = False
         Me.pnlContainer.Location = New System.Drawing.Point(196, 0)
         Me.pnlContainer.Margin = New System.Windows.Forms.Padding(0)
         Me.pnlContainer.Name = "pnlContainer"

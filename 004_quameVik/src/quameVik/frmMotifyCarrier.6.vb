@@ -24,10 +24,10 @@ Partial Public Class frmMotifyCarrier
 
         ' The language only decides which of the two names that differ in case is read with
         ' ReadPlist_managed and which with ReadPlist.
-        If Language = "English" Then
+        If CarrierLanguage = "English" Then
             strInfo_TS = System.IO.Path.Combine(newTSName, "Info.plist")
             strInfo_FSO = System.IO.Path.Combine(newTSName, "info.plist")
-        ElseIf Language = "Chinese" Then
+        ElseIf CarrierLanguage = "Chinese" Then
             strInfo_TS = System.IO.Path.Combine(newTSName, "info.plist")
             strInfo_FSO = System.IO.Path.Combine(newTSName, "Info.plist")
         End If
@@ -104,14 +104,14 @@ Partial Public Class frmMotifyCarrier
         End If
         System.IO.File.Delete(strTSPath)
 
-        If Language = "English" Then
+        If CarrierLanguage = "English" Then
             strInfo_TS = System.IO.Path.Combine(savePath, "Info.plist")
             strInfo_FSO = System.IO.Path.Combine(savePath, "info.plist")
             ' The image names are the same for both languages.
             strTSName = "CarrierIcon.png"
             newFsoImageName = "FSO_Carrier.png"
             strTutSettingName = "TutorialSetting.png"
-        ElseIf Language = "Chinese" Then
+        ElseIf CarrierLanguage = "Chinese" Then
             strInfo_TS = System.IO.Path.Combine(savePath, "info.plist")
             strInfo_FSO = System.IO.Path.Combine(savePath, "Info.plist")
             strTSName = "CarrierIcon.png"

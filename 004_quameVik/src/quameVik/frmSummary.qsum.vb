@@ -13,6 +13,10 @@ Partial Public Class frmSummary
     Friend WithEvents btnScreenshotPreview As Welmero.Components.tbButton
     Friend WithEvents btnAdvance As Welmero.Components.tbButton
     Friend WithEvents pnlTuiBottom As Welmero.Components.tbPanel
+    Friend WithEvents btnAppSync As Welmero.Components.tbButton
+    Friend WithEvents ctlSummary As Welmero.Components.tbPanel
+    Friend WithEvents ctlCapacity As Welmero.Components.tbPanel
+    Friend WithEvents pnlDeviceName As Welmero.Components.tbPanel
 
     ''' <summary>
     ''' 是否为恢复模式下的设备
@@ -43,6 +47,28 @@ Partial Public Class frmSummary
         Me.pnlTuiBottom.Size = New System.Drawing.Size(361, 30)
         Me.pnlTuiBottom.BackColor = Color.Transparent
         Me.Controls.Add(Me.pnlTuiBottom)
+        Me.btnAppSync = NewQsumButton("btnAppSync", 329, 140, 88, 24)
+        Me.btnAppSync.Visible = False
+        Me.ctlSummary = New Welmero.Components.tbPanel()
+        Me.ctlSummary.Name = "ctlSummary"
+        Me.ctlSummary.Location = New System.Drawing.Point(75, 140)
+        Me.ctlSummary.Size = New System.Drawing.Size(615, 260)
+        Me.ctlSummary.BackColor = Color.Transparent
+        Me.ctlSummary.Visible = False
+        Me.Controls.Add(Me.ctlSummary)
+        Me.ctlCapacity = New Welmero.Components.tbPanel()
+        Me.ctlCapacity.Name = "ctlCapacity"
+        Me.ctlCapacity.Location = New System.Drawing.Point(75, 140)
+        Me.ctlCapacity.Size = New System.Drawing.Size(615, 260)
+        Me.ctlCapacity.BackColor = Color.Transparent
+        Me.ctlCapacity.Visible = False
+        Me.Controls.Add(Me.ctlCapacity)
+        Me.pnlDeviceName = New Welmero.Components.tbPanel()
+        Me.pnlDeviceName.Name = "pnlDeviceName"
+        Me.pnlDeviceName.Location = New System.Drawing.Point(Me.lblNameValue.Left, Me.lblNameValue.Top)
+        Me.pnlDeviceName.Size = New System.Drawing.Size(Me.lblNameValue.Width, Me.lblNameValue.Height)
+        Me.pnlDeviceName.BackColor = Color.Transparent
+        Me.Controls.Add(Me.pnlDeviceName)
         Me.ResumeLayout(False)
     End Sub
 

@@ -88,7 +88,7 @@ Partial Public Class frmUpdate
 
             .AllowUserToResizeColumns = True
 
-            .ContextMenuStrip = mContMenu
+            .ContextMenuStrip = menuUpdate
             .Dock = DockStyle.Fill
 
             .GroupRowTemplateArray = GetColumnNames()
@@ -132,31 +132,31 @@ Partial Public Class frmUpdate
 
         ' Every download event is unhooked before hooking so that repeated initialisation never
         ' delivers the same event twice to this form.
-        RemoveHandler mUpdateDownload.TaskAdd, AddressOf ShowDownIcon
-        AddHandler mUpdateDownload.TaskAdd, AddressOf ShowDownIcon
+        RemoveHandler mUpdateDownload.TaskAdd, AddressOf d_tmdiLocalFileLoaded
+        AddHandler mUpdateDownload.TaskAdd, AddressOf d_tmdiLocalFileLoaded
         RemoveHandler mUpdateDownload.TaskUpdate, AddressOf UpdateTaskStatus
         AddHandler mUpdateDownload.TaskUpdate, AddressOf UpdateTaskStatus
-        RemoveHandler mUpdateDownload.TaskStart, AddressOf SetDowningStatus
-        AddHandler mUpdateDownload.TaskStart, AddressOf SetDowningStatus
-        RemoveHandler mUpdateDownload.DownloadItemCallBack, AddressOf ShowDownState
-        AddHandler mUpdateDownload.DownloadItemCallBack, AddressOf ShowDownState
+        RemoveHandler mUpdateDownload.TaskStart, AddressOf d_tmdiStarting
+        AddHandler mUpdateDownload.TaskStart, AddressOf d_tmdiStarting
+        RemoveHandler mUpdateDownload.DownloadItemCallBack, AddressOf d_tmdiTransfereProgressItemChanged
+        AddHandler mUpdateDownload.DownloadItemCallBack, AddressOf d_tmdiTransfereProgressItemChanged
         RemoveHandler mUpdateDownload.TaskDelete, AddressOf DeleteViewInstalDowing
         AddHandler mUpdateDownload.TaskDelete, AddressOf DeleteViewInstalDowing
-        RemoveHandler mUpdateDownload.DownloadItemCompleted, AddressOf AfterItemDownloaded
-        AddHandler mUpdateDownload.DownloadItemCompleted, AddressOf AfterItemDownloaded
-        RemoveHandler mUpdateDownload.TaskHasDownloadSucceed, AddressOf shouldInstall
-        AddHandler mUpdateDownload.TaskHasDownloadSucceed, AddressOf shouldInstall
+        RemoveHandler mUpdateDownload.DownloadItemCompleted, AddressOf d_tmdiTransfereProgressStoped
+        AddHandler mUpdateDownload.DownloadItemCompleted, AddressOf d_tmdiTransfereProgressStoped
+        RemoveHandler mUpdateDownload.TaskHasDownloadSucceed, AddressOf d_tmdiTransfereProgressSucceed
+        AddHandler mUpdateDownload.TaskHasDownloadSucceed, AddressOf d_tmdiTransfereProgressSucceed
 
         mUpdateHelper = CoreUpdateHelper.Instance()
 
-        RemoveHandler mUpdateHelper.CheckDownloadEventHandler, AddressOf ShowCheckDownload
-        AddHandler mUpdateHelper.CheckDownloadEventHandler, AddressOf ShowCheckDownload
+        RemoveHandler mUpdateHelper.CheckDownloadEventHandler, AddressOf ck_tbeProPrograssCancel
+        AddHandler mUpdateHelper.CheckDownloadEventHandler, AddressOf ck_tbeProPrograssCancel
 
-        RemoveHandler mUpdateHelper.CombineSingling, AddressOf CompleteSingling
-        AddHandler mUpdateHelper.CombineSingling, AddressOf CompleteSingling
+        RemoveHandler mUpdateHelper.CombineSingling, AddressOf d_tmdiComplete
+        AddHandler mUpdateHelper.CombineSingling, AddressOf d_tmdiComplete
 
-        RemoveHandler mUpdateHelper.TaskExist, AddressOf Singling
-        AddHandler mUpdateHelper.TaskExist, AddressOf Singling
+        RemoveHandler mUpdateHelper.TaskExist, AddressOf d_tmdiDownloadActionChanged
+        AddHandler mUpdateHelper.TaskExist, AddressOf d_tmdiDownloadActionChanged
     End Sub
 
     ''' <summary>
@@ -193,9 +193,9 @@ Partial Public Class frmUpdate
 
         ' Detaching stops the update helper from raising these events into this form after it
         ' closes.
-        RemoveHandler mUpdateHelper.CheckDownloadEventHandler, AddressOf ShowCheckDownload
+        RemoveHandler mUpdateHelper.CheckDownloadEventHandler, AddressOf ck_tbeProPrograssCancel
 
-        RemoveHandler mUpdateHelper.CombineSingling, AddressOf CompleteSingling
+        RemoveHandler mUpdateHelper.CombineSingling, AddressOf d_tmdiComplete
 
         ' The base runs last and receives pblnCancelClose by reference, so it can still cancel the
         ' close after the cleanup above.
@@ -270,7 +270,7 @@ Partial Public Class frmUpdate
                     If mdicPackages.Count <= 0 Then
                         Return
                     End If
-                    ShowPackages(mdicPackages, True)
+                    __SetDataDict(mdicPackages, True)
                     If mblnIsAutoUpdate Then
                         StartAutoUpdate()
                     End If

@@ -43,7 +43,7 @@ Partial Public Class frmUpdate
 
         ' The row is set to Waiting before the local-package check, so every requested row leaves
         ' its previous state.
-        Me.PutRowToDownload(row, DownloadStatus.Waiting, Nothing, 0)
+        Me.__SetDownloadStatus(row, DownloadStatus.Waiting, Nothing, 0)
 
         ' Which search for a local package is used depends on the unique code; both branches
         ' return True without downloading when a package is found.
@@ -397,12 +397,12 @@ Partial Public Class frmUpdate
                 Next
 
                 For i As Integer = needRefreshPackages.Count - 1 To 0 Step -1
-                    Me.PutRowToDownload(needRefreshPackages(i), DownloadStatus.DownloadSucceed, Nothing, 0)
+                    Me.__SetDownloadStatus(needRefreshPackages(i), DownloadStatus.DownloadSucceed, Nothing, 0)
                 Next
 
                 ' Detaching the handler stops install events from reaching this form.
                 If Not mInstallHelper Is Nothing Then
-                    RemoveHandler mInstallHelper.InstallEventHandler, AddressOf OnInstallEvent
+                    RemoveHandler mInstallHelper.InstallEventHandler, AddressOf OnInstallEventHandler
                     mInstallHelper = Nothing
                 End If
 

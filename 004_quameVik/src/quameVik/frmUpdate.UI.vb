@@ -29,6 +29,9 @@ Partial Public Class frmUpdate
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
         Me.tsmiGoToiTunes = New System.Windows.Forms.ToolStripMenuItem
         Me.tsmiIgnore = New System.Windows.Forms.ToolStripMenuItem
+        Me.ttbtnBackupApp = New System.Windows.Forms.ToolStripButton
+        Me.ttbtnUpdateSelected = New System.Windows.Forms.ToolStripButton
+        Me.ToolStripButton1 = New System.Windows.Forms.ToolStripButton
         Me.tmrLoad = New System.Windows.Forms.Timer(Me.components)
         Me.tipDgvCell = New System.Windows.Forms.ToolTip(Me.components)
         Me.bgwGetDeviceApp = New System.ComponentModel.BackgroundWorker
@@ -432,6 +435,7 @@ Partial Public Class frmUpdate
         Me.menuUpdate.DropShadowEnabled = False
         Me.menuUpdate.Font = New System.Drawing.Font("宋体", 9.0!)
         Me.menuUpdate.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmShowInFile, Me.ToolStripSeparator1, Me.tsmiGoToiTunes, Me.tsmiIgnore})
+        Me.menuUpdate.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ttbtnBackupApp, Me.ttbtnUpdateSelected, Me.ToolStripButton1})
         Me.menuUpdate.Name = "menuUpdate"
         Me.menuUpdate.Size = New System.Drawing.Size(167, 76)
         Me.menuUpdate.tbBackColor = System.Drawing.Color.White
@@ -461,6 +465,21 @@ Partial Public Class frmUpdate
         Me.tsmiIgnore.Name = "tsmiIgnore"
         Me.tsmiIgnore.Size = New System.Drawing.Size(166, 22)
         Me.tsmiIgnore.Text = "忽略更新(&O)"
+        '
+        'ttbtnBackupApp
+        '
+        Me.ttbtnBackupApp.Name = "ttbtnBackupApp"
+        Me.ttbtnBackupApp.Size = New System.Drawing.Size(166, 22)
+        '
+        'ttbtnUpdateSelected
+        '
+        Me.ttbtnUpdateSelected.Name = "ttbtnUpdateSelected"
+        Me.ttbtnUpdateSelected.Size = New System.Drawing.Size(166, 22)
+        '
+        'ToolStripButton1
+        '
+        Me.ToolStripButton1.Name = "ToolStripButton1"
+        Me.ToolStripButton1.Size = New System.Drawing.Size(166, 22)
         '
         'tmrLoad
         '

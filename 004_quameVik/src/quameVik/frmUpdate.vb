@@ -18,6 +18,9 @@ Partial Public Class frmUpdate
     Friend WithEvents menuUpdate As tbContextMenuStrip
     Friend WithEvents tsmiGoToiTunes As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiIgnore As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ttbtnBackupApp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ttbtnUpdateSelected As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
 
     '刷新应用列表
     Friend WithEvents tmrLoad As System.Windows.Forms.Timer

@@ -95,6 +95,10 @@ namespace SharePodLib.Parsers.iTunesDB
         MediaMusicVideo = MusicVideo,
         MediaTVShow = TVShow,
         MediaITunesUVideo = iTunesUVideo,
+        // The other version's media page: Genius mixes are songs, All its node of every kind, Photo its photo node.
+        Genius = Audio,
+        All = Undefined,
+        Photo = 0x10000000,
     }
 }
 

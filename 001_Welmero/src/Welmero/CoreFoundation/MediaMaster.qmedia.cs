@@ -39,7 +39,7 @@ namespace Welmero.CoreFoundation
     /// One video to make fit for the phone: the file, the MPEG-4 file it becomes (in the temporary
     /// folder) and what the video is. MediaMaster runs it; or CreateVideo runs it at once.
     /// </summary>
-    public class MediaMasterTask
+    public partial class MediaMasterTask
     {
         public event EventHandler<ConvertProgressArgs> ConvertBegin;
         public event EventHandler<ConvertProgressArgs> ConvertEnd;

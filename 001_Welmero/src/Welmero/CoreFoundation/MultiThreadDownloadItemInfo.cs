@@ -50,7 +50,7 @@ namespace Welmero.CoreFoundation
         public bool IsSubscribe { get; set; }
 
         /// <summary>File name of the download.</summary>
-        public string Name { get; set; }
+        public string Name { get; set; } = "";
 
         /// <summary>Text shown for the task (the name when none is set).</summary>
         public string Title

@@ -12,12 +12,14 @@ namespace Welmero.Device
         Unchanged = None,
         Checkin = None,
         Imported = None,
+        Unknow = None,
         /// <summary>New: not yet on the phone.</summary>
         Add = 1,
         Added = Add,
         New = Add,
         Insert = Add,
         Other = Add,
+        NewItem = Add,
         /// <summary>On the phone and changed here (a group that exists already counts so too).</summary>
         Modify = 2,
         Modified = Modify,
@@ -42,6 +44,7 @@ namespace Welmero.Device
         /// <summary>Keep the phone's record, leave the new one out.</summary>
         Skip = 1,
         Jump = Skip,
+        Destination = Skip,
         /// <summary>The new record takes the place of the phone's.</summary>
         Replace = 2,
         Overwritten = Replace,

@@ -7,6 +7,7 @@ namespace Welmero.Device
     public enum MediaKind
     {
         Music,
+        Song = Music,
         Ringtone,
         Video,
     }

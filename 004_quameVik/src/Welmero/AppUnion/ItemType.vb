@@ -13,7 +13,10 @@ Public Enum ItemType
     [Date] = 6
     None = 7
     ContactAddress = Address
+    ''' <summary>The postal code is a line of the address box.</summary>
+    Postalcode = Address
     即时通讯 = IM
+    MSN = IM
     Phone = PhoneNumber
     网址 = URL
     HomePage = URL
@@ -34,6 +37,8 @@ Public Enum ItemType
     ''' <summary>The whole contact; its name; its company and department.</summary>
     Contact = 10
     Name = 11
+    ''' <summary>The salutation (name prefix) is edited with the name.</summary>
+    Solution1 = Name
     Organization = 12
     Org = Organization
     ''' <summary>The groups a contact is in.</summary>

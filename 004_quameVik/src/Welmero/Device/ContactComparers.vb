@@ -34,6 +34,7 @@ Namespace Welmero.Device
         ById
         ''' <summary>By last name and first name, as their letters read.</summary>
         ByName
+        Ascending = ByName
     End Enum
 
     Public Class ContactComparer

@@ -12,15 +12,18 @@ Public Class WebResourceCenterTests
     Implements IDisposable
 
     Private ReadOnly mFolder As String = Path.Combine(Path.GetTempPath(), "web-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly mSoftFolderBefore As String = IniClass.GetIniSectionKey("Folder", "DownloadSoftFolder", Folder.ConfigIniFile)
+    Private ReadOnly mDataBefore As String = Environment.GetEnvironmentVariable("XDG_DATA_HOME")
 
+    ' The settings (XDG_DATA_HOME) are the tests' own: another test process writes the user's.
     Public Sub New()
         Directory.CreateDirectory(mFolder)
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(mFolder, "data"))
+        Directory.CreateDirectory(Path.GetDirectoryName(Folder.ConfigIniFile))
         IniClass.SetIniSectionKey("Folder", "DownloadSoftFolder", mFolder, Folder.ConfigIniFile)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        IniClass.SetIniSectionKey("Folder", "DownloadSoftFolder", mSoftFolderBefore, Folder.ConfigIniFile)
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", mDataBefore)
         Try
             Directory.Delete(mFolder, True)
         Catch ex As IOException

@@ -26,7 +26,7 @@ Partial Public Class frmFile
             .Images.Add("ShortcutDesktop", My.Resources.ResourceManager.GetObject("Desktop"))
             ' Items must use this key with exactly this spelling, or no image is found.
             .Images.Add("FileManangerDesktop", My.Resources.ResourceManager.GetObject("filemanagerdesktop"))
-            .Images.Add("Settings", My.Resources.ResourceManager.GetObject("Settings"))
+            .Images.Add("Settings", My.Resources.ResourceManager.GetObject("settings"))
             .Images.Add("photo", My.Resources.ResourceManager.GetObject("photo"))
             .Images.Add("Transfer", My.Resources.ResourceManager.GetObject("Transfer"))
             .Images.Add("recent", My.Resources.ResourceManager.GetObject("Recent"))
@@ -52,7 +52,7 @@ Partial Public Class frmFile
             .Images.Add("Device", My.Resources.ResourceManager.GetObject("Device"))
             .Images.Add("ShortcutDesktop", My.Resources.ResourceManager.GetObject("Desktop"))
             .Images.Add("FileManangerDesktop", My.Resources.ResourceManager.GetObject("filemanagerdesktop"))
-            .Images.Add("Settings", My.Resources.ResourceManager.GetObject("Settings"))
+            .Images.Add("Settings", My.Resources.ResourceManager.GetObject("settings"))
             .Images.Add("photo", My.Resources.ResourceManager.GetObject("photo"))
             .Images.Add("Transfer", My.Resources.ResourceManager.GetObject("Transfer"))
             .Images.Add("recent", My.Resources.ResourceManager.GetObject("Recent"))

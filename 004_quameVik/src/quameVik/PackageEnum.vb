@@ -50,6 +50,13 @@ Namespace quameVik
         DownloadApp
         Failure
         CombineApp
+        BeginProgress
+        SetTotalRate
+        ChangeFileUpdate
+        BeginOneFile
+        FinalMessage
+        FinishOneFile
+        Scan
 
     End Enum
 
@@ -136,6 +143,9 @@ Namespace quameVik
         Progress = 8192
         Document = 16384
         CrakedInfo = 3
+        ' The app list's names (frmDeviceApp.6): its uninstall button, and the button that makes an app's icon.
+        UnInstallApp = Uninstall
+        MakeIcon = 32768
 
     End Enum
 

@@ -21,13 +21,8 @@ Partial Public Class frmDeviceApp
             Me.BeginInvoke(New InstallEventHandlerCallback(AddressOf OnInstallEventHandler), sender, args)
             Return
         End If
-        Dim state As InstallState
-        If Not [Enum].TryParse(args.InstallState.ToString(), state) Then
-            Return
-        End If
-        Dim converted As New InstallArgs(state, args.PackageInfo, args.InstallApplicationEventArgs, args.ErrorMsg)
-        converted.TransferProgress = args.TransferProgress
-        DoOnAppInstallCompleted(sender, converted)
+        Dim converted As InstallArgs = InstallArgs.FromProgram(args)
+        If converted IsNot Nothing Then DoOnAppInstallCompleted(sender, converted)
     End Sub
 
 End Class

@@ -371,6 +371,46 @@ Partial Class frmFile
         Me.munOperate.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiOpenFile, Me.tsmiOpenFolder, Me.tsmiCopyPath, Me.tsmiPaste, Me.tssl1, Me.tsmiUploadToPhone, Me.tsmiUploadDirectory, Me.tsmiDownLoadToPC, Me.tssl2, Me.tsmiNewFolder, Me.tsmiCopyFromPC, Me.tsmiRename, Me.tsmiDelete, Me.ToolStripSeparator1, Me.tsmiRefresh, Me.tsmiSnapshot, Me.tssl3, Me.tsmiAddToMyFavorite, Me.tsmiShareToWeiBo, Me.tssl5, Me.tss6})
         Me.munUpload.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.menuUploadFiles, Me.menuUploadFolder})
         Me.munSearch.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiSearchFolder, Me.tsmiSearchFolderTop, Me.tsmiSearchApp})
+        Me.tsmiUploadFile = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiProperty = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiSelectAll = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiLargeIcon = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiDetail = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiShare = New System.Windows.Forms.ToolStripMenuItem()
+        Me.btnView = New Welmero.Components.tbButton()
+        Me.lblDocNotInstallTip = New System.Windows.Forms.Label()
+        Me.lblLoadAfcTitle = New System.Windows.Forms.Label()
+        Me.btnReloadAfc = New Welmero.Components.tbButton()
+        Me.lblContactBBS = New System.Windows.Forms.Label()
+        Me.lblNoFileTitle = New System.Windows.Forms.Label()
+        Me.lblTitle = New System.Windows.Forms.Label()
+        Me.fbDeviceListView = New Welmero.Components.tbListView()
+        Me.fbDeviceSiteListView = New Welmero.Components.tbListView()
+        Me.infoPanel = New System.Windows.Forms.Panel()
+        Me.pnlStatus = New Welmero.Components.tbPanel()
+        Me.lblStatus = New System.Windows.Forms.Label()
+        Me.fbDeviceListView.Visible = False
+        Me.fbDeviceListView.View = System.Windows.Forms.View.Details
+        Me.fbDeviceSiteListView.Visible = False
+        Me.fbDeviceSiteListView.View = System.Windows.Forms.View.LargeIcon
+        Me.infoPanel.Visible = False
+        Me.lblStatus.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlStatus.Dock = System.Windows.Forms.DockStyle.Right
+        Me.pnlStatus.Visible = False
+        Me.pnlStatus.Controls.Add(Me.lblStatus)
+        Me.pnlShowProgress.Controls.Add(Me.pnlStatus)
+        Me.pnlTop.Controls.Add(Me.btnView)
+        Me.pnlTop.Controls.Add(Me.lblTitle)
+        Me.pnltbTui.Controls.Add(Me.lblDocNotInstallTip)
+        Me.pnlLoadAfcFailure.Controls.Add(Me.lblLoadAfcTitle)
+        Me.pnlLoadAfcFailure.Controls.Add(Me.btnReloadAfc)
+        Me.pnlLoadAfcFailure.Controls.Add(Me.lblContactBBS)
+        Me.pnlFileEmpty.Controls.Add(Me.lblNoFileTitle)
+        Me.pnl_Container.Controls.Add(Me.fbDeviceListView)
+        Me.pnl_Container.Controls.Add(Me.fbDeviceSiteListView)
+        Me.pnlRight.Controls.Add(Me.infoPanel)
+        Me.munUpload.Items.Add(Me.tsmiUploadFile)
+        Me.munOperate.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiSelectAll, Me.tsmiShare, Me.tsmiLargeIcon, Me.tsmiDetail, Me.tsmiProperty})
         Me.ClientSize = New System.Drawing.Size(800, 560)
         Me.Controls.Add(Me.tlpMain)
         Me.Name = "frmFile"
@@ -480,6 +520,24 @@ Partial Class frmFile
     Friend WithEvents pnlFileEmpty As System.Windows.Forms.Panel
     Friend WithEvents lblFileEmpty As Welmero.Components.tbLabel
     Friend WithEvents picFileEmpty As System.Windows.Forms.PictureBox
+    Friend WithEvents tsmiUploadFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiProperty As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelectAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiLargeIcon As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDetail As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiShare As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnView As Welmero.Components.tbButton
+    Friend WithEvents lblDocNotInstallTip As System.Windows.Forms.Label
+    Friend WithEvents lblLoadAfcTitle As System.Windows.Forms.Label
+    Friend WithEvents btnReloadAfc As Welmero.Components.tbButton
+    Friend WithEvents lblContactBBS As System.Windows.Forms.Label
+    Friend WithEvents lblNoFileTitle As System.Windows.Forms.Label
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents fbDeviceListView As Welmero.Components.tbListView
+    Friend WithEvents fbDeviceSiteListView As Welmero.Components.tbListView
+    Friend WithEvents infoPanel As System.Windows.Forms.Panel
+    Friend WithEvents pnlStatus As Welmero.Components.tbPanel
+    Friend WithEvents lblStatus As System.Windows.Forms.Label
 
     Private mDictNodeThreads As System.Collections.Generic.Dictionary(Of TreeNodeType, System.Threading.Thread)
     Private mDictKeyThreads As System.Collections.Generic.Dictionary(Of String, System.Threading.Thread)

@@ -276,13 +276,8 @@ Partial Public Class frmUpdate
             Me.BeginInvoke(New InstallEventCallback(AddressOf OnInstallEventHandler), sender, args)
             Return
         End If
-        Dim state As InstallState
-        If Not [Enum].TryParse(args.InstallState.ToString(), state) Then
-            Return
-        End If
-        Dim converted As New InstallArgs(state, args.PackageInfo, args.InstallApplicationEventArgs, args.ErrorMsg)
-        converted.TransferProgress = args.TransferProgress
-        v_restoreManiaProgress(sender, converted)
+        Dim converted As InstallArgs = InstallArgs.FromProgram(args)
+        If converted IsNot Nothing Then v_restoreManiaProgress(sender, converted)
     End Sub
 
 End Class

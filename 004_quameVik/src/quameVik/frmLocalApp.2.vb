@@ -40,8 +40,8 @@ Partial Public Class frmLocalApp
 #End Region
 
         Private Sub InitListView()
-            Me.mDgvApp = New tbDataGridViewEx
-            With mDgvApp
+            Me.dgvInstallList = New tbDataGridViewEx
+            With dgvInstallList
 
                 ' Layout is suspended while the columns are built so the grid does not lay out
                 ' again after each Add.
@@ -85,21 +85,21 @@ Partial Public Class frmLocalApp
             ' Each handler is removed before it is added, so calling this method again leaves one
             ' subscription, not two. RemoveHandler on a handler that was never attached does
             ' nothing.
-            RemoveHandler mDgvApp.CellButtonClick, AddressOf DgvInstallListCellButtonClick
-            AddHandler mDgvApp.CellButtonClick, AddressOf DgvInstallListCellButtonClick
-            RemoveHandler mDgvApp.ShowCollectToolTip, AddressOf HandleShowCollectToolTip
-            AddHandler mDgvApp.ShowCollectToolTip, AddressOf HandleShowCollectToolTip
-            RemoveHandler mDgvApp.ShowToolTip, AddressOf Dgv_ShowToolTip
-            AddHandler mDgvApp.ShowToolTip, AddressOf Dgv_ShowToolTip
-            RemoveHandler mDgvApp.CellCollectButtonClick, AddressOf DgvInstallListCellCollectButtonClick
-            AddHandler mDgvApp.CellCollectButtonClick, AddressOf DgvInstallListCellCollectButtonClick
-            RemoveHandler mDgvApp.DragEnter, AddressOf dgvInstallList_DragEnter
-            AddHandler mDgvApp.DragEnter, AddressOf dgvInstallList_DragEnter
-            RemoveHandler mDgvApp.DragDrop, AddressOf dgvInstallList_DragDrop
-            AddHandler mDgvApp.DragDrop, AddressOf dgvInstallList_DragDrop
+            RemoveHandler dgvInstallList.CellButtonClick, AddressOf DgvInstallListCellButtonClick
+            AddHandler dgvInstallList.CellButtonClick, AddressOf DgvInstallListCellButtonClick
+            RemoveHandler dgvInstallList.ShowCollectToolTip, AddressOf HandleShowCollectToolTip
+            AddHandler dgvInstallList.ShowCollectToolTip, AddressOf HandleShowCollectToolTip
+            RemoveHandler dgvInstallList.ShowToolTip, AddressOf Dgv_ShowToolTip
+            AddHandler dgvInstallList.ShowToolTip, AddressOf Dgv_ShowToolTip
+            RemoveHandler dgvInstallList.CellCollectButtonClick, AddressOf DgvInstallListCellCollectButtonClick
+            AddHandler dgvInstallList.CellCollectButtonClick, AddressOf DgvInstallListCellCollectButtonClick
+            RemoveHandler dgvInstallList.DragEnter, AddressOf dgvInstallList_DragEnter
+            AddHandler dgvInstallList.DragEnter, AddressOf dgvInstallList_DragEnter
+            RemoveHandler dgvInstallList.DragDrop, AddressOf dgvInstallList_DragDrop
+            AddHandler dgvInstallList.DragDrop, AddressOf dgvInstallList_DragDrop
 
             ' The grid is placed on the panel only after its handlers are wired.
-            Me.pnlContent.Controls.Add(Me.mDgvApp)
+            Me.pnlContent.Controls.Add(Me.dgvInstallList)
 
         End Sub
 
@@ -264,9 +264,9 @@ Partial Public Class frmLocalApp
             If Me.InvokeRequired Then
                 Me.Invoke(New ThreadStart(AddressOf ClearInstallList))
             Else
-                Me.mDgvApp.tbShowNoData = False
-                Me.mDgvApp.Rows.Clear()
-                Me.mDgvApp.Enabled = False
+                Me.dgvInstallList.tbShowNoData = False
+                Me.dgvInstallList.Rows.Clear()
+                Me.dgvInstallList.Enabled = False
             End If
         End Sub
 
@@ -279,8 +279,8 @@ Partial Public Class frmLocalApp
 
                 ' Icons are detached and disposed before Rows.Clear. The cell reference is set to
                 ' Nothing before Dispose, so a repaint never draws a disposed image.
-                For index As Integer = Me.mDgvApp.Rows.Count - 1 To 0 Step -1
-                    Dim cell As tbDataGridViewTextBoxCell = CType(Me.mDgvApp.Rows(index).Cells(""), tbDataGridViewTextBoxCell)
+                For index As Integer = Me.dgvInstallList.Rows.Count - 1 To 0 Step -1
+                    Dim cell As tbDataGridViewTextBoxCell = CType(Me.dgvInstallList.Rows(index).Cells(""), tbDataGridViewTextBoxCell)
                     img = cell.tbIcon
                     cell.tbIcon = Nothing
                     If img IsNot Nothing Then

@@ -194,7 +194,7 @@ Partial Public Class frmLocalApp
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             Dim default_icon As Image = DirectCast(My.Resources.app_icon_default.Clone, Image)
             Dim load_index As Integer = 0
-            mDgvApp.SuspendLayout()
+            acc.SuspendLayout()
             For Each apkPackage As PackageInfo In lstPackages
                 ' A package that throws here gets no dictionary entry and is left out of the
                 ' returned list. The loop goes on with the next one.
@@ -238,15 +238,15 @@ Partial Public Class frmLocalApp
                         dgvRowInfo(9) = ""
                         dgvRowInfo(10) = ""
 
-                        Dim row_index As Integer = mDgvApp.Rows.Count
+                        Dim row_index As Integer = acc.Rows.Count
                         ' With firstposition each package goes to row 0, so a batch lands reversed
                         ' at the top: packages A, B, C appear as C, B, A.
                         If firstposition Then
                             row_index = 0
                         End If
 
-                        mDgvApp.Rows.Insert(row_index, dgvRowInfo)
-                        dgvrExist = DirectCast(mDgvApp.Rows(row_index), tbDataGridViewRow)
+                        acc.Rows.Insert(row_index, dgvRowInfo)
+                        dgvrExist = DirectCast(acc.Rows(row_index), tbDataGridViewRow)
 
                         Dim cellName As tbDataGridViewTextBoxCellEx = DirectCast(dgvrExist.Cells("ColumnAppName"), tbDataGridViewTextBoxCellEx)
 
@@ -305,13 +305,13 @@ Partial Public Class frmLocalApp
                 End If
             Next
 
-            mDgvApp.ClearSelection()
+            acc.ClearSelection()
             Dim scroll_index As Integer = MobileSettingsScrollIndex
             If scroll_index > -1 Then
-                mDgvApp.FirstDisplayedScrollingRowIndex = scroll_index
+                acc.FirstDisplayedScrollingRowIndex = scroll_index
             End If
 
-            mDgvApp.Refresh()
+            acc.Refresh()
 
             identifiers.Clear()
             paths.Clear()
@@ -323,7 +323,7 @@ Partial Public Class frmLocalApp
             ' In this mode the batch is re-sorted by local version, which overrides the top-insert
             ' order.
             If FunctionMappingKey = LangKey.AppList_AutoCrackSearch Then
-                mDgvApp.Sort(mDgvApp.Columns("LocalVersion"), _
+                acc.Sort(acc.Columns("LocalVersion"), _
                          ListSortDirection.Ascending)
             End If
 
@@ -361,7 +361,7 @@ Partial Public Class frmLocalApp
             Return
         End If
 
-        mDgvApp.SuspendLayout()
+        acc.SuspendLayout()
         For Each package_item As PackageInfo In lstPackages
             If su0apJfM0X.ContainsKey(package_item.PackagePath) Then
                 Dim row_exist As DataGridViewRow
@@ -370,13 +370,13 @@ Partial Public Class frmLocalApp
                 ' Index is -1 when the row is no longer in the grid; the dictionary entry is
                 ' dropped either way.
                 If row_exist.Index > -1 Then
-                    mDgvApp.Rows.Remove(row_exist)
+                    acc.Rows.Remove(row_exist)
                 End If
                 su0apJfM0X.Remove(package_item.PackagePath)
             End If
         Next
 
-        mDgvApp.ResumeLayout()
+        acc.ResumeLayout()
         ' The count shown depends on the mode, as in LoadFromDatabase.
         If FunctionMappingKey = LangKey.AppList_AnalyzeFile Then
             ShowAppCount(-1)

@@ -44,7 +44,7 @@ Partial Public Class frmLocalApp
         rows = New List(Of tbDataGridViewRow)
         ' The rows are copied into a list first, so the loop below does not enumerate the grid's
         ' live row collection.
-        For Each row As tbDataGridViewRow In Me.mDgvApp.Rows
+        For Each row As tbDataGridViewRow In Me.mAppDataGridView.Rows
             rows.Add(row)
         Next
 
@@ -284,7 +284,7 @@ Partial Public Class frmLocalApp
 
         Dim action As IApplePackageReader.Action
 
-        If Me.mDgvApp Is Nothing OrElse Me.mDgvApp.SelectedRows.Count = 0 Then
+        If Me.mAppDataGridView Is Nothing OrElse Me.mAppDataGridView.SelectedRows.Count = 0 Then
             tbMessageBox.Show(mApplication, Language.GetString(""), Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Return
         End If
@@ -301,7 +301,7 @@ Partial Public Class frmLocalApp
 
         ' Packages and rows are gathered before any row is removed, because removing rows changes
         ' SelectedRows.
-        For Each row As tbDataGridViewRow In Me.mDgvApp.SelectedRows
+        For Each row As tbDataGridViewRow In Me.mAppDataGridView.SelectedRows
             pack = CType(row.Tag, PackageInfo)
             removeFrom.Add(pack)
             rows.Add(row)
@@ -333,15 +333,15 @@ Partial Public Class frmLocalApp
 
         ' Rows leave the grid before the background removal starts, so the list updates at once
         ' whatever the worker's outcome.
-        Me.mDgvApp.SuspendLayout()
+        Me.mAppDataGridView.SuspendLayout()
 
         For Each row As tbDataGridViewRow In rows
-            Me.mDgvApp.Rows.Remove(row)
+            Me.mAppDataGridView.Rows.Remove(row)
         Next
         rows.Clear()
 
-        Me.mDgvApp.ClearSelection()
-        Me.mDgvApp.ResumeLayout()
+        Me.mAppDataGridView.ClearSelection()
+        Me.mAppDataGridView.ResumeLayout()
 
         For Each pack In removeFrom
             ' mDeviceFavourites is keyed by PackagePath.

@@ -30,8 +30,8 @@ Partial Public Class frmLocalApp
             Dim blnRowVisible As Boolean = False
 
             Dim intRowIndex As Integer
-            For intRowIndex = mDgvApp.Rows.Count - 1 To 0 Step -1
-                If mDgvApp.Rows(intRowIndex).Visible Then
+            For intRowIndex = m_dgaLocal.Rows.Count - 1 To 0 Step -1
+                If m_dgaLocal.Rows(intRowIndex).Visible Then
                     blnRowVisible = True
                     Exit For
                 End If
@@ -148,7 +148,7 @@ Partial Public Class frmLocalApp
         End Try
     End Sub
 
-    Private Sub bgwSearch_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwSearch.DoWork
+    Private Sub bgwGetDeviceApp_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         Dim dtStart As DateTime
         Dim dtEnd As DateTime
         dtStart = Date.Now
@@ -169,7 +169,7 @@ Partial Public Class frmLocalApp
         End While
     End Sub
 
-    Private Sub bgwSearch_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwSearch.RunWorkerCompleted
+    Private Sub bgwGetDeviceApp_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim blnCanSearch As Boolean = CBool(e.Result(0))
         Dim pkgInfos As List(Of PackageInfo) = CType(e.Result(1), List(Of PackageInfo))
         SearchByCondition(pkgInfos)
@@ -186,11 +186,11 @@ Partial Public Class frmLocalApp
         If Me.InvokeRequired Then
             Me.Invoke(New fmLog_Search(AddressOf SearchByCondition), New Object() {lstShow})
         Else
-            Me.mDgvApp.SuspendLayout()
-            Me.mDgvApp.ClearSelection()
+            Me.m_dgaLocal.SuspendLayout()
+            Me.m_dgaLocal.ClearSelection()
 
             ' Every row is hidden first, so an empty list leaves the grid blank.
-            For Each row As DataGridViewRow In Me.mDgvApp.Rows()
+            For Each row As DataGridViewRow In Me.m_dgaLocal.Rows()
                 row.Visible = False
             Next
 
@@ -200,7 +200,7 @@ Partial Public Class frmLocalApp
                 lstShow.Clear()
                 lstShow = Nothing
             End If
-            Me.mDgvApp.ResumeLayout()
+            Me.m_dgaLocal.ResumeLayout()
         End If
     End Sub
 

@@ -7,8 +7,8 @@ Partial Public Class frmLocalApp
 
 #Region "Process SortListLayout"
 
-    Private Sub Dgv_ShowToolTip(ByVal sender As System.Object, ByVal e As Welmero.Components.CellButtonEventArgs)
-        Dim row As DataGridViewRow = Me.mDgvApp.Rows(e.Cell.RowIndex)
+    Private Sub dgvApp_CellButtonClick(ByVal sender As System.Object, ByVal e As CellButtonEventArgs)
+        Dim row As DataGridViewRow = Me.dgvApp.Rows(e.Cell.RowIndex)
         Dim mousePos As Point = Control.MousePosition
         Dim clientPos As Point = Me.PointToClient(mousePos)
         ' The tip sits 10 pixels right of and below the cursor, in this form's client coordinates,
@@ -34,11 +34,11 @@ Partial Public Class frmLocalApp
     End Sub
 
     Private Sub SetAppCollect(ByVal rowIndex As Integer)
-        Dim dgRow As DataGridViewRow = Me.mDgvApp.Rows(rowIndex)
+        Dim dgRow As DataGridViewRow = Me.dgvApp.Rows(rowIndex)
         Dim cell As tbDataGridViewCollectCell = dgRow.Cells("Collect")
         ' Read the state before the database changes; the new state is its negation.
         Dim oldIsCollect As Boolean = cell.IsCollect
-        Dim app As Welmero.CoreFoundation.PackageInfo = Me.mDgvApp.Rows(rowIndex).Tag
+        Dim app As Welmero.CoreFoundation.PackageInfo = Me.dgvApp.Rows(rowIndex).Tag
         Dim lstPackge As New List(Of Welmero.CoreFoundation.PackageInfo)
         lstPackge.Add(app)
         If lstPackge.Count > 0 Then
@@ -47,7 +47,7 @@ Partial Public Class frmLocalApp
                 ' In the favourites view the row is hidden rather than removed, so other row
                 ' indexes stay valid.
                 If Me.FunctionMappingKey = CatlogDisplayType.CollectApps Then
-                    Me.mDgvApp.Rows(rowIndex).Visible = False
+                    Me.dgvApp.Rows(rowIndex).Visible = False
                 End If
             Else
                 Welmero.CoreFoundation.SoftManageDB.GetInstance().Add2Favourite(lstPackge)
@@ -102,12 +102,12 @@ Partial Public Class frmLocalApp
 
     Private Sub InstallSelectedApps()
         ' An empty selection gets a prompt; no install is started.
-        If Me.mDgvApp Is Nothing OrElse Me.mDgvApp.SelectedRows.Count = 0 Then
+        If Me.dgvApp Is Nothing OrElse Me.dgvApp.SelectedRows.Count = 0 Then
             tbMessageBox.Show(mApplication, Language.GetString("m.app.local.selectapps"), Language.GetString("c.common.tip"), MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
         Dim lstRows As New List(Of DataGridViewRow)
-        For Each r As DataGridViewRow In Me.mDgvApp.SelectedRows
+        For Each r As DataGridViewRow In Me.dgvApp.SelectedRows
             If Not Me.CanInstallRow(r) Then Continue For
             lstRows.Add(r)
         Next
@@ -203,15 +203,15 @@ Partial Public Class frmLocalApp
 
         ' A failed sort is ignored and leaves the grid in its previous order.
         Try
-            Me.mDgvApp.Sort(Me.mDgvApp.Columns("UpdateTime"), Me.mSortDirection)
+            Me.dgvApp.Sort(Me.dgvApp.Columns("UpdateTime"), Me.mSortDirection)
         Catch ex As Exception
         End Try
         Dim needClearSelect As Boolean = False
-        If Me.mDgvApp.SelectedRows.Count = 0 Then
+        If Me.dgvApp.SelectedRows.Count = 0 Then
             needClearSelect = True
         End If
         If needClearSelect Then
-            Me.mDgvApp.ClearSelection()
+            Me.dgvApp.ClearSelection()
         End If
 
     End Sub
@@ -243,8 +243,8 @@ Partial Public Class frmLocalApp
     Private Sub OpenPackageFile(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim pkgInfo As Welmero.CoreFoundation.PackageInfo = Nothing
         ' This uses the current row, not the selection, and stops when it or its Tag is missing.
-        If Me.mDgvApp.CurrentRow Is Nothing Then Exit Sub
-        pkgInfo = CType(Me.mDgvApp.CurrentRow.Tag, Welmero.CoreFoundation.PackageInfo)
+        If Me.dgvApp.CurrentRow Is Nothing Then Exit Sub
+        pkgInfo = CType(Me.dgvApp.CurrentRow.Tag, Welmero.CoreFoundation.PackageInfo)
         If pkgInfo Is Nothing Then Exit Sub
         ' The package path is handed to the shell, which opens it with whatever program is
         ' associated with the file.

@@ -14,7 +14,7 @@ Partial Public Class frmLocalApp
     ''' </summary>
     Private Sub tsmiAddToFavourite_Click(sender As Object, e As EventArgs) Handles tsmiAddToFavourite.Click
         Dim packages As List(Of Welmero.CoreFoundation.PackageInfo) = Nothing
-        Dim addPackages As List(Of DataGridViewRow) = Me.mDgvApp.SelectedRows
+        Dim addPackages As List(Of DataGridViewRow) = Me.tbdgvApp.SelectedRows
 
         If addPackages Is Nothing Then Return
         If addPackages.Count = 0 Then Return
@@ -35,7 +35,7 @@ Partial Public Class frmLocalApp
 
     Private Sub tsmiRemoveFromFavourite_Click(sender As Object, e As EventArgs)
         Dim packages As List(Of Welmero.CoreFoundation.PackageInfo) = Nothing
-        Dim SelectPackages As List(Of DataGridViewRow) = Me.mDgvApp.SelectedRows
+        Dim SelectPackages As List(Of DataGridViewRow) = Me.tbdgvApp.SelectedRows
 
         If SelectPackages Is Nothing Then Return
         If SelectPackages.Count = 0 Then Return
@@ -54,11 +54,11 @@ Partial Public Class frmLocalApp
 
         ' Removed rows are hidden rather than deleted from the grid. Suspending layout avoids a
         ' relayout for every hidden row.
-        Me.mDgvApp.SuspendLayout()
+        Me.tbdgvApp.SuspendLayout()
         For Each delRow As DataGridViewRow In SelectPackages
             delRow.Visible = False
         Next
-        Me.mDgvApp.ResumeLayout()
+        Me.tbdgvApp.ResumeLayout()
     End Sub
 
     Private Sub btnInstallFromiTunes_Click(sender As Object, e As EventArgs)

@@ -545,17 +545,6 @@ Public Class BackSyncNotice
     End Sub
 End Class
 
-''' <summary>The other version's names of a tracks' lyrics column.</summary>
-Public Enum LyricsState
-    NoLyrics = 0
-    None = NoLyrics
-    Add = NoLyrics
-    HasLyrics = 1
-    Exist = HasLyrics
-    Load = HasLyrics
-    Downloaded = 2
-End Enum
-
 ''' <summary>What the media pieces read of a cell button event under the other version's name.</summary>
 Public Module CellButtonEventArgsMediaExtensions
     ''' <summary>The button of the cell the event is about.</summary>

@@ -27,13 +27,17 @@ Partial Public Class frmMusicLocal
         Me.mStopLoad = True
     End Sub
 
+    Private Sub btnRefresh_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Me.ReloadMusic()
+    End Sub
+
     Private Sub lblGetRingtones_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenWebPage(Me.mApplication, "", "")
     End Sub
 
     Public Sub LoadMediaCount(ByVal node As tbTreeNode, ByVal type As Welmero.Device.MediaKind)
 
-        If type = Welmero.Device.MediaKind.Ringtone Then
+        If type = Welmero.Device.MediaKind.Ringtones Then
             Dim arrylist As New List(Of String)
             Dim createPlaylist As List(Of MusicInfo) = mMusicDB.GetAll_MusicInfo(MusicState.Temp, FileState.downloaded, String.Empty, arrylist, String.Empty, 0, PlaylistState.All, DateTime.MinValue, String.Empty, String.Empty, Media_Kind.Ringtone, False)
 
@@ -72,7 +76,7 @@ Partial Public Class frmMusicLocal
                     DirectCast(musicinfo, Mp3Info).Title = Path.GetFileNameWithoutExtension(DirectCast(musicinfo, Mp3Info).FilePath)
                 End If
 
-                musicinfo.MediaKind = Media_Kind.Ringtone
+                DirectCast(musicinfo, Mp3Info).MediaKind = Media_Kind.Ringtone
                 mMusicDB.Insert_MusicInfo(musicinfo)
                 existList.Add(musicinfo)
             Next

@@ -49,12 +49,12 @@ Partial Public Class frmMusicLocal
         If dialog.ShowDialog() = DialogResult.OK Then
             Dim l_Folders As New List(Of String)
             l_Folders.Add(dialog.SelectedPath)
-            Me.AddFolder(l_Folders)
+            Me.MusicAddFolders(l_Folders)
         End If
     End Sub
 
     Private Sub btnAddMusic_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Me.cmsImport.Show(Me.btnAddMusic, New Point(0, Me.btnAddMusic.Bottom))
+        Me.cmsAddMusic.Show(Me.btnAddMusic, New Point(0, Me.btnAddMusic.Bottom))
     End Sub
 
     Private Sub btnRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs)

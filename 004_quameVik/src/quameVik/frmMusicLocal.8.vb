@@ -65,9 +65,9 @@ Partial Public Class frmMusicLocal
 
         SetPnlStatus(True)
         SetLbText(Me, Language.GetString("load_music"))
-        ' The music manager's library is asked first. A folder that is not yet monitored gets a
-        ' new "other" FolderInfo.
-        Dim monitorInfo As FolderInfo = btj.MusicDB.Get_MonitoredFolder(directoryName)
+        ' The CType cast throws InvalidCastException unless btj is a MusicDB. A folder that is not
+        ' yet monitored gets a new "other" FolderInfo.
+        Dim monitorInfo As FolderInfo = CType(btj, MusicDB).Get_MonitoredFolder(directoryName)
         If monitorInfo Is Nothing Then
             monitorInfo = FolderInfo.CreateOtherFolderInfo(directoryName)
             monitorInfo.MonitorState = MonitorState.Show
@@ -75,7 +75,7 @@ Partial Public Class frmMusicLocal
 
         monitorInfo.MonitorState = MonitorState.Show
         monitorInfo.SongList.AddRange(list)
-        btj.AddMusicFolder(monitorInfo)
+        btj.AddFiles(monitorInfo)
 
         If list.Count <= 0 Then
             Exit Sub
@@ -87,12 +87,12 @@ Partial Public Class frmMusicLocal
 
     Private Sub AfterDeleteFile()
         ' May be called from a worker thread, so it re-invokes itself on the UI thread before
-        ' touching tlpMusic.
+        ' touching pnlRight.
         If Me.InvokeRequired Then
             Me.Invoke(New ThreadStart(AddressOf AfterDeleteFile))
         Else
             Utility.WaitSeconds(3)
-            tlpMusic.RowStyles(1).Height = 0
+            pnlRight.RowStyles(1).Height = 0
         End If
     End Sub
 

@@ -373,7 +373,7 @@ Partial Public Class frmUpdate
 
         mDevice.StartSpringboardservices()
         Try
-            For Each dataGridViewRowShow In BinDgv.Rows
+            For Each dataGridViewRowShow In MyUpdateDataGrid.Rows
                 If Not dataGridViewRowShow.isGroup Then
                     Dim updateSoftInfo As UpdatePackageInfo = Nothing
                     ' This cast sits outside the inner Try, so a row whose Tag is not an

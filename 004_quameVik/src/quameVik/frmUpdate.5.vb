@@ -381,19 +381,19 @@ Partial Public Class frmUpdate
 
     Private Sub btnIgnore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiIgnore.Click
 
-        If BinDgv.SelectedRows.Count <= 0 Then
+        If mdgvPackage.SelectedRows.Count <= 0 Then
             Exit Sub
         End If
-        IngoreUpdate(BinDgv.SelectedRows)
+        IngoreUpdate(mdgvPackage.SelectedRows)
     End Sub
 
     Private Sub mdgvPackage_KeyDown(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim package As UpdatePackageInfo
 
-        If BinDgv.CurrentRow Is Nothing Then
+        If mdgvPackage.CurrentRow Is Nothing Then
             Exit Sub
         End If
-        package = CType(BinDgv.CurrentRow.Tag, UpdatePackageInfo)
+        package = CType(mdgvPackage.CurrentRow.Tag, UpdatePackageInfo)
         If package Is Nothing Then
             Exit Sub
         End If
@@ -413,11 +413,11 @@ Partial Public Class frmUpdate
     Private Sub tsmUpdate_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim package As PackageInfo
         Dim dgvRow As tbDataGridViewRow
-        If BinDgv.SelectedRows Is Nothing OrElse BinDgv.SelectedRows.Count = 0 Then
+        If mdgvPackage.SelectedRows Is Nothing OrElse mdgvPackage.SelectedRows.Count = 0 Then
             Exit Sub
         End If
         ' Only the first selected row is updated, even if several are selected.
-        dgvRow = CType(BinDgv.SelectedRows(0), tbDataGridViewRow)
+        dgvRow = CType(mdgvPackage.SelectedRows(0), tbDataGridViewRow)
         package = CType(dgvRow.Tag, PackageInfo)
         UpdateApp(package, Language)
     End Sub

@@ -26,7 +26,7 @@ Partial Public Class frmUpdate
         Dim lstPackageIdentify As New List(Of String)()
         ' Group header rows are skipped, so selecting a group hides and ignores only its package
         ' rows.
-        For Each row As tbDataGridViewRow In BinDgv.SelectedRows
+        For Each row As tbDataGridViewRow In m_dataGridViewEx.SelectedRows
             If row.isGroup Then
                 Continue For
             End If
@@ -59,7 +59,7 @@ Partial Public Class frmUpdate
                 Dim rowRightToLeft As Boolean = Me.IsRightToLeft(DirectCast(e.Cell.OwningRow, tbDataGridViewRow))
                 ToolTipProgressCell(e, rowRightToLeft)
             Case CellButtonStyle.Ignore
-                IngoreSelectedPackageInfos(BinDgv.SelectedRows)
+                IngoreSelectedPackageInfos(m_dataGridViewEx.SelectedRows)
             Case CellButtonStyle.Backup
                 Dim row As tbDataGridViewRow = DirectCast(e.Cell.OwningRow, tbDataGridViewRow)
                 ' Rows with an empty GroupName install straight from the stored package; other
@@ -72,9 +72,9 @@ Partial Public Class frmUpdate
             Case CellButtonStyle.Uninstall
                 UpdateOrInstallRow(e, False)
             Case CellButtonStyle.Document
-                IngoreSelectedPackageInfos(BinDgv.SelectedRows)
+                IngoreSelectedPackageInfos(m_dataGridViewEx.SelectedRows)
             Case CellButtonStyle.Info
-                Dim umPackageInfo As PackageInfo = DirectCast(BinDgv.Rows(e.Cell.RowIndex).Tag, PackageInfo)
+                Dim umPackageInfo As PackageInfo = DirectCast(m_dataGridViewEx.Rows(e.Cell.RowIndex).Tag, PackageInfo)
                 Me.tipDgvCell.Hide(Me)
                 iPhoneDeviceHelper.ShowSoftDetail(umPackageInfo, Me.Language, True, mApplication)
             Case CellButtonStyle.Cancel
@@ -90,7 +90,7 @@ Partial Public Class frmUpdate
                     Return
                 End If
                 If cellUninstall.Tag = DownloadStatus.Transfering OrElse cellUninstall.Tag = DownloadStatus.Waiting Then
-                    Dim singleInstallCancelPackage As PackageInfo = DirectCast(BinDgv.Rows(e.Cell.RowIndex).Tag, PackageInfo)
+                    Dim singleInstallCancelPackage As PackageInfo = DirectCast(m_dataGridViewEx.Rows(e.Cell.RowIndex).Tag, PackageInfo)
                     m_installHelper.CancelInstallApp(singleInstallCancelPackage)
                     Return
                 End If
@@ -148,7 +148,7 @@ Partial Public Class frmUpdate
 #Region "Tooltip显示"
 
     Private Sub OnCellShowToolTip(ByVal sender As Object, ByVal e As CellButtonEventArgs)
-        Dim row As tbDataGridViewRow = DirectCast(BinDgv.Rows(e.Cell.RowIndex), tbDataGridViewRow)
+        Dim row As tbDataGridViewRow = DirectCast(m_dataGridViewEx.Rows(e.Cell.RowIndex), tbDataGridViewRow)
         Dim point2 As Point = System.Windows.Forms.Cursor.Position
         Dim p2 As Point = Me.PointToClient(point2)
         ' The tooltip sits 10 px right of and below the cursor in form coordinates, e.g. cursor at

@@ -38,7 +38,7 @@ Partial Public Class frmUpdate
             If mInstallHelper Is Nothing Then InitInstallHelper()
 
             Dim lstDownloadedPako As New List(Of tbDataGridViewRow)
-            For Each row As tbDataGridViewRow In BinDgv.Rows
+            For Each row As tbDataGridViewRow In dgall.Rows
                 If row.isGroup Then Continue For
                 ' Only rows whose download cell is tagged DownloadSucceed are rechecked. Group
                 ' rows are skipped first because they have no download cell to read.
@@ -196,7 +196,7 @@ Partial Public Class frmUpdate
         ' An empty identifier never matches. The identifier must not be Nothing, since its Length
         ' is read.
         If identifier.Length = 0 Then Return drNew
-        For Each dr As tbDataGridViewRow In BinDgv.Rows
+        For Each dr As tbDataGridViewRow In dgall.Rows
             If dr.isGroup Then Continue For
             If dr.Tag Is Nothing Then Continue For
 

@@ -162,23 +162,6 @@ Partial Public Class MainForm
         End Get
     End Property
 
-    ''' <summary>
-    ''' kernel32's working-set calls as the program makes them. Mono has no kernel32: trimming the
-    ''' working set (-1, -1) lets the garbage collector give back what it can.
-    ''' </summary>
-    Private NotInheritable Class NativeMethods
-        Public Shared Function GetCurrentProcess() As IntPtr
-            Return Process.GetCurrentProcess().Handle
-        End Function
-
-        Public Shared Function SetProcessWorkingSetSize(ByVal process As IntPtr, ByVal minimumWorkingSetSize As Integer, ByVal maximumWorkingSetSize As Integer) As Boolean
-            GC.Collect()
-            GC.WaitForPendingFinalizers()
-            GC.Collect()
-            Return True
-        End Function
-    End Class
-
 #End Region
 
 #Region "Start"

@@ -670,6 +670,14 @@ Public Enum LyricsState
     LS_Null = Null
     LS_Embed = Label
     LS_OutLrc = 2
+    ''' <summary>The other version's media pages' names (quameVik frmMediaBase, frmMusicLocal).</summary>
+    NoLyrics = Null
+    None = Null
+    Add = Null
+    HasLyrics = Label
+    Exist = Label
+    Load = Label
+    Downloaded = LS_OutLrc
 End Enum
 
 ''' <summary>Names the media page gives files of the device on this computer.</summary>

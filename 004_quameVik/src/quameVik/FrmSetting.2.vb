@@ -206,7 +206,7 @@ Partial Public Class frmSetting
                         IniSetting.SetDownloadWallpaperFolder(folder)
                         frmWallpaperLocal.FileWatcher.Path = folder
                 End Select
-                Folder.CheckFolder(folder)
+                Welmero.CoreFoundation.Folder.CheckFolder(folder)
             End If
         End If
         Return folder

@@ -89,6 +89,8 @@ Namespace quameVik
         Common
         FileSystem
         FileSharingApp
+        ' A node of one kind of shared file (frmFile.25 loads it again after its app is chosen).
+        FileTypeNode
     End Enum
 
 

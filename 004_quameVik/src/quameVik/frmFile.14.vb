@@ -1,3 +1,4 @@
+Imports Welmero.CoreFoundation
 Imports Welmero.Components
 Imports Welmero.Device
 Imports quameVik.Android

@@ -1,3 +1,4 @@
+Imports Welmero.Components
 Imports Welmero.CoreFoundation
 Imports Welmero.Device
 

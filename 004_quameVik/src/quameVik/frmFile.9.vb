@@ -120,12 +120,12 @@ Partial Public Class frmFile
         ' Each handler is removed before any are added, so calling this again on the same list
         ' view never attaches a second copy. RemoveHandler matches on target and method, so a new
         ' delegate to the same method still removes the existing one.
-        RemoveHandler lstView.AfterLabelEdit, New LabelEditEventHandler(AddressOf PXJSyM5qa)
+        RemoveHandler lstView.AfterLabelEdit, New LabelEditEventHandler(AddressOf ListView_AfterLabelEdit)
         RemoveHandler lstView.DoubleClick, New System.EventHandler(AddressOf chCoFMSRx)
         RemoveHandler lstView.DragDrop, New DragEventHandler(AddressOf XXlPXFBRv)
-        RemoveHandler lstView.DragEnter, New DragEventHandler(AddressOf rRu7CXgk6)
-        RemoveHandler lstView.ItemDrag, New ItemDragEventHandler(AddressOf KsaImobFt)
-        RemoveHandler lstView.SelectedIndexChanged, New System.EventHandler(AddressOf osxvyDQtN)
+        RemoveHandler lstView.DragEnter, New DragEventHandler(AddressOf ListView_DragEnter)
+        RemoveHandler lstView.ItemDrag, New ItemDragEventHandler(AddressOf ListView_ItemDrag)
+        RemoveHandler lstView.SelectedIndexChanged, New System.EventHandler(AddressOf ListView_SelectedIndexChanged)
         RemoveHandler lstView.BeforeLabelEdit, New LabelEditEventHandler(AddressOf lvw_BeforeLabelEdit)
         AddHandler lstView.BeforeLabelEdit, New LabelEditEventHandler(AddressOf lvw_BeforeLabelEdit)
         RemoveHandler lstView.MouseUp, New MouseEventHandler(AddressOf lvw_MouseUp)
@@ -134,24 +134,24 @@ Partial Public Class frmFile
         ' double-click and selection.
         Select Case nodeType
             Case TreeNodeType.MyFavorite
-                AddHandler lstView.AfterLabelEdit, New LabelEditEventHandler(AddressOf PXJSyM5qa)
+                AddHandler lstView.AfterLabelEdit, New LabelEditEventHandler(AddressOf ListView_AfterLabelEdit)
                 AddHandler lstView.DoubleClick, New System.EventHandler(AddressOf chCoFMSRx)
-                AddHandler lstView.SelectedIndexChanged, New System.EventHandler(AddressOf osxvyDQtN)
+                AddHandler lstView.SelectedIndexChanged, New System.EventHandler(AddressOf ListView_SelectedIndexChanged)
             Case TreeNodeType.FileSearch
-                AddHandler lstView.AfterLabelEdit, New LabelEditEventHandler(AddressOf PXJSyM5qa)
+                AddHandler lstView.AfterLabelEdit, New LabelEditEventHandler(AddressOf ListView_AfterLabelEdit)
                 AddHandler lstView.DoubleClick, New System.EventHandler(AddressOf chCoFMSRx)
-                AddHandler lstView.SelectedIndexChanged, New System.EventHandler(AddressOf osxvyDQtN)
+                AddHandler lstView.SelectedIndexChanged, New System.EventHandler(AddressOf ListView_SelectedIndexChanged)
             Case Else
-                AddHandler lstView.AfterLabelEdit, New LabelEditEventHandler(AddressOf PXJSyM5qa)
+                AddHandler lstView.AfterLabelEdit, New LabelEditEventHandler(AddressOf ListView_AfterLabelEdit)
                 AddHandler lstView.DoubleClick, New System.EventHandler(AddressOf chCoFMSRx)
                 AddHandler lstView.DragDrop, New DragEventHandler(AddressOf XXlPXFBRv)
-                AddHandler lstView.DragEnter, New DragEventHandler(AddressOf rRu7CXgk6)
+                AddHandler lstView.DragEnter, New DragEventHandler(AddressOf ListView_DragEnter)
                 ' With setDragDrop False, items cannot be dragged out of the list, but drops onto
                 ' it are still handled.
                 If setDragDrop Then
-                    AddHandler lstView.ItemDrag, New ItemDragEventHandler(AddressOf KsaImobFt)
+                    AddHandler lstView.ItemDrag, New ItemDragEventHandler(AddressOf ListView_ItemDrag)
                 End If
-                AddHandler lstView.SelectedIndexChanged, New System.EventHandler(AddressOf osxvyDQtN)
+                AddHandler lstView.SelectedIndexChanged, New System.EventHandler(AddressOf ListView_SelectedIndexChanged)
         End Select
         Return lstView
     End Function

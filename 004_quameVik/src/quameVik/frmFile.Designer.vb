@@ -77,6 +77,11 @@ Partial Class frmFile
         Me.lblBottomMessage = New Welmero.Components.tbLabel()
         Me.pnltbTuiBackground = New System.Windows.Forms.Panel()
         Me.pnlDocument = New Welmero.Components.tbPanel()
+        Me.pnlFileSharingBrowser = New Welmero.Components.tbPanel()
+        Me.panelFileSearch = New Welmero.Components.tbPanel()
+        Me.lblNoInstallAppDownloadCydia = New System.Windows.Forms.Label()
+        Me.lsvNotPaireFile = New Welmero.Components.tbListView()
+        Me.lsvFailedPair = New Welmero.Components.tbListView()
         Me.btnReCheck = New Welmero.Components.tbButton()
         Me.lblDownloadApp = New System.Windows.Forms.Label()
         Me.lblNoInstallAppDescription = New System.Windows.Forms.Label()
@@ -337,6 +342,25 @@ Partial Class frmFile
         Me.pnl_Container.Controls.Add(Me.pnlNoApp)
         Me.pnl_Container.Controls.Add(Me.pnlTopLoading)
         Me.pnl_Container.Controls.Add(Me.pnlFileEmpty)
+        Me.pnlFileSharingBrowser.Name = "pnlFileSharingBrowser"
+        Me.pnlFileSharingBrowser.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlFileSharingBrowser.Visible = False
+        Me.pnl_Container.Controls.Add(Me.pnlFileSharingBrowser)
+        Me.panelFileSearch.Name = "panelFileSearch"
+        Me.panelFileSearch.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.panelFileSearch.Visible = False
+        Me.pnl_Container.Controls.Add(Me.panelFileSearch)
+        Me.lblNoInstallAppDownloadCydia.Name = "lblNoInstallAppDownloadCydia"
+        Me.lblNoInstallAppDownloadCydia.AutoSize = True
+        Me.pnlDocument.Controls.Add(Me.lblNoInstallAppDownloadCydia)
+        Me.lsvNotPaireFile.Name = "lsvNotPaireFile"
+        Me.lsvNotPaireFile.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lsvNotPaireFile.Visible = False
+        Me.pnl_Container.Controls.Add(Me.lsvNotPaireFile)
+        Me.lsvFailedPair.Name = "lsvFailedPair"
+        Me.lsvFailedPair.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lsvFailedPair.Visible = False
+        Me.pnl_Container.Controls.Add(Me.lsvFailedPair)
         Me.pnltbTuiBackground.Controls.Add(Me.pnltbTui)
         Me.pnlDocument.Controls.Add(Me.btnReCheck)
         Me.pnlDocument.Controls.Add(Me.lblDownloadApp)
@@ -411,6 +435,40 @@ Partial Class frmFile
         Me.pnlRight.Controls.Add(Me.infoPanel)
         Me.munUpload.Items.Add(Me.tsmiUploadFile)
         Me.munOperate.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiSelectAll, Me.tsmiShare, Me.tsmiLargeIcon, Me.tsmiDetail, Me.tsmiProperty})
+        Me.tvwRight = New Welmero.Components.tbTreeViewEx()
+        Me.tvwRight.Name = "tvwRight"
+        Me.tvwRight.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.tvwRight.Visible = False
+        Me.pnl_Container.Controls.Add(Me.tvwRight)
+        Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
+        Me.SplitContainer1.Name = "SplitContainer1"
+        Me.SplitContainer1.Panel1Collapsed = True
+        Me.SplitContainer1.Visible = False
+        Me.pnlLeft.Controls.Add(Me.SplitContainer1)
+        Me.tlbStrip = New System.Windows.Forms.ToolStrip()
+        Me.tlbStrip.Name = "tlbStrip"
+        Me.tlbStrip.Dock = System.Windows.Forms.DockStyle.None
+        Me.tlbStrip.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
+        Me.tlbStrip.Location = New System.Drawing.Point(0, 0)
+        Me.tlbStrip.Size = New System.Drawing.Size(0, 25)
+        Me.pnlControl.Controls.Add(Me.tlbStrip)
+        Me.PackageInfoDetail = New System.Windows.Forms.Panel()
+        Me.PackageInfoDetail.Name = "PackageInfoDetail"
+        Me.PackageInfoDetail.Size = New System.Drawing.Size(200, 25)
+        Me.PackageInfoDetail.Visible = False
+        Me.pnlControl.Controls.Add(Me.PackageInfoDetail)
+        Me.btnImport = New Welmero.Components.tbButton()
+        Me.btnImport.Name = "btnImport"
+        Me.btnImport.Visible = False
+        Me.pnlControl.Controls.Add(Me.btnImport)
+        Me.btnGo = New Welmero.Components.tbButton()
+        Me.btnGo.Name = "btnGo"
+        Me.btnGo.Visible = False
+        Me.pnlFilePath.Controls.Add(Me.btnGo)
+        Me.btnBack = New Welmero.Components.tbButton()
+        Me.btnBack.Name = "btnBack"
+        Me.btnBack.Visible = False
+        Me.pnlFilePath.Controls.Add(Me.btnBack)
         Me.ClientSize = New System.Drawing.Size(800, 560)
         Me.Controls.Add(Me.tlpMain)
         Me.Name = "frmFile"
@@ -538,6 +596,18 @@ Partial Class frmFile
     Friend WithEvents infoPanel As System.Windows.Forms.Panel
     Friend WithEvents pnlStatus As Welmero.Components.tbPanel
     Friend WithEvents lblStatus As System.Windows.Forms.Label
+    Friend WithEvents pnlFileSharingBrowser As Welmero.Components.tbPanel
+    Friend WithEvents panelFileSearch As Welmero.Components.tbPanel
+    Friend WithEvents lblNoInstallAppDownloadCydia As System.Windows.Forms.Label
+    Friend WithEvents lsvNotPaireFile As Welmero.Components.tbListView
+    Friend WithEvents lsvFailedPair As Welmero.Components.tbListView
+    Friend WithEvents tvwRight As Welmero.Components.tbTreeViewEx
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents tlbStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents PackageInfoDetail As System.Windows.Forms.Panel
+    Friend WithEvents btnImport As Welmero.Components.tbButton
+    Friend WithEvents btnGo As Welmero.Components.tbButton
+    Friend WithEvents btnBack As Welmero.Components.tbButton
 
     Private mDictNodeThreads As System.Collections.Generic.Dictionary(Of TreeNodeType, System.Threading.Thread)
     Private mDictKeyThreads As System.Collections.Generic.Dictionary(Of String, System.Threading.Thread)

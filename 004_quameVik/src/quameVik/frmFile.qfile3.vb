@@ -18,6 +18,21 @@ Partial Public Class frmFile
         mFormType = type
         mCurrentPackage = package
         InitializeComponent()
+        InitLookupFields()
+        InitFavoriteFields()
+        OnPackageGiven(package)
+    End Sub
+
+    ''' <summary>Makes the lookups of the apps that share files (frmFile.r4fileA4).</summary>
+    Partial Private Sub InitLookupFields()
+    End Sub
+
+    ''' <summary>Makes the favourites' store and list (frmFile.r4fileA8).</summary>
+    Partial Private Sub InitFavoriteFields()
+    End Sub
+
+    ''' <summary>The app whose files the screen shows, handed to the pieces that keep it (frmFile.r4fileA6).</summary>
+    Partial Private Sub OnPackageGiven(ByVal package As FileSharingPackageInfo)
     End Sub
 
 End Class

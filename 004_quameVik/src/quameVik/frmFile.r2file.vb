@@ -54,18 +54,6 @@ Partial Public Class frmFile
     ''' <summary>The program's music library (the file screen hands music files to it).</summary>
     Private DataBase As MusicDB
 
-    ''' <summary>The window the screen is a page of (frmApp sets it). frmFile.4 holds the same property
-    ''' (over its field r5SRRgTujV): when .4 joins the build, this repeat goes.</summary>
-    Private mParentForm As Form
-    Public Property tbParent() As Form
-        Get
-            Return mParentForm
-        End Get
-        Set(ByVal value As Form)
-            mParentForm = value
-        End Set
-    End Property
-
     ''' <summary>The button of the list (details) view: btnViewList under the name the pieces use.</summary>
     Private ReadOnly Property btnViewSmallIcon As tbRadioButton
         Get
@@ -79,10 +67,6 @@ Partial Public Class frmFile
             Return mDevice IsNot Nothing AndAlso If(mDevice.ProductType, String.Empty).StartsWith("iPhone", StringComparison.OrdinalIgnoreCase)
         End Get
     End Property
-
-    Protected Overrides Function GetCurrentListView() As tbListView
-        Return lvwFile
-    End Function
 
 #Region "Building the screen"
 

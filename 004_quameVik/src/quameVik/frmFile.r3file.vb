@@ -12,11 +12,15 @@ Namespace quameVik
 ''' </summary>
 Partial Public Class frmFile
 
-    ''' <summary>The screen's file list (lvwFile, made by InitFileView).</summary>
-    Private ReadOnly Property mListView As tbListView
+    ''' <summary>The screen's file list: the one a piece set (frmFile.7), else lvwFile (made by InitFileView).</summary>
+    Private mListViewSet As tbListView
+    Private Property mListView As tbListView
         Get
-            Return lvwFile
+            Return If(mListViewSet, lvwFile)
         End Get
+        Set(ByVal value As tbListView)
+            mListViewSet = value
+        End Set
     End Property
 
     ''' <summary>The view the file list is set to show (large icons or details).</summary>

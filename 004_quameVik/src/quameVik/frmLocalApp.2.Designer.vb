@@ -29,6 +29,8 @@ Partial Class frmLocalApp
         Me.lblTitle = New Welmero.Components.tbLabel()
         Me.btnSplit = New Welmero.Components.tbButton()
         Me.pnlTop = New Welmero.Components.tbPanel()
+        Me.pnlWebBrowserTools = New Welmero.Components.tbPanel()
+        Me.pnlLocalWebBrowserTools = New Welmero.Components.tbPanel()
         Me.btnViewLargeIcon = New Welmero.Components.tbRadioButton()
         Me.btnViewList = New Welmero.Components.tbRadioButton()
         Me.btnRefresh = New Welmero.Components.tbButton()
@@ -635,6 +637,8 @@ Partial Class frmLocalApp
         Me.pnlTop.Controls.Add(Me.btnInstall)
         Me.pnlTop.Controls.Add(Me.btnAddApp)
         Me.pnlTop.Controls.Add(Me.btnRepair)
+        Me.pnlTop.Controls.Add(Me.pnlWebBrowserTools)
+        Me.pnlTop.Controls.Add(Me.pnlLocalWebBrowserTools)
         Me.pnlTop.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlTop.Location = New System.Drawing.Point(0, 0)
         Me.pnlTop.Margin = New System.Windows.Forms.Padding(0)

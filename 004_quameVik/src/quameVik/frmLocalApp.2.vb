@@ -4,7 +4,7 @@ Imports System.Web
 Imports System.Linq
 
 
-Imports quameVik.Core
+Imports Welmero.CoreFoundation
 Imports Welmero.Components
 Imports Welmero.Components.Encrypt
 Imports quameVik.Development
@@ -18,23 +18,57 @@ Namespace quameVik
 Partial Public Class frmLocalApp
     Inherits quameVik.frmDeviceBase
 
-        Dim frmAppStore As frmApp
+        Private ReadOnly Property frmAppStore As frmApp
+            Get
+                Return mFrmApp
+            End Get
+        End Property
         ''' <summary>
         ''' 已安装列表
         ''' </summary>
         ''' <remarks></remarks>
-        Private dgvInstallList As tbDataGridViewEx
+        Private Property dgvInstallList As tbDataGridViewEx
+            Get
+                Return mDgvApp
+            End Get
+            Set(ByVal value As tbDataGridViewEx)
+                mDgvApp = value
+                dgvApp = value
+            End Set
+        End Property
 
         ''' <summary>
         ''' 数据源
         ''' </summary>
         ''' <remarks></remarks>
-        Dim dicDataList As Dictionary(Of String, Object())
+        Private ReadOnly Property dicDataList As Dictionary(Of String, Object())
+            Get
+                Return mDictPackageRows
+            End Get
+        End Property
 
 
-        Dim installHelper As iPhoneInstallHelper
-        Dim packageReader As ApplePackageReader
-        Dim iDeviceAuth As Welmero.Device.AuthorizeHelper
+        Private Property installHelper As iPhoneInstallHelper
+            Get
+                Return mInstallHelper
+            End Get
+            Set(ByVal value As iPhoneInstallHelper)
+                mInstallHelper = value
+            End Set
+        End Property
+        Private ReadOnly Property packageReader As ApplePackageReader
+            Get
+                Return ReaderOfProgram()
+            End Get
+        End Property
+        Private Property iDeviceAuth As Welmero.Device.AuthorizeHelper
+            Get
+                Return mAuthorizeHelper
+            End Get
+            Set(ByVal value As Welmero.Device.AuthorizeHelper)
+                mAuthorizeHelper = value
+            End Set
+        End Property
 
 #Region "Windows 窗体设计器生成的代码"
 #End Region

@@ -6,13 +6,29 @@ Namespace quameVik
 Partial Public Class frmLocalApp
     Inherits frmDeviceBase
 
-    Private jm7a0mMcES As frmApp
-    Private acc As tbDataGridViewEx
+    Private ReadOnly Property jm7a0mMcES As frmApp
+        Get
+            Return mFrmApp
+        End Get
+    End Property
+    Private ReadOnly Property acc As tbDataGridViewEx
+        Get
+            Return mDgvApp
+        End Get
+    End Property
     ''' <summary>
     ''' Keyed by package path; each value is {PackageInfo, grid row}.
     ''' </summary>
-    Private su0apJfM0X As Dictionary(Of String, Object())
-    Private acd As ApplePackageReader
+    Private ReadOnly Property su0apJfM0X As Dictionary(Of String, Object())
+        Get
+            Return mDictPackageRows
+        End Get
+    End Property
+    Private ReadOnly Property acd As ApplePackageReader
+        Get
+            Return ReaderOfProgram()
+        End Get
+    End Property
 
     Private OUTaiLSpWr As Integer
     ''' <summary>

@@ -6,10 +6,26 @@ Namespace quameVik
 Partial Public Class frmLocalApp
     Inherits frmDeviceBase
 
-    Private mAppDataGridView As tbDataGridViewEx
-    Private mDeviceFavourites As Dictionary(Of String, Object())
-    Private mIPhoneHelper As iPhoneInstallHelper
-    Private mReader As ApplePackageReader
+    Private ReadOnly Property mAppDataGridView As tbDataGridViewEx
+        Get
+            Return mDgvApp
+        End Get
+    End Property
+    Private ReadOnly Property mDeviceFavourites As Dictionary(Of String, Object())
+        Get
+            Return mDictPackageRows
+        End Get
+    End Property
+    Private ReadOnly Property mIPhoneHelper As iPhoneInstallHelper
+        Get
+            Return mInstallHelper
+        End Get
+    End Property
+    Private ReadOnly Property mReader As ApplePackageReader
+        Get
+            Return ReaderOfProgram()
+        End Get
+    End Property
 
     ''' <summary>
     ''' Refreshes the status cell of every listed package against the installed-package data in

@@ -13,8 +13,16 @@ Namespace quameVik
 Partial Public Class frmLocalApp
     Inherits frmDeviceBase
 
-    Private frmApp As frmApp
-    Private m_dgaLocal As tbDataGridViewEx
+    Private ReadOnly Property frmApp As frmApp
+        Get
+            Return mFrmApp
+        End Get
+    End Property
+    Private ReadOnly Property m_dgaLocal As tbDataGridViewEx
+        Get
+            Return mDgvApp
+        End Get
+    End Property
     Private m_blnShowAll As Boolean
     Private m_intPageSize As Integer
 
@@ -148,7 +156,7 @@ Partial Public Class frmLocalApp
         End Try
     End Sub
 
-    Private Sub bgwGetDeviceApp_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub bgwSearch_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwSearch.DoWork
         Dim dtStart As DateTime
         Dim dtEnd As DateTime
         dtStart = Date.Now
@@ -169,7 +177,7 @@ Partial Public Class frmLocalApp
         End While
     End Sub
 
-    Private Sub bgwGetDeviceApp_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub bgwSearch_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwSearch.RunWorkerCompleted
         Dim blnCanSearch As Boolean = CBool(e.Result(0))
         Dim pkgInfos As List(Of PackageInfo) = CType(e.Result(1), List(Of PackageInfo))
         SearchByCondition(pkgInfos)

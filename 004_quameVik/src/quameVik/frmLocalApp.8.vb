@@ -1,5 +1,6 @@
 Imports System.ComponentModel
 Imports System.Threading
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmLocalApp
@@ -7,7 +8,7 @@ Partial Public Class frmLocalApp
 
 #Region "Process SortListLayout"
 
-    Private Sub dgvApp_CellButtonClick(ByVal sender As System.Object, ByVal e As CellButtonEventArgs)
+    Private Sub Dgv_ShowToolTip(ByVal sender As System.Object, ByVal e As CellButtonEventArgs)
         Dim row As DataGridViewRow = Me.dgvApp.Rows(e.Cell.RowIndex)
         Dim mousePos As Point = Control.MousePosition
         Dim clientPos As Point = Me.PointToClient(mousePos)
@@ -22,9 +23,9 @@ Partial Public Class frmLocalApp
             Dim cell As tbDataGridViewTextBoxCellEx = row.Cells("")
             Dim tipText As String = Language.GetString("")
             ' Any other value keeps the default text set just above.
-            If cell.CrakedInfo = Welmero.CoreFoundation.CrakedInfo.Craked Then
+            If cell.CrackedInfo = Welmero.CoreFoundation.CrakedInfo.Craked Then
                 tipText = Language.GetString("")
-            ElseIf cell.CrakedInfo = Welmero.CoreFoundation.CrakedInfo.UnCraked Then
+            ElseIf cell.CrackedInfo = Welmero.CoreFoundation.CrakedInfo.UnCraked Then
                 tipText = Language.GetString("")
             End If
             Me.tipDgvCell.Show(tipText, Me, tipPos)

@@ -1,11 +1,16 @@
 Imports System.ComponentModel
 Imports System.IO
+Imports Welmero.Components
 
 Namespace quameVik
 Partial Public Class frmLocalApp
     Inherits frmDeviceBase
 
-    Private tbdgvApp As tbDataGridViewEx
+    Private ReadOnly Property tbdgvApp As tbDataGridViewEx
+        Get
+            Return mDgvApp
+        End Get
+    End Property
 
     ''' <summary>
     ''' Each selected row's Tag must hold its PackageInfo. The count is passed as -1 so it is reread
@@ -14,7 +19,7 @@ Partial Public Class frmLocalApp
     ''' </summary>
     Private Sub tsmiAddToFavourite_Click(sender As Object, e As EventArgs) Handles tsmiAddToFavourite.Click
         Dim packages As List(Of Welmero.CoreFoundation.PackageInfo) = Nothing
-        Dim addPackages As List(Of DataGridViewRow) = Me.tbdgvApp.SelectedRows
+        Dim addPackages As List(Of DataGridViewRow) = New List(Of DataGridViewRow)(System.Linq.Enumerable.Cast(Of DataGridViewRow)(Me.tbdgvApp.SelectedRows))
 
         If addPackages Is Nothing Then Return
         If addPackages.Count = 0 Then Return
@@ -35,7 +40,7 @@ Partial Public Class frmLocalApp
 
     Private Sub tsmiRemoveFromFavourite_Click(sender As Object, e As EventArgs)
         Dim packages As List(Of Welmero.CoreFoundation.PackageInfo) = Nothing
-        Dim SelectPackages As List(Of DataGridViewRow) = Me.tbdgvApp.SelectedRows
+        Dim SelectPackages As List(Of DataGridViewRow) = New List(Of DataGridViewRow)(System.Linq.Enumerable.Cast(Of DataGridViewRow)(Me.tbdgvApp.SelectedRows))
 
         If SelectPackages Is Nothing Then Return
         If SelectPackages.Count = 0 Then Return

@@ -75,12 +75,14 @@ Partial Class frmLocalApp
     Friend WithEvents btnRepair As Welmero.Components.tbButton
     Friend WithEvents pnlBottom As Welmero.Components.tbPanel
     Friend WithEvents btnNeverRemind As Welmero.Components.tbButton
+    Friend WithEvents pnlWebBrowserTools As Welmero.Components.tbPanel
+    Friend WithEvents pnlLocalWebBrowserTools As Welmero.Components.tbPanel
 
     Private Const mReinstallKey As String = "reinstall"
     Private Const mInstallingKey As String = "installing"
     Private mFrmApp As frmApp
     Private mDgvApp As tbDataGridViewEx
-    Private mDictPackageRows As System.Collections.Generic.Dictionary(Of String, Object())
+    Private mDictPackageRows As New System.Collections.Generic.Dictionary(Of String, Object())
     Private mIsLoaded As Boolean
     Private mInstallHelper As iPhoneInstallHelper
     Private mPackageReader As ApplePackageReader

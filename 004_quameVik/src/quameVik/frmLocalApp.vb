@@ -9,8 +9,12 @@ Partial Public Class frmLocalApp
 
 #Region "初始，结束 - Initialize and Dispose"
 
-    Private miApp As frmApp
-    Private mEndingTimer As Timers.Timer
+    Private ReadOnly Property miApp As frmApp
+        Get
+            Return mFrmApp
+        End Get
+    End Property
+    Private mEndingTimer As New Timers.Timer
 
     Protected Overrides Sub InitControls()
         MyBase.InitControls()
@@ -25,6 +29,8 @@ Partial Public Class frmLocalApp
         Me.mDevice = CType(Me.miApp.Device, Welmero.Device.iPhoneDevice)
 
         Me.RefreshToolBarButtonState()
+
+        Me.InitListView()
 
         Me.InitServices()
 

@@ -27,12 +27,12 @@ Partial Public Class frmMore
 
         groupP = Nothing
         groupP = CreateGroup(Language.GetString("more_discovery"))
-        groupP.Controls.Add(CreateButton(Language.GetString("MediaFileType_iTunesU"), My.Resources.more_itunesu, My.Resources.more_itunesu_light, GetType(SamplePreview), New Object() {CType(2097154, MediaType)}))
-        groupP.Controls.Add(CreateButton(Language.GetString("MediaFileType_podcast"), My.Resources.more_podcast, My.Resources.more_podcast_light, GetType(SamplePreview), New Object() {MediaType.Podcast}))
-        groupP.Controls.Add(CreateButton(Language.GetString("MediaFileType_movie"), My.Resources.more_musicvideo, My.Resources.more_musicvideo_light, GetType(SamplePreview), New Object() {MediaType.MusicVideo}))
-        groupP.Controls.Add(CreateButton(Language.GetString("MediaFileType_tvshow"), My.Resources.more_tvshow, My.Resources.more_tvshow_light, GetType(SamplePreview), New Object() {MediaType.TVShow}))
-        groupP.Controls.Add(CreateButton(Language.GetString("MediaFileType_AudioBook"), My.Resources.more_audiobook, My.Resources.more_audiobook_light, GetType(SamplePreview), New Object() {MediaType.Audiobook}))
-        groupP.Controls.Add(CreateButton(Language.GetString("MediaFileType_voicememo"), My.Resources.more_voicememo, My.Resources.more_voicememo_light, GetType(SamplePreview), New Object() {CType(1048577, MediaType)}))
+        groupP.Controls.Add(CreateButton(Language.GetString("MediaFileType_iTunesU"), My.Resources.more_itunesu, My.Resources.more_itunesu_light, GetType(frmMediaOthers), New Object() {CType(2097154, MediaType)}))
+        groupP.Controls.Add(CreateButton(Language.GetString("MediaFileType_podcast"), My.Resources.more_podcast, My.Resources.more_podcast_light, GetType(frmMediaOthers), New Object() {MediaType.Podcast}))
+        groupP.Controls.Add(CreateButton(Language.GetString("MediaFileType_movie"), My.Resources.more_musicvideo, My.Resources.more_musicvideo_light, GetType(frmMediaOthers), New Object() {MediaType.MusicVideo}))
+        groupP.Controls.Add(CreateButton(Language.GetString("MediaFileType_tvshow"), My.Resources.more_tvshow, My.Resources.more_tvshow_light, GetType(frmMediaOthers), New Object() {MediaType.TVShow}))
+        groupP.Controls.Add(CreateButton(Language.GetString("MediaFileType_AudioBook"), My.Resources.more_audiobook, My.Resources.more_audiobook_light, GetType(frmMediaOthers), New Object() {MediaType.Audiobook}))
+        groupP.Controls.Add(CreateButton(Language.GetString("MediaFileType_voicememo"), My.Resources.more_voicememo, My.Resources.more_voicememo_light, GetType(frmMediaOthers), New Object() {CType(1048577, MediaType)}))
 
         groupP = CreateGroup(Language.GetString("more_backup"))
         groupP.Controls.Add(CreateButton(Language.GetString("ImportItem_Document"), My.Resources.more_document, My.Resources.more_document_light, GetType(frmFile), New Object() {FileFormType.Document}))

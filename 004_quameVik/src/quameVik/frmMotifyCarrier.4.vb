@@ -205,10 +205,10 @@ Partial Public Class frmMotifyCarrier
 
         ' Removing before adding keeps exactly one subscription however often OK is clicked;
         ' removing a handler that is not attached does nothing.
-        RemoveHandler irEmosi4w5.DoWork, AddressOf QTtFaI2UH
-        AddHandler irEmosi4w5.DoWork, AddressOf QTtFaI2UH
-        RemoveHandler irEmosi4w5.RunWorkerCompleted, AddressOf E5UEZYovK
-        AddHandler irEmosi4w5.RunWorkerCompleted, AddressOf E5UEZYovK
+        RemoveHandler irEmosi4w5.DoWork, AddressOf backgroundWorker_doWork
+        AddHandler irEmosi4w5.DoWork, AddressOf backgroundWorker_doWork
+        RemoveHandler irEmosi4w5.RunWorkerCompleted, AddressOf bgwReplace_RunWorkerCompleted
+        AddHandler irEmosi4w5.RunWorkerCompleted, AddressOf bgwReplace_RunWorkerCompleted
 
         ' RunWorkerAsync throws InvalidOperationException while the worker is busy, so a run
         ' already in progress is left alone.
@@ -236,10 +236,10 @@ Partial Public Class frmMotifyCarrier
         lblMessage.ForeColor = Color.Black
 
         ' Same single-subscription pattern as in btnOK_Click.
-        RemoveHandler Kq6mwKUIYv.DoWork, AddressOf h93COhFrf
-        AddHandler Kq6mwKUIYv.DoWork, AddressOf h93COhFrf
-        RemoveHandler Kq6mwKUIYv.RunWorkerCompleted, AddressOf JZbaVepTq
-        AddHandler Kq6mwKUIYv.RunWorkerCompleted, AddressOf JZbaVepTq
+        RemoveHandler Kq6mwKUIYv.DoWork, AddressOf backgroundWorker_Payload_DoWork
+        AddHandler Kq6mwKUIYv.DoWork, AddressOf backgroundWorker_Payload_DoWork
+        RemoveHandler Kq6mwKUIYv.RunWorkerCompleted, AddressOf bgwReplace_RunWorkerCompleted
+        AddHandler Kq6mwKUIYv.RunWorkerCompleted, AddressOf bgwReplace_RunWorkerCompleted
 
         If Not Kq6mwKUIYv.IsBusy Then
             Kq6mwKUIYv.RunWorkerAsync(AkOmCEguWF)

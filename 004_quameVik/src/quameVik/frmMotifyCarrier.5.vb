@@ -113,7 +113,7 @@ Partial Public Class frmMotifyCarrier
         Me.pnlMessage.Visible = False
         ' The key is the device name followed by the iOS version. The stored value is the version
         ' text as typed, not the rounded number.
-        SaveCarrierVersion(CStr(GetDeviceName(Me.Device)) & iosver, txtCarrierVersion.Text)
+        IniSetting.SetCarrierVersion(CStr(tbDeviceInfo.GetDeviceName(Me.Device)) & iosver, txtCarrierVersion.Text)
         ' An empty carrier text is filled with the default carrier name when moving to step 2.
         If txtCarrierString.Text = "" Then
             Me.txtCarrierString.Text = carrierStringDefault
@@ -230,10 +230,10 @@ Partial Public Class frmMotifyCarrier
             stream.Close()
             ' binName is set only by btnNextStep_Click, so the version step must have run before
             ' either worker starts.
-            ModifyCarrierVersion(localFile, binName)
+            ReplaceCarrierFile(localFile, binName)
             ' The result is True only when the install call reports success. Exceptions are logged
             ' and give False.
-            If mDevice.InstallApplication(localFile, Nothing, Nothing, Nothing, Nothing) Then
+            If mDevice.InstallApplication(localFile, Nothing, Nothing) Then
                 e.Result = True
                 Return
             End If
@@ -257,8 +257,8 @@ Partial Public Class frmMotifyCarrier
         Try
             Dim temppath As String = Path.Combine(Folder.TempFolder, "carrierbundle")
             localFile = Path.Combine(temppath, "carrier.bundle")
-            ' The argument must be a String array with at least four items: device version,
-            ' variant, product type and carrier.
+            ' The argument must be a String array with at least four items: btnOK_Click passes the
+            ' three carrier pictures (text.bmp, textbackground.bmp, t1.png) and the carrier.
             param = CType(e.Argument, String())
             deviceVersion = param(0)
             deviceVariant = param(1)
@@ -280,8 +280,8 @@ Partial Public Class frmMotifyCarrier
             End If
             stream.Flush()
             stream.Close()
-            ModifyCarrierPayload(localFile, binName, deviceVersion, deviceVariant, productType)
-            If mDevice.InstallApplication(localFile, Nothing, Nothing, Nothing, Nothing) Then
+            BuildCarrier(localFile, binName, deviceVersion, deviceVariant, productType)
+            If mDevice.InstallApplication(localFile, Nothing, Nothing) Then
                 e.Result = True
                 Return
             End If

@@ -9,6 +9,12 @@ Partial Public Class frmMotifyCarrier
     Public Sub New(ByVal application As IApplication, ByVal device As iPhoneDevice)
         MyBase.New(application, device)
         InitializeComponent()
+        ' The workers of the carrier jobs: OK (custom carrier), restore default, and the replace
+        ' and download jobs closing the window asks about.
+        irEmosi4w5 = New System.ComponentModel.BackgroundWorker()
+        Kq6mwKUIYv = New System.ComponentModel.BackgroundWorker()
+        bgwReplace = New System.ComponentModel.BackgroundWorker()
+        bgwDownload = New System.ComponentModel.BackgroundWorker()
     End Sub
 
     ''' <summary>

@@ -55,11 +55,11 @@ Partial Public Class frmMusicLocal
         If e.NewState = WMPPlayState.wmppsPlaying Then
             tbPlayer.tbPlayStatus = PlayStatus.Play
             If mLocalMusicPlayer.CurrentMp3Info Is Nothing Then Exit Sub
-            SetPlayStatus(mLocalMusicPlayer.CurrentMp3Info.Title, Welmero.Components.CellButtonStyle.Playing)
+            SetPlayStatus(mLocalMusicPlayer.CurrentMp3Info.Title, CellButtonStyle.Playing)
         Else
             tbPlayer.tbPlayStatus = PlayStatus.Ready
             If mLocalMusicPlayer.CurrentMp3Info Is Nothing Then Exit Sub
-            SetPlayStatus(mLocalMusicPlayer.CurrentMp3Info.Title, Welmero.Components.CellButtonStyle.Paused)
+            SetPlayStatus(mLocalMusicPlayer.CurrentMp3Info.Title, CellButtonStyle.Paused)
         End If
     End Sub
 

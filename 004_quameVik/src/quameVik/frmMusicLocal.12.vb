@@ -27,10 +27,6 @@ Partial Public Class frmMusicLocal
         Me.mStopLoad = True
     End Sub
 
-    Private Sub btnRefresh_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Me.ReloadMusic()
-    End Sub
-
     Private Sub lblGetRingtones_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenWebPage(Me.mApplication, "", "")
     End Sub

@@ -60,6 +60,16 @@ Partial Public Class frmMusicLocal
         Me.tsmiImportFolder = New System.Windows.Forms.ToolStripMenuItem()
         Me.dgvTip = New System.Windows.Forms.ToolTip(Me.components)
         Me.bgwLoad = New System.ComponentModel.BackgroundWorker()
+        Me.btnOrder = New Welmero.Components.tbButton()
+        Me.btnImportToAndroid = New Welmero.Components.tbButton()
+        Me.quameVikToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.pnlCloudMusic = New Welmero.Components.tbPanel()
+        Me.lblTitle = New System.Windows.Forms.Label()
+        Me.lblAlbum = New System.Windows.Forms.Label()
+        Me.label1 = New System.Windows.Forms.Label()
+        Me.lblLocal = New System.Windows.Forms.Label()
+        Me.label4 = New System.Windows.Forms.Label()
+        Me.label8 = New System.Windows.Forms.Label()
         Me.cmsSearch.SuspendLayout()
         Me.pnlLoading.SuspendLayout()
         CType(Me.picLoading, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -1158,6 +1168,51 @@ Partial Public Class frmMusicLocal
         'bgwLoad
         '
         Me.bgwLoad.WorkerSupportsCancellation = True
+        '
+        'btnOrder
+        '
+        Me.btnOrder.Name = "btnOrder"
+        Me.btnOrder.Size = New System.Drawing.Size(75, 23)
+        Me.btnOrder.Visible = False
+        Me.pnlTop.Controls.Add(Me.btnOrder)
+        '
+        'btnImportToAndroid
+        '
+        Me.btnImportToAndroid.Name = "btnImportToAndroid"
+        Me.btnImportToAndroid.Size = New System.Drawing.Size(75, 23)
+        Me.btnImportToAndroid.Visible = False
+        Me.pnlTop.Controls.Add(Me.btnImportToAndroid)
+        '
+        'quameVikToolStripMenuItem
+        '
+        Me.quameVikToolStripMenuItem.Name = "quameVikToolStripMenuItem"
+        '
+        'pnlCloudMusic
+        '
+        Me.pnlCloudMusic.Name = "pnlCloudMusic"
+        Me.pnlCloudMusic.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.tlpMain.Controls.Add(Me.pnlCloudMusic)
+        '
+        'lblTitle, lblAlbum, label1, lblLocal, label4, label8
+        '
+        Me.lblTitle.Name = "lblTitle"
+        Me.lblTitle.Visible = False
+        Me.lblAlbum.Name = "lblAlbum"
+        Me.lblAlbum.Visible = False
+        Me.label1.Name = "label1"
+        Me.label1.Visible = False
+        Me.lblLocal.Name = "lblLocal"
+        Me.lblLocal.Visible = False
+        Me.label4.Name = "label4"
+        Me.label4.Visible = False
+        Me.label8.Name = "label8"
+        Me.label8.Visible = False
+        Me.pnlDownloadRingtone.Controls.Add(Me.lblTitle)
+        Me.pnlDownloadRingtone.Controls.Add(Me.lblAlbum)
+        Me.pnlDownloadRingtone.Controls.Add(Me.label1)
+        Me.pnlDownloadRingtone.Controls.Add(Me.lblLocal)
+        Me.pnlDownloadRingtone.Controls.Add(Me.label4)
+        Me.pnlDownloadRingtone.Controls.Add(Me.label8)
         '
         'frmMusicLocal
         '

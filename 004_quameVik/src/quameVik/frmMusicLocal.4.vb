@@ -103,7 +103,7 @@ Partial Public Class frmMusicLocal
     End Sub
 
     Private Sub ShowRingtoneMaker()
-        Dim frmRing As AppUnion.RingMakerForm
+        Dim frmRing As Welmero.AppUnion.RingMakerForm
         Dim colPath As String
 
         colPath = ""
@@ -120,7 +120,7 @@ Partial Public Class frmMusicLocal
             Exit Sub
         End If
 
-        frmRing = New AppUnion.RingMakerForm(Me.mApplication, Me.mDevice)
+        frmRing = New Welmero.AppUnion.RingMakerForm(Me.mApplication, Me.mDevice)
         frmRing.LoadFile(colPath)
         frmRing.StartPosition = FormStartPosition.CenterParent
         frmRing.ShowDialog(mApplication)

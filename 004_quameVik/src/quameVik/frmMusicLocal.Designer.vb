@@ -29,5 +29,15 @@ Partial Class frmMusicLocal
     Friend WithEvents btnImportTo As Welmero.Components.tbButton
     Friend WithEvents btnAddMusic As Welmero.Components.tbButton
     Friend WithEvents cmsImport As Welmero.Components.tbContextMenuStrip
+    Friend WithEvents btnOrder As Welmero.Components.tbButton
+    Friend WithEvents btnImportToAndroid As Welmero.Components.tbButton
+    Friend WithEvents quameVikToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlCloudMusic As Welmero.Components.tbPanel
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents lblAlbum As System.Windows.Forms.Label
+    Friend WithEvents label1 As System.Windows.Forms.Label
+    Friend WithEvents lblLocal As System.Windows.Forms.Label
+    Friend WithEvents label4 As System.Windows.Forms.Label
+    Friend WithEvents label8 As System.Windows.Forms.Label
 End Class
 End Namespace

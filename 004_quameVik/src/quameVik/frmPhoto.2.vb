@@ -37,7 +37,7 @@ Partial Public Class frmPhoto
             node.NodeIconState = ImageState.NeedUpdate
         End If
 
-        If mDevice.IsJailbroken Then
+        If mDevice.Jailbreaked Then
             node = DirectCast(mNodeDevice.ChildNodes.Add("IDS_TITLE_WALLPAPER", Language.GetString("IDS_TITLE_WALLPAPER"), False, False), tbTreeNode)
             node.NodeIcon = My.Resources.tvw_wallpaper_2
             node.NodeIconState = ImageState.NeedUpdate
@@ -63,8 +63,8 @@ Partial Public Class frmPhoto
     ''' </summary>
     Private Function Create_SubPanel(ByVal key As String) As tbListView
 
-        Dim AlbumImages As ImageList = Nothing
-        Dim AlbumImagesLarge As ImageList = Nothing
+        Dim AlbumImages As System.Windows.Forms.ImageList = Nothing
+        Dim AlbumImagesLarge As System.Windows.Forms.ImageList = Nothing
 
         Dim lvwCore As tbListView = Nothing
 

@@ -103,7 +103,7 @@ Partial Public Class frmPhoto
             End If
             mPhotoDB.RenameFolder(oObject.FolderID, e.NewText)
             ' Renaming an album whose operation is still Add skips the save.
-            If oObject.Operation = OperationType.Add Then
+            If oObject.Operation = pChangeType.Add Then
                 Exit Sub
             End If
             Try

@@ -112,7 +112,7 @@ Partial Public Class frmPhoto
         ' Deletes run before uploads. DoEvents keeps the form responsive between device calls.
         For Each item As String In mPhotoDB.DeletePhotos
             blnDeleted = True
-            mDevice.DeletePhotoByAFC(mPhotoDB.iPod.PhotoFolder, item)
+            mDevice.DeletePhoto(mPhotoDB.iPod.PhotoFolder, item)
             If mDevice.Jailbreaked Then
                 strPath = String.Format("", item)
                 If mDevice.Exists(strPath) Then
@@ -231,8 +231,8 @@ ClearPhoto:
         End Try
 
         '拷贝文件 
-        mDevice.CheckFolderByAFC("/iTunes_Control/iTunes")
-        mDevice.CheckFolderByAFC("/iTunes_Control/iTunes")
+        mDevice.CheckFolder("/iTunes_Control/iTunes")
+        mDevice.CheckFolder("/iTunes_Control/iTunes")
 
         For Each item As PhotoItem In mPhotoThumb.Photos
             If item.Operation = pChangeType.Add Then

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports Welmero.Components
 Namespace quameVik
 Partial Public Class frmPhoto
     Inherits frmPhotoBase
@@ -129,7 +130,7 @@ Partial Public Class frmPhoto
                 End If
 
                 ' Each entry maps a desktop path (key) to its device path (value).
-                If mDevice.FileCopyToDevice(hServiceConnect, strDesktopFilePath, strDevicePath, AddressOf DataTransferProgress) Then
+                If mDevice.CopyToPhone(hServiceConnect, strDesktopFilePath, strDevicePath, AddressOf DataTransferProgress) Then
 
                     ' Only files the thumbnail step put in listJpegFiles become list items. Other
                     ' files are copied but not listed.

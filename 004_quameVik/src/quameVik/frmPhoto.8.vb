@@ -31,7 +31,7 @@ Partial Public Class frmPhoto
                 UnloadDeviceWallpaper(mApplication, Me)
             End If
             If mDevice IsNot Nothing Then
-                RemoveHandler DirectCast(mDevice, DeviceFunction).AddWallpaperEvent, AddressOf AddWallpaper
+                RemoveHandler DirectCast(mDevice, DeviceFunction).AddWallpaperFiles, AddressOf OnAddWallpaper
             End If
             If xf8mCIej3f IsNot Nothing Then
                 ' The selection is moved to the first child of JsJmi11iar before these children

@@ -117,7 +117,7 @@ Namespace quameVik
             End If
 
             ' Button2 is No, so pressing Enter at the prompt cancels the delete.
-            If MessageBox.Show(mApplication, param, Language.GetString(LS.quameVik_WARNING_DLG_TITLE), MessageBoxButtons.YesNo, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button2) = DialogResult.No Then
+            If tbMessageBox.Show(mApplication, param, Language.GetString(LS.quameVik_WARNING_DLG_TITLE), MessageBoxButtons.YesNo, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button2) = DialogResult.No Then
                 Exit Sub
             End If
 

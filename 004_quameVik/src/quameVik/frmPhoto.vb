@@ -123,8 +123,8 @@ Partial Public Class frmPhoto
         If mDevice IsNot Nothing Then
             ' Removing before adding keeps exactly one subscription when CheckInit runs more than
             ' once; removing a handler that was never added does nothing.
-            RemoveHandler CType(mDevice, DeviceFunction).AddWallpaperEvent, AddressOf OnAddWallpaper
-            AddHandler CType(mDevice, DeviceFunction).AddWallpaperEvent, AddressOf OnAddWallpaper
+            RemoveHandler CType(mDevice, DeviceFunction).AddWallpaperFiles, AddressOf OnAddWallpaper
+            AddHandler CType(mDevice, DeviceFunction).AddWallpaperFiles, AddressOf OnAddWallpaper
         End If
 
         mLogShow = False

@@ -32,19 +32,19 @@ Partial Class frmSetting
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub SetBorderColor(c As Object, e As System.Drawing.Color)
-        DirectCast(c, tbTextBase).BorderColor = e
+        DirectCast(c, tbTextBox).BorderColor = e
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub SetBorderColorFocus(c As Object, e As System.Drawing.Color)
-        DirectCast(c, tbTextBase).BorderColorFocus = e
+        DirectCast(c, tbTextBox).BorderColorFocus = e
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub SetTextBaseTag(c As Object, e As Object)
         ' Tag takes any object, so this helper casts only the control and passes the value through
         ' untouched.
-        DirectCast(c, tbTextBase).Tag = e
+        DirectCast(c, tbTextBox).Tag = e
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -56,12 +56,12 @@ Partial Class frmSetting
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub SetTextAlign(c As Object, e As System.Windows.Forms.HorizontalAlignment)
-        DirectCast(c, tbTextBase).TextAlign = e
+        DirectCast(c, tbTextBox).TextAlign = e
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub SetTextFormat(c As Object, e As tbTextFormat)
-        DirectCast(c, tbTextBase).TextFormat = e
+        DirectCast(c, tbTextBox).TextFormat = e
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -338,7 +338,7 @@ Partial Class frmSetting
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub SetTextBaseForeColor(c As Object, e As System.Drawing.Color)
-        DirectCast(c, tbTextBase).ForeColor = e
+        DirectCast(c, tbTextBox).ForeColor = e
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -378,17 +378,17 @@ Partial Class frmSetting
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub SetTextBaseBorderStyle(c As Object, e As tbBorderStyle)
-        DirectCast(c, tbTextBase).BorderStyle = e
+        DirectCast(c, tbTextBox).BorderStyle = e
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub SetTextBaseScrollBars(c As Object, e As System.Windows.Forms.ScrollBars)
-        DirectCast(c, tbTextBase).ScrollBars = e
+        DirectCast(c, tbTextBox).ScrollBars = e
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub SetTextBaseTextTip(c As Object, e As Object)
-        DirectCast(c, tbTextBase).TextTip = DirectCast(e, String)
+        DirectCast(c, tbTextBox).TextTip = DirectCast(e, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -554,7 +554,7 @@ Partial Class frmSetting
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub SetTextBaseText(c As Object, e As Object)
-        DirectCast(c, tbTextBase).Text = DirectCast(e, String)
+        DirectCast(c, tbTextBox).Text = DirectCast(e, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -606,9 +606,9 @@ Partial Class frmSetting
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub CallSetInterface(c As Object)
-        ' c must derive from tbBaseForm. Any other form type throws InvalidCastException before
-        ' SetInterface is reached.
-        DirectCast(c, tbBaseForm).SetInterface()
+        ' c must be a frmSetting (SetInterface is protected: it is reached through this class).
+        ' Any other form type throws InvalidCastException before SetInterface is reached.
+        DirectCast(c, frmSetting).SetInterface()
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>

@@ -159,7 +159,7 @@ Partial Public Class frmSetting
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Function GetTextBoxText(ByVal c As Object) As Object
-        Return DirectCast(c, tbTextBase).Text
+        Return DirectCast(c, tbTextBox).Text
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>

@@ -48,6 +48,17 @@ Namespace quameVik
         Friend WithEvents btnWallpaperFolder As Welmero.Components.tbButton
         Friend WithEvents btnOtherFolder As Welmero.Components.tbButton
         Friend WithEvents btnSplitCommon As Welmero.Components.tbButton
+        Friend WithEvents Label1 As System.Windows.Forms.Label
+        Friend WithEvents Label7 As System.Windows.Forms.Label
+        Friend WithEvents Label8 As System.Windows.Forms.Label
+        Friend WithEvents Label9 As System.Windows.Forms.Label
+        Friend WithEvents Label_MusicLibraryFolder As System.Windows.Forms.Label
+        Friend WithEvents Label_LaunguageTip As System.Windows.Forms.Label
+        Friend WithEvents lblOtherTip As System.Windows.Forms.Label
+        Friend WithEvents lblTip As System.Windows.Forms.Label
+        Friend WithEvents Button_OpenItunesLocationDirectory As Welmero.Components.tbButton
+        Friend WithEvents btnPickFolder As Welmero.Components.tbButton
+        Friend WithEvents btnOutputFolder As Welmero.Components.tbButton
 
         Private mDownloadFolder As String
         Private mITunesFolder As String

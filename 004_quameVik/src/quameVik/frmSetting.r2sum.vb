@@ -34,24 +34,18 @@ Partial Public Class frmSetting
         Me.Controls.Add(Me.ckbAutoStartup)
     End Sub
 
-    ''' <summary>Fills the window with the settings as they stand.</summary>
+    ''' <summary>
+    ''' Keeps the folders and the close choice as they stood when the window opened (btnOK_Click
+    ''' saves what changed); InitControls (FrmSetting.2) fills the window.
+    ''' </summary>
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
         MyBase.OnLoad(e)
         Me.folderiTunes = IniSetting.GetiTunesFolder().TrimEnd("\"c)
-        Me.txtiTunesFolder.Text = Me.folderiTunes
-        Me.txtOtherFolder.Text = IniSetting.GetOtherFolder().TrimEnd("\"c)
         Me.folderDownload = IniSetting.GetDownloadSoftFolder().TrimEnd("\"c)
-        Me.txtDownloadFolder.Text = Me.folderDownload
         Me.folderMusic = IniSetting.GetDownloadMusicFolder().TrimEnd("\"c)
-        Me.txtMusicFolder.Text = Me.folderMusic
         Me.folderRingtone = IniSetting.GetDownloadRingtoneFolder().TrimEnd("\"c)
-        Me.txtRingtoneFolder.Text = Me.folderRingtone
         Me.folderWallpaper = IniSetting.GetDownloadWallpaperFolder().TrimEnd("\"c)
-        Me.txtWallpaperFolder.Text = Me.folderWallpaper
         Me.mIsExist = Not IniSetting.GetMinizedOnClose()
-        Me.rdbExist.Checked = Me.mIsExist
-        Me.rdbMini.Checked = Not Me.mIsExist
-        Me.chkRemember.Checked = IniSetting.GetRememberOnClose()
         Me.ckbAutoStartup.Checked = IniSetting.GetAutoStartUp()
     End Sub
 

@@ -37,6 +37,17 @@ Partial Public Class frmSetting
         Me.btnOtherFolder = New Welmero.Components.tbButton
         Me.lblOtherFolder = New System.Windows.Forms.Label
         Me.btnSplitCommon = New Welmero.Components.tbButton
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.Label9 = New System.Windows.Forms.Label
+        Me.Label_MusicLibraryFolder = New System.Windows.Forms.Label
+        Me.Label_LaunguageTip = New System.Windows.Forms.Label
+        Me.lblOtherTip = New System.Windows.Forms.Label
+        Me.lblTip = New System.Windows.Forms.Label
+        Me.Button_OpenItunesLocationDirectory = New Welmero.Components.tbButton
+        Me.btnPickFolder = New Welmero.Components.tbButton
+        Me.btnOutputFolder = New Welmero.Components.tbButton
         Me.lblCommon = New System.Windows.Forms.Label
         Me.lblFolder = New System.Windows.Forms.Label
         Me.cbxLanguage = New System.Windows.Forms.ComboBox
@@ -1101,11 +1112,99 @@ Partial Public Class frmSetting
         Me.TbButton1.tbToolTipFont = New System.Drawing.Font("Gothic Han", 9.0!)
         Me.TbButton1.tbToolTipTextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Location = New System.Drawing.Point(44, 360)
+        Me.Label1.Name = "Label1"
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.BackColor = System.Drawing.Color.Transparent
+        Me.Label7.Location = New System.Drawing.Point(44, 440)
+        Me.Label7.Name = "Label7"
+        '
+        'Label8
+        '
+        Me.Label8.AutoSize = True
+        Me.Label8.BackColor = System.Drawing.Color.Transparent
+        Me.Label8.Location = New System.Drawing.Point(44, 276)
+        Me.Label8.Name = "Label8"
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.BackColor = System.Drawing.Color.Transparent
+        Me.Label9.Location = New System.Drawing.Point(230, 288)
+        Me.Label9.Name = "Label9"
+        '
+        'Label_MusicLibraryFolder
+        '
+        Me.Label_MusicLibraryFolder.AutoSize = True
+        Me.Label_MusicLibraryFolder.BackColor = System.Drawing.Color.Transparent
+        Me.Label_MusicLibraryFolder.Location = New System.Drawing.Point(44, 395)
+        Me.Label_MusicLibraryFolder.Name = "Label_MusicLibraryFolder"
+        '
+        'Label_LaunguageTip
+        '
+        Me.Label_LaunguageTip.AutoSize = True
+        Me.Label_LaunguageTip.BackColor = System.Drawing.Color.Transparent
+        Me.Label_LaunguageTip.Location = New System.Drawing.Point(41, 100)
+        Me.Label_LaunguageTip.Name = "Label_LaunguageTip"
+        '
+        'lblOtherTip
+        '
+        Me.lblOtherTip.AutoSize = True
+        Me.lblOtherTip.BackColor = System.Drawing.Color.Transparent
+        Me.lblOtherTip.Location = New System.Drawing.Point(43, 331)
+        Me.lblOtherTip.Name = "lblOtherTip"
+        '
+        'lblTip
+        '
+        Me.lblTip.AutoSize = True
+        Me.lblTip.BackColor = System.Drawing.Color.Transparent
+        Me.lblTip.Location = New System.Drawing.Point(44, 460)
+        Me.lblTip.Name = "lblTip"
+        '
+        'Button_OpenItunesLocationDirectory
+        '
+        Me.Button_OpenItunesLocationDirectory.BackColor = System.Drawing.Color.Transparent
+        Me.Button_OpenItunesLocationDirectory.Location = New System.Drawing.Point(250, 276)
+        Me.Button_OpenItunesLocationDirectory.Name = "Button_OpenItunesLocationDirectory"
+        Me.Button_OpenItunesLocationDirectory.Size = New System.Drawing.Size(65, 23)
+        '
+        'btnPickFolder
+        '
+        Me.btnPickFolder.BackColor = System.Drawing.Color.Transparent
+        Me.btnPickFolder.Location = New System.Drawing.Point(438, 374)
+        Me.btnPickFolder.Name = "btnPickFolder"
+        Me.btnPickFolder.Size = New System.Drawing.Size(65, 23)
+        '
+        'btnOutputFolder
+        '
+        Me.btnOutputFolder.BackColor = System.Drawing.Color.Transparent
+        Me.btnOutputFolder.Location = New System.Drawing.Point(438, 408)
+        Me.btnOutputFolder.Name = "btnOutputFolder"
+        Me.btnOutputFolder.Size = New System.Drawing.Size(65, 23)
+        '
         'frmSetting
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(527, 580)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.Label9)
+        Me.Controls.Add(Me.Label_MusicLibraryFolder)
+        Me.Controls.Add(Me.Label_LaunguageTip)
+        Me.Controls.Add(Me.lblOtherTip)
+        Me.Controls.Add(Me.lblTip)
+        Me.Controls.Add(Me.Button_OpenItunesLocationDirectory)
+        Me.Controls.Add(Me.btnPickFolder)
+        Me.Controls.Add(Me.btnOutputFolder)
         Me.Controls.Add(Me.lblFolder)
         Me.Controls.Add(Me.TbButton1)
         Me.Controls.Add(Me.lblLanguage)

@@ -124,7 +124,7 @@ Partial Public Class frmSummary
 
         Dim ScreenshotZIP As String
 
-        ScreenshotZIP = ScreenshotHelper.Instance.GetFileNameForVersion(mDevice.ProductVersion)
+        ScreenshotZIP = ScreenshotHelper.GetInstance().GetFileNameForVersion(mDevice.ProductVersion)
 
         Dim Dest As String
         Dest = Folder.Plugins & ScreenshotZIP

@@ -26,7 +26,7 @@ Partial Public Class frmSummary
         If init Then
             If mDevice Is Nothing Then Return
             mAuthHelper = AuthorizeHelper.GetInstance(mDevice)
-            mAuthHelper.AuthVersion = IniSetting.GetAuthVersion()
+            mAuthHelper.AuthVersion = AuthIniSetting.GetAuthVersion()
             AddHandler mAuthHelper.AuthorizeStart, AddressOf AuthStart
             AddHandler mAuthHelper.AuthorizeCompleted, AddressOf AuthComplete
 

@@ -12,9 +12,21 @@ Imports System.Data.SQLite
 Namespace quameVik
 Partial Public Class frmUpdate
     Inherits quameVik.frmDeviceBase
-    Private mAppManager As frmApp
-    Private MyUpdateDataGrid As tbDataGridViewEx
-    Private dicLocalSoft As Dictionary(Of String, UpdatePackageInfo)
+    Private ReadOnly Property mAppManager As frmApp
+        Get
+            Return m_FormApp
+        End Get
+    End Property
+    Private ReadOnly Property MyUpdateDataGrid As tbDataGridViewEx
+        Get
+            Return BinDgv
+        End Get
+    End Property
+    Private ReadOnly Property dicLocalSoft As Dictionary(Of String, UpdatePackageInfo)
+        Get
+            Return UpdatesDict()
+        End Get
+    End Property
     Private mBackgroudCheckRuning As Boolean
     Private UpdateHelper As CoreUpdateHelper
     Private mIsForceReset As Boolean

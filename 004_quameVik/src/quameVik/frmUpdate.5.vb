@@ -9,18 +9,42 @@ Partial Public Class frmUpdate
 
 #Region " 字段定义 "
 
-    Private mfrmMyApp As frmApp
-    Private mdgvPackage As tbDataGridViewEx
+    Private ReadOnly Property mfrmMyApp As frmApp
+        Get
+            Return m_FormApp
+        End Get
+    End Property
+    Private ReadOnly Property mdgvPackage As tbDataGridViewEx
+        Get
+            Return BinDgv
+        End Get
+    End Property
 
-    Private mdicUpdatePackages As Dictionary(Of String, Welmero.CoreFoundation.UpdatePackageInfo)
-    Private mlstUpdatePackages As List(Of Welmero.CoreFoundation.UpdatePackageInfo)
+    Private ReadOnly Property mdicUpdatePackages As Dictionary(Of String, Welmero.CoreFoundation.UpdatePackageInfo)
+        Get
+            Return UpdatesDict()
+        End Get
+    End Property
+    Private ReadOnly Property mlstUpdatePackages As List(Of Welmero.CoreFoundation.UpdatePackageInfo)
+        Get
+            Return IgnoredList()
+        End Get
+    End Property
 
     Private mboolRefresh As Boolean
-    Private mApplePackage As ApplePackageReader
+    Private ReadOnly Property mApplePackage As ApplePackageReader
+        Get
+            Return PackageReaderOfProgram()
+        End Get
+    End Property
 
     Private mfrmIgnore As frmUpdateIgnore
 
-    Private mCoreUpdateHelper As CoreUpdateHelper
+    Private ReadOnly Property mCoreUpdateHelper As CoreUpdateHelper
+        Get
+            Return CoreUpdateHelper.Instance()
+        End Get
+    End Property
 
     Private mboolIsViewMigrating As Boolean
     Private mboolIsOffLine As Boolean
@@ -297,7 +321,7 @@ Partial Public Class frmUpdate
         ' Null or empty input returns an empty dictionary without calling the service.
         If lstPackages Is Nothing OrElse lstPackages.Count = 0 Then Return dicUpdates
         If Device Is Nothing Then Return dicUpdates
-        dicUpdates = Welmero.CoreFoundation.HtmlHelper.CheckSoftUpdate(lstPackages, iPhoneDeviceHelper.GetDeviceProduct(Device), Welmero.Device.ProductVersion, Welmero.Device.SerialNumber, Welmero.Device.Jailbreaked, mboolIsOffLine)
+        dicUpdates = ToUpdatePackages(Welmero.CoreFoundation.HtmlHelper.CheckSoftUpdate(lstPackages, iPhoneDeviceHelper.GetDeviceProduct(Device), Device.ProductVersion, Device.SerialNumber, Device.Jailbreaked, mboolIsOffLine))
 
         Return dicUpdates
     End Function
@@ -309,7 +333,7 @@ Partial Public Class frmUpdate
         If lstPackages Is Nothing OrElse lstPackages.Count = 0 Then Return dicUpdates
         ' This overload passes no device product, version or serial; boolIsCydia takes the place
         ' the other overloads fill with Jailbreaked.
-        dicUpdates = Welmero.CoreFoundation.HtmlHelper.CheckSoftUpdate(lstPackages, "", "", "", boolIsCydia, mboolIsOffLine)
+        dicUpdates = ToUpdatePackages(Welmero.CoreFoundation.HtmlHelper.CheckSoftUpdate(lstPackages, "", "", "", boolIsCydia, mboolIsOffLine))
         Return dicUpdates
     End Function
 
@@ -327,7 +351,7 @@ Partial Public Class frmUpdate
         For Each package In dicInstalledSoft.Values
             lstPackage.Add(package)
         Next
-        dicUpdates = Welmero.CoreFoundation.HtmlHelper.CheckSoftUpdate(lstPackage, iPhoneDeviceHelper.GetDeviceProduct(mDevice), mDevice.ProductVersion, mDevice.SerialNumber, mDevice.Jailbreaked, mboolIsOffLine)
+        dicUpdates = ToUpdatePackages(Welmero.CoreFoundation.HtmlHelper.CheckSoftUpdate(lstPackage, iPhoneDeviceHelper.GetDeviceProduct(mDevice), mDevice.ProductVersion, mDevice.SerialNumber, mDevice.Jailbreaked, mboolIsOffLine))
         Return dicUpdates
     End Function
 

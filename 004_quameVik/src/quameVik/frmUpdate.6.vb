@@ -5,11 +5,31 @@ Namespace quameVik
 Partial Public Class frmUpdate
     Inherits frmDeviceBase
 
-    Private m_dataGridViewEx As tbDataGridViewEx
-    Private m_lstIgnoredPackageInfo As List(Of UpdatePackageInfo)
-    Private m_strDeviceId As String
-    Private m_threadDownloader As MultiThreadDownload
-    Private m_installHelper As iPhoneInstallHelper
+    Private ReadOnly Property m_dataGridViewEx As tbDataGridViewEx
+        Get
+            Return BinDgv
+        End Get
+    End Property
+    Private ReadOnly Property m_lstIgnoredPackageInfo As List(Of UpdatePackageInfo)
+        Get
+            Return IgnoredList()
+        End Get
+    End Property
+    Private ReadOnly Property m_strDeviceId As String
+        Get
+            Return IgnoreDeviceId()
+        End Get
+    End Property
+    Private ReadOnly Property m_threadDownloader As MultiThreadDownload
+        Get
+            Return MultiThreadDownload.Instance()
+        End Get
+    End Property
+    Private ReadOnly Property m_installHelper As iPhoneInstallHelper
+        Get
+            Return InstallHelperOfDevice()
+        End Get
+    End Property
 
 #Region "忽略多选"
     ''' <summary>
@@ -130,7 +150,7 @@ Partial Public Class frmUpdate
             Me.ChangeCellStatus(row, DownloadStatus.FileNotExist, Nothing, 0)
             Exit Sub
         End If
-        m_installHelper.InstallApplication(updatePkg.Identifier, False, True)
+        m_installHelper.InstallApplication(New List(Of String)(New String() {updatePkg.PackagePath}), False, True)
     End Sub
 
     Private Sub InstallPackageInfos(ByVal listRows As List(Of DataGridViewRow))

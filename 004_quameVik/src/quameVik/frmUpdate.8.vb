@@ -9,14 +9,34 @@ Partial Public Class frmUpdate
 
 
 #Region "Feilds"
-    Private frmApp As frmApp
-    Private dgall As tbDataGridViewEx
+    Private ReadOnly Property frmApp As frmApp
+        Get
+            Return m_FormApp
+        End Get
+    End Property
+    Private ReadOnly Property dgall As tbDataGridViewEx
+        Get
+            Return BinDgv
+        End Get
+    End Property
 
-    Private dicAllUpdates As Dictionary(Of String, UpdatePackageInfo)
-    Private lstIgnorePako As List(Of UpdatePackageInfo)
+    Private ReadOnly Property dicAllUpdates As Dictionary(Of String, UpdatePackageInfo)
+        Get
+            Return UpdatesDict()
+        End Get
+    End Property
+    Private ReadOnly Property lstIgnorePako As List(Of UpdatePackageInfo)
+        Get
+            Return IgnoredList()
+        End Get
+    End Property
     Private isIngore As Boolean
 
-    Private IgnoreDevice As String
+    Private ReadOnly Property IgnoreDevice As String
+        Get
+            Return IgnoreDeviceId()
+        End Get
+    End Property
 #End Region
 
 #Region "Worker"

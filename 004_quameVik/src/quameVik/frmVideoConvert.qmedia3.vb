@@ -119,7 +119,7 @@ Public Class VideoFile
 End Class
 
 ''' <summary>Language keys (and two texts) of the converter's messages.</summary>
-Public Class LANG
+Partial Public Class LANG
     Public Const DELETE_CONFIRM As String = "VideoConvert.DeleteConfirm"
     Public Const WARNING As String = "Common.Warning"
     Public Const BROWSER_SELECT_VIDEO As String = "common.select_video"

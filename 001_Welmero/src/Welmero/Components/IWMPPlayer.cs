@@ -67,7 +67,7 @@ namespace Welmero.Components
     }
 
     /// <summary>A media the player plays: its address and length.</summary>
-    public class WMPMedia
+    public partial class WMPMedia
     {
         public WMPMedia(string sourceUrl, double duration)
         {

@@ -4,7 +4,7 @@ using System.Collections.Generic;
 namespace Welmero.Components
 {
     /// <summary>A named list of files (or addresses) the player plays from.</summary>
-    public class Playlist
+    public partial class Playlist
     {
         private readonly List<string> mUrls = new List<string>();
 

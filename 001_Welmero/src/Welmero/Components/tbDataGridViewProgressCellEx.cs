@@ -12,7 +12,7 @@ namespace Welmero.Components
     /// the button's style number. tbProgressStyle takes the values of the pages' ProgressStyle and
     /// the button numbers are those of their CellButtonStyle (both are listed below).
     /// </summary>
-    public class tbDataGridViewProgressCellEx : tbDataGridViewCell
+    public partial class tbDataGridViewProgressCellEx : tbDataGridViewCell
     {
         // ProgressStyle values
         public const int StyleNone = 0, StyleButton = 1, StyleProgress = 2, StyleDownloadProgress = 3, StyleUnsureProgress = 4,

@@ -9,7 +9,7 @@ namespace Welmero.Components
     /// Label that can carry an icon before its text, a text shadow, a "new" mark, and can scroll
     /// a text too long for it (tbShowScrolling). Without any of these it paints as a plain label.
     /// </summary>
-    public class tbLabel : Label
+    public partial class tbLabel : Label
     {
         private Image mIconImage;
         private ContentAlignment mIconImageAlign = ContentAlignment.MiddleLeft;

@@ -9,7 +9,7 @@ namespace Welmero.Components
     /// Radio button (or, as Appearance.Button, a tab-like button of a group) drawn with its own
     /// images (see tbCheckLook); checking one unchecks the others on the same parent.
     /// </summary>
-    public class tbRadioButton : RadioButton
+    public partial class tbRadioButton : RadioButton
     {
         private readonly tbCheckLook mLook = new tbCheckLook();
         private object mTag;

@@ -6,7 +6,7 @@ namespace Welmero.Components
     /// <summary>
     /// A plain TreeView whose images are added by key; its nodes carry their file path in Name.
     /// </summary>
-    public class tbTreeViewEx : TreeView
+    public partial class tbTreeViewEx : TreeView
     {
         /// <summary>Adds (or replaces) the image under key in the tree's image list.</summary>
         public void ImageAdd(string key, Image image)

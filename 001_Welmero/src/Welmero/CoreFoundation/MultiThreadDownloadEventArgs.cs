@@ -78,9 +78,9 @@ namespace Welmero.CoreFoundation
     /// The end of a run of a download task: <see cref="Cancel"/> when it was stopped; otherwise it
     /// succeeded when all bytes arrived (<see cref="ReceiveSize"/> reached <see cref="ResourceSize"/>).
     /// </summary>
-    public class MultiThreadDownloadCompletedEventArgs : EventArgs
+    public class MultiThreadDownloadCompletedEventArgs : MultiThreadDownloadEventArgs
     {
-        public MultiThreadDownloadCompletedEventArgs(MultiThreadDownloadItem item, bool cancel)
+        public MultiThreadDownloadCompletedEventArgs(MultiThreadDownloadItem item, bool cancel) : base(item, 0)
         {
             Item = item;
             Cancel = cancel;
@@ -90,9 +90,9 @@ namespace Welmero.CoreFoundation
             Progress = item.ItemInfo.Progress;
         }
 
-        public MultiThreadDownloadItem Item { get; private set; }
+        public new MultiThreadDownloadItem Item { get; private set; }
 
-        public MultiThreadDownloadItemInfo ItemInfo
+        public new MultiThreadDownloadItemInfo ItemInfo
         {
             get { return Item.ItemInfo; }
         }
@@ -103,11 +103,12 @@ namespace Welmero.CoreFoundation
             get { return Item.ItemInfo.FilePath; }
         }
 
-        public bool Cancel { get; private set; }
-        public long ResourceSize { get; private set; }
-        public long ReceiveSize { get; private set; }
+        /// <summary>Whether the run was stopped; a progress handler sets it to ask the download to stop.</summary>
+        public bool Cancel { get; set; }
+        public new long ResourceSize { get; private set; }
+        public new long ReceiveSize { get; private set; }
         public TaskState State { get; private set; }
-        public int Progress { get; private set; }
+        public new int Progress { get; private set; }
 
         /// <summary>True when the file was there already and nothing was fetched.</summary>
         public bool Emulation { get; internal set; }

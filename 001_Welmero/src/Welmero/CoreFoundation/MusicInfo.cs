@@ -90,9 +90,13 @@ namespace Welmero.CoreFoundation
             set { FileSize = value; }
         }
 
+        private bool? mFileExist;
+
+        /// <summary>Whether the song's file is there: read from the disk unless a list that just found the file set it.</summary>
         public bool FileExist
         {
-            get { return !string.IsNullOrEmpty(FilePath) && File.Exists(FilePath); }
+            get { return mFileExist ?? (!string.IsNullOrEmpty(FilePath) && File.Exists(FilePath)); }
+            set { mFileExist = value; }
         }
 
         public bool FileExistInPlayList { get; set; }

@@ -98,7 +98,7 @@ namespace Welmero.CoreFoundation
     }
 
     /// <summary>Progress of a scan: the song just taken into the library (null when none was).</summary>
-    public class MusicAnalysisArgs : EventArgs
+    public partial class MusicAnalysisArgs : EventArgs
     {
         public MusicAnalysisArgs(int current, int total, MusicInfo currentInfo)
         {
@@ -468,7 +468,13 @@ namespace Welmero.CoreFoundation
                 }
                 EventHandler<MusicAnalysisArgs> progress = MusicAnalysisProgress;
                 if (progress != null)
-                    progress(this, new MusicAnalysisArgs(i + 1, files.Count, info));
+                {
+                    MusicAnalysisArgs args = new MusicAnalysisArgs(i + 1, files.Count, info);
+                    progress(this, args);
+                    // A page that follows the scan may stop it from its progress handler.
+                    if (args.Cancel)
+                        CancelAnalysis();
+                }
             }
             if (back.Count > 0)
                 MusicDB.Update_MusicInfo_Exist_InPlayList(PlaylistState.InPlayList, back, FileState.Exist);

@@ -15,7 +15,7 @@ namespace Welmero.CoreFoundation
     }
 
     /// <summary>An installed or local package together with the update the service offers for it.</summary>
-    public class UpdatePackageInfo : FileSharingPackageInfo
+    public partial class UpdatePackageInfo : FileSharingPackageInfo
     {
         public SoftUpdatePara SoftUpdatePara { get; set; }
         public SoftUpdateSource SoftUpdateSource { get; set; }

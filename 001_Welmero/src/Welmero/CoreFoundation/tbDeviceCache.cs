@@ -9,7 +9,7 @@ namespace Welmero.CoreFoundation
     /// phone in recovery mode can still be named) and the applications installed on them, which
     /// SendInstalledSoft hands to the maker's statistics.
     /// </summary>
-    public class tbDeviceCache
+    public partial class tbDeviceCache
     {
         private static tbDeviceCache sInstance;
         private static readonly object sLock = new object();

@@ -22,7 +22,12 @@ namespace Welmero.Device
         Repaired = 6,
         RepairedNeedReboot = 7,
         NotLogin = 8,
-        NoAppleId = 9
+        NoAppleId = 9,
+        // the other version's names (quameVik frmSummary.12)
+        Failure = Failed,
+        NetworkError = 10,
+        AuthServerNotResponse = 11,
+        InvalidServerResponse = 12
     }
 
     public class AuthorizeEventArgs : EventArgs

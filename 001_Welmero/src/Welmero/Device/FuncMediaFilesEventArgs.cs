@@ -9,6 +9,7 @@ namespace Welmero.Device
         Music,
         Song = Music,
         Ringtone,
+        Ringtones = Ringtone,
         Video,
     }
 

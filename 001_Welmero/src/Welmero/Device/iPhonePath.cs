@@ -5,7 +5,7 @@ namespace Welmero.Device
     /// media service (a phone that is not jailbroken) the media folders sit at the root; through
     /// the root service of a jailbroken phone they sit under /var/mobile/Media.
     /// </summary>
-    public class iPhonePath
+    public partial class iPhonePath
     {
         private readonly string mMedia;
 

@@ -54,6 +54,7 @@ Partial Public Class MainForm
         Me.lblLocalIPStr.Visible = False
         Me.Controls.Add(Me.btnSkinSetting)
         Me.Controls.Add(Me.lblLocalIPStr)
+        InitDeviceState()
     End Sub
 
 #Region "One object under the names the pieces use"

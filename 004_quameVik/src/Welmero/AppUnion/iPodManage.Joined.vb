@@ -673,6 +673,7 @@ Public Enum LyricsState
     ''' <summary>The other version's media pages' names (quameVik frmMediaBase, frmMusicLocal).</summary>
     NoLyrics = Null
     None = Null
+    [Nothing] = Null
     Add = Null
     HasLyrics = Label
     Exist = Label

@@ -40,7 +40,7 @@ namespace SharePodLib.Parsers.Artwork
     }
 
     /// <summary>One album of the phone's photo database and the ids of its photos, in order.</summary>
-    public class AlbumItem
+    public partial class AlbumItem
     {
         private readonly List<int> _items = new List<int>();
 
@@ -115,7 +115,7 @@ namespace SharePodLib.Parsers.Artwork
     }
 
     /// <summary>One photo or video of the phone's photo database.</summary>
-    public class PhotoItem
+    public partial class PhotoItem
     {
         public PhotoItem()
         {

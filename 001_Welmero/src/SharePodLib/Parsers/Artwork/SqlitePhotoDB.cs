@@ -481,6 +481,7 @@ namespace SharePodLib.Parsers.Artwork
             }
             ok &= Save();
             Clear();
+            _device.RaisePhotoLibraryChanged();
             return ok;
         }
 

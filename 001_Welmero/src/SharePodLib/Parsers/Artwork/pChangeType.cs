@@ -16,5 +16,6 @@ namespace SharePodLib.Parsers.Artwork
         R_UPDATE = Mod,
         R_DECREASE = Del,
         Delete = Del,
+        @New = Add,
     }
 }

@@ -12,5 +12,10 @@ namespace SharePodLib.Parsers.Artwork
         MOV,
         M4V,
         MP4,
+        /// <summary>A protected (DRM) item: kept by the phone, shown by its thumbnail.</summary>
+        Drm,
+        // The names the photo screens give the same kinds.
+        Photo = JPG,
+        Video = MOV,
     }
 }

@@ -173,9 +173,14 @@ Partial Public Class frmFile
         Return miTunesFileSharingAfc <> IntPtr.Zero
     End Function
 
-    ''' <summary>The path an item of an app's shared files keeps in its Tag.</summary>
+    ''' <summary>
+    ''' The path of an item of an app's shared files: the path its Tag holds, else (its Tag holds
+    ''' its kind) the path of the list's item being edited (the focused one).
+    ''' </summary>
     Private Function GetFileSharingPath(ByVal tag As Object) As String
         If TypeOf tag Is String Then Return CStr(tag)
+        Dim lvw As ListView = GetCurrentListView()
+        If lvw IsNot Nothing AndAlso lvw.FocusedItem IsNot Nothing Then Return lvw.FocusedItem.Name
         Return String.Empty
     End Function
 

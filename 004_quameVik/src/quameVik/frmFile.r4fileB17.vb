@@ -9,9 +9,23 @@ Partial Public Class frmFile
 
 #Region "Tool bar and menu state (frmFile.17)"
 
-    ''' <summary>Copies of the list's icons the lists show (CreateListViewItemInternal fills them from imlSmall/imlLarge).</summary>
-    Private mImlSmallCache As New ImageList() With {.ColorDepth = ColorDepth.Depth32Bit, .ImageSize = New Size(16, 16)}
-    Private mImlLargeCache As New ImageList() With {.ColorDepth = ColorDepth.Depth32Bit, .ImageSize = New Size(48, 48)}
+    ''' <summary>Copies of the list's icons the lists show (CreateListViewItemInternal fills them from imlSmall/imlLarge), made at their sizes.</summary>
+    Private mImlSmallCacheList As ImageList
+    Private mImlLargeCacheList As ImageList
+
+    Private ReadOnly Property mImlSmallCache As ImageList
+        Get
+            If mImlSmallCacheList Is Nothing Then mImlSmallCacheList = New ImageList() With {.ColorDepth = imlSmall.ColorDepth, .ImageSize = imlSmall.ImageSize}
+            Return mImlSmallCacheList
+        End Get
+    End Property
+
+    Private ReadOnly Property mImlLargeCache As ImageList
+        Get
+            If mImlLargeCacheList Is Nothing Then mImlLargeCacheList = New ImageList() With {.ColorDepth = imlLarge.ColorDepth, .ImageSize = imlLarge.ImageSize}
+            Return mImlLargeCacheList
+        End Get
+    End Property
 
     ''' <summary>The file menu (munOperate) under the name frmFile.17 uses.</summary>
     Private ReadOnly Property cmsFile As tbContextMenuStrip

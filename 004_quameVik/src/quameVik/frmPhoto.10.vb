@@ -140,7 +140,7 @@ Partial Public Class frmPhoto
             Me.lblFileCount.TextAlign = Me.frmWallpaper.lblFileCount.TextAlign
 
         ElseIf e.Node.Name = Constant.BTN_PHOTO_DELETE_LOCAL Then
-            frmWallpaperLocal.DeleteWallpaper(e.Node)
+            frmWallpaperLoacl.DeleteWallpaper(e.Node)
 
         ElseIf e.Node.Name = Constant.BTN_PHOTO_SELECT_IPHONEIMAGE Then
             Me.frmWallpaperLoacl.Show()

@@ -228,6 +228,14 @@ Partial Public Class frmFile
             UpdateListViewItemCount(0)
             Return
         End If
+        Dim folders As List(Of ListViewItem) = ListFolderItems(folderPath, lvw.View = View.LargeIcon)
+        AddListViewItem(lvw, folders)
+        UpdateListViewItemCount(folders.Count)
+        UpdateListViewStyle(lvw)
+    End Sub
+
+    ''' <summary>The items of a folder on the phone: its folders first, then its files (large: icons of the large view).</summary>
+    Private Function ListFolderItems(ByVal folderPath As String, ByVal large As Boolean) As List(Of ListViewItem)
         Dim afc As IntPtr = GetAfcHandle()
         Dim folders As New List(Of ListViewItem)
         Dim files As New List(Of ListViewItem)
@@ -247,7 +255,7 @@ Partial Public Class frmFile
                     folders.Add(item)
                 Else
                     item.Tag = ListViewItemType.File
-                    item.ImageKey = GetExtension(name, lvw.View = View.LargeIcon, False)
+                    item.ImageKey = GetExtension(name, large, False)
                     item.SubItems.Add(Utility.FormatFileSize(info.st_size)).Tag = info.st_size
                     files.Add(item)
                 End If
@@ -255,10 +263,8 @@ Partial Public Class frmFile
             Next
         End If
         folders.AddRange(files)
-        AddListViewItem(lvw, folders)
-        UpdateListViewItemCount(folders.Count)
-        UpdateListViewStyle(lvw)
-    End Sub
+        Return folders
+    End Function
 
     ''' <summary>Builds the tree again (blnSelectFirst: and shows the top folder).</summary>
     Private Sub RefreshFileDeviceList(ByVal blnSelectFirst As Boolean)
@@ -294,12 +300,7 @@ Partial Public Class frmFile
     ''' <summary>Opens the folder typed in the path box.</summary>
     Private Sub SelectPath()
         Dim folderPath As String = txtFilePath.Text.Trim()
-        If folderPath.Length = 0 OrElse mDevice Is Nothing Then Return
-        If mDevice.IsDirectory(GetAfcHandle(), folderPath) Then
-            ChangeFolderNode(folderPath)
-        Else
-            txtFilePath.Text = GetCurrentFolder()
-        End If
+        If folderPath.Length > 0 Then SearchFolder(folderPath)
     End Sub
 
     ''' <summary>Sets the list's columns and icons for its view.</summary>

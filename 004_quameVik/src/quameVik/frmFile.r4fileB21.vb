@@ -87,34 +87,8 @@ Partial Public Class frmFile
         Dim para As ThreadPara = TryCast(state, ThreadPara)
         If para Is Nothing OrElse mDevice Is Nothing OrElse Not mDevice.IsConnected Then Return
         Try
-            Dim afc As IntPtr = GetAfcHandle()
             Dim folderPath As String = If(String.IsNullOrEmpty(para.Path), "/", para.Path)
-            Dim folders As New List(Of ListViewItem)
-            Dim files As New List(Of ListViewItem)
-            Dim names As String() = mDevice.GetFiles(afc, folderPath, True)
-            If names IsNot Nothing Then
-                Array.Sort(names, StringComparer.OrdinalIgnoreCase)
-                For Each name As String In names
-                    Dim itemPath As String = CombineDevicePath(folderPath, name)
-                    Dim info As iPhoneFileInfo = mDevice.GetFileInfo(afc, itemPath)
-                    If info Is Nothing Then Continue For
-                    Dim item As New ListViewItem(name)
-                    item.Name = itemPath
-                    If info.isDirectory Then
-                        item.Tag = ListViewItemType.Folder
-                        item.ImageKey = "Fold"
-                        item.SubItems.Add(String.Empty)
-                        folders.Add(item)
-                    Else
-                        item.Tag = ListViewItemType.File
-                        item.ImageKey = GetExtension(name, mFileSystemView = View.LargeIcon, False)
-                        item.SubItems.Add(Utility.FormatFileSize(info.st_size)).Tag = info.st_size
-                        files.Add(item)
-                    End If
-                    item.SubItems.Add(info.st_mtime.ToString("yyyy-MM-dd HH:mm"))
-                Next
-            End If
-            folders.AddRange(files)
+            Dim folders As List(Of ListViewItem) = ListFolderItems(folderPath, mFileSystemView = View.LargeIcon)
             AddItemToListView(mListView, folders, False)
             UpdateListViewItemCount(folders.Count)
             UpdateButtonStatus()

@@ -7,7 +7,7 @@ Partial Public Class MainForm
     Friend WithEvents picCharging As System.Windows.Forms.PictureBox
     Friend WithEvents lblCharging As System.Windows.Forms.Label
 
-    ''' <summary>Creates the device state controls and places them in the status strip at the window's foot, left of the status text.</summary>
+    ''' <summary>Creates the device state controls and places them at the left end of the status line at the window's foot (its text stands right-aligned).</summary>
     Private Sub InitDeviceState()
         Me.picMode = New System.Windows.Forms.PictureBox()
         Me.picCharging = New System.Windows.Forms.PictureBox()

@@ -91,6 +91,14 @@ Namespace quameVik
         FileSharingApp
         ' A node of one kind of shared file (frmFile.25 loads it again after its app is chosen).
         FileTypeNode
+        ' Nodes frmFile.20's folder loader tells apart (the apps' install folder, iCloud, media kinds).
+        MobileInstall
+        ICloud
+        ICloudBackup
+        ICloudDocument
+        Music
+        Application
+        Photo
     End Enum
 
 

@@ -42,7 +42,7 @@ Namespace quameVik
         ''' Windows Forms message-loop threads.
         ''' </summary>
         Friend Shared Sub AddThreadExceptionHandler(c As Object)
-            AddHandler Application.ThreadException, DirectCast(c, System.Threading.ThreadExceptionEventHandler)
+            AddHandler System.Windows.Forms.Application.ThreadException, DirectCast(c, System.Threading.ThreadExceptionEventHandler)
         End Sub
 
         ''' <summary>
@@ -108,11 +108,12 @@ Namespace quameVik
         End Function
 
         Friend Shared Function AddMusicFolder(c As Object, e As Object) As Boolean
-            Return DirectCast(c, MusicManage).AddMusicFolder(DirectCast(e, FolderInfo))
+            DirectCast(c, MusicManage).AddMusicFolder(DirectCast(e, FolderInfo))
+            Return e IsNot Nothing AndAlso Not String.IsNullOrEmpty(DirectCast(e, FolderInfo).MusicFolder)
         End Function
 
         Friend Shared Sub SetFormInterface(c As Object)
-            DirectCast(c, tbBaseForm).SetInterface()
+            DirectCast(c, ProcForm).SetInterface()
         End Sub
 
         Friend Shared Function GetLanguageString(c As Object, e As Object) As Object
@@ -476,7 +477,7 @@ Namespace quameVik
         End Sub
 
         Friend Shared Function GetExecutablePath() As Object
-            Return Application.ExecutablePath
+            Return System.Windows.Forms.Application.ExecutablePath
         End Function
 
         Friend Shared Sub StartLiveUpdate(c As Object, e As Object, g As Object, m As Object)
@@ -589,7 +590,7 @@ Namespace quameVik
         End Function
 
         Friend Shared Function GetComponentService(c As Object, e As Type) As Object
-            Return DirectCast(c, System.ComponentModel.Component).GetService(e)
+            Return DirectCast(c, ProcForm).GetService(e)
         End Function
 
         Friend Shared Function GetLoginUid(c As Object) As Object

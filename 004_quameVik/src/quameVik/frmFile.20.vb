@@ -110,7 +110,7 @@ Partial Public Class frmFile
                     Case Else
                         SwitchView(mListView, VNv1bE94rc)
                 End Select
-                Dim subItems = DirectCast(mDevice, iOSDevice).GetFileList(domain, targetPath, True)
+                Dim subItems = DirectCast(mDevice, iPhoneDevice).GetFileList(domain, targetPath, True)
                 For Each item In subItems
                     ' TrimEnd avoids a double slash. For example, "/Media/" and "DCIM" give
                     ' "/Media/DCIM", and the root "/" with "a" gives "/a".
@@ -187,10 +187,10 @@ Partial Public Class frmFile
                 ' not listed.
                 If mFormType = FileFormType.Document AndAlso
                  kCe1kGdFK9 = FileSharingType.Univermsal AndAlso targetPath = LocalDirectory.FileSharing_Document AndAlso
-                  mDevice.Exists(domain, iOSDevice.iTunesBackup_Media) Then
-                    Dim subItems1 = DirectCast(mDevice, iOSDevice).GetFileList(domain, iOSDevice.iTunesBackup_Media, True)
+                  mDevice.Exists(domain, iPhoneDevice.iTunesBackup_Media) Then
+                    Dim subItems1 = DirectCast(mDevice, iPhoneDevice).GetFileList(domain, iPhoneDevice.iTunesBackup_Media, True)
                     For Each item1 In subItems1
-                        Dim OldFullName = iOSDevice.iTunesBackup_Media.TrimEnd("/"c) & "/" & item1
+                        Dim OldFullName = iPhoneDevice.iTunesBackup_Media.TrimEnd("/"c) & "/" & item1
                         Dim info As iPhoneFileInfo = Nothing
                         If Not mDevice.IsDirectory(domain, OldFullName, info) Then
                             Dim itemX = CreateListviewItem(OldFullName, info, mListView.View = View.LargeIcon, False, False, "")
@@ -229,7 +229,7 @@ Partial Public Class frmFile
                 ' load's name. A newer load of the same path keeps its entry.
                 If aly.ContainsKey(para.Path) Then
                     Dim thread = aly(para.Path)
-                    If thread.Name = para.Name Then
+                    If thread.Name = para.ThreadName Then
                         aly.Remove(para.Path)
                     End If
                 End If

@@ -12,11 +12,6 @@ Namespace quameVik
 ''' </summary>
 Partial Public Class frmFile
 
-    ''' <summary>The kind of shared file the node selected stands for (frmFile.20's field; .20 stays out of the build).</summary>
-    Private kCe1kGdFK9 As FileSharingType
-    ''' <summary>The path the tree is being walked to (frmFile.20's field; .20 stays out of the build).</summary>
-    Private VrP1PKDbMV As String
-
     Private Delegate Sub SwitchMainPanelCallback(ByVal showCtrlTUI As Boolean, ByVal showTbTui As Boolean, ByVal showFileSharingBrowser As Boolean, ByVal showLoading As Boolean, ByVal showVersionTooLow As Boolean, ByVal showFileSearch As Boolean)
     Private Delegate Sub ListViewCallback(ByVal objListView As Object)
 

@@ -16,6 +16,19 @@ Partial Public Class frmFile
         Public Const FileJailbreakFirst As String = "File_JailbreakFirst"
         Public Const FileDownloadInstallApp As String = "File_DownloadInstallApp"
         Public Const FileNoFileSharingDownloadCydia As String = "File_NoFileSharingDownloadCydia"
+        ' The keys of frmFile.20 (load errors and the list of the phone's main folders).
+        Public Const UnknowError As String = "Common_UnknowError"
+        Public Const DeviceMain As String = "File_DeviceMain"
+        Public Const ComputerDetail As String = "File_ComputerDetail"
+        Public Const SystemRoot As String = "File_SystemRoot"
+        Public Const SystemRootDetail As String = "File_SystemRootDetail"
+        Public Const Jailbreak As String = "File_Jailbreak"
+        Public Const UserFolder As String = "File_UserFolder"
+        Public Const InstalousFolder As String = "File_InstalousFolder"
+        Public Const CydiaDownloadFolder As String = "File_CydiaDownloadFolder"
+        Public Const MediaFolder As String = "File_MediaFolder"
+        Public Const PhotoFolder As String = "File_PhotoFolder"
+        Public Const DeviceDetail As String = "File_DeviceDetail"
     End Class
 
     ''' <summary>The screen's log (the program's log file).</summary>

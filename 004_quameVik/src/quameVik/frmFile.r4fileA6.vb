@@ -38,7 +38,7 @@ Partial Public Class frmFile
     ''' <summary>The key (path in the app's shared area) of the app's node: its Documents folder.</summary>
     Private ReadOnly Property nkNKHy5U9MPg7VrDY0a As String
         Get
-            Return "/Documents"
+            Return LocalDirectory.FileSharing_Document
         End Get
     End Property
 

@@ -23,7 +23,7 @@ Partial Public Class frmFile
     ''' <summary>Where an app's documents begin in its shared area.</summary>
     Private ReadOnly Property mDocumentRoot As String
         Get
-            Return "/Documents"
+            Return LocalDirectory.FileSharing_Document
         End Get
     End Property
 

@@ -85,6 +85,13 @@ public class Windows001Tests : IDisposable
             Assert.Equal("iPad", form.lblDeviceTypeValue1.Text);
             Assert.Contains("4.3", form.lblMinOSVersionValue1.Text);
             Assert.True(PkgInfoForm.ContainsPackage(form, ipa));
+            // A path comes lower-cased from the command line; it is the package already listed.
+            Assert.True(PkgInfoForm.ContainsPackage(form, ipa.ToLower()));
+            // Mono draws no line taller than its label.
+            foreach (Label value in new[] { form.labIPAName1, form.lblVersionValue1, form.lblByerValue1, form.lblMinOSVersionValue1, form.labIPAName, form.lblVersionValue })
+            {
+                Assert.True(value.Height >= TextRenderer.MeasureText(value.Text, value.Font).Height, value.Name);
+            }
         }
     }
 

@@ -307,8 +307,8 @@ namespace Welmero.AppUnion
 					continue;
 				}
 				Welmero.CoreFoundation.PackageInfo packageInfo = (Welmero.CoreFoundation.PackageInfo)dataGridViewRow.Tag;
-				// Paths are compared case-sensitively, and the scan stops at the first match.
-				if (Operators.CompareString(packageInfo.PackagePath, packagePath, false) == 0)
+				// The stored path is the file ExistingPath found for the path given; the scan stops at the first match.
+				if (Operators.CompareString(packageInfo.PackagePath, ExistingPath(packagePath), false) == 0)
 				{
 					result = true;
 					break;

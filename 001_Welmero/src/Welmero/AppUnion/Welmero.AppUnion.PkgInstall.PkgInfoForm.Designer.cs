@@ -165,7 +165,7 @@ namespace Welmero.AppUnion
             lblMinOSVersionValue1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblMinOSVersionValue1.Location = new System.Drawing.Point(295, 210);
             lblMinOSVersionValue1.Name = "lblMinOSVersionValue1";
-            lblMinOSVersionValue1.Size = new System.Drawing.Size(162, 14);
+            lblMinOSVersionValue1.Size = new System.Drawing.Size(162, 17);
             lblMinOSVersionValue1.TabIndex = 32;
             lblMinOSVersion1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblMinOSVersion1.Location = new System.Drawing.Point(204, 210);
@@ -177,7 +177,7 @@ namespace Welmero.AppUnion
             lblDeviceTypeValue1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblDeviceTypeValue1.Location = new System.Drawing.Point(295, 184);
             lblDeviceTypeValue1.Name = "lblDeviceTypeValue1";
-            lblDeviceTypeValue1.Size = new System.Drawing.Size(162, 14);
+            lblDeviceTypeValue1.Size = new System.Drawing.Size(162, 17);
             lblDeviceTypeValue1.TabIndex = 30;
             lblDeviceType1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblDeviceType1.Location = new System.Drawing.Point(204, 184);
@@ -189,7 +189,7 @@ namespace Welmero.AppUnion
             lblByerValue1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblByerValue1.Location = new System.Drawing.Point(295, 158);
             lblByerValue1.Name = "lblByerValue1";
-            lblByerValue1.Size = new System.Drawing.Size(162, 14);
+            lblByerValue1.Size = new System.Drawing.Size(162, 17);
             lblByerValue1.TabIndex = 28;
             lblByer1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblByer1.Location = new System.Drawing.Point(204, 158);
@@ -201,7 +201,7 @@ namespace Welmero.AppUnion
             lblArtistNameValue1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblArtistNameValue1.Location = new System.Drawing.Point(295, 132);
             lblArtistNameValue1.Name = "lblArtistNameValue1";
-            lblArtistNameValue1.Size = new System.Drawing.Size(162, 14);
+            lblArtistNameValue1.Size = new System.Drawing.Size(162, 17);
             lblArtistNameValue1.TabIndex = 26;
             lblArtistName1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblArtistName1.Location = new System.Drawing.Point(204, 132);
@@ -212,7 +212,7 @@ namespace Welmero.AppUnion
             lblTypeValue1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblTypeValue1.Location = new System.Drawing.Point(295, 106);
             lblTypeValue1.Name = "lblTypeValue1";
-            lblTypeValue1.Size = new System.Drawing.Size(162, 14);
+            lblTypeValue1.Size = new System.Drawing.Size(162, 17);
             lblTypeValue1.TabIndex = 24;
             lblType1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblType1.Location = new System.Drawing.Point(204, 106);
@@ -224,7 +224,7 @@ namespace Welmero.AppUnion
             lblSizeValue1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblSizeValue1.Location = new System.Drawing.Point(295, 80);
             lblSizeValue1.Name = "lblSizeValue1";
-            lblSizeValue1.Size = new System.Drawing.Size(162, 14);
+            lblSizeValue1.Size = new System.Drawing.Size(162, 17);
             lblSizeValue1.TabIndex = 22;
             lblSize1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblSize1.Location = new System.Drawing.Point(204, 80);
@@ -236,12 +236,12 @@ namespace Welmero.AppUnion
             lblVersionValue1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblVersionValue1.Location = new System.Drawing.Point(295, 54);
             lblVersionValue1.Name = "lblVersionValue1";
-            lblVersionValue1.Size = new System.Drawing.Size(162, 14);
+            lblVersionValue1.Size = new System.Drawing.Size(162, 17);
             lblVersionValue1.TabIndex = 20;
             labIPAName1.Font = new System.Drawing.Font("微软雅黑", 12.0f, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, (byte)134);
             labIPAName1.Location = new System.Drawing.Point(226, 19);
             labIPAName1.Name = "labIPAName1";
-            labIPAName1.Size = new System.Drawing.Size(230, 16);
+            labIPAName1.Size = new System.Drawing.Size(230, 22);
             labIPAName1.TabIndex = 19;
             lblVersion1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblVersion1.Location = new System.Drawing.Point(204, 54);
@@ -521,7 +521,7 @@ namespace Welmero.AppUnion
             lblMinOSVersionValue.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblMinOSVersionValue.Location = new System.Drawing.Point(81, 282);
             lblMinOSVersionValue.Name = "lblMinOSVersionValue";
-            lblMinOSVersionValue.Size = new System.Drawing.Size(114, 14);
+            lblMinOSVersionValue.Size = new System.Drawing.Size(114, 17);
             lblMinOSVersionValue.TabIndex = 17;
             lblMinOSVersion.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblMinOSVersion.Location = new System.Drawing.Point(-8, 282);
@@ -533,7 +533,7 @@ namespace Welmero.AppUnion
             lblDeviceTypeValue.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblDeviceTypeValue.Location = new System.Drawing.Point(81, 257);
             lblDeviceTypeValue.Name = "lblDeviceTypeValue";
-            lblDeviceTypeValue.Size = new System.Drawing.Size(114, 14);
+            lblDeviceTypeValue.Size = new System.Drawing.Size(114, 17);
             lblDeviceTypeValue.TabIndex = 15;
             lblDeviceType.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblDeviceType.Location = new System.Drawing.Point(-8, 257);
@@ -545,7 +545,7 @@ namespace Welmero.AppUnion
             lblByerValue.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblByerValue.Location = new System.Drawing.Point(81, 232);
             lblByerValue.Name = "lblByerValue";
-            lblByerValue.Size = new System.Drawing.Size(114, 14);
+            lblByerValue.Size = new System.Drawing.Size(114, 17);
             lblByerValue.TabIndex = 13;
             lblByer.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblByer.Location = new System.Drawing.Point(-8, 232);
@@ -556,7 +556,7 @@ namespace Welmero.AppUnion
             lblArtistNameValue.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblArtistNameValue.Location = new System.Drawing.Point(81, 207);
             lblArtistNameValue.Name = "lblArtistNameValue";
-            lblArtistNameValue.Size = new System.Drawing.Size(114, 14);
+            lblArtistNameValue.Size = new System.Drawing.Size(114, 17);
             lblArtistNameValue.TabIndex = 11;
             lblArtistName.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblArtistName.Location = new System.Drawing.Point(-8, 207);
@@ -567,7 +567,7 @@ namespace Welmero.AppUnion
             lblTypeValue.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblTypeValue.Location = new System.Drawing.Point(81, 182);
             lblTypeValue.Name = "lblTypeValue";
-            lblTypeValue.Size = new System.Drawing.Size(114, 14);
+            lblTypeValue.Size = new System.Drawing.Size(114, 17);
             lblTypeValue.TabIndex = 9;
             lblType.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblType.Location = new System.Drawing.Point(-8, 182);
@@ -578,7 +578,7 @@ namespace Welmero.AppUnion
             lblSizeValue.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblSizeValue.Location = new System.Drawing.Point(81, 157);
             lblSizeValue.Name = "lblSizeValue";
-            lblSizeValue.Size = new System.Drawing.Size(114, 14);
+            lblSizeValue.Size = new System.Drawing.Size(114, 17);
             lblSizeValue.TabIndex = 7;
             lblSize.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblSize.Location = new System.Drawing.Point(-8, 157);
@@ -589,12 +589,12 @@ namespace Welmero.AppUnion
             lblVersionValue.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblVersionValue.Location = new System.Drawing.Point(81, 132);
             lblVersionValue.Name = "lblVersionValue";
-            lblVersionValue.Size = new System.Drawing.Size(114, 14);
+            lblVersionValue.Size = new System.Drawing.Size(114, 17);
             lblVersionValue.TabIndex = 5;
             labIPAName.Font = new System.Drawing.Font("微软雅黑", 12.0f, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, (byte)134);
             labIPAName.Location = new System.Drawing.Point(13, 103);
             labIPAName.Name = "labIPAName";
-            labIPAName.Size = new System.Drawing.Size(179, 16);
+            labIPAName.Size = new System.Drawing.Size(179, 22);
             labIPAName.TabIndex = 4;
             lblVersion.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
             lblVersion.Location = new System.Drawing.Point(-8, 132);

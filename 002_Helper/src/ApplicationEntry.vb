@@ -82,7 +82,7 @@ Module ApplicationEntry
             appName = "\Welmero.exe"
         End If
 
-        Dim welmeroPath As String = My.Application.Info.DirectoryPath.TrimEnd("\") & appName
+        Dim welmeroPath As String = IO.Path.Combine(My.Application.Info.DirectoryPath, appName.TrimStart("\"))
         Dim currentDate As Date = Now
         ' Each kill rescans a fresh process list from the start. The loop ends after a full pass
         ' that finds no match. If it is still killing after 10 seconds, the sub returns without
@@ -90,10 +90,11 @@ Module ApplicationEntry
         While (True)
             For Each p As System.Diagnostics.Process In System.Diagnostics.Process.GetProcesses
                 Try
-                    ' This compares against the exact path built above, case-sensitively.
-                    ' Processes whose main module cannot be read throw, and the empty Catch skips
-                    ' them.
-                    If p.MainModule.FileName = welmeroPath Then
+                    ' This compares against the exact path built above, case-sensitively; under
+                    ' Mono the main module is the runtime, and the program is a file the process
+                    ' maps. Processes whose main module cannot be read throw, and the empty Catch
+                    ' skips them.
+                    If p.MainModule.FileName = welmeroPath OrElse (IO.File.Exists("/proc/" & p.Id & "/maps") AndAlso IO.File.ReadAllText("/proc/" & p.Id & "/maps").Contains(" " & welmeroPath & vbLf)) Then
                         p.Kill()
                         Threading.Thread.Sleep(100)
                         If Now.Subtract(currentDate).TotalSeconds > 10 Then
@@ -165,7 +166,7 @@ Module ApplicationEntry
         If Not qqexists Then
             Dim regkey As RegistryKey
             regkey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", True)
-            Dim commonProgramPath As String = CType(regkey.GetValue("Common Programs"), String)
+            Dim commonProgramPath As String = regkey?.GetValue("Common Programs") & ""
             Dim qqPath As String = commonProgramPath.TrimEnd("\") & "\网龙91游"
             excutive = IO.Directory.Exists(qqPath)
 
@@ -315,7 +316,7 @@ Module ApplicationEntry
         Try
             Dim bReplace As Boolean = False
             Dim subProtocolName As String = "welmero"
-            Dim strPath As String = My.Application.Info.DirectoryPath.TrimEnd("\") & "\welmero.exe"
+            Dim strPath As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "welmero.exe")
             Dim addedKeyValue As String = strPath & " ""%1"""
             Dim RegHKCR As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.ClassesRoot
             Dim keyExistPath As String = subProtocolName & "\shell\open\command"

@@ -82,18 +82,13 @@ Public Class HelperSwitchTests
             WriteScript(Path.Combine(folder, "regsvr32"), log)
 
             RunHelper(folder, "/r")
-            ' welmero: is written with "\" and tbtui: with Path.Combine: one path on Windows, two here.
-            Assert.Equal(folder & "\welmero.exe ""%1""", CommandOf("welmero"))
+            Assert.Equal(Path.Combine(folder, "welmero.exe") & " ""%1""", CommandOf("welmero"))
             Assert.Equal(Path.Combine(folder, "welmero.exe") & " ""%1""", CommandOf("tbtui"))
             Using key = Registry.LocalMachine.OpenSubKey(PluginKey)
                 Assert.Equal(Path.Combine(folder, "Addin\npWelmeroAddin.dll"), key.GetValue("Path"))
             End Using
             Assert.Equal("-s " & folder & "\Addin\tbIEAddin.dll", WaitForLines(log, 1)(0))
 
-            ' /u compares welmero: with Path.Combine's spelling, as Windows' /r would have written it.
-            Using key = Registry.ClassesRoot.OpenSubKey("welmero\shell\open\command", True)
-                key.SetValue("", Path.Combine(folder, "welmero.exe") & " ""%1""")
-            End Using
             RunHelper(folder, "/u")
             Assert.Null(Registry.ClassesRoot.OpenSubKey("welmero"))
             Assert.Null(Registry.ClassesRoot.OpenSubKey("tbtui"))
@@ -113,23 +108,38 @@ Public Class HelperSwitchTests
             File.WriteAllText(Path.Combine(folder, "welmero.exe"), "")
             RunHelper(folder, "/buliddatabase", Path.Combine(folder, "home"))
             Assert.False(File.Exists(Path.Combine(folder, "welmero.exe")))
+            ' Without them it reads the Shell Folders key, which Mono's registry lacks, and goes on.
+            Assert.Equal(0, RunHelper(folder, "/buliddatabase", folder))
         Finally
             Directory.Delete(folder, True)
         End Try
     End Sub
 
+    ' The processes whose command line names the file.
+    Private Shared Function Running(ByVal exe As String) As Process()
+        Return Process.GetProcesses().Where(Function(q) File.Exists("/proc/" & q.Id & "/cmdline") AndAlso File.ReadAllText("/proc/" & q.Id & "/cmdline").Contains(exe)).ToArray()
+    End Function
+
     <Fact>
-    Public Sub RestartStartsWelmeroExeBesideIt()
+    Public Sub RestartEndsTheRunningWelmeroExeAndStartsItAgain()
         Dim folder As String = NewFolder("s")
+        Dim exe As String = Path.Combine(folder, "Welmero.exe")
         Try
-            ' Agent.dll picks Welmero.exe. Under Mono a running program's MainModule is the mono
-            ' binary (or a "/" path), never this "\" path, so only the start is seen here.
+            ' Agent.dll picks Welmero.exe: here a copy of Helper.exe, which stays open on the
+            ' History.rtf of its own folder.
             File.WriteAllText(Path.Combine(folder, "Agent.dll"), "")
-            Dim log As String = Path.Combine(folder, "started.log")
-            WriteScript(Path.Combine(folder, "Welmero.exe"), log)
+            File.WriteAllText(Path.Combine(folder, "History.rtf"), "{\rtf1 History\par}")
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Helper.exe"), exe)
+            Dim first As Process = Process.Start("mono", """" & exe & """")
+            Threading.Thread.Sleep(3000)
             RunHelper(folder, "/s", folder)
-            Assert.Single(WaitForLines(log, 1))
+            Assert.True(first.WaitForExit(5000))
+            Threading.Thread.Sleep(3000)
+            Assert.Single(Running(exe))
         Finally
+            For Each q In Running(exe)
+                q.Kill()
+            Next
             Directory.Delete(folder, True)
         End Try
     End Sub

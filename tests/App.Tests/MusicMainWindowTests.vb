@@ -31,23 +31,39 @@ Public Class MusicMainWindowTests
         End Try
     End Sub
 
-    ' Files added on the main window's all-music page go into the library and its list.
+    ' Files added on the main window's all-music page go into the library and its list; the list
+    ' stays through a reload, the song chosen shows in the info form beside it, and a song taken
+    ' off the list leaves the others listed.
     <Fact>
     Public Sub FilesAddedOnTheMusicPageAreListed()
         Dim added As String = MusicTests.MakeMp3In(mRoot, "added.mp3", 10, "Added " & Guid.NewGuid().ToString("N").Substring(0, 8), "A", "B")
+        Dim other As String = MusicTests.MakeMp3In(mRoot, "other.mp3", 10, "Other", "A", "B")
         Dim form As New MainForm()
         Try
             form.Show()
             System.Windows.Forms.Application.DoEvents()
+            ' the add-files dialog takes the filter the page gives it
+            Dim dialog As New OpenFileDialog() With {.Filter = CType(form, IApplication).Language.GetString("StrImportMusic")}
             Dim page As BaseMusicForm = form.Controls.Find(BaseMusicForm.ALL_MUSIC_PLAY_LIST, True).OfType(Of BaseMusicForm)().First()
-            GetType(BaseMusicForm).GetMethod("RaiseMusicAddFile", Flags).Invoke(page, {New List(Of String) From {added}})
+            GetType(BaseMusicForm).GetMethod("RaiseMusicAddFile", Flags).Invoke(page, {New List(Of String) From {added, other}})
+            Dim manager As MusicManage = CType(CType(form, IServiceProvider).GetService(GetType(MusicManage)), MusicManage)
             Dim until As DateTime = DateTime.Now.AddSeconds(10)
-            Do While Not MusicTests.Column(page, "FilePath").Contains(added) AndAlso DateTime.Now < until
+            Do While (manager.SubThreadRunning() OrElse MusicTests.Column(page, "FilePath").Count < 2) AndAlso DateTime.Now < until
                 System.Windows.Forms.Application.DoEvents()
                 Thread.Sleep(50)
                 page.ReloadAllMusic(False)
             Loop
+            page.ReloadAllMusic(False)
             Assert.Contains(added, MusicTests.Column(page, "FilePath"))
+            Dim grid As DataGridView = MusicTests.Grid(page)
+            Dim box As Object = MusicTests.Member(MusicTests.Member(page, "mBaseInfoForm"), "txtTitle")
+            Assert.Equal(CStr(grid.SelectedRows(0).Cells("Title").Value), box.Text)
+
+            grid.ClearSelection()
+            grid.Rows(MusicTests.Column(page, "FilePath").IndexOf(added)).Selected = True
+            GetType(BaseMusicForm).GetMethod("DeleteFromPlayList_EX", Flags).Invoke(page, Nothing)
+            Assert.Equal(New String() {other}, MusicTests.Column(page, "FilePath").ToArray())
+            Assert.True(File.Exists(added))
         Finally
             form.Player.Stop()
             form.Dispose()
@@ -112,7 +128,8 @@ Public Class MusicMainWindowTests
         End Try
     End Sub
 
-    ' The downloaded page of the main window: its buttons bring up the local pages.
+    ' The downloaded page of the main window: chosen, its buttons show their counts; they bring up
+    ' the local pages.
     <Fact>
     Public Sub DownloadedPageButtonsSelectTheLocalPages()
         Dim form As New MainForm()
@@ -121,8 +138,17 @@ Public Class MusicMainWindowTests
             System.Windows.Forms.Application.DoEvents()
             Dim tree As tbTreeView = CType(form, IApplication).MainTreeView
             Dim page As LocalDownloadedForm = form.Controls.Find("Downloaded", True).OfType(Of LocalDownloadedForm)().First()
+            tree.SelectedNode = tree.Nodes("Downloaded")
+            Dim ring As tbButton = CType(MusicTests.Member(page, "btnOpenRingtone"), tbButton)
+            Dim count As String = CStr(MusicDB.Instance().GetRingTones_Count())
+            Dim until As DateTime = DateTime.Now.AddSeconds(10)
+            Do While ring.tbToolTip <> count AndAlso DateTime.Now < until
+                System.Windows.Forms.Application.DoEvents()
+                Thread.Sleep(50)
+            Loop
+            Assert.Equal(count, ring.tbToolTip)
             For Each jump As String() In {New String() {"btnOpenSoft_Click", "SOFT_DB"}, New String() {"btnOpenVideo_Click", "VIDEO_DB"}, New String() {"btnOpenWallpaper_Click", "WALLPAPER_DB"},
-                                            New String() {"btnOpenRingtone_Click", "RING_DB"}}
+                                            New String() {"btnOpenRingtone_Click", "RING_DB"}, New String() {"btnOpenMusic_Click", BaseMusicForm.ALL_MUSIC_PLAY_LIST}}
                 GetType(LocalDownloadedForm).GetMethod(jump(0), Flags).Invoke(page, {Nothing, EventArgs.Empty})
                 Assert.Equal(jump(1), tree.SelectedNode.Name)
             Next

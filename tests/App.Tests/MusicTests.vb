@@ -52,6 +52,8 @@ Public Class MusicTests
                 result = Player
             ElseIf m.Name = "GetService" AndAlso CType(c.Args(0), Type).IsAssignableFrom(GetType(PluginMusicManager)) Then
                 result = Manager
+            ElseIf m.Name = "GetService" AndAlso CType(c.Args(0), Type) Is GetType(PluginLyrics) Then
+                result = New PluginLyrics(App)
             ElseIf m.ReturnType Is GetType(tbButton) Then
                 result = New tbButton()
             ElseIf m.ReturnType.IsValueType AndAlso m.ReturnType IsNot GetType(Void) Then
@@ -204,6 +206,8 @@ Public Class MusicTests
         Dim tag As String = Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim gone As String = MakeMp3("gone.mp3", 10, "Gone " & tag, "X", "Y")
         Dim page As BaseMusicForm = ImportAndList()
+        ' the music tree's nodes hold their category (funcMusic.OnInitMusicTreeNode)
+        mApp.Tree.SelectedNode.Tag = New CategoryInfo()
         Dim rowIndex As Integer = Column(page, "FilePath").IndexOf(gone)
         Grid(page).ClearSelection()
         Grid(page).Rows(rowIndex).Selected = True
@@ -231,7 +235,8 @@ Public Class MusicTests
                                   End Sub
         files.ForEach(AddressOf IO.File.Delete)
         Grid(page).ClearSelection()
-        Grid(page).Rows(0).Selected = True
+        ' (row 0 is the song shown since the list was made)
+        Grid(page).Rows(1).Selected = True
 
         Assert.Equal(1, deleted.Count)
         Assert.Equal(3, Grid(page).Rows.Count)
@@ -341,14 +346,17 @@ Public Class MusicTests
         Assert.Equal("Singer", parsed.Artist)
         Assert.Equal(New String() {"one", "two", "three", "two"}, parsed.LrcItems.Where(Function(i) Not i.IsWaiting AndAlso i.Content.Length > 0).Select(Function(i) i.Content).ToArray())
 
-        Dim drawing As New LyricsDrawDouble()
-        drawing.OnResize(New System.Drawing.Rectangle(0, 0, 600, 120))
-        drawing.LyricsChange(lrc, "Song", "Singer")
-        drawing.PositionChange(4.2)
+        ' the lyrics window with lyrics switched on (as the player's lyrics button stores it)
+        IniSetting.SetShowLyrics(True)
+        Dim lyricsForm As New frmLyrics(mApp.App)
+        mForms.Add(lyricsForm)
+        lyricsForm.LyricsChange(lrc, "Song", "Singer")
+        lyricsForm.PositionChange(4.2)
+        Dim drawing As Object = Member(lyricsForm, "Lyrics")
         Dim played As Integer = CInt(Member(drawing, "mPlayIndex"))
         Dim items As List(Of quameVik.LrcItem) = CType(Member(drawing, "mLyrics"), quameVik.LyricsAnalysis).LrcItems
         Assert.Equal("two", items(played).Content)
-        drawing.PositionChange(5.5)
+        lyricsForm.PositionChange(5.5)
         Assert.Equal("three", items(CInt(Member(drawing, "mPlayIndex"))).Content)
     End Sub
 End Class

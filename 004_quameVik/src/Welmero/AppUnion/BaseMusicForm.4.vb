@@ -235,9 +235,9 @@ Namespace Welmero.AppUnion
                 k = k + 1
             Next
 
-            ' The tree view Tag holds a count that drops by the number of checked rows, so a Tag
-            ' of "10" with 3 checked rows becomes 7.
-            mApplication.MainTreeView.Tag = CInt(mApplication.MainTreeView.Tag & "") - k
+            ' The selected list's count drops by the number of checked rows, so a count of "10"
+            ' with 3 checked rows becomes 7.
+            mApplication.MainTreeView.SetcategoryMesicCount(CInt(Val(mApplication.SelectedNode.NodeCountNumber & "")) - k)
 
             total = 0
             count = media.Count

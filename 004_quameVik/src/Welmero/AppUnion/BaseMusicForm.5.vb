@@ -39,7 +39,7 @@ Partial Public Class BaseMusicForm
         Next
 
         '修改UI
-        Me.mApplication.MainTreeView.SetcategoryMesicCount(Val(Me.mApplication.SelectedNode.Tag & "") - c_Enabled)
+        Me.mApplication.MainTreeView.SetcategoryMesicCount(Val(Me.mApplication.SelectedNode.NodeCountNumber & "") - c_Enabled)
 
         '真实删除
         Me.myMusicDB.Update_MusicInfo_MusicBaseInfo_DelFile(DeletedFilePaths)

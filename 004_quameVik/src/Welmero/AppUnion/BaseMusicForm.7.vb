@@ -72,10 +72,14 @@ Namespace Welmero.AppUnion
                             i += 1
 
                         Else
-                            dgvMusic.Rows.Add(WMPPlayState.wmppsReady, txt, Utility.FormatDuration(mrmInfor.Duration), _
+                            ' The row is filled before it is added: Mono's Rows.Add(values) selects
+                            ' the new row while its cells are still empty.
+                            Dim newRow As DataGridViewRow = CType(dgvMusic.RowTemplate.Clone(), DataGridViewRow)
+                            newRow.CreateCells(dgvMusic, WMPPlayState.wmppsReady, txt, Utility.FormatDuration(mrmInfor.Duration), _
                                 mrmInfor.Artist, mrmInfor.Album, eLyricState, eLrcState, mrmInfor.HasPictures _
                                 , mrmInfor.Genre, IIf(mrmInfor.PlayCount > 0, mrmInfor.PlayCount, ""), mrmInfor.MusicID, _
                                 mrmInfor.IsMonitorFile, mrmInfor.SerialNumberIndex.ToString("000000000"), mrmInfor.FilePath)
+                            dgvMusic.Rows.Add(newRow)
                             _tbWmpPlayerBase.GetUserPlaylist(MyBase.Name).Add(mrmInfor.FilePath)
 
                         End If

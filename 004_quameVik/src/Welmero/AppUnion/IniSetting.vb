@@ -273,7 +273,7 @@ Public Class IniSetting
         '默认-显示歌词
         If strShowLyrics.Length = 0 Then
             Return True
-        ElseIf strShowLyrics.ToLower <> "false" Then
+        ElseIf strShowLyrics.ToLower = "false" Then
             Return False
         End If
         Return True

@@ -93,7 +93,7 @@ Partial Public Class LocalDownloadedForm
 
     Private Sub btnOpenMusic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpenMusic.Click
         Dim _Node As tbTreeNode = Nothing
-        _Node = m_AppInterface.MainTreeView.Nodes("MUSIC_DB")
+        _Node = m_AppInterface.MainTreeView.Nodes(BaseMusicForm.ALL_MUSIC_PLAY_LIST)
         If (_Node IsNot Nothing) Then
             m_AppInterface.MainTreeView.SelectedNode = _Node
         End If

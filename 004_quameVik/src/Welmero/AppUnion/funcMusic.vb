@@ -837,7 +837,8 @@ Partial Public Class funcMusic
     '重新加载数据表中的音乐
     Private Sub ReloadMusicCount()
         Dim intCount As Integer = 0
-        Dim rootNode As tbTreeNode = mApplication.MainTreeView.Nodes(MY_MUSIC_NODE)
+        ' The category nodes are the all-music node's children (OnInitMusicTreeNode), and it shows their total.
+        Dim rootNode As tbTreeNode = mApplication.MainTreeView.Nodes(BaseMusicForm.ALL_MUSIC_PLAY_LIST)
         Dim dicMusic As Dictionary(Of String, PlaylistState) = mMusicManage.MusicDB.Get_MuiscInfo()
         Dim lstFolders As List(Of FolderInfo) = mMusicManage.MusicDB.GetAll_MonitoredFolder()
         For Each folder As FolderInfo In lstFolders

@@ -103,23 +103,33 @@ static int64_t du(const char *path) {
 /* ---- device notifications ---- */
 typedef struct __attribute__((packed)) { void *dev; uint32_t msg; uint32_t flags; } NotifyInfo;
 typedef void (*NotifyCb)(NotifyInfo *);
-typedef struct { NotifyCb cb; void *ctx; int stop; pthread_t th; } Sub;
+/* A program registers for the phone and for recovery devices from one thread; the pair keeps the
+   order a real phone has: it leaves before it comes back in recovery, and the recovery device
+   leaves before the phone comes back. 'announced' is what the program was last told is there. */
+typedef struct { unsigned char b[128]; } Block;
+typedef void (*BlockCb)(Block *);
+typedef struct RSub { BlockCb dfuc, recc, dfud, recd; struct Sub *phone; Dev *announced; } RSub;
+typedef struct Sub { NotifyCb cb; void *ctx; int stop; pthread_t th, owner; Dev *announced; RSub *rec; struct Sub *prev; } Sub;
+static Sub *subs;
+static void set_announced(Dev **field, Dev *d) { pthread_mutex_lock(&lock); *field = d; pthread_mutex_unlock(&lock); }
 static void *watch(void *arg) {
-    Sub *s = arg; Dev *announced = NULL;
+    Sub *s = arg;
     while (!s->stop) {
         char dir[4096]; device_dir(dir, sizeof dir);
         pthread_mutex_lock(&lock);
         Dev *want = dir[0] ? device_for(dir) : NULL;
-        if (want && recovery) want = NULL;
+        if (want && (recovery || (s->rec && s->rec->announced))) want = NULL;
         pthread_mutex_unlock(&lock);
-        if (announced && announced != want) { NotifyInfo i = { announced, 2, 0 }; s->cb(&i); announced = NULL; }
-        if (want && !announced) { NotifyInfo i = { want, 1, 0 }; announced = want; s->cb(&i); }
+        if (s->announced && s->announced != want) { NotifyInfo i = { s->announced, 2, 0 }; s->cb(&i); set_announced(&s->announced, NULL); }
+        if (want && !s->announced) { NotifyInfo i = { want, 1, 0 }; set_announced(&s->announced, want); s->cb(&i); }
         usleep(300000);
     }
+    set_announced(&s->announced, NULL);
     return NULL;
 }
 EXPORT int AMDeviceNotificationSubscribe(NotifyCb cb, uint32_t u0, uint32_t u1, uint32_t ctx, void **notification) {
-    Sub *s = calloc(1, sizeof(Sub)); s->cb = cb;
+    Sub *s = calloc(1, sizeof(Sub)); s->cb = cb; s->owner = pthread_self();
+    pthread_mutex_lock(&lock); s->prev = subs; subs = s; pthread_mutex_unlock(&lock);
     pthread_create(&s->th, NULL, watch, s); pthread_detach(s->th);
     if (notification) *notification = s;
     return 0;
@@ -128,24 +138,24 @@ EXPORT int AMDeviceNotificationUnsubscribe(void *n) { if (n) ((Sub *)n)->stop = 
 EXPORT int AMSInitialize(void) { return 0; }
 
 /* recovery mode: a 128-byte block handed to the callbacks, holding the device */
-typedef struct { unsigned char b[128]; } Block;
-typedef void (*BlockCb)(Block *);
-typedef struct { BlockCb dfuc, recc, dfud, recd; } RSub;
 static void *watch_recovery(void *arg) {
-    RSub *s = arg; Dev *announced = NULL;
+    RSub *s = arg;
     for (;;) {
         pthread_mutex_lock(&lock);
-        Dev *want = recovery && current && dev_present(current) ? current : NULL;
+        Dev *want = recovery && current && dev_present(current) && !(s->phone && s->phone->announced) ? current : NULL;
         pthread_mutex_unlock(&lock);
         Block blk; memset(&blk, 0, sizeof blk);
-        if (announced && announced != want) { memcpy(blk.b, &announced, sizeof(void *)); if (s->recd) s->recd(&blk); announced = NULL; }
-        if (want && !announced) { announced = want; memcpy(blk.b, &want, sizeof(void *)); if (s->recc) s->recc(&blk); }
+        if (s->announced && s->announced != want) { memcpy(blk.b, &s->announced, sizeof(void *)); if (s->recd) s->recd(&blk); set_announced(&s->announced, NULL); }
+        if (want && !s->announced) { set_announced(&s->announced, want); memcpy(blk.b, &want, sizeof(void *)); if (s->recc) s->recc(&blk); }
         usleep(300000);
     }
     return NULL;
 }
 EXPORT int AMRestoreRegisterForDeviceNotifications(BlockCb dfuc, BlockCb recc, BlockCb dfud, BlockCb recd, uint32_t u, void **ctx) {
     RSub *s = calloc(1, sizeof(RSub)); s->dfuc = dfuc; s->recc = recc; s->dfud = dfud; s->recd = recd;
+    pthread_mutex_lock(&lock);
+    for (Sub *p = subs; p; p = p->prev) if (!p->rec && pthread_equal(p->owner, pthread_self())) { p->rec = s; s->phone = p; break; }
+    pthread_mutex_unlock(&lock);
     pthread_t th; pthread_create(&th, NULL, watch_recovery, s); pthread_detach(th);
     if (ctx) *ctx = s;
     return 0;

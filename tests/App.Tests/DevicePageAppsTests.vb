@@ -86,17 +86,25 @@ Public Class DevicePageAppsTests
         Installed("Notes", "com.example.notes", "1.2")
         ShowPage()
         Assert.True(DevicePagePhone.PumpUntil(Function() Row("com.example.notes") IsNot Nothing))
-        Dim target As String = Path.Combine(mPhone.Root, "backup", "notes-backup")
-        Directory.CreateDirectory(Path.GetDirectoryName(target))
-        ' The backup dialog's choices, as the page puts them on the row: one file, the
+        Dim folder As String = Path.Combine(mPhone.Root, "backup")
+        Directory.CreateDirectory(folder)
+        ' The backup dialog's choices, as the page puts them on the row: a batch into a folder, the
         ' application only, kept on the device.
         Dim settingsType As Type = GetType(iPhoneUnInstallForm).GetNestedType("KyviXRJSu9vnHkfasFh", BindingFlags.NonPublic)
         Dim appRow As DataGridViewRow = Row("com.example.notes")
-        appRow.Cells("colunCheck").Tag = Activator.CreateInstance(settingsType, target, False, False, False, False)
         Dim backup As MethodInfo = GetType(iPhoneUnInstallForm).GetMethods(DevicePagePhone.Flags).First(Function(m) m.Name = "UnInstall" AndAlso m.GetParameters()(0).ParameterType.IsByRef)
-        backup.Invoke(mPage, New Object() {New List(Of DataGridViewRow) From {appRow}})
-        Assert.True(DevicePagePhone.PumpUntil(Function() File.Exists(target)), "no backup was written")
-        Using zip As New ZipFile(target)
+        ' Backed up twice: the second time the file is there and the answer is to keep both.
+        Using answer As New DialogAnswerer(Function(f)
+                                               CType(DevicePagePhone.Member(f, "btnCopyNew"), Welmero.Components.tbButton).PerformClick()
+                                               Return DialogResult.None
+                                           End Function)
+            For Each name As String In {"Notes_1.2.ipa", "Notes_1.2(1).ipa"}
+                appRow.Cells("colunCheck").Tag = Activator.CreateInstance(settingsType, Path.Combine(folder, "Notes_1.2.ipa"), True, False, False, False)
+                backup.Invoke(mPage, New Object() {New List(Of DataGridViewRow) From {appRow}})
+                Assert.True(DevicePagePhone.PumpUntil(Function() File.Exists(Path.Combine(folder, name))), "no backup " & name)
+            Next
+        End Using
+        Using zip As New ZipFile(Path.Combine(folder, "Notes_1.2(1).ipa"))
             Assert.NotNull(zip.GetEntry("Payload/Notes.app/Info.plist"))
         End Using
         ' The application stays on the device and in the list; the phone keeps no archive.
@@ -111,10 +119,14 @@ Public Class DevicePageAppsTests
         Installed("Tally", "com.example.tally", "3.0")
         ShowPage()
         Assert.True(DevicePagePhone.PumpUntil(Function() Grid.Rows.Count = 2))
-        ' What the export does with the list once the file is chosen.
-        Dim ids As List(Of String) = Grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CType(r.Cells("colName").Tag, FileSharingPackageInfo).Identifier).ToList()
+        ' The export button asks where to save (an .xml file) and writes the list there.
         Dim xml As String = Path.Combine(mPhone.Root, "list.xml")
-        iPhoneSoftXmlManager.MakeXmlFromList(ids, xml)
+        ' It tells of it in the program's tip window, which an earlier test's main window may have
+        ' closed on quitting.
+        If TipsForm.Instanse().IsDisposed Then GetType(TipsForm).GetField("_Instanse", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, Nothing)
+        Using answer As New DialogAnswerer() With {.SaveAs = xml}
+            DevicePagePhone.CallMember(mPage, "Configuration_Changed", Nothing, EventArgs.Empty)
+        End Using
         Dim back As Dictionary(Of String, PackageInfo) = iPhoneSoftXmlManager.GetSoftDictoryFromXml(xml)
         Assert.Equal(New String() {"com.example.notes", "com.example.tally"}, back.Keys.OrderBy(Function(k) k).ToArray())
     End Sub

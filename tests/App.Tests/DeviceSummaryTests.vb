@@ -32,6 +32,8 @@ Public Class DeviceSummaryTests
         page.Show()
         Assert.True(DevicePagePhone.PumpUntil(Function() Text(page, "lblNameValue") = "Summary Phone"))
         Assert.EndsWith("C39SUMM", Text(page, "lblSerialValue"))
+        Assert.Contains("(iPhone4,1)", Text(page, "lblProductTypeValue"))
+        Assert.Contains("5.1.1(9B206)", Text(page, "lblProductVersionValue"))
         Dim capacity As Welmero.Components.tbDeviceCapacity = CType(DevicePagePhone.Member(page, "tbCapacity"), Welmero.Components.tbDeviceCapacity)
         Assert.True(DevicePagePhone.PumpUntil(Function() capacity.TotalCapacity.Capacity = 16000000000L), "no capacity")
         Assert.Equal(4000000000L, capacity.AvailableCapacity.Capacity)
@@ -76,6 +78,26 @@ Public Class DeviceSummaryTests
         Assert.Equal("1234", Text(page, "lblEcidValue"))
         DevicePagePhone.CallMember(page, "btn_EntryRecovery_Click", Nothing, EventArgs.Empty)
         Assert.True(DevicePagePhone.PumpUntil(Function() mPhone.Manager.ConnectedDevices.Any(Function(d) d.SerialNumber = "C39SUMM")), "the phone did not come back")
+        ' Its node in the main window's tree goes with it.
+        Assert.Empty(mPhone.Window.Tree.Nodes)
+    End Sub
+
+    ' Clearing caches empties the applications' caches and the phone's own (Library/Caches), and
+    ' removes the archive a cached download names.
+    <Fact>
+    Public Sub ClearingCachesEmptiesTheApplicationsAndThePhonesCaches()
+        mPhone.Installed("Notes", "com.example.notes", "1.2")
+        Dim files As String() = {mPhone.OnPhone("/Applications/com.example.notes/Library/Caches/a.cache"),
+            mPhone.OnPhone("/Library/Caches/Metadata.dl_com.example.old.plist"), mPhone.OnPhone("/ApplicationArchives/com.example.old.zip")}
+        For Each f As String In files
+            Directory.CreateDirectory(Path.GetDirectoryName(f))
+            File.WriteAllText(f, "x")
+        Next
+        Dim page As New iPhoneSummaryForm(mPhone.Window.App, mPhone.Device, FunctionKey.None)
+        mPage = page
+        page.Show()
+        DevicePagePhone.CallMember(page, "btnClearRubbish_Click", Nothing, EventArgs.Empty)
+        Assert.DoesNotContain(files, AddressOf File.Exists)
     End Sub
 
 End Class

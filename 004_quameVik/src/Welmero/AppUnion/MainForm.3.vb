@@ -44,9 +44,7 @@ Namespace Welmero.AppUnion
                     ' Calls with True and False bracket the page being added. The False call is
                     ' reached only when adding the page did not throw.
                     CheckDeviceTipNode(True)
-                    ' CallByName looks up the method on the returned page by name at run time. If
-                    ' no member has that name, the error only shows up here and is caught below.
-                    CallByName(Me.AddForm2MainContainer(New iPhoneDeviceForm(Me, e.Device)), "", CallType.Method)
+                    Me.AddForm2MainContainer(New iPhoneDeviceForm(Me, e.Device))
                     CheckDeviceTipNode(False)
                     ' CType throws InvalidCastException when the device is not an iPhoneDevice.
                     ' The catch below then skips the remaining cookies and the balloon notice. IIf
@@ -95,7 +93,7 @@ Namespace Welmero.AppUnion
             Try
                 If e.Action = DeviceAction.Alive Then
                     CheckDeviceTipNode(True)
-                    CallByName(Me.AddForm2MainContainer(New iPhoneSummaryForm(Me, e.Device, FunctionKey.None, True)), "", CallType.Method)
+                    Me.AddForm2MainContainer(New iPhoneSummaryForm(Me, e.Device, FunctionKey.None, True))
                     CheckDeviceTipNode(False)
                 ElseIf e.Action = DeviceAction.Death Then
                     Me.RemovefromMainContainer(e.DeviceSerialNumber)

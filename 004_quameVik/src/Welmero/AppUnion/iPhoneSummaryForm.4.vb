@@ -87,7 +87,7 @@ Namespace Welmero.AppUnion
 
 #Region "更新列表"
         Private Sub RemoveDeviceNode()
-            Dim pRoot As tbTreeNode = Me.iApp.MainTreeView.Nodes("")
+            Dim pRoot As tbTreeNode = Me.iApp.MainTreeView.Nodes(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157828))
 
             If pRoot IsNot Nothing Then
                 ' Device nodes are keyed by this form's Name, so the removal only touches this
@@ -215,7 +215,7 @@ Namespace Welmero.AppUnion
                 pArchiveInfo = CType(Me.pDevice.LookupArchive(), Dictionary(Of Object, Object))
 
                 If pRootPath.Length > 0 Then
-                    pFiles = Me.pDevice.GetFiles(pRootPath, True)
+                    pFiles = Me.pDevice.GetFiles(pRootPath.TrimEnd("/"c) & "/Library/Caches", True)
 
                     For pIndex = 0 To pFiles.Length - 1
                         pFileName = pFiles(pIndex)

@@ -240,7 +240,7 @@ Namespace Welmero.AppUnion
 			pbDevice.Image = GetDeviceImage(strValue, CStr(CInt(Krb397Z32L.DeviceColor)))
 			Dim buildVersion As String = CStr(Krb397Z32L.GetDeviceValue(DeviceInfoKey.BuildVersion))
 			deviceInfo.BuildVersion = buildVersion
-			lblProductTypeValue.Text = String.Concat(String.Format("", aRs3wpgeYS, GetProductTypeName(strValue)), GetRegionText(Krb397Z32L.RegionInfo))
+			lblProductTypeValue.Text = String.Concat(String.Format("{0}{1}", aRs3wpgeYS, GetProductTypeName(strValue)), GetRegionText(Krb397Z32L.RegionInfo))
 
 			Dim activationDate As String = CStr(Krb397Z32L.GetDeviceValue(DeviceInfoKey.ActivationDate))
 			deviceInfo.ActivationDate = activationDate
@@ -250,7 +250,7 @@ Namespace Welmero.AppUnion
 			deviceInfo.SerialNumber = strValue
 			productVersion = Krb397Z32L.ProductVersion
 			deviceInfo.ProductVersion = productVersion
-			lblProductVersionValue.Text = String.Format("", aul, productVersion, tbDeviceInfoHelper.GetProductVersion(deviceInfo))
+			lblProductVersionValue.Text = String.Format("{0}{1}{2}", aul, productVersion, tbDeviceInfoHelper.GetProductVersion(deviceInfo))
 
 			g5F34wh0tl = CStr(Krb397Z32L.GetDeviceValue(DeviceInfoKey.ModelNumber))
 			deviceInfo.ModelNumber = g5F34wh0tl

@@ -409,9 +409,9 @@ Partial Public Class iPhoneSummaryForm
         Me.bSgoMBfL9(sender, e)
     End Sub
 
-    ''' <summary>Where the applications' data lie on the device (their containers).</summary>
+    ''' <summary>The user's home as the device's file service names it: its Library/Caches is cleared.</summary>
     Private Function GetRubbishRootPath() As String
-        Return "/Applications"
+        Return If(Me.pDevice.Jailbreaked, Me.pDevice.iPath.Mobile, Me.pDevice.iPath.Media)
     End Function
 
     Private Function CreateDefaultSalesInfo() As SalesInfoPara

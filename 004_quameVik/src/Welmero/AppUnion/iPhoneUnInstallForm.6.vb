@@ -176,7 +176,7 @@ Partial Public Class iPhoneUnInstallForm
         Else
             path = ""
             dialog = New SaveFileDialog
-            dialog.Filter = String.Format("Welmero.CoreFoundation.Common.mixinmulu", "xml")
+            dialog.Filter = String.Format("{0}|*.{0}", "xml")
             ' The default file name is the device product type with an .xml extension.
             dialog.FileName = String.Format("{0}.xml", Me.mDevice.DeviceProductType)
             If dialog.ShowDialog() = DialogResult.OK Then

@@ -11,7 +11,7 @@ Partial Class iPhoneUnInstallForm
 
 #Region "遍历删除 应用程序"
     Private Function GetNoRepeatFilePath(ByVal filePath As String, ByVal info As KyviXRJSu9vnHkfasFh) As String
-        Dim extension As String = ""
+        Dim extension As String = Path.GetExtension(filePath)
         filePath = Path.Combine(Path.GetDirectoryName(filePath), Common.ReplaceWinIllegalName(Path.GetFileNameWithoutExtension(filePath)) & extension)
         ' When bSgoMBfL9 is False, the sanitized path is returned even if a file already exists
         ' there.
@@ -27,7 +27,7 @@ Partial Class iPhoneUnInstallForm
             If index <= 0 Then
                 newPath = filePath
             Else
-                newPath = String.Format("", filePath, index, extension)
+                newPath = String.Format("{0}({1}){2}", Path.ChangeExtension(filePath, Nothing), index, extension)
             End If
             If Not File.Exists(newPath) Then
                 Exit Do

@@ -79,10 +79,24 @@ Public Class ContactsTests
         Assert.Equal("555-0101", Grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "Lee Ann").Cells(1).Value)
         SelectRow("Lee Ann")
         Assert.Equal("Acme", CType(Member("txtCompany"), tbTextBox).Text)
+        ' Viewing a contact is no edit: the buttons stay usable, Save stays off.
+        Assert.True(CType(Member("btnAdd"), tbButton).Enabled)
         ' A group node lists its members only.
-        tree.SelectedNode = tree.Nodes.Cast(Of tbTreeNode)().First(Function(n) n.Text = "Family")
+        Dim family As tbTreeNode = tree.Nodes.Cast(Of tbTreeNode)().First(Function(n) n.Text = "Family")
+        tree.SelectedNode = family
         PumpUntil(Function() Grid.RowCount = 1)
         Assert.Equal({"Lee Ann"}, Rows().ToArray())
+        SelectRow("Lee Ann")
+        Assert.False(CType(Member("btnSave"), tbButton).Enabled)
+
+        ' The group's delete mark (answered OK) takes the group off the phone.
+        CallPage("DeleteGroup", family)
+        PumpUntil(Function() Not PhoneRecords().ContainsKey("Group3"))
+        Assert.False(PhoneRecords().ContainsKey("Group3"))
+        ' A new group kept under the name it is offered reaches the phone.
+        CallPage("AddNode")
+        tree.SelectedNode.EndEdit(False)
+        Assert.Contains(PhoneRecords().Values.Cast(Of Dictionary(Of Object, Object))(), Function(r) CStr(If(r.ContainsKey("GroupName"), r("GroupName"), "")) = tree.SelectedNode.Text)
     End Sub
 
     <Fact>
@@ -119,12 +133,18 @@ Public Class ContactsTests
     Public Sub ImportsAndExportsvCards()
         Dim card As String = Path.Combine(mPhone.Root, "dana.vcf")
         File.WriteAllText(card, "BEGIN:VCARD" & vbCrLf & "VERSION:3.0" & vbCrLf & "N:Wu;Dana;;;" & vbCrLf & "FN:Dana Wu" & vbCrLf &
-                          "TEL;TYPE=CELL:555-0199" & vbCrLf & "EMAIL;TYPE=WORK:dana@example.com" & vbCrLf & "CATEGORIES:Friends" & vbCrLf & "END:VCARD" & vbCrLf)
-        ' Import, as the page's import worker does it: the card's contact and its group reach the phone.
-        Dim contacts As iPhoneContact = CType(Member("deviceContacts"), iPhoneContact)
-        Assert.True(quameVik.ContactHelper.ImportFromvCard(New String() {card}, contacts, Nothing, Nothing))
+                          "TEL;TYPE=CELL:555-0199" & vbCrLf & "EMAIL;TYPE=WORK:dana@example.com" & vbCrLf & "CATEGORIES:Friends" & vbCrLf & "END:VCARD" & vbCrLf &
+                          "BEGIN:VCARD" & vbCrLf & "VERSION:3.0" & vbCrLf & "N:Park;Evan;;;" & vbCrLf & "FN:Evan Park" & vbCrLf & "END:VCARD" & vbCrLf)
+        ' Import from the menu, the file chosen: both cards reach the phone, the first in its group, the
+        ' second (no categories) in none.
+        mAnswer.SaveAs = card
+        CallPage("ImportFromvCard")
+        PumpUntil(Function() PhonePeople().Contains("Park Evan"))
         Assert.Contains("Wu Dana", PhonePeople())
-        Assert.Contains(PhoneRecords().Values.Cast(Of Dictionary(Of Object, Object))(), Function(r) CStr(If(r.ContainsKey("GroupName"), r("GroupName"), "")) = "Friends")
+        Assert.Contains("Park Evan", PhonePeople())
+        Dim friends As Dictionary(Of Object, Object) = PhoneRecords().Values.Cast(Of Dictionary(Of Object, Object))().Single(Function(r) CStr(If(r.ContainsKey("GroupName"), r("GroupName"), "")) = "Friends")
+        Assert.Single(CType(friends("Members"), IList))
+        Dim contacts As iPhoneContact = CType(Member("deviceContacts"), iPhoneContact)
 
         ' Export of what the phone holds, read again, gives the same card back.
         Assert.True(contacts.Load())

@@ -190,7 +190,7 @@ End Class
 
 ' Answers the questions (modal windows) a page asks while a test runs, as a user would: every
 ' 100 ms each modal window gets the answer the test's rule gives it (OK without a rule; None leaves
-' the window to the test). A save dialog gets the file SaveAs, a question's text box the text TypeIn.
+' the window to the test). A save or open dialog gets the file SaveAs, a question's text box the text TypeIn.
 Public Class DialogAnswerer
     Implements IDisposable
 
@@ -220,7 +220,7 @@ Public Class DialogAnswerer
             Kinds.Add(f.GetType().Name)
             If SaveAs IsNot Nothing Then
                 Dim fileName As ComboBox = AllControls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso Not c.GetType().Name.Contains("Dir"))
-                Dim save As Button = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save")
+                Dim save As Button = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open")
                 If fileName IsNot Nothing AndAlso save IsNot Nothing Then
                     fileName.Text = SaveAs
                     save.PerformClick()

@@ -94,13 +94,21 @@ Public Class MediaLibraryTests
 
     <Fact>
     Public Sub AddedSongIsInTheDeviceDatabaseAndList()
-        CallPage("AddMedia", New String() {Song("Second.mp3", "Second", "Band")}, Tree.Nodes("Music"), MediaType.Audio)
+        ' The title comes from the song's tags, not from its file name.
+        CallPage("AddMedia", New String() {Song("track02.mp3", "Second", "Band")}, Tree.Nodes("Music"), MediaType.Audio)
         Assert.Contains("Second", Titles())
+        ' A ringtone (.m4r) goes into the ringtones.
+        Dim bell As String = Path.Combine(mPhone.Root, "bell.m4r")
+        File.WriteAllBytes(bell, New Byte(1023) {})
+        Tree.SelectedNode = Tree.Nodes("Ringtones")
+        CallPage("AddMedia", New String() {bell}, Tree.Nodes("Ringtones"), MediaType.Ringtone)
+        Assert.Contains("bell", Titles())
 
         CType(Member("btnSync"), tbButton).PerformClick()
         Dim added As Track = Library().Tracks.Cast(Of Track)().Single(Function(t) t.Title = "Second")
         Assert.True(mPhone.Device.Exists(added.FilePath))
         Assert.Equal("Band", added.Artist)
+        Assert.True(mPhone.Device.Exists(Library().Tracks.Cast(Of Track)().Single(Function(t) t.MediaType = MediaType.Ringtone).FilePath))
     End Sub
 
     <Fact>
@@ -115,11 +123,30 @@ Public Class MediaLibraryTests
         PumpUntil(Function() Titles().Contains("First"))
         SelectRow("First")
         CallPage("SubNodeClick", New ToolStripMenuItem("Road"), EventArgs.Empty)
+        ' The playlist opens with its song.
+        Tree.SelectedNode = Tree.Nodes("Movies")
+        Tree.SelectedNode = node
+        Assert.Equal({"First"}, Titles())
         CType(Member("btnSync"), tbButton).PerformClick()
         Dim road As SharePodLib.Parsers.iTunesDB.Playlist = Library().Playlists.GetPlaylistByName("Road")
         Assert.Equal("First", Assert.Single(road.Tracks).Title)
 
-        CallPage("SubDeletePlaylist", "Road", Tree.Nodes.Cast(Of tbTreeNode)().Single(Function(n) n.Text = "Road"))
+        ' Read again, the song can be taken out of it (the menu offers it) and stays out.
+        CallPage("btnReload_Click", mPage, EventArgs.Empty)
+        node = Tree.Nodes.Cast(Of tbTreeNode)().Single(Function(n) n.Text = "Road")
+        Tree.SelectedNode = node
+        SelectRow("First")
+        CallPage("cmsDevice_Opening", Nothing, New System.ComponentModel.CancelEventArgs())
+        Assert.True(CType(Member("tsmiRemoveFromPlaylist"), ToolStripMenuItem).Enabled)
+        CallPage("SubRemoveTracks")
+        Tree.SelectedNode = Tree.Nodes("Movies")
+        Tree.SelectedNode = node
+        Assert.Empty(Titles())
+        CType(Member("btnSync"), tbButton).PerformClick()
+        Assert.Empty(Library().Playlists.GetPlaylistByName("Road").Tracks)
+
+        ' Its delete button takes it off the device.
+        CType(Member("btnDeletePlaylist"), tbButton).PerformClick()
         CType(Member("btnSync"), tbButton).PerformClick()
         Assert.Null(Library().Playlists.GetPlaylistByName("Road"))
     End Sub

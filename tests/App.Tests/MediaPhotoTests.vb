@@ -72,6 +72,13 @@ Public Class MediaPhotoTests
         Using exported As New Bitmap(Path.Combine(target, "IMG_0002.JPG"))
             Assert.Equal(64, exported.Width)
         End Using
+
+        ' Once the upload is done the page is free again: the photo can be deleted.
+        PumpUntil(Function() Not CBool(Member("mIsUploading")) AndAlso Not CBool(Member("mIsBusy")))
+        SelectOnly("/DCIM/100APPLE/IMG_0002.JPG")
+        CallPage("DoDelete")
+        PumpUntil(Function() Not File.Exists(mPhone.OnPhone("/DCIM/100APPLE/IMG_0002.JPG")))
+        Assert.False(File.Exists(mPhone.OnPhone("/DCIM/100APPLE/IMG_0002.JPG")))
     End Sub
 
     <Fact>

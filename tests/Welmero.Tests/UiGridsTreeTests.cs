@@ -12,10 +12,12 @@ public class UiGridsTreeTests
     {
         public ClickNode(string name, string text) : base(name, text) { }
 
+        // As a mouse click: down, up, then the click.
         public void ClickAt(int x, int y)
         {
             OnMouseDown(new MouseEventArgs(MouseButtons.Left, 1, x, y, 0));
             OnMouseUp(new MouseEventArgs(MouseButtons.Left, 1, x, y, 0));
+            OnClick(System.EventArgs.Empty);
         }
     }
 

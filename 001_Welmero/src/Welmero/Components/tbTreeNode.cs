@@ -615,6 +615,14 @@ namespace Welmero.Components
             if (!Checked) Checked = true;
         }
 
+        /// <summary>
+        /// A node is selected by ClickAt alone: RadioButton's click, which under Mono turns over a
+        /// button whose AutoCheck is off (Windows leaves it as it is), is not passed on.
+        /// </summary>
+        protected override void OnClick(EventArgs e)
+        {
+        }
+
         protected override void OnMouseDoubleClick(MouseEventArgs e)
         {
             if (!mIsGroup && mChildNodes.Count > 0 && !PlusMinusBounds.Contains(e.Location)) Toggle();

@@ -549,8 +549,8 @@ namespace Welmero.CoreFoundation
             get { return NickNames.Count > 0 ? NickNames[0].Value : string.Empty; }
         }
 
-        /// <summary>The groups the card belongs to, joined by ",".</summary>
-        public string Category { get; set; }
+        /// <summary>The groups the card belongs to, joined by "," ("" when it names none).</summary>
+        public string Category { get; set; } = string.Empty;
 
         /// <summary>DateTime.MinValue when the card has none.</summary>
         public DateTime Birthday { get; set; }

@@ -10,15 +10,13 @@ Partial Public Class ContactForm
 
     Private MenuEvent As ContextMenuStrip
 
-    Private _NewContacting As Boolean
-
     Private Sub Set_Contact(ByVal e As Contact)
         Dim iMenu As ToolStripMenuItem
         Dim Cont As ContactBase
         Dim itemKind As ItemType
-        ' _NewContacting is True only while the text fields and the group box are filled, and it
-        ' is reset before the sections are rebuilt.
-        Me._NewContacting = True
+        ' _loading is True only while the text fields and the group box are filled, and it is
+        ' reset before the sections are rebuilt.
+        Me._loading = True
         If e Is Nothing Then
             e = New Contact()
         End If
@@ -57,7 +55,7 @@ Partial Public Class ContactForm
             Next
             Me.cboGroup.SelectedIndex = selectIndex
         End If
-        Me._NewContacting = False
+        Me._loading = False
 
         ' Every menu entry is shown first. Each section added below then hides one entry by its
         ' name.

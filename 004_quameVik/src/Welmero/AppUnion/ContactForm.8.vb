@@ -217,7 +217,7 @@ Partial Public Class ContactForm
         SaveAndReadContacts(False, Nothing)
 
         group = New ContactGroup()
-        group.ChangeType = ChangeType.None
+        group.ChangeType = ChangeType.[New]
         group.Name = Language.GetString("NewGroup")
 
         node = CreateGroupNode(group)
@@ -233,9 +233,9 @@ Partial Public Class ContactForm
             _editingNode = node
             g = node.Tag
 
-            ' After confirmation, a group whose ChangeType is None is left as it is, though
+            ' After confirmation, a new group not yet on the phone is left as it is, though
             ' _editingNode is already set.
-            If g.ChangeType = ChangeType.None Then Exit Sub
+            If g.ChangeType = ChangeType.[New] Then Exit Sub
 
             g.ChangeType = ChangeType.Deleted
 

@@ -188,6 +188,7 @@ DoExit:
                 ' Completion is reported even after a stop, with the total passed as both values.
                 SetProgress("", totalLength, totalLength, ProgressAction.Completed)
                 SetFocus(Me, True)
+                SetBusyState(Me, False)
 
                 SetAbortVisible(False)
                 UpdateControlEnableState(True)

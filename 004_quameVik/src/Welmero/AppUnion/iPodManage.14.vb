@@ -233,7 +233,7 @@ Partial Public Class iPodManage
     End Sub
 
     Private Sub tvwDevice_DischargeButtonClick(ByVal sender As System.Object, ByVal e As Welmero.Components.tbTreeView_DischargeButtonClick_EventArgs)
-        SubDeletePlaylist(CStr(e.Node.Tag), CType(e.Node, Welmero.Components.tbTreeNode))
+        SubDeletePlaylist(e.Node.Text, CType(e.Node, Welmero.Components.tbTreeNode))
     End Sub
 
     Public Sub SubNode_TreeNodeTextValidating(ByVal sender As Object, ByVal e As Welmero.Components.tbTreeNodeCancelEventArgs)
@@ -291,7 +291,7 @@ Partial Public Class iPodManage
     End Sub
 
     Private Sub ctxtmenuRemPlaylist_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        SubDeletePlaylist(CStr(Me.tvwDevice.SelectedNode.Tag), Me.tvwDevice.SelectedNode)
+        SubDeletePlaylist(Me.tvwDevice.SelectedNode.Text, Me.tvwDevice.SelectedNode)
     End Sub
 
     Private Sub tsmiCorrectionMusicLRC_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiCorrectionMusicLRC.Click

@@ -26,10 +26,10 @@ Partial Public Class iPodManage
             e.Cancel = True
         Else
             canRemove = False
-            ' Removing is allowed only for ordinary user playlists, found by the node's Tag, never
+            ' Removing is allowed only for ordinary user playlists, found by the node's text, never
             ' for master, podcast, smart or distinguished ones.
-            If Me.tvwDevice.SelectedNode.Name.StartsWith("master playlist playlist _") Then
-                Dim selectedPlaylist As SharePodLib.Parsers.iTunesDB.Playlist = Me.mIPod.Playlists(CStr(Me.tvwDevice.SelectedNode.Tag))
+            If Me.tvwDevice.SelectedNode.Name.StartsWith(PlaylistNodeKeyPrefix) Then
+                Dim selectedPlaylist As SharePodLib.Parsers.iTunesDB.Playlist = Me.mIPod.Playlists(CStr(Me.tvwDevice.SelectedNode.Text))
                 If Not selectedPlaylist.IsMaster AndAlso Not (selectedPlaylist.IsPodcastPlaylist OrElse selectedPlaylist.IsSmartPlaylist) AndAlso selectedPlaylist.Kind = DistinguishedKind.None Then
                     canRemove = True
                 End If

@@ -195,6 +195,7 @@ Partial Public Class iPodManage
         Try
             Dim fileTag As TagLib.File = TagLib.File.Create(filename)
 
+            retTracks.Title = fileTag.Tag.Title
             retTracks.Album = fileTag.Tag.Album
             retTracks.Artist = fileTag.Tag.FirstPerformer
             retTracks.AlbumArtist = fileTag.Tag.FirstAlbumArtist

@@ -58,8 +58,8 @@ Partial Public Class iPodManage
             Dim NoMatchPic As New List(Of String)
             Dim file As String
             ' For ringtones, an .mp3 that has a matching .jpg queues the .jpg path in place of the
-            ' audio file, and an .mp3 without one is reported as unsupported. Other extensions are
-            ' dropped without a report.
+            ' audio file, and an .mp3 without one is reported as unsupported; an .m4r goes as it
+            ' is. Other extensions are dropped without a report.
             For Each file In Files
                 If (iMediaType = SharePodLib.Parsers.iTunesDB.MediaType.RINGTONE) Then
                     picFile = IO.Path.GetExtension(file).ToLower()
@@ -72,7 +72,7 @@ Partial Public Class iPodManage
                                 NoSupportPatch.Add(file)
                             End If
                             Exit Select
-                        Case ".jpg"
+                        Case ".jpg", ".m4r"
                             NoMatchPic.Add(file)
                             Exit Select
                     End Select

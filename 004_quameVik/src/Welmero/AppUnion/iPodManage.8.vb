@@ -80,6 +80,7 @@ Partial Public Class iPodManage
 
         ' This key must match the one built in AddSubNode from the prefix and the playlist Id.
         Dim node As tbTreeNode = CType(Me.tvwDevice.Nodes(PlaylistNodeKeyPrefix & CStr(playlist.Id)), tbTreeNode)
+        node.Tag = playlist.Tracks
         node.NodeCountNumber = CStr(playlist.TrackCount)
     End Sub
 
@@ -99,6 +100,7 @@ Partial Public Class iPodManage
                 ' playlist.
                 trackList.Add(row)
             Next
+            Me.tvwDevice.SelectedNode.Tag = track.Tracks
 
             Me.dgvDetail.SuspendLayout()
             ' Rows are gathered first and removed after the loop, so SelectedRows is not changed

@@ -286,6 +286,12 @@ namespace SharePodLib.Parsers.iTunesDB
             return Items.Count > 0 ? Items[0] : null;
         }
 
+        /// <summary>The playlist of that name (null when there is none).</summary>
+        public Playlist this[string name]
+        {
+            get { return GetPlaylistByName(name); }
+        }
+
         public Playlist GetPlaylistByName(string name)
         {
             foreach (Playlist playlist in Items)

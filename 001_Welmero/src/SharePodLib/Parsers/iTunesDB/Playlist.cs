@@ -314,18 +314,20 @@ namespace SharePodLib.Parsers.iTunesDB
             }
         }
 
-        /// <summary>The tracks of the playlist's entries, in order (groups are skipped).</summary>
-        public IEnumerable<Track> Tracks
+        /// <summary>The tracks of the playlist's entries, in order (groups are skipped), in a new list.</summary>
+        public List<Track> Tracks
         {
             get
             {
+                List<Track> tracks = new List<Track>();
                 foreach (PlaylistItem item in _items)
                 {
                     if (!item.IsPodcastGroup && item.Track != null)
                     {
-                        yield return item.Track;
+                        tracks.Add(item.Track);
                     }
                 }
+                return tracks;
             }
         }
 

@@ -46,7 +46,9 @@ namespace WebStandIn
             if (p.StartsWith("/screenshot/shell/")) return ScreenshotShell(req.Path.Substring(18));
             switch (p)
             {
-                case "/tui": return StoreIndex(req);
+                case "/tui":
+                case "/home":
+                    return StoreIndex(req);
                 case "/app/detail":
                 case "/app/itunes":
                     return AppPage(req, req["id"]);
@@ -111,6 +113,8 @@ namespace WebStandIn
         /// <summary>An app's page with the elements the program reads when it makes the download task.</summary>
         static Reply AppPage(Request req, string id)
         {
+            // The program's install links name a store app "pkgid" and its id.
+            if (id.StartsWith("pkgid", StringComparison.OrdinalIgnoreCase)) id = id.Substring(5);
             var a = Apps().FirstOrDefault(x => x[Id] == id || x[Bundle] == id);
             if (a == null) return Reply.NotFound("no app " + id);
             string body = string.Format(

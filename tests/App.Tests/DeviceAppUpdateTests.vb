@@ -26,7 +26,14 @@ Public Class DeviceAppUpdateTests
                 Assert.True(DevicePagePhone.PumpUntil(Function() found().Key IsNot Nothing), "the store gave no update")
                 Assert.Equal("1.2.0", found().Value.First().Version)
                 Dim grid As DataGridView = CType(DevicePagePhone.Member(update, "grid"), DataGridView)
-                Assert.True(DevicePagePhone.PumpUntil(Function() grid.Rows.Cast(Of DataGridViewRow)().Any(Function(r) r.Cells.Cast(Of DataGridViewCell)().Any(Function(c) TypeOf c.Value Is String AndAlso CStr(c.Value) = "com.example.pocketnotes"))), "the update is not listed")
+                Dim row As Func(Of DataGridViewRow) = Function() grid.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) r.Cells.Cast(Of DataGridViewCell)().Any(Function(c) TypeOf c.Value Is String AndAlso CStr(c.Value) = "com.example.pocketnotes"))
+                Assert.True(DevicePagePhone.PumpUntil(Function() row() IsNot Nothing), "the update is not listed")
+                ' The row's update button downloads the store's package and installs it on the phone.
+                Dim button As DataGridViewColumn = CType(DevicePagePhone.Member(update, "tbInstallResultCol"), DataGridViewColumn)
+                GetType(DataGridView).GetMethod("OnCellClick", DevicePagePhone.Flags).Invoke(grid, New Object() {New DataGridViewCellEventArgs(button.Index, row().Index)})
+                Dim info As String = phone.OnPhone("/Applications/com.example.pocketnotes/PocketNotes.app/Info.plist")
+                Assert.True(DevicePagePhone.PumpUntil(Function() IO.File.Exists(info) AndAlso IO.File.ReadAllText(info).Contains("1.2.0")), "the update is not installed")
+                Assert.True(DevicePagePhone.PumpUntil(Function() row() Is Nothing), "the installed update is still listed")
                 apps.Close()
             End Using
         End Using

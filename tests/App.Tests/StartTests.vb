@@ -95,7 +95,9 @@ Public Class StartTests
     End Sub
 
     ' The tray menu's "check for updates" asks the program's server (the web stand-in) for a newer
-    ' version; the stand-in has 2.1.0, newer than this build, and the tray balloon tells of it.
+    ' version; the stand-in has 2.1.0, newer than this build, and the tray balloon tells of it. A
+    ' click on the balloon downloads the package (not into the program's folder) and LiveUpdateForm
+    ' offers it; quitting the program then hands the package to the updater (LiveUpdate unpacks it).
     <Fact>
     Public Sub CheckForUpdatesFindsTheServersNewerVersionAndTellsOfIt()
         Using web As New WebTestApp(), answer As New DialogAnswerer()
@@ -110,6 +112,54 @@ Public Class StartTests
                     Threading.Thread.Sleep(20)
                 End While
                 Assert.EndsWith(" 2.1.0", icon.BalloonTipText)
+                GetType(NotifyIcon).GetMethod("OnBalloonTipClicked", flags).Invoke(icon, New Object() {EventArgs.Empty})
+                Dim upgrade As Func(Of Form) = Function() CType(GetType(MainForm).GetField("frmUpgrade", flags).GetValue(form), Form)
+                WebTestApp.PumpUntil(Function() upgrade() IsNot Nothing AndAlso upgrade().Visible)
+                Assert.IsType(Of LiveUpdateForm)(upgrade())
+                Assert.True(upgrade().Visible, "LiveUpdateForm is not shown")
+                Assert.False(File.Exists(Path.Combine(Welmero.CoreFoundation.Folder.AppFolder, "LiveUpdate.exe")), "the package is in the program's folder, where LiveUpdate deletes it")
+                Dim unpacked As String = Path.Combine(CStr(GetType(MainForm).GetField("CurrentUpdatePath", flags).GetValue(form)), "update", "LiveUpdate.config")
+                IniSetting.SetRememberOnClose(True)
+                IniSetting.SetMinizedOnClose(False)
+                form.Close()
+                Assert.True(File.Exists(unpacked), "the package was not unpacked for the updater")
+            Finally
+                form.Dispose()
+            End Try
+        End Using
+    End Sub
+
+    ' A link handed to the program (its command line; the pages' welmero: links come the same way)
+    ' names an action: installsingleapp brings up the store's page with the app's page, and a
+    ' filename= of a local .ipa puts the package in the local list.
+    <Fact>
+    Public Sub CommandLineLinksShowTheStoresAppAndAddALocalPackage()
+        Using web As New WebTestApp(), answer As New DialogAnswerer()
+            Dim form As MainForm = StartMainForm()
+            Try
+                Dim link As String = "welmero://" & tbUrlHelper.GetWWWAndSSLDomainUrl() & "/?"
+                form.ProcessAutoInstallArgs(link & "action=installsingleapp&pkgid=pkgid1004", True) ' stubs/web/data/apps.txt: Sky Weather
+                Dim store As SoftwareForm = Container(form).Controls.OfType(Of SoftwareForm)().First(Function(p) p.Name = "Search")
+                Dim title As Func(Of String) = Function() CType(DevicePagePhone.CallMember(store, "SelectedBrowser"), tbWebBrowser)?.PlainDocumentTitle
+                WebTestApp.PumpUntil(Function() title() = "Sky Weather")
+                Assert.Equal("Sky Weather", title())
+                Assert.True(store.Visible, "the store's page is not shown")
+                ' The web windows hand their pages' desktop calls to the store's page the same way.
+                Using info As New frmWebInfo(form, WebStyle.Profile, "javascript:window.external.CallDesktopToDo(" & Welmero.CoreFoundation.WebUrl.ServerHost & "/app/detail?id=1001", "")
+                    info.Show()
+                    WebTestApp.PumpUntil(Function() title() = "Pocket Notes")
+                End Using
+                Assert.Equal("Pocket Notes", title())
+
+                Dim ipa As String = Path.Combine(Directory.CreateDirectory(mData).FullName, "SkyWeather.ipa")
+                File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "files", "SkyWeather-3.1.0.ipa"), ipa)
+                form.ProcessAutoInstallArgs(link & "filename=" & ipa, True)
+                Dim local As LocalSoftForm = Container(form).Controls.OfType(Of LocalSoftForm)().First()
+                CType(form, IApplication).MainTreeView.SelectedNode = AllNodes(CType(form, IApplication).MainTreeView.Nodes).First(Function(n) n.Name.StartsWith(local.Name, StringComparison.OrdinalIgnoreCase))
+                Dim grid As DataGridView = CType(DevicePagePhone.Member(local, "dgvSoft"), DataGridView)
+                Dim listed As Func(Of Boolean) = Function() grid.Rows.Cast(Of DataGridViewRow)().Any(Function(r) CStr(r.Cells(ColumnName.ColSoftPath).Value) = ipa)
+                WebTestApp.PumpUntil(listed)
+                Assert.True(listed(), "the package is not in the local list")
             Finally
                 form.Dispose()
             End Try

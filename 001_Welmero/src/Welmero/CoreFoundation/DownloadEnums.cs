@@ -109,13 +109,16 @@ namespace Welmero.CoreFoundation
         SkyDrive = 6
     }
 
-    /// <summary>The kind of address the server hands out for a download.</summary>
+    /// <summary>
+    /// The kind of address the server hands out for a download. The device's and the local
+    /// library's update pages name the same kinds differently (Normal/Node, InterfaceUrl/Plugin).
+    /// </summary>
     public enum ShortHandType
     {
         Normal = 0,
-        Node = 1,
+        Node = Normal,
         InterfaceUrl = 2,
-        Plugin = 3,
+        Plugin = InterfaceUrl,
         Music = 4,
         Image = 5,
         Device = 6,

@@ -480,20 +480,23 @@ namespace Welmero.CoreFoundation
         }
 
         /// <summary>
-        /// The value of <paramref name="name"/> in a query ("a=1&amp;b=2", or a whole address) whose
-        /// pairs are split by <paramref name="separator"/>; "" when it is not there.
+        /// The value of <paramref name="name"/> in a query ("a=1&amp;b=2", or a whole address) that
+        /// follows <paramref name="queryStart"/> (the server's address or a marker such as
+        /// "query/", where it stands before the first pair) and its "?"; "" when it is not there.
         /// </summary>
-        public static string GetParamValueFromQuery(string name, string query, string separator = "&", bool isUrlDecode = false)
+        public static string GetParamValueFromQuery(string name, string query, string queryStart = "", bool isUrlDecode = false)
         {
             if (string.IsNullOrEmpty(query) || name == null)
                 return string.Empty;
-            if (string.IsNullOrEmpty(separator))
-                separator = "&";
             string q = query;
+            int firstPair = q.IndexOf('=') < 0 ? q.Length : q.IndexOf('=');
+            int at = string.IsNullOrEmpty(queryStart) ? -1 : q.IndexOf(queryStart, 0, firstPair, StringComparison.OrdinalIgnoreCase);
+            if (at >= 0)
+                q = q.Substring(at + queryStart.Length);
             int mark = q.IndexOf('?');
-            if (mark >= 0 && separator == "&")
+            if (mark >= 0)
                 q = q.Substring(mark + 1);
-            foreach (string pair in q.Split(new[] { separator }, StringSplitOptions.RemoveEmptyEntries))
+            foreach (string pair in q.Split(new[] { '&' }, StringSplitOptions.RemoveEmptyEntries))
             {
                 int eq = pair.IndexOf('=');
                 string key = eq < 0 ? pair : pair.Substring(0, eq);

@@ -770,11 +770,11 @@ Public Class IniSetting
         Return index
     End Function
 
-    ''' <summary>The folder the program is installed in (where the updater is put).</summary>
+    ''' <summary>The folder the program's update is downloaded to (LiveUpdate): its data folder unless the settings name one.</summary>
     Public Shared Function GetWelmeroDirectory() As String
         Dim strFolder As String = IniClass.GetIniSectionKey("Systemsettings", "WelmeroDirectory", Folder.ConfigIniFile)
         If String.IsNullOrEmpty(strFolder) Then
-            strFolder = Folder.AppFolder
+            strFolder = IO.Path.GetDirectoryName(Folder.ConfigIniFile)
         End If
         Return strFolder
     End Function

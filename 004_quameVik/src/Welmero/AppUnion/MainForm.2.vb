@@ -32,7 +32,7 @@ Partial Public Class MainForm
     ''' </summary>
     Shared Sub New()
         mLanguageInterface = Nothing
-        STRNOFRAMEIDENTIFIER = ""
+        STRNOFRAMEIDENTIFIER = "noframe"
         IsNoFrame = False
     End Sub
 End Class

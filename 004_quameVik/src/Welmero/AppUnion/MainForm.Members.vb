@@ -346,6 +346,8 @@ Partial Public Class MainForm
         AddHandler bgwCheckUpdate.DoWork, AddressOf bgwCheckUpdate_DoWork
         RemoveHandler bgwCheckUpdate.RunWorkerCompleted, AddressOf bgwCheckUpdate_RunWorkerCompleted
         AddHandler bgwCheckUpdate.RunWorkerCompleted, AddressOf bgwCheckUpdate_RunWorkerCompleted
+        RemoveHandler mNotefyIcon.BalloonTipClicked, AddressOf mNotefyIcon_BalloonTipClicked
+        AddHandler mNotefyIcon.BalloonTipClicked, AddressOf mNotefyIcon_BalloonTipClicked
         bgwCheckUpdate.RunWorkerAsync(isUserCheck)
     End Sub
 
@@ -378,6 +380,33 @@ Partial Public Class MainForm
         ElseIf isUserCheck Then
             quameVik.tbMessageBox.Show(Me, Language.GetString("UpdateMessageNoNew"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
+    End Sub
+
+    ''' <summary>
+    ''' The user's go-ahead (a click on the balloon that tells of the newer version): the package is
+    ''' downloaded to where LiveUpdate looks for it, and LiveUpdateForm offers to install it.
+    ''' </summary>
+    Private Sub mNotefyIcon_BalloonTipClicked(ByVal sender As Object, ByVal e As EventArgs)
+        If Not isUpgradeFlashing Then
+            Return
+        End If
+        isUpgradeFlashing = False
+        InitializeUpdateFiles()
+        Dim download As New BackgroundWorker()
+        AddHandler download.DoWork, Sub(s, a) a.Result = New Http().DownLoadFile(strPackageURL, DownloadNewFilePath)
+        AddHandler download.RunWorkerCompleted, AddressOf ShowUpgradeForm
+        download.RunWorkerAsync()
+    End Sub
+
+    Private Sub ShowUpgradeForm(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
+        If e.Error IsNot Nothing OrElse Not CBool(e.Result) Then
+            isUpgradeFlashing = True
+            Return
+        End If
+        needCheck = False
+        Utility.unzip(DownloadNewFilePath, CurrentUpdatePath, New String() {"update"})
+        frmUpgrade = New LiveUpdateForm(Application.ExecutablePath, rawBuildVersion, Path.Combine(CurrentUpdatePath, "update", "LiveUpdate.config"), DownloadNewFilePath, CurrentUpdatePath)
+        frmUpgrade.Show()
     End Sub
 
     Private Sub tsCheckUpdate_Click1(ByVal sender As Object, ByVal e As EventArgs)

@@ -68,10 +68,18 @@ Partial Public Class SoftwareForm
                                         application.Language.GetString("Software_Page_WelmeroTui"), False, True, False, name, "_self", "", False, "")
             TabPage_PageParaMapping(name) = New Object() {para}
             m_UrlToWebPagePara(para.URL) = para
+            Dim webSite As PluginWebSite = TryCast(CType(application, IServiceProvider).GetService(GetType(IPluginWebSite)), PluginWebSite)
+            If webSite IsNot Nothing Then AddHandler webSite.NavigateInWeb, AddressOf NavigateInWeb
         End If
     End Sub
 
 #Region "tabs"
+
+    ''' <summary>A link handed to the program (PluginWebSite.NavigateInWeb): this page comes up and opens it in a tab.</summary>
+    Private Sub NavigateInWeb(ByVal url As String)
+        app.MainTreeView.SelectedNode = app.MainTreeView.Nodes(Me.Name)
+        ShowUrl(url)
+    End Sub
 
     ''' <summary>Opens the page in a tab (see NavToUrl); canClose lets the user close the tab.</summary>
     Private Function ShowWebPage(ByVal url As String, ByVal title As String, ByVal canClose As Boolean, ByVal icon As Object, ByVal showScriptError As Boolean, ByVal pageKey As String, ByVal selectTab As Boolean, ByVal addFirst As Boolean) As tbWebBrowser

@@ -39,12 +39,12 @@ Public Class frmWebInfo
         ' The page calls the desktop by navigating to this script address. The rest of the address
         ' goes to the main site view, and the navigation is cancelled so the script never runs
         ' here.
-        If strNavToUrl.IndexOf("javascript:window.external.CallDesktopToDo(") >= 0 Then
+        If strNavToUrl.IndexOf("javascript:window.external.calldesktoptodo(") >= 0 Then
             Me.WindowState = FormWindowState.Minimized
 
             Dim pluginLoginSvc As PluginWebSite = CType(CType(Me.mApplication, IServiceProvider).GetService(GetType(PluginWebSite)), PluginWebSite)
             If Not pluginLoginSvc Is Nothing Then
-                pluginLoginSvc.NavigateInTonbutui(strNavToUrl.Replace("javascript:window.external.CallDesktopToDo(", ""))
+                pluginLoginSvc.NavigateInTonbutui(strNavToUrl.Replace("javascript:window.external.calldesktoptodo(", ""))
             End If
 
             e.Cancel = True

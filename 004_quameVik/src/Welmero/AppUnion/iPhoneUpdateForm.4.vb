@@ -3,6 +3,7 @@ Imports Welmero.RT
 Imports Welmero.CoreFoundation
 Imports Welmero.Components
 Imports Welmero.CoreFoundation.WebSite
+Imports UpdaterSoftware = Welmero.AppUnion.iPhoneUpdateForm.AppUpdateData.AppUpdateItem
 
 Namespace Welmero.AppUnion
 Partial Public Class iPhoneUpdateForm

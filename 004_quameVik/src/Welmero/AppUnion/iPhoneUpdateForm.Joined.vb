@@ -1,6 +1,7 @@
 Imports Welmero.Components
 Imports Welmero.CoreFoundation
 Imports Welmero.Device
+Imports UpdaterSoftware = Welmero.AppUnion.iPhoneUpdateForm.AppUpdateData.AppUpdateItem
 
 Namespace Welmero.AppUnion
 ''' <summary>
@@ -41,7 +42,7 @@ Partial Public Class iPhoneUpdateForm
         dictDownState = New Dictionary(Of String, UpdaterSoftware)()
         d_donwLoadUrl = New Dictionary(Of String, String)()
         m_dicIconUrls = d_donwLoadUrl
-        updateItems = New Dictionary(Of String, AppUpdateData.AppUpdateItem)()
+        updateItems = dictDownState
         identifierMap = New Dictionary(Of String, String)()
         appList = New List(Of FileSharingPackageInfo)()
         _dicCache = New Dictionary(Of String, MemCache)()

@@ -14,44 +14,6 @@ Partial Public Class iPhoneUpdateForm
     Friend Delegate Sub SetCountHandler(ByVal count As Integer)
     Friend Delegate Sub GetDeviceDataHandler(ByVal packages As List(Of FileSharingPackageInfo))
 
-    ''' <summary>One application to update: its row in the grid, the installed package and the update sources found for it.</summary>
-    Friend Class UpdaterSoftware
-        Private ReadOnly mRow As tbDataGridViewRow
-        Private ReadOnly mPackage As FileSharingPackageInfo
-        Private ReadOnly mParas As List(Of SoftUpdatePara)
-
-        Public Sub New(ByVal row As tbDataGridViewRow, ByVal package As FileSharingPackageInfo, ByVal paras As List(Of SoftUpdatePara))
-            mRow = row
-            mPackage = package
-            mParas = If(paras, New List(Of SoftUpdatePara)())
-        End Sub
-
-        Public ReadOnly Property Row() As tbDataGridViewRow
-            Get
-                Return mRow
-            End Get
-        End Property
-
-        Public ReadOnly Property Package() As FileSharingPackageInfo
-            Get
-                Return mPackage
-            End Get
-        End Property
-
-        ''' <summary>The source the update is taken from: the first one found.</summary>
-        Public ReadOnly Property Paras() As List(Of SoftUpdatePara)
-            Get
-                Return mParas
-            End Get
-        End Property
-
-        Public ReadOnly Property CrticalPara() As SoftUpdatePara
-            Get
-                Return If(mParas.Count > 0, mParas(0), New SoftUpdatePara())
-            End Get
-        End Property
-    End Class
-
     Friend Class UpdateAppData
         ''' <summary>A row of the grid with the application it stands for and its update sources.</summary>
         Friend Class RowData
@@ -62,20 +24,51 @@ Partial Public Class iPhoneUpdateForm
     End Class
 
     Friend Class AppUpdateData
-        ''' <summary>The update of one application: its sources and its row (none for an unknown identifier).</summary>
+        ''' <summary>
+        ''' One application to update (the pieces name it AppUpdateItem and UpdaterSoftware): its row
+        ''' in the grid, the installed package and the update sources found for it; none for an
+        ''' unknown identifier.
+        ''' </summary>
         Friend Class AppUpdateItem
             Private mParas As New List(Of SoftUpdatePara)()
             Private mRow As DataGridViewRow
+            Private mPackage As FileSharingPackageInfo
 
             Public Sub New()
             End Sub
 
-            Public Sub New(ByVal row As DataGridViewRow, ByVal paras As List(Of SoftUpdatePara))
+            Public Sub New(ByVal row As DataGridViewRow, ByVal package As FileSharingPackageInfo, ByVal paras As List(Of SoftUpdatePara))
                 mRow = row
+                mPackage = package
                 If paras IsNot Nothing Then
                     mParas = paras
                 End If
             End Sub
+
+            Public ReadOnly Property Row() As tbDataGridViewRow
+                Get
+                    Return CType(mRow, tbDataGridViewRow)
+                End Get
+            End Property
+
+            Public ReadOnly Property Package() As FileSharingPackageInfo
+                Get
+                    Return mPackage
+                End Get
+            End Property
+
+            Public ReadOnly Property Paras() As List(Of SoftUpdatePara)
+                Get
+                    Return mParas
+                End Get
+            End Property
+
+            ''' <summary>The source the update is taken from: the first one found.</summary>
+            Public ReadOnly Property CrticalPara() As SoftUpdatePara
+                Get
+                    Return If(mParas.Count > 0, mParas(0), New SoftUpdatePara())
+                End Get
+            End Property
 
             Public Function GetParas() As List(Of SoftUpdatePara)
                 Return mParas

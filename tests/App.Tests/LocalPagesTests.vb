@@ -326,6 +326,38 @@ Public Class LocalPagesTests
         End Try
     End Sub
 
+    ' From the program's start (My.MyApplication), with the check turned on as the settings dialog
+    ' writes it: the timer's step runs the local-app update check, whose answer for an older
+    ' package adds the local software page's update node (on the window's thread), whose page
+    ' lists the package.
+    <Fact>
+    Public Sub StartedProgramShowsTheUpdateOfAnOlderLocalPackage()
+        Using web As New WebTestApp(), answer As New DialogAnswerer()
+            IniSetting.SetOtherFolder(Path.Combine(mRoot, "older"))
+            MakeIpa(IniSetting.GetOtherFolder(), "PocketNotes", "com.example.pocketnotes", "1.0.0", 1, "Productivity", "6007") ' stubs/web/data/apps.txt: 1.2.0
+            IniSetting.SetCheckLocalAppUpdate(True)
+            Dim startup As Object = Activator.CreateInstance(GetType(MainForm).Assembly.GetType("My.MyApplication", True))
+            CallOn(startup, "OnCreateMainForm")
+            Dim form As MainForm = CType(Member(startup, "MainForm"), MainForm)
+            Try
+                form.Show()
+                Dim addedOn As Threading.Thread = Nothing
+                AddHandler form.MainTreeView.ControlAdded, Sub(s, e) addedOn = Threading.Thread.CurrentThread
+                CallOn(form, "SearchModules", form)
+                PumpUntil(Function() form.MainTreeView.Nodes("LocalSoftUpdate") IsNot Nothing)
+                Dim node As tbTreeNode = form.MainTreeView.Nodes("LocalSoftUpdate")
+                Assert.Equal("1", node.NodeCountNumber)
+                Assert.Same(Threading.Thread.CurrentThread, addedOn)
+                form.MainTreeView.SelectedNode = node ' its page lists the package
+                Dim list As DataGridView = CType(Member(form.GetService(GetType(IPluginCheckLocalSoftUpdate)), "dgvSoftList"), DataGridView)
+                PumpUntil(Function() list.Rows.Count > 0)
+                Assert.Equal("com.example.pocketnotes", CStr(list.Rows(0).Cells("identifier").Value))
+            Finally
+                form.Dispose()
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub OlderPackageVersionIsFoundAndDeleted()
         Dim folder As String = Path.Combine(mRoot, "versions")

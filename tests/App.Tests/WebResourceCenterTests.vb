@@ -43,17 +43,19 @@ Public Class WebResourceCenterTests
         End Using
     End Sub
 
+    ' "Download all" makes one task a tone, each saved under its name with its file's extension.
     <Fact>
-    Public Sub RingtoneDownloadLinkFetchesTheToneIntoTheRingtoneFolder()
-        Dim file As String = Path.Combine(Folder.RingtoneFolder, "Classic Bell.mp3")
-        IO.File.Delete(file)
+    Public Sub RingtoneDownloadAllLinkFetchesEachToneIntoTheRingtoneFolder()
+        Dim files As String() = {"Classic Bell.mp3", "Soft Chime.m4r", "Morning Alarm.mp3"} ' stubs/web/data/ringtones.txt
+        files = files.Select(Function(f) Path.Combine(Folder.RingtoneFolder, f)).ToArray()
+        Array.ForEach(files, AddressOf IO.File.Delete)
         Using t As New WebTestApp()
             Dim page As RingToneForm = t.Open(New RingToneForm(t.App, FunctionKey.MusicRingtone, "Tone"), "Tone")
-            WebTestApp.ClickLink(WebTestApp.FindBrowser(page), "Download") ' stubs/web/data/ringtones.txt: Classic Bell
-            WebTestApp.PumpUntil(Function() IO.File.Exists(file))
-            Assert.True(IO.File.Exists(file))
+            WebTestApp.ClickLink(WebTestApp.FindBrowser(page), "Download all")
+            WebTestApp.PumpUntil(Function() files.All(AddressOf IO.File.Exists))
+            Assert.All(files, Sub(f) Assert.True(IO.File.Exists(f), f))
         End Using
-        IO.File.Delete(file)
+        Array.ForEach(files, AddressOf IO.File.Delete)
     End Sub
 
     <Fact>
@@ -118,15 +120,24 @@ Public Class WebResourceCenterTests
         End Using
     End Sub
 
+    ' Sign-in goes past its guard to build its request, whose parts are hidden strings (markers
+    ' here): the worker stops there and logs why, no request reaches the stand-in (which would
+    ' refuse it), and the user stays signed out.
     <Fact>
-    Public Sub SignInIsRefusedByTheStandIn()
+    Public Sub SignInStopsAtItsHiddenRequestStringsAndLeavesTheUserSignedOut()
         Using t As New WebTestApp()
+            Dim log As String = Path.Combine(WebTestApp.StateDir, "reports.log")
+            Dim signIns As Func(Of Integer) = Function() If(IO.File.Exists(log), IO.File.ReadAllLines(log).Count(Function(l) l.Contains(vbTab & "signin" & vbTab)), 0)
+            Dim before As Integer = signIns()
             Dim login As New PluginLogin(t.App)
             Dim done As Boolean = False
             AddHandler login.LoginEvent, Sub(s, e) done = True
             login.StartLogin("someone@example.com", "secret", False)
             WebTestApp.PumpUntil(Function() done)
             Assert.True(done)
+            Dim errors As String = Path.Combine(Path.GetDirectoryName(Folder.ConfigIniFile), "Log", "Exception" & Date.Now.ToString("yyyyMMdd") & ".txt")
+            Assert.Contains("LoginWorker_DoWork", IO.File.ReadAllText(errors))
+            Assert.Equal(before, signIns())
             Assert.False(login.IsLogin)
             Assert.Equal("", login.Uid)
         End Using

@@ -94,7 +94,7 @@ public class UiControlsTests
     }
 
     [Fact]
-    public void ASearchBoxReportsTheTextOnceTypingPausesAndItsClearMarkEmptiesIt()
+    public void ASearchBoxReportsTheTextOnceTypingPausesButNotItsHintAndItsClearMarkEmptiesIt()
     {
         using (Form host = new Form { ShowInTaskbar = false })
         {
@@ -104,6 +104,10 @@ public class UiControlsTests
             int searches = 0, clears = 0;
             search.TextChangedByTimer += (s, e) => searches++;
             search.ClearClick += (s, e) => clears++;
+
+            search.tbText = "Search..."; // the hint a window gives it (the download page) is searched for by no one
+            WaitFor(() => searches > 0, 300);
+            Assert.Equal(0, searches);
 
             search.Text = "a";
             search.Text = "ab";

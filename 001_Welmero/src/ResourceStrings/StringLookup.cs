@@ -10,7 +10,7 @@ namespace ResourceStrings
 
         public static string p18xvyBBA(int id) { return GetString(id); }
 
-        private static readonly int[] StopGuards = { 1968, 1980, 2140, 2144, 2152 };
+        private static readonly int[] StopGuards = { 1968, 1980, 2140, 2144, 2152, 4280, 4284, 4292, 4300, 4304, 4316 };
 
         public static bool dnh(int id) { return System.Array.IndexOf(StopGuards, id) < 0; }
 

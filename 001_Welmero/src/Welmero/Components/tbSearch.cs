@@ -67,12 +67,12 @@ namespace Welmero.Components
             set { Text = value; }
         }
 
-        /// <summary>The box's text (the same as Text).</summary>
+        /// <summary>Another name of SearchTipText (the windows give it their hint).</summary>
         [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         public string tbText
         {
-            get { return Text; }
-            set { Text = value; }
+            get { return TextTip; }
+            set { TextTip = value; }
         }
 
         /// <summary>Text drawn before the box, e.g. what is searched.</summary>

@@ -68,7 +68,8 @@ Public Class RingToneForm
     End Sub
 
     Private Sub fRingTone_Navigating(ByVal e As Object, ByVal m As WebBrowserNavigatingEventArgs)
-        Dim strTarget As String = m.Url.ToString()
+        ' The escaped form keeps the "%7C" that GetMusicList splits the entries at.
+        Dim strTarget As String = m.Url.AbsoluteUri
         ' A link containing both markers is treated as listen. Cancelling keeps the store page
         ' loaded instead of following the link.
         If strTarget.IndexOf(WebUrl.ParaRingtoneListen) >= 0 Then
@@ -116,7 +117,7 @@ Public Class RingToneForm
             Dim strURL As String = ""
             Dim strName As String = ""
             strURL = musicArray(0).Replace("songurl=", "")
-            strName = Utility.GetParamValueFromQuery("soucename", musicArray(1))
+            strName = HttpUtility.UrlDecode(Utility.GetParamValueFromQuery("soucename", musicArray(1)))
             ' Song URLs must be unique within one link, because Add throws on a repeated key.
             dictMusicList.Add(strURL, strName)
         Next
@@ -167,6 +168,9 @@ Public Class RingToneForm
                 Dim task As MultiThreadDownloadItemInfo = MP3Download.Download(strUrl, dictMusicList(strKey), "")
                 ' A Nothing task is skipped, so that track is not queued.
                 If Not task Is Nothing Then
+                    ' The tone keeps the extension of its file (a .m4r stays .m4r).
+                    Dim strExt As String = IO.Path.GetExtension(strKey.Split("?"c)(0))
+                    If strExt <> "" Then task.Name = dictMusicList(strKey) & strExt
                     task.Category = Constants.KEY_STRINGPROPERTY_MP3
                     task.Class = CoreFoundation.ResourceClass.AudioMp3
                     task.SavePath = Folder.RingtoneFolder

@@ -494,7 +494,7 @@ Public Class IniSetting
 #Region "设置-AppUpdate"
     Public Shared Function GetCheckLocalAppUpdate() As Boolean
         Dim _str As String = IniClass.GetIniSectionKey("AppUpdate", "CheckLocalAppUpdate", Folder.ConfigIniFile)
-        Return IIf(_str = "No", True, False)
+        Return IIf(_str = "No", False, True)
     End Function
 
     Public Shared Sub SetCheckLocalAppUpdate(ByVal blnCheckLocalApplicationUpdate As Boolean)

@@ -157,9 +157,9 @@ Namespace Welmero.AppUnion
 
         Private Sub HandleAfterAddedPackageEvent(ByVal sender As Object, ByVal dictUpdateSoft As Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara)))
             ' Raised from another thread, so the handler re-enters itself on the UI thread before
-            ' touching the tree.
-            If Me.InvokeRequired Then
-                Me.Invoke(New IPluginCheckLocalSoftUpdate.HasUpdateLocalSoftUpdateEventHandler(AddressOf HandleAfterAddedPackageEvent), sender, dictUpdateSoft)
+            ' touching the tree (asked of the tree: this page may have no window yet).
+            If Me._application.MainTreeView.InvokeRequired Then
+                Me._application.MainTreeView.Invoke(New IPluginCheckLocalSoftUpdate.HasUpdateLocalSoftUpdateEventHandler(AddressOf HandleAfterAddedPackageEvent), sender, dictUpdateSoft)
             Else
                 Dim Page As LocalSoftUpdateForm = sender
 

@@ -69,10 +69,14 @@ Partial Public Class LocalSoftUpdateForm
         End Get
     End Property
 
-    ''' <summary>Checks the local packages for updates; again only when forced.</summary>
+    ''' <summary>Lists what the check found; checks the local packages while none was done (again when forced).</summary>
     Private Sub CalculateList(ByVal force As Boolean)
         If force Then m_hasLoadLocalSoftUpdate = False
-        Start2CheckUpdate()
+        If m_hasLoadLocalSoftUpdate Then
+            LoadList(m_softUpdateList)
+        Else
+            Start2CheckUpdate()
+        End If
     End Sub
 
     ''' <summary>The record of the row.</summary>

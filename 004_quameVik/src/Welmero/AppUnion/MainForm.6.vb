@@ -137,6 +137,8 @@ Partial Public Class MainForm
 
             Me.AddForm2MainContainer(New funcWebSite(Me))
 
+            ' The page subscribes to the local-app update checker when it is made.
+            LoadUserPlugin()
             Me.AddForm2MainContainer(New LocalSoftForm(Me, FunctionKey.LocalSoft))
 
             Me.AddForm2MainContainer(New LocalDownloadedForm(Me, FunctionKey.LocalDownloaded, HM_XML.LocalMedia_PanelTitle))

@@ -159,4 +159,17 @@ Public Class ContactsTests
         Assert.Equal("dana@example.com", back.Emails.Single().Value)
         Assert.Equal("Friends", back.Category)
     End Sub
+
+    <Fact>
+    Public Sub ExportsToAndImportsFromADatabaseFile()
+        ' Export to a .db from the menu, then import it through the menu's dialog (its filters hold):
+        ' the people of the file are added beside the phone's (the question is answered OK).
+        Dim db As String = Path.Combine(mPhone.Root, "contacts.db")
+        mAnswer.SaveAs = db
+        CallPage("ExportToDB")
+        Assert.True(File.Exists(db))
+        CallPage("ImportFromDB")
+        PumpUntil(Function() Grid.RowCount = 4)
+        Assert.Equal({"Lee Ann", "Lee Ann", "Stone Bob", "Stone Bob"}, Rows().OrderBy(Function(n) n).ToArray())
+    End Sub
 End Class

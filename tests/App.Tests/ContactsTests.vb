@@ -134,9 +134,9 @@ Public Class ContactsTests
         Dim card As String = Path.Combine(mPhone.Root, "dana.vcf")
         File.WriteAllText(card, "BEGIN:VCARD" & vbCrLf & "VERSION:3.0" & vbCrLf & "N:Wu;Dana;;;" & vbCrLf & "FN:Dana Wu" & vbCrLf &
                           "TEL;TYPE=CELL:555-0199" & vbCrLf & "EMAIL;TYPE=WORK:dana@example.com" & vbCrLf & "CATEGORIES:Friends" & vbCrLf & "END:VCARD" & vbCrLf &
-                          "BEGIN:VCARD" & vbCrLf & "VERSION:3.0" & vbCrLf & "N:Park;Evan;;;" & vbCrLf & "FN:Evan Park" & vbCrLf & "END:VCARD" & vbCrLf)
+                          "BEGIN:VCARD" & vbCrLf & "VERSION:3.0" & vbCrLf & "N:Park;Evan;;;" & vbCrLf & "FN:Evan Park" & vbCrLf & "ORG:Nordic AB" & vbCrLf & "END:VCARD" & vbCrLf)
         ' Import from the menu, the file chosen: both cards reach the phone, the first in its group, the
-        ' second (no categories) in none.
+        ' second (no categories, an organisation and no title) in none.
         mAnswer.SaveAs = card
         CallPage("ImportFromvCard")
         PumpUntil(Function() PhonePeople().Contains("Park Evan"))
@@ -144,6 +144,10 @@ Public Class ContactsTests
         Assert.Contains("Park Evan", PhonePeople())
         Dim friends As Dictionary(Of Object, Object) = PhoneRecords().Values.Cast(Of Dictionary(Of Object, Object))().Single(Function(r) CStr(If(r.ContainsKey("GroupName"), r("GroupName"), "")) = "Friends")
         Assert.Single(CType(friends("Members"), IList))
+        Assert.Contains(PhoneRecords().Values.Cast(Of Dictionary(Of Object, Object))(), Function(r) CStr(If(r.ContainsKey("companyname"), r("companyname"), "")) = "Nordic AB")
+        ' Save to device goes through afterwards.
+        CallPage("btnSaveToDevice_Click", mPage, EventArgs.Empty)
+        Assert.Contains("Park Evan", PhonePeople())
         Dim contacts As iPhoneContact = CType(Member("deviceContacts"), iPhoneContact)
 
         ' Export of what the phone holds, read again, gives the same card back.

@@ -534,7 +534,7 @@ namespace Welmero.CoreFoundation
         }
 
         public string FullName { get; set; }
-        public string Title { get; set; }
+        public string Title { get; set; } = string.Empty;
 
         /// <summary>Another name of <see cref="Title"/>.</summary>
         public string JobTitle

@@ -10,6 +10,8 @@ Public Class DeviceAppUpdateTests
     <Fact>
     Public Sub UpdateCheckListsTheStoresNewerVersion()
         Using phone As New DevicePagePhone("C39UPDT", "Update Phone"), web As New WebTestApp()
+            phone.Installed("Notey", "com.bar.notes", "1.2")
+            phone.Installed("Mapo", "com.bar.maps", "3.0")
             phone.Installed("PocketNotes", "com.example.pocketnotes", "1.0.0") ' the store has 1.2.0 (stubs/web/data/apps.txt)
             web.AddService(New quameVik.ApplePackageReader())
             Dim apps As New iPhoneAppForm(web.App, phone.Device)
@@ -17,6 +19,11 @@ Public Class DeviceAppUpdateTests
                 Utility.AddForm2Panel(apps, host)
                 host.Show()
                 Dim update As iPhoneUpdateForm = CType(DevicePagePhone.Member(apps, "m_objUpdateForm"), iPhoneUpdateForm)
+                ' The installed tab lists the phone's applications.
+                Dim installed As DataGridView = CType(DevicePagePhone.Member(DevicePagePhone.Member(apps, "m_objUnInstallFormV3"), "mDataGridView"), DataGridView)
+                Dim listed As Func(Of String) = Function() String.Join(",", installed.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("colBundleIdentifier").Value) & " " & CStr(r.Cells("colVersion").Value)).OrderBy(Function(x) x))
+                DevicePagePhone.Member(apps, "btnUnInstall").Checked = True
+                Assert.True(DevicePagePhone.PumpUntil(Function() listed() = "com.bar.maps 3.0,com.bar.notes 1.2,com.example.pocketnotes 1.0.0"), listed())
                 ' The update button shows the update tab; the check runs on its worker.
                 Dim btnUpdate As Object = DevicePagePhone.Member(apps, "btnUpdate")
                 btnUpdate.Checked = True
@@ -34,6 +41,10 @@ Public Class DeviceAppUpdateTests
                 Dim info As String = phone.OnPhone("/Applications/com.example.pocketnotes/PocketNotes.app/Info.plist")
                 Assert.True(DevicePagePhone.PumpUntil(Function() IO.File.Exists(info) AndAlso IO.File.ReadAllText(info).Contains("1.2.0")), "the update is not installed")
                 Assert.True(DevicePagePhone.PumpUntil(Function() row() Is Nothing), "the installed update is still listed")
+                ' The installed tab reloads after the install and still lists every application of the
+                ' phone, the updated one at its new version.
+                DevicePagePhone.PumpUntil(Function() listed() = "com.bar.maps 3.0,com.bar.notes 1.2,com.example.pocketnotes 1.2.0")
+                Assert.Equal("com.bar.maps 3.0,com.bar.notes 1.2,com.example.pocketnotes 1.2.0", listed())
                 apps.Close()
             End Using
         End Using

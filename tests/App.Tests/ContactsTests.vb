@@ -79,6 +79,8 @@ Public Class ContactsTests
         Assert.Equal("555-0101", Grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "Lee Ann").Cells(1).Value)
         SelectRow("Lee Ann")
         Assert.Equal("Acme", CType(Member("txtCompany"), tbTextBox).Text)
+        Dim phone As quameVik.ContactBase = CType(Member("pnl_Container"), Control).Controls.OfType(Of quameVik.ContactBase)().First(Function(c) c.ItemType = ItemType.Phone)
+        Assert.Contains("555-0101", phone.Controls.OfType(Of tbTextBox)().Select(Function(t) t.Text))
         ' Viewing a contact is no edit: the buttons stay usable, Save stays off.
         Assert.True(CType(Member("btnAdd"), tbButton).Enabled)
         ' A group node lists its members only.
@@ -118,6 +120,12 @@ Public Class ContactsTests
         Assert.DoesNotContain("Stone Bob", PhonePeople())
         ' His e-mail address stays his.
         Assert.Contains(PhoneRecords().Values.Cast(Of Dictionary(Of Object, Object))(), Function(r) r.ContainsKey("AddressType") AndAlso CStr(r("Value")) = "bob@example.com")
+
+        ' Ann's company changes: her number stays in her row.
+        SelectRow("Lee Ann")
+        CType(Member("txtCompany"), tbTextBox).Text = "Apex"
+        CallPage("btnSave_Click", mPage, EventArgs.Empty)
+        Assert.Equal("555-0101", Grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "Lee Ann").Cells(1).Value)
 
         ' Delete (the question is answered OK): Ann leaves the phone, her number and her group.
         SelectRow("Lee Ann")

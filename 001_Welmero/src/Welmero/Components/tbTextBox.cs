@@ -49,6 +49,8 @@ namespace Welmero.Components
         private bool mSelMark;
         private string mTextBind = "";
         private bool mHover;
+        /// <summary>The edit box's text is changing (typed or set as Text); else Control's Text is set.</summary>
+        private bool mInputChanging;
 
         /// <summary>Whether the mouse is over the box.</summary>
         protected bool MouseOver
@@ -442,9 +444,29 @@ namespace Welmero.Components
                 return;
             }
             UpdateHint();
+            mInputChanging = true;
             OnTextChanged(e);
+            mInputChanging = false;
             if (mAutoTab == AutoTabType.All && mInput.Focused && mInput.MaxLength > 0 && mInput.TextLength >= mInput.MaxLength)
                 MoveFocus(true);
+        }
+
+        /// <summary>
+        /// One text: set through Control (as a box kept among Controls is given it) it goes into
+        /// the edit box, and the edit box's text is Control's text too; each change is told once.
+        /// </summary>
+        protected override void OnTextChanged(EventArgs e)
+        {
+            Control box = this;
+            if (box.Text != mInput.Text)
+            {
+                if (mInputChanging)
+                    box.Text = mInput.Text;
+                else
+                    mInput.Text = box.Text;
+                return;
+            }
+            base.OnTextChanged(e);
         }
 
         private static bool IsDigits(string text)

@@ -133,7 +133,8 @@ Public Class ContactsTests
     Public Sub ImportsAndExportsvCards()
         Dim card As String = Path.Combine(mPhone.Root, "dana.vcf")
         File.WriteAllText(card, "BEGIN:VCARD" & vbCrLf & "VERSION:3.0" & vbCrLf & "N:Wu;Dana;;;" & vbCrLf & "FN:Dana Wu" & vbCrLf &
-                          "TEL;TYPE=CELL:555-0199" & vbCrLf & "EMAIL;TYPE=WORK:dana@example.com" & vbCrLf & "CATEGORIES:Friends" & vbCrLf & "END:VCARD" & vbCrLf &
+                          "TEL;TYPE=CELL:555-0199" & vbCrLf & "TEL;TYPE=WORK:555-0404" & vbCrLf & "TEL;TYPE=HOME:555-0505" & vbCrLf & "TEL;TYPE=HOME,FAX:555-0606" & vbCrLf &
+                          "item1.URL:http://dana.example" & vbCrLf & "item1.X-ABLabel:_$!<HomePage>!$_" & vbCrLf & "EMAIL;TYPE=WORK:dana@example.com" & vbCrLf & "CATEGORIES:Friends" & vbCrLf & "END:VCARD" & vbCrLf &
                           "BEGIN:VCARD" & vbCrLf & "VERSION:3.0" & vbCrLf & "N:Park;Evan;;;" & vbCrLf & "FN:Evan Park" & vbCrLf & "ORG:Nordic AB" & vbCrLf & "END:VCARD" & vbCrLf)
         ' Import from the menu, the file chosen: both cards reach the phone, the first in its group, the
         ' second (no categories, an organisation and no title) in none.
@@ -145,6 +146,10 @@ Public Class ContactsTests
         Dim friends As Dictionary(Of Object, Object) = PhoneRecords().Values.Cast(Of Dictionary(Of Object, Object))().Single(Function(r) CStr(If(r.ContainsKey("GroupName"), r("GroupName"), "")) = "Friends")
         Assert.Single(CType(friends("Members"), IList))
         Assert.Contains(PhoneRecords().Values.Cast(Of Dictionary(Of Object, Object))(), Function(r) CStr(If(r.ContainsKey("companyname"), r("companyname"), "")) = "Nordic AB")
+        ' Each number, address and page keeps its card's label on the phone.
+        For Each kv As String() In {({"555-0199", "Mobile"}), ({"555-0404", "Work"}), ({"555-0505", "Home"}), ({"555-0606", "HomeFax"}), ({"dana@example.com", "Work"}), ({"http://dana.example", "HomePage"})}
+            Assert.Equal(kv(1), CStr(PhoneRecords().Values.Cast(Of Dictionary(Of Object, Object))().Single(Function(r) r.ContainsKey("AddressType") AndAlso CStr(r("Value")) = kv(0))("LableName")))
+        Next
         ' Save to device goes through afterwards.
         CallPage("btnSaveToDevice_Click", mPage, EventArgs.Empty)
         Assert.Contains("Park Evan", PhonePeople())
@@ -159,8 +164,11 @@ Public Class ContactsTests
         Dim back As Welmero.CoreFoundation.vCard = Welmero.CoreFoundation.vCardHelper.FromFile(Directory.GetFiles(folder, "*.vcf")).Single()
         Assert.Equal("Wu", back.Name.LastName)
         Assert.Equal("Dana", back.Name.FirstName)
-        Assert.Equal("555-0199", back.PhoneNumbers.Single().Value)
+        Assert.Equal({"555-0199", "555-0404", "555-0505", "555-0606"}, back.PhoneNumbers.Select(Function(p) p.Value).ToArray())
         Assert.Equal("dana@example.com", back.Emails.Single().Value)
+        ' Its labels read again as the phone's labels.
+        Assert.Equal({LabelType.MobilePhone, LabelType.Company, LabelType.Home, LabelType.HomeFax}, back.PhoneNumbers.Select(Function(p) quameVik.ContactHelper.ChangeTypeFromvCard(p.Type, p.Label)).ToArray())
+        Assert.Equal(LabelType.HomePage, quameVik.ContactHelper.ChangeTypeFromvCard(back.Urls.Single().Type, back.Urls.Single().Label, True))
         Assert.Equal("Friends", back.Category)
     End Sub
 

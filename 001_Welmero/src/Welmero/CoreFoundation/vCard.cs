@@ -11,49 +11,51 @@ namespace Welmero.CoreFoundation
     /// <summary>
     /// The label of a vCard entry: the TYPE values of the standard (Home, Work, Cell, ...) and the
     /// phone's own labels (the vCardLabel... names, written as X-ABLabel "_$!&lt;Name&gt;!$_").
+    /// Flags: labels join with Or (Home | Fax); a vCardLabel name of a TYPE value is that value.
     /// </summary>
+    [Flags]
     public enum vLabelType
     {
         Other = 0,
-        Home,
-        Work,
-        Cell,
-        IPhone,
-        Main,
-        Fax,
-        OtherFax,
-        Pager,
-        Car,
-        Isdn,
-        Radio,
-        Telex,
-        Callback,
-        Assistant,
-        CompanyMain,
-        Mms,
-        Internet,
-        Pref,
-        HomePage,
-        vCardLabelHOME,
-        vCardLabelWORK,
-        vCardLabelCELL,
-        vCardLabelIPHONE,
-        vCardLabelMAIN,
-        vCardLabelFAX,
-        vCardLabelPAGER,
-        vCardLabelVOICE,
-        vCardLabelOTHER,
-        vCardLabelHOMEPAGE,
-        vCardLabelMOTHER,
-        vCardLabelFATHER,
-        vCardLabelPARENT,
-        vCardLabelBROTHER,
-        vCardLabelSISTER,
-        vCardLabelCHILD,
-        vCardLabelFRIEND,
-        vCardLabelSPOUSE,
-        vCardLabelPARTNER,
-        vCardLabelMANAGER
+        Home = 0x1,
+        Work = 0x2,
+        Cell = 0x4,
+        IPhone = 0x8,
+        Main = 0x10,
+        Fax = 0x20,
+        OtherFax = 0x40,
+        Pager = 0x80,
+        Car = 0x100,
+        Isdn = 0x200,
+        Radio = 0x400,
+        Telex = 0x800,
+        Callback = 0x1000,
+        Assistant = 0x2000,
+        CompanyMain = 0x4000,
+        Mms = 0x8000,
+        Internet = 0x10000,
+        Pref = 0x20000,
+        HomePage = 0x40000,
+        vCardLabelHOME = Home,
+        vCardLabelWORK = Work,
+        vCardLabelCELL = Cell,
+        vCardLabelIPHONE = IPhone,
+        vCardLabelMAIN = Main,
+        vCardLabelFAX = Fax,
+        vCardLabelPAGER = Pager,
+        vCardLabelVOICE = 0x80000,
+        vCardLabelOTHER = Other,
+        vCardLabelHOMEPAGE = HomePage,
+        vCardLabelMOTHER = 0x100000,
+        vCardLabelFATHER = 0x200000,
+        vCardLabelPARENT = 0x400000,
+        vCardLabelBROTHER = 0x800000,
+        vCardLabelSISTER = 0x1000000,
+        vCardLabelCHILD = 0x2000000,
+        vCardLabelFRIEND = 0x4000000,
+        vCardLabelSPOUSE = 0x8000000,
+        vCardLabelPARTNER = 0x10000000,
+        vCardLabelMANAGER = 0x20000000
     }
 
     /// <summary>The service of an instant-messaging entry.</summary>
@@ -794,7 +796,7 @@ namespace Welmero.CoreFoundation
                 }
             }
             if (fax)
-                type = type == vLabelType.Home || type == vLabelType.Work ? vLabelType.Fax : (type == vLabelType.Other ? vLabelType.OtherFax : vLabelType.Fax);
+                type = type == vLabelType.Other ? vLabelType.OtherFax : type | vLabelType.Fax;
             string ab;
             if (extend != null && extend.TryGetValue("X-ABLabel", out ab))
             {
@@ -814,31 +816,23 @@ namespace Welmero.CoreFoundation
         {
             switch (type)
             {
-                case vLabelType.Home:
                 case vLabelType.vCardLabelHOME: return "HOME";
-                case vLabelType.Work:
                 case vLabelType.vCardLabelWORK: return "WORK";
-                case vLabelType.Cell:
                 case vLabelType.vCardLabelCELL: return "CELL";
-                case vLabelType.IPhone:
                 case vLabelType.vCardLabelIPHONE: return "IPHONE";
-                case vLabelType.Main:
                 case vLabelType.vCardLabelMAIN: return "MAIN";
-                case vLabelType.Fax:
                 case vLabelType.vCardLabelFAX: return "WORK,FAX";
                 case vLabelType.OtherFax: return "OTHER,FAX";
-                case vLabelType.Pager:
                 case vLabelType.vCardLabelPAGER: return "PAGER";
                 case vLabelType.vCardLabelVOICE: return "VOICE";
                 case vLabelType.Internet: return "INTERNET";
                 case vLabelType.Pref: return "pref";
-                case vLabelType.Other:
                 case vLabelType.vCardLabelOTHER: return "OTHER";
                 default:
                     foreach (string[] t in Types)
                     {
-                        if (t[1] == type.ToString())
-                            return t[0];
+                        if (type.HasFlag((vLabelType)Enum.Parse(typeof(vLabelType), t[1])))
+                            return t[0] + (type.HasFlag(vLabelType.Fax) ? ",FAX" : string.Empty);
                     }
                     return string.Empty;
             }
@@ -849,8 +843,8 @@ namespace Welmero.CoreFoundation
             if (!string.IsNullOrEmpty(label))
                 return label;
             string name = type.ToString();
-            if (!name.StartsWith("vCardLabel"))
-                return type == vLabelType.HomePage ? "_$!<HomePage>!$_" : null;
+            if (type.HasFlag(vLabelType.HomePage) || !name.StartsWith("vCardLabel"))
+                return type.HasFlag(vLabelType.HomePage) ? "_$!<HomePage>!$_" : null;
             string inner = name.Substring("vCardLabel".Length);
             foreach (string l in PhoneLabels)
             {

@@ -88,6 +88,19 @@ Public Class ContactsTests
         Assert.Equal({"Lee Ann"}, Rows().ToArray())
         SelectRow("Lee Ann")
         Assert.False(CType(Member("btnSave"), tbButton).Enabled)
+        ' Bob joins the group from the list's menu, then Ann leaves it: the group's count follows.
+        Dim updater As System.ComponentModel.BackgroundWorker = CType(Member("bgwUpdate"), System.ComponentModel.BackgroundWorker)
+        tree.SelectedNode = tree.Nodes(0)
+        SelectRow("Stone Bob")
+        CallPage("SelectedGroup_Click", New ToolStripMenuItem() With {.Tag = family.Tag}, EventArgs.Empty)
+        PumpUntil(Function() Not updater.IsBusy)
+        Assert.Equal(2, CType(CType(PhoneRecords()("Group3"), Dictionary(Of Object, Object))("Members"), IList).Count)
+        Assert.Equal("2", family.NodeCountNumber)
+        tree.SelectedNode = family
+        SelectRow("Lee Ann")
+        CallPage("HoveContact")
+        PumpUntil(Function() Not updater.IsBusy)
+        Assert.Equal("1", family.NodeCountNumber)
 
         ' The group's delete mark (answered OK) takes the group off the phone.
         CallPage("DeleteGroup", family)

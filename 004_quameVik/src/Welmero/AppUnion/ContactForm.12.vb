@@ -285,6 +285,7 @@ Partial Public Class ContactForm
                     Me.SelectRowByIndex(intIndex)
                     Me.dgvContacts.ResumeLayout()
             End Select
+            Me.UpdateContactCount()
 
             Me.pnlLoading.Visible = False
             Me.pnlLoading.SendToBack()

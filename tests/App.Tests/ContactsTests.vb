@@ -81,6 +81,8 @@ Public Class ContactsTests
         Assert.Equal("Acme", CType(Member("txtCompany"), tbTextBox).Text)
         Dim phone As quameVik.ContactBase = CType(Member("pnl_Container"), Control).Controls.OfType(Of quameVik.ContactBase)().First(Function(c) c.ItemType = ItemType.Phone)
         Assert.Contains("555-0101", phone.Controls.OfType(Of tbTextBox)().Select(Function(t) t.Text))
+        ' Its label is named after its type.
+        Assert.Contains(phone.Controls.OfType(Of tbButton)(), Function(b) b.Name = CInt(LabelType.MobilePhone).ToString() AndAlso b.Text <> "")
         ' Viewing a contact is no edit: the buttons stay usable, Save stays off.
         Assert.True(CType(Member("btnAdd"), tbButton).Enabled)
         ' A group node lists its members only.

@@ -118,7 +118,7 @@ Partial Public Class ContactForm
                     DirectCast(control, ContactBase).ReloadMenu()
                 End If
             Next
-        ElseIf e.Operate = LabelOperate.Load Then
+        ElseIf e.Operate = quameVik.LabelOperate.Load Then
             e.Label = Me.GetLocalizedLabel(e.Type)
         End If
     End Sub

@@ -18,6 +18,7 @@ namespace Buttons
         private Image pressedImage;
         private Image disabledImage;
         private Image image;
+        private Image imageAlias;
         private Image sourceImage;
         private MouseStates mouseState;
         private String labelText;
@@ -317,15 +318,15 @@ namespace Buttons
         [System.Runtime.CompilerServices.SpecialName()]
         public System.Drawing.Image GetImageAlias()
         {
-            return this.image;
+            return this.imageAlias;
         }
 
         [System.Runtime.CompilerServices.SpecialName()]
         public void SetImageAlias(System.Drawing.Image value)
         {
-            if (this.image == value)
+            if (this.imageAlias == value)
                 return;
-            this.image = value;
+            this.imageAlias = value;
             this.SetCheckedImage(Welmero.Components.GuiHelper.GetMouseStateImage(value, 0, 3));
             this.SetCheckedFocusImage(Welmero.Components.GuiHelper.GetMouseStateImage(value, 1, 3));
             ApplyFocusedPressedImage(this, Welmero.Components.GuiHelper.GetMouseStateImage(value, 2, 3));

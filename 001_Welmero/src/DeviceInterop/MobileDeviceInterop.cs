@@ -346,7 +346,7 @@ namespace DeviceInterop {
 		[System.Runtime.InteropServices.DllImport("AirTrafficHost.dll", EntryPoint = "ATCFMessageGetName", CallingConvention = System.Runtime.InteropServices.CallingConvention.Cdecl)]
 		public static extern nint CfMessageGetName(nint message);
 
-		[System.Runtime.InteropServices.DllImport("AirTrafficHost.dll", EntryPoint = "ATCFMessageGetPara", CallingConvention = System.Runtime.InteropServices.CallingConvention.Cdecl)]
+		[System.Runtime.InteropServices.DllImport("AirTrafficHost.dll", EntryPoint = "ATCFMessageGetParam", CallingConvention = System.Runtime.InteropServices.CallingConvention.Cdecl)]
 		public static extern nint CfMessageGetParam(nint message, nint name);
 
 		[System.Runtime.InteropServices.DllImport("AirTrafficHost.dll", EntryPoint = "ATHostConnectionSendFileProgress", CallingConvention = System.Runtime.InteropServices.CallingConvention.Cdecl)]

@@ -96,7 +96,7 @@ namespace DeviceLibraries
         {
             this.SortedTitles.Clear();
             this.SortedArtists.Clear();
-            this.SortedArtists.Clear();
+            this.SortedAlbums.Clear();
             this.SortedGenres.Clear();
             this.SortedComposers.Clear();
             this.SortedAlbumArtists.Clear();
@@ -801,15 +801,13 @@ namespace DeviceLibraries
                     this.ItemCommand.Parameters[GetString(249694)].Value = track.VolumeAdjustment;
                     this.ItemCommand.Parameters[GetString(249730)].Value = null;
                     this.ItemCommand.Parameters[GetString(249754)].Value = null;
-                    // Hashtable.ContainsKey throws on a null key, so these four lookups need
-                    // Genre, Album, Artist and Composer to be non-null. A null one sends the whole
-                    // track to the catch below and it gets no item row, even though its side-table
-                    // rows above may already be written. Empty strings pass the check and bind
-                    // null, since no map ever stores an empty name.
-                    this.ItemCommand.Parameters[GetString(249798)].Value = this.GenreIds.ContainsKey(track.Genre) ? this.GenreIds[track.Genre] : null;
-                    this.ItemCommand.Parameters[GetString(249820)].Value = this.AlbumIds.ContainsKey(track.Album) ? this.AlbumIds[track.Album] : null;
-                    this.ItemCommand.Parameters[GetString(249844)].Value = this.ArtistIds.ContainsKey(track.Artist) ? this.ArtistIds[track.Artist] : null;
-                    this.ItemCommand.Parameters[GetString(249870)].Value = this.ComposerIds.ContainsKey(track.Composer) ? this.ComposerIds[track.Composer] : null;
+                    // Hashtable.ContainsKey throws on a null key, so a null Genre, Album, Artist
+                    // or Composer is checked first and binds null. Empty strings pass the check and
+                    // bind null, since no map ever stores an empty name.
+                    this.ItemCommand.Parameters[GetString(249798)].Value = (track.Genre != null && this.GenreIds.ContainsKey(track.Genre)) ? this.GenreIds[track.Genre] : null;
+                    this.ItemCommand.Parameters[GetString(249820)].Value = (track.Album != null && this.AlbumIds.ContainsKey(track.Album)) ? this.AlbumIds[track.Album] : null;
+                    this.ItemCommand.Parameters[GetString(249844)].Value = (track.Artist != null && this.ArtistIds.ContainsKey(track.Artist)) ? this.ArtistIds[track.Artist] : null;
+                    this.ItemCommand.Parameters[GetString(249870)].Value = (track.Composer != null && this.ComposerIds.ContainsKey(track.Composer)) ? this.ComposerIds[track.Composer] : null;
                     this.ItemCommand.Parameters[GetString(249900)].Value = track.Title;
                     this.ItemCommand.Parameters[GetString(249916)].Value = track.Artist;
                     this.ItemCommand.Parameters[GetString(249934)].Value = track.Album;

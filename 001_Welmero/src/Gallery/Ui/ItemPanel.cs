@@ -67,7 +67,7 @@ namespace Gallery.Ui
 					Size textSize = TextRenderer.MeasureText(item.GetLabelText(), item.GetFont());
 					// The label is centred on the item's own height. A 24-pixel item with 14-pixel
 					// text gives an offset of 5.
-					TextRenderer.DrawText(graphics, item.GetLabelText(), item.GetFont(), new Point(x, (int)Math.Round(y + (item.GetSize().Height - textSize.Height) / 2d)), item.GetBackColor(), this.BackColor, TextFormatFlags.Default);
+					TextRenderer.DrawText(graphics, item.GetLabelText(), item.GetFont(), new Point(x, (int)Math.Round(y + (item.GetSize().Height - textSize.Height) / 2d)), item.GetForeColor(), this.BackColor, TextFormatFlags.Default);
 				}
 			}
 		}

@@ -16,11 +16,11 @@ namespace GenreTrackOrdering;
     public int Compare(Track a, Track b)
     {
       string genre = a.Genre;
-      // A null genre on the first track is treated as empty. String.CompareTo uses the current
+      // A null genre on either track is treated as empty. String.CompareTo uses the current
       // culture, so the order of genres can vary between machines.
       if (genre == null)
         genre = string.Empty;
-      int compare = genre.CompareTo(b.Genre);
+      int compare = genre.CompareTo(b.Genre ?? string.Empty);
       if (compare != 0)
         return compare;
       object sortArtista = GenreTrackComparer.GetSortArtist((object) a);

@@ -444,7 +444,7 @@ namespace LibraryDatabase
                 this.AlbumCommand.Parameters[StringLookup.p18xvyBBA(373008)].Value = this.AlbumArtworkIds[track.Album];
                 // The album's artist id comes from the first track that introduces the album. If
                 // that track has no artist, the value is null.
-                this.AlbumCommand.Parameters[StringLookup.p18xvyBBA(373046)].Value = this.ArtistIds.ContainsKey(track.Artist) ? this.ArtistIds[track.Artist] : null;
+                this.AlbumCommand.Parameters[StringLookup.p18xvyBBA(373046)].Value = (track.Artist != null && this.ArtistIds.ContainsKey(track.Artist)) ? this.ArtistIds[track.Artist] : null;
                 this.AlbumCommand.Parameters[StringLookup.p18xvyBBA(373072)].Value = 0;
                 this.AlbumCommand.Parameters[StringLookup.p18xvyBBA(373100)].Value = track.Album;
                 this.AlbumCommand.Parameters[StringLookup.p18xvyBBA(373114)].Value = this.GetIndexKey(this.albumList, track.Album);
@@ -727,10 +727,10 @@ namespace LibraryDatabase
                     this.ItemCommand.Parameters[StringLookup.p18xvyBBA(383004)].Value = null;
                     // Each foreign key is null when the track's value was never inserted, which is
                     // the case for an empty genre, album, artist or composer.
-                    this.ItemCommand.Parameters[StringLookup.p18xvyBBA(383048)].Value = this.GenreIds.ContainsKey(current.Genre) ? this.GenreIds[current.Genre] : null;
-                    this.ItemCommand.Parameters[StringLookup.p18xvyBBA(383070)].Value = this.AlbumIds.ContainsKey(current.Album) ? this.AlbumIds[current.Album] : null;
-                    this.ItemCommand.Parameters[StringLookup.p18xvyBBA(383094)].Value = this.ArtistIds.ContainsKey(current.Artist) ? this.ArtistIds[current.Artist] : null;
-                    this.ItemCommand.Parameters[StringLookup.p18xvyBBA(383120)].Value = this.ComposerIds.ContainsKey(current.Composer) ? this.ComposerIds[current.Composer] : null;
+                    this.ItemCommand.Parameters[StringLookup.p18xvyBBA(383048)].Value = (current.Genre != null && this.GenreIds.ContainsKey(current.Genre)) ? this.GenreIds[current.Genre] : null;
+                    this.ItemCommand.Parameters[StringLookup.p18xvyBBA(383070)].Value = (current.Album != null && this.AlbumIds.ContainsKey(current.Album)) ? this.AlbumIds[current.Album] : null;
+                    this.ItemCommand.Parameters[StringLookup.p18xvyBBA(383094)].Value = (current.Artist != null && this.ArtistIds.ContainsKey(current.Artist)) ? this.ArtistIds[current.Artist] : null;
+                    this.ItemCommand.Parameters[StringLookup.p18xvyBBA(383120)].Value = (current.Composer != null && this.ComposerIds.ContainsKey(current.Composer)) ? this.ComposerIds[current.Composer] : null;
                     this.ItemCommand.Parameters[StringLookup.p18xvyBBA(383150)].Value = current.Title;
                     this.ItemCommand.Parameters[StringLookup.p18xvyBBA(383166)].Value = current.Artist;
                     this.ItemCommand.Parameters[StringLookup.p18xvyBBA(383184)].Value = current.Album;
@@ -910,7 +910,7 @@ namespace LibraryDatabase
                     this.LocationCommand.Parameters[StringLookup.p18xvyBBA(384964)].Value = (long) SharePodLib.Parsers.Helpers.cxu(Path.GetExtension(track.FilePathOnPC));
                     // The file-type id is the one assigned in Create_Library. A track whose
                     // description was empty has no entry here and gets null.
-                    this.LocationCommand.Parameters[StringLookup.p18xvyBBA(384988)].Value = this.FileTypeIds[track.FileTypeDescription];
+                    this.LocationCommand.Parameters[StringLookup.p18xvyBBA(384988)].Value = (track.FileTypeDescription != null) ? this.FileTypeIds[track.FileTypeDescription] : null;
                     this.LocationCommand.Parameters[StringLookup.p18xvyBBA(385008)].Value = (long) track.DateLastModified.TimeStamp;
                     // The size is written as the byte count from the track's size object.
                     this.LocationCommand.Parameters[StringLookup.p18xvyBBA(385038)].Value = ((IPodTrackSize) track.FileSize).ByteCount;

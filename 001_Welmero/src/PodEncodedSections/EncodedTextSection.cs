@@ -123,7 +123,7 @@ namespace PodEncodedSections
                 // prefix is added and the byte length recomputed in the current encoding.
                 if (value.StartsWith(AppResources.StringTable.OGo3BI1tc(210196)))
                 {
-                    _data = value;
+                    SetText(value);
                 }
                 else
                 {
@@ -138,9 +138,11 @@ namespace PodEncodedSections
         {
             byte[] array = null;
             _data = text;
-            // Null or empty text leaves the previous length and padding as they were.
+            // Null or empty text sets the length and padding to zero.
             if (string.IsNullOrEmpty(_data))
             {
+                _dataLength = 0;
+                _paddingLength = 0;
                 return;
             }
             array = GetTextEncoding().GetBytes(_data);

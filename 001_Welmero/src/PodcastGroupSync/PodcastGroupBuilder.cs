@@ -38,8 +38,8 @@ internal partial class PodcastGroupBuilder
 				break;
 			}
 		}
-		// A nonzero GroupId means the track is already filed under a group, so it is left as is.
-		if (playlistItem != null && playlistItem.GroupId != 0)
+		// A nonzero PodcastGroupParentId means the track is already filed under a group, so it is left as is.
+		if (playlistItem != null && playlistItem.PodcastGroupParentId != 0)
 		{
 			return;
 		}

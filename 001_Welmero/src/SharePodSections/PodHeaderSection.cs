@@ -42,8 +42,9 @@ namespace SharePodSections
             _unknownValue2 = ReadInt322(reader);
             byte[] e = reader.ReadBytes(_textLength);
             // Trailing NUL characters are trimmed, so text that really ends in NUL does not
-            // survive a round trip.
+            // survive a round trip; the length counts the trimmed text that Write emits.
             _text = GetEncoding().GetString(e).TrimEnd(Convert.ToChar(0));
+            _textLength = ((Array)(EncodeText(GetEncoding(), _text))).Length;
 
             // The padding is skipped without being read, which leaves the stream at the start of
             // the next record.

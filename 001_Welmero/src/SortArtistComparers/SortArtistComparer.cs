@@ -24,7 +24,7 @@ internal partial class SortArtistComparer : IComparer<Track>
 			// A missing sort artist on x compares as empty, so it sorts ahead of named artists.
 			artist = string.Empty;
 		}
-		int result = ((string)artist).CompareTo((string)GetSortArtist(y));
+		int result = ((string)artist).CompareTo((string)GetSortArtist(y) ?? string.Empty);
 		if (result != 0)
 		{
 			return result;
@@ -34,7 +34,7 @@ internal partial class SortArtistComparer : IComparer<Track>
 		{
 			album = string.Empty;
 		}
-		result = album.CompareTo((string)GetAlbum(y));
+		result = album.CompareTo((string)GetAlbum(y) ?? string.Empty);
 		if (result != 0)
 		{
 			return result;

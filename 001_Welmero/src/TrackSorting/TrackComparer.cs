@@ -8,19 +8,19 @@ using SharePodLib.Parsers.iTunesDB;
 namespace TrackSorting {
 	/// <summary>
 	/// Orders by genre, sort artist, album, track number, then title. The first non-zero result
-	/// wins. A null on the left counts as empty.
+	/// wins. A null on either side counts as empty.
 	/// </summary>
 	class TrackComparer: IComparer<Track> {
 		public int Compare (Track a, Track b) {
 			int retVal;
 			
-			retVal = (a.Genre ?? string.Empty).CompareTo (b.Genre);
+			retVal = (a.Genre ?? string.Empty).CompareTo (b.Genre ?? string.Empty);
 			if (retVal == 0) {
-				retVal = (a.SortArtist ?? string.Empty).CompareTo (b.SortArtist);
+				retVal = (a.SortArtist ?? string.Empty).CompareTo (b.SortArtist ?? string.Empty);
 			}
 			
 			if (retVal == 0) {
-				retVal = (a.Album ?? string.Empty).CompareTo (b.Album);
+				retVal = (a.Album ?? string.Empty).CompareTo (b.Album ?? string.Empty);
 			}
 			
 			if (retVal == 0) {
@@ -28,7 +28,7 @@ namespace TrackSorting {
 			}
 
 			if (retVal == 0) {
-				retVal = (a.Title ?? string.Empty).CompareTo (b.Title);
+				retVal = (a.Title ?? string.Empty).CompareTo (b.Title ?? string.Empty);
 			}
 			
 			return retVal;

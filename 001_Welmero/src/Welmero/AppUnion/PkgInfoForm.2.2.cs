@@ -141,11 +141,11 @@ namespace Welmero.AppUnion
 		{
 			string result = "";
 			string text = device.ProductType.ToLower();
-			if (text.StartsWith("iPhone "))
+			if (text.StartsWith("iphone"))
 			{
 				result = "iphone";
 			}
-			else if (text.StartsWith("iPad "))
+			else if (text.StartsWith("ipad"))
 			{
 				result = "ipad";
 			}

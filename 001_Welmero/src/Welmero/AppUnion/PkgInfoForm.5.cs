@@ -116,15 +116,22 @@ namespace Welmero.AppUnion
 			}
 			Welmero.Components.tbDataGridViewProgressCell tbDataGridViewProgressCell = (Welmero.Components.tbDataGridViewProgressCell)dataGridViewRow.Cells[ResourceStrings.StringLookup.GetString(11028)];
 			if (text.Length > 0) {
-				if (tbDataGridViewProgressCell.tbIsWaiting) {
-					tbDataGridViewProgressCell.tbIsWaiting = false;
+				MethodInvoker showFailure = delegate {
+					if (tbDataGridViewProgressCell.tbIsWaiting) {
+						tbDataGridViewProgressCell.tbIsWaiting = false;
+					}
+					tbDataGridViewProgressCell.tbInstallFailedText = text;
+					tbDataGridViewProgressCell.ToolTipText = text;
+					dataGridViewRow.Cells[ResourceStrings.StringLookup.GetString(11068)].Value = GetInstallErrorText();
+					this.lblInstallDeviceInfo1.Text = text;
+					this.lblInstallDeviceInfo1.Refresh();
+					this.lblInstallMessageRight.Text = "";
+				};
+				if (this.InvokeRequired) {
+					Invoke(showFailure);
+				} else {
+					showFailure();
 				}
-				tbDataGridViewProgressCell.tbInstallFailedText = text;
-				tbDataGridViewProgressCell.ToolTipText = text;
-				dataGridViewRow.Cells[ResourceStrings.StringLookup.GetString(11068)].Value = GetInstallErrorText();
-				this.lblInstallDeviceInfo1.Text = text;
-				this.lblInstallDeviceInfo1.Refresh();
-				this.lblInstallMessageRight.Text = "";
 				// A compatibility failure cancels auto-close so the message stays visible.
 				autoCloseEnabled = false;
 				return false;

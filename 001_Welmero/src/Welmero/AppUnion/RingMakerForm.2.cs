@@ -209,9 +209,9 @@ namespace Welmero.AppUnion
                         ((ProcessStartInfo)GetStartInfo(process)).RedirectStandardOutput = true;
                         StartProcess(process);
                         bool markerFound = false;
-                        // Reads output until the process exits. ReadLine returns null at the end
-                        // of the stream, and those lines are skipped.
-                        while (!IsProcessExited(process))
+                        // Reads output until the process exits and its output is drained. ReadLine
+                        // returns null at the end of the stream, and those lines are skipped.
+                        while (!IsProcessExited(process) || !process.StandardOutput.EndOfStream)
                         {
                             string processLine = process.StandardOutput.ReadLine();
                             if (processLine == null)

@@ -48,7 +48,7 @@ namespace Welmero.AppUnion
             {
             }
             F6OOHkKI3(text);
-            // When conversion leaves no file, the busy state set above is not cleared here.
+            // When conversion leaves no file, the busy state set above is cleared without an import.
             if (File.Exists(text))
             {
                 List<string> songs = new List<string>();
@@ -71,6 +71,10 @@ namespace Welmero.AppUnion
                 }
                 songs.Clear();
                 songs = null;
+            }
+            else
+            {
+                SetBusyState(false, string.Empty);
             }
             lopdYMT1Dh = false;
         }
@@ -127,12 +131,12 @@ namespace Welmero.AppUnion
         /// </summary>
         private PointF[] SliceCurvePoints(PointF[] points, int StartPercentage, int EndPercentage, int MusicLength)
         {
-            int length = points.Length;
+            int length = points == null ? 0 : points.Length;
             int startIndex = length * StartPercentage / MusicLength;
             int endIndex = length * EndPercentage / MusicLength;
             // Returns null when there are no points or the span rounds to no points at all, so
             // callers must accept a null curve.
-            if (points.Length <= 0 || endIndex - startIndex <= 0)
+            if (length <= 0 || endIndex - startIndex <= 0)
             {
                 return null;
             }

@@ -972,7 +972,19 @@ namespace Welmero.Components
             EventHandler handler;
 
             base.OnMouseUp(e);
-            if (_tbPlayButton.Contains(e.Location))
+            if (_pressedRegion == HitRegion.Slider || _tb_VolumeScope.Contains(e.Location))
+            {
+                // ProgressChanged fires when a slider press is released anywhere, also over a
+                // button, or when the release point lies inside the thumb rectangle.
+                _hoverRegion = HitRegion.Slider;
+                Invalidate();
+                handler = ProgressChanged;
+                if (handler != null)
+                {
+                    handler(this, new EventArgs());
+                }
+            }
+            else if (_tbPlayButton.Contains(e.Location))
             {
                 _hoverRegion = HitRegion.PlayButton;
                 Invalidate();
@@ -1050,19 +1062,6 @@ namespace Welmero.Components
                     Invalidate();
                     handler = Download;
                 }
-                if (handler != null)
-                {
-                    handler(this, new EventArgs());
-                }
-            }
-            else if (_tb_VolumeScope.Contains(e.Location))
-            {
-                // ProgressChanged fires only when the release point lies inside the thumb
-                // rectangle, which tracks the pointer while dragging. The buttons are tested
-                // first, so a release over a button takes that button's branch instead.
-                _hoverRegion = HitRegion.Slider;
-                Invalidate();
-                handler = ProgressChanged;
                 if (handler != null)
                 {
                     handler(this, new EventArgs());

@@ -150,7 +150,7 @@ namespace Welmero.Components
             }
             // Forward example: text "a[xy]b" with markers "[" and "]" gives start 1 and end 4, so
             // the result is Substring(2, 2), "xy".
-            result = checked(text.Substring(start + startMarker.Length, end - (start + startMarker.Length)));
+            result = checked(text.Substring(start + (searchForward ? startMarker.Length : endMarker.Length), end - (start + (searchForward ? startMarker.Length : endMarker.Length))));
             return result;
         }
 

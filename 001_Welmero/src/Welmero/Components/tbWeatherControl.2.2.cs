@@ -144,7 +144,7 @@ namespace Welmero.Components
             // result.
             if (j > 0 && k > 0)
             {
-                ret = str.Substring(checked(j + startstr.Length), checked(k - (j + startstr.Length)));
+                ret = str.Substring(checked(j + (isright ? startstr.Length : endstr.Length)), checked(k - (j + (isright ? startstr.Length : endstr.Length))));
             }
             return ret;
         }

@@ -68,10 +68,12 @@ namespace PodEncodedSections
             _textEncoding = (EncodingKind)binaryReader.ReadInt32();
             _unknown2 = binaryReader.ReadInt32();
             array = binaryReader.ReadBytes(_dataLength);
-            // Trailing NUL characters are dropped from the decoded text.
+            // Trailing NUL characters are dropped from the decoded text; the length counts the
+            // trimmed text that Write emits.
             _data = GetTextEncoding().GetString(
                         array).TrimEnd(
                             Convert.ToChar(0));
+            _dataLength = GetTextEncoding().GetBytes(_data).Length;
             // Skips the padding so the reader ends at the next section.
             binaryReader.BaseStream.Seek(
                 _paddingLength, SeekOrigin.Current);

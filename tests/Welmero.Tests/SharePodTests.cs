@@ -163,6 +163,53 @@ namespace Welmero.Tests
         }
 
         [Fact]
+        public void SharePodRewritesAPictureFileNameEndingInNul()
+        {
+            // One size of a picture as another writer may leave it: its file name text ends in a
+            // NUL character (16 UTF-16 characters, so no padding).
+            byte[] name = System.Text.Encoding.Unicode.GetBytes(":F3005_1.ithmb\0\0");
+            MemoryStream input = new MemoryStream();
+            using (BinaryWriter w = new BinaryWriter(input))
+            {
+                w.Write("mhni".ToCharArray());
+                w.Write(0x4C);
+                w.Write(0x4C + 24 + 12 + name.Length);
+                w.Write(1);
+                w.Write(3005);
+                w.Write(0);
+                w.Write(320 * 320 * 2);
+                w.Write(new byte[4]);
+                w.Write((short)320);
+                w.Write((short)320);
+                w.Write(0);
+                w.Write(320 * 320 * 2);
+                w.Write(new byte[0x4C - 44]);
+                w.Write("mhod".ToCharArray());
+                w.Write(24);
+                w.Write(24 + 12 + name.Length);
+                w.Write((ushort)3);
+                w.Write((byte)0);
+                w.Write((byte)0);
+                w.Write(0);
+                w.Write(0);
+                w.Write(name.Length);
+                w.Write((int)secILm3LOqV0OeLDDGH.EncodingKind.UTF16);
+                w.Write(0);
+                w.Write(name);
+            }
+            IPodImageFormat format = new IPodImageFormat(false);
+            format.Read(IPod.Instance(_device, true), new BinaryReader(new MemoryStream(input.ToArray())));
+            Assert.Equal(":F3005_1.ithmb", format.FileName);
+
+            MemoryStream output = new MemoryStream();
+            format.Write(new BinaryWriter(output));
+            byte[] written = output.ToArray();
+            Assert.Equal(0x4C + 24 + 12 + 28, written.Length);
+            Assert.Equal(written.Length, BitConverter.ToInt32(written, 8));
+            Assert.Equal(written.Length - 0x4C, BitConverter.ToInt32(written, 0x4C + 8));
+        }
+
+        [Fact]
         public void SharePodRewritesTheShuffleDatabase()
         {
             string sd = OnPhone(_device.iPath.iTunesControlFolder + "iTunesSD");

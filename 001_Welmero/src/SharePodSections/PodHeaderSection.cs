@@ -114,9 +114,11 @@ namespace SharePodSections
         internal void SetText(string text)
         {
             _text = text;
-            // On null or empty text the length and padding keep their earlier values.
+            // Null or empty text sets the length and padding to zero.
             if (string.IsNullOrEmpty(_text))
             {
+                _textLength = 0;
+                _paddingLength = 0;
                 return;
             }
 

@@ -524,9 +524,8 @@ namespace DeviceLibraries
                 // a nonzero artwork link, or 0 when none has one.
                 this.AlbumCommand.Parameters[GetString(239758)].Value = this.AlbumTrackIds[track.Album];
                 // This relies on Insert_Artist having run first for this track, and a track with
-                // an empty artist gets null. With a null Artist, ContainsKey throws. At that point
-                // the album id is already in AlbumIds, but no row is written.
-                this.AlbumCommand.Parameters[GetString(239796)].Value = this.ArtistIds.ContainsKey(track.Artist) ? this.ArtistIds[track.Artist] : null;
+                // a null or empty artist gets null.
+                this.AlbumCommand.Parameters[GetString(239796)].Value = (track.Artist != null && this.ArtistIds.ContainsKey(track.Artist)) ? this.ArtistIds[track.Artist] : null;
                 this.AlbumCommand.Parameters[GetString(239822)].Value = 0;
                 this.AlbumCommand.Parameters[GetString(239850)].Value = track.Album;
                 this.AlbumCommand.Parameters[GetString(239864)].Value = this.FindSortKey(this.SortedAlbums, track.Album);
@@ -983,9 +982,8 @@ namespace DeviceLibraries
                     this.LocationCommand.Parameters[GetString(251692)].Value = track.FilePath.Substring(separatorIndex);
                     this.LocationCommand.Parameters[GetString(251714)].Value = (long)SharePodLib.Parsers.Helpers.DVQCGm4mt(Path.GetExtension(track.FilePathOnPC));
                     // FileTypeIds is filled only by Create_Library, so Create_Locations must run
-                    // after it. A description with no entry makes the Hashtable indexer return
-                    // null, and null is bound as the value.
-                    this.LocationCommand.Parameters[GetString(251738)].Value = this.FileTypeIds[track.FileTypeDescription];
+                    // after it. A null description, or one with no entry, binds null.
+                    this.LocationCommand.Parameters[GetString(251738)].Value = (track.FileTypeDescription != null) ? this.FileTypeIds[track.FileTypeDescription] : null;
                     this.LocationCommand.Parameters[GetString(251758)].Value = (long)track.DateLastModified.TimeStamp;
                     this.LocationCommand.Parameters[GetString(251788)].Value = track.FileSize.ByteCount;
                     this.LocationCommand.ExecuteNonQuery();

@@ -29,9 +29,9 @@ namespace PlaylistSync
                 }
             }
 
-            // A nonzero GroupId means the item is already filed, so it is left where it is. Zero
-            // means it is not filed yet.
-            if (item != null && item.GroupId != 0)
+            // A nonzero PodcastGroupParentId means the item is already filed, so it is left where
+            // it is. Zero means it is not filed yet.
+            if (item != null && item.PodcastGroupParentId != 0)
             {
                 return;
             }

@@ -16,18 +16,18 @@ namespace TitleAlbumOrdering;
     public int Compare(Track a, Track b)
     {
       string sortArtista = a.SortArtist;
-      // A null sort artist on the first track becomes empty, so the comparison does not throw.
+      // A null sort artist on either track becomes empty, so the comparison does not throw.
       if (sortArtista == null)
         sortArtista = string.Empty;
-      int compare = sortArtista.CompareTo(b.SortArtist);
+      int compare = sortArtista.CompareTo(b.SortArtist ?? string.Empty);
       if (compare != 0)
         return compare;
       object albuma = TitleAlbumComparer.GetAlbum((object) a);
       if (albuma == null)
         albuma = (object) string.Empty;
-      // The cast is needed because GetAlbum returns object. A null album on the second track still
-      // compares, and sorts before any string.
-      compare = ((string) albuma).CompareTo((string) TitleAlbumComparer.GetAlbum((object) b));
+      // The cast is needed because GetAlbum returns object. A null album on the second track
+      // compares as empty too.
+      compare = ((string) albuma).CompareTo((string) TitleAlbumComparer.GetAlbum((object) b) ?? string.Empty);
       if (compare != 0)
         return compare;
       int trackNumbera = a.TrackNumber;
@@ -38,7 +38,7 @@ namespace TitleAlbumOrdering;
       object titlea = TitleAlbumComparer.GetTitle((object) a);
       if (titlea == null)
         titlea = (object) string.Empty;
-      compare = ((string) titlea).CompareTo(b.Title);
+      compare = ((string) titlea).CompareTo(b.Title ?? string.Empty);
       return compare;
     }
 

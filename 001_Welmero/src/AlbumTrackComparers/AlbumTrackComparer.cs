@@ -16,10 +16,10 @@ internal partial class AlbumTrackComparer : IComparer<Track>
 		string album = x.Album;
 		if (album == null)
 		{
-			// A missing album on x compares as empty, so it sorts before any named album.
+			// A missing album on x or y compares as empty, so it sorts before any named album.
 			album = string.Empty;
 		}
-		int result = CompareStrings(album, GetAlbum(y));
+		int result = CompareStrings(album, GetAlbum(y) ?? string.Empty);
 		if (result != 0)
 		{
 			return result;
@@ -36,7 +36,7 @@ internal partial class AlbumTrackComparer : IComparer<Track>
 		{
 			title = string.Empty;
 		}
-		return CompareStrings(title, GetTitle(y));
+		return CompareStrings(title, GetTitle(y) ?? string.Empty);
 	}
 
 	[MethodImpl(MethodImplOptions.NoInlining)]

@@ -247,5 +247,49 @@ namespace Welmero.Tests
                 }
             }
         }
+
+        [Fact]
+        public void SharePodBuildsTheLibraryDatabaseAgainOnOneWriter()
+        {
+            IPod pod = IPod.Instance(_device, true);
+            pod.Tracks.Add(MediaFile("Song", "Album", MediaType.Audio));
+            LibraryDatabaseWriter writer = new LibraryDatabaseWriter(pod);
+            writer.Create_Library();
+            string key = pod.DicUploadFiles.Keys.Single(k => !k.EndsWith(".mp3"));
+            string first = pod.DicUploadFiles[key];
+
+            writer.Create_Library();
+            Assert.NotEqual(first, pod.DicUploadFiles[key]);
+            Assert.True(File.Exists(pod.DicUploadFiles[key]));
+        }
+
+        [Fact]
+        public void SharePodFilesAnEpisodeThatHasNoShowGroup()
+        {
+            IPod pod = IPod.Instance(_device, true);
+            pod.Tracks.Add(MediaFile("One", "Show A", MediaType.Podcast));
+            pod.SaveChanges();
+            // The episode keeps its own id but names no group, as a database may hold it.
+            IPod again = IPod.Instance(_device, true);
+            PlaylistItem unfiled = Assert.Single(Assert.Single(again.ITunesDB.PodcastPlaylists).NfxEqqwpP().Where(i => !i.IsPodcastGroup));
+            Assert.NotEqual(0, unfiled.GroupId);
+            unfiled.PodcastGroupParentId = 0;
+            again.SaveChanges();
+
+            List<PlaylistItem> items = Assert.Single(IPod.Instance(_device, true).ITunesDB.PodcastPlaylists).NfxEqqwpP().ToList();
+            PlaylistItem group = Assert.Single(items.Where(i => i.IsPodcastGroup));
+            Assert.Equal("Show A", group.PodcastGroupTitle);
+            Assert.Equal(group.GroupId, Assert.Single(items.Where(i => !i.IsPodcastGroup)).PodcastGroupParentId);
+        }
+
+        [Fact]
+        public void SharePodTrackOrdersCompareUntaggedTracksAsEqual()
+        {
+            IComparer<Track>[] orders = { new TrackSorting.TrackComparer(), new TitleAlbumOrdering.TitleAlbumComparer(), new AlbumTrackComparers.AlbumTrackComparer() };
+            foreach (IComparer<Track> order in orders)
+            {
+                Assert.Equal(0, order.Compare(new Track(), new Track()));
+            }
+        }
     }
 }

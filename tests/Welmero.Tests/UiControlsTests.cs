@@ -146,6 +146,37 @@ public class UiControlsTests
         Assert.Equal(40, bar.tbPlayValue);
     }
 
+    private sealed class DragCover : tbMiniCover
+    {
+        public void Drag(int fromX, int fromY, int toX, int toY)
+        {
+            OnMouseDown(new MouseEventArgs(MouseButtons.Left, 1, fromX, fromY, 0));
+            OnMouseMove(new MouseEventArgs(MouseButtons.Left, 0, toX, toY, 0));
+            OnMouseUp(new MouseEventArgs(MouseButtons.Left, 1, toX, toY, 0));
+        }
+    }
+
+    [Fact]
+    public void ThePlayerSliderTellsWhereItWasDraggedToWhereverThePointerIsReleased()
+    {
+        using (Form host = new Form { ShowInTaskbar = false })
+        using (DragCover cover = new DragCover { Size = new Size(200, 120), tbDotMax = 100, tbPlaySource = PlaySource.Local })
+        {
+            host.Controls.Add(cover);
+            host.Show();
+            var seen = new List<string>();
+            cover.ProgressChanged += (s, e) => seen.Add("seek " + cover.tbDotValue);
+            cover.Play += (s, e) => seen.Add("Play");
+            cover.Mode += (s, e) => seen.Add("Mode");
+
+            // the bar runs from x 6 to 194 at y 72 to 75; the buttons lie below it, the mode button at x 6 to 30
+            cover.Drag(100, 73, 150, 110);
+            cover.Drag(100, 73, 18, 100);
+
+            Assert.Equal(new[] { "seek 77", "seek 6" }, seen);
+        }
+    }
+
     [Fact]
     public void ATabPanelShowsOnlyTheSelectedPageAndClosingItShowsItsNeighbour()
     {

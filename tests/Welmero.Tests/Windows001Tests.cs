@@ -98,9 +98,10 @@ public class Windows001Tests : IDisposable
     /// <summary>
     /// Shows the installer window with the package as its start does, connects the device
     /// stand-in's phone of the given product type, picks it as the first phone button does and
-    /// waits until the install worker has gone through the list. Answers the phone's user apps.
+    /// waits until the install worker has gone through the list, then hands the window and the
+    /// phone to the given check. Answers the phone's user apps.
     /// </summary>
-    private Dictionary<string, FileSharingPackageInfo> InstallToPhone(string productType, out string message)
+    private Dictionary<string, FileSharingPackageInfo> InstallToPhone(string productType, out string message, Action<PkgInfoForm, iPhoneDevice> check = null)
     {
         string phone = Path.Combine(folder, "phone");
         Directory.CreateDirectory(phone);
@@ -131,6 +132,10 @@ public class Windows001Tests : IDisposable
                     System.Threading.Thread.Sleep(50);
                 }
                 message = form.lblInstallDeviceInfo1.Text;
+                if (check != null)
+                {
+                    check(form, device);
+                }
             }
             return device.InstalledApplications(ApplicationType.User, true);
         }
@@ -145,15 +150,34 @@ public class Windows001Tests : IDisposable
     public void InstallerWindowInstallsThePackageToThePickedPhone()
     {
         string message;
-        Assert.Equal("Puzzle", InstallToPhone("iPad2,1", out message)["com.example.puzzle"].Name);
+        Assert.Equal("Puzzle", InstallToPhone("iPad2,1", out message,
+            (form, device) => Assert.Equal("ipad", Call(form, "GetDeviceModelName", device)))["com.example.puzzle"].Name);
     }
 
     [Fact]
     public void InstallerWindowRefusesAnIPadPackageOnAnIPhone()
     {
         string message;
-        Assert.Empty(InstallToPhone("iPhone4,1", out message));
+        List<string> failed = null;
+        // As on Windows under a debugger: a control touched from the install worker throws.
+        bool checkThreads = Control.CheckForIllegalCrossThreadCalls;
+        Control.CheckForIllegalCrossThreadCalls = true;
+        try
+        {
+            Assert.Empty(InstallToPhone("iPhone4,1", out message, (form, device) =>
+            {
+                Assert.Equal("iphone", Call(form, "GetDeviceModelName", device));
+                DataGridView grid = (DataGridView)typeof(PkgInfoForm).GetField("packageGrid", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(form);
+                failed = grid.Rows[0].Cells.OfType<tbDataGridViewProgressCell>().Select(cell => cell.tbInstallFailedText).ToList();
+            }));
+        }
+        finally
+        {
+            Control.CheckForIllegalCrossThreadCalls = checkThreads;
+        }
         Assert.NotEmpty(message);
+        // The row and the window tell the same reason.
+        Assert.Contains(message, failed);
     }
 
     /// <summary>A mono 16-bit wave of the given seconds whose samples carry the second they belong to.</summary>

@@ -233,6 +233,27 @@ public class Windows001Tests : IDisposable
     }
 
     [Fact]
+    public void RingMakerCutsAgainAfterACutTooShortForTheCurve()
+    {
+        // A 14-minute song: a 4-second span is less than one of the loudness curve's steps.
+        string song = MakeWave(840, 1000);
+        using (RingMakerForm form = new RingMakerForm(null))
+        {
+            Assert.True(form.LoadFile(song));
+            form.startRingNumeric.Value = 0;
+            form.startTimeNumeric.Value = 0;
+            form.endRingNumeric.Value = 0;
+            form.endTimeNumeric.Value = 4;
+            Call(form, "ApplyCut");
+            Assert.Equal(4000, form.ringPanel.ndMusicLength);
+
+            form.endTimeNumeric.Value = 3;
+            Call(form, "ApplyCut");
+            Assert.Equal(3000, form.ringPanel.ndMusicLength);
+        }
+    }
+
+    [Fact]
     public void PlayerBarRaisesPlayPauseAndNext()
     {
         using (tbMusicPlayer player = new tbMusicPlayer())

@@ -55,7 +55,7 @@ namespace Welmero.AppUnion
         internal PictureBox waitPicture;
 
         // The controls of the form's other designer piece (RingMakerForm.cs, left out of the
-        // build), which the splitter code in RingMakerForm.2.cs reads.
+        // build), which the splitter code in RingMakerForm.Capture.cs reads.
         internal tbRingPanel PlaybackPanel;
         internal CheckBox TimeCheckBox;
         internal CheckBox FullRangeCheckBox;

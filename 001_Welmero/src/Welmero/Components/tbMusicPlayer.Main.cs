@@ -16,7 +16,7 @@ namespace Welmero.Components
     public partial class tbMusicPlayer : UserControl
     {
         // The controls of the bar's other designer piece (tbMusicPlayer.cs), which the helpers
-        // of tbMusicPlayer.3.cs still name.
+        // of tbMusicPlayer.TrackEvents.cs still name.
         internal tbRadioButtonEx LrcRadioButton;
         internal Label LrcLabel;
 

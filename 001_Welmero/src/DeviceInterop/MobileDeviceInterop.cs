@@ -20,7 +20,7 @@ namespace DeviceInterop {
 		/// Same lifetime rule as above: all four delegates must outlive the registration.
 		/// </summary>
 		[System.Runtime.InteropServices.DllImport("iTunesMobileDevice.dll", EntryPoint = "AMRestoreRegisterForDeviceNotifications", CallingConvention = System.Runtime.InteropServices.CallingConvention.Cdecl)]
-		public static extern int RestoreRegisterForDeviceNotifications(Blocks2.BlockCallback dfuConnect, App.Interop.ProcessCallback recoveryConnect, Blocks2.BlockCallback dfuDisconnect, App.Interop.ProcessCallback recoveryDisconnect, uint unused, ref nint context);
+		public static extern int RestoreRegisterForDeviceNotifications(Callbacks.BlockCallback dfuConnect, App.Interop.ProcessCallback recoveryConnect, Callbacks.BlockCallback dfuDisconnect, App.Interop.ProcessCallback recoveryDisconnect, uint unused, ref nint context);
 
 		[System.Runtime.InteropServices.DllImport("iTunesMobileDevice.dll", EntryPoint = "AMDeviceIsPaired", CallingConvention = System.Runtime.InteropServices.CallingConvention.Cdecl)]
 		public static extern int DeviceIsPaired(nint device);

@@ -27,7 +27,7 @@ namespace Welmero.Device
         private Contexts.RefCallbackHandler mDeviceCallback;
         private App.Interop.ProcessCallback mRecoveryConnectCallback;
         private App.Interop.ProcessCallback mRecoveryDisconnectCallback;
-        private Blocks2.BlockCallback mDfuCallback;
+        private Callbacks.BlockCallback mDfuCallback;
 
         public event ConnectionChangedEventHandler ConnectionChanged;
 

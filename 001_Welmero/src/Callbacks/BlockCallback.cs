@@ -1,5 +1,5 @@
 using System.Runtime.InteropServices;
-namespace Blocks2
+namespace Callbacks
 {
 	/// <summary>
 	/// Cdecl calling convention here must match the one the native library uses.

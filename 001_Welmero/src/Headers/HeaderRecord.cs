@@ -1,7 +1,7 @@
 using System.Runtime.InteropServices;
 using System.Runtime.CompilerServices;
 using System;
-namespace Headers2
+namespace Headers
 {
 	/// <summary>
 	/// Pack=1 removes padding, so the delegate field's offset depends on pointer width.

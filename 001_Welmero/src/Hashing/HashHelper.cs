@@ -3,7 +3,7 @@ using System.Security.Cryptography;
 using System.Text;
 using System.Runtime.CompilerServices;
 
-namespace Hashing2
+namespace Hashing
 {
     /// <summary>
     /// Quick password protection implementation

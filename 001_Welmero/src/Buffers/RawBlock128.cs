@@ -1,7 +1,7 @@
 using System.CodeDom.Compiler;
 using System.Runtime.InteropServices;
 using System.Xml.Serialization;
-namespace Records2
+namespace Buffers
 {
 	[StructLayout(LayoutKind.Sequential, Pack=1)]
 	internal struct RawBlock128

@@ -9,7 +9,7 @@ using Welmero.CoreFoundation;
 using Welmero.Device;
 using IPodSync;
 using DeviceLibraries;
-using App.Chunks2;
+using App.Chunks;
 using ResourceStrings;
 namespace ITunesDbFormat
 {

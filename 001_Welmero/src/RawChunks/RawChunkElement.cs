@@ -1,6 +1,6 @@
 using System.IO;
 using RawChunks;
-using App.Chunks2;
+using App.Chunks;
 
 namespace RawChunks {
     class RawChunkElement : SharePodLib.Parsers.BaseDatabaseElement {

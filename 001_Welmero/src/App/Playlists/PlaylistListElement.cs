@@ -6,9 +6,9 @@ namespace App.Playlists
 {
 	internal class PlaylistListElement : SharePodLib.Parsers.BaseDatabaseElement
 	{
-        App.Chunks2.ChunkElement header;
+        App.Chunks.ChunkElement header;
 		PlaylistList playlistList;
-		internal PlaylistListElement(App.Chunks2.ChunkElement header)
+		internal PlaylistListElement(App.Chunks.ChunkElement header)
 		{
 			this.header = header;
 			this.playlistList = new PlaylistList();

@@ -1,6 +1,6 @@
 using System;
 using System.IO;
-using App.Chunks2;
+using App.Chunks;
 using App.Playlists;
 using ITunesDbFormat;
 using SharePodLib.Parsers.iTunesDB.MHSD;

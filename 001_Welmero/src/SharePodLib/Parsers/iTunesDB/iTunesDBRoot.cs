@@ -1,7 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.IO;
-using App.Chunks2;
+using App.Chunks;
 
 namespace SharePodLib.Parsers.iTunesDB
 {

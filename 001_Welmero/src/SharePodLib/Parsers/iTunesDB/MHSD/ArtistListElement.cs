@@ -1,6 +1,6 @@
 namespace SharePodLib.Parsers.iTunesDB.MHSD {
     using System.IO;
-    using App.Chunks2;
+    using App.Chunks;
     using SharePodLib;
     using SharePodLib.Parsers.iTunesDB;
 

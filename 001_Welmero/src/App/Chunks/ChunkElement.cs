@@ -5,7 +5,7 @@ using App.Playlists;
 using RawChunks;
 using SharePodLib.Parsers.iTunesDB.MHSD;
 
-namespace App.Chunks2
+namespace App.Chunks
 {
 	/// <summary>
 	/// Section with a kind, its content is read by the matching element.

@@ -3,7 +3,7 @@ using System.IO;
 using SharePodLib;
 using SharePodLib.Parsers;
 using SharePodLib.Parsers.iTunesDB;
-using s2JXPZZ2elRKRkibjaZ;
+using SharePodLib.Parsers.iTunesSD;
 
 namespace App.TrackLists
 {

@@ -1,4 +1,4 @@
-namespace s2JXPZZ2elRKRkibjaZ
+namespace SharePodLib.Parsers.iTunesSD
 {
     using System;
     using System.IO;

@@ -24,7 +24,7 @@ namespace Welmero.AppUnion
             string tempRingPath = this.CaptureToTempFile();
             if (File.Exists(tempRingPath))
             {
-                this.q0LNhiKZj(tempRingPath, targetPath);
+                this.EncodeRingtone(tempRingPath, targetPath);
             }
             // Errors while deleting are ignored, so a locked temporary file never stops the
             // caller.
@@ -267,7 +267,7 @@ namespace Welmero.AppUnion
         {
             if (!IsInvokeRequired(this))
             {
-                this.MT4oCajoBn.ShowMainTipForm(message);
+                this.hostApplication.ShowMainTipForm(message);
             }
             else
             {

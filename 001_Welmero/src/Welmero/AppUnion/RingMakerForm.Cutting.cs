@@ -31,7 +31,7 @@ namespace Welmero.AppUnion
         /// </summary>
         private void ImportRingtone(iPhoneDevice device)
         {
-            lopdYMT1Dh = true;
+            importing = true;
             SetBusyState(true, string.Format((string)GetLocalizedString(Language, ResourceStrings.StringLookup.p18xvyBBA(419922)), 0));
             // Any earlier output with the same name is deleted first, so the existence check below
             // tells whether this conversion produced a file. If the delete fails, the error is
@@ -47,7 +47,7 @@ namespace Welmero.AppUnion
             catch (Exception)
             {
             }
-            F6OOHkKI3(text);
+            MakeRingtoneFile(text);
             // When conversion leaves no file, the busy state set above is cleared without an import.
             if (File.Exists(text))
             {
@@ -76,7 +76,7 @@ namespace Welmero.AppUnion
             {
                 SetBusyState(false, string.Empty);
             }
-            lopdYMT1Dh = false;
+            importing = false;
         }
         private void ApplyCut()
         {
@@ -108,7 +108,7 @@ namespace Welmero.AppUnion
             SetMusicPlayStartTime(item, selectedFragment.MusicPalyStartTime);
             // Pushing onto the undo stack does not refresh the undo button here; RefreshUndoButton
             // must be called to bring its enabled state in line with the stack.
-            k0BdTBPefr.Push(item);
+            undoFragments.Push(item);
             // After the cut the selection becomes the whole fragment. Example: a cut from 10000 to
             // 40000 gives a length of 30000, start 0, end 30000, and a selection of 0 to 30000.
             int num = GetCutEndTime(item) - item.CutStartTime;
@@ -120,7 +120,7 @@ namespace Welmero.AppUnion
             SetCurvePoints(selectedFragment, SliceCurvePoints((PointF[])GetCurvePoints(selectedFragment), GetCutStartTime(item), item.CutEndTime, item.MusicLength));
             // Play start is moved forward by the old cut start, so playback still begins at the
             // chosen place in the source audio even though the fragment now begins at 0.
-            selectedFragment.MusicPalyStartTime = XetWmdx8N6xsCEgsoWRR(item) + GetCutStartTime(item);
+            selectedFragment.MusicPalyStartTime = GetMusicPlayStartTime(item) + GetCutStartTime(item);
             ApplyFragmentToPanel();
         }
         /// <summary>
@@ -163,14 +163,14 @@ namespace Welmero.AppUnion
             SetRingCurvePoints(ringPanel, selectedFragment.CurvePoints);
             ringPanel.ndCurrentPlayTime = selectedFragment.CutStartTime;
             InvalidateControl(ringPanel);
-            xEoYQH05m(GetRingStartTime(ringPanel), ringPanel.ndEndTime);
+            ShowSelectionTimes(GetRingStartTime(ringPanel), ringPanel.ndEndTime);
         }
         /// <summary>
         /// Undo is available only while the stack holds at least one saved fragment.
         /// </summary>
         private void RefreshUndoButton()
         {
-            if (k0BdTBPefr.Count > 0)
+            if (undoFragments.Count > 0)
             {
                 undoButton.Enabled = true;
             }
@@ -195,7 +195,7 @@ namespace Welmero.AppUnion
         }
         private void OnCancelClick(object sender, EventArgs e)
         {
-            dlz();
+            OpenSong();
         }
         /// <summary>
         /// The static helpers below cast their target without checking it, so a target of the wrong

@@ -67,7 +67,7 @@ namespace Welmero.AppUnion
         internal Label FileNameLabel;
 
         /// <summary>The program window that shows the maker's tips.</summary>
-        private IApplication MT4oCajoBn;
+        private IApplication hostApplication;
 
         private Thread WorkerThread;
 
@@ -81,12 +81,12 @@ namespace Welmero.AppUnion
         private string fileName = "";
 
         /// <summary>Set while a ringtone is being made and sent to a phone.</summary>
-        private bool lopdYMT1Dh;
+        private bool importing;
 
         private MusicFragment selectedFragment = new MusicFragment();
 
         /// <summary>The fragments before each cut, for undo.</summary>
-        private Stack<MusicFragment> k0BdTBPefr = new Stack<MusicFragment>();
+        private Stack<MusicFragment> undoFragments = new Stack<MusicFragment>();
 
         /// <summary>Set while the boxes are filled from the strip, so that they don't move the strip back.</summary>
         private bool updatingTimeBoxes;
@@ -96,7 +96,7 @@ namespace Welmero.AppUnion
         public RingMakerForm(IApplication application)
         {
             BuildLayout();
-            MT4oCajoBn = application;
+            hostApplication = application;
             Load += OnMakerLoad;
             FormClosing += OnMakerClosing;
         }
@@ -158,7 +158,7 @@ namespace Welmero.AppUnion
             decodedWavePath = wave;
             SourceFilePath = path;
             fileName = Path.GetFileNameWithoutExtension(path);
-            k0BdTBPefr.Clear();
+            undoFragments.Clear();
             RefreshUndoButton();
             selectedFragment = new MusicFragment();
             selectedFragment.MusicLength = length;
@@ -210,7 +210,7 @@ namespace Welmero.AppUnion
         /// Makes the ringtone file of the selection: the selected span of the song's wave data
         /// goes to the encoder, which writes it under the given path.
         /// </summary>
-        private void F6OOHkKI3(string path)
+        private void MakeRingtoneFile(string path)
         {
             if (decodedWavePath == null || !File.Exists(decodedWavePath))
             {
@@ -235,7 +235,7 @@ namespace Welmero.AppUnion
         }
 
         /// <summary>Shows a selection on the boxes and on the length label.</summary>
-        private void xEoYQH05m(int startTime, int endTime)
+        private void ShowSelectionTimes(int startTime, int endTime)
         {
             updatingTimeBoxes = true;
             try
@@ -259,7 +259,7 @@ namespace Welmero.AppUnion
         }
 
         /// <summary>Opens a song the user picks.</summary>
-        private void dlz()
+        private void OpenSong()
         {
             using (OpenFileDialog dialog = new OpenFileDialog())
             {
@@ -277,7 +277,7 @@ namespace Welmero.AppUnion
         {
             selectedFragment.CutStartTime = startTime;
             selectedFragment.CutEndTime = endTime;
-            xEoYQH05m(startTime, endTime);
+            ShowSelectionTimes(startTime, endTime);
         }
 
         private void OnRingPlayTimeChange(int playTime)
@@ -328,12 +328,12 @@ namespace Welmero.AppUnion
 
         private void OnHintLabelClick(object sender, EventArgs e)
         {
-            dlz();
+            OpenSong();
         }
 
         private void OnPlayClick(object sender, EventArgs e)
         {
-            dlz();
+            OpenSong();
         }
 
         /// <summary>Cuts the song down to the selection.</summary>
@@ -346,11 +346,11 @@ namespace Welmero.AppUnion
         /// <summary>Goes back to the fragment before the last cut.</summary>
         private void OnUndoClick(object sender, EventArgs e)
         {
-            if (k0BdTBPefr.Count == 0)
+            if (undoFragments.Count == 0)
             {
                 return;
             }
-            selectedFragment = k0BdTBPefr.Pop();
+            selectedFragment = undoFragments.Pop();
             ApplyFragmentToPanel();
             RefreshUndoButton();
         }
@@ -410,7 +410,7 @@ namespace Welmero.AppUnion
             }
             string path = RingtoneFilePath;
             SetBusyState(true, Language.GetString("Ring.Save.Saving"));
-            F6OOHkKI3(path);
+            MakeRingtoneFile(path);
             bool saved = File.Exists(path);
             SetBusyState(false, saved ? path : Language.GetString("Ring.Save.Failed"));
             return saved;
@@ -482,7 +482,7 @@ namespace Welmero.AppUnion
         }
 
         /// <summary>Hands a captured wave file to the encoder, which writes the ringtone to the target.</summary>
-        private void q0LNhiKZj(string sourceWave, string targetPath)
+        private void EncodeRingtone(string sourceWave, string targetPath)
         {
             RingHelper.Encode(sourceWave, targetPath);
         }
@@ -581,7 +581,7 @@ namespace Welmero.AppUnion
             ((MusicFragment)fragment).MusicPalyStartTime = value;
         }
 
-        internal static int XetWmdx8N6xsCEgsoWRR(object fragment)
+        internal static int GetMusicPlayStartTime(object fragment)
         {
             return ((MusicFragment)fragment).MusicPalyStartTime;
         }

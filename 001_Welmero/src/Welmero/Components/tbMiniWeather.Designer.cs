@@ -15,7 +15,7 @@ namespace Welmero.Components
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private Image GetWeatherIcon(Weather weather)
 		{
-			Image image = (Image)cwd();
+			Image image = (Image)GetSmallUnknownImage();
 			bool isDay = IsDaytime();
 			switch ((int)weather - 1)
 			{
@@ -23,10 +23,10 @@ namespace Welmero.Components
 					image = (Image)Interaction.IIf(isDay, My.Resources.Resources.sun_d_s, My.Resources.Resources.sun_n_s);
 					break;
 				case 1:
-					image = (Image)Interaction.IIf(isDay, aruhRE3J2UJXNtZGhEWa(), My.Resources.Resources.cloud_n_s);
+					image = (Image)Interaction.IIf(isDay, GetSmallCloudDayImage(), My.Resources.Resources.cloud_n_s);
 					break;
 				case 2:
-					image = (Image)Interaction.IIf(isDay, My.Resources.Resources.shade_d_s, vGi4bF3JZ8DDtpoJveaB());
+					image = (Image)Interaction.IIf(isDay, My.Resources.Resources.shade_d_s, GetSmallShadeNightImage());
 					break;
 				case 3:
 				case 7:
@@ -41,10 +41,10 @@ namespace Welmero.Components
 					break;
 				case 5:
 				case 19:
-					image = (Image)HtcfF53JdGeVWdu1cfs5();
+					image = (Image)GetSmallIceRainImage();
 					break;
 				case 6:
-					image = (Image)cwe();
+					image = (Image)GetSmallRainAndSnowImage();
 					break;
 				case 10:
 				case 11:
@@ -52,7 +52,7 @@ namespace Welmero.Components
 				case 23:
 				case 24:
 				case 25:
-					image = (Image)Interaction.IIf(isDay, My.Resources.Resources.rain_heavy_d_s, TVSi1n3Jk96qijBnsLLw());
+					image = (Image)Interaction.IIf(isDay, My.Resources.Resources.rain_heavy_d_s, GetSmallHeavyRainNightImage());
 					break;
 				case 13:
 				case 14:
@@ -62,11 +62,11 @@ namespace Welmero.Components
 				case 26:
 				case 27:
 				case 28:
-					image = (Image)rhbQto3JqPxtdO3vfIUT();
+					image = (Image)GetSmallSnowImage();
 					break;
 				case 18:
 				case 29:
-					image = (Image)Interaction.IIf(isDay, x97bZC3JPYCbSjYYevEd(), OQr4B93JL2SuV3eW1rls());
+					image = (Image)Interaction.IIf(isDay, GetSmallFogDayImage(), GetSmallFogNightImage());
 					break;
 				case 20:
 				case 30:
@@ -236,10 +236,10 @@ namespace Welmero.Components
 		private string FetchWeatherText()
 		{
 			string text = "";
-			string html = DownloadPage((string)co0XqJ3JXUtbcKf8Nhac(), Encoding.UTF8);
-			if (ypmoSk3JcMsgB6Fl2CsB(html, AppResources.StringTable.OGo3BI1tc(275434)))
+			string html = DownloadPage((string)GetAddressLookupUrl(), Encoding.UTF8);
+			if (ContainsText(html, AppResources.StringTable.OGo3BI1tc(275434)))
 			{
-				int start = lrVO6b3JF9M40uwexJgA(html, AppResources.StringTable.OGo3BI1tc(275444));
+				int start = IndexOfText(html, AppResources.StringTable.OGo3BI1tc(275444));
 				if (start > 0)
 				{
 					int end = IndexOfText(html, AppResources.StringTable.OGo3BI1tc(275456), start);
@@ -247,7 +247,7 @@ namespace Welmero.Components
 					{
 						checked
 						{
-							text = (string)raQLB03Ju9HojcyDpnU1(html, start + 4, end - start - 4);
+							text = (string)SubstringOf(html, start + 4, end - start - 4);
 						}
 					}
 				}
@@ -259,10 +259,10 @@ namespace Welmero.Components
 		private string ExtractWeatherField(string query)
 		{
 			string text = "";
-			string html = DownloadPage((string)EVOo2r3J89ap3icq8hn3(Welmero.CoreFoundation.WebUrl.UrlGetAddressFromQQAddress, yar9n93Jpvppy1Zj4aGw(query)), (Encoding)n8Z5ZY3JtbVWiwFU4jMS());
-			if (ypmoSk3JcMsgB6Fl2CsB(html, AppResources.StringTable.OGo3BI1tc(275462)))
+			string html = DownloadPage((string)FormatText(Welmero.CoreFoundation.WebUrl.UrlGetAddressFromQQAddress, UrlEncodeGb2312(query)), (Encoding)GetAddressEncoding());
+			if (ContainsText(html, AppResources.StringTable.OGo3BI1tc(275462)))
 			{
-				int start = lrVO6b3JF9M40uwexJgA(html, AppResources.StringTable.OGo3BI1tc(275472));
+				int start = IndexOfText(html, AppResources.StringTable.OGo3BI1tc(275472));
 				if (start > 0)
 				{
 					int end = IndexOfText(html, AppResources.StringTable.OGo3BI1tc(275480), start);
@@ -270,7 +270,7 @@ namespace Welmero.Components
 					{
 						checked
 						{
-							text = (string)raQLB03Ju9HojcyDpnU1(html, start + 2, end - start - 2);
+							text = (string)SubstringOf(html, start + 2, end - start - 2);
 						}
 					}
 				}
@@ -292,7 +292,7 @@ namespace Welmero.Components
 				reader.Close();
 				stream.Close();
 				response.Close();
-				text = (string)nx6n503J4DEAcUy2FpJY(content);
+				text = (string)TrimContent(content);
 			}
 			catch (Exception)
 			{

@@ -249,74 +249,74 @@ namespace Welmero.Components
             return App.Metadata.MetadataResolver.GetTypeHandle(token);
         }
 
-        private static object cLZ0SN3bw43uDQYcHdPB(bool condition, object whenTrue, object whenFalse)
+        private static object SelectByCondition(bool condition, object whenTrue, object whenFalse)
         {
             return Interaction.IIf(condition, whenTrue, whenFalse);
         }
 
         /// <summary>The address of this machine's city (the weather service's lookup by the caller's address).</summary>
-        private static object co0XqJ3JXUtbcKf8Nhac()
+        private static object GetAddressLookupUrl()
         {
             return WebUrl.UrlGetAddressFromQQAddress;
         }
 
-        private static bool ypmoSk3JcMsgB6Fl2CsB(object text, object value)
+        private static bool ContainsText(object text, object value)
         {
             return ((string)text).Contains((string)value);
         }
 
-        private static int lrVO6b3JF9M40uwexJgA(object text, object value)
+        private static int IndexOfText(object text, object value)
         {
             return ((string)text).IndexOf((string)value, StringComparison.Ordinal);
         }
 
-        private static object raQLB03Ju9HojcyDpnU1(object text, int start, int length)
+        private static object SubstringOf(object text, int start, int length)
         {
             return ((string)text).Substring(start, length);
         }
 
-        private static object EVOo2r3J89ap3icq8hn3(object format, object arg)
+        private static object FormatText(object format, object arg)
         {
             return string.Format((string)format, arg);
         }
 
-        private static object yar9n93Jpvppy1Zj4aGw(object text)
+        private static object UrlEncodeGb2312(object text)
         {
             return HttpUtility.UrlEncode((string)text, Encoding.GetEncoding("GB2312"));
         }
 
         /// <summary>The encoding of the address lookup's answer.</summary>
-        private static object n8Z5ZY3JtbVWiwFU4jMS()
+        private static object GetAddressEncoding()
         {
             return Encoding.GetEncoding("GB2312");
         }
 
-        private static object nx6n503J4DEAcUy2FpJY(object content)
+        private static object TrimContent(object content)
         {
             return ((string)content).Trim();
         }
 
-        private static object cwb() { return Welmero.Components.My.Resources.Resources.sun_n; }
-        private static object cwc() { return Welmero.Components.My.Resources.Resources.cloud_d; }
-        private static object L7hpWi3bKQQVeQECP48l() { return Welmero.Components.My.Resources.Resources.shade_d; }
-        private static object rdBWCb3bzwySWLEOhKv6() { return Welmero.Components.My.Resources.Resources.shade_n; }
-        private static object fuqh9o3JnUyYJeByX7Yf() { return Welmero.Components.My.Resources.Resources.rain_light_d; }
-        private static object s2sUUI3Jor0cS3U24vEj() { return Welmero.Components.My.Resources.Resources.rain_light_n; }
-        private static object OInNDF3b7JlXRiRaTGoD() { return Welmero.Components.My.Resources.Resources.thundershower_d; }
-        private static object kREMNt3bmiUbgQUNZnlH() { return Welmero.Components.My.Resources.Resources.thundershower_n; }
-        private static object jl6hQj3b1dynbX37MQ5O() { return Welmero.Components.My.Resources.Resources.rain_heavy_n; }
-        private static object wjypQ23JCcdRYKg3b7I2() { return Welmero.Components.My.Resources.Resources.snow; }
-        private static object s2N3EN3J3bdJA4ZOJDQ7() { return Welmero.Components.My.Resources.Resources.dust_middle; }
-        private static object IkJQc73JrMRKsecjqgna() { return Welmero.Components.My.Resources.Resources.unknow; }
-        private static object cwd() { return Welmero.Components.My.Resources.Resources.unknow_s; }
-        private static object aruhRE3J2UJXNtZGhEWa() { return Welmero.Components.My.Resources.Resources.cloud_d_s; }
-        private static object vGi4bF3JZ8DDtpoJveaB() { return Welmero.Components.My.Resources.Resources.shade_n_s; }
-        private static object HtcfF53JdGeVWdu1cfs5() { return Welmero.Components.My.Resources.Resources.rain_ice_s; }
-        private static object cwe() { return Welmero.Components.My.Resources.Resources.rainAndSnow_s; }
-        private static object TVSi1n3Jk96qijBnsLLw() { return Welmero.Components.My.Resources.Resources.rain_heavy_n_s; }
-        private static object rhbQto3JqPxtdO3vfIUT() { return Welmero.Components.My.Resources.Resources.snow_s; }
-        private static object x97bZC3JPYCbSjYYevEd() { return Welmero.Components.My.Resources.Resources.fog_d_s; }
-        private static object OQr4B93JL2SuV3eW1rls() { return Welmero.Components.My.Resources.Resources.fog_n_s; }
+        private static object GetSunNightImage() { return Welmero.Components.My.Resources.Resources.sun_n; }
+        private static object GetCloudDayImage() { return Welmero.Components.My.Resources.Resources.cloud_d; }
+        private static object GetShadeDayImage() { return Welmero.Components.My.Resources.Resources.shade_d; }
+        private static object GetShadeNightImage() { return Welmero.Components.My.Resources.Resources.shade_n; }
+        private static object GetLightRainDayImage() { return Welmero.Components.My.Resources.Resources.rain_light_d; }
+        private static object GetLightRainNightImage() { return Welmero.Components.My.Resources.Resources.rain_light_n; }
+        private static object GetThundershowerDayImage() { return Welmero.Components.My.Resources.Resources.thundershower_d; }
+        private static object GetThundershowerNightImage() { return Welmero.Components.My.Resources.Resources.thundershower_n; }
+        private static object GetHeavyRainNightImage() { return Welmero.Components.My.Resources.Resources.rain_heavy_n; }
+        private static object GetSnowImage() { return Welmero.Components.My.Resources.Resources.snow; }
+        private static object GetDustImage() { return Welmero.Components.My.Resources.Resources.dust_middle; }
+        private static object GetUnknownImage() { return Welmero.Components.My.Resources.Resources.unknow; }
+        private static object GetSmallUnknownImage() { return Welmero.Components.My.Resources.Resources.unknow_s; }
+        private static object GetSmallCloudDayImage() { return Welmero.Components.My.Resources.Resources.cloud_d_s; }
+        private static object GetSmallShadeNightImage() { return Welmero.Components.My.Resources.Resources.shade_n_s; }
+        private static object GetSmallIceRainImage() { return Welmero.Components.My.Resources.Resources.rain_ice_s; }
+        private static object GetSmallRainAndSnowImage() { return Welmero.Components.My.Resources.Resources.rainAndSnow_s; }
+        private static object GetSmallHeavyRainNightImage() { return Welmero.Components.My.Resources.Resources.rain_heavy_n_s; }
+        private static object GetSmallSnowImage() { return Welmero.Components.My.Resources.Resources.snow_s; }
+        private static object GetSmallFogDayImage() { return Welmero.Components.My.Resources.Resources.fog_d_s; }
+        private static object GetSmallFogNightImage() { return Welmero.Components.My.Resources.Resources.fog_n_s; }
 
         protected override void Dispose(bool disposing)
         {

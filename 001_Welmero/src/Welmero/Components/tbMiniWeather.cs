@@ -271,15 +271,15 @@ namespace Welmero.Components
             switch ((int)weather)
             {
                 case 1:
-                    result = (Image)cLZ0SN3bw43uDQYcHdPB(isDay, GetSunImage(), cwb());
+                    result = (Image)SelectByCondition(isDay, GetSunImage(), GetSunNightImage());
                     break;
                 case 2:
                     // IIf is an ordinary call, so both the day and the night image are fetched
                     // before one is chosen.
-                    result = (Image)Interaction.IIf(isDay, cwc(), Welmero.Components.My.Resources.Resources.cloud_n);
+                    result = (Image)Interaction.IIf(isDay, GetCloudDayImage(), Welmero.Components.My.Resources.Resources.cloud_n);
                     break;
                 case 3:
-                    result = (Image)Interaction.IIf(isDay, L7hpWi3bKQQVeQECP48l(), rdBWCb3bzwySWLEOhKv6());
+                    result = (Image)Interaction.IIf(isDay, GetShadeDayImage(), GetShadeNightImage());
                     break;
                 case 4:
                 case 8:
@@ -287,10 +287,10 @@ namespace Welmero.Components
                 case 10:
                 case 22:
                 case 23:
-                    result = (Image)Interaction.IIf(isDay, fuqh9o3JnUyYJeByX7Yf(), s2sUUI3Jor0cS3U24vEj());
+                    result = (Image)Interaction.IIf(isDay, GetLightRainDayImage(), GetLightRainNightImage());
                     break;
                 case 5:
-                    result = (Image)cLZ0SN3bw43uDQYcHdPB(isDay, OInNDF3b7JlXRiRaTGoD(), kREMNt3bmiUbgQUNZnlH());
+                    result = (Image)SelectByCondition(isDay, GetThundershowerDayImage(), GetThundershowerNightImage());
                     break;
                 case 6:
                 case 20:
@@ -306,7 +306,7 @@ namespace Welmero.Components
                 case 24:
                 case 25:
                 case 26:
-                    result = (Image)cLZ0SN3bw43uDQYcHdPB(isDay, Welmero.Components.My.Resources.Resources.rain_heavy_d, jl6hQj3b1dynbX37MQ5O());
+                    result = (Image)SelectByCondition(isDay, Welmero.Components.My.Resources.Resources.rain_heavy_d, GetHeavyRainNightImage());
                     break;
                 case 14:
                 case 15:
@@ -316,19 +316,19 @@ namespace Welmero.Components
                 case 27:
                 case 28:
                 case 29:
-                    result = (Image)wjypQ23JCcdRYKg3b7I2();
+                    result = (Image)GetSnowImage();
                     break;
                 case 19:
                 case 30:
-                    result = (Image)cLZ0SN3bw43uDQYcHdPB(isDay, Welmero.Components.My.Resources.Resources.fog_d, Welmero.Components.My.Resources.Resources.fog_n);
+                    result = (Image)SelectByCondition(isDay, Welmero.Components.My.Resources.Resources.fog_d, Welmero.Components.My.Resources.Resources.fog_n);
                     break;
                 case 21:
                 case 31:
                 case 32:
-                    result = (Image)s2N3EN3J3bdJA4ZOJDQ7();
+                    result = (Image)GetDustImage();
                     break;
                 case 33:
-                    result = (Image)IkJQc73JrMRKsecjqgna();
+                    result = (Image)GetUnknownImage();
                     break;
             }
             return result;

@@ -17,11 +17,11 @@ namespace Welmero.Components
     [MethodImpl(MethodImplOptions.NoInlining)]
     internal void LoadWeather(object city)
     {
-      // An empty city is replaced by the value from MF20BA0GG, and the save handler is raised only
+      // An empty city is replaced by the value from GetDefaultCity, and the save handler is raised only
       // when that value is itself non-empty.
       if (Operators.CompareString(city.ToString(), "", false) == 0)
       {
-        city = MF20BA0GG();
+        city = GetDefaultCity();
         if (Operators.CompareString(city.ToString(), "", false) != 0)
         {
           CitySaveHandler handler = CitySave;
@@ -29,13 +29,13 @@ namespace Welmero.Components
             handler(Conversions.ToString(city));
         }
       }
-      PgZ5RTdCTT6A3QOknfSA(this, Conversions.ToString(city));
+      UpdateCity(this, Conversions.ToString(city));
       DataTable table = FetchForecastTable(Conversions.ToString(city));
       // Fewer than three rows means the first source did not give a full three-day forecast, so
       // the city-code source is tried instead.
       if (table == null || table.Rows.Count < 3)
       {
-        string cityCode = ocBjFPxV2(Conversions.ToString(city));
+        string cityCode = GetCityCode(Conversions.ToString(city));
         if (cityCode.Length > 0)
           table = BuildCityTable(cityCode);
       }
@@ -55,7 +55,7 @@ namespace Welmero.Components
           DataRow row = table.Rows[index];
           ParseTemperatureRange(Conversions.ToString(ConvertOrDefault(row[StringLookup.p18xvyBBA(241688)], "")), ref temperature1, ref temperature2);
           weatherText = Conversions.ToString(ConvertOrDefault(row[StringLookup.p18xvyBBA(241714)], ""));
-          weather = PVE9tiNFF(weatherText);
+          weather = ParseWeather(weatherText);
           weatherItems.Add(new tbWeatherData(
             Conversions.ToString(ConvertOrDefault(row[StringLookup.p18xvyBBA(241740)], "")),
             temperature1,
@@ -64,13 +64,13 @@ namespace Welmero.Components
             Conversions.ToString(ConvertOrDefault(row[StringLookup.p18xvyBBA(241760)], "")),
             0,
             weather,
-            (Image) bne(this, weather),
+            (Image) GetWeatherImageOf(this, weather),
             GetSmallWeatherIcon(weather)));
         }
       }
       if (weatherItems.Count > 0)
       {
-        WjKXhrrTB(weatherItems[0]);
+        ShowStatus(weatherItems[0]);
         if (detailForm != null)
           detailForm.LoadData(ref weatherItems);
         hasCachedData = true;
@@ -93,8 +93,8 @@ namespace Welmero.Components
     private DataTable FetchForecastTable(string address)
     {
       Encoding encoding = Encoding.GetEncoding(StringLookup.p18xvyBBA(241772));
-      string url = string.Format(StringLookup.p18xvyBBA(241788), FBBoCAdC5xPCcXhRnPNi(address, encoding));
-      string html = KZbyxMYxs(url, encoding);
+      string url = string.Format(StringLookup.p18xvyBBA(241788), UrlEncodeText(address, encoding));
+      string html = GetUrlPage(url, encoding);
       DataTable dataTable = new DataTable();
       dataTable.Columns.AddRange(new DataColumn[6]
       {
@@ -189,7 +189,7 @@ namespace Welmero.Components
         new DataColumn(StringLookup.p18xvyBBA(243128), Type.GetTypeFromHandle(MetadataResolver.GetTypeHandle(16777219)))
       });
       dataTable.Columns[StringLookup.p18xvyBBA(243140)].DefaultValue = cityCode;
-      bool useFirstPart = Xuk3PgdCCSZp7VtRY4gP(this);
+      bool useFirstPart = IsDayTimeOf(this);
       DateTime today = DateTime.Now.Date;
       // Days 0, 1 and 2 map to today and the next two days, matching the three rows LoadWeather
       // requires.
@@ -215,7 +215,7 @@ namespace Welmero.Components
         // The range is built as second part's field 1, a separator, then first part's field 1, the
         // order ParseTemperatureRange reads.
         newRow[StringLookup.p18xvyBBA(243184)] = secondPart[1] + StringLookup.p18xvyBBA(243210) + firstPart[1];
-        // The flag from Xuk3PgdCCSZp7VtRY4gP picks which half of the reply supplies the condition
+        // The flag from IsDayTimeOf picks which half of the reply supplies the condition
         // text and icon field.
         newRow[StringLookup.p18xvyBBA(243216)] = useFirstPart
           ? firstPart[0].Replace(StringLookup.p18xvyBBA(243242), "")
@@ -234,13 +234,13 @@ namespace Welmero.Components
       // for the whole table.
       try
       {
-        string url = string.Format(StringLookup.p18xvyBBA(243274), bni(cityCode), day);
-        string html = KZbyxMYxs(url, Encoding.GetEncoding(StringLookup.p18xvyBBA(243408)));
+        string url = string.Format(StringLookup.p18xvyBBA(243274), UrlEncodeText(cityCode), day);
+        string html = GetUrlPage(url, Encoding.GetEncoding(StringLookup.p18xvyBBA(243408)));
         string startMarker = StringLookup.p18xvyBBA(243424);
-        DataTable dataTable = (DataTable) bnj(this, html, new string[1] { startMarker }, new string[1] { StringLookup.p18xvyBBA(243484) });
+        DataTable dataTable = (DataTable) MatchStrings(this, html, new string[1] { startMarker }, new string[1] { StringLookup.p18xvyBBA(243484) });
         if (dataTable != null && dataTable.Rows.Count > 0)
         {
-          result = (string) ls2Y7QdCYONv93BWI3p0(dataTable.Rows[0][StringLookup.p18xvyBBA(243498)].ToString());
+          result = (string) HtmlDecodeText(dataTable.Rows[0][StringLookup.p18xvyBBA(243498)].ToString());
           result = CleanText(result);
         }
       }

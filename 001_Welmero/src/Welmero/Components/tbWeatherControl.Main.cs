@@ -28,7 +28,7 @@ namespace Welmero.Components
         private List<tbWeatherData> weatherItems = new List<tbWeatherData>();
 
         /// <summary>The cities shown before, the latest last.</summary>
-        private List<string> caUoO2pow8 = new List<string>();
+        private List<string> shownCities = new List<string>();
 
         private tbWeatherDetailForm detailForm;
         private tbSelectOtherForm selectCityForm;
@@ -328,7 +328,7 @@ namespace Welmero.Components
             SetAddress(this, item.City);
         }
 
-        private void WjKXhrrTB(tbWeatherData item)
+        private void ShowStatus(tbWeatherData item)
         {
             _SetStatus(item);
         }
@@ -340,12 +340,12 @@ namespace Welmero.Components
             {
                 return;
             }
-            caUoO2pow8.Remove(city);
-            caUoO2pow8.Add(city);
+            shownCities.Remove(city);
+            shownCities.Add(city);
             queryTemplate = city;
         }
 
-        private static void PgZ5RTdCTT6A3QOknfSA(object control, string city)
+        private static void UpdateCity(object control, string city)
         {
             ((tbWeatherControl)control)._UpdateCity(city);
         }
@@ -373,7 +373,7 @@ namespace Welmero.Components
             return Weather.unknow;
         }
 
-        private Weather PVE9tiNFF(string text)
+        private Weather ParseWeather(string text)
         {
             return _ParseWeather(text);
         }
@@ -388,7 +388,7 @@ namespace Welmero.Components
             return GetWeatherIcon(weather);
         }
 
-        private static object bne(object control, Weather weather)
+        private static object GetWeatherImageOf(object control, Weather weather)
         {
             return ((tbWeatherControl)control)._GetWeatherImage(weather);
         }
@@ -398,7 +398,7 @@ namespace Welmero.Components
             get { return IsDaytime(); }
         }
 
-        private static bool Xuk3PgdCCSZp7VtRY4gP(object control)
+        private static bool IsDayTimeOf(object control)
         {
             return ((tbWeatherControl)control).IsDayTime;
         }
@@ -441,7 +441,7 @@ namespace Welmero.Components
             return _GetUrlPage(url, encoding);
         }
 
-        private string KZbyxMYxs(string url, Encoding encoding)
+        private string GetUrlPage(string url, Encoding encoding)
         {
             return _GetUrlPage(url, encoding);
         }
@@ -465,7 +465,7 @@ namespace Welmero.Components
             return "";
         }
 
-        private string ocBjFPxV2(string city)
+        private string GetCityCode(string city)
         {
             return _GetUrlPage(city);
         }
@@ -484,7 +484,7 @@ namespace Welmero.Components
             return fields.Length >= 4 ? fields[3].Trim().Trim('"') : "";
         }
 
-        private object MF20BA0GG()
+        private object GetDefaultCity()
         {
             return _GetCityCode();
         }
@@ -494,22 +494,22 @@ namespace Welmero.Components
             return node == null ? "" : node.InnerText;
         }
 
-        private static object FBBoCAdC5xPCcXhRnPNi(object text, object encoding)
+        private static object UrlEncodeText(object text, object encoding)
         {
             return HttpUtility.UrlEncode((string)text, (Encoding)encoding);
         }
 
-        private static object bni(object text)
+        private static object UrlEncodeText(object text)
         {
             return HttpUtility.UrlEncode((string)text);
         }
 
-        private static object bnj(object control, object html, object patterns, object groupNames)
+        private static object MatchStrings(object control, object html, object patterns, object groupNames)
         {
             return ((tbWeatherControl)control).GetMatchStrings((string)html, (string[])patterns, (string[])groupNames);
         }
 
-        private static object ls2Y7QdCYONv93BWI3p0(object text)
+        private static object HtmlDecodeText(object text)
         {
             return HttpUtility.HtmlDecode((string)text);
         }

@@ -13,25 +13,25 @@ namespace Welmero.Components
     {
 
         /// <summary>
-        /// Returns at most the last four entries of caUoO2pow8, last entry first. With six entries
+        /// Returns at most the last four entries of shownCities, last entry first. With six entries
         /// it reads indices 5, 4, 3, 2; an empty list gives an empty result.
         /// </summary>
         private List<string> _GetLastCityList()
         {
             List<string> cities;
             cities = new List<string>();
-            if (caUoO2pow8.Count <= 4)
+            if (shownCities.Count <= 4)
             {
-                for (int i = caUoO2pow8.Count - 1; i >= 0; i--)
+                for (int i = shownCities.Count - 1; i >= 0; i--)
                 {
-                    cities.Add(caUoO2pow8[i]);
+                    cities.Add(shownCities[i]);
                 }
             }
             else
             {
-                for (int i = caUoO2pow8.Count - 1; i >= caUoO2pow8.Count - 4; i--)
+                for (int i = shownCities.Count - 1; i >= shownCities.Count - 4; i--)
                 {
-                    cities.Add(caUoO2pow8[i]);
+                    cities.Add(shownCities[i]);
                 }
             }
             return cities;

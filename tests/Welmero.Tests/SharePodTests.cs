@@ -124,7 +124,7 @@ namespace Welmero.Tests
 
             IPod again = IPod.Instance(_device, true);
             Playlist grouped = Assert.Single(again.ITunesDB.PodcastPlaylists);
-            List<PlaylistItem> items = grouped.NfxEqqwpP().ToList();
+            List<PlaylistItem> items = grouped.GetItems().ToList();
             List<PlaylistItem> groups = items.Where(i => i.IsPodcastGroup).ToList();
             Assert.Equal(new[] { "Show A", "Show B" }, groups.Select(g => g.PodcastGroupTitle).OrderBy(t => t));
             foreach (PlaylistItem episode in items.Where(i => !i.IsPodcastGroup))

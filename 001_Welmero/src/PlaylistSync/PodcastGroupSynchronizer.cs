@@ -20,7 +20,7 @@ namespace PlaylistSync
         public void AssignTrackToPodcastGroup(SharePodLib.Parsers.iTunesDB.Track track)
         {
             SharePodLib.Parsers.iTunesDB.PlaylistItem item = null;
-            foreach (SharePodLib.Parsers.iTunesDB.PlaylistItem candidate in playlist.NfxEqqwpP())
+            foreach (SharePodLib.Parsers.iTunesDB.PlaylistItem candidate in playlist.GetItems())
             {
                 if (candidate.Track == track)
                 {
@@ -41,19 +41,19 @@ namespace PlaylistSync
             {
                 item = new SharePodLib.Parsers.iTunesDB.PlaylistItem();
                 item.Track = track;
-                playlist.cnt(item, -1);
+                playlist.InsertItem(item, -1);
             }
 
             item.PodcastGroupParentId = group.GroupId;
             // Groups and items draw ids from the same counter, so an item's PodcastGroupParentId
             // can be matched against a group's GroupId.
-            item.GroupId = iPod.EFCxE02YI().NextArtworkId();
+            item.GroupId = iPod.GetIdCounter().NextArtworkId();
         }
 
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public void EnsureItemInPlaylist(SharePodLib.Parsers.iTunesDB.PlaylistItem item)
         {
-            playlist.DRJI6QGmt(item);
+            playlist.RemoveItem(item);
 
             // If no entry carries the parent id, the item had no group and nothing more is done.
             var group = FindItemByGroupId(item.PodcastGroupParentId);
@@ -64,13 +64,13 @@ namespace PlaylistSync
             if (HasChildItems(group))
                 return;
 
-            playlist.DRJI6QGmt(group);
+            playlist.RemoveItem(group);
         }
 
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         private SharePodLib.Parsers.iTunesDB.PlaylistItem FindOrCreatePodcastGroup(string title)
         {
-            foreach (SharePodLib.Parsers.iTunesDB.PlaylistItem item in playlist.NfxEqqwpP())
+            foreach (SharePodLib.Parsers.iTunesDB.PlaylistItem item in playlist.GetItems())
             {
                 if (!item.IsPodcastGroup) continue;
 
@@ -92,15 +92,15 @@ namespace PlaylistSync
             group.IsPodcastGroup = true;
             // A parent id of 0 marks the group as top level.
             group.PodcastGroupParentId = 0;
-            group.GroupId = iPod.EFCxE02YI().NextArtworkId();
-            playlist.cnt(group, 0);
+            group.GroupId = iPod.GetIdCounter().NextArtworkId();
+            playlist.InsertItem(group, 0);
             return group;
         }
 
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         private bool HasChildItems(SharePodLib.Parsers.iTunesDB.PlaylistItem group)
         {
-            foreach (SharePodLib.Parsers.iTunesDB.PlaylistItem item in playlist.NfxEqqwpP())
+            foreach (SharePodLib.Parsers.iTunesDB.PlaylistItem item in playlist.GetItems())
             {
                 if (item.PodcastGroupParentId == group.GroupId)
                     return true;
@@ -112,7 +112,7 @@ namespace PlaylistSync
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         private SharePodLib.Parsers.iTunesDB.PlaylistItem FindItemByGroupId(int groupId)
         {
-            foreach (SharePodLib.Parsers.iTunesDB.PlaylistItem item in playlist.NfxEqqwpP())
+            foreach (SharePodLib.Parsers.iTunesDB.PlaylistItem item in playlist.GetItems())
             {
                 // Returns the first match only, so ids are expected to be unique.
                 if (item.GroupId == groupId)
@@ -125,26 +125,26 @@ namespace PlaylistSync
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         internal void SyncPlaylistTracks(SharePodLib.Parsers.iTunesDB.Playlist source)
         {
-            for (var index = 0; index < source.Q82LdXhsN(); index++)
+            for (var index = 0; index < source.GetItemCount(); index++)
             {
                 // Null source entries are skipped rather than cast.
                 if (source[index] == null) continue;
                 AssignTrackToPodcastGroup((SharePodLib.Parsers.iTunesDB.Track)source[index]);
             }
 
-            for (var index = playlist.Q82LdXhsN() - 1; index >= 0; index--)
+            for (var index = playlist.GetItemCount() - 1; index >= 0; index--)
             {
                 // Stop once the playlist is empty; removals inside the loop can empty it early.
-                if (playlist.Q82LdXhsN() == 0) return;
+                if (playlist.GetItemCount() == 0) return;
 
-                SharePodLib.Parsers.iTunesDB.PlaylistItem item = playlist.nyed1eYOX(index);
+                SharePodLib.Parsers.iTunesDB.PlaylistItem item = playlist.GetItemAt(index);
                 // Groups are never dropped here directly, only once their last child is gone.
                 if (item.IsPodcastGroup || source.ContainsTrack(playlist[index])) continue;
 
                 EnsureItemInPlaylist(item);
                 // Restart the scan from the end, because the call above may drop both the item and
                 // its group, so the current index may no longer point where it did.
-                index = playlist.Q82LdXhsN();
+                index = playlist.GetItemCount();
             }
         }
 

@@ -482,7 +482,7 @@ namespace SharePodLib
                 if (list == null) continue;
                 foreach (Playlist playlist in list)
                 {
-                    foreach (PlaylistItem item in playlist.NfxEqqwpP())
+                    foreach (PlaylistItem item in playlist.GetItems())
                     {
                         highest = Math.Max(highest, item.GroupId);
                     }
@@ -493,7 +493,7 @@ namespace SharePodLib
         }
 
         /// <summary>The id counter that podcast groups and artwork draw from.</summary>
-        internal IdCounter EFCxE02YI()
+        internal IdCounter GetIdCounter()
         {
             return _counter;
         }

@@ -24,7 +24,7 @@ namespace SharePodLib.Parsers.iTunesDB
         /// <summary>Id of the playlist as the screens key it.</summary>
         public long Id
         {
-            get { return UKXvrbQot(); }
+            get { return GetId(); }
         }
 
         /// <summary>Which list of the device's own this is (kept in the header of newer databases).</summary>

@@ -367,7 +367,7 @@ namespace SharePodLib.Parsers.iTunesDB
             PlaylistItem item = new PlaylistItem();
             item._iPod = _iPod;
             item.Track = track;
-            cnt(item, -1);
+            InsertItem(item, -1);
         }
 
         public void RemoveTrack(Track track)
@@ -383,25 +383,25 @@ namespace SharePodLib.Parsers.iTunesDB
         }
 
         /// <summary>Whether the playlist changed since it was read or written.</summary>
-        internal bool esB3QgVm4()
+        internal bool IsDirty()
         {
             return _isDirty;
         }
 
         /// <summary>Id of the playlist (64 bits).</summary>
-        internal long UKXvrbQot()
+        internal long GetId()
         {
             return BitConverter.ToInt64(_fields, 28 - 12);
         }
 
         /// <summary>The entries, in order.</summary>
-        internal IEnumerable<PlaylistItem> NfxEqqwpP()
+        internal IEnumerable<PlaylistItem> GetItems()
         {
             return _items.ToArray();
         }
 
         /// <summary>Inserts an entry at a position; -1 appends.</summary>
-        internal void cnt(PlaylistItem item, int position)
+        internal void InsertItem(PlaylistItem item, int position)
         {
             if (item._iPod == null) item._iPod = _iPod;
             if (position < 0 || position > _items.Count)
@@ -416,7 +416,7 @@ namespace SharePodLib.Parsers.iTunesDB
         }
 
         /// <summary>Removes an entry.</summary>
-        internal void DRJI6QGmt(PlaylistItem item)
+        internal void RemoveItem(PlaylistItem item)
         {
             if (_items.Remove(item))
             {
@@ -425,13 +425,13 @@ namespace SharePodLib.Parsers.iTunesDB
         }
 
         /// <summary>Number of entries (groups included).</summary>
-        internal int Q82LdXhsN()
+        internal int GetItemCount()
         {
             return _items.Count;
         }
 
         /// <summary>Entry at index.</summary>
-        internal PlaylistItem nyed1eYOX(int index)
+        internal PlaylistItem GetItemAt(int index)
         {
             return _items[index];
         }

@@ -42,13 +42,13 @@ internal partial class AlbumTrackComparer : IComparer<Track>
 	[MethodImpl(MethodImplOptions.NoInlining)]
 	public AlbumTrackComparer()
 	{
-		bkv(this);
+		InitializeComparer(this);
 	}
 
 	/// <summary>The set-up a new comparer runs: the library's start-up hook.</summary>
-	internal static void bkv(object comparer)
+	internal static void InitializeComparer(object comparer)
 	{
-		Bootstrap.Initializer.dql();
+		Bootstrap.Initializer.Run();
 	}
 
 	[MethodImpl(MethodImplOptions.NoInlining)]

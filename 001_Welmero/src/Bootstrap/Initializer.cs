@@ -7,7 +7,7 @@ namespace Bootstrap
     /// </summary>
     internal static class Initializer
     {
-        internal static void dql()
+        internal static void Run()
         {
             App.Startup.StartupHelper.Initialize();
         }

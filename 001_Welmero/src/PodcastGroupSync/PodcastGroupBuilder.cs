@@ -16,7 +16,7 @@ internal partial class PodcastGroupBuilder
 
 	public PodcastGroupBuilder(IPod iPod, Playlist playlist)
 	{
-		Bootstrap.Initializer.dql();
+		Bootstrap.Initializer.Run();
 		SkEtxQoxt3l0CpYuCrhc(this);
 		device = iPod;
 		podcastPlaylist = playlist;

@@ -122,7 +122,7 @@ namespace App.Tagging
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void RunSetup()
         {
-            Bootstrap.Initializer.dql();
+            Bootstrap.Initializer.Run();
         }
 
         /// <summary>

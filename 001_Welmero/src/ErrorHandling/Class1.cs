@@ -8,7 +8,7 @@ using System.Runtime.CompilerServices;
 using Microsoft.VisualBasic.ApplicationServices;
 using Microsoft.VisualBasic.Devices;
 using ResourceStrings;
-using wM8FyigVZG9dFDEJFv;
+using SharePodLib;
 namespace ErrorHandling
 {
     internal class ErrorThrower

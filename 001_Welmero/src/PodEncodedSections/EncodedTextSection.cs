@@ -9,7 +9,6 @@ using System.Security.Cryptography;
 using ICSharpCode.SharpZipLib.Zip;
 using System.Diagnostics.CodeAnalysis;
 using PodDefaultSections;
-using secILm3LOqV0OeLDDGH;
 
 namespace PodEncodedSections
 {

@@ -1,4 +1,4 @@
-namespace wM8FyigVZG9dFDEJFv
+namespace SharePodLib
 {
     /// <summary>
     /// Result code that ErrorHandling.ErrorThrower turns into an exception; its callers pass

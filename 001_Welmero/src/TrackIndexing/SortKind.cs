@@ -1,4 +1,4 @@
-namespace uqLbAcCsIdThIR1H1QL
+namespace TrackIndexing
 {
     /// <summary>Order an index record of a playlist keeps its tracks in.</summary>
     internal enum SortKind

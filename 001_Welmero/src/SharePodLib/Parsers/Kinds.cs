@@ -22,7 +22,7 @@ namespace SharePodLib
     }
 }
 
-namespace secILm3LOqV0OeLDDGH
+namespace SharePodLib.Parsers
 {
     /// <summary>Text encoding of an encoded text section.</summary>
     public enum EncodingKind

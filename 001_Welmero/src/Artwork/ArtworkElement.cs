@@ -40,7 +40,7 @@ namespace Artwork
 			// Zero-filled padding covers the header bytes beyond the required fields.
 			_unusedHeader = new byte[_headerSize - _requiredHeaderSize];
 			imageFormat = new IPodImageFormat(flag);
-			imageFormat.PP23aysQl(_iPod, format, imageData, filePath);
+			imageFormat.SetUpNewImage(_iPod, format, imageData, filePath);
 		}
 	}
 }

@@ -199,11 +199,11 @@ namespace DeviceLibraries
                 command = new SQLiteCommand();
                 command.CommandText = GetString(234180);
                 command.Connection = this.Connection;
-                command.Parameters.Add(new SQLiteParameter(GetString(234648), ((MusicDatabase)this.Device.ITunesDB).ktWl7n9jW()));
-                command.Parameters.Add(new SQLiteParameter(GetString(234660), ((Playlist)((PlaylistList)this.Device.Playlists).xmZH9rQuI()).UKXvrbQot()));
+                command.Parameters.Add(new SQLiteParameter(GetString(234648), ((MusicDatabase)this.Device.ITunesDB).GetDatabaseId()));
+                command.Parameters.Add(new SQLiteParameter(GetString(234660), ((Playlist)((PlaylistList)this.Device.Playlists).GetMasterPlaylist()).GetId()));
                 command.Parameters.Add(new SQLiteParameter(GetString(234708), null));
-                command.Parameters.Add(new SQLiteParameter(GetString(234746), (long)((MusicDatabase)this.Device.ITunesDB).GdoMb7e5Q()));
-                command.Parameters.Add(new SQLiteParameter(GetString(234780), (long)((MusicDatabase)this.Device.ITunesDB).bnl()));
+                command.Parameters.Add(new SQLiteParameter(GetString(234746), (long)((MusicDatabase)this.Device.ITunesDB).GetLanguage()));
+                command.Parameters.Add(new SQLiteParameter(GetString(234780), (long)((MusicDatabase)this.Device.ITunesDB).GetLibraryPersistentId()));
                 command.Parameters.Add(new SQLiteParameter(GetString(234820), null));
                 command.Parameters.Add(new SQLiteParameter(GetString(234848), null));
                 command.Parameters.Add(new SQLiteParameter(GetString(234860), null));
@@ -320,7 +320,7 @@ namespace DeviceLibraries
             {
                 this.AvformatCommand.Parameters[GetString(236944)].Value = track.DBId;
                 this.AvformatCommand.Parameters[GetString(236966)].Value = 0;
-                this.AvformatCommand.Parameters[GetString(236984)].Value = SharePodLib.Parsers.Helpers.xmZH9rQuI(Path.GetExtension(track.FilePath));
+                this.AvformatCommand.Parameters[GetString(236984)].Value = SharePodLib.Parsers.Helpers.GetAudioFormatCode(Path.GetExtension(track.FilePath));
                 this.AvformatCommand.Parameters[GetString(237014)].Value = track.Bitrate;
                 this.AvformatCommand.Parameters[GetString(237036)].Value = track.SampleRate;
                 this.AvformatCommand.Parameters[GetString(237064)].Value = 0;
@@ -655,7 +655,7 @@ namespace DeviceLibraries
                         try
                         {
                             this.ItemToContainerCommand.Parameters[GetString(244652)].Value = track.DBId;
-                            this.ItemToContainerCommand.Parameters[GetString(244674)].Value = playlist.UKXvrbQot();
+                            this.ItemToContainerCommand.Parameters[GetString(244674)].Value = playlist.GetId();
                             this.ItemToContainerCommand.Parameters[GetString(244706)].Value = position;
                             this.ItemToContainerCommand.Parameters[GetString(244740)].Value = null;
                             // Advanced before the insert runs, so a failing link row still uses up
@@ -676,7 +676,7 @@ namespace DeviceLibraries
                     // The container row is written after its link rows, inside the same
                     // transaction, so none of them reach the file until the commit in
                     // Create_Library.
-                    this.ContainerCommand.Parameters[GetString(244822)].Value = playlist.UKXvrbQot();
+                    this.ContainerCommand.Parameters[GetString(244822)].Value = playlist.GetId();
                     this.ContainerCommand.Parameters[GetString(244834)].Value = playlist.IsPodcastPlaylist ? 1 : 0;
                     this.ContainerCommand.Parameters[GetString(244876)].Value = Welmero.CoreFoundation.Common.ConvertToPhoneTime(DateTime.Now);
                     this.ContainerCommand.Parameters[GetString(244906)].Value = Welmero.CoreFoundation.Common.ConvertToPhoneTime(DateTime.Now);
@@ -980,7 +980,7 @@ namespace DeviceLibraries
                     this.LocationCommand.Parameters[GetString(251622)].Value = this.BaseLocations[basePath];
                     this.LocationCommand.Parameters[GetString(251660)].Value = 1179208773;
                     this.LocationCommand.Parameters[GetString(251692)].Value = track.FilePath.Substring(separatorIndex);
-                    this.LocationCommand.Parameters[GetString(251714)].Value = (long)SharePodLib.Parsers.Helpers.DVQCGm4mt(Path.GetExtension(track.FilePathOnPC));
+                    this.LocationCommand.Parameters[GetString(251714)].Value = (long)SharePodLib.Parsers.Helpers.GetFileTypeCode(Path.GetExtension(track.FilePathOnPC));
                     // FileTypeIds is filled only by Create_Library, so Create_Locations must run
                     // after it. A null description, or one with no entry, binds null.
                     this.LocationCommand.Parameters[GetString(251738)].Value = (track.FileTypeDescription != null) ? this.FileTypeIds[track.FileTypeDescription] : null;

@@ -72,7 +72,7 @@ namespace ITunesDbFormat
 			{
 				ChunkElement chunk = new ChunkElement();
 				chunk.Read(iPod, chunkReader);
-				Q82LdXhsN.Add(chunk);
+				_chunks.Add(chunk);
 			}
 
 			chunkReader.Close();
@@ -101,7 +101,7 @@ namespace ITunesDbFormat
 				_flaggedPlaylists = new List<Playlist>();
 				foreach (Playlist playlist in _iPod.Playlists)
 				{
-					if (playlist.esB3QgVm4())
+					if (playlist.IsDirty())
 					{
 						_flaggedPlaylists.Add(playlist);
 					}
@@ -111,9 +111,9 @@ namespace ITunesDbFormat
 			byte[] compressedData;
 			MemoryStream buffer = new MemoryStream();
 			BinaryWriter bufferWriter = new BinaryWriter(buffer);
-			for (int index = 0; index < Q82LdXhsN.Count; index++)
+			for (int index = 0; index < _chunks.Count; index++)
 			{
-				Q82LdXhsN[index].Write(bufferWriter);
+				_chunks[index].Write(bufferWriter);
 			}
 
 			using (MemoryStream output = new MemoryStream())

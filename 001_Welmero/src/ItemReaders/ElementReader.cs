@@ -56,7 +56,7 @@ namespace ItemReaders {
         public ElementReader()
         {
             InitializeDefaults();
-            M4drm7oy1RcYpp0hosTU(this);
+            InitializeReader(this);
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         internal static int GetKind(object header)
@@ -66,15 +66,15 @@ namespace ItemReaders {
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         internal static void AddChild(object element, object header)
         {
-            ((PodSections.SectionHeader)element).p9Pocon8U((PodSections.SectionHeader)header);
+            ((PodSections.SectionHeader)element).AdoptHeader((PodSections.SectionHeader)header);
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         internal static void InitializeDefaults()
         {
-            Bootstrap.Initializer.dql();
+            Bootstrap.Initializer.Run();
         }
         /// <summary>The set-up a new reader runs: the library's start-up hook.</summary>
-        internal static void M4drm7oy1RcYpp0hosTU(object reader)
+        internal static void InitializeReader(object reader)
         {
             App.Startup.StartupHelper.Initialize();
         }

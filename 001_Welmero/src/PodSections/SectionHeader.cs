@@ -74,7 +74,7 @@ namespace PodSections
         /// Takes over a header read on its own (identifier, sizes, version, flags, options), so a
         /// typed record can read its body after it.
         /// </summary>
-        internal void p9Pocon8U(SectionHeader header)
+        internal void AdoptHeader(SectionHeader header)
         {
             _identifier = header._identifier;
             _iPod = header._iPod;

@@ -16,7 +16,7 @@ namespace RawChunks {
             base.Read(iPod, reader);
 
             // The payload is the chunk's total size less its header.
-            int length = chunk.o2DacneMB() - chunk.HeaderSize();
+            int length = chunk.GetTotalSize() - chunk.HeaderSize();
 
             data = reader.ReadBytes(length);
         }
@@ -29,7 +29,7 @@ namespace RawChunks {
         /// Reports the chunk's total size, header included, though Write emits only the payload.
         /// </summary>
         internal override int GetSize() {
-            return chunk.o2DacneMB();
+            return chunk.GetTotalSize();
         }
     }
 }

@@ -10,7 +10,6 @@ using SharePodLib.Parsers.iTunesDB;
 using TitleAlbumOrdering;
 using TitleComparers;
 using TrackSorting;
-using uqLbAcCsIdThIR1H1QL;
 
 namespace TrackIndexing;
 
@@ -105,7 +104,7 @@ internal class TrackIndexTable : SectionHeader
 		_trackIndices = new List<int>();
 		foreach (Track track in tracks)
 		{
-			_trackIndices.Add(track.bda());
+			_trackIndices.Add(track.GetTrackIndex());
 		}
 	}
 

@@ -31,7 +31,7 @@ namespace App.Chunks
 		/// <summary>
 		/// Size of the whole section as read (header and content).
 		/// </summary>
-		internal int o2DacneMB()
+		internal int GetTotalSize()
 		{
 			return _sectionSize;
 		}

@@ -31,7 +31,7 @@ namespace SharePodLib.Parsers
         }
 
         /// <summary>Audio format code of a file extension (".mp3" and the like) for the library database.</summary>
-        public static int xmZH9rQuI(string extension)
+        public static int GetAudioFormatCode(string extension)
         {
             switch (Normalize(extension))
             {
@@ -52,7 +52,7 @@ namespace SharePodLib.Parsers
         }
 
         /// <summary>Four-character file type code of an extension, as the media header stores it ("MP3 ").</summary>
-        public static long DVQCGm4mt(string extension)
+        public static long GetFileTypeCode(string extension)
         {
             string ext = Normalize(extension);
             string code;

@@ -4,7 +4,6 @@ using System.Drawing;
 using System.IO;
 using PodDefaultSections;
 using PodSections;
-using secILm3LOqV0OeLDDGH;
 
 namespace SharePodLib.Parsers.Artwork
 {
@@ -130,7 +129,7 @@ namespace SharePodLib.Parsers.Artwork
         /// Makes this size of a new picture: the pixels wait in memory until the database is
         /// written, when they are appended to the format's .ithmb file.
         /// </summary>
-        internal void PP23aysQl(IPod iPod, SupportedArtworkFormat format, byte[] imageData, string filePath)
+        internal void SetUpNewImage(IPod iPod, SupportedArtworkFormat format, byte[] imageData, string filePath)
         {
             _iPod = iPod;
             _formatId = format.FormatId;
@@ -254,7 +253,7 @@ namespace SharePodLib.Parsers.Artwork
                 SectionHeader record = header.GetVersion() == 2 || header.GetVersion() == 5
                     ? (SectionHeader)new global::Artwork.ArtworkElement()
                     : new RawSections.RawSection();
-                record.p9Pocon8U(header);
+                record.AdoptHeader(header);
                 record.Read(iPod, reader);
                 _records.Add(record);
             }

@@ -133,7 +133,7 @@ namespace SharePodLib.Parsers.Artwork
         {
             IPodImage image = new IPodImage();
             image._iPod = _iPod;
-            image.CorrelationID = Math.Max(_nextId, _iPod.EFCxE02YI().NextArtworkId());
+            image.CorrelationID = Math.Max(_nextId, _iPod.GetIdCounter().NextArtworkId());
             _nextId = image.CorrelationID + 1;
             image.TrackDBId = track.DBId;
             foreach (SupportedArtworkFormat format in SupportedArtworkFormat.AlbumArtwork)
@@ -156,7 +156,7 @@ namespace SharePodLib.Parsers.Artwork
         {
             IPodImage image = new IPodImage();
             image._iPod = _iPod;
-            image.CorrelationID = Math.Max(_nextId, _iPod.EFCxE02YI().NextArtworkId());
+            image.CorrelationID = Math.Max(_nextId, _iPod.GetIdCounter().NextArtworkId());
             _nextId = image.CorrelationID + 1;
             EnsureFileEntry(image.AddFormat(_iPod, format, ToPixels(picture, format), FileNameOf(format)));
             Images.Images.Add(image);

@@ -182,7 +182,7 @@ namespace SharePodLib.Parsers.Artwork
                         PodSections.SectionHeader header = new PodSections.SectionHeader();
                         header.Read(_iPod, reader);
                         UnicodeDataRecord text = new UnicodeDataRecord();
-                        text.p9Pocon8U(header);
+                        text.AdoptHeader(header);
                         text.Read(_iPod, reader);
                         if (text.GetVersion() == 1) title = text.Data;
                     }

@@ -273,11 +273,11 @@ namespace SharePodLib.Parsers.iTunesDB
 
         public Playlist MasterPlaylist
         {
-            get { return xmZH9rQuI(); }
+            get { return GetMasterPlaylist(); }
         }
 
         /// <summary>The master playlist.</summary>
-        internal Playlist xmZH9rQuI()
+        internal Playlist GetMasterPlaylist()
         {
             foreach (Playlist playlist in Items)
             {
@@ -336,7 +336,7 @@ namespace SharePodLib.Parsers.iTunesDB
                 PodSections.SectionHeader record = kind >= 200 && kind <= 399
                     ? (PodSections.SectionHeader)new SharePodLib.Records.UnicodeDataRecord()
                     : new RawSections.RawSection();
-                record.p9Pocon8U(header);
+                record.AdoptHeader(header);
                 record.Read(iPod, reader);
                 _records.Add(record);
             }

@@ -135,19 +135,19 @@ namespace SharePodLib.Parsers.iTunesDB
         }
 
         /// <summary>Id of the database.</summary>
-        internal long ktWl7n9jW()
+        internal long GetDatabaseId()
         {
             return Root.Id;
         }
 
         /// <summary>Language of the library.</summary>
-        internal long GdoMb7e5Q()
+        internal long GetLanguage()
         {
             return Root.Language;
         }
 
         /// <summary>Persistent id of the library the database came from.</summary>
-        internal long bnl()
+        internal long GetLibraryPersistentId()
         {
             return Root.LibraryPersistentId;
         }

@@ -245,7 +245,7 @@ namespace SharePodLib.Parsers.iTunesDB
         /// <summary>Four-character file type of the header ("MP3 "), set from the file's extension.</summary>
         internal void SetFileType(string extension)
         {
-            SetUInt(24, (uint)Helpers.DVQCGm4mt(extension));
+            SetUInt(24, (uint)Helpers.GetFileTypeCode(extension));
         }
 
         #endregion
@@ -342,7 +342,7 @@ namespace SharePodLib.Parsers.iTunesDB
         #endregion
 
         /// <summary>Position of the track in the device's track list (what the index records hold).</summary>
-        internal int bda()
+        internal int GetTrackIndex()
         {
             return _iPod == null || _iPod.Tracks == null ? -1 : _iPod.Tracks.IndexOf(this);
         }

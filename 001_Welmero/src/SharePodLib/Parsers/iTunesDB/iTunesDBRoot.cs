@@ -23,7 +23,7 @@ namespace SharePodLib.Parsers.iTunesDB
         protected short _hashingScheme;
 
         /// <summary>The sections of the database, in file order.</summary>
-        protected internal List<ChunkElement> Q82LdXhsN = new List<ChunkElement>();
+        protected internal List<ChunkElement> _chunks = new List<ChunkElement>();
 
         protected iTunesDBRoot()
         {
@@ -78,17 +78,17 @@ namespace SharePodLib.Parsers.iTunesDB
             _id = BitConverter.ToInt64(id, 0);
             _unk2 = new byte[16];
             _hashingScheme = 0;
-            Q82LdXhsN.Clear();
+            _chunks.Clear();
             foreach (SharePodLib.Parsers.ChunkKind kind in new[] { SharePodLib.Parsers.ChunkKind.Tracks, SharePodLib.Parsers.ChunkKind.Playlists, SharePodLib.Parsers.ChunkKind.Podcasts, SharePodLib.Parsers.ChunkKind.Albums, SharePodLib.Parsers.ChunkKind.Artists })
             {
-                Q82LdXhsN.Add(ChunkElement.Create(iPod, kind));
+                _chunks.Add(ChunkElement.Create(iPod, kind));
             }
-            _listContainerCount = Q82LdXhsN.Count;
+            _listContainerCount = _chunks.Count;
         }
 
         internal ChunkElement FindChunk(SharePodLib.Parsers.ChunkKind kind)
         {
-            foreach (ChunkElement chunk in Q82LdXhsN)
+            foreach (ChunkElement chunk in _chunks)
             {
                 if (chunk.Kind == kind) return chunk;
             }

@@ -23,7 +23,7 @@ namespace SharePodLib.Parsers.iTunesDB.MHSD {
         }
         internal override int ComputeSize() {
             // The size comes from headerChunk, not from the albums list that Write emits.
-            return this.headerChunk.o2DacneMB();
+            return this.headerChunk.GetTotalSize();
         }
         internal AlbumList GetAlbums() {
             return this.albums;

@@ -24,7 +24,7 @@ namespace SharePodLib.Parsers.iTunesDB.MHSD {
         }
         internal override int ComputeSize() {
             // The size comes from headerChunk, not from the artists list that Write emits.
-            return this.headerChunk.o2DacneMB();
+            return this.headerChunk.GetTotalSize();
         }
         internal ArtistList GetArtists() {
             return this.artists;

@@ -72,7 +72,7 @@ namespace ITunesDbFormat
 				DatabaseHeaderElement np = new DatabaseHeaderElement();
 				np.Read(iPod, mbfd);
 
-				MjjcHCyPR.Add(np);
+				_chunks.Add(np);
 			}
 
 			mbfd.Close();
@@ -104,7 +104,7 @@ namespace ITunesDbFormat
 				_dirtyPlaylists = new List<Playlist>();
 				foreach (var playlist in _iPod.Playlists)
 				{
-					if (playlist.oSwEJ08uk())
+					if (playlist.IsDirty())
 					{
 						_dirtyPlaylists.Add(playlist);
 					}
@@ -114,8 +114,8 @@ namespace ITunesDbFormat
 			MemoryStream elementStream = new MemoryStream();
 			BinaryWriter elementWriter = new BinaryWriter(elementStream);
 
-			for (int i = 0; i < MjjcHCyPR.Count; i++)
-				MjjcHCyPR[i].Write(elementWriter);
+			for (int i = 0; i < _chunks.Count; i++)
+				_chunks[i].Write(elementWriter);
 
 			MemoryStream compressedStream = new MemoryStream();
 

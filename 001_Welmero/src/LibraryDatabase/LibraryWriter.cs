@@ -138,11 +138,11 @@ namespace LibraryDatabase
                 command = new SQLiteCommand();
                 command.CommandText = StringLookup.p18xvyBBA(367430);
                 command.Connection = this.Connection;
-                command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(367898), (object) this.Device.ITunesDB.kXVWLWimq()));
-                command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(367910), (object) ((Playlist) ((PlaylistList) this.Device.Playlists).o2DacneMB()).J81lyy5Id()));
+                command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(367898), (object) this.Device.ITunesDB.GetDatabaseId()));
+                command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(367910), (object) ((Playlist) ((PlaylistList) this.Device.Playlists).GetMasterPlaylist()).GetId()));
                 command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(367958), (object) null));
-                command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(367996), (object) (long) ((MusicDatabase) this.Device.ITunesDB).DnMauRv9v()));
-                command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(368030), (object) (long) ((MusicDatabase) this.Device.ITunesDB).U9SpB6tBF()));
+                command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(367996), (object) (long) ((MusicDatabase) this.Device.ITunesDB).GetLanguage()));
+                command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(368030), (object) (long) ((MusicDatabase) this.Device.ITunesDB).GetLibraryPersistentId()));
                 command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(368070), (object) null));
                 command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(368098), (object) null));
                 command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(368110), (object) null));
@@ -265,7 +265,7 @@ namespace LibraryDatabase
                 this.AvformatCommand.Parameters[StringLookup.p18xvyBBA(370216)].Value = 0;
                 // The format value is derived from the file extension of the track's path on the
                 // device.
-                this.AvformatCommand.Parameters[StringLookup.p18xvyBBA(370234)].Value = SharePodLib.Parsers.Helpers.o2DacneMB(Path.GetExtension(track.FilePath));
+                this.AvformatCommand.Parameters[StringLookup.p18xvyBBA(370234)].Value = SharePodLib.Parsers.Helpers.GetAudioFormatCode(Path.GetExtension(track.FilePath));
                 this.AvformatCommand.Parameters[StringLookup.p18xvyBBA(370264)].Value = track.Bitrate;
                 this.AvformatCommand.Parameters[StringLookup.p18xvyBBA(370286)].Value = track.SampleRate;
                 this.AvformatCommand.Parameters[StringLookup.p18xvyBBA(370314)].Value = 0;
@@ -580,7 +580,7 @@ namespace LibraryDatabase
                         try
                         {
                             this.ItemToContainerCommand.Parameters[StringLookup.p18xvyBBA(377902)].Value = track.DBId;
-                            this.ItemToContainerCommand.Parameters[StringLookup.p18xvyBBA(377924)].Value = current.J81lyy5Id();
+                            this.ItemToContainerCommand.Parameters[StringLookup.p18xvyBBA(377924)].Value = current.GetId();
                             this.ItemToContainerCommand.Parameters[StringLookup.p18xvyBBA(377956)].Value = num;
                             this.ItemToContainerCommand.Parameters[StringLookup.p18xvyBBA(377990)].Value = null;
                             // The position and the media-type mask advance before the insert runs.
@@ -597,7 +597,7 @@ namespace LibraryDatabase
                             Welmero.CoreFoundation.Common.Log(StringLookup.p18xvyBBA(378022) + exception.Message);
                         }
                     }
-                    this.ContainerCommand.Parameters[StringLookup.p18xvyBBA(378072)].Value = current.J81lyy5Id();
+                    this.ContainerCommand.Parameters[StringLookup.p18xvyBBA(378072)].Value = current.GetId();
                     this.ContainerCommand.Parameters[StringLookup.p18xvyBBA(378084)].Value = !current.IsPodcastPlaylist ? 0 : 1;
                     // The creation and modification times are both set to the current time at the
                     // moment the file is built, converted with ConvertToPhoneTime.

@@ -17,7 +17,7 @@ internal partial class PodcastGroupBuilder
 	public PodcastGroupBuilder(IPod iPod, Playlist playlist)
 	{
 		Bootstrap.Initializer.Run();
-		SkEtxQoxt3l0CpYuCrhc(this);
+		InitializeBuilder(this);
 		device = iPod;
 		podcastPlaylist = playlist;
 		SetIsPodcastPlaylist(podcastPlaylist, value: true);
@@ -30,7 +30,7 @@ internal partial class PodcastGroupBuilder
 			return;
 		}
 		PlaylistItem playlistItem = null;
-		foreach (PlaylistItem item in podcastPlaylist.vRDZ25GfE())
+		foreach (PlaylistItem item in podcastPlaylist.GetItems())
 		{
 			if (GetItemTrack(item) == (object)track)
 			{
@@ -48,7 +48,7 @@ internal partial class PodcastGroupBuilder
 		{
 			playlistItem = new PlaylistItem();
 			SetItemTrack(playlistItem, track);
-			podcastPlaylist.DZtlVYysV(playlistItem, -1);
+			podcastPlaylist.InsertItem(playlistItem, -1);
 		}
 		// The track links to its group through the group's GroupId, and gets a fresh GroupId of
 		// its own.
@@ -70,7 +70,7 @@ internal partial class PodcastGroupBuilder
 
 	private PlaylistItem FindOrCreateGroup(string album)
 	{
-		foreach (PlaylistItem item in podcastPlaylist.vRDZ25GfE())
+		foreach (PlaylistItem item in podcastPlaylist.GetItems())
 		{
 			if (!IsPodcastGroupItem(item))
 			{
@@ -98,7 +98,7 @@ internal partial class PodcastGroupBuilder
 
 	private bool HasChildren(PlaylistItem item)
 	{
-		foreach (PlaylistItem item2 in podcastPlaylist.vRDZ25GfE())
+		foreach (PlaylistItem item2 in podcastPlaylist.GetItems())
 		{
 			if (item2.PodcastGroupParentId == GetItemGroupId(item))
 			{
@@ -110,7 +110,7 @@ internal partial class PodcastGroupBuilder
 
 	private PlaylistItem FindByGroupId(int groupId)
 	{
-		foreach (PlaylistItem item in podcastPlaylist.vRDZ25GfE())
+		foreach (PlaylistItem item in podcastPlaylist.GetItems())
 		{
 			if (item.GroupId == groupId)
 			{
@@ -144,7 +144,7 @@ internal partial class PodcastGroupBuilder
 			}
 			// Group rows are kept here; only track rows whose track is no longer in the source are
 			// dropped, along with a group they leave empty.
-			if (!podcastPlaylist.p9Pocon8U(index).IsPodcastGroup && !PlaylistContainsTrack(source, GetItemAt(podcastPlaylist, index)))
+			if (!podcastPlaylist.GetItemAt(index).IsPodcastGroup && !PlaylistContainsTrack(source, GetItemAt(podcastPlaylist, index)))
 			{
 				AttachToParentGroup((PlaylistItem)GetPlaylistItemAt(podcastPlaylist, index));
 				// One removal can drop two rows, the track and its emptied group, so indices
@@ -224,7 +224,7 @@ internal partial class PodcastGroupBuilder
 
 	internal static void InsertItem(object playlist, object item, int position)
 	{
-		((Playlist)playlist).DZtlVYysV((PlaylistItem)item, position);
+		((Playlist)playlist).InsertItem((PlaylistItem)item, position);
 	}
 
 	internal static object GetItemAt(object playlist, int index)
@@ -234,7 +234,7 @@ internal partial class PodcastGroupBuilder
 
 	internal static int GetItemCount(object playlist)
 	{
-		return ((Playlist)playlist).MjjcHCyPR();
+		return ((Playlist)playlist).GetItemCount();
 	}
 
 	internal static bool PlaylistContainsTrack(object playlist, object track)
@@ -244,6 +244,6 @@ internal partial class PodcastGroupBuilder
 
 	internal static object GetPlaylistItemAt(object playlist, int index)
 	{
-		return ((Playlist)playlist).p9Pocon8U(index);
+		return ((Playlist)playlist).GetItemAt(index);
 	}
 }

@@ -56,7 +56,7 @@ internal partial class SortArtistComparer : IComparer<Track>
 	[MethodImpl(MethodImplOptions.NoInlining)]
 	public SortArtistComparer()
 	{
-		kQFeHXoePbDG3UMsnMHF(this);
+		InitializeComparer(this);
 	}
 
 	[MethodImpl(MethodImplOptions.NoInlining)]

@@ -16,7 +16,7 @@ namespace TraceLogging
 		/// </summary>
 		public StreamTraceListener(object syncRoot)
 		{
-			jckIHtxMFSYU8XovmJsy(this);
+			InitializeListener(this);
 			_syncRoot = syncRoot;
 		}
 		

@@ -17,13 +17,12 @@ Partial Public Class MainForm
   ''' 当前的歌词插件
   ''' </summary>
   ''' <remarks></remarks>
-  Private P623a8HSgx As IPluginLyrics
+  Private lyricsPlugin As IPluginLyrics
 
 
 #End Region
 
 #Region "一种方式修正批量安装的ICON BUG ,必须有管理员权限运行 "
-  Private Const QFwv47WePy As Integer = 8192
 #End Region
 
   ''' <summary>
@@ -67,7 +66,7 @@ Partial Public Class MainForm
       End If
       ' Runs only when a value above was rewritten, so an unchanged registry makes no extra call.
       If ifNew Then
-        SHChangeNotify(&H8000000, QFwv47WePy, 0, 0)
+        SHChangeNotify(SHCNE_ASSOCCHANGED, SHCNF_FLUSHNOWAIT, 0, 0)
       End If
     Catch ex As Exception
     End Try
@@ -101,13 +100,13 @@ Partial Public Class MainForm
 
 #Region "歌词监听事件"
   Private Sub tbPlayer_Lrc(ByVal sender As Object, ByVal e As CheckEventArgs)
-    If Me.P623a8HSgx Is Nothing = False Then
-      If Me.P623a8HSgx.ShowLrc = True Then
+    If Me.lyricsPlugin Is Nothing = False Then
+      If Me.lyricsPlugin.ShowLrc = True Then
         ' Both branches reopen lyrics with Bypass, which is the click value tbPlayer_ShowLrc
         ' ignores.
-        Me.P623a8HSgx.OpenLrc(New ClickEventArgs(ClickType.Bypass))
+        Me.lyricsPlugin.OpenLrc(New ClickEventArgs(ClickType.Bypass))
       Else
-        Me.P623a8HSgx.OpenLrc(New ClickEventArgs(ClickType.Bypass))
+        Me.lyricsPlugin.OpenLrc(New ClickEventArgs(ClickType.Bypass))
       End If
     End If
 
@@ -116,12 +115,12 @@ Partial Public Class MainForm
 
 #Region "播放模式改变监听"
   Private Sub tbPlayer_PlayMode(ByVal sender As Object, ByVal e As PlayModeEventArgs)
-    If JBN3IdExlg Is Nothing Then Exit Sub
+    If playerPlugin Is Nothing Then Exit Sub
 
-    CType(Me.JBN3IdExlg, IWMPPlayer).PlayMode = Me.tbPlayer.tbPlayMode
+    CType(Me.playerPlugin, IWMPPlayer).PlayMode = Me.tbPlayer.tbPlayMode
     ' The value stored is read back from the player, so the saved setting matches what the player
     ' accepted.
-    Call IniSetting.SetPlayMode(CType(Me.JBN3IdExlg, IWMPPlayer).PlayMode)
+    Call IniSetting.SetPlayMode(CType(Me.playerPlugin, IWMPPlayer).PlayMode)
   End Sub
 
 #End Region
@@ -134,12 +133,12 @@ Partial Public Class MainForm
   ''' <param name="e"></param>
   ''' <remarks></remarks>
   Private Sub tbPlayer_Play(ByVal sender As Object, ByVal e As ProgressEventArgs) Handles tbPlayer.PlayValueChanged
-    If CType(Me.JBN3IdExlg, IWMPPlayer).PlayState = WMPPlayState.wmppsBuffering OrElse _
-       CType(Me.JBN3IdExlg, IWMPPlayer).PlayState = WMPPlayState.wmppsPaused OrElse _
-       CType(Me.JBN3IdExlg, IWMPPlayer).PlayState = WMPPlayState.wmppsPlaying Then
+    If CType(Me.playerPlugin, IWMPPlayer).PlayState = WMPPlayState.wmppsBuffering OrElse _
+       CType(Me.playerPlugin, IWMPPlayer).PlayState = WMPPlayState.wmppsPaused OrElse _
+       CType(Me.playerPlugin, IWMPPlayer).PlayState = WMPPlayState.wmppsPlaying Then
       ' Updates are passed on only while buffering, paused or playing; stopped or ready states
       ' leave the bar alone.
-      Me.JBN3IdExlg.tbProgressValue = e.ProgressValue
+      Me.playerPlugin.tbProgressValue = e.ProgressValue
       ' DoEvents lets the form repaint between frequent updates, but it can re-enter other
       ' handlers.
       System.Windows.Forms.Application.DoEvents()
@@ -157,8 +156,8 @@ Partial Public Class MainForm
   ''' <remarks></remarks>
   Private Sub tbPlayer_VoiceChanged(ByVal sender As Object, ByVal e As ProgressEventArgs)
     ' The mini form is created on the first volume change and reused afterwards.
-    If IEyvNU24kI Is Nothing Then IEyvNU24kI = New frmMini(Me)
-    IEyvNU24kI.ProgressValue = e.ProgressValue
+    If miniForm Is Nothing Then miniForm = New frmMini(Me)
+    miniForm.ProgressValue = e.ProgressValue
   End Sub
 
   Private Sub tbPlayer_VoiceValueChanged(ByVal sender As Object, ByVal e As ProgressEventArgs)
@@ -173,10 +172,10 @@ Partial Public Class MainForm
     ' Radio has its own controls, so the player's playlist is not moved.
     If tbPlayer.tbPlaySource = PlaySource.Radio Then
 
-      RadioPrev(JKF3HDS2DQ)
+      RadioPrev(radioPlugin)
       Exit Sub
     End If
-    CType(JBN3IdExlg, IWMPControls).Previous()
+    CType(playerPlugin, IWMPControls).Previous()
 
   End Sub
 
@@ -185,11 +184,11 @@ Partial Public Class MainForm
 #Region "下一首歌曲 当前播放器"
   Private Sub tbPlayer_NextVideo(ByVal sender As Object, ByVal e As EventArgs)
     If tbPlayer.tbPlaySource = PlaySource.Radio Then
-      Call RadioNext(JKF3HDS2DQ)
+      Call RadioNext(radioPlugin)
 
       Exit Sub
     End If
-    CType(JBN3IdExlg, IWMPControls).Next()
+    CType(playerPlugin, IWMPControls).Next()
 
   End Sub
 #End Region
@@ -197,14 +196,14 @@ Partial Public Class MainForm
 #Region "播放 当前播放器"
   Private Sub tbPlayer_Play(ByVal sender As Object, ByVal e As EventArgs) Handles tbPlayer.Play
     If tbPlayer.tbPlaySource = PlaySource.Radio Then
-      Call RadioPlay(JKF3HDS2DQ)
+      Call RadioPlay(radioPlugin)
       Exit Sub
     End If
 
-    CType(JBN3IdExlg, IWMPControls).Play()
+    CType(playerPlugin, IWMPControls).Play()
     ' If the player has not reached Playing right after Play(), for example while buffering, the
     ' button shows Pause.
-    If CType(JBN3IdExlg, IWMPPlayer).PlayState <> WMPPlayState.wmppsPlaying Then
+    If CType(playerPlugin, IWMPPlayer).PlayState <> WMPPlayState.wmppsPlaying Then
       tbPlayer.tbButtonState = PlayStatus.Pause
     End If
   End Sub
@@ -213,10 +212,10 @@ Partial Public Class MainForm
 #Region "暂停 当前播放器"
   Private Sub tbPlayer_Pause(ByVal sender As Object, ByVal e As EventArgs) Handles tbPlayer.Pause
     If tbPlayer.tbPlaySource = PlaySource.Radio Then
-      Call RadioPlayAndStop2_Click(JKF3HDS2DQ)
+      Call RadioPlayAndStop2_Click(radioPlugin)
       Exit Sub
     End If
-    CType(JBN3IdExlg, IWMPControls).Pause()
+    CType(playerPlugin, IWMPControls).Pause()
 
   End Sub
 #End Region
@@ -278,7 +277,7 @@ Partial Public Class MainForm
 #Region "找到当前播放的文件显示这边"
   Private Sub tbPlayer_ShowLrc(ByVal sender As Object, ByVal e As ClickEventArgs)
     If e.ClickValue <> ClickType.Bypass Then
-      tbPlayer.tbShowLRC = Me.P623a8HSgx.ShowLrc
+      tbPlayer.tbShowLRC = Me.lyricsPlugin.ShowLrc
     End If
   End Sub
 #End Region
@@ -294,17 +293,17 @@ Partial Public Class MainForm
     Dim objMp3Info As MusicInfo
 
     '歌词改变,需要传递艺术家和歌曲名
-    objMp3Info = JBN3IdExlg.CurrentMp3Info
+    objMp3Info = playerPlugin.CurrentMp3Info
     If objMp3Info Is Nothing = False Then
       tbPlayer.tbArtist = DirectCast(objMp3Info, Mp3Info).Artist
       tbPlayer.tbTitle = DirectCast(objMp3Info, Mp3Info).Title
       tbPlayer.tbGoogleMusicID = objMp3Info.GoogleMusicID
     Else '搜索是否有正在建立的
       ' The fallback sets only artist and title, so tbGoogleMusicID keeps its previous value.
-      If JBN3IdExlg.CurrentMp3InfoList.Count > 0 Then
+      If playerPlugin.CurrentMp3InfoList.Count > 0 Then
         ' The index check keeps the lookup inside the list while it is still being built.
-        If CType(JBN3IdExlg, IWMPPlayer).CurrentMediaIndex < JBN3IdExlg.CurrentMp3InfoList.Count Then
-          objMp3Info = JBN3IdExlg.CurrentMp3InfoList(CType(JBN3IdExlg, IWMPPlayer).CurrentMediaIndex)
+        If CType(playerPlugin, IWMPPlayer).CurrentMediaIndex < playerPlugin.CurrentMp3InfoList.Count Then
+          objMp3Info = playerPlugin.CurrentMp3InfoList(CType(playerPlugin, IWMPPlayer).CurrentMediaIndex)
           If objMp3Info Is Nothing = False Then
             tbPlayer.tbArtist = DirectCast(objMp3Info, Mp3Info).Artist
             tbPlayer.tbTitle = DirectCast(objMp3Info, Mp3Info).Title
@@ -312,7 +311,7 @@ Partial Public Class MainForm
         End If
       End If
     End If
-    tbPlayer.ChangePlaySource(CType(JBN3IdExlg, IWMPPlayer).PlaySource)
+    tbPlayer.ChangePlaySource(CType(playerPlugin, IWMPPlayer).PlaySource)
   End Sub
 #End Region
 
@@ -331,10 +330,10 @@ Partial Public Class MainForm
 
 #Region "播放进度改变+当前播放歌曲总时间显示"
   Private Sub tbPlayer_PlayPositionChanged(ByVal sender As Object, ByVal e As MediaPlayPositionChangedEventArgs)
-    If CType(JBN3IdExlg, IWMPPlayer).CurrentMedia Is Nothing OrElse _
-       CType(CType(JBN3IdExlg, IWMPPlayer).CurrentMedia, WMPMedia).durationString = "00:00" OrElse _
-       CType(JBN3IdExlg, IWMPPlayer).PlayState = WMPPlayState.wmppsStopped OrElse _
-       CType(JBN3IdExlg, IWMPPlayer).PlayState = WMPPlayState.wmppsReady Then
+    If CType(playerPlugin, IWMPPlayer).CurrentMedia Is Nothing OrElse _
+       CType(CType(playerPlugin, IWMPPlayer).CurrentMedia, WMPMedia).durationString = "00:00" OrElse _
+       CType(playerPlugin, IWMPPlayer).PlayState = WMPPlayState.wmppsStopped OrElse _
+       CType(playerPlugin, IWMPPlayer).PlayState = WMPPlayState.wmppsReady Then
       ' A neutral 0..100 bar with no time text is shown when there is no usable duration.
       tbPlayer.tbPlayMax = 100
       tbPlayer.tbPlayMin = 0
@@ -342,10 +341,10 @@ Partial Public Class MainForm
       tbPlayer.tbPlayTime = ""
     Else
       '取歌曲时间
-      tbPlayer.tbPlayMax = CInt(CType(CType(JBN3IdExlg, IWMPPlayer).CurrentMedia, WMPMedia).duration)
+      tbPlayer.tbPlayMax = CInt(CType(CType(playerPlugin, IWMPPlayer).CurrentMedia, WMPMedia).duration)
       tbPlayer.tbPlayMin = 0
-      tbPlayer.tbPlayValue = CInt(CType(JBN3IdExlg, IWMPControls).CurrentPosition)
-      tbPlayer.tbPlayTime = CType(JBN3IdExlg, IWMPControls).CurrentPositionString
+      tbPlayer.tbPlayValue = CInt(CType(playerPlugin, IWMPControls).CurrentPosition)
+      tbPlayer.tbPlayTime = CType(playerPlugin, IWMPControls).CurrentPositionString
     End If
 
   End Sub
@@ -374,7 +373,7 @@ Partial Public Class MainForm
                   ByVal Album As String)
 
     ' Old lyrics are cleared first so they do not show against the new song.
-    Me.P623a8HSgx.ClearLrc()
+    Me.lyricsPlugin.ClearLrc()
 
     Call tbNopause(tbPlayer, Album)
     Me.tbPlayer.tbArtist = Artist

@@ -10,16 +10,16 @@ Partial Public Class MainForm
 
 #Region "字段"
 
-    Private AGa3k0I3dK As ServiceContainer
-    Private JBN3IdExlg As IPluginPlayer
-    Private JKF3HDS2DQ As IPluginRadio
-    Private nXO3pilCHf As IPluginSinaWeiBo
+    Private pluginServices As ServiceContainer
+    Private playerPlugin As IPluginPlayer
+    Private radioPlugin As IPluginRadio
+    Private weiBoPlugin As IPluginSinaWeiBo
 
-    Private RFn3j48Wuy As Boolean
-    Private PSS310MWbK As Boolean
+    Private closeCancelled As Boolean
+    Private isExiting As Boolean
 
-    Private Js43eO6xqM As Thread
-    Private IEyvNU24kI As frmMini
+    Private installMonitorThread As Thread
+    Private miniForm As frmMini
     Private csb As Boolean
     Private cxsvxUApOf As FormClosingEventHandler
 
@@ -41,8 +41,8 @@ Partial Public Class MainForm
             End If
 
 
-            If IEyvNU24kI IsNot Nothing Then
-                IEyvNU24kI.Hide()
+            If miniForm IsNot Nothing Then
+                miniForm.Hide()
             End If
 
 
@@ -60,8 +60,8 @@ Partial Public Class MainForm
             End If
 
 
-            If IEyvNU24kI IsNot Nothing Then
-                IEyvNU24kI.Hide()
+            If miniForm IsNot Nothing Then
+                miniForm.Hide()
             End If
 
 
@@ -249,7 +249,7 @@ Partial Public Class MainForm
 
             e.Cancel = False
 
-            Me.PSS310MWbK = True
+            Me.isExiting = True
 
         End If
 
@@ -257,7 +257,7 @@ Partial Public Class MainForm
         ' invoked above.
         If e.Cancel Then
 
-            Me.RFn3j48Wuy = True
+            Me.closeCancelled = True
 
             Dim action As CloseAction = quameVik.frmAppExist.CheckClosingFromSetting(Me)
 
@@ -273,7 +273,7 @@ Partial Public Class MainForm
 
             End If
 
-        ElseIf Me.PSS310MWbK Then
+        ElseIf Me.isExiting Then
 
             Folder.ClearFolder(Folder.TempFolder)
 
@@ -339,9 +339,9 @@ Partial Public Class MainForm
 
         Try
 
-            If Js43eO6xqM IsNot Nothing AndAlso Js43eO6xqM.ThreadState <> Threading.ThreadState.Stopped Then
+            If installMonitorThread IsNot Nothing AndAlso installMonitorThread.ThreadState <> Threading.ThreadState.Stopped Then
 
-                Js43eO6xqM.Abort()
+                installMonitorThread.Abort()
 
             End If
 
@@ -362,23 +362,23 @@ Partial Public Class MainForm
 
     Private Sub InitPlayManager()
 
-        Me.JBN3IdExlg = New PluginPlayer(Me)
+        Me.playerPlugin = New PluginPlayer(Me)
 
         ' ServiceContainer throws if this type is already registered, so this runs once per
         ' container.
-        AGa3k0I3dK.AddService(GetType(IPluginPlayer), JBN3IdExlg)
-        tbPlugins.Player = JBN3IdExlg
+        pluginServices.AddService(GetType(IPluginPlayer), playerPlugin)
+        tbPlugins.Player = playerPlugin
 
         '设置并读取上次的Mode
-        JBN3IdExlg.PlayMode = IniSetting.GePlayMode()
+        playerPlugin.PlayMode = IniSetting.GePlayMode()
 
-        Me.tbPlayer.tbPlayMode = JBN3IdExlg.PlayMode
+        Me.tbPlayer.tbPlayMode = playerPlugin.PlayMode
 
-        AddHandler CType(JBN3IdExlg, IWMPPlayer).CurrentMediaChange, AddressOf Me.tbPlayer_CurrentMediaChanged
+        AddHandler CType(playerPlugin, IWMPPlayer).CurrentMediaChange, AddressOf Me.tbPlayer_CurrentMediaChanged
 
-        AddHandler CType(JBN3IdExlg, IWMPPlayer).CurrentPositionChange, AddressOf Me.tbPlayer_PlayPositionChanged
+        AddHandler CType(playerPlugin, IWMPPlayer).CurrentPositionChange, AddressOf Me.tbPlayer_PlayPositionChanged
 
-        AddHandler CType(JBN3IdExlg, IWMPPlayer).PlayStateChange, AddressOf Me.tbPlayer_PlayState
+        AddHandler CType(playerPlugin, IWMPPlayer).PlayStateChange, AddressOf Me.tbPlayer_PlayState
 
     End Sub
 
@@ -389,17 +389,17 @@ Partial Public Class MainForm
 
     Private Sub InitRadioManager()
 
-        Me.JKF3HDS2DQ = New PluginRadio(CType(Me, Components.IApplication))
+        Me.radioPlugin = New PluginRadio(CType(Me, Components.IApplication))
 
-        Me.AGa3k0I3dK.AddService(GetType(Components.IPluginRadio), JKF3HDS2DQ)
+        Me.pluginServices.AddService(GetType(Components.IPluginRadio), radioPlugin)
 
-        AddHandler JKF3HDS2DQ.AlbumImageChanged, AddressOf Me._pluginRadio_AlbumImageChanged
+        AddHandler radioPlugin.AlbumImageChanged, AddressOf Me._pluginRadio_AlbumImageChanged
 
-        AddHandler JKF3HDS2DQ.PlayMediaChanged, AddressOf Me._pluginRadio_PlayMediaChanged
+        AddHandler radioPlugin.PlayMediaChanged, AddressOf Me._pluginRadio_PlayMediaChanged
 
-        AddHandler JKF3HDS2DQ.PlayStatusChanged, AddressOf Me._pluginRadio_PlayStatusChanged
+        AddHandler radioPlugin.PlayStatusChanged, AddressOf Me._pluginRadio_PlayStatusChanged
 
-        AddHandler JKF3HDS2DQ.DownLoadStatusChanged, AddressOf Me._pluginRadio_DownLoadStatusChanged
+        AddHandler radioPlugin.DownLoadStatusChanged, AddressOf Me._pluginRadio_DownLoadStatusChanged
 
     End Sub
 
@@ -409,9 +409,9 @@ Partial Public Class MainForm
 
     Private Sub InitSinaWeiBo()
 
-        Me.nXO3pilCHf = New PluginSinaWeiBo(CType(Me, Components.IApplication))
+        Me.weiBoPlugin = New PluginSinaWeiBo(CType(Me, Components.IApplication))
 
-        Me.AGa3k0I3dK.AddService(GetType(Components.IPluginSinaWeiBo), nXO3pilCHf)
+        Me.pluginServices.AddService(GetType(Components.IPluginSinaWeiBo), weiBoPlugin)
 
     End Sub
 
@@ -419,7 +419,7 @@ Partial Public Class MainForm
 
         _pluginLogin = New PluginLogin(Me)
 
-        Me.AGa3k0I3dK.AddService(GetType(Components.IPluginLogin), _pluginLogin)
+        Me.pluginServices.AddService(GetType(Components.IPluginLogin), _pluginLogin)
 
         ' Removing first means a repeated call subscribes each handler only once; removing a
         ' handler that is not attached does nothing.

@@ -22,9 +22,9 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub SetInstallMonitor()
         Try
-            If Js43eO6xqM IsNot Nothing Then
-                If Js43eO6xqM.ThreadState <> Threading.ThreadState.Stopped Then
-                    Js43eO6xqM.Abort()
+            If installMonitorThread IsNot Nothing Then
+                If installMonitorThread.ThreadState <> Threading.ThreadState.Stopped Then
+                    installMonitorThread.Abort()
                 End If
             End If
         Catch ex As Exception
@@ -40,10 +40,10 @@ Partial Public Class MainForm
             Dim temPath As String = val.TrimEnd("\"c) & "\"
 
             If System.IO.Directory.Exists(temPath) Then
-                Js43eO6xqM = New System.Threading.Thread(AddressOf SetInstallMonitorMain)
+                installMonitorThread = New System.Threading.Thread(AddressOf SetInstallMonitorMain)
                 ' A background thread does not keep the process alive after the main window exits.
-                Js43eO6xqM.IsBackground = True
-                Js43eO6xqM.Start()
+                installMonitorThread.IsBackground = True
+                installMonitorThread.Start()
             End If
         Catch ex As Exception
         End Try
@@ -192,11 +192,11 @@ Partial Public Class MainForm
 
         ' In mini mode nothing is shown until the mini form exists.
         If IniSetting.GetShowMini() Then
-            If IsNothing(Me.IEyvNU24kI) Then
+            If IsNothing(Me.miniForm) Then
                 Return
             End If
             BtnNormalToMini(sender, e)
-            Me.IEyvNU24kI.Activate()
+            Me.miniForm.Activate()
         Else
             Me.Show()
             Me.Activate()
@@ -231,7 +231,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub tsmiExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Set before Close so the flag is already true while the form closes.
-        Me.PSS310MWbK = True
+        Me.isExiting = True
         Me.Close()
     End Sub
 
@@ -257,7 +257,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub RegisterLocalSoftUpdateForm()
         Dim new_frm As Object = New LocalSoftUpdateForm(Me)
-        AGa3k0I3dK.AddService(GetType(Components.IPluginCheckLocalSoftUpdate), new_frm)
+        pluginServices.AddService(GetType(Components.IPluginCheckLocalSoftUpdate), new_frm)
     End Sub
 
     Public Sub ProcessAutoInstallArgs(ByVal strArgs As String, Optional ByVal isFormAtStartup As Boolean = False)

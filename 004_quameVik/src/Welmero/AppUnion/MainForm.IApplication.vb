@@ -11,15 +11,15 @@ Partial Public Class MainForm
     Private mIsRestart As Boolean
 
     Public Sub StopWebRadio() Implements IApplication.StopWebRadio
-        If JKF3HDS2DQ IsNot Nothing Then
-            JKF3HDS2DQ.Pause()
+        If radioPlugin IsNot Nothing Then
+            radioPlugin.Pause()
         End If
     End Sub
 
     Public Sub ShowPlayer() Implements IApplication.ShowPlayer
-        If isInMiniMode AndAlso IEyvNU24kI IsNot Nothing Then
-            IEyvNU24kI.Show()
-            IEyvNU24kI.Activate()
+        If isInMiniMode AndAlso miniForm IsNot Nothing Then
+            miniForm.Show()
+            miniForm.Activate()
             Return
         End If
         If Me.WindowState = FormWindowState.Minimized Then
@@ -100,19 +100,19 @@ Partial Public Class MainForm
 
     Public ReadOnly Property Player() As IPluginPlayer Implements IApplication.Player
         Get
-            Return JBN3IdExlg
+            Return playerPlugin
         End Get
     End Property
 
     Public ReadOnly Property Radio() As IPluginRadio Implements IApplication.Radio
         Get
-            Return JKF3HDS2DQ
+            Return radioPlugin
         End Get
     End Property
 
     Public ReadOnly Property Lyrics() As IPluginLyrics Implements IApplication.Lyrics
         Get
-            Return P623a8HSgx
+            Return lyricsPlugin
         End Get
     End Property
 
@@ -128,7 +128,7 @@ Partial Public Class MainForm
     ''' </summary>
     Public ReadOnly Property PlayListForm() As Object Implements IApplication.PlayListForm
         Get
-            Dim player As IWMPPlayer = TryCast(JBN3IdExlg, IWMPPlayer)
+            Dim player As IWMPPlayer = TryCast(playerPlugin, IWMPPlayer)
             If player IsNot Nothing AndAlso player.CurrentUserPlaylist IsNot Nothing AndAlso pnlFormContainer.Controls.ContainsKey(player.CurrentUserPlaylist.Name) Then
                 Return pnlFormContainer.Controls(player.CurrentUserPlaylist.Name)
             End If
@@ -150,7 +150,7 @@ Partial Public Class MainForm
         Set(ByVal value As Boolean)
             mIsRestart = value
             If value Then
-                PSS310MWbK = True
+                isExiting = True
             End If
         End Set
     End Property

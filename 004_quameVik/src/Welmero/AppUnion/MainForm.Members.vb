@@ -68,26 +68,26 @@ Partial Public Class MainForm
             AppContainer = value
             ServiceManager = value
             _servicecontainer = value
-            AGa3k0I3dK = value
+            pluginServices = value
             mDeviceManager = value
         End Set
     End Property
 
     Private Property _player() As IPluginPlayer
         Get
-            Return JBN3IdExlg
+            Return playerPlugin
         End Get
         Set(ByVal value As IPluginPlayer)
-            JBN3IdExlg = value
+            playerPlugin = value
         End Set
     End Property
 
     Private Property _pluginLyrics() As IPluginLyrics
         Get
-            Return P623a8HSgx
+            Return lyricsPlugin
         End Get
         Set(ByVal value As IPluginLyrics)
-            P623a8HSgx = value
+            lyricsPlugin = value
             pluginLyrics = value
         End Set
     End Property
@@ -209,13 +209,13 @@ Partial Public Class MainForm
     ''' <summary>Creates the player, lyrics, radio and micro-blog plugins and hands them to every name that holds them.</summary>
     Private Sub InitializeAppPlugins()
         InitPlayManager()
-        Me.IPlayerPlugin = Me.JBN3IdExlg
-        Me.pluginPlayer = Me.JBN3IdExlg
+        Me.IPlayerPlugin = Me.playerPlugin
+        Me.pluginPlayer = Me.playerPlugin
         InitializePlayer()
         InitRadioManager()
-        Me.pluginRadio = Me.JKF3HDS2DQ
+        Me.pluginRadio = Me.radioPlugin
         InitSinaWeiBo()
-        Me.pluginWeiBo = Me.nXO3pilCHf
+        Me.pluginWeiBo = Me.weiBoPlugin
     End Sub
 
     ''' <summary>The colour and the narrowest width of the tree's splitter.</summary>

@@ -5,29 +5,29 @@ Imports Welmero.CoreFoundation
 Namespace Welmero.AppUnion
 Partial Public Class FileManage
     Inherits tbBaseGuiForm
-    Private XOU9gTyHtn As IApplication
+    Private mainApp As IApplication
 
-    Private Sxr9MTjF80 As iPhoneDevice
+    Private phoneDevice As iPhoneDevice
 
-    Private XND9W9nWRs As MessageForm
+    Private fileExistsForm As MessageForm
 
-    Private ZyE9SOeef1 As TreeNodeType
+    Private selectedNodeType As TreeNodeType
 
-    Friend FXQ959IwM6 As System.Collections.Generic.List(Of String)
+    Friend downloadedPcPaths As System.Collections.Generic.List(Of String)
 
     Private mx As Boolean
-    Private HCI9DAeqM1 As ErrorType
-    Private jAf9ECJrMZ As Boolean
+    Private lastTransferError As ErrorType
+    Private isAppFileTransfer As Boolean
 
-    Private UBV9hpgs6t As Long
+    Private totalBytes As Long
 
     Private myTransferred As Long
-    Private tkK9Ck0VjK As String
+    Private folderTitle As String
 
 
-    Private LXjis4eVyB As Boolean
+    Private showsSearchResults As Boolean
 
-    Private ok5iMbGIiZ As FileView
+    Private currentFileView As FileView
 
     ''' <summary>
     ''' Copies phone files or folders into strPCFolder in two passes. The first pass sums sizes for
@@ -38,12 +38,12 @@ Partial Public Class FileManage
     Public Sub DownLoadToPC(ByVal strPCFolder As String, ByRef strFilesOnPhone As System.Collections.Generic.List(Of String), Optional ByVal strSaveAs As String = "", Optional ByVal blnShowInfo As Boolean = True, Optional ByVal blnShowErrorMsg As Boolean = True, Optional ByVal listFileText As System.Collections.Generic.List(Of String) = Nothing)
         EnabledControls(False)
         mx = False
-        jAf9ECJrMZ = False
-        UBV9hpgs6t = 0
+        isAppFileTransfer = False
+        totalBytes = 0
         myTransferred = 0
-        FXQ959IwM6.Clear()
+        downloadedPcPaths.Clear()
         ' Counters are reset before this call, so progress starts from zero.
-        HandleProgress("", 0, UBV9hpgs6t, ProgressAction.Prepair)
+        HandleProgress("", 0, totalBytes, ProgressAction.Prepair)
         EnabledControls(False)
 
         Dim strFileOnPhone As String
@@ -55,11 +55,11 @@ Partial Public Class FileManage
         For Each strFileOnPhone In strFilesOnPhone
             Dim intInfo As iPhoneFileInfo = Nothing
 
-            If Sxr9MTjF80.IsDirectory(n, strFileOnPhone, intInfo) Then
-                UBV9hpgs6t += GetiPhoneFileSize(strFileOnPhone, n)
+            If phoneDevice.IsDirectory(n, strFileOnPhone, intInfo) Then
+                totalBytes += GetiPhoneFileSize(strFileOnPhone, n)
             Else
                 If intInfo IsNot Nothing Then
-                    UBV9hpgs6t += intInfo.st_size
+                    totalBytes += intInfo.st_size
                 End If
 
                 ' DoEvents keeps the form responsive during sizing and lets mx be set between
@@ -91,7 +91,7 @@ Partial Public Class FileManage
                 End If
             Else
                 If listFileText Is Nothing Then
-                    strFileName = Sxr9MTjF80.GetFileName(strFileOnPhone)
+                    strFileName = phoneDevice.GetFileName(strFileOnPhone)
                 Else
                     Dim textFile As String = listFileText(x)
 
@@ -110,16 +110,16 @@ Partial Public Class FileManage
 
             ' The conflict dialog appears only when more than one file is copied.
             If IO.File.Exists(strFileOnPC) AndAlso strFilesOnPhone.Count > 1 Then
-                If XND9W9nWRs Is Nothing Then
-                    XND9W9nWRs = New MessageForm(XOU9gTyHtn)
+                If fileExistsForm Is Nothing Then
+                    fileExistsForm = New MessageForm(mainApp)
                 End If
 
                 If blnUnPrompt = False Then
-                    XND9W9nWRs.Path = strFileOnPC
-                    XND9W9nWRs.ShowDialog()
+                    fileExistsForm.Path = strFileOnPC
+                    fileExistsForm.ShowDialog()
 
-                    blnUnPrompt = XND9W9nWRs.UnPrompt
-                    operate = XND9W9nWRs.Operate
+                    blnUnPrompt = fileExistsForm.UnPrompt
+                    operate = fileExistsForm.Operate
                 End If
 
                 ' Cancel stops the whole batch and suppresses both the completion and failure
@@ -141,7 +141,7 @@ Partial Public Class FileManage
 
             ' Returned paths whose upper-cased name ends with the QpGWavd suffix are re-saved in
             ' place by iPhonePNG.ImageSaveAs.
-            If Sxr9MTjF80.DownFromPhone(n, strFileOnPhone, strFileOnPC, AddressOf OnDataTransfer, textList) Then
+            If phoneDevice.DownFromPhone(n, strFileOnPhone, strFileOnPC, AddressOf OnDataTransfer, textList) Then
                 For Each jpgFile As String In textList
                     If jpgFile.ToUpper.EndsWith(QpGWavd()) Then
                         iPhonePNG.ImageSaveAs(jpgFile, jpgFile)
@@ -150,9 +150,9 @@ Partial Public Class FileManage
 
                 textList.Clear()
                 textList = Nothing
-                ' FXQ959IwM6 holds only the PC paths that succeeded, while failures keep the phone
+                ' downloadedPcPaths holds only the PC paths that succeeded, while failures keep the phone
                 ' path.
-                FXQ959IwM6.Add(strFileOnPC)
+                downloadedPcPaths.Add(strFileOnPC)
             Else
                 filesFail.Add(strFileOnPhone)
             End If
@@ -164,7 +164,7 @@ Partial Public Class FileManage
 
 Finish:
         ' Progress is shown as full even after a cancel or failures.
-        HandleProgress("", UBV9hpgs6t, UBV9hpgs6t, ProgressAction.Completed)
+        HandleProgress("", totalBytes, totalBytes, ProgressAction.Completed)
         EnabledControls(True)
 
         If listFileText IsNot Nothing Then
@@ -192,7 +192,7 @@ Finish:
     Private Function GetiPhoneFileSize(ByVal strFolderOnPhone As String, ByVal n As IntPtr) As Long
         Dim size As Long = 0
 
-        For Each strFile As String In Sxr9MTjF80.GetFiles(strFolderOnPhone, True)
+        For Each strFile As String In phoneDevice.GetFiles(strFolderOnPhone, True)
             If mx Then
                 Exit For
             End If
@@ -201,7 +201,7 @@ Finish:
             Dim strFileOnPhone As String = strFolderOnPhone.TrimEnd("/"c) & "/" & strFile
             Dim intInfo As iPhoneFileInfo = Nothing
 
-            If Sxr9MTjF80.IsDirectory(n, strFileOnPhone, intInfo) Then
+            If phoneDevice.IsDirectory(n, strFileOnPhone, intInfo) Then
                 size += GetiPhoneFileSize(strFileOnPhone, n)
             Else
                 size += intInfo.st_size
@@ -223,7 +223,7 @@ Finish:
 
         For Each strFileOnPhone As String In fileList
             i += 1
-            strFileName &= vbNewLine & Sxr9MTjF80.GetFileName(strFileOnPhone)
+            strFileName &= vbNewLine & phoneDevice.GetFileName(strFileOnPhone)
 
             If i > 10 AndAlso fileList.Count > i Then
                 strFileName &= vbNewLine & "..."
@@ -244,80 +244,80 @@ Finish:
     ''' </summary>
     Private Sub SetSearchFolder(ByVal strFolder As String)
         Dim label As String = Language.GetString("Operator_SearchResult")
-        tkK9Ck0VjK = ""
+        folderTitle = ""
         Welmero.CoreFoundation.Utility.SetVisable(picSearch, False)
         Me.lblSearch.Visible = False
         Dim strPath As String = strFolder
 
         If strPath = "" Then
-            tkK9Ck0VjK = Language.GetString("") & Sxr9MTjF80.DeviceName
+            folderTitle = Language.GetString("") & phoneDevice.DeviceName
         ElseIf strPath = "" Then
-            If LXjis4eVyB Then
+            If showsSearchResults Then
                 Me.SetTipVisible(True)
             Else
-                tkK9Ck0VjK = Language.GetString("")
+                folderTitle = Language.GetString("")
             End If
         ElseIf strPath = "" Then
-            tkK9Ck0VjK = Language.GetString("")
+            folderTitle = Language.GetString("")
         ElseIf strPath = "" Then
-            tkK9Ck0VjK = "" & Me.CurrentAppName & ""
-        ElseIf strPath = Sxr9MTjF80.iPath.PhotosFolder Then
-            tkK9Ck0VjK = Language.GetString("")
-        ElseIf strPath = Sxr9MTjF80.iPath.CameraFolder Then
-            tkK9Ck0VjK = Language.GetString("")
-        ElseIf strPath = Sxr9MTjF80.iPath.BooksFolder Then
-            tkK9Ck0VjK = Language.GetString("")
-        ElseIf strPath = Sxr9MTjF80.iPath.VoiceMemosFolder Then
-            tkK9Ck0VjK = Language.GetString("")
-        ElseIf strPath = Sxr9MTjF80.iPath.RecordingsFolder Then
-            tkK9Ck0VjK = Language.GetString("")
-        ElseIf strPath = Sxr9MTjF80.iPath.DownloadsFolder Then
-            tkK9Ck0VjK = Language.GetString("")
-        ElseIf strPath = Sxr9MTjF80.iPath.CydiaInstallFolder Then
-            tkK9Ck0VjK = Language.GetString("")
-        ElseIf strPath = Sxr9MTjF80.iPath.WallpaperFolder Then
-            tkK9Ck0VjK = Language.GetString("")
-        ElseIf strPath = Sxr9MTjF80.iPath.RingtonesFolder Then
-            tkK9Ck0VjK = Language.GetString("")
-        ElseIf strPath = Sxr9MTjF80.iPath.NotesFolder Then
-            tkK9Ck0VjK = Language.GetString("")
-        ElseIf strPath = Sxr9MTjF80.iPath.ApplicationsFolder Then
-            tkK9Ck0VjK = Language.GetString("")
-        ElseIf strPath = Sxr9MTjF80.iPath.MediaFolder Then
-            tkK9Ck0VjK = Language.GetString("")
+            folderTitle = "" & Me.CurrentAppName & ""
+        ElseIf strPath = phoneDevice.iPath.PhotosFolder Then
+            folderTitle = Language.GetString("")
+        ElseIf strPath = phoneDevice.iPath.CameraFolder Then
+            folderTitle = Language.GetString("")
+        ElseIf strPath = phoneDevice.iPath.BooksFolder Then
+            folderTitle = Language.GetString("")
+        ElseIf strPath = phoneDevice.iPath.VoiceMemosFolder Then
+            folderTitle = Language.GetString("")
+        ElseIf strPath = phoneDevice.iPath.RecordingsFolder Then
+            folderTitle = Language.GetString("")
+        ElseIf strPath = phoneDevice.iPath.DownloadsFolder Then
+            folderTitle = Language.GetString("")
+        ElseIf strPath = phoneDevice.iPath.CydiaInstallFolder Then
+            folderTitle = Language.GetString("")
+        ElseIf strPath = phoneDevice.iPath.WallpaperFolder Then
+            folderTitle = Language.GetString("")
+        ElseIf strPath = phoneDevice.iPath.RingtonesFolder Then
+            folderTitle = Language.GetString("")
+        ElseIf strPath = phoneDevice.iPath.NotesFolder Then
+            folderTitle = Language.GetString("")
+        ElseIf strPath = phoneDevice.iPath.ApplicationsFolder Then
+            folderTitle = Language.GetString("")
+        ElseIf strPath = phoneDevice.iPath.MediaFolder Then
+            folderTitle = Language.GetString("")
         End If
 
         ' This runs after the path checks, so the file-sharing node types override any title taken
         ' from the path.
-        If ZyE9SOeef1 = TreeNodeType.iTunesFileSharing Then
-            tkK9Ck0VjK = Language.GetString("")
+        If selectedNodeType = TreeNodeType.iTunesFileSharing Then
+            folderTitle = Language.GetString("")
             pic_Review.Image = GetReviewImage()
-        ElseIf ZyE9SOeef1 = TreeNodeType.DocumentFileSharing Then
-            Select Case ok5iMbGIiZ
+        ElseIf selectedNodeType = TreeNodeType.DocumentFileSharing Then
+            Select Case currentFileView
                 Case FileView.Other
                     GetSelectedCount()
-                    tkK9Ck0VjK = Language.GetString("")
+                    folderTitle = Language.GetString("")
 
                 Case FileView.Music
-                    tkK9Ck0VjK = String.Format(Language.GetString(""), "", GetSelectedCount())
+                    folderTitle = String.Format(Language.GetString(""), "", GetSelectedCount())
 
                 Case FileView.Video
-                    tkK9Ck0VjK = String.Format(Language.GetString(""), "", CStr(GetSelectedCount()))
+                    folderTitle = String.Format(Language.GetString(""), "", CStr(GetSelectedCount()))
 
                 Case FileView.Photo
-                    tkK9Ck0VjK = String.Format(Language.GetString(""), "", GetSelectedCount())
+                    folderTitle = String.Format(Language.GetString(""), "", GetSelectedCount())
 
                 Case FileView.Ringtone
-                    tkK9Ck0VjK = String.Format(Language.GetString(""), "", GetSelectedCount())
+                    folderTitle = String.Format(Language.GetString(""), "", GetSelectedCount())
 
                 Case FileView.Book
-                    tkK9Ck0VjK = String.Format(Language.GetString(""), "", GetItemCount())
+                    folderTitle = String.Format(Language.GetString(""), "", GetItemCount())
 
                 Case FileView.Document
-                    tkK9Ck0VjK = String.Format(Language.GetString(""), Language.GetString(""), CStr(GetItemCount()))
+                    folderTitle = String.Format(Language.GetString(""), Language.GetString(""), CStr(GetItemCount()))
 
                 Case FileView.App
-                    tkK9Ck0VjK = String.Format(Language.GetString(""), Language.GetString(""), GetSelectedCount())
+                    folderTitle = String.Format(Language.GetString(""), Language.GetString(""), GetSelectedCount())
             End Select
         Else
             pic_Review.Image = GetReviewImage()
@@ -325,14 +325,14 @@ Finish:
     End Sub
 
     Private Sub OnDataTransfer(ByVal e As DataTransferEventArgs)
-        ' myTransferred accumulates across every file in the batch and is measured against UBV9hpgs6t, not
+        ' myTransferred accumulates across every file in the batch and is measured against totalBytes, not
         ' per file.
         myTransferred += e.TransferredSize
-        HandleProgress(IO.Path.GetFileName(e.FileOnPC), myTransferred, UBV9hpgs6t, ProgressAction.Transfer)
+        HandleProgress(IO.Path.GetFileName(e.FileOnPC), myTransferred, totalBytes, ProgressAction.Transfer)
         ' Passing mx back lets a cancel stop the transfer that is running.
         e.Cancel = mx
         ' Only the error type from the latest callback is kept.
-        HCI9DAeqM1 = e.ErrorType
+        lastTransferError = e.ErrorType
         System.Windows.Forms.Application.DoEvents()
     End Sub
 
@@ -342,7 +342,7 @@ Finish:
         If Me.InvokeRequired Then
             Me.Invoke(New FileDeleteHandler(AddressOf OnFileDelete), e)
         Else
-            Me.lblCurrentFile.Text = String.Format(Language.GetString("File_InfoDeleting"), Sxr9MTjF80.GetFileName(e.FilePath))
+            Me.lblCurrentFile.Text = String.Format(Language.GetString("File_InfoDeleting"), phoneDevice.GetFileName(e.FilePath))
             e.Cancel = mx
             System.Windows.Forms.Application.DoEvents()
         End If

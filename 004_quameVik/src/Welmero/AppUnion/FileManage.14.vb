@@ -48,15 +48,15 @@ Partial Public Class FileManage
         Select Case action
             Case ProgressAction.Prepair
                 Me.pbarShowProgress.Visible = True
-                ' jAf9ECJrMZ picks between the app-file wording and the server/phone wording.
-                If Not (Me.jAf9ECJrMZ) Then
+                ' isAppFileTransfer picks between the app-file wording and the server/phone wording.
+                If Not (Me.isAppFileTransfer) Then
                     Me.lblCurrentFile.Text = Language.GetString("Welmero.Form.FileManage.ScanServerFile")
                 Else
                     Me.lblCurrentFile.Text = Language.GetString("Welmero.Form.FileManage.ScanAPPFile")
                 End If
             Case ProgressAction.Transfer
                 Me.pbarShowProgress.Visible = True
-                If Not (Me.jAf9ECJrMZ) Then
+                If Not (Me.isAppFileTransfer) Then
                     Me.lblCurrentFile.Text = String.Concat( _
                         Language.GetString("Welmero.Form.FileManage.ScanPhoneFile"), _
                         Language.GetString("Welmero.Form.FileManage.CopingFile"), _
@@ -112,7 +112,7 @@ Partial Public Class FileManage
 
         ' This test comes first, so search results hide the picture and share buttons whatever
         ' file is selected.
-        If Me.ZyE9SOeef1 = TreeNodeType.FileSearch AndAlso Me.LXjis4eVyB Then
+        If Me.selectedNodeType = TreeNodeType.FileSearch AndAlso Me.showsSearchResults Then
             '当前是在搜索结果里作出处理
             Me.btnShowPic.Visible = False
             Me.btnShareToWeiBo.Visible = False
@@ -130,7 +130,7 @@ Partial Public Class FileManage
             Me.btnShowPic.Visible = True
             Me.btnShareToWeiBo.Visible = False
             Me.tsmiPreview.Visible = False
-        ElseIf (Me.ZyE9SOeef1 = TreeNodeType.PxlInstall) AndAlso Me.mt.SelectedItems.Count = 0 Then
+        ElseIf (Me.selectedNodeType = TreeNodeType.PxlInstall) AndAlso Me.mt.SelectedItems.Count = 0 Then
             Me.btnShowPic.Text = Language.GetString("Welmero.Form.FileManage.Workflow.AppDoNotSelect")
             Me.btnPreview.Enabled = True
             Me.btnShowPic.Visible = True

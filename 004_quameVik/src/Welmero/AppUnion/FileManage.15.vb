@@ -195,7 +195,7 @@ Partial Public Class FileManage
 
             Case TreeNodeType.DocumentFileSharing
                 Me.CheckFileSharingWritable()
-                Dim info As FileSharingPackageInfo = Me.iq8vUkAMHs()
+                Dim info As FileSharingPackageInfo = Me.GetCurrentSharingApp()
                 ' The picture button is enabled only when the last refresh ended in error;
                 ' otherwise it is both disabled and hidden.
                 If Me._refreshStatus = RefreshStatus.Error Then

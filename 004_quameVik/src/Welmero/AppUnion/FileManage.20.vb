@@ -2,8 +2,8 @@ Namespace Welmero.AppUnion
 Partial Public Class FileManage
     Inherits Components.tbBaseGuiForm
 
-    Private ntE9BAZPye As Dictionary(Of Object, Object)
-    Private n7Fi7fG9td As String
+    Private voiceMemoTypes As Dictionary(Of Object, Object)
+    Private currentSharingAppId As String
 
     ''' <summary>
     ''' The extended branch accepts fsfile as Nothing and shows a grey placeholder; the other branch
@@ -17,7 +17,7 @@ Partial Public Class FileManage
 
         With lvi
             .Name = fsd
-            .Text = Sxr9MTjF80.GetFileName(fsd)
+            .Text = phoneDevice.GetFileName(fsd)
             If extended Then
                 If fsfile IsNot Nothing AndAlso fsfile.isDirectory Then
                     ' A folder with a link target gets the "D_Folder" key, other folders "D_", and
@@ -83,8 +83,8 @@ Partial Public Class FileManage
         End With
 
         ' Only items built while the file-sharing node is active get this extra step.
-        If ZyE9SOeef1 = TreeNodeType.iTunesFileSharing Then
-            adTvvLCS14(lvi, n7Fi7fG9td)
+        If selectedNodeType = TreeNodeType.iTunesFileSharing Then
+            SetItemAppName(lvi, currentSharingAppId)
         End If
         Return lvi
     End Function
@@ -141,11 +141,11 @@ Partial Public Class FileManage
         Dim lvi As ListViewItem = New ListViewItem
         Dim comm As String = ""
 
-        If ntE9BAZPye IsNot Nothing Then
+        If voiceMemoTypes IsNot Nothing Then
             ' Comments are keyed by bare file name, so a path's folder is ignored; a missing key
             ' leaves the comment empty.
-            If ntE9BAZPye.ContainsKey(System.IO.Path.GetFileName(f)) Then
-                comm = CStr(ntE9BAZPye(System.IO.Path.GetFileName(f)))
+            If voiceMemoTypes.ContainsKey(System.IO.Path.GetFileName(f)) Then
+                comm = CStr(voiceMemoTypes(System.IO.Path.GetFileName(f)))
             End If
         End If
 

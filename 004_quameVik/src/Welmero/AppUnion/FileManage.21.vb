@@ -8,10 +8,10 @@ Namespace Welmero.AppUnion
 Partial Public Class FileManage
     Inherits Welmero.Components.tbBaseGuiForm
 
-    Private EPZ9ruAdeO As String
-    Private C80i8kxZHH As FileWatcher
-    Private iDDigru3yJ As Dictionary(Of FileCategory, String)
-    Private T3QiY2cGLI As IntPtr
+    Private tempFolderPath As String
+    Private docFileWatcher As FileWatcher
+    Private lastPathByCategory As Dictionary(Of FileCategory, String)
+    Private searchDocumentHandle As IntPtr
 
 #Region "页面加载事件"
     Private Sub OpenSelectedItem(ByVal ListView As System.Windows.Forms.ListView)
@@ -29,9 +29,9 @@ Partial Public Class FileManage
         If ListView.SelectedItems.Count = 0 Then Exit Sub
         ListViewItemName = ListView.SelectedItems(0).Name
         item = ListView.SelectedItems(0)
-        If Me.ZyE9SOeef1 = TreeNodeType.MyFavorite Then
+        If Me.selectedNodeType = TreeNodeType.MyFavorite Then
             ' A favourite that no longer exists on the device is silently ignored.
-            If Not Me.Sxr9MTjF80.Exists(ListViewItemName) Then Exit Sub
+            If Not Me.phoneDevice.Exists(ListViewItemName) Then Exit Sub
             Me.LocateFile(ListViewItemName)
             Exit Sub
         End If
@@ -40,18 +40,18 @@ Partial Public Class FileManage
             selpath = item.Name
             Dim frmPlist As quameVik.frmPlistEdit
             Dim device As IntPtr = Me.GetCurrentAfcHandle()
-            frmPlist = New quameVik.frmPlistEdit(Me.XOU9gTyHtn)
-            If Me.ZyE9SOeef1 = TreeNodeType.FileSearch Then
-                ' Search results use the handle kept in T3QiY2cGLI instead of the current device
+            frmPlist = New quameVik.frmPlistEdit(Me.mainApp)
+            If Me.selectedNodeType = TreeNodeType.FileSearch Then
+                ' Search results use the handle kept in searchDocumentHandle instead of the current device
                 ' handle.
-                device = Me.T3QiY2cGLI
+                device = Me.searchDocumentHandle
             End If
-            frmPlist.InitEdit(selpath, Me.Sxr9MTjF80, device)
+            frmPlist.InitEdit(selpath, Me.phoneDevice, device)
             Exit Sub
         End If
 
         If Me.IsImageFile(item.Text) Then
-            frm = New tbImageViewForm(Me.XOU9gTyHtn)
+            frm = New tbImageViewForm(Me.mainApp)
             frm.ListView.SuspendLayout()
             For Each item_ In ListView.Items
                 If Me.IsImageFile(item_.Text) Then
@@ -69,10 +69,10 @@ Partial Public Class FileManage
             frm.ViewType = ViewType.LargeIcon
             frm.ListView.LargeImageList = ListView.LargeImageList
             frm.SelectedItem = item.Name
-            If Me.ZyE9SOeef1 = TreeNodeType.iTunesFileSharing Then
+            If Me.selectedNodeType = TreeNodeType.iTunesFileSharing Then
                 frm.RemoveButton(ToolBarButtonType.Weibo)
             End If
-            Select Case Me.ZyE9SOeef1
+            Select Case Me.selectedNodeType
                 Case TreeNodeType.FileSearch
                     Dim thdSearch As Thread
                     ' Background threads do not keep the process alive if the viewer is still
@@ -104,13 +104,13 @@ Partial Public Class FileManage
         ElseIf item.Tag = ListViewItemType.File Then
             ' In search results, a file is passed to the folder handler rather than being
             ' downloaded.
-            If Me.ZyE9SOeef1 = TreeNodeType.FileSearch Then
+            If Me.selectedNodeType = TreeNodeType.FileSearch Then
                 Me.LocateFile(ListViewItemName)
                 Exit Sub
             End If
         End If
 
-        FilePath = System.IO.Path.Combine(Me.EPZ9ruAdeO, System.IO.Path.GetFileName(item.Text))
+        FilePath = System.IO.Path.Combine(Me.tempFolderPath, System.IO.Path.GetFileName(item.Text))
         ' The local copy is deleted first so the download below writes a fresh file. If the delete
         ' fails, the file is neither downloaded nor opened.
         Try
@@ -125,10 +125,10 @@ Partial Public Class FileManage
         info.FileOniPhone = item.Name
         ' The watcher entry is removed before downloading and re-added afterwards with the new PC
         ' path.
-        Me.C80i8kxZHH.Remove(info)
-        Me.DownLoadToPC(Me.EPZ9ruAdeO, mlist, String.Empty, False, True, Nothing)
+        Me.docFileWatcher.Remove(info)
+        Me.DownLoadToPC(Me.tempFolderPath, mlist, String.Empty, False, True, Nothing)
         info.FileOnPC = FilePath
-        Me.C80i8kxZHH.Add(info)
+        Me.docFileWatcher.Add(info)
         ' When mx is set, the file is downloaded and watched but not opened.
         If Me.mx Then Return
         Common.OpenExplorer(FilePath)
@@ -146,7 +146,7 @@ Partial Public Class FileManage
                 ' The "#" copy is what gets sent to the phone.
                 File.Delete(e.FileOnPC & "#")
                 File.Move(e.FileOnPC, e.FileOnPC & "#")
-                Me.Sxr9MTjF80.CopyToPhone(e.FileOnPC & "#", e.FileOniPhone)
+                Me.phoneDevice.CopyToPhone(e.FileOnPC & "#", e.FileOniPhone)
             Catch ex As Exception
             End Try
         End If
@@ -158,14 +158,14 @@ Partial Public Class FileManage
         Dim devicetemp As IntPtr
         img = Nothing
 
-        ' The path is built by plain concatenation, so EPZ9ruAdeO must end with a separator for
+        ' The path is built by plain concatenation, so tempFolderPath must end with a separator for
         ' the file to land inside that folder.
-        strFile = Me.EPZ9ruAdeO & System.IO.Path.GetFileName(Me.RemoveDevicePrefix(imagepath))
+        strFile = Me.tempFolderPath & System.IO.Path.GetFileName(Me.RemoveDevicePrefix(imagepath))
         devicetemp = Me.GetCurrentAfcHandle()
 
         ' An already downloaded file is reused. If the download fails, Nothing is returned.
         If System.IO.File.Exists(strFile) = False Then
-            If Me.Sxr9MTjF80.DownFromPhone(devicetemp, imagepath, strFile) = False Then
+            If Me.phoneDevice.DownFromPhone(devicetemp, imagepath, strFile) = False Then
                 Return img
             End If
         End If
@@ -190,7 +190,7 @@ Partial Public Class FileManage
         ' it is removed from the list first.
         If listimage.Items.ContainsKey(e.ImagePath) Then
             listimage.Items.RemoveByKey(e.ImagePath)
-            Me.Sxr9MTjF80.DeleteFile(iPhoneDevice, e.ImagePath)
+            Me.phoneDevice.DeleteFile(iPhoneDevice, e.ImagePath)
         End If
     End Sub
 #End Region
@@ -215,10 +215,10 @@ Partial Public Class FileManage
         ' Child nodes are cleared before the node is selected again so that its contents are
         ' rebuilt.
         selectnode.Nodes.Clear()
-        Me.iDDigru3yJ(Me.ok5iMbGIiZ) = TreeNodeText
+        Me.lastPathByCategory(Me.currentFileView) = TreeNodeText
         Me.btnRefresh.Enabled = False
         Me.plnSelectOtherApp.RemoveAll()
-        IniSetting.Instance().SetLastPath(Me.Sxr9MTjF80.Identifier, CInt(Me.ok5iMbGIiZ).ToString(), TreeNodeText)
+        IniSetting.Instance().SetLastPath(Me.phoneDevice.Identifier, CInt(Me.currentFileView).ToString(), TreeNodeText)
         If selectnode Is Nothing Then Return
         Me.OnAfterSelect(TreeNodeType.SelectPhotoIndex, Me.tvwLeftDocument.SelectedNode)
     End Sub

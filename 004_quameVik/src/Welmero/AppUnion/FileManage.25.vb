@@ -9,15 +9,15 @@ Partial Public Class FileManage
 
 #Region "字段"
 
-    Private Vgl9AKYBfS As Thread
+    Private searchThread As Thread
 
-    Private HlV9dl7cOR As tbListView
+    Private foundListView As tbListView
 
     ''' <summary>
     ''' 上一个节点的路径
     ''' </summary>
     ''' <remarks></remarks>
-    Private AnW9tChN2W As String
+    Private lastNodePath As String
 
     ''' <summary>
     ''' 当前节点路径
@@ -29,15 +29,15 @@ Partial Public Class FileManage
     ''' 是否正在搜索
     ''' </summary>
     ''' <remarks></remarks>
-    Private HjhioIWgoJ As Boolean
+    Private isSearchRunning As Boolean
 
-    Private jwpixcWgtR As String
+    Private filePathLabelText As String
 
-    Private mhFiQjqXrA As Point
+    Private dragStartPoint As Point
 
     Private nh As Boolean
 
-    Private SuHiRBl9Rv As Integer
+    Private minColumnWidth As Integer
 
 #End Region
 
@@ -48,16 +48,16 @@ Partial Public Class FileManage
         Dim curPath As String = ""
         searchText = searchText.ToLower()
 
-        For Each path As String In Me.Sxr9MTjF80.GetFiles(Me.T3QiY2cGLI, rootPath, True)
+        For Each path As String In Me.phoneDevice.GetFiles(Me.searchDocumentHandle, rootPath, True)
 
             ' Joins the parent and the entry name with exactly one slash: "/" and "var" give
             ' "/var", "/var" and "mobile" give "/var/mobile".
             curPath = rootPath & IIf(rootPath.EndsWith("/"), "", "/") & path
             ' Fills info for curPath; the list item below and the recursion check both read it.
-            Me.Sxr9MTjF80.IsDirectory(Me.T3QiY2cGLI, curPath, info)
+            Me.phoneDevice.IsDirectory(Me.searchDocumentHandle, curPath, info)
 
             '显示项
-            Dim listViewItem As ListViewItem = Me.GetFileContent(curPath, info, Me.HlV9dl7cOR.View = View.LargeIcon, True, False, "")
+            Dim listViewItem As ListViewItem = Me.GetFileContent(curPath, info, Me.foundListView.View = View.LargeIcon, True, False, "")
 
             ' Matches on the entry name only, not the full path, and is case-insensitive because
             ' searchText was lowercased. An item is built for every entry but added only when it
@@ -105,10 +105,10 @@ Partial Public Class FileManage
                 Me.SearchFiles(para.SearchPath, para.SearchText, False)
             End If
 
-            If Me.HlV9dl7cOR.View = View.LargeIcon Then
+            If Me.foundListView.View = View.LargeIcon Then
                 ' This runs on the search thread, so the large-icon refresh is marshalled to the
                 ' UI thread.
-                Me.Invoke(New dlShowDelegate(AddressOf LoadListViewIcon), New Object() {Me.HlV9dl7cOR})
+                Me.Invoke(New dlShowDelegate(AddressOf LoadListViewIcon), New Object() {Me.foundListView})
             End If
 
             ' Skipped if the search throws. An Abort from DoSearch or StopSearch also lands in the
@@ -132,9 +132,9 @@ Partial Public Class FileManage
         Try
             ' Ends any running search first, so two threads never add items to the same list. Any
             ' failure of Abort is swallowed.
-            If Me.Vgl9AKYBfS IsNot Nothing Then
-                If Me.Vgl9AKYBfS.ThreadState <> System.Threading.ThreadState.Stopped Then
-                    Me.Vgl9AKYBfS.Abort()
+            If Me.searchThread IsNot Nothing Then
+                If Me.searchThread.ThreadState <> System.Threading.ThreadState.Stopped Then
+                    Me.searchThread.Abort()
                 End If
             End If
         Catch
@@ -145,8 +145,8 @@ Partial Public Class FileManage
 
         ' While the search node is current, the search root stays the folder searched before, not
         ' the search node itself.
-        If Me.AnW9tChN2W <> TreeNodeType.FileSearch.ToString() Then
-            Me.mv = Me.AnW9tChN2W
+        If Me.lastNodePath <> TreeNodeType.FileSearch.ToString() Then
+            Me.mv = Me.lastNodePath
         End If
 
         selectedNode = Me.GetCurrentTreeView().SelectedNode
@@ -184,23 +184,23 @@ Partial Public Class FileManage
         End If
 
         ' Falls back to the root if the remembered folder no longer exists on the device.
-        If Not Me.Sxr9MTjF80.Exists(Me.T3QiY2cGLI, Me.mv) Then
+        If Not Me.phoneDevice.Exists(Me.searchDocumentHandle, Me.mv) Then
             Me.mv = "/"
         End If
 
         '重置视图
-        Me.HlV9dl7cOR.Items.Clear()
+        Me.foundListView.Items.Clear()
 
         Me.ChangeNodeType()
 
         paras = New SearchPara(Me.mv, tbSearch.Text, Me.tsmiSearchFolder.Checked, Me.tsmiSearchFolderTop.Checked, tsmiSearchApp.Checked)
 
-        Me.Vgl9AKYBfS = New Thread(AddressOf OnBeginSearch)
+        Me.searchThread = New Thread(AddressOf OnBeginSearch)
 
         ' True值将允许 .NET 随着所有前台线程的关闭结束托管的后台线程.
-        Me.Vgl9AKYBfS.IsBackground = True
+        Me.searchThread.IsBackground = True
 
-        Me.Vgl9AKYBfS.Start(paras)
+        Me.searchThread.Start(paras)
 
     End Sub
 
@@ -208,21 +208,21 @@ Partial Public Class FileManage
     Private Sub StopSearch()
 
         Try
-            If Me.Vgl9AKYBfS IsNot Nothing Then
+            If Me.searchThread IsNot Nothing Then
 
                 '如果使用者还没有停止搜索,停止搜索线程
-                If Me.Vgl9AKYBfS.ThreadState <> System.Threading.ThreadState.Stopped Then
+                If Me.searchThread.ThreadState <> System.Threading.ThreadState.Stopped Then
                     ' 强制停止线程
-                    Me.Vgl9AKYBfS.Abort()
+                    Me.searchThread.Abort()
                 End If
 
             End If
 
             Application.DoEvents()
 
-            If Me.HjhioIWgoJ Then
+            If Me.isSearchRunning Then
                 Me.RefreshControlState(False)
-                Me.LoadListViewIcon(Me.HlV9dl7cOR)
+                Me.LoadListViewIcon(Me.foundListView)
             End If
         Catch
 
@@ -240,7 +240,7 @@ Partial Public Class FileManage
 
         ' Set on the calling thread before marshalling, and set again when the call re-enters on
         ' the UI thread.
-        Me.LXjis4eVyB = isSearching
+        Me.showsSearchResults = isSearching
 
         Try
 
@@ -265,10 +265,10 @@ Partial Public Class FileManage
 
             End If
 
-            Me.jwpixcWgtR = Me.lblFilePath.Text
+            Me.filePathLabelText = Me.lblFilePath.Text
 
             picSearch.Visible = isSearching
-            Me.CountInfo(lblTotalCount, Me.HlV9dl7cOR.Items.Count, True)
+            Me.CountInfo(lblTotalCount, Me.foundListView.Items.Count, True)
 
             btnShowPic.Visible = False
 
@@ -310,7 +310,7 @@ Partial Public Class FileManage
         If e.KeyCode = Keys.Back Then
             ' Backspace goes up one folder, except at device level or while typing in either text
             ' box.
-            If Me.ZyE9SOeef1 <> TreeNodeType.Device AndAlso Not tbSearch.Focused AndAlso Not txtGoToPath.Focused Then
+            If Me.selectedNodeType <> TreeNodeType.Device AndAlso Not tbSearch.Focused AndAlso Not txtGoToPath.Focused Then
                 Me.GoBack()
                 Exit Sub
             End If
@@ -334,20 +334,20 @@ Partial Public Class FileManage
             Exit Sub
         End If
 
-        ' The distance dragged since the point stored in mhFiQjqXrA.
-        offset = e.X - Me.mhFiQjqXrA.X
+        ' The distance dragged since the point stored in dragStartPoint.
+        offset = e.X - Me.dragStartPoint.X
 
         firstColumnWidth = CInt(Me.tlpMain.ColumnStyles(0).Width + offset)
 
-        ' Keeps the column between SuHiRBl9Rv and the table width minus the splitter minus
-        ' SuHiRBl9Rv. For example, a width of 800, a splitter of 4 and a minimum of 150 allow 150
+        ' Keeps the column between minColumnWidth and the table width minus the splitter minus
+        ' minColumnWidth. For example, a width of 800, a splitter of 4 and a minimum of 150 allow 150
         ' to 646.
-        If firstColumnWidth < Me.SuHiRBl9Rv Then
-            '节点最小为SuHiRBl9Rv
-            firstColumnWidth = Me.SuHiRBl9Rv
-        ElseIf firstColumnWidth >= Me.tlpMain.ClientRectangle.Width - Me.Spliter1.ClientRectangle.Width - Me.SuHiRBl9Rv Then
+        If firstColumnWidth < Me.minColumnWidth Then
+            '节点最小为minColumnWidth
+            firstColumnWidth = Me.minColumnWidth
+        ElseIf firstColumnWidth >= Me.tlpMain.ClientRectangle.Width - Me.Spliter1.ClientRectangle.Width - Me.minColumnWidth Then
             '超过最大值
-            firstColumnWidth = Me.tlpMain.ClientRectangle.Width - Me.Spliter1.Width - Me.SuHiRBl9Rv
+            firstColumnWidth = Me.tlpMain.ClientRectangle.Width - Me.Spliter1.Width - Me.minColumnWidth
         End If
 
         Me.pnlLeft.Visible = True
@@ -422,14 +422,14 @@ Partial Public Class FileManage
                 Dim frmPlistEdit As quameVik.frmPlistEdit
                 Dim filClient As IntPtr = Me.GetCurrentAfcHandle()
 
-                frmPlistEdit = New quameVik.frmPlistEdit(Me.XOU9gTyHtn)
+                frmPlistEdit = New quameVik.frmPlistEdit(Me.mainApp)
 
                 ' Search results pass the device handle instead of ClientHandle.
-                If Me.ZyE9SOeef1 = TreeNodeType.FileSearch Then
-                    filClient = Me.T3QiY2cGLI
+                If Me.selectedNodeType = TreeNodeType.FileSearch Then
+                    filClient = Me.searchDocumentHandle
                 End If
 
-                frmPlistEdit.InitEdit(filPath, Me.Sxr9MTjF80, filClient)
+                frmPlistEdit.InitEdit(filPath, Me.phoneDevice, filClient)
 
             End If
 

@@ -10,45 +10,45 @@ Namespace Welmero.AppUnion
 Partial Public Class FileManage
     Inherits Welmero.Components.tbBaseGuiForm
 
-    Private I2O9b8y2Nb As System.Windows.Forms.ImageList
-    Private Zbq9usI8XV As System.Windows.Forms.ImageList
+    Private appIconsSmall As System.Windows.Forms.ImageList
+    Private appIconsLarge As System.Windows.Forms.ImageList
     Private ne As Boolean
     Private nf As IntPtr
-    Private T3yiabe6wN As Dictionary(Of String, Welmero.CoreFoundation.FileSharingPackageInfo)
-    Private NoviKsH43Z As Boolean
-    Private mZti2UyNxU As Boolean
+    Private fileSharingApps As Dictionary(Of String, Welmero.CoreFoundation.FileSharingPackageInfo)
+    Private selectNodeByTimer As Boolean
+    Private reloadAppList As Boolean
 
     Public Sub mDevice_InstallApplicationSucceed(ByVal sender As Object, ByVal e As Welmero.Device.InstallApplicationCompletedEventArgs)
         Dim pkg As Welmero.CoreFoundation.FileSharingPackageInfo = e.Info
         If Len(e.Identifier) <= 0 Then Return
         ' Install events from other connected devices are ignored.
-        If Sxr9MTjF80.Identifier <> e.Identifier Then Return
+        If phoneDevice.Identifier <> e.Identifier Then Return
         ' An empty list means it has not been loaded yet, so the event is ignored and the next
         ' full load picks the app up.
-        If pkg Is Nothing OrElse T3yiabe6wN.Count <= 0 Then Return
-        If T3yiabe6wN.ContainsKey(pkg.Identifier) Then
+        If pkg Is Nothing OrElse fileSharingApps.Count <= 0 Then Return
+        If fileSharingApps.ContainsKey(pkg.Identifier) Then
             ' The old entry is removed before the sharing check, so an update that turns file
             ' sharing off drops the app from the list.
-            T3yiabe6wN.Remove(pkg.Identifier)
+            fileSharingApps.Remove(pkg.Identifier)
         End If
         If Not pkg.UIFileSharingEnabled Then Return
         ' Remove-then-add swaps in the new package info, so reinstalling an app never raises a
         ' duplicate-key error.
-        T3yiabe6wN.Add(pkg.Identifier, pkg)
+        fileSharingApps.Add(pkg.Identifier, pkg)
     End Sub
 
 
 #Region "触发控件事件"
-    Private Sub YsGvyUssU2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblGettbTui.Click
-        Dim result As Boolean = CheckDownloadUrlHelper.DownloadTbTui(XOU9gTyHtn, Sxr9MTjF80.DeviceUniqueIdentifier)
+    Private Sub lblGettbTui_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblGettbTui.Click
+        Dim result As Boolean = CheckDownloadUrlHelper.DownloadTbTui(mainApp, phoneDevice.DeviceUniqueIdentifier)
     End Sub
 
-    Private Sub Prgvsc2ui0(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnFolderManage_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If Not btnFolderManage.Checked Then Return
         ' This flag is consumed once: it skips the normal refresh and lets the timer pick the node
         ' instead.
-        If NoviKsH43Z Then
-            NoviKsH43Z = False
+        If selectNodeByTimer Then
+            selectNodeByTimer = False
             timerSelectDocumentNode.Start()
             Return
         End If
@@ -64,7 +64,7 @@ Partial Public Class FileManage
         Else
             ' Find matches node names in every level; the first match wins, and if none is found
             ' nothing is selected.
-            Dim foundNodes As System.Windows.Forms.TreeNode() = tvwLeft.Nodes.Find(Sxr9MTjF80.iPath.DocumentsFolder, True)
+            Dim foundNodes As System.Windows.Forms.TreeNode() = tvwLeft.Nodes.Find(phoneDevice.iPath.DocumentsFolder, True)
             If foundNodes IsNot Nothing AndAlso foundNodes.Length > 0 Then
                 tvwLeft.SelectedNode = foundNodes(0)
             End If
@@ -74,14 +74,14 @@ Partial Public Class FileManage
         btnUseOtherApp.Visible = False
     End Sub
 
-    Private Sub hDnvglDsER(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDocumentManage_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If Not btnDocumentManage.Checked Then Return
         IniSetting.SetFileManagerSelectedTag("")
         tvwLeftDocument.BringToFront()
         ' The document tree is brought to front before the deferral, unlike the folder handler,
         ' which defers first.
-        If NoviKsH43Z Then
-            NoviKsH43Z = False
+        If selectNodeByTimer Then
+            selectNodeByTimer = False
             timerSelectDocumentNode.Start()
             Return
         End If
@@ -98,7 +98,7 @@ Partial Public Class FileManage
 
 #Region "后台访问"
 
-    Private Sub rrSvFYdAIE(ByVal node As System.Windows.Forms.TreeNode)
+    Private Sub OpenSharingAppConnection(ByVal node As System.Windows.Forms.TreeNode)
         Dim TreeTag As String = Me.GetPackageIdFromNode(node)
         ' An empty tag is ignored and the last connection tag is kept.
         If Len(TreeTag) <= 0 Then
@@ -106,31 +106,31 @@ Partial Public Class FileManage
         End If
         ' The connection is only reopened when the selected app changes, so clicking the same app
         ' twice reuses it.
-        If TreeTag = n7Fi7fG9td Then
+        If TreeTag = currentSharingAppId Then
             Return
         End If
 
-        n7Fi7fG9td = TreeTag
-        nf = Sxr9MTjF80.GetAfcByFileSharing(n7Fi7fG9td, Welmero.Device.HouseArrestType.Document, False)
+        currentSharingAppId = TreeTag
+        nf = phoneDevice.GetAfcByFileSharing(currentSharingAppId, Welmero.Device.HouseArrestType.Document, False)
     End Sub
 #End Region
 
 #Region "公用函数"
-    Private Function iq8vUkAMHs() As Welmero.CoreFoundation.FileSharingPackageInfo
+    Private Function GetCurrentSharingApp() As Welmero.CoreFoundation.FileSharingPackageInfo
         Dim info As Welmero.CoreFoundation.FileSharingPackageInfo = Nothing
         ' Reading the map throws KeyNotFoundException if the current app type has no entry.
-        Dim ButtonName As String = iDDigru3yJ(ok5iMbGIiZ)
+        Dim ButtonName As String = lastPathByCategory(currentFileView)
         ' Keys are unique, so at most one entry matches; the result is Nothing when the app is not
         ' on the device.
-        For Each NameStr As String In T3yiabe6wN.Keys
+        For Each NameStr As String In fileSharingApps.Keys
             If NameStr = ButtonName Then
-                info = T3yiabe6wN(NameStr)
+                info = fileSharingApps(NameStr)
             End If
         Next
         Return info
     End Function
 
-    Private Function bIWva53xjP(ByVal appType As FileManagerAppType) As String
+    Private Function GetAppDocumentText(ByVal appType As FileManagerAppType) As String
         Dim DocumentText As String = ""
 
         Select Case appType
@@ -144,7 +144,7 @@ Partial Public Class FileManage
             ' For this app type the product type of the device is lowercased and checked, so its
             ' text and icon depend on the device model.
             Case FileManagerAppType.QQPlaer
-                If Sxr9MTjF80.ProductType.ToLower().Contains("危♨F¤缠₭®缠〓 缠ξ极…F♌dia 缠○牟♀in缠▽f〒m缠┮a缠₪法") Then
+                If phoneDevice.ProductType.ToLower().Contains("危♨F¤缠₭®缠〓 缠ξ极…F♌dia 缠○牟♀in缠▽f〒m缠┮a缠₪法") Then
                     DocumentText = ""
                 Else
                     DocumentText = ""
@@ -154,7 +154,7 @@ Partial Public Class FileManage
         Return DocumentText
     End Function
 
-    Private Function w5hvpkCUEU(ByVal appType As FileManagerAppType) As String
+    Private Function GetAppDocumentSubTitle(ByVal appType As FileManagerAppType) As String
         Dim DocumentText As String = ""
 
         Select Case appType
@@ -166,7 +166,7 @@ Partial Public Class FileManage
             ' string.
             Case FileManagerAppType.OurSelf : DocumentText = Language.GetString("LabelAfterSupportSearchAppFileSubTitle")
             Case FileManagerAppType.QQPlaer
-                If Sxr9MTjF80.ProductType.ToLower().Contains("危♨F¤缠₭®缠〓 缠ξ极…F♌dia 缠○牟♀in缠▽f〒m缠┮a缠₪法") Then
+                If phoneDevice.ProductType.ToLower().Contains("危♨F¤缠₭®缠〓 缠ξ极…F♌dia 缠○牟♀in缠▽f〒m缠┮a缠₪法") Then
                     DocumentText = ""
                 Else
                     DocumentText = ""
@@ -179,7 +179,7 @@ Partial Public Class FileManage
     End Function
 
 
-    Private Function Yg5v4BsEQA(ByVal appType As FileManagerAppType) As System.Drawing.Image
+    Private Function GetAppDocumentImage(ByVal appType As FileManagerAppType) As System.Drawing.Image
         Dim DocumentImage As System.Drawing.Image = Nothing
 
         Select Case appType
@@ -196,7 +196,7 @@ Partial Public Class FileManage
             Case FileManagerAppType.BBPlayerV5
                 DocumentImage = My.Resources.FileManage_oPlayer_Large
             Case FileManagerAppType.QQPlaer
-                If Sxr9MTjF80.ProductType.ToLower().Contains("危♨F¤缠₭®缠〓 缠ξ极…F♌dia 缠○牟♀in缠▽f〒m缠┮a缠₪法") Then
+                If phoneDevice.ProductType.ToLower().Contains("危♨F¤缠₭®缠〓 缠ξ极…F♌dia 缠○牟♀in缠▽f〒m缠┮a缠₪法") Then
                     DocumentImage = My.Resources.FileManage_QQVideo_Large
                 Else
                     DocumentImage = My.Resources.FileManage_oPlayer_Large
@@ -213,12 +213,12 @@ Partial Public Class FileManage
 #End Region
 
 #Region "私有函数"
-    Private Sub jE9v7ZKUS5(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ReloadSharingApps_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Me.ne = False
         ' The cleared list and this flag make the next load fetch the app list from the device
         ' again.
-        mZti2UyNxU = True
-        Me.T3yiabe6wN.Clear()
+        reloadAppList = True
+        Me.fileSharingApps.Clear()
 
         Dim _TreeNode As TreeNode = GetCurrentTreeView().SelectedNode
         ' The reload runs only when a node is selected; otherwise the list stays empty until a
@@ -234,35 +234,35 @@ Partial Public Class FileManage
             Me.Invoke(New System.Threading.ThreadStart(AddressOf Me.ot))
             Return
         End If
-        If Me.T3yiabe6wN Is Nothing Then Return
-        If Me.T3yiabe6wN.Count <= 0 Then Return
+        If Me.fileSharingApps Is Nothing Then Return
+        If Me.fileSharingApps.Count <= 0 Then Return
         Dim pkg As Welmero.CoreFoundation.FileSharingPackageInfo
-        For Each pkg In Me.T3yiabe6wN.Values
+        For Each pkg In Me.fileSharingApps.Values
             If Not pkg.AppIcon Is Nothing Then
                 ' Icons are stored once per identifier, so calling this again adds no duplicates
                 ' but never replaces an icon that is already stored.
-                If Not Me.I2O9b8y2Nb.Images.ContainsKey(pkg.Identifier) Then
-                    Me.I2O9b8y2Nb.Images.Add(pkg.Identifier, pkg.AppIcon)
+                If Not Me.appIconsSmall.Images.ContainsKey(pkg.Identifier) Then
+                    Me.appIconsSmall.Images.Add(pkg.Identifier, pkg.AppIcon)
                 End If
             End If
             If Not pkg.AppIconOriginal Is Nothing Then
-                If Not Me.Zbq9usI8XV.Images.ContainsKey(pkg.Identifier) Then
-                    Zbq9usI8XV.Images.Add(pkg.Identifier, pkg.AppIconOriginal)
+                If Not Me.appIconsLarge.Images.ContainsKey(pkg.Identifier) Then
+                    appIconsLarge.Images.Add(pkg.Identifier, pkg.AppIconOriginal)
                 End If
             End If
         Next
     End Sub
 
-    Private Sub YegvG2U6Qt()
+    Private Sub ClearCurrentListView()
         If Me.InvokeRequired Then
-            Me.Invoke(New ThreadStart(AddressOf YegvG2U6Qt))
+            Me.Invoke(New ThreadStart(AddressOf ClearCurrentListView))
         Else
             Me.GetCurrentListView().Items.Clear()
         End If
     End Sub
 #End Region
 
-    Private Sub mLhvMKa8Ry(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUseOtherApp.Click
+    Private Sub btnUseOtherApp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUseOtherApp.Click
         If tvwLeftDocument.SelectedNode Is Nothing Then
             ' The first app is selected by default, so the other-app list has a current node to
             ' work from.

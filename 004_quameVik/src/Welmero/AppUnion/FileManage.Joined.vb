@@ -115,7 +115,7 @@ Partial Public Class FileManage
         dtlView = lvFoundAppFound : tbListView1 = lvFoundAppFound : currentDocumentListView = lvFoundAppFound
         ' Search results.
         lvSearchFolder = lvFoundSysApp : m_lstvDocument = lvFoundSysApp : lsvSearch = lvFoundSysApp
-        searchList = lvFoundSysApp : HlV9dl7cOR = lvFoundSysApp : lvPictures = lvFoundSysApp
+        searchList = lvFoundSysApp : foundListView = lvFoundSysApp : lvPictures = lvFoundSysApp
         _list = lvFoundSysApp : lstFiles = lvFoundSysApp
         ' Favourites.
         lvMyFav = lvFoundSysPkg : m_lstvApp = lvFoundSysPkg : _lvFavorite = lvFoundSysPkg : FavoriteListView = lvFoundSysPkg
@@ -138,7 +138,7 @@ Partial Public Class FileManage
     ''' </summary>
     Private Sub SetShownNode(ByVal node As TreeNode)
         Dim t As TreeNodeType = GetNodeType(node)
-        currentLeftSelectNodeType = t : treeType = t : m_NodeType = t : CurrentNodeType = t : ZyE9SOeef1 = t
+        currentLeftSelectNodeType = t : treeType = t : m_NodeType = t : CurrentNodeType = t : selectedNodeType = t
         _treeNodeType = t : _currentNodeType = t : m_Node = t : nodeType = t : tvwNodeType = t : CurType = t
         pNodeType = t : m_CurrentTreeNodeType = t : current_ZyView = t
         Dim path As String = If(node Is Nothing, "", node.Name)
@@ -150,7 +150,7 @@ Partial Public Class FileManage
             If identifier.Length > 0 AndAlso m_iPhone IsNot Nothing Then
                 hAfc = m_iPhone.GetAfcByFileSharing(identifier, HouseArrestType.VendDocuments, False)
             End If
-            m_FileSharing = identifier : n7Fi7fG9td = identifier : FileSharingPackageId = identifier
+            m_FileSharing = identifier : currentSharingAppId = identifier : FileSharingPackageId = identifier
             m_CurrentAfcHandle = hAfc : m_Afc = hAfc : nf = hAfc : iPhoneiTunesSharingAfc = hAfc : DocumentFcAfcHandle = hAfc
             path = GetSharingPath(path)
         End If
@@ -180,17 +180,17 @@ Partial Public Class FileManage
     Private Sub SetCurrentPath(ByVal path As String)
         If path Is Nothing Then path = ""
         currentPath = path : m_CurrentPath = path : CurrentPhoneFolder = path : strCurrentPhonePath = path
-        currentDirectory = path : mv = If(path.Length = 0, "/", path) : AnW9tChN2W = mv : _selectedDirectory = path
+        currentDirectory = path : mv = If(path.Length = 0, "/", path) : lastNodePath = mv : _selectedDirectory = path
         m_CurDocumentPath = path
         If m_NodeType = TreeNodeType.FileSearch Then Return
-        m_CurrentDocumentHandle = GetAfcHandle(m_NodeType) : T3QiY2cGLI = m_CurrentDocumentHandle
+        m_CurrentDocumentHandle = GetAfcHandle(m_NodeType) : searchDocumentHandle = m_CurrentDocumentHandle
         SearchAFCHandle = m_CurrentDocumentHandle : SearchFilePath = mv
     End Sub
 
     ''' <summary>The search results are shown (DoSearch).</summary>
     Private Sub ChangeNodeType()
         Dim t As TreeNodeType = TreeNodeType.FileSearch
-        currentLeftSelectNodeType = t : treeType = t : m_NodeType = t : CurrentNodeType = t : ZyE9SOeef1 = t
+        currentLeftSelectNodeType = t : treeType = t : m_NodeType = t : CurrentNodeType = t : selectedNodeType = t
         _treeNodeType = t : _currentNodeType = t : m_Node = t : nodeType = t : tvwNodeType = t : CurType = t
         pNodeType = t : m_CurrentTreeNodeType = t : current_ZyView = t
         Me.lvFoundSysApp.View = CurrentViewMode
@@ -252,7 +252,7 @@ Partial Public Class FileManage
         imlFileSearchIcons = imlSmall : imlFileSearchLargeIcons = imlLarge
         smallIcon = imlSmall : smallIcon_16 = imlSmall : largeIcon = imlLarge : largeIcon_32 = imlLarge
         __resSmallIcon = imlSmall : __resLargeIcon = imlLarge : iAppImageList = imlSmall : iAppListImage = imlLarge
-        I2O9b8y2Nb = imlSmall : Zbq9usI8XV = imlLarge : mImageListAppSmall = imlSmall : mImageListAppLarge = imlLarge
+        appIconsSmall = imlSmall : appIconsLarge = imlLarge : mImageListAppSmall = imlSmall : mImageListAppLarge = imlLarge
         IImage = imlSmall : SImage = imlLarge : Tree_Image = imlSmall : Tree_ImageG = imlLarge
         m_DocumentTypeSmall = New ImageList() : m_DocumentTypeLarge = New ImageList()
         m_DocumentTypeSmallResource = New ImageList() : m_DocumentTypeLargeResource = New ImageList()
@@ -304,7 +304,7 @@ Partial Public Class FileManage
         If fw Is Nothing Then
             fw = New FileWatcher()
         End If
-        C80i8kxZHH = fw : currentFileWatcher = fw
+        docFileWatcher = fw : currentFileWatcher = fw
     End Sub
 
     Private Sub OnFileWatcherChanged(ByVal file As WatcherFileInfo)
@@ -842,7 +842,7 @@ Partial Public Class FileManage
     End Property
 
     ''' <summary>Items of an app's documents carry the app they belong to.</summary>
-    Private Sub adTvvLCS14(ByVal item As ListViewItem, ByVal identifier As String)
+    Private Sub SetItemAppName(ByVal item As ListViewItem, ByVal identifier As String)
         If item.SubItems.Count > 4 Then item.SubItems(4).Text = Me.GetAppName(identifier)
     End Sub
 
@@ -1083,7 +1083,7 @@ Partial Public Class FileManage
         If lvw.SelectedItems.Count = 0 Then Return
         Dim identifier As String = lvw.SelectedItems(0).Name
         If Not mDicLibrary.ContainsKey(identifier) Then Return
-        Me.iDDigru3yJ(Me.ok5iMbGIiZ) = identifier
+        Me.lastPathByCategory(Me.currentFileView) = identifier
         Me.plnSelectOtherApp.Visible = False
         Dim node As TreeNode = Me.tvwLeftDocument.SelectedNode
         If node IsNot Nothing Then Me.OnAfterSelect(TreeNodeType.DocumentFileSharing, node)

@@ -35,10 +35,10 @@ Partial Public Class FileManage
         InitializeComponent()
 
         ' The pieces name the main window and the phone each in their own way; all are set here.
-        mApplication = application : _ifApp = application : XOU9gTyHtn = application : iScreen = application
+        mApplication = application : _ifApp = application : mainApp = application : iScreen = application
         _app = application : m_App = application
         iPhoneDevice = device : MyDevice = device : iPhone = device : mDevice = device : dev = device
-        Me.device = device : _ipDevice = device : iDevice = device : Sxr9MTjF80 = device
+        Me.device = device : _ipDevice = device : iDevice = device : phoneDevice = device
         m_CurrentDevice = device : _Device = device : iPodHelper = device : objDevice = device
         m_Device = device : m_iPhone = device
 
@@ -51,22 +51,22 @@ Partial Public Class FileManage
         Dim sharingApps As New Dictionary(Of String, Welmero.CoreFoundation.FileSharingPackageInfo)
         dicFileSharingPath = sharingApps : mDicLibrary = sharingApps : _fileInfo = sharingApps
         iAppDictionary = sharingApps : fileSharing = sharingApps : m_FileSharingList = sharingApps
-        m_DocumentSharingPackageInfos = sharingApps : T3yiabe6wN = sharingApps
+        m_DocumentSharingPackageInfos = sharingApps : fileSharingApps = sharingApps
         dicShortCut = New Dictionary(Of Object, Object)
         dicAppNodeName = New Dictionary(Of AppNodeType, String)
         m_CurrentSmsSelList = New List(Of String)
-        FXQ959IwM6 = New List(Of String)
+        downloadedPcPaths = New List(Of String)
         listItemPaths = New List(Of String)
         mDicTypeGuid = New Dictionary(Of Object, Object)
-        ntE9BAZPye = mDicTypeGuid
+        voiceMemoTypes = mDicTypeGuid
         FolderNameDictionary = New Dictionary(Of CurrentLevel, String)
         dictIds = New Dictionary(Of SharingAppType, String)
         For Each t As SharingAppType In [Enum].GetValues(GetType(SharingAppType))
             dictIds(t) = ""
         Next
-        iDDigru3yJ = New Dictionary(Of FileCategory, String)
+        lastPathByCategory = New Dictionary(Of FileCategory, String)
         For Each t As FileCategory In [Enum].GetValues(GetType(FileCategory))
-            iDDigru3yJ(t) = ""
+            lastPathByCategory(t) = ""
         Next
         m_documentSharingAppDisplayName = New Dictionary(Of Welmero.CoreFoundation.FileSharingType, String)
         For Each t As Welmero.CoreFoundation.FileSharingType In [Enum].GetValues(GetType(Welmero.CoreFoundation.FileSharingType))
@@ -76,7 +76,7 @@ Partial Public Class FileManage
         ' Where downloaded copies (to open, to preview, app icons) are kept on the PC.
         Dim temp As String = System.IO.Path.Combine(Welmero.CoreFoundation.Folder.TempFolder, "FileManage") & System.IO.Path.DirectorySeparatorChar
         Welmero.CoreFoundation.Folder.CheckFolder(temp)
-        mTempDirectory = temp : EPZ9ruAdeO = temp : LocalPath = temp : _iconCachePath = temp
+        mTempDirectory = temp : tempFolderPath = temp : LocalPath = temp : _iconCachePath = temp
         iAppPath = System.IO.Path.Combine(temp, "{0}") & System.IO.Path.DirectorySeparatorChar
 
         ' Nothing stored to apply yet (see LoadView / OnAfterSelect).
@@ -84,10 +84,10 @@ Partial Public Class FileManage
         _pluralFormat = "{0}"
         _deleteConfirmFormat = Language.GetString("filemanage_delete_confirm")
         iTunesFileSharingKey = "iTunesFileSharing"
-        SuHiRBl9Rv = 120
+        minColumnWidth = 120
         canIsExpand = True
         currentRootPath = ""
-        mv = "/" : AnW9tChN2W = "/"
+        mv = "/" : lastNodePath = "/"
         InitImageLists()
     End Sub
 
@@ -513,13 +513,13 @@ Partial Public Class FileManage
         AddHandler Me.tbSearch.KeyDown, AddressOf SearchText_KeyDown
         AddHandler Me.tbSearch.SearchTypeClick, AddressOf btnSearch_Click
         AddHandler Me.btnSearchCancel.Click, AddressOf btnCancelSearch_Click
-        AddHandler Me.btnFolderManage.CheckedChanged, AddressOf Prgvsc2ui0
-        AddHandler Me.btnDocumentManage.CheckedChanged, AddressOf hDnvglDsER
+        AddHandler Me.btnFolderManage.CheckedChanged, AddressOf btnFolderManage_CheckedChanged
+        AddHandler Me.btnDocumentManage.CheckedChanged, AddressOf btnDocumentManage_CheckedChanged
         AddHandler Me.tvwLeft.AfterExpand, AddressOf tvwLeftDocument_AfterExpand
-        AddHandler Me.btnReloadDocFileSharing.Click, AddressOf jE9v7ZKUS5
+        AddHandler Me.btnReloadDocFileSharing.Click, AddressOf ReloadSharingApps_Click
         AddHandler Me.btnCloseAppPanel.Click, AddressOf btnCloseAppPanel_Click
         AddHandler Me.btnCancelSelect.Click, AddressOf btnCloseAppPanel_Click
-        AddHandler Me.btnReCheck.Click, AddressOf jE9v7ZKUS5
+        AddHandler Me.btnReCheck.Click, AddressOf ReloadSharingApps_Click
         AddHandler Me.btnAbrot.Click, AddressOf btnAbrot_Click
         AddHandler Me.pnlTip.Click, AddressOf btnCloseTip_Click
         AddHandler Me.bgwGetiTunesSharingAppList.DoWork, AddressOf bgwGetiTunesSharingAppList_DoWork

@@ -10,20 +10,20 @@ Partial Public Class iPhoneSummaryForm
     Inherits tbBaseGuiForm
 
 #Region "私有主物理设备"
-    Private Krb397Z32L As Welmero.Device.iPhoneDevice
+    Private physicalDevice As Welmero.Device.iPhoneDevice
 #End Region
 
 #Region "设备恢复模式"
-    Private dh93XZhnue As Welmero.Device.iPhoneRecoveryDevice
+    Private recoveryDevice As Welmero.Device.iPhoneRecoveryDevice
 #End Region
 
 #Region "声明线程"
-    Private Mwa37CYj4n As System.Threading.Thread
+    Private loadThread As System.Threading.Thread
 #End Region
 
-    Private hdM3pMBoRH As Components.IApplication
+    Private mainApp As Components.IApplication
     '声明字符串生成器
-    Private hVL36t79XM As System.Text.StringBuilder
+    Private deviceInfoText As System.Text.StringBuilder
 #Region "ToolTip提示框"
     Private aui As ToolTip
 #End Region
@@ -31,16 +31,16 @@ Partial Public Class iPhoneSummaryForm
     Private auj As Components.tbTreeNode
 #End Region
 #Region "是否是恢复模式"
-    Private fL13arq8Vq As Boolean
+    Private isRecoveryMode As Boolean
 #End Region
 #Region "iPhoneSummary 容量信息"
-    Private EkF3YYLnMN As quameVik.DeviceCapacityShow
+    Private capacityShow As quameVik.DeviceCapacityShow
 #End Region
 #Region "显示图片的界面"
-    Private JWN3z6XRYZ As Components.tbImageViewForm
+    Private imageViewForm As Components.tbImageViewForm
 #End Region
 #Region "ipad声明截图预览"
-    Private smWvK04TOM As ScreenshotPreviewForm
+    Private screenshotPreview As ScreenshotPreviewForm
 #End Region
 #Region "声明线程"
     Private auq As System.Threading.Thread
@@ -52,7 +52,7 @@ Partial Public Class iPhoneSummaryForm
     ''' loads it and later selections keep whatever is already shown. Any failure is swallowed and
     ''' the tab is left blank.
     ''' </summary>
-    Private Sub WYSvNdcOs(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tabMain.SelectIndexChanged
+    Private Sub tabMain_SelectIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tabMain.SelectIndexChanged
         Try
             If Me.tabMain.SelectedPage.Name = HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157372) Then
                 Dim browser As Components.tbWebBrowserEx = CType(Me.tabMain.SelectedPage.PageFrom.Controls.Item(0), Components.tbWebBrowserEx)
@@ -79,22 +79,22 @@ Partial Public Class iPhoneSummaryForm
         Me.tabMain.Pages.Add(tabPage)
 
         '恢复模式
-        If Me.fL13arq8Vq Then
-            awh(Z4QLItKRUnhagVV0Lq2d(Me), False)
+        If Me.isRecoveryMode Then
+            awh(GetDetailPanel(Me), False)
             Me.btnJailbreak.Visible = False
             CType(aws(Me), Components.tbButton).Enabled = False
             Me.btnCheckSale.Enabled = False
             awh(Me.btnRefreshCache, False)
-            CType(rCrdRBKfIYQCxQ9vTCMG(Me), Control).Visible = False
+            CType(GetScreenshotPanel(Me), Control).Visible = False
             awh(Me.tbCapacity, False)
             awh(Me.btnRefreshCapacity, False)
-            T6IiAaKkUcUdB2QC0L0s(Me)
+            FillRecoverySummary(Me)
             Return
         End If
 
-        Me.tabMain.Pages.Add(New tbTabPanelPage(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157520), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157544)), CType(Z4QLItKRUnhagVV0Lq2d(Me), Control), False, Nothing))
+        Me.tabMain.Pages.Add(New tbTabPanelPage(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157520), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157544)), CType(GetDetailPanel(Me), Control), False, Nothing))
         Me.txtDetail.SetLineSpace(12)
-        Me.tabMain.Pages.Add(New tbTabPanelPage(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157626), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157648)), CType(n9kgBMKRn24M8ER2idRA(Me), Control), False, Nothing))
+        Me.tabMain.Pages.Add(New tbTabPanelPage(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157626), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157648)), CType(GetToolsPanel(Me), Control), False, Nothing))
 
         Dim browserPanel As New Panel
         ' The browser is sized from this panel, 430 - 5 by 400 - 3, giving 425 x 397. Its
@@ -113,7 +113,7 @@ Partial Public Class iPhoneSummaryForm
         browserPanel.Controls.Add(html)
         Me.tabMain.Pages.Add(New tbTabPanelPage(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157712), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157720)), browserPanel, False, Nothing))
 
-        If Not bf9akbKkGrywmpkrf6fu(Me.Krb397Z32L) Then
+        If Not IsJailbroken(Me.physicalDevice) Then
             CType(awt(Me), Components.tbButton).Enabled = False
         End If
 
@@ -123,40 +123,40 @@ Partial Public Class iPhoneSummaryForm
             .IsBalloon = False
         End With
 
-        ur5RG7Kk7hUFLoV53f1O(Me.txtDetail, True)
-        Me.hVL36t79XM = New System.Text.StringBuilder()
+        SetReadOnly(Me.txtDetail, True)
+        Me.deviceInfoText = New System.Text.StringBuilder()
 
-        Me.auj = Me.hdM3pMBoRH.MainTreeView.Nodes.Item(CStr(GXHKUHKkSL9DrA342xyR(Me.Krb397Z32L)))
+        Me.auj = Me.mainApp.MainTreeView.Nodes.Item(CStr(GetDeviceNodeKey(Me.physicalDevice)))
         ' RemoveHandler before AddHandler keeps exactly one subscription if InitControls runs
         ' again. Removing a handler that was never added does nothing.
-        RemoveHandler Me.Krb397Z32L.DeviceNameChanged, AddressOf Me.B7J81s4XL
-        AddHandler Me.Krb397Z32L.DeviceNameChanged, AddressOf Me.B7J81s4XL
+        RemoveHandler Me.physicalDevice.DeviceNameChanged, AddressOf Me.OnDeviceNameChanged
+        AddHandler Me.physicalDevice.DeviceNameChanged, AddressOf Me.OnDeviceNameChanged
 
-        fdpeBPKQNWuT67QVb5XN(Me)
-        TDH5QYKQKMjwvtLX801c(Me, False)
-        With CType(SsuWYtK5seREDudxwgiV(Me), System.Windows.Forms.Timer)
+        LoadSummaryOf(Me)
+        GetActivationDateOf(Me, False)
+        With CType(GetBatteryTimer(Me), System.Windows.Forms.Timer)
             ' 300000 ms is 5 minutes.
             .Interval = 300000
             .Enabled = True
         End With
         Me.aut(True)
-        RemoveHandler Me.hdM3pMBoRH.MainTreeView.SelectedIndexChanged, AddressOf Me.MainTreeView_SelectedIndexChanged
-        AddHandler Me.hdM3pMBoRH.MainTreeView.SelectedIndexChanged, AddressOf Me.MainTreeView_SelectedIndexChanged
+        RemoveHandler Me.mainApp.MainTreeView.SelectedIndexChanged, AddressOf Me.MainTreeView_SelectedIndexChanged
+        AddHandler Me.mainApp.MainTreeView.SelectedIndexChanged, AddressOf Me.MainTreeView_SelectedIndexChanged
 
         '绑定容量回调
-        EkF3YYLnMN = quameVik.DeviceCapacityShow.GetInstance(Me.Krb397Z32L)
+        capacityShow = quameVik.DeviceCapacityShow.GetInstance(Me.physicalDevice)
         ' Same detach-then-attach pattern, so each capacity result is applied once.
-        RemoveHandler EkF3YYLnMN.CapacityCallback, AddressOf bSgoMBfL9
-        AddHandler EkF3YYLnMN.CapacityCallback, AddressOf bSgoMBfL9
+        RemoveHandler capacityShow.CapacityCallback, AddressOf ShowCapacity
+        AddHandler capacityShow.CapacityCallback, AddressOf ShowCapacity
 
         '加载容量
-        Me.EkF3YYLnMN.LoadCapacity(False)
+        Me.capacityShow.LoadCapacity(False)
 
         Me.checktbTui_Timer.Start()
     End Sub
 
     '更新容量
-    Private Sub bSgoMBfL9(ByVal sender As Object, ByVal e As quameVik.DeviceCapacityArgs)
+    Private Sub ShowCapacity(ByVal sender As Object, ByVal e As quameVik.DeviceCapacityArgs)
         If HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.ymmKNuOGi(2144) Then
             Return
         End If
@@ -164,7 +164,7 @@ Partial Public Class iPhoneSummaryForm
             ' Capacity results may arrive on a worker thread. The call is re-posted to the UI
             ' thread, and the Return stops the body from also running on the calling thread.
             If Me.InvokeRequired Then
-                Me.Invoke(New EventHandler(Of quameVik.DeviceCapacityArgs)(AddressOf Me.bSgoMBfL9), sender, e)
+                Me.Invoke(New EventHandler(Of quameVik.DeviceCapacityArgs)(AddressOf Me.ShowCapacity), sender, e)
                 Return
             End If
             ' The inner Try keeps EndUpdate reached even if one category assignment throws, so the
@@ -212,39 +212,39 @@ Partial Public Class iPhoneSummaryForm
         MyBase.BeforeFormClose(pblnCancelClose)
 
         ' In recovery mode only aus runs on close, and the remaining cleanup is skipped.
-        If Me.fL13arq8Vq Then
+        If Me.isRecoveryMode Then
             Me.aus()
             Return
         End If
 
-        Me.hVL36t79XM = Nothing
-        Me.Mwa37CYj4n = Nothing
+        Me.deviceInfoText = Nothing
+        Me.loadThread = Nothing
 
         Try
             If Not Me.aui Is Nothing Then
                 Me.aui.Dispose()
                 Me.aui = Nothing
             End If
-            If Not Me.Mwa37CYj4n Is Nothing Then
+            If Not Me.loadThread Is Nothing Then
                 ' Abort is called only on threads not already in the Stopped state.
-                If Me.Mwa37CYj4n.ThreadState <> System.Threading.ThreadState.Stopped Then
-                    Me.Mwa37CYj4n.Abort()
+                If Me.loadThread.ThreadState <> System.Threading.ThreadState.Stopped Then
+                    Me.loadThread.Abort()
                 End If
             End If
         Catch ex As Exception
         End Try
         '关闭图片查看窗口
         Try
-            If Not Me.JWN3z6XRYZ Is Nothing Then
-                Me.JWN3z6XRYZ.Close()
+            If Not Me.imageViewForm Is Nothing Then
+                Me.imageViewForm.Close()
             End If
         Catch ex As Exception
 
         End Try
         '关闭截图小窗口
         Try
-            If Not Me.smWvK04TOM Is Nothing Then
-                Me.smWvK04TOM.Close()
+            If Not Me.screenshotPreview Is Nothing Then
+                Me.screenshotPreview.Close()
             End If
             If Not Me.auq Is Nothing Then
                 If Me.auq.ThreadState <> System.Threading.ThreadState.Stopped Then
@@ -259,13 +259,13 @@ Partial Public Class iPhoneSummaryForm
 #End Region
 
 #Region "更新设备名称"
-    Private Sub B7J81s4XL(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Me.lblNameValue.Text = Krb397Z32L.DeviceName
+    Private Sub OnDeviceNameChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Me.lblNameValue.Text = physicalDevice.DeviceName
     End Sub
 #End Region
 
 #Region "点击卸载按钮，激活恢复模式按钮"
-    Private Sub hKhUhUBlt(ByVal sender As System.Object, ByVal e As Components.tbTreeView_DischargeButtonClick_EventArgs)
+    Private Sub OnDischargeButtonClick(ByVal sender As System.Object, ByVal e As Components.tbTreeView_DischargeButtonClick_EventArgs)
         ' A tree node's discharge click is handed to btn_EntryRecovery_Click as if btn_EntryRecovery had raised
         ' it.
         btn_EntryRecovery_Click(Me.btn_EntryRecovery, New EventArgs())
@@ -273,38 +273,38 @@ Partial Public Class iPhoneSummaryForm
 #End Region
 
 #Region "初始化左侧树节点数据，更新设备信息"
-    Private Sub KNOL18WBG()
+    Private Sub InitDeviceNodeAndInfo()
         If HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.ymmKNuOGi(2152) Then
             Return
         End If
         Me.CanbeMove = False
-        Me.Language = hdM3pMBoRH.Language
+        Me.Language = mainApp.Language
 
         ' Without a recovery device no tree node is added and the discharge handler is not
         ' attached. Language and CanbeMove are still set.
-        If Me.dh93XZhnue Is Nothing Then
+        If Me.recoveryDevice Is Nothing Then
             Return
         End If
 
         '获取设备名称
-        Me.Name = Me.dh93XZhnue.SerialNumber
+        Me.Name = Me.recoveryDevice.SerialNumber
 
         '1.获取他是否存在
-        Dim rootNode As Components.tbTreeNode = Me.hdM3pMBoRH.MainTreeView.Nodes(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157800))
+        Dim rootNode As Components.tbTreeNode = Me.mainApp.MainTreeView.Nodes(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157800))
         ' The root node is created only when it is not already in the tree.
         If rootNode Is Nothing Then
-            rootNode = CType(axg(Me.hdM3pMBoRH.MainTreeView.Nodes, 2, HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157828), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157856)), True), Components.tbTreeNode)
+            rootNode = CType(axg(Me.mainApp.MainTreeView.Nodes, 2, HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157828), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157856)), True), Components.tbTreeNode)
         End If
 
         Dim node As Components.tbTreeNode = rootNode.ChildNodes.Item(Me.Name)
         ' When a node with this serial already exists, axh is called with the serial before a new
         ' node is added under the same key.
         If Not node Is Nothing Then
-            axh(Me.hdM3pMBoRH, Me.Name)
+            axh(Me.mainApp, Me.Name)
         End If
 
         '获取设备信息
-        Dim deviceInfo As Welmero.CoreFoundation.tbDeviceInfo = Welmero.CoreFoundation.tbDeviceCache.GetInstanse.GetDeviceSnCache(dh93XZhnue.SerialNumber)
+        Dim deviceInfo As Welmero.CoreFoundation.tbDeviceInfo = Welmero.CoreFoundation.tbDeviceCache.GetInstanse.GetDeviceSnCache(recoveryDevice.SerialNumber)
 
         ' With no cached device info the node gets a fixed label and the generic small device
         ' image. NodeIconTwoState is turned off only in this branch.
@@ -322,13 +322,13 @@ Partial Public Class iPhoneSummaryForm
             If axj(productType, HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157904)) Then
                 node.NodeIcon = My.Resources.TreeNode_iPad_New
             Else
-                node.NodeIcon = CType(neRSvOKQoIfTexqLYZ1c(), Image)
+                node.NodeIcon = CType(GetDeviceNodeIcon(), Image)
             End If
         End If
 
         '添加事件
-        RemoveHandler hdM3pMBoRH.MainTreeView.DischargeButtonClick, AddressOf hKhUhUBlt
-        AddHandler hdM3pMBoRH.MainTreeView.DischargeButtonClick, AddressOf hKhUhUBlt
+        RemoveHandler mainApp.MainTreeView.DischargeButtonClick, AddressOf OnDischargeButtonClick
+        AddHandler mainApp.MainTreeView.DischargeButtonClick, AddressOf OnDischargeButtonClick
     End Sub
 #End Region
 End Class

@@ -11,19 +11,19 @@ Namespace Welmero.AppUnion
 		Inherits tbBaseGuiForm
 
 		Private auk As String
-		Private w273u9fsL2 As tbDeviceInfo
-		Private Sce3esGoEQ As String
-		Private aRs3wpgeYS As String
-		Private wpt3c8NuO6 As String
-		Private xYS3GLtrrg As String
+		Private summaryDeviceInfo As tbDeviceInfo
+		Private nameCaption As String
+		Private productTypeCaption As String
+		Private activationCaption As String
+		Private jailbreakCaption As String
 		Private aul As String
 		Private aum As String
-		Private Znq3MpKIbu As String
-		Private cin3OUEEb0 As String
-		Private wrF3tYhVIf As String
-		Private ZLC3gOZRRq As String
-		Private QvE35X1XG6 As String
-		Private g5F34wh0tl As String
+		Private colorCaption As String
+		Private repairCaption As String
+		Private purchaseCaption As String
+		Private activationDateCaption As String
+		Private protectionCaption As String
+		Private modelNumberValue As String
 		Private aun As String
 
 		''' <summary>
@@ -116,9 +116,9 @@ Namespace Welmero.AppUnion
 				' Rebuilt first so the clipboard matches the labels as they are now.
 				DeviceInfoDetail()
 
-				My.Computer.Clipboard.SetText(hVL36t79XM.ToString(), TextDataFormat.Text)
+				My.Computer.Clipboard.SetText(deviceInfoText.ToString(), TextDataFormat.Text)
 
-				hdM3pMBoRH.ShowMessage(Language.GetString("SummaryForm_btnCopyInfo_TextCopy1321"))
+				mainApp.ShowMessage(Language.GetString("SummaryForm_btnCopyInfo_TextCopy1321"))
 			Catch ex As Exception
 			End Try
 		End Sub
@@ -142,7 +142,7 @@ Namespace Welmero.AppUnion
 						' Explorer opens, so the file is complete by then.
 						writer = New StreamWriter(.FileName, False, Encoding.UTF8)
 						Using writer
-							writer.Write(hVL36t79XM)
+							writer.Write(deviceInfoText)
 						End Using
 						CoreFoundation.Common.OpenExplorer(.FileName)
 					End If
@@ -174,7 +174,7 @@ Namespace Welmero.AppUnion
 			errnum = 23
 			strErr = ""
 			Try
-				With w273u9fsL2
+				With summaryDeviceInfo
 					.Key = Guid.NewGuid().ToString("")
 					.startTime = Now
 					.mac = CoreFoundation.Common.GetMacAddress()
@@ -190,109 +190,109 @@ Namespace Welmero.AppUnion
 			Catch ex As Exception
 			End Try
 
-			iPhoneDeviceCache.Remove(Krb397Z32L)
-			iPhoneDeviceExtend.SetWhetherExitXP(Krb397Z32L, False)
+			iPhoneDeviceCache.Remove(physicalDevice)
+			iPhoneDeviceExtend.SetWhetherExitXP(physicalDevice, False)
 			CoreFoundation.Common.Log("Summary SetWhetherExitXP False")
 
 			' Device values are read here before StopSession and CloseDevice below, which end
 			' access to the phone.
-			ShowDeviceInfo(w273u9fsL2, strErr, errnum)
+			ShowDeviceInfo(summaryDeviceInfo, strErr, errnum)
 			CoreFoundation.Common.Log("")
 			CoreFoundation.Common.Log("")
-			IPhoneDeviceInfoParse(w273u9fsL2, strErr, errnum)
+			IPhoneDeviceInfoParse(summaryDeviceInfo, strErr, errnum)
 			CoreFoundation.Common.Log("Summary IPhoneDeviceInfoParse End")
 
-			Krb397Z32L.StopSession()
-			quameVik.iPhoneDeviceHelper.CloseDevice(Krb397Z32L)
+			physicalDevice.StopSession()
+			quameVik.iPhoneDeviceHelper.CloseDevice(physicalDevice)
 			' The record is cached last, after both reads have filled it.
-			AddDeviceInfo(w273u9fsL2)
+			AddDeviceInfo(summaryDeviceInfo)
 		End Sub
 
 		Private Sub DeviceInfoDetail()
 			' Cleared so repeated copies or saves do not accumulate lines.
-			hVL36t79XM.Length = 0
-			hVL36t79XM.AppendLine(Sce3esGoEQ & lblNameValue.Text)
-			hVL36t79XM.AppendLine(lblProductTypeValue.Text)
-			hVL36t79XM.AppendLine(lblProductVersionValue.Text)
-			hVL36t79XM.AppendLine(lblColorValue.Text)
-			hVL36t79XM.AppendLine(lblJailbreakValue.Text)
-			hVL36t79XM.AppendLine(lblPurchaseDate.Text)
-			hVL36t79XM.AppendLine(lblActivationDate.Text)
-			hVL36t79XM.AppendLine(lblOverProtectionDate.Text)
-			hVL36t79XM.AppendLine(lblSerialValue.Text)
-			hVL36t79XM.AppendLine(lblDiskValue.Text)
-			hVL36t79XM.AppendLine(String.Concat("", Replace(txtDetail.Text, "", "").Replace("", "")))
+			deviceInfoText.Length = 0
+			deviceInfoText.AppendLine(nameCaption & lblNameValue.Text)
+			deviceInfoText.AppendLine(lblProductTypeValue.Text)
+			deviceInfoText.AppendLine(lblProductVersionValue.Text)
+			deviceInfoText.AppendLine(lblColorValue.Text)
+			deviceInfoText.AppendLine(lblJailbreakValue.Text)
+			deviceInfoText.AppendLine(lblPurchaseDate.Text)
+			deviceInfoText.AppendLine(lblActivationDate.Text)
+			deviceInfoText.AppendLine(lblOverProtectionDate.Text)
+			deviceInfoText.AppendLine(lblSerialValue.Text)
+			deviceInfoText.AppendLine(lblDiskValue.Text)
+			deviceInfoText.AppendLine(String.Concat("", Replace(txtDetail.Text, "", "").Replace("", "")))
 		End Sub
 
 		Private Sub ShowDeviceInfo(ByVal deviceInfo As tbDeviceInfo, ByVal strValue As String, ByVal errnum As Integer)
 			Dim jailbreakText As String
 			Dim productVersion As String
 
-			lblDeviceName.Text = Krb397Z32L.DeviceName
+			lblDeviceName.Text = physicalDevice.DeviceName
 			deviceInfo.DeviceName = lblDeviceName.Text
 
-			deviceInfo.HardwareModel = CStr(Krb397Z32L.GetDeviceValue(DeviceInfoKey.HardwareModel))
+			deviceInfo.HardwareModel = CStr(physicalDevice.GetDeviceValue(DeviceInfoKey.HardwareModel))
 			' strValue holds the product type here and is reused for the serial further down.
-			strValue = Krb397Z32L.ProductType
+			strValue = physicalDevice.ProductType
 			deviceInfo.ProductType = strValue
 			auk = strValue
 
-			pbDevice.Image = GetDeviceImage(strValue, CStr(CInt(Krb397Z32L.DeviceColor)))
-			Dim buildVersion As String = CStr(Krb397Z32L.GetDeviceValue(DeviceInfoKey.BuildVersion))
+			pbDevice.Image = GetDeviceImage(strValue, CStr(CInt(physicalDevice.DeviceColor)))
+			Dim buildVersion As String = CStr(physicalDevice.GetDeviceValue(DeviceInfoKey.BuildVersion))
 			deviceInfo.BuildVersion = buildVersion
-			lblProductTypeValue.Text = String.Concat(String.Format("{0}{1}", aRs3wpgeYS, GetProductTypeName(strValue)), GetRegionText(Krb397Z32L.RegionInfo))
+			lblProductTypeValue.Text = String.Concat(String.Format("{0}{1}", productTypeCaption, GetProductTypeName(strValue)), GetRegionText(physicalDevice.RegionInfo))
 
-			Dim activationDate As String = CStr(Krb397Z32L.GetDeviceValue(DeviceInfoKey.ActivationDate))
+			Dim activationDate As String = CStr(physicalDevice.GetDeviceValue(DeviceInfoKey.ActivationDate))
 			deviceInfo.ActivationDate = activationDate
-			lblActivationDate.Text = wpt3c8NuO6 & GetDateText(activationDate)
+			lblActivationDate.Text = activationCaption & GetDateText(activationDate)
 
-			strValue = CStr(Krb397Z32L.GetDeviceValue(DeviceInfoKey.SerialNumber))
+			strValue = CStr(physicalDevice.GetDeviceValue(DeviceInfoKey.SerialNumber))
 			deviceInfo.SerialNumber = strValue
-			productVersion = Krb397Z32L.ProductVersion
+			productVersion = physicalDevice.ProductVersion
 			deviceInfo.ProductVersion = productVersion
 			lblProductVersionValue.Text = String.Format("{0}{1}{2}", aul, productVersion, tbDeviceInfoHelper.GetProductVersion(deviceInfo))
 
-			g5F34wh0tl = CStr(Krb397Z32L.GetDeviceValue(DeviceInfoKey.ModelNumber))
-			deviceInfo.ModelNumber = g5F34wh0tl
+			modelNumberValue = CStr(physicalDevice.GetDeviceValue(DeviceInfoKey.ModelNumber))
+			deviceInfo.ModelNumber = modelNumberValue
 
-			aun = CStr(Krb397Z32L.GetDeviceValue(DeviceInfoKey.UniqueDeviceID))
+			aun = CStr(physicalDevice.GetDeviceValue(DeviceInfoKey.UniqueDeviceID))
 			deviceInfo.Identifier = aun
-			lblPurchaseDate.Text = wrF3tYhVIf & Language.GetString("")
+			lblPurchaseDate.Text = purchaseCaption & Language.GetString("")
 
-			lblActivationDate.Text = ZLC3gOZRRq & Language.GetString("")
-			lblSalesArea.Text = QvE35X1XG6 & Language.GetString("")
+			lblActivationDate.Text = activationDateCaption & Language.GetString("")
+			lblSalesArea.Text = protectionCaption & Language.GetString("")
 
 			' Relies on strValue still holding the serial number set earlier; keep that order.
 			lblSerialValue.Text = aum & strValue
 
-			deviceInfo.PhonoeColor = GetColorName(CStr(CInt(Krb397Z32L.DeviceEnclosureColor)))
-			lblColorValue.Text = Znq3MpKIbu & deviceInfo.PhonoeColor
+			deviceInfo.PhonoeColor = GetColorName(CStr(CInt(physicalDevice.DeviceEnclosureColor)))
+			lblColorValue.Text = colorCaption & deviceInfo.PhonoeColor
 			LoadOnlineInfo()
 
 			jailbreakText = String.Empty
-			If Krb397Z32L.Jailbreaked Then
-				If quameVik.iPhoneDeviceHelper.CheckAppSyncInstall(Krb397Z32L) Then
+			If physicalDevice.Jailbreaked Then
+				If quameVik.iPhoneDeviceHelper.CheckAppSyncInstall(physicalDevice) Then
 					jailbreakText = Language.GetString("") & "" & Language.GetString("")
 				Else
 					jailbreakText = Language.GetString("") & "" & Language.GetString("")
 				End If
 			Else
-				If Krb397Z32L.IsAfc2Installed Then
+				If physicalDevice.IsAfc2Installed Then
 					jailbreakText = Language.GetString("") & "" & Language.GetString("")
 				Else
 					jailbreakText = Language.GetString("")
 				End If
 			End If
 
-			lblJailbreakValue.Text = xYS3GLtrrg & jailbreakText
+			lblJailbreakValue.Text = jailbreakCaption & jailbreakText
 		End Sub
 
 		Private Sub ShowRepairState()
 			Dim hasError As Boolean
 
-			hasError = Krb397Z32L.HasApplicationCache OrElse HasDeviceError()
+			hasError = physicalDevice.HasApplicationCache OrElse HasDeviceError()
 
-			lblRepairValue.Text = cin3OUEEb0 & IIf(hasError, Language.GetString(""), Language.GetString(""))
+			lblRepairValue.Text = repairCaption & IIf(hasError, Language.GetString(""), Language.GetString(""))
 			btnRepair.Enabled = IIf(hasError, True, False)
 		End Sub
 
@@ -300,12 +300,12 @@ Namespace Welmero.AppUnion
 			Dim errPath As String
 
 			errPath = "/errors.ipcc"
-			If Krb397Z32L.Exists(errPath) Then
+			If physicalDevice.Exists(errPath) Then
 				Return errPath
 			End If
 
 			errPath = "/var/mobile/errors.ipcc"
-			If Krb397Z32L.Exists(errPath) Then
+			If physicalDevice.Exists(errPath) Then
 				Return errPath
 			End If
 
@@ -316,7 +316,7 @@ Namespace Welmero.AppUnion
 			Dim errPath As String = GetDeviceErrorEx()
 			' The file is only read when one of the two paths exists; an empty file counts as no
 			' error.
-			Return errPath.Length > 0 AndAlso Krb397Z32L.ReadFile(errPath, True).Length > 0
+			Return errPath.Length > 0 AndAlso physicalDevice.ReadFile(errPath, True).Length > 0
 		End Function
 
 	End Class

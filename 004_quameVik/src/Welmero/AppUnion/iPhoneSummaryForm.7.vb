@@ -20,7 +20,7 @@ Partial Public Class iPhoneSummaryForm
 
 #Region " Private Members "
 
-    Private FKj3ZsDYeR As String
+    Private saleCaption As String
 
 #End Region
 
@@ -33,12 +33,12 @@ Partial Public Class iPhoneSummaryForm
     Private Sub GetSalesInfo(ByRef saleValue As String, ByRef saleStatus As String)
         Dim salesinfoPara As SalesInfoPara = Nothing
 
-        salesinfoPara = GetDevice(Krb397Z32L.SerialNumber)
+        salesinfoPara = GetDevice(physicalDevice.SerialNumber)
         UpdateProfilelable(salesinfoPara)
 
         ' Only a non-Nothing result is stored, so an earlier saved record survives a failed fetch.
         If salesinfoPara IsNot Nothing Then
-            IniSetting.SetSalesInfo(Krb397Z32L.Identifier, salesinfoPara)
+            IniSetting.SetSalesInfo(physicalDevice.Identifier, salesinfoPara)
         End If
 
         salesinfoPara = Nothing
@@ -53,7 +53,7 @@ Partial Public Class iPhoneSummaryForm
         Dim strSalesInfoContent As String = ""
         Dim salesInfoPara As SalesInfoPara = Nothing
         Try
-            Dim serial As String = Krb397Z32L.SerialNumber
+            Dim serial As String = physicalDevice.SerialNumber
             strAPISalesInforUrl = ""
             strSalesInfoContent = CoreFoundation.Common.GetContentStringFromUrl(String.Format(strAPISalesInforUrl, serial), System.Text.Encoding.UTF8, 40000)
             If strSalesInfoContent Is Nothing Then
@@ -135,52 +135,52 @@ Partial Public Class iPhoneSummaryForm
             End If
 
             If itemInfo Is Nothing Then
-                Me.lblProductionDate.Text = wrF3tYhVIf & Language.GetString("N/A")
-                Me.lblOverProtectionDate.Text = QvE35X1XG6 & Language.GetString("N/A")
-                Me.lblActivationDate.Text = ZLC3gOZRRq & Language.GetString("N/A")
-                Me.lblSaleValue.Text = FKj3ZsDYeR & Language.GetString("N/A")
+                Me.lblProductionDate.Text = purchaseCaption & Language.GetString("N/A")
+                Me.lblOverProtectionDate.Text = protectionCaption & Language.GetString("N/A")
+                Me.lblActivationDate.Text = activationDateCaption & Language.GetString("N/A")
+                Me.lblSaleValue.Text = saleCaption & Language.GetString("N/A")
                 Return
             End If
 
             ' Only when all four fields are empty does every label get N/A at once. Partly filled
             ' data is handled field by field below.
             If itemInfo.CovEndDate.Length = 0 AndAlso itemInfo.LastUnbrickDate.Length = 0 AndAlso itemInfo.PurchaseDate.Length = 0 AndAlso itemInfo.PurchCountry.Length = 0 Then
-                lblProductionDate.Text = wrF3tYhVIf & Language.GetString("N/A")
-                lblOverProtectionDate.Text = QvE35X1XG6 & Language.GetString("N/A")
-                lblActivationDate.Text = ZLC3gOZRRq & Language.GetString("N/A")
-                lblSaleValue.Text = FKj3ZsDYeR & Language.GetString("N/A")
+                lblProductionDate.Text = purchaseCaption & Language.GetString("N/A")
+                lblOverProtectionDate.Text = protectionCaption & Language.GetString("N/A")
+                lblActivationDate.Text = activationDateCaption & Language.GetString("N/A")
+                lblSaleValue.Text = saleCaption & Language.GetString("N/A")
                 Return
             End If
 
             ' CDate parses with the current culture. A date it cannot parse throws into the empty
             ' Catch, so the labels after it keep their old text.
             If String.IsNullOrEmpty(itemInfo.PurchaseDate) OrElse DateTime.Compare(CDate(itemInfo.PurchaseDate), CDate(DateTime.MinValue.ToShortDateString())) = 0 Then
-                lblProductionDate.Text = wrF3tYhVIf & Language.GetString("N/A")
+                lblProductionDate.Text = purchaseCaption & Language.GetString("N/A")
             Else
                 prodDate = CDate(itemInfo.PurchaseDate)
                 ' In en-US this gives, for example, "Mar. 05, 2014".
-                lblProductionDate.Text = wrF3tYhVIf & prodDate.ToString("MMM. dd, yyyy", CultureInfo.CurrentCulture)
+                lblProductionDate.Text = purchaseCaption & prodDate.ToString("MMM. dd, yyyy", CultureInfo.CurrentCulture)
             End If
 
             If String.IsNullOrEmpty(itemInfo.LastUnbrickDate) OrElse DateTime.Compare(CDate(itemInfo.LastUnbrickDate), CDate(DateTime.MinValue.ToShortDateString())) = 0 Then
-                lblActivationDate.Text = ZLC3gOZRRq & Language.GetString("N/A")
+                lblActivationDate.Text = activationDateCaption & Language.GetString("N/A")
             Else
                 activationDate = CDate(itemInfo.LastUnbrickDate)
-                lblActivationDate.Text = ZLC3gOZRRq & activationDate.ToString("MMM. dd, yyyy", CultureInfo.CurrentCulture)
+                lblActivationDate.Text = activationDateCaption & activationDate.ToString("MMM. dd, yyyy", CultureInfo.CurrentCulture)
             End If
 
             If String.IsNullOrEmpty(itemInfo.CovEndDate) OrElse DateTime.Compare(CDate(itemInfo.CovEndDate), CDate(DateTime.MinValue.ToShortDateString())) = 0 Then
-                Me.lblOverProtectionDate.Text = QvE35X1XG6 & Language.GetString("N/A")
+                Me.lblOverProtectionDate.Text = protectionCaption & Language.GetString("N/A")
             Else
                 expirationDate = CDate(itemInfo.CovEndDate)
-                Me.lblOverProtectionDate.Text = QvE35X1XG6 & expirationDate.ToString("MMM. dd, yyyy", CultureInfo.CurrentCulture)
+                Me.lblOverProtectionDate.Text = protectionCaption & expirationDate.ToString("MMM. dd, yyyy", CultureInfo.CurrentCulture)
             End If
 
             ' Trim makes a country made only of spaces count as missing.
             If Trim(itemInfo.PurchCountry).Length <= 0 Then
-                lblSaleValue.Text = FKj3ZsDYeR & Language.GetString("N/A")
+                lblSaleValue.Text = saleCaption & Language.GetString("N/A")
             Else
-                lblSaleValue.Text = FKj3ZsDYeR & GetCountryName(itemInfo.PurchCountry)
+                lblSaleValue.Text = saleCaption & GetCountryName(itemInfo.PurchCountry)
             End If
 
         Catch ex As Exception
@@ -209,7 +209,7 @@ Partial Public Class iPhoneSummaryForm
             Return
         End If
 
-        Me.lblSaleValue.Text = FKj3ZsDYeR & salesValue
+        Me.lblSaleValue.Text = saleCaption & salesValue
         ' With status "Activated:" the method returns early, so the controls are not re-enabled
         ' here.
         If saleStatus = "Activated:" Then

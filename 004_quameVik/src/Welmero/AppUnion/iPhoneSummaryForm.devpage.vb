@@ -309,18 +309,18 @@ Partial Public Class iPhoneSummaryForm
     ''' their own names; they all get what the constructor was given.
     ''' </summary>
     Private Sub JoinFields()
-        Krb397Z32L = mDevice : pDevice = mDevice : _iPhoneDevice = mDevice : device = mDevice : iPhone = mDevice : mi_iPhoneDevice = mDevice
-        dh93XZhnue = mRecoveryDevice : pRecoveryDevice = mRecoveryDevice : mi_iPhoneDeviceRecovery = mRecoveryDevice
-        hdM3pMBoRH = mApplication : iApp = mApplication : iphoneApplication = mApplication : App = mApplication : MyApp = mApplication : mi_App = mApplication
-        fL13arq8Vq = isRecoverMode : mIsRecoveryMode = isRecoverMode
+        physicalDevice = mDevice : pDevice = mDevice : _iPhoneDevice = mDevice : device = mDevice : iPhone = mDevice : mi_iPhoneDevice = mDevice
+        recoveryDevice = mRecoveryDevice : pRecoveryDevice = mRecoveryDevice : mi_iPhoneDeviceRecovery = mRecoveryDevice
+        mainApp = mApplication : iApp = mApplication : iphoneApplication = mApplication : App = mApplication : MyApp = mApplication : mi_App = mApplication
+        isRecoveryMode = isRecoverMode : mIsRecoveryMode = isRecoverMode
         aui = mToolTip : mtt = mToolTip
-        hVL36t79XM = New System.Text.StringBuilder() : msb = hVL36t79XM
-        w273u9fsL2 = mDeviceInfo : deviceInfo = mDeviceInfo : m_pstrDeviceInfo = mDeviceInfo
+        deviceInfoText = New System.Text.StringBuilder() : msb = deviceInfoText
+        summaryDeviceInfo = mDeviceInfo : deviceInfo = mDeviceInfo : m_pstrDeviceInfo = mDeviceInfo
         If mDevice IsNot Nothing Then
-            EkF3YYLnMN = quameVik.DeviceCapacityShow.GetInstance(mDevice)
-            mCapacityShow = EkF3YYLnMN : m_deviceCapacity = EkF3YYLnMN
-            RemoveHandler EkF3YYLnMN.CapacityCallback, AddressOf OnCapacityLoaded
-            AddHandler EkF3YYLnMN.CapacityCallback, AddressOf OnCapacityLoaded
+            capacityShow = quameVik.DeviceCapacityShow.GetInstance(mDevice)
+            mCapacityShow = capacityShow : m_deviceCapacity = capacityShow
+            RemoveHandler capacityShow.CapacityCallback, AddressOf OnCapacityLoaded
+            AddHandler capacityShow.CapacityCallback, AddressOf OnCapacityLoaded
         End If
         JoinCaptions()
     End Sub
@@ -340,18 +340,18 @@ Partial Public Class iPhoneSummaryForm
         Dim firstUse As String = Language.GetString("Summary.FirstUseDate") & ": "
         Dim protection As String = Language.GetString("Summary.ProtectionDate") & ": "
         Dim sale As String = Language.GetString("Summary.SaleCountry") & ": "
-        Sce3esGoEQ = name
-        aRs3wpgeYS = model : mProductTypeCaption = model
-        wpt3c8NuO6 = activation : mActivationCaption = activation : mActivationDateCaption = activation : ZLC3gOZRRq = activation : activationDatePrefix = activation
-        xYS3GLtrrg = jailbreak : mJailbreakCaption = jailbreak
+        nameCaption = name
+        productTypeCaption = model : mProductTypeCaption = model
+        activationCaption = activation : mActivationCaption = activation : mActivationDateCaption = activation : activationDateCaption = activation : activationDatePrefix = activation
+        jailbreakCaption = jailbreak : mJailbreakCaption = jailbreak
         aum = serial : mSerialCaption = serial
         aul = version : mFirmwareCaption = Language.GetString("Summary.FirmwareVersion") & ": "
         mBasebandCaption = Language.GetString("Summary.BasebandVersion") & ": "
-        Znq3MpKIbu = color : mColorCaption = color
-        cin3OUEEb0 = repair
-        wrF3tYhVIf = purchase
-        QvE35X1XG6 = protection : mProtectionCaption = protection
-        FKj3ZsDYeR = sale : mSaleRegionCaption = sale
+        colorCaption = color : mColorCaption = color
+        repairCaption = repair
+        purchaseCaption = purchase
+        protectionCaption = protection : mProtectionCaption = protection
+        saleCaption = sale : mSaleRegionCaption = sale
         warrantyStatusPrefix = Language.GetString("Summary.WarrantyStatus") & ": "
         serviceExpirePrefix = Language.GetString("Summary.InService") & ": "
         serviceExpireDatePrefix = Language.GetString("Summary.ServiceExpireDate") & ": "
@@ -362,7 +362,7 @@ Partial Public Class iPhoneSummaryForm
     Private Sub Initialize4RecoverMode()
         Me.JoinFields()
         Me.btn_EntryRecovery.Visible = False
-        Me.KNOL18WBG()
+        Me.InitDeviceNodeAndInfo()
         Me.mFillSummary()
     End Sub
 
@@ -399,14 +399,14 @@ Partial Public Class iPhoneSummaryForm
 
     Private Sub RefreshCapacityInfo()
         Me.btnClearRubbish.Enabled = True
-        If Me.EkF3YYLnMN IsNot Nothing Then
-            Me.EkF3YYLnMN.LoadCapacity(True)
+        If Me.capacityShow IsNot Nothing Then
+            Me.capacityShow.LoadCapacity(True)
         End If
     End Sub
 
     Private Sub OnCapacityLoaded(ByVal sender As Object, ByVal e As quameVik.DeviceCapacityArgs)
         Me.btnRefreshCapacity.Enabled = True
-        Me.bSgoMBfL9(sender, e)
+        Me.ShowCapacity(sender, e)
     End Sub
 
     ''' <summary>The user's home as the device's file service names it: its Library/Caches is cleared.</summary>
@@ -580,12 +580,12 @@ Partial Public Class iPhoneSummaryForm
     End Sub
 
     ''' <summary>The detail tab's control.</summary>
-    Private Shared Function Z4QLItKRUnhagVV0Lq2d(ByVal form As iPhoneSummaryForm) As Control
+    Private Shared Function GetDetailPanel(ByVal form As iPhoneSummaryForm) As Control
         Return form.pnlDetail
     End Function
 
     ''' <summary>The tools tab's control.</summary>
-    Private Shared Function n9kgBMKRn24M8ER2idRA(ByVal form As iPhoneSummaryForm) As Control
+    Private Shared Function GetToolsPanel(ByVal form As iPhoneSummaryForm) As Control
         Return form.pnlTools
     End Function
 
@@ -595,17 +595,17 @@ Partial Public Class iPhoneSummaryForm
     End Function
 
     ''' <summary>The screenshot panel (no screen in recovery mode).</summary>
-    Private Shared Function rCrdRBKfIYQCxQ9vTCMG(ByVal form As iPhoneSummaryForm) As Object
+    Private Shared Function GetScreenshotPanel(ByVal form As iPhoneSummaryForm) As Object
         Return form.pnlScreenshot
     End Function
 
     ''' <summary>Fills the page from the recovery device.</summary>
-    Private Shared Sub T6IiAaKkUcUdB2QC0L0s(ByVal form As iPhoneSummaryForm)
+    Private Shared Sub FillRecoverySummary(ByVal form As iPhoneSummaryForm)
         form.mFillSummary()
     End Sub
 
     ''' <summary>Whether the repair tools can reach the system files (the device is jailbroken).</summary>
-    Private Shared Function bf9akbKkGrywmpkrf6fu(ByVal device As iPhoneDevice) As Boolean
+    Private Shared Function IsJailbroken(ByVal device As iPhoneDevice) As Boolean
         Return device IsNot Nothing AndAlso device.Jailbreaked
     End Function
 
@@ -613,25 +613,25 @@ Partial Public Class iPhoneSummaryForm
         Return form.btnRepare
     End Function
 
-    Private Shared Sub ur5RG7Kk7hUFLoV53f1O(ByVal box As tbRichTextBox, ByVal isReadOnly As Boolean)
+    Private Shared Sub SetReadOnly(ByVal box As tbRichTextBox, ByVal isReadOnly As Boolean)
         box.ReadOnly = isReadOnly
     End Sub
 
     ''' <summary>The key of the device's node in the tree.</summary>
-    Private Shared Function GXHKUHKkSL9DrA342xyR(ByVal device As iPhoneDevice) As Object
+    Private Shared Function GetDeviceNodeKey(ByVal device As iPhoneDevice) As Object
         Return device.Identifier
     End Function
 
-    Private Shared Sub fdpeBPKQNWuT67QVb5XN(ByVal form As iPhoneSummaryForm)
+    Private Shared Sub LoadSummaryOf(ByVal form As iPhoneSummaryForm)
         form.LoadSummary()
     End Sub
 
-    Private Shared Sub TDH5QYKQKMjwvtLX801c(ByVal form As iPhoneSummaryForm, ByVal queryOnline As Boolean)
+    Private Shared Sub GetActivationDateOf(ByVal form As iPhoneSummaryForm, ByVal queryOnline As Boolean)
         form.GetActivationDate(queryOnline)
     End Sub
 
     ''' <summary>The timer that reads the battery again.</summary>
-    Private Shared Function SsuWYtK5seREDudxwgiV(ByVal form As iPhoneSummaryForm) As Object
+    Private Shared Function GetBatteryTimer(ByVal form As iPhoneSummaryForm) As Object
         Return form.main_Timer
     End Function
 
@@ -666,7 +666,7 @@ Partial Public Class iPhoneSummaryForm
         Return productType.StartsWith(prefix)
     End Function
 
-    Private Shared Function neRSvOKQoIfTexqLYZ1c() As Object
+    Private Shared Function GetDeviceNodeIcon() As Object
         Return My.Resources.TreeNode_iPhone_New
     End Function
 

@@ -7,7 +7,7 @@ Namespace Welmero.AppUnion
 Partial Public Class PhotoManage
     Inherits tbBaseGuiForm
 
-    Private jJAvkZdEmt As IApplication
+    Private mainApp As IApplication
 
     Public Sub UpdateButtonStatus()
         If Me.InvokeRequired Then
@@ -84,10 +84,10 @@ Partial Public Class PhotoManage
     Private Sub BaseLogMessage(ByVal logMsg As String)
         ' The status label belongs to the host application, so its own InvokeRequired decides
         ' whether to marshal, not this form's.
-        If jJAvkZdEmt.StatusLabel.InvokeRequired Then
-            jJAvkZdEmt.StatusLabel.Invoke(New BaseLogMessageCallback(AddressOf BaseLogMessage), New Object() {logMsg})
+        If mainApp.StatusLabel.InvokeRequired Then
+            mainApp.StatusLabel.Invoke(New BaseLogMessageCallback(AddressOf BaseLogMessage), New Object() {logMsg})
         Else
-            jJAvkZdEmt.StatusLabel.Text = logMsg
+            mainApp.StatusLabel.Text = logMsg
         End If
     End Sub
 

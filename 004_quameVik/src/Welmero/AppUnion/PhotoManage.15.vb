@@ -7,8 +7,8 @@ Namespace Welmero.AppUnion
 Partial Public Class PhotoManage
     Inherits Welmero.Components.tbBaseGuiForm
 
-    Private Pegl330jwo As PluginSinaWeiBo
-    Private Z6mlly7AS4 As tbTreeNode
+    Private weiBoPlugin As PluginSinaWeiBo
+    Private albumRootNode As tbTreeNode
 
 #Region "菜单弹出"
     Private Sub munOperate_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
@@ -19,8 +19,8 @@ Partial Public Class PhotoManage
         tsmiAddToPhotoLib.DropDownItems.Clear()
         If mCurrentSelect = ButtonSelect.PhotoLib Then
             tsmiAddToPhotoLib.Enabled = True
-            ' Removing is disabled only when the node Z6mlly7AS4 is selected.
-            If Me.tvwDevice.SelectedNode Is Z6mlly7AS4 Then
+            ' Removing is disabled only when the node albumRootNode is selected.
+            If Me.tvwDevice.SelectedNode Is albumRootNode Then
                 tsmiRemoveFromPhotoLib.Enabled = False
             Else
                 tsmiRemoveFromPhotoLib.Enabled = True
@@ -29,7 +29,7 @@ Partial Public Class PhotoManage
             ' Devices below version 500 use the legacy PhotoDB (u7Pvh9Mnnx); all others use
             ' ISqlitePhotoDB (jBTvAA2gOE). The same split decides the branch in adding, removing
             ' and creating folders.
-            If CZrvJxylgs.VersionNumber < 500 Then
+            If photoDevice.VersionNumber < 500 Then
                 For Each band As ImageAlbum In mPhotoDB.PhotoAlbumList.Albums
                     If band.IsMaster Then
                         Continue For
@@ -57,7 +57,7 @@ Partial Public Class PhotoManage
                         End If
                         If item.ID <> band.ID Then
                             ' Between 500 and 599, User albums are still offered as targets.
-                            If band.Kind = pAlbumKind.User AndAlso CZrvJxylgs.VersionNumber >= 600 Then
+                            If band.Kind = pAlbumKind.User AndAlso photoDevice.VersionNumber >= 600 Then
                                 '6.0.0以上版本不可添加照片到照片图库,但可以从照片库删除
                                 Continue For
                             End If
@@ -113,7 +113,7 @@ Partial Public Class PhotoManage
             ' The photo object is kept in the Tag of sub-item 2; adding and removing both depend
             ' on that column.
             Dim photo As Object = item.SubItems(2).Tag
-            If CZrvJxylgs.VersionNumber < 500 Then
+            If photoDevice.VersionNumber < 500 Then
                 mPhotoDB.AddPhotoToLib(CType(sItem, ImageAlbum), CType(photo, IPodImage))
             Else
                 mSqlitePhotoDB.AddPhotoToLib(CType(sItem, AlbumItem), CType(photo, PhotoItem))
@@ -135,7 +135,7 @@ Partial Public Class PhotoManage
 
         For Each item As ListViewItem In lvw.SelectedItems
             Dim photo As Object = item.SubItems(2).Tag
-            If CZrvJxylgs.VersionNumber < 500 Then
+            If photoDevice.VersionNumber < 500 Then
                 mPhotoDB.RemovePhotoFromLib(CType(sItem, ImageAlbum), CType(photo, IPodImage))
             Else
                 mSqlitePhotoDB.RemovePhotoFromLib(CType(sItem, AlbumItem), CType(photo, PhotoItem))
@@ -170,7 +170,7 @@ Partial Public Class PhotoManage
         End If
 
         folderName = CStr(Me.showNewFloderInputBox())
-        If CZrvJxylgs.VersionNumber < 500 Then
+        If photoDevice.VersionNumber < 500 Then
             band = mPhotoDB.AddBelt(folderName)
             Me.tvwDevice.SelectedNode = CreateOrGetSubNode_AlbumC(band)
         Else
@@ -229,14 +229,14 @@ Partial Public Class PhotoManage
 
     Private Sub ShareSinaWeibo()
         ' The plugin is fetched once and then reused on later shares.
-        If Pegl330jwo Is Nothing Then
-            Pegl330jwo = CType(jJAvkZdEmt.GetPlugin(GetType(PluginSinaWeiBo)), PluginSinaWeiBo)
+        If weiBoPlugin Is Nothing Then
+            weiBoPlugin = CType(mainApp.GetPlugin(GetType(PluginSinaWeiBo)), PluginSinaWeiBo)
         End If
 
         ' The handler is attached before login so it is in place when the plugin raises
         ' ShareSinaWeiboHandle.
-        AddHandler Pegl330jwo.ShareSinaWeiboHandle, AddressOf BgSendDataToSinaWebo
-        Pegl330jwo.LoginSinaWeiBo()
+        AddHandler weiBoPlugin.ShareSinaWeiboHandle, AddressOf BgSendDataToSinaWebo
+        weiBoPlugin.LoginSinaWeiBo()
     End Sub
 
 End Class

@@ -7,8 +7,8 @@ Namespace Welmero.AppUnion
     Partial Public Class PhotoManage
         Inherits tbBaseGuiForm
 
-        Private gQUvfB5kgD As tbListView
-        Private KuIlRUZ4JB As Integer
+        Private cameraListView As tbListView
+        Private cameraThumbType As Integer
 
         Private Sub WatchAutoThread()
             Dim finfo As Welmero.Device.iPhoneFileInfo = Nothing
@@ -16,36 +16,36 @@ Namespace Welmero.AppUnion
             Dim mdfTime As Long = 0
             Try
                 ' The trailing slash is trimmed so each joined path has exactly one separator.
-                Dim strCameraDir As String = CStr(GetCameraFolder(Me.CZrvJxylgs)).TrimEnd("/"c)
+                Dim strCameraDir As String = CStr(GetCameraFolder(Me.photoDevice)).TrimEnd("/"c)
                 finfo = Nothing
                 lis = New List(Of ListViewItem)
-                For Each item As String In Me.CZrvJxylgs.GetFiles(strCameraDir, True)
+                For Each item As String In Me.photoDevice.GetFiles(strCameraDir, True)
                     Dim filePath As String = strCameraDir & "/" & item
                     ' OrElse order matters here: IsDirectory fills finfo, so st_size is read only
                     ' after that call has run for this file.
-                    If item.Contains("????????/???????.???") OrElse item.StartsWith(".") OrElse Me.CZrvJxylgs.IsDirectory(filePath, finfo) OrElse finfo.st_size <= 0 Then
+                    If item.Contains("????????/???????.???") OrElse item.StartsWith(".") OrElse Me.photoDevice.IsDirectory(filePath, finfo) OrElse finfo.st_size <= 0 Then
                         Continue For
                     End If
                     Dim lsvItem As ListViewItem = Me.CreateListViewItem(filePath, finfo, Me.mCurrentView = System.Windows.Forms.View.LargeIcon, True, False)
                     lis.Add(lsvItem)
                     ' Val reads only the leading digits of the name. A name that starts with a
-                    ' non-digit gives 0 and leaves acx unchanged.
+                    ' non-digit gives 0 and leaves cameraFileIndex unchanged.
                     mdfTime = CLng(Val(item))
-                    If mdfTime > Me.acx Then
+                    If mdfTime > Me.cameraFileIndex Then
                         ' The value must fit in an Integer. A larger one throws, and the Catch
                         ' then ends the listing before the view is refilled.
-                        Me.acx = CInt(mdfTime)
+                        Me.cameraFileIndex = CInt(mdfTime)
                     End If
                 Next
                 ' The extra folder is listed only for one product type. Its items skip the numeric
-                ' tracking in acx.
-                If Me.CZrvJxylgs.ProductType.ToLower = DecryptString("AVtWIRMDC9o=") Then
-                    For Each dir As String In Me.CZrvJxylgs.GetFiles(String.Concat(strCameraDir, DecryptString("AVtWIRMDC98="), DecryptString("AVtWIRMDC9s=")), True)
+                ' tracking in cameraFileIndex.
+                If Me.photoDevice.ProductType.ToLower = DecryptString("AVtWIRMDC9o=") Then
+                    For Each dir As String In Me.photoDevice.GetFiles(String.Concat(strCameraDir, DecryptString("AVtWIRMDC98="), DecryptString("AVtWIRMDC9s=")), True)
                         Dim dirName As String = String.Concat(strCameraDir.Replace(DecryptString("AVtWIRMDC9s="), DecryptString("AVtWIRMDC9Y=")), DecryptString("AVtWIRMDC9w="), dir)
                         If dir.Contains("????????/???????.???") Then
                             Continue For
                         End If
-                        If dir.StartsWith(".") OrElse Me.CZrvJxylgs.IsDirectory(dirName, finfo) Then
+                        If dir.StartsWith(".") OrElse Me.photoDevice.IsDirectory(dirName, finfo) Then
                             Continue For
                         End If
                         If finfo.st_size <= 0 Then
@@ -57,15 +57,15 @@ Namespace Welmero.AppUnion
                 End If
                 ' The list is cleared only after all items are gathered, so an exception during
                 ' listing leaves the old items shown.
-                Me.ClearLargeList(Me.gQUvfB5kgD)
-                Me.ItemsAdd(Me.gQUvfB5kgD, lis, False)
+                Me.ClearLargeList(Me.cameraListView)
+                Me.ItemsAdd(Me.cameraListView, lis, False)
                 Me.UpdateButtonStatus()
                 Me.SetItemCount(Me.lblTotalCount, lis.Count)
                 System.Windows.Forms.Application.DoEvents()
                 If Me.mCurrentView = System.Windows.Forms.View.LargeIcon Then
                     ' The list is queued to WatchCameraImages to run after this method returns.
                     ' This happens only in LargeIcon, where thumbnails are visible.
-                    Me.BeginInvoke(New Action(Of Object)(AddressOf Me.AddThumbToListView), Me.gQUvfB5kgD)
+                    Me.BeginInvoke(New Action(Of Object)(AddressOf Me.AddThumbToListView), Me.cameraListView)
                 End If
             Catch ex As Exception
                 Common.Log("PhotoManage.WatchAutoThread Error:" & ex.ToString)
@@ -84,7 +84,7 @@ Namespace Welmero.AppUnion
                 Dim lis As New List(Of ListViewItem)
                 ' Firmware 500 and above reads albums from the photo database. Older firmware uses
                 ' ImageAlbum objects.
-                If Me.CZrvJxylgs.getFirmwareInt >= 500 Then
+                If Me.photoDevice.getFirmwareInt >= 500 Then
                     Dim album As SharePodLib.Parsers.Artwork.AlbumItem = CType(lv.Tag, AlbumItem)
                     Dim photos As List(Of PhotoItem) = Me.mSqlitePhotoDB.GetItems(album)
                     For Each pics As PhotoItem In photos
@@ -170,15 +170,15 @@ Namespace Welmero.AppUnion
                             orgImage = Me.mSqlitePhotoDB.GetThumbnail(lsvThumbnial.Name)
                         End If
                         If orgImage Is Nothing Then
-                            Dim diskImage As String = Me.Conver2LargeImagePath(lsvThumbnial.Name, Me.KuIlRUZ4JB)
+                            Dim diskImage As String = Me.Conver2LargeImagePath(lsvThumbnial.Name, Me.cameraThumbType)
                             Dim photoName As String = Path.GetFileName(Tag2Realname(CStr(lsvThumbnial.Tag)))
-                            strTempFile = String.Concat(Me.MlQvZ2DpsR, photoName, ".", Path.GetExtension(diskImage))
+                            strTempFile = String.Concat(Me.deviceCacheFolder, photoName, ".", Path.GetExtension(diskImage))
                             ' If the large thumbnail is missing or its download fails, the
                             ' original file is downloaded to the same temp path.
-                            If Not Me.CZrvJxylgs.Exists(diskImage) OrElse Not Me.CZrvJxylgs.DownFromPhone(diskImage, strTempFile) Then
+                            If Not Me.photoDevice.Exists(diskImage) OrElse Not Me.photoDevice.DownFromPhone(diskImage, strTempFile) Then
                                 diskImage = CStr(lsvThumbnial.Tag)
-                                If Me.CZrvJxylgs.Exists(diskImage) Then
-                                    Me.CZrvJxylgs.DownFromPhone(diskImage, strTempFile)
+                                If Me.photoDevice.Exists(diskImage) Then
+                                    Me.photoDevice.DownFromPhone(diskImage, strTempFile)
                                 End If
                             End If
                             If File.Exists(strTempFile) Then
@@ -275,16 +275,16 @@ Namespace Welmero.AppUnion
                         orgImage = Me.mSqlitePhotoDB.GetThumbnail(lsvThumbnial.Name)
                     End If
                     If orgImage Is Nothing Then
-                        Dim originalName As String = Me.GetOriginalFilePath(CStr(lsvThumbnial.Tag), Me.KuIlRUZ4JB)
+                        Dim originalName As String = Me.GetOriginalFilePath(CStr(lsvThumbnial.Tag), Me.cameraThumbType)
                         ' photoName is the name of the folder that holds the item, not the file's
                         ' own name.
                         Dim photoName As String = Path.GetFileName(Path.GetDirectoryName(lsvThumbnial.Name))
-                        strTempFile = String.Concat(Me.MlQvZ2DpsR, photoName, ".", Path.GetFileName(originalName))
+                        strTempFile = String.Concat(Me.deviceCacheFolder, photoName, ".", Path.GetFileName(originalName))
                         ' If the original path fails, a rewritten path is tried. If both fail, the
                         ' item's ImageKey is cleared and it is skipped.
-                        If Not (Me.CZrvJxylgs.Exists(originalName) AndAlso Me.CZrvJxylgs.DownFromPhone(originalName, strTempFile)) Then
+                        If Not (Me.photoDevice.Exists(originalName) AndAlso Me.photoDevice.DownFromPhone(originalName, strTempFile)) Then
                             originalName = originalName.Replace(DecryptString("A+UG6lkPdOI="), DecryptString("AcFptO/sNQ0="))
-                            If Not Me.CZrvJxylgs.Exists(originalName) OrElse Not Me.CZrvJxylgs.DownFromPhone(originalName, strTempFile) Then
+                            If Not Me.photoDevice.Exists(originalName) OrElse Not Me.photoDevice.DownFromPhone(originalName, strTempFile) Then
                                 lsvThumbnial.ImageKey = ""
                                 Continue For
                             End If

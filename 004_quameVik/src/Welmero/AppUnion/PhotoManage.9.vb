@@ -7,30 +7,30 @@ Namespace Welmero.AppUnion
 Partial Public Class PhotoManage
     Inherits Welmero.Components.tbBaseGuiForm
 
-    Private CZrvJxylgs As Welmero.Device.iPhoneDevice
-    Dim Kscvx7boIg As Dictionary(Of String, String)
-    Private KaNvSyUkHv As String
-    Private JTcvsHTo6l As String
-    Private acx As Integer
-    Private MlQvZ2DpsR As String
+    Private photoDevice As Welmero.Device.iPhoneDevice
+    Dim thumbnailNames As Dictionary(Of String, String)
+    Private cameraRollFolder As String
+    Private cameraUploadRoot As String
+    Private cameraFileIndex As Integer
+    Private deviceCacheFolder As String
 
     ''' <summary>
-    ''' Each call advances acx once, so a thumbnail and its copy share one counter value and differ
-    ''' only in the category passed to XKOANhpr9. An empty m still uses up a number and returns an
+    ''' Each call advances cameraFileIndex once, so a thumbnail and its copy share one counter value and differ
+    ''' only in the category passed to GetCameraFileName. An empty m still uses up a number and returns an
     ''' empty list.
     ''' </summary>
-    Private Function wQy78bt41(ByVal e As String, ByVal m As String, ByRef o As List(Of String)) As List(Of String)
+    Private Function NewCameraFilePaths(ByVal e As String, ByVal m As String, ByRef o As List(Of String)) As List(Of String)
 Dim strPhoneThumbTest As String
 Dim strPhoneOrginFileTest As String
 Dim listTest As List(Of String)
 listTest = New List(Of String)
-acx = (acx + 1)
+cameraFileIndex = (cameraFileIndex + 1)
 If Not (m.Length <= 0) Then
 If m.StartsWith("AlbumList", StringComparison.OrdinalIgnoreCase) Then
-strPhoneThumbTest = MlQvZ2DpsR + XKOANhpr9( _
- CType(3, WEJmQsuN2MqT0eFQH2.RRcnKVqALDhGitmEWj), acx)
-strPhoneOrginFileTest = MlQvZ2DpsR + XKOANhpr9( _
- CType(1, WEJmQsuN2MqT0eFQH2.RRcnKVqALDhGitmEWj), acx)
+strPhoneThumbTest = deviceCacheFolder + GetCameraFileName( _
+ CType(3, CameraFile.FileKind), cameraFileIndex)
+strPhoneOrginFileTest = deviceCacheFolder + GetCameraFileName( _
+ CType(1, CameraFile.FileKind), cameraFileIndex)
 ' Album and movie lists get 150x150 thumbnails; full-screen and all other lists get 75x75.
 Welmero.CoreFoundation.Utility.CreateThumbnail(e, strPhoneThumbTest, New Size(150, 150), True)
 File.Copy(e, strPhoneOrginFileTest, True)
@@ -42,10 +42,10 @@ o.Add(strPhoneOrginFileTest)
 ElseIf m.StartsWith("FullScreenList", StringComparison.OrdinalIgnoreCase) Then
 Dim strPhoneThumbTest_Thumb As String
 Dim strPhoneFileTest_Thumb As String
-strPhoneThumbTest_Thumb = MlQvZ2DpsR + XKOANhpr9( _
- CType(2, WEJmQsuN2MqT0eFQH2.RRcnKVqALDhGitmEWj), acx)
-strPhoneFileTest_Thumb = MlQvZ2DpsR + XKOANhpr9( _
- CType(0, WEJmQsuN2MqT0eFQH2.RRcnKVqALDhGitmEWj), acx)
+strPhoneThumbTest_Thumb = deviceCacheFolder + GetCameraFileName( _
+ CType(2, CameraFile.FileKind), cameraFileIndex)
+strPhoneFileTest_Thumb = deviceCacheFolder + GetCameraFileName( _
+ CType(0, CameraFile.FileKind), cameraFileIndex)
 Welmero.CoreFoundation.Utility.CreateThumbnail(e, strPhoneThumbTest_Thumb, New Size(75, 75), True)
 File.Copy(e, strPhoneFileTest_Thumb, True)
 listTest.Add(strPhoneThumbTest_Thumb)
@@ -58,10 +58,10 @@ ElseIf (m.StartsWith("MovieList", StringComparison.OrdinalIgnoreCase) _
  OrElse m.StartsWith("TvShowList", StringComparison.OrdinalIgnoreCase) Then
 Dim strPhoneThumb As String
 Dim strPhoneOrginFile As String
-strPhoneThumb = MlQvZ2DpsR + XKOANhpr9( _
- CType(3, WEJmQsuN2MqT0eFQH2.RRcnKVqALDhGitmEWj), acx)
-strPhoneOrginFile = MlQvZ2DpsR + XKOANhpr9( _
- CType(1, WEJmQsuN2MqT0eFQH2.RRcnKVqALDhGitmEWj), acx)
+strPhoneThumb = deviceCacheFolder + GetCameraFileName( _
+ CType(3, CameraFile.FileKind), cameraFileIndex)
+strPhoneOrginFile = deviceCacheFolder + GetCameraFileName( _
+ CType(1, CameraFile.FileKind), cameraFileIndex)
 Welmero.CoreFoundation.Utility.CreateThumbnail(e, strPhoneThumb, New Size(150, 150), True)
 Application.DoEvents()
 File.Copy(e, strPhoneOrginFile, True)
@@ -70,13 +70,13 @@ listTest.Add(strPhoneOrginFile)
 o.Add(strPhoneOrginFile)
 ' Devices below version 500 also get a second, 75x75 pair for these media lists, so four paths are
 ' returned instead of two.
-If CZrvJxylgs.VersionNumber < 500 Then
+If photoDevice.VersionNumber < 500 Then
 Dim strPhoneThumb075 As String
 Dim strPhoneOrginFile075 As String
-strPhoneThumb075 = MlQvZ2DpsR + XKOANhpr9( _
- CType(2, WEJmQsuN2MqT0eFQH2.RRcnKVqALDhGitmEWj), acx)
-strPhoneOrginFile075 = MlQvZ2DpsR + XKOANhpr9( _
- CType(0, WEJmQsuN2MqT0eFQH2.RRcnKVqALDhGitmEWj), acx)
+strPhoneThumb075 = deviceCacheFolder + GetCameraFileName( _
+ CType(2, CameraFile.FileKind), cameraFileIndex)
+strPhoneOrginFile075 = deviceCacheFolder + GetCameraFileName( _
+ CType(0, CameraFile.FileKind), cameraFileIndex)
 Welmero.CoreFoundation.Utility.CreateThumbnail(e, strPhoneThumb075, New Size(75, 75), True)
 Application.DoEvents()
 File.Copy(e, strPhoneOrginFile075, True)
@@ -88,10 +88,10 @@ End If
 Else
 Dim strPhoneThumb_Thumb As String
 Dim strPhoneOrginFile_Thumb As String
-strPhoneThumb_Thumb = MlQvZ2DpsR + XKOANhpr9( _
- CType(2, WEJmQsuN2MqT0eFQH2.RRcnKVqALDhGitmEWj), acx)
-strPhoneOrginFile_Thumb = MlQvZ2DpsR + XKOANhpr9( _
- CType(0, WEJmQsuN2MqT0eFQH2.RRcnKVqALDhGitmEWj), acx)
+strPhoneThumb_Thumb = deviceCacheFolder + GetCameraFileName( _
+ CType(2, CameraFile.FileKind), cameraFileIndex)
+strPhoneOrginFile_Thumb = deviceCacheFolder + GetCameraFileName( _
+ CType(0, CameraFile.FileKind), cameraFileIndex)
 Welmero.CoreFoundation.Utility.CreateThumbnail(e, strPhoneThumb_Thumb, New Size(75, 75), True)
 File.Copy(e, strPhoneOrginFile_Thumb, True)
 listTest.Add(strPhoneThumb_Thumb)
@@ -107,14 +107,14 @@ Return listTest
     ''' Finds the first free number, starting at 1, for the album name pattern. If folders 1 and 2
     ''' exist, it returns the name built with 3.
     ''' </summary>
-    Private Function DcKcHR9wr() As Object
+    Private Function NextAlbumName() As Object
 Dim I_Temp As Integer
 Dim tDevicePath As String
 
 tDevicePath = Language.GetString("838")
 I_Temp = 1
 ' Version 500 and later keep folders in the SQLite photo database; older devices use PhotoDB.
-If CZrvJxylgs.VersionNumber >= 500 Then
+If photoDevice.VersionNumber >= 500 Then
 Do While mSqlitePhotoDB.ContainsFolder(String.Format(tDevicePath, I_Temp))
 I_Temp += 1
 Loop
@@ -133,8 +133,8 @@ Dim nodeName As String
 
 ' Camera is the default when no node is selected or the name matches no known list.
 selectButton = ButtonSelect.Camera
-If CType(TehsWUW5WkgtmPTDAyN(Me), Welmero.Components.tbTreeView).SelectedNode IsNot Nothing Then
-nodeName = CStr(ho2Z1RBDWPxsQHYXHY6(CType(TehsWUW5WkgtmPTDAyN(Me), Welmero.Components.tbTreeView).SelectedNode))
+If CType(GetDeviceTree(Me), Welmero.Components.tbTreeView).SelectedNode IsNot Nothing Then
+nodeName = CStr(GetNodeName(CType(GetDeviceTree(Me), Welmero.Components.tbTreeView).SelectedNode))
 If (nodeName = "AlbumList") Then
 selectButton = ButtonSelect.Camera
 Welmero.CoreFoundation.FunctionMapping.GetInstanse().AddFunctionMapping(30401)
@@ -163,28 +163,28 @@ Select Case mCurrentSelect
 Case ButtonSelect.Camera, ButtonSelect.Vedio
 If s.EndsWith(".THM") Then
 If m.StartsWith("AlbumList") Then
-strPath = JTcvsHTo6l + "/UploadFiles/" + IO.Path.GetFileName(s)
+strPath = cameraUploadRoot + "/UploadFiles/" + IO.Path.GetFileName(s)
 ElseIf m.StartsWith("FullScreenList") Then
-strPath = JTcvsHTo6l + "/UploadThumbnails/Thumbnails/" + IO.Path.GetFileName(s)
+strPath = cameraUploadRoot + "/UploadThumbnails/Thumbnails/" + IO.Path.GetFileName(s)
 Else
-strPath = JTcvsHTo6l + "/UploadThumbnails/" + IO.Path.GetFileName(s)
+strPath = cameraUploadRoot + "/UploadThumbnails/" + IO.Path.GetFileName(s)
 End If
 Else
 Dim strType As String = ""
 Dim strFileExt As String = IO.Path.GetExtension(s).ToUpper
 
-' A name already assigned to this file is reused; otherwise xrACMCc4e supplies a new one.
-If Kscvx7boIg.ContainsKey(s) Then
-strType = Kscvx7boIg.Item(s)
+' A name already assigned to this file is reused; otherwise NextCameraFileName supplies a new one.
+If thumbnailNames.ContainsKey(s) Then
+strType = thumbnailNames.Item(s)
 Else
-strType = xrACMCc4e()
+strType = NextCameraFileName()
 End If
 
 strPath = _
- KaNvSyUkHv + "/UploadFiles/" + strType & IIf(strFileExt = ".JPEG", ".JPG", strFileExt)
+ cameraRollFolder + "/UploadFiles/" + strType & IIf(strFileExt = ".JPEG", ".JPG", strFileExt)
 End If
 Case ButtonSelect.Wallpaper
-strPath = CZrvJxylgs.iPath.WallpaperFolder + "amzn-dtpl-fig-rsrc/" + System.IO.Path.GetFileName(s)
+strPath = photoDevice.iPath.WallpaperFolder + "amzn-dtpl-fig-rsrc/" + System.IO.Path.GetFileName(s)
 End Select
 ' A file listed twice in e makes Add throw.
 result.Add(s, strPath)
@@ -195,14 +195,14 @@ Return result
     Public Sub UploadToPhoneThread(ByRef listUploadFiles As List(Of String))
 ' Older devices and wallpapers upload on a background thread, so a running upload does not keep
 ' the process alive on exit. The other path runs on the calling thread.
-If CZrvJxylgs.VersionNumber < 500 OrElse mCurrentSelect = ButtonSelect.Wallpaper Then
+If photoDevice.VersionNumber < 500 OrElse mCurrentSelect = ButtonSelect.Wallpaper Then
 Dim m_Thread As Thread
 m_Thread = New Thread(AddressOf ThreadUploadFiles)
 m_Thread.IsBackground = True
 m_Thread.Start(listUploadFiles)
 Else
 AddingPhoto(listUploadFiles.ToArray)
-dNnbiRB9iSO4bcHAahy(Me, True)
+RunSync(Me, True)
 End If
     End Sub
 

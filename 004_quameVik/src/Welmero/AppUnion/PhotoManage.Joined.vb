@@ -42,9 +42,9 @@ Partial Public Class PhotoManage
         ' The pieces name the main window and the phone each in their own way; all are set here.
         mApplication = application : _app = application : mobjApp = application : mApp = application
         app = application : _Application = application : pApp = application : m_app = application
-        jJAvkZdEmt = application
+        mainApp = application
         mDevice = device : _iDevice = device : mobjPodInfo = device : dev = device : mDeviceAFC = device
-        CZrvJxylgs = device : iPhone = device : _Device = device : m_device = device : m_curDevice = device
+        photoDevice = device : iPhone = device : _Device = device : m_device = device : m_curDevice = device
         CurrentDevice = device
 
         ' The loading threads by section, and the files fetched to the PC, shared under the pieces' names.
@@ -52,7 +52,7 @@ Partial Public Class PhotoManage
         mdicCurrentThreads = threads : dic = threads : mDictLoadThreads = threads
         Dim fetched As New List(Of String)
         DownloadFiles = fetched : addPhotoPath = fetched : nvFiles = fetched : mFileList = fetched
-        mThumbnailNames = New Dictionary(Of String, String) : Kscvx7boIg = mThumbnailNames
+        mThumbnailNames = New Dictionary(Of String, String) : thumbnailNames = mThumbnailNames
         iPhoneFileImgMd5Dic = New Dictionary(Of String, String)
 
         ' Where copies of the phone's pictures are kept on the PC (InitControls adds the phone's id to DataSrcPath).
@@ -62,11 +62,11 @@ Partial Public Class PhotoManage
         Dim deviceCache As String = Path.Combine(cache, device.Identifier & "") & Path.DirectorySeparatorChar
         Folder.CheckFolder(deviceCache)
         mTempFolder = deviceCache : m_CacheThumbPath = deviceCache : tempPath = deviceCache : tmpPath = deviceCache
-        FilePath = deviceCache : MlQvZ2DpsR = deviceCache : mIPodPhotoPath = deviceCache
+        FilePath = deviceCache : deviceCacheFolder = deviceCache : mIPodPhotoPath = deviceCache
 
         ' Where the camera keeps its pictures on the phone.
         photoFilePath = device.iPath.Camera100APPLEFolder
-        KaNvSyUkHv = device.iPath.CameraFolder.TrimEnd("/"c) : JTcvsHTo6l = KaNvSyUkHv
+        cameraRollFolder = device.iPath.CameraFolder.TrimEnd("/"c) : cameraUploadRoot = cameraRollFolder
         mThumbnailFolder = device.iPath.CameraFolder
 
         CurrentPath = ""
@@ -81,7 +81,7 @@ Partial Public Class PhotoManage
         MyBase.OnLoad(e)
 
         ' The lists of the camera roll, the videos, the wallpapers and the whole photo library under the pieces' names.
-        lv_camera = lstPht : lv_Monent = lstPht : m_lvCameraRoll = lstPht : pic_List = lstPht : gQUvfB5kgD = lstPht
+        lv_camera = lstPht : lv_Monent = lstPht : m_lvCameraRoll = lstPht : pic_List = lstPht : cameraListView = lstPht
         _camera = lstPht : mListView1 = lstPht
         lv_vedio = lstPlp : lv_PhotoLib = lstPlp : m_lvVideoRoll = lstPlp : Video_List = lstPlp : _customAlbum = lstPlp
         mListView2 = lstPlp
@@ -311,7 +311,7 @@ Partial Public Class PhotoManage
             img_Node = tvwDevice.Nodes("PhotoLib")
             If img_Node Is Nothing Then img_Node = tvwDevice.Nodes("Photo Lib")
         End If
-        ndAlbumBase_As = img_Node : _rootNode = img_Node : Z6mlly7AS4 = img_Node : mNodeFolders = img_Node
+        ndAlbumBase_As = img_Node : _rootNode = img_Node : albumRootNode = img_Node : mNodeFolders = img_Node
         mSelectedNode = img_Node
     End Sub
 
@@ -361,7 +361,7 @@ Partial Public Class PhotoManage
 
     ''' <summary>Asks for the name of a new album, offering the first free default name.</summary>
     Private Function showNewFloderInputBox() As Object
-        Dim name As String = Microsoft.VisualBasic.Interaction.InputBox(Language.GetString("Album name:"), Language.GetString("New album"), CStr(DcKcHR9wr()))
+        Dim name As String = Microsoft.VisualBasic.Interaction.InputBox(Language.GetString("Album name:"), Language.GetString("New album"), CStr(NextAlbumName()))
         Return name.Trim()
     End Function
 #End Region
@@ -949,31 +949,31 @@ Partial Public Class PhotoManage
     End Function
 
     ''' <summary>Proxies of the pieces: the page's tree, a node's name, the next camera file name, the sync.</summary>
-    Private Shared Function TehsWUW5WkgtmPTDAyN(ByVal form As PhotoManage) As Object
+    Private Shared Function GetDeviceTree(ByVal form As PhotoManage) As Object
         Return form.tvwDevice
     End Function
 
-    Private Shared Function ho2Z1RBDWPxsQHYXHY6(ByVal node As tbTreeNode) As Object
+    Private Shared Function GetNodeName(ByVal node As tbTreeNode) As Object
         Return node.Name
     End Function
 
-    Private Function xrACMCc4e() As String
-        acx += 1
-        Return String.Format("IMG_{0:0000}", acx)
+    Private Function NextCameraFileName() As String
+        cameraFileIndex += 1
+        Return String.Format("IMG_{0:0000}", cameraFileIndex)
     End Function
 
-    Private Shared Sub dNnbiRB9iSO4bcHAahy(ByVal form As PhotoManage, ByVal refresh As Boolean)
+    Private Shared Sub RunSync(ByVal form As PhotoManage, ByVal refresh As Boolean)
         form.DoSync(refresh)
     End Sub
 
     ''' <summary>The name of a camera file of a kind: the picture (0), its copy for albums (1), its thumbnail (2), the album thumbnail (3).</summary>
-    Private Function XKOANhpr9(ByVal kind As WEJmQsuN2MqT0eFQH2.RRcnKVqALDhGitmEWj, ByVal index As Integer) As String
+    Private Function GetCameraFileName(ByVal kind As CameraFile.FileKind, ByVal index As Integer) As String
         Select Case kind
-            Case WEJmQsuN2MqT0eFQH2.RRcnKVqALDhGitmEWj.SmallThumbnail
+            Case CameraFile.FileKind.SmallThumbnail
                 Return String.Format("IMG_{0:0000}.THM", index)
-            Case WEJmQsuN2MqT0eFQH2.RRcnKVqALDhGitmEWj.LargeThumbnail
+            Case CameraFile.FileKind.LargeThumbnail
                 Return String.Format("IMG_{0:0000}_L.THM", index)
-            Case WEJmQsuN2MqT0eFQH2.RRcnKVqALDhGitmEWj.AlbumPicture
+            Case CameraFile.FileKind.AlbumPicture
                 Return String.Format("IMG_{0:0000}_L.JPG", index)
             Case Else
                 Return String.Format("IMG_{0:0000}.JPG", index)

@@ -67,9 +67,9 @@ Namespace Welmero.AppUnion
         End Function
     End Class
 
-    ''' <summary>Holds the kinds of file PhotoManage names camera pictures by (XKOANhpr9).</summary>
-    Public Class WEJmQsuN2MqT0eFQH2
-        Public Enum RRcnKVqALDhGitmEWj
+    ''' <summary>Holds the kinds of file PhotoManage names camera pictures by (GetCameraFileName).</summary>
+    Public Class CameraFile
+        Public Enum FileKind
             FullPicture = 0
             AlbumPicture = 1
             SmallThumbnail = 2

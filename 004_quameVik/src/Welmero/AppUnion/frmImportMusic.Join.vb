@@ -17,7 +17,7 @@ Partial Public Class frmImportMusic
         strMusicFolderSize = 3
     End Enum
 
-    Private Delegate Sub GqQTaQ3tPaSqK5XSmCj(ByRef folders As List(Of FolderInfo))
+    Private Delegate Sub AddFolderRowsHandler(ByRef folders As List(Of FolderInfo))
 
     Public Sub New(ByVal application As IApplication)
         Me.InitializeComponent()
@@ -40,7 +40,7 @@ Partial Public Class frmImportMusic
 
 #Region "fields of the .3 piece"
     ''' <summary>The folders to import (List).</summary>
-    Private Property n8pMP4k96() As List(Of FolderInfo)
+    Private Property newFolders() As List(Of FolderInfo)
         Get
             Return _NewFolderInfoList
         End Get
@@ -50,7 +50,7 @@ Partial Public Class frmImportMusic
     End Property
 
     ''' <summary>The folders the library had (CurrentList).</summary>
-    Private Property VmjSIVXpr() As List(Of FolderInfo)
+    Private Property libraryFolders() As List(Of FolderInfo)
         Get
             Return _DBFolderInfoList
         End Get
@@ -59,13 +59,13 @@ Partial Public Class frmImportMusic
         End Set
     End Property
 
-    Private ReadOnly Property nqpOEH3uX() As IApplication
+    Private ReadOnly Property hostApp() As IApplication
         Get
             Return mApplication
         End Get
     End Property
 
-    Private Property gnE2Qi3Dk() As tbDataGridView
+    Private Property folderGrid() As tbDataGridView
         Get
             Return DvgView
         End Get
@@ -75,7 +75,7 @@ Partial Public Class frmImportMusic
         End Set
     End Property
 
-    Private Property AVty2QA3J() As ImportFolderStatus
+    Private Property currentStatus() As ImportFolderStatus
         Get
             Return _Status
         End Get
@@ -91,63 +91,63 @@ Partial Public Class frmImportMusic
         MyBase.SetInterface()
     End Sub
 
-    Private Shared Sub wbJdQc4wJiTUZFpHAO7F(ByVal form As frmImportMusic)
+    Private Shared Sub CallBaseSetInterface(ByVal form As frmImportMusic)
         form.SetBaseInterface()
     End Sub
 
-    Private Shared Function OBIbAd44ZJ7BEcWgDYUL(ByVal form As frmImportMusic) As tbButton
+    Private Shared Function GetRescanButton(ByVal form As frmImportMusic) As tbButton
         Return form.btnResacn
     End Function
 
-    Private Shared Sub cM7a5M4waLLC9gECdqQZ(ByVal button As tbButton, ByVal text As String)
+    Private Shared Sub SetButtonText(ByVal button As tbButton, ByVal text As String)
         button.tbText = text
     End Sub
 
-    Private Shared Function oFySSJ44gEi8vAeMtKwk(ByVal form As frmImportMusic) As Label
+    Private Shared Function GetImportMusicLabel(ByVal form As frmImportMusic) As Label
         Return form.lblImportMusic
     End Function
 
-    Private Shared Function VLZsqc44PoL3RZwa2LUl(ByVal form As frmImportMusic) As Label
+    Private Shared Function GetGuideDescriptionLabel(ByVal form As frmImportMusic) As Label
         Return form.lblGuideDescription1
     End Function
 
-    Private Shared Function Y9E1254w12abZTOhmZ8H(ByVal form As frmImportMusic) As tbButton
+    Private Shared Function GetFinishButton(ByVal form As frmImportMusic) As tbButton
         Return form.btnFinish
     End Function
 
-    Private Shared Function rklblh4wl5PXkjorGLtF(ByVal form As frmImportMusic) As tbButton
+    Private Shared Function GetCancelGuideButton(ByVal form As frmImportMusic) As tbButton
         Return form.btnCancelGuide
     End Function
 
-    Private Shared Function elUN5A4w0YXUCsPEe58w(ByVal form As frmImportMusic) As Label
+    Private Shared Function GetTitleLabel(ByVal form As frmImportMusic) As Label
         Return form.lblTitle
     End Function
 
-    Private Shared Sub e5u75544JklBvBLPSMEM(ByVal label As Label, ByVal text As String)
+    Private Shared Sub SetLabelText(ByVal label As Label, ByVal text As String)
         label.Text = text
     End Sub
 
-    Private Shared Sub Im34Vk4wUEXIrTpIvUjV(ByVal form As frmImportMusic, ByVal grid As tbDataGridView, ByVal emptyMessage As String)
+    Private Shared Sub InitGridOf(ByVal form As frmImportMusic, ByVal grid As tbDataGridView, ByVal emptyMessage As String)
         form.InitDataGrid(grid, emptyMessage)
     End Sub
 
-    Private Sub G0gw07YtF()
+    Private Sub StartFolderSearch()
         bgwSearchMusicFolderStartRunWork()
     End Sub
 
-    Private Sub RNJc3NaJw(ByVal page As PanelShowPage)
+    Private Sub ShowPage(ByVal page As PanelShowPage)
         ShowPanel(page)
     End Sub
 
-    Private Sub SBJbNNG6H()
+    Private Sub RefreshTitle()
         UpdateTitle()
     End Sub
 
-    Private Sub NZITbiRjU()
+    Private Sub CancelImport()
         btnOk_Click()
     End Sub
 
-    Private Function L9TI33GTY(ByVal folder As String) As Boolean
+    Private Function ContainsFolder(ByVal folder As String) As Boolean
         Return CBool(IsContainsFolder(folder))
     End Function
 
@@ -155,47 +155,47 @@ Partial Public Class frmImportMusic
         SelectedFolder(row)
     End Sub
 
-    Private Shared Sub Etj24W441PiCLp4XRJDr(ByVal grid As tbDataGridView)
+    Private Shared Sub ResumeGridLayout(ByVal grid As tbDataGridView)
         grid.ResumeLayout()
     End Sub
 
-    Private Shared Sub gNR6M34w7FV4dPxtQqoy(ByVal grid As tbDataGridView)
+    Private Shared Sub RefreshGrid(ByVal grid As tbDataGridView)
         grid.Refresh()
     End Sub
 
-    Private Shared Function wdfu844we1ecZ3Sbfp7I(ByVal form As frmImportMusic) As Label
+    Private Shared Function GetStateLabel(ByVal form As frmImportMusic) As Label
         Return form.lblState
     End Function
 
-    Private Shared Sub xZ1l0Q4wiN2EcHxyBmbs(ByVal control As Control, ByVal enabled As Boolean)
+    Private Shared Sub SetEnabled(ByVal control As Control, ByVal enabled As Boolean)
         control.Enabled = enabled
     End Sub
 
-    Private Shared Sub EtpFXV4wBg9Cqx3W6Dp3(ByVal form As frmImportMusic)
+    Private Shared Sub UpdateTitleOf(ByVal form As frmImportMusic)
         form.UpdateTitle()
     End Sub
 
-    Private Shared Function TbDi7Q4tNmCGQhZQeajI(ByVal value As Object) As Boolean
+    Private Shared Function ToBoolean(ByVal value As Object) As Boolean
         Return CBool(value)
     End Function
 
-    Private Shared Function KqSon84wzvSf1CpkJAto(ByVal form As frmImportMusic, ByVal folder As String) As Object
+    Private Shared Function ContainsFolderOf(ByVal form As frmImportMusic, ByVal folder As String) As Object
         Return form.IsContainsFolder(folder)
     End Function
 
-    Private Shared Function m0sjrt4wuhdMFaHKLDxd(ByVal form As frmImportMusic) As BackgroundWorker
+    Private Shared Function GetSearchWorker(ByVal form As frmImportMusic) As BackgroundWorker
         Return form.bgwSearch
     End Function
 
-    Private Shared Sub MaekYe4t4w5YvVSLO9kJ(ByVal worker As BackgroundWorker, ByVal folder As String)
+    Private Shared Sub StartWorker(ByVal worker As BackgroundWorker, ByVal folder As String)
         worker.RunWorkerAsync(folder)
     End Sub
 
-    Private Shared Sub qoQ0eu4twViTm7J76HvY(ByVal form As frmImportMusic, ByVal searching As Boolean)
+    Private Shared Sub UpdateButtonStatusOf(ByVal form As frmImportMusic, ByVal searching As Boolean)
         form.UpdateButtonStatus(searching)
     End Sub
 
-    Private Shared Sub ethqN04t6VaPhw5kkJNF(ByVal form As frmImportMusic)
+    Private Shared Sub StartMusicFolderSearch(ByVal form As frmImportMusic)
         form.bgwSearchMusicFolderStartRunWork()
     End Sub
 #End Region

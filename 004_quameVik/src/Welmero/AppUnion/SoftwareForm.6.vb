@@ -7,9 +7,9 @@ Namespace Welmero.AppUnion
     Partial Public Class SoftwareForm
         Inherits tbBaseGuiForm
 
-        Private UpRtxKvw7 As IApplication
-        Private mJPAj2gDb As Dictionary(Of String, WebPagePara)
-        Private bfx4sxcGo As String
+        Private mainApp As IApplication
+        Private pagesBySerial As Dictionary(Of String, WebPagePara)
+        Private desKey As String
 
         Private Function BKBMhtIN2(ByVal strQuery As String, ByVal blnMyWebSite As Boolean, ByRef dictIcon As Dictionary(Of String, String)) As tbTreeNode
             Dim funcKey As FunctionKey
@@ -29,16 +29,16 @@ Namespace Welmero.AppUnion
             strKey = Utility.GetParamValueFromQuery("k", strQuery)
             blnSave = (Utility.GetParamValueFromQuery("c", strQuery) = "^")
 
-            helper = New DynamicLoadTreeNodeHelper(UpRtxKvw7)
+            helper = New DynamicLoadTreeNodeHelper(mainApp)
             funcKey = FunctionKey.None
             strText = helper.FormatDynamicNodeText(strKey, strText, funcKey)
 
             para = Nothing
             nodeParent = Nothing
             If blnMyWebSite Then
-                nodeParent = UpRtxKvw7.MainTreeView.Nodes("MyWebSite")
+                nodeParent = mainApp.MainTreeView.Nodes("MyWebSite")
             Else
-                nodeParent = UpRtxKvw7.MainTreeView.Nodes("FavoriteWebSite")
+                nodeParent = mainApp.MainTreeView.Nodes("FavoriteWebSite")
                 blnSave = True
             End If
 
@@ -49,7 +49,7 @@ Namespace Welmero.AppUnion
                     If blnSave AndAlso Not para.URL.StartsWith(strUrl) Then
                         para = New WebPagePara(strUrl, strText, False, False, True, strKey, strType, "", False, "")
                         node.Tag = para
-                        DiOwgSvlU(para, strIcon, blnMyWebSite)
+                        SaveWebPageSetting(para, strIcon, blnMyWebSite)
                     End If
                 End If
                 Return node
@@ -66,9 +66,9 @@ Namespace Welmero.AppUnion
             node.Tag = para
 
             nodeParent.ShowPlusMinus = True
-            UpRtxKvw7.AddForm2MainContainer(New SoftwareForm(UpRtxKvw7, funcKey, strKey, False, False))
+            mainApp.AddForm2MainContainer(New SoftwareForm(mainApp, funcKey, strKey, False, False))
             If blnSave Then
-                DiOwgSvlU(para, strIcon, blnMyWebSite)
+                SaveWebPageSetting(para, strIcon, blnMyWebSite)
             End If
 
             If dictIcon Is Nothing Then
@@ -82,7 +82,7 @@ Namespace Welmero.AppUnion
             Return node
         End Function
 
-        Private Function KjBdd8vaa(ByVal strQuery As String, ByRef dictIcon As Dictionary(Of String, String)) As tbTreeNode
+        Private Function AddWebsiteNode(ByVal strQuery As String, ByRef dictIcon As Dictionary(Of String, String)) As tbTreeNode
             Dim funcKey As FunctionKey
             Dim blnSave As Boolean
             Dim intEnd, intStart As Integer
@@ -116,7 +116,7 @@ Namespace Welmero.AppUnion
 
             funcKey = FunctionKey.None
             para = Nothing
-            nodeParent = UpRtxKvw7.MainTreeView.Nodes("")
+            nodeParent = mainApp.MainTreeView.Nodes("")
             node = nodeParent.ChildNodes(strKey)
 
             If node IsNot Nothing Then
@@ -124,10 +124,10 @@ Namespace Welmero.AppUnion
                     para = New WebPagePara(strUrl, strText, False, False, True, strKey, strType, strInfo, True, strExtra)
                     node.Tag = para
                     If blnSave Then
-                        DiOwgSvlU(para, strIcon, True)
+                        SaveWebPageSetting(para, strIcon, True)
                     End If
-                    If Not mJPAj2gDb.ContainsKey(para.DeviceSerial) Then
-                        mJPAj2gDb.Add(para.DeviceSerial, para)
+                    If Not pagesBySerial.ContainsKey(para.DeviceSerial) Then
+                        pagesBySerial.Add(para.DeviceSerial, para)
                     End If
                 End If
                 Return node
@@ -140,18 +140,18 @@ Namespace Welmero.AppUnion
             node.Tag = para
 
             nodeParent.ShowPlusMinus = True
-            UpRtxKvw7.AddForm2MainContainer(New SoftwareForm(UpRtxKvw7, funcKey, strKey, False, False))
+            mainApp.AddForm2MainContainer(New SoftwareForm(mainApp, funcKey, strKey, False, False))
             If blnSave Then
-                DiOwgSvlU(para, strIcon, True)
+                SaveWebPageSetting(para, strIcon, True)
             End If
-            If Not mJPAj2gDb.ContainsKey(para.DeviceSerial) Then
-                mJPAj2gDb.Add(para.DeviceSerial, para)
+            If Not pagesBySerial.ContainsKey(para.DeviceSerial) Then
+                pagesBySerial.Add(para.DeviceSerial, para)
             End If
 
             Return node
         End Function
 
-        Private Sub DiOwgSvlU(ByVal para As WebPagePara, ByVal strIcon As String, ByVal blnFamily As Boolean)
+        Private Sub SaveWebPageSetting(ByVal para As WebPagePara, ByVal strIcon As String, ByVal blnFamily As Boolean)
             Dim sb As StringBuilder
             Dim strKey As String
 
@@ -179,7 +179,7 @@ Namespace Welmero.AppUnion
             End If
         End Sub
 
-        Private Sub Prif5SDl5(ByVal strQuery As String)
+        Private Sub LoadWebsiteNodes(ByVal strQuery As String)
             Try
                 Dim arrItems As String()
                 Dim dictIcon As Dictionary(Of String, String)
@@ -197,7 +197,7 @@ Namespace Welmero.AppUnion
                 If arrItems IsNot Nothing Then
                     For Each strItem As String In arrItems
                         If strItem.Length <> 0 Then
-                            nodeItem = KjBdd8vaa(strItem, dictIcon)
+                            nodeItem = AddWebsiteNode(strItem, dictIcon)
                             If nodeItem IsNot Nothing AndAlso Not dictNode.ContainsKey(nodeItem.Name) Then
                                 dictNode.Add(nodeItem.Name, nodeItem)
                             End If
@@ -208,7 +208,7 @@ Namespace Welmero.AppUnion
 
                 listRemove = New List(Of tbTreeNode)()
                 listKey = New List(Of String)()
-                nodeParent = UpRtxKvw7.MainTreeView.Nodes("")
+                nodeParent = mainApp.MainTreeView.Nodes("")
                 If nodeParent IsNot Nothing Then
                     For Each node As tbTreeNode In nodeParent.ChildNodes
                         If Not dictNode.ContainsKey(node.Name) Then
@@ -231,7 +231,7 @@ Namespace Welmero.AppUnion
             End Try
         End Sub
 
-        Private Sub XZHyxqcu4(ByVal strQuery As String)
+        Private Sub GiveRightToStore(ByVal strQuery As String)
             Dim blnAdd As Boolean
             Dim strSerial As String
             Dim para As WebPagePara
@@ -240,10 +240,10 @@ Namespace Welmero.AppUnion
             blnAdd = (Utility.GetParamValueFromQuery("", strQuery) = "")
 
             If blnAdd Then
-                If mJPAj2gDb.ContainsKey(strSerial) Then
-                    para = mJPAj2gDb(strSerial)
+                If pagesBySerial.ContainsKey(strSerial) Then
+                    para = pagesBySerial(strSerial)
                     If para IsNot Nothing Then
-                        DiOwgSvlU(para, "", True)
+                        SaveWebPageSetting(para, "", True)
                     End If
                 End If
             Else
@@ -251,7 +251,7 @@ Namespace Welmero.AppUnion
             End If
         End Sub
 
-        Private Sub EfWUuLOq4(ByVal strQuery As String)
+        Private Sub LoadFamilyStores(ByVal strQuery As String)
             Dim strAppId As String
             Dim strUrl As String
             Dim strExtra As String
@@ -268,13 +268,13 @@ Namespace Welmero.AppUnion
             Dim strResult, strUid As String
 
             strUid = ""
-            login = CType(CType(UpRtxKvw7, IServiceProvider).GetService(GetType(IPluginLogin)), IPluginLogin)
+            login = CType(CType(mainApp, IServiceProvider).GetService(GetType(IPluginLogin)), IPluginLogin)
             If login IsNot Nothing AndAlso Not String.IsNullOrEmpty(login.Uid) Then
                 strUid = login.Uid
             End If
 
             strResult = String.Format("", strUid, Now.ToString(""))
-            strResult = Utility.EncryptDES(strResult, bfx4sxcGo, bfx4sxcGo)
+            strResult = Utility.EncryptDES(strResult, desKey, desKey)
             strResult = strResult.Replace("", "")
 
             Return strResult

@@ -13,7 +13,7 @@ Namespace Welmero.AppUnion
 ''' </summary>
 Partial Public Class SoftwareForm
 
-    ''' <summary>Prefix of the entry of a family-sharing value that holds its id (see DiOwgSvlU: "fn=").</summary>
+    ''' <summary>Prefix of the entry of a family-sharing value that holds its id (see SaveWebPageSetting: "fn=").</summary>
     Private Const cstInnerID_KEY As String = "fn="
 
     Public Sub New(ByVal application As IApplication, ByVal key As FunctionKey, ByVal name As String, ByVal isDefault As Boolean, ByVal isUpdate As Boolean)
@@ -28,7 +28,7 @@ Partial Public Class SoftwareForm
         AppContainer = application
         m_UIPlatform = application
         _applicaiton = application
-        UpRtxKvw7 = application
+        mainApp = application
         app = application
 
         ' One list of tabs: page key -> {browser, loaded ("0"/"1")}.
@@ -40,10 +40,10 @@ Partial Public Class SoftwareForm
         TabPage_PageParaMapping = New Dictionary(Of String, Object())
         webBrowserSettings = New Dictionary(Of String, String)
         m_DownloadNewAppPage = New Dictionary(Of String, String)
-        mJPAj2gDb = New Dictionary(Of String, WebPagePara)
+        pagesBySerial = New Dictionary(Of String, WebPagePara)
         m_UrlToMac = New Dictionary(Of String, String)
         m_UrlToWebPagePara = New Dictionary(Of String, WebPagePara)
-        bfx4sxcGo = Utility.KeyArray(0)
+        desKey = Utility.KeyArray(0)
 
         m_DefaultPageKey = name
         m_NewDefaultPageKey = name & "_player"
@@ -222,15 +222,15 @@ Partial Public Class SoftwareForm
     End Function
 
     Private Sub LoadWebsiteTreeNode(ByVal url As String)
-        Prif5SDl5(QueryOf(url))
+        LoadWebsiteNodes(QueryOf(url))
     End Sub
 
     Private Sub LoadFamilyStoreList(ByVal url As String)
-        EfWUuLOq4(QueryOf(url))
+        LoadFamilyStores(QueryOf(url))
     End Sub
 
     Private Sub ShowGiveRight2Store(ByVal url As String)
-        XZHyxqcu4(QueryOf(url))
+        GiveRightToStore(QueryOf(url))
     End Sub
 
     ''' <summary>The page asks for the user: the sign-in dialog, then the page is loaded again.</summary>

@@ -11,8 +11,8 @@ Partial Public Class LocalSoftUpdateForm
     Private d5a4EvGDF As Boolean
     Private bhx As Thread
     Private bhy As Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara))
-    Private Qc3KvV1qlH As Dictionary(Of String, SoftUpdateItem)
-    Private oQJKoSOQts As IApplication
+    Private updateItems As Dictionary(Of String, SoftUpdateItem)
+    Private mainApp As IApplication
 
     Private Sub analyInstallDownloadUrl(e As SoftUpdatePara, r As DataGridViewRow)
         If e Is Nothing Then
@@ -31,20 +31,20 @@ Partial Public Class LocalSoftUpdateForm
                     MessageBox.Show(Me.Application.Language.GetString(""), Me.Application.Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
                     Dim newDownloadInfo As MultiThreadDownloadItemInfo = CheckDownloadClass.GetNewDownloadInfo(strDownloadUrl, start115Download, identifier, CType(s, PackageInfo))
-                    CheckDownloadClass.NewTask(True, CType(CType(oQJKoSOQts, IServiceProvider).GetService(GetType(MultiThreadDownload)), MultiThreadDownload), newDownloadInfo, "")
+                    CheckDownloadClass.NewTask(True, CType(CType(mainApp, IServiceProvider).GetService(GetType(MultiThreadDownload)), MultiThreadDownload), newDownloadInfo, "")
                 End If
 
             Case ShortHandType.p115, ShortHandType.Baidu, ShortHandType.SkyDrive
                 Dim diskSource As NetDiskSource = HtmlHelper.NetDiskSourceFromShortHandType(e.ShortHandType)
                 ' SkyDrive skips the analyser and goes straight to the support check.
                 If diskSource <> NetDiskSource.SkyDrive Then
-                    Dim objResult As Object = CoreDownloadHelper.Instance(oQJKoSOQts).Analyse115DownloadUrlForm(diskSource, strUrl, oQJKoSOQts.Language, CType(oQJKoSOQts, Form), identifier, "")
+                    Dim objResult As Object = CoreDownloadHelper.Instance(mainApp).Analyse115DownloadUrlForm(diskSource, strUrl, mainApp.Language, CType(mainApp, Form), identifier, "")
                     Dim objForm As Object = objResult
                     objForm.ShowDialog()
                     If objResult.IsDownload = True Then
                         If CStr(objForm.Url).Length > 0 Then
                             Dim downloadInfo As MultiThreadDownloadItemInfo = CType(CheckDownloadClass.GetNewDownloadInfo(CStr(objForm.Url), s.Identifier, s.Version, s.Name, start115Download, identifier, strUrl), MultiThreadDownloadItemInfo)
-                            CheckDownloadClass.NewTask(True, CType(CType(oQJKoSOQts, IServiceProvider).GetService(GetType(MultiThreadDownload)), MultiThreadDownload), downloadInfo, "")
+                            CheckDownloadClass.NewTask(True, CType(CType(mainApp, IServiceProvider).GetService(GetType(MultiThreadDownload)), MultiThreadDownload), downloadInfo, "")
                             Exit Select
                         End If
                     ElseIf objResult.IsGoTo115Url = False Then
@@ -54,13 +54,13 @@ Partial Public Class LocalSoftUpdateForm
 
                 If Not CheckDownloadUrlHelper.IsSupport(strUrl) Then
                     Dim itemInfo As MultiThreadDownloadItemInfo = CType(CheckDownloadClass.GetNewDownloadInfo(strUrl, start115Download, identifier, s), MultiThreadDownloadItemInfo)
-                    Dim blnChecked As Boolean = CBool(CheckDownloadUrlHelper.CheckDownload(oQJKoSOQts, "", itemInfo, True))
+                    Dim blnChecked As Boolean = CBool(CheckDownloadUrlHelper.CheckDownload(mainApp, "", itemInfo, True))
                     If Not blnChecked Then
                         ' The web page is created once per form, found again by name, and only
                         ' hidden on GoBack, so later updates reuse it.
                         Dim web As iPhoneUpdateWebForm = CType(pnlContainer.Controls(Me.Name & "Web"), iPhoneUpdateWebForm)
                         If web Is Nothing Then
-                            web = New iPhoneUpdateWebForm(oQJKoSOQts, "")
+                            web = New iPhoneUpdateWebForm(mainApp, "")
                             web.Name = Me.Name & "Web"
                             Utility.AddForm2Panel(web, pnlContainer)
                             ' Clearing before setting keeps exactly one back handler attached.
@@ -74,14 +74,14 @@ Partial Public Class LocalSoftUpdateForm
                     End If
                 Else
                     Dim newDownloadInfo2 As MultiThreadDownloadItemInfo = CheckDownloadClass.GetNewDownloadInfo(strUrl, s.Identifier, s.Version, s.Name, "", identifier, "")
-                    Dim checkCodeapptrackrForm As New CheckCodeAppTrackr(oQJKoSOQts, strUrl, newDownloadInfo2, "", identifier)
-                    checkCodeapptrackrForm.ShowDialog(CType(oQJKoSOQts, IWin32Window))
+                    Dim checkCodeapptrackrForm As New CheckCodeAppTrackr(mainApp, strUrl, newDownloadInfo2, "", identifier)
+                    checkCodeapptrackrForm.ShowDialog(CType(mainApp, IWin32Window))
                 End If
 
             Case Else
                 Dim web As iPhoneUpdateWebForm = CType(pnlContainer.Controls(Me.Name & "Web"), iPhoneUpdateWebForm)
                 If web Is Nothing Then
-                    web = New iPhoneUpdateWebForm(oQJKoSOQts, "")
+                    web = New iPhoneUpdateWebForm(mainApp, "")
                     web.Name = Me.Name & "Web"
                     Utility.AddForm2Panel(web, pnlContainer)
                     web.VisibilityChanged = Nothing
@@ -159,7 +159,7 @@ Partial Public Class LocalSoftUpdateForm
         UpdateControlStatus(False)
         listUpdateIPA = New List(Of tbDataGridViewRow)
         iCountExistPackageInfo = 0
-        For Each para As SoftUpdateItem In Qc3KvV1qlH.Values
+        For Each para As SoftUpdateItem In updateItems.Values
             cell = CType(para.GetRow().Cells("operation"), tbDataGridViewButtonCell)
             ' Rows whose button cell is disabled are counted apart and never queued.
             If Not cell.Enabled Then
@@ -174,10 +174,10 @@ Partial Public Class LocalSoftUpdateForm
             MessageBox.Show(Language.GetString(""), Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             blnUpdate = True
-            If listUpdateIPA.Count < Qc3KvV1qlH.Count Then
+            If listUpdateIPA.Count < updateItems.Count Then
                 ' The count shown is all items minus queued minus disabled, e.g. 10 items, 6
                 ' queued, 1 disabled gives 3.
-                msg = String.Format(Language.GetString(""), listUpdateIPA.Count, Qc3KvV1qlH.Count - listUpdateIPA.Count - iCountExistPackageInfo)
+                msg = String.Format(Language.GetString(""), listUpdateIPA.Count, updateItems.Count - listUpdateIPA.Count - iCountExistPackageInfo)
                 If MessageBox.Show(msg, Language.GetString("PROMPT_TITLE"), MessageBoxButtons.OKCancel, MessageBoxIcon.Information) <> DialogResult.OK Then
                     blnUpdate = False
                 End If

@@ -7,7 +7,7 @@ Partial Public Class LocalSoftUpdateForm
     Implements IPluginCheckLocalSoftUpdate
 
     Dim m_dataGridView As tbDataGridView
-    Private mApps As Dictionary(Of String, asMgvM3ykwU8uOC4xCg.M17DO33EFGyY3kn8TUe)
+    Private mApps As Dictionary(Of String, SoftUpdateList.AppEntry)
     Private mApplication As IApplication
 
 #Region "更新列表中安装状态"
@@ -162,10 +162,10 @@ Partial Public Class LocalSoftUpdateForm
     ''' <summary>
     ''' Never returns Nothing: a blank or unknown identifier gives a new default instance.
     ''' </summary>
-    Private Function GetCert(ByVal rowData As Components.tbDataGridViewRow) As asMgvM3ykwU8uOC4xCg.M17DO33EFGyY3kn8TUe
-        Dim lookup As asMgvM3ykwU8uOC4xCg.M17DO33EFGyY3kn8TUe
+    Private Function GetCert(ByVal rowData As Components.tbDataGridViewRow) As SoftUpdateList.AppEntry
+        Dim lookup As SoftUpdateList.AppEntry
         Dim identifier As String
-        lookup = New asMgvM3ykwU8uOC4xCg.M17DO33EFGyY3kn8TUe
+        lookup = New SoftUpdateList.AppEntry
         identifier = CStr(rowData.Cells("identifier").Value)
         If String.IsNullOrEmpty(identifier) Then
             Return lookup

@@ -20,7 +20,7 @@ Partial Public Class LocalSoftUpdateForm
         mApplication = application
         m_application = application
         _application = application
-        oQJKoSOQts = application
+        mainApp = application
 
         Dim grid As New tbDataGridView()
         grid.Dock = DockStyle.Fill
@@ -35,7 +35,7 @@ Partial Public Class LocalSoftUpdateForm
         _dictImageDownLoading = New Dictionary(Of String, String)
         _dictPackage = New Dictionary(Of String, PackageInfo)
         _dict = New Dictionary(Of String, LocalSoftRowInfo)
-        Qc3KvV1qlH = _dict
+        updateItems = _dict
         PKBindList = New Dictionary(Of String, String)
         PKGAppCount = New Dictionary(Of String, PackageInfo)
         Apps = New Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara))
@@ -43,7 +43,7 @@ Partial Public Class LocalSoftUpdateForm
         m_softUpdateList = Apps
         m_DownLoadListPara = _dictImageDownLoading
         m_fullPackageList = _dictPackage
-        mApps = New Dictionary(Of String, asMgvM3ykwU8uOC4xCg.M17DO33EFGyY3kn8TUe)
+        mApps = New Dictionary(Of String, SoftUpdateList.AppEntry)
     End Sub
 
     Private Delegate Function InsertRow_S1(ByVal e As FileSharingPackageInfo, ByVal lstPara As List(Of SoftUpdatePara), ByRef m_exist As Boolean) As Boolean
@@ -174,9 +174,9 @@ Public Class SoftUpdateStatus
 End Class
 End Namespace
 
-Namespace asMgvM3ykwU8uOC4xCg
+Namespace SoftUpdateList
     ''' <summary>What the update list keeps of an app by its identifier (the form's mApps).</summary>
-    Friend Class M17DO33EFGyY3kn8TUe
+    Friend Class AppEntry
         Public Property Identifier As String
     End Class
 End Namespace

@@ -6,29 +6,29 @@ Partial Public Class NoteForm
     Inherits tbBaseGuiForm
 
     Private zy As iPhoneNote
-    Private eCIKAetuI9 As Boolean
-    Private DpgKnHsWSi As Integer
-    Private KW3KzM7UZd As Point
-    Private o4H3NwsDAW As Boolean
-    Private aMt3KjBhpq As Integer
+    Private isShowingContent As Boolean
+    Private lastRowIndex As Integer
+    Private splitterDownPoint As Point
+    Private isSplitterDragging As Boolean
+    Private minPaneWidth As Integer
 
     Private Sub dgvContacts_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         If dgvContacts.RowCount = 0 Then
             ' Reset so that no stale row is saved on the next change.
-            DpgKnHsWSi = -1
+            lastRowIndex = -1
             Exit Sub
         ElseIf dgvContacts.CurrentRow Is Nothing Then
-            DpgKnHsWSi = -1
+            lastRowIndex = -1
             Exit Sub
         End If
 
-        ' DpgKnHsWSi holds the index of the previously current row, or -1 when there is none. Its
+        ' lastRowIndex holds the index of the previously current row, or -1 when there is none. Its
         ' edits are saved before the new row is shown, and the bound check skips an index left
         ' stale after rows were removed.
-        If dgvContacts.RowCount > 0 AndAlso DpgKnHsWSi >= 0 AndAlso dgvContacts.RowCount > DpgKnHsWSi Then
-            Dim lastNote As Note = CType(dgvContacts.Rows(DpgKnHsWSi).Tag, Note)
+        If dgvContacts.RowCount > 0 AndAlso lastRowIndex >= 0 AndAlso dgvContacts.RowCount > lastRowIndex Then
+            Dim lastNote As Note = CType(dgvContacts.Rows(lastRowIndex).Tag, Note)
             If lastNote IsNot Nothing Then
-                SaveRowContent(CType(dgvContacts.Rows(DpgKnHsWSi), tbDataGridViewRow))
+                SaveRowContent(CType(dgvContacts.Rows(lastRowIndex), tbDataGridViewRow))
             End If
         End If
 
@@ -37,7 +37,7 @@ Partial Public Class NoteForm
         End If
 
         ' Recorded only after showing, so the next selection change saves this row.
-        DpgKnHsWSi = dgvContacts.CurrentRow.Index
+        lastRowIndex = dgvContacts.CurrentRow.Index
     End Sub
 
     Private Sub DgvContacts_Sorting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewSortCompareEventArgs)
@@ -95,17 +95,17 @@ Partial Public Class NoteForm
     End Sub
 
     Private Sub NoteForm_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-        If o4H3NwsDAW AndAlso e.Button = Windows.Forms.MouseButtons.Left Then
+        If isSplitterDragging AndAlso e.Button = Windows.Forms.MouseButtons.Left Then
 
-            Dim x As Integer = e.X - KW3KzM7UZd.X
+            Dim x As Integer = e.X - splitterDownPoint.X
             Dim w As Integer = CInt(Me.tlpMain.ColumnStyles(0).Width + x)
 
-            ' Both panes keep at least aMt3KjBhpq pixels. With a minimum of 150, a table width of
+            ' Both panes keep at least minPaneWidth pixels. With a minimum of 150, a table width of
             ' 800 and a 5-pixel splitter, the list width stays between 150 and 645.
-            If w < aMt3KjBhpq Then
-                w = aMt3KjBhpq
-            ElseIf w >= tlpMain.ClientRectangle.Width - Spliter1.Width - aMt3KjBhpq Then
-                w = tlpMain.Width - Spliter1.ClientRectangle.Width - aMt3KjBhpq
+            If w < minPaneWidth Then
+                w = minPaneWidth
+            ElseIf w >= tlpMain.ClientRectangle.Width - Spliter1.Width - minPaneWidth Then
+                w = tlpMain.Width - Spliter1.ClientRectangle.Width - minPaneWidth
             End If
 
             tlpMain.ColumnStyles(0).Width = w
@@ -114,7 +114,7 @@ Partial Public Class NoteForm
 
     Private Sub NoteForm_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            o4H3NwsDAW = False
+            isSplitterDragging = False
         End If
     End Sub
 
@@ -202,7 +202,7 @@ Partial Public Class NoteForm
     End Function
 
     Private Sub ShowContent(ByVal note As Note)
-        eCIKAetuI9 = True
+        isShowingContent = True
 
         If note.ContentType = ContentType.RichText Then
             Me.rtbContent.Rtf = ConvertToRtf(note.Content)
@@ -215,7 +215,7 @@ Partial Public Class NoteForm
         lblDateCreated.Text = Language.GetString("创建时间: ") & Language.GetString("日期") & note.DateCreated.ToString("yyyy/M/d HH:mm")
         lblDateModified.Text = Language.GetString("修改时间: ") & Language.GetString("日期") & note.DateModified.ToString("yyyy/M/d HH:mm")
 
-        eCIKAetuI9 = False
+        isShowingContent = False
     End Sub
 
     Private Sub AddNewRow()

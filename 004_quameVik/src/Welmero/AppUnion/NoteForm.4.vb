@@ -6,8 +6,8 @@ Partial Public Class NoteForm
 
 #Region "Members"
 
-    Private wmdKSgFpOQ As NoteState
-    Private jBP33FmF6P As WebBrowser
+    Private currentNoteState As NoteState
+    Private htmlBrowser As WebBrowser
 #End Region
 
     Private Sub SaveSelectedNote(ByVal item As Note, ByVal row As tbDataGridViewRow)
@@ -57,7 +57,7 @@ Partial Public Class NoteForm
                     item.ChangeType = ChangeType.Deleted
                     tasks.Add(item)
                 Next
-                wmdKSgFpOQ = NoteState.Deleting
+                currentNoteState = NoteState.Deleting
                 SaveNotes(tasks)
             End If
         End If
@@ -83,10 +83,10 @@ Partial Public Class NoteForm
         If String.IsNullOrEmpty(html) Then Return String.Empty
         ' One WebBrowser is created on first use and reused. Resetting DocumentText and calling
         ' OpenNew clear the previous document before the write.
-        If jBP33FmF6P Is Nothing Then
-            jBP33FmF6P = New WebBrowser
+        If htmlBrowser Is Nothing Then
+            htmlBrowser = New WebBrowser
         End If
-        browser = jBP33FmF6P
+        browser = htmlBrowser
         browser.DocumentText = String.Empty
         ' Without a browser engine (under Mono) there is no document: the page's own reading of its HTML serves.
         If browser.Document Is Nothing Then Return HtmlToPlainText(html)
@@ -171,7 +171,7 @@ Partial Public Class NoteForm
                 End Try
                 currentNote.ChangeType = ChangeType.Deleted
             End If
-            wmdKSgFpOQ = NoteState.Saving
+            currentNoteState = NoteState.Saving
             Dim tasks As New List(Of Note)
             tasks.Add(currentNote)
             SaveNotes(tasks)

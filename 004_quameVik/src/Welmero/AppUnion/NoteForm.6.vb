@@ -15,18 +15,18 @@ Partial Public Class NoteForm
 #Region " Variables "
 
     Private dR6Kx6Ze3t As Boolean
-    Private iixKCdbYbX As Boolean
+    Private saveCancelled As Boolean
 
 #End Region
 
 #Region " Private Methods "
 
     ''' <summary>
-    ''' The loading label is picked from wmdKSgFpOQ, so callers must set wmdKSgFpOQ before calling
+    ''' The loading label is picked from currentNoteState, so callers must set currentNoteState before calling
     ''' this. Insert and any unlisted value fall through to the import text.
     ''' </summary>
     Private Sub bgwSave_DoRunWorkerAsync(ByVal arg As Object)
-        Select Case wmdKSgFpOQ
+        Select Case currentNoteState
             Case ESaveType.UpDate
                 lblLoading.Text = Language.GetString("note_edit_lbl_tips")
             Case ESaveType.Delete
@@ -40,7 +40,7 @@ Partial Public Class NoteForm
         ChangeEditType(False)
 
         ' Insert runs without the loading panel; every other save type shows it.
-        If wmdKSgFpOQ <> ESaveType.Insert Then
+        If currentNoteState <> ESaveType.Insert Then
             pnlLoading.Visible = True
         End If
         ' RunWorkerAsync throws if the worker is still busy, so a second save cannot start until
@@ -218,7 +218,7 @@ Partial Public Class NoteForm
 
         ns = New List(Of Welmero.Device.Note)
         ns.Add(note)
-        wmdKSgFpOQ = ESaveType.UpDate
+        currentNoteState = ESaveType.UpDate
         bgwSave_DoRunWorkerAsync(ns)
 
         ' The save runs in the background, so the grid cells below are refreshed from the note
@@ -235,13 +235,13 @@ Partial Public Class NoteForm
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Dim note As Welmero.Device.Note
 
-        ' CancelAsync only requests a stop; the worker has to notice it. iixKCdbYbX is set whether
+        ' CancelAsync only requests a stop; the worker has to notice it. saveCancelled is set whether
         ' or not the worker was busy.
         If dR6Kx6Ze3t Then
             If bgwSave.IsBusy Then
                 bgwSave.CancelAsync()
             End If
-            iixKCdbYbX = True
+            saveCancelled = True
         End If
 
         If dgvContacts.SelectedRows.Count > 0 Then
@@ -276,9 +276,9 @@ Partial Public Class NoteForm
         Dim firstRowContent As String
         Dim firstRowContentShortStr As String
 
-        ' While eCIKAetuI9 is set, text changes neither enable Save/Cancel nor rewrite the grid
+        ' While isShowingContent is set, text changes neither enable Save/Cancel nor rewrite the grid
         ' row.
-        If Not eCIKAetuI9 Then
+        If Not isShowingContent Then
             btnSave.Enabled = True
             btnCancel.Enabled = True
             SetSaveButtonEnabled(False)
@@ -288,7 +288,7 @@ Partial Public Class NoteForm
 
         ' The row is taken from CurrentRow, while the guard above checks SelectedRows.
         row = DirectCast(dgvContacts.CurrentRow, Welmero.Components.tbDataGridViewRow)
-        If row IsNot Nothing AndAlso Not eCIKAetuI9 Then
+        If row IsNot Nothing AndAlso Not isShowingContent Then
             note = DirectCast(row.Tag, Welmero.Device.Note)
 
             If Len(rtbContent.Text.Trim()) > 0 Then

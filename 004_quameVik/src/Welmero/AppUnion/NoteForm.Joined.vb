@@ -95,7 +95,7 @@ Partial Public Class NoteForm
         Me._parentApplication = application : Me.App = application : Me.mApplication = application
         Me._phone = device : Me.mDevice = device : Me.CurrentiModule = device
         If application IsNot Nothing Then Me.Language = application.Language
-        Me.aMt3KjBhpq = 150
+        Me.minPaneWidth = 150
 
         Me.tsmiCopy = New ToolStripMenuItem() : Me.tsmiCopy.Name = "tsmiCopy"
         Me.tsmiReload = New ToolStripMenuItem() : Me.tsmiReload.Name = "tsmiReload"
@@ -151,8 +151,8 @@ Partial Public Class NoteForm
 #Region "Events the designer left unjoined"
     Private Sub Spliter1_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
         If e.Button <> MouseButtons.Left Then Return
-        Me.o4H3NwsDAW = True
-        Me.KW3KzM7UZd = e.Location
+        Me.isSplitterDragging = True
+        Me.splitterDownPoint = e.Location
     End Sub
 
     Private Sub tsmiSelectAll_Click(ByVal sender As Object, ByVal e As EventArgs)
@@ -324,7 +324,7 @@ Partial Public Class NoteForm
     ''' <summary>Adds text files as notes on the save worker.</summary>
     Private Sub ImportNotes(ByVal files As String())
         Me.CurrentTask = DeviceTask.Import
-        Me.wmdKSgFpOQ = NoteState.Inserting
+        Me.currentNoteState = NoteState.Inserting
         Me.bgwSave_DoRunWorkerAsync(files)
     End Sub
 

@@ -12,9 +12,9 @@ Partial Public Class BaseMusicForm
     Inherits Components.tbBaseGuiForm
 
     Private bki As AddMusicFileHandler
-    Friend Hy93DbY7i9 As Components.tbDataGridView
-    Private tSr3R0pnsZ As MusicInfo
-    Private f7v3Gc5GKX As String
+    Friend musicGrid As Components.tbDataGridView
+    Private shownMusicInfo As MusicInfo
+    Private albumImageTempPath As String
 
 #Region " 拖拽 "
     Private Sub DataGridOfMusic_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
@@ -70,7 +70,7 @@ Partial Public Class BaseMusicForm
 #Region " 拖放音频文件 "
     Private Sub DataGridOfMusic_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
         If e.Button = MouseButtons.Left Then
-            If Hy93DbY7i9.SelectedRows.Count() = 0 Then
+            If musicGrid.SelectedRows.Count() = 0 Then
                 Return
             End If
         End If
@@ -82,12 +82,12 @@ Partial Public Class BaseMusicForm
         End If
         Dim myFiles As New List(Of String)
 
-        For Each row As Components.tbDataGridViewRow In Hy93DbY7i9.SelectedRows()
+        For Each row As Components.tbDataGridViewRow In musicGrid.SelectedRows()
             myFiles.Add(CType(row.Cells(Protection.Strings.GetString(212894)).Value, String))
         Next
         ' DoDragDrop blocks until the drop finishes, so it is called only when rows are selected.
         If myFiles.Count > 0 Then
-            Me.Hy93DbY7i9.DoDragDrop(New DataObject(Protection.Strings.GetString(212914), myFiles), DragDropEffects.Copy)
+            Me.musicGrid.DoDragDrop(New DataObject(Protection.Strings.GetString(212914), myFiles), DragDropEffects.Copy)
         End If
     End Sub
 #End Region
@@ -107,7 +107,7 @@ Partial Public Class BaseMusicForm
         ' A document that is not loaded or an element that is missing throws here. The catch
         ' swallows it, leaving the grid already re-enabled.
         Try
-            Me.Hy93DbY7i9.Enabled = True
+            Me.musicGrid.Enabled = True
             Me.wbMusic.Document.GetElementById(Protection.Strings.GetString(212934)).SetAttribute(Protection.Strings.GetString(212942), reTurnStr)
             Me.wbMusic.Document.InvokeScript(Protection.Strings.GetString(212956), New Object() {Protection.Strings.GetString(212976)})
         Catch ex As Exception
@@ -190,23 +190,23 @@ Partial Public Class BaseMusicForm
 
         ' The temp path is created once and then reused, so each track's cover overwrites the same
         ' file.
-        If Me.f7v3Gc5GKX.Length = 0 Then
-            Me.f7v3Gc5GKX = System.IO.Path.Combine(Folder.TempFolder, Protection.Strings.GetString(213400))
+        If Me.albumImageTempPath.Length = 0 Then
+            Me.albumImageTempPath = System.IO.Path.Combine(Folder.TempFolder, Protection.Strings.GetString(213400))
         End If
         ' With no embedded picture, the old cover file is deleted so the page cannot show the
         ' previous track's image. If the delete fails, a fresh GUID-named path is used so later
         ' saves do not hit the undeletable file.
-        If CType(Me.tSr3R0pnsZ, Mp3Info).AlbumImage Is Nothing OrElse CType(Me.tSr3R0pnsZ, Mp3Info).AlbumImage.Pictures Is Nothing OrElse CType(Me.tSr3R0pnsZ, Mp3Info).AlbumImage.Pictures.Count <= 0 Then
+        If CType(Me.shownMusicInfo, Mp3Info).AlbumImage Is Nothing OrElse CType(Me.shownMusicInfo, Mp3Info).AlbumImage.Pictures Is Nothing OrElse CType(Me.shownMusicInfo, Mp3Info).AlbumImage.Pictures.Count <= 0 Then
             Try
-                File.Delete(Me.f7v3Gc5GKX)
+                File.Delete(Me.albumImageTempPath)
             Catch ex As System.Exception
-                Me.f7v3Gc5GKX = System.IO.Path.Combine(Folder.TempFolder, (System.Guid.NewGuid.ToString(Protection.Strings.GetString(213430))) + Protection.Strings.GetString(213436))
+                Me.albumImageTempPath = System.IO.Path.Combine(Folder.TempFolder, (System.Guid.NewGuid.ToString(Protection.Strings.GetString(213430))) + Protection.Strings.GetString(213436))
             End Try
         Else
             ' Only the first embedded picture is shown.
-            Dim v As KeyValuePair(Of String, Drawing.Image) = CType(Me.tSr3R0pnsZ, Mp3Info).AlbumImage.Pictures(0)
+            Dim v As KeyValuePair(Of String, Drawing.Image) = CType(Me.shownMusicInfo, Mp3Info).AlbumImage.Pictures(0)
             Dim image As Drawing.Image = v.Value
-            image.Save(Me.f7v3Gc5GKX, ImageFormat.Jpeg)
+            image.Save(Me.albumImageTempPath, ImageFormat.Jpeg)
         End If
 
         Dim document As HtmlDocument = Me.wbMusic.Document
@@ -217,7 +217,7 @@ Partial Public Class BaseMusicForm
         End If
         Dim img As HtmlElement = document.GetElementById(Protection.Strings.GetString(213448))
         If img IsNot Nothing Then
-            img.SetAttribute(Protection.Strings.GetString(213470), Me.f7v3Gc5GKX)
+            img.SetAttribute(Protection.Strings.GetString(213470), Me.albumImageTempPath)
         End If
     End Sub
 

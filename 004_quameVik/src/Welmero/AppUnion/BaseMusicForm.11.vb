@@ -8,7 +8,7 @@ Namespace Welmero.AppUnion
         Inherits Welmero.Components.tbBaseGuiForm
 
         Private bkf As WebMusicPlayHandler
-        Private DKt3UfZj7b As Welmero.Components.IPluginPlayer
+        Private playerPlugin As Welmero.Components.IPluginPlayer
         Private bkj As MusicDB
 
         Private Sub AlbumImageEdit_Completed(ByVal e As Object, ByVal m As ImageEditEventArgs)
@@ -24,7 +24,7 @@ Namespace Welmero.AppUnion
                     Me.wbMusic.Document.InvokeScript("clear_albumimage")
                     Me.wbMusic.Document.GetElementById("tb_CAIEPossible").SetAttribute("src", fileName)
                     '   upload new file 2 web
-                    Hy93DbY7i9.Enabled = False
+                    musicGrid.Enabled = False
                     ' The upload runs off the UI thread. IsBackground lets the application exit
                     ' without waiting for it. The thread receives the URL first and the file path
                     ' second.
@@ -47,7 +47,7 @@ Namespace Welmero.AppUnion
                     Me.wbMusic.Document.InvokeScript("clear_artistimage")
                     Me.wbMusic.Document.GetElementById("tb_CAIEPossible").SetAttribute("src", fileName)
                     '   upload new file 2 web
-                    Hy93DbY7i9.Enabled = False
+                    musicGrid.Enabled = False
                     Dim t As New Thread(AddressOf Me.bku)
                     t.IsBackground = True
                     t.Start(New String() {WebUrl.UploadTempArtistImageUrl, CType(fileName, String)})
@@ -68,8 +68,8 @@ Namespace Welmero.AppUnion
                 End If
                 Dim f As New ImageEditForm(mApplication)
                 ' Removing before adding keeps the handler attached at most once.
-                RemoveHandler f.EditCompleted, AddressOf Me.mu8zsvVhE
-                AddHandler f.EditCompleted, AddressOf Me.mu8zsvVhE
+                RemoveHandler f.EditCompleted, AddressOf Me.OnArtistImageEdited
+                AddHandler f.EditCompleted, AddressOf Me.OnArtistImageEdited
                 Utility.AddForm2Panel(f, Me)
             Catch ex As Exception
             End Try
@@ -85,8 +85,8 @@ Namespace Welmero.AppUnion
                 Exit Sub
             End If
             Dim f As New ImageEditForm(mApplication)
-            RemoveHandler f.EditCompleted, AddressOf Me.qaQKNOkk4L
-            AddHandler f.EditCompleted, AddressOf Me.qaQKNOkk4L
+            RemoveHandler f.EditCompleted, AddressOf Me.OnAlbumImageEdited
+            AddHandler f.EditCompleted, AddressOf Me.OnAlbumImageEdited
             Utility.AddForm2Panel(f, Me)
         End Sub
 
@@ -112,22 +112,22 @@ Namespace Welmero.AppUnion
 
         Private Sub PlayWebMusic(ByVal parameters As String)
             ' DirectCast throws if the player does not implement IWMPPlayer.
-            Dim playlist As Welmero.Components.Playlist = DirectCast(DKt3UfZj7b, Welmero.Components.IWMPPlayer).GetUserPlaylist("WebMusic")
+            Dim playlist As Welmero.Components.Playlist = DirectCast(playerPlugin, Welmero.Components.IWMPPlayer).GetUserPlaylist("WebMusic")
             If playlist Is Nothing Then
                 ' The playlist is created when missing and emptied otherwise, so it holds only the
                 ' song about to play.
-                DirectCast(DKt3UfZj7b, Welmero.Components.IWMPPlayer).AddUserPlaylist("WebMusic")
+                DirectCast(playerPlugin, Welmero.Components.IWMPPlayer).AddUserPlaylist("WebMusic")
             Else
                 playlist.Clear()
             End If
 
-            Dim m As String = OvZK0RlmwU("tb_upload_music_full_path", parameters)
+            Dim m As String = GetUrlParam("tb_upload_music_full_path", parameters)
             If m.Length <= 0 Then
                 Return
             End If
 
             ' Appending "" turns Nothing into an empty string, so the Length check cannot throw.
-            Dim g_url As String = DKt3UfZj7b.GetListeningUrlFromGoogle(m) & ""
+            Dim g_url As String = playerPlugin.GetListeningUrlFromGoogle(m) & ""
             If g_url.Length <= 0 Then
                 MessageBox.Show(Language.GetString("NeedGoogleListeningUrl00000"), Language.GetString("NeedGoogleListeningUrlcaption0000000"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
@@ -139,11 +139,11 @@ Namespace Welmero.AppUnion
             Dim newItem As New MusicInfo()
             Dim albumImage As Image
             With newItem
-                .Title = OvZK0RlmwU("tb_title", parameters)
-                .Artist = OvZK0RlmwU("tb_artist", parameters)
-                .Album = OvZK0RlmwU("tb_Album", parameters)
+                .Title = GetUrlParam("tb_title", parameters)
+                .Artist = GetUrlParam("tb_artist", parameters)
+                .Album = GetUrlParam("tb_Album", parameters)
                 ' CInt throws on a non-numeric id, and this method has no Try.
-                .MusicID = CInt(OvZK0RlmwU("tb_musicid", parameters))
+                .MusicID = CInt(GetUrlParam("tb_musicid", parameters))
                 .GoogleMusicID = m
                 albumImage = Me.CurrentAlbumImage
                 If albumImage IsNot Nothing Then
@@ -157,7 +157,7 @@ Namespace Welmero.AppUnion
             End With
             mApplication.ShowPlayer()
 
-            DirectCast(DKt3UfZj7b, Welmero.Components.IWMPPlayer).PlaySource = Welmero.Components.PlaySource.Web
+            DirectCast(playerPlugin, Welmero.Components.IWMPPlayer).PlaySource = Welmero.Components.PlaySource.Web
             ' Copying the handler to a local first keeps the Nothing check and the call on the
             ' same delegate.
             Dim handler As WebMusicPlayHandler = bkf
@@ -167,9 +167,9 @@ Namespace Welmero.AppUnion
         End Sub
 
         Private Sub DownloadWebFile(ByVal parameters As String)
-            Dim downloadType As String = OvZK0RlmwU("type", parameters)
-            Dim url As String = OvZK0RlmwU("tb_album_url", parameters)
-            Dim name As String = OvZK0RlmwU("name", parameters)
+            Dim downloadType As String = GetUrlParam("type", parameters)
+            Dim url As String = GetUrlParam("tb_album_url", parameters)
+            Dim name As String = GetUrlParam("name", parameters)
             ' Only "albumcover" is handled. Any other type does nothing.
             Select Case downloadType
                 Case "albumcover"
@@ -184,7 +184,7 @@ Namespace Welmero.AppUnion
         End Sub
 
         Private Sub UploadImageFromPath(ByVal parameters As String)
-            Dim filepath As String = OvZK0RlmwU("imagepath", parameters)
+            Dim filepath As String = GetUrlParam("imagepath", parameters)
             ' The check passes when ".jpg" appears anywhere in the path, not only at its end.
             If filepath.Length <= 0 OrElse filepath.ToLower().IndexOf(".jpg") < 0 Then
                 Return
@@ -206,7 +206,7 @@ Namespace Welmero.AppUnion
 
             ' A failed download or a skipped copy leaves no temp file, so nothing is uploaded.
             If File.Exists(tempFilepath) Then
-                pyqK1nZlZx(tempFilepath, True)
+                UseImageFile(tempFilepath, True)
             Else
                 Return
             End If
@@ -253,11 +253,11 @@ Namespace Welmero.AppUnion
         End Sub
 
         Private Sub SaveWebMatchResult(ByVal parameters As String)
-            If tSr3R0pnsZ Is Nothing Then
+            If shownMusicInfo Is Nothing Then
                 Return
             End If
-            Dim result As String = OvZK0RlmwU("result", parameters)
-            Dim matchInfo As WebMatchInfo = bkj.Get_WebMatchResult(tSr3R0pnsZ.MusicID)
+            Dim result As String = GetUrlParam("result", parameters)
+            Dim matchInfo As WebMatchInfo = bkj.Get_WebMatchResult(shownMusicInfo.MusicID)
             If matchInfo Is Nothing Then
                 Return
             End If

@@ -62,7 +62,7 @@ Partial Public Class BaseMusicForm
         DataGridView1 = dgvMusic
         dgvRingtone = dgvMusic
         dgView = dgvMusic
-        Hy93DbY7i9 = dgvMusic
+        musicGrid = dgvMusic
 
         ' one player
         Dim player As IPluginPlayer = CType(application.GetService(GetType(IPluginPlayer)), IPluginPlayer)
@@ -72,7 +72,7 @@ Partial Public Class BaseMusicForm
         WMPPlayer = player
         _tbWmpPlayerBase = player
         _player = player
-        DKt3UfZj7b = player
+        playerPlugin = player
         mRadio = application.Radio
         mRadioPlayer = mRadio
 
@@ -85,7 +85,7 @@ Partial Public Class BaseMusicForm
         mBaseTip = TipsForm.Instanse()
         mTipsForm = mBaseTip
         mCMS = New ContextMenuStrip()
-        f7v3Gc5GKX = ""
+        albumImageTempPath = ""
         mAllowShowRightInfo = True
 
         ' the callbacks of the other versions raise this page's events
@@ -387,7 +387,7 @@ Partial Public Class BaseMusicForm
             If CurrentMusicInfo Is Nothing Then Return
             mInfo = CurrentMusicInfo
             mCurrentMusicInfo = CurrentMusicInfo
-            tSr3R0pnsZ = CurrentMusicInfo
+            shownMusicInfo = CurrentMusicInfo
             CurrentDownloadInfo = CurrentMusicInfo
             mus = CurrentMusicInfo
             If value AndAlso mBaseInfoForm IsNot Nothing Then mBaseInfoForm.SetMusicInfo(CurrentMusicInfo, False)
@@ -431,7 +431,7 @@ Partial Public Class BaseMusicForm
         UseImage2AlbumImage(image, showMessage, mp3, checkAlbum)
     End Sub
 
-    Private Sub pyqK1nZlZx(ByVal imagePath As String, ByVal showMessage As Boolean)
+    Private Sub UseImageFile(ByVal imagePath As String, ByVal showMessage As Boolean)
         UseImageFromFile(imagePath, showMessage)
     End Sub
 
@@ -439,11 +439,11 @@ Partial Public Class BaseMusicForm
         Return e IsNot Nothing AndAlso e.Result
     End Function
 
-    Private Sub mu8zsvVhE(ByVal sender As Object, ByVal e As ImageEditEventArgs)
+    Private Sub OnArtistImageEdited(ByVal sender As Object, ByVal e As ImageEditEventArgs)
         ArtistImageEdit_Completed(sender, e)
     End Sub
 
-    Private Sub qaQKNOkk4L(ByVal sender As Object, ByVal e As ImageEditEventArgs)
+    Private Sub OnAlbumImageEdited(ByVal sender As Object, ByVal e As ImageEditEventArgs)
         AlbumImageEdit_Completed(sender, e)
     End Sub
 
@@ -476,10 +476,6 @@ Partial Public Class BaseMusicForm
     End Function
 
     Private Function GetUrlParameter(ByVal name As String, ByVal url As String) As String
-        Return getParameter(name, url)
-    End Function
-
-    Private Function OvZK0RlmwU(ByVal name As String, ByVal url As String) As String
         Return getParameter(name, url)
     End Function
 

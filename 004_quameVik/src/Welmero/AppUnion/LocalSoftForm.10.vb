@@ -67,13 +67,13 @@ Namespace Welmero.AppUnion
             UnCheckedAllDropDownItem(menuDownloadDate.Items)
             menuDownloadDate.Items.Add(Language.GetString("自定义DownloadDateMenuStrip_6"), Nothing, AddressOf DownloadDateMenuItemCallBack).Name = "menuDownloadDateAll"
             menuDownloadDate.Items.Add(New ToolStripSeparator)
-            If pvXK4uQrsP.Contains("today") Then
+            If dateRanges.Contains("today") Then
                 menuDownloadDate.Items.Add(Language.GetString("自定义DownloadDateMenuStrip_7"), Nothing, AddressOf DownloadDateMenuItemCallBack).Name = "menuDownloadDateToday"
             End If
-            If pvXK4uQrsP.Contains("nearly7") Then
+            If dateRanges.Contains("nearly7") Then
                 menuDownloadDate.Items.Add(Language.GetString("自定义DownloadDateMenuStrip_3"), Nothing, AddressOf DownloadDateMenuItemCallBack).Name = "menuDownloadDateNearly7"
             End If
-            If pvXK4uQrsP.Contains("nearly30") Then
+            If dateRanges.Contains("nearly30") Then
                 menuDownloadDate.Items.Add(Language.GetString("自定义DownloadDateMenuStrip_5"), Nothing, AddressOf DownloadDateMenuItemCallBack).Name = "menuDownloadDateNearly30"
             End If
             Dim tag As String = CStr(btnSelectDownloadDate.Tag)
@@ -177,7 +177,7 @@ Namespace Welmero.AppUnion
             menuAppleId.Items.Add(New ToolStripSeparator)
             ' An empty ID marks packages downloaded without an account. It gets one "notlogin"
             ' entry after the named accounts instead of an item of its own.
-            For Each ID As String In XGeKJM0B34
+            For Each ID As String In appleIds
                 If ID.Length <> 0 Then
                     menuAppleId.Items.Add(ID, Nothing, AddressOf SelectAppleIdCb).Name = "appleid" & ID
                 Else

@@ -5,11 +5,11 @@ Namespace Welmero.AppUnion
 Partial Public Class LocalSoftForm
     Inherits Welmero.Components.tbBaseGuiForm
 
-    Private IbVKtZfauv As Boolean
-    Private nbVKYDmDxU As New List(Of UIDeviceFamily)
-    Private pvXK4uQrsP As New List(Of String)
-    Private XGeKJM0B34 As New List(Of String)
-    Private W0DKbyAFed As New List(Of String)
+    Private skipDefaultCategory As Boolean
+    Private deviceFamilies As New List(Of UIDeviceFamily)
+    Private dateRanges As New List(Of String)
+    Private appleIds As New List(Of String)
+    Private appFolders As New List(Of String)
 
     ''' <summary>
     ''' Only hides rows and never shows one, so filters run in turn combine as AND. The Apple ID
@@ -35,7 +35,7 @@ Partial Public Class LocalSoftForm
 
     Private Sub SetAppleIdText(ByVal appleId As String)
         Dim text As String = Language.GetString("")
-        If XGeKJM0B34.Contains(appleId) Then
+        If appleIds.Contains(appleId) Then
             text = appleId
         End If
 
@@ -57,7 +57,7 @@ Partial Public Class LocalSoftForm
         menuDirectory.Items.Add(New ToolStripSeparator())
 
         Dim fileName As String
-        For Each folder As String In W0DKbyAFed
+        For Each folder As String In appFolders
             fileName = Path.GetFileName(folder)
             menuDirectory.Items.Add(fileName, Nothing, New EventHandler(AddressOf DirectoryMenuItem_Click)).Name = "menuDirectory" & folder
         Next
@@ -109,7 +109,7 @@ Partial Public Class LocalSoftForm
 
     Private Sub SetDirectoryText(ByVal folder As String)
         Dim text As String = Language.GetString("")
-        If W0DKbyAFed.Contains(folder) Then
+        If appFolders.Contains(folder) Then
             text = Path.GetFileName(folder)
         End If
 
@@ -156,21 +156,21 @@ Partial Public Class LocalSoftForm
             If flpnlCategoryiTunes.Controls.ContainsKey(str & 6014) Then
                 DirectCast(flpnlCategoryiTunes.Controls(str & 6014), Components.tbRadioButton).Checked = True
             End If
-        ElseIf IbVKtZfauv Then
-            IbVKtZfauv = False
+        ElseIf skipDefaultCategory Then
+            skipDefaultCategory = False
         ElseIf flpnlCategoryiTunes.Controls.ContainsKey(str & 10) Then
             DirectCast(flpnlCategoryiTunes.Controls(str & 10), Components.tbRadioButton).Checked = True
         End If
 
-        IbVKtZfauv = False
+        skipDefaultCategory = False
         chkGame.Enabled = True
     End Sub
 
     Private Sub LoadFilterItems()
-        nbVKYDmDxU.Clear()
-        pvXK4uQrsP.Clear()
-        XGeKJM0B34.Clear()
-        W0DKbyAFed.Clear()
+        deviceFamilies.Clear()
+        dateRanges.Clear()
+        appleIds.Clear()
+        appFolders.Clear()
 
         ' Walks the rows from last to first, so each list holds values in reverse grid order. Rows
         ' without package info add nothing.
@@ -180,8 +180,8 @@ Partial Public Class LocalSoftForm
                 Continue For
             End If
 
-            If Not nbVKYDmDxU.Contains(info.UIDeviceFamily) Then
-                nbVKYDmDxU.Add(info.UIDeviceFamily)
+            If Not deviceFamilies.Contains(info.UIDeviceFamily) Then
+                deviceFamilies.Add(info.UIDeviceFamily)
             End If
 
             ' TimeSpan.Days truncates, so 6 days 23 hours counts as 6 and falls in the under-7
@@ -190,28 +190,28 @@ Partial Public Class LocalSoftForm
             Dim span As TimeSpan = Now.Subtract(info.LastModifyDate)
             Dim days As Integer = span.Days
             If days = 0 Then
-                If Not pvXK4uQrsP.Contains("today") Then
-                    pvXK4uQrsP.Add("today")
+                If Not dateRanges.Contains("today") Then
+                    dateRanges.Add("today")
                 End If
             ElseIf days < 7 Then
-                If Not pvXK4uQrsP.Contains("nearly7") Then
-                    pvXK4uQrsP.Add("nearly7")
+                If Not dateRanges.Contains("nearly7") Then
+                    dateRanges.Add("nearly7")
                 End If
             ElseIf days < 30 Then
-                If Not pvXK4uQrsP.Contains("nearly30") Then
-                    pvXK4uQrsP.Add("nearly30")
+                If Not dateRanges.Contains("nearly30") Then
+                    dateRanges.Add("nearly30")
                 End If
             End If
 
-            If Not XGeKJM0B34.Contains(info.AppleId) Then
-                XGeKJM0B34.Add(info.AppleId)
+            If Not appleIds.Contains(info.AppleId) Then
+                appleIds.Add(info.AppleId)
             End If
 
             ' Folders are stored lower-cased, so paths differing only in case share one menu
             ' entry. SetDirectoryText matches against this list case-sensitively.
             Dim folder As String = Path.GetDirectoryName(info.PackagePath).ToLower()
-            If Not W0DKbyAFed.Contains(folder) Then
-                W0DKbyAFed.Add(folder)
+            If Not appFolders.Contains(folder) Then
+                appFolders.Add(folder)
             End If
         Next
     End Sub

@@ -50,7 +50,7 @@ Partial Public Class LocalSoftForm
                 chkGame.Checked = True
             Else
                 ' The flag is set before chkGame is changed and is not cleared here.
-                IbVKtZfauv = True
+                skipDefaultCategory = True
                 CType(Me.chkGame, CheckBox).Checked = False
             End If
         End If

@@ -219,15 +219,15 @@ Namespace Welmero.AppUnion
             menuDeviceType.Items.Add(Language.GetString("common_all"), Nothing, AddressOf SelectDeviceTypeCb).Name = "menuDeviceTypeAll"
             menuDeviceType.Items.Add(New ToolStripSeparator)
 
-            If nbVKYDmDxU.Contains(UIDeviceFamily.UIDeviceFamilyPhone) Then
+            If deviceFamilies.Contains(UIDeviceFamily.UIDeviceFamilyPhone) Then
                 menuDeviceType.Items.Add("iPhone", Nothing, AddressOf SelectDeviceTypeCb).Name = "menuDeviceType" + UIDeviceFamily.UIDeviceFamilyPhone.ToString
             End If
 
-            If nbVKYDmDxU.Contains(UIDeviceFamily.UIDeviceFamilyPad) Then
+            If deviceFamilies.Contains(UIDeviceFamily.UIDeviceFamilyPad) Then
                 menuDeviceType.Items.Add("iPad", Nothing, AddressOf SelectDeviceTypeCb).Name = "menuDeviceType" + UIDeviceFamily.UIDeviceFamilyPad.ToString
             End If
 
-            If nbVKYDmDxU.Contains(UIDeviceFamily.Universal) Then
+            If deviceFamilies.Contains(UIDeviceFamily.Universal) Then
                 menuDeviceType.Items.Add(Language.GetString("deviceuniversal"), Nothing, AddressOf SelectDeviceTypeCb).Name = "menuDeviceType" + UIDeviceFamily.Universal.ToString
             End If
 

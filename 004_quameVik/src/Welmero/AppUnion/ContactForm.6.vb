@@ -12,9 +12,9 @@ Imports Welmero.Workflows
 Namespace Welmero.AppUnion
 Partial Public Class ContactForm
     Inherits tbBaseGuiForm
-    Dim e1mvCTPBXF As iPhoneContact
-    Dim BYtvSQEVVr As String
-    Dim OppvpKKep5 As Integer
+    Dim phoneContacts As iPhoneContact
+    Dim defaultGroupName As String
+    Dim editedRowIndex As Integer
 
     Private Function GetLabelTypeName(ByVal labelKind As LabelType) As String
         Dim m As String
@@ -118,16 +118,16 @@ Partial Public Class ContactForm
     End Function
 
     ''' <summary>
-    ''' With useDefault the group named BYtvSQEVVr is used. Otherwise the selected tree node's Tag
+    ''' With useDefault the group named defaultGroupName is used. Otherwise the selected tree node's Tag
     ''' is taken as the group name. Returns Nothing when no node is selected.
     ''' </summary>
     Private Function GetSelectedGroup(ByVal useDefault As Boolean) As Object
         Dim group As ContactGroup
         group = Nothing
         If useDefault Then
-            group = e1mvCTPBXF.GetGroupByName(BYtvSQEVVr)
+            group = phoneContacts.GetGroupByName(defaultGroupName)
         ElseIf Not tvGroup.SelectedNode Is Nothing Then
-            group = e1mvCTPBXF.GetGroupByName(CStr(tvGroup.SelectedNode.Tag))
+            group = phoneContacts.GetGroupByName(CStr(tvGroup.SelectedNode.Tag))
         End If
         Return group
     End Function
@@ -184,7 +184,7 @@ Partial Public Class ContactForm
 
         If group Is Nothing Then
             If cboGroup.Text.Length > 0 Then
-                group = e1mvCTPBXF.GetGroupByName(cboGroup.Text)
+                group = phoneContacts.GetGroupByName(cboGroup.Text)
                 If Not group.Members.Contains(contact.Identifier) Then
                     group.ChangeType = ChangeType.Change
                     group.Members.Add(contact.Identifier)
@@ -195,7 +195,7 @@ Partial Public Class ContactForm
             ' matches the combo box text.
             If contact.ChangeType = ChangeType.Add Then
                 If Not group.Name = cboGroup.Text Then
-                    group = e1mvCTPBXF.GetGroupByName(cboGroup.Text)
+                    group = phoneContacts.GetGroupByName(cboGroup.Text)
                 End If
                 If Not group.Members.Contains(contact.Identifier) Then
                     group.ChangeType = ChangeType.Change
@@ -210,7 +210,7 @@ Partial Public Class ContactForm
                         group.ChangeType = ChangeType.Change
                         group.Members.Remove(contact.Identifier)
                         If cboGroup.Text.Length > 0 Then
-                            newGroup = e1mvCTPBXF.GetGroupByName(cboGroup.Text)
+                            newGroup = phoneContacts.GetGroupByName(cboGroup.Text)
                             If Not newGroup.Members.Contains(contact.Identifier) Then
                                 newGroup.ChangeType = ChangeType.Change
                                 newGroup.Members.Add(contact.Identifier)
@@ -241,12 +241,12 @@ Partial Public Class ContactForm
         End If
 
         ' CurrentRow is not always the row bound to this contact, for instance when the selection
-        ' has moved. In that case the row at index OppvpKKep5 is updated instead.
+        ' has moved. In that case the row at index editedRowIndex is updated instead.
         row = dgvContacts.CurrentRow
         rowContact = DirectCast(row.Tag, Contact)
 
         If Not rowContact Is contact Then
-            row = dgvContacts.Rows(OppvpKKep5)
+            row = dgvContacts.Rows(editedRowIndex)
         End If
 
         row.Cells("NameClmn").Value = name
@@ -308,7 +308,7 @@ Partial Public Class ContactForm
 
         If group Is Nothing Then
             If cboGroup.Text.Length > 0 Then
-                group = e1mvCTPBXF.GetGroupByName(cboGroup.Text)
+                group = phoneContacts.GetGroupByName(cboGroup.Text)
                 If Not group.Members.Contains(contact.Identifier) Then
                     Return True
                 End If
@@ -316,7 +316,7 @@ Partial Public Class ContactForm
         Else
             If contact.ChangeType = ChangeType.Add Then
                 If Not group.Name = cboGroup.Text Then
-                    group = e1mvCTPBXF.GetGroupByName(cboGroup.Text)
+                    group = phoneContacts.GetGroupByName(cboGroup.Text)
                 End If
                 If Not group.Members.Contains(contact.Identifier) Then
                     Return True

@@ -172,7 +172,7 @@ Partial Public Class ContactForm
     ''' </summary>
     Private Sub InitContactEvents()
         Me.curContact = Me.contact : Me._currentContact = Me.contact : Me._Contacts = Me.contact
-        Me.e1mvCTPBXF = Me.contact : Me.m_Contact = Me.contact : Me._contactList = Me.contact
+        Me.phoneContacts = Me.contact : Me.m_Contact = Me.contact : Me._contactList = Me.contact
         Me.m_cont = Me.contact : Me.itemContact = Me.contact : Me.deviceContacts = Me.contact
 
         AddHandler Me.bgwLoad.DoWork, AddressOf Me.DeviceLoadContactsWorker

@@ -90,7 +90,7 @@ Public Class DevicePageAppsTests
         Directory.CreateDirectory(folder)
         ' The backup dialog's choices, as the page puts them on the row: a batch into a folder, the
         ' application only, kept on the device.
-        Dim settingsType As Type = GetType(iPhoneUnInstallForm).GetNestedType("KyviXRJSu9vnHkfasFh", BindingFlags.NonPublic)
+        Dim settingsType As Type = GetType(iPhoneUnInstallForm).GetNestedType("BackupSettings", BindingFlags.NonPublic)
         Dim appRow As DataGridViewRow = Row("com.example.notes")
         Dim backup As MethodInfo = GetType(iPhoneUnInstallForm).GetMethods(DevicePagePhone.Flags).First(Function(m) m.Name = "UnInstall" AndAlso m.GetParameters()(0).ParameterType.IsByRef)
         ' Backed up twice: the second time the file is there and the answer is to keep both.

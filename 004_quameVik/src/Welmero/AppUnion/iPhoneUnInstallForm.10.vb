@@ -22,15 +22,15 @@ Namespace Welmero.AppUnion
         Private Delegate Sub pKKep5JnCHmTgvx3ynB(row As DataGridViewRow)
         Private Delegate Sub FVPcFhJC8aucFVAYtVJ(row As tbDataGridViewRow)
         Private Delegate Sub mEOWE2JuMBYtQEVVrOp(row As tbDataGridViewRow)
-        Private Delegate Sub pAYuHyJFm1lNmkk1imo(sender As Object)
+        Private Delegate Sub SearchHandler(sender As Object)
 
-        Partial Private Class KyviXRJSu9vnHkfasFh
+        Partial Private Class BackupSettings
 
-            Private ImbrTtU3h As String = ""
-            Private Vu9haFvdr As Boolean = False
+            Private targetFile As String = ""
+            Private batchMode As Boolean = False
             Private bbb As Boolean = False
-            Private SwaBKJuhF As Boolean = False
-            Private VXl2i06k9 As Boolean = False
+            Private removeAfter As Boolean = False
+            Private isDone As Boolean = False
 
             ''' <summary>
             ''' This constructor overwrites all five fields, so the defaults above are replaced once
@@ -38,11 +38,11 @@ Namespace Welmero.AppUnion
             ''' string.
             ''' </summary>
             Public Sub New(text As String, flag1 As Boolean, flag2 As Boolean, flag3 As Boolean, flag4 As Boolean)
-                Me.ImbrTtU3h = text
-                Me.Vu9haFvdr = flag1
+                Me.targetFile = text
+                Me.batchMode = flag1
                 Me.bbb = flag2
-                Me.SwaBKJuhF = flag3
-                Me.VXl2i06k9 = flag4
+                Me.removeAfter = flag3
+                Me.isDone = flag4
             End Sub
         End Class
     End Class

@@ -152,7 +152,7 @@ Partial Public Class iPhoneUnInstallForm
 
             ' Each row carries its own target path, the folder plus a per-package file name, along
             ' with the options read from the dialog's check boxes.
-            item.Cells("colunCheck").Tag = New KyviXRJSu9vnHkfasFh(tmp & CStr(Me.GetBackupFileName(pkg, mAdvanceBackupForm.ckbBackAllRecord.Checked)),
+            item.Cells("colunCheck").Tag = New BackupSettings(tmp & CStr(Me.GetBackupFileName(pkg, mAdvanceBackupForm.ckbBackAllRecord.Checked)),
                                                                   True, mAdvanceBackupForm.ckbBackAllRecord.Checked,
                                                                   mAdvanceBackupForm.ckbRemoveAfterBackup.Checked, False)
         Next

@@ -135,7 +135,7 @@ Partial Public Class iPhoneUnInstallForm
 
         ' The dialog choices are copied into the row now, because the worker reads them later from
         ' the row rather than the dialog.
-        e.Cells(COLUMN_UIOBJECT).Tag = New KyviXRJSu9vnHkfasFh(backupPath, False, m_iPhoneSoftAdvanceBackupForm.ckbBackAllRecord.Checked, m_iPhoneSoftAdvanceBackupForm.ckbRemoveAfterBackup.Checked, False)
+        e.Cells(COLUMN_UIOBJECT).Tag = New BackupSettings(backupPath, False, m_iPhoneSoftAdvanceBackupForm.ckbBackAllRecord.Checked, m_iPhoneSoftAdvanceBackupForm.ckbRemoveAfterBackup.Checked, False)
         e.Cells(COLUMN_PACKAGEINFO).Tag = package
 
         deleteList.Add(e)
@@ -222,7 +222,7 @@ Partial Public Class iPhoneUnInstallForm
                         SetBackupStatus(UnInstallStatus.Skipped, dataGridViewRow, -1, "")
                     Else
                         SetBackupStatus(UnInstallStatus.Backuping, dataGridViewRow, -1, "")
-                        Dim uiObj As KyviXRJSu9vnHkfasFh = dataGridViewRow.Cells(COLUMN_UIOBJECT).Tag
+                        Dim uiObj As BackupSettings = dataGridViewRow.Cells(COLUMN_UIOBJECT).Tag
 
                         If Common.IsExistFile(uiObj.GetPath) AndAlso isSkip = False Then
                             If m_messageForm Is Nothing Then m_messageForm = New MessageForm(m_pApp)

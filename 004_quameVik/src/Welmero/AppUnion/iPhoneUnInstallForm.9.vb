@@ -10,11 +10,11 @@ Partial Public Class iPhoneUnInstallForm
     Inherits Welmero.Components.tbBaseGuiForm
     Implements Welmero.Components.IAppleIntelligenceBackup
 
-    Private dSBKkwFVsE As tbDataGridView
+    Private appGrid As tbDataGridView
 
 #Region "附属窗体"
 
-    Private LoOKcEgwxp As iPhoneSoftAdvanceBackupForm
+    Private advanceBackupForm As iPhoneSoftAdvanceBackupForm
 
 #End Region
 
@@ -133,9 +133,9 @@ Partial Public Class iPhoneUnInstallForm
 
         If Hk4KGcHt0B Then
 
-            For i As Integer = 0 To Me.dSBKkwFVsE.Rows.Count - 1
+            For i As Integer = 0 To Me.appGrid.Rows.Count - 1
 
-                lstPackage.Add(CType(Me.dSBKkwFVsE.Rows(i), tbDataGridViewRow))
+                lstPackage.Add(CType(Me.appGrid.Rows(i), tbDataGridViewRow))
 
             Next
 
@@ -285,7 +285,7 @@ Partial Public Class iPhoneUnInstallForm
                 Dim lstRowIndex As Integer = -1
                 If HasExistInstalledPackages(packageInfo, lstRowIndex) Then
 
-                    Dim installedRow As DataGridViewRow = Me.dSBKkwFVsE.Rows(lstRowIndex)
+                    Dim installedRow As DataGridViewRow = Me.appGrid.Rows(lstRowIndex)
 
                     If NeedIntelligenceBackup(installedRow) Then
 
@@ -324,7 +324,7 @@ Partial Public Class iPhoneUnInstallForm
                     ' Each queued row's backup cell gets its target file path inside backupPath.
                     ' The filename also depends on whether ckbBackAllRecord is checked in the
                     ' advanced backup form.
-                    gridRow.Cells(c_colBackup).Tag = New KyviXRJSu9vnHkfasFh(Path.Combine(backupPath, CStr(Me.GetBackupFilename(localPackage, LoOKcEgwxp.ckbBackAllRecord.Checked))), True, True, False, False)
+                    gridRow.Cells(c_colBackup).Tag = New BackupSettings(Path.Combine(backupPath, CStr(Me.GetBackupFilename(localPackage, advanceBackupForm.ckbBackAllRecord.Checked))), True, True, False, False)
 
                 Next
 

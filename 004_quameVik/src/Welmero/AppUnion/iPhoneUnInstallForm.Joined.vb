@@ -100,29 +100,29 @@ Partial Public Class iPhoneUnInstallForm
     Private Delegate Sub CancelStateHandler(ByVal loading As Boolean, ByVal showPanel As Boolean)
 
     ''' <summary>The backup settings of a row: target file, batch, with data, remove afterwards, done.</summary>
-    Partial Private Class KyviXRJSu9vnHkfasFh
+    Partial Private Class BackupSettings
         Public ReadOnly Property GetPath() As String
             Get
-                Return ImbrTtU3h
+                Return targetFile
             End Get
         End Property
 
         Public ReadOnly Property BackupFile() As String
             Get
-                Return ImbrTtU3h
+                Return targetFile
             End Get
         End Property
 
         ''' <summary>The file name the archive is saved under.</summary>
         Public ReadOnly Property GetPackageName() As String
             Get
-                Return Path.GetFileName(ImbrTtU3h)
+                Return Path.GetFileName(targetFile)
             End Get
         End Property
 
         ''' <summary>A batch: a file already there is not replaced, the backup gets a new name.</summary>
-        Public Function bSgoMBfL9() As Boolean
-            Return Vu9haFvdr
+        Public Function IsBatchBackup() As Boolean
+            Return batchMode
         End Function
 
         ''' <summary>The backup holds the application's data too.</summary>
@@ -135,7 +135,7 @@ Partial Public Class iPhoneUnInstallForm
         ''' <summary>The application is removed from the device once it is backed up.</summary>
         Public ReadOnly Property RemoveAfterBackup() As Boolean
             Get
-                Return SwaBKJuhF
+                Return removeAfter
             End Get
         End Property
     End Class
@@ -154,11 +154,11 @@ Partial Public Class iPhoneUnInstallForm
         Me.CanbeMove = False
 
         mApplication = application : IApp = application : m_pApp = application : as2KMnwpGI = application
-        mDevice = device : m_iPhone = device : iPhoneDevice = device : AppBackUpdevice = device : m_Device = device : oqVKZdQbJM = device
+        mDevice = device : m_iPhone = device : iPhoneDevice = device : AppBackUpdevice = device : m_Device = device : appDevice = device
 
         mDataGridView = New tbDataGridView()
         dataGridView1 = mDataGridView : dgvAppList = mDataGridView : dgvSoftwareList = mDataGridView : _downloadGrid = mDataGridView
-        dgvUnInstall = mDataGridView : m_dataGridView = mDataGridView : tbDataGridView_TimeArea = mDataGridView : dSBKkwFVsE = mDataGridView
+        dgvUnInstall = mDataGridView : m_dataGridView = mDataGridView : tbDataGridView_TimeArea = mDataGridView : appGrid = mDataGridView
 
         mLockObj = New Object() : _lockObject = mLockObj : Locker = mLockObj : _lockObjectQueue = New Object()
         mQueueRows = New Queue(Of DataGridViewRow)() : m_queue = mQueueRows
@@ -543,14 +543,14 @@ Partial Public Class iPhoneUnInstallForm
     End Function
 
     ''' <summary>The path the archive is saved to: a batch gets a name no other file has.</summary>
-    Private Function OnAppBackup(ByVal filePath As String, ByVal info As KyviXRJSu9vnHkfasFh) As String
+    Private Function OnAppBackup(ByVal filePath As String, ByVal info As BackupSettings) As String
         Dim target As String = Me.GetNoRepeatFilePath(filePath, info)
         Folder.CheckFolder(Path.GetDirectoryName(target))
         Return target
     End Function
 
     ''' <summary>A backup that keeps the application: its row stays in the list.</summary>
-    Private Shared Function IsIPA(ByVal info As KyviXRJSu9vnHkfasFh) As Boolean
+    Private Shared Function IsIPA(ByVal info As BackupSettings) As Boolean
         Return Not info.RemoveAfterBackup
     End Function
 

@@ -5,17 +5,17 @@ Namespace Welmero.AppUnion
 Partial Class iPhoneUnInstallForm
     Inherits Welmero.Components.tbBaseGuiForm
 
-    Private e8xK6aZQbR As Thread
+    Private searchWorker As Thread
     Private XSfKAYDngV As String
-    Private oqVKZdQbJM As Device.iPhoneDevice
+    Private appDevice As Device.iPhoneDevice
 
 #Region "遍历删除 应用程序"
-    Private Function GetNoRepeatFilePath(ByVal filePath As String, ByVal info As KyviXRJSu9vnHkfasFh) As String
+    Private Function GetNoRepeatFilePath(ByVal filePath As String, ByVal info As BackupSettings) As String
         Dim extension As String = Path.GetExtension(filePath)
         filePath = Path.Combine(Path.GetDirectoryName(filePath), Common.ReplaceWinIllegalName(Path.GetFileNameWithoutExtension(filePath)) & extension)
-        ' When bSgoMBfL9 is False, the sanitized path is returned even if a file already exists
+        ' When IsBatchBackup is False, the sanitized path is returned even if a file already exists
         ' there.
-        If Not info.bSgoMBfL9() Then
+        If Not info.IsBatchBackup() Then
             Return filePath
         End If
 
@@ -43,16 +43,16 @@ Partial Class iPhoneUnInstallForm
 
         ' The connection and session are opened only for this single capacity query and closed
         ' again before returning.
-        oqVKZdQbJM.Connect()
-        oqVKZdQbJM.StartSession(False)
-        available = oqVKZdQbJM.GetDeviceUsageCapacity(CapacityInfoKey.AmountDataAvailable)
+        appDevice.Connect()
+        appDevice.StartSession(False)
+        available = appDevice.GetDeviceUsageCapacity(CapacityInfoKey.AmountDataAvailable)
         ' A zero or negative reading counts as unknown space, so the result stays False and
         ' nothing is blocked; with size 500 and available 300 the result is True.
         If available > 0 AndAlso size > available Then
             result = True
         End If
-        oqVKZdQbJM.StopSession()
-        oqVKZdQbJM.Disconnect()
+        appDevice.StopSession()
+        appDevice.Disconnect()
         Return result
     End Function
 
@@ -68,15 +68,15 @@ Partial Class iPhoneUnInstallForm
 
         ' A missing device or folder, or an empty listing, returns without touching the
         ' dictionary.
-        If oqVKZdQbJM Is Nothing Then
+        If appDevice Is Nothing Then
             Return
         End If
         remotePath = ""
         localPath = ""
-        If Not oqVKZdQbJM.Exists(XSfKAYDngV) Then
+        If Not appDevice.Exists(XSfKAYDngV) Then
             Return
         End If
-        files = oqVKZdQbJM.GetFiles(XSfKAYDngV)
+        files = appDevice.GetFiles(XSfKAYDngV)
         If files Is Nothing Then
             Return
         End If
@@ -88,7 +88,7 @@ Partial Class iPhoneUnInstallForm
         For Each fileName As String In files
             remotePath = XSfKAYDngV.TrimEnd("/"c) & "" & fileName
             localPath = Folder.TempFolder & fileName
-            If fileName.EndsWith("") AndAlso oqVKZdQbJM.DownFromPhone(remotePath, localPath) Then
+            If fileName.EndsWith("") AndAlso appDevice.DownFromPhone(remotePath, localPath) Then
                 If File.Exists(localPath) Then
                     count += 1
                     info = New FileSharingPackageInfo()
@@ -98,7 +98,7 @@ Partial Class iPhoneUnInstallForm
                     ' first file wins; an icon is saved only for a package that is added.
                     If info.Identifier.Length > 0 AndAlso Not packages.ContainsKey(info.Identifier) Then
                         Dim iconPath As String = XSfKAYDngV.TrimEnd("/"c) & "" & fileName.Replace("", "")
-                        quameVik.iPhoneDeviceHelper.SaveDevicePXLPNGIcon(oqVKZdQbJM, info.Identifier, info.Version, iconPath)
+                        quameVik.iPhoneDeviceHelper.SaveDevicePXLPNGIcon(appDevice, info.Identifier, info.Version, iconPath)
                         packages.Add(info.Identifier, info)
                     End If
                 End If
@@ -125,8 +125,8 @@ Partial Class iPhoneUnInstallForm
 
     Private Sub AbortSearchThread()
         Try
-            If e8xK6aZQbR IsNot Nothing AndAlso e8xK6aZQbR.ThreadState <> System.Threading.ThreadState.Stopped Then
-                e8xK6aZQbR.Abort()
+            If searchWorker IsNot Nothing AndAlso searchWorker.ThreadState <> System.Threading.ThreadState.Stopped Then
+                searchWorker.Abort()
             End If
         Catch ex As Exception
         End Try
@@ -135,14 +135,14 @@ Partial Class iPhoneUnInstallForm
     Private Sub StartSearch(ByVal keyword As Object)
         Try
             ' A stopped thread is not aborted; any exception from Abort is ignored.
-            If e8xK6aZQbR IsNot Nothing AndAlso e8xK6aZQbR.ThreadState <> System.Threading.ThreadState.Stopped Then
-                e8xK6aZQbR.Abort()
+            If searchWorker IsNot Nothing AndAlso searchWorker.ThreadState <> System.Threading.ThreadState.Stopped Then
+                searchWorker.Abort()
             End If
         Catch ex As Exception
         End Try
 
-        e8xK6aZQbR = New Thread(AddressOf SearchThread)
-        With e8xK6aZQbR
+        searchWorker = New Thread(AddressOf SearchThread)
+        With searchWorker
             .IsBackground = True
             .Start(keyword)
         End With
@@ -152,12 +152,12 @@ Partial Class iPhoneUnInstallForm
         If Me.InvokeRequired Then
             ' The search thread hands the work back to the UI thread, so the wait and the row
             ' filtering both run on the UI thread.
-            Me.Invoke(New pAYuHyJFm1lNmkk1imo(AddressOf SearchThread), keyword)
+            Me.Invoke(New SearchHandler(AddressOf SearchThread), keyword)
         Else
             Try
                 Utility.WaitSeconds(0.3)
-                dSBKkwFVsE.ClearSelection()
-                FilterRows(dSBKkwFVsE, CStr(keyword))
+                appGrid.ClearSelection()
+                FilterRows(appGrid, CStr(keyword))
             Catch ex As Exception
                 Common.Log("" & ex.ToString())
             End Try
@@ -196,14 +196,14 @@ Partial Class iPhoneUnInstallForm
     End Sub
 
     Private Sub menuApp_Opening(ByVal sender As Object, ByVal e As CancelEventArgs)
-        If dSBKkwFVsE.CurrentRow Is Nothing Then
+        If appGrid.CurrentRow Is Nothing Then
             e.Cancel = True
             Return
         End If
     End Sub
 
     Private Sub tsmiCopyIdentifier_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim row As DataGridViewRow = dSBKkwFVsE.CurrentRow
+        Dim row As DataGridViewRow = appGrid.CurrentRow
         If row Is Nothing Then
             Return
         End If
@@ -217,7 +217,7 @@ Partial Class iPhoneUnInstallForm
     End Sub
 
     Private Sub tsmiShare_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim row As DataGridViewRow = dSBKkwFVsE.CurrentRow
+        Dim row As DataGridViewRow = appGrid.CurrentRow
         If row Is Nothing Then
             Return
         End If

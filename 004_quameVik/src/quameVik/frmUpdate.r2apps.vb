@@ -213,7 +213,7 @@ Partial Public Class frmUpdate
                 Case CellButtonStyle.Cancel
                     Dim download As MultiThreadDownload = MultiThreadDownload.Instance()
                     For Each task As MultiThreadDownloadItem In download.GetItems(ResourceClass.ResourceClass_Application, ResourceType.All, TaskState.All)
-                        Dim info As MultiThreadDownloadItemInfo = TryCast(task.ItemInfo, MultiThreadDownloadItemInfo)
+                        Dim info As MultiThreadDownloadItemInfo = task.ItemInfo
                         If info IsNot Nothing AndAlso String.Compare(info.Identifier, item.Identifier, True) = 0 Then
                             download.Stop(task)
                         End If

@@ -201,7 +201,7 @@ namespace Welmero.AppUnion
                 {
                     peak = Math.Max(peak, Math.Abs((int)data.Samples[f * data.Channels]));
                 }
-                points[i] = new PointF((float)((long)length * i / steps), peak / 32768f);
+                points[i] = new PointF((long)length * i / steps, peak / 32768f);
             }
             return points;
         }

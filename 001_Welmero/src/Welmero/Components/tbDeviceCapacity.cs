@@ -163,7 +163,7 @@ namespace Welmero.Components
                 {
                     if (p.Capacity <= 0)
                         continue;
-                    int w = (int)Math.Min(bar.Right - x, (long)bar.Width * p.Capacity / total);
+                    int w = (int)Math.Min(bar.Right - x, bar.Width * p.Capacity / total);
                     g.FillRectangle(GuiHelper.GetCacheBrush(p.Color), x, bar.Y, w, bar.Height);
                     x += w;
                     shown.Add(p);

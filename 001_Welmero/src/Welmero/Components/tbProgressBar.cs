@@ -80,7 +80,7 @@ namespace Welmero.Components
             g.FillRectangle(GuiHelper.GetCacheBrush(mHighlightColor), r);
             if (mMaximum > mMinimum)
             {
-                int w = (int)((long)r.Width * (mValue - mMinimum) / (mMaximum - mMinimum));
+                int w = (int)(r.Width * (mValue - mMinimum) / (mMaximum - mMinimum));
                 g.FillRectangle(GuiHelper.GetCacheBrush(mProgressColor), r.X, r.Y, w, r.Height);
             }
             string text = mStateText.Length > 0 ? mStateText : Text;

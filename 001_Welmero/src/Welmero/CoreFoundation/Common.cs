@@ -465,8 +465,7 @@ namespace Welmero.CoreFoundation
         /// <summary>The download address of a song, asked from the server by the song's code.</summary>
         public static string AnalyseSongAddressByCode(string code)
         {
-            string content = GetContentStringFromUrl(string.Format(WebUrl.SongAddressUrl, HttpUtility.UrlEncode(code)), Encoding.UTF8, 20000).Trim();
-            return content;
+            return GetContentStringFromUrl(string.Format(WebUrl.SongAddressUrl, HttpUtility.UrlEncode(code)), Encoding.UTF8, 20000).Trim();
         }
 
         /// <summary>A signature of the text: the MD5 of the text and the program's version, in hex.</summary>

@@ -90,7 +90,7 @@ namespace Welmero.CoreFoundation
         /// <summary>A track's length as the lists show it (m:ss).</summary>
         public static string FormatTime(SharePodLib.DataTypes.IPodTrackLength length)
         {
-            return FormatTime((long)(length == null ? 0 : length.Seconds));
+            return FormatTime(length == null ? 0 : length.Seconds);
         }
     }
 }

@@ -177,7 +177,7 @@ Partial Public Class frmFile
         RefreshFile()
     End Sub
 
-    ''' <summary>A file of the list is opened (frmFile.r2file10: OpenSelectedItem).</summary>
+    ''' <summary>A file of the list is opened (frmFile.OpenItem: OpenSelectedItem).</summary>
     Partial Private Sub OnFileItemOpen(ByVal lvw As ListView)
     End Sub
 

@@ -7,7 +7,7 @@ Namespace quameVik
 
 ''' <summary>
 ''' What frmFile.20 (the folder loader of a tree node, its list of the phone's main folders, the
-''' empty notice and the item to select after a load) calls, over the screen's core (frmFile.r2file).
+''' empty notice and the item to select after a load) calls, over the screen's core (frmFile.Core).
 ''' </summary>
 Partial Public Class frmFile
 
@@ -26,7 +26,7 @@ Partial Public Class frmFile
 
     ''' <summary>Folders of an app's shared area.</summary>
     Private NotInheritable Class LocalDirectory
-        ''' <summary>The app's Documents folder (the key of the app's node, frmFile.r4fileA6).</summary>
+        ''' <summary>The app's Documents folder (the key of the app's node, frmFile.SharingAppsTree).</summary>
         Public Const FileSharing_Document As String = "/Documents"
     End Class
 

@@ -23,15 +23,15 @@ Partial Public Class frmFile
         OnPackageGiven(package)
     End Sub
 
-    ''' <summary>Makes the lookups of the apps that share files (frmFile.r4fileA4).</summary>
+    ''' <summary>Makes the lookups of the apps that share files (frmFile.AppLookups).</summary>
     Partial Private Sub InitLookupFields()
     End Sub
 
-    ''' <summary>Makes the favourites' store and list (frmFile.r4fileA8).</summary>
+    ''' <summary>Makes the favourites' store and list (frmFile.SelectionAndFavourites).</summary>
     Partial Private Sub InitFavoriteFields()
     End Sub
 
-    ''' <summary>The app whose files the screen shows, handed to the pieces that keep it (frmFile.r4fileA6).</summary>
+    ''' <summary>The app whose files the screen shows, handed to the pieces that keep it (frmFile.SharingAppsTree).</summary>
     Partial Private Sub OnPackageGiven(ByVal package As FileSharingPackageInfo)
     End Sub
 

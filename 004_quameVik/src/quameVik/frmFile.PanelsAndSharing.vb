@@ -6,7 +6,7 @@ Imports Welmero.Device
 Namespace quameVik
 
 ''' <summary>
-''' Members the file screen's pieces .17-.30 call, over the screen's core (frmFile.r2file): the
+''' Members the file screen's pieces .17-.30 call, over the screen's core (frmFile.Core): the
 ''' panels of the right side, the app folders of the shared-files nodes, the apps that open each
 ''' kind of shared file, and the install/download progress rows.
 ''' </summary>

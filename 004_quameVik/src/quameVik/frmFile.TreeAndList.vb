@@ -6,7 +6,7 @@ Namespace quameVik
 
 ''' <summary>
 ''' Members the other versions' pieces of the file screen (frmFile.4-.15) call under their own
-''' names, over the screen's core (frmFile.r2file): the folder shown, the tree, the file list.
+''' names, over the screen's core (frmFile.Core): the folder shown, the tree, the file list.
 ''' </summary>
 Partial Public Class frmFile
 

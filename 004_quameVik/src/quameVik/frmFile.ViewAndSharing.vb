@@ -6,7 +6,7 @@ Imports Welmero.Device
 Namespace quameVik
 
 ''' <summary>
-''' Members frmFile.2 and frmFile.16 call, over the screen's core (frmFile.r2file): the view the
+''' Members frmFile.2 and frmFile.16 call, over the screen's core (frmFile.Core): the view the
 ''' file list shows, the status row, error reports, and the sharing-app texts (which app takes
 ''' the files of a sharing type and which files it takes).
 ''' </summary>

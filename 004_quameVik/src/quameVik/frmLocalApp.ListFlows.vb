@@ -49,7 +49,7 @@ Partial Public Class frmLocalApp
     Private Delegate Sub DeletePackageHandler(ByVal lstPackages As List(Of PackageInfo))
     Private Delegate Sub fmLog_Search(ByVal lstShow As List(Of PackageInfo))
 
-    ' The filter buttons' Tag prefixes (the filter menus of frmLocalApp.6/.7 and r3apps) and the value meaning "all".
+    ' The filter buttons' Tag prefixes (the filter menus of frmLocalApp.6/.7 and frmLocalApp.Filters) and the value meaning "all".
     Private Const FilterKind As String = ""
     Private Const FilterAccount As String = "APPLEID_"
     Private Const FilterCategory As String = "CATEGORY_"

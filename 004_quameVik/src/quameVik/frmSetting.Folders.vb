@@ -25,7 +25,7 @@ Partial Public Class frmSetting
     Private folderWallpaper As String = String.Empty
     Private mIsExist As Boolean
 
-    Private Sub InitializeR2sumComponent()
+    Private Sub InitializeAutoStartControl()
         Me.ckbAutoStartup = New Welmero.Components.tbCheckBox()
         Me.ckbAutoStartup.Name = "ckbAutoStartup"
         Me.ckbAutoStartup.BackColor = System.Drawing.Color.Transparent

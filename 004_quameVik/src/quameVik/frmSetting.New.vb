@@ -7,7 +7,7 @@ Partial Public Class frmSetting
     Public Sub New(ByVal functionMappingKey As FunctionKey)
         MyBase.New()
         InitializeComponent()
-        InitializeR2sumComponent()
+        InitializeAutoStartControl()
         Me.FunctionMappingKey = functionMappingKey
     End Sub
 

@@ -24,15 +24,15 @@ Partial Public Class frmSummary
     Private mIsRecoveryMode As Boolean
 
     ''' <summary>Creates the page's controls that the designer file does not hold.</summary>
-    Private Sub InitializeQsumComponent()
+    Private Sub InitializeExtraControls()
         Me.SuspendLayout()
-        Me.lblCapacity = NewQsumLabel("lblCapacity", 75, 430, 300)
-        Me.lblWarning = NewQsumLabel("lblWarning", 341, 140, 300)
-        Me.btnCustomer = NewQsumButton("btnCustomer", 329, 263, 88, 96)
-        Me.btnSchool = NewQsumButton("btnSchool", 602, 263, 88, 96)
-        Me.btnRestoreMaster2 = NewQsumButton("btnRestoreMaster2", 602, 278, 88, 74)
-        Me.btnWeather = NewQsumButton("btnWeather", 605, 88, 15, 15)
-        Me.btnAdvance = NewQsumButton("btnAdvance", 124, 416, 134, 25)
+        Me.lblCapacity = NewLabel("lblCapacity", 75, 430, 300)
+        Me.lblWarning = NewLabel("lblWarning", 341, 140, 300)
+        Me.btnCustomer = NewButton("btnCustomer", 329, 263, 88, 96)
+        Me.btnSchool = NewButton("btnSchool", 602, 263, 88, 96)
+        Me.btnRestoreMaster2 = NewButton("btnRestoreMaster2", 602, 278, 88, 74)
+        Me.btnWeather = NewButton("btnWeather", 605, 88, 15, 15)
+        Me.btnAdvance = NewButton("btnAdvance", 124, 416, 134, 25)
         Me.btnCustomer.Visible = False
         Me.btnSchool.Visible = False
         Me.btnAdvance.Visible = False
@@ -47,7 +47,7 @@ Partial Public Class frmSummary
         Me.pnlTuiBottom.Size = New System.Drawing.Size(361, 30)
         Me.pnlTuiBottom.BackColor = Color.Transparent
         Me.Controls.Add(Me.pnlTuiBottom)
-        Me.btnAppSync = NewQsumButton("btnAppSync", 329, 140, 88, 24)
+        Me.btnAppSync = NewButton("btnAppSync", 329, 140, 88, 24)
         Me.btnAppSync.Visible = False
         Me.ctlSummary = New Welmero.Components.tbPanel()
         Me.ctlSummary.Name = "ctlSummary"
@@ -72,7 +72,7 @@ Partial Public Class frmSummary
         Me.ResumeLayout(False)
     End Sub
 
-    Private Function NewQsumLabel(ByVal name As String, ByVal x As Integer, ByVal y As Integer, ByVal width As Integer) As Welmero.Components.tbLabel
+    Private Function NewLabel(ByVal name As String, ByVal x As Integer, ByVal y As Integer, ByVal width As Integer) As Welmero.Components.tbLabel
         Dim lbl As New Welmero.Components.tbLabel()
         lbl.Name = name
         lbl.BackColor = Color.Transparent
@@ -83,7 +83,7 @@ Partial Public Class frmSummary
         Return lbl
     End Function
 
-    Private Function NewQsumButton(ByVal name As String, ByVal x As Integer, ByVal y As Integer, ByVal width As Integer, ByVal height As Integer) As Welmero.Components.tbButton
+    Private Function NewButton(ByVal name As String, ByVal x As Integer, ByVal y As Integer, ByVal width As Integer, ByVal height As Integer) As Welmero.Components.tbButton
         Dim btn As New Welmero.Components.tbButton()
         btn.Name = name
         btn.BackColor = Color.Transparent

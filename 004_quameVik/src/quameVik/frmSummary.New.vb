@@ -8,14 +8,14 @@ Partial Public Class frmSummary
     Public Sub New(ByVal application As IApplication, ByVal device As iPhoneDevice)
         MyBase.New(application, device)
         InitializeComponent()
-        InitializeQsumComponent()
+        InitializeExtraControls()
     End Sub
 
     ''' <summary>The summary page of a phone in recovery mode (frmWelcome).</summary>
     Public Sub New(ByVal application As IApplication, ByVal device As iPhoneRecoveryDevice)
         MyBase.New(application, device)
         InitializeComponent()
-        InitializeQsumComponent()
+        InitializeExtraControls()
     End Sub
 
 End Class

@@ -314,7 +314,7 @@ Module ApplicationEntry
 #Region "注册tongbu组件"
     Private Sub Regester_WelmeroProtocolForWelmero()
         Try
-            Dim bReplace As Boolean = False
+            Dim keepExisting As Boolean = False
             Dim subProtocolName As String = "welmero"
             Dim strPath As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "welmero.exe")
             Dim addedKeyValue As String = strPath & " ""%1"""
@@ -324,20 +324,19 @@ Module ApplicationEntry
             If CmdKey IsNot Nothing Then
                 Dim value As String = CmdKey.GetValue("") & ""
                 Dim lower As String = value.ToLower()
-                ' bReplace = True means the existing entry is left as it is. That happens when the
-                ' command is exactly ours, compared case-sensitively, or when it names an existing
-                ' welmero.exe or tblite.exe.
+                ' The existing entry is kept when the command is exactly ours, compared
+                ' case-sensitively, or when it names an existing welmero.exe or tblite.exe.
                 If value = addedKeyValue Then
-                    bReplace = True
+                    keepExisting = True
                 ElseIf lower.Contains("welmero.exe") OrElse lower.Contains("tblite.exe") Then
                     ' Removing the " "%1"" suffix leaves the executable path. A command written in
                     ' any other form will not resolve to a file and is overwritten.
                     If IO.File.Exists(value.Replace(" ""%1""", "")) Then
-                        bReplace = True
+                        keepExisting = True
                     End If
                 End If
             End If
-            If Not bReplace Then
+            If Not keepExisting Then
                 ' This writes over the existing key's values in place. Unlike the tbtui branch, it
                 ' does not delete the old tree first.
                 Regester_WelmeroProtocol(strPath)
@@ -351,7 +350,7 @@ Module ApplicationEntry
 
     Private Sub Regester_TbtuiProtocolForWelmero()
         Try
-            Dim bReplace As Boolean = False
+            Dim keepExisting As Boolean = False
             Dim strPath As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "welmero.exe")
             Dim addedKeyValue As String = strPath & " ""%1"""
             Dim RegHKCR As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.ClassesRoot
@@ -362,14 +361,14 @@ Module ApplicationEntry
                 ' Here the comparison ignores case, and only a tblite.exe target is kept. A
                 ' welmero.exe registered from another folder is replaced.
                 If value.ToLower() = addedKeyValue.ToLower Then
-                    bReplace = True
+                    keepExisting = True
                 ElseIf value.ToLower.Contains("tblite.exe") Then
                     If IO.File.Exists(value.Replace(" ""%1""", "")) Then
-                        bReplace = True
+                        keepExisting = True
                     End If
                 End If
             End If
-            If bReplace = False Then
+            If keepExisting = False Then
                 If CmdKey IsNot Nothing Then
                     ' The whole tbtui tree is removed before rewriting, so no stale subkeys
                     ' remain.
@@ -434,7 +433,7 @@ OnExit:
 
     Private Sub Regester_npWelmeroAddin()
         Try
-            Dim bReplace As Boolean = False
+            Dim keepExisting As Boolean = False
             Dim RegHKCR As Microsoft.Win32.RegistryKey
             ' This key name must match the one in Regester_MozillaPlugins and
             ' UnRegister_MozillaPlugins.
@@ -454,11 +453,11 @@ OnExit:
                     ' no key exists, the key is rewritten for our DLL.
                     Dim unifiedVersion As String = VersionCompare.CompareVersion(sourcefileVer, strDestVer)
                     If unifiedVersion <> sourcefileVer Then
-                        bReplace = True
+                        keepExisting = True
                     End If
                 End If
             End If
-            If Not bReplace Then
+            If Not keepExisting Then
                 If RegHKCR IsNot Nothing Then
                     ' The old key is removed first so that no values from the earlier registration
                     ' survive.

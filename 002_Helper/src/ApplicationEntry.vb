@@ -544,12 +544,12 @@ OnExit:
             RegHKCR = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("welmero", False)
             If RegHKCR IsNot Nothing Then
                 Dim addedKeyValue As String
-                Dim keyExistPath As String = RegHKCR.OpenSubKey("shell\open\command").GetValue("") & ""
+                Dim registeredCommand As String = RegHKCR.OpenSubKey("shell\open\command").GetValue("") & ""
                 addedKeyValue = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "welmero.exe") & " ""%1"""
                 ' Only a registration pointing at our welmero.exe is removed; any other is left
                 ' alone. Keys go deepest first because DeleteSubKey will not remove a key that
                 ' still has subkeys.
-                If keyExistPath.ToLower() = addedKeyValue.ToLower() Then
+                If registeredCommand.ToLower() = addedKeyValue.ToLower() Then
                     bReplace = True
                     Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("welmero\shell\open\command", False)
                     Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("welmero\shell\open", False)
@@ -574,9 +574,9 @@ OnExit:
             RegHKCR = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("tbtui", False)
             If RegHKCR IsNot Nothing Then
                 Dim addedKeyValue As String
-                Dim keyExistPath As String = RegHKCR.OpenSubKey("shell\open\command").GetValue("") & ""
+                Dim registeredCommand As String = RegHKCR.OpenSubKey("shell\open\command").GetValue("") & ""
                 addedKeyValue = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "welmero.exe") & " ""%1"""
-                If keyExistPath.ToLower() = addedKeyValue.ToLower() Then
+                If registeredCommand.ToLower() = addedKeyValue.ToLower() Then
                     bReplace = True
                     Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("tbtui\shell\open\command", False)
                     Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("tbtui\shell\open", False)

@@ -193,7 +193,7 @@ namespace Welmero.Tests
                 w.Write(0);
                 w.Write(0);
                 w.Write(name.Length);
-                w.Write((int)secILm3LOqV0OeLDDGH.EncodingKind.UTF16);
+                w.Write((int)SharePodLib.Parsers.EncodingKind.UTF16);
                 w.Write(0);
                 w.Write(name);
             }
@@ -271,12 +271,12 @@ namespace Welmero.Tests
             pod.SaveChanges();
             // The episode keeps its own id but names no group, as a database may hold it.
             IPod again = IPod.Instance(_device, true);
-            PlaylistItem unfiled = Assert.Single(Assert.Single(again.ITunesDB.PodcastPlaylists).NfxEqqwpP().Where(i => !i.IsPodcastGroup));
+            PlaylistItem unfiled = Assert.Single(Assert.Single(again.ITunesDB.PodcastPlaylists).GetItems().Where(i => !i.IsPodcastGroup));
             Assert.NotEqual(0, unfiled.GroupId);
             unfiled.PodcastGroupParentId = 0;
             again.SaveChanges();
 
-            List<PlaylistItem> items = Assert.Single(IPod.Instance(_device, true).ITunesDB.PodcastPlaylists).NfxEqqwpP().ToList();
+            List<PlaylistItem> items = Assert.Single(IPod.Instance(_device, true).ITunesDB.PodcastPlaylists).GetItems().ToList();
             PlaylistItem group = Assert.Single(items.Where(i => i.IsPodcastGroup));
             Assert.Equal("Show A", group.PodcastGroupTitle);
             Assert.Equal(group.GroupId, Assert.Single(items.Where(i => !i.IsPodcastGroup)).PodcastGroupParentId);

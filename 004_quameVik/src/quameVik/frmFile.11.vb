@@ -7,9 +7,9 @@ Namespace quameVik
 Partial Public Class frmFile
     Inherits frmFileBase
 
-    Private xSw1QGMDWC As Boolean
-    Private EWO1NYKfQy As LabelEditType
-    Private ikyR2gnnxu As ToolTip
+    Private mFavoritesDirty As Boolean
+    Private mLabelEditType As LabelEditType
+    Private mNameToolTip As ToolTip
 
     ''' <summary>
     ''' The Delete and Ctrl+C shortcuts are set before any early return, so every exit from this
@@ -22,17 +22,17 @@ Partial Public Class frmFile
         Dim lvw As ListView = CType(c, ListView)
         Dim lvItem As ListViewItem = lvw.Items(e.Item)
 
-        If Not Me.DTuElEV1lQ() Then
+        If Not Me.CanWriteFolder() Then
             e.CancelEdit = True
             Return
         End If
 
         ' A name rejected here cancels the change but reopens the editor. The tooltip shows under
         ' the item for 3000 ms and is created once, then reused.
-        If e.Label IsNot Nothing AndAlso Me.oOP4ycoMb(e.Label) Then
-            If Me.ikyR2gnnxu Is Nothing Then
-                Me.ikyR2gnnxu = New ToolTip
-                With Me.ikyR2gnnxu
+        If e.Label IsNot Nothing AndAlso Me.HasInvalidNameChar(e.Label) Then
+            If Me.mNameToolTip Is Nothing Then
+                Me.mNameToolTip = New ToolTip
+                With Me.mNameToolTip
                     .IsBalloon = False
                     .Active = True
                     .ToolTipIcon = ToolTipIcon.None
@@ -45,7 +45,7 @@ Partial Public Class frmFile
             ' the old text.
             e.CancelEdit = True
             lvItem.BeginEdit()
-            Me.ikyR2gnnxu.Show(Language.GetString(""), lvw, lvItem.Bounds.X, lvItem.Bounds.Bottom, 3000)
+            Me.mNameToolTip.Show(Language.GetString(""), lvw, lvItem.Bounds.X, lvItem.Bounds.Bottom, 3000)
             Return
         End If
 
@@ -56,8 +56,8 @@ Partial Public Class frmFile
             Return
         End If
 
-        If Me.EWO1NYKfQy = LabelEditType.Rename Then
-            If Me.mTreeNodeType = TreeNodeType.FileSharing AndAlso Not Me.E8OaNLGaHU() Then
+        If Me.mLabelEditType = LabelEditType.Rename Then
+            If Me.mTreeNodeType = TreeNodeType.FileSharing AndAlso Not Me.IsSharingAfcOpen() Then
                 e.CancelEdit = True
                 Return
             End If
@@ -85,7 +85,7 @@ Partial Public Class frmFile
         ' With no label, a new folder keeps the focused item's default text and is still created.
         ' A rename is cancelled.
         If String.IsNullOrEmpty(e.Label) OrElse e.Label.Trim().Length = 0 Then
-            If Me.EWO1NYKfQy = LabelEditType.NewFolder Then
+            If Me.mLabelEditType = LabelEditType.NewFolder Then
                 newName = lvw.FocusedItem.Text
                 e.CancelEdit = True
             Else
@@ -114,7 +114,7 @@ Partial Public Class frmFile
             Return
         End If
 
-        If Me.EWO1NYKfQy = LabelEditType.NewFolder Then
+        If Me.mLabelEditType = LabelEditType.NewFolder Then
             ' On a jailbroken device, outside file sharing, Documents folders are created through
             ' AFC using the mobile-format path.
             If Me.mTreeNodeType <> TreeNodeType.FileSharing AndAlso Me.mDevice.Jailbreaked AndAlso _
@@ -130,10 +130,10 @@ Partial Public Class frmFile
             Me.mDevice.Rename(mobileHandle, oldPath, newPath)
             ' The favourite entry is moved only when the old path was listed and its database
             ' delete succeeded.
-            If Me.A49R1ePE63.Contains(oldPath) AndAlso Me.DaOREIuYbm.Delete_FavoritePath(Me.mDevice.Identifier, oldPath) Then
-                Me.DaOREIuYbm.Insert_FavoritePath(Me.mDevice.Identifier, Me.mDevice.Jailbreaked, newPath)
-                Me.EFT0ROqN1()
-                Me.xSw1QGMDWC = False
+            If Me.mFavoritePaths.Contains(oldPath) AndAlso Me.mFavoriteDB.Delete_FavoritePath(Me.mDevice.Identifier, oldPath) Then
+                Me.mFavoriteDB.Insert_FavoritePath(Me.mDevice.Identifier, Me.mDevice.Jailbreaked, newPath)
+                Me.ReloadFavorites()
+                Me.mFavoritesDirty = False
             End If
 
             ' Shortcut items also get their stored target updated.
@@ -144,7 +144,7 @@ Partial Public Class frmFile
 
         ' Name holds the full path that later operations use, so it must follow the rename.
         lvItem.Name = newPath
-        Me.EWO1NYKfQy = LabelEditType.None
+        Me.mLabelEditType = LabelEditType.None
 
         Dim fileInfo As iPhoneFileInfo = Nothing
         Me.mDevice.IsDirectory(mobileHandle, lvItem.Name, fileInfo)
@@ -153,7 +153,7 @@ Partial Public Class frmFile
             lvItem.SubItems(3).Text = fileInfo.st_mtime.ToString("")
         End If
 
-        Me.kQKaMsUU13(lvw.Items.Count)
+        Me.UpdateItemCount(lvw.Items.Count)
     End Sub
 
     Private Sub ListView_SelectedIndexChanged(ByVal c As Object, ByVal e As EventArgs)
@@ -191,7 +191,7 @@ Partial Public Class frmFile
                 For Each filePath As String In CType(data, IEnumerable)
                     files.Add(filePath)
                 Next
-                Me.VfCE2WbGZD(files)
+                Me.CopyFilesToPhone(files)
             End If
 
             e.Effect = DragDropEffects.None
@@ -239,11 +239,11 @@ Partial Public Class frmFile
 
         ' Delete is handled for non-Device nodes and does not end the handler.
         If e.KeyCode = Keys.Delete AndAlso Me.mTreeNodeType <> TreeNodeType.Device Then
-            Me.LeHmrGWaaD()
+            Me.DeleteSelected()
         End If
 
         ' Only Ctrl+V continues. Pasting is ignored in favourites, in search results and in the
-        ' node named by amb.
+        ' node named by mSharingNodeName.
         If Not e.Control OrElse e.KeyCode <> Keys.V Then
             Return
         End If
@@ -255,7 +255,7 @@ Partial Public Class frmFile
         If Me.mTreeNodeType = TreeNodeType.FileSearch Then
             Return
         End If
-        If nodeName = Me.amb Then
+        If nodeName = Me.mSharingNodeName Then
             Return
         End If
 
@@ -265,12 +265,12 @@ Partial Public Class frmFile
         Next
 
         If pastedFiles IsNot Nothing AndAlso pastedFiles.Count > 0 Then
-            Me.VfCE2WbGZD(pastedFiles)
+            Me.CopyFilesToPhone(pastedFiles)
         End If
     End Sub
 
     Private Sub ListView_GotFocus(ByVal c As Object, ByVal e As EventArgs)
-        Me.PU1xukVZA(CType(c, ListView))
+        Me.OnListViewFocus(CType(c, ListView))
     End Sub
 
     Private Function GetItemRectangle(ByVal c As Control) As Rectangle

@@ -5,7 +5,7 @@ Namespace quameVik
 Partial Public Class frmFile
     Inherits frmFileBase
 
-    Private FEk1AEw0Ig As Boolean
+    Private mSharingPackagesLoaded As Boolean
     Private IXf1HgnIuQ As Boolean
 
     Private Sub DoOpenFromPC()
@@ -148,7 +148,7 @@ Partial Public Class frmFile
 
             ' Favorites are reloaded by posting to the UI thread and returning, so none of the
             ' tree reload below runs.
-            Me.BeginInvoke(New UpdateThumbnailOtherHandler(AddressOf UpdateThumbnailOther), New Object() {yBS1elhbDo})
+            Me.BeginInvoke(New UpdateThumbnailOtherHandler(AddressOf UpdateThumbnailOther), New Object() {mMyFavoriteListView})
 
             Exit Sub
 
@@ -156,11 +156,11 @@ Partial Public Class frmFile
 
             ' Reloading the file-sharing root first clears both flags and the cached package map
             ' so the load starts fresh.
-            If n.Name = amb Then
+            If n.Name = mSharingNodeName Then
 
                 IXf1HgnIuQ = False
-                FEk1AEw0Ig = False
-                q0p1vB2IRw.Clear()
+                mSharingPackagesLoaded = False
+                mSharingPackages.Clear()
 
                 LoadTreeNodes(TreeNodeType.FileSharing, tvwLeft.SelectedNode)
 
@@ -234,7 +234,7 @@ Partial Public Class frmFile
 
                     Dim b As Boolean
 
-                    b = DaOREIuYbm.Delete_FavoritePath(mDevice.uniqueDeviceID, pathList)
+                    b = mFavoriteDB.Delete_FavoritePath(mDevice.uniqueDeviceID, pathList)
 
                     ' Rows are removed only if the database delete reports success. Otherwise the
                     ' list is left unchanged, but the count label is still refreshed.
@@ -415,7 +415,7 @@ Partial Public Class frmFile
         activeView.Items.Add(addListItem)
 
         ' Records that the label edit about to start belongs to a new folder.
-        EWO1NYKfQy = LabelEditType.NewFolder
+        mLabelEditType = LabelEditType.NewFolder
 
         ' start rename
         addListItem.BeginEdit()
@@ -447,7 +447,7 @@ Partial Public Class frmFile
         ' start rename
         activeView.SelectedItems(0).BeginEdit()
 
-        EWO1NYKfQy = LabelEditType.Rename
+        mLabelEditType = LabelEditType.Rename
 
     End Sub
 

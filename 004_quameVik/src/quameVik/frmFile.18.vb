@@ -5,29 +5,29 @@ Namespace quameVik
 Partial Public Class frmFile
     Inherits frmFileBase
 
-    Private puV1fDk47Q As Dictionary(Of TreeNodeType, System.Threading.Thread)
-    Private aly As Dictionary(Of String, System.Threading.Thread)
+    Private mThumbnailThreads As Dictionary(Of TreeNodeType, System.Threading.Thread)
+    Private mLoadThreads As Dictionary(Of String, System.Threading.Thread)
 
 #Region "Event Enable"
     ''' <summary>
     ''' Marshals to the UI thread because the image lists belong to controls. Both copies are
     ''' cleared first so re-adding the same keys does not duplicate entries.
     ''' </summary>
-    Private Sub ZDum8yhU3r()
+    Private Sub CopyImageLists()
         If Me.InvokeRequired Then
-            Me.Invoke(New MethodInvoker(AddressOf ZDum8yhU3r))
+            Me.Invoke(New MethodInvoker(AddressOf CopyImageLists))
         Else
-            Me.gHK1Oq0sfQ.Images.Clear()
-            Me.GgJ10kBkag.Images.Clear()
+            Me.mSmallImageListCopy.Images.Clear()
+            Me.mLargeImageListCopy.Images.Clear()
             For Each key As String In Me.imlSmall.Images.Keys
-                Me.gHK1Oq0sfQ.Images.Add(key, Me.imlSmall.Images.Item(key))
+                Me.mSmallImageListCopy.Images.Add(key, Me.imlSmall.Images.Item(key))
             Next
 
             For Each v As String In Me.imlLarge.Images.Keys
                 Dim img As System.Drawing.Image
                 ' Large images are refitted to the large list's own ImageSize before being copied.
                 img = Welmero.CoreFoundation.Utility.GetThumbnail(Me.imlLarge.Images.Item(v), Me.imlLarge.ImageSize, False)
-                Me.GgJ10kBkag.Images.Add(v, img)
+                Me.mLargeImageListCopy.Images.Add(v, img)
             Next
             Application.DoEvents()
         End If
@@ -40,16 +40,16 @@ Partial Public Class frmFile
     ''' <summary>
     ''' Passes False, so the device is always asked whether the folder has subdirectories.
     ''' </summary>
-    Private Sub amy(ByVal node As System.Windows.Forms.TreeNode)
-        Me.Z8lm6VVE89(node, False)
+    Private Sub AddPlaceholder(ByVal node As System.Windows.Forms.TreeNode)
+        Me.AddPlaceholderChild(node, False)
     End Sub
     ''' <summary>
     ''' When hasChildren is True the device is not queried and the placeholder is always added.
     ''' </summary>
-    Private Sub Z8lm6VVE89(ByVal node As System.Windows.Forms.TreeNode, ByVal hasChildren As Boolean)
-        Me.K9xmzbyK7V(node, hasChildren, Me.mDevice.DefaultAfcHandle)
+    Private Sub AddPlaceholderChild(ByVal node As System.Windows.Forms.TreeNode, ByVal hasChildren As Boolean)
+        Me.AddPlaceholderByAfc(node, hasChildren, Me.mDevice.DefaultAfcHandle)
     End Sub
-    Private Sub K9xmzbyK7V(ByVal node As System.Windows.Forms.TreeNode, ByVal hasChildren As Boolean, ByVal afcHandle As IntPtr)
+    Private Sub AddPlaceholderByAfc(ByVal node As System.Windows.Forms.TreeNode, ByVal hasChildren As Boolean, ByVal afcHandle As IntPtr)
         If Not hasChildren Then
             If Not Me.mDevice.HasDirectories(afcHandle, node.Name) Then
                 Exit Sub
@@ -66,7 +66,7 @@ Partial Public Class frmFile
     ''' <summary>
     ''' Any product that is not an iPad uses the iPhone folder icon.
     ''' </summary>
-    Private Sub d7hann7NO1()
+    Private Sub AddFolderIcon()
         Dim pType As String = ""
         pType = Me.mDevice.ProductType
         If pType.ToLower.StartsWith("ipad") Then
@@ -85,7 +85,7 @@ Partial Public Class frmFile
     ''' The mnuGo text is a format string; only iPhone products fill in a name, others get an empty
     ''' one.
     ''' </summary>
-    Private Function dhdamuuvRI() As String
+    Private Function GetGoMenuTitle() As String
         Dim tpy As String = Me.mDevice.ProductType
         Dim goTitle As String = Language("mnuGo")
         If tpy.ToLower().StartsWith("ipad") Then
@@ -106,7 +106,7 @@ Partial Public Class frmFile
     ''' Writing needs a non-empty right list; under file sharing the device connection must also be
     ''' complete.
     ''' </summary>
-    Private Function Fv2aaHQHQ8() As Boolean
+    Private Function CanWrite() As Boolean
         Dim enable As Boolean = False
 
         enable = Me.lvwRight.Items.Count > 0
@@ -125,9 +125,9 @@ Partial Public Class frmFile
     ''' <summary>
     ''' Same as write permission, plus at least one selected item.
     ''' </summary>
-    Private Function WAOaEZefwN() As Boolean
+    Private Function CanDelete() As Boolean
         Dim enable As Boolean = False
-        enable = Me.Fv2aaHQHQ8()
+        enable = Me.CanWrite()
         If Me.lvwRight.SelectedItems.Count = 0 Then
             enable = False
         End If
@@ -138,7 +138,7 @@ Partial Public Class frmFile
 #End Region
 
 #Region "Sync Permission"
-    Private Function AYyajhURKI() As Boolean
+    Private Function CanSync() As Boolean
         Dim enable As Boolean = False
 
         enable = Me.GetCurrentListView().Items.Count > 0
@@ -157,12 +157,12 @@ Partial Public Class frmFile
     ''' Only search results and the Root, Other, Media and UDisk views can enable this; all other
     ''' types stay disabled.
     ''' </summary>
-    Private Function GEUa1dZk78() As Boolean
+    Private Function CanDeleteSelectedItems() As Boolean
         Dim enable As Boolean = False
         Dim mListViewTemp As ListView = Nothing
         Select Case Me.mTreeNodeType
             Case TreeNodeType.FileSearch
-                mListViewTemp = Me.bKo1iLgVUL
+                mListViewTemp = Me.mSearchResultListView
             Case TreeNodeType.Root, TreeNodeType.Other, TreeNodeType.Media, TreeNodeType.UDisk
                 mListViewTemp = Me.mListView
         End Select
@@ -179,9 +179,9 @@ Partial Public Class frmFile
 
     ''' <summary>
     ''' Paste needs a selected tree node, a view other than favorites or search, a path other than
-    ''' amb, and files on the clipboard.
+    ''' mSharingNodeName, and files on the clipboard.
     ''' </summary>
-    Private Function wPMaRfxucR() As Boolean
+    Private Function CanPaste() As Boolean
         Dim enable As Boolean = False
         Dim mSelectPath As String = ""
         If Me.tvwLeft.SelectedNode Is Nothing Then
@@ -193,7 +193,7 @@ Partial Public Class frmFile
         Select Case Me.mTreeNodeType
             Case TreeNodeType.MyFavorite, TreeNodeType.FileSearch
             Case Else
-                If mSelectPath = Me.amb Then
+                If mSelectPath = Me.mSharingNodeName Then
                     enable = False
                 Else
                     ' Clipboard access requires the calling thread to be STA.
@@ -212,7 +212,7 @@ Partial Public Class frmFile
     ''' <summary>
     ''' Only the first selected item is checked; its Tag must start with "folder", ignoring case.
     ''' </summary>
-    Private Function amz() As Boolean
+    Private Function IsFolderSelected() As Boolean
         Dim enable As Boolean = False
         Dim listView As ListView
 
@@ -233,10 +233,10 @@ Partial Public Class frmFile
     ''' <summary>
     ''' Aborts every thumbnail thread not yet stopped, ignores abort errors, then empties the table.
     ''' </summary>
-    Private Sub QN9asnTCOX()
+    Private Sub StopThumbnailThreads()
         Dim thread As System.Threading.Thread
         Try
-            For Each thread In Me.puV1fDk47Q.Values
+            For Each thread In Me.mThumbnailThreads.Values
                 If thread.ThreadState <> Threading.ThreadState.Stopped Then
                     Try
                         thread.Abort()
@@ -245,22 +245,22 @@ Partial Public Class frmFile
                     End Try
                 End If
             Next
-            Me.puV1fDk47Q.Clear()
+            Me.mThumbnailThreads.Clear()
         Catch
         End Try
     End Sub
     ''' <summary>
     ''' The entry for the current path is removed whether or not its thread was still running.
     ''' </summary>
-    Private Sub tQsahOIe8I()
+    Private Sub StopLoadThread()
         Try
-            If Me.aly.ContainsKey(Me.mCurrentSelectPath) Then
-                If Me.aly.Item(Me.mCurrentSelectPath).ThreadState <> Threading.ThreadState.Stopped Then
-                    Me.aly.Item(Me.mCurrentSelectPath).Abort()
-                    Me.aly.Remove(Me.mCurrentSelectPath)
+            If Me.mLoadThreads.ContainsKey(Me.mCurrentSelectPath) Then
+                If Me.mLoadThreads.Item(Me.mCurrentSelectPath).ThreadState <> Threading.ThreadState.Stopped Then
+                    Me.mLoadThreads.Item(Me.mCurrentSelectPath).Abort()
+                    Me.mLoadThreads.Remove(Me.mCurrentSelectPath)
                     Application.DoEvents()
                 End If
-                Me.aly.Remove(Me.mCurrentSelectPath)
+                Me.mLoadThreads.Remove(Me.mCurrentSelectPath)
             End If
         Catch
         End Try
@@ -271,12 +271,12 @@ Partial Public Class frmFile
         Dim mListViewTemp As ListView = Nothing
         Select Case Me.mTreeNodeType
             Case TreeNodeType.FileSearch
-                mListViewTemp = Me.bKo1iLgVUL
+                mListViewTemp = Me.mSearchResultListView
             Case TreeNodeType.MyFavorite
-                mListViewTemp = Me.yBS1elhbDo
+                mListViewTemp = Me.mMyFavoriteListView
             ' File sharing and documents share one list view.
             Case TreeNodeType.FileSharing, TreeNodeType.Document
-                mListViewTemp = Me.JiF1Xq5cNo
+                mListViewTemp = Me.mSharingListView
             Case Else
                 mListViewTemp = Me.mListView
         End Select
@@ -289,7 +289,7 @@ Partial Public Class frmFile
     ''' the bare name; after that a number is appended, e.g. "Photo", then "Photo1", "Photo2", until
     ''' the device reports no such path.
     ''' </summary>
-    Private Function ana(ByVal folder As String, ByVal name As String) As String
+    Private Function GetUniqueName(ByVal folder As String, ByVal name As String) As String
         Dim oPath As String = ""
         Dim i As Integer = 0
         Dim afcHandle As IntPtr = Me.GetCurrentAfcHandle
@@ -303,15 +303,15 @@ Partial Public Class frmFile
         Return oPath
     End Function
     ''' <summary>
-    ''' Calls amu up to five times with the same arguments and returns True at the first success;
+    ''' Calls ReadAppPlist up to five times with the same arguments and returns True at the first success;
     ''' False means all five returned False.
     ''' </summary>
-    Private Function keiaJYOMQ6(ByVal path As String, ByRef first As String, ByRef second As String, Optional ByVal flag As Boolean = False) As Boolean
-        If Me.amu(path & "", first, second, flag) Then Return True
-        If Me.amu(path & "", first, second, flag) Then Return True
-        If Me.amu(path & "", first, second, flag) Then Return True
-        If Me.amu(path & "", first, second, flag) Then Return True
-        If Me.amu(path & "", first, second, flag) Then Return True
+    Private Function ReadAppPlistRetry(ByVal path As String, ByRef first As String, ByRef second As String, Optional ByVal flag As Boolean = False) As Boolean
+        If Me.ReadAppPlist(path & "", first, second, flag) Then Return True
+        If Me.ReadAppPlist(path & "", first, second, flag) Then Return True
+        If Me.ReadAppPlist(path & "", first, second, flag) Then Return True
+        If Me.ReadAppPlist(path & "", first, second, flag) Then Return True
+        If Me.ReadAppPlist(path & "", first, second, flag) Then Return True
         Return False
     End Function
 #End Region

@@ -16,11 +16,11 @@ Partial Public Class frmFile
 
     ''' <summary>
     ''' Runs on the UI thread. It renames tree nodes and list items to the display names returned by
-    ''' keiaJYOMQ6, and gives the UI time to process events while it loads.
+    ''' ReadAppPlistRetry, and gives the UI time to process events while it loads.
     ''' </summary>
     Private Sub AddDirectory(ByVal e As ThreadPara, ByVal node As TreeNode)
         If InvokeRequired Then
-            Invoke(New aMrX1LmHmGhIW0MlSKG(AddressOf AddDirectory), New Object() {e, node})
+            Invoke(New AddDirectoryHandler(AddressOf AddDirectory), New Object() {e, node})
         Else
             Dim displayName As String = String.Empty
             Dim iconPath As String = String.Empty
@@ -33,7 +33,7 @@ Partial Public Class frmFile
                             Exit For
                         End If
                         If child IsNot Nothing Then
-                            If keiaJYOMQ6(child.Name, displayName, iconPath, e.LoadDetail) Then
+                            If ReadAppPlistRetry(child.Name, displayName, iconPath, e.LoadDetail) Then
                                 If child.Text <> displayName Then
                                     dictText.Add(child, displayName)
                                 End If
@@ -72,7 +72,7 @@ Partial Public Class frmFile
                                     ' The app path is the child folder joined to the matching file
                                     ' name. The icon is looked up relative to this path.
                                     Dim appPath As String = child.Name & msString(147658) & fileName
-                                    If keiaJYOMQ6(appPath, displayName, iconPath, e.LoadDetail) Then
+                                    If ReadAppPlistRetry(appPath, displayName, iconPath, e.LoadDetail) Then
                                         If child.Text <> displayName Then
                                             dictText.Add(child, displayName)
                                         End If
@@ -148,7 +148,7 @@ Partial Public Class frmFile
     ''' </summary>
     Private Sub CacheRemoteIcon(ByVal filePath As String, ByVal sys As String)
         If InvokeRequired Then
-            Invoke(New PQu6N1mMLEPUF5bXj0P(AddressOf CacheRemoteIcon), New Object() {filePath, sys})
+            Invoke(New CacheRemoteIconHandler(AddressOf CacheRemoteIcon), New Object() {filePath, sys})
         Else
             ' Both lists are filled together, so a key in ImageList3 means ImageList2 already has
             ' its entry.
@@ -170,7 +170,7 @@ Partial Public Class frmFile
     Private Sub CacheRemoteIcomx4(ByVal filePath As String, ByVal sys As String)
 
         If InvokeRequired Then
-            Invoke(New PQu6N1mMLEPUF5bXj0P(AddressOf CacheRemoteIcomx4), New Object() {filePath, sys})
+            Invoke(New CacheRemoteIconHandler(AddressOf CacheRemoteIcomx4), New Object() {filePath, sys})
         Else
             If ImageList4.Images.ContainsKey(filePath) Then
                 Return

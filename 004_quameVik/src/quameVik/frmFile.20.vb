@@ -21,14 +21,14 @@ Partial Public Class frmFile
     Inherits frmFileBase
 
 #Region " Field "
-    Private VrP1PKDbMV As String
-    Private kCe1kGdFK9 As FileSharingType
-    Private OC416Dksyl As String
-    Private T6D1zPTK9q As String
-    Private e2QRnpKDbD As String
-    Private LCtRm1LE6o As String
-    Private byBRalE4IH As String
-    Private qLDRZsTSsn As Boolean
+    Private mLocatePath As String
+    Private mSelectedSharingType As FileSharingType
+    Private mInstallousTitle As String
+    Private mCydiaTitle As String
+    Private mJailbreakTitle As String
+    Private mMediaTitle As String
+    Private mUserFolderTitle As String
+    Private mShowUserFolder As Boolean
 
 #End Region
 
@@ -106,9 +106,9 @@ Partial Public Class frmFile
                 Select Case mTreeNodeType
                     Case TreeNodeType.Music, TreeNodeType.Application, TreeNodeType.Video,
                          TreeNodeType.ICloudBackup, TreeNodeType.ICloudDocument, TreeNodeType.Photo
-                        SwitchView(mListView, CHb1Y0442s)
+                        SwitchView(mListView, mAppListViewMode)
                     Case Else
-                        SwitchView(mListView, VNv1bE94rc)
+                        SwitchView(mListView, mListViewMode)
                 End Select
                 Dim subItems = DirectCast(mDevice, iPhoneDevice).GetFileList(domain, targetPath, True)
                 For Each item In subItems
@@ -133,7 +133,7 @@ Partial Public Class frmFile
                                 parentListViewItemList.Add(itemX)
                             Else
                                 If mFormType = FileFormType.Document Then
-                                    Select Case kCe1kGdFK9
+                                    Select Case mSelectedSharingType
                                         Case FileSharingType.Documentation
                                             ' The extension check is case sensitive under Option
                                             ' Compare Binary, so ".PLIST" does not match.
@@ -186,7 +186,7 @@ Partial Public Class frmFile
                 ' iTunes backup media folder are listed after the normal files. Its subfolders are
                 ' not listed.
                 If mFormType = FileFormType.Document AndAlso
-                 kCe1kGdFK9 = FileSharingType.Univermsal AndAlso targetPath = LocalDirectory.FileSharing_Document AndAlso
+                 mSelectedSharingType = FileSharingType.Univermsal AndAlso targetPath = LocalDirectory.FileSharing_Document AndAlso
                   mDevice.Exists(domain, iPhoneDevice.iTunesBackup_Media) Then
                     Dim subItems1 = DirectCast(mDevice, iPhoneDevice).GetFileList(domain, iPhoneDevice.iTunesBackup_Media, True)
                     For Each item1 In subItems1
@@ -218,7 +218,7 @@ Partial Public Class frmFile
                     If mListView.View = View.LargeIcon Then
                         ' Thumbnails are only needed in LargeIcon view. BeginInvoke queues the
                         ' update on the UI thread, so this worker does not wait for it.
-                        BeginInvoke(New tucpIhmgkVyPeqPWpMg(AddressOf UpdateThumbnailOther),
+                        BeginInvoke(New UpdateThumbnailHandler(AddressOf UpdateThumbnailOther),
                              New Object() {mListView})
                     End If
                 End If
@@ -227,10 +227,10 @@ Partial Public Class frmFile
                 DoActionAfterAllTaskDone(Me, para, selectedNode)
                 ' The entry is removed only if the thread registered for this path carries this
                 ' load's name. A newer load of the same path keeps its entry.
-                If aly.ContainsKey(para.Path) Then
-                    Dim thread = aly(para.Path)
+                If mLoadThreads.ContainsKey(para.Path) Then
+                    Dim thread = mLoadThreads(para.Path)
                     If thread.Name = para.ThreadName Then
-                        aly.Remove(para.Path)
+                        mLoadThreads.Remove(para.Path)
                     End If
                 End If
                 ' This runs after the list is filled, so the remembered item can be found by its
@@ -260,7 +260,7 @@ Partial Public Class frmFile
     Private Sub LoadFileItem(ByVal itemCount As Integer)
         Dim showEmpty As Boolean = False
         If InvokeRequired Then
-            BeginInvoke(New FJL4bBmDSypj0AfSghm(AddressOf LoadFileItem), New Object() {itemCount})
+            BeginInvoke(New LoadFileItemHandler(AddressOf LoadFileItem), New Object() {itemCount})
             Return
         End If
         If mFormType = FileFormType.EBook OrElse mFormType = FileFormType.Video OrElse mFormType = FileFormType.Document Then
@@ -281,15 +281,15 @@ Partial Public Class frmFile
     Private Sub SelectLocatedItem()
         If InvokeRequired Then
             ' Invoke is synchronous, so the calling worker waits until the selection is applied.
-            Invoke(New l(AddressOf SelectLocatedItem))
+            Invoke(New UiCallback(AddressOf SelectLocatedItem))
         Else
-            If Not GetCurrentListView().Items.ContainsKey(VrP1PKDbMV) Then
+            If Not GetCurrentListView().Items.ContainsKey(mLocatePath) Then
                 Return
             End If
             With GetCurrentListView()
                 ' Items before the match are deselected, and the loop stops at the match.
                 For Each item As ListViewItem In .Items
-                    If item.Name = VrP1PKDbMV Then
+                    If item.Name = mLocatePath Then
                         item.Selected = True
                         item.EnsureVisible()
                         Exit For
@@ -334,10 +334,10 @@ Partial Public Class frmFile
             SystemRootString)
         listItem.Add(Item)
 
-        ' The same label e2QRnpKDbD points at FileAssociatedApp here, but at the iTunes backup
+        ' The same label mJailbreakTitle points at FileAssociatedApp here, but at the iTunes backup
         ' media folder on jailbroken devices.
         If Not mDevice.Jailbreaked Then
-            Item = CreateListviewItem(e2QRnpKDbD,
+            Item = CreateListviewItem(mJailbreakTitle,
                 ImageName.Folder,
                 New String() {"", Language.GetString(LanguageKey.Jailbreak), "", "", ""},
                 FileAssociatedApp)
@@ -345,9 +345,9 @@ Partial Public Class frmFile
         Else
             index = 4
 
-            If qLDRZsTSsn Then
+            If mShowUserFolder Then
                 Item = CreateListviewItem(
-                    byBRalE4IH,
+                    mUserFolderTitle,
                     ImageName.Folder,
                     New String() {"", Language.GetString(LanguageKey.UserFolder), "", "", ""},
                     UserFolderString)
@@ -356,7 +356,7 @@ Partial Public Class frmFile
 
             If mDevice.Exists(mDevice.iPath.InstallousFolder) Then
                 Item = CreateListviewItem(
-                    OC416Dksyl,
+                    mInstallousTitle,
                     ImageName.Folder,
                     New String() {"", Language.GetString(LanguageKey.InstalousFolder), "", "", ""},
                     mDevice.iPath.InstallousFolder)
@@ -366,7 +366,7 @@ Partial Public Class frmFile
 
             If mDevice.Exists(mDevice.iPath.CydiaInstallFolder) Then
                 Item = CreateListviewItem(
-                    T6D1zPTK9q,
+                    mCydiaTitle,
                     ImageName.Folder,
                     New String() {"", Language.GetString(LanguageKey.CydiaDownloadFolder), "", "", ""},
                     mDevice.iPath.CydiaInstallFolder)
@@ -374,14 +374,14 @@ Partial Public Class frmFile
                 index += 1
             End If
 
-            Item = CreateListviewItem(e2QRnpKDbD,
+            Item = CreateListviewItem(mJailbreakTitle,
                 ImageName.Folder,
                 New String() {"", Language.GetString(LanguageKey.Jailbreak), "", "", ""},
                 mDevice.iPath.iTunesBkMediaFolder)
             listItem.Add(Item)
 
             Item = CreateListviewItem(
-                LCtRm1LE6o,
+                mMediaTitle,
                 ImageName.Folder,
                 New String() {"", Language.GetString(LanguageKey.MediaFolder), "", "", ""},
                 mDevice.iPath.MediaFolder)
@@ -410,10 +410,10 @@ Partial Public Class frmFile
         UpdateButtonStatus()
 
         UpdateListViewItemCount(index)
-        ' Thumbnails follow the VNv1bE94rc view setting rather than the view the list currently
+        ' Thumbnails follow the mListViewMode view setting rather than the view the list currently
         ' shows.
-        If VNv1bE94rc = View.LargeIcon Then
-            BeginInvoke(New tucpIhmgkVyPeqPWpMg(AddressOf UpdateThumbnailOther),
+        If mListViewMode = View.LargeIcon Then
+            BeginInvoke(New UpdateThumbnailHandler(AddressOf UpdateThumbnailOther),
                         New Object() {mListView})
 
         End If

@@ -10,7 +10,7 @@ Partial Public Class frmFile
     Inherits frmFileBase
 
     'documents节点文件数据
-    Private amd As Dictionary(Of FileSharingType, String)
+    Private mOpenWithApps As Dictionary(Of FileSharingType, String)
 
     ''' <summary>
     ''' Types not listed return an empty string.
@@ -121,8 +121,8 @@ Partial Public Class frmFile
             End If
         End If
 
-        ' The dialog is opened for the category currently held in kCe1kGdFK9.
-        Dim dlgApps = New frmFileAppList(mApplication, mDevice, kCe1kGdFK9)
+        ' The dialog is opened for the category currently held in mSelectedSharingType.
+        Dim dlgApps = New frmFileAppList(mApplication, mDevice, mSelectedSharingType)
         If dlgApps.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             SetOpenWithApp(dlgApps.AppItem)
         End If
@@ -138,21 +138,21 @@ Partial Public Class frmFile
         ' Existing children are dropped before the node is refilled below. The chosen app is then
         ' stored in memory and saved under this device and category.
         node.Nodes.Clear()
-        amd(kCe1kGdFK9) = strAppKey
-        Welmero.CoreFoundation.MusicDB.Instance().Insert_OpenWith_Soft(mDevice.Identifier, kCe1kGdFK9, strAppKey)
+        mOpenWithApps(mSelectedSharingType) = strAppKey
+        Welmero.CoreFoundation.MusicDB.Instance().Insert_OpenWith_Soft(mDevice.Identifier, mSelectedSharingType, strAppKey)
         If node IsNot Nothing Then
-            Gt2aYYLRqq(TreeNodeType.FileTypeNode, tvwLeft.SelectedNode)
+            ReloadNodes(TreeNodeType.FileTypeNode, tvwLeft.SelectedNode)
         End If
     End Sub
 
     Private Sub ReloadPackageReader(ByVal sender As Object, e As EventArgs)
         mCancel = False
-        fbZYeHsoA()
+        ShowAppsLoading()
         Dim strKey As String
         ' The cache key joins the form name and device identifier, lowercased, so each device
         ' loads its own entry.
         strKey = Me.Name & mDevice.Identifier
-        oLZRJDnFNK.Load(strKey.ToLower(), False)
+        mAppPackageReader.Load(strKey.ToLower(), False)
     End Sub
 
     Private Sub OnFormLoaded(ByVal sender As Object, e As EventArgs)
@@ -164,7 +164,7 @@ Partial Public Class frmFile
                 ' built by hand.
                 tvwLeft.SelectedNode = tvwLeft.SelectedNode
                 Dim args As New TreeViewEventArgs(tvwLeft.SelectedNode)
-                amm(tvwLeft, args)
+                OnNodeSelected(tvwLeft, args)
             Else
                 ' Searches all levels for a node whose key equals the device's documents folder
                 ' path.
@@ -199,8 +199,8 @@ Partial Public Class frmFile
 
         ' The package list is fetched only once per form. The flag is set only when at least one
         ' package came back, so an empty or Nothing result is fetched again on the next call.
-        If Not FEk1AEw0Ig AndAlso q0p1vB2IRw.Count = 0 Then
-            anh(False, node)
+        If Not mSharingPackagesLoaded AndAlso mSharingPackages.Count = 0 Then
+            ShowNodeLoading(False, node)
 
             '获取本地通过文档共享的软件列表
             Dim lists As List(Of FileSharingPackageInfo) = iPhoneDeviceHelper.GetFileSharingPackagesWithoutIcon(mDevice, True, False)
@@ -209,19 +209,19 @@ Partial Public Class frmFile
                     For Each info In lists
                         ' On duplicate identifiers the first entry is kept and later ones are
                         ' skipped, so Add cannot throw.
-                        If q0p1vB2IRw.ContainsKey(info.Identifier) Then
+                        If mSharingPackages.ContainsKey(info.Identifier) Then
                             Continue For
                         End If
-                        q0p1vB2IRw.Add(CType(info, PackageInfo).Identifier, info)
+                        mSharingPackages.Add(CType(info, PackageInfo).Identifier, info)
                     Next
-                    FEk1AEw0Ig = True
+                    mSharingPackagesLoaded = True
                 End If
             End If
 
-            anh(True, node)
+            ShowNodeLoading(True, node)
         End If
 
-        anm()
+        ListSharingApps()
         RecordNodeLoad(node)
     End Sub
 
@@ -233,21 +233,21 @@ Partial Public Class frmFile
         Loop
 
         ' iPad and UsbDev are matched on the full path, the others on the node name. If nothing
-        ' matches, kCe1kGdFK9 keeps the category it had before.
+        ' matches, mSelectedSharingType keeps the category it had before.
         If node.Name = FileSharingType.Audio.ToString() Then
-            kCe1kGdFK9 = FileSharingType.Audio
+            mSelectedSharingType = FileSharingType.Audio
         ElseIf GetFullPath(node) = FileSharingType.iPad.ToString() Then
-            kCe1kGdFK9 = FileSharingType.iPad
+            mSelectedSharingType = FileSharingType.iPad
         ElseIf node.Name = FileSharingType.Photo.ToString() Then
-            kCe1kGdFK9 = FileSharingType.Photo
+            mSelectedSharingType = FileSharingType.Photo
         ElseIf node.Name = FileSharingType.Video.ToString() Then
-            kCe1kGdFK9 = FileSharingType.Video
+            mSelectedSharingType = FileSharingType.Video
         ElseIf GetFullPath(node) = FileSharingType.UsbDev.ToString() Then
-            kCe1kGdFK9 = FileSharingType.UsbDev
+            mSelectedSharingType = FileSharingType.UsbDev
         ElseIf node.Name = FileSharingType.iPhone.ToString() Then
-            kCe1kGdFK9 = FileSharingType.iPhone
+            mSelectedSharingType = FileSharingType.iPhone
         ElseIf node.Name = FileSharingType.Document.ToString() Then
-            kCe1kGdFK9 = FileSharingType.Document
+            mSelectedSharingType = FileSharingType.Document
         End If
     End Sub
 

@@ -10,7 +10,7 @@ Partial Public Class frmFile
 #Region "字段"
 
 
-    Private LkBRjTTW6P As HouseArrestType
+    Private mAppHouseArrestType As HouseArrestType
 
 #End Region
 
@@ -18,24 +18,24 @@ Partial Public Class frmFile
 
     Private Sub SetDefaultOpenWithApps()
         Dim mAppInfo As Welmero.CoreFoundation.FileSharingPackageInfo
-        For Each mAppInfo In Me.q0p1vB2IRw.Values
+        For Each mAppInfo In Me.mSharingPackages.Values
             ' For each unfilled type, the first matching app in the dictionary's order wins. Later
             ' matches find a sharing app already set.
             If mAppInfo.Identifier = S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151620) OrElse mAppInfo.Identifier = S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151680) Then
                 ' A type is filled only when its current app is not a sharing app, so a choice
-                ' that is still installed is kept. amd must already hold a key for every type used
+                ' that is still installed is kept. mOpenWithApps must already hold a key for every type used
                 ' here, or the indexer throws KeyNotFoundException.
-                If Not Me.IsSharingApp(Me.amd(Welmero.CoreFoundation.FileSharingType.Music)) Then Me.amd(Welmero.CoreFoundation.FileSharingType.Music) = mAppInfo.Identifier
-                If Not Me.IsSharingApp(Me.amd(Welmero.CoreFoundation.FileSharingType.Player)) Then Me.amd(Welmero.CoreFoundation.FileSharingType.Player) = mAppInfo.Identifier
-                If Not Me.IsSharingApp(Me.amd(Welmero.CoreFoundation.FileSharingType.PDF)) Then Me.amd(Welmero.CoreFoundation.FileSharingType.PDF) = mAppInfo.Identifier
-                If Not Me.IsSharingApp(Me.amd(Welmero.CoreFoundation.FileSharingType.Zip)) Then
-                    Me.amd(Welmero.CoreFoundation.FileSharingType.Zip) = mAppInfo.Identifier
+                If Not Me.IsSharingApp(Me.mOpenWithApps(Welmero.CoreFoundation.FileSharingType.Music)) Then Me.mOpenWithApps(Welmero.CoreFoundation.FileSharingType.Music) = mAppInfo.Identifier
+                If Not Me.IsSharingApp(Me.mOpenWithApps(Welmero.CoreFoundation.FileSharingType.Player)) Then Me.mOpenWithApps(Welmero.CoreFoundation.FileSharingType.Player) = mAppInfo.Identifier
+                If Not Me.IsSharingApp(Me.mOpenWithApps(Welmero.CoreFoundation.FileSharingType.PDF)) Then Me.mOpenWithApps(Welmero.CoreFoundation.FileSharingType.PDF) = mAppInfo.Identifier
+                If Not Me.IsSharingApp(Me.mOpenWithApps(Welmero.CoreFoundation.FileSharingType.Zip)) Then
+                    Me.mOpenWithApps(Welmero.CoreFoundation.FileSharingType.Zip) = mAppInfo.Identifier
                 End If
-                If Not Me.IsSharingApp(Me.amd(Welmero.CoreFoundation.FileSharingType.Document)) Then Me.amd(Welmero.CoreFoundation.FileSharingType.Document) = mAppInfo.Identifier
+                If Not Me.IsSharingApp(Me.mOpenWithApps(Welmero.CoreFoundation.FileSharingType.Document)) Then Me.mOpenWithApps(Welmero.CoreFoundation.FileSharingType.Document) = mAppInfo.Identifier
 
             ElseIf mAppInfo.Identifier = S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151732) OrElse mAppInfo.Identifier = S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151786) Then
-                If Not Me.IsSharingApp(Me.amd(Welmero.CoreFoundation.FileSharingType.Movie)) Then
-                    Me.amd(Welmero.CoreFoundation.FileSharingType.Movie) = mAppInfo.Identifier
+                If Not Me.IsSharingApp(Me.mOpenWithApps(Welmero.CoreFoundation.FileSharingType.Movie)) Then
+                    Me.mOpenWithApps(Welmero.CoreFoundation.FileSharingType.Movie) = mAppInfo.Identifier
                 End If
             End If
         Next
@@ -44,7 +44,7 @@ Partial Public Class frmFile
     End Sub
 
     Private Function IsSharingApp(identifier As String) As Boolean
-        Return Me.q0p1vB2IRw.ContainsKey(identifier)
+        Return Me.mSharingPackages.ContainsKey(identifier)
     End Function
 
 #End Region
@@ -62,15 +62,15 @@ Partial Public Class frmFile
             Me.Invoke(New Action(Of TreeNode)(AddressOf Me.RefreshSelectedNode), New Object() {node})
         Else
             Me.UpdateNodeText(node)
-            Me.amx(tvwLeft.SelectedNode.ToString())
-            Me.UpdateListViewItemCount(Me.JiF1Xq5cNo.Items.Count)
+            Me.AddPathHistory(tvwLeft.SelectedNode.ToString())
+            Me.UpdateListViewItemCount(Me.mSharingListView.Items.Count)
         End If
     End Sub
 
 #End Region    '事件处理 节点选择
 
     Private Sub UpdateNodeText(node As TreeNode)
-        If Me.kCe1kGdFK9 = Welmero.CoreFoundation.FileSharingType.Other Then
+        If Me.mSelectedSharingType = Welmero.CoreFoundation.FileSharingType.Other Then
             Me.btnUseOtherApp.Visible = False
         Else
             Me.btnUseOtherApp.Visible = True
@@ -79,7 +79,7 @@ Partial Public Class frmFile
         ' Nodes whose name starts with this prefix keep their caption.
         If node.Name.StartsWith(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151836)) Then Return
 
-        Select Case Me.kCe1kGdFK9
+        Select Case Me.mSelectedSharingType
             Case Welmero.CoreFoundation.FileSharingType.Music
                 Me.SetNodeText(node, Language.GetString(S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(151842)))
             Case Welmero.CoreFoundation.FileSharingType.Player
@@ -121,7 +121,7 @@ Partial Public Class frmFile
         Dim mSelectedNode As TreeNode
         ' Only the document form, or the Other type, goes on to open an app. Every other case just
         ' hides the loading panel.
-        If Me.mFormType <> FileFormType.Document AndAlso Me.kCe1kGdFK9 <> Welmero.CoreFoundation.FileSharingType.Other Then
+        If Me.mFormType <> FileFormType.Document AndAlso Me.mSelectedSharingType <> Welmero.CoreFoundation.FileSharingType.Other Then
             Me.pnlLoading.SendToBack()
             Exit Sub
         End If
@@ -131,34 +131,34 @@ Partial Public Class frmFile
 
         mSelectedNode = Me.tvwLeft.SelectedNode
         If AppInfo Is Nothing Then
-            Me.DZHaOwy6Gr()
-            Me.d1Glvactn(mSelectedNode, True, False)
+            Me.ClearFileList()
+            Me.LoadNodeFiles(mSelectedNode, True, False)
             Return
         End If
 
-        Me.UDWa0xPDZ1(False, False, False, False, False, False)
+        Me.ShowPanels(False, False, False, False, False, False)
 
         ' Reopen the app's document area only when the selected app changed or no handle is held;
         ' otherwise the current handle is reused.
-        If Not AppInfo.Identifier = Me.Lgk1SX0lqa OrElse Me.miTunesFileSharingAfc = IntPtr.Zero Then
-            Me.Lgk1SX0lqa = AppInfo.Identifier
-            Me.miTunesFileSharingAfc = Me.mDevice.GetHouseArrestAfc(AppInfo.Identifier, Me.LkBRjTTW6P, False)
+        If Not AppInfo.Identifier = Me.mCurrentAppIdentifier OrElse Me.miTunesFileSharingAfc = IntPtr.Zero Then
+            Me.mCurrentAppIdentifier = AppInfo.Identifier
+            Me.miTunesFileSharingAfc = Me.mDevice.GetHouseArrestAfc(AppInfo.Identifier, Me.mAppHouseArrestType, False)
         End If
 
         ' One retry after half a second. If the second attempt also returns no handle, the view is
         ' put into its failed state and nothing is listed.
         If Me.miTunesFileSharingAfc = IntPtr.Zero Then
             Welmero.CoreFoundation.Utility.WaitSeconds(0.5)
-            Me.miTunesFileSharingAfc = Me.mDevice.GetHouseArrestAfc(AppInfo.Identifier, Me.LkBRjTTW6P, False)
+            Me.miTunesFileSharingAfc = Me.mDevice.GetHouseArrestAfc(AppInfo.Identifier, Me.mAppHouseArrestType, False)
         End If
 
         If Me.miTunesFileSharingAfc = IntPtr.Zero Then
-            Me.UDWa0xPDZ1(True, False, False, False, False, True)
+            Me.ShowPanels(True, False, False, False, False, True)
             Return
         End If
 
-        Me.SetCurrentApp(Me.Lgk1SX0lqa, Me.Lgk1SX0lqa)
-        Me.WOLaAFq6KX(mSelectedNode)
+        Me.SetCurrentApp(Me.mCurrentAppIdentifier, Me.mCurrentAppIdentifier)
+        Me.ShowSharingApp(mSelectedNode)
         mFirstItem = False
         ' A node with no children, or with a single child whose text is empty, is treated as
         ' loading its first level.
@@ -166,9 +166,9 @@ Partial Public Class frmFile
             mFirstItem = True
         End If
 
-        Me.d1Glvactn(mSelectedNode, True, mFirstItem)
+        Me.LoadNodeFiles(mSelectedNode, True, mFirstItem)
 
-        Me.UpdateListViewItemCount(Me.JiF1Xq5cNo.Items.Count)
+        Me.UpdateListViewItemCount(Me.mSharingListView.Items.Count)
     End Sub
 
 
@@ -178,16 +178,16 @@ Partial Public Class frmFile
         Else
             ' The flag is cleared before the pass, so only the first call after it is set does any
             ' work.
-            If Me.xnq13OIQ0e Then
-                Me.xnq13OIQ0e = False
+            If Me.mAppsChanged Then
+                Me.mAppsChanged = False
                 Dim Dictionary As New Dictionary(Of Welmero.CoreFoundation.FileSharingType, String)()
                 ' Replacements are gathered in a separate dictionary and applied afterwards,
-                ' because assigning into amd while enumerating its Keys would throw
+                ' because assigning into mOpenWithApps while enumerating its Keys would throw
                 ' InvalidOperationException.
-                For Each item As Welmero.CoreFoundation.FileSharingType In Me.amd.Keys
+                For Each item As Welmero.CoreFoundation.FileSharingType In Me.mOpenWithApps.Keys
                     ' Only types whose chosen app is no longer a sharing app get a default. Other
                     ' is never reset, and Movie's default depends on the device product type.
-                    If Not Me.q0p1vB2IRw.ContainsKey(Me.amd(item)) Then
+                    If Not Me.mSharingPackages.ContainsKey(Me.mOpenWithApps(item)) Then
                         Select Case item
                             Case Welmero.CoreFoundation.FileSharingType.Music, Welmero.CoreFoundation.FileSharingType.Player, Welmero.CoreFoundation.FileSharingType.PDF, Welmero.CoreFoundation.FileSharingType.Zip, Welmero.CoreFoundation.FileSharingType.Document
                                 Dictionary.Add(item, S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(152212))
@@ -202,7 +202,7 @@ Partial Public Class frmFile
                 Next
 
                 For Each itm As Welmero.CoreFoundation.FileSharingType In Dictionary.Keys
-                    Me.amd(itm) = Dictionary(itm)
+                    Me.mOpenWithApps(itm) = Dictionary(itm)
                 Next
             End If
         End If

@@ -13,7 +13,7 @@ Namespace quameVik
 Partial Public Class frmFile
     Inherits frmFileBase
 
-    Private Qn319fJtWJ As String
+    Private mRootNodeKey As String
 
     Private Delegate Function GetSelectedNodesCallback() As TreeNode()
     Private Delegate Sub RefreshNodeCallback(ByVal updateNode As TreeNode)
@@ -37,7 +37,7 @@ Partial Public Class frmFile
         Dim guidTask As Guid
 
         intIndex = 1
-        Me.VrP1PKDbMV = strPath
+        Me.mLocatePath = strPath
 
         Dim nodesRoot As TreeNode() = Nothing
         ' Find must return at least one node here, because the last match is indexed directly and
@@ -46,14 +46,14 @@ Partial Public Class frmFile
             nodesRoot = Me.tvwLeft.Nodes.Find("MyFavorite", True)
             nodeCurrent = nodesRoot(nodesRoot.Length - 1)
         Else
-            nodesRoot = Me.tvwLeft.Nodes.Find(Me.Qn319fJtWJ, True)
+            nodesRoot = Me.tvwLeft.Nodes.Find(Me.mRootNodeKey, True)
             nodeCurrent = nodesRoot(nodesRoot.Length - 1)
         End If
 
         Dim strRootPath As String = nodeCurrent.FullPath
         ' Example: with the scan start at 1, "/a/b" yields "/a", then "/a/b". Node names are full
         ' paths, so each partial path is looked up by name.
-        If Me.Qn319fJtWJ <> "Folder" AndAlso mTreeNodeType = TreeNodeType.FileSearch Then
+        If Me.mRootNodeKey <> "Folder" AndAlso mTreeNodeType = TreeNodeType.FileSearch Then
             strRootPath = "/"
             intIndex = strRootPath.Length
         End If
@@ -64,9 +64,9 @@ Partial Public Class frmFile
             Me.LoadDirectory(paraLoad)
             ' The flag is cleared only for this programmatic expand. It is then set back to True,
             ' whatever it held before.
-            Me.pNS1W6h3f2 = False
+            Me.mSelectLoadsChildren = False
             nodeCurrent.Expand()
-            Me.pNS1W6h3f2 = True
+            Me.mSelectLoadsChildren = True
         End If
 
         strSubPath = ""
@@ -105,14 +105,14 @@ Partial Public Class frmFile
                 nodesFound = nodeCurrent.Nodes.Find(strSubPath, False)
             End While
 
-            nodeCurrent = lxsEZerU6R(nodesFound, strSubPath.ToLower())
+            nodeCurrent = FindNodeByPath(nodesFound, strSubPath.ToLower())
             If Not nodeCurrent.IsExpanded Then
                 guidTask = Guid.NewGuid()
                 Dim paraChild As New ThreadPara(guidTask.ToString(""), nodeCurrent.Name, nodeCurrent.FullPath, TreeNodeType.Other, False, True, True)
-                anc(paraChild)
-                Me.pNS1W6h3f2 = False
+                LoadChildDirectory(paraChild)
+                Me.mSelectLoadsChildren = False
                 nodeCurrent.Expand()
-                Me.pNS1W6h3f2 = True
+                Me.mSelectLoadsChildren = True
             End If
 
             ' Lets the tree repaint between levels, since each level may load a directory.
@@ -129,17 +129,17 @@ Partial Public Class frmFile
         Try
             ' Only one upload thread runs at a time: any unfinished one is aborted first. Errors
             ' from Abort are ignored.
-            If Not Me.RGwRDrglR1 Is Nothing Then
-                If Me.RGwRDrglR1.ThreadState <> Threading.ThreadState.Stopped Then
-                    Me.RGwRDrglR1.Abort()
+            If Not Me.mUploadThread Is Nothing Then
+                If Me.mUploadThread.ThreadState <> Threading.ThreadState.Stopped Then
+                    Me.mUploadThread.Abort()
                 End If
             End If
         Catch ex As Exception
         End Try
-        Me.RGwRDrglR1 = New Thread(AddressOf UploadToPhoneThreadRun)
+        Me.mUploadThread = New Thread(AddressOf UploadToPhoneThreadRun)
         ' A background thread does not keep the process alive after the form closes.
-        Me.RGwRDrglR1.IsBackground = True
-        Me.RGwRDrglR1.Start(liststrFilesToUpload)
+        Me.mUploadThread.IsBackground = True
+        Me.mUploadThread.Start(liststrFilesToUpload)
     End Sub
 
     Protected Overrides Sub AddNodesToCurrentNode(ByVal pair As KeyValuePair(Of String, String))
@@ -168,12 +168,12 @@ Partial Public Class frmFile
 
         ' Root-level items are placed under the type's root node rather than "/".
         If mTreeNodeType = TreeNodeType.Document AndAlso strFilePath = "/" Then
-            strFilePath = Me.kCe1kGdFK9.ToString()
+            strFilePath = Me.mSelectedSharingType.ToString()
         ElseIf mFormType = FileFormType.FileSharing OrElse _
             mFormType = FileFormType.Video OrElse _
             mFormType = FileFormType.EBook Then
             If strFilePath = "/" Then
-                strFilePath = Me.Lgk1SX0lqa
+                strFilePath = Me.mCurrentAppIdentifier
             End If
         End If
 
@@ -214,13 +214,13 @@ Partial Public Class frmFile
         End If
         ' Children are discarded and loaded again. The node is left collapsed.
         updateNode.Nodes.Clear()
-        amy(updateNode)
+        AddPlaceholder(updateNode)
         updateNode.Collapse()
     End Sub
 
     Protected Overrides Sub UploadFolderToPhone()
         ' Stops before opening the folder dialog when the check fails.
-        If Not DTuElEV1lQ() Then
+        If Not CanWriteFolder() Then
             Return
         End If
         Dim dialog As New FolderBrowserDialog
@@ -249,8 +249,8 @@ Partial Public Class frmFile
             Application.DoEvents()
             Me.pnlFileEmpty.Visible = blnEnable
 
-            If TypeOf Me.r5SRRgTujV Is frmVideo Then
-                CType(Me.r5SRRgTujV, frmVideo).tvwVideo.Enabled = blnEnable
+            If TypeOf Me.mParentForm Is frmVideo Then
+                CType(Me.mParentForm, frmVideo).tvwVideo.Enabled = blnEnable
             End If
         Catch ex As Exception
         End Try
@@ -344,7 +344,7 @@ Partial Public Class frmFile
 
     Private Sub lsvTransferHistory_MultiFilesItemDownloaded(ByVal sender As Object, ByVal e As MultiThreadDownloadEventArgs)
         Dim item As MultiThreadDownloadItem = CType(sender, MultiThreadDownloadItem)
-        NGvEiP7b48(item, DownloadStatus.DownloadCombining, 0)
+        UpdateDownloadStatus(item, DownloadStatus.DownloadCombining, 0)
     End Sub
 
 End Class

@@ -9,9 +9,9 @@ Partial Public Class frmFile
     Inherits frmFileBase
 
 #Region " Update Core "
-    Private Q0KRqxqR5P As CoreUpdateHelper
-    Private xiuRhyLaji As Welmero.AppUnion.iPhoneInstallHelper
-    Private ePsRT2VoH7 As String
+    Private mAppDownloadHelper As CoreUpdateHelper
+    Private mAppInstallHelper As Welmero.AppUnion.iPhoneInstallHelper
+    Private mDownloadingItemId As String
 #End Region
 #Region " MultiThreadDownloadItem Event "
     Private Sub tsdownload_Adding(item As MultiThreadDownloadItem)
@@ -25,7 +25,7 @@ Partial Public Class frmFile
     Public Sub OnTaskExist(item As MultiThreadDownloadItem, ByRef action As DownloadAction)
         ' An existing task for the tracked app that is being cancelled switches translate status
         ' back on.
-        If item.ItemInfo.[Class] = ResourceClass.Application AndAlso Me.ePsRT2VoH7 = item.ItemInfo.ItemId AndAlso action = DownloadAction.Cancel Then
+        If item.ItemInfo.[Class] = ResourceClass.Application AndAlso Me.mDownloadingItemId = item.ItemInfo.ItemId AndAlso action = DownloadAction.Cancel Then
             Me.UpdateTranslateStatus(True)
         End If
     End Sub
@@ -107,7 +107,7 @@ Partial Public Class frmFile
         ' Any application-class item passes this filter. So does an item whose id equals the
         ' tracked id, or whose identifier equals the connected device's identifier. Everything
         ' else is dropped.
-        If item.ItemInfo.[Class] = ResourceClass.Application OrElse Me.ePsRT2VoH7 = item.ItemInfo.ItemId OrElse item.ItemInfo.Identifier = Me.mDevice.Identifier Then
+        If item.ItemInfo.[Class] = ResourceClass.Application OrElse Me.mDownloadingItemId = item.ItemInfo.ItemId OrElse item.ItemInfo.Identifier = Me.mDevice.Identifier Then
             Me.UpdateTaskStatus(status, item, progress)
         End If
     End Sub
@@ -117,13 +117,13 @@ Partial Public Class frmFile
         Try
             ' Only events for the tracked item id or the device's Tui app SKU are handled. Once
             ' the tracked id is cleared, only the SKU still matches.
-            If Me.ePsRT2VoH7 <> e.PackageInfo.ItemId AndAlso e.PackageInfo.Identifier <> Me.mDevice.GetTuiAppSKU() Then Return
+            If Me.mDownloadingItemId <> e.PackageInfo.ItemId AndAlso e.PackageInfo.Identifier <> Me.mDevice.GetTuiAppSKU() Then Return
             ' A pending cancel is used up by the first matching event, and the flag is reset.
             ' Processing then goes on to the state switch below for that same event.
             If Me.mCancel Then
                 '取消安装
                 e.Cancel = True
-                Me.xiuRhyLaji.Cancel(e.PackageInfo)
+                Me.mAppInstallHelper.Cancel(e.PackageInfo)
                 Me.mCancel = False
                 Me.UpdateTranslateStatus(True)
             End If
@@ -151,7 +151,7 @@ Partial Public Class frmFile
                     Me.ShowProgress(Me.Language.GetString("Progress_Install_Succeed"), 100L, 100L, ProgressAction.DownloadApp)
                     ' Clearing the tracked id stops later events for this item from matching by
                     ' id.
-                    Me.ePsRT2VoH7 = ""
+                    Me.mDownloadingItemId = ""
                     Me.UpdateTranslateStatus(True)
                     Me.UpdateProgress()
                     Exit Select
@@ -167,7 +167,7 @@ Partial Public Class frmFile
                     ' Hides the bar once every install has finished, from whichever thread raised
                     ' the event.
                     Me.ChangeUiVisibility(False)
-                    Me.ePsRT2VoH7 = ""
+                    Me.mDownloadingItemId = ""
                     Exit Select
                 Case InstallState.AuthBegin
 
@@ -231,7 +231,7 @@ Partial Public Class frmFile
         pInfo = New Welmero.CoreFoundation.PackageInfo()
         pInfo.ItemId = "274362"
         pInfo.DeviceId = Me.mDevice.Identifier
-        Select Case Me.kCe1kGdFK9
+        Select Case Me.mSelectedSharingType
             Case FileSharingType.Ringtone, FileSharingType.Wallpaper, FileSharingType.AppSoft, FileSharingType.VideoApp, FileSharingType.Siri
                 pInfo.Identifier = "com.itongzhuomian.ringtones"
                 pInfo.BundleIdentifier = "com.itongtui.ringtones"
@@ -247,18 +247,18 @@ Partial Public Class frmFile
                 End If
             Case Else
         End Select
-        Me.ePsRT2VoH7 = pInfo.ItemId
+        Me.mDownloadingItemId = pInfo.ItemId
         ' The local lookup is tried with the flag true first, then false. The app is downloaded
         ' only when both return nothing.
-        localPackage = iPhoneDeviceHelper.GetPackageInfoFromLocalPackages(Me.mApplication, GetDefaultIdentify(Me.kCe1kGdFK9, Me.mDevice.ProductType), True, "")
+        localPackage = iPhoneDeviceHelper.GetPackageInfoFromLocalPackages(Me.mApplication, GetDefaultIdentify(Me.mSelectedSharingType, Me.mDevice.ProductType), True, "")
         If localPackage Is Nothing Then
-            localPackage = iPhoneDeviceHelper.GetPackageInfoFromLocalPackages(Me.mApplication, GetDefaultIdentify(Me.kCe1kGdFK9, Me.mDevice.ProductType), False, "")
+            localPackage = iPhoneDeviceHelper.GetPackageInfoFromLocalPackages(Me.mApplication, GetDefaultIdentify(Me.mSelectedSharingType, Me.mDevice.ProductType), False, "")
         End If
 
         If localPackage Is Nothing Then
-            Me.Q0KRqxqR5P.DownloadAppleSoft(pInfo)
+            Me.mAppDownloadHelper.DownloadAppleSoft(pInfo)
         Else
-            Me.xiuRhyLaji.InstallApplication(localPackage, False)
+            Me.mAppInstallHelper.InstallApplication(localPackage, False)
         End If
     End Sub
 

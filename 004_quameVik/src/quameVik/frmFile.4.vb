@@ -9,42 +9,42 @@ Partial Public Class frmFile
     Inherits quameVik.frmFileBase
 
 #Region "Member"
-    Private EqO1uI5h06 As ImageList
-    Private j9i1l38dFW As ImageList
-    Private gHK1Oq0sfQ As ImageList
-    Private GgJ10kBkag As ImageList
-    Private crt1gNdTxO As ImageList
-    Private Lgk1SX0lqa As String
-    Private q0p1vB2IRw As Dictionary(Of String, Welmero.CoreFoundation.FileSharingPackageInfo)
-    Private xnq13OIQ0e As Boolean
-    Private r5SRRgTujV As Form
-    Private oLZRJDnFNK As ApplePackageReader
-    Private RGwRDrglR1 As Thread
+    Private mSmallImageList As ImageList
+    Private mLargeImageList As ImageList
+    Private mSmallImageListCopy As ImageList
+    Private mLargeImageListCopy As ImageList
+    Private mAppTreeImageList As ImageList
+    Private mCurrentAppIdentifier As String
+    Private mSharingPackages As Dictionary(Of String, Welmero.CoreFoundation.FileSharingPackageInfo)
+    Private mAppsChanged As Boolean
+    Private mParentForm As Form
+    Private mAppPackageReader As ApplePackageReader
+    Private mUploadThread As Thread
 #End Region
 
 #Region "Initialize"
     Private Sub InitImageList()
-        EqO1uI5h06 = New ImageList()
-        j9i1l38dFW = New ImageList()
-        gHK1Oq0sfQ = New ImageList()
-        GgJ10kBkag = New ImageList()
-        crt1gNdTxO = New ImageList()
+        mSmallImageList = New ImageList()
+        mLargeImageList = New ImageList()
+        mSmallImageListCopy = New ImageList()
+        mLargeImageListCopy = New ImageList()
+        mAppTreeImageList = New ImageList()
 
-        EqO1uI5h06.ColorDepth = ColorDepth.Depth32Bit
-        j9i1l38dFW.ColorDepth = ColorDepth.Depth32Bit
-        EqO1uI5h06.ImageSize = New Size(16, 16)
-        j9i1l38dFW.ImageSize = New Size(75, 75)
-        gHK1Oq0sfQ.ColorDepth = ColorDepth.Depth32Bit
-        GgJ10kBkag.ColorDepth = ColorDepth.Depth32Bit
-        gHK1Oq0sfQ.ImageSize = New Size(16, 16)
-        GgJ10kBkag.ImageSize = New Size(75, 75)
-        crt1gNdTxO.ImageSize = New Size(30, 30)
-        crt1gNdTxO.ColorDepth = ColorDepth.Depth32Bit
+        mSmallImageList.ColorDepth = ColorDepth.Depth32Bit
+        mLargeImageList.ColorDepth = ColorDepth.Depth32Bit
+        mSmallImageList.ImageSize = New Size(16, 16)
+        mLargeImageList.ImageSize = New Size(75, 75)
+        mSmallImageListCopy.ColorDepth = ColorDepth.Depth32Bit
+        mLargeImageListCopy.ColorDepth = ColorDepth.Depth32Bit
+        mSmallImageListCopy.ImageSize = New Size(16, 16)
+        mLargeImageListCopy.ImageSize = New Size(75, 75)
+        mAppTreeImageList.ImageSize = New Size(30, 30)
+        mAppTreeImageList.ColorDepth = ColorDepth.Depth32Bit
         ' These form types use 65x65 large icons instead of 75x75.
         Select Case Me.mFormType
             Case FileFormType.FileSharing, FileFormType.Video, FileFormType.EBook
-                j9i1l38dFW.ImageSize = New Size(65, 65)
-                GgJ10kBkag.ImageSize = New Size(65, 65)
+                mLargeImageList.ImageSize = New Size(65, 65)
+                mLargeImageListCopy.ImageSize = New Size(65, 65)
         End Select
         Me.InitTreeView()
         Me.InitListView()
@@ -54,10 +54,10 @@ Partial Public Class frmFile
 #Region "Property"
     Public Property tbParent() As Form
         Get
-            Return Me.r5SRRgTujV
+            Return Me.mParentForm
         End Get
         Set(ByVal value As Form)
-            Me.r5SRRgTujV = value
+            Me.mParentForm = value
         End Set
     End Property
 #End Region
@@ -91,9 +91,9 @@ Partial Public Class frmFile
         ' Handlers are detached first, so no install or uninstall event reaches the form during
         ' teardown.
         Me.SetDeviceEventHandlers(False)
-        If Me.q0p1vB2IRw IsNot Nothing AndAlso Me.q0p1vB2IRw.Count > 0 Then
+        If Me.mSharingPackages IsNot Nothing AndAlso Me.mSharingPackages.Count > 0 Then
             Dim info As Welmero.CoreFoundation.FileSharingPackageInfo
-            For Each info In Me.q0p1vB2IRw.Values
+            For Each info In Me.mSharingPackages.Values
                 info.AppIconOriginal = Nothing
             Next
         End If
@@ -115,23 +115,23 @@ Partial Public Class frmFile
         If Not e.Info.UIFileSharingEnabled Then Exit Sub
         ' An app already listed is ignored, so repeated install events never add a second tree
         ' node.
-        If Me.q0p1vB2IRw.ContainsKey(e.Identifier) Then Exit Sub
-        ' If the installed app's identifier matches Lgk1SX0lqa (case-sensitive), the file-sharing
+        If Me.mSharingPackages.ContainsKey(e.Identifier) Then Exit Sub
+        ' If the installed app's identifier matches mCurrentAppIdentifier (case-sensitive), the file-sharing
         ' AFC connection for its documents is opened again.
-        If Me.Lgk1SX0lqa IsNot Nothing AndAlso Me.Lgk1SX0lqa.Length > 0 AndAlso String.Compare(Me.Lgk1SX0lqa, e.Info.Identifier, False) = 0 Then
+        If Me.mCurrentAppIdentifier IsNot Nothing AndAlso Me.mCurrentAppIdentifier.Length > 0 AndAlso String.Compare(Me.mCurrentAppIdentifier, e.Info.Identifier, False) = 0 Then
             Me.miTunesFileSharingAfc = mDevice.GetAfcByFileSharing(e.Info.Identifier, HouseArrestType.VendDocuments, False)
         End If
         ' Dictionary.Add throws on a duplicate key, and the entry is added under
         ' e.Info.Identifier, so that key is checked too.
-        If Me.q0p1vB2IRw.ContainsKey(e.Info.Identifier) Then Exit Sub
-        Me.q0p1vB2IRw.Add(e.Info.Identifier, e.Info)
+        If Me.mSharingPackages.ContainsKey(e.Info.Identifier) Then Exit Sub
+        Me.mSharingPackages.Add(e.Info.Identifier, e.Info)
         ' The dictionary is already updated at this point, and any error from rebuilding the tree
         ' is swallowed.
         Try
             Select Case Me.mFormType
                 Case quameVik.FileFormType.Document
                     If Not Me.tvwLeft.SelectedNode Is Nothing Then
-                        Me.xnq13OIQ0e = True
+                        Me.mAppsChanged = True
                         Me.LoadTreeNode(TreeNodeType.FileSharing, Me.tvwLeft.SelectedNode)
                     End If
                 Case quameVik.FileFormType.FileSharing, quameVik.FileFormType.Video, quameVik.FileFormType.EBook
@@ -143,8 +143,8 @@ Partial Public Class frmFile
 
     Private Sub OnUninstallApplicationSucceed(ByVal sender As Object, ByVal e As Welmero.Device.UninstallApplicationCompletedEventArgs)
         If Me.InvokeRequired Then Me.Invoke(New EventHandler(Of Welmero.Device.UninstallApplicationCompletedEventArgs)(AddressOf OnUninstallApplicationSucceed), New Object() {sender, e}) : Exit Sub
-        If Not Me.q0p1vB2IRw.ContainsKey(e.Identifier) Then Exit Sub
-        Me.q0p1vB2IRw.Remove(e.Identifier)
+        If Not Me.mSharingPackages.ContainsKey(e.Identifier) Then Exit Sub
+        Me.mSharingPackages.Remove(e.Identifier)
         ' A transfer running against the removed app is aborted while its node is still selected,
         ' before the tree changes.
         If Not Me.tvwLeft.SelectedNode Is Nothing AndAlso _
@@ -157,7 +157,7 @@ Partial Public Class frmFile
             Select Case Me.mFormType
                 Case quameVik.FileFormType.Document
                     If Not Me.tvwLeft.SelectedNode Is Nothing Then
-                        Me.xnq13OIQ0e = True
+                        Me.mAppsChanged = True
                         Me.LoadTreeNode(TreeNodeType.FileSharing, Me.tvwLeft.SelectedNode)
                     End If
                 Case quameVik.FileFormType.FileSharing, quameVik.FileFormType.Video, quameVik.FileFormType.EBook
@@ -187,7 +187,7 @@ Partial Public Class frmFile
         Else
             ' Precondition: info is already in the dictionary under its identifier, or this lookup
             ' throws.
-            Dim package As Welmero.CoreFoundation.FileSharingPackageInfo = Me.q0p1vB2IRw(node.Name)
+            Dim package As Welmero.CoreFoundation.FileSharingPackageInfo = Me.mSharingPackages(node.Name)
             Dim icon As Image = iPhoneDeviceHelper.GetDevicePNGData(Me.mDevice, package.Identifier, package.Version)
             If icon IsNot Nothing Then
                 package.AppIconOriginal = icon
@@ -209,8 +209,8 @@ Partial Public Class frmFile
     End Sub
 
     Private Sub RemoveFileSharingNode(ByVal key As String)
-        If Me.q0p1vB2IRw.ContainsKey(key) Then
-            Me.q0p1vB2IRw.Remove(key)
+        If Me.mSharingPackages.ContainsKey(key) Then
+            Me.mSharingPackages.Remove(key)
         End If
         ' The list view is taken before the node is removed.
         Dim listView As Welmero.Components.tbListView = Me.GetCurrentListView()
@@ -229,8 +229,8 @@ Partial Public Class frmFile
         Try
             ' The reload handler is detached only when the close is not cancelled.
             If Not e.Cancel Then
-                If Me.oLZRJDnFNK IsNot Nothing Then
-                    RemoveHandler Me.oLZRJDnFNK.PackageReloadCompleted, AddressOf OnPackageReloadCompleted
+                If Me.mAppPackageReader IsNot Nothing Then
+                    RemoveHandler Me.mAppPackageReader.PackageReloadCompleted, AddressOf OnPackageReloadCompleted
                 End If
             End If
         Catch ex As Exception
@@ -238,8 +238,8 @@ Partial Public Class frmFile
         End Try
         Try
             ' A background thread that has not stopped yet is aborted when the form closes.
-            If Me.RGwRDrglR1 IsNot Nothing AndAlso Me.RGwRDrglR1.ThreadState <> System.Threading.ThreadState.Stopped Then
-                Me.RGwRDrglR1.Abort()
+            If Me.mUploadThread IsNot Nothing AndAlso Me.mUploadThread.ThreadState <> System.Threading.ThreadState.Stopped Then
+                Me.mUploadThread.Abort()
             End If
         Catch ex As Exception
 

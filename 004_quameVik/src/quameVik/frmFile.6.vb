@@ -7,19 +7,19 @@ Namespace quameVik
 Partial Public Class frmFile
     Inherits frmFileBase
 
-	Private U0mRBWuynD As FileSharingPackageInfo
-	Private amf As Thread
+	Private mFileSharingApp As FileSharingPackageInfo
+	Private mAppLoadThread As Thread
 
 #Region "应用程序"
 
-	Private Sub amh()
+	Private Sub LoadFileSharingAppTree()
 		With tvwLeft
 			Dim mNode As TreeNode = Nothing
 			Dim mAppNode As TreeNode = Nothing
 
             .BeginUpdate()
             .Nodes.Clear()
-            .ImageList = GBYC08mXj6GfwZH95vZO()
+            .ImageList = GetAppFileImageList()
             .ShowLines = True
             .ShowPlusMinus = True
             .FullRowSelect = True
@@ -28,13 +28,13 @@ Partial Public Class frmFile
 
             ' When no device is connected, the tree is left empty.
             If mDevice IsNot Nothing AndAlso mDevice.IsConnected Then
-                mAppNode = .Nodes.Add(LNGLnHk59XtiCL1JnEp, mDevice.DeviceName, NQ0N6qGIk)
+                mAppNode = .Nodes.Add(DeviceNodeKey, mDevice.DeviceName, DeviceImageKey)
                 mAppNode.SelectedImageKey = "FileSharing"
                 mAppNode.Tag = TreeNodeType.Device
-                mNode = mAppNode.Nodes.Add(nkNKHy5U9MPg7VrDY0a, U0mRBWuynD.Name, 2)
+                mNode = mAppNode.Nodes.Add(AppDocumentsKey, mFileSharingApp.Name, 2)
                 mNode.Tag = TreeNodeType.FileSharingApp
-                U0mRBWuynD.HAfc = mDevice.GetAfcByFileSharing(U0mRBWuynD.Identifier, HouseArrestType.VendDocuments, True)
-                LoadPhoto(mNode, True, U0mRBWuynD.HAfc)
+                mFileSharingApp.HAfc = mDevice.GetAfcByFileSharing(mFileSharingApp.Identifier, HouseArrestType.VendDocuments, True)
+                LoadPhoto(mNode, True, mFileSharingApp.HAfc)
                 .EndUpdate()
                 .SelectedNode = mNode
                 mAppNode.Expand()
@@ -44,34 +44,34 @@ Partial Public Class frmFile
 		End With
 	End Sub
 
-	Private Sub FFDtGMw9b(Optional ByVal c As Boolean = False)
+	Private Sub StartLoadApps(Optional ByVal c As Boolean = False)
 		' Only one loader thread runs at a time. A call made while it is still running is dropped,
 		' along with its cache-clearing flag.
-		If amf IsNot Nothing AndAlso amf.ThreadState <> System.Threading.ThreadState.Stopped Then Exit Sub
+		If mAppLoadThread IsNot Nothing AndAlso mAppLoadThread.ThreadState <> System.Threading.ThreadState.Stopped Then Exit Sub
 
-		amf = New Thread(AddressOf ami)
-		amf.IsBackground = True
-		' The flag is boxed for the thread start and unboxed with CBool in ami.
-		amf.Start(c)
+		mAppLoadThread = New Thread(AddressOf LoadAppsThreadRun)
+		mAppLoadThread.IsBackground = True
+		' The flag is boxed for the thread start and unboxed with CBool in LoadAppsThreadRun.
+		mAppLoadThread.Start(c)
 	End Sub
 
-	Private Sub ami(ByVal c As Object)
+	Private Sub LoadAppsThreadRun(ByVal c As Object)
 		Dim isClearAllCache As Boolean = CBool(c)
-		UDWa0xPDZ1(True, False, False, True, False, False)
+		ShowPanels(True, False, False, True, False, False)
 
         Dim mFileSharingPackage = iPhoneDeviceHelper.GetFileSharingPackagesWithoutIcon(mDevice, isClearAllCache, True)
-        AQ6Zi2qfI(mFileSharingPackage Is Nothing OrElse mFileSharingPackage.Count = 0)
-        Ms1r9XbZI(mFileSharingPackage)
-        jvIy2SE3A()
+        ShowNoApp(mFileSharingPackage Is Nothing OrElse mFileSharingPackage.Count = 0)
+        FillAppTree(mFileSharingPackage)
+        LoadAppIcons()
 
-		UDWa0xPDZ1(False, False, False, False, False, False)
-		cYtEWQtqqD()
+		ShowPanels(False, False, False, False, False, False)
+		SelectFirstApp()
 	End Sub
 
-	Private Sub Ms1r9XbZI(ByVal lstInfos As List(Of FileSharingPackageInfo))
+	Private Sub FillAppTree(ByVal lstInfos As List(Of FileSharingPackageInfo))
 		' This is called from the loader thread, so the tree is rebuilt on the UI thread.
 		If InvokeRequired Then
-			Invoke(New k(AddressOf Ms1r9XbZI), lstInfos)
+			Invoke(New FillAppTreeHandler(AddressOf FillAppTree), lstInfos)
 		Else
 			With tvwLeft
 				.BeginUpdate()
@@ -83,15 +83,15 @@ Partial Public Class frmFile
 				.ItemHeight = 40
 				.Indent = 10
 				.HotTracking = False
-				.ImageList = crt1gNdTxO
+				.ImageList = mAppTreeImageList
 				.DrawMode = TreeViewDrawMode.OwnerDrawAll
 
 				tvwLeft.SuspendLayout()
 				Dim mNode As TreeNode = Nothing
 				For Each mInfo In lstInfos
 					' If an identifier appears twice, the first package info is kept.
-					If Not q0p1vB2IRw.ContainsKey(mInfo.Identifier) Then
-						q0p1vB2IRw.Add(mInfo.Identifier, mInfo)
+					If Not mSharingPackages.ContainsKey(mInfo.Identifier) Then
+						mSharingPackages.Add(mInfo.Identifier, mInfo)
 					End If
 
 					Application.DoEvents()
@@ -101,7 +101,7 @@ Partial Public Class frmFile
 						tvwLeft.ImageAdd(mInfo.Identifier, mInfo.AppIcon)
 						iconKey = mInfo.Identifier
 					Else
-						' Apps without an icon get the shared "Applications" image until jvIy2SE3A
+						' Apps without an icon get the shared "Applications" image until LoadAppIcons
 						' loads their own.
 						iconKey = "Applications"
 					End If
@@ -119,7 +119,7 @@ Partial Public Class frmFile
 		End If
 	End Sub
 
-	Private Sub jvIy2SE3A()
+	Private Sub LoadAppIcons()
 		Dim temp As New Dictionary(Of String, FileSharingPackageInfo)
 		For Each node As TreeNode In tvwLeft.Nodes
 			Dim info As FileSharingPackageInfo = Nothing
@@ -128,21 +128,21 @@ Partial Public Class frmFile
 			' Icons are sent to the UI in batches of 15 so the tree fills in gradually. The last
 			' partial batch is flushed after the loop.
 			If temp.Count = 15 Then
-				amj(temp)
+				SetAppIcons(temp)
 				temp.Clear()
 			End If
 
 			' Nodes with no package info, or with an icon already loaded, fall back to using their
 			' own name as the image key.
-			If Not q0p1vB2IRw.ContainsKey(node.Name) Then
-				BNHCu2jc2(node, Nothing, Nothing)
+			If Not mSharingPackages.ContainsKey(node.Name) Then
+				SetNodeIcon(node, Nothing, Nothing)
 				Continue For
 			End If
 			If tvwLeft.ImageList.Images.ContainsKey(node.Name) Then
-				BNHCu2jc2(node, Nothing, Nothing)
+				SetNodeIcon(node, Nothing, Nothing)
 				Continue For
 			End If
-			info = q0p1vB2IRw(node.Name)
+			info = mSharingPackages(node.Name)
 			tmpImg = mDevice.GetAppIconByIdentifier(info.Identifier, info.Version)
 			Application.DoEvents()
 			If Not temp.ContainsKey(node.Name) Then
@@ -150,17 +150,17 @@ Partial Public Class frmFile
 			End If
 			If tmpImg IsNot Nothing Then
 				info.AppIconOriginal = tmpImg
-				BNHCu2jc2(node, info, tmpImg)
+				SetNodeIcon(node, info, tmpImg)
 			End If
 		Next
-		amj(temp)
+		SetAppIcons(temp)
 		temp.Clear()
 		temp = Nothing
 	End Sub
 
-	Private Sub amj(ByVal dictInfo As Dictionary(Of String, FileSharingPackageInfo))
+	Private Sub SetAppIcons(ByVal dictInfo As Dictionary(Of String, FileSharingPackageInfo))
 		If InvokeRequired Then
-            Invoke(New Rr0wHJPaMxrFMtJCPt(AddressOf amj), dictInfo)
+            Invoke(New SetAppIconsHandler(AddressOf SetAppIcons), dictInfo)
 		Else
 			With tvwLeft
 				.SuspendLayout()
@@ -177,9 +177,9 @@ Partial Public Class frmFile
 		End If
 	End Sub
 
-    Private Sub BNHCu2jc2(ByVal c As TreeNode, ByVal e As FileSharingPackageInfo, ByVal g As Image)
+    Private Sub SetNodeIcon(ByVal c As TreeNode, ByVal e As FileSharingPackageInfo, ByVal g As Image)
         If Me.InvokeRequired Then
-            Me.Invoke(New mJ7bQfrQprTYVPpBv7(AddressOf BNHCu2jc2), c, e, g)
+            Me.Invoke(New SetNodeIconHandler(AddressOf SetNodeIcon), c, e, g)
         Else
             If e Is Nothing Then
                 c.ImageKey = c.Name
@@ -198,15 +198,15 @@ Partial Public Class frmFile
 
 #End Region
 
-    Private Sub ic1KGtAhN()
+    Private Sub AddDeviceImages()
         tvwLeft.ImageAdd("Device", My.Resources.deviceStatusBarIcon)
         tvwLeft.ImageAdd("FileSharing", My.Resources.文档.ToBitmap)
-        crt1gNdTxO.Images.Add("Device", My.Resources.deviceStatusBarIcon)
-        crt1gNdTxO.Images.Add("FileSharing", My.Resources.文档.ToBitmap)
+        mAppTreeImageList.Images.Add("Device", My.Resources.deviceStatusBarIcon)
+        mAppTreeImageList.Images.Add("FileSharing", My.Resources.文档.ToBitmap)
         ImageAdd(tvwRight, "FileSharing", My.Resources.文档.ToBitmap)
     End Sub
 
-    Private Sub bMrff68iF()
+    Private Sub ArrangeButtons()
         ' Only the file system and USB-disk views show the left panel. In those views the
         ' new-folder button takes the go-up button's place.
         If mFormType = FileFormType.FileSystem OrElse mFormType = FileFormType.UDisk Then

@@ -11,18 +11,18 @@ Partial Public Class frmFile
     Inherits frmFileBase
 
 #Region "Declare"
-    Private bKo1iLgVUL As tbListView
-    Private yBS1elhbDo As tbListView
-    Private VNv1bE94rc As System.Windows.Forms.View
-    Private CHb1Y0442s As System.Windows.Forms.View
-    Private pNS1W6h3f2 As Boolean
-    Private JiF1Xq5cNo As tbListView
-    Private amb As String
-    Private amc As Boolean
-    Private mhw1pcQYNj As String
-    Private DaOREIuYbm As MusicDB
-    Private A49R1ePE63 As List(Of String)
-    Private qbZRV9JvAr As String
+    Private mSearchResultListView As tbListView
+    Private mMyFavoriteListView As tbListView
+    Private mListViewMode As System.Windows.Forms.View
+    Private mAppListViewMode As System.Windows.Forms.View
+    Private mSelectLoadsChildren As Boolean
+    Private mSharingListView As tbListView
+    Private mSharingNodeName As String
+    Private mSearching As Boolean
+    Private mPathText As String
+    Private mFavoriteDB As MusicDB
+    Private mFavoritePaths As List(Of String)
+    Private mSavedSearchText As String
 
 #End Region
 
@@ -51,11 +51,11 @@ Partial Public Class frmFile
 
         If Not blnFound Then
             tvwLeft.SelectedNode = Nothing
-            JiF1Xq5cNo.Items.Clear()
+            mSharingListView.Items.Clear()
         End If
 
         pnlControl.tbEnabled = blnFound
-        JiF1Xq5cNo.Enabled = blnFound
+        mSharingListView.Enabled = blnFound
     End Sub
 
     ''' <summary>
@@ -93,13 +93,13 @@ Partial Public Class frmFile
         ' Shared-app and document nodes show their text, but favorites nodes show their Name,
         ' which is the path.
         If mTreeNodeType = TreeNodeType.FileSharing OrElse mTreeNodeType = TreeNodeType.FileSharingApp OrElse mTreeNodeType = TreeNodeType.Document Then
-            mCurrentSelectPath = l1cacqUKYh(treeNode.Name)
+            mCurrentSelectPath = GetSharingNodePath(treeNode.Name)
             str = treeNode.Text
             If treeNode.Text.StartsWith("Favorites") Then
                 str = treeNode.Name
             End If
             txtFilePath.Text = str
-            mhw1pcQYNj = str
+            mPathText = str
             lblAppName.Text = str
 
         ElseIf mTreeNodeType = TreeNodeType.Common OrElse mTreeNodeType = TreeNodeType.FileSystem OrElse _
@@ -107,20 +107,20 @@ Partial Public Class frmFile
             ' Root-level types always reset the current path to "/".
             mCurrentSelectPath = "/"
             txtFilePath.Text = treeNode.Text
-            mhw1pcQYNj = treeNode.Text
+            mPathText = treeNode.Text
 
         Else
             strHead = GetTreeNodeHeadText(treeNode)
             txtFilePath.Text = strHead
-            mhw1pcQYNj = strHead
+            mPathText = strHead
             mCurrentSelectPath = treeNode.Name
-            aqw(Me, mhw1pcQYNj)
+            UpdateFavoriteButton(Me, mPathText)
         End If
 
         ' The path fields are set first so the load and the address call below see the new
         ' selection.
-        txpafccHPl(treeNode, showReadOnly, showVideo)
-        amx(treeNode.Name)
+        ShowNodeFolder(treeNode, showReadOnly, showVideo)
+        AddPathHistory(treeNode.Name)
     End Sub
 
     '获取TreeNode的路径显示内容
@@ -149,18 +149,18 @@ Partial Public Class frmFile
 
         ' Favorites are stored per device identifier; only the keys are kept and the Boolean
         ' values are ignored.
-        dicMyFavorite = DaOREIuYbm.Get_FavoritePath(mDevice.Identifier)
+        dicMyFavorite = mFavoriteDB.Get_FavoritePath(mDevice.Identifier)
         ' Cleared first so paths removed since the last load do not linger.
-        A49R1ePE63.Clear()
+        mFavoritePaths.Clear()
 
         For Each strAddress In dicMyFavorite.Keys
-            A49R1ePE63.Add(strAddress)
+            mFavoritePaths.Add(strAddress)
         Next
     End Sub
 
     Private Sub HasAddMyFavorite(ByVal strAddress As String)
         ' Exact, case-sensitive match against the loaded favorite paths.
-        If A49R1ePE63.Contains(strAddress) Then
+        If mFavoritePaths.Contains(strAddress) Then
             txtFilePath.tbAddToMyFavoriteBg = ImageMgr.getImg_btn_2_MyFavorite_Remove()
             txtFilePath.tbAddToMyFavoriteBgImageState = ImageState.OneState
         Else
@@ -176,15 +176,15 @@ Partial Public Class frmFile
         ' clicked node's type.
         Select Case mTreeNodeType
             Case TreeNodeType.FileSharing
-                JiF1Xq5cNo.BringToFront()
+                mSharingListView.BringToFront()
                 btnImport.tbReadOnly = False
                 btnGo.tbReadOnly = False
                 btnExport.tbReadOnly = False
                 btnDelete.tbReadOnly = False
             Case TreeNodeType.MyFavorite
-                yBS1elhbDo.BringToFront()
+                mMyFavoriteListView.BringToFront()
             Case TreeNodeType.FileSearch
-                bKo1iLgVUL.BringToFront()
+                mSearchResultListView.BringToFront()
             Case Else
                 ' Nodes with an empty Name leave the visible list unchanged.
                 If mListView IsNot Nothing AndAlso e.Node.Name <> "" Then
@@ -192,20 +192,20 @@ Partial Public Class frmFile
                 End If
         End Select
 
-        If e.Node.Name = amb Then
-            WR6aiKjeKl(e.Node, False, False)
+        If e.Node.Name = mSharingNodeName Then
+            LoadSharingNode(e.Node, False, False)
         ElseIf nodeType = TreeNodeType.FileSharing Then
-            WOLaAFq6KX(e.Node)
-        ElseIf pNS1W6h3f2 AndAlso e.Node.Name <> amb Then
+            ShowSharingApp(e.Node)
+        ElseIf mSelectLoadsChildren AndAlso e.Node.Name <> mSharingNodeName Then
             ' A single child with empty text is treated as unloaded children, so they are loaded
             ' now.
             If e.Node.Nodes.Count = 1 AndAlso e.Node.Nodes(0).Text.Length = 0 Then
-                txpafccHPl(e.Node, False, True)
+                ShowNodeFolder(e.Node, False, True)
             End If
         End If
 
         ' Set only after the first pass, so the very first selection never triggers this load.
-        pNS1W6h3f2 = True
+        mSelectLoadsChildren = True
     End Sub
 
     '创建树节点处理，包括处理分享,Document
@@ -223,10 +223,10 @@ Partial Public Class frmFile
         ' The search text is kept while away from the search node and restored on return. Only
         ' non-empty text is saved, so leaving with an empty box keeps the earlier text.
         If nodeType = TreeNodeType.FileSearch Then
-            txtSearchFile.tbText = qbZRV9JvAr
+            txtSearchFile.tbText = mSavedSearchText
         Else
             If txtSearchFile.tbText.Length > 0 Then
-                qbZRV9JvAr = txtSearchFile.tbText
+                mSavedSearchText = txtSearchFile.tbText
             End If
             txtSearchFile.tbText = String.Empty
             txtSearchFile.SearchTipText = txtSearchFile.SearchTipText
@@ -234,28 +234,28 @@ Partial Public Class frmFile
 
         Select Case nodeType
             Case TreeNodeType.UserApp, TreeNodeType.SystemApp, TreeNodeType.FileSharing
-                ' App and shared-app nodes use the view mode in CHb1Y0442s. VNv1bE94rc is saved
+                ' App and shared-app nodes use the view mode in mAppListViewMode. mListViewMode is saved
                 ' before the buttons are synced and restored after, so the general view stays
                 ' separate.
-                oldView = VNv1bE94rc
-                If CHb1Y0442s = System.Windows.Forms.View.LargeIcon AndAlso Not btnViewLargeIcon.Checked Then
+                oldView = mListViewMode
+                If mAppListViewMode = System.Windows.Forms.View.LargeIcon AndAlso Not btnViewLargeIcon.Checked Then
                     btnViewLargeIcon.Checked = True
-                ElseIf CHb1Y0442s = System.Windows.Forms.View.Details AndAlso Not btnViewList.Checked Then
+                ElseIf mAppListViewMode = System.Windows.Forms.View.Details AndAlso Not btnViewList.Checked Then
                     btnViewList.Checked = True
                 End If
-                VNv1bE94rc = oldView
+                mListViewMode = oldView
 
             Case Else
-                If VNv1bE94rc = System.Windows.Forms.View.LargeIcon AndAlso Not btnViewLargeIcon.Checked Then
+                If mListViewMode = System.Windows.Forms.View.LargeIcon AndAlso Not btnViewLargeIcon.Checked Then
                     btnViewLargeIcon.Checked = True
-                ElseIf VNv1bE94rc = System.Windows.Forms.View.Details AndAlso Not btnViewList.Checked Then
+                ElseIf mListViewMode = System.Windows.Forms.View.Details AndAlso Not btnViewList.Checked Then
                     btnViewList.Checked = True
                 End If
         End Select
 
         ' Document nodes keep their button states; every other type resets all six to False.
         If nodeType <> TreeNodeType.Document Then
-            UDWa0xPDZ1(False, False, False, False, False, False)
+            ShowPanels(False, False, False, False, False, False)
         End If
 
         If nodeType = TreeNodeType.FileSearch Then
@@ -263,50 +263,50 @@ Partial Public Class frmFile
             ' refreshed on every selection.
             If nodeType <> mTreeNodeType Then
                 mTreeNodeType = nodeType
-                If bKo1iLgVUL.View <> VNv1bE94rc Then
-                    bKo1iLgVUL.View = VNv1bE94rc
+                If mSearchResultListView.View <> mListViewMode Then
+                    mSearchResultListView.View = mListViewMode
                 End If
                 UpdateButtonStatus()
-                bKo1iLgVUL.BringToFront()
+                mSearchResultListView.BringToFront()
             End If
             SetTreeViewLeft(e.Node, True, False)
-            B5GaKCEtEy(amc)
+            ShowSearchLoading(mSearching)
 
         ElseIf nodeType = TreeNodeType.MyFavorite Then
             If nodeType <> mTreeNodeType Then
                 mTreeNodeType = nodeType
-                If yBS1elhbDo.View <> VNv1bE94rc Then
-                    yBS1elhbDo.View = VNv1bE94rc
+                If mMyFavoriteListView.View <> mListViewMode Then
+                    mMyFavoriteListView.View = mListViewMode
                 End If
                 SetControlStatus()
-                B5GaKCEtEy(False)
-                yBS1elhbDo.BringToFront()
+                ShowSearchLoading(False)
+                mMyFavoriteListView.BringToFront()
             End If
             SetTreeViewLeft(e.Node, True, False)
             ' Deferred until the current event has returned, so selection handling finishes before
             ' thumbnails update.
-            Me.BeginInvoke(New tucpIhmgkVyPeqPWpMg(AddressOf UpdateThumbnailOther), New Object() {yBS1elhbDo})
+            Me.BeginInvoke(New UpdateThumbnailHandler(AddressOf UpdateThumbnailOther), New Object() {mMyFavoriteListView})
 
         ElseIf nodeType = TreeNodeType.FileSharing OrElse nodeType = TreeNodeType.Video OrElse nodeType = TreeNodeType.iBooks Then
-            xloawI8Kef(nodeType, e.Node)
+            ShowSharingAppOfType(nodeType, e.Node)
             lvw = GetCurrentListView()
-            lvw.View = CHb1Y0442s
+            lvw.View = mAppListViewMode
             lvw.BringToFront()
 
         ElseIf nodeType = TreeNodeType.Document Then
-            TOpa3E2eQi(e.Node)
-            Gt2aYYLRqq(TreeNodeType.Document, e.Node)
+            ShowDocumentNode(e.Node)
+            ReloadNodes(TreeNodeType.Document, e.Node)
 
         Else
             If nodeType <> mTreeNodeType Then
                 mTreeNodeType = nodeType
                 If nodeType = TreeNodeType.UserApp OrElse nodeType = TreeNodeType.SystemApp Then
-                    If mListView.View <> CHb1Y0442s Then
-                        mListView.View = CHb1Y0442s
+                    If mListView.View <> mAppListViewMode Then
+                        mListView.View = mAppListViewMode
                     End If
                 Else
-                    If mListView.View <> VNv1bE94rc Then
-                        mListView.View = VNv1bE94rc
+                    If mListView.View <> mListViewMode Then
+                        mListView.View = mListViewMode
                     End If
                 End If
                 SetControlStatus()
@@ -329,7 +329,7 @@ Partial Public Class frmFile
             SetTreeViewLeft(e.Node, True, boolNeedShowVideo)
         End If
 
-        btnBack.Enabled = CBool(ER6mw02grE())
+        btnBack.Enabled = CBool(CanGoBack())
     End Sub
 
 End Class

@@ -11,9 +11,9 @@ Partial Public Class frmFile
         If Me.InvokeRequired Then
             ' Invoke blocks until the UI thread has run this same method, where InvokeRequired is
             ' then False.
-            Me.Invoke(New tA3UmDmmrlHkcBmoqfR(AddressOf AddTreeNode), New Object() {node, subNode})
+            Me.Invoke(New AddTreeNodeHandler(AddressOf AddTreeNode), New Object() {node, subNode})
         Else
-            amy(subNode)
+            AddPlaceholder(subNode)
             If mFormType = FileFormType.FileSharing OrElse mFormType = FileFormType.Video OrElse mFormType = FileFormType.EBook Then
                 ' The full text must go into the tooltip before Text is replaced by the formatted
                 ' 16-character version.
@@ -28,7 +28,7 @@ Partial Public Class frmFile
     End Sub
     Public Sub AddTreeNodeList(ByVal node As TreeNode, ByVal subNodeList As List(Of TreeNode))
         If Me.InvokeRequired Then
-            Me.Invoke(New UbLG56ma9Vy9EtJMr0P(AddressOf AddTreeNodeList), New Object() {node, subNodeList})
+            Me.Invoke(New AddTreeNodeListHandler(AddressOf AddTreeNodeList), New Object() {node, subNodeList})
         Else
             tvwLeft.SuspendLayout()
             If mFormType = FileFormType.FileSharing OrElse mFormType = FileFormType.Video OrElse mFormType = FileFormType.EBook Then
@@ -42,9 +42,9 @@ Partial Public Class frmFile
             ' already belongs to node at that point.
             For Each sNode As TreeNode In subNodeList
                 If mFormType = FileFormType.FileSharingApp Then
-                    K9xmzbyK7V(sNode, False, U0mRBWuynD.HAfc)
+                    AddPlaceholderByAfc(sNode, False, mFileSharingApp.HAfc)
                 Else
-                    amy(sNode)
+                    AddPlaceholder(sNode)
                 End If
             Next
             tvwLeft.ResumeLayout()
@@ -53,7 +53,7 @@ Partial Public Class frmFile
     End Sub
     Private Sub ClearTreeNodes(ByVal node As TreeNode)
         If Me.InvokeRequired Then
-            Me.Invoke(New MG999ZmEsoADsVq6AH1(AddressOf ClearTreeNodes), New Object() {node})
+            Me.Invoke(New ClearTreeNodesHandler(AddressOf ClearTreeNodes), New Object() {node})
         Else
             node.Nodes.Clear()
         End If
@@ -96,7 +96,7 @@ Partial Public Class frmFile
         With lstView
             .Items.Clear()
             .Columns.Clear()
-            .View = VNv1bE94rc
+            .View = mListViewMode
             .GridLines = False
             .FullRowSelect = True
             .HideSelection = False
@@ -121,8 +121,8 @@ Partial Public Class frmFile
         ' view never attaches a second copy. RemoveHandler matches on target and method, so a new
         ' delegate to the same method still removes the existing one.
         RemoveHandler lstView.AfterLabelEdit, New LabelEditEventHandler(AddressOf ListView_AfterLabelEdit)
-        RemoveHandler lstView.DoubleClick, New System.EventHandler(AddressOf chCoFMSRx)
-        RemoveHandler lstView.DragDrop, New DragEventHandler(AddressOf XXlPXFBRv)
+        RemoveHandler lstView.DoubleClick, New System.EventHandler(AddressOf ListView_DoubleClick)
+        RemoveHandler lstView.DragDrop, New DragEventHandler(AddressOf ListView_DragDrop)
         RemoveHandler lstView.DragEnter, New DragEventHandler(AddressOf ListView_DragEnter)
         RemoveHandler lstView.ItemDrag, New ItemDragEventHandler(AddressOf ListView_ItemDrag)
         RemoveHandler lstView.SelectedIndexChanged, New System.EventHandler(AddressOf ListView_SelectedIndexChanged)
@@ -135,16 +135,16 @@ Partial Public Class frmFile
         Select Case nodeType
             Case TreeNodeType.MyFavorite
                 AddHandler lstView.AfterLabelEdit, New LabelEditEventHandler(AddressOf ListView_AfterLabelEdit)
-                AddHandler lstView.DoubleClick, New System.EventHandler(AddressOf chCoFMSRx)
+                AddHandler lstView.DoubleClick, New System.EventHandler(AddressOf ListView_DoubleClick)
                 AddHandler lstView.SelectedIndexChanged, New System.EventHandler(AddressOf ListView_SelectedIndexChanged)
             Case TreeNodeType.FileSearch
                 AddHandler lstView.AfterLabelEdit, New LabelEditEventHandler(AddressOf ListView_AfterLabelEdit)
-                AddHandler lstView.DoubleClick, New System.EventHandler(AddressOf chCoFMSRx)
+                AddHandler lstView.DoubleClick, New System.EventHandler(AddressOf ListView_DoubleClick)
                 AddHandler lstView.SelectedIndexChanged, New System.EventHandler(AddressOf ListView_SelectedIndexChanged)
             Case Else
                 AddHandler lstView.AfterLabelEdit, New LabelEditEventHandler(AddressOf ListView_AfterLabelEdit)
-                AddHandler lstView.DoubleClick, New System.EventHandler(AddressOf chCoFMSRx)
-                AddHandler lstView.DragDrop, New DragEventHandler(AddressOf XXlPXFBRv)
+                AddHandler lstView.DoubleClick, New System.EventHandler(AddressOf ListView_DoubleClick)
+                AddHandler lstView.DragDrop, New DragEventHandler(AddressOf ListView_DragDrop)
                 AddHandler lstView.DragEnter, New DragEventHandler(AddressOf ListView_DragEnter)
                 ' With setDragDrop False, items cannot be dragged out of the list, but drops onto
                 ' it are still handled.

@@ -9,7 +9,7 @@ Partial Public Class frmFile
 
     ''' <summary>The apps that share files, by identifier (empty until read).</summary>
     Private Sub InitLookupFields()
-        Me.q0p1vB2IRw = New Dictionary(Of String, FileSharingPackageInfo)
+        Me.mSharingPackages = New Dictionary(Of String, FileSharingPackageInfo)
     End Sub
 
     ''' <summary>Reloads the nodes under the node (see LoadTreeNodes).</summary>
@@ -23,19 +23,19 @@ Partial Public Class frmFile
     ''' </summary>
     Private Sub LoadTreeNodes(ByVal nodeType As TreeNodeType, ByVal node As TreeNode)
         If node Is Nothing OrElse mDevice Is Nothing Then Return
-        If Me.q0p1vB2IRw Is Nothing Then Me.q0p1vB2IRw = New Dictionary(Of String, FileSharingPackageInfo)
+        If Me.mSharingPackages Is Nothing Then Me.mSharingPackages = New Dictionary(Of String, FileSharingPackageInfo)
         tvwLeft.BeginUpdate()
         node.Nodes.Clear()
         If nodeType = TreeNodeType.FileSharing Then
-            If Me.q0p1vB2IRw.Count = 0 Then
+            If Me.mSharingPackages.Count = 0 Then
                 Dim packages As List(Of FileSharingPackageInfo) = iPhoneDeviceHelper.GetFileSharingPackagesWithoutIcon(mDevice, False, True)
                 If packages IsNot Nothing Then
                     For Each info As FileSharingPackageInfo In packages
-                        If Not Me.q0p1vB2IRw.ContainsKey(info.Identifier) Then Me.q0p1vB2IRw.Add(info.Identifier, info)
+                        If Not Me.mSharingPackages.ContainsKey(info.Identifier) Then Me.mSharingPackages.Add(info.Identifier, info)
                     Next
                 End If
             End If
-            For Each info As FileSharingPackageInfo In Me.q0p1vB2IRw.Values
+            For Each info As FileSharingPackageInfo In Me.mSharingPackages.Values
                 Dim child As TreeNode = node.Nodes.Add(info.Identifier, info.Name, "FileSharing")
                 child.SelectedImageKey = child.ImageKey
                 child.Tag = TreeNodeType.FileSharing
@@ -47,7 +47,7 @@ Partial Public Class frmFile
             Next
         End If
         tvwLeft.EndUpdate()
-        Me.xnq13OIQ0e = False
+        Me.mAppsChanged = False
     End Sub
 
     ''' <summary>The package reader has read this screen's apps again (ReloadPackageReader): the folder shown is listed again.</summary>

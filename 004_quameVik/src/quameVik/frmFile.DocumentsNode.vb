@@ -28,17 +28,17 @@ Partial Public Class frmFile
     End Sub
 
     ''' <summary>The screen waits while the phone's apps are read again (the loading notice shows).</summary>
-    Private Sub fbZYeHsoA()
-        anh(False, tvwLeft.SelectedNode)
+    Private Sub ShowAppsLoading()
+        ShowNodeLoading(False, tvwLeft.SelectedNode)
     End Sub
 
     ''' <summary>A node of the tree is selected (by the code): it is shown as a click on it would.</summary>
-    Private Sub amm(ByVal sender As Object, ByVal e As TreeViewEventArgs)
+    Private Sub OnNodeSelected(ByVal sender As Object, ByVal e As TreeViewEventArgs)
         tvwLeft_AfterSelectNode(sender, e)
     End Sub
 
     ''' <summary>The loading notice of the node's content: shown while it is read (blnDone False), hidden after.</summary>
-    Private Sub anh(ByVal blnDone As Boolean, ByVal node As TreeNode)
+    Private Sub ShowNodeLoading(ByVal blnDone As Boolean, ByVal node As TreeNode)
         pnlLoading.Visible = Not blnDone
         If Not blnDone Then
             pnlLoading.BringToFront()
@@ -46,13 +46,13 @@ Partial Public Class frmFile
         End If
     End Sub
 
-    ''' <summary>The apps that share files (read into q0p1vB2IRw) are listed, each under its name and icon.</summary>
-    Private Sub anm()
-        anh(True, Nothing)
+    ''' <summary>The apps that share files (read into mSharingPackages) are listed, each under its name and icon.</summary>
+    Private Sub ListSharingApps()
+        ShowNodeLoading(True, Nothing)
         Dim lvw As tbListView = GetCurrentListView()
-        If lvw Is Nothing OrElse Me.q0p1vB2IRw Is Nothing Then Return
+        If lvw Is Nothing OrElse Me.mSharingPackages Is Nothing Then Return
         Dim items As New List(Of ListViewItem)
-        For Each info As FileSharingPackageInfo In Me.q0p1vB2IRw.Values
+        For Each info As FileSharingPackageInfo In Me.mSharingPackages.Values
             Dim item As New ListViewItem(If(String.IsNullOrEmpty(info.DisplayName), info.Name, info.DisplayName))
             item.Name = info.Identifier
             item.Tag = ListViewItemType.FileSharing

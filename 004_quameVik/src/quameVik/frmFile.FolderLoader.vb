@@ -11,8 +11,8 @@ Namespace quameVik
 ''' </summary>
 Partial Public Class frmFile
 
-    Private Delegate Sub FJL4bBmDSypj0AfSghm(ByVal itemCount As Integer)
-    Private Delegate Sub l()
+    Private Delegate Sub LoadFileItemHandler(ByVal itemCount As Integer)
+    Private Delegate Sub UiCallback()
     Private Delegate Sub ControlCallback(ByVal ctl As Control)
     Private Delegate Sub NodeCallback(ByVal node As TreeNode)
     Private Delegate Sub AfterLoadCallback(ByVal form As frmFile, ByVal para As ThreadPara, ByVal node As TreeNode)
@@ -58,7 +58,7 @@ Partial Public Class frmFile
     ''' <summary>The key of the phone's node (as the other trees key it).</summary>
     Private ReadOnly Property DeviceRootString As String
         Get
-            Return LNGLnHk59XtiCL1JnEp
+            Return DeviceNodeKey
         End Get
     End Property
 
@@ -117,8 +117,8 @@ Partial Public Class frmFile
 
     ''' <summary>Stops a load that cannot go on: says why on the status row and lets another load of the path start.</summary>
     Private Sub Halt(ByVal para As ThreadPara, ByVal msg As String)
-        If aly IsNot Nothing AndAlso para.Path IsNot Nothing AndAlso aly.ContainsKey(para.Path) AndAlso aly(para.Path).Name = para.ThreadName Then
-            aly.Remove(para.Path)
+        If mLoadThreads IsNot Nothing AndAlso para.Path IsNot Nothing AndAlso mLoadThreads.ContainsKey(para.Path) AndAlso mLoadThreads(para.Path).Name = para.ThreadName Then
+            mLoadThreads.Remove(para.Path)
         End If
         If InvokeRequired Then
             BeginInvoke(New MethodInvoker(Sub() SetBottomMessage(msg)))
@@ -181,7 +181,7 @@ Partial Public Class frmFile
     ''' <summary>Selects the list's first entry when none is selected.</summary>
     Private Sub SelectFirstItem()
         If InvokeRequired Then
-            Invoke(New l(AddressOf SelectFirstItem))
+            Invoke(New UiCallback(AddressOf SelectFirstItem))
             Return
         End If
         Dim lvw As ListView = GetCurrentListView()
@@ -205,17 +205,17 @@ Partial Public Class frmFile
     ''' <summary>After a failed load: the path walked to is dropped and the path box shows the folder selected.</summary>
     Private Sub ModifyPathOnError()
         If InvokeRequired Then
-            Invoke(New l(AddressOf ModifyPathOnError))
+            Invoke(New UiCallback(AddressOf ModifyPathOnError))
             Return
         End If
-        VrP1PKDbMV = String.Empty
+        mLocatePath = String.Empty
         txtFilePath.Text = GetCurrentFolder()
     End Sub
 
     ''' <summary>Says on the status row that the folder could not be read.</summary>
     Private Sub LoadingFileFaild()
         If InvokeRequired Then
-            Invoke(New l(AddressOf LoadingFileFaild))
+            Invoke(New UiCallback(AddressOf LoadingFileFaild))
             Return
         End If
         SetBottomMessage(Language.GetString("File_LoadingFileFailed"))

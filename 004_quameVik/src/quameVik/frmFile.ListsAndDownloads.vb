@@ -70,7 +70,7 @@ Partial Public Class frmFile
 
     ''' <summary>The screen of one app's files: its tree is built.</summary>
     Private Sub FillAppTui()
-        amh()
+        LoadFileSharingAppTree()
     End Sub
 
 #Region "Download and install events"
@@ -132,7 +132,7 @@ Partial Public Class frmFile
         End If
         Select Case mFormType
             Case FileFormType.Document, FileFormType.FileSharing, FileFormType.Video, FileFormType.EBook
-                If q0p1vB2IRw IsNot Nothing Then q0p1vB2IRw.Clear()
+                If mSharingPackages IsNot Nothing Then mSharingPackages.Clear()
                 If tvwLeft.SelectedNode IsNot Nothing Then LoadTreeNodes(TreeNodeType.FileSharing, tvwLeft.SelectedNode)
         End Select
     End Sub

@@ -26,12 +26,12 @@ Partial Public Class frmFile
     End Sub
 
     ''' <summary>Loads the folders of a child node met on the way (LoadDirectory).</summary>
-    Private Sub anc(ByVal para As ThreadPara)
+    Private Sub LoadChildDirectory(ByVal para As ThreadPara)
         LoadDirectory(para)
     End Sub
 
     ''' <summary>The node among those found whose key is the path (compared in lower case); the first when none is.</summary>
-    Private Function lxsEZerU6R(ByVal nodes As TreeNode(), ByVal strPathLower As String) As TreeNode
+    Private Function FindNodeByPath(ByVal nodes As TreeNode(), ByVal strPathLower As String) As TreeNode
         For Each node As TreeNode In nodes
             If node.Name.ToLower() = strPathLower Then Return node
         Next
@@ -39,7 +39,7 @@ Partial Public Class frmFile
     End Function
 
     ''' <summary>A download's progress or state (UpdateTaskStatus).</summary>
-    Private Sub NGvEiP7b48(ByVal item As MultiThreadDownloadItem, ByVal status As DownloadStatus, ByVal progress As Integer)
+    Private Sub UpdateDownloadStatus(ByVal item As MultiThreadDownloadItem, ByVal status As DownloadStatus, ByVal progress As Integer)
         UpdateTaskStatus(item, status, progress)
     End Sub
 

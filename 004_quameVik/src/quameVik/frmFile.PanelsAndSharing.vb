@@ -112,9 +112,9 @@ Partial Public Class frmFile
 #Region "Device state (frmFile.18, .19)"
 
     ''' <summary>Hands a folder listing and its node to the UI thread (frmFile.19 AddDirectory).</summary>
-    Private Delegate Sub aMrX1LmHmGhIW0MlSKG(ByVal e As ThreadPara, ByVal node As TreeNode)
+    Private Delegate Sub AddDirectoryHandler(ByVal e As ThreadPara, ByVal node As TreeNode)
     ''' <summary>Hands an icon's file path and its system flag to the UI thread (frmFile.19 CacheRemoteIcon).</summary>
-    Private Delegate Sub PQu6N1mMLEPUF5bXj0P(ByVal filePath As String, ByVal sys As String)
+    Private Delegate Sub CacheRemoteIconHandler(ByVal filePath As String, ByVal sys As String)
 
     ''' <summary>Whether the phone is connected and ready.</summary>
     Private ReadOnly Property IsDeviceConnectComplete As Boolean

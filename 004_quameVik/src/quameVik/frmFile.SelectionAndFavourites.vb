@@ -24,24 +24,24 @@ Partial Public Class frmFile
     ''' <summary>The favourites' store (the program's library) and their paths.</summary>
     Private Sub InitFavoriteFields()
         mDB = MusicDB.Instance()
-        DaOREIuYbm = mDB
-        A49R1ePE63 = New List(Of String)
+        mFavoriteDB = mDB
+        mFavoritePaths = New List(Of String)
     End Sub
 
 #Region "frmFile.8: the tree's selection"
 
     ''' <summary>The path in the phone of the node of an app's shared files (the node's name as a path).</summary>
-    Private Function l1cacqUKYh(ByVal name As String) As String
+    Private Function GetSharingNodePath(ByVal name As String) As String
         Return ConvertTreeNodeNameToPath(name)
     End Function
 
     ''' <summary>The favourite button of the path box follows the path shown.</summary>
-    Private Shared Sub aqw(ByVal frm As frmFile, ByVal strAddress As String)
+    Private Shared Sub UpdateFavoriteButton(ByVal frm As frmFile, ByVal strAddress As String)
         frm.HasAddMyFavorite(strAddress)
     End Sub
 
     ''' <summary>Lists the node's folder in the list shown (the node is the tree's selected one).</summary>
-    Private Sub txpafccHPl(ByVal node As TreeNode, ByVal showReadOnly As Boolean, ByVal showVideo As Boolean)
+    Private Sub ShowNodeFolder(ByVal node As TreeNode, ByVal showReadOnly As Boolean, ByVal showVideo As Boolean)
         If node Is Nothing Then Return
         If tvwLeft.SelectedNode IsNot node Then
             tvwLeft.SelectedNode = node
@@ -55,14 +55,14 @@ Partial Public Class frmFile
     End Sub
 
     ''' <summary>Keeps the folder shown in the history the Back button goes through.</summary>
-    Private Sub amx(ByVal strPath As String)
+    Private Sub AddPathHistory(ByVal strPath As String)
         If String.IsNullOrEmpty(strPath) Then Return
         If mPathHistory.Count > 0 AndAlso mPathHistory(mPathHistory.Count - 1) = strPath Then Return
         mPathHistory.Add(strPath)
     End Sub
 
     ''' <summary>Whether there is a folder to go back to.</summary>
-    Private Function ER6mw02grE() As Boolean
+    Private Function CanGoBack() As Boolean
         Return mPathHistory.Count > 1
     End Function
 
@@ -74,7 +74,7 @@ Partial Public Class frmFile
     End Function
 
     ''' <summary>The shared-files node: its apps are read (once) under it.</summary>
-    Private Sub WR6aiKjeKl(ByVal node As TreeNode, ByVal blnReload As Boolean, ByVal blnSelectFirst As Boolean)
+    Private Sub LoadSharingNode(ByVal node As TreeNode, ByVal blnReload As Boolean, ByVal blnSelectFirst As Boolean)
         If node.Nodes.Count = 0 OrElse blnReload OrElse (node.Nodes.Count = 1 AndAlso node.Nodes(0).Text.Length = 0) Then
             LoadTreeNodes(TreeNodeType.FileSharing, node)
         End If
@@ -82,29 +82,29 @@ Partial Public Class frmFile
     End Sub
 
     ''' <summary>An app's node: its shared files are listed.</summary>
-    Private Sub WOLaAFq6KX(ByVal node As TreeNode)
+    Private Sub ShowSharingApp(ByVal node As TreeNode)
         iTunesFileSharing(TreeNodeType.FileSharing, node)
     End Sub
 
     ''' <summary>An app's node of the kind given (shared files, videos, books): its files are listed.</summary>
-    Private Sub xloawI8Kef(ByVal nodeType As TreeNodeType, ByVal node As TreeNode)
+    Private Sub ShowSharingAppOfType(ByVal nodeType As TreeNodeType, ByVal node As TreeNode)
         iTunesFileSharing(nodeType, node)
     End Sub
 
     ''' <summary>The documents node is shown: its path and buttons follow it.</summary>
-    Private Sub TOpa3E2eQi(ByVal node As TreeNode)
+    Private Sub ShowDocumentNode(ByVal node As TreeNode)
         mTreeNodeType = TreeNodeType.Document
         txtFilePath.Text = GetTreeNodeHeadText(node)
         UpdateButtonStatus()
     End Sub
 
     ''' <summary>Reloads the nodes of the kind given under the node.</summary>
-    Private Sub Gt2aYYLRqq(ByVal nodeType As TreeNodeType, ByVal node As TreeNode)
+    Private Sub ReloadNodes(ByVal nodeType As TreeNodeType, ByVal node As TreeNode)
         LoadTreeNodes(nodeType, node)
     End Sub
 
     ''' <summary>Shows (or hides) that a search is running.</summary>
-    Private Sub B5GaKCEtEy(ByVal blnSearching As Boolean)
+    Private Sub ShowSearchLoading(ByVal blnSearching As Boolean)
         SetLoadingStatus(blnSearching)
     End Sub
 
@@ -128,7 +128,7 @@ Partial Public Class frmFile
 #Region "frmFile.9 and .11: the lists' handlers"
 
     ''' <summary>A list is double-clicked: a folder opens in the tree, a file is opened.</summary>
-    Private Sub chCoFMSRx(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ListView_DoubleClick(ByVal sender As Object, ByVal e As EventArgs)
         Dim lvw As ListView = TryCast(sender, ListView)
         If lvw Is Nothing OrElse lvw.SelectedItems.Count = 0 Then Return
         Dim item As ListViewItem = lvw.SelectedItems(0)
@@ -140,36 +140,36 @@ Partial Public Class frmFile
     End Sub
 
     ''' <summary>Files of the computer are dropped on a list: they are copied into the folder shown.</summary>
-    Private Sub XXlPXFBRv(ByVal sender As Object, ByVal e As DragEventArgs)
+    Private Sub ListView_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs)
         If Not e.Data.GetDataPresent(DataFormats.FileDrop) Then Return
         Dim files As String() = TryCast(e.Data.GetData(DataFormats.FileDrop), String())
         If files Is Nothing OrElse files.Length = 0 Then Return
-        VfCE2WbGZD(New List(Of String)(files))
+        CopyFilesToPhone(New List(Of String)(files))
     End Sub
 
     ''' <summary>Copies the computer's files (and folders) into the folder shown.</summary>
-    Private Sub VfCE2WbGZD(ByVal files As List(Of String))
-        If files Is Nothing OrElse files.Count = 0 OrElse Not DTuElEV1lQ() Then Return
+    Private Sub CopyFilesToPhone(ByVal files As List(Of String))
+        If files Is Nothing OrElse files.Count = 0 OrElse Not CanWriteFolder() Then Return
         UploadToPhone(files)
     End Sub
 
     ''' <summary>Copies the computer's files into the folder shown.</summary>
     Private Sub UploadFiles(ByVal files As List(Of String))
-        VfCE2WbGZD(files)
+        CopyFilesToPhone(files)
     End Sub
 
     ''' <summary>Whether the folder shown can be written (a phone is there and the place takes files).</summary>
-    Private Function DTuElEV1lQ() As Boolean
+    Private Function CanWriteFolder() As Boolean
         Return DeviceAvailable() AndAlso Not mReadOnlyMode AndAlso IsWriteable()
     End Function
 
     ''' <summary>Whether the name holds a character a file name may not hold.</summary>
-    Private Shared Function oOP4ycoMb(ByVal name As String) As Boolean
+    Private Shared Function HasInvalidNameChar(ByVal name As String) As Boolean
         Return name.IndexOfAny(New Char() {"/"c, "\"c, ":"c, "*"c, "?"c, """"c, "<"c, ">"c, "|"c}) >= 0
     End Function
 
     ''' <summary>Whether the app's shared area is open (its files can be renamed).</summary>
-    Private Function E8OaNLGaHU() As Boolean
+    Private Function IsSharingAfcOpen() As Boolean
         Return miTunesFileSharingAfc <> IntPtr.Zero
     End Function
 
@@ -196,7 +196,7 @@ Partial Public Class frmFile
     End Sub
 
     ''' <summary>The favourites are read again and their list shows them.</summary>
-    Private Sub EFT0ROqN1()
+    Private Sub ReloadFavorites()
         RefreshFavorite()
     End Sub
 
@@ -209,7 +209,7 @@ Partial Public Class frmFile
         If item.SubItems.Count > 2 Then item.SubItems(2).Text = newPath
     End Sub
 
-    Private Sub kQKaMsUU13(ByVal count As Integer)
+    Private Sub UpdateItemCount(ByVal count As Integer)
         UpdateListViewItemCount(count)
     End Sub
 
@@ -220,16 +220,16 @@ Partial Public Class frmFile
     End Sub
 
     ''' <summary>The Delete key: the selected items are deleted (after asking).</summary>
-    Private Sub LeHmrGWaaD()
+    Private Sub DeleteSelected()
         OnExecuteDelete()
     End Sub
 
     Private Sub OnExecuteDelete()
-        If DTuElEV1lQ() Then DoDelete()
+        If CanWriteFolder() Then DoDelete()
     End Sub
 
     ''' <summary>A list gets the focus: the buttons and the status row follow it.</summary>
-    Private Sub PU1xukVZA(ByVal lvw As ListView)
+    Private Sub OnListViewFocus(ByVal lvw As ListView)
         UpdateButtonStatus()
         If lvw IsNot Nothing Then UpdateListViewItemCount(lvw.Items.Count)
     End Sub
@@ -270,14 +270,14 @@ Partial Public Class frmFile
     ''' <summary>The favourites are read again into their list.</summary>
     Private Sub RefreshFavorite()
         If mDB Is Nothing Then mDB = MusicDB.Instance()
-        If DaOREIuYbm Is Nothing Then DaOREIuYbm = mDB
-        If A49R1ePE63 Is Nothing Then A49R1ePE63 = New List(Of String)
+        If mFavoriteDB Is Nothing Then mFavoriteDB = mDB
+        If mFavoritePaths Is Nothing Then mFavoritePaths = New List(Of String)
         LoadFavoriteFile()
         If mFavoriteListView Is Nothing OrElse mDevice Is Nothing Then Return
         mFavoriteListView.BeginUpdate()
         mFavoriteListView.Items.Clear()
         Dim afc As IntPtr = GetAfcHandle()
-        For Each favorite As String In A49R1ePE63
+        For Each favorite As String In mFavoritePaths
             Dim info As iPhoneFileInfo = Nothing
             mDevice.IsDirectory(afc, favorite, info)
             mFavoriteListView.Items.Add(CreateListviewItem(favorite, info, mFavoriteListView.View = View.LargeIcon, True, True, favorite))
@@ -310,7 +310,7 @@ Partial Public Class frmFile
 
     ''' <summary>Asks for files of the computer and copies them into the folder shown.</summary>
     Private Sub UploadFileToPhone()
-        If DTuElEV1lQ() Then UploadFile()
+        If CanWriteFolder() Then UploadFile()
     End Sub
 
     ''' <summary>The screen only reads from now on (or writes again): the writing buttons follow.</summary>
@@ -347,7 +347,7 @@ Partial Public Class frmFile
     ''' </summary>
     Private Sub PasteFile()
         Dim folderPath As String = GetCurrentFolder()
-        If mClipboardPaths.Count = 0 OrElse folderPath.Length = 0 OrElse Not DTuElEV1lQ() Then Return
+        If mClipboardPaths.Count = 0 OrElse folderPath.Length = 0 OrElse Not CanWriteFolder() Then Return
         Dim afc As IntPtr = GetAfcHandle()
         Dim failed As New List(Of String)
         For Each source As String In mClipboardPaths
@@ -382,12 +382,12 @@ Partial Public Class frmFile
 
     ''' <summary>Begins the renaming of the selected item.</summary>
     Private Sub RenameFile()
-        If DTuElEV1lQ() Then RenameSelectedItem()
+        If CanWriteFolder() Then RenameSelectedItem()
     End Sub
 
     ''' <summary>Whether the clipboard holds files of the computer and the folder shown takes them.</summary>
     Private Function CheckCanCopyFromPC() As Boolean
-        Return Clipboard.ContainsFileDropList() AndAlso GetCurrentFolder().Length > 0 AndAlso DTuElEV1lQ()
+        Return Clipboard.ContainsFileDropList() AndAlso GetCurrentFolder().Length > 0 AndAlso CanWriteFolder()
     End Function
 
 #End Region

@@ -7,36 +7,36 @@ Namespace quameVik
 ''' <summary>What frmFile.6 (the tree of the apps that share files, and of one app's files) calls.</summary>
 Partial Public Class frmFile
 
-    Private Delegate Sub k(ByVal lstInfos As List(Of FileSharingPackageInfo))
-    Private Delegate Sub Rr0wHJPaMxrFMtJCPt(ByVal dictInfo As Dictionary(Of String, FileSharingPackageInfo))
-    Private Delegate Sub mJ7bQfrQprTYVPpBv7(ByVal node As TreeNode, ByVal info As FileSharingPackageInfo, ByVal img As Image)
+    Private Delegate Sub FillAppTreeHandler(ByVal lstInfos As List(Of FileSharingPackageInfo))
+    Private Delegate Sub SetAppIconsHandler(ByVal dictInfo As Dictionary(Of String, FileSharingPackageInfo))
+    Private Delegate Sub SetNodeIconHandler(ByVal node As TreeNode, ByVal info As FileSharingPackageInfo, ByVal img As Image)
 
     ''' <summary>The app the screen was made for (FileSharingApp: its files only).</summary>
     Private Sub OnPackageGiven(ByVal package As FileSharingPackageInfo)
-        U0mRBWuynD = package
+        mFileSharingApp = package
     End Sub
 
     ''' <summary>The image list of the tree of one app's files (its small icons).</summary>
-    Private Function GBYC08mXj6GfwZH95vZO() As ImageList
+    Private Function GetAppFileImageList() As ImageList
         Return imlSmall
     End Function
 
     ''' <summary>The key of the phone's node (as the other trees key it).</summary>
-    Private ReadOnly Property LNGLnHk59XtiCL1JnEp As String
+    Private ReadOnly Property DeviceNodeKey As String
         Get
             Return FileSharingType.FS_DEVICE.ToString()
         End Get
     End Property
 
     ''' <summary>The image key of the phone's node.</summary>
-    Private ReadOnly Property NQ0N6qGIk As String
+    Private ReadOnly Property DeviceImageKey As String
         Get
             Return "Device"
         End Get
     End Property
 
     ''' <summary>The key (path in the app's shared area) of the app's node: its Documents folder.</summary>
-    Private ReadOnly Property nkNKHy5U9MPg7VrDY0a As String
+    Private ReadOnly Property AppDocumentsKey As String
         Get
             Return LocalDirectory.FileSharing_Document
         End Get
@@ -67,9 +67,9 @@ Partial Public Class frmFile
     ''' Shows the panels over the file list: the ground panel and on it the documents, helper app,
     ''' loading, phone-too-old and connection-failed panels (all False: the file list alone).
     ''' </summary>
-    Private Sub UDWa0xPDZ1(ByVal showGround As Boolean, ByVal showDocument As Boolean, ByVal showTui As Boolean, ByVal showLoading As Boolean, ByVal showVersionTooLow As Boolean, ByVal showAfcFailure As Boolean)
+    Private Sub ShowPanels(ByVal showGround As Boolean, ByVal showDocument As Boolean, ByVal showTui As Boolean, ByVal showLoading As Boolean, ByVal showVersionTooLow As Boolean, ByVal showAfcFailure As Boolean)
         If Me.InvokeRequired Then
-            Me.Invoke(New Action(Of Boolean, Boolean, Boolean, Boolean, Boolean, Boolean)(AddressOf UDWa0xPDZ1), showGround, showDocument, showTui, showLoading, showVersionTooLow, showAfcFailure)
+            Me.Invoke(New Action(Of Boolean, Boolean, Boolean, Boolean, Boolean, Boolean)(AddressOf ShowPanels), showGround, showDocument, showTui, showLoading, showVersionTooLow, showAfcFailure)
             Return
         End If
         pnlDocument.Visible = showDocument
@@ -85,15 +85,15 @@ Partial Public Class frmFile
     End Sub
 
     ''' <summary>No app shares files: the no-app notice shows (else it goes).</summary>
-    Private Sub AQ6Zi2qfI(ByVal blnNoApp As Boolean)
+    Private Sub ShowNoApp(ByVal blnNoApp As Boolean)
         ShowNoAppPanel(blnNoApp)
     End Sub
 
     ''' <summary>The apps are listed: the first is selected (its files show) when none is.</summary>
-    Private Sub cYtEWQtqqD()
+    Private Sub SelectFirstApp()
         If Me.IsDisposed Then Return
         If Me.InvokeRequired Then
-            Me.Invoke(New MethodInvoker(AddressOf cYtEWQtqqD))
+            Me.Invoke(New MethodInvoker(AddressOf SelectFirstApp))
             Return
         End If
         If tvwLeft.SelectedNode Is Nothing AndAlso tvwLeft.Nodes.Count > 0 Then

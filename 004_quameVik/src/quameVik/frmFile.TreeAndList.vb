@@ -32,13 +32,13 @@ Partial Public Class frmFile
         End Get
     End Property
 
-    Private Delegate Sub tucpIhmgkVyPeqPWpMg(ByVal objListView As Object)
+    Private Delegate Sub UpdateThumbnailHandler(ByVal objListView As Object)
     Private Delegate Sub UpdateThumbnailOtherHandler(ByVal objListView As Object)
     Private Delegate Sub VoidHandler()
     Private Delegate Sub SetloadingTreeVisibleDelegate(ByVal isVisible As Boolean)
-    Private Delegate Sub tA3UmDmmrlHkcBmoqfR(ByVal node As TreeNode, ByVal subNode As TreeNode)
-    Private Delegate Sub UbLG56ma9Vy9EtJMr0P(ByVal node As TreeNode, ByVal subNodeList As List(Of TreeNode))
-    Private Delegate Sub MG999ZmEsoADsVq6AH1(ByVal node As TreeNode)
+    Private Delegate Sub AddTreeNodeHandler(ByVal node As TreeNode, ByVal subNode As TreeNode)
+    Private Delegate Sub AddTreeNodeListHandler(ByVal node As TreeNode, ByVal subNodeList As List(Of TreeNode))
+    Private Delegate Sub ClearTreeNodesHandler(ByVal node As TreeNode)
 
     ''' <summary>The same path under the phone's /private/var (system) and /var (user) roots.</summary>
     Private Const SysFolder As String = "/private/var/mobile"

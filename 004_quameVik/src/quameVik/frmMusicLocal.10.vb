@@ -77,7 +77,7 @@ Partial Public Class frmMusicLocal
         End If
 
         Dim lstValue As New List(Of String)
-        For Each dgv As tbDataGridViewRow In bte.SelectedRows
+        For Each dgv As tbDataGridViewRow In dgvMusic.SelectedRows
             lstValue.Add(dgv.Cells("Column_MusicLocation").Value)
         Next
 
@@ -87,7 +87,7 @@ Partial Public Class frmMusicLocal
 
         ' The selected locations travel under the custom "DragMusic" format, so a drop target must
         ' read that format to get the list.
-        bte.DoDragDrop(New DataObject("DragMusic", lstValue), DragDropEffects.Copy)
+        dgvMusic.DoDragDrop(New DataObject("DragMusic", lstValue), DragDropEffects.Copy)
 
     End Sub
 #End Region
@@ -107,7 +107,7 @@ Partial Public Class frmMusicLocal
         ' A playing cell only pauses here and never reaches SelectPlayer.
         If cell.tbCellStatus = CellButtonStyle.Playing Then
             cell.tbCellStatus = CellButtonStyle.Paused
-            cHkaFB6wWH.Pause()
+            mPlayer.Pause()
             Return
         Else
             If cell.tbCellStatus = CellButtonStyle.FileNoExist Then
@@ -252,68 +252,68 @@ Partial Public Class frmMusicLocal
     Private Sub Player_PlayModeChanged(ByVal c As Object, ByVal e As Welmero.Components.PlayModeEventArgs) Handles tbPlayer.PlayModeChanged
         Dim PlayMode As Integer = 0
 
-        If cHkaFB6wWH Is Nothing = True Then
+        If mPlayer Is Nothing = True Then
             Return
         End If
 
         ' The mode is read back from the player control and stored through IniSetting.
-        cHkaFB6wWH.PlayMode = Me.tbPlayer.PlayModeState
-        IniSetting.SetPlayMode(cHkaFB6wWH.PlayMode)
+        mPlayer.PlayMode = Me.tbPlayer.PlayModeState
+        IniSetting.SetPlayMode(mPlayer.PlayMode)
     End Sub
     Private Sub Player_PlayValueChanged(ByVal c As Object, ByVal e As Welmero.Components.ProgressEventArgs) Handles tbPlayer.PlayValueChanged
 
         ' Seeking is ignored unless media is buffering, paused or playing.
-        If cHkaFB6wWH.PlayState = WMPPlayState.wmppsBuffering OrElse cHkaFB6wWH.PlayState = WMPPlayState.wmppsPaused OrElse cHkaFB6wWH.PlayState = WMPPlayState.wmppsPlaying Then
-            cHkaFB6wWH.CurrentPosition = e.ProgressValue
+        If mPlayer.PlayState = WMPPlayState.wmppsBuffering OrElse mPlayer.PlayState = WMPPlayState.wmppsPaused OrElse mPlayer.PlayState = WMPPlayState.wmppsPlaying Then
+            mPlayer.CurrentPosition = e.ProgressValue
 
             Application.DoEvents()
         End If
     End Sub
     Private Sub Player_VoiceValueChanged(ByVal c As Object, ByVal e As Welmero.Components.ProgressEventArgs) Handles tbPlayer.VoiceValueChanged
-        cHkaFB6wWH.settings.volume = e.ProgressValue
+        mPlayer.settings.volume = e.ProgressValue
     End Sub
     Private Sub Player_Prev(ByVal c As Object, ByVal e As EventArgs) Handles tbPlayer.Prev
-        PlayPrevious(cHkaFB6wWH)
+        PlayPrevious(mPlayer)
     End Sub
     Private Sub Player_Stop(ByVal c As Object, ByVal e As EventArgs)
-        StopPlayer(cHkaFB6wWH)
+        StopPlayer(mPlayer)
     End Sub
     Private Sub Player_Play(ByVal c As Object, ByVal e As EventArgs) Handles tbPlayer.Play
 
         Dim strPath As String = ""
         ' Loaded media is resumed first. Otherwise the first selected row is started.
-        If cHkaFB6wWH.currentMedia Is Nothing = False Then
-            cHkaFB6wWH.Play()
-            strPath = cHkaFB6wWH.currentMedia.FilePath
-        ElseIf bte.SelectedRows.Count > 0 Then
-            Dim row As DataGridViewRow = bte.SelectedRows(0)
+        If mPlayer.currentMedia Is Nothing = False Then
+            mPlayer.Play()
+            strPath = mPlayer.currentMedia.FilePath
+        ElseIf dgvMusic.SelectedRows.Count > 0 Then
+            Dim row As DataGridViewRow = dgvMusic.SelectedRows(0)
             strPath = BTypeCast2Text(row.Cells("Column_MusicLocation").Value)
             SelectPlayer(row.Index, True)
         End If
 
         ' If nothing reached the playing state, for example with no selection, the button is reset
         ' to Ready.
-        If cHkaFB6wWH.PlayState <> WMPPlayState.wmppsPlaying Then
+        If mPlayer.PlayState <> WMPPlayState.wmppsPlaying Then
             tbPlayer.tbButtonState = PlayStatus.Ready
         End If
 
     End Sub
     Private Sub Player_Pause(ByVal c As Object, ByVal e As EventArgs)
-        cHkaFB6wWH.Pause()
+        mPlayer.Pause()
     End Sub
     Private Sub Player_PlayMusicEnd(ByVal c As Object, ByVal e As Welmero.Components.MediaUrlEventArgs)
         ' Other sources skip ahead without any file check.
-        If cHkaFB6wWH.PlaySource <> Welmero.Components.PlaySource.MusicLocal Then
-            cHkaFB6wWH.PlayNext()
+        If mPlayer.PlaySource <> Welmero.Components.PlaySource.MusicLocal Then
+            mPlayer.PlayNext()
             Return
         End If
 
         ' A local track is played again only if its file still exists. Otherwise the player moves
         ' to the next one.
         If IO.File.Exists(e.PlayUrl) = True Then
-            PlayMusic(cHkaFB6wWH, New Welmero.CoreFoundation.MusicInfo(e.PlayUrl))
+            PlayMusic(mPlayer, New Welmero.CoreFoundation.MusicInfo(e.PlayUrl))
         Else
-            cHkaFB6wWH.PlayNext()
+            mPlayer.PlayNext()
         End If
     End Sub
 #End Region

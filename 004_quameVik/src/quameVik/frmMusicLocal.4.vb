@@ -7,22 +7,18 @@ Namespace quameVik
 Partial Public Class frmMusicLocal
     Inherits frmDeviceBase
 
-    Friend bte As tbDataGridViewEx
-    Private btf As IMobileDeviceManager
+    Private mDeviceManager As IMobileDeviceManager
 
     '音乐右键菜单
-    Private CSFaeT3U1W As tbContextMenuStrip
-
-    Private hjVaxlTp7b As frmMusic
-    Private cHkaFB6wWH As IPluginPlayer
+    Private cmsMusic As tbContextMenuStrip
 
     Protected Overridable Sub InitMusicMenu()
 
         '音乐右键菜单
-        btf = MobileDeviceManager.Instance()
-        CSFaeT3U1W = New tbContextMenuStrip
-        RemoveHandler CSFaeT3U1W.Opening, AddressOf Me.cmsMusic_Opening
-        AddHandler CSFaeT3U1W.Opening, AddressOf Me.cmsMusic_Opening
+        mDeviceManager = MobileDeviceManager.Instance()
+        cmsMusic = New tbContextMenuStrip
+        RemoveHandler cmsMusic.Opening, AddressOf Me.cmsMusic_Opening
+        AddHandler cmsMusic.Opening, AddressOf Me.cmsMusic_Opening
 
         tsmiPlay = New ToolStripMenuItem
         RemoveHandler tsmiPlay.Click, AddressOf Me.tsmiPlay_Click
@@ -49,26 +45,26 @@ Partial Public Class frmMusicLocal
         tss3 = New ToolStripSeparator
         tss4 = New ToolStripSeparator
 
-        CSFaeT3U1W.Items.AddRange(New ToolStripItem() {Me.tsmiOpenExplorer})
+        cmsMusic.Items.AddRange(New ToolStripItem() {Me.tsmiOpenExplorer})
     End Sub
 
     Private Sub cmsMusic_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         Dim tsmiDevice As ToolStripMenuItem
 
         ' Cancelling only stops the menu from showing; the item list below is still rebuilt.
-        If bte.SelectedRows Is Nothing OrElse bte.SelectedRows.Count = 0 Then
+        If dgvMusic.SelectedRows Is Nothing OrElse dgvMusic.SelectedRows.Count = 0 Then
             e.Cancel = True
         End If
 
-        CSFaeT3U1W.SuspendLayout()
+        cmsMusic.SuspendLayout()
         ' Items are cleared and re-added on every opening so the device entry matches the devices
         ' connected right now. The shared menu items are reused, not recreated.
-        CSFaeT3U1W.Items.Clear()
-        CSFaeT3U1W.Items.AddRange(New ToolStripItem() {Me.tsmiOpenExplorer, Me.tss1, Me.tsmiDelete, Me.tsmiEdit, Me.tss2, Me.tsmiPlay, Me.tsmiRingstoneMaker})
+        cmsMusic.Items.Clear()
+        cmsMusic.Items.AddRange(New ToolStripItem() {Me.tsmiOpenExplorer, Me.tss1, Me.tsmiDelete, Me.tsmiEdit, Me.tss2, Me.tsmiPlay, Me.tsmiRingstoneMaker})
         ' The device entry appears only when some device is connected and this form has a device
         ' of its own.
-        If btf.ConnectedDevices.Count > 0 AndAlso mDevice IsNot Nothing Then
-            CSFaeT3U1W.Items.AddRange(New ToolStripItem() {Me.tss3})
+        If mDeviceManager.ConnectedDevices.Count > 0 AndAlso mDevice IsNot Nothing Then
+            cmsMusic.Items.AddRange(New ToolStripItem() {Me.tss3})
 
             ' DirectCast throws if Me.Device is not an iPhoneDevice.
             tsmiDevice = New ToolStripMenuItem(Language.GetString("LangShPlGB2312X_0") & "" & DirectCast(Me.Device, iPhoneDevice).DeviceName, GetIcon(Me.Device), AddressOf Me.tsmiSyncToDevice_Click)
@@ -76,25 +72,25 @@ Partial Public Class frmMusicLocal
             ' The entry is still shown but disabled when the product type does not support
             ' ringtones.
             tsmiDevice.Enabled = Me.CheckIsSupportRingtone(Me.mDevice.ProductType)
-            CSFaeT3U1W.Items.AddRange(New ToolStripItem() {tsmiDevice})
+            cmsMusic.Items.AddRange(New ToolStripItem() {tsmiDevice})
         End If
-        CSFaeT3U1W.ResumeLayout()
+        cmsMusic.ResumeLayout()
     End Sub
 
     Private Sub tsmiSyncToDevice_Click(ByVal sender As Object, ByVal e As EventArgs)
-        ' Any exception from the sync is caught here and passed to bvd, so it never reaches the
+        ' Any exception from the sync is caught here and passed to ClearErrorState, so it never reaches the
         ' menu click.
         Try
             SyncToDevice()
         Catch ex As Exception
-            bvd()
+            ClearErrorState()
         End Try
     End Sub
 
     Private Sub tsmiPlay_Click(ByVal sender As Object, ByVal e As EventArgs)
-        If Me.bte.CurrentRow IsNot Nothing Then
+        If Me.dgvMusic.CurrentRow IsNot Nothing Then
             ' Only the current row is played, even when several rows are selected.
-            Me.mJutivSr1(Me.bte.CurrentRow.Index, True)
+            Me.ActivateRow(Me.dgvMusic.CurrentRow.Index, True)
         End If
     End Sub
 
@@ -107,10 +103,10 @@ Partial Public Class frmMusicLocal
         Dim colPath As String
 
         colPath = ""
-        If Me.bte.SelectedRows IsNot Nothing AndAlso Me.bte.SelectedRows.Count > 0 Then
+        If Me.dgvMusic.SelectedRows IsNot Nothing AndAlso Me.dgvMusic.SelectedRows.Count > 0 Then
             ' The guard checks the selection but the path is read from CurrentRow. With no
             ' selection colPath stays empty and the maker opens with an empty path.
-            colPath = CStrEx(bte.CurrentRow.Cells("musicPath").Value)
+            colPath = CStrEx(dgvMusic.CurrentRow.Cells("musicPath").Value)
         End If
 
         ' An empty path skips this check. Any extension other than .flac, in any case, is
@@ -133,18 +129,18 @@ Partial Public Class frmMusicLocal
     Private Sub tsmiOpenExplorer_Click(ByVal sender As Object, ByVal e As EventArgs)
         Dim strPath As String
 
-        If Me.bte.CurrentRow Is Nothing Then Exit Sub
+        If Me.dgvMusic.CurrentRow Is Nothing Then Exit Sub
 
-        strPath = CStr(bte.CurrentRow.Cells("musicPath").Value)
+        strPath = CStr(dgvMusic.CurrentRow.Cells("musicPath").Value)
         Welmero.CoreFoundation.Common.OpenExplorer(strPath)
     End Sub
 
     Private Sub tsmiEdit_Click(ByVal sender As Object, ByVal e As EventArgs)
-        bvf(Me)
+        CallEditMusicInfo(Me)
     End Sub
 
-    Private Sub btp(ByVal sender As Object, ByVal e As EventArgs)
-        lN3RAWaovvSGD3amtTJW(Me)
+    Private Sub OnDeleteMusic(ByVal sender As Object, ByVal e As EventArgs)
+        CallDeleteMusic(Me)
     End Sub
 
     Protected Overridable Sub DeleteMusic()
@@ -152,17 +148,17 @@ Partial Public Class frmMusicLocal
         Dim colData As List(Of String)
         Dim reload As Boolean
 
-        If Me.bte.SelectedRows IsNot Nothing AndAlso Me.bte.SelectedRows.Count > 0 Then
+        If Me.dgvMusic.SelectedRows IsNot Nothing AndAlso Me.dgvMusic.SelectedRows.Count > 0 Then
             reload = False
             colPath = ""
             ' One row names the track title. Several rows name the first row's path and the
             ' selected count.
-            If Me.bte.SelectedRows.Count = 1 Then
-                colPath = String.Format(Language.GetString("LangShPlGB2312X_7"), Me.bte.SelectedRows(0).Cells("musicTitle").Value)
+            If Me.dgvMusic.SelectedRows.Count = 1 Then
+                colPath = String.Format(Language.GetString("LangShPlGB2312X_7"), Me.dgvMusic.SelectedRows(0).Cells("musicTitle").Value)
             ElseIf Me.Name = "bte" Then
-                colPath = String.Format(Language.GetString("WaringFirstMusic"), Me.bte.SelectedRows(0).Cells("musicPath").Value, Me.bte.SelectedRows.Count, Language.GetString("LangShPlGB2312X_4"))
+                colPath = String.Format(Language.GetString("WaringFirstMusic"), Me.dgvMusic.SelectedRows(0).Cells("musicPath").Value, Me.dgvMusic.SelectedRows.Count, Language.GetString("LangShPlGB2312X_4"))
             Else
-                colPath = String.Format(Language.GetString("WaringMusic"), Me.bte.SelectedRows(0).Cells("musicPath").Value, Me.bte.SelectedRows.Count)
+                colPath = String.Format(Language.GetString("WaringMusic"), Me.dgvMusic.SelectedRows(0).Cells("musicPath").Value, Me.dgvMusic.SelectedRows.Count)
             End If
         Else
             tbMessageBox.Show(String.Format(Language.GetString("ErrorNoSelectSomeMusicOrRingtoneToDelete"), Language.GetString("LangShPlGB2312X_1")), Language.GetString("LangShPlGB2312X_2"), MessageBoxButtons.OK, MessageBoxIcon.None)
@@ -171,19 +167,19 @@ Partial Public Class frmMusicLocal
 
         If tbMessageBox.Show(Me.mApplication, colPath, Language.GetString("LangShPlGB2312X_6"), MessageBoxButtons.OKCancel, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, Language.GetString("ConfirmDeleteExcludeFlash"), reload, True) <> DialogResult.OK Then
             ' The cancel path runs the same final step as a completed delete.
-            UtHmrO1nFi()
+            UpdateDeleteButton()
             Return
         End If
 
-        ' Paired with btl(False) at the end of the delete.
-        btl(True)
+        ' Paired with SetDeleteBusy(False) at the end of the delete.
+        SetDeleteBusy(True)
 
         colData = New List(Of String)
         ' Paths are collected before DelMusic removes the rows they come from.
-        For Each row As DataGridViewRow In bte.SelectedRows
+        For Each row As DataGridViewRow In dgvMusic.SelectedRows
             colData.Add(CStrEx(row.Cells("musicPath").Value))
         Next
-        Me.AxTYIPlk9(Language.GetString("LangShPlGB2312X_10"))
+        Me.SetLoadingText(Language.GetString("LangShPlGB2312X_10"))
 
         ' The database is updated before any file is deleted or any row is removed.
         mMusicDB.Update_MusicInfo_MusicBaseInfo_DelFile(colData)
@@ -205,30 +201,30 @@ Partial Public Class frmMusicLocal
 
         Me.DelMusic(colData, True)
 
-        If Me.bte.RowCount <= 0 Then
+        If Me.dgvMusic.RowCount <= 0 Then
             ' Once the list is empty, the player's current track is cleared.
-            cHkaFB6wWH.CurrentMp3Info = Nothing
+            mPlayer.CurrentMp3Info = Nothing
         End If
 
         Me.SetStatusText(Language.GetString("LangShPlGB2312X_11"))
-        If Me.bte.RowCount = 0 Then
+        If Me.dgvMusic.RowCount = 0 Then
             SetPnlStatus(False)
-            If hjVaxlTp7b IsNot Nothing Then
-                hjVaxlTp7b.SetAlbum(Nothing)
+            If mFrmMusic IsNot Nothing Then
+                mFrmMusic.SetAlbum(Nothing)
             End If
         End If
 
-        btl(False)
-        btq()
-        UtHmrO1nFi()
+        SetDeleteBusy(False)
+        UpdateMusicCount()
+        UpdateDeleteButton()
     End Sub
 
-    Private Sub i6goI6Qsm(ByVal sender As Object, ByVal e As EventArgs)
-        bvg(Welmero.CoreFoundation.MusicManage.Instance())
+    Private Sub OnRefreshMusic(ByVal sender As Object, ByVal e As EventArgs)
+        RefreshLibrary(Welmero.CoreFoundation.MusicManage.Instance())
     End Sub
 
     '开始载入
-    Private Sub GnMjOxxoa()
+    Private Sub StartLoad()
         ' A non-empty form name loads music, and an empty one loads ringtones.
         If Me.Name <> "" Then
             ReloadAllMusic()

@@ -13,11 +13,11 @@ Imports PkgInstaller
 Namespace quameVik
 Partial Public Class frmMusicLocal
     Inherits frmDeviceBase
-    Private dQCaoQgPsB As frmMusicInfo
+    Private mMusicInfoForm As frmMusicInfo
 
 #Region "更新歌曲标题、歌手等信息"
     Public Sub ModMuisc(ByVal sender As Object, ByVal newInfo As MusicInfo)
-        For Each row As DataGridViewRow In bte.Rows
+        For Each row As DataGridViewRow In dgvMusic.Rows
             If row.Cells("FilePath").Value = newInfo.Path Then
                 ' newInfo must be an Mp3Info here, or DirectCast throws InvalidCastException. The
                 ' Title check compares against Mp3Info.Title, but the new value is taken from
@@ -43,8 +43,8 @@ Partial Public Class frmMusicLocal
                 If row.Cells("Genre").Value <> DirectCast(newInfo, Mp3Info).Genre Then
                     row.Cells("Genre").Value = DirectCast(newInfo, Mp3Info).Genre
                 End If
-                If Me.dQCaoQgPsB IsNot Nothing Then
-                    Me.dQCaoQgPsB.AsyncPase(newInfo)
+                If Me.mMusicInfoForm IsNot Nothing Then
+                    Me.mMusicInfoForm.AsyncPase(newInfo)
                 End If
             End If
         Next
@@ -56,41 +56,41 @@ Partial Public Class frmMusicLocal
         ' Selected rows are copied first because removing a row from the grid changes SelectedRows
         ' while it is being walked.
         Dim rows As New List(Of DataGridViewRow)
-        For Each selectedRow As DataGridViewRow In Me.bte.SelectedRows
+        For Each selectedRow As DataGridViewRow In Me.dgvMusic.SelectedRows
             rows.Add(selectedRow)
         Next
-        Dim userPlaylist As Playlist = Me.cHkaFB6wWH.GetUserPlaylist(Me.Name)
+        Dim userPlaylist As Playlist = Me.mPlayer.GetUserPlaylist(Me.Name)
         Try
-            Me.bte.SuspendLayout()
+            Me.dgvMusic.SuspendLayout()
             Dim i As Integer = 0
             For Each row As DataGridViewRow In rows
                 ' A copied row may already be gone from the grid, so it is skipped here.
-                If Me.bte.Rows.Contains(row) Then
+                If Me.dgvMusic.Rows.Contains(row) Then
                     Dim filePath As String = CStr(row.Cells("FilePath").Value)
                     Dim playingFilePath As String = String.Empty
-                    If Me.cHkaFB6wWH.CurrentMedia IsNot Nothing Then
-                        playingFilePath = Me.cHkaFB6wWH.CurrentMedia.sourceURL
+                    If Me.mPlayer.CurrentMedia IsNot Nothing Then
+                        playingFilePath = Me.mPlayer.CurrentMedia.sourceURL
                     End If
                     ' A track that is playing is stopped before it leaves the playlist, and
                     ' playback is then restarted from the playlist.
                     If filePath = playingFilePath Then
-                        Me.cHkaFB6wWH.Stop()
+                        Me.mPlayer.Stop()
                         userPlaylist.Remove(playingFilePath)
-                        Me.cHkaFB6wWH.Play()
+                        Me.mPlayer.Play()
                     Else
                         userPlaylist.Remove(filePath)
                     End If
-                    Me.bte.Rows.Remove(row)
+                    Me.dgvMusic.Rows.Remove(row)
                     Me.ShowStatusText(String.Format(Language.GetString("local_music_status_del_music_n"), DecodeFilePath(filePath)))
                 End If
                 i += 1
                 If (i Mod 10) <> 0 Then
-                    Me.bte.ResumeLayout()
+                    Me.dgvMusic.ResumeLayout()
                     Application.DoEvents()
-                    Me.bte.SuspendLayout()
+                    Me.dgvMusic.SuspendLayout()
                 End If
             Next
-            Me.bte.ResumeLayout()
+            Me.dgvMusic.ResumeLayout()
             Application.DoEvents()
             ' Index numbers are rebuilt only once, after all removals, so they stay contiguous.
             Me.ReNumberIndex()
@@ -102,15 +102,15 @@ Partial Public Class frmMusicLocal
     Public Function GetDataGridViewRowFromIndex(ByVal index As Integer) As DataGridViewRow
         Dim row As DataGridViewRow = Nothing
         ' Returns Nothing for -1 or any index at or past the row count.
-        If (index > -1) AndAlso (index < Me.bte.Rows.Count) Then
-            row = Me.bte.Rows.Item(index)
+        If (index > -1) AndAlso (index < Me.dgvMusic.Rows.Count) Then
+            row = Me.dgvMusic.Rows.Item(index)
         End If
         Return row
     End Function
 
     Public Function GetNodeCount() As Integer
-        If (Me.bte IsNot Nothing) Then
-            Return Me.bte.Rows.Count
+        If (Me.dgvMusic IsNot Nothing) Then
+            Return Me.dgvMusic.Rows.Count
         End If
         Return 0
     End Function
@@ -118,7 +118,7 @@ Partial Public Class frmMusicLocal
 #Region "更新播放次数统计结果"
     Public Sub UpdatePlayCount(ByVal filepath As String)
         Dim row As DataGridViewRow
-        For Each row In Me.bte.Rows
+        For Each row In Me.dgvMusic.Rows
             If row.Cells("FilePath").Value = filepath Then
                 ' Val gives 0 for text with no leading number, so such a cell becomes 1 after the
                 ' first play.
@@ -136,19 +136,19 @@ Partial Public Class frmMusicLocal
     End Function
 
     Private Sub lvDynamicReadFile_ItemActivate(ByVal index As Integer, Optional ByVal isActiveItem As Boolean = True)
-        If Me.cHkaFB6wWH IsNot Nothing AndAlso Me.cHkaFB6wWH.CurrentUserPlaylist IsNot Nothing Then
+        If Me.mPlayer IsNot Nothing AndAlso Me.mPlayer.CurrentUserPlaylist IsNot Nothing Then
             ' The player is switched to this view's playlist before indexing, so index refers to
             ' this list's items.
-            If Me.cHkaFB6wWH.CurrentUserPlaylist.Name <> Me.Name Then
-                Me.cHkaFB6wWH.CurrentUserPlaylist = Me.cHkaFB6wWH.GetUserPlaylist(Me.Name)
+            If Me.mPlayer.CurrentUserPlaylist.Name <> Me.Name Then
+                Me.mPlayer.CurrentUserPlaylist = Me.mPlayer.GetUserPlaylist(Me.Name)
             End If
-            Dim str As String = Me.cHkaFB6wWH.CurrentUserPlaylist.Items(index)
+            Dim str As String = Me.mPlayer.CurrentUserPlaylist.Items(index)
             If Me.CheckOsIsxp(str) Then
-                Me.cHkaFB6wWH.PlaySource = PlaySource.PlayList
+                Me.mPlayer.PlaySource = PlaySource.PlayList
                 If isActiveItem Then
-                    Me.cHkaFB6wWH.Play(index)
+                    Me.mPlayer.Play(index)
                 Else
-                    Me.cHkaFB6wWH.Play()
+                    Me.mPlayer.Play()
                 End If
             Else
                 ' The extension is shown without its dot and in upper case, e.g. ".flac" becomes
@@ -165,19 +165,19 @@ Partial Public Class frmMusicLocal
             Try
                 Dim lstPath As New List(Of String)
                 Dim row As tbDataGridViewRow
-                For Each row In Me.bte.SelectedRows
+                For Each row In Me.dgvMusic.SelectedRows
                     Dim filePath As String = CStr(row.Cells("FilePath").Value)
                     lstPath.Add(filePath)
                 Next
-                If (lstPath.Count > 0) AndAlso (Me.hjVaxlTp7b IsNot Nothing) Then
+                If (lstPath.Count > 0) AndAlso (Me.mFrmMusic IsNot Nothing) Then
                     ' The "sidebar_node_music" view navigates to the paths and syncs. Every other
                     ' view adds the files and imports them.
                     If Me.Name = "sidebar_node_music" Then
-                        Me.hjVaxlTp7b.GoToPath(lstPath.ToArray)
-                        Me.hjVaxlTp7b.GoToDeviceNode(ActionFuncType.SyncToDevice)
+                        Me.mFrmMusic.GoToPath(lstPath.ToArray)
+                        Me.mFrmMusic.GoToDeviceNode(ActionFuncType.SyncToDevice)
                     Else
-                        Me.hjVaxlTp7b.AddMusic(lstPath.ToArray)
-                        Me.hjVaxlTp7b.GoToDeviceNode(ActionFuncType.ImportToDevice)
+                        Me.mFrmMusic.AddMusic(lstPath.ToArray)
+                        Me.mFrmMusic.GoToDeviceNode(ActionFuncType.ImportToDevice)
                     End If
                 End If
             Catch exception1 As Exception

@@ -20,8 +20,6 @@ Namespace quameVik
 Partial Public Class frmMusicLocal
     Inherits frmDeviceBase
 
-    Private btj As MusicManage
-
     Private Function IsMusicFile(ByVal strFile As String) As Boolean
         IsMusicFile = False
         Dim str As String = CStr(Path.GetExtension(strFile)).ToLower
@@ -65,9 +63,9 @@ Partial Public Class frmMusicLocal
 
         SetPnlStatus(True)
         SetLbText(Me, Language.GetString("load_music"))
-        ' The CType cast throws InvalidCastException unless btj is a MusicDB. A folder that is not
+        ' The CType cast throws InvalidCastException unless mManage is a MusicDB. A folder that is not
         ' yet monitored gets a new "other" FolderInfo.
-        Dim monitorInfo As FolderInfo = CType(btj, MusicDB).Get_MonitoredFolder(directoryName)
+        Dim monitorInfo As FolderInfo = CType(mManage, MusicDB).Get_MonitoredFolder(directoryName)
         If monitorInfo Is Nothing Then
             monitorInfo = FolderInfo.CreateOtherFolderInfo(directoryName)
             monitorInfo.MonitorState = MonitorState.Show
@@ -75,14 +73,14 @@ Partial Public Class frmMusicLocal
 
         monitorInfo.MonitorState = MonitorState.Show
         monitorInfo.SongList.AddRange(list)
-        btj.AddFiles(monitorInfo)
+        mManage.AddFiles(monitorInfo)
 
         If list.Count <= 0 Then
             Exit Sub
         End If
         ' Tag holds the expected row count, e.g. 10 rows already shown plus 5 files added gives
         ' 15.
-        Me.Tag = bte.Rows.Count + list.Count
+        Me.Tag = dgvMusic.Rows.Count + list.Count
     End Sub
 
     Private Sub AfterDeleteFile()
@@ -100,7 +98,7 @@ Partial Public Class frmMusicLocal
     End Sub
 
     Private Sub txtSearch_Search(ByVal strSearch As String)
-        bte.ResumeLayout()
+        dgvMusic.ResumeLayout()
         Select Case strSearch
             Case Define.keydefault
                 RefreshMusicList(True, True, True)
@@ -115,7 +113,7 @@ Partial Public Class frmMusicLocal
                 RefreshMusicList(False, False, True)
 
         End Select
-        bte.SuspendLayout()
+        dgvMusic.SuspendLayout()
     End Sub
 
     Private Sub RefreshMusicList(ByVal bArtist As Boolean, ByVal bAlbum As Boolean, ByVal bTitle As Boolean)
@@ -123,7 +121,7 @@ Partial Public Class frmMusicLocal
 
         ' An empty or blank query shows every row whatever the column flags.
         If Len(txt) = 0 Then
-            For Each readonlyrow As DataGridViewRow In bte.Rows
+            For Each readonlyrow As DataGridViewRow In dgvMusic.Rows
                 If Not readonlyrow.Visible Then
                     readonlyrow.Visible = True
                 End If
@@ -133,7 +131,7 @@ Partial Public Class frmMusicLocal
 
         ' A row stays visible if any enabled column matches, and is hidden otherwise. With all
         ' three flags False, every row is hidden.
-        For Each readonlyrow As DataGridViewRow In bte.Rows
+        For Each readonlyrow As DataGridViewRow In dgvMusic.Rows
             ' Appending "" turns an empty (Nothing) cell into a string before it is matched.
             If bArtist AndAlso IsSearchText(CStr(readonlyrow.Cells("artist").Value & ""), txt) Then
                 readonlyrow.Visible = True

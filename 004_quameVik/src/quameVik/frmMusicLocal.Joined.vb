@@ -26,7 +26,7 @@ Partial Public Class frmMusicLocal
         CreateMusicGrid()
         mMusicDB = MusicDB.Instance()
         mgr = MusicManage.Instance()
-        btd = AddressOf RaiseMusicDel
+        mMusicDelHandler = AddressOf RaiseMusicDel
     End Sub
 
     Public Sub New(ByVal application As IApplication, ByVal device As iPhoneDevice)
@@ -40,7 +40,6 @@ Partial Public Class frmMusicLocal
         Dim grid As New tbDataGridViewEx()
         grid.Dock = DockStyle.Fill
         dgvMusicLocal = grid
-        bte = grid
         dgViewMusic = grid
         dgvList = grid
         dgvMusic = grid
@@ -53,7 +52,6 @@ Partial Public Class frmMusicLocal
         End Get
         Set(ByVal value As IPluginPlayer)
             mPlayer = value
-            cHkaFB6wWH = value
             _playerWindows = value
             m_mplsPlayer = value
             mLocalMusicPlayer = value
@@ -68,7 +66,6 @@ Partial Public Class frmMusicLocal
         End Get
         Set(ByVal value As MusicManage)
             mManage = value
-            btj = value
             mMusicManage = value
         End Set
     End Property
@@ -106,7 +103,6 @@ Partial Public Class frmMusicLocal
 
     ''' <summary>The device's music page the list hands songs and the album image to.</summary>
     Public Sub SetMusicForm(ByVal form As frmMusic)
-        hjVaxlTp7b = form
         mLocalMusiclist = form
         mFrmMusic = form
         m_LocalNode = Nothing
@@ -212,9 +208,9 @@ Partial Public Class frmMusicLocal
 
     ''' <summary>The rows' numbers after rows went: 1, 2, 3 ... in grid order.</summary>
     Private Sub ReNumberIndex()
-        If Not bte.Columns.Contains("Index") Then Return
-        For i As Integer = 0 To bte.Rows.Count - 1
-            bte.Rows(i).Cells("Index").Value = i + 1
+        If Not dgvMusic.Columns.Contains("Index") Then Return
+        For i As Integer = 0 To dgvMusic.Rows.Count - 1
+            dgvMusic.Rows(i).Cells("Index").Value = i + 1
         Next
     End Sub
 
@@ -232,7 +228,7 @@ Partial Public Class frmMusicLocal
     ''' <summary>Takes the library's manager and fills the list from the library.</summary>
     Private Sub InitMusicLibray()
         InitMusicManage()
-        GnMjOxxoa()
+        StartLoad()
     End Sub
 
     ''' <summary>The library could not be read: its watched folders are scanned again.</summary>
@@ -242,7 +238,7 @@ Partial Public Class frmMusicLocal
     End Sub
 
     Private Sub LoadMusicList()
-        GnMjOxxoa()
+        StartLoad()
     End Sub
 
     ''' <summary>After a scan: the list's search is applied again, to the new rows too.</summary>
@@ -275,17 +271,17 @@ Partial Public Class frmMusicLocal
     End Sub
 
     ''' <summary>The grid's drop: the files are added to the list.</summary>
-    Private Sub yhFUpsZ7L(ByVal sender As Object, ByVal e As DragEventArgs)
+    Private Sub OnGridDragDrop(ByVal sender As Object, ByVal e As DragEventArgs)
         dgvMusic_DragDrop(sender, e)
     End Sub
 
     ''' <summary>The grid's drag-over: the selected songs are dragged out.</summary>
-    Private Sub ouElx2Wn5(ByVal sender As Object, ByVal e As DragEventArgs)
+    Private Sub OnGridDragOver(ByVal sender As Object, ByVal e As DragEventArgs)
         dgvMusic_DragOver(sender, e)
     End Sub
 
     ''' <summary>The grid's tip over a cell button.</summary>
-    Private Sub fjxsG0BDv(ByVal sender As Object, ByVal e As CellButtonEventArgs)
+    Private Sub OnGridCellButtonMouseStay(ByVal sender As Object, ByVal e As CellButtonEventArgs)
         dgvMusic_CellButtonMouseStay(sender, e)
     End Sub
 
@@ -294,41 +290,41 @@ Partial Public Class frmMusicLocal
 #Region "Delete"
 
     ''' <summary>The delete runs: the loading panel shows (its text is the step).</summary>
-    Private Sub btl(ByVal busy As Boolean)
+    Private Sub SetDeleteBusy(ByVal busy As Boolean)
         SetLoadingStatus(busy)
     End Sub
 
-    Private Sub AxTYIPlk9(ByVal text As String)
+    Private Sub SetLoadingText(ByVal text As String)
         SetLbText(lblLoading, text)
     End Sub
 
     ''' <summary>The list's count after the delete.</summary>
-    Private Sub btq()
+    Private Sub UpdateMusicCount()
         ChangeTitleMusicCount()
     End Sub
 
     ''' <summary>After a delete (or its cancel): delete is offered while the list holds songs.</summary>
-    Private Sub UtHmrO1nFi()
-        btnDelete.Enabled = bte.Rows.Count > 0
+    Private Sub UpdateDeleteButton()
+        btnDelete.Enabled = dgvMusic.Rows.Count > 0
     End Sub
 
     ''' <summary>The end of a caught failure: the error state is cleared.</summary>
-    Private Shared Sub bvd()
+    Private Shared Sub ClearErrorState()
         Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError()
     End Sub
 
     ''' <summary>The delete handler's call of the list's delete.</summary>
-    Private Shared Sub lN3RAWaovvSGD3amtTJW(ByVal form As frmMusicLocal)
+    Private Shared Sub CallDeleteMusic(ByVal form As frmMusicLocal)
         form.DeleteMusic()
     End Sub
 
     ''' <summary>The edit menu's call of the song editor.</summary>
-    Private Shared Sub bvf(ByVal form As frmMusicLocal)
+    Private Shared Sub CallEditMusicInfo(ByVal form As frmMusicLocal)
         form.EditMusicInfo()
     End Sub
 
     ''' <summary>The library's watched folders are scanned again.</summary>
-    Private Shared Sub bvg(ByVal manage As MusicManage)
+    Private Shared Sub RefreshLibrary(ByVal manage As MusicManage)
         manage.RefreshMusic()
     End Sub
 
@@ -349,7 +345,7 @@ Partial Public Class frmMusicLocal
         Return GetProductImage(device)
     End Function
 
-    Private Sub mJutivSr1(ByVal index As Integer, ByVal isNew As Boolean)
+    Private Sub ActivateRow(ByVal index As Integer, ByVal isNew As Boolean)
         lvDynamicReadFile_ItemActivate(index, isNew)
     End Sub
 
@@ -409,7 +405,7 @@ Partial Public Class frmMusicLocal
     Private Sub WMPPlayer_PlayStartBefore(ByVal sender As Object, ByVal e As MediaUrlEventArgs)
         If Not IsOwnPlaylist() OrElse Not File.Exists(e.PlayUrl) Then Return
         Dim info As MusicInfo = Nothing
-        For Each row As DataGridViewRow In bte.Rows
+        For Each row As DataGridViewRow In dgvMusic.Rows
             Dim rowInfo As MusicInfo = GetMusicInfoOfRow(row)
             If rowInfo IsNot Nothing AndAlso String.Equals(rowInfo.FilePath, e.PlayUrl, StringComparison.OrdinalIgnoreCase) Then
                 info = rowInfo
@@ -503,7 +499,7 @@ End Module
 Public Class clsFilePath
 
     ''' <summary>Whether the text is a usable path of a local file: not empty, rooted, with no character a path can't hold.</summary>
-    Public Shared Function usUqhEy6ZWgQZwbVj4U(ByVal filePath As String) As Boolean
+    Public Shared Function IsValidLocalPath(ByVal filePath As String) As Boolean
         If String.IsNullOrEmpty(filePath) Then Return False
         If filePath.IndexOfAny(Path.GetInvalidPathChars()) >= 0 Then Return False
         Return Path.IsPathRooted(filePath)

@@ -15,10 +15,10 @@ Partial Public Class frmPhoto
     Private yk8meMksET As Boolean
  
     ''' <summary>
-    ''' Runs on the loader thread started in p56maaU2HA and also directly on the UI thread; any
+    ''' Runs on the loader thread started in LoadPhotoLib and also directly on the UI thread; any
     ''' failure is only logged.
     ''' </summary>
-    Private Sub r7XmnGpoR8(ByVal objListView As Object)
+    Private Sub LoadAlbumItems(ByVal objListView As Object)
         Try
             Dim lvw As tbListView = DirectCast(objListView, tbListView)
             If lvw.Tag Is Nothing Then Exit Sub
@@ -151,7 +151,7 @@ Partial Public Class frmPhoto
 
     End Sub
 
-    Private Sub byn(ByVal strAction As String)
+    Private Sub ShowCurrentList(ByVal strAction As String)
         Dim lvw As tbListView = Me.GetCurrentListView()
         Me.SwitchThumbnail(lvw)
         Me.UpdateButtonStatus()
@@ -165,48 +165,48 @@ Partial Public Class frmPhoto
         Me.LoadData(False)
     End Sub
 
-    Private Sub p56maaU2HA(ByVal blnRefresh As Boolean, Optional ByVal blnSelectNode As Boolean = True)
+    Private Sub LoadPhotoLib(ByVal blnRefresh As Boolean, Optional ByVal blnSelectNode As Boolean = True)
         ' Once loaded and not refreshing, the list is rebuilt only when its count differs from the
         ' album's image count; otherwise only the thumbnails are filled.
-        If Me.YrrmPNIj9x AndAlso Not blnRefresh Then
+        If Me.mPhotosLoaded AndAlso Not blnRefresh Then
             Dim album As ImageAlbum = DirectCast(Me.tvwDevice.SelectedNode.Tag, ImageAlbum)
             Dim lvw As tbListView = Me.GetCurrentListView()
             If lvw.Items.Count <> album.ImageCount Then
-                Me.r7XmnGpoR8(lvw)
+                Me.LoadAlbumItems(lvw)
             Else
                 Me.UpdateThumbnailPhotoLib(lvw)
             End If
             Return
         End If
 
-        If Me.XqBmfam2pK.ContainsKey(ButtonSelect.PhotoLib) Then
-            If Me.XqBmfam2pK(ButtonSelect.PhotoLib).ThreadState <> Threading.ThreadState.Stopped Then
+        If Me.mLoadThreads.ContainsKey(ButtonSelect.PhotoLib) Then
+            If Me.mLoadThreads(ButtonSelect.PhotoLib).ThreadState <> Threading.ThreadState.Stopped Then
                 Try
-                    Me.XqBmfam2pK(ButtonSelect.PhotoLib).Abort()
+                    Me.mLoadThreads(ButtonSelect.PhotoLib).Abort()
                 Catch ex As Exception
                 End Try
                 ' Gives the aborted thread a short time to unwind before the new load.
                 Utility.WaitSeconds(0.5)
             End If
-            Me.XqBmfam2pK.Remove(ButtonSelect.PhotoLib)
+            Me.mLoadThreads.Remove(ButtonSelect.PhotoLib)
         End If
 
-        Me.YrrmPNIj9x = True
-        Me.EIXmEWcoQu(blnRefresh, blnSelectNode)
-        If Not Me.XqBmfam2pK.ContainsKey(ButtonSelect.PhotoLib) Then
+        Me.mPhotosLoaded = True
+        Me.ReloadPhotoLibTree(blnRefresh, blnSelectNode)
+        If Not Me.mLoadThreads.ContainsKey(ButtonSelect.PhotoLib) Then
             ' Only one loader per ButtonSelect.PhotoLib is kept in the dictionary; the old one was
             ' aborted and removed above before this one starts.
-            Dim thd As New Threading.Thread(New Threading.ParameterizedThreadStart(AddressOf r7XmnGpoR8))
+            Dim thd As New Threading.Thread(New Threading.ParameterizedThreadStart(AddressOf LoadAlbumItems))
             thd.IsBackground = True
-            Me.XqBmfam2pK.Add(ButtonSelect.PhotoLib, thd)
+            Me.mLoadThreads.Add(ButtonSelect.PhotoLib, thd)
             Dim lvw As tbListView = Me.GetCurrentListView()
             thd.Start(lvw)
         End If
     End Sub
 
-    Private Sub EIXmEWcoQu(ByVal blnRefresh As Boolean, Optional ByVal blnSelectNode As Boolean = True)
+    Private Sub ReloadPhotoLibTree(ByVal blnRefresh As Boolean, Optional ByVal blnSelectNode As Boolean = True)
         If Me.InvokeRequired Then
-            Me.Invoke(New lVn68RagG7SCCbPsypJ(AddressOf EIXmEWcoQu), New Object() {blnRefresh, blnSelectNode})
+            Me.Invoke(New ReloadPhotoLibTreeHandler(AddressOf ReloadPhotoLibTree), New Object() {blnRefresh, blnSelectNode})
             Return
         End If
         Common.Log("recrate photodb from watching folder")
@@ -217,7 +217,7 @@ Partial Public Class frmPhoto
         Me.tvwDevice.SuspendLayout()
         ' Panels are removed before the nodes, because their keys come from the albums held in the
         ' node tags.
-        For Each node As tbTreeNode In Me.dXFmqCGKWD.ChildNodes
+        For Each node As tbTreeNode In Me.mPhotoLibNode.ChildNodes
             Dim album As ImageAlbum = DirectCast(node.Tag, ImageAlbum)
             If album IsNot Nothing Then
                 Me.pnlContainer.Controls.RemoveByKey(album.FolderID.ToString)
@@ -227,14 +227,14 @@ Partial Public Class frmPhoto
         ' Matching nodes are collected first so that ChildNodes is not changed while it is being
         ' enumerated.
         Dim listRemove As New List(Of tbTreeNode)
-        For Each node As tbTreeNode In Me.dXFmqCGKWD.ChildNodes
+        For Each node As tbTreeNode In Me.mPhotoLibNode.ChildNodes
             If node.Name.StartsWith("album") Then
                 listRemove.Add(node)
             End If
         Next
 
         For Each node As tbTreeNode In listRemove
-            Me.dXFmqCGKWD.ChildNodes.Remove(node)
+            Me.mPhotoLibNode.ChildNodes.Remove(node)
         Next
 
         If Me.mPhotoDB.PhotoAlbumList IsNot Nothing Then
@@ -242,25 +242,25 @@ Partial Public Class frmPhoto
                 ' The master album is attached to the root node and the root list view instead of
                 ' getting its own node.
                 If album.IsMaster Then
-                    Me.dXFmqCGKWD.Tag = album
-                    Me.dXFmqCGKWD.NodeNumber = album.ImageCount
-                    Me.bPRmo24O40.Tag = album
+                    Me.mPhotoLibNode.Tag = album
+                    Me.mPhotoLibNode.NodeNumber = album.ImageCount
+                    Me.mPhotoLibListView.Tag = album
                 Else
                     Me.CreateImageAlbumTree(album)
                 End If
             Next
         End If
 
-        Me.vahTS2KZQ(Nothing)
-        Dim nodeSelect As tbTreeNode = Me.dXFmqCGKWD
+        Me.SyncDefaultItem(Nothing)
+        Dim nodeSelect As tbTreeNode = Me.mPhotoLibNode
         If Me.yk8meMksET AndAlso Not blnRefresh Then
-            nodeSelect = Me.ORWmWtmHYU()
+            nodeSelect = Me.GetLateSelectNode()
         End If
 
         Me.tvwDevice.ResumeLayout()
 
         ' The remembered node is selected again when present; otherwise the root, or the node from
-        ' ORWmWtmHYU, is used.
+        ' GetLateSelectNode, is used.
         If Me.tvwDevice.SelectedNode Is Nothing OrElse (Me.tvwDevice.SelectedNode.Name = Me.mPhotoLibSelectNodeName AndAlso blnSelectNode) Then
             Dim node As tbTreeNode = Me.tvwDevice.Nodes(Me.mPhotoLibSelectNodeName)
             If node Is Nothing Then

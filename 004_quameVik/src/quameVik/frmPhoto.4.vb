@@ -8,10 +8,10 @@ Namespace quameVik
     Partial Public Class frmPhoto
         Inherits frmPhotoBase
 
-        Private xnMmMxBBix As Welmero.Components.tbListView
-        Private mpqmRel1kn As Welmero.Components.tbListView
-        Private bPRmo24O40 As Welmero.Components.tbListView
-        Private dXFmqCGKWD As Welmero.Components.tbTreeNode
+        Private mCameraListView As Welmero.Components.tbListView
+        Private mVideoListView As Welmero.Components.tbListView
+        Private mPhotoLibListView As Welmero.Components.tbListView
+        Private mPhotoLibNode As Welmero.Components.tbTreeNode
 
 #Region "Private Method"
 
@@ -56,10 +56,10 @@ Namespace quameVik
                 e1.Count = arrFiles.Length
                 ' A False result ends the import. OrderbyTime and CreatePhotoLib are read from e1
                 ' after this call.
-                If Not BQHKejtbk(e1) Then
+                If Not AskNewAlbum(e1) Then
                     Return
                 End If
-                byi()
+                ClearProgressLine()
                 UpdateTranslateStatus(False)
 
                 ' A single file has nothing to order, so sorting is skipped.
@@ -88,9 +88,9 @@ Namespace quameVik
                                 ' both named "Trip" become "Trip" and "Trip (1)".
                                 Dim album As AlbumItem = CreateAlbumItem(key)
 
-                                nodePhoto = Me.MOWJnyw5g(album)
+                                nodePhoto = Me.CreateAlbumItemNode(album)
 
-                                vahTS2KZQ(Nothing)
+                                SyncDefaultItem(Nothing)
 
                                 AddPhotosToAlbumItem(lst1, lstTemp.ToArray, album, Total, ix)
                                 ' From here the list view choice and the node counts refer to the
@@ -111,9 +111,9 @@ Namespace quameVik
                             If e1.CreatePhotoLib Then
                                 Dim album As ImageAlbum = CreateImageAlbum(key)
 
-                                nodePhoto = Me.AxTYIPlk9(album)
+                                nodePhoto = Me.CreateImageAlbumNode(album)
 
-                                vahTS2KZQ(Nothing)
+                                SyncDefaultItem(Nothing)
 
                                 AddPhotosToImageAlbum(lst1, lstTemp.ToArray, album, Total, ix)
                                 tag = album
@@ -145,11 +145,11 @@ Namespace quameVik
 
                 If mDevice.VersionNumber >= 500 Then
                     If mButtonSelect = ButtonSelect.Camera Then
-                        lv = xnMmMxBBix
+                        lv = mCameraListView
                     ElseIf mButtonSelect = ButtonSelect.Vedio Then
-                        lv = mpqmRel1kn
+                        lv = mVideoListView
                     ElseIf tvwDevice.SelectedNode.Name = TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(220842) Then
-                        lv = bPRmo24O40
+                        lv = mPhotoLibListView
                     ElseIf mDevice.VersionNumber >= 500 Then
                         lv = pnlContainer.Controls(tag.FirstBytes.ToString)
                     Else
@@ -159,27 +159,27 @@ Namespace quameVik
                     ' are skipped.
                     For Each pt As PhotoItem In lst1
                         If pt IsNot Nothing Then
-                            lst2.Add(byg(pt))
+                            lst2.Add(CreatePhotoItemRow(pt))
                         End If
                     Next
                 Else
                     If tvwDevice.SelectedNode.Name = "photos" Then
-                        lv = bPRmo24O40
+                        lv = mPhotoLibListView
                     Else
                         lv = pnlContainer.Controls(tag.Name.ToString)
                     End If
 
                     For Each pt As IPodImage In lst1
                         If pt IsNot Nothing Then
-                            lst2.Add(cECreqYMm(pt))
+                            lst2.Add(CreateImageRow(pt))
                         End If
                     Next
                 End If
 
-                ' After an import into any other album, the count of dXFmqCGKWD's album is
+                ' After an import into any other album, the count of mPhotoLibNode's album is
                 ' refreshed as well.
-                If tag IsNot dXFmqCGKWD.Tag Then
-                    tag = dXFmqCGKWD.Tag
+                If tag IsNot mPhotoLibNode.Tag Then
+                    tag = mPhotoLibNode.Tag
                     UpdateAlbumNodeNumber(tag)
                 End If
 
@@ -209,22 +209,22 @@ Namespace quameVik
         ''' </summary>
         Private Sub UpdateTreeNode(ByVal node As Welmero.Components.tbTreeNode)
             If InvokeRequired Then
-                Invoke(New WZeAx5abtqvFORIDl9l(AddressOf UpdateTreeNode), New Object() {node})
+                Invoke(New UpdateTreeNodeHandler(AddressOf UpdateTreeNode), New Object() {node})
             Else
-                byv(tvwDevice, node)
+                SelectTreeNode(tvwDevice, node)
             End If
         End Sub
 
         Private Sub ResetFormStatus(ByVal blnReset As Boolean)
             UpdateButtonAbortStatus(True)
             If blnReset Then
-                CNNTsva7n2tuUI3rvWwi(dXFmqCGKWD, False)
+                SetNodeInSync(mPhotoLibNode, False)
             End If
-            ReWf4ga7m0LFu2xFLyJP(Me)
+            ClearProgressOf(Me)
             SetControlStatus(True)
             UpdateButtonStatus()
-            hvjVZGa7a1xKSnbhd4UK(Me, False)
-            ckQhmeaVZnPxsrv323dv(Me, True)
+            SetWaitCursor(Me, False)
+            SetFormEnabled(Me, True)
         End Sub
 
         ''' <summary>
@@ -236,7 +236,7 @@ Namespace quameVik
                 Return
             End If
             If InvokeRequired Then
-                Invoke(New LGR6C3aHwqnxIu2D7Lx(AddressOf UpdateAlbumNodeNumber), New Object() {album})
+                Invoke(New UpdateAlbumNodeNumberHandler(AddressOf UpdateAlbumNodeNumber), New Object() {album})
                 Return
             End If
             If album Is Nothing Then
@@ -244,13 +244,13 @@ Namespace quameVik
             End If
 
             If mDevice.VersionNumber >= 500 Then
-                If album IsNot dXFmqCGKWD.Tag Then
+                If album IsNot mPhotoLibNode.Tag Then
                     Dim node As Object = CallByName(tvwDevice.Nodes, TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(221242), CallType.Get, TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(221254) & CallByName(album, TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(221276), CallType.Get))
                     CallByName(node, TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(221284), CallType.Let, CallByName(album, TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(221308), CallType.Get))
                 Else
                     tvwDevice.Nodes(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(221322)).NodeNumber = CInt(CallByName(album, TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(221342), CallType.Get))
                 End If
-            ElseIf album Is dXFmqCGKWD.Tag Then
+            ElseIf album Is mPhotoLibNode.Tag Then
                 tvwDevice.Nodes(TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(221458)).NodeNumber = CInt(CallByName(album, TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(221478), CallType.Get))
             Else
                 Dim node As Object = CallByName(tvwDevice.Nodes, TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(221356), CallType.Get, TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(221368) & CallByName(album, TCSIdpa7l7RN8eeytp0.S3DGeuaFeT8Uj9SIX8N.kIQaBPVHk(221390), CallType.Get))
@@ -384,9 +384,9 @@ Namespace quameVik
             For Each strFile As String In files
                 ShowProgress(Path.GetFileName(strFile), intCurrent, files.Length, ProgressAction.CreateThumbnail)
                 Application.DoEvents()
-                ' Thumbnails are built at the size of xnMmMxBBix's large image list, so they match
+                ' Thumbnails are built at the size of mCameraListView's large image list, so they match
                 ' the list view display.
-                listPhotos.Add(mPhotoThumb.AddPhoto(strFile, album, xnMmMxBBix.LargeImageList.ImageSize))
+                listPhotos.Add(mPhotoThumb.AddPhoto(strFile, album, mCameraListView.LargeImageList.ImageSize))
                 intCurrent += 1
             Next
 

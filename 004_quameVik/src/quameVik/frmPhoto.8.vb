@@ -11,13 +11,13 @@ Partial Public Class frmPhoto
 
 #Region "Declaration"
 
-    Private YrrmPNIj9x As Boolean
+    Private mPhotosLoaded As Boolean
     Private byb As Boolean
-    Private MOVmAN4NZQ As Boolean
-    Private XqBmfam2pK As Dictionary(Of ButtonSelect, Threading.Thread)
+    Private mCameraRollLoaded As Boolean
+    Private mLoadThreads As Dictionary(Of ButtonSelect, Threading.Thread)
     Private JsJmi11iar As tbTreeNode
-    Private xf8mCIej3f As tbTreeNode
-    Private byd As frmWallpaper
+    Private mPhotoMenuNode As tbTreeNode
+    Private mWallpaperForm As frmWallpaper
 
 
 #End Region
@@ -33,14 +33,14 @@ Partial Public Class frmPhoto
             If mDevice IsNot Nothing Then
                 RemoveHandler DirectCast(mDevice, DeviceFunction).AddWallpaperFiles, AddressOf OnAddWallpaper
             End If
-            If xf8mCIej3f IsNot Nothing Then
+            If mPhotoMenuNode IsNot Nothing Then
                 ' The selection is moved to the first child of JsJmi11iar before these children
                 ' are cleared, so the tree never keeps a selected node that has just been removed.
-                If xf8mCIej3f.ChildNodes.Contains(tvwDevice.SelectedNode) AndAlso JsJmi11iar IsNot Nothing AndAlso JsJmi11iar.ChildNodes.Count > 0 Then
+                If mPhotoMenuNode.ChildNodes.Contains(tvwDevice.SelectedNode) AndAlso JsJmi11iar IsNot Nothing AndAlso JsJmi11iar.ChildNodes.Count > 0 Then
                     tvwDevice.SelectedNode = JsJmi11iar.ChildNodes(0)
                 End If
-                xf8mCIej3f.ChildNodes.Clear()
-                xf8mCIej3f.Text = Language.GetString(LanguageItem.MenuPhoto)
+                mPhotoMenuNode.ChildNodes.Clear()
+                mPhotoMenuNode.Text = Language.GetString(LanguageItem.MenuPhoto)
             End If
             If pnlContainer IsNot Nothing AndAlso pnlContainer.Controls.Count > 0 Then
                 ' The list is a snapshot, so disposing a control cannot change the collection
@@ -67,7 +67,7 @@ Partial Public Class frmPhoto
             mPhotoThumb.Dispose()
             mPhotoThumb = Nothing
             byb = False
-            MOVmAN4NZQ = False
+            mCameraRollLoaded = False
         End If
 
         CheckInit()
@@ -91,13 +91,13 @@ Partial Public Class frmPhoto
         Select Case mButtonSelect
             Case ButtonSelect.PhotoLib
 
-                lstView = bPRmo24O40
+                lstView = mPhotoLibListView
                 If tvwDevice Is Nothing OrElse tvwDevice.SelectedNode Is Nothing Then
                     Return lstView
                 End If
 
                 If tvwDevice.SelectedNode.Text = LanguageItem.Album_All Then
-                    lstView = bPRmo24O40
+                    lstView = mPhotoLibListView
                     Return lstView
                 End If
 
@@ -118,9 +118,9 @@ Partial Public Class frmPhoto
                     End If
                 End If
             Case ButtonSelect.Camera
-                lstView = xnMmMxBBix
+                lstView = mCameraListView
             Case ButtonSelect.Vedio
-                lstView = mpqmRel1kn
+                lstView = mVideoListView
         End Select
         Return lstView
 
@@ -189,31 +189,31 @@ Partial Public Class frmPhoto
                 End If
 
             Case ButtonSelect.Camera, ButtonSelect.Vedio
-                ' MOVmAN4NZQ marks that camera roll data was already loaded; a later call without
+                ' mCameraRollLoaded marks that camera roll data was already loaded; a later call without
                 ' a refresh only redraws thumbnails in the branch below.
-                If Not MOVmAN4NZQ OrElse blnRefresh Then
-                    If XqBmfam2pK.ContainsKey(ButtonSelect.Camera) Then
+                If Not mCameraRollLoaded OrElse blnRefresh Then
+                    If mLoadThreads.ContainsKey(ButtonSelect.Camera) Then
                         ' A camera thumbnail thread still running from an earlier load is aborted,
                         ' so at most one of these threads is tracked per button.
-                        If XqBmfam2pK(ButtonSelect.Camera).ThreadState <> Threading.ThreadState.Stopped Then
+                        If mLoadThreads(ButtonSelect.Camera).ThreadState <> Threading.ThreadState.Stopped Then
                             Try
-                                XqBmfam2pK(ButtonSelect.Camera).Abort()
+                                mLoadThreads(ButtonSelect.Camera).Abort()
                             Catch ex As Exception
                             End Try
                             ' Processes pending window messages after the abort before the new
                             ' thread is created.
                             Application.DoEvents()
                         End If
-                        XqBmfam2pK.Remove(ButtonSelect.Camera)
+                        mLoadThreads.Remove(ButtonSelect.Camera)
                     End If
 
                     ' The flag is set before the thread starts, so a second call that arrives
                     ' while loading takes the redraw branch instead of starting another thread.
-                    MOVmAN4NZQ = True
+                    mCameraRollLoaded = True
                     Dim thd As New Threading.Thread(AddressOf LoadCameraThumbnail)
                     thd.IsBackground = True
-                    If Not XqBmfam2pK.ContainsKey(ButtonSelect.Camera) Then
-                        XqBmfam2pK.Add(ButtonSelect.Camera, thd)
+                    If Not mLoadThreads.ContainsKey(ButtonSelect.Camera) Then
+                        mLoadThreads.Add(ButtonSelect.Camera, thd)
                         thd.Start()
                     End If
 
@@ -222,13 +222,13 @@ Partial Public Class frmPhoto
                     Else
                         LoadCamera(blnRefresh, False)
                     End If
-                    YrrmPNIj9x = True
+                    mPhotosLoaded = True
 
-                ElseIf MOVmAN4NZQ AndAlso Not blnRefresh Then
+                ElseIf mCameraRollLoaded AndAlso Not blnRefresh Then
                     If mButtonSelect = ButtonSelect.Camera Then
-                        UpdateThumbnailCamera(xnMmMxBBix)
+                        UpdateThumbnailCamera(mCameraListView)
                     ElseIf mButtonSelect = ButtonSelect.Vedio Then
-                        LoadVedioThumbnail(Me, mpqmRel1kn)
+                        LoadVedioThumbnail(Me, mVideoListView)
                     End If
                 End If
 
@@ -249,15 +249,15 @@ Partial Public Class frmPhoto
                 UpdateThumbnailVedio(currentLstView)
         End Select
 
-        ' byd must already be assigned when the view is switched.
-        byd.btnViewLargeIcon.Checked = True
+        ' mWallpaperForm must already be assigned when the view is switched.
+        mWallpaperForm.btnViewLargeIcon.Checked = True
 
     End Sub
 
     Protected Overrides Sub OnViewList()
         Dim currentLstView As tbListView = GetCurrentListView()
         SetSelectedItemStyle(Me, currentLstView)
-        byd.btnViewList.Checked = True
+        mWallpaperForm.btnViewList.Checked = True
     End Sub
 
     Protected Overrides Sub OnListView_DragDrop(ByVal arrFiles As Array)

@@ -4,7 +4,7 @@ Imports SharePodLib.Parsers.Artwork
 Namespace quameVik
 Partial Public Class frmPhoto
 
-    Private Delegate Sub lVn68RagG7SCCbPsypJ(ByVal blnRefresh As Boolean, ByVal blnSelectNode As Boolean)
+    Private Delegate Sub ReloadPhotoLibTreeHandler(ByVal blnRefresh As Boolean, ByVal blnSelectNode As Boolean)
 
     ''' <summary>The row of a photo of the photo database.</summary>
     Private Function CreateListViewItem(ByVal item As PhotoItem) As ListViewItem
@@ -29,7 +29,7 @@ Partial Public Class frmPhoto
     End Function
 
     ''' <summary>The node the library opens on when it loads late: its camera-roll album, made when missing.</summary>
-    Private Function ORWmWtmHYU() As tbTreeNode
+    Private Function GetLateSelectNode() As tbTreeNode
         Return GetPhotoLib()
     End Function
 

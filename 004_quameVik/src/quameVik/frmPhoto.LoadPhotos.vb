@@ -68,7 +68,7 @@ Partial Public Class frmPhoto
 
     ''' <summary>Reads the photo library's albums into the tree and the selected album's pictures (before 5.x).</summary>
     Private Sub LoadPhoto(ByVal blnRefresh As Boolean, ByVal blnSelectNode As Boolean)
-        p56maaU2HA(blnRefresh, blnSelectNode)
+        LoadPhotoLib(blnRefresh, blnSelectNode)
     End Sub
 
     ''' <summary>The camera roll's loader thread: reads the camera folder's pictures and videos into their lists.</summary>

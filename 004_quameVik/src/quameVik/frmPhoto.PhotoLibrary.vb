@@ -109,7 +109,7 @@ Partial Public Class frmPhoto
 
     ''' <summary>Shows the list of the node chosen.</summary>
     Private Sub SwitchPhotoNode(ByVal strNodeName As String)
-        byn(strNodeName)
+        ShowCurrentList(strNodeName)
     End Sub
 
     ''' <summary>Deletes the album of the node (its delete button was clicked).</summary>

@@ -5,11 +5,11 @@ Namespace quameVik
 Partial Public Class frmMotifyCarrier
     Inherits frmDeviceBase
 
-    Private irEmosi4w5 As System.ComponentModel.BackgroundWorker
-    Private Kq6mwKUIYv As System.ComponentModel.BackgroundWorker
-    Private cwq As String
-    Private Lg3mbMqWPA As String
-    Private AkOmCEguWF As String
+    Private mReplaceWorker As System.ComponentModel.BackgroundWorker
+    Private mRestoreWorker As System.ComponentModel.BackgroundWorker
+    Private mFsoImagePath As String
+    Private mTsImagePath As String
+    Private mCarrierType As String
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim tmpDir As String = IO.Path.Combine(Welmero.CoreFoundation.Folder.TempFolder, "Carrier")
@@ -32,30 +32,30 @@ Partial Public Class frmMotifyCarrier
 
         ' Paths are read again from the text boxes, so the box contents take precedence over the
         ' value stored by the file dialog.
-        cwq = txtFsoPath.Text
-        Lg3mbMqWPA = txtTSPath.Text
+        mFsoImagePath = txtFsoPath.Text
+        mTsImagePath = txtTSPath.Text
 
         If rdoSetPicture.Checked Then
 
             ' The comparison ignores case, so ".BMP" passes. An empty path, as left by a failed
             ' preview, has no extension and stops here.
-            If String.Compare(IO.Path.GetExtension(cwq), ".bmp", True) <> 0 Then
+            If String.Compare(IO.Path.GetExtension(mFsoImagePath), ".bmp", True) <> 0 Then
                 MessageBox.Show(Me, "请选择 .bmp 格式的胶片载波图片", Language.GetString(Localization.Constants.LBL_MESSAGEBOX_TITLE_WARNING), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return
             End If
 
-            If String.Compare(IO.Path.GetExtension(Lg3mbMqWPA), ".bmp", True) <> 0 Then
+            If String.Compare(IO.Path.GetExtension(mTsImagePath), ".bmp", True) <> 0 Then
                 MessageBox.Show(Me, "请选择 .bmp 格式的光滑载波图片", Language.GetString(Localization.Constants.LBL_MESSAGEBOX_TITLE_WARNING), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return
             End If
 
-            If Not IO.File.Exists(cwq) Then
-                tbMessageBox.Show(Me, String.Format("胶片图片{0}不存在，请重新选择。", cwq), Language.GetString(Localization.Constants.LBL_MESSAGEBOX_TITLE_WARNING), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            If Not IO.File.Exists(mFsoImagePath) Then
+                tbMessageBox.Show(Me, String.Format("胶片图片{0}不存在，请重新选择。", mFsoImagePath), Language.GetString(Localization.Constants.LBL_MESSAGEBOX_TITLE_WARNING), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return
             End If
 
-            If Not IO.File.Exists(Lg3mbMqWPA) Then
-                tbMessageBox.Show(Me, String.Format("光滑图片{0}不存在，请重新选择。", Lg3mbMqWPA), Language.GetString(Localization.Constants.LBL_MESSAGEBOX_TITLE_WARNING), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            If Not IO.File.Exists(mTsImagePath) Then
+                tbMessageBox.Show(Me, String.Format("光滑图片{0}不存在，请重新选择。", mTsImagePath), Language.GetString(Localization.Constants.LBL_MESSAGEBOX_TITLE_WARNING), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return
             End If
 
@@ -63,12 +63,12 @@ Partial Public Class frmMotifyCarrier
             ' extension. If one copy fails, the earlier copies stay behind until the next run
             ' clears the folder.
             Try
-                IO.File.Copy(cwq, contextPath)
-                IO.File.Copy(cwq, contextPath_D2)
-                IO.File.Copy(Lg3mbMqWPA, contextPath_T1)
-                IO.File.Copy(Lg3mbMqWPA, contextBKPath_FSO)
-                IO.File.Copy(Lg3mbMqWPA, contextBKPath)
-                IO.File.Copy(Lg3mbMqWPA, contextBKPath_D1)
+                IO.File.Copy(mFsoImagePath, contextPath)
+                IO.File.Copy(mFsoImagePath, contextPath_D2)
+                IO.File.Copy(mTsImagePath, contextPath_T1)
+                IO.File.Copy(mTsImagePath, contextBKPath_FSO)
+                IO.File.Copy(mTsImagePath, contextBKPath)
+                IO.File.Copy(mTsImagePath, contextBKPath_D1)
             Catch ex As Exception
                 Me.pnlMessage.Visible = True
                 Me.lblMessage.Text = "复制文件失败..."
@@ -201,24 +201,24 @@ Partial Public Class frmMotifyCarrier
 
         ' This array reaches the DoWork handler as e.Argument. The d1, d2 and textbackground.png
         ' files are written to the same folder but are not listed here.
-        Dim arguments As String() = {contextPath, contextBKPath, contextPath_T1, AkOmCEguWF}
+        Dim arguments As String() = {contextPath, contextBKPath, contextPath_T1, mCarrierType}
 
         ' Removing before adding keeps exactly one subscription however often OK is clicked;
         ' removing a handler that is not attached does nothing.
-        RemoveHandler irEmosi4w5.DoWork, AddressOf backgroundWorker_doWork
-        AddHandler irEmosi4w5.DoWork, AddressOf backgroundWorker_doWork
-        RemoveHandler irEmosi4w5.RunWorkerCompleted, AddressOf bgwReplace_RunWorkerCompleted
-        AddHandler irEmosi4w5.RunWorkerCompleted, AddressOf bgwReplace_RunWorkerCompleted
+        RemoveHandler mReplaceWorker.DoWork, AddressOf backgroundWorker_doWork
+        AddHandler mReplaceWorker.DoWork, AddressOf backgroundWorker_doWork
+        RemoveHandler mReplaceWorker.RunWorkerCompleted, AddressOf bgwReplace_RunWorkerCompleted
+        AddHandler mReplaceWorker.RunWorkerCompleted, AddressOf bgwReplace_RunWorkerCompleted
 
         ' RunWorkerAsync throws InvalidOperationException while the worker is busy, so a run
         ' already in progress is left alone.
-        If irEmosi4w5.IsBusy Then Return
+        If mReplaceWorker.IsBusy Then Return
 
-        irEmosi4w5.RunWorkerAsync(arguments)
+        mReplaceWorker.RunWorkerAsync(arguments)
     End Sub
 
     ''' <summary>
-    ''' Locks the same controls as btnOK_Click and starts the second worker with AkOmCEguWF as its
+    ''' Locks the same controls as btnOK_Click and starts the second worker with mCarrierType as its
     ''' argument.
     ''' </summary>
     Private Sub RestoreDefault(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -236,13 +236,13 @@ Partial Public Class frmMotifyCarrier
         lblMessage.ForeColor = Color.Black
 
         ' Same single-subscription pattern as in btnOK_Click.
-        RemoveHandler Kq6mwKUIYv.DoWork, AddressOf backgroundWorker_Payload_DoWork
-        AddHandler Kq6mwKUIYv.DoWork, AddressOf backgroundWorker_Payload_DoWork
-        RemoveHandler Kq6mwKUIYv.RunWorkerCompleted, AddressOf bgwReplace_RunWorkerCompleted
-        AddHandler Kq6mwKUIYv.RunWorkerCompleted, AddressOf bgwReplace_RunWorkerCompleted
+        RemoveHandler mRestoreWorker.DoWork, AddressOf backgroundWorker_Payload_DoWork
+        AddHandler mRestoreWorker.DoWork, AddressOf backgroundWorker_Payload_DoWork
+        RemoveHandler mRestoreWorker.RunWorkerCompleted, AddressOf bgwReplace_RunWorkerCompleted
+        AddHandler mRestoreWorker.RunWorkerCompleted, AddressOf bgwReplace_RunWorkerCompleted
 
-        If Not Kq6mwKUIYv.IsBusy Then
-            Kq6mwKUIYv.RunWorkerAsync(AkOmCEguWF)
+        If Not mRestoreWorker.IsBusy Then
+            mRestoreWorker.RunWorkerAsync(mCarrierType)
         End If
     End Sub
 
@@ -254,16 +254,16 @@ Partial Public Class frmMotifyCarrier
             .Filter = "FinderCarrier图片(FSO_*.bmp;*.bmp;*.png)|FSO_*.bmp;*.bmp;*.png"
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
                 Me.txtFsoPath.Text = .FileName
-                cwq = .FileName
+                mFsoImagePath = .FileName
 
                 Try
                     ' If the load fails, both the path and the field are cleared, so OK later
                     ' rejects the empty path instead of copying an unreadable file.
-                    Me.cprFSO.ContextImage = New Bitmap(cwq)
+                    Me.cprFSO.ContextImage = New Bitmap(mFsoImagePath)
                 Catch ex As Exception
                     Me.cprFSO.ContextImage = Nothing
                     Me.txtFsoPath.Text = ""
-                    cwq = ""
+                    mFsoImagePath = ""
                     tbMessageBox.Show(Me, "读取FinderCarrier图片失败，预览无法显示。", Language.GetString(Localization.Constants.LBL_MESSAGEBOX_TITLE_WARNING), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End Try
             End If
@@ -279,14 +279,14 @@ Partial Public Class frmMotifyCarrier
             .Filter = "TS载波图片(TS_*.bmp)|TS_*.bmp"
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
                 txtTSPath.Text = .FileName
-                Lg3mbMqWPA = .FileName
+                mTsImagePath = .FileName
 
                 Try
-                    Me.cprTS.ContextImage = New Bitmap(Lg3mbMqWPA)
+                    Me.cprTS.ContextImage = New Bitmap(mTsImagePath)
                 Catch ex As Exception
                     Me.cprTS.ContextImage = Nothing
                     Me.txtTSPath.Text = ""
-                    Lg3mbMqWPA = ""
+                    mTsImagePath = ""
                     tbMessageBox.Show(Me, "读取Ts载波图片失败，预览无法显示。", Language.GetString(Localization.Constants.LBL_MESSAGEBOX_TITLE_WARNING), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End Try
             End If

@@ -11,8 +11,8 @@ Partial Public Class frmMotifyCarrier
         InitializeComponent()
         ' The workers of the carrier jobs: OK (custom carrier), restore default, and the replace
         ' and download jobs closing the window asks about.
-        irEmosi4w5 = New System.ComponentModel.BackgroundWorker()
-        Kq6mwKUIYv = New System.ComponentModel.BackgroundWorker()
+        mReplaceWorker = New System.ComponentModel.BackgroundWorker()
+        mRestoreWorker = New System.ComponentModel.BackgroundWorker()
         bgwReplace = New System.ComponentModel.BackgroundWorker()
         bgwDownload = New System.ComponentModel.BackgroundWorker()
     End Sub

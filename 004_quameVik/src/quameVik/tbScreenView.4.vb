@@ -10,21 +10,21 @@ Partial Public Class tbScreenView
 
 
 
-    Private K2Fmm3ekoU As tbIconInfo
+    Private _lastHotIcon As tbIconInfo
 
 
-    Private ayy As String
+    Private _folderOpenName As String
 
-    Private P6xme8agPi As Boolean
-    Private OpwmFlryRg As Boolean
+    Private _isOutOfMainRect As Boolean
+    Private _isOverFolderClip As Boolean
 
     Private JGAm5gQRMy As Boolean
 
-    Private Sub EFReKRO0m(ByVal c As Point, Optional ByVal e As Boolean = False)
+    Private Sub SelectInFolderOrClose(ByVal c As Point, Optional ByVal e As Boolean = False)
         Dim selectedIcon As tbIconInfo = Nothing
 
         If e Then
-            OpwmFlryRg = False
+            _isOverFolderClip = False
         End If
 
         If Not e AndAlso Not c.IsEmpty AndAlso rectClip.Contains(c) Then
@@ -61,10 +61,10 @@ Partial Public Class tbScreenView
 
             If _IconHot.PageIndex >= 0 Then
                 currentPage = _iPhoneIcon.ListPages(_IconHot.PageIndex)
-                ' An empty name falls back to ayy, so the folder name is never left blank.
+                ' An empty name falls back to _folderOpenName, so the folder name is never left blank.
                 _IconList.DisplayName = allIconCollection.Text
                 If _IconList.DisplayName.Length = 0 Then
-                    _IconList.DisplayName = ayy
+                    _IconList.DisplayName = _folderOpenName
                 End If
             ElseIf _IconHot.IsMain Then
                 currentPage = _PageMain
@@ -187,7 +187,7 @@ Partial Public Class tbScreenView
                         End If
                         _IconHot.IsMouseDown = iconState
                     End If
-                    K2Fmm3ekoU = _IconHot
+                    _lastHotIcon = _IconHot
                 End If
             End If
 
@@ -283,20 +283,20 @@ Partial Public Class tbScreenView
         If _IconHot.IsMain Then
             Dim iconRect As New Rectangle(c.X - _ScreenInfo.IconSize.Width \ 2, c.Y - _ScreenInfo.IconSize.Height \ 2, _ScreenInfo.IconSize.Width, _ScreenInfo.IconSize.Height)
             If _MainRect.IntersectsWith(iconRect) Then
-                ' P6xme8agPi changes only on entering or leaving _MainRect, so HitTest and Invalidate run
+                ' _isOutOfMainRect changes only on entering or leaving _MainRect, so HitTest and Invalidate run
                 ' once per crossing, not on every move.
-                If found AndAlso P6xme8agPi Then
-                    P6xme8agPi = False
+                If found AndAlso _isOutOfMainRect Then
+                    _isOutOfMainRect = False
                 End If
-            ElseIf Not P6xme8agPi Then
-                P6xme8agPi = True
+            ElseIf Not _isOutOfMainRect Then
+                _isOutOfMainRect = True
                 HitTest(_PageMain.ListIcons.Count - 1, _IconHot.Index, -1, -1)
                 Invalidate()
             End If
-        ElseIf P6xme8agPi Then
+        ElseIf _isOutOfMainRect Then
             Dim iconRect As New Rectangle(c.X - _ScreenInfo.IconSize.Width \ 2, c.Y - _ScreenInfo.IconSize.Height \ 2, _ScreenInfo.IconSize.Width, _ScreenInfo.IconSize.Height)
             If Not _MainRect.IntersectsWith(iconRect) Then
-                P6xme8agPi = False
+                _isOutOfMainRect = False
                 HitTest(0, -1, -1, -1)
                 Invalidate()
             End If
@@ -355,24 +355,24 @@ Partial Public Class tbScreenView
         _ACMDeviceView.Location = New Point(screenPoint.X - _ACMDeviceView.Width \ 2, screenPoint.Y - _ACMDeviceView.Height \ 2)
         Dim iconRect As New Rectangle(c.X - _ScreenInfo.IconSize.Width \ 2, c.Y - _ScreenInfo.IconSize.Height \ 2, _ScreenInfo.IconSize.Width, _ScreenInfo.IconSize.Height)
 
-        ' OpwmFlryRg marks that the dragged icon was over rectClip. On leaving, the folder closes
-        ' once, because EFReKRO0m clears the flag.
+        ' _isOverFolderClip marks that the dragged icon was over rectClip. On leaving, the folder closes
+        ' once, because SelectInFolderOrClose clears the flag.
         If rectClip.IntersectsWith(iconRect) Then
-            OpwmFlryRg = True
+            _isOverFolderClip = True
             __MouseMove2(_NoPagaMainList, c)
-        ElseIf OpwmFlryRg Then
-            EFReKRO0m(Point.Empty, True)
+        ElseIf _isOverFolderClip Then
+            SelectInFolderOrClose(Point.Empty, True)
             _IconHot.IsMouseDown = True
-            K2Fmm3ekoU = _IconHot
+            _lastHotIcon = _IconHot
         End If
     End Sub
 
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
         MyBase.OnMouseDown(e)
-        K2Fmm3ekoU = Nothing
+        _lastHotIcon = Nothing
         IconListInsert = Nothing
         isUniEnabled = True
-        P6xme8agPi = False
+        _isOutOfMainRect = False
         mouseDownPoint = e.Location
         _isMouseDown = True
 
@@ -382,7 +382,7 @@ Partial Public Class tbScreenView
                 allIconCollection.Text = String.Empty
                 Return
             End If
-            EFReKRO0m(e.Location, False)
+            SelectInFolderOrClose(e.Location, False)
         Else
             MouseDownIcon(e.Location)
         End If

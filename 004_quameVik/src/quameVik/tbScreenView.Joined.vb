@@ -135,7 +135,7 @@ Partial Public Class tbScreenView
 
     Private Sub ShowFolder(ByVal folder As IconList)
         _IconList = folder
-        ayy = folder.DisplayName
+        _folderOpenName = folder.DisplayName
         _Page_Draging_Index = dropInfo.Index
         _isFolderOpen = True
         LayoutFolder()
@@ -147,7 +147,7 @@ Partial Public Class tbScreenView
     ''' <summary>
     ''' The drag ends on the icon it is highlighting (dropInfo): the dragged application joins that
     ''' folder, or a new folder holding both applications is made there, and the folder opens for
-    ''' its name. The pages change when the folder closes (EFReKRO0m). A point outside the view, or
+    ''' its name. The pages change when the folder closes (SelectInFolderOrClose). A point outside the view, or
     ''' isCancel, moves nothing.
     ''' </summary>
     Private Sub UpdateDragPosition(ByVal pt As Point, ByVal isCancel As Boolean)
@@ -194,7 +194,7 @@ Partial Public Class tbScreenView
 
     ''' <summary>Closes the open folder, taking out the item held in it when there is one.</summary>
     Private Sub LoadDockIcons(ByVal pt As Point, ByVal takeOut As Boolean)
-        EFReKRO0m(pt, takeOut AndAlso IconListDown IsNot Nothing)
+        SelectInFolderOrClose(pt, takeOut AndAlso IconListDown IsNot Nothing)
     End Sub
 
     ''' <summary>

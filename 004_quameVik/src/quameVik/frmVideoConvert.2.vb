@@ -7,23 +7,23 @@ Namespace quameVik
 Partial Public Class frmVideoConvert
     Inherits frmDeviceBase
 
-    Private crx As MediaMaster
-    Private LhBYewgaX As MusicDB
-    Private OnMAx6OXv As Thread
+    Private mConvertMaster As MediaMaster
+    Private mConvertDB As MusicDB
+    Private mLoadTasksThread As Thread
 
     ' Methods
     Protected Overrides Sub InitControls()
         MyBase.InitControls()
-        Me.crx = MediaMaster.MediaIns
-        Me.LhBYewgaX = MusicDB.Instance
+        Me.mConvertMaster = MediaMaster.MediaIns
+        Me.mConvertDB = MusicDB.Instance
         ' Each handler is removed before it is added so that running InitControls again never
         ' attaches it twice. Removing a handler that was never attached does nothing.
-        RemoveHandler Me.crx.ConvertBegin, New EventHandler(Of ConvertProgressArgs)(AddressOf Me.ConvertBegin)
-        RemoveHandler Me.crx.ConvertEnd, New EventHandler(Of ConvertProgressArgs)(AddressOf Me.ConvertEnd)
-        RemoveHandler Me.crx.ConvertProgress, New EventHandler(Of ConvertProgressArgs)(AddressOf Me.ConvertProgress)
-        AddHandler Me.crx.ConvertBegin, New EventHandler(Of ConvertProgressArgs)(AddressOf Me.ConvertBegin)
-        AddHandler Me.crx.ConvertEnd, New EventHandler(Of ConvertProgressArgs)(AddressOf Me.ConvertEnd)
-        AddHandler Me.crx.ConvertProgress, New EventHandler(Of ConvertProgressArgs)(AddressOf Me.ConvertProgress)
+        RemoveHandler Me.mConvertMaster.ConvertBegin, New EventHandler(Of ConvertProgressArgs)(AddressOf Me.ConvertBegin)
+        RemoveHandler Me.mConvertMaster.ConvertEnd, New EventHandler(Of ConvertProgressArgs)(AddressOf Me.ConvertEnd)
+        RemoveHandler Me.mConvertMaster.ConvertProgress, New EventHandler(Of ConvertProgressArgs)(AddressOf Me.ConvertProgress)
+        AddHandler Me.mConvertMaster.ConvertBegin, New EventHandler(Of ConvertProgressArgs)(AddressOf Me.ConvertBegin)
+        AddHandler Me.mConvertMaster.ConvertEnd, New EventHandler(Of ConvertProgressArgs)(AddressOf Me.ConvertEnd)
+        AddHandler Me.mConvertMaster.ConvertProgress, New EventHandler(Of ConvertProgressArgs)(AddressOf Me.ConvertProgress)
         ' With no phone connected when the window opens, adding to the device stays off until
         ' OnConnect turns it on.
         If Me.mDevice Is Nothing Then
@@ -95,8 +95,8 @@ Partial Public Class frmVideoConvert
         rows = Nothing
         ' Same remove-then-add pattern as the conversion events, so each grid event is handled
         ' once.
-        RemoveHandler Me.dgvTask.CellButtonClick, New EventHandler(Of CellButtonEventArgs)(AddressOf Me.fxv17JAcl)
-        AddHandler Me.dgvTask.CellButtonClick, New EventHandler(Of CellButtonEventArgs)(AddressOf Me.fxv17JAcl)
+        RemoveHandler Me.dgvTask.CellButtonClick, New EventHandler(Of CellButtonEventArgs)(AddressOf Me.OnTaskCellButtonClick)
+        AddHandler Me.dgvTask.CellButtonClick, New EventHandler(Of CellButtonEventArgs)(AddressOf Me.OnTaskCellButtonClick)
         RemoveHandler Me.dgvTask.SelectionChanged, New EventHandler(AddressOf Me.mdgvApps_SelectionChanged)
         AddHandler Me.dgvTask.SelectionChanged, New EventHandler(AddressOf Me.mdgvApps_SelectionChanged)
         Utility.AddForm2Panel(Me.dgvTask, Me.pnlMain)
@@ -152,18 +152,18 @@ Partial Public Class frmVideoConvert
             ' A loader still running from an earlier call is aborted, so only one thread adds
             ' rows. Any exception from this check or the abort is ignored, and a new loader starts
             ' anyway.
-            If Not (Me.OnMAx6OXv Is Nothing) Then
-                If Me.OnMAx6OXv.ThreadState <> System.Threading.ThreadState.Stopped Then
-                    Me.OnMAx6OXv.Abort()
+            If Not (Me.mLoadTasksThread Is Nothing) Then
+                If Me.mLoadTasksThread.ThreadState <> System.Threading.ThreadState.Stopped Then
+                    Me.mLoadTasksThread.Abort()
                 End If
             End If
         Catch ex As Exception
         End Try
-        Me.OnMAx6OXv = New Thread(AddressOf Me.LoadConvertTasks)
+        Me.mLoadTasksThread = New Thread(AddressOf Me.LoadConvertTasks)
         ' As a background thread, the loader does not keep the process alive after the window
         ' closes.
-        Me.OnMAx6OXv.IsBackground = True
-        Me.OnMAx6OXv.Start()
+        Me.mLoadTasksThread.IsBackground = True
+        Me.mLoadTasksThread.Start()
     End Sub
 
     ''' <summary>
@@ -173,17 +173,17 @@ Partial Public Class frmVideoConvert
     Private Sub LoadConvertTasks()
         Dim dict As Dictionary(Of String, MediaConvertInfo) = Nothing
         dict = New Dictionary(Of String, MediaConvertInfo)
-        dict = Me.LhBYewgaX.Get_MediaConvert
+        dict = Me.mConvertDB.Get_MediaConvert
         If dict Is Nothing OrElse dict.Count <= 0 Then
             Return
         End If
         For Each str As String In dict.Keys
             Dim info As MediaConvertInfo = dict.Item(str)
-            Dim o As tbDataGridViewRow = Me.lme0Zj55A(info)
+            Dim o As tbDataGridViewRow = Me.CreateTaskRow(info)
             ' The dictionary key identifies the task, and every loaded job starts in the waiting
             ' state. If NewTask returns Nothing, that job is skipped and the row built for it is
             ' never added.
-            Dim task As MediaMasterTask = Me.crx.NewTask(str, "common.convert.waiting|MediaMaster.waiting")
+            Dim task As MediaMasterTask = Me.mConvertMaster.NewTask(str, "common.convert.waiting|MediaMaster.waiting")
             If Not (task Is Nothing) Then
                 task.GetInfo()
                 Me.AddTask2DataGridView(o, task)

@@ -13,8 +13,8 @@ Partial Public Class frmVideoConvert
                 If tbMessageBox.Show(Me, Language.GetString(LANG.DELETE_CONFIRM), Language.GetString(LANG.WARNING), MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = System.Windows.Forms.DialogResult.OK Then
                     If row.Tag IsNot Nothing AndAlso TryCast(row.Tag, MediaMasterTask) IsNot Nothing Then
                         Dim m = TryCast(row.Tag, MediaMasterTask)
-                        Me.cta(Me.LhBYewgaX, m.InputFile)
-                        Me.crx.Delete(m)
+                        Me.DeleteConvertJob(Me.mConvertDB, m.InputFile)
+                        Me.mConvertMaster.Delete(m)
                     End If
                     ' The row is removed even when its Tag holds no task.
                     Me.dgvTask.Rows.Remove(row)
@@ -46,9 +46,9 @@ Partial Public Class frmVideoConvert
         Try
             ' The worker thread is aborted unless it has already stopped. Any failure is swallowed
             ' so the form can still close.
-            If OnMAx6OXv IsNot Nothing Then
-                If OnMAx6OXv.ThreadState <> System.Threading.ThreadState.Stopped Then
-                    OnMAx6OXv.Abort()
+            If mLoadTasksThread IsNot Nothing Then
+                If mLoadTasksThread.ThreadState <> System.Threading.ThreadState.Stopped Then
+                    mLoadTasksThread.Abort()
                 End If
             End If
         Catch
@@ -66,24 +66,24 @@ Partial Public Class frmVideoConvert
         Dim videoFiles() As String = dlg.FileNames 'video file
         For i As Integer = 0 To videoFiles.Length - 1
             Dim vFile As String = videoFiles(i)
-            Me.csc(vFile)
+            Me.AddVideoJob(vFile)
         Next
     End Sub
     Private Sub btnOpenFolder_button_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         ' open folder of video
         If Me.dgvTask.SelectedRows.Count <= 0 Then
-            Me.Fu(Me.ctb())
+            Me.OpenFolder(Me.GetOutputFolder())
             Exit Sub
         End If
         ' Only the first selected row is used. When the expected MP4 is missing, the folder from
-        ' ctb() is opened instead.
+        ' GetOutputFolder() is opened instead.
         Dim videoFile As String = System.IO.Path.Combine(Folder.Mp4Folder, _
                                                          String.Format(LANG.FILE_NOT_FIND, _
                                                                        System.IO.Path.GetFileNameWithoutExtension(CStr(Me.dgvTask.SelectedRows(0).Cells("colFileName").Value))))
         If System.IO.File.Exists(videoFile) Then
-            Me.Fu(videoFile)
+            Me.OpenFolder(videoFile)
         Else
-            Me.Fu(Me.ctb())
+            Me.OpenFolder(Me.GetOutputFolder())
         End If
     End Sub
     Private Sub btnDelete_button_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiDelete.Click
@@ -113,8 +113,8 @@ Partial Public Class frmVideoConvert
                 task = CType(row.Tag, MediaMasterTask)
                 ' For each task, the database entry is removed first, then the task, then the grid
                 ' row.
-                Me.LhBYewgaX.Delete_MediaConvert(task.InputFile)
-                Me.crx.Delete(task)
+                Me.mConvertDB.Delete_MediaConvert(task.InputFile)
+                Me.mConvertMaster.Delete(task)
                 Me.dgvTask.Rows.Remove(row)
             End If
         Next
@@ -136,13 +136,13 @@ Partial Public Class frmVideoConvert
                     ' reflects only the last task row handled.
                     Me.btnStart.Enabled = Me.StartTask(CType(row.Tag, MediaMasterTask), row)
                     ' When StartTask declines a row, it has already marked that cell complete. The
-                    ' reset below runs only when ctd passes for btnStart, so it does not overwrite
+                    ' reset below runs only when IsControlEnabled passes for btnStart, so it does not overwrite
                     ' that state.
-                    If Not Me.ctd(Me.btnStart) Then Continue For
+                    If Not Me.IsControlEnabled(Me.btnStart) Then Continue For
                     proc = DirectCast(row.Cells("procCol"), tbDataGridViewProgressCellEx)
                     proc.tbProgressValue = 0
                     proc.tbSpeed = Language.GetString(LANG.CONVERT_WAITING)
-                    Me.ctc(proc, "")
+                    Me.SetProgressTime(proc, "")
                     proc.tbProgressStyle = ProgressStyle.DownloadProgress
                     proc.tbText = ""
                     proc.Invalidate()
@@ -164,9 +164,9 @@ Partial Public Class frmVideoConvert
                     ' Finished tasks are never stopped. btnStart is re-enabled once any unfinished
                     ' task is stopped.
                     If proc.tbProgressValue >= 100 Then Continue For
-                    Me.crx.Stop(CType(row.Tag, MediaMasterTask))
+                    Me.mConvertMaster.Stop(CType(row.Tag, MediaMasterTask))
                     proc.tbSpeed = Language.GetString(LANG.CONVERT_STOPPED)
-                    Me.ctc(proc, "")
+                    Me.SetProgressTime(proc, "")
                     proc.Invalidate()
                     Me.btnStart.Enabled = True
                 End If
@@ -193,7 +193,7 @@ Partial Public Class frmVideoConvert
         ' The existence check above uses only the output file's name, under Mp4Folder. The
         ' conversion itself is always pointed at TempFolder with that same name.
         task.OutputFile = System.IO.Path.Combine(Folder.TempFolder, System.IO.Path.GetFileName(task.OutputFile))
-        Me.crx.Start(task)
+        Me.mConvertMaster.Start(task)
         Return True
     End Function
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -24,12 +24,12 @@ Partial Public Class frmVideoConvert
     End Sub
 
     ''' <summary>A button of a task row was clicked (the grid's CellButtonClick).</summary>
-    Private Sub fxv17JAcl(ByVal sender As Object, ByVal e As CellButtonEventArgs)
+    Private Sub OnTaskCellButtonClick(ByVal sender As Object, ByVal e As CellButtonEventArgs)
         Me.dgvTask_CellButtonClick(sender, e)
     End Sub
 
     ''' <summary>The row of a saved conversion job.</summary>
-    Private Function lme0Zj55A(ByVal info As MediaConvertInfo) As tbDataGridViewRow
+    Private Function CreateTaskRow(ByVal info As MediaConvertInfo) As tbDataGridViewRow
         Return Me.AddRowFromInfo(info)
     End Function
 
@@ -62,31 +62,31 @@ Partial Public Class frmVideoConvert
     End Sub
 
     ''' <summary>Drops a job from the library's list of conversions.</summary>
-    Private Sub cta(ByVal db As MusicDB, ByVal inputFile As String)
+    Private Sub DeleteConvertJob(ByVal db As MusicDB, ByVal inputFile As String)
         db.Delete_MediaConvert(inputFile)
     End Sub
 
     ''' <summary>The folder the converted videos go to.</summary>
-    Private Function ctb() As String
+    Private Function GetOutputFolder() As String
         Return Folder.Mp4Folder
     End Function
 
     ''' <summary>Adds a chosen video as a job.</summary>
-    Private Sub csc(ByVal videoFile As String)
+    Private Sub AddVideoJob(ByVal videoFile As String)
         Me.AddMediaTask(videoFile)
     End Sub
 
     ''' <summary>Sets the time shown in a job's progress cell.</summary>
-    Private Sub ctc(ByVal proc As tbDataGridViewProgressCellEx, ByVal time As String)
+    Private Sub SetProgressTime(ByVal proc As tbDataGridViewProgressCellEx, ByVal time As String)
         proc.tbTime = time
     End Sub
 
-    Private Function ctd(ByVal btn As Control) As Boolean
+    Private Function IsControlEnabled(ByVal btn As Control) As Boolean
         Return btn.Enabled
     End Function
 
     ''' <summary>Opens a file's folder (or a folder) in the file browser.</summary>
-    Private Sub Fu(ByVal path As String)
+    Private Sub OpenFolder(ByVal path As String)
         Common.OpenExplorer(path)
     End Sub
 

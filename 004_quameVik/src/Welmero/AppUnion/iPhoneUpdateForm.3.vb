@@ -7,17 +7,17 @@ Namespace Welmero.AppUnion
 
 #Region "    Variables    "
 
-        Private bbh As IPluginDownloadManager
-        Private bbi As Threading.Thread
-        Private bbj As Threading.Thread
-        Private H8LKqf62pS As Threading.Thread
-        Private g3eKPfUEkc As Threading.Thread
+        Private downloadManager As IPluginDownloadManager
+        Private workerThread1 As Threading.Thread
+        Private workerThread2 As Threading.Thread
+        Private workerThread3 As Threading.Thread
+        Private workerThread4 As Threading.Thread
 
-        Private Q7IKHV7QKy As Dictionary(Of String, String)
-        Private e8xK6aZQbR As Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara))
-        Private bbm As List(Of FileSharingPackageInfo)
-        Private XSfKAYDngV As Dictionary(Of String, IPluginDownloader)
-        Private BRKK0YRgMO As Dictionary(Of String, String)
+        Private iconUrls As Dictionary(Of String, String)
+        Private loadedUpdates As Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara))
+        Private packageList As List(Of FileSharingPackageInfo)
+        Private downloaders As Dictionary(Of String, IPluginDownloader)
+        Private mappedIdentifiers As Dictionary(Of String, String)
 
 #End Region
 
@@ -26,16 +26,16 @@ Namespace Welmero.AppUnion
         ''' pnlContainer. Columns are added in the order shown, so that order fixes each column's
         ''' index.
         ''' </summary>
-        Private Sub bbn(ByVal dgv As tbDataGridView, ByVal strName As String)
+        Private Sub SetupUpdateGrid(ByVal dgv As tbDataGridView, ByVal strName As String)
             With dgv
                 Dim cellStyle As New DataGridViewCellStyle()
-                cellStyle.BackColor = bbz()
+                cellStyle.BackColor = CellBackColor()
                 cellStyle.Font = New Font("", 9.0F)
-                cellStyle.ForeColor = bce()
+                cellStyle.ForeColor = CellForeColor()
                 cellStyle.SelectionForeColor = Color.Black
 
                 Dim cellStyleOther As New DataGridViewCellStyle()
-                cellStyleOther.BackColor = bbz()
+                cellStyleOther.BackColor = CellBackColor()
                 cellStyleOther.Font = New Font("", 9.0F)
                 cellStyleOther.ForeColor = Color.FromArgb(98, 98, 98)
 
@@ -88,50 +88,50 @@ Namespace Welmero.AppUnion
             Me.btnUpdateBatch.Location = New Point(Me.Width - Me.btnUpdateBatch.Width - 10, Me.btnUpdateBatch.Top)
         End Sub
 
-        Private Sub WYSvNdcOs(ByVal sender As Object, ByVal e As System.EventArgs)
+        Private Sub ReloadUpdateList(ByVal sender As Object, ByVal e As System.EventArgs)
             ' The list is reloaded only when update data has already been gathered. Nothing
             ' happens when it is Nothing or empty.
-            If Me.e8xK6aZQbR IsNot Nothing AndAlso Me.e8xK6aZQbR.Count > 0 Then
-                LoadList(Me.e8xK6aZQbR)
+            If Me.loadedUpdates IsNot Nothing AndAlso Me.loadedUpdates.Count > 0 Then
+                LoadList(Me.loadedUpdates)
             End If
         End Sub
 
         Public Overrides Sub DisposeResources()
             ' Every download-manager event is unhooked, because while they stay subscribed the
             ' manager holds a reference to this form and keeps calling into it after it closes.
-            RemoveHandler Me.bbh.DownloadItemCompleted, AddressOf Me.OnDownloadItemCompleted
-            RemoveHandler Me.bbh.TaskStart, AddressOf Me.OnTaskStart
-            RemoveHandler Me.bbh.TaskAdd, AddressOf Me.OnTaskAdd
-            RemoveHandler Me.bbh.TaskUpdate, AddressOf Me.OnTaskUpdate
-            RemoveHandler Me.bbh.DownloadItemCallBack, AddressOf Me.OnDownloadItemCallBack
-            RemoveHandler Me.bbh.TaskDelete, AddressOf Me.OnTaskDelete
+            RemoveHandler Me.downloadManager.DownloadItemCompleted, AddressOf Me.OnDownloadItemCompleted
+            RemoveHandler Me.downloadManager.TaskStart, AddressOf Me.OnTaskStart
+            RemoveHandler Me.downloadManager.TaskAdd, AddressOf Me.OnTaskAdd
+            RemoveHandler Me.downloadManager.TaskUpdate, AddressOf Me.OnTaskUpdate
+            RemoveHandler Me.downloadManager.DownloadItemCallBack, AddressOf Me.OnDownloadItemCallBack
+            RemoveHandler Me.downloadManager.TaskDelete, AddressOf Me.OnTaskDelete
             ' The install event is reached through the type name, so this form stays referenced
             ' and notified until the handler is removed.
             RemoveHandler iPhoneInstallHelper.InstallEventHandler, AddressOf Me.OnInstallEventHandler
 
-            If Me.e8xK6aZQbR IsNot Nothing Then
-                Me.e8xK6aZQbR.Clear()
+            If Me.loadedUpdates IsNot Nothing Then
+                Me.loadedUpdates.Clear()
             End If
-            Me.Q7IKHV7QKy.Clear()
-            Me.XSfKAYDngV.Clear()
-            Me.BRKK0YRgMO.Clear()
+            Me.iconUrls.Clear()
+            Me.downloaders.Clear()
+            Me.mappedIdentifiers.Clear()
 
             ' Each cleanup step has its own Try, so a failure in one step still lets the later
             ' ones run. Exceptions are discarded.
             Try
-                If Me.Q7IKHV7QKy IsNot Nothing Then
-                    Me.Q7IKHV7QKy.Clear()
-                    Me.Q7IKHV7QKy = Nothing
+                If Me.iconUrls IsNot Nothing Then
+                    Me.iconUrls.Clear()
+                    Me.iconUrls = Nothing
                 End If
 
-                If Me.e8xK6aZQbR IsNot Nothing Then
-                    Me.e8xK6aZQbR.Clear()
-                    Me.e8xK6aZQbR = Nothing
+                If Me.loadedUpdates IsNot Nothing Then
+                    Me.loadedUpdates.Clear()
+                    Me.loadedUpdates = Nothing
                 End If
 
-                If Me.bbm IsNot Nothing Then
-                    Me.bbm.Clear()
-                    Me.bbm = Nothing
+                If Me.packageList IsNot Nothing Then
+                    Me.packageList.Clear()
+                    Me.packageList = Nothing
                 End If
             Catch ex As Exception
             End Try
@@ -139,29 +139,29 @@ Namespace Welmero.AppUnion
             Try
                 ' Only a thread that has not already stopped is aborted. Abort raises a
                 ' ThreadAbortException inside that worker.
-                If Me.bbi IsNot Nothing AndAlso Me.bbi.ThreadState <> Threading.ThreadState.Stopped Then
-                    Me.bbi.Abort()
+                If Me.workerThread1 IsNot Nothing AndAlso Me.workerThread1.ThreadState <> Threading.ThreadState.Stopped Then
+                    Me.workerThread1.Abort()
                 End If
             Catch ex As Exception
             End Try
 
             Try
-                If Me.bbj IsNot Nothing AndAlso Me.bbj.ThreadState <> Threading.ThreadState.Stopped Then
-                    Me.bbj.Abort()
+                If Me.workerThread2 IsNot Nothing AndAlso Me.workerThread2.ThreadState <> Threading.ThreadState.Stopped Then
+                    Me.workerThread2.Abort()
                 End If
             Catch ex As Exception
             End Try
 
             Try
-                If Me.H8LKqf62pS IsNot Nothing AndAlso Me.H8LKqf62pS.ThreadState <> Threading.ThreadState.Stopped Then
-                    Me.H8LKqf62pS.Abort()
+                If Me.workerThread3 IsNot Nothing AndAlso Me.workerThread3.ThreadState <> Threading.ThreadState.Stopped Then
+                    Me.workerThread3.Abort()
                 End If
             Catch ex As Exception
             End Try
 
             Try
-                If Me.g3eKPfUEkc IsNot Nothing AndAlso Me.g3eKPfUEkc.ThreadState <> Threading.ThreadState.Stopped Then
-                    Me.g3eKPfUEkc.Abort()
+                If Me.workerThread4 IsNot Nothing AndAlso Me.workerThread4.ThreadState <> Threading.ThreadState.Stopped Then
+                    Me.workerThread4.Abort()
                 End If
             Catch ex As Exception
             End Try

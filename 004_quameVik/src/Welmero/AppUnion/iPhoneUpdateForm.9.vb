@@ -245,7 +245,7 @@ Partial Public Class iPhoneUpdateForm
         End If
     End Sub
 
-    Private Sub ShowGuestForm(ByVal e As String, ByVal m As String, ByVal o As String, ByVal x As String, ByVal y As Image, ByVal t As Boolean, ByVal cvbc As String)
+    Private Sub ShowGuestForm(ByVal url As String, ByVal identifier As String, ByVal version As String, ByVal appName As String, ByVal icon As Image, ByVal isUpdate As Boolean, ByVal extra As String)
         Dim form As iPhoneUpdateWebForm = Me.pnlContainer.Controls(Me.Name & "form")
         If form Is Nothing Then
             form = New iPhoneUpdateWebForm(Me.MainAppObject, Me.Device.Identifier)
@@ -255,12 +255,12 @@ Partial Public Class iPhoneUpdateForm
             form.AllVisibilityChanged = New iPhoneUpdateWebForm.ManualVisibilityChanged(AddressOf Me.OnTopLevelVisibilityChanged)
         End If
 
-        Me.pbIcon.Image = CoreFoundation.Common.GetCircleIcon(y, Me.pbIcon.Width)
-        ' Shown as "<x>  Version:<o>".
-        Me.lblSoftInfo.Text = x & "  " & "Version:" & o
+        Me.pbIcon.Image = CoreFoundation.Common.GetCircleIcon(icon, Me.pbIcon.Width)
+        ' Shown as "<appName>  Version:<version>".
+        Me.lblSoftInfo.Text = appName & "  " & "Version:" & version
         Me.SetInfoVisible(True)
 
-        form.ShowGuestUrl(e, Language.GetString("tbTui"), m, o, x, t, cvbc)
+        form.ShowGuestUrl(url, Language.GetString("tbTui"), identifier, version, appName, isUpdate, extra)
     End Sub
 
     Private Sub btnBack_Click(ByVal e As Object, ByVal m As EventArgs) Handles btnBack.Click

@@ -38,7 +38,7 @@ Partial Public Class iPhoneUpdateForm
         _iPhone = mDevice : currentDevice = mDevice : _device = mDevice : _Product = mDevice : m_device = mDevice : Device = mDevice
         grid = mDataGridView : dgvSoft = mDataGridView : _uIDataGridView = mDataGridView : dgvUpdate = mDataGridView : m_dgv = mDataGridView
         updateLocker = mLockObject
-        bbh = mDownManage : pluginDownloadManager = mDownManage
+        downloadManager = mDownManage : pluginDownloadManager = mDownManage
         dictDownState = New Dictionary(Of String, UpdaterSoftware)()
         d_donwLoadUrl = New Dictionary(Of String, String)()
         m_dicIconUrls = d_donwLoadUrl
@@ -47,9 +47,9 @@ Partial Public Class iPhoneUpdateForm
         appList = New List(Of FileSharingPackageInfo)()
         _dicCache = New Dictionary(Of String, MemCache)()
         _softDic = New Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara))()
-        Q7IKHV7QKy = New Dictionary(Of String, String)()
-        XSfKAYDngV = New Dictionary(Of String, IPluginDownloader)()
-        BRKK0YRgMO = New Dictionary(Of String, String)()
+        iconUrls = New Dictionary(Of String, String)()
+        downloaders = New Dictionary(Of String, IPluginDownloader)()
+        mappedIdentifiers = New Dictionary(Of String, String)()
         CurrentInstallApps = New Dictionary(Of String, UpdateAppData.RowData)()
         AppVersionList = New Dictionary(Of String, String)()
         m_dicDownloadingItems = New Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara))()
@@ -134,11 +134,11 @@ Partial Public Class iPhoneUpdateForm
         Return Common.ReplaceWinIllegalName(identifier) & ".png"
     End Function
 
-    Private Shared Function bbz() As Color
+    Private Shared Function CellBackColor() As Color
         Return Color.White
     End Function
 
-    Private Shared Function bce() As Color
+    Private Shared Function CellForeColor() As Color
         Return Color.Black
     End Function
 

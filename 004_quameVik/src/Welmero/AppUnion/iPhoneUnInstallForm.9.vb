@@ -21,11 +21,11 @@ Partial Public Class iPhoneUnInstallForm
 #Region "属性"
 
     '标识窗体是否已加载完毕
-    Private Hk4KGcHt0B As Boolean
+    Private isFormLoaded As Boolean
 
-    Private qNPKDn3OPa As Boolean
+    Private backupRunning As Boolean
 
-    Private as2KMnwpGI As Components.IApplication
+    Private mainApp As Components.IApplication
 
     Public Event UpdateStatusEvent As IAppleIntelligenceBackup.UpdateStatusEventHandler Implements IAppleIntelligenceBackup.UpdateStatus
 
@@ -111,7 +111,7 @@ Partial Public Class iPhoneUnInstallForm
 
         Dim selectedList As List(Of tbDataGridViewRow) = Nothing
 
-        If Hk4KGcHt0B Then
+        If isFormLoaded Then
 
             selectedList = GetSelectedItemsByDataGrid()
 
@@ -131,7 +131,7 @@ Partial Public Class iPhoneUnInstallForm
 
         Dim lstPackage As New List(Of tbDataGridViewRow)
 
-        If Hk4KGcHt0B Then
+        If isFormLoaded Then
 
             For i As Integer = 0 To Me.appGrid.Rows.Count - 1
 
@@ -151,7 +151,7 @@ Partial Public Class iPhoneUnInstallForm
     ''' </summary>
     Private Sub CheckSoft()
 
-        If Me.qNPKDn3OPa Then
+        If Me.backupRunning Then
 
             CheckSoft2Backup()
 
@@ -171,7 +171,7 @@ Partial Public Class iPhoneUnInstallForm
 
         Dim lstPackageInfo As List(Of PackageInfo) = Nothing
 
-        Dim reader As quameVik.ApplePackageReader = CType(Me.as2KMnwpGI.GetService(GetType(IApplePackageReader)), quameVik.ApplePackageReader)
+        Dim reader As quameVik.ApplePackageReader = CType(Me.mainApp.GetService(GetType(IApplePackageReader)), quameVik.ApplePackageReader)
 
         ' Removing before adding keeps exactly one subscription per handler, however often this
         ' runs against the same shared reader.
@@ -203,7 +203,7 @@ Partial Public Class iPhoneUnInstallForm
 
     Private Sub reader_PackageReloadEvent(ByVal sender As PackageInfo, ByVal Current As Integer, ByVal Total As Integer, ByVal Message As String)
 
-        If Me.qNPKDn3OPa Then
+        If Me.backupRunning Then
 
             ' The "/" operator divides as floating point, so progress is a fraction: 3 of 12
             ' packages gives 0.25.
@@ -223,7 +223,7 @@ Partial Public Class iPhoneUnInstallForm
 
         End If
 
-        If Me.qNPKDn3OPa Then
+        If Me.backupRunning Then
 
             CheckSoft2Backup()
 
@@ -360,10 +360,10 @@ Partial Public Class iPhoneUnInstallForm
 
     Public Property IsBackuping() As Boolean Implements IAppleIntelligenceBackup.IsBackuping
         Get
-            Return qNPKDn3OPa
+            Return backupRunning
         End Get
         Set(ByVal value As Boolean)
-            qNPKDn3OPa = value
+            backupRunning = value
         End Set
     End Property
 

@@ -128,7 +128,7 @@ Partial Public Class iPhoneUnInstallForm
         ''' <summary>The backup holds the application's data too.</summary>
         Public ReadOnly Property IsInstallResignPackage() As Boolean
             Get
-                Return bbb
+                Return installResignPackage
             End Get
         End Property
 
@@ -153,7 +153,7 @@ Partial Public Class iPhoneUnInstallForm
         Me.Initialize(functionMappingKey)
         Me.CanbeMove = False
 
-        mApplication = application : IApp = application : m_pApp = application : as2KMnwpGI = application
+        mApplication = application : IApp = application : m_pApp = application : mainApp = application
         mDevice = device : m_iPhone = device : iPhoneDevice = device : AppBackUpdevice = device : m_Device = device : appDevice = device
 
         mDataGridView = New tbDataGridView()
@@ -306,7 +306,7 @@ Partial Public Class iPhoneUnInstallForm
             Me.AddRowAndSetValue(info, 0, 0)
         Next
         mDataGridView.ResumeLayout()
-        Hk4KGcHt0B = True
+        isFormLoaded = True
     End Sub
 
     ''' <summary>Adds the application's row (or updates its row when it is listed already).</summary>
@@ -374,7 +374,7 @@ Partial Public Class iPhoneUnInstallForm
     End Sub
 
     ''' <summary>The form a search compares in: lower case, no spaces around.</summary>
-    Private Shared Function bao(ByVal text As String) As Object
+    Private Shared Function NormalizeForSearch(ByVal text As String) As Object
         Return If(text, "").Trim().ToLower()
     End Function
 

@@ -6,7 +6,7 @@ Partial Class iPhoneUnInstallForm
     Inherits Welmero.Components.tbBaseGuiForm
 
     Private searchWorker As Thread
-    Private XSfKAYDngV As String
+    Private packageFolder As String
     Private appDevice As Device.iPhoneDevice
 
 #Region "遍历删除 应用程序"
@@ -73,10 +73,10 @@ Partial Class iPhoneUnInstallForm
         End If
         remotePath = ""
         localPath = ""
-        If Not appDevice.Exists(XSfKAYDngV) Then
+        If Not appDevice.Exists(packageFolder) Then
             Return
         End If
-        files = appDevice.GetFiles(XSfKAYDngV)
+        files = appDevice.GetFiles(packageFolder)
         If files Is Nothing Then
             Return
         End If
@@ -86,7 +86,7 @@ Partial Class iPhoneUnInstallForm
         count = 0
 
         For Each fileName As String In files
-            remotePath = XSfKAYDngV.TrimEnd("/"c) & "" & fileName
+            remotePath = packageFolder.TrimEnd("/"c) & "" & fileName
             localPath = Folder.TempFolder & fileName
             If fileName.EndsWith("") AndAlso appDevice.DownFromPhone(remotePath, localPath) Then
                 If File.Exists(localPath) Then
@@ -97,7 +97,7 @@ Partial Class iPhoneUnInstallForm
                     ' Rows with an empty identifier are skipped, and for a repeated identifier the
                     ' first file wins; an icon is saved only for a package that is added.
                     If info.Identifier.Length > 0 AndAlso Not packages.ContainsKey(info.Identifier) Then
-                        Dim iconPath As String = XSfKAYDngV.TrimEnd("/"c) & "" & fileName.Replace("", "")
+                        Dim iconPath As String = packageFolder.TrimEnd("/"c) & "" & fileName.Replace("", "")
                         quameVik.iPhoneDeviceHelper.SaveDevicePXLPNGIcon(appDevice, info.Identifier, info.Version, iconPath)
                         packages.Add(info.Identifier, info)
                     End If
@@ -168,17 +168,17 @@ Partial Class iPhoneUnInstallForm
         Dim pinYin As String
         Dim name As String
 
-        ' The keyword and both pinyin forms go through the same bao call, so they are compared in
+        ' The keyword and both pinyin forms go through the same NormalizeForSearch call, so they are compared in
         ' one form; the name itself is only lowercased.
-        keyword = CStr(bao(keyword))
+        keyword = CStr(NormalizeForSearch(keyword))
         For Each row As DataGridViewRow In grid.Rows
             ' An empty keyword shows every row.
             If keyword.Length = 0 Then
                 row.Visible = True
             Else
                 name = (row.Cells("").Value & "").ToString().ToLower()
-                pinYin = CStr(bao(Common.GetPinYin(name, PinYinOptions.Default)))
-                Dim firstLetters As String = CStr(bao(Common.GetPinYin(name, PinYinOptions.FirstLetter)))
+                pinYin = CStr(NormalizeForSearch(Common.GetPinYin(name, PinYinOptions.Default)))
+                Dim firstLetters As String = CStr(NormalizeForSearch(Common.GetPinYin(name, PinYinOptions.FirstLetter)))
                 If name.Contains(keyword) OrElse pinYin.Contains(keyword) OrElse firstLetters.Contains(keyword) Then
                     row.Visible = True
                 Else
@@ -223,7 +223,7 @@ Partial Class iPhoneUnInstallForm
         End If
 
         ' The share is skipped silently when no IPluginWebSite service is returned.
-        Dim webSite As IPluginWebSite = CType(CType(as2KMnwpGI, IServiceProvider).GetService(GetType(IPluginWebSite)), IPluginWebSite)
+        Dim webSite As IPluginWebSite = CType(CType(mainApp, IServiceProvider).GetService(GetType(IPluginWebSite)), IPluginWebSite)
         If webSite IsNot Nothing Then
             webSite.ShareSoft2TonbugTui(CType(row.Cells("").Tag, PackageInfo))
         End If

@@ -20,8 +20,8 @@ Partial Public Class MainForm
 
     Private installMonitorThread As Thread
     Private miniForm As frmMini
-    Private csb As Boolean
-    Private cxsvxUApOf As FormClosingEventHandler
+    Private pageSelected As Boolean
+    Private formClosingHandler As FormClosingEventHandler
 
 #End Region
 
@@ -108,10 +108,10 @@ Partial Public Class MainForm
 
     Private Sub tvTree_SelectedIndexChanged(ByVal sender As Object, ByVal e As tbTreeView_SelectedIndexChanged_EventArgs)
 
-        ' Unchecked nodes switch nothing and leave csb unchanged.
+        ' Unchecked nodes switch nothing and leave pageSelected unchanged.
         If e.Node.Checked Then
 
-            csb = True
+            pageSelected = True
 
         Else
 

@@ -120,7 +120,7 @@ Partial Public Class LocalSoftForm
 
 #End Region
 
-    Private W57KOtyk1w As Boolean
+    Private reloadIsLoading As Boolean
 
     Protected Overridable Sub ReloadSoftInfo(ByVal isRefresh As Boolean)
         _isReloadCategory = False
@@ -193,14 +193,14 @@ Partial Public Class LocalSoftForm
             _dictSoft.Clear()
             Me.dgvSoft.ResumeLayout()
 
-            lstRows = AddItemToDatagridview(lstPackages.ToArray(), False, W57KOtyk1w)
+            lstRows = AddItemToDatagridview(lstPackages.ToArray(), False, reloadIsLoading)
             If lstRows IsNot Nothing Then
                 lstRows.Clear()
                 lstRows = Nothing
             End If
             ' This flag applies to a single completed reload and is reset once it has been passed
             ' on.
-            W57KOtyk1w = False
+            reloadIsLoading = False
 
             ' -1 is passed once loading has finished, while progress during loading is always 0 to
             ' 100.

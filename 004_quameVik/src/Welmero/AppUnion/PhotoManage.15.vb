@@ -26,8 +26,8 @@ Partial Public Class PhotoManage
                 tsmiRemoveFromPhotoLib.Enabled = True
             End If
 
-            ' Devices below version 500 use the legacy PhotoDB (u7Pvh9Mnnx); all others use
-            ' ISqlitePhotoDB (jBTvAA2gOE). The same split decides the branch in adding, removing
+            ' Devices below version 500 use the legacy PhotoDB (mPhotoDB); all others use
+            ' ISqlitePhotoDB (mSqlitePhotoDB). The same split decides the branch in adding, removing
             ' and creating folders.
             If photoDevice.VersionNumber < 500 Then
                 For Each band As ImageAlbum In mPhotoDB.PhotoAlbumList.Albums

@@ -214,7 +214,7 @@ Namespace Welmero.AppUnion
                         thumbImage.Dispose()
                         thumbImage = Nothing
                         ' DoEvents lets scroll and view-switch events run between items. That is
-                        ' how ScrollBar, ResponseIndex and MAVvbdpIG2 can change while this loop
+                        ' how ScrollBar, ResponseIndex and mCurrentSelect can change while this loop
                         ' is running.
                         System.Windows.Forms.Application.DoEvents()
                     Next

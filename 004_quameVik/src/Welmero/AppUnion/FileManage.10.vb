@@ -42,24 +42,24 @@ Partial Public Class FileManage
 
 				If _treeNodeType = TreeNodeType.MyFavorite Then
 
-					Dim dela As New List(Of ListViewItem)
-					Dim delp As New List(Of String)
+					Dim deletedItems As New List(Of ListViewItem)
+					Dim deletedPaths As New List(Of String)
 
 					' The selection is copied before any removal, because removing rows from Items
 					' also changes SelectedItems.
 					For Each item As ListViewItem In lvCurrent.SelectedItems
-						dela.Add(item)
+						deletedItems.Add(item)
 
-						delp.Add(item.SubItems(1).Tag)
+						deletedPaths.Add(item.SubItems(1).Tag)
 					Next
 
 					' List rows are removed only when the database delete succeeds; on failure the
 					' list stays as it was and only the count is refreshed.
-					If _musicDB.Delete_FavoritePath(_ipDevice.Identifier, delp) Then
+					If _musicDB.Delete_FavoritePath(_ipDevice.Identifier, deletedPaths) Then
 
 						lvCurrent.SuspendLayout()
 
-						For Each item As ListViewItem In dela
+						For Each item As ListViewItem In deletedItems
 							lvCurrent.Items.Remove(item)
 						Next
 

@@ -15,7 +15,7 @@ Partial Public Class FileManage
 
     Friend downloadedPcPaths As System.Collections.Generic.List(Of String)
 
-    Private mx As Boolean
+    Private operationCanceled As Boolean
     Private lastTransferError As ErrorType
     Private isAppFileTransfer As Boolean
 
@@ -37,7 +37,7 @@ Partial Public Class FileManage
     ''' </summary>
     Public Sub DownLoadToPC(ByVal strPCFolder As String, ByRef strFilesOnPhone As System.Collections.Generic.List(Of String), Optional ByVal strSaveAs As String = "", Optional ByVal blnShowInfo As Boolean = True, Optional ByVal blnShowErrorMsg As Boolean = True, Optional ByVal listFileText As System.Collections.Generic.List(Of String) = Nothing)
         EnabledControls(False)
-        mx = False
+        operationCanceled = False
         isAppFileTransfer = False
         totalBytes = 0
         myTransferred = 0
@@ -62,13 +62,13 @@ Partial Public Class FileManage
                     totalBytes += intInfo.st_size
                 End If
 
-                ' DoEvents keeps the form responsive during sizing and lets mx be set between
+                ' DoEvents keeps the form responsive during sizing and lets operationCanceled be set between
                 ' items.
                 System.Windows.Forms.Application.DoEvents()
             End If
 
             ' Jumping to Finish still re-enables the form and completes the progress display.
-            If mx Then
+            If operationCanceled Then
                 GoTo Finish
             End If
         Next
@@ -125,7 +125,7 @@ Partial Public Class FileManage
                 ' Cancel stops the whole batch and suppresses both the completion and failure
                 ' messages.
                 If operate = FileOperate.Cancel Then
-                    mx = True
+                    operationCanceled = True
                     GoTo Finish
                 ElseIf operate = FileOperate.Skip Then
                     Continue For
@@ -157,7 +157,7 @@ Partial Public Class FileManage
                 filesFail.Add(strFileOnPhone)
             End If
 
-            If mx Then
+            If operationCanceled Then
                 GoTo Finish
             End If
         Next
@@ -173,12 +173,12 @@ Finish:
         End If
 
         ' The completion message appears only if nothing failed and the batch was not cancelled.
-        If blnShowInfo AndAlso mx = False AndAlso filesFail.Count = 0 Then
+        If blnShowInfo AndAlso operationCanceled = False AndAlso filesFail.Count = 0 Then
             MsgInfo(Language.GetString("File_InfoTransferComplete"))
         End If
 
         If filesFail.Count > 0 Then
-            If blnShowErrorMsg AndAlso mx = False Then
+            If blnShowErrorMsg AndAlso operationCanceled = False Then
                 ShowFilesFail(Language.GetString("File_InfoCopyToPcFail") & Language.GetString("File_InfoIOAcessFail"), filesFail, "")
             End If
         End If
@@ -187,13 +187,13 @@ Finish:
     End Sub
 
     ''' <summary>
-    ''' Recursively sums file sizes under a phone folder and stops early once mx is set.
+    ''' Recursively sums file sizes under a phone folder and stops early once operationCanceled is set.
     ''' </summary>
     Private Function GetiPhoneFileSize(ByVal strFolderOnPhone As String, ByVal n As IntPtr) As Long
         Dim size As Long = 0
 
         For Each strFile As String In phoneDevice.GetFiles(strFolderOnPhone, True)
-            If mx Then
+            If operationCanceled Then
                 Exit For
             End If
 
@@ -329,8 +329,8 @@ Finish:
         ' per file.
         myTransferred += e.TransferredSize
         HandleProgress(IO.Path.GetFileName(e.FileOnPC), myTransferred, totalBytes, ProgressAction.Transfer)
-        ' Passing mx back lets a cancel stop the transfer that is running.
-        e.Cancel = mx
+        ' Passing operationCanceled back lets a cancel stop the transfer that is running.
+        e.Cancel = operationCanceled
         ' Only the error type from the latest callback is kept.
         lastTransferError = e.ErrorType
         System.Windows.Forms.Application.DoEvents()
@@ -343,7 +343,7 @@ Finish:
             Me.Invoke(New FileDeleteHandler(AddressOf OnFileDelete), e)
         Else
             Me.lblCurrentFile.Text = String.Format(Language.GetString("File_InfoDeleting"), phoneDevice.GetFileName(e.FilePath))
-            e.Cancel = mx
+            e.Cancel = operationCanceled
             System.Windows.Forms.Application.DoEvents()
         End If
     End Sub

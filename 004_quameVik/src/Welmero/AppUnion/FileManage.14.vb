@@ -12,7 +12,7 @@ Namespace Welmero.AppUnion
 Partial Public Class FileManage
     Inherits Welmero.Components.tbBaseGuiForm
 
-    Dim mt As Welmero.Components.tbListView
+    Dim foundAppListView As Welmero.Components.tbListView
 
 #Region " 传输处理 "
 
@@ -130,7 +130,7 @@ Partial Public Class FileManage
             Me.btnShowPic.Visible = True
             Me.btnShareToWeiBo.Visible = False
             Me.tsmiPreview.Visible = False
-        ElseIf (Me.selectedNodeType = TreeNodeType.PxlInstall) AndAlso Me.mt.SelectedItems.Count = 0 Then
+        ElseIf (Me.selectedNodeType = TreeNodeType.PxlInstall) AndAlso Me.foundAppListView.SelectedItems.Count = 0 Then
             Me.btnShowPic.Text = Language.GetString("Welmero.Form.FileManage.Workflow.AppDoNotSelect")
             Me.btnPreview.Enabled = True
             Me.btnShowPic.Visible = True

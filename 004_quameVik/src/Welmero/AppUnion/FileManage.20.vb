@@ -9,15 +9,15 @@ Partial Public Class FileManage
     ''' The extended branch accepts fsfile as Nothing and shows a grey placeholder; the other branch
     ''' reads fsfile directly, so callers must pass a real file there.
     ''' </summary>
-    Private Function GetFileContent(ByVal fsd As String, ByVal fsfile As Device.iPhoneFileInfo, ByVal sysFile As Boolean, Optional ByVal useName As Boolean = False, Optional ByVal extended As Boolean = False, Optional ByVal sizeText As String = "") As ListViewItem
+    Private Function GetFileContent(ByVal filePath As String, ByVal fsfile As Device.iPhoneFileInfo, ByVal sysFile As Boolean, Optional ByVal useName As Boolean = False, Optional ByVal extended As Boolean = False, Optional ByVal sizeText As String = "") As ListViewItem
         Dim lvi As ListViewItem = New ListViewItem
         Dim dateText As String = ""
         Dim linkText As String = ""
         Dim size As Long
 
         With lvi
-            .Name = fsd
-            .Text = phoneDevice.GetFileName(fsd)
+            .Name = filePath
+            .Text = phoneDevice.GetFileName(filePath)
             If extended Then
                 If fsfile IsNot Nothing AndAlso fsfile.isDirectory Then
                     ' A folder with a link target gets the "D_Folder" key, other folders "D_", and
@@ -38,7 +38,7 @@ Partial Public Class FileManage
                         .Tag = Welmero.Components.ListViewItemType.Directory
                     Else
                         size = fsfile.st_size
-                        .ImageKey = GetIconKey(fsd, False)
+                        .ImageKey = GetIconKey(filePath, False)
                         .SubItems.Add(CoreFoundation.Utility.FormatFileSize(size))
                         .SubItems.Add(Language.GetString("C5A39D58-9B1E-45AF-B365-C6D9D634C8E1"))
                         .Tag = Welmero.Components.ListViewItemType.File
@@ -67,7 +67,7 @@ Partial Public Class FileManage
                 .SubItems.Add(linkText)
             Else
                 If Not fsfile.isDirectory Then
-                    .ImageKey = GetIconKey(fsd, False)
+                    .ImageKey = GetIconKey(filePath, False)
                     .SubItems.Add(CoreFoundation.Utility.FormatFileSize(fsfile.st_size))
                     .SubItems.Add(Language.GetString("FC8C86A2-AF96-462D-95CF-A33EEA62CE5D"))
                     .Tag = Welmero.Components.ListViewItemType.File
@@ -180,7 +180,7 @@ Partial Public Class FileManage
         Dim lvi As ListViewItem = New ListViewItem
         With lvi
             .Name = itemName
-            .ImageKey = iconKey & IIf(mt.View = View.LargeIcon, "", "")
+            .ImageKey = iconKey & IIf(foundAppListView.View = View.LargeIcon, "", "")
             .Text = itemText
             ' subTexts must not be Nothing, as AddRange throws on a null array.
             .SubItems.AddRange(subTexts)

@@ -129,18 +129,18 @@ Partial Public Class FileManage
         Me.DownLoadToPC(Me.tempFolderPath, mlist, String.Empty, False, True, Nothing)
         info.FileOnPC = FilePath
         Me.docFileWatcher.Add(info)
-        ' When mx is set, the file is downloaded and watched but not opened.
-        If Me.mx Then Return
+        ' When operationCanceled is set, the file is downloaded and watched but not opened.
+        If Me.operationCanceled Then Return
         Common.OpenExplorer(FilePath)
     End Sub
 #End Region
 
     Private Sub UploadChangedFile(ByVal e As WatcherFileInfo)
-        Dim dtdh As DialogResult
+        Dim answer As DialogResult
 
-        dtdh = System.Windows.Forms.MessageBox.Show(String.Format(Language.GetString(""), e.FileOniPhone, ""), Language.GetString(""), MessageBoxButtons.YesNo, MessageBoxIcon.Information)
+        answer = System.Windows.Forms.MessageBox.Show(String.Format(Language.GetString(""), e.FileOniPhone, ""), Language.GetString(""), MessageBoxButtons.YesNo, MessageBoxIcon.Information)
 
-        If dtdh = DialogResult.Yes Then
+        If answer = DialogResult.Yes Then
             Try
                 ' File.Move throws if the target exists, so any older "#" copy is removed first.
                 ' The "#" copy is what gets sent to the phone.

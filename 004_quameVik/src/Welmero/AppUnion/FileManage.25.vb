@@ -23,7 +23,7 @@ Partial Public Class FileManage
     ''' 当前节点路径
     ''' </summary>
     ''' <remarks></remarks>
-    Private mv As String
+    Private currentNodePath As String
 
     ''' <summary>
     ''' 是否正在搜索
@@ -35,7 +35,7 @@ Partial Public Class FileManage
 
     Private dragStartPoint As Point
 
-    Private nh As Boolean
+    Private isSplitterDragging As Boolean
 
     Private minColumnWidth As Integer
 
@@ -146,7 +146,7 @@ Partial Public Class FileManage
         ' While the search node is current, the search root stays the folder searched before, not
         ' the search node itself.
         If Me.lastNodePath <> TreeNodeType.FileSearch.ToString() Then
-            Me.mv = Me.lastNodePath
+            Me.currentNodePath = Me.lastNodePath
         End If
 
         selectedNode = Me.GetCurrentTreeView().SelectedNode
@@ -184,8 +184,8 @@ Partial Public Class FileManage
         End If
 
         ' Falls back to the root if the remembered folder no longer exists on the device.
-        If Not Me.phoneDevice.Exists(Me.searchDocumentHandle, Me.mv) Then
-            Me.mv = "/"
+        If Not Me.phoneDevice.Exists(Me.searchDocumentHandle, Me.currentNodePath) Then
+            Me.currentNodePath = "/"
         End If
 
         '重置视图
@@ -193,7 +193,7 @@ Partial Public Class FileManage
 
         Me.ChangeNodeType()
 
-        paras = New SearchPara(Me.mv, tbSearch.Text, Me.tsmiSearchFolder.Checked, Me.tsmiSearchFolderTop.Checked, tsmiSearchApp.Checked)
+        paras = New SearchPara(Me.currentNodePath, tbSearch.Text, Me.tsmiSearchFolder.Checked, Me.tsmiSearchFolderTop.Checked, tsmiSearchApp.Checked)
 
         Me.searchThread = New Thread(AddressOf OnBeginSearch)
 
@@ -253,13 +253,13 @@ Partial Public Class FileManage
 
             If isSearching Then
 
-                lblFilePath.Text = Language.GetString("searchResultAt") & Me.mv
+                lblFilePath.Text = Language.GetString("searchResultAt") & Me.currentNodePath
                 picSearch.Visible = True
                 btnSearchCancel.Visible = True
 
             Else
 
-                lblFilePath.Text = Language.GetString("currentFolder") & Me.mv
+                lblFilePath.Text = Language.GetString("currentFolder") & Me.currentNodePath
                 picSearch.Visible = False
                 btnWhereIsFile.Visible = False
 
@@ -330,7 +330,7 @@ Partial Public Class FileManage
         Dim offset As Integer
         Dim firstColumnWidth As Integer
 
-        If Not (Me.nh AndAlso e.Button = MouseButtons.Left) Then
+        If Not (Me.isSplitterDragging AndAlso e.Button = MouseButtons.Left) Then
             Exit Sub
         End If
 
@@ -371,7 +371,7 @@ Partial Public Class FileManage
 
         If e.Button = MouseButtons.Left Then
             ' Releasing the left button ends the drag; the move handler checks this flag.
-            Me.nh = False
+            Me.isSplitterDragging = False
         End If
 
     End Sub

@@ -12,8 +12,8 @@ Partial Public Class FileManage
 
     Private appIconsSmall As System.Windows.Forms.ImageList
     Private appIconsLarge As System.Windows.Forms.ImageList
-    Private ne As Boolean
-    Private nf As IntPtr
+    Private sharingAppsLoaded As Boolean
+    Private sharingAfcHandle As IntPtr
     Private fileSharingApps As Dictionary(Of String, Welmero.CoreFoundation.FileSharingPackageInfo)
     Private selectNodeByTimer As Boolean
     Private reloadAppList As Boolean
@@ -111,7 +111,7 @@ Partial Public Class FileManage
         End If
 
         currentSharingAppId = TreeTag
-        nf = phoneDevice.GetAfcByFileSharing(currentSharingAppId, Welmero.Device.HouseArrestType.Document, False)
+        sharingAfcHandle = phoneDevice.GetAfcByFileSharing(currentSharingAppId, Welmero.Device.HouseArrestType.Document, False)
     End Sub
 #End Region
 
@@ -214,7 +214,7 @@ Partial Public Class FileManage
 
 #Region "私有函数"
     Private Sub ReloadSharingApps_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Me.ne = False
+        Me.sharingAppsLoaded = False
         ' The cleared list and this flag make the next load fetch the app list from the device
         ' again.
         reloadAppList = True
@@ -228,10 +228,10 @@ Partial Public Class FileManage
         End If
     End Sub
 
-    Private Sub ot()
+    Private Sub LoadSharingAppIcons()
         ' ImageList changes must run on the UI thread, and Invoke blocks until they are done.
         If InvokeRequired Then
-            Me.Invoke(New System.Threading.ThreadStart(AddressOf Me.ot))
+            Me.Invoke(New System.Threading.ThreadStart(AddressOf Me.LoadSharingAppIcons))
             Return
         End If
         If Me.fileSharingApps Is Nothing Then Return
@@ -272,7 +272,7 @@ Partial Public Class FileManage
         End If
         ' Icons are loaded before the list is shown so its items can find their images by
         ' identifier.
-        Me.ot()
+        Me.LoadSharingAppIcons()
         plnSelectOtherApp.Visible = True
         plnSelectOtherApp.BringToFront()
         mListViewiAppList.MainListView.Focus()

@@ -21,50 +21,50 @@ Partial Public Class FileManage
 	Private mTempDirectory As String
 	Private mDicLibrary As Dictionary(Of String, FileSharingPackageInfo)
 
-	Private _AllowfolderDict As Dictionary(Of a.n, String)
+	Private _AllowfolderDict As Dictionary(Of DocumentFolderKind, String)
 
 	Private mb_Skin_Initialized As Boolean
 
 	Private Sub Initialize_Skin_Data()
 		Dim dic, dicChinese As Dictionary(Of String, String)
-		Dim eap As a.n
+		Dim folderKind As DocumentFolderKind
 		dicChinese = MusicDB.Instance.Get_Documents_OpenWith_Soft(Me.mDevice.Identifier)
 		dic = New Dictionary(Of String, String)
 
 		'try to map the dictionary from name to chinese with ap
 		For Each it As KeyValuePair(Of String, String) In dicChinese
-			eap = a.n.Unknown
+			folderKind = DocumentFolderKind.Unknown
 			Dim nkey As Integer = 0
 			If Integer.TryParse(it.Key, nkey) Then
 				' A numeric key is cast directly, so a number with no named member still becomes a
 				' key whose ToString is just the digits.
-				eap = nkey
+				folderKind = nkey
 			Else
 				'try identify the ap with name
-				For Each iAp As a.n In [Enum].GetValues(GetType(a.n))
+				For Each iAp As DocumentFolderKind In [Enum].GetValues(GetType(DocumentFolderKind))
 					' A name that is not a number is matched by suffix against the enum names,
 					' ignoring case; the first match in enum order wins, otherwise the key stays
 					' Unknown.
 					If iAp.ToString.EndsWith(it.Key, StringComparison.OrdinalIgnoreCase) Then
-						eap = iAp
+						folderKind = iAp
 						Exit For
 					End If
 				Next
 			End If
 			' Keys are normalized to enum names, so two source entries that resolve to the same
 			' member collapse into one, and the later one wins.
-			dic.Item(eap.ToString) = it.Value
+			dic.Item(folderKind.ToString) = it.Value
 		Next
 
-		Me._AllowfolderDict = New Dictionary(Of a.n, String)
-		Me._AllowfolderDict.Add(a.n.CARTOON, Me.LocalizedString(a.n.CARTOON))
-		Me._AllowfolderDict.Add(a.n.Weather, Me.LocalizedString(a.n.Weather))
-		Me._AllowfolderDict.Add(a.n.Stocks, Me.LocalizedString(a.n.Stocks))
-		Me._AllowfolderDict.Add(a.n.VIDEO, Me.LocalizedString(a.n.VIDEO))
-		Me._AllowfolderDict.Add(a.n.MusicVideo, Me.LocalizedString(a.n.MusicVideo))
-		Me._AllowfolderDict.Add(a.n.EBOOK, Me.LocalizedString(a.n.EBOOK))
-		Me._AllowfolderDict.Add(a.n.Unknown, Me.LocalizedString(a.n.Unknown))
-		Me._AllowfolderDict.Add(a.n.RINGTONE, Me.LocalizedString(a.n.RINGTONE))
+		Me._AllowfolderDict = New Dictionary(Of DocumentFolderKind, String)
+		Me._AllowfolderDict.Add(DocumentFolderKind.CARTOON, Me.LocalizedString(DocumentFolderKind.CARTOON))
+		Me._AllowfolderDict.Add(DocumentFolderKind.Weather, Me.LocalizedString(DocumentFolderKind.Weather))
+		Me._AllowfolderDict.Add(DocumentFolderKind.Stocks, Me.LocalizedString(DocumentFolderKind.Stocks))
+		Me._AllowfolderDict.Add(DocumentFolderKind.VIDEO, Me.LocalizedString(DocumentFolderKind.VIDEO))
+		Me._AllowfolderDict.Add(DocumentFolderKind.MusicVideo, Me.LocalizedString(DocumentFolderKind.MusicVideo))
+		Me._AllowfolderDict.Add(DocumentFolderKind.EBOOK, Me.LocalizedString(DocumentFolderKind.EBOOK))
+		Me._AllowfolderDict.Add(DocumentFolderKind.Unknown, Me.LocalizedString(DocumentFolderKind.Unknown))
+		Me._AllowfolderDict.Add(DocumentFolderKind.RINGTONE, Me.LocalizedString(DocumentFolderKind.RINGTONE))
 
 		If dic.Count = 0 Then
 			Me.mb_Skin_Initialized = True
@@ -75,20 +75,20 @@ Partial Public Class FileManage
 		If dic.Count = Me._AllowfolderDict.Count Then
 			For Each it As KeyValuePair(Of String, String) In dic
 				Try
-					eap = a.n.Unknown
+					folderKind = DocumentFolderKind.Unknown
 					Dim nkey As Integer = 0
 					If Integer.TryParse(it.Key, nkey) Then
-						eap = nkey
+						folderKind = nkey
 					Else
-						For Each iAp As a.n In [Enum].GetValues(GetType(a.n))
+						For Each iAp As DocumentFolderKind In [Enum].GetValues(GetType(DocumentFolderKind))
 							If iAp.ToString.EndsWith(it.Key, StringComparison.OrdinalIgnoreCase) Then
-								eap = iAp
+								folderKind = iAp
 								Exit For
 							End If
 						Next
 					End If
-					If Me._AllowfolderDict.ContainsKey(eap) Then
-						Me._AllowfolderDict.Item(eap) = it.Value
+					If Me._AllowfolderDict.ContainsKey(folderKind) Then
+						Me._AllowfolderDict.Item(folderKind) = it.Value
 					End If
 				Catch ex As Exception
 				End Try
@@ -156,7 +156,7 @@ Partial Public Class FileManage
 		Dim info As VoiceMemoInfo
 		Dim strPath As String
 		Dim lvi As ListViewItem
-		Dim ifi As Device.iPhoneFileInfo
+		Dim fileInfo As Device.iPhoneFileInfo
 
 #Region "获取"
 		If Me.mDBVoiceMemosDB Is Nothing Then
@@ -182,13 +182,13 @@ Partial Public Class FileManage
 		Me.mListView.Items.Clear()
 
 		For Each info In ar
-			ifi = Nothing
+			fileInfo = Nothing
 			strPath = IIf(Me.mDevice.Jailbreaked, info.Path, Me.mDevice.RelativeToAbsoluteFilePath(info.FullPath))
 
 			' Entries whose file is gone or is a directory are skipped and not counted.
-			If Not Me.mDevice.Exists(strPath) OrElse Me.mDevice.IsDirectory(strPath, ifi) Then Continue For
+			If Not Me.mDevice.Exists(strPath) OrElse Me.mDevice.IsDirectory(strPath, fileInfo) Then Continue For
 
-			lvi = Me.FillListViewItemByVoiceMemos(strPath, ifi, info)
+			lvi = Me.FillListViewItemByVoiceMemos(strPath, fileInfo, info)
 			Me.mListView.Items.Add(lvi)
 			InsertIntoListViewGroup(info.Date, Me.mListView, lvi)
 		Next
@@ -229,7 +229,7 @@ Partial Public Class FileManage
 		End If
 	End Sub
 	Private Sub FillImageList(ByVal lvList As Welmero.Components.tbListView)
-		Dim pil As Image
+		Dim pngIcon As Image
 		For Each item As ListViewItem In CType(lvList, System.Windows.Forms.ListView).Items
 			' DoEvents runs for each item so the window stays responsive while icons are read from
 			' the device.
@@ -244,10 +244,10 @@ Partial Public Class FileManage
 					If Not info.AppIconOriginal Is Nothing Then
 						Me.mImageListAppLarge.Images.Add(item.Name, info.AppIconOriginal)
 					Else
-						pil = quameVik.iPhoneDeviceHelper.GetDevicePNGData(Me.mDevice, info.Identifier, info.Version)
-						If Not pil Is Nothing Then
-							info.AppIconOriginal = pil
-							Me.mImageListAppLarge.Images.Add(item.Name, pil)
+						pngIcon = quameVik.iPhoneDeviceHelper.GetDevicePNGData(Me.mDevice, info.Identifier, info.Version)
+						If Not pngIcon Is Nothing Then
+							info.AppIconOriginal = pngIcon
+							Me.mImageListAppLarge.Images.Add(item.Name, pngIcon)
 							' Only icons fetched from the device set the item key, and only in
 							' large icon view.
 							If CType(lvList, System.Windows.Forms.ListView).View = View.LargeIcon Then

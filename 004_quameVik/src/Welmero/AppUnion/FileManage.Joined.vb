@@ -111,7 +111,7 @@ Partial Public Class FileManage
         ' Folders of the phone.
         lvCurrentFolder = lvFoundAppFound : m_lstvLocalFile = lvFoundAppFound : lsvFile = lvFoundAppFound
         fileList = lvFoundAppFound : FileListView = lvFoundAppFound : lvFile = lvFoundAppFound : lvFiles = lvFoundAppFound
-        m_FileListView = lvFoundAppFound : m_tbListView = lvFoundAppFound : mt = lvFoundAppFound
+        m_FileListView = lvFoundAppFound : m_tbListView = lvFoundAppFound : foundAppListView = lvFoundAppFound
         dtlView = lvFoundAppFound : tbListView1 = lvFoundAppFound : currentDocumentListView = lvFoundAppFound
         ' Search results.
         lvSearchFolder = lvFoundSysApp : m_lstvDocument = lvFoundSysApp : lsvSearch = lvFoundSysApp
@@ -151,7 +151,7 @@ Partial Public Class FileManage
                 hAfc = m_iPhone.GetAfcByFileSharing(identifier, HouseArrestType.VendDocuments, False)
             End If
             m_FileSharing = identifier : currentSharingAppId = identifier : FileSharingPackageId = identifier
-            m_CurrentAfcHandle = hAfc : m_Afc = hAfc : nf = hAfc : iPhoneiTunesSharingAfc = hAfc : DocumentFcAfcHandle = hAfc
+            m_CurrentAfcHandle = hAfc : m_Afc = hAfc : sharingAfcHandle = hAfc : iPhoneiTunesSharingAfc = hAfc : DocumentFcAfcHandle = hAfc
             path = GetSharingPath(path)
         End If
         If t <> TreeNodeType.FileSearch Then
@@ -180,11 +180,11 @@ Partial Public Class FileManage
     Private Sub SetCurrentPath(ByVal path As String)
         If path Is Nothing Then path = ""
         currentPath = path : m_CurrentPath = path : CurrentPhoneFolder = path : strCurrentPhonePath = path
-        currentDirectory = path : mv = If(path.Length = 0, "/", path) : lastNodePath = mv : _selectedDirectory = path
+        currentDirectory = path : currentNodePath = If(path.Length = 0, "/", path) : lastNodePath = currentNodePath : _selectedDirectory = path
         m_CurDocumentPath = path
         If m_NodeType = TreeNodeType.FileSearch Then Return
         m_CurrentDocumentHandle = GetAfcHandle(m_NodeType) : searchDocumentHandle = m_CurrentDocumentHandle
-        SearchAFCHandle = m_CurrentDocumentHandle : SearchFilePath = mv
+        SearchAFCHandle = m_CurrentDocumentHandle : SearchFilePath = currentNodePath
     End Sub
 
     ''' <summary>The search results are shown (DoSearch).</summary>
@@ -619,7 +619,7 @@ Partial Public Class FileManage
     ''' <summary>Stops what is being copied or deleted.</summary>
     Private Sub btnAbrot_Click(ByVal sender As Object, ByVal e As EventArgs)
         Me.IsOperateCanceled = True
-        Me.mx = True
+        Me.operationCanceled = True
         Me._deleteCanceled = True
         Me.isCancel = True
     End Sub
@@ -896,13 +896,13 @@ Partial Public Class FileManage
     End Sub
 
     ''' <summary>The names of the document page's folders.</summary>
-    Private Function LocalizedString(ByVal folder As a.n) As String
+    Private Function LocalizedString(ByVal folder As DocumentFolderKind) As String
         Return Language.GetString("filemanage_folder_" & folder.ToString().ToLower())
     End Function
 
-    Private Sub Save_Skin_Data(ByVal dict As Dictionary(Of a.n, String))
+    Private Sub Save_Skin_Data(ByVal dict As Dictionary(Of DocumentFolderKind, String))
         Dim d As New Dictionary(Of String, String)
-        For Each pair As KeyValuePair(Of a.n, String) In dict
+        For Each pair As KeyValuePair(Of DocumentFolderKind, String) In dict
             d(CInt(pair.Key).ToString()) = pair.Value
         Next
         MusicDB.Instance().Insert_Documents_OpenWith_Soft(Me.mDevice.Identifier, d)

@@ -87,7 +87,7 @@ Partial Public Class FileManage
         minColumnWidth = 120
         canIsExpand = True
         currentRootPath = ""
-        mv = "/" : lastNodePath = "/"
+        currentNodePath = "/" : lastNodePath = "/"
         InitImageLists()
     End Sub
 

@@ -152,9 +152,9 @@ End Class
 
 End Namespace
 
-Namespace Welmero.AppUnion.a
+Namespace Welmero.AppUnion
 ''' <summary>The folders the document page keeps a name for.</summary>
-Public Enum n
+Public Enum DocumentFolderKind
     Unknown
     CARTOON
     Weather

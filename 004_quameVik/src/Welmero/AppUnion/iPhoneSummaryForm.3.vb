@@ -25,10 +25,10 @@ Partial Public Class iPhoneSummaryForm
     '声明字符串生成器
     Private deviceInfoText As System.Text.StringBuilder
 #Region "ToolTip提示框"
-    Private aui As ToolTip
+    Private infoToolTip As ToolTip
 #End Region
 #Region "界面树节点"
-    Private auj As Components.tbTreeNode
+    Private deviceNode As Components.tbTreeNode
 #End Region
 #Region "是否是恢复模式"
     Private isRecoveryMode As Boolean
@@ -43,7 +43,7 @@ Partial Public Class iPhoneSummaryForm
     Private screenshotPreview As ScreenshotPreviewForm
 #End Region
 #Region "声明线程"
-    Private auq As System.Threading.Thread
+    Private previewThread As System.Threading.Thread
 #End Region
 
 #Region "点击tab页，加载网页"
@@ -71,23 +71,23 @@ Partial Public Class iPhoneSummaryForm
         If HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.ymmKNuOGi(2140) Then
             Return
         End If
-        axd(Me)
+        JoinCaptionsOf(Me)
         Me.CanbeMove = False
 
-        Me.aur()
+        Me.ClearTabPages()
         Dim tabPage As New Components.tbTabPanelPage(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157432), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157452)), Me.WelmeroView, False, Nothing)
         Me.tabMain.Pages.Add(tabPage)
 
         '恢复模式
         If Me.isRecoveryMode Then
-            awh(GetDetailPanel(Me), False)
+            SetControlVisible(GetDetailPanel(Me), False)
             Me.btnJailbreak.Visible = False
-            CType(aws(Me), Components.tbButton).Enabled = False
+            CType(GetClearRubbishButton(Me), Components.tbButton).Enabled = False
             Me.btnCheckSale.Enabled = False
-            awh(Me.btnRefreshCache, False)
+            SetControlVisible(Me.btnRefreshCache, False)
             CType(GetScreenshotPanel(Me), Control).Visible = False
-            awh(Me.tbCapacity, False)
-            awh(Me.btnRefreshCapacity, False)
+            SetControlVisible(Me.tbCapacity, False)
+            SetControlVisible(Me.btnRefreshCapacity, False)
             FillRecoverySummary(Me)
             Return
         End If
@@ -114,10 +114,10 @@ Partial Public Class iPhoneSummaryForm
         Me.tabMain.Pages.Add(New tbTabPanelPage(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157712), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157720)), browserPanel, False, Nothing))
 
         If Not IsJailbroken(Me.physicalDevice) Then
-            CType(awt(Me), Components.tbButton).Enabled = False
+            CType(GetRepairButton(Me), Components.tbButton).Enabled = False
         End If
 
-        With Me.aui
+        With Me.infoToolTip
             .InitialDelay = 100
             .ShowAlways = False
             .IsBalloon = False
@@ -126,7 +126,7 @@ Partial Public Class iPhoneSummaryForm
         SetReadOnly(Me.txtDetail, True)
         Me.deviceInfoText = New System.Text.StringBuilder()
 
-        Me.auj = Me.mainApp.MainTreeView.Nodes.Item(CStr(GetDeviceNodeKey(Me.physicalDevice)))
+        Me.deviceNode = Me.mainApp.MainTreeView.Nodes.Item(CStr(GetDeviceNodeKey(Me.physicalDevice)))
         ' RemoveHandler before AddHandler keeps exactly one subscription if InitControls runs
         ' again. Removing a handler that was never added does nothing.
         RemoveHandler Me.physicalDevice.DeviceNameChanged, AddressOf Me.OnDeviceNameChanged
@@ -139,7 +139,7 @@ Partial Public Class iPhoneSummaryForm
             .Interval = 300000
             .Enabled = True
         End With
-        Me.aut(True)
+        Me.ShowNodeBattery(True)
         RemoveHandler Me.mainApp.MainTreeView.SelectedIndexChanged, AddressOf Me.MainTreeView_SelectedIndexChanged
         AddHandler Me.mainApp.MainTreeView.SelectedIndexChanged, AddressOf Me.MainTreeView_SelectedIndexChanged
 
@@ -211,9 +211,9 @@ Partial Public Class iPhoneSummaryForm
         End If
         MyBase.BeforeFormClose(pblnCancelClose)
 
-        ' In recovery mode only aus runs on close, and the remaining cleanup is skipped.
+        ' In recovery mode only RemoveDeviceTreeNode runs on close, and the remaining cleanup is skipped.
         If Me.isRecoveryMode Then
-            Me.aus()
+            Me.RemoveDeviceTreeNode()
             Return
         End If
 
@@ -221,9 +221,9 @@ Partial Public Class iPhoneSummaryForm
         Me.loadThread = Nothing
 
         Try
-            If Not Me.aui Is Nothing Then
-                Me.aui.Dispose()
-                Me.aui = Nothing
+            If Not Me.infoToolTip Is Nothing Then
+                Me.infoToolTip.Dispose()
+                Me.infoToolTip = Nothing
             End If
             If Not Me.loadThread Is Nothing Then
                 ' Abort is called only on threads not already in the Stopped state.
@@ -246,9 +246,9 @@ Partial Public Class iPhoneSummaryForm
             If Not Me.screenshotPreview Is Nothing Then
                 Me.screenshotPreview.Close()
             End If
-            If Not Me.auq Is Nothing Then
-                If Me.auq.ThreadState <> System.Threading.ThreadState.Stopped Then
-                    Me.auq.Abort()
+            If Not Me.previewThread Is Nothing Then
+                If Me.previewThread.ThreadState <> System.Threading.ThreadState.Stopped Then
+                    Me.previewThread.Abort()
                 End If
             End If
         Catch ex As Exception
@@ -293,14 +293,14 @@ Partial Public Class iPhoneSummaryForm
         Dim rootNode As Components.tbTreeNode = Me.mainApp.MainTreeView.Nodes(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157800))
         ' The root node is created only when it is not already in the tree.
         If rootNode Is Nothing Then
-            rootNode = CType(axg(Me.mainApp.MainTreeView.Nodes, 2, HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157828), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157856)), True), Components.tbTreeNode)
+            rootNode = CType(AddTreeNode(Me.mainApp.MainTreeView.Nodes, 2, HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157828), Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157856)), True), Components.tbTreeNode)
         End If
 
         Dim node As Components.tbTreeNode = rootNode.ChildNodes.Item(Me.Name)
-        ' When a node with this serial already exists, axh is called with the serial before a new
+        ' When a node with this serial already exists, RemoveFromMainContainer is called with the serial before a new
         ' node is added under the same key.
         If Not node Is Nothing Then
-            axh(Me.mainApp, Me.Name)
+            RemoveFromMainContainer(Me.mainApp, Me.Name)
         End If
 
         '获取设备信息
@@ -314,12 +314,12 @@ Partial Public Class iPhoneSummaryForm
             node.NodeIconTwoState = False
             node.NodeIcon = AppDeviceInfo.GetDeviceImageSmall
         Else
-            node = rootNode.ChildNodes.Add(Me.Name, CStr(axi(deviceInfo)), False)
+            node = rootNode.ChildNodes.Add(Me.Name, CStr(GetDeviceNodeText(deviceInfo)), False)
             node.ShowDischarge = True
-            ' The product type is lower-cased so the comparison in axj does not depend on its
+            ' The product type is lower-cased so the comparison in ProductTypeStartsWith does not depend on its
             ' casing.
             Dim productType As String = deviceInfo.ProductType.ToLower()
-            If axj(productType, HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157904)) Then
+            If ProductTypeStartsWith(productType, HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(157904)) Then
                 node.NodeIcon = My.Resources.TreeNode_iPad_New
             Else
                 node.NodeIcon = CType(GetDeviceNodeIcon(), Image)

@@ -10,21 +10,21 @@ Namespace Welmero.AppUnion
 	Partial Public Class iPhoneSummaryForm
 		Inherits tbBaseGuiForm
 
-		Private auk As String
+		Private productTypeValue As String
 		Private summaryDeviceInfo As tbDeviceInfo
 		Private nameCaption As String
 		Private productTypeCaption As String
 		Private activationCaption As String
 		Private jailbreakCaption As String
-		Private aul As String
-		Private aum As String
+		Private versionCaption As String
+		Private serialCaption As String
 		Private colorCaption As String
 		Private repairCaption As String
 		Private purchaseCaption As String
 		Private activationDateCaption As String
 		Private protectionCaption As String
 		Private modelNumberValue As String
-		Private aun As String
+		Private uniqueDeviceId As String
 
 		''' <summary>
 		''' Each input byte is XORed with a fresh random 8-byte key, cycling through it; that key is
@@ -235,7 +235,7 @@ Namespace Welmero.AppUnion
 			' strValue holds the product type here and is reused for the serial further down.
 			strValue = physicalDevice.ProductType
 			deviceInfo.ProductType = strValue
-			auk = strValue
+			productTypeValue = strValue
 
 			pbDevice.Image = GetDeviceImage(strValue, CStr(CInt(physicalDevice.DeviceColor)))
 			Dim buildVersion As String = CStr(physicalDevice.GetDeviceValue(DeviceInfoKey.BuildVersion))
@@ -250,20 +250,20 @@ Namespace Welmero.AppUnion
 			deviceInfo.SerialNumber = strValue
 			productVersion = physicalDevice.ProductVersion
 			deviceInfo.ProductVersion = productVersion
-			lblProductVersionValue.Text = String.Format("{0}{1}{2}", aul, productVersion, tbDeviceInfoHelper.GetProductVersion(deviceInfo))
+			lblProductVersionValue.Text = String.Format("{0}{1}{2}", versionCaption, productVersion, tbDeviceInfoHelper.GetProductVersion(deviceInfo))
 
 			modelNumberValue = CStr(physicalDevice.GetDeviceValue(DeviceInfoKey.ModelNumber))
 			deviceInfo.ModelNumber = modelNumberValue
 
-			aun = CStr(physicalDevice.GetDeviceValue(DeviceInfoKey.UniqueDeviceID))
-			deviceInfo.Identifier = aun
+			uniqueDeviceId = CStr(physicalDevice.GetDeviceValue(DeviceInfoKey.UniqueDeviceID))
+			deviceInfo.Identifier = uniqueDeviceId
 			lblPurchaseDate.Text = purchaseCaption & Language.GetString("")
 
 			lblActivationDate.Text = activationDateCaption & Language.GetString("")
 			lblSalesArea.Text = protectionCaption & Language.GetString("")
 
 			' Relies on strValue still holding the serial number set earlier; keep that order.
-			lblSerialValue.Text = aum & strValue
+			lblSerialValue.Text = serialCaption & strValue
 
 			deviceInfo.PhonoeColor = GetColorName(CStr(CInt(physicalDevice.DeviceEnclosureColor)))
 			lblColorValue.Text = colorCaption & deviceInfo.PhonoeColor

@@ -313,7 +313,7 @@ Partial Public Class iPhoneSummaryForm
         recoveryDevice = mRecoveryDevice : pRecoveryDevice = mRecoveryDevice : mi_iPhoneDeviceRecovery = mRecoveryDevice
         mainApp = mApplication : iApp = mApplication : iphoneApplication = mApplication : App = mApplication : MyApp = mApplication : mi_App = mApplication
         isRecoveryMode = isRecoverMode : mIsRecoveryMode = isRecoverMode
-        aui = mToolTip : mtt = mToolTip
+        infoToolTip = mToolTip : mtt = mToolTip
         deviceInfoText = New System.Text.StringBuilder() : msb = deviceInfoText
         summaryDeviceInfo = mDeviceInfo : deviceInfo = mDeviceInfo : m_pstrDeviceInfo = mDeviceInfo
         If mDevice IsNot Nothing Then
@@ -344,8 +344,8 @@ Partial Public Class iPhoneSummaryForm
         productTypeCaption = model : mProductTypeCaption = model
         activationCaption = activation : mActivationCaption = activation : mActivationDateCaption = activation : activationDateCaption = activation : activationDatePrefix = activation
         jailbreakCaption = jailbreak : mJailbreakCaption = jailbreak
-        aum = serial : mSerialCaption = serial
-        aul = version : mFirmwareCaption = Language.GetString("Summary.FirmwareVersion") & ": "
+        serialCaption = serial : mSerialCaption = serial
+        versionCaption = version : mFirmwareCaption = Language.GetString("Summary.FirmwareVersion") & ": "
         mBasebandCaption = Language.GetString("Summary.BasebandVersion") & ": "
         colorCaption = color : mColorCaption = color
         repairCaption = repair
@@ -355,7 +355,7 @@ Partial Public Class iPhoneSummaryForm
         warrantyStatusPrefix = Language.GetString("Summary.WarrantyStatus") & ": "
         serviceExpirePrefix = Language.GetString("Summary.InService") & ": "
         serviceExpireDatePrefix = Language.GetString("Summary.ServiceExpireDate") & ": "
-        auk = ""
+        productTypeValue = ""
         detailExtraInfo = firstUse
     End Sub
 
@@ -568,14 +568,14 @@ Partial Public Class iPhoneSummaryForm
 
 #End Region
 
-#Region "The piece with the obfuscated helpers (InitControls and its recovery node)"
+#Region "The helpers InitControls and its recovery node call"
 
-    Private Shared Sub axd(ByVal form As iPhoneSummaryForm)
+    Private Shared Sub JoinCaptionsOf(ByVal form As iPhoneSummaryForm)
         form.JoinCaptions()
     End Sub
 
     ''' <summary>Shows or hides a control.</summary>
-    Private Shared Sub awh(ByVal control As Control, ByVal visible As Boolean)
+    Private Shared Sub SetControlVisible(ByVal control As Control, ByVal visible As Boolean)
         control.Visible = visible
     End Sub
 
@@ -590,7 +590,7 @@ Partial Public Class iPhoneSummaryForm
     End Function
 
     ''' <summary>The cache cleaning button (no applications in recovery mode).</summary>
-    Private Shared Function aws(ByVal form As iPhoneSummaryForm) As Object
+    Private Shared Function GetClearRubbishButton(ByVal form As iPhoneSummaryForm) As Object
         Return form.btnClearRubbish
     End Function
 
@@ -609,7 +609,7 @@ Partial Public Class iPhoneSummaryForm
         Return device IsNot Nothing AndAlso device.Jailbreaked
     End Function
 
-    Private Shared Function awt(ByVal form As iPhoneSummaryForm) As Object
+    Private Shared Function GetRepairButton(ByVal form As iPhoneSummaryForm) As Object
         Return form.btnRepare
     End Function
 
@@ -636,33 +636,33 @@ Partial Public Class iPhoneSummaryForm
     End Function
 
     ''' <summary>The tab panel starts empty; InitControls adds the pages.</summary>
-    Private Sub aur()
+    Private Sub ClearTabPages()
         Me.tabMain.Pages.Clear()
     End Sub
 
     ''' <summary>The battery shown on the device's node (read again when refresh is set).</summary>
-    Private Sub aut(ByVal refresh As Boolean)
-        Me.mBatteryNode = Me.auj
+    Private Sub ShowNodeBattery(ByVal refresh As Boolean)
+        Me.mBatteryNode = Me.deviceNode
         Me.UpdateBatteryState(refresh)
     End Sub
 
-    Private Sub aus()
+    Private Sub RemoveDeviceTreeNode()
         Me.RemoveDeviceNode()
     End Sub
 
-    Private Shared Function axg(ByVal nodes As tbTreeNodeCollection, ByVal index As Integer, ByVal name As String, ByVal text As String, ByVal isGroup As Boolean) As Object
+    Private Shared Function AddTreeNode(ByVal nodes As tbTreeNodeCollection, ByVal index As Integer, ByVal name As String, ByVal text As String, ByVal isGroup As Boolean) As Object
         Return nodes.Add(index, name, text, isGroup)
     End Function
 
-    Private Shared Sub axh(ByVal application As IApplication, ByVal name As String)
+    Private Shared Sub RemoveFromMainContainer(ByVal application As IApplication, ByVal name As String)
         application.RemovefromMainContainer(name)
     End Sub
 
-    Private Shared Function axi(ByVal info As tbDeviceInfo) As Object
+    Private Shared Function GetDeviceNodeText(ByVal info As tbDeviceInfo) As Object
         Return If(info.PhoneName.Length > 0, info.PhoneName, info.DeviceName)
     End Function
 
-    Private Shared Function axj(ByVal productType As String, ByVal prefix As String) As Boolean
+    Private Shared Function ProductTypeStartsWith(ByVal productType As String, ByVal prefix As String) As Boolean
         Return productType.StartsWith(prefix)
     End Function
 

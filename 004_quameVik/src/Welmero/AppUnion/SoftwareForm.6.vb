@@ -56,7 +56,7 @@ Namespace Welmero.AppUnion
             End If
 
             If strUrl.ToLower().EndsWith("") Then
-                strUrl = strUrl & "" & cim()
+                strUrl = strUrl & "" & BuildLoginToken()
             End If
 
             If para Is Nothing Then
@@ -161,17 +161,17 @@ Namespace Welmero.AppUnion
             End If
 
             sb = New StringBuilder()
-            sb.AppendFormat("t={0}{1}", ciw(para), ChrW(1))
-            sb.AppendFormat("u={0}{1}", ciu(para), ChrW(1))
+            sb.AppendFormat("t={0}{1}", GetPageTitle(para), ChrW(1))
+            sb.AppendFormat("u={0}{1}", GetPageUrl(para), ChrW(1))
             sb.AppendFormat("fa={0}{1}", para.Target, ChrW(1))
             sb.AppendFormat("ft={0}{1}", para.PageKey, ChrW(1))
             sb.AppendFormat("cl={0}{1}", para.IsSelect.ToString(), ChrW(1))
             sb.AppendFormat("vr={0}{1}", para.CanClose.ToString(), ChrW(1))
             sb.AppendFormat("fv={0}{1}", para.IsFamilySharing.ToString(), ChrW(1))
             sb.AppendFormat("id={0}{1}", strIcon, ChrW(1))
-            sb.AppendFormat("fn={0}", civ(para))
+            sb.AppendFormat("fn={0}", GetDeviceSerial(para))
 
-            Dim strValue As String = CStr(cjv(Encoding.UTF8, ciy(sb)))
+            Dim strValue As String = CStr(ToBase64Text(Encoding.UTF8, BuilderText(sb)))
             If blnFamily Then
                 IniSetting.SetFamilySharingValue(strKey, strValue)
             Else
@@ -257,13 +257,13 @@ Namespace Welmero.AppUnion
             Dim strExtra As String
 
             strExtra = ""
-            strAppId = cif(strQuery, strExtra)
+            strAppId = GetStoreAppId(strQuery, strExtra)
             strUrl = String.Format(WebUrl.UrlGetAllStoreData, HttpUtility.UrlEncode(Common.GetMacAddress()), HttpUtility.UrlEncode(strAppId), Guid.NewGuid().ToString(""), Me.GetDeviceInfo(), strExtra, Me.GetLoginToken())
 
-            cih(strUrl, Language.GetString(""), False, False, True, "", True, False)
+            OpenUrlInTab(strUrl, Language.GetString(""), False, False, True, "", True, False)
         End Sub
 
-        Private Function cim() As String
+        Private Function BuildLoginToken() As String
             Dim login As IPluginLogin
             Dim strResult, strUid As String
 

@@ -86,7 +86,7 @@ Partial Public Class SoftwareForm
         Return NavToUrl(url, title, canClose, selectTab, showScriptError, pageKey, True, addFirst)
     End Function
 
-    Private Function cih(ByVal url As String, ByVal title As String, ByVal canClose As Boolean, ByVal selectTab As Boolean, ByVal showNavigateErrorPage As Boolean, ByVal pageKey As String, ByVal navigate As Boolean, ByVal addFirst As Boolean) As tbWebBrowser
+    Private Function OpenUrlInTab(ByVal url As String, ByVal title As String, ByVal canClose As Boolean, ByVal selectTab As Boolean, ByVal showNavigateErrorPage As Boolean, ByVal pageKey As String, ByVal navigate As Boolean, ByVal addFirst As Boolean) As tbWebBrowser
         Return NavToUrl(url, title, canClose, selectTab, showNavigateErrorPage, pageKey, navigate, addFirst)
     End Function
 
@@ -297,29 +297,29 @@ Partial Public Class SoftwareForm
 
 #Region "the sites the server lists (SoftwareForm.6)"
 
-    Private Shared Function ciw(ByVal para As WebPagePara) As String
+    Private Shared Function GetPageTitle(ByVal para As WebPagePara) As String
         Return para.Title
     End Function
 
-    Private Shared Function ciu(ByVal para As WebPagePara) As String
+    Private Shared Function GetPageUrl(ByVal para As WebPagePara) As String
         Return para.URL
     End Function
 
-    Private Shared Function civ(ByVal para As WebPagePara) As String
+    Private Shared Function GetDeviceSerial(ByVal para As WebPagePara) As String
         Return para.DeviceSerial
     End Function
 
-    Private Shared Function ciy(ByVal sb As StringBuilder) As String
+    Private Shared Function BuilderText(ByVal sb As StringBuilder) As String
         Return sb.ToString()
     End Function
 
     ''' <summary>The settings keep a site's entries as Base64 of the text (funcWebSite.LoadDynamicNodes reads them so).</summary>
-    Private Shared Function cjv(ByVal encoding As Encoding, ByVal text As String) As Object
+    Private Shared Function ToBase64Text(ByVal encoding As Encoding, ByVal text As String) As Object
         Return Convert.ToBase64String(encoding.GetBytes(text))
     End Function
 
     ''' <summary>The app id of a store-list query (appid=), and its extra= value.</summary>
-    Private Shared Function cif(ByVal query As String, ByRef extra As String) As String
+    Private Shared Function GetStoreAppId(ByVal query As String, ByRef extra As String) As String
         extra = Utility.GetParamValueFromQuery("extra", query)
         Return Utility.GetParamValueFromQuery("appid", query)
     End Function
@@ -330,9 +330,9 @@ Partial Public Class SoftwareForm
         Return HttpUtility.UrlEncode(GetConnectedDeviceInfo("", identifiers))
     End Function
 
-    ''' <summary>The user's token: their id and the time, encrypted (cim).</summary>
+    ''' <summary>The user's token: their id and the time, encrypted (BuildLoginToken).</summary>
     Private Function GetLoginToken() As String
-        Return HttpUtility.UrlEncode(cim())
+        Return HttpUtility.UrlEncode(BuildLoginToken())
     End Function
 
 #End Region

@@ -126,8 +126,8 @@ Partial Public Class LocalSoftUpdateForm
         End Try
 
         Try
-            If bhx IsNot Nothing AndAlso bhx.ThreadState <> System.Threading.ThreadState.Stopped Then
-                bhx.Abort()
+            If checkThread IsNot Nothing AndAlso checkThread.ThreadState <> System.Threading.ThreadState.Stopped Then
+                checkThread.Abort()
             End If
         Catch ex As Exception
         End Try

@@ -7,10 +7,10 @@ Namespace Welmero.AppUnion
 Partial Public Class LocalSoftUpdateForm
     Inherits tbBaseGuiForm
 
-    Private bhw As tbDataGridView
+    Private updateGrid As tbDataGridView
     Private d5a4EvGDF As Boolean
-    Private bhx As Thread
-    Private bhy As Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara))
+    Private checkThread As Thread
+    Private appUpdates As Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara))
     Private updateItems As Dictionary(Of String, SoftUpdateItem)
     Private mainApp As IApplication
 
@@ -100,14 +100,14 @@ Partial Public Class LocalSoftUpdateForm
     End Sub
 
     Private Function GetEndPoint(e As DataGridViewRow) As Point
-        Dim gridLocation As Point = bhw.Location
-        Dim bns As Rectangle = bhw.GetCellDisplayRectangle(bhw.Columns("operation").Index, e.Index, False)
-        Dim offsetPoint As Point = bns.Location
+        Dim gridLocation As Point = updateGrid.Location
+        Dim cellRect As Rectangle = updateGrid.GetCellDisplayRectangle(updateGrid.Columns("operation").Index, e.Index, False)
+        Dim offsetPoint As Point = cellRect.Location
         ' Example: a cell 30 high gives an offset of (7, 22); a height of 25 gives 16.67 + 2,
         ' rounded to 19.
-        Dim offset As New Point(7, CInt(bns.Height * 2 / 3 + 2))
+        Dim offset As New Point(7, CInt(cellRect.Height * 2 / 3 + 2))
         Dim cellPoint As Point = offsetPoint + CType(offset, Size)
-        Return bhw.PointToScreen(gridLocation + CType(cellPoint, Size))
+        Return updateGrid.PointToScreen(gridLocation + CType(cellPoint, Size))
     End Function
 
     Private Sub iPadWebFormBack()
@@ -169,8 +169,8 @@ Partial Public Class LocalSoftUpdateForm
             End If
         Next
 
-        ' Shows a message instead of updating when bhy has entries but no row is queued.
-        If bhy.Count > 0 AndAlso listUpdateIPA.Count = 0 Then
+        ' Shows a message instead of updating when appUpdates has entries but no row is queued.
+        If appUpdates.Count > 0 AndAlso listUpdateIPA.Count = 0 Then
             MessageBox.Show(Language.GetString(""), Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             blnUpdate = True
@@ -207,15 +207,15 @@ Partial Public Class LocalSoftUpdateForm
     Public Sub Start2CheckUpdate()
         ' A call while the previous check thread is still running is ignored, so at most one check
         ' runs at a time.
-        If bhx IsNot Nothing AndAlso bhx.ThreadState <> System.Threading.ThreadState.Stopped Then
+        If checkThread IsNot Nothing AndAlso checkThread.ThreadState <> System.Threading.ThreadState.Stopped Then
             Return
         End If
-        bhx = New Thread(AddressOf LoadLocalSoftUpdate)
+        checkThread = New Thread(AddressOf LoadLocalSoftUpdate)
         ' Background so an unfinished check does not keep the process alive; lowest priority so it
         ' does not compete with the UI.
-        bhx.IsBackground = True
-        bhx.Priority = ThreadPriority.Lowest
-        bhx.Start()
+        checkThread.IsBackground = True
+        checkThread.Priority = ThreadPriority.Lowest
+        checkThread.Start()
     End Sub
 End Class
 End Namespace

@@ -26,7 +26,7 @@ Partial Public Class LocalSoftUpdateForm
         grid.Dock = DockStyle.Fill
         grid.AllowUserToAddRows = False
         _dgv = grid
-        bhw = grid
+        updateGrid = grid
         dgvSoftUpdate = grid
         m_dataGridView = grid
         dgvDataSource = grid
@@ -39,7 +39,7 @@ Partial Public Class LocalSoftUpdateForm
         PKBindList = New Dictionary(Of String, String)
         PKGAppCount = New Dictionary(Of String, PackageInfo)
         Apps = New Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara))
-        bhy = Apps
+        appUpdates = Apps
         m_softUpdateList = Apps
         m_DownLoadListPara = _dictImageDownLoading
         m_fullPackageList = _dictPackage

@@ -68,7 +68,7 @@ Partial Public Class PageDownload
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub UpdateItemRow(ByVal e As Object, ByVal m As Object, ByVal o As Object)
-        DirectCast(e, PageDownload).V9FPKL4bd(DirectCast(m, MultiThreadDownloadItemInfo), DirectCast(o, String))
+        DirectCast(e, PageDownload).SetRowStatusText(DirectCast(m, MultiThreadDownloadItemInfo), DirectCast(o, String))
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -126,8 +126,8 @@ Partial Public Class PageDownload
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub InvokeCem(ByVal e As Object, ByVal m As Object)
-        DirectCast(e, PageDownload).cem(DirectCast(m, String))
+    Friend Shared Sub InvokeShowStatusMsg(ByVal e As Object, ByVal m As Object)
+        DirectCast(e, PageDownload).ShowStatusMsg(DirectCast(m, String))
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -211,15 +211,15 @@ Partial Public Class PageDownload
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function LateCallMethod(ByVal e As Object, ByVal m As Type, ByVal o As Object, ByVal x As Object, ByVal y As Object, ByVal as0 As Object, ByVal by As Object, ByVal do0 As Boolean) As Object
+    Friend Shared Function LateCallMethod(ByVal instance As Object, ByVal instanceType As Type, ByVal memberName As Object, ByVal arguments As Object, ByVal argumentNames As Object, ByVal typeArguments As Object, ByVal copyBack As Object, ByVal ignoreReturn As Boolean) As Object
         ' The member is resolved by name at run time, and a missing member throws
-        ' MissingMemberException; do0 discards the return value.
-        Return NewLateBinding.LateCall(e, m, DirectCast(o, String), DirectCast(x, Object()), DirectCast(y, String()), DirectCast(as0, Type()), DirectCast(by, Boolean()), do0)
+        ' MissingMemberException; ignoreReturn discards the return value.
+        Return NewLateBinding.LateCall(instance, instanceType, DirectCast(memberName, String), DirectCast(arguments, Object()), DirectCast(argumentNames, String()), DirectCast(typeArguments, Type()), DirectCast(copyBack, Boolean()), ignoreReturn)
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function LateGetMember(ByVal e As Object, ByVal m As Type, ByVal o As Object, ByVal x As Object, ByVal y As Object, ByVal as0 As Object, ByVal by As Object) As Object
-        Return NewLateBinding.LateGet(e, m, DirectCast(o, String), DirectCast(x, Object()), DirectCast(y, String()), DirectCast(as0, Type()), DirectCast(by, Boolean()))
+    Friend Shared Function LateGetMember(ByVal instance As Object, ByVal instanceType As Type, ByVal memberName As Object, ByVal arguments As Object, ByVal argumentNames As Object, ByVal typeArguments As Object, ByVal copyBack As Object) As Object
+        Return NewLateBinding.LateGet(instance, instanceType, DirectCast(memberName, String), DirectCast(arguments, Object()), DirectCast(argumentNames, String()), DirectCast(typeArguments, Type()), DirectCast(copyBack, Boolean()))
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>

@@ -151,12 +151,12 @@ Partial Public Class PageDownload
         m_application.SetMainBalloonTipText(msg, 0, True)
     End Sub
 
-    Private Sub cem(ByVal msg As String)
+    Private Sub ShowStatusMsg(ByVal msg As String)
         ShowMainStatusMsg(msg)
     End Sub
 
     ''' <summary>Puts the text in the status column of the task's row.</summary>
-    Private Sub V9FPKL4bd(ByVal info As MultiThreadDownloadItemInfo, ByVal text As String)
+    Private Sub SetRowStatusText(ByVal info As MultiThreadDownloadItemInfo, ByVal text As String)
         For Each row As DataGridViewRow In dgvTask.Rows
             If CType(row.Tag, MultiThreadDownloadItem).ItemInfo.TaskID = info.TaskID Then
                 row.Cells(COLUMN_STATUS).Value = text

@@ -1,11 +1,11 @@
 Imports System.Net
 
-Namespace jYjAA0vMN0j8iqGyqqn
+Namespace Welmero.AppUnion
     ''' <summary>The start-up hook the sign-in plugin calls when it is made: it runs its set-up once.</summary>
-    Friend Class snoIR6vjm2HvQSLuyKY
+    Friend Class PluginLoginStartup
         Private Shared initialized As Boolean
 
-        Friend Shared Sub Ku3cP16z2O6WL()
+        Friend Shared Sub Run()
             initialized = True
         End Sub
     End Class
@@ -30,7 +30,7 @@ Partial Public Class PluginLogin
     End Property
 
     ''' <summary>Gives a new sign-in plugin its (empty) cookie jar, which the answers' cookies are read from.</summary>
-    Private Shared Sub O8mFlNwNqYpASVMYso4v(ByVal login As PluginLogin)
+    Private Shared Sub CreateCookieJar(ByVal login As PluginLogin)
         login.m_CookieContainer = New CookieContainer()
     End Sub
 End Class

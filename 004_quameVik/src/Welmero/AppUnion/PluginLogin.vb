@@ -79,8 +79,8 @@ Partial Public Class PluginLogin
     ''' <remarks></remarks>
     Public Sub New(ByVal appliction As IApplication)
         If Not HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.ymmKNuOGi(4276) Then Return
-        jYjAA0vMN0j8iqGyqqn.snoIR6vjm2HvQSLuyKY.Ku3cP16z2O6WL()
-        O8mFlNwNqYpASVMYso4v(Me)
+        PluginLoginStartup.Run()
+        CreateCookieJar(Me)
         m_IsLogin = False
         m_NickName = ""
         m_Uid = ""

@@ -168,7 +168,7 @@ Partial Public Class iPodManage
     End Sub
 
     Private Sub tsmiEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
-        Dim rsf As RingMakerForm
+        Dim ringMaker As RingMakerForm
         ' Podcasts and audiobooks import track info, ringtones open the ringtone maker, and any
         ' other media type does nothing.
         If Me.mMediaType = MediaType.Podcast OrElse Me.mMediaType = MediaType.Audiobook Then
@@ -180,9 +180,9 @@ Partial Public Class iPodManage
             Exit Sub
         End If
 
-        rsf = New RingMakerForm(Me.mApplication)
-        rsf.StartPosition = FormStartPosition.CenterParent
-        rsf.ShowDialog(Me.mApplication)
+        ringMaker = New RingMakerForm(Me.mApplication)
+        ringMaker.StartPosition = FormStartPosition.CenterParent
+        ringMaker.ShowDialog(Me.mApplication)
 
     End Sub
 

@@ -46,33 +46,33 @@ Partial Public Class iPodManage
     End Function
     ''' <summary>
     ''' Builds the caption for sMType. Audio and -2 share one caption; any value not listed here,
-    ''' including -1, leaves lz at its initial value.
+    ''' including -1, leaves caption at its initial value.
     ''' </summary>
     Private Function GetMediaTypeText() As String
-        Dim lz As String = ""
+        Dim caption As String = ""
         Select Case mMediaType
             Case Parsers.iTunesDB.MediaType.Audio, -2
-                lz = String.Format("", Language.GetString(""))
+                caption = String.Format("", Language.GetString(""))
             Case Parsers.iTunesDB.MediaType.Video
-                lz = String.Format("", Language.GetString(""))
+                caption = String.Format("", Language.GetString(""))
             Case 32
-                lz = String.Format("", Language.GetString(""))
+                caption = String.Format("", Language.GetString(""))
             Case 4194304
-                lz = String.Format("", Language.GetString(""))
+                caption = String.Format("", Language.GetString(""))
             Case 16384
-                lz = String.Format("", Language.GetString(""))
+                caption = String.Format("", Language.GetString(""))
             Case 8
-                lz = String.Format("", Language.GetString(""))
+                caption = String.Format("", Language.GetString(""))
             Case 4
-                lz = String.Format("", "")
+                caption = String.Format("", "")
             Case 2097154
-                lz = String.Format("", "")
+                caption = String.Format("", "")
             Case 64
-                lz = String.Format("", Language.GetString(""))
+                caption = String.Format("", Language.GetString(""))
             Case 1048577
-                lz = String.Format("", Language.GetString(""))
+                caption = String.Format("", Language.GetString(""))
         End Select
-        Return lz
+        Return caption
     End Function
     ''' <summary>
     ''' When the player is read-only, this shows an error, opens a folder and returns False; callers
@@ -92,35 +92,35 @@ Partial Public Class iPodManage
     ''' keep their values and later ones stay at their defaults.
     ''' </summary>
     Private Function CreateNewTrack(e As String) As NewTrack
-        Dim sgk As New NewTrack
+        Dim track As New NewTrack
         Try
             Dim Mp3 As New Mp3Info(e, True)
-            sgk.FilePath = Mp3.FilePath
-            sgk.Title = Mp3.Title
-            sgk.Album = Mp3.Album
-            sgk.Artist = Mp3.Artist
-            sgk.AlbumArtist = Mp3.AlbumArtist
-            sgk.Composer = Mp3.Composer
+            track.FilePath = Mp3.FilePath
+            track.Title = Mp3.Title
+            track.Album = Mp3.Album
+            track.Artist = Mp3.Artist
+            track.AlbumArtist = Mp3.AlbumArtist
+            track.Composer = Mp3.Composer
             ' Val returns 0 for missing or non-numeric text and stops at the first non-digit, so a
             ' tag of "3/12" gives 3.
-            sgk.Year = Val(Mp3.Year)
-            sgk.Genre = Mp3.Genre
+            track.Year = Val(Mp3.Year)
+            track.Genre = Mp3.Genre
             ' Scaled by 1000, so a Duration of 215 gives a Length of 215000.
-            sgk.Length = Mp3.Duration * 1000
-            sgk.TrackNumber = Val(Mp3.TrackNumber)
-            sgk.AlbumTrackCount = Val(Mp3.TrackCount)
-            sgk.DiscNumber = Val(Mp3.DiskNumber)
-            sgk.TotalDiscCount = Val(Mp3.DiskCount)
-            sgk.Comments = Mp3.Comment
+            track.Length = Mp3.Duration * 1000
+            track.TrackNumber = Val(Mp3.TrackNumber)
+            track.AlbumTrackCount = Val(Mp3.TrackCount)
+            track.DiscNumber = Val(Mp3.DiskNumber)
+            track.TotalDiscCount = Val(Mp3.DiskCount)
+            track.Comments = Mp3.Comment
             ' Integer division truncates, so 128000 gives 128 and 127999 gives 127.
-            sgk.Bitrate = Mp3.BitRate \ 1000
-            sgk.SampleRate = Mp3.Sampling
-            sgk.IsVideo = False
-            sgk.HasLyrics = Mp3.HasLyrics
+            track.Bitrate = Mp3.BitRate \ 1000
+            track.SampleRate = Mp3.Sampling
+            track.IsVideo = False
+            track.HasLyrics = Mp3.HasLyrics
             ' An empty title falls back to the file name without its extension, so "song.mp3"
             ' gives "song".
-            If String.IsNullOrEmpty(sgk.Title) Then
-                sgk.Title = IO.Path.GetFileNameWithoutExtension(Mp3.FilePath)
+            If String.IsNullOrEmpty(track.Title) Then
+                track.Title = IO.Path.GetFileNameWithoutExtension(Mp3.FilePath)
             End If
             ' Only the first picture is kept. It is written as JPEG under a new GUID name so that
             ' repeated imports never share a file.
@@ -128,16 +128,16 @@ Partial Public Class iPodManage
                 Dim pt As String = Folder.TempFolder & Guid.NewGuid.ToString("") & ".jpg"
                 Dim tKvp As KeyValuePair(Of String, Image) = Mp3.AlbumImage.Pictures(0)
                 tKvp.Value.Save(pt, Imaging.ImageFormat.Jpeg)
-                sgk.ArtworkFile = pt
+                track.ArtworkFile = pt
             End If
             Mp3.Dispose()
         Catch ex As Exception
         End Try
-        Return sgk
+        Return track
     End Function
     Private Sub LoadTracks(e As Object)
         Me.dgvDetail.SuspendLayout()
-        X4njv5Kly()
+        BeginFillGrid()
         Me.ControlBox = bln OrElse mMediaType <> 4194304
         dgvDetail.Rows.Clear()
         For Each se As Parsers.iTunesDB.Track In e
@@ -174,7 +174,7 @@ Partial Public Class iPodManage
             End If
         End If
         Me.dgvDetail.ResumeLayout()
-        plBFi4BJC()
+        EndFillGrid()
     End Sub
 End Class
 End Namespace

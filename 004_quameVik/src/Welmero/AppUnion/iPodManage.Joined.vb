@@ -225,14 +225,14 @@ Partial Public Class iPodManage
     End Sub
 
     ''' <summary>Before the grid is filled: it keeps still and shows it is busy.</summary>
-    Private Sub X4njv5Kly()
+    Private Sub BeginFillGrid()
         Me.dgvDetail.Visible = True
         Me.pnliBooks.Visible = False
         Me.UseWaitCursor = True
     End Sub
 
     ''' <summary>After the grid is filled: its count and the buttons the kind allows.</summary>
-    Private Sub plBFi4BJC()
+    Private Sub EndFillGrid()
         Me.UseWaitCursor = False
         Me.UpdateCurrent()
         Me.MeunEnabled()

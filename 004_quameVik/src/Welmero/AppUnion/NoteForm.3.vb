@@ -5,7 +5,7 @@ Namespace Welmero.AppUnion
 Partial Public Class NoteForm
     Inherits tbBaseGuiForm
 
-    Private zy As iPhoneNote
+    Private phoneNotes As iPhoneNote
     Private isShowingContent As Boolean
     Private lastRowIndex As Integer
     Private splitterDownPoint As Point
@@ -119,12 +119,12 @@ Partial Public Class NoteForm
     End Sub
 
     Private Sub LVW_Init()
-        zy.Load()
+        phoneNotes.Load()
 
         dgvContacts.SuspendLayout()
         dgvContacts.Rows.Clear()
 
-        For Each item As Note In zy.Notes
+        For Each item As Note In phoneNotes.Notes
             AddNoteRow(item, True, -1)
         Next
         ' The list never stays empty; a blank note is added when the device has none.

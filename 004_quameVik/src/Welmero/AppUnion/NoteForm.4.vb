@@ -36,7 +36,7 @@ Partial Public Class NoteForm
         End If
         ' An empty selection returns False without calling Changes.
         If lstItem Is Nothing OrElse lstItem.Count <= 0 Then Return False
-        Return zy.Changes(lstItem, AddressOf SyncConflict)
+        Return phoneNotes.Changes(lstItem, AddressOf SyncConflict)
 
     End Function
 

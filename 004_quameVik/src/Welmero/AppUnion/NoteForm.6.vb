@@ -14,7 +14,7 @@ Partial Public Class NoteForm
 
 #Region " Variables "
 
-    Private dR6Kx6Ze3t As Boolean
+    Private isSaving As Boolean
     Private saveCancelled As Boolean
 
 #End Region
@@ -237,7 +237,7 @@ Partial Public Class NoteForm
 
         ' CancelAsync only requests a stop; the worker has to notice it. saveCancelled is set whether
         ' or not the worker was busy.
-        If dR6Kx6Ze3t Then
+        If isSaving Then
             If bgwSave.IsBusy Then
                 bgwSave.CancelAsync()
             End If

@@ -72,13 +72,13 @@ Partial Public Class NoteForm
     Friend WithEvents tsmiCopy As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiReload As System.Windows.Forms.ToolStripMenuItem
 
-    ''' <summary>The phone's notes; the pieces keep them as zy and _iNote too.</summary>
+    ''' <summary>The phone's notes; the pieces keep them as phoneNotes and _iNote too.</summary>
     Private Property mNote() As iPhoneNote
         Get
-            Return Me.zy
+            Return Me.phoneNotes
         End Get
         Set(ByVal value As iPhoneNote)
-            Me.zy = value
+            Me.phoneNotes = value
             Me._iNote = value
         End Set
     End Property

@@ -11,7 +11,7 @@ Namespace Welmero.AppUnion
 Partial Public Class BaseMusicForm
     Inherits Components.tbBaseGuiForm
 
-    Private bki As AddMusicFileHandler
+    Private addFileHandler As AddMusicFileHandler
     Friend musicGrid As Components.tbDataGridView
     Private shownMusicInfo As MusicInfo
     Private albumImageTempPath As String
@@ -58,7 +58,7 @@ Partial Public Class BaseMusicForm
             Next
             ' Copying the field into a local means the instance that was null-checked is the same
             ' one invoked. An empty list is still passed on when no path matched.
-            Dim handler As AddMusicFileHandler = bki
+            Dim handler As AddMusicFileHandler = addFileHandler
             If handler IsNot Nothing Then
                 handler.Invoke(files)
             End If

@@ -7,9 +7,9 @@ Namespace Welmero.AppUnion
     Partial Public Class BaseMusicForm
         Inherits Welmero.Components.tbBaseGuiForm
 
-        Private bkf As WebMusicPlayHandler
+        Private playHandler As WebMusicPlayHandler
         Private playerPlugin As Welmero.Components.IPluginPlayer
-        Private bkj As MusicDB
+        Private matchResultDB As MusicDB
 
         Private Sub AlbumImageEdit_Completed(ByVal e As Object, ByVal m As ImageEditEventArgs)
             Try
@@ -28,7 +28,7 @@ Namespace Welmero.AppUnion
                     ' The upload runs off the UI thread. IsBackground lets the application exit
                     ' without waiting for it. The thread receives the URL first and the file path
                     ' second.
-                    Dim t As New Thread(AddressOf Me.bku)
+                    Dim t As New Thread(AddressOf Me.UploadImageInBackground)
                     t.IsBackground = True
                     t.Start(New String() {WebUrl.UploadTempAlbumImageUrl, CType(fileName, String)})
                 End If
@@ -48,7 +48,7 @@ Namespace Welmero.AppUnion
                     Me.wbMusic.Document.GetElementById("tb_CAIEPossible").SetAttribute("src", fileName)
                     '   upload new file 2 web
                     musicGrid.Enabled = False
-                    Dim t As New Thread(AddressOf Me.bku)
+                    Dim t As New Thread(AddressOf Me.UploadImageInBackground)
                     t.IsBackground = True
                     t.Start(New String() {WebUrl.UploadTempArtistImageUrl, CType(fileName, String)})
                 End If
@@ -160,7 +160,7 @@ Namespace Welmero.AppUnion
             DirectCast(playerPlugin, Welmero.Components.IWMPPlayer).PlaySource = Welmero.Components.PlaySource.Web
             ' Copying the handler to a local first keeps the Nothing check and the call on the
             ' same delegate.
-            Dim handler As WebMusicPlayHandler = bkf
+            Dim handler As WebMusicPlayHandler = playHandler
             If handler IsNot Nothing Then
                 handler.Invoke(g_url, newItem)
             End If
@@ -257,7 +257,7 @@ Namespace Welmero.AppUnion
                 Return
             End If
             Dim result As String = GetUrlParam("result", parameters)
-            Dim matchInfo As WebMatchInfo = bkj.Get_WebMatchResult(shownMusicInfo.MusicID)
+            Dim matchInfo As WebMatchInfo = matchResultDB.Get_WebMatchResult(shownMusicInfo.MusicID)
             If matchInfo Is Nothing Then
                 Return
             End If
@@ -268,7 +268,7 @@ Namespace Welmero.AppUnion
             ElseIf result.Trim().ToLower() = "false" Then
                 matchInfo.WebMatchResultState = WebMatchResultState.Unmatched
             End If
-            bkj.Insert_WebMatchResult(matchInfo)
+            matchResultDB.Insert_WebMatchResult(matchInfo)
         End Sub
     End Class
 End Namespace

@@ -92,8 +92,8 @@ Partial Public Class BaseMusicForm
         mMusicDelHandler = AddressOf RaiseMusicDel
         MusicDelCallback = mMusicDelHandler
         m_AddMusicFileHandler = AddressOf RaiseMusicAddFile
-        bki = m_AddMusicFileHandler
-        bkf = AddressOf RaiseWebMusicPlay
+        addFileHandler = m_AddMusicFileHandler
+        playHandler = AddressOf RaiseWebMusicPlay
         m_GetAlbumImage = AddressOf RaiseMusicMod
         m_SelectAllHandler = AddressOf DoAllSelect
         AddHandler Me.MusicDeleteFromDisk, AddressOf RaiseMusicDel
@@ -123,7 +123,7 @@ Partial Public Class BaseMusicForm
         myMusicDB = db
         musicDB = db
         _db = db
-        bkj = db
+        matchResultDB = db
         MainDB = db
         Me.db = db
     End Sub
@@ -320,7 +320,7 @@ Partial Public Class BaseMusicForm
                 files.Add(item)
             End If
         Next
-        If files.Count > 0 AndAlso bki IsNot Nothing Then bki.Invoke(files)
+        If files.Count > 0 AndAlso addFileHandler IsNot Nothing Then addFileHandler.Invoke(files)
     End Sub
 
     ''' <summary>The search of one column: "Name" (title), "Artist" or "Album".</summary>
@@ -447,7 +447,7 @@ Partial Public Class BaseMusicForm
         AlbumImageEdit_Completed(sender, e)
     End Sub
 
-    Private Sub bku(ByVal args As Object)
+    Private Sub UploadImageInBackground(ByVal args As Object)
         UploadMusicImage1(args)
     End Sub
 

@@ -139,11 +139,11 @@ Partial Public Class FileManage
 
             Dim textList As New System.Collections.Generic.List(Of String)
 
-            ' Returned paths whose upper-cased name ends with the QpGWavd suffix are re-saved in
+            ' Returned paths whose upper-cased name ends with the UpperPngExtension suffix are re-saved in
             ' place by iPhonePNG.ImageSaveAs.
             If phoneDevice.DownFromPhone(n, strFileOnPhone, strFileOnPC, AddressOf OnDataTransfer, textList) Then
                 For Each jpgFile As String In textList
-                    If jpgFile.ToUpper.EndsWith(QpGWavd()) Then
+                    If jpgFile.ToUpper.EndsWith(UpperPngExtension()) Then
                         iPhonePNG.ImageSaveAs(jpgFile, jpgFile)
                     End If
                 Next

@@ -801,7 +801,7 @@ Partial Public Class FileManage
     End Function
 
     ''' <summary>An image's copy is kept as it is: an iPhone png is written as a plain png first.</summary>
-    Private Function QpGWavd() As String
+    Private Function UpperPngExtension() As String
         Return FileExtendNamePng.ToUpper()
     End Function
 

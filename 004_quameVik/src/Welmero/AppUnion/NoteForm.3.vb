@@ -177,7 +177,7 @@ Partial Public Class NoteForm
 
         ' Grid rows are added only on the thread that owns the form.
         If Me.InvokeRequired Then
-            Return CType(Me.Invoke(New p(AddressOf AddNoteRow), note, withDate, index), tbDataGridViewRow)
+            Return CType(Me.Invoke(New AddNoteRowHandler(AddressOf AddNoteRow), note, withDate, index), tbDataGridViewRow)
         End If
 
         Dim title As String = ""

@@ -5,7 +5,7 @@ Imports Welmero.Device
 
 Namespace Welmero.AppUnion
 ''' <summary>Adds a note's row to the list from another thread (NoteForm.AddNoteRow).</summary>
-Friend Delegate Function p(ByVal note As Note, ByVal withDate As Boolean, ByVal index As Integer) As tbDataGridViewRow
+Friend Delegate Function AddNoteRowHandler(ByVal note As Note, ByVal withDate As Boolean, ByVal index As Integer) As tbDataGridViewRow
 
 ''' <summary>
 ''' What the pieces of the notes page call and none of them holds: the states they name, the state

@@ -152,19 +152,19 @@ End If
 Return selectButton
     End Function
 
-    Private Function adk(ByRef e As List(Of String), ByVal m As String) As Dictionary(Of String, String)
+    Private Function GetUploadPaths(ByRef files As List(Of String), ByVal listName As String) As Dictionary(Of String, String)
 Dim result As Dictionary(Of String, String)
 Dim strPath As String
 result = New Dictionary(Of String, String)
-For Each s As String In e
+For Each s As String In files
 strPath = ""
 ' Any other selection leaves the destination path empty.
 Select Case mCurrentSelect
 Case ButtonSelect.Camera, ButtonSelect.Vedio
 If s.EndsWith(".THM") Then
-If m.StartsWith("AlbumList") Then
+If listName.StartsWith("AlbumList") Then
 strPath = cameraUploadRoot + "/UploadFiles/" + IO.Path.GetFileName(s)
-ElseIf m.StartsWith("FullScreenList") Then
+ElseIf listName.StartsWith("FullScreenList") Then
 strPath = cameraUploadRoot + "/UploadThumbnails/Thumbnails/" + IO.Path.GetFileName(s)
 Else
 strPath = cameraUploadRoot + "/UploadThumbnails/" + IO.Path.GetFileName(s)
@@ -186,7 +186,7 @@ End If
 Case ButtonSelect.Wallpaper
 strPath = photoDevice.iPath.WallpaperFolder + "amzn-dtpl-fig-rsrc/" + System.IO.Path.GetFileName(s)
 End Select
-' A file listed twice in e makes Add throw.
+' A file listed twice in files makes Add throw.
 result.Add(s, strPath)
 Next
 Return result

@@ -133,23 +133,23 @@ Namespace Welmero.AppUnion
                     Dim fileUpload As String = item.Key
                     Dim dirDate As String = item.Value
 
-                    Dim ert As String = String.Empty
+                    Dim phonePath As String = String.Empty
                     Dim FileInfoD As iPhoneFileInfo = Nothing
                     Dim fileExtension As String = String.Empty
                     If isApplied Then
-                        ert = iPhone.FormatToMobilePath(dirDate)
+                        phonePath = iPhone.FormatToMobilePath(dirDate)
                     Else
-                        ert = dirDate
+                        phonePath = dirDate
                     End If
                     ' Progress is reported through TransferProgressCallBack for each file.
-                    Dim result As Boolean = iPhone.CopyToPhone(afcHandle, fileUpload, ert, AddressOf TransferProgressCallBack)
+                    Dim result As Boolean = iPhone.CopyToPhone(afcHandle, fileUpload, phonePath, AddressOf TransferProgressCallBack)
                     If result Then
                         ' Only files listed in listWallpaper get a thumbnail. The target list is
                         ' chosen by the destination extension: JPG, PNG and MOV go to
                         ' listOfAllItems, and GIF, MP4 and M4V go to listOfAllItems2. Other
                         ' extensions are copied without a list entry.
                         If listWallpaper.Contains(fileUpload) Then
-                            iPhone.IsDirectory(afcHandle, ert, FileInfoD)
+                            iPhone.IsDirectory(afcHandle, phonePath, FileInfoD)
                             If FileInfoD IsNot Nothing Then
                                 fileExtension = Path.GetExtension(dirDate).ToUpper()
                                 If fileExtension = ".JPG" Then

@@ -196,12 +196,12 @@ Namespace Welmero.AppUnion
                             Continue For
                         End If
                         Dim thumbSize As System.Drawing.Size = lv.LargeImageList.ImageSize
-                        Dim bb As Boolean = False
+                        Dim isNotSquare As Boolean = False
                         ' The flag passed to GetThumbnail is set only for non-square images.
                         If orgImage.Width <> orgImage.Height Then
-                            bb = True
+                            isNotSquare = True
                         End If
-                        Dim thumbImage As Image = Utility.GetThumbnail(orgImage, thumbSize, bb, False)
+                        Dim thumbImage As Image = Utility.GetThumbnail(orgImage, thumbSize, isNotSquare, False)
                         ' The user switched to Details while the thumbnail was being made, so it
                         ' is not stored.
                         If lv.View = System.Windows.Forms.View.Details Then

@@ -338,41 +338,41 @@ Partial Public Class funcMusic
     End Sub
 
     Private Function GetCategoryName(ByVal value As String) As String
-        Dim rz As String = ""
+        Dim result As String = ""
         ' The first matching substring wins, so the order of these tests matters. A value that
         ' matches none is shown unchanged.
         If value.IndexOf("鬝0145_鬩137_39098员") >= 0 Then
-            rz = mLanguage.GetString("鬝0146_鬩1074_24425_22768员")
+            result = mLanguage.GetString("鬝0146_鬩1074_24425_22768员")
         ElseIf value.IndexOf("鬝0148_鬩5_28982_35502员") >= 0 Then
-            rz = mLanguage.GetString("鬝0149_鬩1071_28982_35502员")
+            result = mLanguage.GetString("鬝0149_鬩1071_28982_35502员")
         ElseIf value.IndexOf("鬝0150_鬩1031_33459_28784员") >= 0 Then
-            rz = mLanguage.GetString("String_216678")
+            result = mLanguage.GetString("String_216678")
         ElseIf value.IndexOf("鬝0151_鬩65_31192_28784员") >= 0 Then
-            rz = mLanguage.GetString("鬝0152_鬩1081_31192_28784员")
+            result = mLanguage.GetString("鬝0152_鬩1081_31192_28784员")
         ElseIf value.IndexOf("String_216828") >= 0 Then
-            rz = mLanguage.GetString("鬝0147_鬩809_31359_29230员")
+            result = mLanguage.GetString("鬝0147_鬩809_31359_29230员")
         ElseIf value.IndexOf("String_216914") >= 0 Then
-            rz = mLanguage.GetString("鬝0144_鬩5765_36733_26410员")
+            result = mLanguage.GetString("鬝0144_鬩5765_36733_26410员")
         Else
-            rz = value
+            result = value
         End If
-        Return rz
+        Return result
     End Function
 
     Private Function GetCategoryIcon(ByVal value As String) As Bitmap
-        Dim rz As Bitmap = My.Resources.TreeNode_Music
+        Dim result As Bitmap = My.Resources.TreeNode_Music
         ' Select Case True takes the first case whose test is true. The music icon is the default.
         Select Case True
             Case value.IndexOf("鬝0153_鬩128_31238_20048员") >= 0
-                rz = My.Resources.TreeNode_Music
+                result = My.Resources.TreeNode_Music
             Case value.IndexOf("鬝0155_鬩4619_24062员") >= 0
-                rz = My.Resources.TreeNode_kugoo
+                result = My.Resources.TreeNode_kugoo
             Case value.IndexOf("鬝0154_鬩21273_21300员") >= 0
-                rz = My.Resources.TreeNode_qqmusic
+                result = My.Resources.TreeNode_qqmusic
             Case value.IndexOf("鬝0156_鬩5035_26860员") >= 0
-                rz = My.Resources.TreeNode_kuwo
+                result = My.Resources.TreeNode_kuwo
         End Select
-        Return rz
+        Return result
     End Function
 
     Private Sub AddWebPlaylist()

@@ -173,8 +173,8 @@ Public Class funcWebSite
             ' Tooltip sits 10 px inside the right edge, vertically centred, and stays for 3000 ms.
             e.ShowToolTip(m, e.Width - 10, CInt(e.Height / 2), 3000)
         Else
-            Dim yy As New DisplayDLInfoHandler(AddressOf RecurDisplayDLInfo)
-            e.Invoke(yy, New Object() {e, m})
+            Dim displayHandler As New DisplayDLInfoHandler(AddressOf RecurDisplayDLInfo)
+            e.Invoke(displayHandler, New Object() {e, m})
             Exit Sub
         End If
     End Sub
@@ -213,8 +213,8 @@ Public Class funcWebSite
     End Sub
 
     Private Sub LoadDynamicNodes(ByVal e As Boolean)
-        Dim th As DynamicLoadTreeNodeHelper
-        Dim dpn As Dictionary(Of String, String)
+        Dim nodeHelper As DynamicLoadTreeNodeHelper
+        Dim iconUrls As Dictionary(Of String, String)
         Dim tvDLMgrNode As tbTreeNode = Nothing
         Dim sFolderList() As String = Nothing
 
@@ -231,8 +231,8 @@ Public Class funcWebSite
         If sFolderList Is Nothing Then Exit Sub
         If sFolderList.Length = 0 Then Exit Sub
 
-        dpn = New Dictionary(Of String, String)
-        th = New DynamicLoadTreeNodeHelper(app)
+        iconUrls = New Dictionary(Of String, String)
+        nodeHelper = New DynamicLoadTreeNodeHelper(app)
 
         Dim w As WebPagePara
         Dim allwebsite As String
@@ -298,7 +298,7 @@ Public Class funcWebSite
             Next
 
             Dim fmgr As FunctionKey = CType(-1, FunctionKey)
-            w.Title = th.FormatDynamicNodeText(w.PageKey, w.Title, fmgr)
+            w.Title = nodeHelper.FormatDynamicNodeText(w.PageKey, w.Title, fmgr)
 
             Dim mIcon As Image = Nothing
             ' A cached PNG named after the key wins. Otherwise the icon URL is queued, first one
@@ -307,8 +307,8 @@ Public Class funcWebSite
             If IO.File.Exists(sThumbFile) Then
                 mIcon = Common.ImageFromFile(sThumbFile)
             Else
-                If Not dpn.ContainsKey(w.PageKey) Then
-                    dpn.Add(w.PageKey, iconUrl)
+                If Not iconUrls.ContainsKey(w.PageKey) Then
+                    iconUrls.Add(w.PageKey, iconUrl)
                 End If
                 If Not e Then
                     mIcon = My.Resources.TreeNode_unknow
@@ -331,7 +331,7 @@ Public Class funcWebSite
 
         ' Queued icons are fetched only for web-site entries.
         If Not e Then
-            th.DownloadDynamicIconThread(dpn)
+            nodeHelper.DownloadDynamicIconThread(iconUrls)
         End If
     End Sub
 

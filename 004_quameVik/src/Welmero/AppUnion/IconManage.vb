@@ -183,7 +183,7 @@ Public Class IconManage
 
             Dim dic = phoneDevice.InstalledApplications(ApplicationType.User, False)
 
-            Dim kdb As Dictionary(Of String, FileSharingPackageInfo) = Nothing
+            Dim appsWithoutGenre As Dictionary(Of String, FileSharingPackageInfo) = Nothing
 
             For Each pkg As FileSharingPackageInfo In dic.Values
                 i += 1
@@ -223,29 +223,29 @@ Public Class IconManage
 
 
                     If pkg.Genre.Trim.Length <= 0 Then
-                        ' kdb stays Nothing when every app has a genre. UpdateGenreFromServer then
+                        ' appsWithoutGenre stays Nothing when every app has a genre. UpdateGenreFromServer then
                         ' returns without a request.
-                        If kdb Is Nothing Then
-                            kdb = New Dictionary(Of String, FileSharingPackageInfo)
+                        If appsWithoutGenre Is Nothing Then
+                            appsWithoutGenre = New Dictionary(Of String, FileSharingPackageInfo)
                         End If
 
-                        kdb.Add(pkg.Identifier, pkg)
+                        appsWithoutGenre.Add(pkg.Identifier, pkg)
                     End If
 
                 End If
 
             Next
 
-            Me.UpdateGenreFromServer(kdb)
+            Me.UpdateGenreFromServer(appsWithoutGenre)
 
-            Dim ite = DirectCast(e.Argument, IntelligentPara)
+            Dim para = DirectCast(e.Argument, IntelligentPara)
             ' DirectCast of Nothing gives Nothing, so defaults are used when no argument is
             ' passed.
             If e.Argument Is Nothing Then
-                ite = New IntelligentPara()
+                para = New IntelligentPara()
             End If
 
-            MainIcons.LoadByIntelligent(ite)
+            MainIcons.LoadByIntelligent(para)
 
 
         Catch ex As Exception

@@ -153,15 +153,15 @@ Partial Public Class tbIconControl
                     If TypeOf current Is IconItem Then
                         LoadIconFromCache(DirectCast(current, IconItem))
                     Else
-                        Dim qool As New Queue(Of IconItem)
+                        Dim pending As New Queue(Of IconItem)
                         Dim iconList As IconList = DirectCast(current, IconList)
 
                         For x = 0 To iconList.Items.Count - 1
-                            qool.Enqueue(iconList.Items(x))
+                            pending.Enqueue(iconList.Items(x))
                         Next
 
-                        Do While qool.Count > 0
-                            Dim item As IconItem = qool.Dequeue()
+                        Do While pending.Count > 0
+                            Dim item As IconItem = pending.Dequeue()
                             LoadIconFromCache(item)
                         Loop
 
@@ -187,15 +187,15 @@ Partial Public Class tbIconControl
                     If TypeOf current Is IconItem Then
                         SaveIconToCache(DirectCast(current, IconItem))
                     Else
-                        Dim qool As New Queue(Of IconItem)
+                        Dim pending As New Queue(Of IconItem)
                         Dim iconList As IconList = DirectCast(current, IconList)
 
                         For x = 0 To iconList.Items.Count - 1
-                            qool.Enqueue(iconList.Items(x))
+                            pending.Enqueue(iconList.Items(x))
                         Next
 
-                        Do While qool.Count > 0
-                            Dim item As IconItem = qool.Dequeue()
+                        Do While pending.Count > 0
+                            Dim item As IconItem = pending.Dequeue()
                             SaveIconToCache(item)
                         Loop
 

@@ -53,14 +53,14 @@ Partial Public Class ContactForm
     End Sub
 
     Private Sub ShowImageForm()
-        Dim ife As ImageEditForm
-        ife = New ImageEditForm(Define)
-        ife.SetImage(picImage.Tag)
-        ife.MaximumSize = System.Drawing.Size.Empty
+        Dim imageEditor As ImageEditForm
+        imageEditor = New ImageEditForm(Define)
+        imageEditor.SetImage(picImage.Tag)
+        imageEditor.MaximumSize = System.Drawing.Size.Empty
         ' Removing the handler first leaves exactly one subscription.
-        RemoveHandler ife.EditCompleted, AddressOf ife_editcompleted
-        AddHandler ife.EditCompleted, AddressOf ife_editcompleted
-        Utility.AddForm2Panel(ife, Me, True)
+        RemoveHandler imageEditor.EditCompleted, AddressOf imageEditor_EditCompleted
+        AddHandler imageEditor.EditCompleted, AddressOf imageEditor_EditCompleted
+        Utility.AddForm2Panel(imageEditor, Me, True)
     End Sub
 
     Private Function CheckContact(ByVal Contact As Contact, ByVal Filter As String) As Boolean

@@ -363,7 +363,7 @@ Partial Public Class ContactForm
         End If
     End Sub
 
-    Private Sub ife_editcompleted(ByVal sender As Object, ByVal e As ImageEditEventArgs)
+    Private Sub imageEditor_EditCompleted(ByVal sender As Object, ByVal e As ImageEditEventArgs)
         Me.ImageEdit_Completed(sender, e)
     End Sub
 

@@ -21,7 +21,7 @@ Partial Public Class EditMusicForm
     Private Sub CopyArtwork()
         Dim srcImage As System.Drawing.Image
         Dim foundTrack As Track
-        Dim abm As AlbumListItem
+        Dim album As AlbumListItem
         Dim bHasThisDBID As Boolean
         Dim szArtist As String, szTitle As String
         Dim mp3 As Mp3Info
@@ -43,9 +43,9 @@ Partial Public Class EditMusicForm
                         ' The album's default track is used only if it shares this track's artwork
                         ' link. Otherwise bHasThisDBID stays True and this track's own file is
                         ' read.
-                        abm = _ipod.AlbumList.GetAlbum(CurrentTrack)
-                        If Not abm Is Nothing AndAlso abm.DefaultTrackPid > 0 Then
-                            foundTrack = _ipod.Tracks.FindByDBId(abm.DefaultTrackPid)
+                        album = _ipod.AlbumList.GetAlbum(CurrentTrack)
+                        If Not album Is Nothing AndAlso album.DefaultTrackPid > 0 Then
+                            foundTrack = _ipod.Tracks.FindByDBId(album.DefaultTrackPid)
                             If Not foundTrack Is Nothing AndAlso foundTrack.ArtworkIdLink = CurrentTrack.ArtworkIdLink Then
                                 SearchTrackArtwork(foundTrack)
                                 szTitle = foundTrack.FilePath

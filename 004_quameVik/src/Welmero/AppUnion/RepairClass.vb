@@ -71,7 +71,7 @@ Namespace Welmero.AppUnion
         ''' result is an empty array when the file can't be fetched or the list is empty.
         ''' </summary>
         Private Function GetFilesByTxt(ByVal FileName As String) As String()
-            Dim ifl As New List(Of String)
+            Dim missingFiles As New List(Of String)
             Dim tempPath As String = Folder.TempFolder & Guid.NewGuid.ToString("D")
             Dim str As String = ""
             If FileName.ToLower().EndsWith("<unreadable>") Then
@@ -86,7 +86,7 @@ Namespace Welmero.AppUnion
                         For I As Integer = 0 To arrFiles.Length - 1
                             Dim str3 As String = arrFiles(I)
                             If Not _iphoneDevice.Exists(str3) Then
-                                ifl.Add(str3)
+                                missingFiles.Add(str3)
                             End If
                         Next
                     End If
@@ -104,7 +104,7 @@ Namespace Welmero.AppUnion
                 Catch ex As Exception
                 End Try
             End If
-            Return ifl.ToArray()
+            Return missingFiles.ToArray()
         End Function
 
         ''' <summary>

@@ -221,20 +221,20 @@ Partial Public Class BaseMusicForm
         End If
     End Sub
 
-    Private Sub StandbyAlbumImage_UploadFinished(ByVal e As Object, ByVal m As ImageEditEventArgs)
+    Private Sub StandbyAlbumImage_UploadFinished(ByVal sender As Object, ByVal e As ImageEditEventArgs)
         If Protection.Strings.IsActive(2980) = False Then
             Return
         End If
         Try
-            If m.Result = False Then
+            If e.Result = False Then
                 Return
             End If
-            If m.ImageEdit Is Nothing Then
+            If e.ImageEdit Is Nothing Then
                 Return
             End If
             ' A new GUID name per edit gives every saved cover its own file and its own src value.
             Dim imagePath As String = System.IO.Path.Combine(Folder.TempFolder, (System.Guid.NewGuid.ToString(Protection.Strings.GetString(213480))) + Protection.Strings.GetString(213486))
-            m.ImageEdit.Save(imagePath, ImageFormat.Jpeg)
+            e.ImageEdit.Save(imagePath, ImageFormat.Jpeg)
             Me.wbMusic.Document.GetElementById(Protection.Strings.GetString(213498)).SetAttribute(Protection.Strings.GetString(213520), imagePath)
             ' If no IPluginLogin service is registered, plugin.Uid throws and the empty catch
             ' below ends the handler silently.
@@ -253,16 +253,16 @@ Partial Public Class BaseMusicForm
         End Try
     End Sub
 
-    Private Sub StandbyAlbumImage_ImageEditCrop(ByVal e As Object, ByVal m As ImageEditEventArgs)
+    Private Sub StandbyAlbumImage_ImageEditCrop(ByVal sender As Object, ByVal e As ImageEditEventArgs)
         If Protection.Strings.IsActive(2984) = False Then
             Return
         End If
         Try
-            If m.Result = False OrElse m.ImageEdit Is Nothing Then
+            If e.Result = False OrElse e.ImageEdit Is Nothing Then
                 Return
             End If
             Dim imagePath As String = System.IO.Path.Combine(Folder.TempFolder, (System.Guid.NewGuid.ToString(Protection.Strings.GetString(213562))) + Protection.Strings.GetString(213568))
-            m.ImageEdit.Save(imagePath, ImageFormat.Jpeg)
+            e.ImageEdit.Save(imagePath, ImageFormat.Jpeg)
             Me.wbMusic.Document.GetElementById(Protection.Strings.GetString(213580)).SetAttribute(Protection.Strings.GetString(213604), imagePath)
             Dim plugin As IPluginLogin = CType(CType(Me.mApplication, IServiceProvider).GetService(GetType(IPluginLogin)), IPluginLogin)
             Dim fileName As String = Me.wbMusic.Document.GetElementById(Protection.Strings.GetString(213614)).GetAttribute(Protection.Strings.GetString(213634))

@@ -11,15 +11,15 @@ Namespace Welmero.AppUnion
         Private playerPlugin As Welmero.Components.IPluginPlayer
         Private matchResultDB As MusicDB
 
-        Private Sub AlbumImageEdit_Completed(ByVal e As Object, ByVal m As ImageEditEventArgs)
+        Private Sub AlbumImageEdit_Completed(ByVal sender As Object, ByVal e As ImageEditEventArgs)
             Try
-                If Me.IsImageEditOK(m) Then
-                    If m.ImageEdit Is Nothing Then
+                If Me.IsImageEditOK(e) Then
+                    If e.ImageEdit Is Nothing Then
                         Return
                     End If
                     ' A new GUID name per edit keeps earlier temp images from being overwritten.
                     Dim fileName As String = System.IO.Path.Combine(Folder.TempFolder, System.Guid.NewGuid.ToString & ".jpg")
-                    m.ImageEdit.Save(fileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    e.ImageEdit.Save(fileName, System.Drawing.Imaging.ImageFormat.Jpeg)
                     '   update the web page
                     Me.wbMusic.Document.InvokeScript("clear_albumimage")
                     Me.wbMusic.Document.GetElementById("tb_CAIEPossible").SetAttribute("src", fileName)
@@ -36,14 +36,14 @@ Namespace Welmero.AppUnion
             End Try
         End Sub
 
-        Private Sub ArtistImageEdit_Completed(ByVal e As Object, ByVal m As ImageEditEventArgs)
+        Private Sub ArtistImageEdit_Completed(ByVal sender As Object, ByVal e As ImageEditEventArgs)
             Try
-                If Me.IsImageEditOK(m) Then
-                    If m.ImageEdit Is Nothing Then
+                If Me.IsImageEditOK(e) Then
+                    If e.ImageEdit Is Nothing Then
                         Return
                     End If
                     Dim fileName As String = System.IO.Path.Combine(Folder.TempFolder, System.Guid.NewGuid.ToString & ".jpg")
-                    m.ImageEdit.Save(fileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    e.ImageEdit.Save(fileName, System.Drawing.Imaging.ImageFormat.Jpeg)
                     Me.wbMusic.Document.InvokeScript("clear_artistimage")
                     Me.wbMusic.Document.GetElementById("tb_CAIEPossible").SetAttribute("src", fileName)
                     '   upload new file 2 web

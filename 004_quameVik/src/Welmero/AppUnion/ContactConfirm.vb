@@ -94,10 +94,10 @@ Public Class ContactConfirm
     ''' <summary>
     ''' 保留本机已有
     ''' </summary>
+    ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    ''' <param name="m"></param>
     ''' <remarks></remarks>
-    Private Sub btnCover_Clock(ByVal e As Object, ByVal m As System.EventArgs) Handles btnCover.Click
+    Private Sub btnCover_Clock(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCover.Click
         ' The choice is stored before Close so it is already set when the caller reads SelectType.
         Me.mSelectType = Device.SelectType.Replace
         Me.Close()
@@ -105,30 +105,30 @@ Public Class ContactConfirm
     ''' <summary>
     ''' 覆盖掉原来的
     ''' </summary>
+    ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    ''' <param name="m"></param>
     ''' <remarks></remarks>
-    Private Sub btnCreateNew_Clock(ByVal e As Object, ByVal m As System.EventArgs) Handles btnCreateNew.Click
+    Private Sub btnCreateNew_Clock(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCreateNew.Click
         Me.mSelectType = Device.SelectType.CreateNew
         Me.Close()
     End Sub
     ''' <summary>
     ''' 不做任何操作
     ''' </summary>
+    ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    ''' <param name="m"></param>
     ''' <remarks></remarks>
-    Private Sub btnSkip_Click(ByVal e As Object, ByVal m As System.EventArgs) Handles btnSkip.Click
+    Private Sub btnSkip_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSkip.Click
         Me.mSelectType = Device.SelectType.Skip
         Me.Close()
     End Sub
     ''' <summary>
     ''' 取消
     ''' </summary>
+    ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    ''' <param name="m"></param>
     ''' <remarks></remarks>
-    Private Sub btnCancel_Click(ByVal e As Object, ByVal m As System.EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.mSelectType = Device.SelectType.CancelOperation
         Me.Close()
     End Sub

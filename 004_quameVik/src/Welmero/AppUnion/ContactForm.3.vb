@@ -74,15 +74,15 @@ Partial Public Class ContactForm
         btnHowToUse.Location = New Point(lblHowToUse.Location.X + lblLoginiCloud.Width + 1, btnHowToUse.Location.Y)
     End Sub
 
-    Private Sub Spliter2_MouseDown(ByVal e As System.Object, ByVal m As System.Windows.Forms.MouseEventArgs) Handles Spliter2.MouseDown
+    Private Sub Spliter2_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Spliter2.MouseDown
         ' Resizing happens only while a drag is in progress and with the left button.
         If Not dragging Then
             Exit Sub
         End If
-        If m.Button <> MouseButtons.Left Then
+        If e.Button <> MouseButtons.Left Then
             Exit Sub
         End If
-        Dim oPos As Integer = m.X - oPoint.X
+        Dim oPos As Integer = e.X - oPoint.X
         Dim xPos As Integer = CInt(tlpMain.ColumnStyles(1).Width + oPos)
         ' Keeps column 1 between SplitWidth and the tlpMain width minus Spliter1's width and
         ' SplitWidth. Example: tlpMain 800, Spliter1 4 and SplitWidth 100 give a range of 100 to
@@ -100,14 +100,14 @@ Partial Public Class ContactForm
         pnlContactTop.Location = New Point(tvwDevice.Width + 1, pnlContactTop.Location.Y)
     End Sub
 
-    Private Sub Spliter1_MouseUp(ByVal e As Object, ByVal m As System.Windows.Forms.MouseEventArgs)
+    Private Sub Spliter1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         ' Only a left-button release ends the drag.
-        If (m.Button = Windows.Forms.MouseButtons.Left) Then
+        If (e.Button = Windows.Forms.MouseButtons.Left) Then
             dragging = False
         End If
     End Sub
 
-    Private Sub frmContact_SelectionChange(ByVal e As System.Object, ByVal m As System.EventArgs)
+    Private Sub frmContact_SelectionChange(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' In quick edit mode, selection changes leave the selection state and quick add untouched.
         If QuickEditMode Then
             Exit Sub
@@ -137,17 +137,17 @@ Partial Public Class ContactForm
         mLastRowIndex = dgvContacts.CurrentRow.Index
     End Sub
 
-    Private Sub frmContact_KeyPress(ByVal e As Object, ByVal m As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmContact_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         ' Ctrl and Shift combinations never start a contact search.
-        If m.Control Then
+        If e.Control Then
             Exit Sub
         End If
-        If m.Shift Then
+        If e.Shift Then
             Exit Sub
         End If
         ' KeyValue is a key code. Letter keys give the uppercase letters A to Z, which still match
         ' because the comparison ignores case.
-        SelectContact(Chr(m.KeyValue))
+        SelectContact(Chr(e.KeyValue))
     End Sub
 
     Private Sub SelectContact(ByVal e As String)

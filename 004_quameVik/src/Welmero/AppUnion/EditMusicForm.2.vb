@@ -43,7 +43,7 @@ Partial Public Class EditMusicForm
         Me.Text = Language.GetString(LanguageItems.EditMusic)
     End Sub
 
-    Private Sub btnNext_Click(ByVal e As Object, ByVal m As System.EventArgs) Handles btnNext.Click
+    Private Sub btnNext_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNext.Click
         ' A disabled button raises no Click, so clicks during the wait start no further step.
         btnNext.Enabled = False
         Utility.WaitSeconds(0.2)

@@ -43,10 +43,10 @@ Public Class RingToneForm
         m_pmdm = m_Application.GetService(GetType(IPluginDownloadManager))
     End Sub
 
-    Private Sub FolderNode_Click(ByVal e As Object, ByVal m As tbTreeView_SelectedIndexChanged_EventArgs)
+    Private Sub FolderNode_Click(ByVal sender As Object, ByVal e As tbTreeView_SelectedIndexChanged_EventArgs)
         '第一次打开才会初始化，程序第二次打开，该窗体先创建，然后在打开！就会再次打开窗体，
         '所以加判断
-        If CType(m.Node, System.Windows.Forms.RadioButton).Checked AndAlso m_Application.MainTreeView.SelectedNode.Name = Me.Name AndAlso Not Me.m_bisRingtoneOpen Then
+        If CType(e.Node, System.Windows.Forms.RadioButton).Checked AndAlso m_Application.MainTreeView.SelectedNode.Name = Me.Name AndAlso Not Me.m_bisRingtoneOpen Then
             ' Set before building the page so later selections of the same node do not add a
             ' second tab.
             Me.m_bisRingtoneOpen = True
@@ -67,9 +67,9 @@ Public Class RingToneForm
         End If
     End Sub
 
-    Private Sub fRingTone_Navigating(ByVal e As Object, ByVal m As WebBrowserNavigatingEventArgs)
+    Private Sub fRingTone_Navigating(ByVal sender As Object, ByVal e As WebBrowserNavigatingEventArgs)
         ' The escaped form keeps the "%7C" that GetMusicList splits the entries at.
-        Dim strTarget As String = m.Url.AbsoluteUri
+        Dim strTarget As String = e.Url.AbsoluteUri
         ' A link containing both markers is treated as listen. Cancelling keeps the store page
         ' loaded instead of following the link.
         If strTarget.IndexOf(WebUrl.ParaRingtoneListen) >= 0 Then
@@ -77,17 +77,17 @@ Public Class RingToneForm
             SaveMusicList(dictMusicList)
             dictMusicList.Clear()
             dictMusicList = Nothing
-            m.Cancel = True
+            e.Cancel = True
         ElseIf strTarget.IndexOf(WebUrl.ParaRingtoneDownload) >= 0 Then
             Dim dDict As Dictionary(Of String, String) = GetMusicList(strTarget, False)
             DownMusicList(dDict)
             dDict.Clear()
             dDict = Nothing
-            m.Cancel = True
+            e.Cancel = True
         End If
     End Sub
 
-    Private Sub fRingTone_Navigated(ByVal e As Object, ByVal m As WebBrowserNavigatedEventArgs)
+    Private Sub fRingTone_Navigated(ByVal sender As Object, ByVal e As WebBrowserNavigatedEventArgs)
         ' Keeps the bar's back and forward buttons in step with the browser history after every
         ' navigation.
         Me.pnlMain.tbBarWebButtonsNextEnable = Me.fRingTone.CanGoForward
@@ -200,19 +200,19 @@ Public Class RingToneForm
         wmp.Play()
     End Sub
 
-    Private Sub pnlMain_WebHome(ByVal e As Object, ByVal m As EventArgs) Handles pnlMain.WebHome
+    Private Sub pnlMain_WebHome(ByVal sender As Object, ByVal e As EventArgs) Handles pnlMain.WebHome
         Me.fRingTone.Navigate(WebUrl.RingtoneUrl)
     End Sub
 
-    Private Sub pnlMain_WebNext(ByVal e As Object, ByVal m As EventArgs) Handles pnlMain.WebNext
+    Private Sub pnlMain_WebNext(ByVal sender As Object, ByVal e As EventArgs) Handles pnlMain.WebNext
         Me.fRingTone.GoForward()
     End Sub
 
-    Private Sub pnlMain_WebPrevious(ByVal e As Object, ByVal m As EventArgs) Handles pnlMain.WebPrevious
+    Private Sub pnlMain_WebPrevious(ByVal sender As Object, ByVal e As EventArgs) Handles pnlMain.WebPrevious
         Me.fRingTone.GoBack()
     End Sub
 
-    Private Sub pnlMain_WebRefresh(ByVal e As Object, ByVal m As EventArgs) Handles pnlMain.WebRefresh
+    Private Sub pnlMain_WebRefresh(ByVal sender As Object, ByVal e As EventArgs) Handles pnlMain.WebRefresh
         Me.fRingTone.Refresh()
     End Sub
 

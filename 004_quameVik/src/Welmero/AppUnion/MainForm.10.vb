@@ -85,13 +85,13 @@ Partial Public Class MainForm
     ''' <summary>
     ''' bgw开始分析app网站
     ''' </summary>
+    ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    ''' <param name="m"></param>
     ''' <remarks></remarks>
-    Private Sub bgwAnalyseAppSite_DoWork(ByVal e As System.Object, ByVal m As System.ComponentModel.DoWorkEventArgs)
+    Private Sub bgwAnalyseAppSite_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         Try
             '传过来的参数
-            Dim oDisVal As KeyValuePair(Of String, String) = m.Argument
+            Dim oDisVal As KeyValuePair(Of String, String) = e.Argument
             Dim sHtml As String = Common.GetContentStringFromUrl(oDisVal.Key, System.Text.Encoding.UTF8, 20000).Trim()
             Dim sVal As String = ""
 
@@ -100,7 +100,7 @@ Partial Public Class MainForm
                 sHtml = Common.DecryptDES(sHtml, "", "")
                 sDiskName = Utility.GetParamValueFromQuery("", sHtml, sVal)
             End If
-            m.Result = New KeyValuePair(Of String, String)(sDiskName, oDisVal.Value)
+            e.Result = New KeyValuePair(Of String, String)(sDiskName, oDisVal.Value)
         Catch ex As Exception
             KeLog(ex.ToString())
         End Try
@@ -110,10 +110,10 @@ Partial Public Class MainForm
     ''' <summary>
     ''' bgw处理完应用信息
     ''' </summary>
+    ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    ''' <param name="m"></param>
     ''' <remarks></remarks>
-    Private Sub bgwAnalyseAppSite_RunWorkerCompleted(ByVal e As System.Object, ByVal m As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub bgwAnalyseAppSite_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
 
         Dim obj As New KeyValuePair(Of String, String)
         Dim sYunDrive As String = ""
@@ -123,7 +123,7 @@ Partial Public Class MainForm
         Dim httpDownloadFile As Object = Nothing
         Dim downloadFileResult As Object
 
-        obj = m.Result
+        obj = e.Result
         sYunDrive = obj.Key
         sAppUrl = obj.Value
         If Len(sYunDrive) = 0 Then

@@ -17,7 +17,7 @@ Namespace Welmero.AppUnion
         Private downloadSuccess As Boolean
         Private loginSuccess As Boolean
 
-        Private Sub BtnNormalToMini(ByVal e As Object, ByVal m As EventArgs) Handles btn_NormalToMini.Click
+        Private Sub BtnNormalToMini(ByVal sender As Object, ByVal e As EventArgs) Handles btn_NormalToMini.Click
             SetMiniMode(True)
             If Me.mFrmMini Is Nothing Then
                 Me.mFrmMini = New frmMini(Me)

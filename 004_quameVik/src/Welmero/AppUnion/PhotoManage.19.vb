@@ -89,8 +89,8 @@ Namespace Welmero.AppUnion
             End If
         End Sub
 
-        Private Sub bg_workcomplete(ByVal e As Object, ByVal m As System.ComponentModel.RunWorkerCompletedEventArgs)
-            Dim mode As Boolean = m.Result
+        Private Sub bg_workcomplete(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+            Dim mode As Boolean = e.Result
 
 
             Select Case Me.mCurrentSelect

@@ -114,7 +114,7 @@ Public Class frmLogin
 
     '功能：登录的按钮事件
     '------------------------------------------------------------------
-    Private Sub btnLogin_Click(ByVal e As Object, ByVal m As EventArgs) _
+    Private Sub btnLogin_Click(ByVal sender As Object, ByVal e As EventArgs) _
                                                           Handles btnLogin.Click
         Dim strUid As String
         Dim strPwd As String
@@ -172,7 +172,7 @@ Public Class frmLogin
 
     '功能：Cancel按钮事件
     '------------------------------------------------------------------
-    Private Sub btnCancel_Click(ByVal e As Object, ByVal m As EventArgs) _
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) _
                                                          Handles btnCancel.Click
         Me._tbLogin.CancelLogin()
 

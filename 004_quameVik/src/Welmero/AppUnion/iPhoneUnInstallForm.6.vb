@@ -10,7 +10,7 @@ Partial Public Class iPhoneUnInstallForm
     Inherits tbBaseGuiForm
     Implements IAppleIntelligenceBackup
 
-    Private Sub OnDevice_5Click(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub OnDevice_5Click(ByVal sender As Object, ByVal e As EventArgs)
         If Me.dgvUnInstall.SelectedRows Is Nothing Then
             Return
         End If
@@ -48,51 +48,51 @@ Partial Public Class iPhoneUnInstallForm
         End If
     End Sub
 
-    Private Sub dgvUnInstall_CellButtonClick(ByVal e As Object, ByVal m As DataGridViewCellEventArgs)
+    Private Sub dgvUnInstall_CellButtonClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
         Dim button As tbDataGridViewButtonCell
         Dim strConfirm As String
         Dim lstUnNewsSelectedRows As List(Of DataGridViewRow)
 
         Try
-            Dim dgv As DataGridView = CType(e, DataGridView)
+            Dim dgv As DataGridView = CType(sender, DataGridView)
             If dgv Is Nothing Then
                 Exit Sub
             End If
             ' A row index of -1 is the column header row, which has no cells to act on.
-            If m.RowIndex = -1 Then
+            If e.RowIndex = -1 Then
                 Exit Sub
             End If
 
-            Select Case dgv.Columns(m.ColumnIndex).Name
+            Select Case dgv.Columns(e.ColumnIndex).Name
                 Case "colUnInstall"
-                    button = CType(dgv.Rows(m.RowIndex).Cells("colUnInstall"), tbDataGridViewButtonCell)
+                    button = CType(dgv.Rows(e.RowIndex).Cells("colUnInstall"), tbDataGridViewButtonCell)
 
                     If Not button.Enabled Then
                         Exit Sub
                     End If
 
-                    strConfirm = String.Format(Language.GetString("UninstallForm.shifou_weizaoshan_de_danxiang"), CStr(dgv.Rows(m.RowIndex).Cells("colAppName").Value))
+                    strConfirm = String.Format(Language.GetString("UninstallForm.shifou_weizaoshan_de_danxiang"), CStr(dgv.Rows(e.RowIndex).Cells("colAppName").Value))
 
                     If MessageBox.Show(strConfirm, Language.GetString("Welmero.CoreFoundation.Common.tishi"), MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) <> Windows.Forms.DialogResult.Yes Then
                         Exit Sub
                     End If
 
                     lstUnNewsSelectedRows = New List(Of DataGridViewRow)
-                    lstUnNewsSelectedRows.Add(dgv.Rows(m.RowIndex))
+                    lstUnNewsSelectedRows.Add(dgv.Rows(e.RowIndex))
                     SubmitEvent(lstUnNewsSelectedRows)
                 Case "colOperate"
-                    Dim row As DataGridViewRow = dgv.Rows(m.RowIndex)
+                    Dim row As DataGridViewRow = dgv.Rows(e.RowIndex)
                     Me.OperateRow(row)
             End Select
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub backMSIBackup_Click(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub backMSIBackup_Click(ByVal sender As Object, ByVal e As EventArgs)
         Call Me.uninstallAllApps(True)
     End Sub
 
-    Private Shadows Sub OnConnectToDevice(ByVal e As Object, ByVal m As EventArgs)
+    Private Shadows Sub OnConnectToDevice(ByVal sender As Object, ByVal e As EventArgs)
         Dim item As DataGridViewRow
         Dim lstSelectedRows As Generic.List(Of DataGridViewRow)
         Dim pack As FileSharingPackageInfo
@@ -201,7 +201,7 @@ Partial Public Class iPhoneUnInstallForm
     ''' The neighbouring buttons follow the uninstall button's width. Backup sits 5 pixels to its
     ''' right, and refresh stays 5 pixels from the right edge.
     ''' </summary>
-    Private Sub Me_ButtonsLoc_Changed(ByVal e As Object, ByVal m As EventArgs) Handles btnUnInstall.SizeChanged
+    Private Sub Me_ButtonsLoc_Changed(ByVal sender As Object, ByVal e As EventArgs) Handles btnUnInstall.SizeChanged
         Me.btnRefresh.Location = New Point(Me.ClientSize.Width - Me.btnRefresh.Width - 5, Me.btnRefresh.Location.Y)
         Me.btnBackup.Location = New Point(Me.btnUnInstall.Right + 5, Me.btnBackup.Location.Y)
         ' A hidden backup-list button keeps its old position.

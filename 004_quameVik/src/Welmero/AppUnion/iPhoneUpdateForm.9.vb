@@ -263,7 +263,7 @@ Partial Public Class iPhoneUpdateForm
         form.ShowGuestUrl(url, Language.GetString("tbTui"), identifier, version, appName, isUpdate, extra)
     End Sub
 
-    Private Sub btnBack_Click(ByVal e As Object, ByVal m As EventArgs) Handles btnBack.Click
+    Private Sub btnBack_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnBack.Click
         Me.TopLevelGoBack()
     End Sub
 

@@ -114,18 +114,18 @@ Namespace Welmero.AppUnion
         End Sub
 
 
-        Private Sub SpliterMouseMove(ByVal e As Object, ByVal m As System.Windows.Forms.MouseEventArgs)
+        Private Sub SpliterMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
             ' Resizing happens only during a drag, while SpliterMoving is set.
             If Not SpliterMoving Then Return
 
-            If m.Button <> Windows.Forms.MouseButtons.Left Then Return
+            If e.Button <> Windows.Forms.MouseButtons.Left Then Return
 
             Dim newWidth As Integer
             Dim delta As Integer
             ' The new width is the current first-column width plus the mouse travel since
             ' mouse-down. For example, a width of 200 with the mouse moved from X=5 to X=25 gives
             ' 220.
-            delta = m.X - Me.SpliterMouseDownLocation.X
+            delta = e.X - Me.SpliterMouseDownLocation.X
             newWidth = CInt(Me.tlpMain.ColumnStyles(0).Width + delta)
             ' The first column is kept at least minSpliterLocation wide. The upper bound leaves
             ' room for the splitter and a second column of the same minimum.
@@ -142,28 +142,28 @@ Namespace Welmero.AppUnion
             Me.tlpMain.ColumnStyles(0).Width = newWidth
         End Sub
 
-        Private Sub SpliterMouseUp(ByVal e As Object, ByVal m As System.Windows.Forms.MouseEventArgs) Handles Spliter1.MouseUp
-            If m.Button = Windows.Forms.MouseButtons.Left Then
+        Private Sub SpliterMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Spliter1.MouseUp
+            If e.Button = Windows.Forms.MouseButtons.Left Then
                 ' Releasing the left button ends the drag, and later mouse moves no longer resize.
                 SpliterMoving = False
             End If
         End Sub
 
-        Private Sub tbDataGridView1_CellDoubleClick(ByVal e As Object, ByVal m As System.Windows.Forms.DataGridViewCellEventArgs)
+        Private Sub tbDataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
             Me.btnSync_Click()
         End Sub
-        Private Sub tbDataGridView1_CellMouseDown(ByVal e As Object, ByVal m As System.Windows.Forms.DataGridViewCellEventArgs)
+        Private Sub tbDataGridView1_CellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
             ' RowIndex -1 is the column header, which gets no selection menu.
-            If Me.dgvDetail.SelectedRows.Count > 0 AndAlso m.RowIndex > -1 Then
-                Me.ShowSelectionMenu(Me.dgvDetail.Rows(m.RowIndex))
+            If Me.dgvDetail.SelectedRows.Count > 0 AndAlso e.RowIndex > -1 Then
+                Me.ShowSelectionMenu(Me.dgvDetail.Rows(e.RowIndex))
             End If
         End Sub
 
-        Private Sub ipodFiles_DragEnter(ByVal e As Object, ByVal m As DragEventArgs)
+        Private Sub ipodFiles_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs)
             ' Only file drops are accepted. Other data leaves Effect unchanged, and autoConvert is
             ' off.
-            If m.Data.GetDataPresent(DataFormats.FileDrop, False) Then
-                m.Effect = DragDropEffects.All
+            If e.Data.GetDataPresent(DataFormats.FileDrop, False) Then
+                e.Effect = DragDropEffects.All
             End If
         End Sub
 

@@ -183,7 +183,7 @@ Public Class RingToneForm
     ''' <summary>
     ''' Plays a single source through the MyResource playlist, replacing whatever it held.
     ''' </summary>
-    Private Sub Save(ByVal e As String, ByVal m As Mp3Info)
+    Private Sub PlaySingleSource(ByVal source As String, ByVal musicInfo As Mp3Info)
         Dim wmp As IPluginPlayer = m_Application.GetService(GetType(IPluginPlayer))
         Dim pl As Playlist = wmp.GetUserPlaylist(CoreFoundation.PlaylistName.MyResource)
         If Not pl Is Nothing Then
@@ -191,12 +191,12 @@ Public Class RingToneForm
         Else
             pl = wmp.AddUserPlaylist(CoreFoundation.PlaylistName.MyResource)
         End If
-        pl.Add(e)
+        pl.Add(source)
 
         wmp.CurrentUserPlaylist = pl
         m_Application.StopWebRadio()
         wmp.PlaySource = PlaySource.MyResource
-        wmp.CurrentMp3Info = m
+        wmp.CurrentMp3Info = musicInfo
         wmp.Play()
     End Sub
 

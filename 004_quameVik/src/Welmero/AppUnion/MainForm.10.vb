@@ -16,16 +16,16 @@ Partial Public Class MainForm
     ''' <summary>
     ''' 处理网页传来的应用链接
     ''' </summary>
-    ''' <param name="e"></param>
-    ''' <param name="m"></param>
+    ''' <param name="link"></param>
+    ''' <param name="queryStart"></param>
     ''' <remarks></remarks>
-    Private Sub OpenAppLink(ByVal e As String, ByVal m As String)
-        Dim bEncrypt As Boolean = CBool(IIf(e.IndexOf("") >= 0, False, True))
+    Private Sub OpenAppLink(ByVal link As String, ByVal queryStart As String)
+        Dim bEncrypt As Boolean = CBool(IIf(link.IndexOf("") >= 0, False, True))
         Dim sQuery As String
-        Dim sParam As String = Utility.GetParamValueFromQuery("", e, m, bEncrypt).Replace("", "")
+        Dim sParam As String = Utility.GetParamValueFromQuery("", link, queryStart, bEncrypt).Replace("", "")
         sQuery = Common.DecryptDES(sParam, Utility.KeyArray(0), Utility.IVArray(0))
-        Dim sAction As String = Utility.GetParamValueFromQuery("", sQuery, m).ToLower().Trim()
-        Dim sValue As String = HttpUtility.UrlDecode(Utility.GetParamValueFromQuery("", sQuery, m)).Trim()
+        Dim sAction As String = Utility.GetParamValueFromQuery("", sQuery, queryStart).ToLower().Trim()
+        Dim sValue As String = HttpUtility.UrlDecode(Utility.GetParamValueFromQuery("", sQuery, queryStart)).Trim()
 
         If sAction = "" Then
             CreateDownloadItemInfo(sValue, "", "")
@@ -39,13 +39,13 @@ Partial Public Class MainForm
     ''' <summary>
     ''' 开始分析app网站
     ''' </summary>
-    ''' <param name="e"></param>
-    ''' <param name="m"></param>
+    ''' <param name="link"></param>
+    ''' <param name="queryStart"></param>
     ''' <remarks></remarks>
-    Private Sub AnalyseAppSite(ByVal e As String, ByVal m As String)
+    Private Sub AnalyseAppSite(ByVal link As String, ByVal queryStart As String)
         Dim sKey As String = ""
-        Dim bEncrypt As Boolean = CBool(IIf(e.IndexOf("") >= 0, False, True))
-        Dim sParam As String = Utility.GetParamValueFromQuery("", e, m, bEncrypt).Replace("", "")
+        Dim bEncrypt As Boolean = CBool(IIf(link.IndexOf("") >= 0, False, True))
+        Dim sParam As String = Utility.GetParamValueFromQuery("", link, queryStart, bEncrypt).Replace("", "")
         If sParam.Length = 0 Then
             ShowAnalyseFailedMessage()
             Return
@@ -53,10 +53,10 @@ Partial Public Class MainForm
         If bgwAnalyseAppSite.IsBusy Then Return
 
         Dim sQuery As String = Common.DecryptDES(sParam, sKey, sKey)
-        Dim sAppend As String = "" & Utility.GetParamValueFromQuery("", e, m)
-        Dim sUrl As String = Utility.GetParamValueFromQuery("", sQuery, m)
+        Dim sAppend As String = "" & Utility.GetParamValueFromQuery("", link, queryStart)
+        Dim sUrl As String = Utility.GetParamValueFromQuery("", sQuery, queryStart)
         sUrl &= sAppend
-        Dim sDiskUrl As String = Utility.GetParamValueFromQuery("", sQuery, m)
+        Dim sDiskUrl As String = Utility.GetParamValueFromQuery("", sQuery, queryStart)
         If sDiskUrl.Length > 0 Then
             sDiskUrl = HttpUtility.UrlDecode(sDiskUrl)
         End If
@@ -158,11 +158,11 @@ Partial Public Class MainForm
     ''' <summary>
     ''' 创建创建web下载任务
     ''' </summary>
-    ''' <param name="e"></param>
-    ''' <param name="m"></param>
-    ''' <param name="o"></param>
+    ''' <param name="url"></param>
+    ''' <param name="appName"></param>
+    ''' <param name="sourceUrl"></param>
     ''' <remarks></remarks>
-    Private Sub CreateDownloadItemInfo(ByVal e As String, ByVal m As String, ByVal o As String)
+    Private Sub CreateDownloadItemInfo(ByVal url As String, ByVal appName As String, ByVal sourceUrl As String)
         Dim oInfo As MultiThreadDownloadItemInfo
         Dim downloadingLeaf As tbTreeNode
 
@@ -172,7 +172,7 @@ Partial Public Class MainForm
         End If
 
         '建立新的下载任务
-        oInfo = CheckDownloadClass.GetNewDownloadInfo(e, "", "", m, False, "", o)
+        oInfo = CheckDownloadClass.GetNewDownloadInfo(url, "", "", appName, False, "", sourceUrl)
         CheckDownloadClass.NewTask(False, CType(Me.GetService(GetType(MultiThreadDownload)), MultiThreadDownload), oInfo, "")
 
     End Sub

@@ -10,32 +10,32 @@ Partial Public Class iPhoneUpdateForm
     Private Device As Global.Welmero.Device.iPhoneDevice
 
 #Region " 方法 "
-    Private Sub DownloadItemEvent(ByVal e As CoreFoundation.MultiThreadDownloadItem, ByVal m As Boolean)
+    Private Sub DownloadItemEvent(ByVal item As CoreFoundation.MultiThreadDownloadItem, ByVal cancelled As Boolean)
         If Me.Device Is Nothing Then Exit Sub
 
         ' A finished download is reinstalled only when the download database has an install task
         ' for this file on this device; otherwise the row is only marked as downloaded.
-        If e.ItemInfo.Status = CoreFoundation.TaskState.Finished Then
-            Dim tempidentifiers As List(Of String) = CoreFoundation.MultiThreadDownloadDB.GetInstance().Get_InstallTask_PhoneIdentifier_ByFilePath(e.ItemInfo.FilePath)
+        If item.ItemInfo.Status = CoreFoundation.TaskState.Finished Then
+            Dim tempidentifiers As List(Of String) = CoreFoundation.MultiThreadDownloadDB.GetInstance().Get_InstallTask_PhoneIdentifier_ByFilePath(item.ItemInfo.FilePath)
             If tempidentifiers IsNot Nothing AndAlso tempidentifiers.Contains(Me.Device.Identifier) Then
-                Dim tempinfo As AppUnionInfo = Me.GetAppUnionInfoByIdentifier(e.ItemInfo.Version)
+                Dim tempinfo As AppUnionInfo = Me.GetAppUnionInfoByIdentifier(item.ItemInfo.Version)
                 Dim temprow As DataGridViewRow = tempinfo.ToDataGridViewRow()
                 If temprow IsNot Nothing AndAlso temprow.Index > -1 Then
-                    Dim temppath2 As String = Me.GetInstallPackagePath(tempinfo.GetPackageInfo().Identifier, tempinfo.GetPackageInfo().Version, e.ItemInfo.FilePath)
+                    Dim temppath2 As String = Me.GetInstallPackagePath(tempinfo.GetPackageInfo().Identifier, tempinfo.GetPackageInfo().Version, item.ItemInfo.FilePath)
                     Dim temppackageinfo As CoreFoundation.PackageInfo = Global.Welmero.Device.PackageInfoReader.GetPackageInfo(temppath2)
                     ' The identifier read from the package on disk can differ from the download
                     ' item's. Then the real identifier is mapped to the item's Version in
                     ' AppVersionList, and a pipe-separated line is reported: package id|package
                     ' version|item id|item version|url.
                     If temppackageinfo.Identifier.Length > 0 Then
-                        If temppackageinfo.Identifier <> e.ItemInfo.Identifier Then
-                            Me.AppVersionList(temppackageinfo.Identifier) = e.ItemInfo.Version
-                            Dim temppath As String = e.ItemInfo.SourceUrl
+                        If temppackageinfo.Identifier <> item.ItemInfo.Identifier Then
+                            Me.AppVersionList(temppackageinfo.Identifier) = item.ItemInfo.Version
+                            Dim temppath As String = item.ItemInfo.SourceUrl
                             ' SourceUrl is preferred and Url is used only when SourceUrl is empty.
                             If temppath.Length = 0 Then
-                                temppath = e.ItemInfo.Url
+                                temppath = item.ItemInfo.Url
                             End If
-                            Dim templog As String = String.Format("{0}|{1}|{2}|{3}|{4}", temppackageinfo.Identifier, temppackageinfo.Version, e.ItemInfo.Identifier, e.ItemInfo.Version, temppath)
+                            Dim templog As String = String.Format("{0}|{1}|{2}|{3}|{4}", temppackageinfo.Identifier, temppackageinfo.Version, item.ItemInfo.Identifier, item.ItemInfo.Version, temppath)
                             Me.UploadDownloadUrlLog(templog)
                         End If
                     End If
@@ -47,20 +47,20 @@ Partial Public Class iPhoneUpdateForm
                     ' This row is found by the identifier read from the file, not the download
                     ' item's, so a renamed package still updates its own row.
                     Me.ChangeStatus(Status.Waiting, Me.GetRow(temppackageinfo.Identifier), Nothing)
-                    DownloadHelper.ReDownload(Me.Device, e.ItemInfo.Version, Me.MainAppObject, Me.Device.Identifier, temppath2, isFileSharing)
+                    DownloadHelper.ReDownload(Me.Device, item.ItemInfo.Version, Me.MainAppObject, Me.Device.Identifier, temppath2, isFileSharing)
                 Else
-                    Me.ChangeStatus(Status.Waiting, Me.GetRow(e.ItemInfo.Identifier), Nothing)
-                    DownloadHelper.ReDownload(Me.Device, e.ItemInfo.Version, Me.MainAppObject, Me.Device.Identifier, e.ItemInfo.FilePath, False)
+                    Me.ChangeStatus(Status.Waiting, Me.GetRow(item.ItemInfo.Identifier), Nothing)
+                    DownloadHelper.ReDownload(Me.Device, item.ItemInfo.Version, Me.MainAppObject, Me.Device.Identifier, item.ItemInfo.FilePath, False)
                 End If
             Else
-                Me.ChangeStatus(Status.DownloadSucceed, Me.GetRow(e.ItemInfo.Version), Nothing)
+                Me.ChangeStatus(Status.DownloadSucceed, Me.GetRow(item.ItemInfo.Version), Nothing)
             End If
-        ElseIf e.ItemInfo.IsDeleted = True Then
-            Me.ChangeStatus(Status.DownloadDeleted, Me.GetRow(e.ItemInfo.Identifier), Nothing)
-        ElseIf m AndAlso e.ItemInfo.Status <> CoreFoundation.TaskState.Finished Then
-            Me.ChangeStatus(Status.DownloadCancel, Me.GetRow(e.ItemInfo.Version), Nothing)
+        ElseIf item.ItemInfo.IsDeleted = True Then
+            Me.ChangeStatus(Status.DownloadDeleted, Me.GetRow(item.ItemInfo.Identifier), Nothing)
+        ElseIf cancelled AndAlso item.ItemInfo.Status <> CoreFoundation.TaskState.Finished Then
+            Me.ChangeStatus(Status.DownloadCancel, Me.GetRow(item.ItemInfo.Version), Nothing)
         Else
-            Me.ChangeStatus(Status.DownloadFailed, Me.GetRow(e.ItemInfo.Version), Nothing)
+            Me.ChangeStatus(Status.DownloadFailed, Me.GetRow(item.ItemInfo.Version), Nothing)
         End If
     End Sub
 
@@ -74,29 +74,29 @@ Partial Public Class iPhoneUpdateForm
     End Sub
 
     ''' <summary>
-    ''' Returns "" and drops the install task for o on this device when both packages exist and the
-    ''' comparison gives the local version or nothing. x is set only when just the file-sharing
-    ''' package exists; in every other case o is returned unchanged.
+    ''' Returns "" and drops the install task for filePath on this device when both packages exist and the
+    ''' comparison gives the local version or nothing. package is set only when just the file-sharing
+    ''' package exists; in every other case filePath is returned unchanged.
     ''' </summary>
-    Private Function GetInstallPackagePath(ByVal e As String, ByVal m As String, ByVal o As String, Optional ByRef x As CoreFoundation.PackageInfo = Nothing) As String
-        Dim temppath As String = o
-        Dim temppackageinfo As CoreFoundation.PackageInfo = GetLocalPackageInfo(e, m)
-        Dim temppackageinfo3 As CoreFoundation.PackageInfo = GetFileSharingPackageInfo(e, m)
+    Private Function GetInstallPackagePath(ByVal identifier As String, ByVal version As String, ByVal filePath As String, Optional ByRef package As CoreFoundation.PackageInfo = Nothing) As String
+        Dim temppath As String = filePath
+        Dim temppackageinfo As CoreFoundation.PackageInfo = GetLocalPackageInfo(identifier, version)
+        Dim temppackageinfo3 As CoreFoundation.PackageInfo = GetFileSharingPackageInfo(identifier, version)
         If temppackageinfo IsNot Nothing AndAlso temppackageinfo3 IsNot Nothing Then
             Dim tempversion As String = CoreFoundation.VersionCompare.CompareVersion(temppackageinfo.Version, temppackageinfo3.Version)
             If tempversion = temppackageinfo.Version OrElse tempversion.Length = 0 Then
-                CoreFoundation.MultiThreadDownloadDB.GetInstance.Remove_InstallTask(o, Me.Device.Identifier)
+                CoreFoundation.MultiThreadDownloadDB.GetInstance.Remove_InstallTask(filePath, Me.Device.Identifier)
                 Return ""
             End If
         ElseIf temppackageinfo3 IsNot Nothing Then
             temppath = temppackageinfo3.PackagePath
-            x = temppackageinfo3
+            package = temppackageinfo3
         End If
 
         Return temppath
     End Function
 
-    Private Function GetLocalPackageInfo(ByVal e As String, ByVal m As String) As CoreFoundation.PackageInfo
+    Private Function GetLocalPackageInfo(ByVal identifier As String, ByVal version As String) As CoreFoundation.PackageInfo
         Dim tempfsinfo As CoreFoundation.PackageInfo = Nothing
         Dim tempsplist As List(Of CoreFoundation.PackageInfo) = Nothing
         Dim tempver As String = ""
@@ -110,7 +110,7 @@ Partial Public Class iPhoneUpdateForm
 
         For Each t As CoreFoundation.PackageInfo In tempsplist
             ' Identifiers match here ignoring case and surrounding spaces.
-            If t.Identifier.Trim().ToLower() <> e.Trim().ToLower() Then Continue For
+            If t.Identifier.Trim().ToLower() <> identifier.Trim().ToLower() Then Continue For
 
             ' Non-jailbroken devices accept only packages whose CrackedInfo is KCrakedInfoIntegral
             ' or Normal.
@@ -121,7 +121,7 @@ Partial Public Class iPhoneUpdateForm
             ' A package is kept only when CompareVersion returns nothing or returns the package's
             ' own version. The first kept package whose file exists wins, so list order decides
             ' the choice.
-            tempver = CoreFoundation.VersionCompare.CompareVersion(m, t.Version)
+            tempver = CoreFoundation.VersionCompare.CompareVersion(version, t.Version)
             If tempver.Length > 0 Then
                 If tempver <> t.Version Then Continue For
             End If
@@ -133,7 +133,7 @@ Partial Public Class iPhoneUpdateForm
         Return tempfsinfo
     End Function
 
-    Private Function GetFileSharingPackageInfo(ByVal e As String, ByVal m As String) As CoreFoundation.PackageInfo
+    Private Function GetFileSharingPackageInfo(ByVal identifier As String, ByVal version As String) As CoreFoundation.PackageInfo
         Dim tempinfo As CoreFoundation.PackageInfo = Nothing
         Dim tempversion As String = ""
         ' The list is loaded once and cached. If loading gives Nothing, the next call tries again.
@@ -147,9 +147,9 @@ Partial Public Class iPhoneUpdateForm
 
         For Each t As CoreFoundation.PackageInfo In Me.NonJailbreakGetDownloadPackageList
             ' Unlike GetLocalPackageInfo, this match is exact and case-sensitive.
-            If t.Identifier <> e Then Continue For
+            If t.Identifier <> identifier Then Continue For
 
-            tempversion = CoreFoundation.VersionCompare.CompareVersion(m, t.Version)
+            tempversion = CoreFoundation.VersionCompare.CompareVersion(version, t.Version)
             ' Only the first entry with a matching identifier is examined. If its version test
             ' fails, Nothing is returned without trying later entries.
             If tempversion.Length <> 0 AndAlso tempversion <> t.Version Then

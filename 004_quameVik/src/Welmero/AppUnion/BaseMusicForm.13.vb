@@ -205,12 +205,12 @@ Partial Public Class BaseMusicForm
     ''' ImageList and item updates must happen on the UI thread; the image is added before the key
     ''' is set so the key resolves.
     ''' </summary>
-    Private Sub SetCacheImage(ByVal e As ListViewItem, ByVal m As Image, ByVal o As String)
+    Private Sub SetCacheImage(ByVal item As ListViewItem, ByVal image As Image, ByVal key As String)
         If Me.InvokeRequired Then
-            Me.Invoke(New UpdateListViewHandler(AddressOf Me.SetCacheImage), e, m, o)
+            Me.Invoke(New UpdateListViewHandler(AddressOf Me.SetCacheImage), item, image, key)
         Else
-            Me.imgList.Images.Add(o, m)
-            e.ImageKey = o
+            Me.imgList.Images.Add(key, image)
+            item.ImageKey = key
         End If
     End Sub
 

@@ -177,10 +177,10 @@ Namespace Welmero.AppUnion
         ''' One multi-value record for an email, phone, URL or date. m picks the contact list it
         ''' joins, and any other ItemType adds nothing.
         ''' </summary>
-        Private Sub LoadEmail(ByVal e As Object, ByVal m As ItemType)
+        Private Sub LoadEmail(ByVal values As Object, ByVal itemType As ItemType)
             Try
                 Dim item As ContactItem = New ContactItem
-                For Each i As KeyValuePair(Of Object, Object) In e
+                For Each i As KeyValuePair(Of Object, Object) In values
                     Select Case i.Key.ToString.ToLower
                         Case "id"
                             ' The "id" value is indexed, and its first element is taken as the
@@ -212,7 +212,7 @@ Namespace Welmero.AppUnion
                 ' LoadBasicInfo before any of these.
                 c = GetContact(item.ID)
                 If c Is Nothing = False Then
-                    Select Case m
+                    Select Case itemType
                         Case ItemType.Email
                             c.Emails.Add(item)
                         Case ItemType.PhoneNumber

@@ -14,13 +14,13 @@ Partial Public Class ContactForm
     Private CancelExport As Boolean
     Private frmContactConfirm As ContactConfirm
 
-    Private Function GetImage(ByVal e As System.Drawing.Image, ByVal m As String)
+    Private Function GetImage(ByVal image As System.Drawing.Image, ByVal caption As String)
         Dim bmpImage As New Bitmap(picImage.Width, picImage.Height)
         Dim iwidth As Integer = 0, iHeight As Integer = 0
         Dim Graphic As Graphics = Graphics.FromImage(bmpImage)
         Dim MsSize As SizeF
 
-        MsSize = Graphic.MeasureString(m, Me.Font, e.PhysicalDimension, StringFormat.GenericTypographic, iwidth, iHeight)
+        MsSize = Graphic.MeasureString(caption, Me.Font, image.PhysicalDimension, StringFormat.GenericTypographic, iwidth, iHeight)
 
         ' The caption is centred horizontally and sits 6 px above the bottom edge, e.g. width 100
         ' and text width 40 give x = 30.
@@ -30,9 +30,9 @@ Partial Public Class ContactForm
 
         ' Source and destination rectangles are equal, so the image is drawn at 1:1 in pixels and
         ' cropped to the box, not scaled.
-        Graphic.DrawImage(e, New Rectangle(0, 0, bmpImage.Width, bmpImage.Height), New Rectangle(0, 0, bmpImage.Width, bmpImage.Height), GraphicsUnit.Pixel)
+        Graphic.DrawImage(image, New Rectangle(0, 0, bmpImage.Width, bmpImage.Height), New Rectangle(0, 0, bmpImage.Width, bmpImage.Height), GraphicsUnit.Pixel)
 
-        DrawStroke(Graphic, m, Me.Font, Brushes.White, iwidth, iHeight)
+        DrawStroke(Graphic, caption, Me.Font, Brushes.White, iwidth, iHeight)
         Graphic.Dispose()
 
         Return bmpImage

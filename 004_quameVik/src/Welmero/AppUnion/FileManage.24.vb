@@ -26,9 +26,9 @@ Partial Public Class FileManage : Inherits Welmero.Components.tbBaseGuiForm
     ''' Runs on the UI thread because it edits tree nodes and list items. Calls from other threads
     ''' are re-posted through Invoke with the same arguments.
     ''' </summary>
-    Private Sub LoadPathTree(ByVal e As ThreadPara, ByVal m As TreeNode)
+    Private Sub LoadPathTree(ByVal para As ThreadPara, ByVal parentNode As TreeNode)
         If Me.InvokeRequired Then
-            Me.Invoke(New LoadPathTreeCallBack(AddressOf LoadPathTree), New Object() {e, m})
+            Me.Invoke(New LoadPathTreeCallBack(AddressOf LoadPathTree), New Object() {para, parentNode})
         Else
             Dim rootName As String = String.Empty
             Dim rootFullName As String = String.Empty
@@ -36,14 +36,14 @@ Partial Public Class FileManage : Inherits Welmero.Components.tbBaseGuiForm
             ' repainted fewer times. rootName and rootFullName are reused for every node and are
             ' read only when GetRealName returns True.
             Dim SetDic As New Dictionary(Of TreeNode, String)
-            If e.Path = idevice.iPath.SystemApplictionFolder Then
-                For Each p As TreeNode In m.Nodes
-                    If m.Nodes.Count > 0 Then
-                        If Me.GetRealName(CStr(p.Tag), rootName, rootFullName, e.LoadIcon) Then
+            If para.Path = idevice.iPath.SystemApplictionFolder Then
+                For Each p As TreeNode In parentNode.Nodes
+                    If parentNode.Nodes.Count > 0 Then
+                        If Me.GetRealName(CStr(p.Tag), rootName, rootFullName, para.LoadIcon) Then
                             If p.Text <> rootName Then
                                 SetDic.Add(p, rootName)
                             End If
-                            If e.LoadDetail AndAlso Me.dtlView.Items.ContainsKey(p.Tag) Then
+                            If para.LoadDetail AndAlso Me.dtlView.Items.ContainsKey(p.Tag) Then
                                 Dim dtlitem As ListViewItem = dtlView.Items(p.Tag)
                                 dtlitem.Text = rootName
                                 Me.SyncDtlView(dtlitem, p.Name, rootFullName)
@@ -72,20 +72,20 @@ Partial Public Class FileManage : Inherits Welmero.Components.tbBaseGuiForm
                 For Each k As TreeNode In SetDic.Keys
                     k.Text = SetDic(k)
                 Next
-            ElseIf e.Path.Contains(idevice.iPath.UserApplictionFolder) OrElse e.Path.StartsWith("<path prefix>") Then
-                For Each p As TreeNode In m.Nodes
-                    If m.Nodes.Count > 0 Then
+            ElseIf para.Path.Contains(idevice.iPath.UserApplictionFolder) OrElse para.Path.StartsWith("<path prefix>") Then
+                For Each p As TreeNode In parentNode.Nodes
+                    If parentNode.Nodes.Count > 0 Then
 
                         ' For user apps, the display name is read from each ".tb" entry inside the
                         ' node's folder instead of from the folder itself.
                         For Each sy As String In idevice.GetFiles(CStr(p.Tag), True)
                             If sy.ToLower().EndsWith(".tb") Then
                                 Dim realPath As String = CStr(p.Tag) & "\" & sy
-                                If Me.GetRealName(realPath, rootName, rootFullName, e.LoadIcon) Then
+                                If Me.GetRealName(realPath, rootName, rootFullName, para.LoadIcon) Then
                                     If p.Text <> rootName Then
                                         SetDic.Add(p, rootName)
                                     End If
-                                    If e.LoadDetail AndAlso Me.dtlView.Items.ContainsKey(p.Name) Then
+                                    If para.LoadDetail AndAlso Me.dtlView.Items.ContainsKey(p.Name) Then
                                         Dim dtlitem As ListViewItem = dtlView.Items(CStr(p.Tag))
                                         dtlitem.Text = rootName
                                         Me.SyncDtlView(dtlitem, realPath, rootFullName)

@@ -253,9 +253,9 @@ Namespace Welmero.AppUnion
         ''' The text is assigned only when it differs, so an unchanged label leaves the node
         ''' untouched.
         ''' </summary>
-        Private Sub SetPath(ByVal e As TreeNode, ByVal m As String)
-            If e.Text <> m Then
-                e.Text = m
+        Private Sub SetPath(ByVal node As TreeNode, ByVal text As String)
+            If node.Text <> text Then
+                node.Text = text
             End If
         End Sub
 

@@ -25,7 +25,7 @@ Partial Public Class FileManage
     Private Delegate Sub SelectItemHandler()
     Private Delegate Sub RefreshControlStateHandler(ByVal isSearching As Boolean)
     Private Delegate Sub ProgressHanlder(ByVal FileName As String, ByVal CurrentSize As Long, ByVal TotalSize As Long, ByVal action As ProgressAction)
-    Private Delegate Sub LoadPathTreeCallBack(ByVal e As ThreadPara, ByVal m As TreeNode)
+    Private Delegate Sub LoadPathTreeCallBack(ByVal para As ThreadPara, ByVal parentNode As TreeNode)
     Private Delegate Sub HideProgressPanelDelegate(ByVal hidden As Boolean)
     Private Delegate Function GetSelectedNodeDelegate() As TreeNode()
     Private Delegate Sub FileManageInvokeClearChildle(ByVal e As TreeNode)

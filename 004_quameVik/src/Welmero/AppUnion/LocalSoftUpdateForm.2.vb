@@ -27,11 +27,11 @@ Partial Public Class LocalSoftUpdateForm
     ''' Appends the columns to the given grid, names it m and places it in pnlContainer. Columns are
     ''' added, not replaced, so a grid should go through here only once.
     ''' </summary>
-    Private Sub SetListViewStyle(ByVal e As DataGridView, ByVal m As String)
+    Private Sub SetListViewStyle(ByVal grid As DataGridView, ByVal gridName As String)
         Dim other As DataGridViewCellStyle
         Dim Downloaded0Style As DataGridViewCellStyle
         Dim dataGridViewTextBoxColumn As tbDataGridViewTextBoxColumn
-        With e
+        With grid
             other = New DataGridViewCellStyle
             ' All three channels are 242, a light gray; the casts still give the integer 242.
             other.BackColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
@@ -51,7 +51,7 @@ Partial Public Class LocalSoftUpdateForm
             ' Layout is suspended while the seven columns are added, so the grid lays out once at
             ' ResumeLayout.
             .SuspendLayout()
-            .Name = m
+            .Name = gridName
             .ScrollBars = System.Windows.Forms.ScrollBars.Vertical
             .RowTemplate.Height = 50
             ' The grid is read-only, so clicks reach the code only through the CellClick handler
@@ -68,9 +68,9 @@ Partial Public Class LocalSoftUpdateForm
 
             ' Removing before adding keeps exactly one CellClick subscription even if this grid
             ' passes through here again; removing a handler that was never attached does nothing.
-            RemoveHandler e.CellClick, AddressOf Me.DgvMain_CellMouseDown
-            AddHandler e.CellClick, AddressOf Me.DgvMain_CellMouseDown
-            Me.pnlContainer.Controls.Add(e)
+            RemoveHandler grid.CellClick, AddressOf Me.DgvMain_CellMouseDown
+            AddHandler grid.CellClick, AddressOf Me.DgvMain_CellMouseDown
+            Me.pnlContainer.Controls.Add(grid)
             .ResumeLayout()
         End With
     End Sub

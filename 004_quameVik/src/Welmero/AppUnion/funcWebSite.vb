@@ -166,15 +166,15 @@ Public Class funcWebSite
         End If
     End Sub
 
-    Private Sub RecurDisplayDLInfo(ByVal e As tbTreeNode, ByVal m As String)
+    Private Sub RecurDisplayDLInfo(ByVal node As tbTreeNode, ByVal text As String)
         ' Off the UI thread, this re-enters itself through Invoke, where InvokeRequired is then
         ' false.
-        If Not e.InvokeRequired Then
+        If Not node.InvokeRequired Then
             ' Tooltip sits 10 px inside the right edge, vertically centred, and stays for 3000 ms.
-            e.ShowToolTip(m, e.Width - 10, CInt(e.Height / 2), 3000)
+            node.ShowToolTip(text, node.Width - 10, CInt(node.Height / 2), 3000)
         Else
             Dim displayHandler As New DisplayDLInfoHandler(AddressOf RecurDisplayDLInfo)
-            e.Invoke(displayHandler, New Object() {e, m})
+            node.Invoke(displayHandler, New Object() {node, text})
             Exit Sub
         End If
     End Sub

@@ -8,31 +8,31 @@ Namespace Welmero.AppUnion
         Private dgvSoftwareList As Welmero.Components.tbDataGridView
         Private Locker As Object
 
-        Private Delegate Sub DelegateSetGridLoadingVisible(ByVal e As Boolean, ByVal m As Boolean)
-        Private Sub SetGridLoadingVisible(ByVal e As Boolean, Optional ByVal m As Boolean = True)
+        Private Delegate Sub DelegateSetGridLoadingVisible(ByVal loading As Boolean, ByVal withPanel As Boolean)
+        Private Sub SetGridLoadingVisible(ByVal loading As Boolean, Optional ByVal withPanel As Boolean = True)
             If Me.InvokeRequired Then
                 ' BeginInvoke queues the call and returns at once. Both arguments are passed
                 ' explicitly because the delegate has no optional parameter.
-                Me.BeginInvoke(New DelegateSetGridLoadingVisible(AddressOf SetGridLoadingVisible), e, m)
+                Me.BeginInvoke(New DelegateSetGridLoadingVisible(AddressOf SetGridLoadingVisible), loading, withPanel)
             Else
 
-                Me.btnUninstall.Enabled = Not e
+                Me.btnUninstall.Enabled = Not loading
 
-                ' With m False only the buttons change. The loading panel and grid layout are left
-                ' alone, so pair True/False calls with the same m to keep SuspendLayout and
+                ' With withPanel False only the buttons change. The loading panel and grid layout are left
+                ' alone, so pair True/False calls with the same withPanel to keep SuspendLayout and
                 ' ResumeLayout balanced.
-                If m Then
-                    Me.pnlLoading.Visible = e
+                If withPanel Then
+                    Me.pnlLoading.Visible = loading
                     Me.lblLoading.Text = Me.Language.GetString(&HCE004)
-                    If e Then
+                    If loading Then
                         Me.dgvSoftwareList.SuspendLayout()
                     Else
                         Me.dgvSoftwareList.ResumeLayout()
                     End If
                 End If
 
-                Me.btnRefresh.Enabled = Not e
-                Me.btnSearch.Enabled = Not e
+                Me.btnRefresh.Enabled = Not loading
+                Me.btnSearch.Enabled = Not loading
             End If
 
         End Sub

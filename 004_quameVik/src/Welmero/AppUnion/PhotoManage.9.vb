@@ -16,58 +16,58 @@ Partial Public Class PhotoManage
 
     ''' <summary>
     ''' Each call advances cameraFileIndex once, so a thumbnail and its copy share one counter value and differ
-    ''' only in the category passed to GetCameraFileName. An empty m still uses up a number and returns an
+    ''' only in the category passed to GetCameraFileName. An empty listName still uses up a number and returns an
     ''' empty list.
     ''' </summary>
-    Private Function NewCameraFilePaths(ByVal e As String, ByVal m As String, ByRef o As List(Of String)) As List(Of String)
+    Private Function NewCameraFilePaths(ByVal sourceFile As String, ByVal listName As String, ByRef fullCopies As List(Of String)) As List(Of String)
 Dim strPhoneThumbTest As String
 Dim strPhoneOrginFileTest As String
 Dim listTest As List(Of String)
 listTest = New List(Of String)
 cameraFileIndex = (cameraFileIndex + 1)
-If Not (m.Length <= 0) Then
-If m.StartsWith("AlbumList", StringComparison.OrdinalIgnoreCase) Then
+If Not (listName.Length <= 0) Then
+If listName.StartsWith("AlbumList", StringComparison.OrdinalIgnoreCase) Then
 strPhoneThumbTest = deviceCacheFolder + GetCameraFileName( _
  CType(3, CameraFile.FileKind), cameraFileIndex)
 strPhoneOrginFileTest = deviceCacheFolder + GetCameraFileName( _
  CType(1, CameraFile.FileKind), cameraFileIndex)
 ' Album and movie lists get 150x150 thumbnails; full-screen and all other lists get 75x75.
-Welmero.CoreFoundation.Utility.CreateThumbnail(e, strPhoneThumbTest, New Size(150, 150), True)
-File.Copy(e, strPhoneOrginFileTest, True)
+Welmero.CoreFoundation.Utility.CreateThumbnail(sourceFile, strPhoneThumbTest, New Size(150, 150), True)
+File.Copy(sourceFile, strPhoneOrginFileTest, True)
 listTest.Add(strPhoneThumbTest)
 listTest.Add(strPhoneOrginFileTest)
-' o receives only the full copies, while the returned list holds every thumbnail/copy pair in the
+' fullCopies receives only the full copies, while the returned list holds every thumbnail/copy pair in the
 ' order written.
-o.Add(strPhoneOrginFileTest)
-ElseIf m.StartsWith("FullScreenList", StringComparison.OrdinalIgnoreCase) Then
+fullCopies.Add(strPhoneOrginFileTest)
+ElseIf listName.StartsWith("FullScreenList", StringComparison.OrdinalIgnoreCase) Then
 Dim strPhoneThumbTest_Thumb As String
 Dim strPhoneFileTest_Thumb As String
 strPhoneThumbTest_Thumb = deviceCacheFolder + GetCameraFileName( _
  CType(2, CameraFile.FileKind), cameraFileIndex)
 strPhoneFileTest_Thumb = deviceCacheFolder + GetCameraFileName( _
  CType(0, CameraFile.FileKind), cameraFileIndex)
-Welmero.CoreFoundation.Utility.CreateThumbnail(e, strPhoneThumbTest_Thumb, New Size(75, 75), True)
-File.Copy(e, strPhoneFileTest_Thumb, True)
+Welmero.CoreFoundation.Utility.CreateThumbnail(sourceFile, strPhoneThumbTest_Thumb, New Size(75, 75), True)
+File.Copy(sourceFile, strPhoneFileTest_Thumb, True)
 listTest.Add(strPhoneThumbTest_Thumb)
 listTest.Add(strPhoneFileTest_Thumb)
-o.Add(strPhoneFileTest_Thumb)
-ElseIf (m.StartsWith("MovieList", StringComparison.OrdinalIgnoreCase) _
- OrElse m.StartsWith("MusicVideoList", StringComparison.OrdinalIgnoreCase)) _
+fullCopies.Add(strPhoneFileTest_Thumb)
+ElseIf (listName.StartsWith("MovieList", StringComparison.OrdinalIgnoreCase) _
+ OrElse listName.StartsWith("MusicVideoList", StringComparison.OrdinalIgnoreCase)) _
  OrElse _
- m.StartsWith("PodcastList", StringComparison.OrdinalIgnoreCase) _
- OrElse m.StartsWith("TvShowList", StringComparison.OrdinalIgnoreCase) Then
+ listName.StartsWith("PodcastList", StringComparison.OrdinalIgnoreCase) _
+ OrElse listName.StartsWith("TvShowList", StringComparison.OrdinalIgnoreCase) Then
 Dim strPhoneThumb As String
 Dim strPhoneOrginFile As String
 strPhoneThumb = deviceCacheFolder + GetCameraFileName( _
  CType(3, CameraFile.FileKind), cameraFileIndex)
 strPhoneOrginFile = deviceCacheFolder + GetCameraFileName( _
  CType(1, CameraFile.FileKind), cameraFileIndex)
-Welmero.CoreFoundation.Utility.CreateThumbnail(e, strPhoneThumb, New Size(150, 150), True)
+Welmero.CoreFoundation.Utility.CreateThumbnail(sourceFile, strPhoneThumb, New Size(150, 150), True)
 Application.DoEvents()
-File.Copy(e, strPhoneOrginFile, True)
+File.Copy(sourceFile, strPhoneOrginFile, True)
 listTest.Add(strPhoneThumb)
 listTest.Add(strPhoneOrginFile)
-o.Add(strPhoneOrginFile)
+fullCopies.Add(strPhoneOrginFile)
 ' Devices below version 500 also get a second, 75x75 pair for these media lists, so four paths are
 ' returned instead of two.
 If photoDevice.VersionNumber < 500 Then
@@ -77,13 +77,13 @@ strPhoneThumb075 = deviceCacheFolder + GetCameraFileName( _
  CType(2, CameraFile.FileKind), cameraFileIndex)
 strPhoneOrginFile075 = deviceCacheFolder + GetCameraFileName( _
  CType(0, CameraFile.FileKind), cameraFileIndex)
-Welmero.CoreFoundation.Utility.CreateThumbnail(e, strPhoneThumb075, New Size(75, 75), True)
+Welmero.CoreFoundation.Utility.CreateThumbnail(sourceFile, strPhoneThumb075, New Size(75, 75), True)
 Application.DoEvents()
-File.Copy(e, strPhoneOrginFile075, True)
+File.Copy(sourceFile, strPhoneOrginFile075, True)
 Application.DoEvents()
 listTest.Add(strPhoneThumb075)
 listTest.Add(strPhoneOrginFile075)
-o.Add(strPhoneOrginFile075)
+fullCopies.Add(strPhoneOrginFile075)
 End If
 Else
 Dim strPhoneThumb_Thumb As String
@@ -92,11 +92,11 @@ strPhoneThumb_Thumb = deviceCacheFolder + GetCameraFileName( _
  CType(2, CameraFile.FileKind), cameraFileIndex)
 strPhoneOrginFile_Thumb = deviceCacheFolder + GetCameraFileName( _
  CType(0, CameraFile.FileKind), cameraFileIndex)
-Welmero.CoreFoundation.Utility.CreateThumbnail(e, strPhoneThumb_Thumb, New Size(75, 75), True)
-File.Copy(e, strPhoneOrginFile_Thumb, True)
+Welmero.CoreFoundation.Utility.CreateThumbnail(sourceFile, strPhoneThumb_Thumb, New Size(75, 75), True)
+File.Copy(sourceFile, strPhoneOrginFile_Thumb, True)
 listTest.Add(strPhoneThumb_Thumb)
 listTest.Add(strPhoneOrginFile_Thumb)
-o.Add(strPhoneOrginFile_Thumb)
+fullCopies.Add(strPhoneOrginFile_Thumb)
 End If
 End If
 Application.DoEvents()

@@ -37,8 +37,8 @@ Namespace Welmero.AppUnion
 
         End Sub
 
-        Private Delegate Sub DelegateSetGridAppInfo(ByVal e As FileSharingPackageInfo, ByVal m As Integer, ByVal o As Integer)
-        Private Sub DelegateSetFileSharingSoftwareGridAppInfo(ByVal e As FileSharingPackageInfo, ByVal m As Integer, ByVal o As Integer)
+        Private Delegate Sub DelegateSetGridAppInfo(ByVal package As FileSharingPackageInfo, ByVal current As Integer, ByVal total As Integer)
+        Private Sub DelegateSetFileSharingSoftwareGridAppInfo(ByVal package As FileSharingPackageInfo, ByVal current As Integer, ByVal total As Integer)
             ' InvokeRequired is False while the form has no window handle, so without this wait
             ' the grid would be touched from the worker thread. The loop blocks the caller until
             ' the handle exists.
@@ -50,18 +50,18 @@ Namespace Welmero.AppUnion
                 If Me.InvokeRequired Then
                     ' Invoke is synchronous, so the worker waits here until the row has been added
                     ' or updated.
-                    Me.Invoke(New DelegateSetGridAppInfo(AddressOf DelegateSetFileSharingSoftwareGridAppInfo), e, m, o)
+                    Me.Invoke(New DelegateSetGridAppInfo(AddressOf DelegateSetFileSharingSoftwareGridAppInfo), package, current, total)
                 Else
                     ' A Nothing package leaves the grid unchanged.
-                    If e Is Nothing = True Then
+                    If package Is Nothing = True Then
                         Exit Sub
                     End If
 
                     Dim icon As Image = Nothing
-                    If e.AppIcon IsNot Nothing Then
+                    If package.AppIcon IsNot Nothing Then
                         ' Clone gives the grid its own Image instance instead of sharing
-                        ' e.AppIcon.
-                        icon = e.AppIcon.Clone
+                        ' package.AppIcon.
+                        icon = package.AppIcon.Clone
                     End If
                     If icon Is Nothing Then
                         icon = My.Resources.download_software_40
@@ -71,8 +71,8 @@ Namespace Welmero.AppUnion
                     ' is added before another update can search for it.
                     SyncLock Me.Locker
                         Dim index As Integer = -1
-                        If Me.GetRowIndex(e, index) = False Then
-                            Me.dgvSoftwareList.Rows.Insert(Me.dgvSoftwareList.Rows.Count, icon, e.Name + " " + e.Version, e.AppleId & "\" & e.Identifier, e.AppDiskUsageDisplay, e.AppDocomentDiskUsageDisplay, Me.Language.GetString(&HCF6CC), Me.Language.GetString(&HCF70F), -1, "", e.PackageType.ToString, "", "")
+                        If Me.GetRowIndex(package, index) = False Then
+                            Me.dgvSoftwareList.Rows.Insert(Me.dgvSoftwareList.Rows.Count, icon, package.Name + " " + package.Version, package.AppleId & "\" & package.Identifier, package.AppDiskUsageDisplay, package.AppDocomentDiskUsageDisplay, Me.Language.GetString(&HCF6CC), Me.Language.GetString(&HCF70F), -1, "", package.PackageType.ToString, "", "")
                             ' The row was inserted at position Count, so it is now the last row.
                             Dim row As Welmero.Components.tbDataGridViewRow = Me.dgvSoftwareList.Rows(Me.dgvSoftwareList.Rows.Count - 1)
 
@@ -80,11 +80,11 @@ Namespace Welmero.AppUnion
                             ' Only user packages keep the uninstall button enabled. Other types
                             ' get the button disabled and the progress cell's failed text set
                             ' instead.
-                            If e.PackageType <> PackageType.User Then
+                            If package.PackageType <> PackageType.User Then
                                 buttonColumn.Enabled = False
                                 CType(row.Cells(&HC43C7), Components.tbDataGridViewProgressCell).tbInstallFailedText = Me.Language.GetString(&HCF7A0)
                             End If
-                            row.Cells(&H323C2).Tag = e
+                            row.Cells(&H323C2).Tag = package
                             row.Tag = &H14000000
                         Else
                             ' The index is rechecked against the current row count before it is
@@ -95,33 +95,33 @@ Namespace Welmero.AppUnion
                                 Dim cells As DataGridViewCellCollection = row.Cells
                                 cells(&HC42C8).Value = icon
 
-                                If cells(&HC42C6).Value <> e.Name Then
-                                    cells(&HC42C4).Value = e.Name + " " + e.Version
+                                If cells(&HC42C6).Value <> package.Name Then
+                                    cells(&HC42C4).Value = package.Name + " " + package.Version
                                 End If
 
-                                If cells(&HC42C3).Value <> e.AppleId Then
-                                    cells(&HC4352).Value = e.AppleId + "\" + e.Identifier
+                                If cells(&HC42C3).Value <> package.AppleId Then
+                                    cells(&HC4352).Value = package.AppleId + "\" + package.Identifier
                                 End If
 
-                                If cells(&HC42CB).Value <> e.AppDiskUsageDisplay Then
-                                    cells(&HC4344).Value = e.AppDiskUsageDisplay
+                                If cells(&HC42CB).Value <> package.AppDiskUsageDisplay Then
+                                    cells(&HC4344).Value = package.AppDiskUsageDisplay
                                 End If
 
-                                If cells(&HC4342).Value <> e.AppDocomentDiskUsageDisplay Then
-                                    cells(&HC4362).Value = e.AppDocomentDiskUsageDisplay
+                                If cells(&HC4342).Value <> package.AppDocomentDiskUsageDisplay Then
+                                    cells(&HC4362).Value = package.AppDocomentDiskUsageDisplay
                                 End If
 
-                                row.Cells(&HC4316).Tag = e
+                                row.Cells(&HC4316).Tag = package
                                 row.Tag = &H14000000
                             End If
                         End If
 
                     End SyncLock
 
-                    ' The progress text is only updated while loading is shown. m and o fill the
+                    ' The progress text is only updated while loading is shown. current and total fill the
                     ' first two placeholders of the format string.
                     If Me.pnlLoading.Visible = True Then
-                        Me.lblLoading.Text = String.Format(Me.Language.GetString(&HCFA02), m, o, "")
+                        Me.lblLoading.Text = String.Format(Me.Language.GetString(&HCFA02), current, total, "")
                     End If
                     ' DoEvents lets the grid repaint between single-row updates.
                     Application.DoEvents()

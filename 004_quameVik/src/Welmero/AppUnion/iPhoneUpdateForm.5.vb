@@ -15,15 +15,15 @@ Partial Public Class iPhoneUpdateForm
     Dim _device As iPhoneDevice
     ''' <summary>
     ''' Maps one status onto the row's result button and progress cell. A Nothing row is ignored.
-    ''' The argument o is read only for InstallUnSucceed, Transfering, Installing and
+    ''' The argument args is read only for InstallUnSucceed, Transfering, Installing and
     ''' InstallSucceed.
     ''' </summary>
-    Private Sub _registerInstallapphelper(ByVal e As Status, ByVal m As DataGridViewRow, Optional ByVal o As InstallArgs = Nothing)
-        If m Is Nothing Then Exit Sub
-        Dim _InstallResultButton As tbDataGridViewButtonCell = m.Cells(tbInstallResultCol.Name)
-        Dim _processbar As tbDataGridViewProgressCell = m.Cells(tbOperationCol.Name)
+    Private Sub _registerInstallapphelper(ByVal state As Status, ByVal row As DataGridViewRow, Optional ByVal args As InstallArgs = Nothing)
+        If row Is Nothing Then Exit Sub
+        Dim _InstallResultButton As tbDataGridViewButtonCell = row.Cells(tbInstallResultCol.Name)
+        Dim _processbar As tbDataGridViewProgressCell = row.Cells(tbOperationCol.Name)
         Dim packageName As String
-        Select Case e
+        Select Case state
             Case Status.DownloadFailed
                 If Not _InstallResultButton.Enabled Then
                     _InstallResultButton.Enabled = True
@@ -46,8 +46,8 @@ Partial Public Class iPhoneUpdateForm
                 End If
                 SetButtonCellEnable(_InstallResultButton, False)
                 SetCellEnable(_processbar, False)
-                _processbar.tbInstallFailedText = o.ErrorMsg
-                MultiThreadDownloadDB.GetInstance.Delete_InstallTask(o.FailFilePath, _device.Identifier)
+                _processbar.tbInstallFailedText = args.ErrorMsg
+                MultiThreadDownloadDB.GetInstance.Delete_InstallTask(args.FailFilePath, _device.Identifier)
             Case Status.DownloadDeleted
                 If Not _InstallResultButton.Enabled Then
                     _InstallResultButton.Enabled = True
@@ -73,7 +73,7 @@ Partial Public Class iPhoneUpdateForm
                 _InstallResultButton.Value = Language.GetString("transbegin")
                 SetButtonCellEnable(_InstallResultButton, True)
                 _processbar.tbIsWaiting = False
-                _processbar.Value = o.TransferProgress
+                _processbar.Value = args.TransferProgress
                 _processbar.tbLeftFileSize = ""
             Case Status.Installing
                 ' Busy states disable the button so the click handler ignores clicks until a final
@@ -82,9 +82,9 @@ Partial Public Class iPhoneUpdateForm
                     _InstallResultButton.Enabled = False
                 End If
                 _InstallResultButton.tbIsShowAlayse = True
-                ' Installing expects o to be an InstallApplicationEventArgs. The conversion is
+                ' Installing expects args to be an InstallApplicationEventArgs. The conversion is
                 ' checked only at run time.
-                Dim installArg As InstallApplicationEventArgs = o.InstallApplicationEventArgs
+                Dim installArg As InstallApplicationEventArgs = args.InstallApplicationEventArgs
                 Select Case installArg.InstallProgress
                     Case InstallapplicationProgress.EndTransfer
                         SetCellEnable(_processbar, True)
@@ -97,24 +97,24 @@ Partial Public Class iPhoneUpdateForm
                         _InstallResultButton.Value = Language.GetString("install_success")
                     Case InstallapplicationProgress.Transfer
                     Case InstallapplicationProgress.UnSignature
-                        If (o.ErrorMsg.Length > 0) Then
+                        If (args.ErrorMsg.Length > 0) Then
                             _processbar.tbIsInstallFailed = True
-                            _processbar.tbInstallFailedText = o.ErrorMsg
+                            _processbar.tbInstallFailedText = args.ErrorMsg
                         End If
                 End Select
             Case Status.InstallSucceed
                 ' Read the identifier before the row leaves the grid. It is the key into
                 ' CurrentInstallApps.
-                packageName = CStr(m.Cells(tbIdentifierCol.Name).Value)
+                packageName = CStr(row.Cells(tbIdentifierCol.Name).Value)
                 If CurrentInstallApps.ContainsKey(packageName) Then
                     CurrentInstallApps.Remove(packageName)
                 End If
                 ' The row is removed before the status strip is refreshed, so the strip text
                 ' reflects the shorter list.
-                _uIDataGridView.RemoveRow(CType(m, tbDataGridViewRow))
+                _uIDataGridView.RemoveRow(CType(row, tbDataGridViewRow))
                 ' The stored install task is deleted on success and on InstallUnSucceed, keyed by
                 ' the failed file path and this device's identifier.
-                MultiThreadDownloadDB.GetInstance.Delete_InstallTask(o.FailFilePath, _device.Identifier)
+                MultiThreadDownloadDB.GetInstance.Delete_InstallTask(args.FailFilePath, _device.Identifier)
                 SetStatusStripText()
                 _processbar.tbIsWaiting = False
             Case Status.Waiting

@@ -4,7 +4,7 @@ using System.Windows.Forms;
 using PlayCountSync;
 using SharePodLib;
 using TimestampRecords;
-using Mn8efmuVQGtln3V11bm;
+using SharePodLib.Parsers.iTunesDB.MHSD;
 using SharePodLib.DataTypes;
 using SharePodLib.Parsers;
 using SharePodLib.Parsers.iTunesDB;
@@ -23,18 +23,18 @@ namespace PlayCountSync {
             }
             // Records are paired with library tracks by position, so a count mismatch skips the
             // whole sync.
-            if (trackRecords.RecordCount() != database.czw.Count){
+            if (trackRecords.RecordCount() != database.Tracks.Count){
                 return;
             }
 
             int index = 0;
             foreach (TimestampedRecord record in trackRecords.GetRecords()){
-                Track track = database.czw[index];
+                Track track = database.Tracks[index];
 
                 // A positive count is added to the track's play count and the record's timestamp
                 // becomes its last-played date; zero leaves both alone.
-                if (record.nyed1eYOX() > 0){
-                    track.PlayCount += (uint)record.nyed1eYOX();
+                if (record.GetPlayCount() > 0){
+                    track.PlayCount += (uint)record.GetPlayCount();
                     track.DateLastPlayed = new IPodDateTime(record.Timestamp());
                 }
 

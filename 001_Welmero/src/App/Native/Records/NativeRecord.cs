@@ -10,7 +10,7 @@ namespace App.Native.Records
     {
         public IntPtr Handle;
 
-        public iHmVFEx1D7LD03wkkwa.ESF8YcxjtVjNS0bO4LN Kind;
+        public Welmero.Device.ConnectNotificationMessage Kind;
 
         public IntPtr Context;
     }

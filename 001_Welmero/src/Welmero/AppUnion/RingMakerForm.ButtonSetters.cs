@@ -34,52 +34,52 @@ namespace Welmero.AppUnion
         /// unchanged.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonMouseThreeStateImage(object a, object b) { ((tbButton)((tbButton)a)).tbMouseImageThreeState = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonShadowColor(object a, Color b) { ((tbButton)((tbButton)a)).tbShadowColor = (Color)(Color)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonShadowOffset(object a, Point b) { ((tbButton)((tbButton)a)).tbShadowOffset = (Point)(Point)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonLabelText(object a, object b) { ((tbButton)((tbButton)a)).tbText = (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonTextAlignment(object a, ContentAlignment b) { ((tbButton)((tbButton)a)).tbTextAlign = (ContentAlignment)(ContentAlignment)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonTextFont(object a, object b) { ((tbButton)((tbButton)a)).tbTextFont = (Font)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonToolTipText(object a, object b) { ((tbButton)((tbButton)a)).tbToolTip = (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonToolTipColor(object a, Color b) { ((tbButton)((tbButton)a)).tbToolTipColor = (Color)(Color)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void AddControlClickHandler(object a, object b) { ((Control)a).Click += (EventHandler)(EventHandler)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void BindButtonToForm(object a, object b) { ((tbButton)((tbButton)a)).BindingForm = (Form)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonEnabledState(object a, bool b) { ((tbButton)((tbButton)a)).Enabled = (bool)(bool)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetControlTag(object a, object b) { ((Control)a).Tag = (object)(object)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonAdriftIconOnHover(object a, bool b) { ((tbButton)((tbButton)a)).tbAdriftIconWhenHover = (bool)(bool)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonAutoSizeEx(object a, bool b) { ((tbButton)((tbButton)a)).tbAutoSizeEx = (bool)(bool)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonBadgeOffset(object a, Point b) { ((tbButton)((tbButton)a)).tbBadgeNumberOffset = (Point)(Point)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonIconImage(object a, object b) { ((tbButton)((tbButton)a)).tbIconImage = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonIconMore(object a, bool b) { ((tbButton)((tbButton)a)).tbIconMore = (bool)(bool)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonIconMouseLeaveImage(object a, object b) { ((tbButton)((tbButton)a)).tbIconMouseLeave = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonDisabledImage(object a, object b) { ((tbButton)((tbButton)a)).tbImageDisabled = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object LookupResource(object a, object b) { return (object)((ResourceManager)a).GetObject((string)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonMouseDownImage(object a, object b) { ((tbButton)((tbButton)a)).tbImageMouseDown = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonMouseHoverImage(object a, object b) { ((tbButton)((tbButton)a)).tbImageMouseHover = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetButtonCenterImageResource() { return (object)global::Welmero.Components.My.Resources.Resources.ImageEdit_Button_Center; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonShadowEnabled(object a, bool b) { ((tbButton)((tbButton)a)).tbShadow = (bool)(bool)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonToolTipVisible(object a, bool b) { ((tbButton)((tbButton)a)).tbShowToolTipOnButton = (bool)(bool)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonToolTipFont(object a, object b) { ((tbButton)((tbButton)a)).tbToolTipFont = (Font)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonIconMouseHoverImage(object a, object b) { ((tbButton)((tbButton)a)).tbIconMouseHover = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonSplitText(object a, object b) { ((tbButton)((tbButton)a)).tbSplit = (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static Color GetBlackColor() { return (Color)Color.Black; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonTextColor(object a, Color b) { ((tbButton)((tbButton)a)).tbTextColor = (Color)(Color)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonIconThreeStateImage(object a, object b) { ((tbButton)((tbButton)a)).tbIconThreeState = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonMouseLeaveImage(object a, object b) { ((tbButton)((tbButton)a)).tbImageMouseLeave = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetCheckBoxChecked(object a, bool b) { ((CheckBox)((CheckBox)a)).Checked = (bool)(bool)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetCheckBoxState(object a, CheckState b) { ((CheckBox)((CheckBox)a)).CheckState = (CheckState)(CheckState)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetVisualStyleBackColorUsage(object a, bool b) { ((ButtonBase)((ButtonBase)a)).UseVisualStyleBackColor = (bool)(bool)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetButtonStyleResource() { return (object)global::Welmero.Components.My.Resources.Resources.ButtonStyle0; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetTimerInterval(object a, int b) { ((System.Windows.Forms.Timer)((System.Windows.Forms.Timer)a)).Interval = (int)(int)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void AddTimerTickHandler(object a, object b) { ((System.Windows.Forms.Timer)((System.Windows.Forms.Timer)a)).Tick += (EventHandler)(EventHandler)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonAutoSizeFlag(object a, bool b) { ((tbButton)((tbButton)a)).AutoSize = (bool)(bool)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetControlTabStop(object a, bool b) { ((Control)((Control)a)).TabStop = (bool)(bool)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetControlEnabledState(object a, bool b) { ((Control)((Control)a)).Enabled = (bool)(bool)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void AddNumericValueChangedHandler(object a, object b) { ((NumericUpDown)((NumericUpDown)a)).ValueChanged += (EventHandler)(EventHandler)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetControlChildren(object a) { return (object)((Control)a).Controls; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void AddControlToCollection(object a, object b) { ((Control.ControlCollection)((Control.ControlCollection)a)).Add((Control)((Control)b)); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonMouseThreeStateImage(object a, object b) { ((tbButton)a).tbMouseImageThreeState = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonShadowColor(object a, Color b) { ((tbButton)a).tbShadowColor = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonShadowOffset(object a, Point b) { ((tbButton)a).tbShadowOffset = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonLabelText(object a, object b) { ((tbButton)a).tbText = (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonTextAlignment(object a, ContentAlignment b) { ((tbButton)a).tbTextAlign = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonTextFont(object a, object b) { ((tbButton)a).tbTextFont = (Font)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonToolTipText(object a, object b) { ((tbButton)a).tbToolTip = (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonToolTipColor(object a, Color b) { ((tbButton)a).tbToolTipColor = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void AddControlClickHandler(object a, object b) { ((Control)a).Click += (EventHandler)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void BindButtonToForm(object a, object b) { ((tbButton)a).BindingForm = (Form)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonEnabledState(object a, bool b) { ((tbButton)a).Enabled = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetControlTag(object a, object b) { ((Control)a).Tag = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonAdriftIconOnHover(object a, bool b) { ((tbButton)a).tbAdriftIconWhenHover = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonAutoSizeEx(object a, bool b) { ((tbButton)a).tbAutoSizeEx = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonBadgeOffset(object a, Point b) { ((tbButton)a).tbBadgeNumberOffset = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonIconImage(object a, object b) { ((tbButton)a).tbIconImage = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonIconMore(object a, bool b) { ((tbButton)a).tbIconMore = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonIconMouseLeaveImage(object a, object b) { ((tbButton)a).tbIconMouseLeave = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonDisabledImage(object a, object b) { ((tbButton)a).tbImageDisabled = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object LookupResource(object a, object b) { return ((ResourceManager)a).GetObject((string)b); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonMouseDownImage(object a, object b) { ((tbButton)a).tbImageMouseDown = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonMouseHoverImage(object a, object b) { ((tbButton)a).tbImageMouseHover = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object GetButtonCenterImageResource() { return global::Welmero.Components.My.Resources.Resources.ImageEdit_Button_Center; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonShadowEnabled(object a, bool b) { ((tbButton)a).tbShadow = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonToolTipVisible(object a, bool b) { ((tbButton)a).tbShowToolTipOnButton = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonToolTipFont(object a, object b) { ((tbButton)a).tbToolTipFont = (Font)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonIconMouseHoverImage(object a, object b) { ((tbButton)a).tbIconMouseHover = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonSplitText(object a, object b) { ((tbButton)a).tbSplit = (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static Color GetBlackColor() { return Color.Black; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonTextColor(object a, Color b) { ((tbButton)a).tbTextColor = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonIconThreeStateImage(object a, object b) { ((tbButton)a).tbIconThreeState = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonMouseLeaveImage(object a, object b) { ((tbButton)a).tbImageMouseLeave = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetCheckBoxChecked(object a, bool b) { ((CheckBox)a).Checked = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetCheckBoxState(object a, CheckState b) { ((CheckBox)a).CheckState = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetVisualStyleBackColorUsage(object a, bool b) { ((ButtonBase)a).UseVisualStyleBackColor = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object GetButtonStyleResource() { return global::Welmero.Components.My.Resources.Resources.ButtonStyle0; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetTimerInterval(object a, int b) { ((System.Windows.Forms.Timer)a).Interval = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void AddTimerTickHandler(object a, object b) { ((System.Windows.Forms.Timer)a).Tick += (EventHandler)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonAutoSizeFlag(object a, bool b) { ((tbButton)a).AutoSize = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetControlTabStop(object a, bool b) { ((Control)a).TabStop = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetControlEnabledState(object a, bool b) { ((Control)a).Enabled = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void AddNumericValueChangedHandler(object a, object b) { ((NumericUpDown)a).ValueChanged += (EventHandler)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object GetControlChildren(object a) { return ((Control)a).Controls; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void AddControlToCollection(object a, object b) { ((Control.ControlCollection)a).Add((Control)b); } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void SetPanelEndTime(object a, int value) {
-((tbRingPanel)((tbRingPanel)a)).ndEndTime = (int)(int)value; }
+((tbRingPanel)a).ndEndTime = value; }
         /// <summary>
         /// SetPanelPlaying only sets the panel's ndIsPlay flag. It does not start or pause audio,
         /// which goes through the MusicHelper wrappers, so the flag and playback are kept in step
@@ -87,7 +87,7 @@ namespace Welmero.AppUnion
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void SetPanelPlaying(object a, bool value) {
-((tbRingPanel)((tbRingPanel)a)).ndIsPlay = (bool)(bool)value; }
+((tbRingPanel)a).ndIsPlay = value; }
         /// <summary>
         /// The TimeChange cast needs an actual tbRingPanel.TimeChanged instance; another delegate
         /// type with the same signature still fails the cast. FinishInitialization throws if the
@@ -97,24 +97,24 @@ namespace Welmero.AppUnion
         /// Read GetSelectedFileName only after ShowDialogResult returns OK; on cancel it holds no
         /// chosen file.
         /// </summary>
-        [MethodImpl(MethodImplOptions.NoInlining)] internal static void AddPanelTimeChangeHandler(object a, object b) { ((tbRingPanel)((tbRingPanel)a)).TimeChange += (tbRingPanel.TimeChanged)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetFormClientSize(object a, Size b) { ((Form)((Form)a)).ClientSize = (Size)(Size)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetControlCollection(object a) { return (object)((Control)a).Controls; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetFormCornerRadius(object a, int b) { ((global::Welmero.Components.tbBaseForm)((global::Welmero.Components.tbBaseForm)a)).FormRoundValue = (int)(int)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetFormIcon(object a, object b) { ((Form)((Form)a)).Icon = (Icon)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetFormTitleVisible(object a, bool b) { ((global::Welmero.Components.tbBaseGuiForm)((global::Welmero.Components.tbBaseGuiForm)a)).tbShowTitleOnForm = (bool)(bool)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void FinishInitialization(object a) { ((ISupportInitialize)((ISupportInitialize)a)).EndInit(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void ApplyControlLayout(object a) { ((Control)((Control)a)).PerformLayout(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void ResumeControlLayout(object a, bool b) { ((Control)((Control)a)).ResumeLayout((bool)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetApplicationLanguage(object a) { return (object)((IApplication)a).Language; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void InitializeFormControls(object a) { ((global::Welmero.Components.tbBaseForm)((global::Welmero.Components.tbBaseForm)a)).InitControls(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void ApplyFormInterface(object a) { ((global::Welmero.Components.tbBaseForm)((global::Welmero.Components.tbBaseForm)a)).SetInterface(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonCaption(object a, object b) { ((tbButton)((tbButton)a)).Text = (string)(string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object FormatThreeArguments(object a, object b, object e) { return (object)string.Format((string)a, (object)b, (object)e); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetFileDialogFilter(object a, object b) { ((FileDialog)((FileDialog)a)).Filter = (string)(string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetFileDialogMultiselect(object a, bool b) { ((OpenFileDialog)((OpenFileDialog)a)).Multiselect = (bool)(bool)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static DialogResult ShowDialogResult(object a) { return (DialogResult)((CommonDialog)a).ShowDialog(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetSelectedFileName(object a) { return (object)((FileDialog)a).FileName; } [MethodImpl(MethodImplOptions.NoInlining)]
+        [MethodImpl(MethodImplOptions.NoInlining)] internal static void AddPanelTimeChangeHandler(object a, object b) { ((tbRingPanel)a).TimeChange += (tbRingPanel.TimeChanged)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetFormClientSize(object a, Size b) { ((Form)a).ClientSize = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object GetControlCollection(object a) { return ((Control)a).Controls; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetFormCornerRadius(object a, int b) { ((global::Welmero.Components.tbBaseForm)a).FormRoundValue = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetFormIcon(object a, object b) { ((Form)a).Icon = (Icon)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetFormTitleVisible(object a, bool b) { ((global::Welmero.Components.tbBaseGuiForm)a).tbShowTitleOnForm = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void FinishInitialization(object a) { ((ISupportInitialize)a).EndInit(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void ApplyControlLayout(object a) { ((Control)a).PerformLayout(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void ResumeControlLayout(object a, bool b) { ((Control)a).ResumeLayout(b); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object GetApplicationLanguage(object a) { return ((IApplication)a).Language; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void InitializeFormControls(object a) { ((global::Welmero.Components.tbBaseForm)a).InitControls(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void ApplyFormInterface(object a) { ((global::Welmero.Components.tbBaseForm)a).SetInterface(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonCaption(object a, object b) { ((tbButton)a).Text = (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object FormatThreeArguments(object a, object b, object e) { return string.Format((string)a, b, e); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetFileDialogFilter(object a, object b) { ((FileDialog)a).Filter = (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetFileDialogMultiselect(object a, bool b) { ((OpenFileDialog)a).Multiselect = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static DialogResult ShowDialogResult(object a) { return ((CommonDialog)a).ShowDialog(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object GetSelectedFileName(object a) { return ((FileDialog)a).FileName; } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void StopTimer(object a) {
 ((System.Windows.Forms.Timer)a).Stop(); }
         /// <summary>
@@ -129,34 +129,34 @@ namespace Welmero.AppUnion
         /// null.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void RaiseFormClosing(object a, object b) { ((RingMakerForm)a).OnClosing((CancelEventArgs)((CancelEventArgs)b)); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool FileExists(object a) { return (bool)File.Exists((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void RaiseFormClosing(object a, object b) { ((RingMakerForm)a).OnClosing((CancelEventArgs)b); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool FileExists(object a) { return File.Exists((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void DeleteFile(object a) { File.Delete((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void AbortThread(object a) { ((Thread)a).Abort(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int GetPanelEndTime(object a) { return (int)((tbRingPanel)((tbRingPanel)a)).ndEndTime; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static decimal GetNumericValue(object a) { return (decimal)((NumericUpDown)((NumericUpDown)a)).Value; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static decimal MultiplyDecimals(decimal a, decimal b) { return (decimal)((decimal)a * (decimal)(decimal)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int ConvertDecimalToInt(decimal a) { return (int)(int)(((int)(decimal)a)); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static decimal AddDecimals(decimal a, decimal b) { return (decimal)((decimal)a + (decimal)(decimal)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int GetPanelStartTime(object a) { return (int)((tbRingPanel)((tbRingPanel)a)).ndStartTime; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void CloseForm(object a) { ((Form)((Form)a)).Close(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetControlText(object a) { return (object)((Control)((Control)a)).Text; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ExtractBaseFileName(object a) { return (object)Path.GetFileNameWithoutExtension((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetFileDialogFileName(object a, object b) { ((FileDialog)((FileDialog)a)).FileName = (string)(string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ResolveService(object a, Type b) { return (object)((IServiceProvider)a).GetService((Type)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetInstallerDeviceId(object a) { return (object)((IApplePackageInstaller)a).DeviceIdentifier; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int GetStringLength(object a) { return (int)((string)a).Length; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int GetInstallerListCount(object a) { return (int)((List<IApplePackageInstaller>)a).Count; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static int GetPanelEndTime(object a) { return ((tbRingPanel)a).ndEndTime; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static decimal GetNumericValue(object a) { return ((NumericUpDown)a).Value; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static decimal MultiplyDecimals(decimal a, decimal b) { return a * b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static int ConvertDecimalToInt(decimal a) { return (int)a; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static decimal AddDecimals(decimal a, decimal b) { return a + b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static int GetPanelStartTime(object a) { return ((tbRingPanel)a).ndStartTime; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void CloseForm(object a) { ((Form)a).Close(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object GetControlText(object a) { return ((Control)a).Text; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object ExtractBaseFileName(object a) { return Path.GetFileNameWithoutExtension((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetFileDialogFileName(object a, object b) { ((FileDialog)a).FileName = (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object ResolveService(object a, Type b) { return ((IServiceProvider)a).GetService(b); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object GetInstallerDeviceId(object a) { return ((IApplePackageInstaller)a).DeviceIdentifier; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static int GetStringLength(object a) { return ((string)a).Length; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static int GetInstallerListCount(object a) { return ((List<IApplePackageInstaller>)a).Count; } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void SetPanelStartTime(object a, int value) {
-((tbRingPanel)((tbRingPanel)a)).ndStartTime = (int)(int)value; }
+((tbRingPanel)a).ndStartTime = value; }
         /// <summary>
         /// IsAlive is only a snapshot. The thread may end right after this returns true, so a later
         /// call acting on that result may find it already finished.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool IsThreadAlive(object a) { return (bool)((Thread)a).IsAlive; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool IsThreadAlive(object a) { return ((Thread)a).IsAlive; } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void SetPanelMusicLength(object a, int value) {
-((tbRingPanel)((tbRingPanel)a)).ndMusicLength = (int)(int)value; }
+((tbRingPanel)a).ndMusicLength = value; }
         /// <summary>
         /// Delegates from ResolveNativeAddress come back as object and are cast back in
         /// InvokeDecoder and InvokeOpener. The Type passed for a name must be the delegate type the
@@ -170,33 +170,33 @@ namespace Welmero.AppUnion
         /// match the delegate's parameters in count and type.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetTempDirectory() { return (object)Path.GetTempPath(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static Guid CreateNewGuid() { return (Guid)Guid.NewGuid(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ConcatThreeStrings(object a, object b, object e) { return (object)string.Concat((string)a, (string)b, (string)e); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ConcatTwoStrings(object a, object b) { return (object)string.Concat((string)a, (string)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool AreIntPtrsEqual(IntPtr a, nint b) { return (bool)((IntPtr)(IntPtr)a == (nint)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ResolveNativeAddress(nint a, object b, Type e) { return (object)Welmero.CoreFoundation.API.GetAddress((nint)(nint)a, (string)b, (Type)e); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool InvokeDecoder(object a, object b, object e) { return (bool)((global::Welmero.CoreFoundation.API.Decode)a)((string)b, (string)e); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object GetTempDirectory() { return Path.GetTempPath(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static Guid CreateNewGuid() { return Guid.NewGuid(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object ConcatThreeStrings(object a, object b, object e) { return string.Concat((string)a, (string)b, (string)e); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object ConcatTwoStrings(object a, object b) { return string.Concat((string)a, (string)b); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool AreIntPtrsEqual(IntPtr a, nint b) { return a == b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object ResolveNativeAddress(nint a, object b, Type e) { return Welmero.CoreFoundation.API.GetAddress(a, (string)b, e); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool InvokeDecoder(object a, object b, object e) { return ((global::Welmero.CoreFoundation.API.Decode)a)((string)b, (string)e); } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static float GetWaveFileDuration(object a) { return (float)Welmero.CoreFoundation.MusicHelper.GetWaveDuration((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool InvokeOpener(object a, object b) { return (bool)((global::Welmero.CoreFoundation.API.Open)a)((string)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static nint LoadNativeLibrary(object a) { return (nint)global::Welmero.CoreFoundation.API.LoadLibrary((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool FreeNativeLibrary(nint a) { return (bool)global::Welmero.CoreFoundation.API.FreeLibrary((nint)(nint)a); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool IsStringEmpty(object a) { return (bool)string.IsNullOrEmpty((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ExtractFileName(object a) { return (object)Path.GetFileName((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object FormatOneArgument(object a, object b) { return (object)string.Format((string)a, (object)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool IsInvokeRequired(object a) { return (bool)((Control)((Control)a)).InvokeRequired; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object InvokeOnControl(object a, object b, object e) { return (object)((Control)((Control)a)).Invoke((Delegate)b, (object[])e); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool InvokeOpener(object a, object b) { return ((global::Welmero.CoreFoundation.API.Open)a)((string)b); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static nint LoadNativeLibrary(object a) { return global::Welmero.CoreFoundation.API.LoadLibrary((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool FreeNativeLibrary(nint a) { return global::Welmero.CoreFoundation.API.FreeLibrary(a); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool IsStringEmpty(object a) { return string.IsNullOrEmpty((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object ExtractFileName(object a) { return Path.GetFileName((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object FormatOneArgument(object a, object b) { return string.Format((string)a, b); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool IsInvokeRequired(object a) { return ((Control)a).InvokeRequired; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object InvokeOnControl(object a, object b, object e) { return ((Control)a).Invoke((Delegate)b, (object[])e); } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void SetControlVisibility(object a, bool b) {
-((Control)((Control)a)).Visible = (bool)(bool)b; }
+((Control)a).Visible = b; }
         /// <summary>
         /// AreStringsEqual casts both sides to string, so a Tag holding any other type throws.
         /// String == compares ordinally and case-sensitively, and two nulls compare equal.
         /// </summary>
-        [MethodImpl(MethodImplOptions.NoInlining)] internal static object GetControlTag(object a) { return (object)((Control)((Control)a)).Tag; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool AreStringsEqual(object a, object b) { return (bool)((string)(string)a == (string)(string)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool PauseMusicPlayback() { return (bool)global::Welmero.CoreFoundation.MusicHelper.PauseMusic(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        [MethodImpl(MethodImplOptions.NoInlining)] internal static object GetControlTag(object a) { return ((Control)a).Tag; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool AreStringsEqual(object a, object b) { return (string)a == (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool PauseMusicPlayback() { return global::Welmero.CoreFoundation.MusicHelper.PauseMusic(); } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void SetPanelCurrentPlayTime(object a, int value) {
-((tbRingPanel)((tbRingPanel)a)).ndCurrentPlayTime = (int)(int)value; }
+((tbRingPanel)a).ndCurrentPlayTime = value; }
         /// <summary>
         /// Thread.Start(object) needs a thread built with a ParameterizedThreadStart, or it throws
         /// InvalidOperationException. Starting the same Thread twice throws ThreadStateException.
@@ -206,9 +206,9 @@ namespace Welmero.AppUnion
         /// order at the call site is the order Split receives.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool OpenMusicFile(object a, nint b) { return (bool)global::Welmero.CoreFoundation.MusicHelper.OpenMusic((string)a, (nint)(nint)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool SeekMusicPosition(int a) { return (bool)global::Welmero.CoreFoundation.MusicHelper.SetMusicPos((int)(int)a); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool OpenMusicFile(object a, nint b) { return global::Welmero.CoreFoundation.MusicHelper.OpenMusic((string)a, b); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool SeekMusicPosition(int a) { return global::Welmero.CoreFoundation.MusicHelper.SetMusicPos(a); } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void StartThread(object a, object b) { ((Thread)a).Start(b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool IsCheckBoxChecked(object a) { return (bool)((CheckBox)((CheckBox)a)).Checked; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool IsCheckBoxChecked(object a) { return ((CheckBox)a).Checked; } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void ProcessPendingEvents() { global::System.Windows.Forms.Application.DoEvents(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool InvokeSplitter(object a, object b, double e, double f, double g, double i) { return (bool)((global::Welmero.CoreFoundation.API.Split)a)((string)b, (double)e, (double)f, (double)g, (double)i); } } }
+        internal static bool InvokeSplitter(object a, object b, double e, double f, double g, double i) { return ((global::Welmero.CoreFoundation.API.Split)a)((string)b, (double)e, (double)f, (double)g, (double)i); } } }

@@ -279,7 +279,7 @@ namespace Welmero.FuncHelper
             CompleteAsyncAnalyseUrlHandler handler = analyseUrlCompleted;
             if (handler != null)
             {
-                handler(this, (MultiThreadDownloadItem)downloadItem);
+                handler(this, downloadItem);
             }
         }
 

@@ -69,7 +69,7 @@ namespace Welmero.FuncHelper {
                             DataRow dr = (DataRow)enumerator1.Current;
                             // Captured values are URL-decoded first and then HTML-decoded. The
                             // first non-blank capture wins.
-                            string value = HttpUtility.HtmlDecode(HttpUtility.UrlDecode(((DataRow)dr)["var"].ToString()));
+                            string value = HttpUtility.HtmlDecode(HttpUtility.UrlDecode(dr["var"].ToString()));
                             if (value.Trim().Length > 0) {
                                 p = value;
                                 break;
@@ -104,7 +104,7 @@ namespace Welmero.FuncHelper {
                 var enumerator1_1 = dt.Rows.GetEnumerator();
                 while (enumerator1_1.MoveNext()) {
                     DataRow dr = (DataRow)enumerator1_1.Current;
-                    string value = HttpUtility.HtmlDecode(HttpUtility.UrlDecode(((DataRow)dr)["var"].ToString()));
+                    string value = HttpUtility.HtmlDecode(HttpUtility.UrlDecode(dr["var"].ToString()));
                     // Only the first non-blank capture is stored, under the Others key, and the
                     // loop then stops. The Telecom check guards against adding when a Telecom
                     // entry already exists.
@@ -309,7 +309,7 @@ namespace Welmero.FuncHelper {
                 m = regEx.Match(strInput);
                 while (m.Success) {
                     GroupCollection groups = m.Groups;
-                    dr = ((DataRow)functionReturnValue.NewRow());
+                    dr = functionReturnValue.NewRow();
                     dr["Index"] = m.Index;
                     dr["Pattern"] = pattern;
                     dr["Value"] = m.ToString();

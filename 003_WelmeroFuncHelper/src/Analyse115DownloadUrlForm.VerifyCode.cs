@@ -103,7 +103,7 @@ namespace Welmero.FuncHelper
                 // With null postData the POST goes out with no body and no Content-Length.
                 if (postData != null)
                 {
-                    httpWebRequest.ContentLength = (long)postData.Length;
+                    httpWebRequest.ContentLength = postData.Length;
                     stream = httpWebRequest.GetRequestStream();
                     stream.Write(postData, 0, postData.Length);
                     stream.Close();
@@ -363,7 +363,7 @@ namespace Welmero.FuncHelper
                 try
                 {
                     string text3 = RegularClass.GetInstance().regname115order();
-                    DataTable dataTable = (DataTable)ArrayUtility.CopyArray(text, new string[]
+                    DataTable dataTable = ArrayUtility.CopyArray(text, new string[]
                     {
                         text3
                     }, new string[]

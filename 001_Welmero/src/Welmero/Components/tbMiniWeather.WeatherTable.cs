@@ -151,7 +151,7 @@ namespace Welmero.Components
           return null;
         }
         dr = result.NewRow();
-        dr["date"] = DayFirst.AddDays((double)DayCount);
+        dr["date"] = DayFirst.AddDays(DayCount);
         dr["weather"] = aryTem[1] + "↓" + aryCondition[1];
         // Afternoon takes the condition fields and morning the temperature fields, with "°C "
         // removed.

@@ -211,7 +211,7 @@ namespace Welmero.Components
         if (firstPart.Length < 4 || secondPart.Length < 4)
           return null;
         DataRow newRow = dataTable.NewRow();
-        newRow[StringLookup.p18xvyBBA(243172)] = today.AddDays((double) day);
+        newRow[StringLookup.p18xvyBBA(243172)] = today.AddDays(day);
         // The range is built as second part's field 1, a separator, then first part's field 1, the
         // order ParseTemperatureRange reads.
         newRow[StringLookup.p18xvyBBA(243184)] = secondPart[1] + StringLookup.p18xvyBBA(243210) + firstPart[1];

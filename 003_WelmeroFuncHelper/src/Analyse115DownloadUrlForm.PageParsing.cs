@@ -332,8 +332,7 @@ namespace Welmero.FuncHelper {
             }
             // Rows from all patterns are merged and sorted by match position in the input.
             functionReturnValue.DefaultView.Sort = "Index";
-            functionReturnValue = functionReturnValue.DefaultView.ToTable();
-            return functionReturnValue;
+            return functionReturnValue.DefaultView.ToTable();
         }
         [MethodImpl(MethodImplOptions.NoInlining)]
         public string GetCurrentIPS() {

@@ -12,8 +12,7 @@ internal class TitleComparer : IComparer<Track>
 	[MethodImpl(MethodImplOptions.NoInlining)]
 	public int Compare(Track x, Track y)
 	{
-		int result = CompareTitles(x.Title, y.Title);
-		return result;
+		return CompareTitles(x.Title, y.Title);
 	}
 
 	[MethodImpl(MethodImplOptions.NoInlining)]

@@ -15,7 +15,6 @@ namespace Welmero.Device
         [MethodImpl(MethodImplOptions.NoInlining)]
         private Dictionary<string, FileSharingPackageInfo> ConvertToPackageInfos(Dictionary<object, object> dict)
         {
-            Dictionary<string, FileSharingPackageInfo> dictionary2;
             Dictionary<string, FileSharingPackageInfo> dictionary = new Dictionary<string, FileSharingPackageInfo>();
             // A null list gives an empty dictionary, never null.
             if (dict == null)
@@ -173,8 +172,7 @@ namespace Welmero.Device
                 Exception exception3 = exception2;
                 ProjectData.ClearProjectError();
             }
-            dictionary2 = dictionary;
-            return dictionary2;
+            return dictionary;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

@@ -800,7 +800,7 @@ namespace Welmero.Components
             {
                 img = mIconMouseLeave;
             }
-            if (state == ButtonState.Disabled && img != null && (mIconImage == null || (int)mIconImageState < 4))
+            if (state == ButtonState.Disabled && img != null && (mIconImage == null || mIconImageState < ImageState.FourState))
             {
                 if (mGrayIconSource != img)
                 {

@@ -111,16 +111,16 @@ namespace Welmero.Device
                             }
                             if (Conversions.ToBoolean(NewLateBinding.LateGet(current.Value, null, "ContainsKey", new object[] { "UIFileSharingEnabled" }, null, null, null)))
                             {
-                                object obj6 = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(current.Value, null, "get_Item", new object[] { "UIFileSharingEnabled" }, null, null, null));
+                                object fileSharingValue = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(current.Value, null, "get_Item", new object[] { "UIFileSharingEnabled" }, null, null, null));
                                 // Accepts either the string "YES", in any case, or a boolean. Any
                                 // other value type leaves UIFileSharingEnabled unchanged.
-                                if (obj6 is string)
+                                if (fileSharingValue is string)
                                 {
                                     info2.UIFileSharingEnabled = string.Compare(Conversions.ToString(NewLateBinding.LateGet(current.Value, null, "get_Item", new object[] { "UIFileSharingEnabled" }, null, null, null)), "YES", true) == 0;
                                 }
-                                else if (obj6 is bool)
+                                else if (fileSharingValue is bool)
                                 {
-                                    info2.UIFileSharingEnabled = Conversions.ToBoolean(obj6);
+                                    info2.UIFileSharingEnabled = Conversions.ToBoolean(fileSharingValue);
                                 }
                             }
                             if (Conversions.ToBoolean(NewLateBinding.LateGet(current.Value, null, "ContainsKey", new object[] { "Path" }, null, null, null)))
@@ -129,19 +129,19 @@ namespace Welmero.Device
                             }
                             if (Conversions.ToBoolean(NewLateBinding.LateGet(current.Value, null, "ContainsKey", new object[] { "UIDeviceFamily" }, null, null, null)))
                             {
-                                object obj7 = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(current.Value, null, "get_Item", new object[] { "UIDeviceFamily" }, null, null, null));
+                                object deviceFamilyValue = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(current.Value, null, "get_Item", new object[] { "UIDeviceFamily" }, null, null, null));
                                 // A string array of length 2 means both families. A single element
                                 // equal to 2 means iPad, and the comparison converts "2" to a
                                 // number. Any other array means iPhone. For example, ["1","2"]
                                 // gives iPhoneAndiPad, ["2"] gives iPad and ["1"] gives iPhone.
-                                if (obj7.GetType() == typeof(string[]))
+                                if (deviceFamilyValue.GetType() == typeof(string[]))
                                 {
-                                    if (Operators.ConditionalCompareObjectEqual(NewLateBinding.LateGet(obj7, null, "get_Length", new object[0], null, null, null), 2, false))
+                                    if (Operators.ConditionalCompareObjectEqual(NewLateBinding.LateGet(deviceFamilyValue, null, "get_Length", new object[0], null, null, null), 2, false))
                                     {
                                         info2.UIDeviceFamily = UIDeviceFamily.iPhoneAndiPad;
                                     }
-                                    else if (Operators.ConditionalCompareObjectEqual(NewLateBinding.LateGet(obj7, null, "get_Length", new object[0], null, null, null), 1, false)
-                                        && Operators.ConditionalCompareObjectEqual(NewLateBinding.LateIndexGet(obj7, new object[] { 0 }, null), 2, false))
+                                    else if (Operators.ConditionalCompareObjectEqual(NewLateBinding.LateGet(deviceFamilyValue, null, "get_Length", new object[0], null, null, null), 1, false)
+                                        && Operators.ConditionalCompareObjectEqual(NewLateBinding.LateIndexGet(deviceFamilyValue, new object[] { 0 }, null), 2, false))
                                     {
                                         info2.UIDeviceFamily = UIDeviceFamily.iPad;
                                     }
@@ -150,9 +150,9 @@ namespace Welmero.Device
                                         info2.UIDeviceFamily = UIDeviceFamily.iPhone;
                                     }
                                 }
-                                else if (obj7.GetType() == typeof(int))
+                                else if (deviceFamilyValue.GetType() == typeof(int))
                                 {
-                                    info2.UIDeviceFamily = (UIDeviceFamily)Conversions.ToInteger(obj7);
+                                    info2.UIDeviceFamily = (UIDeviceFamily)Conversions.ToInteger(deviceFamilyValue);
                                 }
                             }
                             info2 = null;
@@ -241,18 +241,18 @@ namespace Welmero.Device
             }
             // A zero handle means the app container could not be opened. The record is still
             // flagged as done.
-            IntPtr num = GetAfcByFileSharing(info.Identifier, HouseArrestType.Internal);
-            if (num != IntPtr.Zero)
+            IntPtr afc = GetAfcByFileSharing(info.Identifier, HouseArrestType.Internal);
+            if (afc != IntPtr.Zero)
             {
-                string text1 = ResourceStrings.StringLookup.p18xvyBBA(314796);
-                if (Exists(num, text1))
+                string metadataPath = ResourceStrings.StringLookup.p18xvyBBA(314796);
+                if (Exists(afc, metadataPath))
                 {
                     // The metadata file is copied to a local temp file because it is parsed from
                     // disk.
-                    string text2 = Folder.GetTempFilePath();
-                    if (DownFromPhone(num, text1, text2))
+                    string tempPath = Folder.GetTempFilePath();
+                    if (DownFromPhone(afc, metadataPath, tempPath))
                     {
-                        Dictionary<object, object> dictionary3 = (Dictionary<object, object>)CoreFoundation.ManagedPropertyListFromXMLData(text2);
+                        Dictionary<object, object> dictionary3 = (Dictionary<object, object>)CoreFoundation.ManagedPropertyListFromXMLData(tempPath);
                         if (dictionary3 == null)
                         {
                             return;
@@ -292,7 +292,7 @@ namespace Welmero.Device
                     // errors are ignored so the flag is still set.
                     try
                     {
-                        DeleteLocalFile(text2);
+                        DeleteLocalFile(tempPath);
                     }
                     catch (Exception exception1)
                     {

@@ -21,7 +21,7 @@ namespace Welmero.Components
         /// never added does nothing.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        private void PositionSelectForm(object a, EventArgs b)
+        private void PositionSelectForm(object sender, EventArgs e)
         {
             SetFormOwner(this.selectCityForm, GetParentForm(this));
             this.selectCityForm.SelectCityEventHandler -= new tbSelectOtherForm.SelectCityEventHandlerEventHandler(this.RaiseSelectCity);
@@ -34,8 +34,8 @@ namespace Welmero.Components
             int x = lblAddress.Width;
             // checked makes an overflowing sum throw OverflowException instead of wrapping.
             int y = checked(lblAddress.Height + 7);
-            Point e = lblAddress.PointToScreen(new Point(x, y));
-            this.selectCityForm.Location = new Point(e.X, checked(e.Y - this.selectCityForm.Height));
+            Point anchor = lblAddress.PointToScreen(new Point(x, y));
+            this.selectCityForm.Location = new Point(anchor.X, checked(anchor.Y - this.selectCityForm.Height));
             this.selectCityForm.Visible = true;
         }
 
@@ -44,48 +44,48 @@ namespace Welmero.Components
         /// blocks until it returns. It throws if the handle does not exist yet.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        private void RaiseSelectCity(object a, EventArgs b)
+        private void RaiseSelectCity(object sender, EventArgs e)
         {
             // GetObjectValue copies a boxed value type, so the handler does not share the caller's
             // boxed instance.
-            object[] obj = new object[]{ RuntimeHelpers.GetObjectValue(a), b };
-            this.Invoke(new SelectCityDelegate(this.HandleCitySelected), obj);
+            object[] args = new object[]{ RuntimeHelpers.GetObjectValue(sender), e };
+            this.Invoke(new SelectCityDelegate(this.HandleCitySelected), args);
         }
 
         /// <summary>
         /// Runs on the UI thread with the picker as sender. Any other sender is ignored.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        private void HandleCitySelected(object a, EventArgs b)
+        private void HandleCitySelected(object sender, EventArgs e)
         {
-            var a1 = a as tbSelectOtherForm;
-            if (a1 == null)
+            var picker = sender as tbSelectOtherForm;
+            if (picker == null)
                 return;
             // A result other than OK re-arms the link, so a later click opens the picker again.
-            if (a1.DialogResult != DialogResult.OK)
+            if (picker.DialogResult != DialogResult.OK)
             {
                 this.cityPicked = true;
                 return;
             }
             // An empty name skips the save callback, but still clears the flag and is still passed
             // to SetAddressCallback.
-            string text2 = a1.GetCityName();
-            if (text2.Length > 0)
+            string cityName = picker.GetCityName();
+            if (cityName.Length > 0)
             {
                 // Copying the delegate to a local first means it cannot become null between the
                 // check and the call.
                 CitySaveHandler handler = this.CitySave;
                 if (handler != null)
-                    handler(text2);
+                    handler(cityName);
             }
             // After a confirmed choice the flag is false, so link clicks do nothing until
             // something sets it back to true.
             this.cityPicked = false;
-            this.SetAddressCallback(text2);
+            this.SetAddressCallback(cityName);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        private void OnAddressLinkClicked(object a, LinkLabelLinkClickedEventArgs b)
+        private void OnAddressLinkClicked(object sender, LinkLabelLinkClickedEventArgs e)
         {
             // The picker opens only while cityPicked is true.
             if (!this.cityPicked)

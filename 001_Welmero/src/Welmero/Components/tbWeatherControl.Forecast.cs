@@ -253,7 +253,7 @@ namespace Welmero.Components
     [MethodImpl(MethodImplOptions.NoInlining)]
     private string CleanText(string str)
     {
-      string str1 = RegexReplace(str, StringLookup.p18xvyBBA(243512), "").Replace(StringLookup.p18xvyBBA(243534), "").Replace(StringLookup.p18xvyBBA(243540), "");
+      string cleaned = RegexReplace(str, StringLookup.p18xvyBBA(243512), "").Replace(StringLookup.p18xvyBBA(243534), "").Replace(StringLookup.p18xvyBBA(243540), "");
       char[] chArray = new char[3]
       {
         ' ',
@@ -261,7 +261,7 @@ namespace Welmero.Components
         '\n'
       };
       // Only spaces and line breaks are trimmed; tabs and other whitespace are kept.
-      return str1.Trim(chArray);
+      return cleaned.Trim(chArray);
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]

@@ -212,26 +212,26 @@ namespace Welmero.Components
         [MethodImpl(MethodImplOptions.NoInlining)]
         private void ParseTemperatureRange(string Data, ref int Template, ref int CurrentWeather)
         {
-            string[] pung;
+            string[] parts;
             // The range must be split by the full-width tilde. For "12℃～20℃", Template gets 12 and
             // CurrentWeather gets 20.
-            pung = Data.Split(new char[] { '～' });
+            parts = Data.Split(new char[] { '～' });
             // Any other number of parts leaves both refs unchanged.
-            if (pung != null && pung.Length == 2)
+            if (parts != null && parts.Length == 2)
             {
                 // A part that fails to parse sets its ref to 0, not to the previous value.
-                int.TryParse(pung[0].Trim().TrimEnd(new char[] { '℃' }), out Template);
-                int.TryParse(pung[1].Trim().TrimEnd(new char[] { '℃' }), out CurrentWeather);
+                int.TryParse(parts[0].Trim().TrimEnd(new char[] { '℃' }), out Template);
+                int.TryParse(parts[1].Trim().TrimEnd(new char[] { '℃' }), out CurrentWeather);
             }
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        private Image GetWeatherIcon(Weather ling)
+        private Image GetWeatherIcon(Weather weather)
         {
             // Codes outside 1 to 33 keep this unknown icon.
             Image img = Welmero.Components.My.Resources.Resources.w_unknow;
             bool isDaytime = IsDaytime();
-            switch ((int)ling)
+            switch ((int)weather)
             {
                 case 1:
                     // IIf evaluates both arguments, so the day and night resources are both loaded
@@ -298,13 +298,13 @@ namespace Welmero.Components
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        private Image GetSmallWeatherIcon(Weather ling)
+        private Image GetSmallWeatherIcon(Weather weather)
         {
             // This mirrors GetWeatherIcon code for code with the small resources. A new code added
             // to one switch needs adding to the other.
             Image img = Welmero.Components.My.Resources.Resources.w_unknow_s;
             bool isDaytime = IsDaytime();
-            switch ((int)ling)
+            switch ((int)weather)
             {
                 case 1:
                     img = (System.Drawing.Image)Microsoft.VisualBasic.Interaction.IIf(isDaytime, Welmero.Components.My.Resources.Resources.w_sun_d_s, Welmero.Components.My.Resources.Resources.w_sun_n_s);
@@ -370,8 +370,8 @@ namespace Welmero.Components
         [MethodImpl(MethodImplOptions.NoInlining)]
         private bool IsDaytime()
         {
-            DateTime rbg = DateTime.Now;
-            TimeSpan tmsp = rbg.TimeOfDay;
+            DateTime now = DateTime.Now;
+            TimeSpan tmsp = now.TimeOfDay;
             TimeSpan tmsp1 = new TimeSpan(06, 0, 0);
             // Daytime is strictly after 06:00 and strictly before 18:00, so exactly 06:00 and
             // 18:00 count as night. The clock is read twice, so the two checks can see slightly

@@ -111,9 +111,9 @@ namespace Welmero.Components
             return outString;
         }
 
-        private string ExtractCleanText(string xin)
+        private string ExtractCleanText(string html)
         {
-            return ReplaceByPattern(xin, "(?<=</?)(div|hyperlink)[^>]*>", "").Replace("&nbsp", "").Replace("　", "")
+            return ReplaceByPattern(html, "(?<=</?)(div|hyperlink)[^>]*>", "").Replace("&nbsp", "").Replace("　", "")
                 .Trim(' ', '\r', '\n');
         }
         #endregion

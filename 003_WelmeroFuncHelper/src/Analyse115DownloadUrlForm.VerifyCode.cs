@@ -208,27 +208,27 @@ namespace Welmero.FuncHelper
                 }
                 else
                 {
-                    int num = GetPicIndex(ref webBrowser, ref imgSrc, ref imgAlt);
-                    if (num == -1)
+                    int picIndex = GetPicIndex(ref webBrowser, ref imgSrc, ref imgAlt);
+                    if (picIndex == -1)
                     {
                         return null;
                     }
-                    imgElement = RuntimeHelpers.GetObjectValue(webBrowser.Document.Images[num].DomElement);
+                    imgElement = RuntimeHelpers.GetObjectValue(webBrowser.Document.Images[picIndex].DomElement);
                 }
-                object[] array = new object[]
+                object[] setAttributeArgs = new object[]
                 {
                     RuntimeHelpers.GetObjectValue(imgElement)
                 };
-                bool[] array2 = new bool[]
+                bool[] copyBack = new bool[]
                 {
                     true
                 };
-                NewLateBinding.LateCall(controlRange, null, "setAttribute", array, null, null, array2, true);
+                NewLateBinding.LateCall(controlRange, null, "setAttribute", setAttributeArgs, null, null, copyBack, true);
                 // The late-bound call may write the argument back, so imgElement is refreshed from
                 // the array.
-                if (array2[0])
+                if (copyBack[0])
                 {
-                    imgElement = RuntimeHelpers.GetObjectValue(array[0]);
+                    imgElement = RuntimeHelpers.GetObjectValue(setAttributeArgs[0]);
                 }
                 NewLateBinding.LateCall(controlRange, null, "setAttribute", new object[]
                 {
@@ -356,16 +356,16 @@ namespace Welmero.FuncHelper
         [MethodImpl(MethodImplOptions.NoInlining)]
         public string AnalyseXunleiDownloadUrlByPage()
         {
-            string text2 = string.Empty;
-            string text = Common.GetContentStringFromUrl(this.downloadUrl, Encoding.UTF8, 20000);
-            if (Strings.Len(text) > 0)
+            string xunleiUrl = string.Empty;
+            string page = Common.GetContentStringFromUrl(this.downloadUrl, Encoding.UTF8, 20000);
+            if (Strings.Len(page) > 0)
             {
                 try
                 {
-                    string text3 = RegularClass.GetInstance().regname115order();
-                    DataTable dataTable = ArrayUtility.CopyArray(text, new string[]
+                    string pattern = RegularClass.GetInstance().regname115order();
+                    DataTable dataTable = ArrayUtility.CopyArray(page, new string[]
                     {
-                        text3
+                        pattern
                     }, new string[]
                     {
                         "table"
@@ -380,7 +380,7 @@ namespace Welmero.FuncHelper
                             if (enumerator.MoveNext())
                             {
                                 DataRow dataRow = (DataRow)enumerator.Current;
-                                text2 = dataRow["xunlei"].ToString();
+                                xunleiUrl = dataRow["xunlei"].ToString();
                             }
                         }
                         finally
@@ -393,7 +393,7 @@ namespace Welmero.FuncHelper
                     }
                     // This only logs. The value found is still returned, even when a retry has
                     // been requested.
-                    if (text2.Length <= 0 || this.IsRetryRequested)
+                    if (xunleiUrl.Length <= 0 || this.IsRetryRequested)
                     {
                         Common.Log("return string.Empty I, 0019A-C");
                     }
@@ -411,7 +411,7 @@ namespace Welmero.FuncHelper
             // Always pauses 0.5 s before returning, on success or failure, which spaces out
             // repeated calls.
             Utility.WaitSeconds(0.5);
-            return text2;
+            return xunleiUrl;
         }
     }
 }

@@ -56,8 +56,8 @@ namespace Welmero.AppUnion
         private delegate void DataTransferHandler(DataTransferEventArgs e);
 
         /// <summary>The message another instance sends its package path with, and its wParam.</summary>
-        private const int WM_TYPE = 0x004A;
-        private const int WM_COPYDATA = 100;
+        private const int WM_COPYDATA = 0x004A;
+        private const int PackagePathWParam = 100;
 
         [DllImport("user32.dll", CharSet = CharSet.Auto)]
         private static extern int SendMessage(int hWnd, int msg, int wParam, ref SingleInstanceLauncher.NativeLauncher.CopyDataStruct lParam);

@@ -44,9 +44,9 @@ namespace Welmero.AppUnion
                 System.Diagnostics.Process[] processes = Process.GetProcessesByName((string)GetAssemblyName(((ApplicationBase)GetAppResourceStore()).Info));
                 foreach (var p in processes)
                 {
-                    int ptrP = p.MainWindowHandle.ToInt32();
+                    int windowHandle = p.MainWindowHandle.ToInt32();
                     // A process with a zero main window handle cannot receive the message.
-                    if (ptrP == 0)
+                    if (windowHandle == 0)
                     {
                         continue;
                     }
@@ -57,7 +57,7 @@ namespace Welmero.AppUnion
                         continue;
                     }
                     // Skips this form's own window, so an instance never sends its path to itself.
-                    if ((IntPtr)ptrP == this.Handle)
+                    if ((IntPtr)windowHandle == this.Handle)
                     {
                         continue;
                     }
@@ -66,14 +66,14 @@ namespace Welmero.AppUnion
                     string args = (((ConsoleApplicationBase)GetAppResourceStore()).CommandLineArgs[1] + "").Trim().ToLower();
                     byte[] data = System.Text.Encoding.Default.GetBytes(args);
                     //创建CopyDataStruct对象
-                    NativeLauncher.CopyDataStruct structPlat = new NativeLauncher.CopyDataStruct();
-                    structPlat.DataId = new IntPtr(100);
-                    structPlat.DataPayload = args;
+                    NativeLauncher.CopyDataStruct copyData = new NativeLauncher.CopyDataStruct();
+                    copyData.DataId = new IntPtr(100);
+                    copyData.DataPayload = args;
                     // Counts the bytes in the system default code page plus one for a terminating
                     // null. For example, "a.ipa" gives 5 bytes and a length of 6.
-                    structPlat.DataLength = data.Length + 1;
+                    copyData.DataLength = data.Length + 1;
                     //发送
-                    SendMessage(ptrP, WM_TYPE, WM_COPYDATA, ref structPlat);
+                    SendMessage(windowHandle, WM_COPYDATA, PackagePathWParam, ref copyData);
                     // Once the path has been handed to the other window, this instance closes.
                     this.Close();
                 }
@@ -92,24 +92,24 @@ namespace Welmero.AppUnion
         {
             try
             {
-                // Only WM_TYPE messages whose wParam equals WM_COPYDATA are handled here. All
+                // Only WM_COPYDATA messages whose wParam equals PackagePathWParam are handled here. All
                 // others go straight to the base procedure.
-                if (m.Msg == WM_TYPE)
+                if (m.Msg == WM_COPYDATA)
                 {
-                    if ((int)m.WParam == WM_COPYDATA)
+                    if ((int)m.WParam == PackagePathWParam)
                     {
                         this.Activate();
                         this.BringToFront();
                         object lParam = m.GetLParam(typeof(NativeLauncher.CopyDataStruct));
                         // A null lParam gives a default struct, whose payload is null.
-                        NativeLauncher.CopyDataStruct structPlat = lParam == null ? default(NativeLauncher.CopyDataStruct) : (NativeLauncher.CopyDataStruct)lParam;
+                        NativeLauncher.CopyDataStruct copyData = lParam == null ? default(NativeLauncher.CopyDataStruct) : (NativeLauncher.CopyDataStruct)lParam;
                         // A package already in the list is not loaded again, and returning here
                         // means this message never reaches base.DefWndProc.
-                        if (ContainsPackage(this, structPlat.DataPayload))
+                        if (ContainsPackage(this, copyData.DataPayload))
                         {
                             return;
                         }
-                        PackageInfo info = (PackageInfo)LookupPackage(this, structPlat.DataPayload);
+                        PackageInfo info = (PackageInfo)LookupPackage(this, copyData.DataPayload);
                         this.ApplyFormLayout(PkgInfoForm.FormShowType.MultIPA);
                         // Stops the auto-close countdown and clears its label, so the window stays
                         // open for the package that was just received.
@@ -132,15 +132,15 @@ namespace Welmero.AppUnion
         /// <summary>
         /// 单个IPA资源操作
         /// </summary>
-        private void LoadPackageFromArgs(object a, EventArgs b)
+        private void LoadPackageFromArgs(object sender, EventArgs e)
         {
             NativeLauncher.Initialize();
             try
             {
                 // Throws when there is no argument at index 1. The catch then leaves the form
                 // without package details.
-                string plat = ((ConsoleApplicationBase)GetAppResourceStore()).CommandLineArgs[1].Trim().ToLower();
-                PackageInfo info = (PackageInfo)LookupPackage(this, plat);
+                string packagePath = ((ConsoleApplicationBase)GetAppResourceStore()).CommandLineArgs[1].Trim().ToLower();
+                PackageInfo info = (PackageInfo)LookupPackage(this, packagePath);
                 this.ShowPackageInfo(info, false);
                 RefreshPackageList(this);
                 this.TimerLoadingDevice.Start();
@@ -153,7 +153,7 @@ namespace Welmero.AppUnion
                 ProjectData.ClearProjectError();
             }
         }
-        private void OnBtnCloseClick(object a, EventArgs b)
+        private void OnBtnCloseClick(object sender, EventArgs e)
         {
             PackageInfo tAppInfo;
             // A selected row carrying a PackageInfo in its Tag is required.
@@ -185,13 +185,13 @@ namespace Welmero.AppUnion
         }
 
 
-        private void OnDeviceButtonClick(object a, EventArgs b)
+        private void OnDeviceButtonClick(object sender, EventArgs e)
         {
-            tbButton oMyWindowsButton;
+            tbButton deviceButton;
             iPhoneDevice tDevice;
             iconPending = true;
-            oMyWindowsButton = (tbButton)a;
-            tDevice = (iPhoneDevice)oMyWindowsButton.Tag;
+            deviceButton = (tbButton)sender;
+            tDevice = (iPhoneDevice)deviceButton.Tag;
             // More than one row selects the multi-package layout. A single row selects the
             // single-package installing layout.
             if (this.packageGrid.Rows.Count > 1)
@@ -206,7 +206,7 @@ namespace Welmero.AppUnion
             ReloadPackageGrid(this);
         }
 
-        private void BuildDeviceMenu(object a, EventArgs b)
+        private void BuildDeviceMenu(object sender, EventArgs e)
         {
             ToolStripDropDown menuDevice = (ToolStripDropDown)GetMenuDevice(this);
             menuDevice.Items.Clear();
@@ -240,11 +240,11 @@ namespace Welmero.AppUnion
                 10, deviceButton.Height));
         }
 
-        private void OnDeviceMenuItemClick(object a, EventArgs b)
+        private void OnDeviceMenuItemClick(object sender, EventArgs e)
         {
             iPhoneDevice tDevice = null;
             iconPending = true;
-            ToolStripMenuItem item = (ToolStripMenuItem)a;
+            ToolStripMenuItem item = (ToolStripMenuItem)sender;
             tDevice = (iPhoneDevice)item.Tag;
             // Ignores items that have no device or whose device is no longer connected.
             if (tDevice == null)
@@ -267,7 +267,7 @@ namespace Welmero.AppUnion
             ReloadPackageGrid(this);
         }
 
-        private void OnLoadingAnimationTick(object a, EventArgs b)
+        private void OnLoadingAnimationTick(object sender, EventArgs e)
         {
             // The counter drops by one each tick. Only at exactly zero does the USB prompt appear
             // and the timer stop.

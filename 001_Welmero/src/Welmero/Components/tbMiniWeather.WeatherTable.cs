@@ -11,7 +11,7 @@ namespace Welmero.Components
 {
   public partial class tbMiniWeather : UserControl
   {
-    private DataTable BuildWeatherTable(string Strcity)
+    private DataTable BuildWeatherTable(string city)
     {
       DataTable result = default(DataTable);
       Encoding encode = default(Encoding);
@@ -19,13 +19,13 @@ namespace Welmero.Components
       string strTemp = "";
       int start = 0;
       int end = 0;
-      DateTime dtt = default(DateTime);
+      DateTime now = default(DateTime);
       DataRow dr = null;
       XmlDataDocument XmlDoc = default(XmlDataDocument);
-      DateTime dt = default(DateTime);
+      DateTime today = default(DateTime);
       // The same encoding is used for the city in the query and for decoding the reply.
       encode = Encoding.GetEncoding("GB2312");              //获取编码
-      url = "http://php.weather.sina.com.cn/xml.php?city=" + HttpUtility.UrlEncode(Strcity, encode);
+      url = "http://php.weather.sina.com.cn/xml.php?city=" + HttpUtility.UrlEncode(city, encode);
       strTemp = this.DownloadPage(url, encode);
       result = new DataTable();
       result.Columns.AddRange(new DataColumn[]
@@ -38,14 +38,14 @@ namespace Welmero.Components
           new DataColumn("ws", typeof(string))
         });
       // New rows take the city as "id" unless it is set, and the "ws" text reads it from there.
-      result.Columns["id"].DefaultValue = Strcity;
+      result.Columns["id"].DefaultValue = city;
       try
       {
         if (!string.IsNullOrEmpty(strTemp))
         {
           // When the response lacks the city name after its first character, the result is an
           // empty table with columns and no rows.
-          if (strTemp.IndexOf(Strcity, 0) <= 0)
+          if (strTemp.IndexOf(city, 0) <= 0)
           {
             return result;
           }
@@ -59,9 +59,9 @@ namespace Welmero.Components
 
           dr = result.NewRow();
           // Dates come from the local clock, not from the response.
-          dtt = DateTime.Now;
-          dt = dtt.Date;
-          dr["day"] = dt;
+          now = DateTime.Now;
+          today = now.Date;
+          dr["day"] = today;
           // status1, status2 and status3 map to today, tomorrow and the day after. Each needs
           // temperature, weather and wind as its first three children.
           dr["temp"] = XmlDoc.GetElementsByTagName("status1")[0].ChildNodes[0].InnerText;
@@ -71,7 +71,7 @@ namespace Welmero.Components
           result.Rows.Add(dr);
 
           dr = result.NewRow();
-          dr["day"] = dt.AddDays(1d);
+          dr["day"] = today.AddDays(1d);
           dr["temp"] = XmlDoc.GetElementsByTagName("status2")[0].ChildNodes[0].InnerText;
           dr["weather"] = XmlDoc.GetElementsByTagName("status2")[0].ChildNodes[1].InnerText;
           dr["wind"] = XmlDoc.GetElementsByTagName("status2")[0].ChildNodes[2].InnerText;
@@ -79,7 +79,7 @@ namespace Welmero.Components
           result.Rows.Add(dr);
 
           dr = result.NewRow();
-          dr["day"] = dt.AddDays(2d);
+          dr["day"] = today.AddDays(2d);
           dr["temp"] = XmlDoc.GetElementsByTagName("status3")[0].ChildNodes[0].InnerText;
           dr["weather"] = XmlDoc.GetElementsByTagName("status3")[0].ChildNodes[1].InnerText;
           dr["wind"] = XmlDoc.GetElementsByTagName("status3")[0].ChildNodes[2].InnerText;
@@ -97,7 +97,7 @@ namespace Welmero.Components
       return result;
     }
 
-    private DataTable ParseForecastTable(string Strcity)
+    private DataTable ParseForecastTable(string city)
     {
       DataTable result = null;
       bool blnIsAfternoon = false;
@@ -114,14 +114,14 @@ namespace Welmero.Components
           new DataColumn("images", typeof(string)),
           new DataColumn("Images2", typeof(string))
         });
-      result.Columns["temp"].DefaultValue = Strcity;
+      result.Columns["temp"].DefaultValue = city;
       // Read once so that all three rows use the same half of the day.
       blnIsAfternoon = this.IsAfternoon;
       DayFirst = DateTime.Now.Date;
       // Days 0 to 2 inclusive, one download each.
       for (int DayCount = 0; DayCount <= 2; DayCount++)
       {
-        string weather = this.WrapHtmlBody(Strcity, DayCount);
+        string weather = this.WrapHtmlBody(city, DayCount);
         if (string.IsNullOrEmpty(weather))
         {
           // One empty response for any day discards the whole result, and the caller gets null

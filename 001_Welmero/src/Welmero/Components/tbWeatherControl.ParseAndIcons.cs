@@ -371,16 +371,16 @@ namespace Welmero.Components
         private bool IsDaytime()
         {
             DateTime now = DateTime.Now;
-            TimeSpan tmsp = now.TimeOfDay;
-            TimeSpan tmsp1 = new TimeSpan(06, 0, 0);
+            TimeSpan timeOfDay = now.TimeOfDay;
+            TimeSpan dayStart = new TimeSpan(06, 0, 0);
             // Daytime is strictly after 06:00 and strictly before 18:00, so exactly 06:00 and
             // 18:00 count as night. The clock is read twice, so the two checks can see slightly
             // different times.
-            bool v = tmsp > tmsp1;
+            bool afterDayStart = timeOfDay > dayStart;
             DateTime dt = DateTime.Now;
-            TimeSpan tmsp2 = dt.TimeOfDay;
-            TimeSpan tmsp3 = new TimeSpan(18, 0, 0);
-            if (v && tmsp2 < tmsp3)
+            TimeSpan laterTimeOfDay = dt.TimeOfDay;
+            TimeSpan dayEnd = new TimeSpan(18, 0, 0);
+            if (afterDayStart && laterTimeOfDay < dayEnd)
             {
                 return true;
             }

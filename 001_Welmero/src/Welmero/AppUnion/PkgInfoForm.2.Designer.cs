@@ -248,7 +248,7 @@ namespace Welmero.AppUnion
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetDeviceList(object a)
+		internal static object GetITunesPath(object a)
 		{
 			return ((PkgInfoForm) a).BrowseForITunesPath();
 		}

@@ -165,7 +165,7 @@ namespace Welmero.AppUnion
             TimerLoadingDevice.Tick += new EventHandler(OnLoadingAnimationTick);
             TimerCloseForm.Tick += new EventHandler(OnCloseFormTimerTick);
             AddLinkClickedHandler(lblHelp, new LinkLabelLinkClickedEventHandler(OnHelpLinkClicked));
-            btnOpenOniTunes.Click += new EventHandler(OnBtnCloseClick);
+            btnOpenOniTunes.Click += new EventHandler(OnOpenOniTunesClick);
             btn_close.Click += (sender, e) => CloseForm(this);
             btn_minimize.Click += (sender, e) => WindowState = FormWindowState.Minimized;
             SizeChanged += new EventHandler(LayoutInstallControls);

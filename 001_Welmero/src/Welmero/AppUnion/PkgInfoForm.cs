@@ -153,7 +153,7 @@ namespace Welmero.AppUnion
                 ProjectData.ClearProjectError();
             }
         }
-        private void OnBtnCloseClick(object sender, EventArgs e)
+        private void OnOpenOniTunesClick(object sender, EventArgs e)
         {
             PackageInfo tAppInfo;
             // A selected row carrying a PackageInfo in its Tag is required.
@@ -171,7 +171,7 @@ namespace Welmero.AppUnion
             }
             try
             {                
-                StartProcess(GetDeviceList(this), AppResources.StringTable.Get(7998) +
+                StartProcess(GetITunesPath(this), AppResources.StringTable.Get(7998) +
                        (string)GetPackagePath(tAppInfo) + AppResources.StringTable.Get(8016));
             }
             catch (Exception ex)

@@ -164,7 +164,7 @@ namespace Welmero.AppUnion
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetAppResourceStore()
+		internal static object GetApplication()
 		{
 			return ApplicationHost.App;
 		}
@@ -224,7 +224,7 @@ namespace Welmero.AppUnion
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void RefreshPackageList(object a)
+		internal static void StartListeningForDevices(object a)
 		{
 			((PkgInfoForm) a).StartDeviceListening();
 		}

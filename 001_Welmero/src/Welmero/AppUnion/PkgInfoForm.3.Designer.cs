@@ -132,7 +132,7 @@ namespace Welmero.AppUnion
                 if (GetConnectionAction(e) == Welmero.Device.DeviceAction.kConnected)
                 {
                     connectedDevices.Add(e.Device);
-                    ReloadItems(this);
+                    RefreshFormDeviceButtons(this);
                 }
                 else if (e.Action == Welmero.Device.DeviceAction.kDisConnected)
                 {
@@ -145,7 +145,7 @@ namespace Welmero.AppUnion
                         }
                     }
 
-                    ReloadItems(this);
+                    RefreshFormDeviceButtons(this);
                 }
             }
             catch (System.Exception ex)

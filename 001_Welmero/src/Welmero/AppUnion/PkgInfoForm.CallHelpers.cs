@@ -39,11 +39,10 @@ namespace Welmero.AppUnion
         }
 
         /// <summary>
-        /// Has no parameters and runs the startup initialization routine, even though the name
-        /// refers to cleanup.
+        /// Has no parameters and runs the startup initialization routine.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void CleanupSession()
+        internal static void InitializeStartup()
         {
             // Calls the shared startup helper through the global namespace so that the name does
             // not resolve against the Welmero namespaces imported above.
@@ -98,7 +97,7 @@ namespace Welmero.AppUnion
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void InvokeCallback(object form)
+        internal static void QueueFormRowForInstall(object form)
         {
             ((PkgInfoForm) form).QueueRowForInstall();
         }
@@ -188,7 +187,7 @@ namespace Welmero.AppUnion
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetWaitingState(object form, bool enabled)
+        internal static void SetFormButtonsEnabled(object form, bool enabled)
         {
             ((PkgInfoForm) form).SetButtonsEnabled(enabled);
         }
@@ -223,7 +222,7 @@ namespace Welmero.AppUnion
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void ReloadItems(object form)
+        internal static void RefreshFormDeviceButtons(object form)
         {
             ((PkgInfoForm) form).RefreshDeviceButtons();
         }

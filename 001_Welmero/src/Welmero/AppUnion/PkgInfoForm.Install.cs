@@ -46,7 +46,7 @@ namespace Welmero.AppUnion
 		private void InstallDevices()
 		{
 			workerDone = false;
-			SetWaitingState(this, false);
+			SetFormButtonsEnabled(this, false);
 			try {
 				try {
 					while (pendingDevices.Count > 0) {
@@ -86,7 +86,7 @@ namespace Welmero.AppUnion
 			// Set after the finally so queued single rows can start only once the buttons are
 			// back.
 			workerDone = true;
-			ReloadItems(this);
+			RefreshFormDeviceButtons(this);
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -197,7 +197,7 @@ namespace Welmero.AppUnion
 			} finally {
 				SetButtonsEnabled(true);
 			}
-			ReloadItems(this);
+			RefreshFormDeviceButtons(this);
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]

@@ -41,7 +41,7 @@ namespace Welmero.AppUnion
             try 
             {
                 WaitSeconds(1d);
-                System.Diagnostics.Process[] processes = Process.GetProcessesByName((string)GetAssemblyName(((ApplicationBase)GetAppResourceStore()).Info));
+                System.Diagnostics.Process[] processes = Process.GetProcessesByName((string)GetAssemblyName(((ApplicationBase)GetApplication()).Info));
                 foreach (var p in processes)
                 {
                     int windowHandle = p.MainWindowHandle.ToInt32();
@@ -52,7 +52,7 @@ namespace Welmero.AppUnion
                     }
                     // Forwarding needs at least two command-line arguments, because the value sent
                     // is the one at index 1.
-                    if (((ConsoleApplicationBase)GetAppResourceStore()).CommandLineArgs.Count <= 1)
+                    if (((ConsoleApplicationBase)GetApplication()).CommandLineArgs.Count <= 1)
                     {
                         continue;
                     }
@@ -63,7 +63,7 @@ namespace Welmero.AppUnion
                     }
                     // The path is trimmed and lower-cased the same way LoadPackageFromArgs treats
                     // its own argument, so both instances compare paths alike.
-                    string args = (((ConsoleApplicationBase)GetAppResourceStore()).CommandLineArgs[1] + "").Trim().ToLower();
+                    string args = (((ConsoleApplicationBase)GetApplication()).CommandLineArgs[1] + "").Trim().ToLower();
                     byte[] data = System.Text.Encoding.Default.GetBytes(args);
                     //创建CopyDataStruct对象
                     NativeLauncher.CopyDataStruct copyData = new NativeLauncher.CopyDataStruct();
@@ -139,10 +139,10 @@ namespace Welmero.AppUnion
             {
                 // Throws when there is no argument at index 1. The catch then leaves the form
                 // without package details.
-                string packagePath = ((ConsoleApplicationBase)GetAppResourceStore()).CommandLineArgs[1].Trim().ToLower();
+                string packagePath = ((ConsoleApplicationBase)GetApplication()).CommandLineArgs[1].Trim().ToLower();
                 PackageInfo info = (PackageInfo)LookupPackage(this, packagePath);
                 this.ShowPackageInfo(info, false);
-                RefreshPackageList(this);
+                StartListeningForDevices(this);
                 this.TimerLoadingDevice.Start();
                 // Throws on an empty grid, and the catch below absorbs it.
                 this.packageGrid.Rows[0].Selected = true;

@@ -39,7 +39,7 @@ namespace Welmero.Device
             return Strings.InStrRev((string)text, (string)value, start, compare);
         }
 
-        internal static object GetStaticDefault()
+        internal static object GetMyComputer()
         {
             return App.MyServices.MyProject.Computer;
         }

@@ -173,17 +173,17 @@ namespace Welmero.Components
         /// The relays let a menu item reach the private play mode handlers without a direct
         /// reference. The first goes to single, the second to loop and the third to random mode.
         /// </summary>
-        internal static void RelayFirstHandler(object player, object sender, object e)
+        internal static void RelaySinglePlayMode(object player, object sender, object e)
         {
             ((tbMusicPlayer)player).SetSinglePlayMode(sender, (EventArgs)e);
         }
 
-        internal static void RelaySecondHandler(object player, object sender, object e)
+        internal static void RelayLoopPlayMode(object player, object sender, object e)
         {
             ((tbMusicPlayer)player).SetLoopPlayMode(sender, (EventArgs)e);
         }
 
-        internal static void RelayThirdHandler(object player, object sender, object e)
+        internal static void RelayRandomPlayMode(object player, object sender, object e)
         {
             ((tbMusicPlayer)player).SetRandomPlayMode(sender, (EventArgs)e);
         }

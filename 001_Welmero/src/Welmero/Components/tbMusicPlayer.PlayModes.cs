@@ -85,15 +85,15 @@ namespace Welmero.Components
                     break;
 
                 case UserPlayMode.LoopPlay:
-                    RelaySecondHandler(this, GetLoopMenuItem(this), new EventArgs());
+                    RelayLoopPlayMode(this, GetLoopMenuItem(this), new EventArgs());
                     break;
 
                 case UserPlayMode.RandomPlay:
-                    RelayThirdHandler(this, this.tsmiRandom, new EventArgs());
+                    RelayRandomPlayMode(this, this.tsmiRandom, new EventArgs());
                     break;
 
                 case UserPlayMode.SingleCycle:
-                    RelayFirstHandler(this, this.tsmiSingle, new EventArgs());
+                    RelaySinglePlayMode(this, this.tsmiSingle, new EventArgs());
                     break;
             }
         }

@@ -351,7 +351,7 @@ namespace Welmero.Components
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetResourceValue()
+		internal static object GetMyComputer()
 		{
 			return App.MyServices.MyProject.Computer;
 		}

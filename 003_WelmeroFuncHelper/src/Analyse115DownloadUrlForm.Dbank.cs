@@ -17,10 +17,10 @@ namespace Welmero.FuncHelper
 		{
 			// The result starts empty so every failure path returns "" rather than null.
 			string result = string.Empty;
-			// The page is fetched once with the request settings and the value 20000. An empty or
+			// The page is fetched once as UTF-8 with the value 20000. An empty or
 			// zero-length reply skips all matching and falls through to the log in the else
 			// branch.
-			string getUrlWeb = (string)GetPageHtml(downloadUrl, GetRequestSetting(), 20000);
+			string getUrlWeb = (string)GetPageHtml(downloadUrl, GetUtf8Encoding(), 20000);
 			if (GetTextLength(getUrlWeb) > 0)
 			{
 				try

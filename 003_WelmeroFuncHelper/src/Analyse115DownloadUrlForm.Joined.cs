@@ -187,7 +187,7 @@ namespace Welmero.FuncHelper
             handler(sender, item);
         }
 
-        private static Encoding GetRequestSetting() { return Encoding.UTF8; }
+        private static Encoding GetUtf8Encoding() { return Encoding.UTF8; }
 
         private static object GetPageHtml(string url, Encoding encoding, int timeout)
         {

@@ -363,7 +363,7 @@ namespace Welmero.FuncHelper
                 try
                 {
                     string pattern = RegularClass.GetInstance().regname115order();
-                    DataTable dataTable = ArrayUtility.CopyArray(page, new string[]
+                    DataTable dataTable = ArrayUtility.GetMatchTable(page, new string[]
                     {
                         pattern
                     }, new string[]

@@ -7,7 +7,7 @@ namespace Welmero.Components.ToolClass
     internal static class ArrayUtility
     {
         /// <summary>The matches of the patterns in the text as a table (see <see cref="Analyse115DownloadUrlForm.GetMatchStrings"/>).</summary>
-        public static DataTable CopyArray(string text, string[] patterns, string[] groupNames)
+        public static DataTable GetMatchTable(string text, string[] patterns, string[] groupNames)
         {
             return Analyse115DownloadUrlForm.GetMatchStrings(text, patterns, groupNames);
         }

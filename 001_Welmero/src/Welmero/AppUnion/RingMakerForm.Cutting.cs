@@ -17,12 +17,12 @@ namespace Welmero.AppUnion
         /// </summary>
         private void UpdateTimeLabel()
         {
-            int num = GetRingEndTime(ringPanel) - ringPanel.ndStartTime;
-            if (num < 0)
+            int spanMs = GetRingEndTime(ringPanel) - ringPanel.ndStartTime;
+            if (spanMs < 0)
             {
-                num = 0;
+                spanMs = 0;
             }
-            suggestLabel.Text = (string)FormatString(Language.GetString(ResourceStrings.StringLookup.p18xvyBBA(419838)), Common.FormatTime(num / 1000));
+            suggestLabel.Text = (string)FormatString(Language.GetString(ResourceStrings.StringLookup.p18xvyBBA(419838)), Common.FormatTime(spanMs / 1000));
         }
         /// <summary>
         /// Converts the fragment to a file and adds it to the device as a ringtone. The flag set
@@ -36,23 +36,23 @@ namespace Welmero.AppUnion
             // Any earlier output with the same name is deleted first, so the existence check below
             // tells whether this conversion produced a file. If the delete fails, the error is
             // swallowed and an old file could pass that check.
-            string text = string.Concat((string)GetM4rFolder(), fileName, ResourceStrings.StringLookup.p18xvyBBA(420010));
+            string ringtonePath = string.Concat((string)GetM4rFolder(), fileName, ResourceStrings.StringLookup.p18xvyBBA(420010));
             try
             {
-                if (File.Exists(text))
+                if (File.Exists(ringtonePath))
                 {
-                    File.Delete(text);
+                    File.Delete(ringtonePath);
                 }
             }
             catch (Exception)
             {
             }
-            MakeRingtoneFile(text);
+            MakeRingtoneFile(ringtonePath);
             // When conversion leaves no file, the busy state set above is cleared without an import.
-            if (File.Exists(text))
+            if (File.Exists(ringtonePath))
             {
                 List<string> songs = new List<string>();
-                songs.Add(text);
+                songs.Add(ringtonePath);
                 SetBusyState(true, Language.GetString(ResourceStrings.StringLookup.p18xvyBBA(420022)));
                 Version vn = new Version(ResourceStrings.StringLookup.p18xvyBBA(420128));
                 // An older desktop media player together with a device version number of 500 or
@@ -111,12 +111,12 @@ namespace Welmero.AppUnion
             undoFragments.Push(item);
             // After the cut the selection becomes the whole fragment. Example: a cut from 10000 to
             // 40000 gives a length of 30000, start 0, end 30000, and a selection of 0 to 30000.
-            int num = GetCutEndTime(item) - item.CutStartTime;
-            selectedFragment.MusicLength = num;
+            int cutLength = GetCutEndTime(item) - item.CutStartTime;
+            selectedFragment.MusicLength = cutLength;
             selectedFragment.StartTime = 0;
-            SetMusicEndTime(selectedFragment, num);
+            SetMusicEndTime(selectedFragment, cutLength);
             SetCutStartTime(selectedFragment, 0);
-            SetCutEndTime(selectedFragment, num);
+            SetCutEndTime(selectedFragment, cutLength);
             SetCurvePoints(selectedFragment, SliceCurvePoints((PointF[])GetCurvePoints(selectedFragment), GetCutStartTime(item), item.CutEndTime, item.MusicLength));
             // Play start is moved forward by the old cut start, so playback still begins at the
             // chosen place in the source audio even though the fragment now begins at 0.

@@ -92,38 +92,38 @@ namespace Welmero.AppUnion
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private bool InstallPackageToDevice(DataGridViewRow dataGridViewRow, Welmero.Device.iPhoneDevice iPhoneDevice)
 		{
-			bool flag = true;
+			bool succeeded = true;
 			// Progress callbacks locate their row through this index, so it must be set before the
 			// install begins.
 			selectedRowIndex = dataGridViewRow.Index;
 			if (dataGridViewRow.Tag == null) {
-				return flag;
+				return succeeded;
 			}
 			Welmero.CoreFoundation.PackageInfo packageInfo = (Welmero.CoreFoundation.PackageInfo)dataGridViewRow.Tag;
 			if (packageInfo.PackagePath.Length <= 0) {
-				return flag;
+				return succeeded;
 			}
-			string text = "";
+			string failureMessage = "";
 			if (packageInfo.Identifier.Length > 0) {
 				// When both checks fail, the OS version message replaces the device family
 				// message.
 				if (!MatchesDeviceFamily(currentPackage.UIDeviceFamily, iPhoneDevice)) {
-					text = (string)FormatText(Language.GetString(ResourceStrings.StringLookup.GetString(10864)), GetDeviceFamilyName(currentPackage.UIDeviceFamily));
+					failureMessage = (string)FormatText(Language.GetString(ResourceStrings.StringLookup.GetString(10864)), GetDeviceFamilyName(currentPackage.UIDeviceFamily));
 				}
 				if (Operators.ConditionalCompareObjectEqual(ResolveDeviceValue(this, currentPackage.MinimumOSVersion, iPhoneDevice), (object)false, false)) {
-					text = string.Format(Language.GetString(ResourceStrings.StringLookup.GetString(10944)), (object)currentPackage.MinimumOSVersion);
+					failureMessage = string.Format(Language.GetString(ResourceStrings.StringLookup.GetString(10944)), (object)currentPackage.MinimumOSVersion);
 				}
 			}
 			Welmero.Components.tbDataGridViewProgressCell tbDataGridViewProgressCell = (Welmero.Components.tbDataGridViewProgressCell)dataGridViewRow.Cells[ResourceStrings.StringLookup.GetString(11028)];
-			if (text.Length > 0) {
+			if (failureMessage.Length > 0) {
 				MethodInvoker showFailure = delegate {
 					if (tbDataGridViewProgressCell.tbIsWaiting) {
 						tbDataGridViewProgressCell.tbIsWaiting = false;
 					}
-					tbDataGridViewProgressCell.tbInstallFailedText = text;
-					tbDataGridViewProgressCell.ToolTipText = text;
+					tbDataGridViewProgressCell.tbInstallFailedText = failureMessage;
+					tbDataGridViewProgressCell.ToolTipText = failureMessage;
 					dataGridViewRow.Cells[ResourceStrings.StringLookup.GetString(11068)].Value = GetInstallErrorText();
-					this.lblInstallDeviceInfo1.Text = text;
+					this.lblInstallDeviceInfo1.Text = failureMessage;
 					this.lblInstallDeviceInfo1.Refresh();
 					this.lblInstallMessageRight.Text = "";
 				};
@@ -139,8 +139,8 @@ namespace Welmero.AppUnion
 			tbDataGridViewProgressCell.ToolTipText = "";
 			// Progress and status callbacks arrive on the worker thread and marshal back to the UI
 			// thread.
-			flag = iPhoneDevice.InstallApplication(packageInfo.PackagePath, new InstallApplicationEventHandler(OnInstallApplicationStatus), new DataTransferEventHandler(OnDataTransferProgress));
-			return flag;
+			succeeded = iPhoneDevice.InstallApplication(packageInfo.PackagePath, new InstallApplicationEventHandler(OnInstallApplicationStatus), new DataTransferEventHandler(OnDataTransferProgress));
+			return succeeded;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -246,14 +246,14 @@ namespace Welmero.AppUnion
 				case 5:
 					// A failed install also cancels auto-close so the error stays on screen.
 					autoCloseEnabled = false;
-					string text = string.Concat(Language.GetString(ResourceStrings.StringLookup.GetString(11756)), Language.GetString(ResourceStrings.StringLookup.GetString(11828)), e.LastErrMsg);
-					UpdateDeviceProgressCell(InstallRowState.Failed, null, dataGridViewRow, text);
+					string errorMessage = string.Concat(Language.GetString(ResourceStrings.StringLookup.GetString(11756)), Language.GetString(ResourceStrings.StringLookup.GetString(11828)), e.LastErrMsg);
+					UpdateDeviceProgressCell(InstallRowState.Failed, null, dataGridViewRow, errorMessage);
 					dataGridViewRow.Cells[ResourceStrings.StringLookup.GetString(11870)].Value = Welmero.Components.My.Resources.Resources.PkgInstall_installError;
 					Welmero.Components.tbDataGridViewProgressCell tbDataGridViewProgressCell = (Welmero.Components.tbDataGridViewProgressCell)dataGridViewRow.Cells[ResourceStrings.StringLookup.GetString(11888)];
 					tbDataGridViewProgressCell.tbIsWaiting = false;
-					tbDataGridViewProgressCell.tbInstallFailedText = text;
-					tbDataGridViewProgressCell.ToolTipText = text;
-					((Control)GetLblInstallDeviceInfo1(this)).Text = text;
+					tbDataGridViewProgressCell.tbInstallFailedText = errorMessage;
+					tbDataGridViewProgressCell.ToolTipText = errorMessage;
+					((Control)GetLblInstallDeviceInfo1(this)).Text = errorMessage;
 					((Label)GetLblInstallMessageRight(this)).Text = "";
 					this.picStatusIcon.Image = (Image)Welmero.Components.My.Resources.Resources.ipaInstall_installError_big;
 					pbProgress.SendToBack();
@@ -278,7 +278,7 @@ namespace Welmero.AppUnion
 			if (dataGridViewRow == null) {
 				return;
 			}
-			int num = lastProgress;
+			int percent = lastProgress;
 			// Files whose lowercased path contains the lookup text are counted one by one; other
 			// transfers report bytes sent over the file size.
 			if (ContainsText(e.FileOnPC.ToLower(), ResourceStrings.StringLookup.GetString(11928))) {
@@ -290,33 +290,33 @@ namespace Welmero.AppUnion
 						// file beneath it recursively.
 						int position = Microsoft.VisualBasic.Strings.InStrRev(e.FileOnPC, ResourceStrings.StringLookup.GetString(11942), -1, Microsoft.VisualBasic.CompareMethod.Binary);
 						if (position > 0) {
-							string text = Microsoft.VisualBasic.Strings.Mid(e.FileOnPC, 1, checked(position + 3));
-							totalFiles = App.MyServices.MyProject.Computer.FileSystem.GetFiles(text, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories, new string[0]).Count;
+							string appFolder = Microsoft.VisualBasic.Strings.Mid(e.FileOnPC, 1, checked(position + 3));
+							totalFiles = App.MyServices.MyProject.Computer.FileSystem.GetFiles(appFolder, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories, new string[0]).Count;
 						}
 					}
 					if (totalFiles != 0) {
 						// Multiply before dividing so integer division keeps the percentage, e.g.
 						// 3 of 8 files gives 300 / 8 = 37.
-						num = checked(filesCopied * 100) / totalFiles;
+						percent = checked(filesCopied * 100) / totalFiles;
 					} else {
-						num = 0;
+						percent = 0;
 					}
 				}
 			} else if (e.FileSize != 0L) {
 				// A zero file size yields 0 rather than dividing by zero; checked arithmetic
 				// throws if the percentage does not fit an int.
-				num = checked((int)(GetTransferSize(e) * 100L / e.FileSize));
+				percent = checked((int)(GetTransferSize(e) * 100L / e.FileSize));
 			} else {
-				num = 0;
+				percent = 0;
 			}
 			// Only a changed percentage repaints the row and bar, so repeated callbacks at the
 			// same value cost nothing.
-			if (lastProgress != num) {
-				ShowRowInstallError(dataGridViewRow, num, "");
-				lastProgress = num;
-				this.pbOneIPAProcess.Value = num;
+			if (lastProgress != percent) {
+				ShowRowInstallError(dataGridViewRow, percent, "");
+				lastProgress = percent;
+				this.pbOneIPAProcess.Value = percent;
 			}
-			if (num < 100) {
+			if (percent < 100) {
 				return;
 			}
 			// Once 100 or more is reached the row's progress is set to -1.

@@ -140,12 +140,12 @@ namespace Welmero.AppUnion
 		private string GetDeviceModelName(Welmero.Device.iPhoneDevice device)
 		{
 			string result = "";
-			string text = device.ProductType.ToLower();
-			if (text.StartsWith("iphone"))
+			string productType = device.ProductType.ToLower();
+			if (productType.StartsWith("iphone"))
 			{
 				result = "iphone";
 			}
-			else if (text.StartsWith("ipad"))
+			else if (productType.StartsWith("ipad"))
 			{
 				result = "ipad";
 			}
@@ -227,36 +227,36 @@ namespace Welmero.AppUnion
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private bool MatchesDeviceFamily(Welmero.CoreFoundation.UIDeviceFamily family, Welmero.Device.iPhoneDevice device)
 		{
-			string text = device.ProductType.ToLower();
+			string productType = device.ProductType.ToLower();
 			// Only iPad-only packages are restricted. Any other family, including Unknown, matches
 			// every device. An iPad-only package needs a product type starting with "ipad", which
 			// the lowercasing above makes case-insensitive.
-			return text.StartsWith("ipad") || family != Welmero.CoreFoundation.UIDeviceFamily.iPad;
+			return productType.StartsWith("ipad") || family != Welmero.CoreFoundation.UIDeviceFamily.iPad;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		private object IsVersionMatch(string minimumVersion, Welmero.Device.iPhoneDevice device)
 		{
-			string text = "";
+			string deviceVersion = "";
 			if (minimumVersion.Length == 0)
 			{
 				return true;
 			}
 			if (device != null)
 			{
-				text = device.ProductVersion;
+				deviceVersion = device.ProductVersion;
 			}
-			if (text.Length == 0)
+			if (deviceVersion.Length == 0)
 			{
 				return true;
 			}
-			if (Operators.CompareString(minimumVersion, text, false) == 0)
+			if (Operators.CompareString(minimumVersion, deviceVersion, false) == 0)
 			{
 				return true;
 			}
 			// Otherwise it is compatible when the value from CompareMinimumOSVersion equals the
 			// device's own version string.
-			return Operators.CompareString((string)VersionCompare.CompareVersion(minimumVersion, text), text, false) == 0;
+			return Operators.CompareString((string)VersionCompare.CompareVersion(minimumVersion, deviceVersion), deviceVersion, false) == 0;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]

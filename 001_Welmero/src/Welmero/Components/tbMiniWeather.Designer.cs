@@ -84,13 +84,13 @@ namespace Welmero.Components
 		private bool IsDaytime()
 		{
 			DateTime dateTime = GetCurrentTime();
-			TimeSpan timeSpan = dateTime.TimeOfDay;
-			TimeSpan t = new TimeSpan(6, 0, 0);
-			bool flag = timeSpan >= t;
+			TimeSpan timeOfDay = dateTime.TimeOfDay;
+			TimeSpan dayStart = new TimeSpan(6, 0, 0);
+			bool afterDayStart = timeOfDay >= dayStart;
 			DateTime dateTime2 = GetCurrentTime();
-			TimeSpan value = dateTime2.TimeOfDay;
-			TimeSpan t2 = new TimeSpan(18, 0, 0);
-			if (flag & value < t2)
+			TimeSpan laterTimeOfDay = dateTime2.TimeOfDay;
+			TimeSpan dayEnd = new TimeSpan(18, 0, 0);
+			if (afterDayStart & laterTimeOfDay < dayEnd)
 			{
 				return true;
 			}

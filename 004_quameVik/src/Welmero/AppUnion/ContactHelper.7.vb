@@ -1,9 +1,0 @@
-Imports Welmero.Device
-
-Namespace Welmero.AppUnion
-
-    Partial Public Class ContactHelper
-
-    End Class
-
-End Namespace

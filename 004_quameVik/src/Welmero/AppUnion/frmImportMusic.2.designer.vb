@@ -1,6 +1,0 @@
-Namespace Welmero.AppUnion
-Partial Class frmImportMusic
-    Inherits Welmero.Components.tbBaseGuiForm
-
-End Class
-End Namespace

@@ -295,7 +295,7 @@ Partial Public Class SoftwareForm
 
 #End Region
 
-#Region "the sites the server lists (SoftwareForm.6)"
+#Region "the sites the server lists (SoftwareForm.WebsiteNodes)"
 
     Private Shared Function GetPageTitle(ByVal para As WebPagePara) As String
         Return para.Title

@@ -5,7 +5,7 @@ Imports Welmero.CoreFoundation
 Namespace Welmero.AppUnion
 ''' <summary>
 ''' The import window's constructor and the members its pieces call under other names: the
-''' obfuscated piece (.3) names the fields and helpers of the plain piece (.4) differently.
+''' obfuscated piece (InitControls) names the fields and helpers of the plain piece (SearchFolders) differently.
 ''' </summary>
 Partial Public Class frmImportMusic
 
@@ -38,7 +38,7 @@ Partial Public Class frmImportMusic
         AddHandler bgwSearchMusicFolder.RunWorkerCompleted, AddressOf bgwSearchMusicFolder_RunWorkerCompleted
     End Sub
 
-#Region "fields of the .3 piece"
+#Region "fields of the InitControls piece"
     ''' <summary>The folders to import (List).</summary>
     Private Property newFolders() As List(Of FolderInfo)
         Get
@@ -86,7 +86,7 @@ Partial Public Class frmImportMusic
     End Property
 #End Region
 
-#Region "helpers of the .3 piece"
+#Region "helpers of the InitControls piece"
     Private Sub SetBaseInterface()
         MyBase.SetInterface()
     End Sub

@@ -7,8 +7,8 @@ Imports Welmero.Device
 Namespace Welmero.AppUnion
 ''' <summary>
 ''' The installed-applications page of a device: the list of its applications with name, version
-''' and size (loaded by piece 3's loader), uninstall (piece 6 queues, piece 7's worker removes),
-''' backup as .ipa (piece 6 asks, piece 7's worker archives) and the list exported as XML. The
+''' and size (loaded by the LoadApps piece's loader), uninstall (the CellButtons piece queues, the UnInstallQueue piece's worker removes),
+''' backup as .ipa (the CellButtons piece asks, the UnInstallQueue piece's worker archives) and the list exported as XML. The
 ''' pieces name the grid, the device and the application each in their own way; they all get the
 ''' one grid, device and application made here, and the grid has the columns they read.
 ''' </summary>
@@ -254,7 +254,7 @@ Partial Public Class iPhoneUnInstallForm
 
 #End Region
 
-#Region "Loading (piece 3's loader)"
+#Region "Loading (the LoadApps piece's loader)"
 
     Private Shared Sub WaitSeconds(ByVal seconds As Double)
         Utility.WaitSeconds(seconds)
@@ -398,7 +398,7 @@ Partial Public Class iPhoneUnInstallForm
 
 #End Region
 
-#Region "Uninstall (piece 6 queues, piece 7's worker removes)"
+#Region "Uninstall (the CellButtons piece queues, the UnInstallQueue piece's worker removes)"
 
     Private Sub UnInstallThread()
         Me.UnInstallCallback()
@@ -523,7 +523,7 @@ Partial Public Class iPhoneUnInstallForm
         Return quameVik.iPhoneDeviceHelper.GetBackupFileName(package, withData)
     End Function
 
-    ''' <summary>The chosen rows are backed up by piece 7's worker.</summary>
+    ''' <summary>The chosen rows are backed up by the UnInstallQueue piece's worker.</summary>
     Private Sub ProcessSelectedRows(ByVal rows As List(Of DataGridViewRow))
         Me.UnInstall(rows)
     End Sub
@@ -576,7 +576,7 @@ Partial Public Class iPhoneUnInstallForm
 
 #End Region
 
-#Region "Smart backup (piece 9)"
+#Region "Smart backup (the IntelligenceBackup piece)"
 
     Private Function HasExistInstalledPackages(ByVal package As FileSharingPackageInfo, ByRef index As Integer) As Boolean
         Return Me.GetCount(package, index)

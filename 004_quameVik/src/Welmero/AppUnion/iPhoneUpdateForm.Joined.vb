@@ -6,7 +6,7 @@ Imports UpdaterSoftware = Welmero.AppUnion.iPhoneUpdateForm.AppUpdateData.AppUpd
 Namespace Welmero.AppUnion
 ''' <summary>
 ''' The update page's pieces joined: the one grid, device and application all pieces work on,
-''' the update check (piece 7) and the rows' states (piece 5), and the members they call.
+''' the update check (the CheckUpdates piece) and the rows' states (the InstallHelper piece), and the members they call.
 ''' </summary>
 Partial Public Class iPhoneUpdateForm
 

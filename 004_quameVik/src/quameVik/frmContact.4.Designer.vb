@@ -1,6 +1,0 @@
-Namespace quameVik
-Partial Class frmContact
-    Inherits quameVik.frmDeviceBase
-
-End Class
-End Namespace

@@ -4,10 +4,10 @@ Imports Welmero.Device
 Namespace quameVik
 Partial Public Class frmContact
 
-    ''' <summary>SaveContact called from another thread (frmContact.7).</summary>
+    ''' <summary>SaveContact called from another thread (frmContact.SaveContact).</summary>
     Private Delegate Function SimpleCallback(ByVal contact As Contact, ByVal group As ContactGroup) As List(Of ContactGroup)
 
-    ''' <summary>IsContactChanged called from another thread (frmContact.7).</summary>
+    ''' <summary>IsContactChanged called from another thread (frmContact.SaveContact).</summary>
     Private Delegate Function SaveComplexCallback(ByVal contact As Contact, ByVal group As ContactGroup) As Boolean
 
     ''' <summary>A change waits to be saved: the save and reset buttons become usable.</summary>
@@ -16,7 +16,7 @@ Partial Public Class frmContact
         btnReset.Enabled = True
     End Sub
 
-    ''' <summary>The field box of a kind for a contact (frmContact.8 names CreateContactItem so).</summary>
+    ''' <summary>The field box of a kind for a contact (frmContact.ContactLayout names CreateContactItem so).</summary>
     Private Function NewControl(ByVal kind As ItemType, ByVal curContact As Contact) As ContactBase
         Return CreateContactItem(kind, curContact)
     End Function
@@ -73,7 +73,7 @@ Partial Public Class frmContact
         UpdateSaveState()
     End Sub
 
-    ''' <summary>OnShowProgress called from the progress timer's thread (frmContact.3).</summary>
+    ''' <summary>OnShowProgress called from the progress timer's thread (frmContact.ContactGrid).</summary>
     Private Delegate Sub DeleOnShowProgress()
 
     ''' <summary>The contacts of the selected grid rows.</summary>
@@ -144,7 +144,7 @@ Partial Public Class frmContact
         End If
     End Sub
 
-    ''' <summary>The saves frmContact.10 runs through RunSave.</summary>
+    ''' <summary>The saves frmContact.SaveGroupsAndPhoto runs through RunSave.</summary>
     Private Enum OperationType
         None
         SaveContact

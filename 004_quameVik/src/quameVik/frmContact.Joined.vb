@@ -10,7 +10,7 @@ Namespace quameVik
 ''' </summary>
 Partial Public Class frmContact
 
-#Region "Setup (frmContact.2)"
+#Region "Setup (frmContact.InitControls)"
     ''' <summary>The screen runs from its template: no loading picture came with its layout.</summary>
     Private ReadOnly Property IsMouldMode As Boolean
         Get
@@ -83,7 +83,7 @@ Partial Public Class frmContact
     End Sub
 #End Region
 
-#Region "Tree and list (frmContact.5, FrmContact.9, frmContact.12, frmContact.13)"
+#Region "Tree and list (frmContact.ToolBarAndGroupMenu, frmContact.SaveImmediately, frmContact.ImportExport, frmContact.Workers)"
     Private Delegate Sub RemoveContactRowHandler(ByVal lst As List(Of Contact))
     Private Delegate Sub SetProgressVisibleHandler(ByVal value As Boolean)
 
@@ -249,7 +249,7 @@ Partial Public Class frmContact
     End Sub
 #End Region
 
-#Region "Import, export and sync (frmContact.12, frmContact.13)"
+#Region "Import, export and sync (frmContact.ImportExport, frmContact.Workers)"
     ''' <summary>A record to be written is on the phone already: the user chooses what to keep.</summary>
     Private Sub OnConflictResolve(ByVal e As SyncConflictEventArgs)
         If Me.InvokeRequired Then
@@ -411,8 +411,8 @@ Partial Public Class frmContact
 #End Region
 
 
-#Region "Transfers (frmContact.11)"
-    ''' <summary>The import runs on this worker (its work is frmContact.13's bgwSave_DoWork job, Import).</summary>
+#Region "Transfers (frmContact.FilterAndTransfers)"
+    ''' <summary>The import runs on this worker (its work is frmContact.Workers's bgwSave_DoWork job, Import).</summary>
     Friend WithEvents bgwImport As New BackgroundWorker()
     ''' <summary>The line that tells how far an import or a save beside the list is.</summary>
     Friend WithEvents lblImportMessage As New tbLabel()
@@ -484,7 +484,7 @@ Partial Public Class frmContact
     End Sub
 #End Region
 
-#Region "Editor and list (frmContact.4)"
+#Region "Editor and list (frmContact.ButtonHandlers)"
     ''' <summary>The tool bar above the editor (the other version's pnlTool): the group info panel.</summary>
     Private ReadOnly Property pnlTool As tbPanel
         Get

@@ -5,7 +5,7 @@ Imports Welmero.CoreFoundation
 Namespace quameVik
 Partial Public Class frmSetting
 
-    ''' <summary>The folders SaveFolderSetting keeps (FrmSetting.2).</summary>
+    ''' <summary>The folders SaveFolderSetting keeps (frmSetting.InitControls).</summary>
     Private Enum myRegistryType
         OutPut
         OtherFolder
@@ -30,17 +30,17 @@ Partial Public Class frmSetting
         Me.Close()
     End Sub
 
-    ''' <summary>The other version's garbled name of the language list's filling (the first step of InitControls, FrmSetting.2).</summary>
+    ''' <summary>The other version's garbled name of the language list's filling (the first step of InitControls, frmSetting.InitControls).</summary>
     Private Sub pLYxgjPpp()
         Me.SetupLanguageControl()
     End Sub
 
-    ''' <summary>Where the folder buttons stand: right of the widest text (FrmSetting.2 GetActualControlRight).</summary>
+    ''' <summary>Where the folder buttons stand: right of the widest text (frmSetting.InitControls GetActualControlRight).</summary>
     Private Function CalculateWidth() As Integer
         Return Me.GetActualControlRight()
     End Function
 
-    ''' <summary>Puts the music of a newly chosen music folder into the library (FrmSetting.2 AddMusicFolder).</summary>
+    ''' <summary>Puts the music of a newly chosen music folder into the library (frmSetting.InitControls AddMusicFolder).</summary>
     Private Sub UpdateFolder(ByVal folder As String)
         Me.AddMusicFolder(folder)
     End Sub
@@ -61,7 +61,7 @@ Partial Public Class frmSetting
         Return path
     End Function
 
-    ''' <summary>The folder the user chooses, starting at that path (the path itself when cancelled; frmSetting.3 ChooseFolder).</summary>
+    ''' <summary>The folder the user chooses, starting at that path (the path itself when cancelled; frmSetting.FolderButtons ChooseFolder).</summary>
     Private Function GetFolderPath(ByVal path As String) As String
         Return Me.ChooseFolder(path)
     End Function

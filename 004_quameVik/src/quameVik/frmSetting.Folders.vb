@@ -36,7 +36,7 @@ Partial Public Class frmSetting
 
     ''' <summary>
     ''' Keeps the folders and the close choice as they stood when the window opened (btnOK_Click
-    ''' saves what changed); InitControls (FrmSetting.2) fills the window.
+    ''' saves what changed); InitControls (frmSetting.InitControls) fills the window.
     ''' </summary>
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
         MyBase.OnLoad(e)

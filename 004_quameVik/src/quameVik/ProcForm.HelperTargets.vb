@@ -1,7 +1,7 @@
 Namespace quameVik
 Partial Public Class ProcForm
 
-    ' ProcForm.7's pass-through helpers call ProcForm's methods under their obfuscated names.
+    ' The pass-through helpers of ProcForm.CallHelpers call ProcForm's methods under their obfuscated names.
     ' Each name is matched by the helper's name, its arguments and the place of its first call
     ' among the helpers (they follow ProcForm's members in order).
 
@@ -74,7 +74,7 @@ End Class
 End Namespace
 
 Namespace JBIYV5L05mQjUSbu5K
-    ''' <summary>My.Application under its obfuscated name (ProcForm.7 reads its Info).</summary>
+    ''' <summary>My.Application under its obfuscated name (ProcForm.CallHelpers reads its Info).</summary>
     Friend Class s16Lj6v86jl9MYiSqT
         Friend Shared Function tC0OQadGc() As Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
             Return My.Application

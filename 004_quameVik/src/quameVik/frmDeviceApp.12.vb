@@ -1,8 +1,0 @@
-Imports Welmero.Components
-
-Namespace quameVik
-Partial Public Class frmDeviceApp
-    Inherits tbBaseGuiForm
-
-End Class
-End Namespace

@@ -2,7 +2,7 @@ Imports Welmero.Components
 
 Namespace quameVik
 
-''' <summary>A text column whose cells wrap their text over several lines (the app list's category column, frmDeviceApp.3).</summary>
+''' <summary>A text column whose cells wrap their text over several lines (the app list's category column, frmDeviceApp.LoadAndToolbar).</summary>
 Public Class CellMultilineTextHelperEx
     Inherits tbDataGridViewTextBoxColumnEx
 
@@ -12,7 +12,7 @@ Public Class CellMultilineTextHelperEx
     End Sub
 End Class
 
-''' <summary>A text column of notes over several lines that are clicked like a button (the hand cursor shows it; frmDeviceApp.3).</summary>
+''' <summary>A text column of notes over several lines that are clicked like a button (the hand cursor shows it; frmDeviceApp.LoadAndToolbar).</summary>
 Public Class CellMultilineButtonHelper
     Inherits tbDataGridViewTextBoxColumnEx
 

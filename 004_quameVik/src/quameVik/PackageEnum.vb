@@ -153,7 +153,7 @@ Namespace quameVik
         Progress = 8192
         Document = 16384
         CrakedInfo = 3
-        ' The app list's names (frmDeviceApp.6): its uninstall button, and the button that makes an app's icon.
+        ' The app list's names (frmDeviceApp.AppList): its uninstall button, and the button that makes an app's icon.
         UnInstallApp = Uninstall
         MakeIcon = 32768
 

@@ -4,7 +4,7 @@ Imports Welmero.CoreFoundation
 Namespace quameVik
 Partial Public Class frmDeviceApp
 
-    ' Needs frmDeviceApp.5's AddToDatagrid.
+    ' Needs AddToDatagrid (frmDeviceApp.InstalledApps).
 
     Private Sub AddAppItems(ByVal apps As Dictionary(Of String, FileSharingPackageInfo), ByVal force As Boolean)
         If apps Is Nothing Then

@@ -4,7 +4,7 @@ Imports Welmero.CoreFoundation
 Namespace quameVik
 Partial Public Class frmDeviceApp
 
-    ' Needs frmDeviceApp.10's SetRepairState (the repair button is the authorize button) and .4's LoadData.
+    ' Needs SetRepairState of frmDeviceApp.FileSharingAndRepair (the repair button is the authorize button) and LoadData of frmDeviceApp.LoadData.
 
     Private Delegate Sub RepairStateHandler(ByVal enable As Boolean, ByVal running As Boolean)
 

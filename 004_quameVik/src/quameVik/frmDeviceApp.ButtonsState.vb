@@ -4,7 +4,7 @@ Imports Welmero.CoreFoundation
 Namespace quameVik
 Partial Public Class frmDeviceApp
 
-    ' Needs the queue flags of frmDeviceApp.8 (bIsHandle, bInstalling) and .9 (_IsWorking).
+    ' Needs the queue flags of frmDeviceApp.Uninstall (bIsHandle, bInstalling) and frmDeviceApp.Backup (_IsWorking).
 
     ''' <summary>The toolbar is off while rows are backed up, installed or removed.</summary>
     Private Sub DisableOrEnableButtons()

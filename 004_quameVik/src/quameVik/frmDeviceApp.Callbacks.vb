@@ -10,7 +10,7 @@ Partial Public Class frmDeviceApp
     Private Delegate Sub WriteList()
     Private Delegate Sub FilterTaskHandle(ByVal obj As Object)
 
-    ' The columns of the app list (the names frmDeviceApp.8 and the install code read); the app's
+    ' The columns of the app list (the names frmDeviceApp.Uninstall and the install code read); the app's
     ' icon stands in its name cell.
     Private Const ColumnAppName As String = "MyColumnAppName"
     Private Const ColumnIcon As String = ColumnAppName

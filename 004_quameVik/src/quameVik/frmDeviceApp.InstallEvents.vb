@@ -1,7 +1,7 @@
 Namespace quameVik
 Partial Public Class frmDeviceApp
 
-    ' Needs frmDeviceApp.8's DoOnAppInstallCompleted.
+    ' Needs DoOnAppInstallCompleted (frmDeviceApp.Uninstall).
 
     Private Delegate Sub InstallEventHandlerCallback(ByVal sender As Object, ByVal args As Welmero.AppUnion.InstallArgs)
 

@@ -4,7 +4,7 @@ Imports Welmero.CoreFoundation
 Namespace quameVik
 Partial Public Class frmDeviceApp
 
-    ' Needs frmDeviceApp.4's LoadData.
+    ' Needs LoadData (frmDeviceApp.LoadData).
 
     ''' <summary>Reloads the phone's app list; showLoading covers the list with the loading panel meanwhile.</summary>
     Private Sub RefreshApp(ByVal force As Boolean, ByVal showLoading As Boolean)

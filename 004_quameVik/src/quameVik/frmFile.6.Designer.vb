@@ -1,6 +1,0 @@
-Namespace quameVik
-Partial Public Class frmFile
-    Inherits frmFileBase
-
-End Class
-End Namespace

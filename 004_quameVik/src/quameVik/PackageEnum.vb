@@ -89,9 +89,9 @@ Namespace quameVik
         Common
         FileSystem
         FileSharingApp
-        ' A node of one kind of shared file (frmFile.25 loads it again after its app is chosen).
+        ' A node of one kind of shared file (frmFile.SharingTypeDefaults loads it again after its app is chosen).
         FileTypeNode
-        ' Nodes frmFile.20's folder loader tells apart (the apps' install folder, iCloud, media kinds).
+        ' Nodes the folder loader of frmFile.ThreadLoad tells apart (the apps' install folder, iCloud, media kinds).
         MobileInstall
         ICloud
         ICloudBackup

@@ -4,7 +4,7 @@ Imports Welmero.Device
 
 Namespace quameVik
 
-''' <summary>What frmFile.4 (apps installed or removed while the screen is open) calls.</summary>
+''' <summary>What frmFile.DeviceEvents (apps installed or removed while the screen is open) calls.</summary>
 Partial Public Class frmFile
 
     ''' <summary>The apps that share files, by identifier (empty until read).</summary>

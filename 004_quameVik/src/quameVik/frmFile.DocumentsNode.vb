@@ -4,7 +4,7 @@ Imports Welmero.Device
 
 Namespace quameVik
 
-''' <summary>What frmFile.25 (the documents node, its apps and the app chosen for a kind of file) calls.</summary>
+''' <summary>What frmFile.SharingTypeDefaults (the documents node, its apps and the app chosen for a kind of file) calls.</summary>
 Partial Public Class frmFile
 
     ''' <summary>The nodes whose content was loaded (by key).</summary>

@@ -6,7 +6,7 @@ Imports Welmero.Device
 Namespace quameVik
 
 ''' <summary>
-''' What frmFile.20 (the folder loader of a tree node, its list of the phone's main folders, the
+''' What frmFile.ThreadLoad (the folder loader of a tree node, its list of the phone's main folders, the
 ''' empty notice and the item to select after a load) calls, over the screen's core (frmFile.Core).
 ''' </summary>
 Partial Public Class frmFile
@@ -17,7 +17,7 @@ Partial Public Class frmFile
     Private Delegate Sub NodeCallback(ByVal node As TreeNode)
     Private Delegate Sub AfterLoadCallback(ByVal form As frmFile, ByVal para As ThreadPara, ByVal node As TreeNode)
 
-    ''' <summary>The image keys of the list's entries (the screen's image lists, frmFile.3).</summary>
+    ''' <summary>The image keys of the list's entries (the screen's image lists, frmFile.LoadImages).</summary>
     Private NotInheritable Class ImageName
         Public Const Folder As String = "Fold"
         Public Const Device As String = "Device"
@@ -41,14 +41,14 @@ Partial Public Class frmFile
     Private ThumbnailCountInPage As Integer
     Private mFileItemCount As Integer
 
-    ''' <summary>The key of the shared-files node (frmFile.5's node of the apps' shared files).</summary>
+    ''' <summary>The key of the shared-files node (the node of the apps' shared files, frmFile.InitListControls).</summary>
     Private ReadOnly Property FileSharingString As String
         Get
             Return If(String.IsNullOrEmpty(strFileSharingNodeKey), FileSharingType.FS_APPLICATIONS.ToString(), strFileSharingNodeKey)
         End Get
     End Property
 
-    ''' <summary>The key of the apps that open shared files (frmFile.5's applications node).</summary>
+    ''' <summary>The key of the apps that open shared files (the applications node, frmFile.InitListControls).</summary>
     Private ReadOnly Property FileAssociatedApp As String
         Get
             Return FileSharingType.FS_APPLICATIONS.ToString()

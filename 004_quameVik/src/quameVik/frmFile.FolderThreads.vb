@@ -5,7 +5,7 @@ Imports Welmero.Device
 
 Namespace quameVik
 
-''' <summary>What frmFile.21 (the lists of places a node shows, and the threads that list folders) calls.</summary>
+''' <summary>What frmFile.BuildFileSystem (the lists of places a node shows, and the threads that list folders) calls.</summary>
 Partial Public Class frmFile
 
     Private Delegate Sub UpdateThumbnailDelegate(ByVal objListView As Object)

@@ -5,7 +5,7 @@ Imports Welmero.Device
 Namespace quameVik
 
 ''' <summary>
-''' What frmFile.7 (the lists each kind of file screen builds, the layouts shown once they are
+''' What frmFile.InitializeControls (the lists each kind of file screen builds, the layouts shown once they are
 ''' loaded, and the download/install events the screen follows) calls.
 ''' </summary>
 Partial Public Class frmFile

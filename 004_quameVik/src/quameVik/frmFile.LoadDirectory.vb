@@ -4,7 +4,7 @@ Imports Welmero.Device
 
 Namespace quameVik
 
-''' <summary>What frmFile.28 (walking the tree to a path, uploads, error reports) calls.</summary>
+''' <summary>What frmFile.Upload (walking the tree to a path, uploads, error reports) calls.</summary>
 Partial Public Class frmFile
 
     ''' <summary>Loads the folders of the node the ThreadPara names (its Path is the node's key, its FullPath the node's place) under it.</summary>

@@ -6,7 +6,7 @@ Imports Welmero.Device
 
 Namespace quameVik
 
-''' <summary>The file screen's opening of a file of the list (frmFile.10's OpenSelectedItem): what it calls.</summary>
+''' <summary>The file screen's opening of a file of the list (OpenSelectedItem, frmFile.OpenSelectedItem): what it calls.</summary>
 Partial Public Class frmFile
 
     ''' <summary>A file of the list is opened (double click): OpenSelectedItem of the list shown.</summary>

@@ -4,7 +4,7 @@ Imports Welmero.Device
 
 Namespace quameVik
 
-''' <summary>What frmFile.26 (the apps that open each kind of shared file) calls.</summary>
+''' <summary>What frmFile.DefaultOpenWith (the apps that open each kind of shared file) calls.</summary>
 Partial Public Class frmFile
 
     ''' <summary>The app chosen for the kind of shared file selected, when it is on the phone (Nothing otherwise).</summary>

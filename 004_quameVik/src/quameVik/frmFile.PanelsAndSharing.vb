@@ -109,11 +109,11 @@ Partial Public Class frmFile
 
 #End Region
 
-#Region "Device state (frmFile.18, .19)"
+#Region "Device state (frmFile.Permissions, frmFile.IconCache)"
 
-    ''' <summary>Hands a folder listing and its node to the UI thread (frmFile.19 AddDirectory).</summary>
+    ''' <summary>Hands a folder listing and its node to the UI thread (frmFile.IconCache AddDirectory).</summary>
     Private Delegate Sub AddDirectoryHandler(ByVal e As ThreadPara, ByVal node As TreeNode)
-    ''' <summary>Hands an icon's file path and its system flag to the UI thread (frmFile.19 CacheRemoteIcon).</summary>
+    ''' <summary>Hands an icon's file path and its system flag to the UI thread (frmFile.IconCache CacheRemoteIcon).</summary>
     Private Delegate Sub CacheRemoteIconHandler(ByVal filePath As String, ByVal sys As String)
 
     ''' <summary>Whether the phone is connected and ready.</summary>

@@ -4,7 +4,7 @@ Imports Welmero.Device
 
 Namespace quameVik
 
-''' <summary>What frmFile.5 (the trees of the phone's places) calls.</summary>
+''' <summary>What frmFile.InitListControls (the trees of the phone's places) calls.</summary>
 Partial Public Class frmFile
 
     ''' <summary>Gives the node the expand glyph before its children are read (an empty child), or takes it away.</summary>

@@ -4,10 +4,10 @@ Imports Welmero.Device
 
 Namespace quameVik
 
-''' <summary>What frmFile.30 (search box, path box, helper app buttons) calls.</summary>
+''' <summary>What frmFile.SearchAndPathBoxes (search box, path box, helper app buttons) calls.</summary>
 Partial Public Class frmFile
 
-#Region "Search, favourites and the helper app (frmFile.30)"
+#Region "Search, favourites and the helper app (frmFile.SearchAndPathBoxes)"
 
     Private Delegate Sub LoadtbTuiHandler()
     Private Delegate Sub ShowSearchResultHandler(ByVal items As List(Of ListViewItem))

@@ -6,7 +6,7 @@ Imports Welmero.Device
 Namespace quameVik
 
 ''' <summary>
-''' What frmFile.15 (the search of the phone's files and apps) calls:
+''' What frmFile.Search (the search of the phone's files and apps) calls:
 ''' each is the plain step its call reads as.
 ''' </summary>
 Partial Public Class frmFile

@@ -6,8 +6,9 @@ Imports Welmero.Device
 Namespace quameVik
 
 ''' <summary>
-''' What frmFile.8, .9, .11, .13 and .14 (the tree's selection, the lists' handlers, the
-''' favourites and the menu jobs) call under their own names.
+''' What frmFile.TreeSelect, frmFile.TreeNodes, frmFile.ListViewEvents, frmFile.FileJobs and
+''' frmFile.ContextMenu (the tree's selection, the lists' handlers, the favourites and the menu jobs)
+''' call under their own names.
 ''' </summary>
 Partial Public Class frmFile
 
@@ -28,7 +29,7 @@ Partial Public Class frmFile
         mFavoritePaths = New List(Of String)
     End Sub
 
-#Region "frmFile.8: the tree's selection"
+#Region "frmFile.TreeSelect: the tree's selection"
 
     ''' <summary>The path in the phone of the node of an app's shared files (the node's name as a path).</summary>
     Private Function GetSharingNodePath(ByVal name As String) As String
@@ -125,7 +126,7 @@ Partial Public Class frmFile
 
 #End Region
 
-#Region "frmFile.9 and .11: the lists' handlers"
+#Region "frmFile.TreeNodes and frmFile.ListViewEvents: the lists' handlers"
 
     ''' <summary>A list is double-clicked: a folder opens in the tree, a file is opened.</summary>
     Private Sub ListView_DoubleClick(ByVal sender As Object, ByVal e As EventArgs)
@@ -236,7 +237,7 @@ Partial Public Class frmFile
 
 #End Region
 
-#Region "frmFile.13 and .14: jobs"
+#Region "frmFile.FileJobs and frmFile.ContextMenu: jobs"
 
     ''' <summary>Reads the node's folders again (and lists it when it is shown).</summary>
     Private Sub ReloadTreeNode(ByVal node As TreeNode, ByVal blnReloadChildren As Boolean, ByVal blnRefreshList As Boolean)

@@ -4,7 +4,7 @@ Imports Welmero.Device
 
 Namespace quameVik
 
-''' <summary>What frmFile.23 (the shared-files apps' list and the notices of a kind with no app) calls.</summary>
+''' <summary>What frmFile.UpdateTreeNodes (the shared-files apps' list and the notices of a kind with no app) calls.</summary>
 Partial Public Class frmFile
 
     Private Delegate Sub AdjustListViewViewCallback(ByVal listview As ListView, ByVal view As View)
@@ -16,7 +16,7 @@ Partial Public Class frmFile
         Public Const FileJailbreakFirst As String = "File_JailbreakFirst"
         Public Const FileDownloadInstallApp As String = "File_DownloadInstallApp"
         Public Const FileNoFileSharingDownloadCydia As String = "File_NoFileSharingDownloadCydia"
-        ' The keys of frmFile.20 (load errors and the list of the phone's main folders).
+        ' The keys of frmFile.ThreadLoad (load errors and the list of the phone's main folders).
         Public Const UnknowError As String = "Common_UnknowError"
         Public Const DeviceMain As String = "File_DeviceMain"
         Public Const ComputerDetail As String = "File_ComputerDetail"
@@ -38,7 +38,7 @@ Partial Public Class frmFile
         End Sub
     End Class
 
-    ''' <summary>The screen's tree (tvwLeft) under the name frmFile.23 uses.</summary>
+    ''' <summary>The screen's tree (tvwLeft) under the name frmFile.UpdateTreeNodes uses.</summary>
     Private ReadOnly Property tvwFile As tbTreeViewEx
         Get
             Return tvwLeft

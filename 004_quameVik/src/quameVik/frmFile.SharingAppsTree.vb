@@ -4,7 +4,7 @@ Imports Welmero.Device
 
 Namespace quameVik
 
-''' <summary>What frmFile.6 (the tree of the apps that share files, and of one app's files) calls.</summary>
+''' <summary>What frmFile.LoadAppTree (the tree of the apps that share files, and of one app's files) calls.</summary>
 Partial Public Class frmFile
 
     Private Delegate Sub FillAppTreeHandler(ByVal lstInfos As List(Of FileSharingPackageInfo))

@@ -2,7 +2,7 @@ Imports Welmero.CoreFoundation
 
 Namespace quameVik
 
-''' <summary>What frmFile.24 (the shared-files apps' folders) calls over its own fields.</summary>
+''' <summary>What frmFile.RightListView (the shared-files apps' folders) calls over its own fields.</summary>
 Partial Public Class frmFile
 
     ''' <summary>The app id a shared-files node stands for (the node itself or the app node above it; "" for none).</summary>

@@ -4,10 +4,10 @@ Imports Welmero.Device
 
 Namespace quameVik
 
-''' <summary>What frmFile.17 (tool bar and menu state, list adds, status text) calls.</summary>
+''' <summary>What frmFile.ListViewUpdates (tool bar and menu state, list adds, status text) calls.</summary>
 Partial Public Class frmFile
 
-#Region "Tool bar and menu state (frmFile.17)"
+#Region "Tool bar and menu state (frmFile.ListViewUpdates)"
 
     ''' <summary>Copies of the list's icons the lists show (CreateListViewItemInternal fills them from imlSmall/imlLarge), made at their sizes.</summary>
     Private mImlSmallCacheList As ImageList
@@ -27,7 +27,7 @@ Partial Public Class frmFile
         End Get
     End Property
 
-    ''' <summary>The file menu (munOperate) under the name frmFile.17 uses.</summary>
+    ''' <summary>The file menu (munOperate) under the name frmFile.ListViewUpdates uses.</summary>
     Private ReadOnly Property cmsFile As tbContextMenuStrip
         Get
             Return munOperate

@@ -5,8 +5,9 @@ Imports Welmero.Device
 Namespace quameVik
 
 ''' <summary>
-''' Members the other versions' pieces of the file screen (frmFile.4-.15) call under their own
-''' names, over the screen's core (frmFile.Core): the folder shown, the tree, the file list.
+''' Members the other versions' pieces of the file screen (such as frmFile.DeviceEvents,
+''' frmFile.TreeSelect and frmFile.Search) call under their own names, over the screen's core
+''' (frmFile.Core): the folder shown, the tree, the file list.
 ''' </summary>
 Partial Public Class frmFile
 

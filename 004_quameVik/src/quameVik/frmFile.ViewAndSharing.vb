@@ -6,13 +6,13 @@ Imports Welmero.Device
 Namespace quameVik
 
 ''' <summary>
-''' Members frmFile.2 and frmFile.16 call, over the screen's core (frmFile.Core): the view the
+''' Members frmFile.Interface and frmFile.UiCallbacks call, over the screen's core (frmFile.Core): the view the
 ''' file list shows, the status row, error reports, and the sharing-app texts (which app takes
 ''' the files of a sharing type and which files it takes).
 ''' </summary>
 Partial Public Class frmFile
 
-    ''' <summary>The screen's file list: the one a piece set (frmFile.7), else lvwFile (made by InitFileView).</summary>
+    ''' <summary>The screen's file list: the one a piece set (frmFile.InitializeControls), else lvwFile (made by InitFileView).</summary>
     Private mListViewSet As tbListView
     Private Property mListView As tbListView
         Get

@@ -5,7 +5,7 @@ Imports Welmero.Device
 Namespace quameVik
 
 ''' <summary>
-''' The dialog of the file screen (frmFile.25, the review picture of a kind of shared file) that
+''' The dialog of the file screen (frmFile.SharingTypeDefaults, the review picture of a kind of shared file) that
 ''' lets the user choose which of the phone's file-sharing apps opens that kind of file:
 ''' AppItem is the app chosen when it closes with OK.
 ''' </summary>

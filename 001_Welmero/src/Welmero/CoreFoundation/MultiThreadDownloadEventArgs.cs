@@ -103,7 +103,7 @@ namespace Welmero.CoreFoundation
             get { return Item.ItemInfo.FilePath; }
         }
 
-        /// <summary>Whether the run was stopped (settable, as quameVik.frmFile.29 sets it).</summary>
+        /// <summary>Whether the run was stopped (settable, as quameVik.frmFile.DownloadEvents sets it).</summary>
         public bool Cancel { get; set; }
         public new long ResourceSize { get; private set; }
         public new long ReceiveSize { get; private set; }

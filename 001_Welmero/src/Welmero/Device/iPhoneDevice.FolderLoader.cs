@@ -2,7 +2,7 @@ using System;
 
 namespace Welmero.Device
 {
-    /// <summary>What the other version's folder loader (quameVik.frmFile.20) asks of the device.</summary>
+    /// <summary>What the other version's folder loader (quameVik.frmFile.ThreadLoad) asks of the device.</summary>
     public partial class iPhoneDevice
     {
         /// <summary>The iTunes media folder of the phone's media area (iPath.iTunesBkMediaFolder of the media service).</summary>

@@ -1,7 +1,7 @@
 Imports Welmero.CoreFoundation
 
 Namespace Welmero.AppUnion
-''' <summary>The call of the other version's file screen (quameVik frmFile.29: stop the install of the app it started).</summary>
+''' <summary>The call of the other version's file screen (quameVik frmFile.DownloadEvents: stop the install of the app it started).</summary>
 Partial Public Class iPhoneInstallHelper
 
     ''' <summary>Takes the package out of the install queue (CancelInstallApp).</summary>

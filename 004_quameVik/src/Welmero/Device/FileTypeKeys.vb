@@ -1,6 +1,6 @@
 Namespace Welmero.Device
 
-    ''' <summary>The image keys the file screens' lists hold for the kinds of file (quameVik frmFile.13).</summary>
+    ''' <summary>The image keys the file screens' lists hold for the kinds of file (quameVik frmFile.FileJobs).</summary>
     Public Module FileTypeKeys
 
         ''' <summary>The list's image key for the kind key given (a folder's "folder_s" is the lists' "Fold"; others stand as they are).</summary>

@@ -1,7 +1,0 @@
-Namespace quameVik
-Partial Class frmLocalApp
-    Inherits quameVik.frmDeviceBase
-
-
-End Class
-End Namespace

@@ -2,7 +2,7 @@ Imports System.Runtime.CompilerServices
 Imports Welmero.Components
 
 Namespace quameVik
-''' <summary>What the other version's local app page (frmLocalApp.2) asks of the program's window.</summary>
+''' <summary>What the other version's local app page (frmLocalApp.InitServices) asks of the program's window.</summary>
 Public Module IApplicationClickedItemExtensions
 
     ''' <summary>The checked top button (tbRadioButton) of the program's window, Nothing when it has none checked.</summary>

@@ -1,7 +1,7 @@
 Namespace quameVik
 Partial Public Class InstallArgs
 
-    ''' <summary>Another name of InstallApplicationEventArgs (frmLocalApp.9).</summary>
+    ''' <summary>Another name of InstallApplicationEventArgs (frmLocalApp.FavouritesAndCounts).</summary>
     Public ReadOnly Property InstallEventArgs() As Welmero.Device.InstallApplicationEventArgs
         Get
             Return Me.InstallApplicationEventArgs

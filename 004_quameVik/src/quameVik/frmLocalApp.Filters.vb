@@ -271,7 +271,7 @@ Partial Public Class frmLocalApp
         Return cracked = "tsmiCracked_" & info.CrackedInfo.ToString()
     End Function
 
-    ' The names frmLocalApp.7 (another version's filter bar) calls the page's members by.
+    ' The names frmLocalApp.CrackedFilter (another version's filter bar) calls the page's members by.
 
     ''' <summary>Applies the filter menus' choices to the list (xSdOAcpwA).</summary>
     Private Sub FilterApps(ByVal reset As Boolean)

@@ -4,7 +4,7 @@ Imports Welmero.CoreFoundation
 Namespace quameVik
 Partial Public Class frmLocalApp
 
-    ' The handler names frmLocalApp.2 joins to the package reader, the list and the phone's helpers,
+    ' The handler names frmLocalApp.InitServices joins to the package reader, the list and the phone's helpers,
     ' routed to the pieces' handlers of the same events (.3, .5, .7, .8, .12, .Filters).
 
     ''' <summary>Whether the program's authorization (its version setting) is the 4.0 one the phone's authorize helper then asks for.</summary>

@@ -4,8 +4,9 @@ Imports Welmero.CoreFoundation
 Namespace quameVik
 Partial Public Class frmLocalApp
 
-    ' The names frmLocalApp.3, .4 and .5 (other versions' list flows: analysing packages, the
-    ' install states, the search and its pages) call the page's members by.
+    ' The names frmLocalApp.PackageRows, frmLocalApp.AddAndDeleteFiles and frmLocalApp.DragAndSearch
+    ' (other versions' list flows: analysing packages, the install states, the search and its pages)
+    ' call the page's members by.
 
     ''' <summary>
     ''' The other version's page modes (analysing package files, searching cracked packages: no page
@@ -49,7 +50,7 @@ Partial Public Class frmLocalApp
     Private Delegate Sub DeletePackageHandler(ByVal lstPackages As List(Of PackageInfo))
     Private Delegate Sub fmLog_Search(ByVal lstShow As List(Of PackageInfo))
 
-    ' The filter buttons' Tag prefixes (the filter menus of frmLocalApp.6/.7 and frmLocalApp.Filters) and the value meaning "all".
+    ' The filter buttons' Tag prefixes (the filter menus of frmLocalApp.KindAccountCategory, frmLocalApp.CrackedFilter and frmLocalApp.Filters) and the value meaning "all".
     Private Const FilterKind As String = ""
     Private Const FilterAccount As String = "APPLEID_"
     Private Const FilterCategory As String = "CATEGORY_"

@@ -12,7 +12,7 @@ namespace Welmero.Device
         AuthorizeOK = 0,
         Complete = AuthorizeOK,
         Failed = 1,
-        // the other version's names (quameVik frmDeviceApp.FileSharingAndRepair, frmLocalApp.12)
+        // the other version's names (quameVik frmDeviceApp.FileSharingAndRepair, frmLocalApp.Authorize)
         Success = AuthorizeOK,
         Succeed = AuthorizeOK,
         Authorizing = 2,

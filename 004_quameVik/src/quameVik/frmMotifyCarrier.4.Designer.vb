@@ -1,6 +1,0 @@
-Namespace quameVik
-    Partial Class frmMotifyCarrier
-        Inherits frmDeviceBase
-
-    End Class
-End Namespace

@@ -1,6 +1,0 @@
-Namespace quameVik
-Partial Class frmMusicEdit
-    Inherits Welmero.Components.tbBaseGuiForm
-
-End Class
-End Namespace

@@ -1,6 +1,0 @@
-Namespace quameVik
-Partial Class frmMusicLocal
-    Inherits quameVik.frmDeviceBase
-
-End Class
-End Namespace

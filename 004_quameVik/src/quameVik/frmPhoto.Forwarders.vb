@@ -2,7 +2,7 @@ Imports Welmero.Components
 Imports SharePodLib.Parsers.Artwork
 
 Namespace quameVik
-' The helpers frmPhoto.4 calls, written from their calls: each forwards to
+' The helpers frmPhoto.ImportPhotos calls, written from their calls: each forwards to
 ' the piece that does the job under a readable name.
 Partial Public Class frmPhoto
 

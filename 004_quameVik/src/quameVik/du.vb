@@ -4,7 +4,7 @@ Imports Welmero.CoreFoundation
 Namespace quameVik
 
 ''' <summary>
-''' The other version's garbled message helper (frmSummary.12 AuthComplete): ShowTaskDialog tells
+''' The other version's garbled message helper (frmSummary.AuthAndTui AuthComplete): ShowTaskDialog tells
 ''' the user the outcome of a job of the device (the function key names the job) in a message box
 ''' over the main window.
 ''' </summary>

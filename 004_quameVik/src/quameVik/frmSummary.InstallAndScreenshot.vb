@@ -9,7 +9,7 @@ Partial Public Class frmSummary
     ''' <summary>
     ''' Waits that many seconds (the other version's garbled wait, called off the window's thread):
     ''' the last install state stays shown that long before InstallAllTui clears it, as the
-    ''' screenshot install clears its label a few seconds after it (frmSummary.11).
+    ''' screenshot install clears its label a few seconds after it (frmSummary.DownloadAndShortcuts).
     ''' </summary>
     Private Sub djd(ByVal seconds As Integer)
         Utility.WaitSeconds(seconds)
@@ -73,7 +73,7 @@ Partial Public Class frmSummary
         End Select
     End Sub
 
-    ' Callbacks of the screenshot plugin's install (frmSummary.11) onto the window's thread.
+    ' Callbacks of the screenshot plugin's install (frmSummary.DownloadAndShortcuts) onto the window's thread.
     Private Delegate Sub ShowScreenshotHandler(ByVal text As String)
     Private Delegate Sub UpdateButtonStatuHandler()
     Private Delegate Sub DisableEnableButtonHandler(ByVal enabled As Boolean)

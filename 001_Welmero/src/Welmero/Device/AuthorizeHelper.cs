@@ -23,7 +23,7 @@ namespace Welmero.Device
         RepairedNeedReboot = 7,
         NotLogin = 8,
         NoAppleId = 9,
-        // the other version's names (quameVik frmSummary.12)
+        // the other version's names (quameVik frmSummary.AuthAndTui)
         Failure = Failed,
         NetworkError = 10,
         AuthServerNotResponse = 11,

@@ -4,9 +4,9 @@ Imports Welmero.Components
 Namespace quameVik
 ''' <summary>
 ''' The other version's "go to" of its main window (the shortcut buttons of
-''' frmSummary.DownloadAndShortcuts), done with what the program has: the photo tab of the device page, the ringtone maker; the program has
-''' no place for the other actions, and they lead nowhere (as the other version's GotoItem leads
-''' nowhere when no menu button stands for the action).
+''' frmSummary.DownloadAndShortcuts), done with what the program has: the photo tab of the device
+''' page, the ringtone maker; the program has no place for the other actions, and they lead nowhere
+''' (as the other version's GotoItem leads nowhere when no menu button stands for the action).
 ''' </summary>
 Friend Module IApplicationGotoExtensions
 

@@ -1,5 +1,5 @@
 Namespace quameVik
-''' <summary>The names the other version's app pages read (frmUpdate.9, frmLocalApp.FavouritesAndCounts).</summary>
+''' <summary>The names the other version's app pages read (frmUpdate.DownloadEvents, frmLocalApp.FavouritesAndCounts).</summary>
 Partial Public Class InstallArgs
 
     ''' <summary>Another name of InstallState.</summary>

@@ -4,7 +4,8 @@ Imports Welmero.CoreFoundation
 Namespace quameVik
 Partial Public Class frmUpdate
 
-    ' The names frmUpdate.4, .5, .6 and .8 (other versions' update flows) call the page's members by.
+    ' The names frmUpdate.AppInfo, frmUpdate.LoadData, frmUpdate.InstallAndIgnore and
+    ' frmUpdate.UpdateAllState (other versions' update flows) call the page's members by.
 
     ''' <summary>The key of the text the log gives a failure of the update page (LanguageHelper).</summary>
     Private Enum Keys
@@ -18,7 +19,7 @@ Partial Public Class frmUpdate
         End Function
     End Class
 
-    ' The columns frmUpdate.5 names: the app (the name cell holds the icon) and its current version; the log's title.
+    ' The columns frmUpdate.LoadData names: the app (the name cell holds the icon) and its current version; the log's title.
     Private Const STR_COLUMN_ICON As String = TBLCOL_INFORMATION
     Private Const STR_COLUMN_CURRENTVER As String = "col_CurrentVersion"
     Private Const STR_TITLE_UPDATE As String = "frmUpdate"
@@ -34,7 +35,7 @@ Partial Public Class frmUpdate
         Return mdicPackages
     End Function
 
-    ''' <summary>The updates the user chose to ignore (frmUpdate.9's list).</summary>
+    ''' <summary>The updates the user chose to ignore (the list of frmUpdate.DownloadEvents).</summary>
     Private Function IgnoredList() As List(Of UpdatePackageInfo)
         If _ignoreList Is Nothing Then
             _ignoreList = New List(Of UpdatePackageInfo)
@@ -398,7 +399,7 @@ Partial Public Class frmUpdate
 
 End Class
 
-''' <summary>Sorts rows by their place in the list (SortType), as frmUpdate.6 asks.</summary>
+''' <summary>Sorts rows by their place in the list (SortType), as frmUpdate.InstallAndIgnore asks.</summary>
 Partial Public Class DataGridViewRowComparer
     Public Sub New(ByVal sort As SortType)
         Me.sort = sort

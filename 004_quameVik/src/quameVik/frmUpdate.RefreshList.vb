@@ -4,7 +4,7 @@ Imports Welmero.CoreFoundation
 Namespace quameVik
 Partial Public Class frmUpdate
 
-    ' Needs frmUpdate.9's ignore list (_ignoreList, _showIgnore).
+    ' Needs the ignore list of frmUpdate.DownloadEvents (_ignoreList, _showIgnore).
 
     ''' <summary>Shows again the rows that hide ignored updates when the ignored ones are to be seen, and counts the list anew.</summary>
     Private Sub RefreshList()

@@ -4,8 +4,8 @@ Imports Welmero.CoreFoundation
 Namespace quameVik
 Partial Public Class frmUpdate
 
-    ' Needs frmUpdate.10's __SetDownloadStatus, frmUpdate.7's IsItemInList and frmUpdate.11's
-    ' CheckRowCanUpdate.
+    ' Needs __SetDownloadStatus (frmUpdate.RowStatus), IsItemInList (frmUpdate.UpdateTable) and
+    ' CheckRowCanUpdate (frmUpdate.ActionCell).
 
     ''' <summary>A download task changed (the download list's TaskUpdate): its row shows the task's state.</summary>
     Private Sub UpdateTaskStatus(ByVal item As MultiThreadDownloadItem)
@@ -97,7 +97,7 @@ Partial Public Class frmUpdate
         Return result
     End Function
 
-    ' frmUpdate.3's list flow: the update list of the local packages.
+    ' The list flow of frmUpdate.InitViewAndConnect: the update list of the local packages.
 
     ''' <summary>The cell values of a group row: the columns' names (a group row is drawn as one band with its group text).</summary>
     Private Function GetColumnNames() As Object()

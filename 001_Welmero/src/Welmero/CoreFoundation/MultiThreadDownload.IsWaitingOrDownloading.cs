@@ -7,7 +7,7 @@ namespace Welmero.CoreFoundation
         /// <summary>
         /// Whether an application's download (by store item id, else by identifier) downloads or
         /// waits to; <paramref name="isWaiting"/> tells whether one of them waits or downloads
-        /// (quameVik frmUpdate.10 shows such rows as waiting).
+        /// (quameVik frmUpdate.RowStatus shows such rows as waiting).
         /// </summary>
         public bool IsWaitingOrDownloading(string itemId, string identifier, ref bool isWaiting)
         {

@@ -11,7 +11,7 @@ Namespace quameVik
 Partial Public Class ProcForm
     Inherits tbBaseGuiForm
 
-    Private do0m2nhKte As Boolean
+    Private mCloseForStartPage As Boolean
 
 #Region " 自动安装的事件处理 "
 
@@ -239,7 +239,7 @@ Partial Public Class ProcForm
 
     Private Sub ProcessPageUrl(ByVal strPageUrl As String, ByVal blnFormAtStartup As Boolean)
         If blnFormAtStartup AndAlso String.Compare(strPageUrl, "<start-page>", True) = 0 Then
-            Me.do0m2nhKte = True
+            Me.mCloseForStartPage = True
             Me.Close()
         Else
             OpenDefaultSite()

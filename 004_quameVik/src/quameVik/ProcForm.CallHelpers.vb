@@ -73,7 +73,7 @@ Namespace quameVik
         End Function
 
         Friend Shared Sub InvokeFormInit(c As Object)
-            DirectCast(c, ProcForm).MLvu7p5Jy()
+            DirectCast(c, ProcForm).InitMainForm()
         End Sub
 
         Friend Shared Sub SetPackageReader(c As Object)
@@ -137,7 +137,7 @@ Namespace quameVik
         End Function
 
         Friend Shared Sub InvokeFormRefresh(c As Object)
-            DirectCast(c, ProcForm).tC0OQadGc()
+            DirectCast(c, ProcForm).ShowMainForm()
         End Sub
 
         Friend Shared Function GetCollectionEnumerator(c As Object) As Object
@@ -169,15 +169,15 @@ Namespace quameVik
         End Sub
 
         Friend Shared Sub InvokeHandleArguments(c As Object, e As Object, g As Object)
-            DirectCast(c, ProcForm).ZEX29QI41(DirectCast(e, String), DirectCast(g, String))
+            DirectCast(c, ProcForm).HandleListAction(DirectCast(e, String), DirectCast(g, String))
         End Sub
 
         Friend Shared Sub InvokeHandleCommand(c As Object, e As Object, g As Object)
-            DirectCast(c, ProcForm).gn(DirectCast(e, String), DirectCast(g, String))
+            DirectCast(c, ProcForm).HandleDecryptAction(DirectCast(e, String), DirectCast(g, String))
         End Sub
 
         Friend Shared Sub InvokeHandleMessage(c As Object, e As Object, g As Object)
-            DirectCast(c, ProcForm).hQSq01PWq(DirectCast(e, String), DirectCast(g, String))
+            DirectCast(c, ProcForm).HandleAnalyseAction(DirectCast(e, String), DirectCast(g, String))
         End Sub
 
         Friend Shared Function GetQueryParamValue(c As Object, e As Object, g As Object) As Object
@@ -207,7 +207,7 @@ Namespace quameVik
         End Function
 
         Friend Shared Sub InvokeHandleRequest(c As Object, e As Object, g As Object, m As Object)
-            DirectCast(c, ProcForm).dPcJcEaVS(DirectCast(e, String), DirectCast(g, String), DirectCast(m, String))
+            DirectCast(c, ProcForm).DownloadApp(DirectCast(e, String), DirectCast(g, String), DirectCast(m, String))
         End Sub
 
         ''' <summary>
@@ -236,11 +236,11 @@ Namespace quameVik
         End Function
 
         Friend Shared Sub InvokeHandleUrl(c As Object, e As Object)
-            DirectCast(c, ProcForm).deMs3d1ET(DirectCast(e, String))
+            DirectCast(c, ProcForm).OpenWebPage(DirectCast(e, String))
         End Sub
 
         Friend Shared Sub InvokeShowMain(c As Object)
-            DirectCast(c, ProcForm).iRYU1kXWT()
+            DirectCast(c, ProcForm).OpenDefaultSite()
         End Sub
 
         ''' <summary>
@@ -251,8 +251,8 @@ Namespace quameVik
             Return IIf(c, e, g)
         End Function
 
-        Friend Shared Sub InvokeGo(c As Object)
-            DirectCast(c, ProcForm).go()
+        Friend Shared Sub InvokeShowFailedMessage(c As Object)
+            DirectCast(c, ProcForm).ShowFailedMessage()
         End Sub
 
         Friend Shared Function IsWorkerBusy(c As Object) As Boolean
@@ -445,7 +445,7 @@ Namespace quameVik
         End Function
 
         Friend Shared Function GetStartupValue() As Object
-            Return JBIYV5L05mQjUSbu5K.s16Lj6v86jl9MYiSqT.tC0OQadGc
+            Return My.Application
         End Function
 
         Friend Shared Function GetAssemblyInfo(c As Object) As Object
@@ -497,7 +497,7 @@ Namespace quameVik
         End Sub
 
         Friend Shared Sub InvokeCheckUpdate(c As Object)
-            DirectCast(c, ProcForm).AbtxM2ZiR()
+            DirectCast(c, ProcForm).bgWorkerReady()
         End Sub
 
         ''' <summary>
@@ -509,7 +509,7 @@ Namespace quameVik
         End Function
 
         Friend Shared Sub InvokeUpdateResult(c As Object, e As Boolean, g As Object)
-            DirectCast(c, ProcForm).wQ0bPj8s5(e, DirectCast(g, String))
+            DirectCast(c, ProcForm).VersionManageCheck(e, DirectCast(g, String))
         End Sub
 
         Friend Shared Function GetAssemblyVersion(c As Object) As Object
@@ -557,12 +557,12 @@ Namespace quameVik
             Return NativeMethods.SetProcessWorkingSetSize(c, e, g)
         End Function
 
-        Friend Shared Sub InvokeGt(c As Object)
-            DirectCast(c, ProcForm).gt()
+        Friend Shared Sub InvokeCheckTuiExist(c As Object)
+            DirectCast(c, ProcForm).CheckTuiExist()
         End Sub
 
         Friend Shared Sub InvokeReleaseMemory(c As Object)
-            DirectCast(c, ProcForm).gRbtdDJGB()
+            DirectCast(c, ProcForm).WaitReleaseMemorySearch()
         End Sub
 
         Friend Shared Function GetDeviceCache() As Object

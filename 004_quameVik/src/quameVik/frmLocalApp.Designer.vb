@@ -82,6 +82,9 @@ Partial Class frmLocalApp
     Private Const mInstallingKey As String = "installing"
     Private mFrmApp As frmApp
     Private mDgvApp As tbDataGridViewEx
+    ''' <summary>
+    ''' Keyed by package path; each value is {PackageInfo, grid row}.
+    ''' </summary>
     Private mDictPackageRows As New System.Collections.Generic.Dictionary(Of String, Object())
     Private mIsLoaded As Boolean
     Private mInstallHelper As iPhoneInstallHelper

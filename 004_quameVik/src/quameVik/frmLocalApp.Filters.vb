@@ -183,7 +183,7 @@ Partial Public Class frmLocalApp
     ''' The filter menus' choices (device kind, Apple ID, category: the buttons' Tags) applied to the
     ''' list: a row stays visible when its package fits all three; reset also drops the selection.
     ''' </summary>
-    Private Sub xSdOAcpwA(ByVal reset As Boolean)
+    Private Sub FilterApps(ByVal reset As Boolean)
         If mDgvApp Is Nothing Then
             Return
         End If
@@ -231,16 +231,16 @@ Partial Public Class frmLocalApp
     End Function
 
     ''' <summary>A filter button whose text changed: its style (SetButtonStyle) and the buttons' places again.</summary>
-    Private Sub p7emxhh4s0(ByVal btn As Welmero.Components.tbButton, ByVal selected As Boolean)
+    Private Sub RestyleFilterButton(ByVal btn As Welmero.Components.tbButton, ByVal selected As Boolean)
         Me.SetButtonStyle(btn, selected)
         Me.RepositionButtonControls()
     End Sub
 
     ''' <summary>
     ''' Gathers, from the page's packages, what the account and category menus list: the Apple IDs
-    ''' (LwEEnb03dB, an empty one for packages without) and the categories (h6yEm3JrjQ, id to name).
+    ''' (mAppleIds, an empty one for packages without) and the categories (mCategories, id to name).
     ''' </summary>
-    Private Shared Sub wtNvvErn4V59VgCqEpq(ByVal form As frmLocalApp)
+    Private Shared Sub CollectFilterChoices(ByVal form As frmLocalApp)
         Dim lstAppleIds As New List(Of String)
         Dim dictCategories As New Dictionary(Of String, String)
         Dim lstPackages As List(Of PackageInfo) = Nothing
@@ -259,8 +259,8 @@ Partial Public Class frmLocalApp
                 End If
             Next
         End If
-        form.LwEEnb03dB = lstAppleIds
-        form.h6yEm3JrjQ = dictCategories
+        form.mAppleIds = lstAppleIds
+        form.mCategories = dictCategories
     End Sub
 
     Private Function FitsCrackedFilter(ByVal info As PackageInfo) As Boolean
@@ -272,11 +272,6 @@ Partial Public Class frmLocalApp
     End Function
 
     ' The names frmLocalApp.CrackedFilter (another version's filter bar) calls the page's members by.
-
-    ''' <summary>Applies the filter menus' choices to the list (xSdOAcpwA).</summary>
-    Private Sub FilterApps(ByVal reset As Boolean)
-        Me.xSdOAcpwA(reset)
-    End Sub
 
     Private Sub SetButtonStatus(ByVal btn As Welmero.Components.tbButton, ByVal selected As Boolean)
         Me.SetButtonStyle(btn, selected)

@@ -15,13 +15,13 @@ Partial Public Class frmLocalApp
     ''' Entries are listed as Apple IDs in the account menu. Empty entries get no item of their own
     ''' and all fold into one APPLEID_CUSTOM item.
     ''' </summary>
-    Private LwEEnb03dB As List(Of String)
+    Private mAppleIds As List(Of String)
 
     ''' <summary>
     ''' The key becomes the menu item name as "CATEGORY_" &amp; key, and the value is the shown
     ''' label. Entries with an empty value fold into one COMMON_CATEGORY item.
     ''' </summary>
-    Private h6yEm3JrjQ As Dictionary(Of String, String)
+    Private mCategories As Dictionary(Of String, String)
 
 #End Region
 
@@ -89,12 +89,12 @@ Partial Public Class frmLocalApp
         menuItem = sender
 
         ' Acts only when the choice changes, so picking the current entry again does not reload.
-        ' The Tag is set before xSdOAcpwA runs, so that call sees the new choice.
+        ' The Tag is set before FilterApps runs, so that call sees the new choice.
         If btnKind.Tag <> menuItem.Name Then
 
             btnKind.Tag = menuItem.Name
 
-            Me.xSdOAcpwA(True)
+            Me.FilterApps(True)
 
             Me.SetKindButtonText(menuItem.Name)
 
@@ -141,7 +141,7 @@ Partial Public Class frmLocalApp
         End If
 
         Me.btnKind.Text = deviceFamily
-        Me.p7emxhh4s0(Me.btnKind, isEnabled)
+        Me.RestyleFilterButton(Me.btnKind, isEnabled)
 
     End Sub
 
@@ -153,7 +153,7 @@ Partial Public Class frmLocalApp
 
         hasEmptyAppleId = False
 
-        wtNvvErn4V59VgCqEpq(Me)
+        CollectFilterChoices(Me)
 
         Me.menuAppleId.Items.Clear()
 
@@ -161,7 +161,7 @@ Partial Public Class frmLocalApp
 
         Me.menuAppleId.Items.Add(New ToolStripSeparator)
 
-        For Each appleId As String In Me.LwEEnb03dB
+        For Each appleId As String In Me.mAppleIds
 
             text = appleId
 
@@ -211,7 +211,7 @@ Partial Public Class frmLocalApp
 
             btnAccount.Tag = menuItem.Name
 
-            Me.xSdOAcpwA(True)
+            Me.FilterApps(True)
 
             ' "APPLEID_CUSTOM" arrives here as "CUSTOM", and "ALL" arrives unchanged.
             Me.SetAccountButtonText(menuItem.Name.Replace("APPLEID_", ""))
@@ -227,8 +227,8 @@ Partial Public Class frmLocalApp
 
         text = ""
 
-        ' Only IDs held in LwEEnb03dB show their own text. Anything else shows the ALL label.
-        If Me.LwEEnb03dB.Contains(appleId) Then
+        ' Only IDs held in mAppleIds show their own text. Anything else shows the ALL label.
+        If Me.mAppleIds.Contains(appleId) Then
 
             text = appleId
 
@@ -253,7 +253,7 @@ Partial Public Class frmLocalApp
         End If
 
         Me.btnAccount.Text = text
-        Me.p7emxhh4s0(Me.btnAccount, isEnabled)
+        Me.RestyleFilterButton(Me.btnAccount, isEnabled)
 
     End Sub
 
@@ -267,7 +267,7 @@ Partial Public Class frmLocalApp
 
         hasCustomCategory = False
 
-        wtNvvErn4V59VgCqEpq(Me)
+        CollectFilterChoices(Me)
 
         Me.menuCategory.Items.Clear()
 
@@ -276,9 +276,9 @@ Partial Public Class frmLocalApp
         Me.menuCategory.Items.Add(New ToolStripSeparator)
 
         ' The menu follows the dictionary's enumeration order.
-        For Each key As String In Me.h6yEm3JrjQ.Keys
+        For Each key As String In Me.mCategories.Keys
 
-            category = Me.h6yEm3JrjQ(key)
+            category = Me.mCategories(key)
 
             If category.Length = 0 Then
 
@@ -326,7 +326,7 @@ Partial Public Class frmLocalApp
 
             Me.btnCategory.Tag = menuItem.Name
 
-            Me.xSdOAcpwA(True)
+            Me.FilterApps(True)
 
             ' The item's own text is passed as the label, so the dictionary is not read again for
             ' it.
@@ -345,7 +345,7 @@ Partial Public Class frmLocalApp
 
         ' The passed label is kept only for known keys. ALL and COMMON_CATEGORY fall back to the
         ' CUSTOM_CATEGORY label.
-        If Me.h6yEm3JrjQ.ContainsKey(categoryId) Then
+        If Me.mCategories.ContainsKey(categoryId) Then
 
             text = category
 
@@ -365,7 +365,7 @@ Partial Public Class frmLocalApp
 
         Me.btnCategory.Text = text
 
-        Me.p7emxhh4s0(Me.btnCategory, isEnabled)
+        Me.RestyleFilterButton(Me.btnCategory, isEnabled)
 
     End Sub
 

@@ -6,36 +6,12 @@ Namespace quameVik
 Partial Public Class frmLocalApp
     Inherits frmDeviceBase
 
-    Private ReadOnly Property jm7a0mMcES As frmApp
-        Get
-            Return mFrmApp
-        End Get
-    End Property
-    Private ReadOnly Property acc As tbDataGridViewEx
-        Get
-            Return mDgvApp
-        End Get
-    End Property
-    ''' <summary>
-    ''' Keyed by package path; each value is {PackageInfo, grid row}.
-    ''' </summary>
-    Private ReadOnly Property su0apJfM0X As Dictionary(Of String, Object())
-        Get
-            Return mDictPackageRows
-        End Get
-    End Property
-    Private ReadOnly Property acd As ApplePackageReader
-        Get
-            Return ReaderOfProgram()
-        End Get
-    End Property
-
-    Private OUTaiLSpWr As Integer
+    Private mLoadLimit As Integer
     ''' <summary>
     ''' True while bgwGetDeviceApp reads the device's apps; OnWorkingDone skips its info message
     ''' meanwhile.
     ''' </summary>
-    Private Sikaz6n7wL As Boolean
+    Private mIsReadingDeviceApps As Boolean
 
     Private Sub OnWorkingProgress(ByVal done_count As Integer, _
                                   ByVal total As Integer, _
@@ -69,7 +45,7 @@ Partial Public Class frmLocalApp
                 ' also passes this test.
                 If done_count Mod 200 = 0 Then
                     SetListState(ListState.Loaded)
-                    AddPackageRows(acd.Packages(False).ToArray, True, False)
+                    AddPackageRows(packageReader.Packages(False).ToArray, True, False)
                     ShowAppCount(-1)
                 End If
             Case IApplePackageReader.Action.Signing, _
@@ -104,15 +80,15 @@ Partial Public Class frmLocalApp
 
             Case ApplePackageReaderSchedule.Plist
                 Dim device_apps As List(Of PackageInfo) = _
-                    acd.Packages(False)
+                    packageReader.Packages(False)
 
-                ' Only the first OUTaiLSpWr packages get rows. For example, 1200 packages with a
+                ' Only the first mLoadLimit packages get rows. For example, 1200 packages with a
                 ' limit of 500 add rows 0 to 499 and mark the list as limited.
-                Dim b_IsLoadLimited As Boolean = device_apps.Count > OUTaiLSpWr
+                Dim b_IsLoadLimited As Boolean = device_apps.Count > mLoadLimit
 
                 Dim loaded_apps As New List(Of PackageInfo)
                 If b_IsLoadLimited Then
-                    For pos As Integer = 0 To OUTaiLSpWr - 1
+                    For pos As Integer = 0 To mLoadLimit - 1
                         loaded_apps.Add(device_apps(pos))
                     Next
                 Else
@@ -139,8 +115,8 @@ Partial Public Class frmLocalApp
             End If
 
             ' The info message is skipped while the device app list is still being fetched.
-            If Not Sikaz6n7wL Then
-                jm7a0mMcES.ShowInfoMsg(FunctionMappingKey, String.Empty)
+            If Not mIsReadingDeviceApps Then
+                mFrmApp.ShowInfoMsg(FunctionMappingKey, String.Empty)
             End If
 
             ' LoadFromDatabase must stay the first operand: OrElse always evaluates it, so the
@@ -210,7 +186,7 @@ Partial Public Class frmLocalApp
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             Dim default_icon As Image = DirectCast(My.Resources.app_icon_default.Clone, Image)
             Dim load_index As Integer = 0
-            acc.SuspendLayout()
+            mDgvApp.SuspendLayout()
             For Each apkPackage As PackageInfo In lstPackages
                 ' A package that throws here gets no dictionary entry and is left out of the
                 ' returned list. The loop goes on with the next one.
@@ -254,15 +230,15 @@ Partial Public Class frmLocalApp
                         dgvRowInfo(9) = ""
                         dgvRowInfo(10) = ""
 
-                        Dim row_index As Integer = acc.Rows.Count
+                        Dim row_index As Integer = mDgvApp.Rows.Count
                         ' With firstposition each package goes to row 0, so a batch lands reversed
                         ' at the top: packages A, B, C appear as C, B, A.
                         If firstposition Then
                             row_index = 0
                         End If
 
-                        acc.Rows.Insert(row_index, dgvRowInfo)
-                        dgvrExist = DirectCast(acc.Rows(row_index), tbDataGridViewRow)
+                        mDgvApp.Rows.Insert(row_index, dgvRowInfo)
+                        dgvrExist = DirectCast(mDgvApp.Rows(row_index), tbDataGridViewRow)
 
                         Dim cellName As tbDataGridViewTextBoxCellEx = DirectCast(dgvrExist.Cells("ColumnAppName"), tbDataGridViewTextBoxCellEx)
 
@@ -304,7 +280,7 @@ Partial Public Class frmLocalApp
                     dgvrExist.Tag = apkPackage
                     ' Element 1 must stay the row: OnPackageRemovedFromSource reads it back by
                     ' that index to remove the grid row.
-                    su0apJfM0X(apkPackage.PackagePath) = New Object() {apkPackage, dgvrExist}
+                    mDictPackageRows(apkPackage.PackagePath) = New Object() {apkPackage, dgvrExist}
 
                     If Not dgvrExist.Visible Then
                         dgvrExist.Visible = True
@@ -321,13 +297,13 @@ Partial Public Class frmLocalApp
                 End If
             Next
 
-            acc.ClearSelection()
+            mDgvApp.ClearSelection()
             Dim scroll_index As Integer = MobileSettingsScrollIndex
             If scroll_index > -1 Then
-                acc.FirstDisplayedScrollingRowIndex = scroll_index
+                mDgvApp.FirstDisplayedScrollingRowIndex = scroll_index
             End If
 
-            acc.Refresh()
+            mDgvApp.Refresh()
 
             identifiers.Clear()
             paths.Clear()
@@ -339,7 +315,7 @@ Partial Public Class frmLocalApp
             ' In this mode the batch is re-sorted by local version, which overrides the top-insert
             ' order.
             If FunctionMappingKey = LangKey.AppList_AutoCrackSearch Then
-                acc.Sort(acc.Columns("LocalVersion"), _
+                mDgvApp.Sort(mDgvApp.Columns("LocalVersion"), _
                          ListSortDirection.Ascending)
             End If
 
@@ -356,7 +332,7 @@ Partial Public Class frmLocalApp
         End If
         AddPackageRows(lstPackages.ToArray, True, False)
 
-        jm7a0mMcES.ShowInfoMsg(FunctionMappingKey, String.Empty)
+        mFrmApp.ShowInfoMsg(FunctionMappingKey, String.Empty)
 
         ShowAppCount(-1)
 
@@ -377,22 +353,22 @@ Partial Public Class frmLocalApp
             Return
         End If
 
-        acc.SuspendLayout()
+        mDgvApp.SuspendLayout()
         For Each package_item As PackageInfo In lstPackages
-            If su0apJfM0X.ContainsKey(package_item.PackagePath) Then
+            If mDictPackageRows.ContainsKey(package_item.PackagePath) Then
                 Dim row_exist As DataGridViewRow
-                row_exist = DirectCast(su0apJfM0X.Item(package_item.PackagePath)(1), DataGridViewRow)
+                row_exist = DirectCast(mDictPackageRows.Item(package_item.PackagePath)(1), DataGridViewRow)
 
                 ' Index is -1 when the row is no longer in the grid; the dictionary entry is
                 ' dropped either way.
                 If row_exist.Index > -1 Then
-                    acc.Rows.Remove(row_exist)
+                    mDgvApp.Rows.Remove(row_exist)
                 End If
-                su0apJfM0X.Remove(package_item.PackagePath)
+                mDictPackageRows.Remove(package_item.PackagePath)
             End If
         Next
 
-        acc.ResumeLayout()
+        mDgvApp.ResumeLayout()
         ' The count shown depends on the mode, as in LoadFromDatabase.
         If FunctionMappingKey = LangKey.AppList_AnalyzeFile Then
             ShowAppCount(-1)
@@ -413,7 +389,7 @@ Partial Public Class frmLocalApp
         Dim apps As Dictionary(Of String, FileSharingPackageInfo) = Nothing
 
         Try
-            Sikaz6n7wL = True
+            mIsReadingDeviceApps = True
 
             apps = mDevice.InstalledApplications(ApplicationType.User, False)
 
@@ -423,7 +399,7 @@ Partial Public Class frmLocalApp
                 apps = mDevice.InstalledApplications(ApplicationType.User, False)
             End If
 
-            Sikaz6n7wL = False
+            mIsReadingDeviceApps = False
             ' BackgroundWorker hands e.Result to its completion handler.
             e.Result = apps
 

@@ -11,11 +11,7 @@ Partial Public Class frmDeviceApp
 
 #Region "Variables"
 
-    Dim Gqwm3bIPqd As IApplication
-    Dim C9hmQoJo3J As frmApp
-    Dim Bp6mfJJw5d As Welmero.Device.iPhoneDevice
-    Dim fgomUpABBQ As frmDeviceAppBackup
-    Dim iKMmu45qx0 As Integer
+    Dim mExtraAppCount As Integer
 
 #End Region
 #Region "Logic Methods"
@@ -74,7 +70,7 @@ Partial Public Class frmDeviceApp
             If count = -1 Then
                 Dim list = m_CurDevice.InstalledApplications(Welmero.CoreFoundation.ApplicationType.UserApplication, False)
 
-                count = list.Count + iKMmu45qx0
+                count = list.Count + mExtraAppCount
             End If
             SetFunctionValue(m_Grid, Welmero.CoreFoundation.FunctionKey.DeviceApp, count)
         End If
@@ -85,21 +81,21 @@ Partial Public Class frmDeviceApp
             SetFunctionsCoreValue(m_Grid, Welmero.CoreFoundation.FunctionKey.DeviceApp, value)
         End If
     End Sub
-    Private Sub FileSharingSync(ByVal info As Welmero.CoreFoundation.PackageInfo, ByVal ach As Welmero.CoreFoundation.FileSharingPackageInfo)
+    Private Sub FileSharingSync(ByVal info As Welmero.CoreFoundation.PackageInfo, ByVal sharingInfo As Welmero.CoreFoundation.FileSharingPackageInfo)
 
-        ach.Name = info.Name
-        ach.IconName = Welmero.CoreFoundation.BundleHelper.PickBundleIcon(info)
-        ach.AppIconUrl = info.AppIconUrl
-        ach.AppleId = info.AppleId
-        ach.ApplicationType = info.ApplicationType
-        ach.PurchaseDate = info.PurchaseDate
-        ach.Version = Welmero.CoreFoundation.BundleHelper.PickBundleVersion(info)
-        ach.DeviceAppFolder = info.PackagePath
+        sharingInfo.Name = info.Name
+        sharingInfo.IconName = Welmero.CoreFoundation.BundleHelper.PickBundleIcon(info)
+        sharingInfo.AppIconUrl = info.AppIconUrl
+        sharingInfo.AppleId = info.AppleId
+        sharingInfo.ApplicationType = info.ApplicationType
+        sharingInfo.PurchaseDate = info.PurchaseDate
+        sharingInfo.Version = Welmero.CoreFoundation.BundleHelper.PickBundleVersion(info)
+        sharingInfo.DeviceAppFolder = info.PackagePath
 
         ' Copied packages are always tagged as iOS and marked as not removable, whatever the
         ' source says.
-        ach.PackageType = Welmero.CoreFoundation.PackageType.IOS
-        ach.IsRemovable = False
+        sharingInfo.PackageType = Welmero.CoreFoundation.PackageType.IOS
+        sharingInfo.IsRemovable = False
     End Sub
     Private Sub backupApps_Process(ByVal selected As DataGridViewRow, ByVal firstStep As Boolean)
 

@@ -17,13 +17,11 @@ Partial Public Class frmMediaBase
 
 #Region "Add media"
 
-    Private bjv As Boolean
+    Private mblnAddingMedia As Boolean
 
 #Region "MediaFile"
 
-    Private ayWmrpTvUG As Boolean
-
-    Private i39mpVxGTO As Queue(Of KeyValuePair(Of String, MediaType))
+    Private mblnImportingWaitFiles As Boolean
 
     Protected Sub AddMedia(ByVal strFiles() As String, ByVal node As tbTreeNode, ByVal type As MediaType)
         If Me.InvokeRequired Then
@@ -63,15 +61,15 @@ Partial Public Class frmMediaBase
 
         ImportMedia(False)
         Try
-            ayWmrpTvUG = False
+            mblnImportingWaitFiles = False
             tvwDevice.Enabled = False
-            bjv = True
+            mblnAddingMedia = True
             Dim intCount As Integer = 0
             For Each strFile As String In strFiles
                 intCount += 1
                 Application.DoEvents()
                 If IsNeedWaitImport(strFile, type) Then
-                    i39mpVxGTO.Enqueue(New KeyValuePair(Of String, MediaType)(strFile, type))
+                    mQueueImportFiles.Enqueue(New KeyValuePair(Of String, MediaType)(strFile, type))
                 ElseIf Not AddMediaFile(strFile, type, nodePlaylist, typePlaylist, listNewTrack, listTrack, listExistTracks) Then
                     ' A False result from AddMediaFile, after a failed ringtone conversion or a
                     ' lack of free space, stops the whole batch and skips the queued files, but
@@ -83,12 +81,12 @@ Partial Public Class frmMediaBase
             ' Files that IsNeedWaitImport held back are added only after every other file, in the
             ' order they were queued. hasTrack records that at least one of them was handled,
             ' which decides the final branch below.
-            If Not ayWmrpTvUG Then
-                ayWmrpTvUG = True
+            If Not mblnImportingWaitFiles Then
+                mblnImportingWaitFiles = True
                 mblnNoShowConverMessage = False
-                Do While i39mpVxGTO.Count > 0
+                Do While mQueueImportFiles.Count > 0
                     hasTrack = True
-                    Dim item As KeyValuePair(Of String, MediaType) = i39mpVxGTO.Dequeue()
+                    Dim item As KeyValuePair(Of String, MediaType) = mQueueImportFiles.Dequeue()
                     If Not AddMediaFile(item.Key, item.Value, nodePlaylist, typePlaylist, listNewTrack, listTrack, listExistTracks) Then
                         Exit Try
                     End If
@@ -96,7 +94,7 @@ Partial Public Class frmMediaBase
                         Exit Do
                     End If
                 Loop
-                ayWmrpTvUG = False
+                mblnImportingWaitFiles = False
             End If
 
             SetLabelText(Nothing, MediaKey.None)

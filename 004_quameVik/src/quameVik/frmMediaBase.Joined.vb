@@ -72,7 +72,6 @@ Partial Public Class frmMediaBase
         mCapacityLock = New Object
         mLockObj = New Object
         mQueueImportFiles = New Queue(Of KeyValuePair(Of String, MediaType))
-        i39mpVxGTO = New Queue(Of KeyValuePair(Of String, MediaType))
         mFreeCapacity = -1
         mCanShowStgMsgBox = True
 

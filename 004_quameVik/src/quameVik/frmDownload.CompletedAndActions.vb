@@ -6,10 +6,6 @@ Namespace quameVik
 Partial Public Class frmDownload
     Inherits tbBaseGuiForm
 
-    Private t0Smnvbdrb As List(Of Long)
-    Private G5tmm6rcjv As Size
-    Private Shared Z0Hms4rK0i As frmDownload
-
     Private Sub OnDownloadCompleted(ByVal sender As System.Object, ByVal e As MultiThreadDownloadCompletedEventArgs)
         If Me.InvokeRequired Then
             ' Invoke blocks the download thread until the grid update on the UI thread has run.
@@ -37,8 +33,8 @@ Partial Public Class frmDownload
                     ' received and State is above zero. Its row is then removed rather than
                     ' updated.
                     If Not e.Cancel AndAlso e.ReceiveSize >= e.ResourceSize AndAlso e.State > 0 Then
-                        If t0Smnvbdrb.Contains(item.ItemInfo.TaskID) Then
-                            t0Smnvbdrb.Remove(item.ItemInfo.TaskID)
+                        If m_liSharedTasks.Contains(item.ItemInfo.TaskID) Then
+                            m_liSharedTasks.Remove(item.ItemInfo.TaskID)
                         End If
                         ' Exit For must follow the removal, because changing Rows stops the For
                         ' Each from continuing.
@@ -96,7 +92,7 @@ Partial Public Class frmDownload
                 Dim rowItem As MultiThreadDownloadItem = row.Tag
                 If rowItem.ItemInfo.TaskID = item.ItemInfo.TaskID Then
                     Dim iconCell As tbDataGridViewTextBoxCellEx = row.Cells("_NameField")
-                    iconCell.tbIconSize = G5tmm6rcjv
+                    iconCell.tbIconSize = Size_Icon
                     ' The cell gets its own copy, because the original is disposed after the loop.
                     iconCell.tbIcon = icon.Clone()
                     iconCell.tbIconShadow = True
@@ -114,7 +110,7 @@ Partial Public Class frmDownload
     Private Function GetTaskIcon(ByVal item As MultiThreadDownloadItem) As Image
         Dim icon As Image = Utility.GetImageFormFile(item.ItemInfo.IconPath)
         If icon IsNot Nothing Then
-            icon = Utility.GetThumbnail(icon, G5tmm6rcjv)
+            icon = Utility.GetThumbnail(icon, Size_Icon)
         End If
         Return icon
     End Function
@@ -159,24 +155,24 @@ Partial Public Class frmDownload
         Try
             ' One shared instance is created on first call and reused afterwards, so the window is
             ' never duplicated.
-            If frmDownload.Z0Hms4rK0i Is Nothing Then
-                frmDownload.Z0Hms4rK0i = New frmDownload
-                frmDownload.Z0Hms4rK0i.StartPosition = FormStartPosition.Manual
+            If frmDownload._instance Is Nothing Then
+                frmDownload._instance = New frmDownload
+                frmDownload._instance.StartPosition = FormStartPosition.Manual
             End If
 
             Dim mainLocation As Point = frmMain.Location
             ' Centres the form on the main window, shifted 20 px down. Example: main at (100,100)
             ' sized 800x600 with a 400x300 form gives (300,270).
-            Dim ptFormLocation As New Point(mainLocation.X + (frmMain.Width - frmDownload.Z0Hms4rK0i.Width) \ 2, mainLocation.Y + (frmMain.Height - frmDownload.Z0Hms4rK0i.Height) \ 2 + 20)
-            frmDownload.Z0Hms4rK0i.Location = ptFormLocation
+            Dim ptFormLocation As New Point(mainLocation.X + (frmMain.Width - frmDownload._instance.Width) \ 2, mainLocation.Y + (frmMain.Height - frmDownload._instance.Height) \ 2 + 20)
+            frmDownload._instance.Location = ptFormLocation
 
             ' This is reassigned on every call, so toolbar actions go to the most recent main
             ' form.
-            frmDownload.Z0Hms4rK0i.mApplication = frmMain
-            If Not frmDownload.Z0Hms4rK0i.Visible Then
-                frmDownload.Z0Hms4rK0i.Show()
+            frmDownload._instance.mApplication = frmMain
+            If Not frmDownload._instance.Visible Then
+                frmDownload._instance.Show()
             End If
-            frmDownload.Z0Hms4rK0i.Activate()
+            frmDownload._instance.Activate()
         Catch ex As Exception
 
         End Try

@@ -8,7 +8,7 @@ Partial Public Class frmDownload
     ''' <summary>
     ''' The pieces name the one download manager myInstance, m_Download, m_downloader, _download
     ''' (and objDw, set when the controls are made), and the one list of the task ids shown
-    ''' m_liSharedTasks, m_downloadIDs and t0Smnvbdrb.
+    ''' m_liSharedTasks and m_downloadIDs.
     ''' </summary>
     Public Sub New()
         MyBase.New()
@@ -19,9 +19,7 @@ Partial Public Class frmDownload
         _download = myInstance
         m_liSharedTasks = New List(Of Long)
         m_downloadIDs = m_liSharedTasks
-        t0Smnvbdrb = m_liSharedTasks
         Size_Icon = New Size(40, 40)
-        G5tmm6rcjv = Size_Icon
     End Sub
 
     ''' <summary>The names of the list's columns (those InitDatagrid makes) and the keys of its texts.</summary>

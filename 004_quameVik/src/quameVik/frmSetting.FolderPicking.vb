@@ -30,11 +30,6 @@ Partial Public Class frmSetting
         Me.Close()
     End Sub
 
-    ''' <summary>The other version's garbled name of the language list's filling (the first step of InitControls, frmSetting.InitControls).</summary>
-    Private Sub pLYxgjPpp()
-        Me.SetupLanguageControl()
-    End Sub
-
     ''' <summary>Where the folder buttons stand: right of the widest text (frmSetting.InitControls GetActualControlRight).</summary>
     Private Function CalculateWidth() As Integer
         Return Me.GetActualControlRight()

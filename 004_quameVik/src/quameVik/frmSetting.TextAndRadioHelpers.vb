@@ -548,8 +548,8 @@ Partial Class frmSetting
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub CallpLYxgjPpp(c As Object)
-        DirectCast(c, frmSetting).pLYxgjPpp()
+    Friend Shared Sub CallSetupLanguageControl(c As Object)
+        DirectCast(c, frmSetting).SetupLanguageControl()
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>

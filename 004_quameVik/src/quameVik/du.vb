@@ -4,11 +4,11 @@ Imports Welmero.CoreFoundation
 Namespace quameVik
 
 ''' <summary>
-''' The other version's garbled message helper (frmSummary.AuthAndTui AuthComplete): ShowTaskDialog tells
+''' The message helper of frmSummary.AuthAndTui's AuthComplete: ShowTaskDialog tells
 ''' the user the outcome of a job of the device (the function key names the job) in a message box
 ''' over the main window.
 ''' </summary>
-Friend Module du
+Friend Module DeviceTaskDialog
 
     Public Sub ShowTaskDialog(ByVal owner As IApplication, ByVal key As FunctionKey, ByVal message As String)
         Dim caption As String = key.ToString()

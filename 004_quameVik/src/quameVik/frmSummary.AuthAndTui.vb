@@ -96,7 +96,7 @@ Partial Public Class frmSummary
         End If
 
         enableRepair(True, False)
-        du.ShowTaskDialog(mApplication, FunctionKey.Authorize, mDevice.DeviceName & ": " & message)
+        DeviceTaskDialog.ShowTaskDialog(mApplication, FunctionKey.Authorize, mDevice.DeviceName & ": " & message)
     End Sub
 
     Private Sub enableRepair(ByVal enable As Boolean, ByVal installTui As Boolean)

@@ -7,7 +7,7 @@ Namespace quameVik
 Partial Public Class frmNote
     Inherits frmDeviceBase
 
-    Private Jy7mb4uTVD As frmFileExist
+    Private mImportExistPrompt As frmFileExist
 
     Private Function ImportFromTxt(files As String()) As Boolean
         Dim result As Boolean
@@ -18,7 +18,7 @@ Partial Public Class frmNote
         Dim notes As List(Of Welmero.Device.Note)
 
         result = True
-        Jy7mb4uTVD = Nothing
+        mImportExistPrompt = Nothing
         ' Each file becomes its own note and is added on its own. An unreadable file still adds a
         ' note with empty content.
         For Each filePath As String In files

@@ -12,7 +12,7 @@ Partial Public Class frmPhoto
     Inherits frmPhotoBase
 
 
-    Private yk8meMksET As Boolean
+    Private mUseLateSelectNode As Boolean
  
     ''' <summary>
     ''' Runs on the loader thread started in LoadPhotoLib and also directly on the UI thread; any
@@ -253,7 +253,7 @@ Partial Public Class frmPhoto
 
         Me.SyncDefaultItem(Nothing)
         Dim nodeSelect As tbTreeNode = Me.mPhotoLibNode
-        If Me.yk8meMksET AndAlso Not blnRefresh Then
+        If Me.mUseLateSelectNode AndAlso Not blnRefresh Then
             nodeSelect = Me.GetLateSelectNode()
         End If
 

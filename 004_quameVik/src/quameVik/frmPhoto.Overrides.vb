@@ -12,10 +12,10 @@ Partial Public Class frmPhoto
 #Region "Declaration"
 
     Private mPhotosLoaded As Boolean
-    Private byb As Boolean
+    Private mPhotoThumbLoaded As Boolean
     Private mCameraRollLoaded As Boolean
     Private mLoadThreads As Dictionary(Of ButtonSelect, Threading.Thread)
-    Private JsJmi11iar As tbTreeNode
+    Private mFallbackSelectNode As tbTreeNode
     Private mPhotoMenuNode As tbTreeNode
     Private mWallpaperForm As frmWallpaper
 
@@ -34,10 +34,10 @@ Partial Public Class frmPhoto
                 RemoveHandler DirectCast(mDevice, DeviceFunction).AddWallpaperFiles, AddressOf OnAddWallpaper
             End If
             If mPhotoMenuNode IsNot Nothing Then
-                ' The selection is moved to the first child of JsJmi11iar before these children
+                ' The selection is moved to the first child of mFallbackSelectNode before these children
                 ' are cleared, so the tree never keeps a selected node that has just been removed.
-                If mPhotoMenuNode.ChildNodes.Contains(tvwDevice.SelectedNode) AndAlso JsJmi11iar IsNot Nothing AndAlso JsJmi11iar.ChildNodes.Count > 0 Then
-                    tvwDevice.SelectedNode = JsJmi11iar.ChildNodes(0)
+                If mPhotoMenuNode.ChildNodes.Contains(tvwDevice.SelectedNode) AndAlso mFallbackSelectNode IsNot Nothing AndAlso mFallbackSelectNode.ChildNodes.Count > 0 Then
+                    tvwDevice.SelectedNode = mFallbackSelectNode.ChildNodes(0)
                 End If
                 mPhotoMenuNode.ChildNodes.Clear()
                 mPhotoMenuNode.Text = Language.GetString(LanguageItem.MenuPhoto)
@@ -66,7 +66,7 @@ Partial Public Class frmPhoto
         If mPhotoThumb IsNot Nothing Then
             mPhotoThumb.Dispose()
             mPhotoThumb = Nothing
-            byb = False
+            mPhotoThumbLoaded = False
             mCameraRollLoaded = False
         End If
 

@@ -18,7 +18,7 @@ Namespace quameVik
 Partial Public Class frmPhotoBase
     Inherits quameVik.frmFileBase
 
-    Private ORWmWtmHYU As String
+    Private mExceedTotalFormat As String
 
     Protected Sub DownloadPhotoFromiThumb(ByVal strFolder As String, Optional ByVal isDrag As Boolean = False)
         Dim listview As Welmero.Components.tbListView = Me.GetCurrentListView()
@@ -130,7 +130,7 @@ Partial Public Class frmPhotoBase
                 ' the total 15. With exactly 11 files, all are listed and no total is shown.
                 If i > 10 AndAlso exceedVideo.Count > i Then
                     message = message & vbCrLf & " ..." & vbCrLf
-                    message = message & " " & String.Format(Me.ORWmWtmHYU, exceedVideo.Count)
+                    message = message & " " & String.Format(Me.mExceedTotalFormat, exceedVideo.Count)
                     Exit For
                 End If
             Next
@@ -153,7 +153,7 @@ Partial Public Class frmPhotoBase
 
                 If i > 10 AndAlso exceedAudio.Count > i Then
                     warning = warning & " ..." & vbCrLf
-                    warning = warning & " " & String.Format(Me.ORWmWtmHYU, exceedAudio.Count)
+                    warning = warning & " " & String.Format(Me.mExceedTotalFormat, exceedAudio.Count)
                     Exit For
                 End If
             Next

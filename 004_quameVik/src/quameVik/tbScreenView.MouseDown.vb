@@ -18,7 +18,7 @@ Partial Public Class tbScreenView
     Private _isOutOfMainRect As Boolean
     Private _isOverFolderClip As Boolean
 
-    Private JGAm5gQRMy As Boolean
+    Private _isIconDragging As Boolean
 
     Private Sub SelectInFolderOrClose(ByVal c As Point, Optional ByVal e As Boolean = False)
         Dim selectedIcon As tbIconInfo = Nothing
@@ -263,7 +263,7 @@ Partial Public Class tbScreenView
         Dim screenPoint As Point = PointToScreen(c)
         ' Without a preview bitmap no drag is in progress, so the move is handed to MoveIconCore.
         If _BitmapImage Is Nothing Then
-            JGAm5gQRMy = False
+            _isIconDragging = False
             MoveIconCore(screenPoint)
             Return
         End If
@@ -347,7 +347,7 @@ Partial Public Class tbScreenView
     Private Sub DragFolderIcon(ByVal c As Point)
         Dim screenPoint As Point = PointToScreen(c)
         If _BitmapImage Is Nothing Then
-            JGAm5gQRMy = False
+            _isIconDragging = False
             MoveFolderIconCore(screenPoint)
             Return
         End If

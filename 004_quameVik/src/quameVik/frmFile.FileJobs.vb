@@ -6,7 +6,7 @@ Partial Public Class frmFile
     Inherits frmFileBase
 
     Private mSharingPackagesLoaded As Boolean
-    Private IXf1HgnIuQ As Boolean
+    Private mSharingNodesLoaded As Boolean
 
     Private Sub DoOpenFromPC()
 
@@ -158,7 +158,7 @@ Partial Public Class frmFile
             ' so the load starts fresh.
             If n.Name = mSharingNodeName Then
 
-                IXf1HgnIuQ = False
+                mSharingNodesLoaded = False
                 mSharingPackagesLoaded = False
                 mSharingPackages.Clear()
 

@@ -6,9 +6,6 @@ Namespace quameVik
     Partial Public Class frmWallpaperLocal
         Inherits frmDeviceBase
 
-        Private evKmD2DXVD As WallpaperLoaclType
-        Private TGumWa5Tmn As Dictionary(Of WallpaperLoaclType, WallpaperLoaclObject)
-
         ''' <summary>
         ''' Opens a modal viewer over every item of lv, starting at the selected one; does nothing
         ''' when nothing is selected.
@@ -249,7 +246,7 @@ Namespace quameVik
             Me.AddPicToList(False)
             Me.SetDownloadPanelState()
             Me.lvWallpapers_SelectedIndexChanged(Me.listView(), Nothing)
-            ' The type must already be a key in TGumWa5Tmn, or the lookup throws.
+            ' The type must already be a key in dictWallpaper, or the lookup throws.
             Me.dictWallpaper([Type]).Node = node
             Me.dictWallpaper([Type]).SetNodeNumber()
             Me.UpdateTotalCount(Me.dictWallpaper([Type]))

@@ -6,15 +6,6 @@ Imports Welmero.Device
 Namespace quameVik
 Partial Public Class frmSummary
 
-    ''' <summary>
-    ''' Waits that many seconds (the other version's garbled wait, called off the window's thread):
-    ''' the last install state stays shown that long before InstallAllTui clears it, as the
-    ''' screenshot install clears its label a few seconds after it (frmSummary.DownloadAndShortcuts).
-    ''' </summary>
-    Private Sub djd(ByVal seconds As Integer)
-        Utility.WaitSeconds(seconds)
-    End Sub
-
     ''' <summary>Whether the device is an Android phone (the framework knows Apple devices only: anything else).</summary>
     Private Shared Function IsAndroidDevice(ByVal device As Object) As Boolean
         Return device IsNot Nothing AndAlso Not (TypeOf device Is iPhoneDevice OrElse TypeOf device Is iPhoneRecoveryDevice)

@@ -48,8 +48,8 @@ Partial Public Class frmSummary
     End Sub
 
     Private Sub InstallAllTui()
-        djd(20)
-        ' Clears the label once djd returns.
+        Welmero.CoreFoundation.Utility.WaitSeconds(20)
+        ' Clears the label once the wait returns.
         UpdateStatus("")
     End Sub
 

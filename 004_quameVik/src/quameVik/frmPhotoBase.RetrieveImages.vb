@@ -16,7 +16,7 @@ Partial Public Class frmPhotoBase
 
     ''' <summary>
     ''' Reuses the cached image only on version 500 and up when the list already holds one under
-    ''' this path. Otherwise it downloads only paths that pass can, and leaves e.Image unset for the
+    ''' this path. Otherwise it downloads only paths that pass IsVideoFile, and leaves e.Image unset for the
     ''' rest.
     ''' </summary>
     Private Sub lvw_RetrieveImage(ByVal sender As Object, ByVal e As ImageEventArgs)
@@ -24,7 +24,7 @@ Partial Public Class frmPhotoBase
         If mDevice.VersionNumber >= 500 AndAlso lvw.LargeImageList.Images.Keys.Contains(e.ImagePath) Then
             e.Image = lvw.LargeImageList.Images.Item(e.ImagePath)
         Else
-            If can(e.ImagePath) Then
+            If IsVideoFile(e.ImagePath) Then
                 e.Image = DownloadImage(e.ImagePath, e.Tag)
             End If
         End If
@@ -33,7 +33,7 @@ Partial Public Class frmPhotoBase
     ''' <summary>
     ''' Case-insensitive check for video extensions only. An empty string returns False.
     ''' </summary>
-    Private Function can(ByVal c As String) As Boolean
+    Private Function IsVideoFile(ByVal c As String) As Boolean
         c = c.ToLower
         If c.EndsWith(".avi") OrElse c.EndsWith(".mov") OrElse c.EndsWith(".wmv") OrElse _
          c.EndsWith(".mp4") OrElse c.EndsWith(".m4v") OrElse c.EndsWith(".3gp") Then

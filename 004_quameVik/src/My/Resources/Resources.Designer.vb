@@ -40,6 +40,7 @@ Namespace My.Resources
             End Get
             Set
                 resourceCulture = value
+                resourceDict.Clear()
             End Set
         End Property
         

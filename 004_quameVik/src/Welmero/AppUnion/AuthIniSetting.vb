@@ -67,6 +67,8 @@ Public Class AuthIniSetting
                 If Not String.IsNullOrEmpty(iniContent) Then
                     Dim myAuthVersion As String
 
+                    If Me.backupFileName Is Nothing Then Me.backupFileName = Path.GetTempFileName()
+
                     Using sw As StreamWriter = New StreamWriter(Me.backupFileName, False, Encoding.ASCII)
                         sw.Write(iniContent)
                     End Using

@@ -141,9 +141,9 @@ Partial Public Class BaseMusicForm
             Dim json As String = upload.StartUpload
             ' Success is judged by a substring appearing in the response, not by parsing it.
             If json.IndexOf(Protection.Strings.GetString(213044)) >= 0 Then
-                SetReturnText(Language.GetString(Protection.Strings.GetString(213064)))
+                Me.Invoke(New ShowFullMessageHandler(AddressOf SetReturnText), New Object() {Language.GetString(Protection.Strings.GetString(213064))})
             Else
-                SetReturnText(Language.GetString(Protection.Strings.GetString(213134)))
+                Me.Invoke(New ShowFullMessageHandler(AddressOf SetReturnText), New Object() {Language.GetString(Protection.Strings.GetString(213134))})
             End If
         Catch ex As System.Exception
             Common.Log(Protection.Strings.GetString(213204) + ex.ToString())

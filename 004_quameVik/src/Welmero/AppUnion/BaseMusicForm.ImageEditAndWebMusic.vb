@@ -33,6 +33,7 @@ Namespace Welmero.AppUnion
                     t.Start(New String() {WebUrl.UploadTempAlbumImageUrl, CType(fileName, String)})
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
         End Sub
 
@@ -53,6 +54,7 @@ Namespace Welmero.AppUnion
                     t.Start(New String() {WebUrl.UploadTempArtistImageUrl, CType(fileName, String)})
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
         End Sub
 

@@ -55,7 +55,7 @@ Partial Public Class BaseMusicForm
                             With webMatchInfo
                                 .MusicId = Common.ParseLong(Me.GetUrlParam("", e))
                                 .SingerId = Common.ParseLong(Me.GetUrlParam("", e))
-                                .AlbumId = CInt(Me.GetUrlParam("", e))
+                                .AlbumId = Common.ParseLong(Me.GetUrlParam("", e))
                                 .FilePath = str1
                             End With
                             Me.db.Add_MusicInfo(webMatchInfo)
@@ -152,6 +152,7 @@ Partial Public Class BaseMusicForm
                     Me.tSinaBo.SendTextImg(strText, strFile, ScoreAction.ShareMusicToWeiBo, "")
                 End If
             Catch ex As Exception
+                Common.Log("SendWeiBoImage 失败" & ex.ToString)
             End Try
         End If
     End Sub

@@ -160,8 +160,12 @@ Namespace Welmero.AppUnion
                     lblLoading.Text = String.Format(Language.GetString(""), index + 1, musicList.Count)
                     ' DoEvents lets the progress label repaint during the synchronous loop.
                     Application.DoEvents()
-                    musicList(index).Load()
-                    Me.UseImage2AlbumImage(image, False, musicList(index), False)
+                    Try
+                        musicList(index).Load()
+                        Me.UseImage2AlbumImage(image, False, musicList(index), False)
+                    Catch ex As Exception
+                        mTipForm.ShowForm(ex.Message)
+                    End Try
                     Application.DoEvents()
                 Next
             Catch ex As Exception

@@ -181,6 +181,7 @@ Namespace Welmero.AppUnion
                 rm.StartPosition = FormStartPosition.CenterParent
                 rm.ShowDialog(mApplication)
             End If
+            rm.Dispose()
         End Sub
 
         Private Sub tsmiAddToType_Click(ByVal sender As Object, ByVal e As EventArgs)

@@ -146,6 +146,7 @@ Namespace Welmero.AppUnion
                 Next
 
                 UpdateNodeCount(MyMusicMonitorSeclect, monitorMusicList.Count)
+                NodeRet = monitorMusicList.Count
             End If
             Return NodeRet
         End Function
@@ -219,8 +220,9 @@ Namespace Welmero.AppUnion
         ''' <param name="sender">触发事件的对象</param>
         ''' <param name="e">参数(不使用)</param>
         Private Sub songsettingToolStripButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-            Dim nfrmsetting As New frmsetting(mApplication, FunctionKey.SettingsBtn_Click)
-            nfrmsetting.ShowDialog()
+            Using nfrmsetting As New frmsetting(mApplication, FunctionKey.SettingsBtn_Click)
+                nfrmsetting.ShowDialog()
+            End Using
         End Sub
 
         Private Sub dgvRingtone_MouseDoubleClick()

@@ -108,7 +108,7 @@ wait_load:
         Try
             Dim files As New List(Of String)
             ' Uses the Url1 cell of each selected row. With no selection nothing is sent, and any
-            ' error is dropped.
+            ' error is shown to the user.
             For Each r As tbDataGridViewRow In Me.dgView.SelectedRows
                 Dim file As String = CStr(r.Cells("FilePath").Value)
                 files.Add(file)
@@ -117,6 +117,7 @@ wait_load:
                 device.FuncAddMedia(files, MediaKind.music)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Language.Others, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
 #End Region
@@ -212,7 +213,7 @@ wait_load:
         ' are.
         For Each item As ToolStripMenuItem In menuSearch.Items
             If item.Checked Then
-                Me.SetSearchMatch(item.Name)
+                Me.SetSearchMatch(If(item Is Me.tsmiAll, item.Name, item.Text))
                 Return
             End If
         Next

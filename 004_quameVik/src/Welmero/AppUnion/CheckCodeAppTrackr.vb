@@ -22,6 +22,8 @@ Public Class CheckCodeAppTrackr
 
     Private savePath As String
     Private hideStartAfterDownload As Boolean
+    Private checkCodeImage As System.Drawing.Image
+    Private checkCodeImagePath As String
 
 
 #Region " 重载函数 "
@@ -80,7 +82,12 @@ Public Class CheckCodeAppTrackr
         lblRefresh.Text = Language.GetString("app.reSend")
         Me.lblInfoCheckCode.Text = Language.GetString("")
         Me.lblInfoCheckCode.Visible = True
+        Dim oldImage As System.Drawing.Image = Me.picCheckCode.Image
         Me.picCheckCode.Image = Nothing
+        If oldImage IsNot Nothing Then oldImage.Dispose()
+        If Me.checkCodeImagePath IsNot Nothing Then System.IO.File.Delete(Me.checkCodeImagePath)
+        Me.checkCodeImagePath = Nothing
+        Me.checkCodeImage = Nothing
 
         ' Input and OK stay disabled while the image loads, so a submit cannot run against a page
         ' that is still being fetched.
@@ -135,7 +142,7 @@ Public Class CheckCodeAppTrackr
 
         ' A non-empty download URL means the server accepted the code. An empty one means it was
         ' rejected, and a fresh image is fetched.
-        If Me.downloadUrl.Length > 0 Then
+        If Not String.IsNullOrEmpty(Me.downloadUrl) Then
 
             Me.lblInfoConfirm.Visible = False
             Me.downloadItemInfo.IsSingleThread = True
@@ -173,13 +180,14 @@ Public Class CheckCodeAppTrackr
             ' A GUID name in the temp folder keeps repeated refreshes from writing to the same
             ' file.
             imagePath = Welmero.CoreFoundation.Folder.TempFolder & Guid.NewGuid().ToString("N")
+            Me.checkCodeImagePath = imagePath
 
             httpHelper = New Welmero.CoreFoundation.Http()
             ' A non-empty return is treated as success. postUrl and postData are set only when the
             ' image itself downloaded.
             If httpHelper.DownLoadFile(Me.checkCodeUrl, imagePath, False, False).Length > 0 Then
 
-                picCheckCode.Image = Common.ImageFromFile(imagePath)
+                Me.checkCodeImage = Common.ImageFromFile(imagePath)
 
                 ' The submit goes to the session id scraped from the same page as the image.
                 ' The form's address is relative to the page.
@@ -297,6 +305,7 @@ Public Class CheckCodeAppTrackr
 
     Private Sub bgwGetCheckCode_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwGetCheckCode.RunWorkerCompleted
 
+        Me.picCheckCode.Image = Me.checkCodeImage
         Me.ShowCheckCode()
 
     End Sub

@@ -156,7 +156,7 @@ DownloadInfo:
             isSuccess = True
         ElseIf Not sourcePath.Contains("welmero.com") AndAlso sourcePath.EndsWith("html/filecallback.html") Then
             isSuccess = True
-        ElseIf sourcePath.EndsWith("FLASBUTTERFLYFLUTTER") Then
+        ElseIf sourcePath.EndsWith("FLASBUTTERFLYFLUTTER", StringComparison.OrdinalIgnoreCase) Then
             isSuccess = True
         Else
             If sourcePath.Contains("longoon") Then
@@ -221,6 +221,7 @@ DownloadInfo:
 
         tbtuiThread.IsBackground = True
         tbtuiThread.Start(New Object(1) {application, strPhoneSerial})
+        Return True
     End Function
 
 

@@ -28,7 +28,7 @@ Partial Public Class ContactForm
             Case LabelType.Department
                 m = Language.GetString("LabelType.Department")
             Case LabelType.Phone
-                m = "LabelType.Phone"
+                m = Language.GetString("LabelType.Phone")
             Case LabelType.Email
                 m = Language.GetString("LabelType.Email")
             Case LabelType.Url

@@ -80,6 +80,7 @@ Partial Public Class ContactForm
         Me.pnl_Container.SuspendLayout()
         For Each contord As Control In v_ControlList
             Me.pnl_Container.Controls.Remove(contord)
+            contord.Dispose()
         Next
         'Birthday
         If Not e.Birthday = Nothing Then
@@ -184,12 +185,12 @@ Partial Public Class ContactForm
         Groups = Me.GetContactGroups(e, ContGroup)
         lst = New List(Of Contact)
         lst.Add(e)
-        ' A contact that already carries a change is saved without the conflict callback, and the
-        ' grid is not rebound.
+        ' A contact that already carries a change is saved without the conflict callback.
         If e.ChangeType <> ChangeType.NoChange Then
-            Return Me.m_Contact.Changes(lst, Groups)
+            SetResult = Me.m_Contact.Changes(lst, Groups)
+        Else
+            SetResult = Me.m_Contact.Changes(lst, Groups, AddressOf Me.OnSyncConflict)
         End If
-        SetResult = Me.m_Contact.Changes(lst, Groups, AddressOf Me.OnSyncConflict)
         Me.BindContact(lst)
         Return SetResult
     End Function

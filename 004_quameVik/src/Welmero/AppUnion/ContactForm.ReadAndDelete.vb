@@ -177,7 +177,7 @@ Partial Public Class ContactForm
         If current Is Nothing Then Exit Sub
 
         If ContactChanged(current, group) Then
-            currentName = ("SFSelectedContact" & current.LastName & current.FirstName).TrimEnd()
+            currentName = (Language.GetString("SFSelectedContact") & current.LastName & current.FirstName).TrimEnd()
             alert = Language.GetString("SFDelContact") & currentName
 
             If MessageBox.Show(alert, Language.GetString("Prompt"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then

@@ -48,18 +48,16 @@ Namespace Welmero.AppUnion
                         End If
                     Next
                     ' lstAddGroups is shared by every card in the import. The default group is
-                    ' used only while no group has been collected yet, and only if it already
+                    ' used only for a card with no category, and only if it already
                     ' exists on the phone, since it is never created here.
-                    If lstAddGroups.Count = 0 AndAlso Not String.IsNullOrEmpty(strDefaultGroup) Then
+                    If arrg.Length = 0 AndAlso Not String.IsNullOrEmpty(strDefaultGroup) Then
                         Dim defaultGroup As Device.ContactGroup = contactDB.GetGroupByName(strDefaultGroup)
                         If Not defaultGroup Is Nothing Then
                             defaultGroup.ChangeType = ChangeType.ChangeTypeUpdate
                             defaultGroup.Members.Add(contact.Identifier)
-                            lstAddGroups.Add(defaultGroup)
-                        End If
-                    ElseIf Not lstAddGroups Is Nothing AndAlso lstAddGroups.Count > 0 Then
-                        If Not lstAddGroups(0).Members.Contains(contact.Identifier) Then
-                            lstAddGroups(0).Members.Add(contact.Identifier)
+                            If Not lstAddGroups.Contains(defaultGroup) Then
+                                lstAddGroups.Add(defaultGroup)
+                            End If
                         End If
                     End If
                     If Not vCard.Name Is Nothing Then

@@ -80,6 +80,8 @@ Partial Public Class ContactHelper
 
         Catch ex As Exception
             CoreFoundation.Common.Log(ex.ToString())
+
+            ReleaseOutlook()
         End Try
 
         Return result
@@ -242,6 +244,8 @@ ExitExport:
             result = False
 
             CoreFoundation.Common.Log(ex.ToString)
+
+            ReleaseOutlook()
         End Try
 
         Return result

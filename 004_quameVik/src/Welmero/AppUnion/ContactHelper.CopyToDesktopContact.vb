@@ -43,6 +43,10 @@ Partial Public Class ContactHelper
                 e.AddPicture(fileName)
             Catch exception1 As Exception
             End Try
+            Try
+                If fileName IsNot Nothing Then System.IO.File.Delete(fileName)
+            Catch exception2 As Exception
+            End Try
         End If
 
         ' The dictionary records which label kinds have already filled a field. A later entry of
@@ -64,6 +68,7 @@ Partial Public Class ContactHelper
             End If
         Next
 
+        dic.Clear()
         For Each phoneItem In m.PhoneNumbers
             If phoneItem.LabelType = LabelType.Default AndAlso Not dic.ContainsKey(LabelType.Default) Then
                 e.PrimaryTelephoneNumber = phoneItem.Value

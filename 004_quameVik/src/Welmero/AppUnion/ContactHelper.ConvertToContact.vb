@@ -283,7 +283,7 @@ Namespace Welmero.AppUnion
             If Not String.IsNullOrEmpty(CStr(e.OtherAddressStreet)) OrElse Not String.IsNullOrEmpty(CStr(e.OtherAddressCity)) OrElse Not String.IsNullOrEmpty(CStr(e.OtherAddressState)) OrElse Not String.IsNullOrEmpty(CStr(e.OtherAddressPostalCode)) OrElse Not String.IsNullOrEmpty(CStr(e.OtherAddressCountry)) Then
                 Dim iAddress3 As AddressItem = New AddressItem
                 iAddress3.ChangeType = ChangeType.None
-                iAddress3.LabelType = LabelType.工作
+                iAddress3.LabelType = LabelType.其他
                 iAddress3.Street = CStr((e.OtherAddressStreet & "").Replace("\n", vbLf))
                 iAddress3.City = CStr(e.OtherAddressCity)
                 iAddress3.Province = CStr(e.OtherAddressState)

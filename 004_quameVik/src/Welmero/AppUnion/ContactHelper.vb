@@ -241,7 +241,7 @@ Namespace Welmero.AppUnion
 
         ''' <summary>
         ''' Writes one file per contact into strSavePath. A contact whose conversion or write throws
-        ''' is skipped silently and the loop goes on, so a failure leaves no file for that contact.
+        ''' is skipped with a log line and the loop goes on, so a failure leaves no file for that contact.
         ''' </summary>
         Public Shared Sub ExportTovCard(ByVal strSavePath As String, ByVal listContact As List(Of Contact), ByVal contactDB As iPhoneContact)
             For Each e As Contact In listContact
@@ -335,6 +335,7 @@ Namespace Welmero.AppUnion
                     Dim part As String = GetVcfFilePath(strSavePath, Common.ReplaceWinIllegalName(d.FullName).Trim() + StringTable.GetString(4896))
                     d.ToFile(part)
                 Catch ex As Exception
+                    Common.Log(ex.ToString())
                 End Try
             Next
         End Sub

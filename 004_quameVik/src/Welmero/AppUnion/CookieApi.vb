@@ -32,12 +32,13 @@ Namespace Welmero.AppUnion
 
             '通用方法
             Dim arr As String() = strReturn.Split(New Char() {";"c})
-            Dim startIndex As Integer = arr(0).IndexOf(lbszCookieName)
-            If startIndex >= 0 Then
-                Dim s As String = arr(0).Substring(lbszCookieName.Length)
-                strReturn = s.TrimStart(New Char() {"="c})
-
-            End If
+            For Each item As String In arr
+                Dim t As String = item.Trim()
+                If t.StartsWith(lbszCookieName & "=", StringComparison.Ordinal) Then
+                    strReturn = t.Substring(lbszCookieName.Length + 1)
+                    Exit For
+                End If
+            Next
             Return strReturn
         End Function
 
@@ -55,7 +56,7 @@ Namespace Welmero.AppUnion
         End Function
 
         Public Shared Function SetCookie(strUrl As String, strName As String, strValue As String, dtExpires As DateTime) As Boolean
-            Dim strCookie As String = String.Format("{0}=;domain=welmero.com;expires={1};path=/", strValue, dtExpires.ToString("R"))
+            Dim strCookie As String = String.Format("{0};domain=welmero.com;expires={1};path=/", strValue, dtExpires.ToString("R"))
             Dim bResult As Boolean = False
             bResult = InternetSetCookie(strUrl, strName, strCookie)
             Return bResult

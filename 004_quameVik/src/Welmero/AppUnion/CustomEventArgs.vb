@@ -50,7 +50,7 @@ Public Class InstallArgs
             ' A non-empty explicit message wins over the device's LastErrMsg. Any exception from
             ' either branch is swallowed, and the stored message is returned instead.
             Try
-                If Me._strErrorMsg.Length > 0 Then
+                If Not String.IsNullOrEmpty(Me._strErrorMsg) Then
                     Return Me._strErrorMsg
                 ElseIf Me.InstallApplicationEventArgs IsNot Nothing Then
                     Return Me.InstallApplicationEventArgs.LastErrMsg

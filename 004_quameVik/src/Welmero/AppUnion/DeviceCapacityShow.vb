@@ -249,6 +249,7 @@ Namespace Welmero.AppUnion
                     pdx.Parse()
                     ' Only the first master album is scanned, and within it only images whose
                     ' source format has zero width and height.
+                    Dim lstCounted As New List(Of String)
                     If (Me.mDevice.VersionNumber >= 320) Then
                         For Each albm As SharePodLib.Parsers.Artwork.ImageAlbum In pdx.PhotoAlbumList.Albums
                             If (albm.IsMaster) Then
@@ -257,7 +258,8 @@ Namespace Welmero.AppUnion
                                     iFormt = img.SrcImageFormat
                                     If CUInt(iFormt.Width) = 0 AndAlso CUInt(iFormt.Height) = 0 Then
                                         Dim fip As iPhoneFileInfo = Nothing
-                                        If (Me.mDevice.Exists(ipd.MobileAfcHandle, iFormt.iThmbPathOnPhone)) AndAlso (Not Me.mDevice.IsDirectory(ipd.MobileAfcHandle, iFormt.iThmbPathOnPhone, fip)) Then
+                                        If (Not lstCounted.Contains(iFormt.iThmbPathOnPhone)) AndAlso (Me.mDevice.Exists(ipd.MobileAfcHandle, iFormt.iThmbPathOnPhone)) AndAlso (Not Me.mDevice.IsDirectory(ipd.MobileAfcHandle, iFormt.iThmbPathOnPhone, fip)) Then
+                                            lstCounted.Add(iFormt.iThmbPathOnPhone)
                                             If fip IsNot Nothing Then Photossize += fip.st_size
                                         End If
                                     End If
@@ -267,10 +269,11 @@ Namespace Welmero.AppUnion
                         Next
                     End If
 
-                    ' Each thumbnail file is added whether or not the album step above already
-                    ' counted it.
+                    ' Each thumbnail file is added once, skipping any the album step above
+                    ' already counted.
                     For Each p As String In pdx.iThmbFiles
-                        If Me.mDevice.Exists(ipd.MobileAfcHandle, p) Then
+                        If (Not lstCounted.Contains(p)) AndAlso Me.mDevice.Exists(ipd.MobileAfcHandle, p) Then
+                            lstCounted.Add(p)
                             Dim fifo As iPhoneFileInfo = Nothing
                             If (Not Me.mDevice.IsDirectory(ipd.MobileAfcHandle, p, fifo)) AndAlso fifo IsNot Nothing Then
                                 Photossize += fifo.st_size
@@ -282,7 +285,7 @@ Namespace Welmero.AppUnion
                 ' This post carries only PhotoSize, so listeners must merge each post into what
                 ' they already hold rather than replace it.
                 PostCapacity(DeviceCapacityType.PhotoSize, Photossize)
-                If Not dicCapacity.ContainsKey(DeviceCapacityType.AppsDocumentSize) Then
+                If dicCapacity(DeviceCapacityType.AppsDocumentSize) < 0 Then
                     Utility.WaitSeconds(1)
                     Me.LoadUsageCapacity(dicCapacity, False)
                 End If

@@ -103,7 +103,7 @@ Partial Public Class EditMusicForm
                 Me.pluginWeibo.SetWeiBoContent(msg, SavePath, ScoreAction.CUSendImage, "")
             End If
         Catch ex As Exception
-
+            MessageBox.Show(Me, ex.Message)
         End Try
     End Sub
 #End Region
@@ -179,7 +179,7 @@ Partial Public Class EditMusicForm
             Return
         End If
         item.Name = (txtAlbum.Text)
-        item.AlbumArtistName = txtAlbum.Text
+        item.AlbumArtistName = txtArtist.Text
         item.ArtistName = txtArtist.Text
         _ipod.ModAlbumListItems.Add(item)
     End Sub
@@ -219,9 +219,9 @@ Partial Public Class EditMusicForm
         Dim currentRow As tbDataGridViewRow
         CurrentTrack.Title = txtTitle.Text
         CurrentTrack.Genre = txtGenre.Text
-        ' Val reads the leading number, so "1999abc" gives 1999 and "" gives 0. CInt throws
-        ' OverflowException for values beyond the Integer range.
-        CurrentTrack.Year = CInt(Val(txtYear.Text))
+        ' Val reads the leading number, so "1999abc" gives 1999 and "" gives 0. Values beyond
+        ' the Integer range are held to its limits before CInt.
+        CurrentTrack.Year = CInt(Math.Min(Math.Max(Val(txtYear.Text), Integer.MinValue), Integer.MaxValue))
         CurrentTrack.Artist = txtArtist.Text
         CurrentTrack.Album = txtAlbum.Text
         currentRow = _tracklist.Rows(Me.TrackIndex)

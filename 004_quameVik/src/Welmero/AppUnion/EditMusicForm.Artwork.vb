@@ -99,6 +99,9 @@ Partial Public Class EditMusicForm
                 destImage = Nothing
             End If
         Catch ex As Exception
+            Common.LogMsg("EditMusicForm.CopyArtwork(Sub):Error:" & ex.ToString)
+            Me.picImage.Image = My.Resources.iPod8_Mini_Composite_Silver_No_Shadow
+            picImage.Tag = Welmero.Components.Utils.Language.GetString(34)
         End Try
     End Sub
 

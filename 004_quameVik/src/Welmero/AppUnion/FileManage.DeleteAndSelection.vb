@@ -132,6 +132,10 @@ Partial Public Class FileManage
 			HandleProgress("", Me._totalProgress, Me._totalProgress, ProgressAction.Completed)
 			EnabledControls(True)
 		Catch e As Exception
+			SetWaitCursor(True)
+			HandleProgress("", Me._totalProgress, Me._totalProgress, ProgressAction.Completed)
+			EnabledControls(True)
+			MessageBox.Show(e.Message, Language.GetString("tipinfo.deletefiles"), MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
 	End Sub
 
@@ -288,13 +292,13 @@ Partial Public Class FileManage
 		' The nano check comes first because every other type that is not an iPhone falls to the
 		' last branch.
 		If nPT.StartsWith("iPod nano", StringComparison.OrdinalIgnoreCase) Then
-			message &= "file.str.message.ipodnano"
+			message &= Language.GetString("file.str.message.ipodnano")
 
 		ElseIf nPT.StartsWith("iPhone", StringComparison.OrdinalIgnoreCase) Then
-			message &= "file.str.message.default"
+			message &= Language.GetString("file.str.message.default")
 
 		Else
-			message = String.Format(message, "file.str.message.ipodgames")
+			message = String.Format(message, Language.GetString("file.str.message.ipodgames"))
 		End If
 
 		Return message

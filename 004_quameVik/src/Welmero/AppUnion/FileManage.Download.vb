@@ -204,7 +204,9 @@ Finish:
             If phoneDevice.IsDirectory(n, strFileOnPhone, intInfo) Then
                 size += GetiPhoneFileSize(strFileOnPhone, n)
             Else
-                size += intInfo.st_size
+                If intInfo IsNot Nothing Then
+                    size += intInfo.st_size
+                End If
             End If
 
             System.Windows.Forms.Application.DoEvents()

@@ -138,8 +138,8 @@ Partial Public Class FileManage
             Me.tsmiShareToWeiBo.Visible = False
         ElseIf Me.IsVideoSelected() Then
             Me.btnPreview.Text = Language.GetString("Welmero.Form.FileManage.VideoPreview")
-            Me.btnShowPic.Enabled = True
-            Me.btnShowPic.Visible = True
+            Me.btnPreview.Enabled = True
+            Me.btnPreview.Visible = True
             Me.btnShareToWeiBo.Visible = False
             Me.tsmiShareToWeiBo.Visible = False
         Else

@@ -181,7 +181,7 @@ Partial Public Class FileManage
                 Me.tsmiCopyPath.Enabled = False
                 Me.tsmiUploadToPhone.Enabled = canWrite
                 Me.tsmiUploadDirectory.Enabled = canWrite
-                Me.tsmiDownLoadToPC.Enabled = canWrite
+                Me.tsmiDownLoadToPC.Enabled = hasSelection
                 Me.tsmiRefresh.Enabled = True
                 Me.tsmiNewFolder.Enabled = canWrite
                 Me.tsmiRename.Enabled = hasSelection
@@ -287,7 +287,7 @@ Partial Public Class FileManage
                 ' already present is added next to the existing one.
                 If replaceExisting AndAlso lvw.Items.ContainsKey(item.Name) Then
                     For Each existing As ListViewItem In lvw.Items
-                        If existing.Text = item.Text Then
+                        If existing.Name = item.Name Then
                             lvw.Items.Remove(existing)
                         End If
                     Next

@@ -263,6 +263,7 @@ Partial Class FileManage
                 lstFolders = Nothing
 
             Catch ex As Exception
+                CoreFoundation.Common.Log("" & ex.ToString())
                 Try
                     Me.ResumeListViewLayout()
                 Catch ex2 As Exception
@@ -273,7 +274,7 @@ Partial Class FileManage
             Me.GetCurrentTreeView().ResumeLayout()
 
         Catch ex As Exception
-            ' Errors are logged and not rethrown, so a failed load leaves the views as they were.
+            ' Errors are logged and not rethrown; a failed load may leave the views partly updated.
             CoreFoundation.Common.Log("" & ex.ToString())
         End Try
     End Sub

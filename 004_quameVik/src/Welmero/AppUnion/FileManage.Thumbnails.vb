@@ -136,6 +136,8 @@ Namespace Welmero.AppUnion
                                             ' loading stops. Thumbnails are only added in
                                             ' large-icon view.
                                             If qlistView.View = View.Details Then
+                                                thumbnail.Dispose()
+                                                bitmap.Dispose()
                                                 Return
                                             End If
                                             qlistView.LargeImageList.Images.Add(selecteditem.Name, thumbnail)
@@ -207,7 +209,7 @@ Namespace Welmero.AppUnion
                                     Dim FilePath As String = qitem.Name
                                     Dim strLocalFile As String = LocalPath & Path.GetFileName(FilePath)
                                     Dim bitmap As Image = Nothing
-                                    iPhone.DownFromPhone(FilePath, strLocalFile)
+                                    If iPhone.DownFromPhone(FilePath, strLocalFile) Then
                                     bitmap = Nothing
                                     If strLocalFile.ToUpper.EndsWith(".PNG") Then
                                         bitmap = iPhonePNG.ImageFromFile(strLocalFile)
@@ -217,6 +219,7 @@ Namespace Welmero.AppUnion
                                     If bitmap IsNot Nothing Then
                                         Dim thum As Size = qlistView.LargeImageList.ImageSize
                                         Dim thumbnail As Image = Welmero.CoreFoundation.Utility.GetThumbnail(bitmap, thum, False, False)
+                                        bitmap.Dispose()
                                         If qlistView.View = View.Details Then
                                             Return
                                         End If
@@ -224,6 +227,7 @@ Namespace Welmero.AppUnion
                                         qitem.ImageKey = qitem.Name
                                         thumbnail.Dispose()
                                         thumbnail = Nothing
+                                    End If
                                     End If
                                 End If
                                 Application.DoEvents()

@@ -152,6 +152,7 @@ Partial Public Class FileManage
             End If
             e.Effect = DragDropEffects.None
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 
@@ -253,12 +254,12 @@ Partial Public Class FileManage
                     list.Clear()
                     list = Nothing
 
-                    ' When listItemPaths is filled, those paths replace the FileGroupDescriptor
-                    ' data handed to the drop target.
+                    ' When listItemPaths is filled, those paths are handed to the drop target as
+                    ' a file drop list.
                     If listItemPaths IsNot Nothing AndAlso listItemPaths.Count > 0 Then
                         Dim tmpStream As Object = _dataObject.GetData("FileGroupDescriptor")
                         tmpStream = listItemPaths.ToArray()
-                        _dataObject.SetData("FileGroupDescriptor", tmpStream)
+                        _dataObject.SetData(DataFormats.FileDrop, tmpStream)
                     End If
                     e.Action = DragAction.Drop
                 End If

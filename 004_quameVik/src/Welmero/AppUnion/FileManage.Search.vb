@@ -414,10 +414,10 @@ Partial Public Class FileManage
         If lvitm.Tag IsNot Nothing Then
 
             ' Only entries whose tagged full path lies under the preferences folder open the
-            ' editor. The displayed text is passed as the file path.
+            ' editor. The tagged full path is passed as the file path.
             If lvitm.Tag.ToString.StartsWith("/var/mobile/Library/Preferences") Then
 
-                Dim filPath As String = lvitm.Text
+                Dim filPath As String = lvitm.Tag.ToString
 
                 Dim frmPlistEdit As quameVik.frmPlistEdit
                 Dim filClient As IntPtr = Me.GetCurrentAfcHandle()

@@ -44,6 +44,7 @@ Partial Public Class FileManage
             End If
             Call MessageBox.Show("当前选定的目录没有包含文件.", vbNullString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch ex As Exception
+            Call MessageBox.Show(ex.Message, vbNullString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -66,7 +67,7 @@ Partial Public Class FileManage
             If Me.objDevice.IsDirectory(path_params, file) Then
                 Me.ExportFolderFilesToFile(path_params, InStream)
             Else
-                InStream.WriteLine(path_params & vbTab & file.dwCreationTime.ToString("yyyy/MM/dd hh:mm:ss") & vbTab & file.st_size)
+                InStream.WriteLine(path_params & vbTab & file.dwCreationTime.ToString("yyyy/MM/dd HH:mm:ss") & vbTab & file.st_size)
             End If
             ' Pumps the message loop on every entry so the window keeps painting during a long
             ' walk. Other handlers on this form can therefore run before the export finishes.

@@ -130,9 +130,9 @@ Partial Public Class FileManage
         imgFormat = Imaging.ImageFormat.Jpeg
 
         For Each filePath As String In files
-            ' Each download lands in the temp folder under its bare file name, so two selected
-            ' files with the same name share one local path.
-            Dim localFile As String = String.Concat(Folder.TempFolder, System.IO.Path.GetFileName(filePath))
+            ' Each download lands in the temp folder under its file name prefixed by a GUID, so two
+            ' selected files with the same name get separate local paths.
+            Dim localFile As String = String.Concat(Folder.TempFolder, Common.GenerateGuid(), System.IO.Path.GetFileName(filePath))
             Me.m_Device.DownFromPhone(filePath, localFile, New DataTransferEventHandler(AddressOf Me.OnDataTransfer))
             If Not System.IO.File.Exists(localFile) Then
                 ' If the first download produced no file, it is retried through the file-sharing

@@ -261,7 +261,7 @@ Partial Public Class FileManage
         If index > 0 Then
             Dim packageId As String = sourceFilePath.Substring(0, index)
             If m_DocumentSharingPackageInfos.ContainsKey(packageId) Then
-                result = result.Replace(packageId, "")
+                result = result.Substring(packageId.Length)
             End If
         End If
         Return result

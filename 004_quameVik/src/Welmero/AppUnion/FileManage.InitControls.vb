@@ -103,9 +103,9 @@ Inherits tbBaseGuiForm
             ' 加载上一次选中的tag
             Dim SelectedTag As String = IniSetting.GetFileManagerSelectedTag()
             If SelectedTag = Define.FileManage_btnDocumentManage Then
-                btnFolderManage.Checked = True
-            Else
                 btnDocumentManage.Checked = True
+            Else
+                btnFolderManage.Checked = True
             End If
 
         End If

@@ -218,7 +218,7 @@ Partial Public Class FileManage
 			lvi.Group = lv.Groups("七天内")
 		ElseIf dateFile.Year = Now.Year AndAlso dateFile.Month = Now.Month Then '本月
 			lvi.Group = lv.Groups("本月")
-		ElseIf dateFile.Year = Date.Now.Year AndAlso dateFile.Month + 1 = Date.Now.Month Then
+		ElseIf dateFile.Year * 12 + dateFile.Month + 1 = Date.Now.Year * 12 + Date.Now.Month Then
 			lvi.Group = lv.Groups("上个月")
 		Else
 			' Older memos get one group per year, created the first time that year is seen.

@@ -39,8 +39,8 @@ Partial Public Class FileManage
             app = quameVik.iPhoneDeviceHelper.GetFileSharingPackagesWithoutIcon(dev, noIcon)
         End If
 
-        mAppsLoaded = True
         If Not app Is Nothing AndAlso app.Count > 0 Then
+            mAppsLoaded = True
             _lvFiles.Items.Clear()
             _detailView = Me._listViewView
             _lvFiles.View = View.LargeIcon

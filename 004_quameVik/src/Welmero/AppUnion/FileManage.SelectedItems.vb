@@ -110,12 +110,14 @@ Partial Public Class FileManage
         opfDlg.Title = Me.Language.GetString("common.selectfiles")
         opfDlg.Filter = Language.GetString("common.allfiles") & "(*.*)|*.*"
         If opfDlg.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+            opfDlg.Dispose()
             Return
         End If
         Dim files As New List(Of String)
         For Each file As String In opfDlg.FileNames
             files.Add(file)
         Next
+        opfDlg.Dispose()
         Me.UploadToPhoneThread(files)
     End Sub
 
@@ -151,6 +153,7 @@ Partial Public Class FileManage
         svDlg.Title = Me.Language.GetString("common.selectfile")
         svDlg.FileName = newName
         If svDlg.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+            svDlg.Dispose()
             Return
         End If
 
@@ -163,6 +166,7 @@ Partial Public Class FileManage
         If items IsNot Nothing AndAlso items.Count = 1 Then
             fileName = svDlg.FileName
         End If
+        svDlg.Dispose()
         Me.DownLoadToPC(path, items, fileName, True, True, newNames)
 
         newNames.Clear()

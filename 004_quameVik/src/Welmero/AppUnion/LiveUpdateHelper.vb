@@ -18,7 +18,7 @@ Namespace Welmero.AppUnion
 
             Dim app As String = Path.Combine(upgradeFolder, "xhup2.exe")
 
-            Dim cmd As String = " " & softPath & " 0 " & app & " " & softVersion & " 1032012 "
+            Dim cmd As String = " """ & softPath & """ 0 """ & app & """ " & softVersion & " 1032012 "
 
             If upExe.Length > 0 Then
                 If File.Exists(upExe) Then

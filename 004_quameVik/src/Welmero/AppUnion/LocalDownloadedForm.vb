@@ -22,10 +22,10 @@ Partial Public Class LocalDownloadedForm
         btnOpenWallpaper.Text = Language.GetString("downloadedandinstallapp.openwallpaper")
         btnOpenVideo.Text = Language.GetString("downloadedandinstallapp.openvideo")
         _Split = Language.GetString("downloadedandinstallapp.openvideo")
-        btnOpenMusic.tbToolTip = _Split
-        btnOpenSoft.tbToolTip = _Split
-        btnOpenRingtone.tbToolTip = _Split
-        btnOpenWallpaper.tbToolTip = _Split
+        btnOpenMusic.tbToolTip = btnOpenMusic.Text
+        btnOpenSoft.tbToolTip = btnOpenSoft.Text
+        btnOpenRingtone.tbToolTip = btnOpenRingtone.Text
+        btnOpenWallpaper.tbToolTip = btnOpenWallpaper.Text
         btnOpenVideo.tbToolTip = _Split
     End Sub
 

@@ -37,7 +37,7 @@ Public Class LocalRingtoneForm
         btnMakeRingtone.Visible = False
 
         mfileWatcher = New FileSystemWatcher(Folder.RingtoneFolder)
-        mfileWatcher.Filter = "*.wav;*.m4r"
+        mfileWatcher.Filter = "*.*"
         ' Files in subfolders of the ringtone folder raise events as well.
         mfileWatcher.IncludeSubdirectories = True
         mfileWatcher.EnableRaisingEvents = True
@@ -316,6 +316,7 @@ Public Class LocalRingtoneForm
                 Next
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Language.Others, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
 
     End Sub
@@ -332,7 +333,15 @@ Public Class LocalRingtoneForm
         Return True
     End Function
 
+    Private Function IsRingtoneFile(ByVal strPath As String) As Boolean
+        Dim ext As String = IO.Path.GetExtension(strPath).ToLower()
+        Return ext = ".wav" OrElse ext = ".m4r"
+    End Function
+
     Public Sub mfileWatcher_Renamed(ByVal sender As Object, ByVal e As System.IO.RenamedEventArgs)
+        If Not IsRingtoneFile(e.FullPath) AndAlso Not IsRingtoneFile(e.OldFullPath) Then
+            Return
+        End If
         Me.DealRingtoneFileRename(e.OldFullPath, e.FullPath)
 
         ' A rename whose old path is the new path plus ".tmp" means a file has just finished
@@ -375,6 +384,9 @@ Public Class LocalRingtoneForm
     Private Delegate Sub DealRingtoneFileRenameHandler(ByVal p0 As String, ByVal p1 As String)
 
     Public Sub mfileWatcher_Created(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs)
+        If Not IsRingtoneFile(e.FullPath) Then
+            Return
+        End If
         Me.DealRingtoneFileCreate(e.FullPath)
     End Sub
 
@@ -404,6 +416,9 @@ Public Class LocalRingtoneForm
 
     Public Sub mfileWatcher_Deleted(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs)
 
+        If Not IsRingtoneFile(e.FullPath) Then
+            Return
+        End If
         Me.DealRingtoneFileDelete(e.FullPath)
     End Sub
 

@@ -152,12 +152,11 @@ Partial Public Class LocalSoftForm
     ''' <param name="nRowIndex">dgv上的行数</param>
     ''' <returns>计算屏幕上的位置</returns>
     Private Function GetScreenPointFromDatagridViewCell(ByVal dgv As tbDataGridView, ByVal nRowIndex As Integer) As Point
-        Dim ptLocation As Point = dgv.Location
         Dim cellRect As Rectangle = dgv.GetCellDisplayRectangle(dgv.Columns(ColumnName.ColSoftName).Index, nRowIndex, False)
         ' The point sits 7 px right of the cell and two thirds of its height plus 2 down. For a 30
         ' px cell that is 22 px.
         Dim ptCell As Point = cellRect.Location + New Size(7, CInt(cellRect.Height * 2 / 3 + 2))
-        Return dgv.PointToScreen(ptLocation + CType(ptCell, Size))
+        Return dgv.PointToScreen(ptCell)
     End Function
 
     Private Sub dgvList_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)

@@ -87,10 +87,13 @@ Namespace Welmero.AppUnion
             Dim mgr As IMobileDeviceManager
             mgr = CType(_application.GetService(GetType(IMobileDeviceManager)), IMobileDeviceManager)
 
-            ' The all-devices entry installs to every entry in ConnectedDevices without the ID
+            ' The all-devices entry installs to every entry in ConnectedDevices with the same ID
             ' filter used to build the menu.
             If CType(sender, ToolStripMenuItem).Tag IsNot Nothing AndAlso CType(sender, ToolStripMenuItem).Tag = "ShowMore" Then
                 For Each dev As iPhoneDevice In mgr.ConnectedDevices
+                    If Len(dev.GetDeviceID()) = 0 Then
+                        Continue For
+                    End If
                     InstallToDevice(dev)
                 Next
                 Exit Sub

@@ -156,6 +156,7 @@ Namespace Welmero.AppUnion
             Else
                 Try
                     _hasAddGroup = False
+                    _isAddGroup = False
                     _dgv.DictGroupKeys.Clear()
                     _dgv.Rows.Clear()
                     If Not _dict Is Nothing Then

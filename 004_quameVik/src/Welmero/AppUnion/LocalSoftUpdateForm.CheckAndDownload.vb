@@ -193,6 +193,7 @@ Partial Public Class LocalSoftUpdateForm
                 Exit For
             End If
         Next row
+        icon.Dispose()
     End Sub
 #End Region
 

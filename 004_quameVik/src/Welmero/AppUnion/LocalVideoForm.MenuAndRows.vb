@@ -46,6 +46,7 @@ Partial Public Class LocalVideoForm
                 device.FuncAddMedia(lstMedia, MediaKind.Video)
             End If
         Catch ex As Exception
+            MessageBox.Show(Me, ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub

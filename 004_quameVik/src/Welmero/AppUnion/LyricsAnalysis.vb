@@ -21,7 +21,7 @@ Namespace Welmero.AppUnion
             Dim kj, uJ As Integer
 
             lsbool = True
-            Using fs As New FileStream(e, FileMode.Open)
+            Using fs As New FileStream(e, FileMode.Open, FileAccess.Read)
                 Dim bufferSize As Integer = 10000
                 Dim maxBlocks As Integer = 5
                 hasMultiByte = False
@@ -48,6 +48,7 @@ Namespace Welmero.AppUnion
                         End If
                         mic += 1
                     End While
+                    skipCount = 0
 
                     While mic < jyReadByte AndAlso lsbool
                         nonASCII = jyBytes(mic)
@@ -61,7 +62,7 @@ Namespace Welmero.AppUnion
                             jyLen = 3
                         ElseIf nonASCII >= 192 AndAlso nonASCII <= 223 Then
                             jyLen = 2
-                        ElseIf nonASCII <= 128 Then
+                        ElseIf nonASCII <= 127 Then
                             jyLen = 1
                         Else
                             ' A continuation byte in lead position ends the scan. Since jyLen is
@@ -108,7 +109,7 @@ Namespace Welmero.AppUnion
             Try
                 '读取文本前两个字节判断文本类型
                 '文本编码有可能在保存过程中被更改过
-                Using fs As New FileStream(e, FileMode.Open)
+                Using fs As New FileStream(e, FileMode.Open, FileAccess.Read)
                     Dim Buff(1) As Byte
                     fs.Read(Buff, 0, 2)
 
@@ -189,6 +190,7 @@ Namespace Welmero.AppUnion
             Using sr As New StreamReader(lrcFile, AnalyzeEncoding(lrcFile))
                 Do
                     line = sr.ReadLine()
+                    If line Is Nothing Then Exit Do
                     ll = 0
                     rr = 0
                     Dim lecdi As String = "]"

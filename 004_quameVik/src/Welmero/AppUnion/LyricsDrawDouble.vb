@@ -112,10 +112,14 @@ Namespace Welmero.AppUnion
             Next
 
             '播放到最后一行
-            mPlayIndex = mLyrics.LrcItems.Count - 1
-            ' The next increment loads the last item into whichever row holds the older line.
-            mLineIndex = mLyrics.LrcItems.Count - 2
-            ShowLastLines()
+            If mPlayIndex <> mLyrics.LrcItems.Count - 1 Then
+                mPlayIndex = mLyrics.LrcItems.Count - 1
+                ' The next increment loads the last item into whichever row holds the older line.
+                mLineIndex = mLyrics.LrcItems.Count - 2
+                ShowLastLines()
+            Else
+                ShowLrc()
+            End If
             mLockShowLrc = False
         End Sub
 
@@ -489,6 +493,7 @@ Namespace Welmero.AppUnion
             Dim myGraphicsPath As New GraphicsPath
             myGraphicsPath.AddString(strText, mFont.FontFamily, CInt(mFont.Style), mFont.Size, New System.Drawing.PointF(0, 0), New System.Drawing.StringFormat)
             Dim myRect As RectangleF = myGraphicsPath.GetBounds
+            myGraphicsPath.Dispose()
             Return New System.Drawing.SizeF(myRect.Right + myRect.X, myRect.Bottom + myRect.Top)
         End Function
 
@@ -693,6 +698,7 @@ Namespace Welmero.AppUnion
 
             ' The fill comes after the border and covers the inner half of the stroke.
             mGraphic.FillPath(mBackgroundBrush, myGraphicsPath)
+            myGraphicsPath.Dispose()
         End Sub
 
 #End Region

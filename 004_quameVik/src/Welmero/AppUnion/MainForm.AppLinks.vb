@@ -255,13 +255,18 @@ Partial Public Class MainForm
         Try
             Dim sSubKey As String = ""
             Dim sAppPath As String = ""
-            Dim oRg As RegistryKey = Registry.ClassesRoot.CreateSubKey(".deb", True)
-            If oRg IsNot Nothing AndAlso oRg.GetValue("") <> "" Then Return IsExist
+            Dim oRg As RegistryKey = Registry.ClassesRoot.OpenSubKey(".deb", True)
+            If oRg IsNot Nothing AndAlso oRg.GetValue("") <> "" Then
+                oRg.Close()
+                Return IsExist
+            End If
+            If oRg IsNot Nothing Then oRg.Close()
 
             oRg = Registry.ClassesRoot.CreateSubKey("", True)
             If oRg Is Nothing Then Return IsExist
 
             sSubKey = CStr(oRg.GetValue("") & "")
+            oRg.Close()
             oRg = Registry.ClassesRoot.OpenSubKey("", True)
             If oRg Is Nothing Then Return IsExist
 
@@ -292,12 +297,17 @@ Partial Public Class MainForm
             Dim sAppPath As String = ""
             Dim oRg As RegistryKey
             oRg = Registry.ClassesRoot.OpenSubKey("", True)
-            If oRg IsNot Nothing AndAlso oRg.GetValue("") <> "" Then Return IsExist
+            If oRg IsNot Nothing AndAlso oRg.GetValue("") <> "" Then
+                oRg.Close()
+                Return IsExist
+            End If
+            If oRg IsNot Nothing Then oRg.Close()
 
-            oRg = Registry.ClassesRoot.CreateSubKey("", True)
+            oRg = Registry.ClassesRoot.OpenSubKey("", True)
             If oRg Is Nothing Then Return IsExist
 
             sSubKey = CStr(oRg.GetValue("") & "")
+            oRg.Close()
             oRg = Registry.ClassesRoot.OpenSubKey("", True)
             If oRg Is Nothing Then Return IsExist
 

@@ -31,13 +31,16 @@ Partial Public Class MainForm
   ''' </summary>
   Public Sub CorrectionIPAIconRegistry()
     Dim SoftPath As String
+    Dim RegeditProcess As Microsoft.Win32.RegistryKey = Nothing
     Try
       Dim ifNew As Boolean = False
-      Dim RegeditProcess As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("ipa", True)
+      Dim fileType As String = ""
+      RegeditProcess = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("ipa", True)
       ' A missing "ipa" key means there is nothing to repair, so no association is touched.
       If RegeditProcess Is Nothing Then
         Return
       End If
+      RegeditProcess.Close()
       RegeditProcess = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(".ipa", True)
       If Not RegeditProcess Is Nothing Then
         ' Only the "ipafile" value is replaced; any other association on .ipa is left as it is.
@@ -45,18 +48,23 @@ Partial Public Class MainForm
           RegeditProcess.SetValue("", "iPodMedia.Video")
           ifNew = True
         End If
+        fileType = Convert.ToString(RegeditProcess.GetValue(""))
+        RegeditProcess.Close()
       End If
 
-      RegeditProcess = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("DefaultIcon", True)
+      RegeditProcess = Nothing
+      If Not String.IsNullOrEmpty(fileType) Then
+        RegeditProcess = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(fileType & "\DefaultIcon", True)
+      End If
       If Not RegeditProcess Is Nothing Then
+        '查询路径
+        SoftPath = GetWelmeroPath()
         ' A missing default value makes ToString throw, and the Catch then ends the method without
         ' the call below.
-        If RegeditProcess.GetValue("").ToString() <> "WDIPAFile" Then
-          '查询路径
-          SoftPath = GetWelmeroPath()
+        If RegeditProcess.GetValue("").ToString() <> SoftPath Then
           ' An empty path leaves DefaultIcon as it is, so no half-built value is written.
           If Not String.IsNullOrEmpty(SoftPath) Then
-            RegeditProcess.SetValue("", SoftPath & "DIPAFile")
+            RegeditProcess.SetValue("", SoftPath)
             ifNew = True
           End If
         End If
@@ -69,6 +77,10 @@ Partial Public Class MainForm
         SHChangeNotify(SHCNE_ASSOCCHANGED, SHCNF_FLUSHNOWAIT, 0, 0)
       End If
     Catch ex As Exception
+    Finally
+      If Not RegeditProcess Is Nothing Then
+        RegeditProcess.Close()
+      End If
     End Try
   End Sub
 
@@ -83,15 +95,18 @@ Partial Public Class MainForm
       Dim process As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Classes\software\DianYingWelmeRo\Shell\Open\Command", True)
 
       For Each p As String In process.GetSubKeyNames
-        strIpaPath = "software\DianYingWelmeRo\Shell\Open\Command\" & p
+        strIpaPath = "Software\Classes\software\DianYingWelmeRo\Shell\Open\Command\" & p
         Dim ipaProcess As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strIpaPath, True)
         If ipaProcess.GetValue("DisplayName") = "DianYingWelmeRo" Then '判断路径是否存在,存在赋值给strWelmeroPath
           ' The ",0" suffix gives icon index 0 in the file, e.g. "C:\App\app.exe" becomes
           ' "C:\App\app.exe,0". The first matching subkey wins.
           strWelmeroPath = ipaProcess.GetValue("") & ",0"
+          ipaProcess.Close()
           Exit For
         End If
+        ipaProcess.Close()
       Next
+      process.Close()
     Catch ex As Exception
     End Try
     Return strWelmeroPath
@@ -299,7 +314,7 @@ Partial Public Class MainForm
       tbPlayer.tbTitle = DirectCast(objMp3Info, Mp3Info).Title
       tbPlayer.tbGoogleMusicID = objMp3Info.GoogleMusicID
     Else '搜索是否有正在建立的
-      ' The fallback sets only artist and title, so tbGoogleMusicID keeps its previous value.
+      ' The fallback takes artist, title and tbGoogleMusicID from the list entry.
       If playerPlugin.CurrentMp3InfoList.Count > 0 Then
         ' The index check keeps the lookup inside the list while it is still being built.
         If CType(playerPlugin, IWMPPlayer).CurrentMediaIndex < playerPlugin.CurrentMp3InfoList.Count Then
@@ -307,6 +322,7 @@ Partial Public Class MainForm
           If objMp3Info Is Nothing = False Then
             tbPlayer.tbArtist = DirectCast(objMp3Info, Mp3Info).Artist
             tbPlayer.tbTitle = DirectCast(objMp3Info, Mp3Info).Title
+            tbPlayer.tbGoogleMusicID = objMp3Info.GoogleMusicID
           End If
         End If
       End If

@@ -35,7 +35,7 @@ Partial Public Class MainForm
         Dim cateList() As String
         Dim cateItem As String
         Dim node As tbTreeNode
-        cateValue = CInt(GetSystemCulture())
+        Integer.TryParse(GetSystemCulture(), cateValue)
         cateList = IniClass.GetIniSectionAllKey("SECTION_TJ", "GN_MUSICVIDEOPHOTO")
         ' A missing or empty key list leaves every node's link unchanged.
         If cateList Is Nothing OrElse cateList.Length = 0 Then Exit Sub

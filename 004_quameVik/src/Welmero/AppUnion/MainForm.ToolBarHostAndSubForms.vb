@@ -146,7 +146,7 @@ Partial Public Class MainForm
     Public Sub RemoveToolBar(ByVal toolBarName As String) Implements Welmero.Components.IToolBarHost.RemoveToolBar
         If Toolbarlist.ContainsKey(toolBarName) Then
 
-            For Each itm As tbButton In Toolbarlist.Item(toolBarName).Items
+            For Each itm As tbButton In Toolbarlist.Item(toolBarName).Items.Cast(Of tbButton)().ToList()
                 Toolbarlist.Item(toolBarName).Items.Remove(itm)
                 itm.Dispose()
             Next

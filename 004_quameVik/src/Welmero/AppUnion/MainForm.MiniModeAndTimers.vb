@@ -43,7 +43,13 @@ Namespace Welmero.AppUnion
             ' The split marker panel is found by name and reused, so repeated drags never add a
             ' second one.
             If Me.Controls.ContainsKey("m_Split") = True Then
-                Me.Controls("m_Split").Visible = True
+                With Me.Controls("m_Split")
+                    .Height = Me.tlMainPanel.ClientRectangle.Height - 4
+                    .Top = Me.tlMainPanel.Top + 2
+                    .Left = CInt(Me.tlMainPanel.Left + Me.tlMainPanel.ColumnStyles(0).Width + m.X - 1)
+                    .BringToFront()
+                    .Visible = True
+                End With
                 Exit Sub
             End If
             Dim mSplit As Panel = New Panel
@@ -137,7 +143,6 @@ Namespace Welmero.AppUnion
                 End If
             Catch ex As Exception
                 Common.Log(ex.ToString())
-                End
             End Try
         End Sub
 
@@ -185,6 +190,7 @@ Namespace Welmero.AppUnion
                         ph1.StartInfo.Arguments = "WorkPath:"
                         ph1.Start()
                     End If
+                    Exit For
                 End If
             Next
         End Sub

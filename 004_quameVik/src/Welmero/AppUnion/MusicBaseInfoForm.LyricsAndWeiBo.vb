@@ -43,6 +43,7 @@ Partial Public Class MusicBaseInfoForm
                                           WebServicesSetting.SinaAppHomeUrl)
                 End If
             Catch ex As Exception
+                MessageBox.Show(Me, ex.Message)
             End Try
         End If
     End Sub
@@ -80,6 +81,7 @@ Partial Public Class MusicBaseInfoForm
             End Try
             Exit While
         End While
+        If file IsNot Nothing Then file.Dispose()
         file = Nothing
     End Sub
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -136,7 +138,7 @@ Partial Public Class MusicBaseInfoForm
         Me.txtTrackNumber.Text = info.TrackNumber
         Me.txtGenre.Text = info.GetTagGenere
         Me.txtAlbum.Text = info.Album
-        Me.txtYear.Text = CStr(IIf(Not info.Year = ProductVersion, info.Year, ""))
+        Me.txtYear.Text = CStr(IIf(CStr(info.Year) <> "" AndAlso CStr(info.Year) <> "0", info.Year, ""))
         Me.txtLyric.Text = info.Lyrics
         Me.txtLocation.Text = (info.FolderPath)
     End Sub

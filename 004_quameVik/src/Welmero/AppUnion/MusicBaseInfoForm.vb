@@ -49,8 +49,8 @@ Partial Public Class MusicBaseInfoForm
             ' before replacing.
             If pbAlbum.Tag IsNot Nothing AndAlso TypeOf pbAlbum.Tag Is Image Then
 
-                CType(pbAlbum.Image, Image).Dispose()
                 pbAlbum.Image = Nothing
+                CType(pbAlbum.Tag, Image).Dispose()
             End If
             pbAlbum.Image = data
             pbAlbum.Tag = data

@@ -127,8 +127,9 @@ Partial Public Class NoteForm
         Else
             box.Text = Me.HtmlToPlainText(item.Content)
             noteText = box.Text.Replace(ControlChars.NewLine, "")
-            editorText = Me.rtbContent.ToHtml
+            editorText = Me.rtbContent.Text.Replace(ControlChars.NewLine, "")
         End If
+        box.Dispose()
         box = Nothing
         Return noteText <> editorText
     End Function

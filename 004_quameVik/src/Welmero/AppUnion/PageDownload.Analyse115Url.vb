@@ -76,6 +76,9 @@ Partial Public Class PageDownload
         Catch ex As Exception
 
             CoreFoundation.Common.LogException(ex.ToString())
+            ' As without a handler: the item downloads from its original address.
+            downloader.Start(e)
+            isAnalyseFileName = False
 
         End Try
 

@@ -283,10 +283,6 @@ Partial Public Class PageMusic
             Return
         End If
 
-        ' Clearing the reference makes ShowLyrics create and show a new lyrics window on every
-        ' play.
-        Me.rcvFrmLyrics = Nothing
-
         LoadLyrics(filePath, info)
 
         ' Removing and then adding the path moves it to the end of the playlist without
@@ -411,7 +407,7 @@ Partial Public Class PageMusic
             dgvTask.ResumeLayout()
 
         Catch ex As Exception
-
+            dgvTask.ResumeLayout()
         End Try
     End Sub
     Private Sub AddTaskRow(ByVal item As MultiThreadDownloadItem, Optional ByVal index As Integer = -1)
@@ -431,10 +427,10 @@ Partial Public Class PageMusic
         If index > -1 Then
             ' The size text is omitted when ResourceSize is 0. It is joined to the name in the
             ' name cell, so searches also match the size text.
-            dgvTask.Rows.Insert(index, New Object() {stateImage, typeImage, info.Name & "" & IIf(info.ResourceSize = 0, "", Welmero.CoreFoundation.Utility.FormatFileSize(info.ResourceSize)), info.CompletedTime.ToString("yyyy年MM月dd日hh时mm分ss秒"), ""})
+            dgvTask.Rows.Insert(index, New Object() {stateImage, typeImage, info.Name & "" & IIf(info.ResourceSize = 0, "", Welmero.CoreFoundation.Utility.FormatFileSize(info.ResourceSize)), info.CompletedTime.ToString("yyyy年MM月dd日HH时mm分ss秒"), ""})
             rowIndex = index
         Else
-            rowIndex = dgvTask.Rows.Add(New Object() {stateImage, typeImage, info.Name & "" & IIf(info.ResourceSize = 0, "", Welmero.CoreFoundation.Utility.FormatFileSize(info.ResourceSize)), info.CompletedTime.ToString("yyyy年MM月dd日hh时mm分ss秒"), ""})
+            rowIndex = dgvTask.Rows.Add(New Object() {stateImage, typeImage, info.Name & "" & IIf(info.ResourceSize = 0, "", Welmero.CoreFoundation.Utility.FormatFileSize(info.ResourceSize)), info.CompletedTime.ToString("yyyy年MM月dd日HH时mm分ss秒"), ""})
         End If
 
         row = dgvTask.Rows(rowIndex)

@@ -167,7 +167,7 @@ Partial Public Class PageSoftware
         ' install button.
         If isVerify Then
             Me.menuInstall.Show(Control.MousePosition)
-        Else
+        ElseIf Me.menuInstall.Items.Count >= 2 Then
             ' Places the menu above the install button. It assumes index 0 is the refresh item and
             ' index 1 the separator, so it needs at least two entries. Count - 1 rows take the
             ' height of item 0, and the separator adds its own height plus 2. With 5 entries,

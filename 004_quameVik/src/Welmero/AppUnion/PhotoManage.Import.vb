@@ -55,10 +55,10 @@ Namespace Welmero.AppUnion
                 Dim listOfAllItems As New List(Of ListViewItem)
                 Dim listOfAllItems2 As New List(Of ListViewItem)
                 Dim f As String
-                ' An exception here ends the loop for the remaining files. The upload still goes
-                ' on with what is already in listCalendar.
-                Try
-                    For Each f In files
+                ' An exception for one file records it as failed and the loop goes on with the
+                ' remaining files.
+                For Each f In files
+                    Try
                         If File.Exists(f) Then
 
                             SetProgress(Path.GetFileName(f), 0, 0, ProgressAction.CreateThumbnail)
@@ -83,12 +83,14 @@ Namespace Welmero.AppUnion
                                 listCalendar.AddRange(OptimizeGraph(f, ver, listWallpaper))
                             End If
                         End If
-                        ' A stop before BeginSync jumps straight to the completion and re-enable
-                        ' steps.
-                        If stopflag Then GoTo DoExit
-                    Next f
-                Catch ex As Exception
-                End Try
+                    Catch ex As Exception
+                        Common.Log("Convert photo error" & ex.ToString())
+                        copyError.Add(f)
+                    End Try
+                    ' A stop before BeginSync jumps straight to the completion and re-enable
+                    ' steps.
+                    If stopflag Then GoTo DoExit
+                Next f
 
                 For Each fileCopy As String In listCalendar
                     ' The byte total covers only the files returned by the conversion step. It is
@@ -236,8 +238,16 @@ DoExit:
                     Me.DisplayPic(lv_Wallpaper)
                 End If
             Catch ex As Exception
-                ' Errors outside the inner loop end the upload here, after logging only.
+                ' Errors outside the inner loop end the upload here; they are logged and the form
+                ' is restored.
                 Common.Log("Upload photos error" & ex.ToString())
+                ' A closed page has nothing left to restore.
+                If Not Me.IsHandleCreated Then Return
+                SetProgress("", totalLength, totalLength, ProgressAction.Completed)
+                SetFocus(Me, True)
+                SetBusyState(Me, False)
+                SetAbortVisible(False)
+                UpdateControlEnableState(True)
             End Try
         End Sub
 
@@ -303,9 +313,12 @@ DoExit:
                                 Application.DoEvents()
                             Next
                             If listdir.Count > 0 Then
-                                ' Two folders with the same name make Add throw, which ends the
-                                ' method in the empty Catch.
-                                allListDiretories.Add(Path.GetFileName(itemPath), listdir)
+                                ' Folders with the same name are grouped under one entry.
+                                If allListDiretories.ContainsKey(Path.GetFileName(itemPath)) Then
+                                    allListDiretories(Path.GetFileName(itemPath)).AddRange(listdir)
+                                Else
+                                    allListDiretories.Add(Path.GetFileName(itemPath), listdir)
+                                End If
                             End If
                         End If
                         Application.DoEvents()

@@ -74,8 +74,8 @@ Partial Public Class PhotoManage
         Next
 
         ' This scrolls to the last item of the source list, which was just added, so the newest
-        ' row is on screen.
-        itemsSource(itemsSource.Count - 1).EnsureVisible()
+        ' row is on screen. A null last entry is skipped here as in the loop.
+        If itemsSource(itemsSource.Count - 1) IsNot Nothing Then itemsSource(itemsSource.Count - 1).EnsureVisible()
 
         lvTarget.Focus()
         lvTarget.ResumeLayout()

@@ -106,7 +106,7 @@ Partial Public Class PhotoManage
             mFocusDirectory = ""
             Dim rect As Rectangle = rectForControlInForm(Me, Me)
             If Not rect.Contains(Control.MousePosition) Then
-                files = CType(obj.GetData("Files", True), List(Of String))
+                files = CType(obj.GetData("Folder", True), List(Of String))
                 If (files IsNot Nothing) AndAlso (files.Count > 0) Then
                     If (mCurrentSelect = ButtonSelect.PhotoLib) Then
                         ' Devices with VersionNumber 320 or higher download the dragged file list.
@@ -127,7 +127,7 @@ Partial Public Class PhotoManage
                     If (nvFiles IsNot Nothing) AndAlso (nvFiles.Count > 0) Then
                         Dim data As Object = obj.GetData("Folder")
                         data = Str2Arr(nvFiles)
-                        obj.SetData("TemuFiles:{0}", data)
+                        obj.SetData(DataFormats.FileDrop, data)
                     End If
                     e.Action = DragAction.Drop
                 End If

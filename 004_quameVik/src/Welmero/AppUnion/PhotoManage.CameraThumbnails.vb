@@ -205,6 +205,8 @@ Namespace Welmero.AppUnion
                         ' The user switched to Details while the thumbnail was being made, so it
                         ' is not stored.
                         If lv.View = System.Windows.Forms.View.Details Then
+                            orgImage.Dispose()
+                            thumbImage.Dispose()
                             Exit Sub
                         End If
                         lv.LargeImageList.Images.Add(CStr(lsvThumbnial.Tag), thumbImage)
@@ -262,7 +264,7 @@ Namespace Welmero.AppUnion
                         flag = False
                     End If
 
-                    If lv.LargeImageList.Images.ContainsKey(CStr(lsvThumbnial.Tag)) Then
+                    If lv.LargeImageList.Images.ContainsKey(lsvThumbnial.Name) Then
                         If lsvThumbnial.ImageKey <> lsvThumbnial.Name Then
                             lsvThumbnial.ImageKey = lsvThumbnial.Name
                         End If
@@ -306,6 +308,8 @@ Namespace Welmero.AppUnion
                     ' Video thumbnails always pass False here, whatever the frame's shape.
                     Dim thumbImage As Image = Utility.GetThumbnail(orgImage, thumbSize, False, False)
                     If lv.View = System.Windows.Forms.View.Details Then
+                        orgImage.Dispose()
+                        thumbImage.Dispose()
                         Exit Sub
                     End If
                     lv.LargeImageList.Images.Add(lsvThumbnial.Name, thumbImage)

@@ -85,7 +85,11 @@ Partial Public Class PhotoManage
 
                                 ' Switching to Details view stops loading; thumbnails are only
                                 ' kept for LargeIcon.
-                                If lview.View = View.Details Then Exit Sub
+                                If lview.View = View.Details Then
+                                    ResultImgae.Dispose()
+                                    myimage.Dispose()
+                                    Exit Sub
+                                End If
                                 lview.LargeImageList.Images.Add(item.Name, myimage)
                                 item.ImageKey = item.Name
                                 ResultImgae.Dispose()

@@ -67,6 +67,7 @@ Partial Public Class PhotoManage
         maImgLst.Images.Clear()
         maImgLst.Images.Add("wire", My.Resources.ResourceManager.GetObject("wire"))
         maImgLst.Images.Add("loading", My.Resources.ResourceManager.GetObject("loading72"))
+        maImgLst.Images.Add("default", My.Resources.ResourceManager.GetObject(""))
 
         maImgLst = e.SmallImageList
         maImgLst.Images.Clear()

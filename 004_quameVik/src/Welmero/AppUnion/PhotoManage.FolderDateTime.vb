@@ -113,6 +113,7 @@ Partial Public Class PhotoManage
                     System.Windows.Forms.Application.DoEvents()
                     Common.ImageToCPBitmap(org, thumb53_1)
                     System.Windows.Forms.Application.DoEvents()
+                    org.Dispose()
                 End If
                 li.Add(thumb2)
                 li.Add(thumb33)
@@ -126,6 +127,7 @@ Partial Public Class PhotoManage
                 If org IsNot Nothing Then
                     Common.ImageToCPBitmap(org, thumb410)
                     System.Windows.Forms.Application.DoEvents()
+                    org.Dispose()
                 End If
                 li.Add(thumb200)
                 li.Add(thumb410)

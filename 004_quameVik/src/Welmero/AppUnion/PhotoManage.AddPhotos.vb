@@ -242,7 +242,7 @@ Partial Public Class PhotoManage
                 End If
             End If
 
-            If dicFolders Is Nothing OrElse dicFolders.Count <= 0 Then
+            If e.Length > 0 Then
                 If dev.VersionNumber >= 500 Then
                     AddAlbum2iPodDevice(sizeResults, e, CType(item, AlbumItem), count, _count)
                 Else
@@ -356,6 +356,7 @@ Partial Public Class PhotoManage
 
         For Each item As String In e
             reader = New ExifReader
+            Try
             info = reader.Reader(item)
             create = 0
             Try
@@ -380,8 +381,10 @@ Partial Public Class PhotoManage
 
             ' A duplicate path throws ArgumentException here, which the caller's Try catches.
             dic.Add(item, create)
-            reader.Dispose()
-            reader = Nothing
+            Finally
+                reader.Dispose()
+                reader = Nothing
+            End Try
         Next
 
         temp = ""

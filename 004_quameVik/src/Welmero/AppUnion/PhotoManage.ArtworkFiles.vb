@@ -182,11 +182,11 @@ Partial Public Class PhotoManage
         If mDevice.VersionNumber >= 510 Then
             Period = String.Empty
             Symbol = String.Empty
-            If mDevice.ProductVersion.StartsWith("ios4", StringComparison.OrdinalIgnoreCase) Then
-                Symbol = ".mp4"
-            ElseIf String.Equals(mDevice.ProductVersion, "ios4.3", StringComparison.OrdinalIgnoreCase) Then
+            If String.Equals(mDevice.ProductVersion, "ios4.3", StringComparison.OrdinalIgnoreCase) Then
                 Period = ""
                 Symbol = ""
+            ElseIf mDevice.ProductVersion.StartsWith("ios4", StringComparison.OrdinalIgnoreCase) Then
+                Symbol = ".mp4"
             Else
                 Period = "A"
                 Symbol = ".JPG"
@@ -257,7 +257,7 @@ Partial Public Class PhotoManage
         ' The extension is lower-cased and trimmed, so ".THUMB" also matches.
         ext = IO.Path.GetExtension(file).ToLower().Trim()
         If ext = ".thumb" Then
-            result = file.Replace(".thumb", ".jpg")
+            result = System.Text.RegularExpressions.Regex.Replace(file, "\.thumb", ".jpg", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
         ElseIf ext = "" Then
             result = file.Replace("", "")
         ElseIf ext = "" Then

@@ -689,11 +689,20 @@ Namespace Welmero.AppUnion
                 tran = CType(Me.db_connection.BeginTransaction(), SQLiteTransaction)
                 strError = String.Empty
                 affectedCount = SQLiteClass3.ExecuteNoneQuery(photoSql.ToString(), Me.db_connection, CType(Nothing, SQLiteParameter()), tran, strError)
+                ' With no deletes the batch is empty, which the provider reports as an error.
+                If photoSql.Length > 0 AndAlso Not String.IsNullOrEmpty(strError) Then
+                    tran.Rollback()
+                    Return False
+                End If
                 tran.Commit()
 
                 tran = CType(Me.db_connection.BeginTransaction(), SQLiteTransaction)
                 strError = String.Empty
                 affectedCount = SQLiteClass3.ExecuteNoneQuery(sqlSb.ToString(), Me.db_connection, listParas.ToArray(), tran, strError)
+                If Not String.IsNullOrEmpty(strError) Then
+                    tran.Rollback()
+                    Return False
+                End If
                 tran.Commit()
 
                 ' Thumbnails are saved and the connection is closed before the files are copied,
@@ -742,9 +751,9 @@ Namespace Welmero.AppUnion
                             isVideo = 1
                     End Select
 
-                    ' Only a positive latitude or longitude counts here. A photo with both values
-                    ' zero or below is written without location data.
-                    If photo.Latitude > 0.0 OrElse photo.Longitude > 0.0 Then
+                    ' Only a nonzero latitude or longitude counts here. A photo with both values
+                    ' zero is written without location data.
+                    If photo.Latitude <> 0.0 OrElse photo.Longitude <> 0.0 Then
 
                         ' Parameter names include the photo ID, so many photos can share one batch
                         ' without name clashes.
@@ -960,6 +969,8 @@ Namespace Welmero.AppUnion
                 For Each photo As PhotoItem In lstRemovePhoto
                     Me.m_lstPhoto.Remove(photo)
                 Next
+
+                bClear = True
 
             Catch ex As Exception
             End Try

@@ -282,6 +282,7 @@ Partial Public Class PluginLogin
         Dim verifycodeLogin As frmLogin
         verifycodeLogin = New frmLogin(Me, Application)
         verifycodeLogin.ShowDialog()
+        Return m_IsLogin
     End Function
     ''' <summary>
     ''' 注销
@@ -291,6 +292,7 @@ Partial Public Class PluginLogin
         If m_IsLogin = False Then Return False
         If Not m_LogoutWorker.IsBusy Then
             m_LogoutWorker.RunWorkerAsync()
+            Return True
         Else
             Return False
         End If
@@ -342,7 +344,7 @@ Partial Public Class PluginLogin
         If String.IsNullOrEmpty(strCookie) Then Return
         Dim arrCookies() As String = strCookie.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         For Each lastStr As String In arrCookies
-            Dim items() As String = lastStr.Split(New Char() {"="c}, StringSplitOptions.RemoveEmptyEntries)
+            Dim items() As String = lastStr.Split(New Char() {"="c}, 2, StringSplitOptions.RemoveEmptyEntries)
             If items.Length = 2 Then
                 SaveCookie(items(0).Trim, items(1).Trim)
             End If
@@ -503,10 +505,10 @@ Partial Public Class PluginLogin
     Private Function GetImageFromUrl(ByVal strUrl As String) As Object
         Dim tmpImg As Image = Nothing
         If String.IsNullOrEmpty(strUrl) Then Return tmpImg
+        Dim tmpRquest As HttpWebRequest = Nothing
+        Dim tmpResponse As HttpWebResponse = Nothing
+        Dim tmpStream As Stream = Nothing
         Try
-            Dim tmpRquest As HttpWebRequest = Nothing
-            Dim tmpResponse As HttpWebResponse = Nothing
-            Dim tmpStream As Stream = Nothing
             tmpRquest = CType(WebRequest.Create(strUrl), HttpWebRequest)
             tmpRquest.KeepAlive = False
             tmpRquest.Timeout = 5000
@@ -527,6 +529,9 @@ Partial Public Class PluginLogin
             tmpMS.Write(tmpByteList.ToArray, 0, tmpByteList.Count)
             tmpImg = Image.FromStream(tmpMS)
         Catch ex As Exception
+        Finally
+            If tmpStream IsNot Nothing Then tmpStream.Close()
+            If tmpResponse IsNot Nothing Then tmpResponse.Close()
         End Try
         Return tmpImg
     End Function
@@ -894,6 +899,10 @@ Partial Public Class PluginLogin
             If m_UserInfoWorker IsNot Nothing Then
                 If m_UserInfoWorker.IsBusy Then m_UserInfoWorker.CancelAsync()
                 m_UserInfoWorker.Dispose()
+            End If
+            If m_AddScoreWorker IsNot Nothing Then
+                If m_AddScoreWorker.IsBusy Then m_AddScoreWorker.CancelAsync()
+                m_AddScoreWorker.Dispose()
             End If
         Catch ex As Exception
         End Try

@@ -42,7 +42,7 @@ Partial Public Class QuestionAndAdviceForm
 
         Dim url As String = e.Url.ToString()
         If url.ToLower.StartsWith("http://www.welmero.cn#droponmail:") Then
-            Dim mailTarget As String = url.Replace("http://www.welmero.cn#droponmail:", "")
+            Dim mailTarget As String = url.Substring("http://www.welmero.cn#droponmail:".Length)
             If Not mailTarget.StartsWith("mailto:", StringComparison.OrdinalIgnoreCase) Then
                 mailTarget = "mailto:" & mailTarget
             End If

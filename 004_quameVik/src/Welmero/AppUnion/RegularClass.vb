@@ -19,9 +19,11 @@ Public Class RegularClass
         If _instance Is Nothing Then
             '加锁，创建实例
             SyncLock lock
-                _instance = New RegularClass
-                _instance.InitRegular()
-                _instance.RunUpdate()
+                If _instance Is Nothing Then
+                    _instance = New RegularClass
+                    _instance.InitRegular()
+                    _instance.RunUpdate()
+                End If
             End SyncLock
         End If
 
@@ -62,9 +64,9 @@ Public Class RegularClass
             dic.Add(IniSectionKey, IniClass.GetIniSectionKey(FeatureGate.StringTable.GetString(243674), IniSectionKey, iniFilePath))
         Next
 
-        ' Values from the file are applied only when their version is newer than the one currently
-        ' held.
-        If ReqRegular(dic) Then
+        ' Values from the file are applied when no version is held yet or their version is newer
+        ' than the one currently held.
+        If String.IsNullOrEmpty(Version) OrElse ReqRegular(dic) Then
             InitUpdate(dic)
         End If
 

@@ -292,7 +292,7 @@ Namespace Welmero.AppUnion
             Catch ex As Exception
                 _repairWhiteAppleStartupEvent.Message = _languageInt.GetString("<unreadable>")
                 _repairWhiteAppleStartupEvent.Status = RepairStatus.Error
-                RaiseEvent RepairingDownloaded(Me, _repairWhiteAppleStartupEvent)
+                RaiseEvent RepairingWhiteApple(Me, _repairWhiteAppleStartupEvent)
                 Exit Sub
             End Try
             _repairWhiteAppleStartupEvent.Message = _languageInt.GetString("<unreadable>")

@@ -75,6 +75,7 @@ Public Class ScreenshotPluginClass
             End While
             m_blIsThreadRunning = True
             url = IniClass.GetIniSectionKey(strVersion, "url", Me.IniFilePath)
+            url = Common.DecryptDES(url, strKey, strKey)
         End If
         Return url
     End Function

@@ -75,6 +75,7 @@ Public Class ScreenshotPreviewForm
         SetButtonState(False)
 
         Dim mODialog As New SaveFileDialog
+        Try
         mODialog.Filter = String.Format("{0}|*.Png", Language.GetString("截图"))
         ' The default name uses local time to the second, so two saves within the same second
         ' propose the same file name.
@@ -83,6 +84,11 @@ Public Class ScreenshotPreviewForm
             CType(Me.pbScreenshot.Image, System.Drawing.Image).Save(mODialog.FileName, System.Drawing.Imaging.ImageFormat.Png)
             Me._Application.ShowMainTipForm(Language.GetString("截图已保存到电脑"))
         End If
+        Catch ex As Exception
+            MessageBox.Show(Me, ex.Message)
+        Finally
+            mODialog.Dispose()
+        End Try
 
         SetButtonState(True)
     End Sub
@@ -94,6 +100,7 @@ Public Class ScreenshotPreviewForm
         mImageView.ShowListView = False
         mImageView.HideButton = CType(3088, Components.ToolBarButtonType)
         mImageView.ShowDialog()
+        mImageView.Dispose()
     End Sub
 
     Private Sub SetButtonState(ByVal [Enable] As Boolean)

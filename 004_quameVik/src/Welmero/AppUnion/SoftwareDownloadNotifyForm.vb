@@ -74,10 +74,12 @@ Public Class SoftwareDownloadNotifyForm
         deviceService = CType(CType(Me._app, IServiceProvider).GetService(GetType(IMobileDeviceManager)), IMobileDeviceManager)
 
         If deviceService IsNot Nothing Then
-            ' This loop does not filter by identifier, so every connected device gets the install.
+            ' This loop skips devices without an identifier, so every identified device gets the install.
             If CType(sender, ToolStripMenuItem).Tag IsNot Nothing AndAlso CType(sender, ToolStripMenuItem).Tag = "AllDevice" Then
                 For Each dev As iPhoneDevice In deviceService.ConnectedDevices
-                    Me.InstallOneClick(dev)
+                    If dev.Identifier.Length > 0 Then
+                        Me.InstallOneClick(dev)
+                    End If
                 Next
             Else
                 For Each dev As iPhoneDevice In deviceService.ConnectedDevices

@@ -77,6 +77,7 @@ Partial Public Class SoftwareForm
             For Each mTen As Welmero.Device.iPhoneDevice In dev.ConnectedDevices
                 Dim mShi As Welmero.Components.tbTreeNode = Me.AppContainer.MainTreeView.Nodes("")
                 Dim mBai As Welmero.Components.tbTreeNode = mShi.ChildNodes(mTen.ProductType)
+                If mBai Is Nothing Then Continue For
                 m = mBai.ChildNodes(mTen.Identifier & "")
                 If m IsNot Nothing Then
                     Me.AppContainer.MainTreeView.SelectedNode = m

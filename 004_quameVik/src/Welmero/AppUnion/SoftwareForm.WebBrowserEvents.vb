@@ -205,7 +205,7 @@ Partial Public Class SoftwareForm
                 strPageName = Utility.GetParamValueFromQuery("name", strUrl)
                 pageFound = Nothing
                 For Each item As tbTabPanelPage In pnlMain.Pages
-                    If item.Name.ToLower().StartsWith(strPageName) Then
+                    If item.Name.ToLower().StartsWith(strPageName.ToLower()) Then
                         pageFound = item
                         Exit For
                     End If

@@ -33,7 +33,7 @@ Public Class TipsForm
     ''' </summary>
     Private m_nState As Integer
     Private m_nLeft As Integer
-    Private m_nStep As Integer
+    Private m_nStep As Integer = 1
     Private Shared _Instanse As TipsForm = Nothing
     Private Shared ReadOnly _lock As Object = New Object()
 

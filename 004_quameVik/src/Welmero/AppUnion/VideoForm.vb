@@ -123,7 +123,7 @@ Public Class VideoForm
                 DownTempImage = CoreFoundation.Common.DownloadImage(p.PicURL)
             End If
             If DownTempImage IsNot Nothing Then
-                Dim tempfilename As String = imageFolder & p.FileName.ToString & ".jpg"
+                Dim tempfilename As String = imageFolder & "\" & p.FileName.ToString & ".jpg"
                 Try
                     ' If deleting the old file fails, Save raises and the outer handler logs it.
                     If IO.File.Exists(tempfilename) Then
@@ -133,7 +133,11 @@ Public Class VideoForm
 
                 End Try
 
-                DownTempImage.Save(tempfilename, System.Drawing.Imaging.ImageFormat.Jpeg)
+                Try
+                    DownTempImage.Save(tempfilename, System.Drawing.Imaging.ImageFormat.Jpeg)
+                Finally
+                    DownTempImage.Dispose()
+                End Try
             End If
         Catch ex As Exception
             CoreFoundation.Common.Log("图片" & ex.ToString)
@@ -429,9 +433,9 @@ Public Class VideoForm
         ' lowercased address, so the same link reuses its tab. Cancel stops the browser from
         ' opening its own window.
         If str.IndexOf(_rewritepath) >= 0 Then
-            NewDownLoad(str)
+            NewDownLoad(bstrUrl)
         Else
-            NewBrowserPage(str, Language.GetString("mainTitle"), True, True, False, str, True, False)
+            NewBrowserPage(bstrUrl, Language.GetString("mainTitle"), True, True, False, str, True, False)
         End If
         Cancel = True
     End Sub

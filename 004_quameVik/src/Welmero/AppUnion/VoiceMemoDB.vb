@@ -27,6 +27,7 @@ Public Class VoiceMemosDB
     Public Function Reload() As Boolean
         Dim blRet As Boolean = False
         Try
+            Me.ReleaseTempFile()
             m_tempFilePath = m_tempFolder & "CallHistory_" & Guid.NewGuid.ToString("N").Substring(0, 10) & ".sqlite"
             If Me.m_iPhoneDevice.Exists(Me.m_recordDBPath) AndAlso Me.m_iPhoneDevice.DownFromPhone(Me.m_recordDBPath, Me.m_tempFilePath) Then
                 m_connSqlite = SQLiteClass.CreateConnectionFromFile(Me.m_tempFilePath)
@@ -89,7 +90,20 @@ Public Class VoiceMemosDB
             End If
         Catch ex As Exception
         End Try
+        Me.ReleaseTempFile()
         GC.SuppressFinalize(Me)
+    End Sub
+
+    Private Sub ReleaseTempFile()
+        Try
+            If Me.m_connSqlite IsNot Nothing AndAlso Me.m_connSqlite.State = ConnectionState.Open Then
+                Me.m_connSqlite.Close()
+            End If
+            If Not String.IsNullOrEmpty(Me.m_tempFilePath) AndAlso File.Exists(Me.m_tempFilePath) Then
+                File.Delete(Me.m_tempFilePath)
+            End If
+        Catch ex As Exception
+        End Try
     End Sub
 End Class
 

@@ -64,8 +64,16 @@ Partial Public Class WallpaperForm
         tmp = New MultiThreadDownloadItemInfo
         tmp.Url = Utility.GetParamValueFromQuery("DonwloadUrl", downloadfilepath)
         tmp.Name = Me.GetLocalFileName(tmp.Url)
-        ' CInt throws when FileSize is missing or not numeric, so such a link queues no task.
-        t = Me.GetCateDic(CInt(Utility.GetParamValueFromQuery("FileSize", downloadfilepath)))
+        ' When FileSize is missing or not numeric, CInt fails and such a link queues no task.
+        Dim size As Integer
+        Try
+            size = CInt(Utility.GetParamValueFromQuery("FileSize", downloadfilepath))
+        Catch ex As InvalidCastException
+            Exit Sub
+        Catch ex As OverflowException
+            Exit Sub
+        End Try
+        t = Me.GetCateDic(size)
 
         tmp.SavePath = CStr(Me.WelmeroResourceFolder & t & "\")
 

@@ -13,21 +13,22 @@ Public Class frmAppExist
             Return IIf(IniSetting.GetMinizedOnClose, CloseAction.Minize, CloseAction.Close)
         End If
 
-        Dim frm As New frmAppExist(app)
-        If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then
-            Return CloseAction.Cancel
-        End If
-        ' ShowDialog only hides the form, so its radio buttons can still be read here.
-        Dim action As CloseAction = IIf(frm.rdbMini.Checked, CloseAction.Minize, CloseAction.Close)
-        IniSetting.SetMinizedOnClose(frm.rdbMini.Checked)
-        Return action
+        Using frm As New frmAppExist(app)
+            If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then
+                Return CloseAction.Cancel
+            End If
+            ' ShowDialog only hides the form, so its radio buttons can still be read here.
+            Dim action As CloseAction = IIf(frm.rdbMini.Checked, CloseAction.Minize, CloseAction.Close)
+            IniSetting.SetMinizedOnClose(frm.rdbMini.Checked)
+            Return action
+        End Using
     End Function
 
     Protected Overrides Sub SetInterface()
         MyBase.SetInterface()
         gpbExist.Text = Language.GetString("subFormTitle_action_select")
-        rdbExist.Text = Language.GetString("action_close_option_minize")
-        rdbMini.Text = Language.GetString("action_close_option_close")
+        rdbExist.Text = Language.GetString("action_close_option_close")
+        rdbMini.Text = Language.GetString("action_close_option_minize")
         btnOK.tbText = Language.GetString("btnOK")
         btnCancel.tbText = Language.GetString("cancel")
         chkRemember.Text = Language.GetString("hotkey_multi_alert")

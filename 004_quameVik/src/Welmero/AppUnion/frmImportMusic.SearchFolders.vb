@@ -209,9 +209,9 @@ Partial Public Class frmImportMusic
         For Each ROW As DataGridViewRow In DvgView.Rows
             If ROW.Tag IsNot Nothing AndAlso TypeOf ROW.Tag Is FolderInfo Then
                 Dim _info As FolderInfo = DirectCast(ROW.Tag, FolderInfo)
-                ' The comparison is case-sensitive; rows without a FolderInfo tag fall back to the
+                ' The comparison is case-insensitive; rows without a FolderInfo tag fall back to the
                 ' path cell text.
-                If String.Compare(_info.MusicFolder, e, False) <> 0 Then
+                If String.Compare(_info.MusicFolder, e, True) <> 0 Then
                     Continue For
                 End If
                 _is = True

@@ -87,7 +87,7 @@ Public Class frmLogin
 
         ElseIf Me._tbLogin.ReturnCode = -1 Then
             Me.lblInfo.Text = Language.GetString("请您输入正确的账号。")
-            Me.txtPwd.Focus()
+            Me.cboUser.Focus()
 
         ElseIf Me._tbLogin.ReturnCode = -2 Then
             Me.lblInfo.Text = Language.GetString("您输入的密码错误，请重新输入。")
@@ -190,6 +190,7 @@ Public Class frmLogin
                                  Language.GetString("申请账户"))
 
         Call tbloginui.ShowDialog()
+        tbloginui.Dispose()
 
     End Sub
 
@@ -203,10 +204,11 @@ Public Class frmLogin
                                          Language.GetString("找回密码"))
 
         Call tbloginui.ShowDialog()
+        tbloginui.Dispose()
     End Sub
 
     Private Sub txtPwd_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPwd.KeyDown
-        If e.KeyCode = Keys.Return Then
+        If e.KeyCode = Keys.Return AndAlso Me.btnLogin.Enabled Then
             ' Enter goes through the same validation as a click on the login button.
             btnLogin_Click(Me.btnLogin, New EventArgs)
         End If

@@ -63,18 +63,18 @@ Partial Public Class frmsetting
             Return
         End If
         lvwLowVersionResult.SuspendLayout()
-        ' The outer loop stops at Count - 2 because the last item has no later item to compare
-        ' with; an empty or one-item list skips both loops and reports none found.
-        For i As Integer = 0 To packageInfo.Count - 2
-            For j As Integer = i + 1 To packageInfo.Count - 1
-                If packageInfo.Item(i).Identifier = packageInfo.Item(j).Identifier Then
+        ' Each item is compared with every other item, earlier or later in the list; an empty
+        ' list skips both loops and reports none found.
+        For i As Integer = 0 To packageInfo.Count - 1
+            For j As Integer = 0 To packageInfo.Count - 1
+                If j <> i AndAlso packageInfo.Item(i).Identifier = packageInfo.Item(j).Identifier Then
                     Dim highVersion As String = GetHighVersion(packageInfo.Item(i).Version, packageInfo.Item(j).Version)
-                    If highVersion = packageInfo.Item(j).Version Then
+                    If highVersion = packageInfo.Item(j).Version AndAlso (j > i OrElse highVersion <> packageInfo.Item(i).Version) Then
                         Dim lowverInfo As PackageInfo = CreateNewPackageInfoByVersion(packageInfo.Item(i), packageInfo.Item(j).Version, packageInfo.Item(j).PackagePath)
                         Welmero.CoreFoundation.Common.Log(CStr(i) & ": " & lowverInfo.Version & " " & lowverInfo.PackagePath & " " & lowverInfo.GetFileSize() & " " & lowverInfo.GetDescription())
                         AddLowVersionItem(lowverInfo)
-                        ' Only the first later package with the same Identifier and the higher
-                        ' version is taken, so each outer item adds at most one list row.
+                        ' Only the first other package with the same Identifier and a higher version
+                        ' (or an equal one later in the list) is taken, so each outer item adds at most one list row.
                         Exit For
                     End If
                 End If

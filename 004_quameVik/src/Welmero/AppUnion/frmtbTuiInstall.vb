@@ -139,7 +139,14 @@ Public Class frmtbTuiInstall : Inherits Welmero.Components.tbBaseGuiForm
 
             Call mAuthHelper.Authorize(False)
         Catch ex As Exception
-
+            If mAuthHelper IsNot Nothing Then
+                RemoveHandler mAuthHelper.AuthorizeCompleted, AddressOf btnInstall_AuthorizeCompleted
+            End If
+            lblInfo.ForeColor = Color.Red
+            lblInfo.Text = "安装没有完成，请重试或者联系客服"
+            lblInfo.Visible = True
+            picLoading.Visible = False
+            btnInstall.Enabled = True
         End Try
 
 

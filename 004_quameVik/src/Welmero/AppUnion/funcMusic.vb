@@ -261,6 +261,7 @@ Partial Public Class funcMusic
                                         OnMusicMod(Nothing, mp3)
                                     End If
                                 Catch ex As Exception
+                                    Common.Log("SearchLrc: " & ex.ToString())
                                 End Try
                             End If
                         End If
@@ -409,7 +410,7 @@ Partial Public Class funcMusic
     End Sub
 
     Private Sub OnMusicFolderAdd(ByVal sender As Object, ByVal e As EventArgs)
-        Dim frmImport As frmImportMusic = New frmImportMusic(mApplication)
+        Using frmImport As frmImportMusic = New frmImportMusic(mApplication)
         frmImport.BringToFront()
         frmImport.ImportStatus = ImportFolderStatus.ImportFolders
         RemoveHandler frmImport.SaveNotShowGuidFormEventHandler, AddressOf OnSaveNotShowGuidForm
@@ -443,6 +444,7 @@ Partial Public Class funcMusic
             frmAll.ReloadAllMusic(False)
         End If
         mMusicManage.FirstImportMusic(frmImport.List)
+        End Using
     End Sub
 
     Private Sub OnMusicAddFile(ByRef lstFiles As List(Of String))
@@ -757,6 +759,7 @@ Partial Public Class funcMusic
                 mApplication.AddForm2MainContainer(New RecoMyself(mApplication, CType(10400, FunctionKey)))
             End If
         Catch ex As Exception
+            Common.Log("OnInitMusicTreeNode: " & ex.ToString())
         End Try
     End Sub
 

@@ -96,6 +96,7 @@ Public Class funcWebSite
                 action = DownloadAction.Cancel
             Case MessageInfoResult.OK
         End Select
+        fDownloadExist.Dispose()
     End Sub
 
     Private Sub OnTaskStart(ByVal e As MultiThreadDownloadItem)

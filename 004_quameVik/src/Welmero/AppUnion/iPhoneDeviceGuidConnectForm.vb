@@ -29,6 +29,7 @@ Partial Public Class iPhoneDeviceGuidConnectForm
             If hReg.GetValueNames.Length <> 0 Then
                 mCurFormStyle = ViewStyle.ShowOnMac
             End If
+            hReg.Close()
 
         End If
         ShowView(mCurFormStyle)
@@ -44,7 +45,7 @@ Partial Public Class iPhoneDeviceGuidConnectForm
         Me.lblPrompt.Text = Language.GetString("Main.IphoneConnect.TryRestartComputer")
         Me.lblHasDevice.Text = Language.GetString("Main.IphoneConnect.HasConnectDevice")
         Me.lblItunesCan.Text = Language.GetString("Main.IphoneConnect.ItunesCan")
-        Me.lblItunesCanNot.Text = Language.GetString("Main.Setting.StartMaxOrTray")
+        Me.lblItunesCanNot.Text = Language.GetString("Main.IphoneConnect.ItunesCanNot")
         Me.btnInstallIOSDrive.Text = Language.GetString("Main.IphoneConnect.InstallDriver")
         ' This runs after the label texts are set because the auto-sized labels change width with
         ' their text. Each arrow sits 3 px right of its label with the bottoms aligned, e.g. a
@@ -84,7 +85,7 @@ Partial Public Class iPhoneDeviceGuidConnectForm
     ''' 检测到IOS驱动声明
     ''' </summary>
     Private Sub btnInstallIOSDrive_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnInstallIOSDrive.Click
-        Welmero.CoreFoundation.Common.OpenExplorer("Main.IphoneConnect.InstallAppleDriver")
+        Welmero.CoreFoundation.Common.OpenExplorer(Language.GetString("Main.IphoneConnect.InstallAppleDriver"))
     End Sub
 
     Private Sub btnItunesCan_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnItunesCan.Click, lblItunesCan.Click

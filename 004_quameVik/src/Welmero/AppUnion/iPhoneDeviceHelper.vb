@@ -15,8 +15,8 @@ Public Class iPhoneDeviceHelper
     Private Shared Pxl9DevicePath As String = HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(140830)
 
     ''' <summary>
-    ''' Filled once from the first device passed to UnInstallPxl and never reset, so later devices
-    ''' reuse that first value.
+    ''' Cleared at the start of each UnInstallPxl call and filled from the device passed to that
+    ''' call.
     ''' </summary>
     Private Shared kcydiaVersion As String = ""
 
@@ -127,6 +127,7 @@ Public Class iPhoneDeviceHelper
 
     Public Shared Function UnInstallPxl(ByVal package As String, ByVal iPhone As iPhoneDevice) As Boolean
         UnInstallPxl = False
+        kcydiaVersion = ""
 
         If kcydiaVersion.Length = 0 Then
             If iPhone IsNot Nothing Then
@@ -182,7 +183,7 @@ Public Class iPhoneDeviceHelper
             ' there.
             UnInstallPxl = False
 
-            If iPhone.Exists(Pxl9DevicePath) Then
+            If iPhone IsNot Nothing AndAlso iPhone.Exists(Pxl9DevicePath) Then
                 iPhone.DeleteFile(Pxl9DevicePath)
             End If
         End Try
@@ -204,7 +205,10 @@ Public Class iPhoneDeviceHelper
         Try
             dicFilesharings = device.InstalledApplications(ApplicationType.FileSharing, isRefresh)
 
-            If dicFilesharings Is Nothing Then Return lstFileSharingPackageInfo
+            If dicFilesharings Is Nothing Then
+                device.CloseSpringboardservices()
+                Return lstFileSharingPackageInfo
+            End If
 
             Dim isJailbreakDevice As Boolean = device.Jailbreaked
 

@@ -961,6 +961,12 @@ Partial Public Class iPhoneInstallForm
 
         Dim lstRows As List(Of DataGridViewRow) = New List(Of DataGridViewRow)()
         Me.AddPackagesToDataGridView(lstInstallSoft.ToArray(), True, False)
+        For Each infoInstall As PackageInfo In lstInstallSoft
+            Dim rowInstall As DataGridViewRow = CType(Me.GetDatagridRowByFilePath(infoInstall.PackagePath), DataGridViewRow)
+            If rowInstall IsNot Nothing AndAlso rowInstall.Index >= 0 AndAlso Not lstRows.Contains(rowInstall) Then
+                lstRows.Add(rowInstall)
+            End If
+        Next
 
         If lstRows.Count <= 0 Then
             MessageBox.Show("请选择插件文件", Me.Language.GetString("提示"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)

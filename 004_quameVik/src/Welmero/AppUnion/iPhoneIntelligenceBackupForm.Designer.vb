@@ -229,7 +229,7 @@ Partial Class iPhoneIntelligenceBackupForm
         Me.pnlCheckResult.Controls.Add(Me.lblIdentifier)
         Me.pnlCheckResult.Controls.Add(Me.lblVersion)
         Me.pnlCheckResult.Controls.Add(Me.lblName)
-        Me.pnlCheckResult.Location = New System.Drawing.Point(40, 129)
+        Me.pnlCheckResult.Location = New System.Drawing.Point(14, 129)
         Me.pnlCheckResult.Margin = New System.Windows.Forms.Padding(0)
         Me.pnlCheckResult.Name = "pnlCheckResult"
         Me.pnlCheckResult.Size = New System.Drawing.Size(373, 107)

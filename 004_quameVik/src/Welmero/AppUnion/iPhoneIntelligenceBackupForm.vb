@@ -39,7 +39,7 @@ Public Partial Class iPhoneIntelligenceBackupForm
 
 
     Protected Overloads Overrides Sub BeforeFormClose(ByRef pblnCancelClose As Boolean)
-        If Me.DialogResult <> Windows.Forms.DialogResult.OK Then
+        If Me.DialogResult <> Windows.Forms.DialogResult.OK AndAlso Not idevice Is Nothing Then
             idevice.IsBackuping = False
         End If
         If Not idevice Is Nothing Then

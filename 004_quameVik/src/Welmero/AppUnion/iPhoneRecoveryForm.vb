@@ -157,7 +157,7 @@ Partial Public Class iPhoneRecoveryForm
         Dim _deviceIamge As Image
         _deviceIamge = My.Resources.Device_iPhone
         ' Prefixes are matched case-insensitively. "iphone4" also covers "iphone4,1". The white
-        ' image is chosen only when color equals the enum name text.
+        ' image is chosen only when color equals the white code "0".
         ProductType = ProductType.ToLower
         If ProductType.StartsWith("ipad") Then
             _deviceIamge = My.Resources.Device_iPad
@@ -170,7 +170,7 @@ Partial Public Class iPhoneRecoveryForm
         ElseIf ProductType.StartsWith("iphone2,1") Then
             _deviceIamge = My.Resources.Device_iPhone3GS
         ElseIf ProductType.StartsWith("iphone4") Then
-            _deviceIamge = IIf(color = Welmero.Device.PHBDeviceColorVariation.White.ToString, My.Resources.Device_iPhone4_White, My.Resources.Device_iPhone4_Black)
+            _deviceIamge = IIf(color = "0", My.Resources.Device_iPhone4_White, My.Resources.Device_iPhone4_Black)
         End If
         Return _deviceIamge
     End Function

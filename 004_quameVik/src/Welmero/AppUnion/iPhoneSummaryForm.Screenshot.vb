@@ -73,7 +73,7 @@ Partial Public Class iPhoneSummaryForm
                 Else
                     resStr = "_wallpaper_10_b"
                 End If
-            ElseIf iPhone.ProductType.ToLower.StartsWith("product_11") Then
+            ElseIf iPhone.ProductType.ToLower.StartsWith("product_11") OrElse iPhone.ProductType.ToLower.StartsWith("product_12") OrElse iPhone.ProductType.ToLower.StartsWith("product_13") OrElse iPhone.ProductType.ToLower.StartsWith("product_14") Then
                 If iPhone.ProductType.ToLower.StartsWith("product_12") OrElse iPhone.ProductType.ToLower.StartsWith("product_13") OrElse iPhone.ProductType.ToLower.StartsWith("product_14") Then
                     If iPhone.DeviceColor = PHBDeviceColorVariation.WhiteAndSilver Then
                         resStr = "_wallpaper_12_w"
@@ -189,6 +189,7 @@ Partial Public Class iPhoneSummaryForm
         End With
 
         screenshotForm.ShowDialog(CType(iphoneApplication, IWin32Window))
+        screenshotForm.Dispose()
         ' SetScreenShotShow reads this field, so it must be set only while the dialog is showing.
         screenshotForm = Nothing
     End Sub
@@ -213,8 +214,16 @@ Partial Public Class iPhoneSummaryForm
         End If
 
         img = GetImg(img)
-        frm.pbScreenshot.SizeMode = PictureBoxSizeMode.Zoom
-        frm.pbScreenshot.Image = img
+        SetPreviewImage(frm, img)
+    End Sub
+
+    Private Sub SetPreviewImage(ByVal frm As ScreenshotPreviewForm, ByVal img As Image)
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of ScreenshotPreviewForm, Image)(AddressOf SetPreviewImage), New Object() {frm, img})
+        Else
+            frm.pbScreenshot.SizeMode = PictureBoxSizeMode.Zoom
+            frm.pbScreenshot.Image = img
+        End If
     End Sub
 
     Private Sub SetScreenShotShow(ByVal e As Boolean)
@@ -222,7 +231,7 @@ Partial Public Class iPhoneSummaryForm
         ' thread.
         If Me.InvokeRequired Then
             Me.Invoke(New SetScreenShotShowHandler(AddressOf SetScreenShotShow), New Object() {e})
-        Else
+        ElseIf screenshotForm IsNot Nothing Then
             screenshotForm.lblMessage.Visible = e
             If (iPhone.ProductType.ToLower.StartsWith("product_16") OrElse iPhone.ProductType.ToLower.Contains("product_17")) AndAlso IniSettingCommon.GetScreenshotShell() Then
                 screenshotForm.lblMessage.Width = 114

@@ -54,6 +54,7 @@ Partial Public Class iPhoneSummaryForm
 
         ' Copying into a Bitmap lets GetPixel work on any Image the device returns.
         screenshotBmp = New Bitmap(screenshot)
+        Try
         ' Scans only the centre column and centre row. For 640x1136, that is column 320 and row
         ' 568.
         i = CInt(screenshotBmp.Width / 2)
@@ -88,6 +89,9 @@ Partial Public Class iPhoneSummaryForm
         End While
 
         Return result
+        Finally
+            screenshotBmp.Dispose()
+        End Try
     End Function
 
     ''' <summary>
@@ -198,8 +202,10 @@ Partial Public Class iPhoneSummaryForm
         mgr.StartPosition = FormStartPosition.CenterScreen
         mgr.lblTitle.TextAlign = ContentAlignment.MiddleLeft
         mgr.ShowDialog()
+        Dim choice As MessageInfoResult = mgr.Result
+        mgr.Dispose()
 
-        If mgr.Result <> MessageInfoResult.OK Then Exit Sub
+        If choice <> MessageInfoResult.OK Then Exit Sub
 
         ' The manager is fetched once from the application services and then kept.
         If Me.dm Is Nothing Then

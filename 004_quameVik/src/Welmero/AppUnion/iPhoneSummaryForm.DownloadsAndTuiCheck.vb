@@ -69,14 +69,20 @@ Partial Public Class iPhoneSummaryForm
 
     Private Sub DownloadUnimportantFiles()
         ' If the screenshot service already starts, no disk image is needed and nothing is
-        ' mounted. Otherwise the image is mounted from the local archive, and the run ends quietly
-        ' when that archive is absent.
-        If StartScreenshot() Then Exit Sub
+        ' mounted. Otherwise the image is mounted from the local archive; when that archive is
+        ' absent nothing is mounted. Either way the pending button action is replayed.
+        If StartScreenshot() Then
+            CheckScreenshotControlStatus()
+            Exit Sub
+        End If
 
         Dim FileName As String = ScreenshotPluginClass.GetInstance.UnimportantFileName(Device.ProductVersion)
 
         Dim LocalFile As String = String.Concat(Folder.UnimportantFileFolder, FileName)
-        If Not System.IO.File.Exists(LocalFile) Then Exit Sub
+        If Not System.IO.File.Exists(LocalFile) Then
+            CheckScreenshotControlStatus()
+            Exit Sub
+        End If
 
         DownloadNotice(Language.GetString("s_Is_Down_Unimportant_File_Progress"))
 
@@ -276,9 +282,9 @@ Partial Public Class iPhoneSummaryForm
 
     Private Sub CheckTuiMcStatus(ByVal o_Device As Welmero.Device.iPhoneDevice)
 
-        Welmero.CoreFoundation.SoftManageDB.GetInstance.Insert_DeviceID(o_Device.Identifier)
-
         If o_Device Is Nothing Then Exit Sub
+
+        Welmero.CoreFoundation.SoftManageDB.GetInstance.Insert_DeviceID(o_Device.Identifier)
         If o_Device.VersionNumber < 400 Then Exit Sub
 
         If GetTuiMCHelper Is Nothing Then

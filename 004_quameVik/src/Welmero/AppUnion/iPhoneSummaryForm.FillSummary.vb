@@ -388,11 +388,17 @@ Namespace Welmero.AppUnion
                 End Using
                 pResponseData = pWebRequest.GetResponse()
 
-                ' The response is always read as UTF-8, whatever charset the server declares.
-                pStreamReader = New System.IO.StreamReader(pResponseData.GetResponseStream(), System.Text.Encoding.UTF8)
-                strPostMessage = pStreamReader.ReadToEnd()
-                Call pStreamReader.Close()
-                Call pResponseData.Close()
+                Try
+                    ' The response is always read as UTF-8, whatever charset the server declares.
+                    pStreamReader = New System.IO.StreamReader(pResponseData.GetResponseStream(), System.Text.Encoding.UTF8)
+                    Try
+                        strPostMessage = pStreamReader.ReadToEnd()
+                    Finally
+                        Call pStreamReader.Close()
+                    End Try
+                Finally
+                    Call pResponseData.Close()
+                End Try
 
             Catch exPhpLink As Exception
                 strPostMessage = ""

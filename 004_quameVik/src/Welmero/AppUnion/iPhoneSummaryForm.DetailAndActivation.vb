@@ -264,7 +264,10 @@ Partial Public Class iPhoneSummaryForm
             Me.SetSalesLoadingState(False)
 
         Catch ex As System.Exception
-
+            ' An aborted worker leaves the loading state to the lookup that replaced it.
+            If Not TypeOf ex Is ThreadAbortException Then
+                Me.SetSalesLoadingState(False)
+            End If
         End Try
 
     End Sub

@@ -127,6 +127,11 @@ Partial Public Class iPhoneSummaryForm
         End If
 
         Try
+            ' Start every label at N/A so that a field that fails below never keeps old text.
+            Me.lblProductionDate.Text = purchaseCaption & Language.GetString("N/A")
+            Me.lblOverProtectionDate.Text = protectionCaption & Language.GetString("N/A")
+            Me.lblActivationDate.Text = activationDateCaption & Language.GetString("N/A")
+            Me.lblSaleValue.Text = saleCaption & Language.GetString("N/A")
             ' The refresh button stays hidden only when all four fields are present.
             If itemInfo Is Nothing OrElse itemInfo.CovEndDate.Length = 0 OrElse itemInfo.LastUnbrickDate.Length = 0 OrElse itemInfo.PurchaseDate.Length = 0 OrElse itemInfo.PurchCountry.Length = 0 Then
                 btnRefreshSale.Visible = True
@@ -152,8 +157,8 @@ Partial Public Class iPhoneSummaryForm
                 Return
             End If
 
-            ' CDate parses with the current culture. A date it cannot parse throws into the empty
-            ' Catch, so the labels after it keep their old text.
+            ' CDate parses with the current culture. A date it cannot parse throws into the
+            ' Catch, so the labels after it stay N/A and the refresh button is shown.
             If String.IsNullOrEmpty(itemInfo.PurchaseDate) OrElse DateTime.Compare(CDate(itemInfo.PurchaseDate), CDate(DateTime.MinValue.ToShortDateString())) = 0 Then
                 lblProductionDate.Text = purchaseCaption & Language.GetString("N/A")
             Else
@@ -184,6 +189,7 @@ Partial Public Class iPhoneSummaryForm
             End If
 
         Catch ex As Exception
+            btnRefreshSale.Visible = True
         End Try
     End Sub
 

@@ -113,8 +113,11 @@ Partial Public Class iPhoneSummaryForm
             ' full path. Any failure is swallowed, so no file may be written.
             shellImage = Common.DownloadImage(WebUrl.ScreenShotShellUrl & Path.GetFileName(filePath), 3000)
             If shellImage IsNot Nothing Then
-                shellImage.Save(filePath, ImageFormat.Png)
-                shellImage.Dispose()
+                Try
+                    shellImage.Save(filePath, ImageFormat.Png)
+                Finally
+                    shellImage.Dispose()
+                End Try
             End If
         Catch ex As Exception
         End Try
@@ -155,11 +158,12 @@ Partial Public Class iPhoneSummaryForm
 
         ' After OK the button stays disabled until ProgressChanged_Backup sees the Finish status.
         btnBackup.Enabled = False
-        Dim flag As New iPhoneIntelligenceBackupForm(mApplication)
+        Using flag As New iPhoneIntelligenceBackupForm(mApplication)
 
-        If flag.ShowDialog() <> DialogResult.OK Then
-            btnBackup.Enabled = True
-        End If
+            If flag.ShowDialog() <> DialogResult.OK Then
+                btnBackup.Enabled = True
+            End If
+        End Using
 
     End Sub
     Private Sub ProgressChanged_Backup(ByVal sender As Object, ByVal e As IntelligenceBackupEventArgs)

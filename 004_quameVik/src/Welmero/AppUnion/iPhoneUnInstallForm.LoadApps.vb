@@ -75,8 +75,8 @@ Partial Public Class iPhoneUnInstallForm
         dgv1.ResumeLayout()
         dgv1 = Nothing
 
-        dgv.Columns("AppleId").HeaderText = Me.Language.GetString("ActionAppleId")
-        CType(dgv.Columns("AppleId"), tbDataGridViewColumn).tbShowSelectAll = True
+        dgv.Columns("AppleIdString").HeaderText = Me.Language.GetString("ActionAppleId")
+        CType(dgv.Columns("AppleIdString"), tbDataGridViewColumn).tbShowSelectAll = True
     End Sub
 #End Region
 
@@ -219,6 +219,9 @@ Partial Public Class iPhoneUnInstallForm
                         Exit For
                     End If
                     Dim info As FileSharingPackageInfo = CType(dr.Cells("ActionAppn").Tag, FileSharingPackageInfo)
+                    If info Is Nothing Then
+                        Continue For
+                    End If
                     ' The Apple ID is fetched only when it is empty. The cell is updated whenever
                     ' an ID is present, whether it was already known or just loaded.
                     If info.AppleId.Length = 0 Then
@@ -229,6 +232,7 @@ Partial Public Class iPhoneUnInstallForm
                     End If
                 Next
             Catch ex As Exception
+                Common.Log(ex.ToString())
             End Try
         Catch ex As Exception
             Common.Log("iPhoneUnInstallForm.loadApp: " & ex.ToString())

@@ -75,6 +75,11 @@ Partial Public Class iPhoneUnInstallForm
                         End If
                     End If
                 Catch ex As Exception
+                    Common.Log("iPhoneUnInstallForm,UnInstallCallback:" & ex.ToString)
+                    ' Only a removal that did not go through is marked failed (a throw after it
+                    ' comes from the AppUninstalled listeners). A row off the grid has no cells.
+                    Dim failedCell As tbDataGridViewButtonCell = If(drow Is Nothing OrElse drow.DataGridView Is Nothing, Nothing, TryCast(drow.Cells(COLUMN_ACTIONBUTTON), tbDataGridViewButtonCell))
+                    If Not isSuccess AndAlso failedCell IsNot Nothing AndAlso Not Me.IsDisposed Then SetButtonColunmInfo(ActionButtonStatus.UnInstallFailed, failedCell, drow, "")
                 End Try
             End While
 
@@ -276,6 +281,7 @@ Partial Public Class iPhoneUnInstallForm
                                     End If
                                 Catch ex As Exception
                                     Common.Log(ex.ToString)
+                                    isSuccess = False
                                 End Try
 
                                 If isSuccess = False Then
@@ -285,6 +291,7 @@ Partial Public Class iPhoneUnInstallForm
                                 SetBackupStatus(UnInstallStatus.Succeed, dataGridViewRow, -1, "")
                             Catch ex As Exception
                                 Common.Log(ex.ToString)
+                                isSuccess = False
                             End Try
 ' Every path from the backup attempt lands here, so the button is re-enabled whatever the outcome.
 ends:

@@ -207,8 +207,8 @@ Namespace Welmero.AppUnion
                 e.Cancel = True
             End If
             ' Progress is a percentage of bytes copied, e.g. index 5,000,000 of FileSize
-            ' 20,000,000 gives 25. A zero FileSize makes this conversion throw.
-            SetUnInstallStatus(UnInstallState.BackingUp, obj, CInt(((e.index * 100) / e.FileSize)), "")
+            ' 20,000,000 gives 25. A zero FileSize is shown as 100.
+            SetUnInstallStatus(UnInstallState.BackingUp, obj, If(e.FileSize > 0, CInt(((e.index * 100) / e.FileSize)), 100), "")
             If e.Finished OrElse e.Cancel Then
                 SetUnInstallStatus(UnInstallState.BackupCompleted, obj, -1, "")
             End If

@@ -68,6 +68,7 @@ Partial Public Class iPhoneUnInstallForm
 
         If lstInstalledPackages.Count = 0 Then
             RaiseUpdateStatus(New IntelligenceBackupEventArgs("", 0, IntelligenceBackupStatus.Finished))
+            Exit Sub
         Else
             '开始资料库备份，需要改变button的状态
             RaiseUpdateStatus(New IntelligenceBackupEventArgs("", 1, IntelligenceBackupStatus.StartBackup))

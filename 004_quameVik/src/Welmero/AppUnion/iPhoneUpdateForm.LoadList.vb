@@ -136,7 +136,7 @@ Partial Public Class iPhoneUpdateForm
                 ' Lets the grid repaint between rows during a long load.
                 Application.DoEvents()
             Catch ex As Exception
-
+                Return False
 
             End Try
             Return True

@@ -106,6 +106,7 @@ Namespace Welmero.AppUnion
                         Dim add = CheckDownloadClass.GetNewDownloadInfo(downloadUrl, isBackInfo, shortHandKey, package)
                         checkCodeForm = New CheckCodeAppTrackr(hostApp, downloadUrl, add, currentDevice.Identifier, shortHandKey)
                         checkCodeForm.ShowDialog(hostApp)
+                        checkCodeForm.Dispose()
                     Else
                         downloadInfo = CheckDownloadClass.GetNewDownloadInfo(downloadUrl, isBackInfo, shortHandKey, package)
                         ' A plain download task is queued only when CheckDownload returns False.
@@ -133,7 +134,7 @@ Namespace Welmero.AppUnion
             ' 19.
             op = rect.Location + New Point(7, rect.Height * 2 / 3 + 2)
 
-            Return dgvUpdate.PointToScreen(gridLocation + op)
+            Return dgvUpdate.PointToScreen(op)
         End Function
 
         Private Sub btnUpdateBatch_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUpdateBatch.Click

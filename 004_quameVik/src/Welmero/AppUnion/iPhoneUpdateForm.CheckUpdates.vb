@@ -77,9 +77,9 @@ Partial Public Class iPhoneUpdateForm
             Return Import_aPackage
         End If
         For Each warrran As PackageInfo In Import_package
-            ' The identifier is compared with the lowercased name, so the case of strName does not
+            ' The identifier is compared without regard to case, so the case of strName does not
             ' matter.
-            If Not warrran.Identifier = strName.ToLower() Then
+            If Not String.Compare(warrran.Identifier, strName, True) = 0 Then
                 Continue For
             End If
             Import_aPackage = warrran
@@ -156,6 +156,8 @@ Partial Public Class iPhoneUpdateForm
             End If
         Catch ex As Exception
             LogException("UpdateiPhoneUC.BeginGetData" & GetDetailString(ex))
+            SetInformationText(Language.GetString("发生错误或者用户取消了操作，更新软件检查终止."))
+            UpdateControlStatus(True)
         End Try
     End Sub
 

@@ -167,8 +167,8 @@ Partial Public Class iPhoneUpdateForm
                     Exit For
                 End If
             Next
+            iconImage.Dispose()
         End If
-        iconImage.Dispose()
         iconImage = Nothing
     End Sub
 #Region "MultiDownLoad"

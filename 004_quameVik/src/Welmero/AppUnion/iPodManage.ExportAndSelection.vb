@@ -96,6 +96,7 @@ DoExport:
                 GoTo DoExport
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
         _sortSwitch = False
@@ -160,6 +161,7 @@ DoExport:
         If blnEdit Then
             frm = New EditMusicForm(mApplication, dgvDetail, mIPod)
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 #End Region

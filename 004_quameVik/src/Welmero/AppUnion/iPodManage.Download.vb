@@ -34,6 +34,7 @@ Partial Public Class iPodManage
         ShowOperateProgress("", 0, _TotalSize, ProgressAction.Prepair)
         ChangePart(False)
         Dim listFail As New List(Of String)
+        Dim blnError As Boolean = False
         Try
             For Each _Track As Track In listTrack
                 Dim trackInfo As Object = CType(_Track, Track).FilePath
@@ -155,12 +156,12 @@ Partial Public Class iPodManage
                     Exit Try
                 End If
             Next
-            ' Leaves without entering the empty Catch. Any exception above is swallowed, and the
+            ' Leaves without entering the Catch. Any exception above is recorded, and the
             ' completion steps below always run.
             Exit Try
             '这里不进行错误处理
         Catch ex As Exception
-
+            blnError = True
         End Try
         ' The bar is shown full even after a cancel or an error.
         ShowOperateProgress("", _TotalSize, _TotalSize, ProgressAction.Completed)
@@ -169,8 +170,8 @@ Partial Public Class iPodManage
         btnAbrot.Visible = False
         btnSync.Visible = True
 
-        ' The success message needs both no cancel and no failed tracks.
-        If _IsNeedCancel = False AndAlso listFail.Count = 0 Then
+        ' The success message needs no cancel, no error and no failed tracks.
+        If _IsNeedCancel = False AndAlso blnError = False AndAlso listFail.Count = 0 Then
             Echo(Language.GetString("iPod.Sync.Msg.FinishAndFailFileEqualsZero")) '完成操作，失败文件数为零
         End If
         If listFail.Count > 0 Then

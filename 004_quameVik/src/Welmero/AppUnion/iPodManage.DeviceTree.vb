@@ -167,6 +167,7 @@ Partial Public Class iPodManage : Inherits tbBaseGuiForm
             iTunesUTreeNode.NodeCountNumber = CStr(IIf(iTunesUTreeNode.Tag.Count > 0, iTunesUTreeNode.Tag.Count, ""))
             audiobookTreeNode.NodeCountNumber = CStr(IIf(audiobookTreeNode.Tag.Count > 0, audiobookTreeNode.Tag.Count, ""))
             tvshowTreeNode.NodeCountNumber = CStr(IIf(tvshowTreeNode.Tag.Count > 0, tvshowTreeNode.Tag.Count, ""))
+            ebookTreeNode.NodeCountNumber = CStr(IIf(ebookTreeNode.Tag.Count > 0, ebookTreeNode.Tag.Count, ""))
             ringtoneTreeNode.NodeCountNumber = CStr(IIf(ringtoneTreeNode.Tag.Count > 0, ringtoneTreeNode.Tag.Count, ""))
             voiceMemoTreeNode.NodeCountNumber = CStr(IIf(voiceMemoTreeNode.Tag.Count > 0, voiceMemoTreeNode.Tag.Count, ""))
             musicVideoTreeNode.NodeCountNumber = CStr(IIf(musicVideoTreeNode.Tag.Count > 0, musicVideoTreeNode.Tag.Count, ""))

@@ -348,6 +348,8 @@ Partial Public Class tbMessageBox : Inherits tbBaseGuiForm
         End If
 
         dr = ShowDialogSafe(msgbox, blnChecked)
+        If msgbox.m_toolTip IsNot Nothing Then msgbox.m_toolTip.Dispose()
+        msgbox.Dispose()
 
         Return dr
     End Function

@@ -81,7 +81,7 @@ Partial Public Class tbScreenView
 
                 For Each m2 As IconItem In DirectCast(m, IconList).Items
                     ' Folder contents form a 3x3 grid: count 4 goes to column 1, row 1.
-                    Dim rect2 As New Rectangle(o.RectIcon.Left + yZ3QVLb35.IconPaddingSub.Left + (count Mod 3) * (yZ3QVLb35.IconSizeSub.Width + yZ3QVLb35.IconHorizontalSub), CInt(o.RectIcon.Top + yZ3QVLb35.IconPaddingSub.Top + Math.Floor(count / 3) * (yZ3QVLb35.IconSizeSub.Width + yZ3QVLb35.IconVerticalSub)), yZ3QVLb35.IconSizeSub.Width, yZ3QVLb35.IconSizeSub.Height)
+                    Dim rect2 As New Rectangle(o.RectIcon.Left + yZ3QVLb35.IconPaddingSub.Left + (count Mod 3) * (yZ3QVLb35.IconSizeSub.Width + yZ3QVLb35.IconHorizontalSub), CInt(o.RectIcon.Top + yZ3QVLb35.IconPaddingSub.Top + Math.Floor(count / 3) * (yZ3QVLb35.IconSizeSub.Height + yZ3QVLb35.IconVerticalSub)), yZ3QVLb35.IconSizeSub.Width, yZ3QVLb35.IconSizeSub.Height)
                     Dim img2 As Image = m2.Icon
                     If img2 Is Nothing Then img2 = My.Resources.icon_app_blank
                     If Not o.Enabled AndAlso Not w Then

@@ -113,7 +113,7 @@ Namespace Welmero.AppUnion
                         mClearIconState = Welmero.Components.MouseStates.MouseHover
                         blnClearChanged = True
                     End If
-                ElseIf mClearIconState <> Welmero.Components.MouseStates.MouseLeave Then
+                ElseIf mClearIconState <> Welmero.Components.MouseStates.MouseLeave AndAlso Not mButtonRect.Contains(e.Location) Then
                     mClearIconState = Welmero.Components.MouseStates.MouseLeave
                     blnClearChanged = True
                 End If
@@ -210,7 +210,7 @@ Namespace Welmero.AppUnion
                 dragFrom.PageIndex = mPageDetail.Index
             Else
                 icon = mPageMain.ListIcons(dragFrom.Index)
-                dragFrom.PageIndex = PageDetail.Index
+                dragFrom.PageIndex = mPageMain.Index
             End If
             dragFrom.IconIndex = dragFrom.Index
 
@@ -267,8 +267,8 @@ Namespace Welmero.AppUnion
                 Dim info As tbIconInfo = mIconDetail(i)
                 If blnDragging AndAlso info Is dragFrom Then
                     info.Item = Nothing
-                ElseIf i < mPageMain.ListIcons.Count Then
-                    info.Item = mPageMain.ListIcons(i)
+                ElseIf i < mPageDetail.ListIcons.Count Then
+                    info.Item = mPageDetail.ListIcons(i)
                 Else
                     info.Item = Nothing
                 End If
@@ -283,8 +283,8 @@ Namespace Welmero.AppUnion
                     Continue For
                 End If
 
-                If i < mPageDetail.ListIcons.Count Then
-                    info.Item = mPageDetail.ListIcons(i)
+                If i < mPageMain.ListIcons.Count Then
+                    info.Item = mPageMain.ListIcons(i)
                 Else
                     info.Item = Nothing
                 End If

@@ -49,13 +49,24 @@ Public Class AutoInstallHelper
             End If
 
             If Not isRegistered Then
+                If protocolKey IsNot Nothing Then
+                    protocolKey.Close()
+                End If
                 '写入注册表信息
                 protocolKey = classroot.CreateSubKey("")
                 Dim newKey As RegistryKey = protocolKey
                 newKey.SetValue("", "")
                 newKey.SetValue("", "")
-                newKey.CreateSubKey("").SetValue("", appPath)
-                newKey.CreateSubKey("").CreateSubKey("").CreateSubKey("").SetValue("", commandText)
+                Using childKey As RegistryKey = newKey.CreateSubKey("")
+                    childKey.SetValue("", appPath)
+                End Using
+                Using levelOneKey As RegistryKey = newKey.CreateSubKey("")
+                    Using levelTwoKey As RegistryKey = levelOneKey.CreateSubKey("")
+                        Using levelThreeKey As RegistryKey = levelTwoKey.CreateSubKey("")
+                            levelThreeKey.SetValue("", commandText)
+                        End Using
+                    End Using
+                End Using
                 newKey = Nothing
             End If
 
@@ -96,6 +107,7 @@ Public Class AutoInstallHelper
                 ' The old tree is removed first so stale subkeys and values from the previous
                 ' entry do not survive the rewrite.
                 If handlerKey IsNot Nothing Then
+                    handlerKey.Close()
                     classroot.DeleteSubKeyTree("")
                 End If
 
@@ -104,8 +116,16 @@ Public Class AutoInstallHelper
                 Dim newKey As RegistryKey = handlerKey
                 newKey.SetValue("", "")
                 newKey.SetValue("", "")
-                newKey.CreateSubKey("").SetValue("", appPath)
-                newKey.CreateSubKey("").CreateSubKey("").CreateSubKey("").SetValue("", commandText)
+                Using childKey As RegistryKey = newKey.CreateSubKey("")
+                    childKey.SetValue("", appPath)
+                End Using
+                Using levelOneKey As RegistryKey = newKey.CreateSubKey("")
+                    Using levelTwoKey As RegistryKey = levelOneKey.CreateSubKey("")
+                        Using levelThreeKey As RegistryKey = levelTwoKey.CreateSubKey("")
+                            levelThreeKey.SetValue("", commandText)
+                        End Using
+                    End Using
+                End Using
                 newKey = Nothing
                 Common.Log("")
             End If
@@ -180,6 +200,9 @@ Public Class AutoInstallHelper
             Dim helperPath As String = Path.Combine(My.Application.Info.DirectoryPath, "")
 
             If Not File.Exists(helperPath) Then
+                If helperKey IsNot Nothing Then
+                    helperKey.Close()
+                End If
                 Return
             End If
 
@@ -202,6 +225,7 @@ Public Class AutoInstallHelper
 
             If Not isLatest Then
                 If helperKey IsNot Nothing Then
+                    helperKey.Close()
                     Registry.LocalMachine.DeleteSubKey("")
                 End If
 

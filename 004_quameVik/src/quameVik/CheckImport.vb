@@ -66,7 +66,7 @@ Public Class CheckImport
         ' Poll instead of Join so the UI thread keeps pumping messages while waiting. After twenty
         ' seconds the loop gives up, but the import thread keeps running. As a background thread,
         ' it will not hold the process open at exit.
-        While importThread.ThreadState <> Threading.ThreadState.Stopped
+        While importThread.IsAlive
             Dim spanTime As TimeSpan = Now.Subtract(startTime)
             If spanTime.TotalSeconds >= TimeOutSeconds Then
                 Exit While
@@ -105,12 +105,18 @@ Public Class CheckImport
             If oldConn Is Nothing Then
                 Return
             End If
-            Dim musicList As List(Of MusicInfo) = musicDataDB.GetAll_MusicInfo_Old(oldConn)
-            Dim monitoredFolderList As List(Of FolderInfo) = musicDataDB.GetAll_MonitoredFolder_Old(oldConn)
-            Dim favoritePathList As Dictionary(Of String, Boolean) = musicDataDB.Get_FavoritePath_Old(oldConn)
+            Dim musicList As List(Of MusicInfo) = Nothing
+            Dim monitoredFolderList As List(Of FolderInfo) = Nothing
+            Dim favoritePathList As Dictionary(Of String, Boolean) = Nothing
             ' All old data is read and the connection closed before inserting. The file is moved
             ' only after all three inserts succeed, so an exception leaves it in place and logged.
-            oldConn.Close()
+            Try
+                musicList = musicDataDB.GetAll_MusicInfo_Old(oldConn)
+                monitoredFolderList = musicDataDB.GetAll_MonitoredFolder_Old(oldConn)
+                favoritePathList = musicDataDB.Get_FavoritePath_Old(oldConn)
+            Finally
+                oldConn.Close()
+            End Try
             musicDataDB.Insert_MusicInfo(musicList)
             musicDataDB.Insert_MonitoredFolder(monitoredFolderList)
             musicDataDB.Insert_FavoritePath_Old(favoritePathList)
@@ -139,8 +145,12 @@ Public Class CheckImport
                 Return
             End If
 
-            Dim oldDownloadTaskList As List(Of MultiThreadDownloadItemInfo) = downloadDB.GetAll_Task_Old(oldConn)
-            oldConn.Close()
+            Dim oldDownloadTaskList As List(Of MultiThreadDownloadItemInfo) = Nothing
+            Try
+                oldDownloadTaskList = downloadDB.GetAll_Task_Old(oldConn)
+            Finally
+                oldConn.Close()
+            End Try
             downloadDB.Insert_Task(oldDownloadTaskList)
             oldDownloadTaskList.Clear()
 

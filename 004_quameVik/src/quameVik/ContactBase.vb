@@ -720,8 +720,8 @@ RESULT:
 
         ' 向上滚动
         If Parent Is Nothing Then Return
-        If TypeOf Me Is Panel Then
-            Dim c As Panel = CType(Me, Panel)
+        If TypeOf Parent Is ScrollableControl Then
+            Dim c As ScrollableControl = CType(Parent, ScrollableControl)
             c.ScrollControlIntoView(Me)
         End If
     End Sub
@@ -1316,9 +1316,9 @@ RESULT:
                     infoTemp.Control = btnDel
                     btnDel.Name = infoTemp.Key
                 Else
-                    ' Line breaks in the street box are compared as spaces, so a multi-line street
-                    ' that matches the stored one-line value counts as unchanged.
-                    If textbox.Text.Replace(vbCrLf, " ") = infoTemp.Street AndAlso CInt(btnLabel.Name) = infoTemp.LabelType _
+                    ' Line breaks in the street box and in the stored street are compared as spaces,
+                    ' so a multi-line street that matches the stored value counts as unchanged.
+                    If textbox.Text.Replace(vbCrLf, " ") = Replace(infoTemp.Street, vbCrLf, " ") AndAlso CInt(btnLabel.Name) = infoTemp.LabelType _
                         AndAlso CStr(temp.Text) = infoTemp.City AndAlso CStr(temp2.Text) = infoTemp.Province _
                         AndAlso CStr(temp3.Text) = infoTemp.PostalCode AndAlso CStr(temp4.Text) = infoTemp.Country Then Continue For
                     infoTemp.ChangeType = Welmero.Device.ChangeType.Modify

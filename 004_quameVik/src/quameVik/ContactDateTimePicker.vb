@@ -121,7 +121,7 @@ Public Class ContactDateTimePicker
                 ' 400-10-15-80-40 = 255.
                 dic(ControlType.DateTimePicker).Size = New Size(Me.Width - Me.Padding.Horizontal - Me.SpaceWidth * 3 - dic(ControlType.Label).Width - dic(ControlType.AddBtn).Width - dic(ControlType.DelBtn).Width, dic(ControlType.DateTimePicker).Height)
             Else
-                dic(ControlType.DateTimePicker).Size = New Size(mTextBoxWidth, dic(ControlType.DateTimePicker).Height)
+                dic(ControlType.DateTimePicker).Size = New Size(mDateTimePickerWidth, dic(ControlType.DateTimePicker).Height)
             End If
         Next
         ' Layout is already suspended here, so it is not suspended again.

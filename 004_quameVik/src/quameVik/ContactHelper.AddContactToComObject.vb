@@ -26,7 +26,7 @@ Partial Public Class ContactHelper
         End If
 
         If c.Photo IsNot Nothing Then
-            Dim imgPath As String
+            Dim imgPath As String = Nothing
             ' The photo goes through a temporary file with a unique name. Any failure to save or
             ' attach it is ignored, and the rest of the contact is still copied.
             Try
@@ -35,6 +35,11 @@ Partial Public Class ContactHelper
                 obj.AddPicture(imgPath)
 
             Catch ex As Exception
+            Finally
+                Try
+                    If imgPath IsNot Nothing Then IO.File.Delete(imgPath)
+                Catch
+                End Try
             End Try
 
         End If
@@ -50,7 +55,11 @@ Partial Public Class ContactHelper
         For Each d As Welmero.Device.ContactItem In c.Dates
             If d.LabelType = Welmero.Device.LabelType.Main AndAlso labelCounts.ContainsKey(Welmero.Device.LabelType.Main) = False Then
                 labelCounts.Item(Welmero.Device.LabelType.Main) = 1
-                obj.Anniversary = CDate(d.Value)
+                If IsDate(d.Value) Then
+                    obj.Anniversary = CDate(d.Value)
+                Else
+                    strNote.AppendLine(String.Format("{0} ({1}): {2}", vbCrLf, GetLabelItemText(d), d.Value))
+                End If
             Else
                 ' Each note entry starts with a line break and AppendLine adds another, so entries
                 ' are separated by a blank line.

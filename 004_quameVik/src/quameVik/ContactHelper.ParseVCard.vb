@@ -36,11 +36,21 @@ Namespace quameVik
             ' Any failure while saving or loading the picture is swallowed, and the contact keeps
             ' no photo.
             If c.PHOTO Then
+                Dim photoFilePath As String = Nothing
                 Try
-                    Dim photoFilePath As String = Path.GetTempFileName()
+                    photoFilePath = Path.GetTempFileName()
                     c.Picture(1).Save(photoFilePath)
-                    contact.Photo = Bitmap.FromFile(photoFilePath)
+                    Using picture As Bitmap = New Bitmap(photoFilePath)
+                        contact.Photo = New Bitmap(picture)
+                    End Using
                 Catch ex As Exception
+                Finally
+                    If photoFilePath IsNot Nothing Then
+                        Try
+                            File.Delete(photoFilePath)
+                        Catch ex As Exception
+                        End Try
+                    End If
                 End Try
             End If
 
@@ -266,7 +276,7 @@ Namespace quameVik
                 Not String.IsNullOrEmpty(CStr(c.OtherCountry)) Then
                 Dim address As New AddressItem
                 address.ChangeType = ChangeType.Insert
-                address.LabelType = LabelType.Home
+                address.LabelType = LabelType.Other
                 address.Street = CStr((c.OtherStreet & "").Replace(vbCrLf, vbLf))
                 address.City = CStr(c.OtherCity)
                 address.Province = CStr(c.OtherState)
@@ -330,7 +340,7 @@ Namespace quameVik
 
                 ' Only these exact names are recognised. Every other line, BEGIN and END included,
                 ' is copied to the notes as it stands.
-                Select Case params(0)
+                Select Case If(columns.Length = 2, params(0), String.Empty)
                     Case "TEL"
                         Dim phone As New ContactItem
                         phone.ChangeType = ChangeType.Insert

@@ -58,14 +58,15 @@ Partial Public Class ContactHelper
                     End If
                 Next
 
-                ' The count covers every card so far, so the default group is only used while no
-                ' earlier card in this call has added a group.
-                If contactGroupList.Count = 0 AndAlso String.IsNullOrEmpty(strDefaultGroup) = False Then
+                ' The default group is used for each card that names no category.
+                If groups.Length = 0 AndAlso String.IsNullOrEmpty(strDefaultGroup) = False Then
                     Dim defaultGroup As Welmero.Device.ContactGroup = contactDB.GetGroupByName(strDefaultGroup)
                     If defaultGroup Is Nothing = False Then
                         defaultGroup.ChangeType = Welmero.Device.ChangeType.Conflict
                         defaultGroup.Members.Add(contact.Identifier)
-                        contactGroupList.Add(defaultGroup)
+                        If contactGroupList.Contains(defaultGroup) = False Then
+                            contactGroupList.Add(defaultGroup)
+                        End If
                     End If
                 End If
 
@@ -166,7 +167,7 @@ Partial Public Class ContactHelper
                     address.CountryCode = va.CountryCode
                     address.City = va.City
 
-                    address.Street = String.Concat("Street", va.HouseNumber, va.SuburbAndRegion, va.Street).Trim(New Char() {})
+                    address.Street = String.Concat(va.HouseNumber, va.SuburbAndRegion, va.Street).Trim(New Char() {})
                     contact.Addresses.Add(address)
                 Next
 

@@ -44,12 +44,18 @@ Namespace quameVik
             blnSuc = InternetGetCookie(lpszUrlName, lbszCookieName, sb, dwSize)
             value = sb.ToString
             Dim cookies() As String = value.Split(New Char() {";"c}) ' 将Cookie数据分割成一个个的数组  
-            ' Only the first ';'-separated part is examined, and the value is cut after the name's
-            ' length, so the name must come first.
-            Dim intI As Integer = cookies(0).IndexOf(lbszCookieName)
+            ' Every ';'-separated part is examined for one that starts with the name followed by '=',
+            ' and the value is cut after that prefix.
+            Dim intI As Integer = -1
+            For k As Integer = 0 To cookies.Length - 1
+                If cookies(k).TrimStart().StartsWith(lbszCookieName & "=", StringComparison.Ordinal) Then
+                    intI = k
+                    Exit For
+                End If
+            Next
             ' The loop runs at most once and acts as an If.
             Do While intI >= 0 ' 判断当前值是否存在
-                value = cookies(0).Substring(lbszCookieName.Length).TrimStart(New Char() {"="c}) ' 得到对应的值
+                value = cookies(intI).TrimStart().Substring(lbszCookieName.Length + 1) ' 得到对应的值
                 Exit Do
             Loop
             ' When the name is not found, the raw cookie string is returned instead.

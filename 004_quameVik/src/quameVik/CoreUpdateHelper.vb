@@ -18,6 +18,8 @@ Public Class CoreUpdateHelper
     Private _thdOperatesToDownload As Thread
     Private _lstNewTask As Queue(Of MultiThreadDownloadItemInfo) = New Queue(Of MultiThreadDownloadItemInfo)
     Private _lstDownloadedSoft As Queue(Of MultiThreadDownloadItem) = New Queue(Of MultiThreadDownloadItem)
+    Private ReadOnly _lockNewTask As New Object()
+    Private ReadOnly _lockDownloadedSoft As New Object()
     Private _bwInstallSoft As BackgroundWorker = New BackgroundWorker()
     Private _disposedValue As Boolean = False
     Public Event CheckDownloadEventHandler(ByVal sender As Object, ByVal args As CheckDownloadArgs)
@@ -139,15 +141,21 @@ Public Class CoreUpdateHelper
     End Function
 
     Private Sub AddDownloadTask(ByVal info As MultiThreadDownloadItemInfo)
-        If Not _lstNewTask.Contains(info) Then
-            _lstNewTask.Enqueue(info)
+        Dim isNew As Boolean
+        SyncLock _lockNewTask
+            isNew = Not _lstNewTask.Contains(info)
+            If isNew Then _lstNewTask.Enqueue(info)
+        End SyncLock
+        If isNew Then
             RaiseEvent CheckDownloadEventHandler(Me, New CheckDownloadArgs(info.Identifier, info.Version, SoftDownloadErrorState.Waiting))
         End If
-        If _thdOperatesToDownload Is Nothing OrElse _thdOperatesToDownload.ThreadState = System.Threading.ThreadState.Stopped Then
+        SyncLock _lockNewTask
+        If _thdOperatesToDownload Is Nothing OrElse Not _thdOperatesToDownload.IsAlive Then
             _thdOperatesToDownload = New Thread(AddressOf OperatesToDownload)
             _thdOperatesToDownload.IsBackground = True
             _thdOperatesToDownload.Start()
         End If
+        End SyncLock
     End Sub
 
     Private Sub StartDownload(ByVal info As MultiThreadDownloadItemInfo)
@@ -156,8 +164,15 @@ Public Class CoreUpdateHelper
 
     Private Sub OperatesToDownload()
         Try
-            While _lstNewTask.Count > 0
-                Dim downItem As MultiThreadDownloadItemInfo = _lstNewTask.Dequeue
+            While True
+                Dim downItem As MultiThreadDownloadItemInfo = Nothing
+                SyncLock _lockNewTask
+                    If _lstNewTask.Count = 0 Then
+                        _thdOperatesToDownload = Nothing
+                        Exit While
+                    End If
+                    downItem = _lstNewTask.Dequeue
+                End SyncLock
                 If downItem.IsNeedTryDown Then
                     Dim infoFAP As MultiThreadDownloadItemInfo = _multiThreadDownload.AppleSoftExist(downItem)
                     If Not infoFAP Is Nothing Then
@@ -243,19 +258,25 @@ Public Class CoreUpdateHelper
     End Sub
 
     Private Sub InstallSoft(ByVal item As MultiThreadDownloadItem)
+        SyncLock _lockDownloadedSoft
         If Not _lstDownloadedSoft.Contains(item) Then
             _lstDownloadedSoft.Enqueue(item)
         End If
         If Not _bwInstallSoft.IsBusy Then
             _bwInstallSoft.RunWorkerAsync()
         End If
+        End SyncLock
     End Sub
 
     Private Sub _bwInstallSoft_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
         Dim listFiltered As List(Of String) = New List(Of String)
         Try
-            While _lstDownloadedSoft.Count > 0
-                Dim item As MultiThreadDownloadItem = _lstDownloadedSoft.Dequeue()
+            While True
+                Dim item As MultiThreadDownloadItem = Nothing
+                SyncLock _lockDownloadedSoft
+                    If _lstDownloadedSoft.Count = 0 Then Exit While
+                    item = _lstDownloadedSoft.Dequeue()
+                End SyncLock
                 If item.ItemInfo.Status = TaskState.Completed Then
                     If item.ItemInfo.Class = ResourceClass.iPhoneApp OrElse item.ItemInfo.Identifier.Contains("com.apple.") Then
                         Dim strFilePath As String = item.ItemInfo.FilePath
@@ -287,18 +308,27 @@ Public Class CoreUpdateHelper
 
     Private Sub _bwInstallSoft_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim listFiltered As List(Of String) = CType(e.Result, List(Of String))
+        SyncLock _lockDownloadedSoft
+            If _lstDownloadedSoft IsNot Nothing AndAlso _lstDownloadedSoft.Count > 0 AndAlso Not _bwInstallSoft.IsBusy Then
+                _bwInstallSoft.RunWorkerAsync()
+            End If
+        End SyncLock
         Dim frmDown As frmAppDownloaded
+        Dim frmNew As frmAppDownloaded = Nothing
         For index As Integer = listFiltered.Count - 1 To 0 Step -1
             Dim apackage As PackageInfo = PackageInfoReader.GetPackageInfo(listFiltered(index))
-            frmDown = CType(Common.CheckFormExist(My.Forms.frmAppDownloaded.GetType()), frmAppDownloaded)
+            frmDown = frmNew
+            If frmDown Is Nothing Then frmDown = CType(Common.CheckFormExist(My.Forms.frmAppDownloaded.GetType()), frmAppDownloaded)
             If Not frmDown Is Nothing Then
                 frmDown.AddPackage(apackage)
                 Continue For
             End If
-            frmDown = New frmAppDownloaded()
-            frmDown.AddPackage(apackage)
-            frmDown.ShowDialog()
+            frmNew = New frmAppDownloaded()
+            frmNew.AddPackage(apackage)
         Next
+        If frmNew IsNot Nothing Then
+            frmNew.ShowDialog()
+        End If
 
         listFiltered.Clear()
         listFiltered = Nothing

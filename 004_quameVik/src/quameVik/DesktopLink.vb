@@ -13,7 +13,7 @@ Public Class DesktopLink
     ''' <remarks>v2 to v3 modify shutcut</remarks>
     Public Shared Sub ModifyShutcut(Optional ByVal intNumber As Integer = -1)
         Try
-            Dim shell As Object = CreateObject("WScript.Shell", "")
+            Dim shell As Object = CreateObject("Shell.Application", "")
             Dim desktopFolder As Object = shell.[Namespace](25)
             Dim lnkItem As Object = desktopFolder.ParseName("quameVikCinema.lnk")
             Dim sch As Object = Nothing

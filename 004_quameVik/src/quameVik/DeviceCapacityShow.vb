@@ -17,6 +17,8 @@ Partial Public Class DeviceCapacityShow
 
     Private mThread As Thread
 
+    Private mSyncContext As SynchronizationContext
+
     ''' <summary>
     ''' One instance per device Identifier, shared across callers. An entry is replaced only when
     ''' its cached device reports it is no longer connected.
@@ -62,6 +64,7 @@ Partial Public Class DeviceCapacityShow
             End Try
         End If
         If Me.mDevice.IsConnected Then
+            Me.mSyncContext = AsyncOperationManager.SynchronizationContext
             Me.mThread = New Thread(AddressOf Me.LoadCapacityThread)
             Me.mThread.IsBackground = True
             ' The flag goes through the thread's single Object parameter. LoadCapacityThread
@@ -133,7 +136,7 @@ Partial Public Class DeviceCapacityShow
                                 dicCapacity(DeviceCapacityType.PhotosCapacityType) = CLng(pair.Value)
                                 Exit Select
                             Case "DeviceName"
-                                dicCapacity(DeviceCapacityType.VideosCapacityType) = CLng(pair.Value)
+                                If IsNumeric(pair.Value) Then dicCapacity(DeviceCapacityType.VideosCapacityType) = CLng(pair.Value)
                                 Exit Select
                             Case "CalendarUsage"
                                 dicCapacity(DeviceCapacityType.iPodCapacityType) = CLng(pair.Value)
@@ -394,7 +397,7 @@ Partial Public Class DeviceCapacityShow
                 dicCapacityCount(DeviceCapacityType.ContactsCapacityType) = contact.Contacts.Count
                 Me.RaiseCount(dicCapacityCount)
             End If
-            If Not dicCapacity.ContainsKey(DeviceCapacityType.AppsCapacityType) Then
+            If dicCapacity(DeviceCapacityType.AppsCapacityType) < 0 Then
                 Utility.WaitSeconds(1.0)
                 LoadDiskUsage(dicCapacity, True)
             End If
@@ -413,9 +416,9 @@ Partial Public Class DeviceCapacityShow
     End Sub
 
     Private Sub RaiseCapacity(ByVal dicCapacityType As Dictionary(Of DeviceCapacityType, Long))
-        ' The operation uses the synchronization context current on the calling thread, and
-        ' DoCapacityCallback runs wherever that context posts.
-        AsyncOperationManager.CreateOperation(Nothing).PostOperationCompleted(AddressOf Me.DoCapacityCallback, New DeviceCapacityArgs(Me.mDevice.Identifier, dicCapacityType))
+        ' DoCapacityCallback runs wherever the synchronization context that was current when
+        ' LoadCapacity ran posts.
+        Me.mSyncContext.Post(AddressOf Me.DoCapacityCallback, New DeviceCapacityArgs(Me.mDevice.Identifier, New Dictionary(Of DeviceCapacityType, Long)(dicCapacityType)))
     End Sub
 
     Private Sub RaiseCount(ByVal dctp As DeviceCapacityType, ByVal nCount As Integer)
@@ -425,7 +428,7 @@ Partial Public Class DeviceCapacityShow
     End Sub
 
     Private Sub RaiseCount(ByVal dicCapacityCount As Dictionary(Of DeviceCapacityType, Integer))
-        AsyncOperationManager.CreateOperation(Nothing).PostOperationCompleted(AddressOf Me.DoCapacityCallback, New DeviceCapacityArgs(Me.mDevice.Identifier, dicCapacityCount))
+        Me.mSyncContext.Post(AddressOf Me.DoCapacityCallback, New DeviceCapacityArgs(Me.mDevice.Identifier, New Dictionary(Of DeviceCapacityType, Integer)(dicCapacityCount)))
     End Sub
 
     Private Sub DoCapacityCallback(ByVal state As Object)

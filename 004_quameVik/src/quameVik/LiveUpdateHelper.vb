@@ -28,7 +28,7 @@ Public Class LiveUpdateHelper
         Next
         exeFile = Path.Combine(upgradeFolder, exeFile)
         Dim cmd As String
-        cmd = "/softPath """ & softPath & """ /zipFile """ & exeFile & """ /version """ & softVersion & """"
+        cmd = "/softPath """ & softPath & """ /zipFile """ & zipFile & """ /version """ & softVersion & """"
 
         If tempExe.Length > 0 Then
             If File.Exists(tempExe) Then

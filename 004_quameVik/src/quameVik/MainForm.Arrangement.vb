@@ -115,6 +115,7 @@ Partial Public Class MainForm
             ' Clearing the pending selection lets the next click start a new one.
             mSelectedIcon = Nothing
         Catch ex As Exception
+            mSelectedIcon = Nothing
             Common.LogException(ex.ToString(), "mTopIcons_CheckedChanged")
         End Try
     End Sub

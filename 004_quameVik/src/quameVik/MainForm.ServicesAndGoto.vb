@@ -92,7 +92,7 @@ Partial Public Class MainForm
                     If frmTag.GetType().FullName <> rdo.AccessibleName Then
                         Continue For
                     End If
-                    CType(ZR7zo7N4y(0), RadioButton).Checked = True
+                    CType(rdo, RadioButton).Checked = True
                     Exit Sub
                 Catch ex As Exception
                     Continue For

@@ -146,6 +146,7 @@ Partial Public Class MainForm
         ' 绘制边框
         GuiHelper.DrawPath(g, GuiHelper.GetCachePen(borderColor), path)
         path.Dispose()
+        imgButtons.Dispose()
     End Sub
 
 #End Region ' 创建 GUI 图形元素
@@ -219,6 +220,7 @@ Partial Public Class MainForm
     End Sub
 
     Protected Overrides Sub OnShown(ByVal e As System.EventArgs)
+        MyBase.OnShown(e)
         ' Devices are identified and set online first, then virtual memory is set. Only after that
         ' is the splash closed, and the update check starts last.
         Me.OnIdentifyDevice(Me, e)

@@ -57,7 +57,7 @@ Partial Public Class ProcForm
             strPageUrl = Utility.GetParamValueFromQuery("pgurl", strArgs, strQuery)
             ProcessPageUrl(strPageUrl, isFormAtStartup)
         Catch ex As Exception
-
+            Common.LogException(ex.ToString(), "<log-tag>")
         End Try
     End Sub
 
@@ -88,7 +88,7 @@ Partial Public Class ProcForm
 
         strContent = Common.DecryptDES(strData, Utility.KeyArray(0), Utility.KeyArray(0))
         strType = Utility.GetParamValueFromQuery("<type-param>", strContent, strQuery).ToLower().Trim()
-        strUrl = Utility.GetParamValueFromQuery("<url-param>", strContent, strQuery).ToLower().Trim()
+        strUrl = Utility.GetParamValueFromQuery("<url-param>", strContent, strQuery).Trim()
 
         If strType = "<type-download>" Then
             DownloadApp(strUrl, "", "")

@@ -108,7 +108,7 @@ Partial Public Class ProcForm
         End If
 
         If Not (Me.UpdateForm Is Nothing) Then
-            If Not (Me.UpdateForm.IsDisposed) Then Return
+            If Not (Me.UpdateForm.IsDisposed) AndAlso Me.UpdateForm.Visible Then Return
         End If
 
         Me.bgwCheckUpdate.RunWorkerAsync(blnUserCheckUpgrade)
@@ -134,7 +134,7 @@ Partial Public Class ProcForm
 
             Dim dltXmlUrl As String = Me.GetUpgradeDesc(My.Application.Info.Version.ToString(), Me.versionDesc)
             If dltXmlUrl <> "" Then
-                Me.tmrUpgrade.Start()
+                Me.Invoke(New MethodInvoker(AddressOf Me.tmrUpgrade.Start))
                 Dim tHttp As Welmero.CoreFoundation.Http = New Welmero.CoreFoundation.Http
                 Dim tempPath As String = Me.UpgradeZipFile & ".tmp"
                 If File.Exists(Me.UpgradeZipFile) Then
@@ -168,6 +168,8 @@ Partial Public Class ProcForm
                         Return
                     End Try
                     Return
+                Else
+                    Me.VersionManageCheck(blnUserCheckUpgrade, Language.GetString("label_download_failed"))
                 End If
             Else
                 Me.VersionManageCheck(blnUserCheckUpgrade, Language.GetString("label_is_latest_version"))
@@ -176,16 +178,17 @@ Partial Public Class ProcForm
                 End If
             End If
         Catch ex As Exception
+            Me.VersionManageCheck(Not e.Argument Is Nothing AndAlso CBool(e.Argument) = True, Language.GetString("label_download_failed"))
         End Try
     End Sub
 
     Private Sub bgWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
+        Me.tmrUpgrade.Stop()
+        Me.mNotifyIcon.Icon = My.Resources.quameVik
+
         If Not File.Exists(Me.UpgradeZipFile) Then
             Return
         End If
-
-        Me.tmrUpgrade.Stop()
-        Me.mNotifyIcon.Icon = My.Resources.quameVik
 
         Dim upgradebat As String = Path.Combine(Me.UpdatePath, "upgrade.bat")
 

@@ -47,9 +47,9 @@ Partial Public Class ProcForm
         Dim tmpVersionInfoCache As tbVersionInfoCache
         Try
             Dim ts As TimeSpan = Now.Subtract(dtDhSendZhushouStart)
-            ' Minutes is only the minutes part of the span, not the total: 1 h 5 min gives 5, not
-            ' 65. A negative span is stored as 1.
-            changevalue = ts.Minutes
+            ' TotalMinutes is the whole span in minutes, truncated: 1 h 5 min gives 65. A negative
+            ' span is stored as 1.
+            changevalue = CInt(Math.Truncate(ts.TotalMinutes))
 
             If changevalue < 0 Then
                 changevalue = 1

@@ -109,7 +109,11 @@ Partial Class ProcForm
             Dim Value1 As String = ""
             ' A missing .ipa key does not fail the check; only a different ProgID does.
             If rkey IsNot Nothing AndAlso rkey.GetValue("") <> "PkgInstaller.ipaFile" Then
+                rkey.Close()
                 Return result
+            End If
+            If rkey IsNot Nothing Then
+                rkey.Close()
             End If
             rkey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Classes\PkgInstaller.ipaFile\shell\open\command", True)
             If rkey Is Nothing Then
@@ -138,7 +142,11 @@ Partial Class ProcForm
             Dim Name As String = ""
             Dim Value1 As String = ""
             If rkey IsNot Nothing AndAlso rkey.GetValue("") <> "iTunes.ipa" Then
+                rkey.Close()
                 Return result
+            End If
+            If rkey IsNot Nothing Then
+                rkey.Close()
             End If
             rkey = Registry.ClassesRoot.OpenSubKey("iTunes.ipa", True)
             If rkey Is Nothing Then
@@ -163,20 +171,22 @@ Partial Class ProcForm
             If regKey Is Nothing Then
                 Return
             End If
+            regKey.Close()
 
             regKey = Registry.ClassesRoot.OpenSubKey(".ipa", True)
             If regKey IsNot Nothing Then
                 ' Any other default value, including a missing one, is replaced.
-                If regKey.GetValue("") <> "PkgInstaller.ipa" Then
+                If regKey.GetValue("") <> "PkgInstaller.ipaFile" Then
                     regKey.SetValue("", "iTunes.ipa")
                     setting = True
                 End If
+                regKey.Close()
             End If
 
             regKey = Registry.ClassesRoot.OpenSubKey("iTunes.ipa", True)
             ' Skip when the key is absent or already points at PkgInstaller.Exe (case-sensitive
             ' match).
-            If Not (regKey Is Nothing OrElse regKey.GetValue("").ToString().Contains("PkgInstaller.Exe")) Then
+            If Not (regKey Is Nothing OrElse (regKey.GetValue("") & "").Contains("PkgInstaller.Exe")) Then
                 newValue = OnPkgUninstall()
                 If Not String.IsNullOrEmpty(newValue) Then
                     ' The ",0" appends icon index 0 to the path, giving the "path,index" icon
@@ -202,6 +212,7 @@ Partial Class ProcForm
         Try
             Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall", True)
             Dim subKeyNames As String() = key.GetSubKeyNames()
+            key.Close()
             For i As Integer = 0 To subKeyNames.Length - 1
                 Dim subKeyName As String = subKeyNames(i)
                 key = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\" & subKeyName, True)
@@ -209,8 +220,10 @@ Partial Class ProcForm
                 ' matches or on any error.
                 If key.GetValue("DisplayName") = "Apple Application Support" Then
                     result = key.GetValue("DisplayIcon") & ""
+                    key.Close()
                     Exit For
                 End If
+                key.Close()
             Next
         Catch ex As Exception
         End Try

@@ -267,6 +267,7 @@ Public Class RepairSpringboard
 			Catch ex As Exception
 				' Any failure still reports 100 so the progress display completes. Errors outside
 				' this block are only logged.
+				Common.LogException(ex.ToString(), "")
 				OnProgressChanged(New System.ComponentModel.ProgressChangedEventArgs(100, ""))
 				Return
 			End Try

@@ -55,7 +55,7 @@ Namespace quameVik
         ''' </summary>
         Private Shared Function IsTextUTF8(filename As String) As Boolean
             Dim utf8 As Boolean = True
-            Using stream As New FileStream(filename, FileMode.Open)
+            Using stream As New FileStream(filename, FileMode.Open, FileAccess.Read)
                 Dim buffer As Integer = 10000
                 Dim maxCount As Integer = 5
                 Dim multiByteFound As Boolean = False
@@ -82,10 +82,11 @@ Namespace quameVik
                         End If
                         pos += 1
                     Loop
+                    bytesToRead = 0
 
                     Do While pos < totalRead AndAlso utf8
                         n = buf(pos)
-                        ' The lead byte gives the sequence length. A byte from 129 to 191 cannot
+                        ' The lead byte gives the sequence length. A byte from 128 to 191 cannot
                         ' start a sequence, so the file is judged not to be UTF-8.
                         If n >= 252 Then
                             charLength = 6
@@ -97,7 +98,7 @@ Namespace quameVik
                             charLength = 3
                         ElseIf n >= 192 AndAlso n <= 223 Then
                             charLength = 2
-                        ElseIf n > 128 Then
+                        ElseIf n > 127 Then
                             charLength = 0
                             utf8 = False
                         Else
@@ -134,7 +135,7 @@ Namespace quameVik
             Dim ss As String
             Dim r As System.Text.Encoding = Encoding.Default
             Try
-                Using fs As New FileStream(filename, FileMode.Open)
+                Using fs As New FileStream(filename, FileMode.Open, FileAccess.Read)
                     Dim ss1(1) As Byte
 
                     fs.Read(ss1, 0, 2)
@@ -212,6 +213,7 @@ Namespace quameVik
 
                     Do
                         lrcItemString = reader.ReadLine()
+                        If lrcItemString Is Nothing Then Exit Do
                         lrcItemFirstSymbol = "["
                         lrcItemLastSymbol = "]"
                         firstBigSymbole = lrcItemString.IndexOf(lrcItemFirstSymbol)

@@ -36,7 +36,7 @@ Partial Public Class frmMusicEdit
         Me.m_musicItem.Genre = Me.txtGenre.Text
         ' Val reads leading digits and gives 0 for empty or non-numeric text. "1999abc" gives
         ' 1999, and "" gives 0.
-        Me.m_musicItem.Year = CInt(Val(Me.txtYear.Text))
+        Me.m_musicItem.Year = CInt(Math.Min(Math.Max(Val(Me.txtYear.Text), Integer.MinValue), Integer.MaxValue))
         Me.m_musicItem.Artist = Me.txtArtist.Text
         Me.m_musicItem.Album = Me.txtAlbum.Text
 

@@ -335,6 +335,19 @@ Public Class MusicTests
         Assert.Equal("New title", back.Title)
         Assert.Equal("New artist", back.Artist)
         Assert.Equal("New album", back.Album)
+
+        ' Songs shown one after another, with a cover and without: the picture shown for a song
+        ' without one stays whole.
+        Dim covered As String = MakeMp3("cover.mp3", 10, "Cover", "A", "B")
+        Using f As TagLib.File = TagLib.File.Create(covered), png As New MemoryStream(), bmp As New System.Drawing.Bitmap(8, 8)
+            bmp.Save(png, System.Drawing.Imaging.ImageFormat.Png)
+            f.Tag.Pictures = {New TagLib.Picture(New TagLib.ByteVector(png.ToArray()))}
+            f.Save()
+        End Using
+        For Each song As String In {covered, file, covered, file}
+            infoForm.SetMusicInfo(New MusicInfo(song))
+        Next
+        Assert.True(CType(Member(infoForm, "pbAlbum"), PictureBox).Image.Width > 0)
     End Sub
 
     <Fact>

@@ -358,6 +358,10 @@ Public Class MusicTests
         Assert.Equal("Song", parsed.Title)
         Assert.Equal("Singer", parsed.Artist)
         Assert.Equal(New String() {"one", "two", "three", "two"}, parsed.LrcItems.Where(Function(i) Not i.IsWaiting AndAlso i.Content.Length > 0).Select(Function(i) i.Content).ToArray())
+        ' an empty lyrics file has no lines
+        Dim empty As String = Path.Combine(mRoot, "empty.lrc")
+        IO.File.WriteAllText(empty, "")
+        Assert.Empty(quameVik.LyricsAnalysis.FromFile(empty).LrcItems)
 
         ' the lyrics window with lyrics switched on (as the player's lyrics button stores it)
         IniSetting.SetShowLyrics(True)

@@ -74,6 +74,7 @@ Public Class MusicMainWindowTests
     <Fact>
     Public Sub RingtoneFolderIsListedOnTheRingtonePage()
         Dim ring As String = Path.Combine(Folder.RingtoneFolder, "ring-" & Guid.NewGuid().ToString("N") & ".mp3")
+        Dim tone As String = Path.Combine(Folder.RingtoneFolder, "tone-" & Guid.NewGuid().ToString("N") & ".m4r")
         Folder.CheckFolder(Folder.RingtoneFolder)
         IO.File.Copy(MusicTests.MakeMp3In(mRoot, "ring.mp3", 10, "Ring", "A", "B"), ring)
         Dim form As New MainForm()
@@ -86,9 +87,23 @@ Public Class MusicMainWindowTests
             Dim page As BaseMusicForm = form.Controls.Find(BaseMusicForm.RINGTONE_PLAY_LIST, True).OfType(Of LocalRingtoneForm)().First()
             Assert.True(page.Visible)
             Assert.Contains(ring, MusicTests.Column(page, "FilePath"))
+
+            ' A ringtone put in the folder while the page is shown joins the list, and leaves it
+            ' when it is deleted.
+            IO.File.Copy(ring, tone)
+            For Each listed As Boolean In {True, False}
+                If Not listed Then IO.File.Delete(tone)
+                Dim until As DateTime = DateTime.Now.AddSeconds(5)
+                Do While MusicTests.Column(page, "FilePath").Contains(tone) <> listed AndAlso DateTime.Now < until
+                    System.Windows.Forms.Application.DoEvents()
+                    Thread.Sleep(50)
+                Loop
+                Assert.Equal(listed, MusicTests.Column(page, "FilePath").Contains(tone))
+            Next
         Finally
             form.Dispose()
             IO.File.Delete(ring)
+            IO.File.Delete(tone)
         End Try
     End Sub
 

@@ -411,6 +411,8 @@ Namespace quameVik
             End If
 
             Dim ret As DialogResult = ShowMessageBox(ui, blnChecked)
+            If ui.tooltips IsNot Nothing Then ui.tooltips.Dispose()
+            ui.Dispose()
             Return ret
         End Function
 

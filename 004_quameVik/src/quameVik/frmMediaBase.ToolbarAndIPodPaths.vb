@@ -176,7 +176,7 @@ Partial Public Class frmMediaBase
             mDir = Nothing
             If mDevice.IsDirectory(mIPod.MobileAfcHandle, AfcFilePath, mDir) Then
                 TotalSize += GetTotalBytes(AfcFilePath)
-            Else
+            ElseIf mDir IsNot Nothing Then
                 TotalSize += mDir.st_size
             End If
         Next

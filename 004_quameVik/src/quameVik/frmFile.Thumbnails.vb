@@ -147,6 +147,8 @@ Partial Public Class frmFile
                                     ' Switching to Details while a thumbnail is being built ends
                                     ' the whole run, not just this item.
                                     If listView.View = View.Details Then
+                                        thumbnail.Dispose()
+                                        img.Dispose()
                                         Return
                                     End If
                                     listView.LargeImageList.Images.Add(lvi.Name, thumbnail)
@@ -238,6 +240,7 @@ Partial Public Class frmFile
                             ' fails.
                             If Not mDevice.DownFromPhone(filePath, localFile) Then
                                 downloaded = mDevice.DownFromPhone(handle, filePath, localFile)
+                                If Not downloaded Then Continue For
                             End If
                             img = Nothing
                             If localFile.ToUpper().EndsWith("") Then
@@ -248,6 +251,7 @@ Partial Public Class frmFile
                             If img IsNot Nothing Then
                                 imageSize = listView.LargeImageList.ImageSize
                                 thumbnail = Utility.GetThumbnail(img, imageSize, False, False)
+                                img.Dispose()
                                 If listView.View = View.Details Then
                                     Return
                                 End If

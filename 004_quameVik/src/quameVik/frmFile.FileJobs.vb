@@ -54,6 +54,7 @@ Partial Public Class frmFile
             Call UploadFiles(files)
 
         End If
+        openDlg.Dispose()
 
     End Sub
 
@@ -129,6 +130,7 @@ Partial Public Class frmFile
                 fileNameList = Nothing
 
             End If
+            save.Dispose()
 
         Catch ex As Exception
             Common.Log(ex.ToString())

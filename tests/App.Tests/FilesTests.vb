@@ -166,5 +166,14 @@ Public Class FilesTests
         Dim parts As String() = line.Split(ControlChars.Tab)
         Assert.Equal("/DCIM/100APPLE/IMG_0001.JPG", parts(0))
         Assert.Equal("7", parts(2))
+
+        ' The menu's export asks where to save, and then tells of it in the tip window, which
+        ' slides fully into the screen's working area.
+        Using New DialogAnswerer() With {.SaveAs = Path.Combine(mPhone.Root, "listing2.txt")}
+            CallPage("ExportFolder_Click", Nothing, EventArgs.Empty)
+        End Using
+        Assert.True(IO.File.Exists(Path.Combine(mPhone.Root, "listing2.txt")))
+        Dim tip As TipsForm = System.Windows.Forms.Application.OpenForms.OfType(Of TipsForm)().First()
+        Assert.True(PumpUntil(Function() tip.Left > 0 AndAlso tip.Right <= Screen.PrimaryScreen.WorkingArea.Width))
     End Sub
 End Class

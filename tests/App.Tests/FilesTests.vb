@@ -69,10 +69,14 @@ Public Class FilesTests
 
     <Fact>
     Public Sub BrowsesRootMediaFoldersAppDocumentsAndFileSharing()
+        PhoneFile("DCIM/100APPLE/IMG_0002.MOV", "a video")
         Open("/", "/DCIM")
         Assert.Contains("/Books", Names())
         Open("/DCIM", "/DCIM/100APPLE")
         Open("/DCIM/100APPLE", "/DCIM/100APPLE/IMG_0001.JPG")
+        ' A selected video gets the preview button.
+        SelectItem("/DCIM/100APPLE/IMG_0002.MOV")
+        Assert.True(PumpUntil(Function() CType(Member("btnPreview"), Control).Visible))
         ' An app's documents, through the house arrest service.
         Open("com.example.notes", "/Documents/n1.txt")
         Assert.Contains("/Documents/settings.plist", Names())

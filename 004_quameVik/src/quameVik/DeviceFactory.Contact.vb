@@ -353,6 +353,7 @@ Partial Public Class ContactHelper
                 outputpath = ContactHelper.GetAvailableFilename(strSavePath, filename)
                 itemCard.ToFile(outputpath)
             Catch exception As Exception
+                Common.Log(exception.ToString())
             End Try
         Next
     End Sub

@@ -193,6 +193,17 @@ Public Class ContactsTests
         Assert.Equal({LabelType.MobilePhone, LabelType.Company, LabelType.Home, LabelType.HomeFax}, back.PhoneNumbers.Select(Function(p) quameVik.ContactHelper.ChangeTypeFromvCard(p.Type, p.Label)).ToArray())
         Assert.Equal(LabelType.HomePage, quameVik.ContactHelper.ChangeTypeFromvCard(back.Urls.Single().Type, back.Urls.Single().Label, True))
         Assert.Equal("Friends", back.Category)
+
+        ' Imported with a group selected: a card that names no category joins that group, also after a card that names one.
+        Dim tree As tbTreeView = CType(Member("tvwDevice"), tbTreeView)
+        tree.SelectedNode = tree.Nodes.Cast(Of tbTreeNode)().First(Function(n) n.Text = "Family")
+        PumpUntil(Function() Grid.RowCount = 1)
+        File.WriteAllText(card, "BEGIN:VCARD" & vbCrLf & "VERSION:3.0" & vbCrLf & "N:Holm;Ida;;;" & vbCrLf & "FN:Ida Holm" & vbCrLf & "CATEGORIES:Friends" & vbCrLf & "END:VCARD" & vbCrLf &
+                          "BEGIN:VCARD" & vbCrLf & "VERSION:3.0" & vbCrLf & "N:Berg;Ola;;;" & vbCrLf & "FN:Ola Berg" & vbCrLf & "END:VCARD" & vbCrLf)
+        CallPage("ImportFromvCard")
+        PumpUntil(Function() PhonePeople().Contains("Berg Ola"))
+        Dim ola As Object = PhoneRecords().First(Function(kv) CType(kv.Value, Dictionary(Of Object, Object)).Values.Contains("Ola")).Key
+        Assert.Contains(ola, CType(CType(PhoneRecords()("Group3"), Dictionary(Of Object, Object))("Members"), IList).Cast(Of Object)())
     End Sub
 
     <Fact>

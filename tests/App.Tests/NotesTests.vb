@@ -111,6 +111,10 @@ Public Class NotesTests
         PumpUntil(Function() PhoneNotes().ContainsKey("Todo"))
         Assert.Contains("Water the plants", PhoneNotes()("Todo"))
         PumpUntil(Function() Subjects().Contains("Todo"))
+        ' The imported note is plain text: shown and left unchanged, it asks nothing when left.
+        SelectRow("Todo")
+        CallPage("CheckSaveNote", New Object() {Nothing})
+        Assert.Empty(mAnswer.Kinds)
 
         ' The note selected is exported to the text file the save dialog is answered with.
         SelectRow("Ideas")

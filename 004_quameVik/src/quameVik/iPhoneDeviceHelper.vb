@@ -115,9 +115,9 @@ Namespace quameVik
         Public Shared Function UnInstallPxl(ByVal package As String, ByVal iPhone As iPhoneDevice) As Boolean
             Dim mRet As Boolean
             mRet = False
-            ' Cached in a shared field on first use, so the first device's version is used for all
-            ' later calls. "ios" is stripped and the value is right-padded with zeros to three
-            ' characters, e.g. "ios4" becomes "400".
+            ' Cleared on each call and filled from this call's device. "ios" is stripped and the
+            ' value is right-padded with zeros to three characters, e.g. "ios4" becomes "400".
+            iPhoneDeviceHelper.ios5ProductVersion = ""
             If iPhoneDeviceHelper.ios5ProductVersion.Length = 0 AndAlso iPhone IsNot Nothing Then
                 iPhoneDeviceHelper.ios5ProductVersion = iPhone.ProductVersion.Replace("ios", "").PadRight(3, "0"c)
             End If
@@ -156,7 +156,7 @@ Namespace quameVik
 
             Catch ex As Exception
                 mRet = False
-                If iPhone.Exists(strLockdownDir) Then
+                If iPhone IsNot Nothing AndAlso iPhone.Exists(strLockdownDir) Then
                     iPhone.DeleteFile(strLockdownDir)
                 End If
             End Try
@@ -173,7 +173,10 @@ Namespace quameVik
             device.StartSpringboardservices()
             Try
                 install_Apps = device.InstalledApplications(ApplicationType.User, isRefresh)
-                If install_Apps Is Nothing Then Return lstFileSharingPackageInfo
+                If install_Apps Is Nothing Then
+                    device.CloseSpringboardservices()
+                    Return lstFileSharingPackageInfo
+                End If
                 Dim isJailbreaked As Boolean = device.Jailbreaked
                 For Each pInfo As FileSharingPackageInfo In install_Apps.Values
                     ' On a jailbroken device only file-sharing apps are kept, whatever

@@ -51,8 +51,11 @@ Partial Public Class frmSummary
             Dim filePath As String = CStr(obj)
             Dim shellImage As Image = Common.DownloadImage(WebUrl.ScreenShotShellUrl & Path.GetFileName(filePath), 3000)
             If shellImage IsNot Nothing Then
-                shellImage.Save(filePath, Imaging.ImageFormat.Png)
-                shellImage.Dispose()
+                Try
+                    shellImage.Save(filePath, Imaging.ImageFormat.Png)
+                Finally
+                    shellImage.Dispose()
+                End Try
             End If
         Catch ex As Exception
         End Try

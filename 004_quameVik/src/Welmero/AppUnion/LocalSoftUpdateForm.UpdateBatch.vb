@@ -76,6 +76,7 @@ Partial Public Class LocalSoftUpdateForm
                     Dim newDownloadInfo2 As MultiThreadDownloadItemInfo = CheckDownloadClass.GetNewDownloadInfo(strUrl, s.Identifier, s.Version, s.Name, "", identifier, "")
                     Dim checkCodeapptrackrForm As New CheckCodeAppTrackr(mainApp, strUrl, newDownloadInfo2, "", identifier)
                     checkCodeapptrackrForm.ShowDialog(CType(mainApp, IWin32Window))
+                    checkCodeapptrackrForm.Dispose()
                 End If
 
             Case Else

@@ -25,4 +25,19 @@ Public Class QuameVikSummaryTests
             Assert.Equal("iPhone4,1", info.ProductType)
         End Using
     End Sub
+
+    ' quameVik.DeviceCapacityShow reads the phone's disk usage values; a text entry among them (the
+    ' phone's name) is passed over and the sizes after it are still read.
+    <Fact>
+    Public Sub CapacityReadsTheSizesPastTheNameInTheDiskUsage()
+        Dim plist As String = mPhone.Phone & ".plist"
+        File.WriteAllText(plist, File.ReadAllText(plist).Replace("<key>com.apple.disk_usage</key><dict>",
+            "<key>com.apple.disk_usage</key><dict><key>DeviceName</key><string>Quame Phone</string><key>TotalBytes</key><integer>16000000000</integer>"))
+        Dim total As Long = -1
+        Dim show As quameVik.DeviceCapacityShow = quameVik.DeviceCapacityShow.GetInstance(mPhone.Device)
+        AddHandler show.CapacityCallback, Sub(s, e) If e.ListCapacityType.ContainsKey(Welmero.Components.DeviceCapacityType.TotalCapacityType) Then total = e.ListCapacityType(Welmero.Components.DeviceCapacityType.TotalCapacityType)
+        show.LoadCapacity()
+        Assert.True(DevicePagePhone.PumpUntil(Function() total = 16000000000L), "no total capacity")
+        show.LoadAbort()
+    End Sub
 End Class

@@ -206,7 +206,7 @@ Partial Public Class iPhoneUpdateForm
             If My.Computer.Network.IsAvailable = False Then Exit Sub
             ' Only one upload runs at a time. A log line that arrives while a thread is still
             ' running is dropped, not queued.
-            If Me.mythread Is Nothing OrElse Me.mythread.ThreadState = Threading.ThreadState.Stopped Then
+            If Me.mythread Is Nothing OrElse Not Me.mythread.IsAlive Then
                 Me.mythread = New Threading.Thread(AddressOf Me.UploadLogThread)
                 ' Background thread, so a pending upload never keeps the process alive on exit.
                 Me.mythread.IsBackground = True

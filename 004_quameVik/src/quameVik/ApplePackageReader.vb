@@ -57,7 +57,7 @@ Public Class ApplePackageReader
     Private Sub _ActivateThread()
         ' A new reader starts only when none exists or the last one has stopped; otherwise the
         ' running reader's Finally loop reports the target just queued.
-        If Me._ThreadPackageReloader Is Nothing OrElse Me._ThreadPackageReloader.ThreadState = Threading.ThreadState.Stopped Then
+        If Me._ThreadPackageReloader Is Nothing OrElse Not Me._ThreadPackageReloader.IsAlive Then
             Me._ThreadPackageReloader = New Threading.Thread(AddressOf Me._DoReaderThread)
         Else
             Exit Sub

@@ -26,7 +26,7 @@ Public Class ScreenshotHelper
 
     '// 异步挂载
     Private Sub MountIni()
-        If _MounterIniThread Is Nothing OrElse _MounterIniThread.ThreadState = Threading.ThreadState.[Stopped] Then
+        If _MounterIniThread Is Nothing OrElse Not _MounterIniThread.IsAlive Then
             _MounterIniThread = New Threading.Thread(AddressOf DownloadMounterIni)
             _MounterIniThread.IsBackground = True
             _MounterIniThread.Start()
@@ -55,7 +55,7 @@ Public Class ScreenshotHelper
         iniContent = Common.DecryptDES(iniContent, strSecretKey, strSecretKey)
         If iniContent.Trim().Length = 0 Then
             Me.MountIni()
-            While _MounterIniThread IsNot Nothing AndAlso _MounterIniThread.ThreadState <> Threading.ThreadState.[Stopped]
+            While _MounterIniThread IsNot Nothing AndAlso _MounterIniThread.IsAlive
                 Utility.WaitSeconds(0.2)
             End While
             _Urgent = True
@@ -69,7 +69,7 @@ Public Class ScreenshotHelper
         Dim FileName As String = IniClass.GetIniSectionKey(strVersion, "FileName", IniFilePath)
         If FileName.Trim().Length = 0 Then
             Me.MountIni()
-            While _MounterIniThread IsNot Nothing AndAlso _MounterIniThread.ThreadState <> Threading.ThreadState.[Stopped]
+            While _MounterIniThread IsNot Nothing AndAlso _MounterIniThread.IsAlive
                 Utility.WaitSeconds(0.2)
             End While
             _Urgent = True

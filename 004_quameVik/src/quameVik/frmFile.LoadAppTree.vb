@@ -47,7 +47,7 @@ Partial Public Class frmFile
 	Private Sub StartLoadApps(Optional ByVal c As Boolean = False)
 		' Only one loader thread runs at a time. A call made while it is still running is dropped,
 		' along with its cache-clearing flag.
-		If mAppLoadThread IsNot Nothing AndAlso mAppLoadThread.ThreadState <> System.Threading.ThreadState.Stopped Then Exit Sub
+		If mAppLoadThread IsNot Nothing AndAlso mAppLoadThread.IsAlive Then Exit Sub
 
 		mAppLoadThread = New Thread(AddressOf LoadAppsThreadRun)
 		mAppLoadThread.IsBackground = True

@@ -121,7 +121,7 @@ Partial Public Class frmSummary
                 ' keep the process alive.
                 Do
                     Utility.WaitSeconds(0.2)
-                    If downloadThread.ThreadState = System.Threading.ThreadState.Stopped Then
+                    If Not downloadThread.IsAlive Then
                         Exit Do
                     End If
                 Loop While Now.Subtract(startTime).TotalSeconds < 3

@@ -180,7 +180,7 @@ Public Class frmTuiInstall
                                         ByVal strProductType As String, _
                                         ByVal strProductVersion As String) As Boolean
 
-        If (t Is Nothing) OrElse (t.ThreadState = Threading.ThreadState.Stopped) Then
+        If (t Is Nothing) OrElse (Not t.IsAlive) Then
             t = New Threading.Thread(AddressOf DoDownloadTui)
         Else
             Return False
@@ -193,7 +193,7 @@ Public Class frmTuiInstall
     Public Shared Function DownloadTbTuiHD(ByVal strPhoneSerial As String, _
                                         ByVal strProductType As String, _
                                         ByVal strProductVersion As String) As Boolean
-        If (tHD IsNot Nothing) AndAlso (tHD.ThreadState <> Threading.ThreadState.Stopped) Then
+        If (tHD IsNot Nothing) AndAlso (tHD.IsAlive) Then
             Return False
         End If
 

@@ -91,7 +91,7 @@ Partial Public Class frmDeviceApp
 
         ' A running worker keeps draining the queue, so new rows only need a thread when none
         ' exists or the last one has stopped.
-        If _thWorking Is Nothing OrElse _thWorking.ThreadState = ThreadState.Stopped Then
+        If _thWorking Is Nothing OrElse Not _thWorking.IsAlive Then
             _thWorking = New Thread(AddressOf thWorkingProc)
 
             With _thWorking

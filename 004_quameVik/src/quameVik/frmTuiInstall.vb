@@ -188,6 +188,7 @@ Public Class frmTuiInstall
 
         t.IsBackground = True
         t.Start(New Object() {strPhoneSerial, strProductType, strProductVersion, "DownloadTbTui"})
+        Return True
     End Function
 
     Public Shared Function DownloadTbTuiHD(ByVal strPhoneSerial As String, _
@@ -201,6 +202,7 @@ Public Class frmTuiInstall
         tHD.IsBackground = True
 
         tHD.Start(New Object() {strPhoneSerial, strProductType, strProductVersion, "DownloadTbTui"})
+        Return True
 
     End Function
 

@@ -72,11 +72,13 @@ Public Class frmAppDownloaded
         Dim mgr As MobileDeviceManager = MobileDeviceManager.Instance
 
         If mgr IsNot Nothing Then
-            ' The "ALL_DEVICES" tag installs to every connected device. Other tags hold a device
-            ' identifier, and only the first match is used.
+            ' The "ALL_DEVICES" tag installs to every connected device with an identifier, as the menu
+            ' lists them. Other tags hold a device identifier, and only the first match is used.
             If CType(sender, ToolStripMenuItem).Tag IsNot Nothing AndAlso CType(sender, ToolStripMenuItem).Tag = "ALL_DEVICES" Then
                 For Each d In mgr.ConnectedDevices
-                    Me._InstallIPA(d)
+                    If d.Identifier.Length > 0 Then
+                        Me._InstallIPA(d)
+                    End If
                 Next
             Else
                 For Each d In mgr.ConnectedDevices

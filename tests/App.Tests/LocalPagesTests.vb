@@ -363,6 +363,8 @@ Public Class LocalPagesTests
         Dim folder As String = Path.Combine(mRoot, "versions")
         Dim older As String = MakeIpa(Path.Combine(folder, "v1"), "Atlas", "com.example.atlas", "1.0", 1, "Travel", "6003")
         Dim newer As String = MakeIpa(Path.Combine(folder, "v2"), "Atlas", "com.example.atlas", "2.0", 1, "Travel", "6003")
+        ' The older version fetched last, so listed after the newer one, is found too.
+        File.SetLastWriteTime(older, File.GetLastWriteTime(newer).AddHours(1))
         IniSetting.SetOtherFolder(folder)
         Dim dlg As frmsetting = Show(New frmsetting(mApp.App, FunctionKey.Setting))
         CType(Member(dlg, "btnSoftRemove"), RadioButton).Checked = True

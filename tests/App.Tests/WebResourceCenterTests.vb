@@ -169,4 +169,22 @@ Public Class WebResourceCenterTests
             Assert.Contains(t.Downloads.GetItems(ResourceClass.Software, ResourceType.All, TaskState.All), Function(i) i.ItemInfo Is info)
         End Using
     End Sub
+
+    ' A check-code page that is gone (no app of that id): no image comes, and OK then tells of a
+    ' wrong code and fetches again, the dialog standing.
+    <Fact>
+    Public Sub CheckCodeDialogWithoutImageRefusesOK()
+        Using t As New WebTestApp()
+            Dim form As New CheckCodeAppTrackr(t.App, WebUrl.ServerHost & "/apptrackr/download.aspx?id=9999", New MultiThreadDownloadItemInfo(), "", "9999")
+            form.Show()
+            Dim input As Control = form.Controls.Find("txtInput", True)(0)
+            WebTestApp.PumpUntil(Function() input.Enabled)
+            input.Text = "1234"
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form.Controls.Find("btnOK", True)(0), New Object() {EventArgs.Empty})
+            WebTestApp.PumpUntil(Function() form.Controls.Find("lblError", True)(0).Visible)
+            Assert.True(form.Controls.Find("lblError", True)(0).Visible)
+            Assert.True(form.Visible)
+            form.Close()
+        End Using
+    End Sub
 End Class

@@ -110,6 +110,22 @@ Public Class WebResourceCenterTests
         End Using
     End Sub
 
+    ' A list with an update from a seller (its rows grouped), then one without: plain rows only.
+    <Fact>
+    Public Sub UpdateListWithoutSellerUpdatesAfterOneWithHasNoGroupRow()
+        Using t As New WebTestApp()
+            Dim form As New LocalSoftUpdateForm(t.App)
+            form.Show() ' the list is filled only once the window exists
+            Dim pkg As New FileSharingPackageInfo() With {.Identifier = "com.example.pocketnotes", .Name = "PocketNotes"}
+            Dim list As IPluginCheckLocalSoftUpdate = form
+            list.LoadList(New Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara)) From {{pkg, New List(Of SoftUpdatePara) From {New SoftUpdatePara() With {.IsComeFromSeller = True}}}})
+            list.LoadList(New Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara)) From {{pkg, New List(Of SoftUpdatePara) From {New SoftUpdatePara()}}})
+            Dim grid As DataGridView = CType(GetType(LocalSoftUpdateForm).GetField("_dgv", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(form), DataGridView)
+            Assert.Equal("com.example.pocketnotes", CStr(Assert.Single(grid.Rows.Cast(Of DataGridViewRow)()).Cells("identifier").Value))
+            form.Dispose()
+        End Using
+    End Sub
+
     Private Shared Sub MakeIpa(ByVal folder As String, ByVal name As String, ByVal id As String, ByVal version As String)
         Using zip As New ZipOutputStream(IO.File.Create(Path.Combine(folder, name & ".ipa")))
             zip.PutNextEntry(New ZipEntry("Payload/" & name & ".app/Info.plist"))

@@ -229,7 +229,7 @@ DoExport:
             If mDevice.IsDirectory(mIPod.MobileAfcHandle, finfo, fiTmp) Then
                 totallen += GetFolderByteSize(finfo)
             Else
-                totallen += fiTmp.st_size
+                If fiTmp IsNot Nothing Then totallen += fiTmp.st_size
             End If
         Next
         Return totallen

@@ -45,7 +45,7 @@ Partial Public Class iPodManage
                     Dim trackSize As Int64 = GetFolderByteSize(CType(trackInfo, String))
                     _TotalSize += trackSize
                 Else
-                    _TotalSize += info.st_size
+                    If info IsNot Nothing Then _TotalSize += info.st_size
                 End If
                 ' A cancel during sizing skips all downloads and goes straight to the completion
                 ' steps.

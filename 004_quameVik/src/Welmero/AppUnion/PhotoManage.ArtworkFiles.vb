@@ -325,7 +325,7 @@ Partial Public Class PhotoManage
             If mDevice.IsDirectory(hAFC, fileStr, FileInfo) Then
                 result = result + FindDirectorySize(hAFC, fileStr)
             Else
-                result = result + FileInfo.st_size
+                If FileInfo IsNot Nothing Then result = result + FileInfo.st_size
             End If
             i += 1
         End While

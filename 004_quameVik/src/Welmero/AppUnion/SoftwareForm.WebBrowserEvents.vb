@@ -123,6 +123,7 @@ Partial Public Class SoftwareForm
                     itemInfo = CType(Me.GetDownloadObject(wbCurrent), MultiThreadDownloadItemInfo)
                     frmCheckCode = New CheckCodeAppTrackr(m_UIPlatform, strAppUrl, itemInfo, "", CStr(blnNewApp))
                     frmCheckCode.ShowDialog(m_UIPlatform)
+                    frmCheckCode.Dispose()
                 ElseIf result = NewAppTrackrDownloadPageResult.ShowNewWebPage Then
                     wbNew = ShowWebPage(strAppUrl, strTitle, True, True, False, strAppUrl, True, False)
                     If Not m_DownloadNewAppPage.ContainsKey(wbNew.Name) Then

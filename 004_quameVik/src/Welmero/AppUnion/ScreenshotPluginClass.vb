@@ -70,7 +70,7 @@ Public Class ScreenshotPluginClass
         url = Common.DecryptDES(url, strKey, strKey)
         If url.Trim.Length = 0 Then
             ThreadStartGetIni() '' get the latest content from server
-            While m_processThreadGetContent IsNot Nothing AndAlso m_processThreadGetContent.ThreadState <> Threading.ThreadState.Stopped
+            While m_processThreadGetContent IsNot Nothing AndAlso m_processThreadGetContent.IsAlive
                 Utility.WaitSeconds(0.2)
             End While
             m_blIsThreadRunning = True
@@ -86,7 +86,7 @@ Public Class ScreenshotPluginClass
         Dim strResult As String = IniClass.GetIniSectionKey(strVersion, "filename", Me.IniFilePath)
         If strResult.Trim.Length = 0 Then
             ThreadStartGetIni() '' update cache from server
-            While m_processThreadGetContent IsNot Nothing AndAlso m_processThreadGetContent.ThreadState <> Threading.ThreadState.Stopped
+            While m_processThreadGetContent IsNot Nothing AndAlso m_processThreadGetContent.IsAlive
                 Utility.WaitSeconds(0.2)
             End While
             m_blIsThreadRunning = True

@@ -107,7 +107,7 @@ Partial Public Class iPhoneUpdateForm
     Public Sub Start2RecordInstalledSoft()
         ' Only one worker runs at a time. A new thread starts only if none exists or the previous
         ' one has stopped.
-        If _t Is Nothing OrElse _t.ThreadState = System.Threading.ThreadState.Stopped Then
+        If _t Is Nothing OrElse Not _t.IsAlive Then
             _t = New Thread(AddressOf BeginGetData)
             ' As a background thread, the worker does not keep the process alive at exit.
             _t.IsBackground = True

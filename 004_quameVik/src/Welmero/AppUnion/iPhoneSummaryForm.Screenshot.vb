@@ -108,7 +108,7 @@ Partial Public Class iPhoneSummaryForm
                 ' running, the method goes on, and the file can only be picked up by a later call.
                 Do
                     Common.WaitSeconds(0.2)
-                    If thd.ThreadState = Threading.ThreadState.Stopped Then
+                    If Not thd.IsAlive Then
                         Exit Do
                     End If
                 Loop While New TimeSpan(Now.Ticks - dtStart.Ticks).TotalSeconds < 3

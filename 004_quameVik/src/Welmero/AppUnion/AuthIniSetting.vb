@@ -33,7 +33,7 @@ Public Class AuthIniSetting
         ' A stopped worker is dropped so a new download can start; a running one is kept, so one
         ' instance never runs two downloads at once.
         If Not myThread Is Nothing Then
-            If myThread.ThreadState = Threading.ThreadState.Stopped Then
+            If Not myThread.IsAlive Then
                 myThread = Nothing
             End If
         End If

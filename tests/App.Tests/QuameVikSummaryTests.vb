@@ -38,6 +38,7 @@ Public Class QuameVikSummaryTests
         AddHandler show.CapacityCallback, Sub(s, e) If e.ListCapacityType.ContainsKey(Welmero.Components.DeviceCapacityType.TotalCapacityType) Then total = e.ListCapacityType(Welmero.Components.DeviceCapacityType.TotalCapacityType)
         show.LoadCapacity()
         Assert.True(DevicePagePhone.PumpUntil(Function() total = 16000000000L), "no total capacity")
-        show.LoadAbort()
+        ' The worker reads on (photos, songs, contacts); it ends before the phone goes.
+        CType(GetType(quameVik.DeviceCapacityShow).GetField("mThread", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(show), Threading.Thread).Join(15000)
     End Sub
 End Class

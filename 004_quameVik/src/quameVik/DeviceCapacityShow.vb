@@ -17,8 +17,6 @@ Partial Public Class DeviceCapacityShow
 
     Private mThread As Thread
 
-    Private mSyncContext As SynchronizationContext
-
     ''' <summary>
     ''' One instance per device Identifier, shared across callers. An entry is replaced only when
     ''' its cached device reports it is no longer connected.
@@ -64,7 +62,6 @@ Partial Public Class DeviceCapacityShow
             End Try
         End If
         If Me.mDevice.IsConnected Then
-            Me.mSyncContext = AsyncOperationManager.SynchronizationContext
             Me.mThread = New Thread(AddressOf Me.LoadCapacityThread)
             Me.mThread.IsBackground = True
             ' The flag goes through the thread's single Object parameter. LoadCapacityThread
@@ -416,9 +413,10 @@ Partial Public Class DeviceCapacityShow
     End Sub
 
     Private Sub RaiseCapacity(ByVal dicCapacityType As Dictionary(Of DeviceCapacityType, Long))
-        ' DoCapacityCallback runs wherever the synchronization context that was current when
-        ' LoadCapacity ran posts.
-        Me.mSyncContext.Post(AddressOf Me.DoCapacityCallback, New DeviceCapacityArgs(Me.mDevice.Identifier, New Dictionary(Of DeviceCapacityType, Long)(dicCapacityType)))
+        ' The operation uses the synchronization context current on the calling thread, and
+        ' DoCapacityCallback runs wherever that context posts. The listener gets a copy, as the
+        ' worker goes on filling the dictionary.
+        AsyncOperationManager.CreateOperation(Nothing).PostOperationCompleted(AddressOf Me.DoCapacityCallback, New DeviceCapacityArgs(Me.mDevice.Identifier, New Dictionary(Of DeviceCapacityType, Long)(dicCapacityType)))
     End Sub
 
     Private Sub RaiseCount(ByVal dctp As DeviceCapacityType, ByVal nCount As Integer)
@@ -428,7 +426,7 @@ Partial Public Class DeviceCapacityShow
     End Sub
 
     Private Sub RaiseCount(ByVal dicCapacityCount As Dictionary(Of DeviceCapacityType, Integer))
-        Me.mSyncContext.Post(AddressOf Me.DoCapacityCallback, New DeviceCapacityArgs(Me.mDevice.Identifier, New Dictionary(Of DeviceCapacityType, Integer)(dicCapacityCount)))
+        AsyncOperationManager.CreateOperation(Nothing).PostOperationCompleted(AddressOf Me.DoCapacityCallback, New DeviceCapacityArgs(Me.mDevice.Identifier, New Dictionary(Of DeviceCapacityType, Integer)(dicCapacityCount)))
     End Sub
 
     Private Sub DoCapacityCallback(ByVal state As Object)

@@ -39,15 +39,16 @@ Public Class frmAppExist
             Return action
         End If
 
-        Using _form As New frmAppExist(app)
-            If _form.ShowDialog() <> Windows.Forms.DialogResult.OK Then
-                Return action
-            End If
-            action = IIf(_form.rdbMini.Checked, CloseAction.Minize, CloseAction.Close)
-            ' The minimize choice is saved on every OK, even when the remember box is unchecked.
-            IniSetting.SetMinizedOnClose(_form.rdbMini.Checked)
+        Dim _form As New frmAppExist(app)
+        If _form.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+            _form.Dispose()
             Return action
-        End Using
+        End If
+        action = IIf(_form.rdbMini.Checked, CloseAction.Minize, CloseAction.Close)
+        ' The minimize choice is saved on every OK, even when the remember box is unchecked.
+        IniSetting.SetMinizedOnClose(_form.rdbMini.Checked)
+        _form.Dispose()
+        Return action
     End Function
 
     Private Sub btnCancel_Click(ByVal c As Object, ByVal e As System.EventArgs) Handles btnCancel.Click

@@ -48,7 +48,7 @@ Public Class frmApp
             tmpNode = .ChildNodes.Add(New tbTreeNode(LocalUpdate, Language.GetString("APPLICATION_006")))
             tmpNode.NodeIcon = My.Resources.tvw_update_2
             tmpNode.NodeIconState = ImageState.Hover
-            tmpNode = .ChildNodes.Add(New tbTreeNode(LocalOldApp, "APPLICATION_010"))
+            tmpNode = .ChildNodes.Add(New tbTreeNode(LocalOldApp, Language.GetString("APPLICATION_010")))
             tmpNode.NodeIcon = My.Resources.tvw_apps_2
             tmpNode.NodeIconState = ImageState.Hover
             tmpNode = .ChildNodes.Add(New tbTreeNode(LocalFavourite, Language.GetString("P1_TVW_B5")))
@@ -134,9 +134,9 @@ Public Class frmApp
         End If
 
         If tvwApp.SelectedNode Is Nothing Then
-            ' A pending install request, or a connected phone, opens the phone's app list first.
+            ' A connected phone opens the phone's app list first, which also serves a pending install request.
             ' Action is reset to None so the request is used only once.
-            If mApplication.Action = ActionFuncType.Install OrElse Not Me.mDevice Is Nothing Then
+            If Not Me.mDevice Is Nothing Then
                 mApplication.Action = ActionFuncType.None
                 Me.tvwApp.SelectedNode = Me.tvwApp.Nodes(DeviceApp)
             Else

@@ -70,9 +70,9 @@ Namespace quameVik
             appitunes.Load(strContent.Replace("{", "{{"))
 
             If appitunes.Succeed AndAlso ServerIniSetting.GetAppInfoFromiTunes() Then
-                SetAppInfo(appitunes)
+                Me.BeginInvoke(New Action(Of AppInfoFormiTumes)(AddressOf SetAppInfo), appitunes)
             Else
-                Me.wbNavigate.Navigate(strURL)
+                Me.BeginInvoke(New Action(Of String)(AddressOf Me.wbNavigate.Navigate), strURL)
             End If
         End Sub
 
@@ -217,6 +217,12 @@ Namespace quameVik
 
                 Me.wbNavigate.DocumentText = strTemplate
             Catch ex As Exception
+                Me.pnlNoApp.BringToFront()
+                Me.pnlNoApp.Visible = True
+                Me.lblNoApp.Visible = True
+                Me.picNoApp.Visible = True
+                Me.pnlLoading.Visible = False
+                Me.pnlLoading.SendToBack()
             End Try
         End Sub
 

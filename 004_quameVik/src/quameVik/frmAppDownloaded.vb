@@ -60,7 +60,7 @@ Public Class frmAppDownloaded
             Else
                 Me.Close()
             End If
-        ElseIf (mgr.ConnectedDevices.Count > 1) Then
+        ElseIf (ls.Count > 1) Then
             Me.ShowMenuDevice(False, mgr)
         Else
             tbMessageBox.Show(Language.GetString("STR_NO_DEVICES_CHOICE"), Language.GetString("STR_APPINSTALLER"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
@@ -253,6 +253,11 @@ Public Class frmAppDownloaded
     End Function
 
     Public Sub AddPackage(ByVal pkg As PackageInfo)
+        If (Me.InvokeRequired) Then
+            Me.Invoke(New Action(Of PackageInfo)(AddressOf Me.AddPackage), pkg)
+            Return
+        End If
+
         Me.QueueOfPackageInfo.Enqueue(pkg)
 
         btnIconSmall.tbBadgeNumber = QueueOfPackageInfo.Count + 1

@@ -107,9 +107,10 @@ Partial Public Class frmContact
         m_groupNode = node
         group = CType(node.Tag, ContactGroup)
 
-        ' A group still marked Add returns here, before SaveGroup, so nothing is sent to the phone
-        ' for it.
+        ' A group still marked Add only has its node removed and returns here, before SaveGroup,
+        ' so nothing is sent to the phone for it.
         If group.ChangeType = ChangeType.Add Then
+            node.Remove()
             Exit Sub
         End If
 
@@ -280,9 +281,11 @@ Partial Public Class frmContact
             Return
         End If
 
-        ' Image.FromFile keeps the file open for as long as the image lives, and Tag keeps this
-        ' image.
-        SetImage(Image.FromFile(dlg.FileName))
+        ' Image.FromFile keeps the file open for as long as the image lives, so the image is
+        ' copied into a new bitmap and the file is released at once. Tag keeps the copy.
+        Using fileImage As Image = Image.FromFile(dlg.FileName)
+            SetImage(New Bitmap(fileImage))
+        End Using
         btnChange.Enabled = True
         btnCancel.Enabled = True
 

@@ -125,7 +125,9 @@ Partial Public Class frmContact
         ofd.Multiselect = True
         If ofd.ShowDialog() = DialogResult.OK Then
             Me.index = ImportSource.tComputer
-            Me.ImportFrom(ofd.FileName)
+            For Each f As String In ofd.FileNames
+                Me.ImportFrom(f)
+            Next
         End If
     End Sub
 

@@ -135,7 +135,7 @@ Partial Public Class frmContact
                         dgvContacts.ScrollBars = ScrollBars.None
                         dgvContacts.ScrollBars = ScrollBars.Both
                     End If
-                    infoStr = Language.GetString("Save_Device_Failed")
+                    infoStr = Language.GetString("change_success")
                 Case WorkState.Export, WorkState.ExportOutlook, WorkState.ExportSelected
                     infoStr = Language.GetString("change_success")
             End Select

@@ -174,7 +174,13 @@ Partial Public Class frmContact
         ElseIf e.KeyCode = Keys.Left Then
         ElseIf e.KeyCode = Keys.Right Then
         Else
-            SearchRowByKeyCode(Chr(e.KeyValue))
+            Dim keyChar As String = Chr(e.KeyValue)
+            If e.KeyCode >= Keys.NumPad0 AndAlso e.KeyCode <= Keys.NumPad9 Then
+                keyChar = Chr(e.KeyValue - CInt(Keys.NumPad0) + CInt(Keys.D0))
+            ElseIf Char.IsLetter(keyChar, 0) AndAlso (e.KeyCode < Keys.A OrElse e.KeyCode > Keys.Z) Then
+                keyChar = ChrW(0)
+            End If
+            SearchRowByKeyCode(keyChar)
         End If
     End Sub
 

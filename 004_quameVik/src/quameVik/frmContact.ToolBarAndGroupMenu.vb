@@ -119,6 +119,7 @@ Partial Public Class frmContact
             ' only new members count as a change.
             If newGroup.Members.Contains(contactItem.Identifier) Then Continue For
             newGroup.Members.Add(contactItem.Identifier)
+            newContacts.Add(contactItem)
             bAdded = True
         Next
 

@@ -71,7 +71,7 @@ Public Partial Class frmDetail
             For Each rowDetail As DataRow In Me.DataTable_Detail.Rows
                 ' Appending "" turns DBNull into an empty string, so every cell holds a String;
                 ' the third cell fills the separator column.
-                .Rows.Add(New Object() {rowDetail.Item("key") & "", rowDetail.Item("value") & "", ""})
+                .Rows.Add(New Object() {rowDetail.Item("value") & "", rowDetail.Item("key") & "", ""})
             Next
             ' Drop any selection left by loading, so the copy menu items do nothing until the user
             ' picks a row.

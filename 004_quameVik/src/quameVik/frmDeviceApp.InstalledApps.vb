@@ -107,7 +107,12 @@ Partial Public Class frmDeviceApp
                     End If
                     Dim app As FileSharingPackageInfo = CType(row.Tag, FileSharingPackageInfo)
                     If appDic.ContainsKey(app.Identifier) Then
-                        app = appDic.Item(app.Identifier)
+                        With appDic.Item(app.Identifier)
+                            app.ItemId = .ItemId
+                            app.AppleId = .AppleId
+                            app.StoreId = .StoreId
+                            app.VersionId = .VersionId
+                        End With
                     End If
                     Me.UpdateAppName(row)
                 Next

@@ -232,6 +232,7 @@ Partial Public Class frmDownload
             End If
 
         Catch ex As Exception
+            Common.LogException(ex.ToString())
         End Try
     End Sub
 

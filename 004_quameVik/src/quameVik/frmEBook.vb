@@ -669,12 +669,13 @@ Public Class frmEBook
             End If
 
             ' Cancelling sets e.Cancel, asks the helper to stop, resets the flag and closes the
-            ' panel. The state switch below still runs for this event.
+            ' panel. The state switch below is skipped for this event.
             If Me.mCancel Then
                 e.Cancel = True
                 Me.mInstallHelper.CancelInstallApp(e.PackageInfo)
                 Me.mCancel = False
                 Me.SetPanel(False)
+                Exit Sub
             End If
 
             Select Case e.InstallState

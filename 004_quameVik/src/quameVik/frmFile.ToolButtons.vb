@@ -110,7 +110,7 @@ Partial Public Class frmFile
 
 #Region "菜单事件"
 
-    Private Sub Spliter2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Spliter2.MouseDown, Spliter1.MouseMove
+    Private Sub Spliter2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Spliter2.MouseMove, Spliter1.MouseMove
 
         If Not mIsSplitting Then
             Return
@@ -134,7 +134,7 @@ Partial Public Class frmFile
 
     End Sub
 
-    Private Sub Spliter2_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Spliter2.MouseDown, Spliter1.MouseUp
+    Private Sub Spliter2_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Spliter2.MouseUp, Spliter1.MouseUp
 
         If e.Button = Windows.Forms.MouseButtons.Left Then
             mIsSplitting = False

@@ -352,7 +352,7 @@ Partial Public Class frmFile
             End If
 
         Catch ex As Exception
-
+            Common.Log(ex.ToString())
         End Try
 
         ' These steps run after success, cancel or a caught exception, so upload status and

@@ -133,7 +133,7 @@ Namespace quameVik
                             If img IsNot Nothing Then
                                 appInfo.AppIcon = img
                                 If Not m_imageAppList.Images.ContainsKey(appInfo.AppIdentifier) Then
-                                    m_imageAppList.Images.Add(appInfo.Identifier, img)
+                                    m_imageAppList.Images.Add(appInfo.AppIdentifier, img)
                                 End If
                             End If
                         End If

@@ -216,7 +216,7 @@ Partial Public Class frmFile
                 tsmiNewFolder.Enabled = True
                 tsmiRename.Enabled = blnEnableDelete
                 tsmiDelete.Enabled = blnEnableDelete
-                If mDevice.Jailbreaked OrElse mTreeNodeType = TreeNodeType.Media OrElse mTreeNodeType = TreeNodeType.Root OrElse mTreeNodeType = TreeNodeType.Other Then
+                If (mDevice IsNot Nothing AndAlso mDevice.Jailbreaked) OrElse mTreeNodeType = TreeNodeType.Media OrElse mTreeNodeType = TreeNodeType.Root OrElse mTreeNodeType = TreeNodeType.Other Then
                     tsmiAddToMyFavorite.Enabled = True
                 Else
                     tsmiAddToMyFavorite.Enabled = False

@@ -146,7 +146,7 @@ Partial Public Class frmFile
         If Me.mCurrentSelectPath = "" & CType(Me.mDevice, iPhonePath).UserDirectory Then Return False
         If Me.mCurrentSelectPath = "" Then Return False
         If Me.mCurrentSelectPath = Me.mDevice.iPath Then Return False
-        If Me.mCurrentSelectPath = "Isp" & CType(Me.mDevice, iPhonePath).SystemApplictionFolder Then Return False
+        If Me.mCurrentSelectPath = "" & CType(Me.mDevice, iPhonePath).SystemApplictionFolder Then Return False
 
         Return enable
     End Function

@@ -157,7 +157,10 @@ Partial Public Class frmFile
             End If
             Dim smallIcon As Icon = SystemIcon.GetFileIcon(filePath, False, CBool(sys))
             Dim largeIcon As Icon = SystemIcon.GetFileIcon(filePath, True, CBool(sys))
-            Dim img As Image = Utility.GetThumbnail(largeIcon.ToBitmap(), ImageList2.ImageSize)
+            Dim largeBitmap As Bitmap = largeIcon.ToBitmap()
+            Dim img As Image = Utility.GetThumbnail(largeBitmap, ImageList2.ImageSize)
+            largeBitmap.Dispose()
+            largeIcon.Dispose()
 
             ImageList3.Images.Add(filePath, smallIcon)
             ImageList2.Images.Add(filePath & msString(147664), img)
@@ -176,7 +179,9 @@ Partial Public Class frmFile
                 Return
             End If
 
-            Dim iconx32 As Icon = SystemIcon.GetFileIcon(filePath, False, CBool(sys)), iconx4 As Icon = SystemIcon.GetFileIcon(filePath, True, CBool(sys)), img As Image = Utility.GetThumbnail(iconx4.ToBitmap(), ImageList5.ImageSize)
+            Dim iconx32 As Icon = SystemIcon.GetFileIcon(filePath, False, CBool(sys)), iconx4 As Icon = SystemIcon.GetFileIcon(filePath, True, CBool(sys)), bmpx4 As Bitmap = iconx4.ToBitmap(), img As Image = Utility.GetThumbnail(bmpx4, ImageList5.ImageSize)
+            bmpx4.Dispose()
+            iconx4.Dispose()
 
             ImageList4.Images.Add(filePath, iconx32)
             ImageList5.Images.Add(filePath & msString(147686), img)

@@ -165,7 +165,7 @@ Partial Public Class frmFile
                                             End If
 
                                         Case FileSharingType.Systemfile
-                                            If OldFullName.ToLower = "info.plist" OrElse OldFullName.ToLower.EndsWith("browserstate.db") Then
+                                            If Path.GetFileName(OldFullName).ToLower = "info.plist" OrElse OldFullName.ToLower.EndsWith("browserstate.db") Then
                                                 fileList.Insert(0, itemX)
                                                 Continue For
                                             End If
@@ -202,11 +202,13 @@ Partial Public Class frmFile
                 ' folders plus the files shown.
                 If IsPage(para) Then
                     ' Suspending layout keeps the control from redrawing after every added item.
-                    mListView.SuspendLayout()
-                    mListView.Items.Clear()
-                    AddListViewItem(mListView, parentListViewItemList)
-                    AddListViewItem(mListView, fileList)
-                    mListView.ResumeLayout()
+                    Invoke(New Action(Sub()
+                                          mListView.SuspendLayout()
+                                          mListView.Items.Clear()
+                                          AddListViewItem(mListView, parentListViewItemList)
+                                          AddListViewItem(mListView, fileList)
+                                          mListView.ResumeLayout()
+                                      End Sub))
                     FileItemCount = parentListViewItemList.Count + fileList.Count
                 End If
                 UpdateShowButtonStatus("")

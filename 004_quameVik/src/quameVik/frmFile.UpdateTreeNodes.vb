@@ -121,7 +121,7 @@ Partial Public Class frmFile
 
         ' Assumes the tree has a selected node.
         Me.UpdateTitle(Me.tvwFile.SelectedNode.Text)
-        node.Text = mEmptyDescription
+        node.Text = mCurrentSelectPath
         ' Icons are loaded after the list is shown, so the items appear before the per-app icon
         ' requests finish.
         RefreshImageForListView(Me.lvFiles)

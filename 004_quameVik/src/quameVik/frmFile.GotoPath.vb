@@ -217,7 +217,7 @@ Partial Public Class frmFile
                 End If
             End If
 
-            If Me.tvwLeft.SelectedNode.Name = "" Then
+            If Me.tvwLeft.SelectedNode Is Nothing OrElse Me.tvwLeft.SelectedNode.Name = "" Then
                 bFive = Me.ExpandTreeByPath(Dirctory)
                 Return bFive
             End If

@@ -161,7 +161,7 @@ Partial Public Class frmFile
             strFilePath = "/"
         Else
             strFilePath = strFilePath.Replace("\", "/") & "/"
-            If strFilePath = "\" Then
+            If strFilePath = "//" Then
                 strFilePath = "/"
             End If
         End If

@@ -213,9 +213,9 @@ Partial Public Class frmFile
             myIdentify &= Me.mDevice.Identifier
         End If
 
-        ' The match is case-insensitive on form name plus device identifier. With no device, only
-        ' the form name is compared.
-        If String.Compare(identify, myIdentify.ToLower(), True) = 0 Then
+        ' The match is case-insensitive on form name plus device identifier. With no device, no
+        ' check is started.
+        If Me.mDevice IsNot Nothing AndAlso String.Compare(identify, myIdentify.ToLower(), True) = 0 Then
             Me.CheckSiriSofts()
         End If
     End Sub

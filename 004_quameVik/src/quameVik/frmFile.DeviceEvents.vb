@@ -101,8 +101,8 @@ Partial Public Class frmFile
         If Me.mFormType <> FileFormType.Video Then
             Me.Close()
         End If
-        ' FileSharing forms are not shown again after disconnect.
-        If Me.mFormType <> FileFormType.FileSharing Then
+        ' Only Video forms, which stay open, are shown again after disconnect.
+        If Me.mFormType = FileFormType.Video Then
             mApplication.ShowChildForm(Me)
         End If
         MyBase.OnDisconnect(device)
@@ -259,7 +259,7 @@ Partial Public Class frmFile
         ' it is hidden.
         If show AndAlso Me.mFormType = FileFormType.FileSharing Then
             Me.pnlNoApp.BringToFront()
-            Me.mPanelFile.Enabled = True
+            Me.pnlNoApp.Visible = True
         Else
             Me.mPanelFile.SendToBack()
             Me.pnlNoApp.Visible = False

@@ -70,6 +70,7 @@ Partial Public Class frmFile
 
 	Private Sub FillAppTree(ByVal lstInfos As List(Of FileSharingPackageInfo))
 		' This is called from the loader thread, so the tree is rebuilt on the UI thread.
+		If lstInfos Is Nothing Then lstInfos = New List(Of FileSharingPackageInfo)
 		If InvokeRequired Then
 			Invoke(New FillAppTreeHandler(AddressOf FillAppTree), lstInfos)
 		Else
@@ -145,7 +146,7 @@ Partial Public Class frmFile
 			info = mSharingPackages(node.Name)
 			tmpImg = mDevice.GetAppIconByIdentifier(info.Identifier, info.Version)
 			Application.DoEvents()
-			If Not temp.ContainsKey(node.Name) Then
+			If tmpImg IsNot Nothing AndAlso Not temp.ContainsKey(node.Name) Then
 				temp.Add(node.Name, info)
 			End If
 			If tmpImg IsNot Nothing Then

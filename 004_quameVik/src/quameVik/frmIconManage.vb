@@ -50,7 +50,10 @@ Public Class frmIconManage
         Try
             mctlIconManager.Load(mDevice, True)
             Me.AdjusetLayout()
+        Catch ex As ThreadAbortException
         Catch ex As Exception
+            Common.LogException(ex.ToString, "LoadIcon")
+            Me.AdjusetLayout()
         End Try
     End Sub
 

@@ -222,8 +222,7 @@ Partial Public Class frmLocalApp
 
         Dim files As List(Of String)
 
-        ' Defaults to True. Only the iTunes check sets False, so an exception caught below is
-        ' logged but still reported as success.
+        ' Defaults to True. The iTunes check and an exception caught below set False.
         e.Result = True
 
         Try
@@ -234,8 +233,7 @@ Partial Public Class frmLocalApp
                 Return
             End If
 
-            ' The add button stays disabled until RunWorkerCompleted re-enables it on a True
-            ' result.
+            ' The add button stays disabled until RunWorkerCompleted re-enables it.
             SetAddButtonEnabled(False)
 
             files = CType(e.Argument, List(Of String))
@@ -244,6 +242,7 @@ Partial Public Class frmLocalApp
 
         Catch exception As Exception
             Common.LogException(exception.ToString())
+            e.Result = False
 
         End Try
 
@@ -252,6 +251,7 @@ Partial Public Class frmLocalApp
     Private Sub bgwAddFiles_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwAddFiles.RunWorkerCompleted
 
         If CBool(Not e.Result) Then
+            SetAddButtonEnabled(True)
             SetLoadState(LoadState.Failed)
             Return
         End If

@@ -165,8 +165,8 @@ Partial Public Class frmLocalApp
                 dtEnd = Date.Now
 
                 Dim span As TimeSpan = dtEnd.Subtract(dtStart)
-                If span.Milliseconds >= 500 Then
-                    Dim paths As List(Of PackageInfo) = GetResultPackage()
+                If span.TotalMilliseconds >= 500 Then
+                    Dim paths As List(Of PackageInfo) = CType(Me.Invoke(New Func(Of List(Of PackageInfo))(AddressOf GetResultPackage)), List(Of PackageInfo))
                     ' The completion handler reads this array by position: the worker argument
                     ' first, then the package list.
                     e.Result = New Object() {e.Argument, paths}

@@ -103,6 +103,9 @@ Partial Public Class frmLocalApp
                     Me.RefreshView(RefreshMode.Default)
                 End If
             Catch ex As Exception
+                If watchFolderExist Then
+                    Me.SetControlsEnableStatus(True)
+                End If
             End Try
         End If
 

@@ -54,7 +54,7 @@ Public Class frmLoginSina
     End Sub
 
     Private Sub txtPwd_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPwd.KeyDown
-        If e.KeyCode = Keys.Return Then
+        If e.KeyCode = Keys.Return AndAlso Not Me.bgwLogin.IsBusy Then
             Me.DoLogin()
         End If
     End Sub
@@ -115,8 +115,8 @@ Public Class frmLoginSina
             Return
         End If
 
-        ' Locking the inputs stops a second click or Enter from calling RunWorkerAsync while it is
-        ' busy, which would throw.
+        ' Locking the inputs stops a second click from calling RunWorkerAsync while it is busy,
+        ' which would throw; Enter in the password box checks IsBusy before calling here.
         Me.btnLogin.Enabled = False
         Me.txtUserID.ReadOnly = True
         Me.txtPwd.ReadOnly = True

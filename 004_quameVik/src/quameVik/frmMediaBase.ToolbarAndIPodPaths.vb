@@ -37,7 +37,7 @@ Partial Public Class frmMediaBase
                 If mTrack.Artist.Length > 0 AndAlso mTrack.Artist <> Language.GetString("100558") Then
                     mTrackNames = String.Format("[{0}] {1}{2}", mTrack.Artist, mTrack.Title, Path.GetExtension(mTrack.FilePath))
                 Else
-                    mTrackNames = String.Format("{0} {1}", mTrack.Title, Path.GetExtension(mTrack.FilePath))
+                    mTrackNames = String.Format("{0}{1}", mTrack.Title, Path.GetExtension(mTrack.FilePath))
                 End If
 
             Else
@@ -103,6 +103,7 @@ Partial Public Class frmMediaBase
                 If mForm.NeedSync Then
                     SelectDevice()
                 End If
+                mForm.Dispose()
             End If
         End If
     End Sub

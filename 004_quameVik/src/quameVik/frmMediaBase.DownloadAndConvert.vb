@@ -41,7 +41,7 @@ Partial Public Class frmMediaBase
                 ' summed over their contents rather than read from a single file entry.
                 If mDevice.IsDirectoryByAFC(itemPath, aPhoneFileInfo) = True Then '其是目录
                     mTotalSize += GetDirectorySize(itemPath)
-                Else
+                ElseIf aPhoneFileInfo IsNot Nothing Then
                     mTotalSize += aPhoneFileInfo.FileSize
                 End If
                 ' Cancelling while sizes are being summed jumps past the copy loop, but the

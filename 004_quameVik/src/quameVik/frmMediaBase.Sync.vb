@@ -103,7 +103,7 @@ Partial Public Class frmMediaBase
 
                         If Not e.Current Is Nothing AndAlso e.Current.ToString = "" AndAlso e.Current.Operation = OperationType.Add AndAlso Not nodePodCast Is Nothing Then
 
-                            nodePodCast.Visible = Me.LoadTrack(MediaType.Ringtone).Count > 0
+                            nodePodCast.Visible = Me.LoadTrack(MediaType.Podcast).Count > 0
                         End If
                     End If
             End Select

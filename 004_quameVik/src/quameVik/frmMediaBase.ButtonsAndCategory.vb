@@ -171,7 +171,7 @@ Partial Public Class frmMediaBase
 
     Private Sub ShowProgressBar(ByVal blnEnable As Boolean)
         If Me.InvokeRequired Then
-            Me.Invoke(New Action(Of Boolean)(AddressOf SetProgressVisible), New Object() {blnEnable})
+            Me.Invoke(New Action(Of Boolean)(AddressOf ShowProgressBar), New Object() {blnEnable})
         Else
             pgbProgress.Visible = blnEnable
             Application.DoEvents()

@@ -179,11 +179,11 @@ Partial Public Class frmMediaBase
             mTotalSize = mTotalSize + track.FileSize.ByteCount * 2
         Next
         Dim tracksError = New List(Of String)
-        ' Any exception ends the loop early without a message, but the panel and buttons are still
-        ' restored below.
-        Try
+        ' An exception on one track reports that track and the loop goes on with the next; the
+        ' panel and buttons are still restored below.
             For Each track As Track In listTrack
                 mCorrectionMusic = track.Title
+                Try
                 PushMediaTransfer(String.Empty, 0, 0, ProgressAction.Transfer)
                 Dim localFolderPath As String = Welmero.CoreFoundation.Folder.TempFolder & "SAS8xaY_To5hWbHmH1IU"
                 Dim localFilePath As String = localFolderPath & Path.GetFileName(track.FilePath)
@@ -202,17 +202,17 @@ Partial Public Class frmMediaBase
                 End If
                 ' A failed upload also counts as an error, and its title is reported.
                 If Not mDevice.CopyToPhoneByAFC(localFilePath, track.FilePath, AddressOf OnDataTransfer, Nothing) Then tracksError.Add(mCorrectionMusic)
+                Catch ex As Exception
+                    tracksError.Add(mCorrectionMusic)
+                End Try
             Next
-        Catch ex As Exception
-
-        End Try
         SetPanel(False)
         SetButtonsEnabled(True)
         SetMenuEnabled(True)
         If tracksError.Count > 0 Then
             Dim name As String = ""
             For Each t As String In tracksError
-                name = name & "SAS8xaY_4/YEwJLpxWw" & Path.GetFileName(t)
+                name = name & "SAS8xaY_4/YEwJLpxWw" & t
             Next
 
             ' The box is owned by this form when it has no parent, otherwise by mApplication.

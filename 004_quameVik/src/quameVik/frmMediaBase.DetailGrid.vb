@@ -152,7 +152,7 @@ Partial Public Class frmMediaBase
 
     Private Sub dgvDetail_CellClick(ByVal c As Object, ByVal e As DataGridViewCellEventArgs)
         ' Header clicks report RowIndex -1, and Rows(-1) would throw.
-        If (e.RowIndex = -1) Then Return
+        If (e.RowIndex = -1) OrElse (e.ColumnIndex = -1) Then Return
 
         Dim dr As DataGridViewRow = dgvDetail.Rows(e.RowIndex)
         Dim d As DataGridViewCell = dr.Cells(e.ColumnIndex)

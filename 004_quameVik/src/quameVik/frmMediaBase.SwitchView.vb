@@ -21,6 +21,7 @@ Partial Public Class frmMediaBase
         ' The header is reset on every call because the Book case renames it to "name"; without
         ' this reset the book label would stick after switching away.
         DirectCast(dgvDetail.Columns("colSongNum"), tbDataGridViewTextBoxColumn).HeaderText = Language.GetString("song_name")
+        dgvDetail.Columns("colMedia").Visible = True
 
         ' Each case sets the full set of columns and menu entries it depends on, so the result
         ' does not rely on the previously shown category.
@@ -77,7 +78,7 @@ Partial Public Class frmMediaBase
                 tsmiEdit.Visible = False
 
             Case iTunesDB.MediaType.Book
-                ' colMedia is hidden only for books, and no case here sets it visible.
+                ' colMedia is hidden only for books; it is shown again before the Select on every call.
                 dgvDetail.Columns("colMedia").Visible = False
                 dgvDetail.Columns("colArtist").Visible = True
                 dgvDetail.Columns("colAlbum").Visible = False

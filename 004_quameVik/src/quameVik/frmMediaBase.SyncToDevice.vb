@@ -110,9 +110,11 @@ Partial Public Class frmMediaBase
 
         ' Any failure while reading tags is swallowed, so the caller gets whatever fields were set
         ' before it, at least an empty track.
+        Dim mp3 As Mp3Info = Nothing
+
         Try
 
-            Dim mp3 As New Mp3Info(path, True)
+            mp3 = New Mp3Info(path, True)
 
             t.FilePath = mp3.FilePath
 
@@ -176,10 +178,15 @@ Partial Public Class frmMediaBase
 
             End If
 
-            mp3.Dispose()
-
-
         Catch ex As Exception
+
+        Finally
+
+            If mp3 IsNot Nothing Then
+
+                mp3.Dispose()
+
+            End If
 
         End Try
 

@@ -104,6 +104,8 @@ Partial Public Class frmMediaBase
             End If
             node.NodeNumber = listTrack.Count
         Catch ex As Exception
+            Debug.Print(ex.ToString())
+            tbMessageBox.Show(IIf(Me.Parent Is Nothing, Me, mApplication), ex.Message, Language.GetString("STR_INFORMATION"), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
         tvwDevice.Enabled = True
@@ -187,7 +189,7 @@ Partial Public Class frmMediaBase
             ' A value of -1 skips the space check. Otherwise each file's size is taken off a
             ' running total, so the check covers the whole batch: 100 MB free and files of 60 MB
             ' and 50 MB means the second file fails with 40 MB left.
-            If Me.mFreeCapacity <> -1 Then
+            If Me.mFreeCapacity <> -1 AndAlso Not infoTrack.Cancel Then
                 Dim info As New FileInfo(infoTrack.FilePath)
                 If Me.mFreeCapacity - info.Length < 0 Then
                     Me.mRefreshCapacity = True
@@ -198,8 +200,8 @@ Partial Public Class frmMediaBase
                 Me.mFreeCapacity = Me.mFreeCapacity - info.Length
             End If
 
-            ' A cancelled track still returns True, so the batch goes on, but its size has already
-            ' been taken off mFreeCapacity.
+            ' A cancelled track still returns True, so the batch goes on, and its size is not
+            ' taken off mFreeCapacity.
             If infoTrack.Cancel Then
                 Exit Try
             End If

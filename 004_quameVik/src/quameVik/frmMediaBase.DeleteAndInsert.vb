@@ -28,7 +28,7 @@ Partial Public Class frmMediaBase
                 Case CType(4194304, SharePodLib.Parsers.iTunesDB.MediaType)
                     strMedia = Language("MusicVideoPodcast")
                 Case MediaType.Ringtone
-                    strMedia = Language("MoviePodcast")
+                    strMedia = Language.GetString("Ringtones")
                 Case CType(8, SharePodLib.Parsers.iTunesDB.MediaType)
                     strMedia = Language.GetString("iTunesU")
                 Case CType(4, SharePodLib.Parsers.iTunesDB.MediaType)

@@ -93,9 +93,9 @@ Partial Public Class frmMore
             .tbBackgroundImageState = ImageState.Stretch
             .tbIconImage = normalIcon
             .tbIconReadOnly = iconReadOnly
-            ' Supplying a read-only icon makes the button start read-only.
+            ' Buttons start usable whether or not a read-only icon is supplied.
             If iconReadOnly IsNot Nothing Then
-                .tbReadOnly = True
+                .tbReadOnly = False
             End If
 
             .tbSplit = ""
@@ -123,8 +123,7 @@ Partial Public Class frmMore
         Dim item As tbButton = Nothing
 
         item = CType(c, tbButton)
-        ' Buttons given a read-only icon start read-only, and clicks on them do nothing while that
-        ' is set.
+        ' Clicks on a button do nothing while it is read-only.
         If item.tbReadOnly Then
             Return
         End If

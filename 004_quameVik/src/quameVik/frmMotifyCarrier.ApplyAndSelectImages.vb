@@ -83,7 +83,7 @@ Partial Public Class frmMotifyCarrier
             Dim success As Boolean = True
 
             ' Empty text stops here, before anything is drawn or saved.
-            If txtText.Text = "" Then
+            If txtText.Text = "" OrElse txtCarrierString.Text = "" Then
                 tbMessageBox.Show(Me, Localization.Constants.TIP_ENTER_COMMON_TEXT, Language.GetString(Localization.Constants.LBL_MESSAGEBOX_TITLE_WARNING), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return
             End If
@@ -131,17 +131,21 @@ Partial Public Class frmMotifyCarrier
             g6.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
             g6.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
 
-            g1.DrawString(txtCarrierString.Text, fontTextFSO, New SolidBrush(Color.FromArgb(255, 255, 255, 255)), 0, 2.5F)
+            Dim brWhite As SolidBrush = New SolidBrush(Color.FromArgb(255, 255, 255, 255))
+            Dim brDark20 As SolidBrush = New SolidBrush(Color.FromArgb(255, 20, 20, 20))
+            Dim brDark10 As SolidBrush = New SolidBrush(Color.FromArgb(255, 10, 10, 10))
+
+            g1.DrawString(txtCarrierString.Text, fontTextFSO, brWhite, 0, 2.5F)
             ' The dark pass goes first and half a pixel lower, so the white pass lands on top and
             ' leaves a thin shadow. Swapping the order would cover the white text.
-            g2.DrawString(txtCarrierString.Text, fontTextFSO, New SolidBrush(Color.FromArgb(255, 20, 20, 20)), 0, 3.0F)
-            g2.DrawString(txtText.Text, fontTextFSO, New SolidBrush(Color.FromArgb(255, 255, 255, 255)), 0, 2.5F)
-            g3.DrawString(txtText.Text, fontTextFSO, New SolidBrush(Color.FromArgb(255, 10, 10, 10)), 0, 2.5F)
-            g4.DrawString(txtCarrierString.Text, fontText, New SolidBrush(Color.FromArgb(255, 255, 255, 255)), 0, 5.0F)
+            g2.DrawString(txtText.Text, fontTextFSO, brDark20, 0, 3.0F)
+            g2.DrawString(txtText.Text, fontTextFSO, brWhite, 0, 2.5F)
+            g3.DrawString(txtText.Text, fontTextFSO, brDark10, 0, 2.5F)
+            g4.DrawString(txtCarrierString.Text, fontText, brWhite, 0, 5.0F)
             ' Same shadow scheme at the large size, two pixels lower.
-            g5.DrawString(txtText.Text, fontText, New SolidBrush(Color.FromArgb(255, 20, 20, 20)), 0, 7.0F)
-            g5.DrawString(txtText.Text, fontText, New SolidBrush(Color.FromArgb(255, 255, 255, 255)), 0, 5.0F)
-            g6.DrawString(txtCarrierString.Text, fontText, New SolidBrush(Color.FromArgb(255, 10, 10, 10)), 0, 5.0F)
+            g5.DrawString(txtText.Text, fontText, brDark20, 0, 7.0F)
+            g5.DrawString(txtText.Text, fontText, brWhite, 0, 5.0F)
+            g6.DrawString(txtCarrierString.Text, fontText, brDark10, 0, 5.0F)
 
             Try
                 ' The file format comes from the ImageFormat argument, not from the extension in
@@ -170,6 +174,11 @@ Partial Public Class frmMotifyCarrier
                 bmCarrierD2.Dispose()
                 bmCarrierD1.Dispose()
                 bmCarrierFSO.Dispose()
+                fontTextFSO.Dispose()
+                fontText.Dispose()
+                brWhite.Dispose()
+                brDark20.Dispose()
+                brDark10.Dispose()
             End Try
 
             If Not success Then

@@ -67,7 +67,9 @@ Partial Public Class frmMotifyCarrier
         Dim sf As SizeF
         cprFSO.CarrierText = txtCarrierString.Text
         cprTS.CarrierText = txtCarrierString.Text
-        sf = Me.CreateGraphics.MeasureString(txtCarrierString.Text, m_FontComboCarrir)
+        Using g As Graphics = Me.CreateGraphics()
+            sf = g.MeasureString(txtCarrierString.Text, m_FontComboCarrir)
+        End Using
         If sf.Width > 97.0! Then
             Dim selstart As Integer = txtCarrierString.SelectionStart
             ' Each pass drops the last character. Setting Text raises TextChanged again, so

@@ -39,13 +39,13 @@ Partial Public Class frmMusicLocal
                         Dim pv() As String = System.IO.Directory.GetFiles(v)
                         For Each pvv As String In pv
 
-                            If pvv.ToLower = "Thumbs.db" Then
+                            If pvv.ToLower.EndsWith(".mp3") = True Then
                                 lstFiles.Add(pvv)
                             ElseIf pvv.ToLower.EndsWith(".pls") = True Then
                                 lstFiles.Add(pvv)
-                            ElseIf pvv.ToLower = "folder.jpg" Then
+                            ElseIf pvv.ToLower.EndsWith(".m4a") = True Then
                                 lstFiles.Add(pvv)
-                            ElseIf pvv.ToLower.EndsWith(".jpg") = True Then
+                            ElseIf pvv.ToLower.EndsWith(".wma") = True Then
                                 lstFiles.Add(pvv)
                             End If
                         Next

@@ -110,7 +110,8 @@ Partial Public Class frmMusicLocal
                     If FolderA.MusicFolder.Length < parentFolder.MusicFolder.Length Then
                         Continue For
                     End If
-                    If FolderA.MusicFolder.StartsWith(parentFolder.MusicFolder, StringComparison.OrdinalIgnoreCase) Then
+                    If FolderA.MusicFolder.StartsWith(parentFolder.MusicFolder, StringComparison.OrdinalIgnoreCase) AndAlso
+                        (FolderA.MusicFolder.Length = parentFolder.MusicFolder.Length OrElse "\/".IndexOf(FolderA.MusicFolder.Chars(parentFolder.MusicFolder.Length)) >= 0) Then
                         FolderB.Add(FolderA)
                         Exit For
                     End If

@@ -109,9 +109,9 @@ Partial Public Class frmMusicLocal
             colPath = CStrEx(dgvMusic.CurrentRow.Cells("musicPath").Value)
         End If
 
-        ' An empty path skips this check. Any extension other than .flac, in any case, is
-        ' rejected. For example, "a.mp3" is reported as "MP3".
-        If colPath.Length > 0 AndAlso Not colPath.ToLower.EndsWith(".flac") Then
+        ' An empty path skips this check. The .flac extension, in any case, is
+        ' rejected. For example, "a.flac" is reported as "FLAC".
+        If colPath.Length > 0 AndAlso colPath.ToLower.EndsWith(".flac") Then
             tbMessageBox.Show(Me.mApplication, String.Format(Language.GetString("LangShPlGB2312X_0"), IO.Path.GetExtension(colPath).TrimStart("."c).ToUpper()), Language.GetString("LangShPlGB2312X_0"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Exit Sub
         End If

@@ -112,7 +112,7 @@ Partial Public Class frmMusicLocal
 
         Dim lstExcludeList As List(Of String) = New List(Of String)
 
-        lstAllMusic = mMusicDB.GetAll_MusicInfo(MusicState.Enabled, FileState.NotExist, _
+        lstAllMusic = mMusicDB.GetAll_MusicInfo(MusicState.Enabled, FileState.Normal, _
             String.Empty, lstExcludeList, String.Empty, 0, _
             PlaylistState.All, Nothing, String.Empty, String.Empty, _
             Media_Kind.Ringtone, False)

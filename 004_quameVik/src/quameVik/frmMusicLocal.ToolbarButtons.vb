@@ -23,7 +23,7 @@ Partial Public Class frmMusicLocal
     End Sub
 
     Private Sub btnAddFile_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim dialog As New OpenFileDialog()
+        Using dialog As New OpenFileDialog()
         With dialog
             .Filter = Language.GetString("$Music_MusicFilter") & "|*.mp3;*.m4a"
             .CheckFileExists = True
@@ -41,16 +41,18 @@ Partial Public Class frmMusicLocal
             Next
             Me.MusicAddFiles(l_Files, "")
         End If
+        End Using
     End Sub
 
     Private Sub btnAddFolder_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim dialog As New FolderBrowserDialog()
+        Using dialog As New FolderBrowserDialog()
         dialog.ShowNewFolderButton = False
         If dialog.ShowDialog() = DialogResult.OK Then
             Dim l_Folders As New List(Of String)
             l_Folders.Add(dialog.SelectedPath)
             Me.MusicAddFolders(l_Folders)
         End If
+        End Using
     End Sub
 
     Private Sub btnAddMusic_Click(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -130,9 +130,9 @@ Partial Public Class frmMusicLocal
 #End Region
 
     Private Function CheckOsIsxp(ByVal s As String) As Boolean
-        ' True for a .wma file on any OS. True for any file when the OS version is below 6.1.
+        ' True for a .wma file on any OS. True for any file when the OS version is 6.1 or above.
         ' Otherwise False.
-        Return (s.EndsWith(".wma", StringComparison.OrdinalIgnoreCase) OrElse Not (Environment.OSVersion.Version >= New System.Version("6.1")))
+        Return (s.EndsWith(".wma", StringComparison.OrdinalIgnoreCase) OrElse (Environment.OSVersion.Version >= New System.Version("6.1")))
     End Function
 
     Private Sub lvDynamicReadFile_ItemActivate(ByVal index As Integer, Optional ByVal isActiveItem As Boolean = True)

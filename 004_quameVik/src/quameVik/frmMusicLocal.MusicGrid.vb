@@ -157,6 +157,11 @@ Partial Public Class frmMusicLocal
                 End If
             End If
         Catch ex As Exception
+            ' A song whose tags or entry cannot be read shows no art, and a later click retries it.
+            Me.mAlbumMusicInfo = Nothing
+            If (Not Me.mFrmMusic Is Nothing) Then
+                Me.mFrmMusic.SetAlbum(Nothing)
+            End If
         End Try
     End Sub
 

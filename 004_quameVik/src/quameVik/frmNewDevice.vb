@@ -67,7 +67,7 @@ Public Class frmNewDevice
 
                 End If
 
-                Me.lblName.Text = String.Format("FrmNewDevice_DeviceConnect_Text", device.DeviceName, strDeviceType)
+                Me.lblName.Text = String.Format(Language.GetString("FrmNewDevice_DeviceConnect_Text"), device.DeviceName, Language.GetString(strDeviceType))
                 Me.lblConnected.Text = Language.GetString("MainForm_ShowNewDevice_Connected")
                 Me.btnOpen.tbText = Language.GetString("LANG_FRMNEWDEVICE_BTNOPEN_TEXT")
                 Me.mTimer.Start()

@@ -329,7 +329,8 @@ Partial Public Class frmNote
 
         ' bgwSave_RunWorkerCompleted treats the Import result the same as Exception.
         m_bgwSaveResult = bgwSaveResult.Import
-        ResetDataSource(m_Open.FileName)
+        Me._SyncType = OperateType.Import
+        UpdateUIAfterProcess(m_Open.FileNames)
 
     End Sub
 

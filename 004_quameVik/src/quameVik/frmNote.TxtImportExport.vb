@@ -77,7 +77,7 @@ Partial Public Class frmNote
         Dim index As Integer = InStr(content, "")
         Try
             If index > 0 Then
-                result = content.Substring(0, index).Trim(ControlChars.Lf).Trim(ControlChars.Cr)
+                result = content.Substring(0, index - 1).Trim(ControlChars.Lf).Trim(ControlChars.Cr)
             End If
         Catch ex As Exception
 
@@ -97,6 +97,7 @@ Partial Public Class frmNote
         Dim unPrompt As Boolean
         Dim operate As FileOperate
         Dim fileExistComparer As frmFileExist
+        Dim exportFailed As Boolean
 
         If dgvContacts.SelectedRows.Count <= 0 Then
             MessageBox.Show(Me, Language.GetString("msg_SelectItemsFirst"), Language.GetString("title_export_item_none"), MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -127,7 +128,10 @@ Partial Public Class frmNote
                     End If
                     ' Cancel ends the whole export. Files already written stay, and no finished
                     ' notice is shown.
-                    If operate = FileOperate.Cancel Then Exit Sub
+                    If operate = FileOperate.Cancel Then
+                        fileExistComparer.Dispose()
+                        Exit Sub
+                    End If
                     Select Case operate
                         Case FileOperate.Skip
                             Continue For
@@ -137,10 +141,11 @@ Partial Public Class frmNote
                             filePath = Welmero.CoreFoundation.Common.GetNewFilePath(dlgFolder.SelectedPath, fileName & ".txt")
                     End Select
                 End If
-                ExportTxt(filePath, itemNote)
+                If Not ExportTxt(filePath, itemNote) Then exportFailed = True
             Next
+            fileExistComparer.Dispose()
 
-            ShowNotification(Me, Language.GetString("export_finished"))
+            If Not exportFailed Then ShowNotification(Me, Language.GetString("export_finished"))
             Exit Sub
 
         End If
@@ -152,8 +157,9 @@ Partial Public Class frmNote
         dlgSave.FileName = Welmero.CoreFoundation.Common.ReplaceWinIllegalName(String.Format(Language.GetString("phone_number"), vo.Subject)) & ".txt"
         dlgSave.InitialDirectory = Folder.BackupFolder
         If dlgSave.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ExportTxt(dlgSave.FileName, vo)
-            ShowTipInfo(Language.GetString("export_finished"))
+            If ExportTxt(dlgSave.FileName, vo) Then
+                ShowTipInfo(Language.GetString("export_finished"))
+            End If
         End If
 
     End Sub

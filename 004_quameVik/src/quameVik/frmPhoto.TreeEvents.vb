@@ -32,6 +32,8 @@ Partial Public Class frmPhoto
 
         ' The import is abandoned when this check returns False.
         If QueryForPhotoFull(PhotoKind.缩略图) = False Then Return
+        mblnImportFiles = True
+        Try
         Me.mblnIgnoreID3Data = True
 
         ' Version 500 and later imports into the photo library node; older versions select the
@@ -76,6 +78,9 @@ Partial Public Class frmPhoto
             Me.ImportPhotoFile(files.ToArray(), Nothing, True)
             files.Clear()
         Loop While Me.listTempFile.Count > 0
+        Finally
+            mblnImportFiles = False
+        End Try
     End Sub
 
     Protected Overrides Sub OnImageViewClosing()

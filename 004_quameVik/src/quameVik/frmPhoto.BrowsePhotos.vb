@@ -279,7 +279,7 @@ Partial Public Class frmPhoto
 
             Dim lsv As ListViewItem = CreateListViewItem3(item)
             Select Case item.Type
-                Case pItemType.JPG, pItemType.PNG, pItemType.Video
+                Case pItemType.JPG, pItemType.PNG
                     lstFilesJpg.Add(lsv)
                 Case Else
                     lstFilesMov.Add(lsv)

@@ -105,6 +105,7 @@ Partial Public Class frmPhoto
                         End If
 
                         Dim img As Image = Nothing
+                        Try
                         If Me.mDevice.VersionNumber >= 500 Then
                             img = Me.mPhotoThumb.GetThumbnail(item.Name)
                             If img Is Nothing Then
@@ -126,6 +127,10 @@ Partial Public Class frmPhoto
                             Dim imgItem As IPodImageFormat = DirectCast(item.SubItems(0).Tag, IPodImageFormat)
                             img = imgItem.LoadFromFile
                         End If
+                        Catch ex As Exception
+                            Common.Log("error in photo library:" & ex.ToString)
+                            img = Nothing
+                        End Try
 
                         If img IsNot Nothing Then
                             ' Switching to details view ends the fill, and the image just loaded
@@ -146,6 +151,7 @@ Partial Public Class frmPhoto
                 End If
                 Me.UpdateListViewItemCount(ls.Items.Count)
             Catch ex As Exception
+                Common.Log("error in photo library:" & ex.ToString)
             End Try
         End If
 

@@ -228,7 +228,7 @@ Partial Public Class frmPhoto
         Dim pathSecond As String
         Dim pathThird As String
 
-        lastTime = Now.AddYears(-1)
+        lastTime = DateTime.MinValue
         pathFirst = ""
         pathSecond = ""
         pathThird = ""

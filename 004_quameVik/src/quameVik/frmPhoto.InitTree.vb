@@ -51,7 +51,7 @@ Partial Public Class frmPhoto
         tvwDevice.ResumeLayout()
 
         If mButtonSelect = ButtonSelect.PhotoLib Then
-            tvwDevice.SelectedNode = Me.tvwDevice.Nodes("PhotoLibrary")
+            tvwDevice.SelectedNode = mNodePhotoLibrary
         Else
             Me.tvwDevice.SelectedNode = tvwDevice.Nodes("Photo")
         End If

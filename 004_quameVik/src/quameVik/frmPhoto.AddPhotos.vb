@@ -12,6 +12,7 @@ Partial Public Class frmPhoto
     Private tvwRoot As tbTreeNode
     Private LstOthersPhoto As Queue(Of Object)
     Private isAddingSelectedPhoto As Boolean
+    Private ReadOnly mAddLock As New Object()
 
 #Region " Folder Operations "
 
@@ -217,13 +218,15 @@ Partial Public Class frmPhoto
         ' While a pass is running, later requests are queued rather than run alongside it. Each
         ' finished pass dequeues one request and runs it on the same thread, so queued requests
         ' run one after another in arrival order.
-        If isAddingSelectedPhoto Then
-            If LstOthersPhoto Is Nothing Then LstOthersPhoto = New Queue(Of Object)
-            LstOthersPhoto.Enqueue(thdObject)
-            Exit Sub
-        End If
+        SyncLock mAddLock
+            If isAddingSelectedPhoto Then
+                If LstOthersPhoto Is Nothing Then LstOthersPhoto = New Queue(Of Object)
+                LstOthersPhoto.Enqueue(thdObject)
+                Exit Sub
+            End If
 
-        isAddingSelectedPhoto = True
+            isAddingSelectedPhoto = True
+        End SyncLock
 
         Dim arrObj() As Object = CType(thdObject, Object())
         ' The array must hold exactly the four slots packed by AddPhotos: files, folder map,
@@ -237,10 +240,16 @@ Partial Public Class frmPhoto
         SubAddSelectedPhotos(files, folder, addcount)
         DoneAdding(InSync)
 
-        isAddingSelectedPhoto = False
+        Dim nextObject As Object = Nothing
+        SyncLock mAddLock
+            isAddingSelectedPhoto = False
 
-        If LstOthersPhoto IsNot Nothing AndAlso LstOthersPhoto.Count > 0 Then
-            SubAddPhotos(LstOthersPhoto.Dequeue())
+            If LstOthersPhoto IsNot Nothing AndAlso LstOthersPhoto.Count > 0 Then
+                nextObject = LstOthersPhoto.Dequeue()
+            End If
+        End SyncLock
+        If nextObject IsNot Nothing Then
+            SubAddPhotos(nextObject)
         End If
     End Sub
 
@@ -257,7 +266,7 @@ Partial Public Class frmPhoto
         If Me.InvokeRequired Then
             success = CBool(Me.Invoke(New CreateFolderHandler(AddressOf NewAlbum), New Object() {args}))
         Else
-            Dim frm As New frmPhotoOrder(mApplication, Language.GetString("CreateLibraryFolder"), args.ShowCreatePhotoLibMessage)
+            Using frm As New frmPhotoOrder(mApplication, Language.GetString("CreateLibraryFolder"), args.ShowCreatePhotoLibMessage)
             ' The dialog appears only when prompting is allowed and there are several items or
             ' some folders. Otherwise the form's default option values are read without showing
             ' it.
@@ -273,6 +282,7 @@ Partial Public Class frmPhoto
             End If
             args.IsSortByTimeTaken = frm.rbtnOrderByTime.Checked
             args.CreatePhotoLib = frm.cbxCreatePhotoLib.Checked
+            End Using
         End If
         Return success
     End Function

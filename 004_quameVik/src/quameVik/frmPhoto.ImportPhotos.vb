@@ -382,7 +382,7 @@ Namespace quameVik
             mIsUpload = True
 
             For Each strFile As String In files
-                ShowProgress(Path.GetFileName(strFile), intCurrent, files.Length, ProgressAction.CreateThumbnail)
+                ShowProgress(Path.GetFileName(strFile), intCurrent, intTotal, ProgressAction.CreateThumbnail)
                 Application.DoEvents()
                 ' Thumbnails are built at the size of mCameraListView's large image list, so they match
                 ' the list view display.

@@ -25,6 +25,7 @@ Partial Public Class frmPhoto
         Me.mUpload = True
         Me.SetButtonEnabled(False)
         Me.mDevice.StartSync()
+        Try
 
         Me.mIsUpload = True
         Me.ShowProgress(Language.GetString("PREPAIR_DATA"), 0, 0, ProgressAction.Prepair)
@@ -54,12 +55,14 @@ Partial Public Class frmPhoto
             Me.ShowProgress("", Me.mTotalSize, Me.mTotalSize, ProgressAction.Completed)
         End If
 
+        Finally
         Me.SetFormStatus(True)
         ' This pairs with StartSync. The early return above happens before sync starts.
         Me.mDevice.EndSync() 'sync end
 
         Me.SetButtonEnabled(True)
         Me.mUpload = False
+        End Try
 
         Me.RefreshFileList()
         Me.UpdateButtonStatus()

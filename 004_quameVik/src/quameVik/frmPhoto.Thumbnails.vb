@@ -43,13 +43,14 @@ Partial Public Class frmPhoto
             Dim listNewItems As New List(Of ListViewItem)
             Dim listNewItemsMov As New List(Of ListViewItem)
             Dim pathConverted As Object
-            ' Any exception while converting ends this loop silently. Files already gathered in
-            ' listAllFiles are still sized and copied below.
+            ' A file that fails to convert is recorded as failed and the loop goes on. Files
+            ' already gathered in listAllFiles are still sized and copied below.
             Try
                 Dim intTotalCount As Integer = listUploadFiles.Count
                 Dim intProcessCount As Integer = 0
                 For Each strImageFile As String In listUploadFiles
                     intProcessCount += 1
+                    Try
                     If IsSupportedImage(strImageFile) Then
                         Me.ShowProgress(Path.GetFileName(strImageFile), intProcessCount, intTotalCount, ProgressAction.CreateThumbnail)
                         If String.Compare(Path.GetExtension(strImageFile), "", True) = 0 Then
@@ -67,6 +68,9 @@ Partial Public Class frmPhoto
                             listAllFiles.AddRange(CreateTemporyImages(strImageFile, iPhoneIcon, listJpegFiles))
                         End If
                     End If
+                    Catch exConvert As Exception
+                        listUploadFailFiles.Add(strImageFile)
+                    End Try
                     If mCancel Then
                         ' Cancelling here jumps past StartSync, so no EndSync is owed.
                         GoTo DO_EXIT
@@ -93,7 +97,9 @@ Partial Public Class frmPhoto
                 hServiceConnect = GetPhotoSyncServiceConnect(mDevice)
                 isiPad3Photo5 = False
             End If
+            Dim listCopiedFiles As New List(Of String)
             mDevice.StartSync()
+            Try
             If mButtonSelect = ButtonSelect.Camera OrElse mButtonSelect = ButtonSelect.Vedio Then
                 Dim currentFolder As String = _strMobilePath_CameraRoll
 
@@ -131,6 +137,7 @@ Partial Public Class frmPhoto
 
                 ' Each entry maps a desktop path (key) to its device path (value).
                 If mDevice.CopyToPhone(hServiceConnect, strDesktopFilePath, strDevicePath, AddressOf DataTransferProgress) Then
+                    listCopiedFiles.Add(strDesktopFilePath)
 
                     ' Only files the thumbnail step put in listJpegFiles become list items. Other
                     ' files are copied but not listed.
@@ -167,7 +174,15 @@ Partial Public Class frmPhoto
                 ' Exit For, not GoTo, is used after StartSync so that EndSync below still runs.
                 If mCancel Then Exit For
             Next
-            mDevice.EndSync()
+            Catch exSync As Exception
+                LoggerError("WorkThreadUploadFiles:" & exSync.StackTrace)
+                ' The files not copied when the error came are reported as failed.
+                For Each strFile As String In listAllFiles
+                    If Not listCopiedFiles.Contains(strFile) AndAlso Not listUploadFailFiles.Contains(strFile) Then listUploadFailFiles.Add(strFile)
+                Next
+            Finally
+                mDevice.EndSync()
+            End Try
             Select Case mButtonSelect
                 Case ButtonSelect.Camera, ButtonSelect.Vedio
                     AddItemToListView(listCameraRoll, listNewItems, False, False)
@@ -293,7 +308,11 @@ DO_EXIT:
                         Me.AddFolderToDICH(itemPath, dicFolders, listExtensions)
                         Dim listSubFolders() As String = Directory.GetDirectories(itemPath)
                         For Each currentPath As String In listSubFolders
-                            Me.AddFolderToDICH(currentPath, dicFolders, listExtensions)
+                            Try
+                                Me.AddFolderToDICH(currentPath, dicFolders, listExtensions)
+                            Catch exAccess As UnauthorizedAccessException
+                                LoggerError("CreateThumbnailsPhotoLibrary:" & exAccess.Message)
+                            End Try
                         Next
 
                     End If

@@ -30,7 +30,7 @@ Partial Public Class frmPhotoBase
                 Dim listItem As ListViewItem = lvw.SelectedItems(0)
                 Dim strDateTaken As String = String.Empty
                 Dim strDateCreated As String = DirectCast(listItem.SubItems(3).Tag, String)
-                Dim filesize As String = DirectCast(listItem.SubItems(1).Tag, String)
+                Dim filesize As String = If(listItem.SubItems(1).Tag Is Nothing, String.Empty, tbFile.GetFileSize(CLng(listItem.SubItems(1).Tag)))
                 If Not String.IsNullOrEmpty(strDateCreated) AndAlso Not String.IsNullOrEmpty(filesize) Then
                     strFileCount = (Language.GetString(LMSG.BaseT10) + Language.GetString(LMSG.BaseT11) + "" + strDateCreated _
                                     ).PadRight(40) + String.Format((Language.GetString(LMSG.BaseT13) + Language.GetString(LMSG.BaseT14) + "") _
@@ -103,7 +103,7 @@ Partial Public Class frmPhotoBase
         Next
         If items.Count <= 0 Then Return
         Try
-            mDataObject = New DataObject(DataFormats.FileDrop, items)
+            mDataObject = New DataObject(DataFormats.FileDrop, items.ToArray())
             DoDragDrop(mDataObject, DragDropEffects.Copy)
         Catch ex As Exception
         End Try

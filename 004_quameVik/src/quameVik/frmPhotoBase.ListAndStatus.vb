@@ -97,7 +97,7 @@ Partial Public Class frmPhotoBase
             Next
 
             ' Scrolls the last added item into view.
-            itemList(itemList.Count - 1).EnsureVisible()
+            If itemList(itemList.Count - 1) IsNot Nothing Then itemList(itemList.Count - 1).EnsureVisible()
 
             lvw.Focus()
             lvw.ResumeLayout()

@@ -40,6 +40,7 @@ Partial Public Class frmPhotoBase
         unPrompt = False
 
         Dim mDownloadFile As FileOperate = FileOperate.None
+        Try
         For Each lvItem As ListViewItem In listview.SelectedItems
             Dim photo As IPodImage = CType(lvItem.SubItems(2).Tag, IPodImage)
             Dim format As IPodImageFormat = photo.SrcImageFormat
@@ -83,8 +84,11 @@ Partial Public Class frmPhotoBase
             pic = photo.Image(format)
 
             If pic IsNot Nothing Then
-                pic.Save(filePath, System.Drawing.Imaging.ImageFormat.Jpeg)
-                pic.Dispose()
+                Try
+                    pic.Save(filePath, System.Drawing.Imaging.ImageFormat.Jpeg)
+                Finally
+                    pic.Dispose()
+                End Try
                 mDownloadFiles.Add(filePath)
             End If
 
@@ -100,8 +104,10 @@ Partial Public Class frmPhotoBase
         Next
         ' Forces the bar to full even after a cancel or skips.
         ShowProgress("", selectedItemsCount, selectedItemsCount, ProgressAction.Completed)
-        RefreshInWindows(True)
-        UpdateButtonAbortStatus(False)
+        Finally
+            RefreshInWindows(True)
+            UpdateButtonAbortStatus(False)
+        End Try
     End Sub
 
     Protected Overrides Function GetAfcHandle() As IntPtr

@@ -42,7 +42,7 @@ Partial Public Class frmPlistEdit
         Try
             If File.Exists(filename) Then
 
-                Using w As FileStream = New FileStream(filename, FileMode.Open)
+                Using w As FileStream = New FileStream(filename, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                     ' Six bytes, the length of the "bplist" marker. A shorter file leaves trailing
                     ' zero bytes, so the comparison fails.
                     Dim b As Byte() = New Byte(5) {}
@@ -77,8 +77,8 @@ Partial Public Class frmPlistEdit
             strContent = System.Text.Encoding.UTF8.GetString(Welmero.Device.CoreFoundation.ToPlistXml(Welmero.Device.CoreFoundation.ReadPlist(filepath)))
         End If
         Try
-            ' Read failures are swallowed, so the box is then filled with whatever was read before
-            ' the error, possibly an empty string.
+            ' A read failure is reported and the box is left unfilled with saving turned off, so the
+            ' file is not overwritten.
             If strContent Is Nothing OrElse strContent.Length = 0 Then
                 Using reader As StreamReader = New StreamReader(filepath, Welmero.CoreFoundation.Utility.CheckFileEncoding(filepath))
                     strContent = reader.ReadToEnd()
@@ -86,6 +86,10 @@ Partial Public Class frmPlistEdit
             End If
 
         Catch ex As Exception
+            MessageBox.Show(Me, ex.Message, Language.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.btnSave.Enabled = False
+            Me.btnSaveToDevice.Enabled = False
+            Return
         End Try
         rtbShowFile.Text = strContent
         rtbShowFile.SelectionStart = 0

@@ -107,6 +107,7 @@ Partial Public Class frmPreview
         f.ShowListView = False
         f.HideButton = ToolBarButtonType.Rotate Or ToolBarButtonType.ZoomRatio Or ToolBarButtonType.LeftRotate Or ToolBarButtonType.RightRotate
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub EnableButton(ByVal blnEnable As Boolean)

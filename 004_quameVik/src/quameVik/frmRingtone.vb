@@ -112,9 +112,9 @@ Partial Public Class frmRingtone
 
         ' Selection is reset to the library only if clearing the device children left nothing
         ' selected.
+        Me.mNodeDevice.Text = Language.GetString("Media Browser")
         If Me.tvwDevice.SelectedNode Is Nothing Then
             Me.tvwDevice.SelectedNode = Me.mNodeLibrary
-            Me.mNodeDevice.Text = Language.GetString("Media Browser")
             Me.SetPanel(False)
         End If
     End Sub
@@ -151,8 +151,8 @@ Partial Public Class frmRingtone
 
             Dim cdn2 As tbTreeNode
 
-            ' Only top-level nodes are searched, so a previously selected device child falls
-            ' through to ChildNodes(0).
+            ' Top-level nodes and their children are searched; a selection that is no longer
+            ' found falls through to ChildNodes(0).
             For Each cdn2 In Me.tvwDevice.Nodes
                 If cdn2.Name = selName Then
                     blnSel = True
@@ -160,6 +160,14 @@ Partial Public Class frmRingtone
                     Me.tvwDevice.SelectedNode = cdn2
                     Exit For
                 End If
+                For Each cdnChild As tbTreeNode In cdn2.ChildNodes
+                    If cdnChild.Name = selName Then
+                        blnSel = True
+                        Me.tvwDevice.SelectedNode = cdnChild
+                        Exit For
+                    End If
+                Next
+                If blnSel Then Exit For
             Next
 
             If (blnSel = False) Then

@@ -51,7 +51,7 @@ Public Class frmSendSina
             Return True
         End If
 
-        Dim bitPic As New Bitmap(pic)
+        Using bitPic As New Bitmap(pic)
 
         ' 取中间一列的点来判断是否为黑屏
         Dim MidWidth As Integer = bitPic.Width / 2
@@ -75,6 +75,7 @@ Public Class frmSendSina
         Next
 
         Return True
+        End Using
     End Function
 
     ''' <summary>
@@ -98,6 +99,9 @@ Public Class frmSendSina
             Me.lblGotoSina.Visible = True
         Else
             Me.btnSend.Enabled = True
+            Me.pnlWeiBo.Enabled = True
+            Me.pnlScreenshot.Enabled = True
+            Me.txtMsg.ReadOnly = False
             Me.lblGotoSina.Visible = False
             Me.lblCloseInfo.Text = String.Empty
             tbMessageBox.Show(Language.GetString("发送失败，请稍后重试。"), Language.GetString("信息"), MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -10,7 +10,7 @@ Partial Public Class frmSetting
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
         SaveSettingFromTxt(folderiTunes, txtiTunesFolder.Text, FolderType.iTunes)
-        SaveSettingFromTxt(folderiTunes, txtOtherFolder.Text, FolderType.Other)
+        SaveSettingFromTxt(myOtherFolder, txtOtherFolder.Text, FolderType.Other)
         SaveSettingFromTxt(folderDownload, txtDownloadFolder.Text, FolderType.Download)
         SaveSettingFromTxt(folderMusic, txtMusicFolder.Text, FolderType.Music)
 
@@ -104,6 +104,7 @@ Partial Public Class frmSetting
         If fbdlg.ShowDialog = DialogResult.OK Then
             path = fbdlg.SelectedPath
         End If
+        fbdlg.Dispose()
         Return path
     End Function
 End Class

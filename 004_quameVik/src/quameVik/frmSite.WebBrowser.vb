@@ -144,12 +144,12 @@ Partial Public Class frmSite
         MyBase.CheckInit()
         ' With no device, no cookies are written and the connected flag is left unchanged.
         If mDevice Is Nothing Then Exit Sub
-        mDeviceOnline = mDevice.IsConnected
         If mDevice.IsConnected <> mDeviceOnline AndAlso tvwDevice.SelectedNode IsNot Nothing Then
             If tvwDevice.SelectedNode.Name = "Info" Then
                 mWebBrowsers("Info").Navigate(mWebBrowsers("Info").Name)
             End If
         End If
+        mDeviceOnline = mDevice.IsConnected
 
         ' IIf returns Object, hence CStr. Every cookie expires 14 days after this call.
         CookieApi.SetCookie("5AM_DeviceIsConnected", CStr(IIf(mDeviceOnline, "true", "false")), Now.AddDays(14))
@@ -250,7 +250,7 @@ Partial Public Class frmSite
                 ' An empty title falls back to the decoded URL path, e.g. "/files/a%20b.zip"
                 ' becomes "/files/a b.zip". A relative or malformed URL throws here.
                 If strSizeTitle.Length = 0 Then
-                    strSizeTitle = System.Web.HttpUtility.UrlDecode(New Uri(iteminfo.Url).AbsolutePath)
+                    strSizeTitle = New Uri(iteminfo.Url).AbsolutePath
                 End If
 
                 .Title = System.Web.HttpUtility.UrlDecode(strSizeTitle)

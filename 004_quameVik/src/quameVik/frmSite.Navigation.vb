@@ -71,7 +71,7 @@ Partial Public Class frmSite
             End If
 
             If strURL.StartsWith("http://AppStoreClient/Detail.aspx", StringComparison.OrdinalIgnoreCase) Then
-                Dim strurl2 As String = strURL.ToLower()
+                Dim strurl2 As String = strURL
                 Dim pkg As New PackageInfo()
                 pkg.ItemId = Utility.GetParamValueFromQuery("id", strurl2)
                 pkg.Name = ParseString("name", strurl2)

@@ -18,7 +18,7 @@ Partial Public Class frmSite
         objColumnName = dgvMusic.Columns(e.ColumnIndex).Name
 
         Select Case objColumnName
-            Case "config"
+            Case "colDownload"
                 btnCell = dgvMusic.Rows(e.RowIndex).Cells("colDownload")
                 ' Only a row showing the ready text starts a download. Rows already downloading or
                 ' finished ignore further clicks.

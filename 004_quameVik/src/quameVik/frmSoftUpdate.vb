@@ -122,6 +122,7 @@ Public Class frmSoftUpdate
 
             End If
         Catch ex As Exception
+            ChangeLableMessage(Language.GetString("UpdateMessageFail"))
         End Try
 
         Me._clientSize = False

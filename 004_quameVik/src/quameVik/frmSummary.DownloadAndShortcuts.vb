@@ -131,6 +131,7 @@ Partial Public Class frmSummary
 
         ' Nothing is downloaded here. Without the package on disk the install stops.
         If Not File.Exists(Dest) Then
+            Me.DisableButtonFunctions(True)
             Exit Sub
         End If
 
@@ -198,6 +199,7 @@ Partial Public Class frmSummary
             Me.PlayScreenshot()
         End If
 
+        Me.EnableFormControls(True)
         Me.DisableButtonFunctions(True)
         m_btnActive = Nothing
 

@@ -36,7 +36,6 @@ Partial Public Class frmSummary
             Me.bgwTui.CancelAsync()
         End If
         DisposeControl(mDeviceFriendData)
-        Me.mthDevice = Nothing
 
         Try
             If Me.mthDevice IsNot Nothing Then
@@ -46,6 +45,7 @@ Partial Public Class frmSummary
             End If
         Catch ex As Exception
         End Try
+        Me.mthDevice = Nothing
         Try
             If mImageViewForm IsNot Nothing Then
                 DisposeControl(mImageViewForm)

@@ -192,7 +192,7 @@ Partial Public Class frmSummary
             Me.lblNameValue.Text = Me.mDeviceInfo.DeviceName
             Me.txtNameValue.Text = Me.lblNameValue.Text
             Me.pbDevice.Image = GetProductImage(mDeviceInfo.ProductType, mDeviceInfo.DeviceColor)
-            Me.lblVersion.Text = String.Format("main.label.version_format", mDeviceInfo.ProductVersion, GetProductBuildVersionString(Me, mDeviceInfo.ProductType))
+            Me.lblVersion.Text = String.Format(Language.GetString("main.label.version_format"), mDeviceInfo.ProductVersion, GetProductBuildVersionString(Me, mDeviceInfo.ProductType))
         Else
             strSoftwareStatus = String.Empty
             ' A device that passes IsPlugDevice reports AppSync status, never jailbreak status.
@@ -210,7 +210,7 @@ Partial Public Class frmSummary
                 strSoftwareStatus = "main.label.nojailbreak"
             End If
             Me.lblNameValue.Text = mDevice.DeviceName
-            Me.lblVersion.Text = String.Format("main.label.version_format_device", iPhoneDeviceHelper.GetProductBuildVersion(mDevice), GetProductBuildVersionString(Me, mDevice.ProductType), strSoftwareStatus)
+            Me.lblVersion.Text = String.Format(Language.GetString("main.label.version_format_device"), iPhoneDeviceHelper.GetProductBuildVersion(mDevice), GetProductBuildVersionString(Me, mDevice.ProductType), Language.GetString(strSoftwareStatus))
             Me.pbDevice.Image = GetProductImage(mDevice.ProductType, mDevice.DeviceColor)
         End If
     End Sub

@@ -30,11 +30,11 @@ Namespace quameVik
             ' The connection and loaded information must exist before GetDeviceValue is called
             ' below.
             mDevice.Connect()
-            mDevice.LoadInfomation(False)
             ' If any read or conversion throws, the remaining rows are skipped. Rows already added
             ' and CachedInfo fields already set are kept. Because the exception is caught, the
             ' session is still stopped and the device disconnected afterwards.
             Try
+                mDevice.LoadInfomation(False)
                 tmpvalue = String.Empty
                 If (mDevice.Jailbreaked OrElse mDevice.InstallCydia) Then
                     CachedInfo.JailbreakStatus = ""
@@ -195,6 +195,7 @@ Namespace quameVik
                 ' below.
                 objValue = mDevice.GetDeviceValue(DeviceInfoKey.BasebandSerialNumber)
                 If (objValue IsNot Nothing) Then
+                    tmpvalue = String.Empty
                     If TypeOf objValue Is Byte() Then
                         tmpvalue = Welmero.CoreFoundation.Utility.BytesToHexStr(CType(objValue, Byte()))
                     ElseIf TypeOf objValue Is String AndAlso Not String.IsNullOrEmpty(CStr(objValue)) Then

@@ -152,7 +152,9 @@ Partial Public Class frmSummary
     End Sub
 
     Public Sub frmImageView_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs)
-        hasClosed = True
+        If sender Is mImageViewForm Then
+            hasClosed = True
+        End If
     End Sub
 
     Public Sub frmImageView_WeiboClick(sender As Object, e As ImageEventArgs)
@@ -236,18 +238,21 @@ Partial Public Class frmSummary
     End Sub
 
     Private Sub SavePicture(ByVal c As Object)
-        Dim image As Image
+        Dim image As Image = Nothing
         Try
             Dim file As String = GetPictureFileName(c)
-            ' The image is disposed only after the PNG is written. A null result or any failure
+            ' The image is disposed once the save attempt ends. A null result or any failure
             ' saves nothing.
             image = GetImage(ExApplicationPath() & IO.Path.GetFileName(file), 3000)
             If image IsNot Nothing Then
                 image.Save(file, Imaging.ImageFormat.Png)
-                image.Dispose()
             End If
 
         Catch ex As Exception
+        Finally
+            If image IsNot Nothing Then
+                image.Dispose()
+            End If
         End Try
     End Sub
 

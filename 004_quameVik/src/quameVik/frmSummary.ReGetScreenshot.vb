@@ -171,6 +171,7 @@ Partial Public Class frmSummary
         ' a negative offset, so its edges fall outside the bitmap.
         g.DrawImage(image, New Rectangle((target.Width - image.Width) \ 2, (target.Height - image.Height) \ 2, image.Width, image.Height), New Rectangle(0, 0, image.Width, image.Height), GraphicsUnit.Pixel)
         g.Dispose()
+        target.Dispose()
         target = bmp
         Return target
     End Function
@@ -239,7 +240,7 @@ Partial Public Class frmSummary
             image = croptoSize(image)
             SetImageByPreview(previewFrm, image)
             If isD40 Then
-                displayTip = Not String.Equals(tbDeviceInfo.GetDeviceName(mDevice).ToLower(), "iphone6,1")
+                displayTip = Not String.Equals(mDevice.ProductType.ToLower(), "iphone6,1")
                 previewFrm.SetLabelMessageStatus(True, displayTip)
             End If
         Else

@@ -129,6 +129,7 @@ Partial Public Class frmUpdate
                             ' results show while later batches are checked.
                             ShowLoading(False)
                             lstResult.Clear()
+                            lstInstallingSoft.Clear()
                         End If
 
                     Next

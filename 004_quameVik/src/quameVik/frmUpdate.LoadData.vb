@@ -142,10 +142,10 @@ Partial Public Class frmUpdate
                 ' Disposes and drops the previous results before reloading, so stale rows do not
                 ' survive a refresh.
                 UnLoadingData()
-                SetLoadingStatus(False)
+                SetLoadingStatus(True)
                 lstLocalInfo = FilterPackages(mApplePackage.Packages(False))
                 If lstLocalInfo.Count = 0 Then
-                    SetLoadingStatus(True)
+                    SetLoadingStatus(False)
                     ' Leaves the Try early; the SetRefreshStatus(False) after End Try still runs.
                     Exit Try
                 End If
@@ -198,7 +198,7 @@ Partial Public Class frmUpdate
                     lstUpdate = Nothing
                 End If
 
-                SetLoadingStatus(True)
+                SetLoadingStatus(False)
             End If
 
             If Not Me.InitCompleted Then

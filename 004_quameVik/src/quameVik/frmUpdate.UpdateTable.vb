@@ -341,13 +341,13 @@ Partial Public Class frmUpdate
 
             Dim packageIDS As Dictionary(Of String, FileSharingPackageInfo)
 
-            ' Any exception is swallowed, which leaves Result unset.
+            ' Any exception is logged, which leaves Result unset.
             packageIDS = mDevice.InstalledApplications(ApplicationType.kAppStoreInstalledApps, False)
 
             e.Result = packageIDS
 
         Catch ex As Exception
-
+            Utility.Error(ex.ToString())
         End Try
 
     End Sub

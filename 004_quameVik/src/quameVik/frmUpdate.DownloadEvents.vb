@@ -78,7 +78,7 @@ Partial Public Class frmUpdate
             ' text is used only when both are empty. For example, OutOfDiskSpace with an empty
             ' ErrorMsg shows update_storage_space.
             failureReason = String.Empty
-            If e.DownloadInfo.ErrorMsg.Length > 0 Then
+            If e.DownloadInfo IsNot Nothing AndAlso Not String.IsNullOrEmpty(e.DownloadInfo.ErrorMsg) Then
                 failureReason = e.DownloadInfo.ErrorMsg
             Else
                 Select Case e.State
@@ -221,7 +221,7 @@ Partial Public Class frmUpdate
                         installItem.Enabled = True
                         installItem.tbShowCancelButton = False
                         installItem.tbProgressStyle = ProgressStyle.OneButton
-                        installItem.tbText = FormRes.update_install
+                        installItem.tbText = Language.GetString(FormRes.update_install)
                         installItem.Tag = DownloadStatus.DownloadSucceed
                     Case InstallState.AlreadyInstall
                         installItem.Enabled = True

@@ -119,6 +119,8 @@ Public Class frmUpdateIgnore : Inherits tbBaseGuiForm
             Next
 
             flpIgnore.ResumeLayout()
+        Else
+            flpIgnore.Controls.Clear()
         End If
 
         lblState.Text = String.Format(Language.GetString("all.updated.list.state"), mPackages.Count)

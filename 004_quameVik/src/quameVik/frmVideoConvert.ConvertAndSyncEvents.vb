@@ -58,9 +58,7 @@ Partial Public Class frmVideoConvert
                 ' Other rows only get their cell text updated.
                 If Not row.Tag Is Nothing AndAlso TypeOf row.Tag Is Welmero.CoreFoundation.MediaMasterTask Then
                     Dim t As Welmero.CoreFoundation.MediaMasterTask = CType(row.Tag, Welmero.CoreFoundation.MediaMasterTask)
-                    ' This status is written before the move, so it stands even if the move below
-                    ' fails.
-                    MusicDB.SetMediaConvertStatusByPath(t.InputFile, MediaConvertStatus.Convertered)
+                    ' This status is written only after the move below succeeds.
                     Try
                         ' The destination is Mp4Folder joined directly with the task's file name,
                         ' so Mp4Folder has to end with a path separator.
@@ -70,10 +68,13 @@ Partial Public Class frmVideoConvert
                         End If
                         ' File.Move throws when the destination exists, so any earlier file of the
                         ' same name is deleted first and the new output replaces it. Errors from
-                        ' the delete or the move are ignored, and the row still reads as
-                        ' converted.
+                        ' the delete or the move are shown in the row instead of the converted
+                        ' text.
                         File.Move(t.OutputFile, strMp4Path)
+                        MusicDB.SetMediaConvertStatusByPath(t.InputFile, MediaConvertStatus.Convertered)
                     Catch ex As Exception
+                        cell.Text = ex.Message
+                        cell.tbText = ex.Message
                     End Try
                 End If
             End If

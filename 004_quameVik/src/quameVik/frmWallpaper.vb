@@ -131,9 +131,11 @@ Partial Public Class frmWallpaper
         Next
         lvw.ResumeLayout()
 
-        ' This needs mfrmPhoto and a selected tree node. The node count is kept equal to the list
+        ' When mfrmPhoto and a selected tree node exist, the node count is kept equal to the list
         ' count.
-        mfrmPhoto.tvwDevice.SelectedNode.NodeNumber = lvw.Items.Count
+        If mfrmPhoto IsNot Nothing AndAlso mfrmPhoto.tvwDevice.SelectedNode IsNot Nothing Then
+            mfrmPhoto.tvwDevice.SelectedNode.NodeNumber = lvw.Items.Count
+        End If
         Me.Enabled = True
         Call UpdateListViewItemCount(lvw.Items.Count)
     End Sub
@@ -488,10 +490,9 @@ Partial Public Class frmWallpaper
                     Next
 
                     If lstDir.Count > 0 Then
-                        ' The key is the folder's own name. Two dropped folders with the same name
-                        ' make Add throw, and the outer Try then ends the whole import with
-                        ' nothing uploaded.
-                        dic.Add(System.IO.Path.GetFileName(strFilePath), lstDir)
+                        ' The key is the folder's full path, so dropped folders that share a name
+                        ' are all kept.
+                        dic(strFilePath) = lstDir
                     End If
                 End If
                 Application.DoEvents()
@@ -517,7 +518,7 @@ Partial Public Class frmWallpaper
 
             Call UploadPhotoFiles(lstFiles)
         Catch ex As Exception
-
+            Common.Log("Wallpaper import workflow" & ex.ToString)
         End Try
     End Sub
 
@@ -607,6 +608,7 @@ Partial Public Class frmWallpaper
             Try
                 For Each file As String In lstFiles
                     strSourceFile = file
+                    Try
 
                     If System.IO.File.Exists(strSourceFile) Then
                         Me.ShowProgress(System.IO.Path.GetFileName(strSourceFile), 0, 0, ProgressAction.CreateThumbnail)
@@ -628,6 +630,10 @@ Partial Public Class frmWallpaper
                         ' which uploads become list items.
                         Call lstPhoto.AddRange(UpdateThumbnailImageFileNames(strSourceFile, strDeviceName, lstFileName))
                     End If
+                    Catch exFile As Exception
+                        lstFailedFiles.Add(strSourceFile)
+                        Common.Log("Wallpaper thumbnail workflow" & exFile.ToString)
+                    End Try
 
                     If mCancel = True Then
                         '强制终止

@@ -204,6 +204,7 @@ Partial Public Class frmWallpaperLocal
 
                 ' 加载原始图片
                 ' --------------------------------------
+                Try
                 Dim bmpOriginal As Image = Common.ImageFromFile(lvi.Name)
 
                 ' 处理图片和更新UI
@@ -217,7 +218,11 @@ Partial Public Class frmWallpaperLocal
                 bmpOriginal.Dispose()
                 bmpOriginal = Nothing
                 ' Repaint only this item's rectangle.
-                lvw.Invalidate(New System.Drawing.Region(lvi.Bounds))
+                Using rgn As New System.Drawing.Region(lvi.Bounds)
+                    lvw.Invalidate(rgn)
+                End Using
+                Catch ex As Exception
+                End Try
                 System.Windows.Forms.Application.DoEvents()
             Next
 
@@ -283,6 +288,7 @@ Partial Public Class frmWallpaperLocal
 
                 If Not File.Exists(lvi.Name) Then Continue For
 
+                Try
                 Dim imgOld As Image = Common.ImageFromFile(lvi.Name)
 
                 Application.DoEvents()
@@ -295,7 +301,11 @@ Partial Public Class frmWallpaperLocal
                 lvw.LargeImageList.Images.Add(lvi.Name, img)
                 img.Dispose()
                 img = Nothing
-                lvw.Invalidate(New System.Drawing.Region(lvi.Bounds))
+                Using rgn As New System.Drawing.Region(lvi.Bounds)
+                    lvw.Invalidate(rgn)
+                End Using
+                Catch ex As Exception
+                End Try
 
                 Application.DoEvents()
             Next

@@ -38,6 +38,7 @@ Namespace quameVik
             RemoveHandler viewer.ListView.SelectedIndexChanged, AddressOf Me.ImageView_SelectedIndexChanged
             AddHandler viewer.ListView.SelectedIndexChanged, AddressOf Me.ImageView_SelectedIndexChanged
             viewer.ShowDialog()
+            viewer.Dispose()
         End Sub
 
         Private Sub ImageView_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -75,19 +76,25 @@ Namespace quameVik
                     Return
                 End If
                 photo = lv.Items(e.ImagePath)
-                If photo IsNot Nothing Then
-                    lv.Items.Remove(photo)
-                    ' Each item's Tag must hold an Image. It is disposed here, once the item has
-                    ' left the list.
-                    CType(photo.Tag, Image).Dispose()
-                End If
-                ' The file is deleted after the item is removed. The watcher's Deleted event then
+                ' The file is deleted before the item is removed, so a failed delete leaves the
+                ' item in the list. The watcher's Deleted event waits for this handler and then
                 ' finds no item under that key.
                 If File.Exists(e.ImagePath) Then
                     File.Delete(e.ImagePath)
                 End If
+                If photo IsNot Nothing Then
+                    lv.Items.Remove(photo)
+                    ' Any Image held in the item's Tag is disposed here, once the item has
+                    ' left the list.
+                    Dim img As Image = TryCast(photo.Tag, Image)
+                    If img IsNot Nothing Then
+                        img.Dispose()
+                    End If
+                End If
                 Me.SetDownloadPanelState()
             Catch ex As Exception
+                Me.SetDownloadPanelState()
+                MessageBox.Show(Me, ex.Message)
             End Try
         End Sub
 

@@ -220,6 +220,11 @@ Partial Public Class frmWelcome
 
     Private Sub RefreshWelcomeThread()
         Try
+            If Me.InvokeRequired Then
+                Me.Invoke(New ThreadStart(AddressOf Me.RefreshWelcomeThread))
+                Return
+            End If
+
             Dim strUrlFormat As String = "http://welcome.example/{0}/{1}"
 
             Dim tmpModel As String = "iPhone"
@@ -236,7 +241,7 @@ Partial Public Class frmWelcome
 
             Me.webRecommend.Navigate(strUrl)
         Catch ex As Exception
-
+            Common.LogException(ex.ToString)
         End Try
     End Sub
 

@@ -213,6 +213,7 @@ Partial Public Class frmiTunesLogin
             e.Result = resp
         Catch ex As Exception
             Common.LogException(ex.ToString())
+            e.Result = SoftDownloadErrorState.SDLoginFailure
         End Try
     End Sub
 

@@ -117,9 +117,9 @@ Namespace quameVik
         Protected Overrides Sub OnMouseUp(ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
             If Not tbEnabled Then Return
 
-            ' The click is raised, and the press flag cleared, when the pointer's on-button test
-            ' matches the press flag recorded on mouse down.
-            If IsMouseOnButton(e.Location) = ismousepress Then
+            ' The click is raised, and the press flag cleared, when the pointer is on the button
+            ' and the press flag was recorded on mouse down.
+            If ismousepress AndAlso IsMouseOnButton(e.Location) Then
                 state = Welmero.Components.MouseStates.Up
                 ismousepress = False
                 CType(DataGridView, tbDataGridViewEx).OnCollectCellButtonClick(e.RowIndex)

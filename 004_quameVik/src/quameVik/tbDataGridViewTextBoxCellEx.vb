@@ -89,7 +89,7 @@ Public Class tbDataGridViewTextBoxCellEx
 
             ' A click counts only when press and release hit the same button, so dragging off
             ' cancels it.
-            If hhKind = mPressedButton Then
+            If hhKind = mPressedButton AndAlso mPressedButton <> CellButtonStyle.None Then
                 'clicked
                 .OnCellButtonClick(New CellButtonEventArgs(mPressedButton, Me))
             End If

@@ -157,10 +157,10 @@ Public Class tbPageView
             ElseIf locY >= pnl.VerticalScroll.Maximum Then
                 locY = pnl.VerticalScroll.Maximum
                 mTimerScroll.Stop()
-                If mSelectIndex = mListPages.Count - 1 Then
+                If mSelectIndex = mListPagesPos.Count - 1 Then
                     mOverIndex = -1
                 Else
-                    mOverIndex = mListPages.Count - 1
+                    mOverIndex = mListPagesPos.Count - 1
                 End If
             Else
                 ' Between the edges the marker moves one slot per tick in the scroll direction. It
@@ -216,10 +216,10 @@ Public Class tbPageView
             ElseIf locX > pnl.HorizontalScroll.Maximum Then
                 locX = pnl.HorizontalScroll.Maximum
                 mTimerScroll.Stop()
-                If mSelectIndex = mListPages.Count - 1 Then
+                If mSelectIndex = mListPagesPos.Count - 1 Then
                     mOverIndex = -1
                 Else
-                    mOverIndex = mListPages.Count - 1
+                    mOverIndex = mListPagesPos.Count - 1
                 End If
             Else
                 If mOverIndex = -1 Then
@@ -636,6 +636,9 @@ Public Class tbPageView
         If Me.mListPages Is Nothing Then
             Exit Sub
         End If
+        If Me.mListPagesPos.Count = 0 Then
+            Exit Sub
+        End If
         If Not mDragging OrElse Me.mSelectIndex < 0 Then
             Exit Sub
         End If
@@ -712,6 +715,7 @@ Public Class tbPageView
         If Me.mSelectIndex + 1 < Me.mListPages.Count Then pg = Me.mListPages.Item(Me.mSelectIndex + 1)
 
         DrawPage(gc, pg, pos1, True)
+        gc.Dispose()
         ' The preview is cut down to a 42 x 43 thumbnail for the floating layer.
         Dim imgThumb As Bitmap = CType(Utility.GetThumbnail(bmp, New Size(42, 43), False, True, True, Color.Transparent), Bitmap)
         bmp.Dispose()

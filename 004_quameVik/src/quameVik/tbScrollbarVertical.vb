@@ -265,7 +265,7 @@ Namespace quameVik
       ' gives 0.3 * 90 = 27. CInt rounds half to even. Unlike the Value setter, this writes mValue
       ' without clamping and always raises both events, even if the value is unchanged.
       Dim perc As Single = CSng(thumbTop) / CSng(pixelRange)
-      Dim newValue As Single = perc * (Maximum - LargeChange)
+      Dim newValue As Single = perc * (Maximum - Minimum - LargeChange)
 
       mValue = CInt(newValue)
       Invalidate()
@@ -321,7 +321,7 @@ Namespace quameVik
             ScrollThumb(realRange, pixelRange, mScrollStep)
           End If
         ElseIf thumbRectangle.Y + thumbRectangle.Height / 2 < loc.Y Then
-          If thumbRectangle.Y + thumbRectangle.Height / 2 - loc.Y < mScrollStep Then
+          If loc.Y - (thumbRectangle.Y + thumbRectangle.Height / 2) > mScrollStep Then
             ScrollThumb(realRange, pixelRange, 0 - mScrollStep)
           End If
         End If
@@ -347,7 +347,7 @@ Namespace quameVik
         trackHeight = Height
       End If
 
-      Dim thumbHeightF As Single = CSng(trackHeight) * CSng(LargeChange) / Maximum
+      Dim thumbHeightF As Single = If(Maximum <> 0, CSng(trackHeight) * CSng(LargeChange) / Maximum, CSng(trackHeight))
       Dim thumbHeight As Integer = CInt(Math.Truncate(thumbHeightF))
 
       If thumbHeight > trackHeight Then

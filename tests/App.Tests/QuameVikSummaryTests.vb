@@ -26,6 +26,22 @@ Public Class QuameVikSummaryTests
         End Using
     End Sub
 
+    ' The detail window (frmDetail) lists each key in its key column and each value in its value
+    ' column, which its copy buttons read.
+    <Fact>
+    Public Sub DetailWindowListsKeysAndValuesInTheirOwnColumns()
+        Dim table As New DataTable()
+        table.Columns.Add("key", GetType(String))
+        table.Columns.Add("value", GetType(String))
+        table.Rows.Add("SerialNumber", "C39QSUM")
+        Using detail As New quameVik.frmDetail(mPhone.Window.App, table)
+            detail.Show()
+            Dim row As Windows.Forms.DataGridViewRow = CType(DevicePagePhone.Member(detail, "dgvDetail"), Windows.Forms.DataGridView).Rows(0)
+            Assert.Equal("SerialNumber", CStr(row.Cells("key").Value))
+            Assert.Equal("C39QSUM", CStr(row.Cells("value").Value))
+        End Using
+    End Sub
+
     ' quameVik.DeviceCapacityShow reads the phone's disk usage values; a text entry among them (the
     ' phone's name) is passed over and the sizes after it are still read.
     <Fact>

@@ -233,9 +233,11 @@ Partial Public Class ContactForm
             _editingNode = node
             g = node.Tag
 
-            ' After confirmation, a new group not yet on the phone is left as it is, though
-            ' _editingNode is already set.
-            If g.ChangeType = ChangeType.[New] Then Exit Sub
+            ' After confirmation, a new group not yet on the phone only has its node removed.
+            If g.ChangeType = ChangeType.[New] Then
+                node.Remove()
+                Exit Sub
+            End If
 
             g.ChangeType = ChangeType.Deleted
 

@@ -48,6 +48,7 @@ Namespace Welmero.AppUnion
                     Then Continue For
 
                 cg.Members.Add(con.[Identifier])
+                cons.Add(con)
                 move = True
             Next
 

@@ -62,7 +62,10 @@ Namespace Welmero.AppUnion
                         End If
                         ' state persists from the last prompt, so this check can also end the loop
                         ' for a file that does not exist.
-                        If state = FileOperate.Cancel Then Exit Sub
+                        If state = FileOperate.Cancel Then
+                            Prompt.Dispose()
+                            Exit Sub
+                        End If
                         ' A new file is always written, and an existing one is written unless the
                         ' choice is Skip. Replace and None overwrite it (append is False), and
                         ' CopyNew picks a free name first.
@@ -83,6 +86,7 @@ Namespace Welmero.AppUnion
                         End If
                     End If
                 Next
+                Prompt.Dispose()
                 Me.App.ShowMainTipForm(Me.Language.GetString("AppUnion.EaiYfEfKcU"))
             End If
         End Sub

@@ -117,6 +117,21 @@ Public Class ContactsTests
     End Sub
 
     <Fact>
+    Public Sub ANewGroupLeftUnnamedLeavesTheTreeWhenDeleted()
+        Dim tree As tbTreeView = CType(Member("tvwDevice"), tbTreeView)
+        Dim count As Integer = tree.Nodes.Count
+        ' A new group whose naming is cancelled (Esc) is not on the phone; its delete mark
+        ' (answered OK) takes it out of the tree.
+        CallPage("AddNode")
+        Dim added As tbTreeNode = tree.SelectedNode
+        added.EndEdit(True)
+        Assert.Equal(count + 1, tree.Nodes.Count)
+        CallPage("DeleteGroup", added)
+        Assert.DoesNotContain(added, tree.Nodes.Cast(Of tbTreeNode)())
+        Assert.Equal(count, tree.Nodes.Count)
+    End Sub
+
+    <Fact>
     Public Sub AddsEditsAndDeletesContactsOnThePhone()
         ' Add: a new row, its names typed, saved.
         CallPage("btnAdd_Click", mPage, EventArgs.Empty)

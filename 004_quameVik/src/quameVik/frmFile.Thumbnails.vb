@@ -39,7 +39,7 @@ Partial Public Class frmFile
                                 lvi.ImageKey = String.Concat(lvi.ImageKey, "_")
                             End If
                         ElseIf lvi.ImageKey.EndsWith("_") Then
-                            lvi.ImageKey = lvi.ImageKey.Replace("_", "")
+                            lvi.ImageKey = lvi.ImageKey.Substring(0, lvi.ImageKey.Length - 1)
                         End If
                     Next
                 Case Else

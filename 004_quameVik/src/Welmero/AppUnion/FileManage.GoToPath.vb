@@ -83,7 +83,7 @@ Partial Public Class FileManage
                 End If
             End If
 
-            If Me.tvwLeft.SelectedNode.Name = "" Then
+            If Me.tvwLeft.SelectedNode Is Nothing OrElse Me.tvwLeft.SelectedNode.Name = "" Then
                 result = CBool(OpenFile_Normal(path))
                 Return result
             End If

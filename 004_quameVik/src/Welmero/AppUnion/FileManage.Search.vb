@@ -367,7 +367,7 @@ Partial Public Class FileManage
 
 #Region "鼠标事件"
 
-    Private Sub Spliter_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Spliter2.MouseDown, Spliter1.MouseUp
+    Private Sub Spliter_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Spliter2.MouseUp, Spliter1.MouseUp
 
         If e.Button = MouseButtons.Left Then
             ' Releasing the left button ends the drag; the move handler checks this flag.

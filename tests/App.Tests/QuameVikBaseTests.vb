@@ -97,6 +97,17 @@ Public Class QuameVikBaseTests
     End Sub
 
     <Fact>
+    Public Sub AFolderOfAScreenWithoutAPhoneSetsItsButtons()
+        ' A disk's file screen has no phone; an ordinary folder (Other) of it is selected.
+        Using screen As New quameVik.frmFile(Nothing, Nothing, quameVik.FileFormType.UDisk)
+            GetType(quameVik.frmFile).GetField("mTreeNodeType", DevicePagePhone.Flags).SetValue(screen, quameVik.TreeNodeType.Other)
+            screen.UpdateButtonStatus()
+            Assert.True(CType(DevicePagePhone.Member(screen, "tsmiAddToMyFavorite"), ToolStripMenuItem).Enabled)
+            Assert.True(CType(DevicePagePhone.Member(screen, "tsmiNewFolder"), ToolStripMenuItem).Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AFileThatIsThereGetsTheNextFreeNumber()
         Dim folder As String = Path.Combine(Path.GetTempPath(), "qvbase-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)

@@ -108,6 +108,18 @@ Public Class QuameVikBaseTests
     End Sub
 
     <Fact>
+    Public Sub TheSharedFilesScreenShowsTheNoAppNotice()
+        ' The notice that no app of the phone shares its files, shown and hidden again.
+        Using screen As New quameVik.frmFile(Nothing, Nothing, quameVik.FileFormType.FileSharing)
+            screen.Show()
+            DevicePagePhone.CallMember(screen, "ShowNoAppPanel", True)
+            Assert.True(CType(DevicePagePhone.Member(screen, "pnlNoApp"), Control).Visible)
+            DevicePagePhone.CallMember(screen, "ShowNoAppPanel", False)
+            Assert.False(CType(DevicePagePhone.Member(screen, "pnlNoApp"), Control).Visible)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AFileThatIsThereGetsTheNextFreeNumber()
         Dim folder As String = Path.Combine(Path.GetTempPath(), "qvbase-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)

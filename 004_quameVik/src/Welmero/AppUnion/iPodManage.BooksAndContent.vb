@@ -93,6 +93,7 @@ Partial Public Class iPodManage
         Try
             For Each itunesTrack As Parsers.iTunesDB.Track In listTrack
                 m_TransFile = itunesTrack.Title
+                Try
                 ShowOperateProgress("", 0, 0, ProgressAction.Transfer)
                 Dim tempDir As String = Folder.TempFolder & "\"
                 Dim tempFile As String = tempDir & Path.GetFileName(itunesTrack.FilePath)
@@ -115,6 +116,9 @@ Partial Public Class iPodManage
                 If Not mDevice.CopyToPhoneByAFC(tempFile, itunesTrack.FilePath, New DataTransferEventHandler(AddressOf OnDataTransfer), Nothing) Then
                     falseFileList.Add(m_TransFile)
                 End If
+                Catch ex As Exception
+                    falseFileList.Add(m_TransFile)
+                End Try
             Next
         Catch ex As Exception
         End Try
@@ -129,7 +133,7 @@ Partial Public Class iPodManage
         If falseFileList.Count > 0 Then
             Dim falseFileString As String = ""
             For Each itemfile As String In falseFileList
-                falseFileString &= vbCrLf & Path.GetFileName(itemfile)
+                falseFileString &= vbCrLf & itemfile
             Next
             MessageBox.Show(Language.GetString("notransfer") & Language.GetString("notransfer1") & falseFileString, Language.GetString("info"), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If

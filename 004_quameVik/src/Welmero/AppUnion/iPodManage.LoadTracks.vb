@@ -93,8 +93,9 @@ Partial Public Class iPodManage
     ''' </summary>
     Private Function CreateNewTrack(e As String) As NewTrack
         Dim track As New NewTrack
+        Dim Mp3 As Mp3Info = Nothing
         Try
-            Dim Mp3 As New Mp3Info(e, True)
+            Mp3 = New Mp3Info(e, True)
             track.FilePath = Mp3.FilePath
             track.Title = Mp3.Title
             track.Album = Mp3.Album
@@ -130,8 +131,9 @@ Partial Public Class iPodManage
                 tKvp.Value.Save(pt, Imaging.ImageFormat.Jpeg)
                 track.ArtworkFile = pt
             End If
-            Mp3.Dispose()
         Catch ex As Exception
+        Finally
+            If Mp3 IsNot Nothing Then Mp3.Dispose()
         End Try
         Return track
     End Function

@@ -30,8 +30,14 @@ Public Class MediaLibraryTests
         PumpUntil(Function() Titles().Contains("First"))
     End Sub
 
+    ' The texts of the message boxes the page showed.
+    Private Shared ReadOnly sMessages As New List(Of String)
+
     Private Shared Function Answer(ByVal f As Form) As DialogResult
         If TypeOf f Is EditMusicForm Then Return DialogResult.None
+        ' A message box's text (Mono's message box keeps it in msgbox_text).
+        Dim text As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        If text IsNot Nothing Then sMessages.Add(CStr(text.GetValue(f)))
         Dim yes As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = DialogResult.OK OrElse b.DialogResult = DialogResult.Yes)
         Return If(yes IsNot Nothing, yes.DialogResult, DialogResult.OK)
     End Function
@@ -179,6 +185,18 @@ Public Class MediaLibraryTests
         Assert.Equal("Renamed", edited.Title)
         Assert.Equal("Jazz", edited.Genre)
     End Sub
+    <Fact>
+    Public Sub LyricsCorrectionNamesATrackItCouldNotRewriteByItsWholeTitle()
+        ' The song's file is no longer on the phone, and its title holds a slash.
+        Dim first As Track = CType(Grid.Rows(0).Tag, Track)
+        first.Title = "AC/DC Live"
+        File.Delete(mPhone.OnPhone(first.FilePath))
+        Assert.False(mPhone.Device.Exists(first.FilePath))
+        sMessages.Clear()
+        CallPage("DisplayIPodContent", New List(Of Track) From {first})
+        Assert.Contains(sMessages, Function(m) m.Contains("AC/DC Live"))
+    End Sub
+
     <Fact>
     Public Sub ListsVideosRingtonesPodcastsAndVoiceMemosAndOpensTheRingtoneMaker()
         ' A film, a ringtone and a podcast in the library, a voice memo in the recordings database.

@@ -242,6 +242,24 @@ Public Class MusicTests
         Assert.Equal(3, Grid(page).Rows.Count)
     End Sub
 
+    ' A folder dropped on the local music list (quameVik.frmMusicLocal) takes its songs into the
+    ' library.
+    <Fact>
+    Public Sub FolderDroppedOnTheLocalMusicListTakesItsSongsIn()
+        Dim folder As String = Path.Combine(mRoot, "dropped")
+        Directory.CreateDirectory(folder)
+        Dim song As String = MakeMp3In(folder, "d.mp3", 10, "Dropped", "X", "Y")
+        Dim list As New quameVik.frmMusicLocal(mApp.App, Nothing)
+        mForms.Add(list)
+        Dim data As New DataObject(DataFormats.FileDrop, New String() {folder})
+        GetType(quameVik.frmMusicLocal).GetMethod("dgvMusic_DragDrop", Flags).Invoke(list, New Object() {list, New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
+        Dim until As DateTime = DateTime.Now.AddSeconds(30)
+        Do While MusicManage.Instance().SubThreadRunning() AndAlso DateTime.Now < until
+            Thread.Sleep(50)
+        Loop
+        Assert.Contains(song, MusicDB.Instance().GetAll_MusicInfo(folders:=folder).Select(Function(m) m.FilePath))
+    End Sub
+
     <Fact>
     Public Sub PlayerTakesLengthFromTheFileAndPositionRunsWhilePlaying()
         ' 76 frames of 1152 samples at 44.1 kHz: 1.985 s

@@ -151,7 +151,7 @@ Partial Public Class PhotoManage
     ''' <summary>
     ''' Returns the newest modification time of three preference plists. The first existing file
     ''' sets the value unconditionally, and the later ones only when newer. If none exist, the
-    ''' result is one year before now.
+    ''' result is DateTime.MinValue.
     ''' </summary>
     Private Function GetPhotoFolderDateTime() As DateTime
         Dim folderDateTime As DateTime
@@ -159,7 +159,7 @@ Partial Public Class PhotoManage
         Dim springBoardPath As String
         Dim peoplePickerPath As String
         Dim preferencesPath As String
-        folderDateTime = Now.AddYears(-1)
+        folderDateTime = DateTime.MinValue
         springBoardPath = "/var/mobile/Library/Preferences/com.apple.springboard.plist"
         peoplePickerPath = "/var/mobile/Library/Preferences/com.apple.PeoplePicker.plist"
         preferencesPath = "/var/mobile/Library/Preferences/com.apple.Preferences.plist"
@@ -188,8 +188,8 @@ Partial Public Class PhotoManage
     End Function
 
     ''' <summary>
-    ''' Uses the modification time of the DCIM folder instead of the preference plists, with the
-    ''' same one-year-back fallback.
+    ''' Uses the modification time of the DCIM folder instead of the preference plists, with a
+    ''' one-year-back fallback.
     ''' </summary>
     Private Function GetPhotoFolderDateTimeOld() As DateTime
         Dim folderDateTime As DateTime

@@ -172,6 +172,7 @@ Partial Public Class PhotoManage
                 ' From version 500 the thumbnail comes from the photo database. It falls back to
                 ' the PhotoItem in SubItems(2).Tag, then to its file on the PC. Older devices read
                 ' it from the IPodImageFormat in SubItems(0).Tag.
+                Try
                 If CurrentDevice.VersionNumber >= 500 Then
                     ResultImgae = mSqlitePhotoDB.GetThumbnail(item.Name)
                     '获取不到缩略图，下载缩略图
@@ -191,6 +192,10 @@ Partial Public Class PhotoManage
                     pic = item.SubItems(0).Tag
                     ResultImgae = pic.Thumbnail
                 End If
+                Catch ex As Exception
+                    Welmero.CoreFoundation.Common.Log("GetLargeThumb Failed:" & ex.ToString)
+                    ResultImgae = Nothing
+                End Try
 
                 If ResultImgae IsNot Nothing Then
                     myresize = lview.LargeImageList.ImageSize

@@ -175,6 +175,7 @@ Partial Public Class PhotoManage
                     dlg.ShowDialog(Me._app)
                     If dlg.DialogResult <> Windows.Forms.DialogResult.OK Then
                         ' Exit Try still reaches the InSync reset and BeginUpdate(True) below.
+                        dlg.Dispose()
                         Exit Try
                     End If
                 End If
@@ -182,6 +183,7 @@ Partial Public Class PhotoManage
 
             _orderTime = dlg.rbtnOrderByTime.Checked
             _createAlbum = dlg.cbxCreatePhotoLib.Checked
+            dlg.Dispose()
             If _orderTime AndAlso e.Length > 1 Then
                 ' Sorting is skipped for a single file, since one file has nothing to order.
                 e = GetPhotoByExifTime(e).ToArray

@@ -114,6 +114,7 @@ Namespace Welmero.AppUnion
                     isApplied = False
                 End If
                 iPhone.StartSync()
+                Try
                 If mCurrentSelect = ButtonSelect.Camera OrElse mCurrentSelect = ButtonSelect.Vedio Then
                     Dim tmpPath2 As String = Me.photoFilePath
                     If isApplied Then tmpPath2 = iPhone.FormatToMobilePath(tmpPath2)
@@ -178,7 +179,9 @@ Namespace Welmero.AppUnion
                     ' Exit For is used here rather than GoTo, so EndSync is still reached.
                     If stopflag Then Exit For
                 Next
+                Finally
                 iPhone.EndSync()
+                End Try
                 Select Case mCurrentSelect
                     Case ButtonSelect.Camera, ButtonSelect.Vedio
                         ItemsAdd(lv_Monent, listOfAllItems, False)

@@ -387,7 +387,7 @@ DoExit:
                 End If
 
             Catch ex As Exception
-
+                Common.Log("Import photos error" & ex.ToString())
             End Try
         End Sub
 

@@ -141,6 +141,7 @@ Namespace Welmero.AppUnion
                             If curItem.Tag Is Nothing AndAlso File.Exists(curItem.Name) Then
                                 Dim thumbSize As Size = IIf(Me.CurType = WallpaperType.iPhone, Me.ThumbSize4iPhone, Me.ThumbSize)
 
+                                Try
                                 Dim srcImage As Image
                                 srcImage = CType(Common.ImageFromFile(curItem.Name), Image)
                                 Application.DoEvents()
@@ -155,7 +156,11 @@ Namespace Welmero.AppUnion
                                 srcImage.Dispose()
                                 srcImage = Nothing
 
-                                list.Invalidate(New Region(curItem.Bounds))
+                                Using rgn As New Region(curItem.Bounds)
+                                    list.Invalidate(rgn)
+                                End Using
+                                Catch ex As Exception
+                                End Try
                                 Application.DoEvents()
                             End If
                         ElseIf isVisibled Then

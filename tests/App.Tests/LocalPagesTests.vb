@@ -249,6 +249,29 @@ Public Class LocalPagesTests
     End Sub
 
     <Fact>
+    Public Sub UnreadablePictureLeavesTheNextThumbnailsLoading()
+        Dim name As String = Guid.NewGuid().ToString("N")
+        ' The iPad list shows the wallpaper folder's own pictures first, then those of "buildin".
+        Dim broken As String = Path.Combine(Folder.WallPaperFolder, name & "-broken.jpg")
+        File.WriteAllText(broken, "not a picture")
+        Dim pad As String = Picture(Path.Combine(Folder.WallPaperFolder, "buildin", name & "-pad.png"))
+        Try
+            Dim page As LocalWallpaperForm = Show(New LocalWallpaperForm(mApp.App, FunctionKey.LocalWallpaperForm, HM_XML.LocalWallpaper_CheckWallpaperLayout))
+            Dim padList As ListView = CType(Member(page, "lvwiPadWallpaper"), ListView)
+            page.GetType().GetField("CurType", Flags).SetValue(page, WallpaperType.iPad)
+            padList.BringToFront()
+            CallOn(page, "ShowItems", False)
+            PumpUntil(Function() padList.Items.ContainsKey(pad) AndAlso padList.Items(pad).Tag IsNot Nothing)
+            Assert.InRange(padList.Items.IndexOfKey(broken), 0, padList.Items.IndexOfKey(pad) - 1)
+            Assert.Null(padList.Items(broken).Tag)
+            Assert.NotNull(padList.Items(pad).Tag)
+        Finally
+            File.Delete(broken)
+            File.Delete(pad)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SettingsButtonsShowTheirPanels()
         Dim dlg As frmsetting = Show(New frmsetting(mApp.App, FunctionKey.Setting))
 

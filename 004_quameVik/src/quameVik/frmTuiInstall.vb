@@ -159,6 +159,13 @@ Public Class frmTuiInstall
             AddHandler mAuthorizeHelper.AuthorizeCompleted, AddressOf AuthForTui_Completed
             Me.mAuthorizeHelper.Authorize(False)
         Catch ex As Exception
+            Welmero.CoreFoundation.Common.Log("btnOK_Click:  " & ex.ToString)
+            Me.lblInfo.ForeColor = Color.Red
+            Me.lblInfo.Text = "安装失败，请重启设备并输入密码后重试。"
+            Me.lblInfo.Visible = True
+            Me.picLoading.Visible = False
+            Me.bClose = 1
+            Me.Visible_btn_Install()
         End Try
     End Sub
 
@@ -201,7 +208,7 @@ Public Class frmTuiInstall
         tHD = New Threading.Thread(AddressOf DoDownloadTui)
         tHD.IsBackground = True
 
-        tHD.Start(New Object() {strPhoneSerial, strProductType, strProductVersion, "DownloadTbTui"})
+        tHD.Start(New Object() {strPhoneSerial, strProductType, strProductVersion, "DownloadTbTuiHD"})
         Return True
 
     End Function
@@ -243,7 +250,10 @@ Public Class frmTuiInstall
                     End If
                     Dim strDownId As String = strLoadId(0).Trim
                     Dim strUrlSubID As String = strLoadId(1).Trim
-                    AutoInstallFromWeb(strUrlSubID, strPhoneSerial, productType, "", strDownId)
+                    Dim downloadInfo As Welmero.CoreFoundation.MultiThreadDownloadItemInfo = GetNewDownloadInfo(strPhoneSerial, strUrlSubID, productType, "", "", False, strDownId)
+                    downloadInfo.IsUpdate = True
+                    downloadInfo.Class = Welmero.CoreFoundation.ResourceClass.Firmware
+                    Welmero.CoreFoundation.MultiThreadDownload.Instance().NewTask(downloadInfo)
                 End If
             End If
         Catch ex As Exception

@@ -189,6 +189,7 @@ Partial Public Class frmsetting
         If fd.ShowDialog = Windows.Forms.DialogResult.OK Then
             txtOther.Text = fd.SelectedPath
         End If
+        fd.Dispose()
     End Sub
     Private Sub btnDownloadMusic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDownloadMusic.Click
 
@@ -198,6 +199,7 @@ Partial Public Class frmsetting
         If fd.ShowDialog = Windows.Forms.DialogResult.OK Then
             txtDownloadMusicFolder.Text = fd.SelectedPath
         End If
+        fd.Dispose()
 
     End Sub
     Private Sub btnFolderiTunes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFolderiTunes.Click
@@ -207,6 +209,7 @@ Partial Public Class frmsetting
         If fd.ShowDialog = Windows.Forms.DialogResult.OK Then
             txtiTunes.Text = fd.SelectedPath
         End If
+        fd.Dispose()
     End Sub
     Private Sub btnDownloadSoft_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDownloadSoft.Click
 
@@ -216,6 +219,7 @@ Partial Public Class frmsetting
         If fd.ShowDialog = Windows.Forms.DialogResult.OK Then
             txtDownloadSoftFolder.Text = fd.SelectedPath
         End If
+        fd.Dispose()
     End Sub
     ''' <summary>
     ''' At most one panel is visible, and btnDefault (the lyrics defaults) only with the lyrics

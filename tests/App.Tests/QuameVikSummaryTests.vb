@@ -57,4 +57,19 @@ Public Class QuameVikSummaryTests
         ' The worker reads on (photos, songs, contacts); it ends before the phone goes.
         CType(GetType(quameVik.DeviceCapacityShow).GetField("mThread", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(show), Threading.Thread).Join(15000)
     End Sub
+
+    ' The screen button opened twice: closing the older viewer leaves the newer one streaming; only
+    ' closing the newer one ends the stream.
+    <Fact>
+    Public Sub ClosingAnOlderScreenViewerKeepsTheNewerOneStreaming()
+        Using page As New quameVik.frmSummary(mPhone.Window.App, mPhone.Device),
+              older As New Welmero.Components.tbImageViewForm(),
+              newer As New Welmero.Components.tbImageViewForm()
+            GetType(quameVik.frmSummary).GetField("mImageViewForm", DevicePagePhone.Flags).SetValue(page, newer)
+            DevicePagePhone.CallMember(page, "frmImageView_FormClosed", older, New System.Windows.Forms.FormClosedEventArgs(System.Windows.Forms.CloseReason.UserClosing))
+            Assert.False(CBool(DevicePagePhone.Member(page, "hasClosed")))
+            DevicePagePhone.CallMember(page, "frmImageView_FormClosed", newer, New System.Windows.Forms.FormClosedEventArgs(System.Windows.Forms.CloseReason.UserClosing))
+            Assert.True(CBool(DevicePagePhone.Member(page, "hasClosed")))
+        End Using
+    End Sub
 End Class

@@ -121,6 +121,41 @@ Public Class IconsTests
         Assert.Equal("A|B,Stuff[C],D", Layout(Icons.IconManager.ListPages))
     End Sub
 
+    ' A page thumbnail dragged past the end of the page list goes to the end (the list scrolls
+    ' along while the pointer is below it).
+    <Fact>
+    Public Sub MovesAPageToTheEndByDraggingItPastTheList()
+        ' Stuff and D each get a page of their own and four empty pages follow, through a layout
+        ' backup: more pages than the list shows at once.
+        Dim list As List(Of IconPage) = Icons.IconManager.ListPages
+        For i As Integer = 1 To 6
+            Dim page As New IconPage(list(1).PageType, list(1).ColumnCount, list(1).RowCount)
+            If i <= 2 Then
+                page.ListIcons.Add(list(1).ListIcons(1))
+                list(1).ListIcons.RemoveAt(1)
+            End If
+            list.Add(page)
+        Next
+        Dim backup As String = Path.Combine(mPhone.Root, "pages.plist")
+        Assert.True(Icons.SaveToPlist(backup))
+        Assert.True(Icons.LoadFromPlist(backup))
+        Pump(300)
+        Dim view As quameVik.tbPageView = Icons.PageView
+        Dim panel As Panel = CType(view.Parent, Panel)
+        Dim slots As List(Of Rectangle) = CType(Member(view, "mListPagesPos"), List(Of Rectangle))
+        Dim start As New Point(slots(0).Left + slots(0).Width \ 2, slots(0).Top + slots(0).Height \ 2)
+        Mouse(view, "OnMouseDown", start)
+        Mouse(view, "OnMouseMove", New Point(start.X + 5, start.Y + 5))
+        ' Just below the list: the list scrolls to its end and the drop marker goes after the last page.
+        Dim below As Point = panel.PointToScreen(New Point(panel.Width \ 2, panel.Height + 20))
+        Cursor.Position = below
+        Mouse(view, "OnMouseMove", view.PointToClient(below))
+        Dim timer As System.Windows.Forms.Timer = CType(Member(view, "mTimerScroll"), System.Windows.Forms.Timer)
+        PumpUntil(Function() Not timer.Enabled)
+        Mouse(view, "OnMouseUp", view.PointToClient(below))
+        Assert.Equal("A|Stuff[C]|D|||||B", Layout(Icons.IconManager.ListPages))
+    End Sub
+
     <Fact>
     Public Sub BacksUpTheLayoutAsAPlistAndRestoresIt()
         Dim backup As String = Path.Combine(mPhone.Root, "layout.plist")

@@ -508,7 +508,7 @@ Public Class frmEBook
         strMessage = Language.GetString("Download_Failed")
         ' A non-empty error message from the download takes precedence over the state-specific
         ' texts below.
-        If e.DownloadInfo.ErrorMsg.Length > 0 Then
+        If e.DownloadInfo IsNot Nothing AndAlso e.DownloadInfo.ErrorMsg.Length > 0 Then
             strMessage = e.DownloadInfo.ErrorMsg
         Else
             Select Case e.State

@@ -311,7 +311,7 @@ Partial Public Class frmFile
 
         strMsg = Language.GetString("Download Failed")
         ' A message from the download itself takes precedence over the per-state text.
-        If e.DownloadInfo.ErrorMsg.Length > 0 Then
+        If e.DownloadInfo IsNot Nothing AndAlso e.DownloadInfo.ErrorMsg.Length > 0 Then
             strMsg = e.DownloadInfo.ErrorMsg
         Else
             Select Case e.State

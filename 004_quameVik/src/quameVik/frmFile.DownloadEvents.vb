@@ -119,13 +119,14 @@ Partial Public Class frmFile
             ' the tracked id is cleared, only the SKU still matches.
             If Me.mDownloadingItemId <> e.PackageInfo.ItemId AndAlso e.PackageInfo.Identifier <> Me.mDevice.GetTuiAppSKU() Then Return
             ' A pending cancel is used up by the first matching event, and the flag is reset.
-            ' Processing then goes on to the state switch below for that same event.
+            ' The state switch below is skipped for that same event.
             If Me.mCancel Then
                 '取消安装
                 e.Cancel = True
                 Me.mAppInstallHelper.Cancel(e.PackageInfo)
                 Me.mCancel = False
                 Me.UpdateTranslateStatus(True)
+                Return
             End If
             Select Case e.State
                 Case InstallState.Transfering

@@ -250,10 +250,7 @@ Public Class frmTuiInstall
                     End If
                     Dim strDownId As String = strLoadId(0).Trim
                     Dim strUrlSubID As String = strLoadId(1).Trim
-                    Dim downloadInfo As Welmero.CoreFoundation.MultiThreadDownloadItemInfo = GetNewDownloadInfo(strPhoneSerial, strUrlSubID, productType, "", "", False, strDownId)
-                    downloadInfo.IsUpdate = True
-                    downloadInfo.Class = Welmero.CoreFoundation.ResourceClass.Firmware
-                    Welmero.CoreFoundation.MultiThreadDownload.Instance().NewTask(downloadInfo)
+                    AutoInstallFromWeb(strUrlSubID, strPhoneSerial, productType, "", "", strDownId)
                 End If
             End If
         Catch ex As Exception
@@ -265,10 +262,10 @@ Public Class frmTuiInstall
                                          ByVal strSerial As String, _
                                          ByVal softIdentifier As String, _
                                          Optional ByVal softName As String = "", _
-                                         Optional ByVal softVersion As String = "")
+                                         Optional ByVal softVersion As String = "", Optional ByVal strLoadId As String = "")
         Dim downloadInfo As Welmero.CoreFoundation.MultiThreadDownloadItemInfo
 
-        downloadInfo = GetNewDownloadInfo(strSerial, strUrl, softIdentifier, softVersion, softName, False, "")
+        downloadInfo = GetNewDownloadInfo(strSerial, strUrl, softIdentifier, softVersion, softName, False, strLoadId)
         downloadInfo.IsUpdate = True
         downloadInfo.Class = Welmero.CoreFoundation.ResourceClass.Firmware
         Dim downHelper As Welmero.CoreFoundation.MultiThreadDownload = Welmero.CoreFoundation.MultiThreadDownload.Instance()

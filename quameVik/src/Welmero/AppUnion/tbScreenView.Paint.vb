@@ -8,7 +8,7 @@ Namespace Welmero.AppUnion
 Partial Public Class tbScreenView
     Inherits Control
 
-    Private yZ3QVLb35 As tbScreenInfo
+    Private mScreenInfo As tbScreenInfo
     Private sIqkcbH74 As Rectangle
     Private ilTydGE6h As Rectangle
     Private brhYVvpmn As Rectangle
@@ -59,7 +59,7 @@ Partial Public Class tbScreenView
                 If Not x Then
                     Dim img_s As Image = GetFolderShadow()
                     ' Every page type except SizeiPhone uses the iPad folder shadow.
-                    If yZ3QVLb35.PageType <> iPageType.SizeiPhone Then
+                    If mScreenInfo.PageType <> iPageType.SizeiPhone Then
                         img_s = My.Resources.icon_shadow_ipad
                     End If
                     Dim rect As Rectangle = GetRectBorder(o)
@@ -81,7 +81,7 @@ Partial Public Class tbScreenView
 
                 For Each m2 As IconItem In DirectCast(m, IconList).Items
                     ' Folder contents form a 3x3 grid: count 4 goes to column 1, row 1.
-                    Dim rect2 As New Rectangle(o.RectIcon.Left + yZ3QVLb35.IconPaddingSub.Left + (count Mod 3) * (yZ3QVLb35.IconSizeSub.Width + yZ3QVLb35.IconHorizontalSub), CInt(o.RectIcon.Top + yZ3QVLb35.IconPaddingSub.Top + Math.Floor(count / 3) * (yZ3QVLb35.IconSizeSub.Height + yZ3QVLb35.IconVerticalSub)), yZ3QVLb35.IconSizeSub.Width, yZ3QVLb35.IconSizeSub.Height)
+                    Dim rect2 As New Rectangle(o.RectIcon.Left + mScreenInfo.IconPaddingSub.Left + (count Mod 3) * (mScreenInfo.IconSizeSub.Width + mScreenInfo.IconHorizontalSub), CInt(o.RectIcon.Top + mScreenInfo.IconPaddingSub.Top + Math.Floor(count / 3) * (mScreenInfo.IconSizeSub.Height + mScreenInfo.IconVerticalSub)), mScreenInfo.IconSizeSub.Width, mScreenInfo.IconSizeSub.Height)
                     Dim img2 As Image = m2.Icon
                     If img2 Is Nothing Then img2 = My.Resources.icon_app_blank
                     If Not o.Enabled AndAlso Not w Then
@@ -158,11 +158,11 @@ Partial Public Class tbScreenView
             g.DrawImage(ams, sIqkcbH74, New Rectangle(num, num2, srcWidth, srcHeight), GraphicsUnit.Pixel)
         End If
 
-        If yZ3QVLb35 IsNot Nothing Then
+        If mScreenInfo IsNot Nothing Then
             Dim m As Image = GetIPhoneBottomImage()
             Dim imgCover As Image = My.Resources.icon_cover_iphone
             ' Page types other than Size5S and SizeiPad keep the iPhone bottom image and cover.
-            Select Case yZ3QVLb35.PageType
+            Select Case mScreenInfo.PageType
                 Case iPageType.Size5S
                     m = GetIPhone5BottomImage()
                     imgCover = GetIPhone5CoverImage()

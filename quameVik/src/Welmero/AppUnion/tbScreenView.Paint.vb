@@ -9,11 +9,11 @@ Partial Public Class tbScreenView
     Inherits Control
 
     Private mScreenInfo As tbScreenInfo
-    Private sIqkcbH74 As Rectangle
+    Private mBackgroundRect As Rectangle
     Private ilTydGE6h As Rectangle
     Private brhYVvpmn As Rectangle
     Private nnSwoN9u9 As IconPage
-    Private ams As Image
+    Private mWallpaper As Image
     Private AI2ew6qBd As List(Of tbIconInfo)
     Private nQbE9RqFb As List(Of tbIconInfo)
     Private XibAnr28P As List(Of tbIconInfo)
@@ -135,12 +135,12 @@ Partial Public Class tbScreenView
         g.InterpolationMode = InterpolationMode.HighQualityBicubic
         g.SmoothingMode = SmoothingMode.AntiAlias
 
-        If ams IsNot Nothing Then
+        If mWallpaper IsNot Nothing Then
             Dim num As Integer = 0
             Dim num2 As Integer = 0
-            Dim srcWidth As Integer = ams.Width
-            Dim srcHeight As Integer = ams.Height
-            Dim image As Image = ams
+            Dim srcWidth As Integer = mWallpaper.Width
+            Dim srcHeight As Integer = mWallpaper.Height
+            Dim image As Image = mWallpaper
             Dim size As Size = ClientSize
             ' Centre-crops the wallpaper to the client aspect ratio. For a 1000x500 image in a
             ' 400x400 client, the ratio 2.0 is not below 1.0, so the source becomes 500x500
@@ -155,7 +155,7 @@ Partial Public Class tbScreenView
                 num = (image.Width - srcWidth) \ 2
             End If
 
-            g.DrawImage(ams, sIqkcbH74, New Rectangle(num, num2, srcWidth, srcHeight), GraphicsUnit.Pixel)
+            g.DrawImage(mWallpaper, mBackgroundRect, New Rectangle(num, num2, srcWidth, srcHeight), GraphicsUnit.Pixel)
         End If
 
         If mScreenInfo IsNot Nothing Then
@@ -171,7 +171,7 @@ Partial Public Class tbScreenView
                     imgCover = My.Resources.icon_cover_ipad_H
             End Select
 
-            g.DrawImage(imgCover, sIqkcbH74, New Rectangle(0, 0, imgCover.Width, imgCover.Height), GraphicsUnit.Pixel)
+            g.DrawImage(imgCover, mBackgroundRect, New Rectangle(0, 0, imgCover.Width, imgCover.Height), GraphicsUnit.Pixel)
             ' The bottom image is anchored to the control's bottom edge, stretched to the full
             ' width at its own height.
             Dim rect_handle As New Rectangle(0, Height - m.Height, Width, m.Height)

@@ -42,7 +42,7 @@ Namespace Welmero.AppUnion
                 ' indexes of the shortened list.
                 oldPage.ListIcons.Remove(icon)
 
-                targetPage = Me.nnSwoN9u9
+                targetPage = Me.mShownPage
                 If VsPPe1K6Sd1oADvSh1Ts(Me.r1SKK2k5wn) Then
                     targetPage = Me.YbQtLZQVM
                     If Me.YbQtLZQVM.ListIcons.Count > Jep17sK6z9UdiR61nF7A(Me.r1SKK2k5wn) Then
@@ -141,12 +141,12 @@ Namespace Welmero.AppUnion
                         Me.IconControl.IconManager.UpdatePageNumber()
                         ' If the shown page was the one removed, the page at the same index takes
                         ' its place, clamped to the last remaining page.
-                        If Me.nnSwoN9u9 Is oldPage Then
+                        If Me.mShownPage Is oldPage Then
                             selectIndex = oldPage.Index
                             If selectIndex >= CU7MQmKeNNuHyRDHV4L8(CType(anx(Me.ataF8UfNw), Welmero.Device.iPhoneIcon).ListPages) Then
                                 selectIndex = Me.ataF8UfNw.IconManager.ListPages.Count - 1
                             End If
-                            Me.nnSwoN9u9 = CType(c5eD2rKe81LrwrMbFheJ(Me), tbIconControl).IconManager.ListPages(selectIndex)
+                            Me.mShownPage = CType(c5eD2rKe81LrwrMbFheJ(Me), tbIconControl).IconManager.ListPages(selectIndex)
                         End If
                         C2uLeRK6DW1vxobfJQaI(Me)
                         Me.wbPPUW9ji()
@@ -259,7 +259,7 @@ Namespace Welmero.AppUnion
                 Me.q7urTZVUQ(Nothing, EventArgs.Empty)
                 Me.drwKuhOVUP = True
                 Me.TgHZ46a9e(Point.Empty, False)
-                If pageIndex <> Me.nnSwoN9u9.Index Then
+                If pageIndex <> Me.mShownPage.Index Then
                     m = True
                 ElseIf Me.nbddl5AGp IsNot Nothing AndAlso pageIndex <> Me.nbddl5AGp.Index Then
                     m = True
@@ -298,7 +298,7 @@ Namespace Welmero.AppUnion
             Dim rectIcon As Rectangle
             Dim rectDelete As Rectangle
 
-            If Me.nnSwoN9u9 Is Nothing Then
+            If Me.mShownPage Is Nothing Then
                 Exit Sub
             End If
             If Me.YbQtLZQVM Is Nothing Then
@@ -353,7 +353,7 @@ Namespace Welmero.AppUnion
                     If Jep17sK6z9UdiR61nF7A(hit) >= Me.YbQtLZQVM.ListIcons.Count Then
                         hit = Nothing
                     End If
-                ElseIf Jep17sK6z9UdiR61nF7A(hit) >= GYL06dK6R1P5aL99fxk2(Me.nnSwoN9u9.ListIcons) Then
+                ElseIf Jep17sK6z9UdiR61nF7A(hit) >= GYL06dK6R1P5aL99fxk2(Me.mShownPage.ListIcons) Then
                     hit = Nothing
                 End If
             End If
@@ -377,7 +377,7 @@ Namespace Welmero.AppUnion
             If VsPPe1K6Sd1oADvSh1Ts(Me.Vp1KNlOSkj) Then
                 Me.Vp1KNlOSkj.PageIndex = Me.YbQtLZQVM.Index
             Else
-                Me.Vp1KNlOSkj.PageIndex = Me.nnSwoN9u9.Index
+                Me.Vp1KNlOSkj.PageIndex = Me.mShownPage.Index
             End If
             Me.Vp1KNlOSkj.IconIndex = Me.Vp1KNlOSkj.Index
             EmbmK2K6TicAshroqLTb(Me.Vp1KNlOSkj, True)

@@ -12,7 +12,7 @@ Partial Public Class tbScreenView
     Private mBackgroundRect As Rectangle
     Private ilTydGE6h As Rectangle
     Private brhYVvpmn As Rectangle
-    Private nnSwoN9u9 As IconPage
+    Private mShownPage As IconPage
     Private mWallpaper As Image
     Private AI2ew6qBd As List(Of tbIconInfo)
     Private nQbE9RqFb As List(Of tbIconInfo)
@@ -195,7 +195,7 @@ Partial Public Class tbScreenView
         For Each rectDot As Rectangle In amt
             ' The page index is one-based while i is zero-based, so Index 2 fills the second dot
             ' with the Hrn4Gu7oS colour.
-            If i = nnSwoN9u9.Index - 1 Then
+            If i = mShownPage.Index - 1 Then
                 g.DrawEllipse(GuiHelper.GetCachePen(Hrn4Gu7oS), rectDot)
                 g.FillEllipse(GuiHelper.GetCacheBrush(Hrn4Gu7oS), rectDot)
             Else

@@ -50,7 +50,7 @@ Namespace Welmero.AppUnion
                     Else
                         Me.YbQtLZQVM.ListIcons.Add(icon)
                     End If
-                    If jPVbvwK6feNbIiiCMIlW(Me.nQbE9RqFb) <> Me.YbQtLZQVM.ListIcons.Count Then
+                    If jPVbvwK6feNbIiiCMIlW(Me.mDockSlots) <> Me.YbQtLZQVM.ListIcons.Count Then
                         Me.Gyk8KAgOS(0, -1, -1, -1)
                     End If
                 Else
@@ -73,17 +73,17 @@ Namespace Welmero.AppUnion
                         Else
                             targetPage.ListIcons.Add(icon)
                         End If
-                    ElseIf targetPage.ListIcons.Count >= Me.AI2ew6qBd.Count Then
-                        targetPage.ListIcons.Insert(jPVbvwK6feNbIiiCMIlW(Me.AI2ew6qBd) - 1, icon)
+                    ElseIf targetPage.ListIcons.Count >= Me.mPageSlots.Count Then
+                        targetPage.ListIcons.Insert(jPVbvwK6feNbIiiCMIlW(Me.mPageSlots) - 1, icon)
                     Else
                         targetPage.ListIcons.Add(icon)
                     End If
 
-                    ' Pages hold at most AI2ew6qBd.Count icons. An overfull page passes its last
+                    ' Pages hold at most mPageSlots.Count icons. An overfull page passes its last
                     ' icon to the front of the next page, repeating until a page fits. With 24
                     ' slots, a drop onto a full page of 24 gives 25, so one icon moves on; a full
                     ' next page then overflows in turn.
-                    If GYL06dK6R1P5aL99fxk2(targetPage.ListIcons) > Me.AI2ew6qBd.Count Then
+                    If GYL06dK6R1P5aL99fxk2(targetPage.ListIcons) > Me.mPageSlots.Count Then
                         pageIndex = targetPage.Index
                         Do While pageIndex < Me.BpRzHEeNY.ListPages.Count
                             curPage = Me.BpRzHEeNY.ListPages(pageIndex)
@@ -100,7 +100,7 @@ Namespace Welmero.AppUnion
                             lastIcon = curPage.ListIcons(curPage.ListIcons.Count - 1)
                             curPage.ListIcons.RemoveAt(curPage.ListIcons.Count - 1)
                             nextPage.ListIcons.Insert(0, lastIcon)
-                            If nextPage.ListIcons.Count <= Me.AI2ew6qBd.Count Then
+                            If nextPage.ListIcons.Count <= Me.mPageSlots.Count Then
                                 Exit Do
                             End If
                             pageIndex = pageIndex + 1
@@ -202,12 +202,12 @@ Namespace Welmero.AppUnion
                             index = Me.nbddl5AGp.ListIcons.Count
                             ' The drop slot on the new page is its first free slot, clamped to the
                             ' last slot when the page is full.
-                            If index >= jPVbvwK6feNbIiiCMIlW(Me.AI2ew6qBd) Then
-                                index = jPVbvwK6feNbIiiCMIlW(Me.AI2ew6qBd) - 1
+                            If index >= jPVbvwK6feNbIiiCMIlW(Me.mPageSlots) Then
+                                index = jPVbvwK6feNbIiiCMIlW(Me.mPageSlots) - 1
                             End If
                         End If
                         If index >= 0 Then
-                            Me.r1SKK2k5wn = Me.AI2ew6qBd(index)
+                            Me.r1SKK2k5wn = Me.mPageSlots(index)
                         End If
                     End If
                     o68oGnKelKN1su589KUK(Me, m, moved)
@@ -306,7 +306,7 @@ Namespace Welmero.AppUnion
             End If
             hit = Nothing
 
-            For Each info In Me.AI2ew6qBd
+            For Each info In Me.mPageSlots
                 If hit IsNot Nothing Then
                     info.Selected = False
                 Else
@@ -326,7 +326,7 @@ Namespace Welmero.AppUnion
                 End If
             Next
 
-            For Each dockInfo In Me.nQbE9RqFb
+            For Each dockInfo In Me.mDockSlots
                 If hit IsNot Nothing Then
                     dockInfo.Selected = False
                 Else

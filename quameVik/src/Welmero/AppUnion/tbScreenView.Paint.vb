@@ -14,8 +14,8 @@ Partial Public Class tbScreenView
     Private brhYVvpmn As Rectangle
     Private mShownPage As IconPage
     Private mWallpaper As Image
-    Private AI2ew6qBd As List(Of tbIconInfo)
-    Private nQbE9RqFb As List(Of tbIconInfo)
+    Private mPageSlots As List(Of tbIconInfo)
+    Private mDockSlots As List(Of tbIconInfo)
     Private XibAnr28P As List(Of tbIconInfo)
     Private amt As List(Of Rectangle)
     Private durDBYZii As Color
@@ -178,14 +178,14 @@ Partial Public Class tbScreenView
             g.DrawImage(m, rect_handle, New Rectangle(0, 0, m.Width, m.Height), GraphicsUnit.Pixel)
         End If
 
-        For Each item As tbIconInfo In AI2ew6qBd
+        For Each item As tbIconInfo In mPageSlots
             If item.Item IsNot Nothing Then
                 ' Passing TarKoHNQdG as x suppresses shadows, selection marks and labels on
                 ' background icons while the overlay is shown.
                 DrawIcon(g, item.Item, item, TarKoHNQdG, False)
             End If
         Next
-        For Each item2 As tbIconInfo In nQbE9RqFb
+        For Each item2 As tbIconInfo In mDockSlots
             If item2.Item IsNot Nothing Then
                 DrawIcon(g, item2.Item, item2, TarKoHNQdG, False)
             End If
@@ -214,11 +214,11 @@ Partial Public Class tbScreenView
 
             If lZaKP2EfG5 IsNot Nothing Then
                 If lZaKP2EfG5.IsMain Then
-                    ' pO5KHL6kga indexes nQbE9RqFb when the dragged icon is main and AI2ew6qBd
+                    ' pO5KHL6kga indexes mDockSlots when the dragged icon is main and mPageSlots
                     ' otherwise, so it must be within range of that list.
-                    DrawIcon(g, GetAppInfo(lZaKP2EfG5), nQbE9RqFb(pO5KHL6kga), True, True)
+                    DrawIcon(g, GetAppInfo(lZaKP2EfG5), mDockSlots(pO5KHL6kga), True, True)
                 Else
-                    DrawIcon(g, lZaKP2EfG5.Item, AI2ew6qBd(pO5KHL6kga), True, True)
+                    DrawIcon(g, lZaKP2EfG5.Item, mPageSlots(pO5KHL6kga), True, True)
                 End If
             End If
             GuiHelper.DrawImage(g, ilTydGE6h, New tbSplitStructure(5, 20, 5, 20), GetDragShadowImage())

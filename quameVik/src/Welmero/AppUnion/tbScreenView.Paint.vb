@@ -16,7 +16,7 @@ Partial Public Class tbScreenView
     Private mWallpaper As Image
     Private mPageSlots As List(Of tbIconInfo)
     Private mDockSlots As List(Of tbIconInfo)
-    Private XibAnr28P As List(Of tbIconInfo)
+    Private mFolderItemSlots As List(Of tbIconInfo)
     Private amt As List(Of Rectangle)
     Private durDBYZii As Color
     Private Hrn4Gu7oS As Color
@@ -235,7 +235,7 @@ Partial Public Class tbScreenView
             GuiHelper.DrawImage(g, labelrectdraw2, pWfK69o8xP, ana)
             g.DrawImage(sSbK1i9iCc, LAAKse1tFc, New Rectangle(0, 0, sSbK1i9iCc.Width, sSbK1i9iCc.Height), GraphicsUnit.Pixel)
 
-            For Each item3 As tbIconInfo In XibAnr28P
+            For Each item3 As tbIconInfo In mFolderItemSlots
                 If item3.Item IsNot Nothing Then
                     DrawIcon(g, item3.Item, item3, False, False)
                 End If

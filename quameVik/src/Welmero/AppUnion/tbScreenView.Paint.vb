@@ -17,9 +17,9 @@ Partial Public Class tbScreenView
     Private mPageSlots As List(Of tbIconInfo)
     Private mDockSlots As List(Of tbIconInfo)
     Private mFolderItemSlots As List(Of tbIconInfo)
-    Private amt As List(Of Rectangle)
-    Private durDBYZii As Color
-    Private Hrn4Gu7oS As Color
+    Private mPageDots As List(Of Rectangle)
+    Private mDotColor As Color
+    Private mCurrentDotColor As Color
     Private OWoppuZ6O As PNGForm
     Private lZaKP2EfG5 As tbIconInfo
     Private TarKoHNQdG As Boolean
@@ -192,15 +192,15 @@ Partial Public Class tbScreenView
         Next
 
         Dim i As Integer = 0
-        For Each rectDot As Rectangle In amt
+        For Each rectDot As Rectangle In mPageDots
             ' The page index is one-based while i is zero-based, so Index 2 fills the second dot
-            ' with the Hrn4Gu7oS colour.
+            ' with the mCurrentDotColor colour.
             If i = mShownPage.Index - 1 Then
-                g.DrawEllipse(GuiHelper.GetCachePen(Hrn4Gu7oS), rectDot)
-                g.FillEllipse(GuiHelper.GetCacheBrush(Hrn4Gu7oS), rectDot)
+                g.DrawEllipse(GuiHelper.GetCachePen(mCurrentDotColor), rectDot)
+                g.FillEllipse(GuiHelper.GetCacheBrush(mCurrentDotColor), rectDot)
             Else
-                g.DrawEllipse(GuiHelper.GetCachePen(durDBYZii), rectDot)
-                g.FillEllipse(GuiHelper.GetCacheBrush(durDBYZii), rectDot)
+                g.DrawEllipse(GuiHelper.GetCachePen(mDotColor), rectDot)
+                g.FillEllipse(GuiHelper.GetCacheBrush(mDotColor), rectDot)
             End If
             i += 1
         Next

@@ -269,7 +269,7 @@ Namespace Welmero.AppUnion
                     Me.Gyk8KAgOS(Me.YbQtLZQVM.ListIcons.Count, -1, -1, -1)
                 End If
             End If
-            If Me.TarKoHNQdG Then
+            If Me.mIsFolderOpen Then
                 Me.qoBlyh9sh(e)
             Else
                 Me.QeboqsrsB(e, m)

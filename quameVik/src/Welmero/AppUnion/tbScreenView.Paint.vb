@@ -22,7 +22,7 @@ Partial Public Class tbScreenView
     Private mCurrentDotColor As Color
     Private OWoppuZ6O As PNGForm
     Private lZaKP2EfG5 As tbIconInfo
-    Private TarKoHNQdG As Boolean
+    Private mIsFolderOpen As Boolean
     Private pO5KHL6kga As Integer
     Private LAAKse1tFc As Rectangle
     Private TTuKJDdMlL As Rectangle
@@ -45,9 +45,9 @@ Partial Public Class tbScreenView
                 End If
                 e.DrawImage(img, o.RectIcon)
 
-                ' The shadow appears only for icons with a negative PageIndex, or while TarKoHNQdG
+                ' The shadow appears only for icons with a negative PageIndex, or while mIsFolderOpen
                 ' is set and x is False.
-                If NeedAddShadow(o) AndAlso Not x AndAlso (o.PageIndex < 0 OrElse TarKoHNQdG) Then
+                If NeedAddShadow(o) AndAlso Not x AndAlso (o.PageIndex < 0 OrElse mIsFolderOpen) Then
                     e.DrawImage(GetShadow(), o.RectBorder)
 
                     Dim t As ApplicationType = GetAppType(DirectCast(m, IconItem))
@@ -94,7 +94,7 @@ Partial Public Class tbScreenView
                 Next
 
                 If o.Selected AndAlso Not x Then
-                    If o.PageIndex < 0 OrElse TarKoHNQdG Then
+                    If o.PageIndex < 0 OrElse mIsFolderOpen Then
                         e.DrawImage(My.Resources.icon_select, o.RectBorder)
                     End If
                 End If
@@ -180,14 +180,14 @@ Partial Public Class tbScreenView
 
         For Each item As tbIconInfo In mPageSlots
             If item.Item IsNot Nothing Then
-                ' Passing TarKoHNQdG as x suppresses shadows, selection marks and labels on
+                ' Passing mIsFolderOpen as x suppresses shadows, selection marks and labels on
                 ' background icons while the overlay is shown.
-                DrawIcon(g, item.Item, item, TarKoHNQdG, False)
+                DrawIcon(g, item.Item, item, mIsFolderOpen, False)
             End If
         Next
         For Each item2 As tbIconInfo In mDockSlots
             If item2.Item IsNot Nothing Then
-                DrawIcon(g, item2.Item, item2, TarKoHNQdG, False)
+                DrawIcon(g, item2.Item, item2, mIsFolderOpen, False)
             End If
         Next
 
@@ -207,7 +207,7 @@ Partial Public Class tbScreenView
 
         ' The translucent grey fill darkens everything painted so far, so anything drawn after it
         ' stands out.
-        If TarKoHNQdG Then
+        If mIsFolderOpen Then
             Dim brush As New SolidBrush(Color.FromArgb(200, 113, 113, 113))
             g.FillRectangle(brush, ClientRectangle)
             brush.Dispose()
@@ -224,7 +224,7 @@ Partial Public Class tbScreenView
             GuiHelper.DrawImage(g, ilTydGE6h, New tbSplitStructure(5, 20, 5, 20), GetDragShadowImage())
 
             Dim img As Image = GetDragHandleImage()
-            ' Relies on lZaKP2EfG5 being set whenever TarKoHNQdG is True.
+            ' Relies on lZaKP2EfG5 being set whenever mIsFolderOpen is True.
             If lZaKP2EfG5.IsMain Then
                 img = My.Resources.icon_triangle_bottom
             End If

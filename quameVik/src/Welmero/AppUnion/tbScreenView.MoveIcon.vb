@@ -252,7 +252,7 @@ Namespace Welmero.AppUnion
             Me.lVfK9JYqEd = False
             m = False
             Me.lMVKaCUV2r = Point.Empty
-            If Me.aoa(If(Not Me.aoa(Me.lZaKP2EfG5 IsNot Nothing) OrElse Not Me.aoa(Me.EKHKZn74y("")), CObj(False), CObj(True))) Then
+            If Me.aoa(If(Not Me.aoa(Me.mFolderSlot IsNot Nothing) OrElse Not Me.aoa(Me.EKHKZn74y("")), CObj(False), CObj(True))) Then
                 ' The page index is taken before the calls below, which may move the selection.
                 ' The later comparison then shows whether it changed page.
                 pageIndex = Me.Vp1KNlOSkj.PageIndex

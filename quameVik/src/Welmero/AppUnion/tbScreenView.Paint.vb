@@ -21,9 +21,9 @@ Partial Public Class tbScreenView
     Private mDotColor As Color
     Private mCurrentDotColor As Color
     Private OWoppuZ6O As PNGForm
-    Private lZaKP2EfG5 As tbIconInfo
+    Private mFolderSlot As tbIconInfo
     Private mIsFolderOpen As Boolean
-    Private pO5KHL6kga As Integer
+    Private mFolderSlotIndex As Integer
     Private LAAKse1tFc As Rectangle
     Private TTuKJDdMlL As Rectangle
     Private sSbK1i9iCc As Image
@@ -212,20 +212,20 @@ Partial Public Class tbScreenView
             g.FillRectangle(brush, ClientRectangle)
             brush.Dispose()
 
-            If lZaKP2EfG5 IsNot Nothing Then
-                If lZaKP2EfG5.IsMain Then
-                    ' pO5KHL6kga indexes mDockSlots when the dragged icon is main and mPageSlots
+            If mFolderSlot IsNot Nothing Then
+                If mFolderSlot.IsMain Then
+                    ' mFolderSlotIndex indexes mDockSlots when the dragged icon is main and mPageSlots
                     ' otherwise, so it must be within range of that list.
-                    DrawIcon(g, GetAppInfo(lZaKP2EfG5), mDockSlots(pO5KHL6kga), True, True)
+                    DrawIcon(g, GetAppInfo(mFolderSlot), mDockSlots(mFolderSlotIndex), True, True)
                 Else
-                    DrawIcon(g, lZaKP2EfG5.Item, mPageSlots(pO5KHL6kga), True, True)
+                    DrawIcon(g, mFolderSlot.Item, mPageSlots(mFolderSlotIndex), True, True)
                 End If
             End If
             GuiHelper.DrawImage(g, ilTydGE6h, New tbSplitStructure(5, 20, 5, 20), GetDragShadowImage())
 
             Dim img As Image = GetDragHandleImage()
-            ' Relies on lZaKP2EfG5 being set whenever mIsFolderOpen is True.
-            If lZaKP2EfG5.IsMain Then
+            ' Relies on mFolderSlot being set whenever mIsFolderOpen is True.
+            If mFolderSlot.IsMain Then
                 img = My.Resources.icon_triangle_bottom
             End If
             g.DrawImage(img, brhYVvpmn, New Rectangle(0, 0, img.Width, img.Height), GraphicsUnit.Pixel)

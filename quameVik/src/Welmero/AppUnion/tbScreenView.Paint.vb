@@ -10,8 +10,8 @@ Partial Public Class tbScreenView
 
     Private mScreenInfo As tbScreenInfo
     Private mBackgroundRect As Rectangle
-    Private ilTydGE6h As Rectangle
-    Private brhYVvpmn As Rectangle
+    Private mFolderPanelRect As Rectangle
+    Private mFolderArrowRect As Rectangle
     Private mShownPage As IconPage
     Private mWallpaper As Image
     Private mPageSlots As List(Of tbIconInfo)
@@ -221,14 +221,14 @@ Partial Public Class tbScreenView
                     DrawIcon(g, mFolderSlot.Item, mPageSlots(mFolderSlotIndex), True, True)
                 End If
             End If
-            GuiHelper.DrawImage(g, ilTydGE6h, New tbSplitStructure(5, 20, 5, 20), GetDragShadowImage())
+            GuiHelper.DrawImage(g, mFolderPanelRect, New tbSplitStructure(5, 20, 5, 20), GetDragShadowImage())
 
             Dim img As Image = GetDragHandleImage()
             ' Relies on mFolderSlot being set whenever mIsFolderOpen is True.
             If mFolderSlot.IsMain Then
                 img = My.Resources.icon_triangle_bottom
             End If
-            g.DrawImage(img, brhYVvpmn, New Rectangle(0, 0, img.Width, img.Height), GraphicsUnit.Pixel)
+            g.DrawImage(img, mFolderArrowRect, New Rectangle(0, 0, img.Width, img.Height), GraphicsUnit.Pixel)
             ' Centres ana vertically in TTuKJDdMlL: with a height of 40 and an image 24 high, it
             ' starts 8 px below the top.
             Dim labelrectdraw2 As New Rectangle(TTuKJDdMlL.Left, TTuKJDdMlL.Top + (TTuKJDdMlL.Height - ana.Height) \ 2, TTuKJDdMlL.Width, ana.Height)

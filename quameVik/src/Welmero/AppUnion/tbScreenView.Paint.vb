@@ -25,10 +25,10 @@ Partial Public Class tbScreenView
     Private mIsFolderOpen As Boolean
     Private mFolderSlotIndex As Integer
     Private LAAKse1tFc As Rectangle
-    Private TTuKJDdMlL As Rectangle
+    Private mFolderNameRect As Rectangle
     Private sSbK1i9iCc As Image
-    Private ana As Image
-    Private pWfK69o8xP As tbSplitStructure
+    Private mFolderNameImage As Image
+    Private mFolderNameSplit As tbSplitStructure
 
     ''' <summary>
     ''' x draws only the bare icon, without shadow, selection mark or label. w keeps a disabled icon
@@ -229,10 +229,10 @@ Partial Public Class tbScreenView
                 img = My.Resources.icon_triangle_bottom
             End If
             g.DrawImage(img, mFolderArrowRect, New Rectangle(0, 0, img.Width, img.Height), GraphicsUnit.Pixel)
-            ' Centres ana vertically in TTuKJDdMlL: with a height of 40 and an image 24 high, it
+            ' Centres mFolderNameImage vertically in mFolderNameRect: with a height of 40 and an image 24 high, it
             ' starts 8 px below the top.
-            Dim labelrectdraw2 As New Rectangle(TTuKJDdMlL.Left, TTuKJDdMlL.Top + (TTuKJDdMlL.Height - ana.Height) \ 2, TTuKJDdMlL.Width, ana.Height)
-            GuiHelper.DrawImage(g, labelrectdraw2, pWfK69o8xP, ana)
+            Dim labelrectdraw2 As New Rectangle(mFolderNameRect.Left, mFolderNameRect.Top + (mFolderNameRect.Height - mFolderNameImage.Height) \ 2, mFolderNameRect.Width, mFolderNameImage.Height)
+            GuiHelper.DrawImage(g, labelrectdraw2, mFolderNameSplit, mFolderNameImage)
             g.DrawImage(sSbK1i9iCc, LAAKse1tFc, New Rectangle(0, 0, sSbK1i9iCc.Width, sSbK1i9iCc.Height), GraphicsUnit.Pixel)
 
             For Each item3 As tbIconInfo In mFolderItemSlots

@@ -24,9 +24,9 @@ Partial Public Class tbScreenView
     Private mFolderSlot As tbIconInfo
     Private mIsFolderOpen As Boolean
     Private mFolderSlotIndex As Integer
-    Private LAAKse1tFc As Rectangle
+    Private mFolderButtonRect As Rectangle
     Private mFolderNameRect As Rectangle
-    Private sSbK1i9iCc As Image
+    Private mFolderButtonImage As Image
     Private mFolderNameImage As Image
     Private mFolderNameSplit As tbSplitStructure
 
@@ -233,7 +233,7 @@ Partial Public Class tbScreenView
             ' starts 8 px below the top.
             Dim labelrectdraw2 As New Rectangle(mFolderNameRect.Left, mFolderNameRect.Top + (mFolderNameRect.Height - mFolderNameImage.Height) \ 2, mFolderNameRect.Width, mFolderNameImage.Height)
             GuiHelper.DrawImage(g, labelrectdraw2, mFolderNameSplit, mFolderNameImage)
-            g.DrawImage(sSbK1i9iCc, LAAKse1tFc, New Rectangle(0, 0, sSbK1i9iCc.Width, sSbK1i9iCc.Height), GraphicsUnit.Pixel)
+            g.DrawImage(mFolderButtonImage, mFolderButtonRect, New Rectangle(0, 0, mFolderButtonImage.Width, mFolderButtonImage.Height), GraphicsUnit.Pixel)
 
             For Each item3 As tbIconInfo In mFolderItemSlots
                 If item3.Item IsNot Nothing Then

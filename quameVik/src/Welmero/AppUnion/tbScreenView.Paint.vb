@@ -20,7 +20,7 @@ Partial Public Class tbScreenView
     Private mPageDots As List(Of Rectangle)
     Private mDotColor As Color
     Private mCurrentDotColor As Color
-    Private OWoppuZ6O As PNGForm
+    Private mDragForm As PNGForm
     Private mFolderSlot As tbIconInfo
     Private mIsFolderOpen As Boolean
     Private mFolderSlotIndex As Integer
@@ -115,10 +115,10 @@ Partial Public Class tbScreenView
         If disposing Then
             Try
                 DisposedTimer()
-                If OWoppuZ6O IsNot Nothing Then
+                If mDragForm IsNot Nothing Then
                     ' The form is closed before it is disposed.
-                    OWoppuZ6O.Close()
-                    OWoppuZ6O.Dispose()
+                    mDragForm.Close()
+                    mDragForm.Dispose()
                 End If
             Catch ex As Exception
             End Try

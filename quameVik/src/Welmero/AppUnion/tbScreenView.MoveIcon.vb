@@ -8,7 +8,7 @@ Namespace Welmero.AppUnion
         Private YbQtLZQVM As IconPage
         Private nbddl5AGp As IconPage
         Private BpRzHEeNY As Welmero.Device.iPhoneIcon
-        Private Vp1KNlOSkj As tbIconInfo
+        Private mDragSource As tbIconInfo
         Private r1SKK2k5wn As tbIconInfo
         Private DsqKvFoaaw As tbIconInfo
         Private cTtKmvva6x As tbIconInfo
@@ -19,7 +19,7 @@ Namespace Welmero.AppUnion
         Private lMVKaCUV2r As Point
 
         ''' <summary>
-        ''' When e is False, moves the icon at the source slot (Vp1KNlOSkj) to the drop slot
+        ''' When e is False, moves the icon at the source slot (mDragSource) to the drop slot
         ''' (r1SKK2k5wn), either in the dock or on a page. It then settles overflow, adds or removes
         ''' pages, and fixes page numbers.
         ''' </summary>
@@ -36,8 +36,8 @@ Namespace Welmero.AppUnion
 
             If Not e Then
                 needNewPage = False
-                oldPage = Me.BpRzHEeNY.ListPages(Me.Vp1KNlOSkj.PageIndex)
-                icon = oldPage.ListIcons(Me.Vp1KNlOSkj.IconIndex)
+                oldPage = Me.BpRzHEeNY.ListPages(Me.mDragSource.PageIndex)
+                icon = oldPage.ListIcons(Me.mDragSource.IconIndex)
                 ' The icon is removed before it is inserted, so a move within the same page uses
                 ' indexes of the shortened list.
                 oldPage.ListIcons.Remove(icon)
@@ -110,14 +110,14 @@ Namespace Welmero.AppUnion
 
                 ' Selection moves from the source slot to the drop slot. The pending target is
                 ' then cleared so the move is not applied a second time.
-                If Me.Vp1KNlOSkj IsNot Nothing Then
-                    Me.Vp1KNlOSkj.Selected = False
-                    Me.Vp1KNlOSkj.Item = Nothing
+                If Me.mDragSource IsNot Nothing Then
+                    Me.mDragSource.Selected = False
+                    Me.mDragSource.Item = Nothing
                 End If
-                Me.Vp1KNlOSkj = Me.r1SKK2k5wn
-                d927L8KewantSVb6JjgG(Me.Vp1KNlOSkj, True)
-                Me.Vp1KNlOSkj.IsMouseDown = True
-                MDYJTVKetHeb1JB0wHMS(Me.Vp1KNlOSkj, Nothing)
+                Me.mDragSource = Me.r1SKK2k5wn
+                d927L8KewantSVb6JjgG(Me.mDragSource, True)
+                Me.mDragSource.IsMouseDown = True
+                MDYJTVKetHeb1JB0wHMS(Me.mDragSource, Nothing)
                 Me.r1SKK2k5wn = Nothing
 
                 If needNewPage Then
@@ -195,7 +195,7 @@ Namespace Welmero.AppUnion
                 Me.U3vKlCXKnB = True
                 moved = Me.ataF8UfNw.PageView.MoveToNewPage(True)
                 Me.U3vKlCXKnB = False
-                If m OrElse (Me.Vp1KNlOSkj IsNot Nothing AndAlso Me.anq(Me.Vp1KNlOSkj) >= 0) Then
+                If m OrElse (Me.mDragSource IsNot Nothing AndAlso Me.anq(Me.mDragSource) >= 0) Then
                     If moved Then
                         index = -1
                         If Me.nbddl5AGp IsNot Nothing Then
@@ -216,11 +216,11 @@ Namespace Welmero.AppUnion
                     Me.r1SKK2k5wn = Nothing
                 End If
             End If
-            If Me.Vp1KNlOSkj IsNot Nothing AndAlso fRsN0fKe6C4F9uqpLmPk(Me.Vp1KNlOSkj) Then
-                Me.Vp1KNlOSkj.IsMouseDown = False
+            If Me.mDragSource IsNot Nothing AndAlso fRsN0fKe6C4F9uqpLmPk(Me.mDragSource) Then
+                Me.mDragSource.IsMouseDown = False
                 ' -1 marks that the selection no longer refers to a source page or icon.
-                Me.Vp1KNlOSkj.PageIndex = -1
-                Me.Vp1KNlOSkj.IconIndex = -1
+                Me.mDragSource.PageIndex = -1
+                Me.mDragSource.IconIndex = -1
                 HU9qSlKeecUjHOq2Vpnn(Me, Me, e)
             End If
         End Sub
@@ -255,7 +255,7 @@ Namespace Welmero.AppUnion
             If Me.aoa(If(Not Me.aoa(Me.mFolderSlot IsNot Nothing) OrElse Not Me.aoa(Me.EKHKZn74y("")), CObj(False), CObj(True))) Then
                 ' The page index is taken before the calls below, which may move the selection.
                 ' The later comparison then shows whether it changed page.
-                pageIndex = Me.Vp1KNlOSkj.PageIndex
+                pageIndex = Me.mDragSource.PageIndex
                 Me.q7urTZVUQ(Nothing, EventArgs.Empty)
                 Me.drwKuhOVUP = True
                 Me.TgHZ46a9e(Point.Empty, False)
@@ -264,7 +264,7 @@ Namespace Welmero.AppUnion
                 ElseIf Me.nbddl5AGp IsNot Nothing AndAlso pageIndex <> Me.nbddl5AGp.Index Then
                     m = True
                 End If
-                If pageIndex <> Me.Vp1KNlOSkj.PageIndex AndAlso Me.anq(Me.Vp1KNlOSkj) = 0 Then
+                If pageIndex <> Me.mDragSource.PageIndex AndAlso Me.anq(Me.mDragSource) = 0 Then
                     m = True
                     Me.Gyk8KAgOS(Me.YbQtLZQVM.ListIcons.Count, -1, -1, -1)
                 End If
@@ -360,28 +360,28 @@ Namespace Welmero.AppUnion
 
             ' A press on a new slot only changes the selection. The source position is recorded
             ' only when the same slot is hit again.
-            If hit IsNot Me.Vp1KNlOSkj Then
-                Me.Vp1KNlOSkj = hit
+            If hit IsNot Me.mDragSource Then
+                Me.mDragSource = hit
                 Me.Invalidate()
-                If Me.Vp1KNlOSkj IsNot Nothing Then
-                    Me.Vp1KNlOSkj.IsMouseDown = True
+                If Me.mDragSource IsNot Nothing Then
+                    Me.mDragSource.IsMouseDown = True
                 End If
                 Exit Sub
             End If
 
-            If Me.Vp1KNlOSkj Is Nothing Then
+            If Me.mDragSource Is Nothing Then
                 Exit Sub
             End If
             ' The source page is the dock page or the current page, depending on which list the
             ' slot belongs to.
-            If VsPPe1K6Sd1oADvSh1Ts(Me.Vp1KNlOSkj) Then
-                Me.Vp1KNlOSkj.PageIndex = Me.YbQtLZQVM.Index
+            If VsPPe1K6Sd1oADvSh1Ts(Me.mDragSource) Then
+                Me.mDragSource.PageIndex = Me.YbQtLZQVM.Index
             Else
-                Me.Vp1KNlOSkj.PageIndex = Me.mShownPage.Index
+                Me.mDragSource.PageIndex = Me.mShownPage.Index
             End If
-            Me.Vp1KNlOSkj.IconIndex = Me.Vp1KNlOSkj.Index
-            EmbmK2K6TicAshroqLTb(Me.Vp1KNlOSkj, True)
-            rectDelete = Me.Vp1KNlOSkj.RectDelete
+            Me.mDragSource.IconIndex = Me.mDragSource.Index
+            EmbmK2K6TicAshroqLTb(Me.mDragSource, True)
+            rectDelete = Me.mDragSource.RectDelete
             If rectDelete.Contains(e) AndAlso bV3XefKer4p08WDrc2Vf(Me) Then
                 Exit Sub
             End If

@@ -9,7 +9,7 @@ Namespace Welmero.AppUnion
         Private nbddl5AGp As IconPage
         Private BpRzHEeNY As Welmero.Device.iPhoneIcon
         Private mDragSource As tbIconInfo
-        Private r1SKK2k5wn As tbIconInfo
+        Private mDropTarget As tbIconInfo
         Private DsqKvFoaaw As tbIconInfo
         Private cTtKmvva6x As tbIconInfo
         Private ZeOK8ux2gH As IconList
@@ -20,7 +20,7 @@ Namespace Welmero.AppUnion
 
         ''' <summary>
         ''' When e is False, moves the icon at the source slot (mDragSource) to the drop slot
-        ''' (r1SKK2k5wn), either in the dock or on a page. It then settles overflow, adds or removes
+        ''' (mDropTarget), either in the dock or on a page. It then settles overflow, adds or removes
         ''' pages, and fixes page numbers.
         ''' </summary>
         Private Sub hZURvDLRp(ByVal e As Boolean, ByVal m As Boolean)
@@ -43,10 +43,10 @@ Namespace Welmero.AppUnion
                 oldPage.ListIcons.Remove(icon)
 
                 targetPage = Me.mShownPage
-                If VsPPe1K6Sd1oADvSh1Ts(Me.r1SKK2k5wn) Then
+                If VsPPe1K6Sd1oADvSh1Ts(Me.mDropTarget) Then
                     targetPage = Me.YbQtLZQVM
-                    If Me.YbQtLZQVM.ListIcons.Count > Jep17sK6z9UdiR61nF7A(Me.r1SKK2k5wn) Then
-                        Me.YbQtLZQVM.ListIcons.Insert(Jep17sK6z9UdiR61nF7A(Me.r1SKK2k5wn), icon)
+                    If Me.YbQtLZQVM.ListIcons.Count > Jep17sK6z9UdiR61nF7A(Me.mDropTarget) Then
+                        Me.YbQtLZQVM.ListIcons.Insert(Jep17sK6z9UdiR61nF7A(Me.mDropTarget), icon)
                     Else
                         Me.YbQtLZQVM.ListIcons.Add(icon)
                     End If
@@ -68,8 +68,8 @@ Namespace Welmero.AppUnion
                     End If
 
                     If targetPage.Index = Me.PageDetail.Index Then
-                        If GYL06dK6R1P5aL99fxk2(targetPage.ListIcons) > Me.r1SKK2k5wn.Index Then
-                            targetPage.ListIcons.Insert(Jep17sK6z9UdiR61nF7A(Me.r1SKK2k5wn), icon)
+                        If GYL06dK6R1P5aL99fxk2(targetPage.ListIcons) > Me.mDropTarget.Index Then
+                            targetPage.ListIcons.Insert(Jep17sK6z9UdiR61nF7A(Me.mDropTarget), icon)
                         Else
                             targetPage.ListIcons.Add(icon)
                         End If
@@ -114,11 +114,11 @@ Namespace Welmero.AppUnion
                     Me.mDragSource.Selected = False
                     Me.mDragSource.Item = Nothing
                 End If
-                Me.mDragSource = Me.r1SKK2k5wn
+                Me.mDragSource = Me.mDropTarget
                 d927L8KewantSVb6JjgG(Me.mDragSource, True)
                 Me.mDragSource.IsMouseDown = True
                 MDYJTVKetHeb1JB0wHMS(Me.mDragSource, Nothing)
-                Me.r1SKK2k5wn = Nothing
+                Me.mDropTarget = Nothing
 
                 If needNewPage Then
                     CType(c5eD2rKe81LrwrMbFheJ(Me), tbIconControl).IconManager.AddPage()
@@ -190,7 +190,7 @@ Namespace Welmero.AppUnion
         Private Sub QeboqsrsB(ByVal e As MouseEventArgs, ByVal m As Boolean)
             Dim moved As Boolean
             Dim index As Integer
-            If Me.r1SKK2k5wn IsNot Nothing Then
+            If Me.mDropTarget IsNot Nothing Then
                 ' This flag is held True only for the duration of MoveToNewPage.
                 Me.U3vKlCXKnB = True
                 moved = Me.ataF8UfNw.PageView.MoveToNewPage(True)
@@ -207,13 +207,13 @@ Namespace Welmero.AppUnion
                             End If
                         End If
                         If index >= 0 Then
-                            Me.r1SKK2k5wn = Me.mPageSlots(index)
+                            Me.mDropTarget = Me.mPageSlots(index)
                         End If
                     End If
                     o68oGnKelKN1su589KUK(Me, m, moved)
                 Else
                     ' With no qualifying source, the pending drop target is discarded.
-                    Me.r1SKK2k5wn = Nothing
+                    Me.mDropTarget = Nothing
                 End If
             End If
             If Me.mDragSource IsNot Nothing AndAlso fRsN0fKe6C4F9uqpLmPk(Me.mDragSource) Then
@@ -277,7 +277,7 @@ Namespace Welmero.AppUnion
             ' This cleanup runs after either branch: the drop target is cleared, a No cursor is
             ' reset, and the pending page is released and forgotten.
             Me.drwKuhOVUP = True
-            Me.r1SKK2k5wn = Nothing
+            Me.mDropTarget = Nothing
             If Me.Cursor = Cursors.No Then
                 Me.Cursor = Cursors.Default
             End If

@@ -6,7 +6,7 @@ Namespace Welmero.AppUnion
 
         Private ataF8UfNw As tbIconControl
         Private YbQtLZQVM As IconPage
-        Private nbddl5AGp As IconPage
+        Private mPendingPage As IconPage
         Private BpRzHEeNY As Welmero.Device.iPhoneIcon
         Private mDragSource As tbIconInfo
         Private mDropTarget As tbIconInfo
@@ -54,9 +54,9 @@ Namespace Welmero.AppUnion
                         Me.Gyk8KAgOS(0, -1, -1, -1)
                     End If
                 Else
-                    If Me.nbddl5AGp IsNot Nothing Then
-                        targetPage = Me.nbddl5AGp
-                        Me.nbddl5AGp = Nothing
+                    If Me.mPendingPage IsNot Nothing Then
+                        targetPage = Me.mPendingPage
+                        Me.mPendingPage = Nothing
                     End If
 
                     If targetPage.IsEmpty Then
@@ -198,8 +198,8 @@ Namespace Welmero.AppUnion
                 If m OrElse (Me.mDragSource IsNot Nothing AndAlso Me.anq(Me.mDragSource) >= 0) Then
                     If moved Then
                         index = -1
-                        If Me.nbddl5AGp IsNot Nothing Then
-                            index = Me.nbddl5AGp.ListIcons.Count
+                        If Me.mPendingPage IsNot Nothing Then
+                            index = Me.mPendingPage.ListIcons.Count
                             ' The drop slot on the new page is its first free slot, clamped to the
                             ' last slot when the page is full.
                             If index >= jPVbvwK6feNbIiiCMIlW(Me.mPageSlots) Then
@@ -261,7 +261,7 @@ Namespace Welmero.AppUnion
                 Me.TgHZ46a9e(Point.Empty, False)
                 If pageIndex <> Me.mShownPage.Index Then
                     m = True
-                ElseIf Me.nbddl5AGp IsNot Nothing AndAlso pageIndex <> Me.nbddl5AGp.Index Then
+                ElseIf Me.mPendingPage IsNot Nothing AndAlso pageIndex <> Me.mPendingPage.Index Then
                     m = True
                 End If
                 If pageIndex <> Me.mDragSource.PageIndex AndAlso Me.anq(Me.mDragSource) = 0 Then
@@ -281,9 +281,9 @@ Namespace Welmero.AppUnion
             If Me.Cursor = Cursors.No Then
                 Me.Cursor = Cursors.Default
             End If
-            If Me.nbddl5AGp IsNot Nothing Then
-                lYTrAyKe01OUkLMMI0BQ(Me, Me.nbddl5AGp)
-                Me.nbddl5AGp = Nothing
+            If Me.mPendingPage IsNot Nothing Then
+                lYTrAyKe01OUkLMMI0BQ(Me, Me.mPendingPage)
+                Me.mPendingPage = Nothing
             End If
         End Sub
 

@@ -7,7 +7,7 @@ Namespace Welmero.AppUnion
         Private ataF8UfNw As tbIconControl
         Private YbQtLZQVM As IconPage
         Private mPendingPage As IconPage
-        Private BpRzHEeNY As Welmero.Device.iPhoneIcon
+        Private mIconLayout As Welmero.Device.iPhoneIcon
         Private mDragSource As tbIconInfo
         Private mDropTarget As tbIconInfo
         Private DsqKvFoaaw As tbIconInfo
@@ -36,7 +36,7 @@ Namespace Welmero.AppUnion
 
             If Not e Then
                 needNewPage = False
-                oldPage = Me.BpRzHEeNY.ListPages(Me.mDragSource.PageIndex)
+                oldPage = Me.mIconLayout.ListPages(Me.mDragSource.PageIndex)
                 icon = oldPage.ListIcons(Me.mDragSource.IconIndex)
                 ' The icon is removed before it is inserted, so a move within the same page uses
                 ' indexes of the shortened list.
@@ -62,7 +62,7 @@ Namespace Welmero.AppUnion
                     If targetPage.IsEmpty Then
                         ' An empty drop target asks for a new page when it is the last page, or
                         ' when the last page still holds icons.
-                        If Ics7HpK6uQlrob1vcPAP(targetPage) = CU7MQmKeNNuHyRDHV4L8(Me.BpRzHEeNY.ListPages) - 1 OrElse Not Me.BpRzHEeNY.ListPages(CU7MQmKeNNuHyRDHV4L8(Me.BpRzHEeNY.ListPages) - 1).IsEmpty Then
+                        If Ics7HpK6uQlrob1vcPAP(targetPage) = CU7MQmKeNNuHyRDHV4L8(Me.mIconLayout.ListPages) - 1 OrElse Not Me.mIconLayout.ListPages(CU7MQmKeNNuHyRDHV4L8(Me.mIconLayout.ListPages) - 1).IsEmpty Then
                             needNewPage = True
                         End If
                     End If
@@ -85,15 +85,15 @@ Namespace Welmero.AppUnion
                     ' next page then overflows in turn.
                     If GYL06dK6R1P5aL99fxk2(targetPage.ListIcons) > Me.mPageSlots.Count Then
                         pageIndex = targetPage.Index
-                        Do While pageIndex < Me.BpRzHEeNY.ListPages.Count
-                            curPage = Me.BpRzHEeNY.ListPages(pageIndex)
+                        Do While pageIndex < Me.mIconLayout.ListPages.Count
+                            curPage = Me.mIconLayout.ListPages(pageIndex)
                             nextPage = Nothing
                             ' The next page is read by index right after this, so the call here
                             ' must leave a page after the last one, or the read goes out of range.
-                            If pageIndex >= Me.BpRzHEeNY.ListPages.Count - 1 Then
-                                KCYPvMKeKwKUlC4DAX6p(Me.BpRzHEeNY)
+                            If pageIndex >= Me.mIconLayout.ListPages.Count - 1 Then
+                                KCYPvMKeKwKUlC4DAX6p(Me.mIconLayout)
                             End If
-                            nextPage = Me.BpRzHEeNY.ListPages(pageIndex + 1)
+                            nextPage = Me.mIconLayout.ListPages(pageIndex + 1)
                             If iuq5vuKe41aqUN3UPYkb(nextPage) Then
                                 needNewPage = True
                             End If

@@ -5,7 +5,7 @@ Namespace Welmero.AppUnion
         Inherits Control
 
         Private ataF8UfNw As tbIconControl
-        Private YbQtLZQVM As IconPage
+        Private mDockPage As IconPage
         Private mPendingPage As IconPage
         Private mIconLayout As Welmero.Device.iPhoneIcon
         Private mDragSource As tbIconInfo
@@ -44,13 +44,13 @@ Namespace Welmero.AppUnion
 
                 targetPage = Me.mShownPage
                 If VsPPe1K6Sd1oADvSh1Ts(Me.mDropTarget) Then
-                    targetPage = Me.YbQtLZQVM
-                    If Me.YbQtLZQVM.ListIcons.Count > Jep17sK6z9UdiR61nF7A(Me.mDropTarget) Then
-                        Me.YbQtLZQVM.ListIcons.Insert(Jep17sK6z9UdiR61nF7A(Me.mDropTarget), icon)
+                    targetPage = Me.mDockPage
+                    If Me.mDockPage.ListIcons.Count > Jep17sK6z9UdiR61nF7A(Me.mDropTarget) Then
+                        Me.mDockPage.ListIcons.Insert(Jep17sK6z9UdiR61nF7A(Me.mDropTarget), icon)
                     Else
-                        Me.YbQtLZQVM.ListIcons.Add(icon)
+                        Me.mDockPage.ListIcons.Add(icon)
                     End If
-                    If jPVbvwK6feNbIiiCMIlW(Me.mDockSlots) <> Me.YbQtLZQVM.ListIcons.Count Then
+                    If jPVbvwK6feNbIiiCMIlW(Me.mDockSlots) <> Me.mDockPage.ListIcons.Count Then
                         Me.Gyk8KAgOS(0, -1, -1, -1)
                     End If
                 Else
@@ -266,7 +266,7 @@ Namespace Welmero.AppUnion
                 End If
                 If pageIndex <> Me.mDragSource.PageIndex AndAlso Me.anq(Me.mDragSource) = 0 Then
                     m = True
-                    Me.Gyk8KAgOS(Me.YbQtLZQVM.ListIcons.Count, -1, -1, -1)
+                    Me.Gyk8KAgOS(Me.mDockPage.ListIcons.Count, -1, -1, -1)
                 End If
             End If
             If Me.mIsFolderOpen Then
@@ -301,7 +301,7 @@ Namespace Welmero.AppUnion
             If Me.mShownPage Is Nothing Then
                 Exit Sub
             End If
-            If Me.YbQtLZQVM Is Nothing Then
+            If Me.mDockPage Is Nothing Then
                 Exit Sub
             End If
             hit = Nothing
@@ -350,7 +350,7 @@ Namespace Welmero.AppUnion
             ' hit.
             If hit IsNot Nothing Then
                 If hit.IsMain Then
-                    If Jep17sK6z9UdiR61nF7A(hit) >= Me.YbQtLZQVM.ListIcons.Count Then
+                    If Jep17sK6z9UdiR61nF7A(hit) >= Me.mDockPage.ListIcons.Count Then
                         hit = Nothing
                     End If
                 ElseIf Jep17sK6z9UdiR61nF7A(hit) >= GYL06dK6R1P5aL99fxk2(Me.mShownPage.ListIcons) Then
@@ -375,7 +375,7 @@ Namespace Welmero.AppUnion
             ' The source page is the dock page or the current page, depending on which list the
             ' slot belongs to.
             If VsPPe1K6Sd1oADvSh1Ts(Me.mDragSource) Then
-                Me.mDragSource.PageIndex = Me.YbQtLZQVM.Index
+                Me.mDragSource.PageIndex = Me.mDockPage.Index
             Else
                 Me.mDragSource.PageIndex = Me.mShownPage.Index
             End If

@@ -4,7 +4,7 @@ Namespace Welmero.AppUnion
     Partial Public Class tbScreenView
         Inherits Control
 
-        Private ataF8UfNw As tbIconControl
+        Private mIconControl As tbIconControl
         Private mDockPage As IconPage
         Private mPendingPage As IconPage
         Private mIconLayout As Welmero.Device.iPhoneIcon
@@ -131,20 +131,20 @@ Namespace Welmero.AppUnion
                 ' more than one page passes the count check. The first page is never removed here.
                 If oldPage.IsEmpty AndAlso oldPage.Index > 0 Then
                     Dim count As Integer = 0
-                    For Each page As IconPage In Me.ataF8UfNw.IconManager.ListPages
+                    For Each page As IconPage In Me.mIconControl.IconManager.ListPages
                         If iuq5vuKe41aqUN3UPYkb(page) Then
                             count = count + 1
                         End If
                     Next
                     If count > 1 Then
-                        CType(anx(Me.ataF8UfNw), Welmero.Device.iPhoneIcon).ListPages.Remove(oldPage)
+                        CType(anx(Me.mIconControl), Welmero.Device.iPhoneIcon).ListPages.Remove(oldPage)
                         Me.IconControl.IconManager.UpdatePageNumber()
                         ' If the shown page was the one removed, the page at the same index takes
                         ' its place, clamped to the last remaining page.
                         If Me.mShownPage Is oldPage Then
                             selectIndex = oldPage.Index
-                            If selectIndex >= CU7MQmKeNNuHyRDHV4L8(CType(anx(Me.ataF8UfNw), Welmero.Device.iPhoneIcon).ListPages) Then
-                                selectIndex = Me.ataF8UfNw.IconManager.ListPages.Count - 1
+                            If selectIndex >= CU7MQmKeNNuHyRDHV4L8(CType(anx(Me.mIconControl), Welmero.Device.iPhoneIcon).ListPages) Then
+                                selectIndex = Me.mIconControl.IconManager.ListPages.Count - 1
                             End If
                             Me.mShownPage = CType(c5eD2rKe81LrwrMbFheJ(Me), tbIconControl).IconManager.ListPages(selectIndex)
                         End If
@@ -161,7 +161,7 @@ Namespace Welmero.AppUnion
 
             ' Runs whether or not a move was made.
             Me.WHGhgiCE0(False)
-            O3eWVEKlnU2or7879KBa(Me.ataF8UfNw.PageView)
+            O3eWVEKlnU2or7879KBa(Me.mIconControl.PageView)
         End Sub
 
         ''' <summary>
@@ -193,7 +193,7 @@ Namespace Welmero.AppUnion
             If Me.mDropTarget IsNot Nothing Then
                 ' This flag is held True only for the duration of MoveToNewPage.
                 Me.U3vKlCXKnB = True
-                moved = Me.ataF8UfNw.PageView.MoveToNewPage(True)
+                moved = Me.mIconControl.PageView.MoveToNewPage(True)
                 Me.U3vKlCXKnB = False
                 If m OrElse (Me.mDragSource IsNot Nothing AndAlso Me.anq(Me.mDragSource) >= 0) Then
                     If moved Then

@@ -12,7 +12,7 @@ Namespace Welmero.AppUnion
         Private mDropTarget As tbIconInfo
         Private DsqKvFoaaw As tbIconInfo
         Private cTtKmvva6x As tbIconInfo
-        Private ZeOK8ux2gH As IconList
+        Private mOpenFolder As IconList
         Private U3vKlCXKnB As Boolean
         Private drwKuhOVUP As Boolean
         Private lVfK9JYqEd As Boolean
@@ -165,17 +165,17 @@ Namespace Welmero.AppUnion
         End Sub
 
         ''' <summary>
-        ''' Moves an item within ZeOK8ux2gH. The item is removed before reinsertion, so a target
+        ''' Moves an item within mOpenFolder. The item is removed before reinsertion, so a target
         ''' index at or beyond the shortened list appends it.
         ''' </summary>
         Private Sub ane()
             Dim item As IconBase
-            item = Me.ZeOK8ux2gH.Items(Me.DsqKvFoaaw.Index)
-            Me.ZeOK8ux2gH.Items.Remove(CType(item, IconItem))
-            If Me.cTtKmvva6x.Index < Me.ZeOK8ux2gH.Items.Count Then
-                Me.ZeOK8ux2gH.Items.Insert(Jep17sK6z9UdiR61nF7A(Me.cTtKmvva6x), CType(item, IconItem))
+            item = Me.mOpenFolder.Items(Me.DsqKvFoaaw.Index)
+            Me.mOpenFolder.Items.Remove(CType(item, IconItem))
+            If Me.cTtKmvva6x.Index < Me.mOpenFolder.Items.Count Then
+                Me.mOpenFolder.Items.Insert(Jep17sK6z9UdiR61nF7A(Me.cTtKmvva6x), CType(item, IconItem))
             Else
-                Me.ZeOK8ux2gH.Items.Add(CType(item, IconItem))
+                Me.mOpenFolder.Items.Add(CType(item, IconItem))
             End If
             If Me.DsqKvFoaaw IsNot Nothing Then
                 Me.DsqKvFoaaw.Selected = False
@@ -234,9 +234,9 @@ Namespace Welmero.AppUnion
                     anz(Me)
                 End If
             ElseIf Me.DsqKvFoaaw IsNot Nothing Then
-                count = Me.ZeOK8ux2gH.Items.Count
+                count = Me.mOpenFolder.Items.Count
                 If Me.DsqKvFoaaw.Index < count Then
-                    Me.DsqKvFoaaw.Item = Me.ZeOK8ux2gH.Items(Jep17sK6z9UdiR61nF7A(Me.DsqKvFoaaw))
+                    Me.DsqKvFoaaw.Item = Me.mOpenFolder.Items(Jep17sK6z9UdiR61nF7A(Me.DsqKvFoaaw))
                 End If
             End If
             If Me.DsqKvFoaaw IsNot Nothing AndAlso Me.DsqKvFoaaw.IsMouseDown Then

@@ -10,8 +10,8 @@ Namespace Welmero.AppUnion
         Private mIconLayout As Welmero.Device.iPhoneIcon
         Private mDragSource As tbIconInfo
         Private mDropTarget As tbIconInfo
-        Private DsqKvFoaaw As tbIconInfo
-        Private cTtKmvva6x As tbIconInfo
+        Private mFolderSource As tbIconInfo
+        Private mFolderTarget As tbIconInfo
         Private mOpenFolder As IconList
         Private U3vKlCXKnB As Boolean
         Private drwKuhOVUP As Boolean
@@ -170,20 +170,20 @@ Namespace Welmero.AppUnion
         ''' </summary>
         Private Sub ane()
             Dim item As IconBase
-            item = Me.mOpenFolder.Items(Me.DsqKvFoaaw.Index)
+            item = Me.mOpenFolder.Items(Me.mFolderSource.Index)
             Me.mOpenFolder.Items.Remove(CType(item, IconItem))
-            If Me.cTtKmvva6x.Index < Me.mOpenFolder.Items.Count Then
-                Me.mOpenFolder.Items.Insert(Jep17sK6z9UdiR61nF7A(Me.cTtKmvva6x), CType(item, IconItem))
+            If Me.mFolderTarget.Index < Me.mOpenFolder.Items.Count Then
+                Me.mOpenFolder.Items.Insert(Jep17sK6z9UdiR61nF7A(Me.mFolderTarget), CType(item, IconItem))
             Else
                 Me.mOpenFolder.Items.Add(CType(item, IconItem))
             End If
-            If Me.DsqKvFoaaw IsNot Nothing Then
-                Me.DsqKvFoaaw.Selected = False
+            If Me.mFolderSource IsNot Nothing Then
+                Me.mFolderSource.Selected = False
             End If
-            Me.DsqKvFoaaw = Me.cTtKmvva6x
-            Me.DsqKvFoaaw.Selected = True
-            Me.DsqKvFoaaw.IsMouseDown = True
-            Me.cTtKmvva6x = Nothing
+            Me.mFolderSource = Me.mFolderTarget
+            Me.mFolderSource.Selected = True
+            Me.mFolderSource.IsMouseDown = True
+            Me.mFolderTarget = Nothing
             Me.ang()
         End Sub
 
@@ -227,20 +227,20 @@ Namespace Welmero.AppUnion
 
         Private Sub qoBlyh9sh(ByVal e As MouseEventArgs)
             Dim count As Integer
-            If Me.cTtKmvva6x IsNot Nothing Then
-                If Me.DsqKvFoaaw Is Nothing Then
-                    Me.cTtKmvva6x = Nothing
+            If Me.mFolderTarget IsNot Nothing Then
+                If Me.mFolderSource Is Nothing Then
+                    Me.mFolderTarget = Nothing
                 Else
                     anz(Me)
                 End If
-            ElseIf Me.DsqKvFoaaw IsNot Nothing Then
+            ElseIf Me.mFolderSource IsNot Nothing Then
                 count = Me.mOpenFolder.Items.Count
-                If Me.DsqKvFoaaw.Index < count Then
-                    Me.DsqKvFoaaw.Item = Me.mOpenFolder.Items(Jep17sK6z9UdiR61nF7A(Me.DsqKvFoaaw))
+                If Me.mFolderSource.Index < count Then
+                    Me.mFolderSource.Item = Me.mOpenFolder.Items(Jep17sK6z9UdiR61nF7A(Me.mFolderSource))
                 End If
             End If
-            If Me.DsqKvFoaaw IsNot Nothing AndAlso Me.DsqKvFoaaw.IsMouseDown Then
-                Me.DsqKvFoaaw.IsMouseDown = False
+            If Me.mFolderSource IsNot Nothing AndAlso Me.mFolderSource.IsMouseDown Then
+                Me.mFolderSource.IsMouseDown = False
                 HU9qSlKeecUjHOq2Vpnn(Me, Me, e)
             End If
         End Sub

@@ -13,7 +13,7 @@ Namespace Welmero.AppUnion
         Private mFolderSource As tbIconInfo
         Private mFolderTarget As tbIconInfo
         Private mOpenFolder As IconList
-        Private U3vKlCXKnB As Boolean
+        Private mIsMovingToNewPage As Boolean
         Private drwKuhOVUP As Boolean
         Private lVfK9JYqEd As Boolean
         Private lMVKaCUV2r As Point
@@ -192,9 +192,9 @@ Namespace Welmero.AppUnion
             Dim index As Integer
             If Me.mDropTarget IsNot Nothing Then
                 ' This flag is held True only for the duration of MoveToNewPage.
-                Me.U3vKlCXKnB = True
+                Me.mIsMovingToNewPage = True
                 moved = Me.mIconControl.PageView.MoveToNewPage(True)
-                Me.U3vKlCXKnB = False
+                Me.mIsMovingToNewPage = False
                 If m OrElse (Me.mDragSource IsNot Nothing AndAlso Me.anq(Me.mDragSource) >= 0) Then
                     If moved Then
                         index = -1

@@ -14,9 +14,9 @@ Namespace Welmero.AppUnion
         Private mFolderTarget As tbIconInfo
         Private mOpenFolder As IconList
         Private mIsMovingToNewPage As Boolean
-        Private drwKuhOVUP As Boolean
-        Private lVfK9JYqEd As Boolean
-        Private lMVKaCUV2r As Point
+        Private mMouseUpDone As Boolean
+        Private mIsMouseDown As Boolean
+        Private mMouseDownPoint As Point
 
         ''' <summary>
         ''' When e is False, moves the icon at the source slot (mDragSource) to the drop slot
@@ -249,15 +249,15 @@ Namespace Welmero.AppUnion
             Dim m As Boolean
             Dim pageIndex As Integer
             MyBase.OnMouseUp(e)
-            Me.lVfK9JYqEd = False
+            Me.mIsMouseDown = False
             m = False
-            Me.lMVKaCUV2r = Point.Empty
+            Me.mMouseDownPoint = Point.Empty
             If Me.aoa(If(Not Me.aoa(Me.mFolderSlot IsNot Nothing) OrElse Not Me.aoa(Me.EKHKZn74y("")), CObj(False), CObj(True))) Then
                 ' The page index is taken before the calls below, which may move the selection.
                 ' The later comparison then shows whether it changed page.
                 pageIndex = Me.mDragSource.PageIndex
                 Me.q7urTZVUQ(Nothing, EventArgs.Empty)
-                Me.drwKuhOVUP = True
+                Me.mMouseUpDone = True
                 Me.TgHZ46a9e(Point.Empty, False)
                 If pageIndex <> Me.mShownPage.Index Then
                     m = True
@@ -276,7 +276,7 @@ Namespace Welmero.AppUnion
             End If
             ' This cleanup runs after either branch: the drop target is cleared, a No cursor is
             ' reset, and the pending page is released and forgotten.
-            Me.drwKuhOVUP = True
+            Me.mMouseUpDone = True
             Me.mDropTarget = Nothing
             If Me.Cursor = Cursors.No Then
                 Me.Cursor = Cursors.Default

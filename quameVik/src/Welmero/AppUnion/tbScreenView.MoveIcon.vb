@@ -19,11 +19,11 @@ Namespace Welmero.AppUnion
         Private mMouseDownPoint As Point
 
         ''' <summary>
-        ''' When e is False, moves the icon at the source slot (mDragSource) to the drop slot
+        ''' When cancel is False, moves the icon at the source slot (mDragSource) to the drop slot
         ''' (mDropTarget), either in the dock or on a page. It then settles overflow, adds or removes
         ''' pages, and fixes page numbers.
         ''' </summary>
-        Private Sub hZURvDLRp(ByVal e As Boolean, ByVal m As Boolean)
+        Private Sub DropIconOnPage(ByVal cancel As Boolean, ByVal movedToNewPage As Boolean)
             Dim needNewPage As Boolean
             Dim icon As IconBase
             Dim targetPage As IconPage
@@ -34,7 +34,7 @@ Namespace Welmero.AppUnion
             Dim nextPage As IconPage
             Dim selectIndex As Integer
 
-            If Not e Then
+            If Not cancel Then
                 needNewPage = False
                 oldPage = Me.mIconLayout.ListPages(Me.mDragSource.PageIndex)
                 icon = oldPage.ListIcons(Me.mDragSource.IconIndex)
@@ -210,7 +210,7 @@ Namespace Welmero.AppUnion
                             Me.mDropTarget = Me.mPageSlots(index)
                         End If
                     End If
-                    o68oGnKelKN1su589KUK(Me, m, moved)
+                    Me.DropIconOnPage(m, moved)
                 Else
                     ' With no qualifying source, the pending drop target is discarded.
                     Me.mDropTarget = Nothing

@@ -168,7 +168,7 @@ Namespace Welmero.AppUnion
         ''' Moves an item within mOpenFolder. The item is removed before reinsertion, so a target
         ''' index at or beyond the shortened list appends it.
         ''' </summary>
-        Private Sub ane()
+        Private Sub MoveIconInFolder()
             Dim item As IconBase
             item = Me.mOpenFolder.Items(Me.mFolderSource.Index)
             Me.mOpenFolder.Items.Remove(CType(item, IconItem))
@@ -187,7 +187,7 @@ Namespace Welmero.AppUnion
             Me.ang()
         End Sub
 
-        Private Sub QeboqsrsB(ByVal e As MouseEventArgs, ByVal m As Boolean)
+        Private Sub MouseUpOnPage(ByVal e As MouseEventArgs, ByVal cancel As Boolean)
             Dim moved As Boolean
             Dim index As Integer
             If Me.mDropTarget IsNot Nothing Then
@@ -195,7 +195,7 @@ Namespace Welmero.AppUnion
                 Me.mIsMovingToNewPage = True
                 moved = Me.mIconControl.PageView.MoveToNewPage(True)
                 Me.mIsMovingToNewPage = False
-                If m OrElse (Me.mDragSource IsNot Nothing AndAlso Me.anq(Me.mDragSource) >= 0) Then
+                If cancel OrElse (Me.mDragSource IsNot Nothing AndAlso Me.anq(Me.mDragSource) >= 0) Then
                     If moved Then
                         index = -1
                         If Me.mPendingPage IsNot Nothing Then
@@ -210,7 +210,7 @@ Namespace Welmero.AppUnion
                             Me.mDropTarget = Me.mPageSlots(index)
                         End If
                     End If
-                    Me.DropIconOnPage(m, moved)
+                    Me.DropIconOnPage(cancel, moved)
                 Else
                     ' With no qualifying source, the pending drop target is discarded.
                     Me.mDropTarget = Nothing
@@ -225,13 +225,13 @@ Namespace Welmero.AppUnion
             End If
         End Sub
 
-        Private Sub qoBlyh9sh(ByVal e As MouseEventArgs)
+        Private Sub MouseUpInFolder(ByVal e As MouseEventArgs)
             Dim count As Integer
             If Me.mFolderTarget IsNot Nothing Then
                 If Me.mFolderSource Is Nothing Then
                     Me.mFolderTarget = Nothing
                 Else
-                    anz(Me)
+                    Me.MoveIconInFolder()
                 End If
             ElseIf Me.mFolderSource IsNot Nothing Then
                 count = Me.mOpenFolder.Items.Count
@@ -246,11 +246,11 @@ Namespace Welmero.AppUnion
         End Sub
 
         Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
-            Dim m As Boolean
+            Dim cancel As Boolean
             Dim pageIndex As Integer
             MyBase.OnMouseUp(e)
             Me.mIsMouseDown = False
-            m = False
+            cancel = False
             Me.mMouseDownPoint = Point.Empty
             If Me.aoa(If(Not Me.aoa(Me.mFolderSlot IsNot Nothing) OrElse Not Me.aoa(Me.EKHKZn74y("")), CObj(False), CObj(True))) Then
                 ' The page index is taken before the calls below, which may move the selection.
@@ -260,19 +260,19 @@ Namespace Welmero.AppUnion
                 Me.mMouseUpDone = True
                 Me.TgHZ46a9e(Point.Empty, False)
                 If pageIndex <> Me.mShownPage.Index Then
-                    m = True
+                    cancel = True
                 ElseIf Me.mPendingPage IsNot Nothing AndAlso pageIndex <> Me.mPendingPage.Index Then
-                    m = True
+                    cancel = True
                 End If
                 If pageIndex <> Me.mDragSource.PageIndex AndAlso Me.anq(Me.mDragSource) = 0 Then
-                    m = True
+                    cancel = True
                     Me.Gyk8KAgOS(Me.mDockPage.ListIcons.Count, -1, -1, -1)
                 End If
             End If
             If Me.mIsFolderOpen Then
-                Me.qoBlyh9sh(e)
+                Me.MouseUpInFolder(e)
             Else
-                Me.QeboqsrsB(e, m)
+                Me.MouseUpOnPage(e, cancel)
             End If
             ' This cleanup runs after either branch: the drop target is cleared, a No cursor is
             ' reset, and the pending page is released and forgotten.

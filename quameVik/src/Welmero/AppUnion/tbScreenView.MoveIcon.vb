@@ -291,7 +291,7 @@ Namespace Welmero.AppUnion
         ''' Hit-tests a point against page slots, then dock slots. The first match wins and every
         ''' other slot is deselected, so page slots take precedence over dock slots.
         ''' </summary>
-        Private Sub OK3j3k72V(ByVal e As Point)
+        Private Sub SelectIcon(ByVal pt As Point)
             Dim hit As tbIconInfo
             Dim info As tbIconInfo
             Dim dockInfo As tbIconInfo
@@ -311,12 +311,12 @@ Namespace Welmero.AppUnion
                     info.Selected = False
                 Else
                     rectIcon = info.RectIcon
-                    If rectIcon.Contains(e) Then
+                    If rectIcon.Contains(pt) Then
                         info.Selected = True
                         hit = info
                     Else
                         rectDelete = info.RectDelete
-                        If rectDelete.Contains(e) Then
+                        If rectDelete.Contains(pt) Then
                             info.Selected = True
                             hit = info
                         Else
@@ -331,12 +331,12 @@ Namespace Welmero.AppUnion
                     dockInfo.Selected = False
                 Else
                     rectIcon = dockInfo.RectIcon
-                    If rectIcon.Contains(e) Then
+                    If rectIcon.Contains(pt) Then
                         dockInfo.Selected = True
                         hit = dockInfo
                     Else
                         rectDelete = SrBvxGK6gMlGSACNRID8(dockInfo)
-                        If rectDelete.Contains(e) Then
+                        If rectDelete.Contains(pt) Then
                             dockInfo.Selected = True
                             hit = dockInfo
                         Else
@@ -382,7 +382,7 @@ Namespace Welmero.AppUnion
             Me.mDragSource.IconIndex = Me.mDragSource.Index
             EmbmK2K6TicAshroqLTb(Me.mDragSource, True)
             rectDelete = Me.mDragSource.RectDelete
-            If rectDelete.Contains(e) AndAlso bV3XefKer4p08WDrc2Vf(Me) Then
+            If rectDelete.Contains(pt) AndAlso bV3XefKer4p08WDrc2Vf(Me) Then
                 Exit Sub
             End If
         End Sub

@@ -45,8 +45,8 @@ Namespace Welmero.AppUnion
                 targetPage = Me.mShownPage
                 If VsPPe1K6Sd1oADvSh1Ts(Me.mDropTarget) Then
                     targetPage = Me.mDockPage
-                    If Me.mDockPage.ListIcons.Count > Jep17sK6z9UdiR61nF7A(Me.mDropTarget) Then
-                        Me.mDockPage.ListIcons.Insert(Jep17sK6z9UdiR61nF7A(Me.mDropTarget), icon)
+                    If Me.mDockPage.ListIcons.Count > Me.mDropTarget.Index Then
+                        Me.mDockPage.ListIcons.Insert(Me.mDropTarget.Index, icon)
                     Else
                         Me.mDockPage.ListIcons.Add(icon)
                     End If
@@ -69,7 +69,7 @@ Namespace Welmero.AppUnion
 
                     If targetPage.Index = Me.PageDetail.Index Then
                         If GYL06dK6R1P5aL99fxk2(targetPage.ListIcons) > Me.mDropTarget.Index Then
-                            targetPage.ListIcons.Insert(Jep17sK6z9UdiR61nF7A(Me.mDropTarget), icon)
+                            targetPage.ListIcons.Insert(Me.mDropTarget.Index, icon)
                         Else
                             targetPage.ListIcons.Add(icon)
                         End If
@@ -173,7 +173,7 @@ Namespace Welmero.AppUnion
             item = Me.mOpenFolder.Items(Me.mFolderSource.Index)
             Me.mOpenFolder.Items.Remove(CType(item, IconItem))
             If Me.mFolderTarget.Index < Me.mOpenFolder.Items.Count Then
-                Me.mOpenFolder.Items.Insert(Jep17sK6z9UdiR61nF7A(Me.mFolderTarget), CType(item, IconItem))
+                Me.mOpenFolder.Items.Insert(Me.mFolderTarget.Index, CType(item, IconItem))
             Else
                 Me.mOpenFolder.Items.Add(CType(item, IconItem))
             End If
@@ -236,7 +236,7 @@ Namespace Welmero.AppUnion
             ElseIf Me.mFolderSource IsNot Nothing Then
                 count = Me.mOpenFolder.Items.Count
                 If Me.mFolderSource.Index < count Then
-                    Me.mFolderSource.Item = Me.mOpenFolder.Items(Jep17sK6z9UdiR61nF7A(Me.mFolderSource))
+                    Me.mFolderSource.Item = Me.mOpenFolder.Items(Me.mFolderSource.Index)
                 End If
             End If
             If Me.mFolderSource IsNot Nothing AndAlso Me.mFolderSource.IsMouseDown Then
@@ -350,10 +350,10 @@ Namespace Welmero.AppUnion
             ' hit.
             If hit IsNot Nothing Then
                 If hit.IsMain Then
-                    If Jep17sK6z9UdiR61nF7A(hit) >= Me.mDockPage.ListIcons.Count Then
+                    If hit.Index >= Me.mDockPage.ListIcons.Count Then
                         hit = Nothing
                     End If
-                ElseIf Jep17sK6z9UdiR61nF7A(hit) >= GYL06dK6R1P5aL99fxk2(Me.mShownPage.ListIcons) Then
+                ElseIf hit.Index >= GYL06dK6R1P5aL99fxk2(Me.mShownPage.ListIcons) Then
                     hit = Nothing
                 End If
             End If

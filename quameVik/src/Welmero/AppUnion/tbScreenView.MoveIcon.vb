@@ -50,7 +50,7 @@ Namespace Welmero.AppUnion
                     Else
                         Me.mDockPage.ListIcons.Add(icon)
                     End If
-                    If jPVbvwK6feNbIiiCMIlW(Me.mDockSlots) <> Me.mDockPage.ListIcons.Count Then
+                    If Me.mDockSlots.Count <> Me.mDockPage.ListIcons.Count Then
                         Me.Gyk8KAgOS(0, -1, -1, -1)
                     End If
                 Else
@@ -62,19 +62,19 @@ Namespace Welmero.AppUnion
                     If targetPage.IsEmpty Then
                         ' An empty drop target asks for a new page when it is the last page, or
                         ' when the last page still holds icons.
-                        If Ics7HpK6uQlrob1vcPAP(targetPage) = CU7MQmKeNNuHyRDHV4L8(Me.mIconLayout.ListPages) - 1 OrElse Not Me.mIconLayout.ListPages(CU7MQmKeNNuHyRDHV4L8(Me.mIconLayout.ListPages) - 1).IsEmpty Then
+                        If Ics7HpK6uQlrob1vcPAP(targetPage) = Me.mIconLayout.ListPages.Count - 1 OrElse Not Me.mIconLayout.ListPages(Me.mIconLayout.ListPages.Count - 1).IsEmpty Then
                             needNewPage = True
                         End If
                     End If
 
                     If targetPage.Index = Me.PageDetail.Index Then
-                        If GYL06dK6R1P5aL99fxk2(targetPage.ListIcons) > Me.mDropTarget.Index Then
+                        If targetPage.ListIcons.Count > Me.mDropTarget.Index Then
                             targetPage.ListIcons.Insert(Me.mDropTarget.Index, icon)
                         Else
                             targetPage.ListIcons.Add(icon)
                         End If
                     ElseIf targetPage.ListIcons.Count >= Me.mPageSlots.Count Then
-                        targetPage.ListIcons.Insert(jPVbvwK6feNbIiiCMIlW(Me.mPageSlots) - 1, icon)
+                        targetPage.ListIcons.Insert(Me.mPageSlots.Count - 1, icon)
                     Else
                         targetPage.ListIcons.Add(icon)
                     End If
@@ -83,7 +83,7 @@ Namespace Welmero.AppUnion
                     ' icon to the front of the next page, repeating until a page fits. With 24
                     ' slots, a drop onto a full page of 24 gives 25, so one icon moves on; a full
                     ' next page then overflows in turn.
-                    If GYL06dK6R1P5aL99fxk2(targetPage.ListIcons) > Me.mPageSlots.Count Then
+                    If targetPage.ListIcons.Count > Me.mPageSlots.Count Then
                         pageIndex = targetPage.Index
                         Do While pageIndex < Me.mIconLayout.ListPages.Count
                             curPage = Me.mIconLayout.ListPages(pageIndex)
@@ -202,8 +202,8 @@ Namespace Welmero.AppUnion
                             index = Me.mPendingPage.ListIcons.Count
                             ' The drop slot on the new page is its first free slot, clamped to the
                             ' last slot when the page is full.
-                            If index >= jPVbvwK6feNbIiiCMIlW(Me.mPageSlots) Then
-                                index = jPVbvwK6feNbIiiCMIlW(Me.mPageSlots) - 1
+                            If index >= Me.mPageSlots.Count Then
+                                index = Me.mPageSlots.Count - 1
                             End If
                         End If
                         If index >= 0 Then
@@ -353,7 +353,7 @@ Namespace Welmero.AppUnion
                     If hit.Index >= Me.mDockPage.ListIcons.Count Then
                         hit = Nothing
                     End If
-                ElseIf hit.Index >= GYL06dK6R1P5aL99fxk2(Me.mShownPage.ListIcons) Then
+                ElseIf hit.Index >= Me.mShownPage.ListIcons.Count Then
                     hit = Nothing
                 End If
             End If

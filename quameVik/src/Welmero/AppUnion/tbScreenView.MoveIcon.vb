@@ -121,8 +121,8 @@ Namespace Welmero.AppUnion
                 Me.mDropTarget = Nothing
 
                 If needNewPage Then
-                    CType(c5eD2rKe81LrwrMbFheJ(Me), tbIconControl).IconManager.AddPage()
-                    CType(anx(Me.IconControl), Welmero.Device.iPhoneIcon).UpdatePageNumber()
+                    Me.IconControl.IconManager.AddPage()
+                    Me.IconControl.IconManager.UpdatePageNumber()
                     Me.Prt33oMRF()
                     XQTfQ7KeLMaisx5V0MmL(Me.IconControl.PageView)
                 End If
@@ -137,24 +137,24 @@ Namespace Welmero.AppUnion
                         End If
                     Next
                     If count > 1 Then
-                        CType(anx(Me.mIconControl), Welmero.Device.iPhoneIcon).ListPages.Remove(oldPage)
+                        Me.mIconControl.IconManager.ListPages.Remove(oldPage)
                         Me.IconControl.IconManager.UpdatePageNumber()
                         ' If the shown page was the one removed, the page at the same index takes
                         ' its place, clamped to the last remaining page.
                         If Me.mShownPage Is oldPage Then
                             selectIndex = oldPage.Index
-                            If selectIndex >= CU7MQmKeNNuHyRDHV4L8(CType(anx(Me.mIconControl), Welmero.Device.iPhoneIcon).ListPages) Then
+                            If selectIndex >= Me.mIconControl.IconManager.ListPages.Count Then
                                 selectIndex = Me.mIconControl.IconManager.ListPages.Count - 1
                             End If
-                            Me.mShownPage = CType(c5eD2rKe81LrwrMbFheJ(Me), tbIconControl).IconManager.ListPages(selectIndex)
+                            Me.mShownPage = Me.IconControl.IconManager.ListPages(selectIndex)
                         End If
                         C2uLeRK6DW1vxobfJQaI(Me)
                         Me.wbPPUW9ji()
                         If Ics7HpK6uQlrob1vcPAP(oldPage) - 1 < Me.IconControl.PageView.SelectIndex Then
-                            Dim pageView As tbPageView = CType(DhfIE4KeprJqT58bbkDo(c5eD2rKe81LrwrMbFheJ(Me)), tbPageView)
+                            Dim pageView As tbPageView = Me.IconControl.PageView
                             Me.any(pageView, HcL84rKeCLb1wEci2BjX(pageView) - 1)
                         End If
-                        XQTfQ7KeLMaisx5V0MmL(DhfIE4KeprJqT58bbkDo(c5eD2rKe81LrwrMbFheJ(Me)))
+                        XQTfQ7KeLMaisx5V0MmL(Me.IconControl.PageView)
                     End If
                 End If
             End If

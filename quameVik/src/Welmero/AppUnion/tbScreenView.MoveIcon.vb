@@ -124,7 +124,7 @@ Namespace Welmero.AppUnion
                     Me.IconControl.IconManager.AddPage()
                     Me.IconControl.IconManager.UpdatePageNumber()
                     Me.Prt33oMRF()
-                    XQTfQ7KeLMaisx5V0MmL(Me.IconControl.PageView)
+                    Me.IconControl.PageView.UpdatePagesPos()
                 End If
 
                 ' The source page is dropped only when it is empty, is not the first page, and
@@ -148,20 +148,19 @@ Namespace Welmero.AppUnion
                             End If
                             Me.mShownPage = Me.IconControl.IconManager.ListPages(selectIndex)
                         End If
-                        C2uLeRK6DW1vxobfJQaI(Me)
+                        Me.Invalidate()
                         Me.wbPPUW9ji()
                         If Ics7HpK6uQlrob1vcPAP(oldPage) - 1 < Me.IconControl.PageView.SelectIndex Then
-                            Dim pageView As tbPageView = Me.IconControl.PageView
-                            Me.any(pageView, HcL84rKeCLb1wEci2BjX(pageView) - 1)
+                            Me.IconControl.PageView.SelectIndex -= 1
                         End If
-                        XQTfQ7KeLMaisx5V0MmL(Me.IconControl.PageView)
+                        Me.IconControl.PageView.UpdatePagesPos()
                     End If
                 End If
             End If
 
             ' Runs whether or not a move was made.
             Me.WHGhgiCE0(False)
-            O3eWVEKlnU2or7879KBa(Me.mIconControl.PageView)
+            Me.mIconControl.PageView.Invalidate()
         End Sub
 
         ''' <summary>

@@ -43,7 +43,7 @@ Namespace Welmero.AppUnion
                 oldPage.ListIcons.Remove(icon)
 
                 targetPage = Me.mShownPage
-                If VsPPe1K6Sd1oADvSh1Ts(Me.mDropTarget) Then
+                If Me.mDropTarget.IsMain Then
                     targetPage = Me.mDockPage
                     If Me.mDockPage.ListIcons.Count > Me.mDropTarget.Index Then
                         Me.mDockPage.ListIcons.Insert(Me.mDropTarget.Index, icon)
@@ -62,7 +62,7 @@ Namespace Welmero.AppUnion
                     If targetPage.IsEmpty Then
                         ' An empty drop target asks for a new page when it is the last page, or
                         ' when the last page still holds icons.
-                        If Ics7HpK6uQlrob1vcPAP(targetPage) = Me.mIconLayout.ListPages.Count - 1 OrElse Not Me.mIconLayout.ListPages(Me.mIconLayout.ListPages.Count - 1).IsEmpty Then
+                        If targetPage.Index = Me.mIconLayout.ListPages.Count - 1 OrElse Not Me.mIconLayout.ListPages(Me.mIconLayout.ListPages.Count - 1).IsEmpty Then
                             needNewPage = True
                         End If
                     End If
@@ -91,10 +91,10 @@ Namespace Welmero.AppUnion
                             ' The next page is read by index right after this, so the call here
                             ' must leave a page after the last one, or the read goes out of range.
                             If pageIndex >= Me.mIconLayout.ListPages.Count - 1 Then
-                                KCYPvMKeKwKUlC4DAX6p(Me.mIconLayout)
+                                Me.mIconLayout.AddPage()
                             End If
                             nextPage = Me.mIconLayout.ListPages(pageIndex + 1)
-                            If iuq5vuKe41aqUN3UPYkb(nextPage) Then
+                            If nextPage.IsEmpty Then
                                 needNewPage = True
                             End If
                             lastIcon = curPage.ListIcons(curPage.ListIcons.Count - 1)
@@ -132,7 +132,7 @@ Namespace Welmero.AppUnion
                 If oldPage.IsEmpty AndAlso oldPage.Index > 0 Then
                     Dim count As Integer = 0
                     For Each page As IconPage In Me.mIconControl.IconManager.ListPages
-                        If iuq5vuKe41aqUN3UPYkb(page) Then
+                        If page.IsEmpty Then
                             count = count + 1
                         End If
                     Next
@@ -150,7 +150,7 @@ Namespace Welmero.AppUnion
                         End If
                         Me.Invalidate()
                         Me.wbPPUW9ji()
-                        If Ics7HpK6uQlrob1vcPAP(oldPage) - 1 < Me.IconControl.PageView.SelectIndex Then
+                        If oldPage.Index - 1 < Me.IconControl.PageView.SelectIndex Then
                             Me.IconControl.PageView.SelectIndex -= 1
                         End If
                         Me.IconControl.PageView.UpdatePagesPos()
@@ -373,7 +373,7 @@ Namespace Welmero.AppUnion
             End If
             ' The source page is the dock page or the current page, depending on which list the
             ' slot belongs to.
-            If VsPPe1K6Sd1oADvSh1Ts(Me.mDragSource) Then
+            If Me.mDragSource.IsMain Then
                 Me.mDragSource.PageIndex = Me.mDockPage.Index
             Else
                 Me.mDragSource.PageIndex = Me.mShownPage.Index

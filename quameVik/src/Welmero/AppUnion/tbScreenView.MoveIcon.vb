@@ -115,9 +115,9 @@ Namespace Welmero.AppUnion
                     Me.mDragSource.Item = Nothing
                 End If
                 Me.mDragSource = Me.mDropTarget
-                d927L8KewantSVb6JjgG(Me.mDragSource, True)
+                Me.mDragSource.Selected = True
                 Me.mDragSource.IsMouseDown = True
-                MDYJTVKetHeb1JB0wHMS(Me.mDragSource, Nothing)
+                Me.mDragSource.Item = Nothing
                 Me.mDropTarget = Nothing
 
                 If needNewPage Then
@@ -194,7 +194,7 @@ Namespace Welmero.AppUnion
                 Me.mIsMovingToNewPage = True
                 moved = Me.mIconControl.PageView.MoveToNewPage(True)
                 Me.mIsMovingToNewPage = False
-                If cancel OrElse (Me.mDragSource IsNot Nothing AndAlso Me.anq(Me.mDragSource) >= 0) Then
+                If cancel OrElse (Me.mDragSource IsNot Nothing AndAlso Me.mDragSource.IconIndex >= 0) Then
                     If moved Then
                         index = -1
                         If Me.mPendingPage IsNot Nothing Then
@@ -215,7 +215,7 @@ Namespace Welmero.AppUnion
                     Me.mDropTarget = Nothing
                 End If
             End If
-            If Me.mDragSource IsNot Nothing AndAlso fRsN0fKe6C4F9uqpLmPk(Me.mDragSource) Then
+            If Me.mDragSource IsNot Nothing AndAlso Me.mDragSource.IsMouseDown Then
                 Me.mDragSource.IsMouseDown = False
                 ' -1 marks that the selection no longer refers to a source page or icon.
                 Me.mDragSource.PageIndex = -1
@@ -263,7 +263,7 @@ Namespace Welmero.AppUnion
                 ElseIf Me.mPendingPage IsNot Nothing AndAlso pageIndex <> Me.mPendingPage.Index Then
                     cancel = True
                 End If
-                If pageIndex <> Me.mDragSource.PageIndex AndAlso Me.anq(Me.mDragSource) = 0 Then
+                If pageIndex <> Me.mDragSource.PageIndex AndAlso Me.mDragSource.IconIndex = 0 Then
                     cancel = True
                     Me.Gyk8KAgOS(Me.mDockPage.ListIcons.Count, -1, -1, -1)
                 End If
@@ -334,7 +334,7 @@ Namespace Welmero.AppUnion
                         dockInfo.Selected = True
                         hit = dockInfo
                     Else
-                        rectDelete = SrBvxGK6gMlGSACNRID8(dockInfo)
+                        rectDelete = dockInfo.RectDelete
                         If rectDelete.Contains(pt) Then
                             dockInfo.Selected = True
                             hit = dockInfo
@@ -379,7 +379,7 @@ Namespace Welmero.AppUnion
                 Me.mDragSource.PageIndex = Me.mShownPage.Index
             End If
             Me.mDragSource.IconIndex = Me.mDragSource.Index
-            EmbmK2K6TicAshroqLTb(Me.mDragSource, True)
+            Me.mDragSource.IsMouseDown = True
             rectDelete = Me.mDragSource.RectDelete
             If rectDelete.Contains(pt) AndAlso bV3XefKer4p08WDrc2Vf(Me) Then
                 Exit Sub

@@ -51,7 +51,7 @@ Namespace Welmero.AppUnion
                         Me.mDockPage.ListIcons.Add(icon)
                     End If
                     If Me.mDockSlots.Count <> Me.mDockPage.ListIcons.Count Then
-                        Me.Gyk8KAgOS(0, -1, -1, -1)
+                        Me.OnSureLineIcon(0, -1, -1, -1)
                     End If
                 Else
                     If Me.mPendingPage IsNot Nothing Then
@@ -149,7 +149,7 @@ Namespace Welmero.AppUnion
                             Me.mShownPage = Me.IconControl.IconManager.ListPages(selectIndex)
                         End If
                         Me.Invalidate()
-                        Me.wbPPUW9ji()
+                        Me.OnSurePageRounds()
                         If oldPage.Index - 1 < Me.IconControl.PageView.SelectIndex Then
                             Me.IconControl.PageView.SelectIndex -= 1
                         End If
@@ -265,7 +265,7 @@ Namespace Welmero.AppUnion
                 End If
                 If pageIndex <> Me.mDragSource.PageIndex AndAlso Me.mDragSource.IconIndex = 0 Then
                     cancel = True
-                    Me.Gyk8KAgOS(Me.mDockPage.ListIcons.Count, -1, -1, -1)
+                    Me.OnSureLineIcon(Me.mDockPage.ListIcons.Count, -1, -1, -1)
                 End If
             End If
             If Me.mIsFolderOpen Then

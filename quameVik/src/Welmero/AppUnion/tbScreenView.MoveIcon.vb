@@ -251,7 +251,7 @@ Namespace Welmero.AppUnion
             Me.mIsMouseDown = False
             cancel = False
             Me.mMouseDownPoint = Point.Empty
-            If Me.aoa(If(Not Me.aoa(Me.mFolderSlot IsNot Nothing) OrElse Not Me.aoa(Me.EKHKZn74y("")), CObj(False), CObj(True))) Then
+            If Me.mFolderSlot IsNot Nothing AndAlso CBool(Me.MoveState("")) Then
                 ' The page index is taken before the calls below, which may move the selection.
                 ' The later comparison then shows whether it changed page.
                 pageIndex = Me.mDragSource.PageIndex

@@ -257,7 +257,7 @@ Namespace Welmero.AppUnion
                 pageIndex = Me.mDragSource.PageIndex
                 Me.q7urTZVUQ(Nothing, EventArgs.Empty)
                 Me.mMouseUpDone = True
-                Me.TgHZ46a9e(Point.Empty, False)
+                Me.SetIconPoint(Point.Empty, False)
                 If pageIndex <> Me.mShownPage.Index Then
                     cancel = True
                 ElseIf Me.mPendingPage IsNot Nothing AndAlso pageIndex <> Me.mPendingPage.Index Then

@@ -183,7 +183,7 @@ Namespace Welmero.AppUnion
             Me.mFolderSource.Selected = True
             Me.mFolderSource.IsMouseDown = True
             Me.mFolderTarget = Nothing
-            Me.ang()
+            Me.RefreshListItems()
         End Sub
 
         Private Sub MouseUpOnPage(ByVal e As MouseEventArgs, ByVal cancel As Boolean)

@@ -281,7 +281,7 @@ Namespace Welmero.AppUnion
                 Me.Cursor = Cursors.Default
             End If
             If Me.mPendingPage IsNot Nothing Then
-                lYTrAyKe01OUkLMMI0BQ(Me, Me.mPendingPage)
+                Me.PageDetail = Me.mPendingPage
                 Me.mPendingPage = Nothing
             End If
         End Sub
@@ -381,7 +381,7 @@ Namespace Welmero.AppUnion
             Me.mDragSource.IconIndex = Me.mDragSource.Index
             Me.mDragSource.IsMouseDown = True
             rectDelete = Me.mDragSource.RectDelete
-            If rectDelete.Contains(pt) AndAlso bV3XefKer4p08WDrc2Vf(Me) Then
+            If rectDelete.Contains(pt) AndAlso Me.UninstallDragIcon() Then
                 Exit Sub
             End If
         End Sub

@@ -31,80 +31,80 @@ Partial Public Class tbScreenView
     Private mFolderNameSplit As tbSplitStructure
 
     ''' <summary>
-    ''' x draws only the bare icon, without shadow, selection mark or label. w keeps a disabled icon
-    ''' in colour.
+    ''' bareIcon draws only the bare icon, without shadow, selection mark or label. keepColour keeps a
+    ''' disabled icon in colour.
     ''' </summary>
-    Private Sub DrawIcon(e As Graphics, m As IconBase, o As tbIconInfo, Optional x As Boolean = False, Optional w As Boolean = False)
-        If m Is Nothing Then Exit Sub
+    Private Sub DrawIcon(g As Graphics, icon As IconBase, slot As tbIconInfo, Optional bareIcon As Boolean = False, Optional keepColour As Boolean = False)
+        If icon Is Nothing Then Exit Sub
         Try
-            Dim img As Image = m.Icon
-            If TypeOf m Is IconItem Then
+            Dim img As Image = icon.Icon
+            If TypeOf icon Is IconItem Then
                 If img Is Nothing Then img = My.Resources.icon_app_blank
-                If Not o.Enabled AndAlso Not w Then
+                If Not slot.Enabled AndAlso Not keepColour Then
                     img = GrayPicture(img)
                 End If
-                e.DrawImage(img, o.RectIcon)
+                g.DrawImage(img, slot.RectIcon)
 
                 ' The shadow appears only for icons with a negative PageIndex, or while mIsFolderOpen
-                ' is set and x is False.
-                If NeedAddShadow(o) AndAlso Not x AndAlso (o.PageIndex < 0 OrElse mIsFolderOpen) Then
-                    e.DrawImage(GetShadow(), o.RectBorder)
+                ' is set and bareIcon is False.
+                If NeedAddShadow(slot) AndAlso Not bareIcon AndAlso (slot.PageIndex < 0 OrElse mIsFolderOpen) Then
+                    g.DrawImage(GetShadow(), slot.RectBorder)
 
-                    Dim t As ApplicationType = GetAppType(DirectCast(m, IconItem))
+                    Dim t As ApplicationType = GetAppType(DirectCast(icon, IconItem))
                     If t = ApplicationType.Rebuild Then
-                        e.DrawImage(GetRebuildMark(), GetRebuildMarkRectF(o))
+                        g.DrawImage(GetRebuildMark(), GetRebuildMarkRectF(slot))
                     End If
                 End If
             Else
-                If Not x Then
+                If Not bareIcon Then
                     Dim img_s As Image = GetFolderShadow()
                     ' Every page type except SizeiPhone uses the iPad folder shadow.
                     If mScreenInfo.PageType <> iPageType.SizeiPhone Then
                         img_s = My.Resources.icon_shadow_ipad
                     End If
-                    Dim rect As Rectangle = GetRectBorder(o)
+                    Dim rect As Rectangle = GetRectBorder(slot)
                     ' The folder shadow is centred across the icon width and starts 5 px below the
                     ' icon top.
-                    Dim rect_xs As New Rectangle(rect.Left + (o.RectIcon.Width - img_s.Width) \ 2,
-                                                 o.RectIcon.Top + 5,
+                    Dim rect_xs As New Rectangle(rect.Left + (slot.RectIcon.Width - img_s.Width) \ 2,
+                                                 slot.RectIcon.Top + 5,
                                                  img_s.Width,
                                                  img_s.Height)
-                    e.DrawImage(img_s, rect_xs, New Rectangle(0, 0, img_s.Width, img_s.Height), GraphicsUnit.Pixel)
+                    g.DrawImage(img_s, rect_xs, New Rectangle(0, 0, img_s.Width, img_s.Height), GraphicsUnit.Pixel)
                 End If
-                If DirectCast(m, IconList).ListType = iListType.web Then
+                If DirectCast(icon, IconList).ListType = iListType.web Then
                     img = My.Resources.icon_news
                 Else
                     img = My.Resources.icon_folder
                 End If
-                e.DrawImage(img, GetRectBorder(o))
+                g.DrawImage(img, GetRectBorder(slot))
                 Dim count As Integer = 0
 
-                For Each m2 As IconItem In DirectCast(m, IconList).Items
+                For Each child As IconItem In DirectCast(icon, IconList).Items
                     ' Folder contents form a 3x3 grid: count 4 goes to column 1, row 1.
-                    Dim rect2 As New Rectangle(o.RectIcon.Left + mScreenInfo.IconPaddingSub.Left + (count Mod 3) * (mScreenInfo.IconSizeSub.Width + mScreenInfo.IconHorizontalSub), CInt(o.RectIcon.Top + mScreenInfo.IconPaddingSub.Top + Math.Floor(count / 3) * (mScreenInfo.IconSizeSub.Height + mScreenInfo.IconVerticalSub)), mScreenInfo.IconSizeSub.Width, mScreenInfo.IconSizeSub.Height)
-                    Dim img2 As Image = m2.Icon
+                    Dim rect2 As New Rectangle(slot.RectIcon.Left + mScreenInfo.IconPaddingSub.Left + (count Mod 3) * (mScreenInfo.IconSizeSub.Width + mScreenInfo.IconHorizontalSub), CInt(slot.RectIcon.Top + mScreenInfo.IconPaddingSub.Top + Math.Floor(count / 3) * (mScreenInfo.IconSizeSub.Height + mScreenInfo.IconVerticalSub)), mScreenInfo.IconSizeSub.Width, mScreenInfo.IconSizeSub.Height)
+                    Dim img2 As Image = child.Icon
                     If img2 Is Nothing Then img2 = My.Resources.icon_app_blank
-                    If Not o.Enabled AndAlso Not w Then
+                    If Not slot.Enabled AndAlso Not keepColour Then
                         img2 = GrayPicture(img2)
                     End If
-                    e.DrawImage(img2, rect2)
+                    g.DrawImage(img2, rect2)
                     count += 1
                     ' No more than nine child icons are drawn, whatever the folder holds.
                     If count >= 9 Then Exit For
                 Next
 
-                If o.Selected AndAlso Not x Then
-                    If o.PageIndex < 0 OrElse mIsFolderOpen Then
-                        e.DrawImage(My.Resources.icon_select, o.RectBorder)
+                If slot.Selected AndAlso Not bareIcon Then
+                    If slot.PageIndex < 0 OrElse mIsFolderOpen Then
+                        g.DrawImage(My.Resources.icon_select, slot.RectBorder)
                     End If
                 End If
             End If
 
-            If Not x Then
-                GuiHelper.DrawText(e, m.DisplayName, Font, o.RectText, Color.White, GetLabelFont(), ContentAlignment.MiddleCenter, o.Enabled, True)
+            If Not bareIcon Then
+                GuiHelper.DrawText(g, icon.DisplayName, Font, slot.RectText, Color.White, GetLabelFont(), ContentAlignment.MiddleCenter, slot.Enabled, True)
             End If
-            If DiscernDropIcon(o) Then
-                e.DrawImage(My.Resources.icon_folder_drop, o.RectDrop)
+            If DiscernDropIcon(slot) Then
+                g.DrawImage(My.Resources.icon_folder_drop, slot.RectDrop)
             End If
         Catch ex As Exception
         End Try
@@ -180,7 +180,7 @@ Partial Public Class tbScreenView
 
         For Each item As tbIconInfo In mPageSlots
             If item.Item IsNot Nothing Then
-                ' Passing mIsFolderOpen as x suppresses shadows, selection marks and labels on
+                ' Passing mIsFolderOpen as bareIcon suppresses shadows, selection marks and labels on
                 ' background icons while the overlay is shown.
                 DrawIcon(g, item.Item, item, mIsFolderOpen, False)
             End If

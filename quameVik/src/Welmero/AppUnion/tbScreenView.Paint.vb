@@ -136,8 +136,8 @@ Partial Public Class tbScreenView
         g.SmoothingMode = SmoothingMode.AntiAlias
 
         If mWallpaper IsNot Nothing Then
-            Dim num As Integer = 0
-            Dim num2 As Integer = 0
+            Dim srcX As Integer = 0
+            Dim srcY As Integer = 0
             Dim srcWidth As Integer = mWallpaper.Width
             Dim srcHeight As Integer = mWallpaper.Height
             Dim image As Image = mWallpaper
@@ -148,34 +148,34 @@ Partial Public Class tbScreenView
             If (image.Width / image.Height) < (size.Width / size.Height) Then
                 srcWidth = image.Width
                 srcHeight = CInt(srcWidth / size.Width * size.Height)
-                num2 = (image.Height - srcHeight) \ 2
+                srcY = (image.Height - srcHeight) \ 2
             Else
                 srcHeight = image.Height
                 srcWidth = CInt(srcHeight / size.Height * size.Width)
-                num = (image.Width - srcWidth) \ 2
+                srcX = (image.Width - srcWidth) \ 2
             End If
 
-            g.DrawImage(mWallpaper, mBackgroundRect, New Rectangle(num, num2, srcWidth, srcHeight), GraphicsUnit.Pixel)
+            g.DrawImage(mWallpaper, mBackgroundRect, New Rectangle(srcX, srcY, srcWidth, srcHeight), GraphicsUnit.Pixel)
         End If
 
         If mScreenInfo IsNot Nothing Then
-            Dim m As Image = GetIPhoneBottomImage()
+            Dim bottomImage As Image = GetIPhoneBottomImage()
             Dim imgCover As Image = My.Resources.icon_cover_iphone
             ' Page types other than Size5S and SizeiPad keep the iPhone bottom image and cover.
             Select Case mScreenInfo.PageType
                 Case iPageType.Size5S
-                    m = GetIPhone5BottomImage()
+                    bottomImage = GetIPhone5BottomImage()
                     imgCover = GetIPhone5CoverImage()
                 Case iPageType.SizeiPad
-                    m = My.Resources.icon_ipad_bottom_H
+                    bottomImage = My.Resources.icon_ipad_bottom_H
                     imgCover = My.Resources.icon_cover_ipad_H
             End Select
 
             g.DrawImage(imgCover, mBackgroundRect, New Rectangle(0, 0, imgCover.Width, imgCover.Height), GraphicsUnit.Pixel)
             ' The bottom image is anchored to the control's bottom edge, stretched to the full
             ' width at its own height.
-            Dim rect_handle As New Rectangle(0, Height - m.Height, Width, m.Height)
-            g.DrawImage(m, rect_handle, New Rectangle(0, 0, m.Width, m.Height), GraphicsUnit.Pixel)
+            Dim rect_handle As New Rectangle(0, Height - bottomImage.Height, Width, bottomImage.Height)
+            g.DrawImage(bottomImage, rect_handle, New Rectangle(0, 0, bottomImage.Width, bottomImage.Height), GraphicsUnit.Pixel)
         End If
 
         For Each item As tbIconInfo In mPageSlots

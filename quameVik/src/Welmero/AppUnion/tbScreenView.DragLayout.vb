@@ -323,11 +323,11 @@ Partial Public Class tbScreenView : Inherits Control
     ''' DragEnter事件
     ''' </summary>
     ''' <param name="listRect"></param>
-    ''' <param name="sender"></param>
-    ''' <param name="e"></param>
+    ''' <param name="pt"></param>
+    ''' <param name="found"></param>
     ''' <param name="Item"></param>
     ''' <remarks></remarks>
-    Private Sub UpdateNewDragEnter(listRect As List(Of tbIconInfo), sender As Point, ByRef e As Boolean, Item As IconBase)
+    Private Sub UpdateNewDragEnter(listRect As List(Of tbIconInfo), pt As Point, ByRef found As Boolean, Item As IconBase)
         Dim lastIndex As Integer = 0
         Dim pageMainIns As IconPage = _PageMain
 
@@ -341,7 +341,7 @@ Partial Public Class tbScreenView : Inherits Control
 
             ' Once a slot under the pointer is found, the remaining slots only have their
             ' highlight cleared.
-            If e = True Then
+            If found = True Then
                 Continue For
             End If
 
@@ -349,13 +349,13 @@ Partial Public Class tbScreenView : Inherits Control
             ' inside the screen vertically, and it lies left of the first slot or right of the
             ' last one. The pointer then goes straight to the move logic below, so the bar grows
             ' at either end.
-            If (Not item1.IsMain) OrElse listRect.Count >= _info.ColumnCount OrElse sender.Y <= _screenRect.Top OrElse sender.Y >= _screenRect.Bottom OrElse ((item1.Index <> 0 OrElse sender.X >= listRect(0).Rectangle.Left) AndAlso (item1.Index <> listRect.Count - 1 OrElse sender.X <= listRect(listRect.Count - 1).Rectangle.Right)) Then
+            If (Not item1.IsMain) OrElse listRect.Count >= _info.ColumnCount OrElse pt.Y <= _screenRect.Top OrElse pt.Y >= _screenRect.Bottom OrElse ((item1.Index <> 0 OrElse pt.X >= listRect(0).Rectangle.Left) AndAlso (item1.Index <> listRect.Count - 1 OrElse pt.X <= listRect(listRect.Count - 1).Rectangle.Right)) Then
                 '区分在哪个区域移动'
-                If Not item1.Rectangle.Contains(sender) Then
+                If Not item1.Rectangle.Contains(pt) Then
                     Continue For
                 End If
 
-                e = True
+                found = True
                 If (item1.Item Is Nothing) Then
                     If item1.IsMain Then
                         ' An empty bar slot is handled only when the bar has a single slot; the
@@ -391,7 +391,7 @@ Partial Public Class tbScreenView : Inherits Control
 
                 ' The pointer is on the icon image itself, which means dropping into or forming a
                 ' folder, not moving.
-                If (item1.RectIcon.Contains(sender)) Then
+                If (item1.RectIcon.Contains(pt)) Then
                     ' On the bar an app can't be merged with another app; only bar folders accept
                     ' drops.
                     If item1.IsMain AndAlso item1.Item IsNot Nothing AndAlso TypeOf (item1.Item) Is IconItem Then
@@ -440,7 +440,7 @@ Partial Public Class tbScreenView : Inherits Control
             ' A page icon can't move onto a bar that already holds IconMainCount icons, so
             ' hovering there only keeps the drop-target test above.
             If (Not item1.IsMain) OrElse m_dragRect.IsMain OrElse _MainPage.ListIcons.Count <> _info.IconMainCount Then
-                If sender.X < item1.RectIcon.Left Then
+                If pt.X < item1.RectIcon.Left Then
                     If m_dragEnterRect Is item1 Then
                         Continue For
                     Else
@@ -492,7 +492,7 @@ Partial Public Class tbScreenView : Inherits Control
                         End If
                         Return
                     End If
-                ElseIf (sender.X > item1.RectIcon.Right) AndAlso (m_dragEnterRect IsNot item1) Then
+                ElseIf (pt.X > item1.RectIcon.Right) AndAlso (m_dragEnterRect IsNot item1) Then
                     If m_dragEnterRect IsNot Nothing Then
                         If (m_dragEnterRect.Index - 1 = item1.Index) Then
                             Continue For
@@ -539,9 +539,9 @@ Partial Public Class tbScreenView : Inherits Control
     ''' 进入docker行为处理事件
     ''' </summary>
     ''' <param name="listRect">图标集合</param>
-    ''' <param name="sender">当前鼠标位置</param>
+    ''' <param name="pt">当前鼠标位置</param>
     ''' <remarks></remarks>
-    Private Sub UpdateDockDragEnter(listRect As List(Of tbIconInfo), sender As Point)
+    Private Sub UpdateDockDragEnter(listRect As List(Of tbIconInfo), pt As Point)
         Dim flag As Boolean
         Dim itemIndex As Integer = 0
         flag = False
@@ -554,7 +554,7 @@ Partial Public Class tbScreenView : Inherits Control
             End If
 
             '区分在哪个区域移动'
-            If (item.Rectangle.Contains(sender)) Then
+            If (item.Rectangle.Contains(pt)) Then
                 flag = True
 
                 If (item.Item Is Nothing) Then
@@ -570,12 +570,12 @@ Partial Public Class tbScreenView : Inherits Control
                     End If
 
                     ' The dock has no folder drop, so hovering over an icon image does nothing.
-                    If (item.RectIcon.Contains(sender)) Then
+                    If (item.RectIcon.Contains(pt)) Then
                         Continue For
                     End If
 
                     '移动'
-                    If (sender.X < item.RectIcon.Left) Then
+                    If (pt.X < item.RectIcon.Left) Then
                         If (m_dragDockEnterRect IsNot item) Then
                             If m_dragDockEnterRect IsNot Nothing Then
                                 If m_dragDockEnterRect.Index + 1 = item.Index Then
@@ -590,7 +590,7 @@ Partial Public Class tbScreenView : Inherits Control
 
                             UpdateDockLayout()
                         End If
-                    ElseIf (sender.X > item.RectIcon.Right) AndAlso (m_dragDockEnterRect IsNot item) Then
+                    ElseIf (pt.X > item.RectIcon.Right) AndAlso (m_dragDockEnterRect IsNot item) Then
                         If m_dragDockEnterRect IsNot Nothing Then
                             If m_dragDockEnterRect.Index - 1 = item.Index Then
                                 Continue For

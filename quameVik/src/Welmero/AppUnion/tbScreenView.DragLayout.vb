@@ -464,7 +464,7 @@ Partial Public Class tbScreenView : Inherits Control
 
                         ' Remember whether a drop target was highlighted, so clearing it is
                         ' repainted.
-                        Dim b = m_dragDropRect IsNot Nothing
+                        Dim hadDropTarget = m_dragDropRect IsNot Nothing
 
                         m_dragDropRect = Nothing
                         m_dragEnterRect = item1
@@ -487,7 +487,7 @@ Partial Public Class tbScreenView : Inherits Control
                             m_timer.Start()
                         End If
 
-                        If (b) Then
+                        If (hadDropTarget) Then
                             Invalidate()
                         End If
                         Return
@@ -503,7 +503,7 @@ Partial Public Class tbScreenView : Inherits Control
                         End If
                     End If
 
-                    Dim b = m_dragDropRect IsNot Nothing
+                    Dim hadDropTarget = m_dragDropRect IsNot Nothing
                     m_dragDropRect = Nothing
                     m_dragEnterRect = item1
 
@@ -521,7 +521,7 @@ Partial Public Class tbScreenView : Inherits Control
                         m_timer.Start()
                     End If
 
-                    If (b) Then
+                    If (hadDropTarget) Then
                         Invalidate()
                     End If
                     Return

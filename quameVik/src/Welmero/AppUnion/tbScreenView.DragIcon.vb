@@ -37,7 +37,7 @@ Namespace Welmero.AppUnion
         ''' onto a page. A point inside dragDeletePANEL, when not pulling out, only updates the
         ''' hover state.
         ''' </summary>
-        Private Sub DropIcon(ByVal e As Point, Optional ByVal is_in_list As Boolean = False)
+        Private Sub DropIcon(ByVal pt As Point, Optional ByVal is_in_list As Boolean = False)
             If Not App.CheckTime(1800) Then
                 Return
             End If
@@ -48,10 +48,10 @@ Namespace Welmero.AppUnion
 
             ' MoveDragIconInFolder passes Point.Empty to mean leaving the folder, so a press
             ' exactly at (0,0) also skips the hover branch.
-            If Not is_in_list AndAlso Not e.IsEmpty AndAlso Me.dragDeletePANEL.Contains(e) Then
+            If Not is_in_list AndAlso Not pt.IsEmpty AndAlso Me.dragDeletePANEL.Contains(pt) Then
                 Dim hoverIcon As tbIconInfo = Nothing
                 For Each ic As tbIconInfo In iconListPageDelete
-                    If ic.RectIcon.Contains(e) OrElse ic.RectDelete.Contains(e) Then
+                    If ic.RectIcon.Contains(pt) OrElse ic.RectDelete.Contains(pt) Then
                         ic.Selected = True
                         hoverIcon = ic
                     Else
@@ -238,7 +238,7 @@ Namespace Welmero.AppUnion
                 Return
             End If
             overSelect.IsMouseDown = True
-            If Not overSelect.RectDelete.Contains(e) Then
+            If Not overSelect.RectDelete.Contains(pt) Then
                 Return
             End If
             Dim obj As Device.IconBase = dragingList.Items(overSelect.Index)
@@ -267,11 +267,11 @@ Namespace Welmero.AppUnion
             Me.Invalidate()
         End Sub
 
-        Private Sub MoveDragIcon(ByVal e As Point)
+        Private Sub MoveDragIcon(ByVal pt As Point)
             If App.CheckTime(1804) Then
                 Return
             End If
-            Dim screenPoint As Point = PointToScreen(e)
+            Dim screenPoint As Point = PointToScreen(pt)
             ' The first move only creates the drag image form. It is positioned from the next move
             ' on.
             If dragImage Is Nothing Then
@@ -287,13 +287,13 @@ Namespace Welmero.AppUnion
             If indexSelect.Index = -1 Then
                 x_item_Temp = indexSelect.Item
             End If
-            CalIconInlistSelected(iconListMain, e, cur_original_empty, x_item_Temp)
-            CalIconInlistSelected(iconListPage, e, cur_original_empty, x_item_Temp)
+            CalIconInlistSelected(iconListMain, pt, cur_original_empty, x_item_Temp)
+            CalIconInlistSelected(iconListPage, pt, cur_original_empty, x_item_Temp)
 
             If indexSelect.IsMain Then
                 ' Icon-sized box around the cursor. At (100,80) with 60x60 icons it is
                 ' (70,50,60,60).
-                Dim PointNewDragRect As New Rectangle(e.X - Me.screenInfo.IconSize.Width \ 2, e.Y - Me.screenInfo.IconSize.Height \ 2, Me.screenInfo.IconSize.Width, Me.screenInfo.IconSize.Height)
+                Dim PointNewDragRect As New Rectangle(pt.X - Me.screenInfo.IconSize.Width \ 2, pt.Y - Me.screenInfo.IconSize.Height \ 2, Me.screenInfo.IconSize.Width, Me.screenInfo.IconSize.Height)
                 If Me.dragPanelRect.IntersectsWith(PointNewDragRect) Then
                     If cur_original_empty Then
                         If Me.isDragInPanel Then
@@ -306,7 +306,7 @@ Namespace Welmero.AppUnion
                     Me.Invalidate()
                 End If
             ElseIf Me.isDragInPanel Then
-                Dim dragRect As New Rectangle(e.X - Me.screenInfo.IconSize.Width \ 2, e.Y - Me.screenInfo.IconSize.Height \ 2, Me.screenInfo.IconSize.Width, Me.screenInfo.IconSize.Height)
+                Dim dragRect As New Rectangle(pt.X - Me.screenInfo.IconSize.Width \ 2, pt.Y - Me.screenInfo.IconSize.Height \ 2, Me.screenInfo.IconSize.Width, Me.screenInfo.IconSize.Height)
                 If Not Me.dragPanelRect.IntersectsWith(dragRect) Then
                     Me.isDragInPanel = False
                     Me.SetItemSelectIndex(0, -1, -1, -1)
@@ -324,7 +324,7 @@ Namespace Welmero.AppUnion
             If Not cur_original_empty AndAlso iconListPage.Count = 0 Then
                 cur_original_empty = True
                 Me.SetItemSelectIndex(1, -1, -1, -1)
-                CalIconInlistSelected(Me.iconListPage, e, cur_original_empty, x_item_Temp)
+                CalIconInlistSelected(Me.iconListPage, pt, cur_original_empty, x_item_Temp)
             End If
 
             ' Over an empty slot the drop is allowed, so the No cursor is cleared and the page is
@@ -357,11 +357,11 @@ Namespace Welmero.AppUnion
             End If
         End Sub
 
-        Private Sub MoveDragIconInFolder(ByVal e As Point)
+        Private Sub MoveDragIconInFolder(ByVal pt As Point)
             If App.CheckTime(1808) Then
                 Return
             End If
-            Dim screenPoint As Point = PointToScreen(e)
+            Dim screenPoint As Point = PointToScreen(pt)
             If dragImage Is Nothing Then
                 Me.is_drag_in_page = False
                 ShowDragForm(screenPoint)
@@ -369,12 +369,12 @@ Namespace Welmero.AppUnion
             End If
             pngForm.Location = New Point(screenPoint.X - pngForm.Width \ 2, screenPoint.Y - pngForm.Height \ 2)
 
-            Dim PointNowMouseRect As New Rectangle(e.X - Me.screenInfo.IconSize.Width \ 2, e.Y - Me.screenInfo.IconSize.Height \ 2, Me.screenInfo.IconSize.Width, Me.screenInfo.IconSize.Height)
+            Dim PointNowMouseRect As New Rectangle(pt.X - Me.screenInfo.IconSize.Width \ 2, pt.Y - Me.screenInfo.IconSize.Height \ 2, Me.screenInfo.IconSize.Width, Me.screenInfo.IconSize.Height)
             ' Inside the delete panel the drag stays in the folder. On the first move outside it
             ' the item is pulled out once, because DropIcon clears isDraging.
             If Me.dragDeletePANEL.IntersectsWith(PointNowMouseRect) Then
                 Me.isDraging = True
-                CalIconInFolderSelected(Me.iconListPageDelete, e)
+                CalIconInFolderSelected(Me.iconListPageDelete, pt)
             ElseIf Me.isDraging Then
                 Me.DropIcon(Point.Empty, True)
                 Me.indexSelect.IsMouseDown = True

@@ -8,12 +8,6 @@ Partial Class MainForm
 	Inherits Welmero.Components.tbBaseGuiForm
 	Implements IApplication
 	
-	Dim ed As iPhoneRecoveryDevice
-	Dim ZR7zo7N4y As List(Of Welmero.Components.tbRadioButton)
-	Dim H9rmmDUX24 As MultiThreadDownload
-	Dim TP7mOSygAb As Boolean
-	Dim do0m2nhKte As Object
-	
 	Private Sub OnDeviceListClick(ByVal sender As Object,ByVal e As System.EventArgs)
 		If MobileDeviceManager.Instance().ConnectedDevices.Count = 0 Then
 			Return
@@ -34,7 +28,7 @@ Partial Class MainForm
 			' The flag is set only when the close was not cancelled, so OnClosed disposes ProcForm
 			' only after a confirmed close.
 			If Not e.Cancel Then
-				TP7mOSygAb = True
+				mIsExiting = True
 			End If
 		End If
 		MyBase.OnFormClosing(e)
@@ -44,11 +38,11 @@ Partial Class MainForm
 		MyBase.OnClosed(e)
 		' These must match the handlers added in InitDownloadManager, so the download manager
 		' stops calling into a closed form.
-		RemoveHandler H9rmmDUX24.TaskStart, AddressOf a70NMWdo9
-		RemoveHandler H9rmmDUX24.DownloadItemCompleted, AddressOf DU25O91aj
-		H9rmmDUX24.UnregisterTaskStartHandler(AddressOf ek)
-		H9rmmDUX24.UnregisterTaskEndHandler(AddressOf ej)
-		If TP7mOSygAb Then
+		RemoveHandler mDownloadManager.TaskStart, AddressOf a70NMWdo9
+		RemoveHandler mDownloadManager.DownloadItemCompleted, AddressOf DU25O91aj
+		mDownloadManager.UnregisterTaskStartHandler(AddressOf ek)
+		mDownloadManager.UnregisterTaskEndHandler(AddressOf ej)
+		If mIsExiting Then
 			ProcForm.Instance().Dispose()
 		End If
 		Try
@@ -88,16 +82,16 @@ Partial Class MainForm
 	End Sub
 	
 	Private Sub InitDownloadManager()
-		H9rmmDUX24 = tbPlugins.DownloadManager
-		AddHandler H9rmmDUX24.TaskStart, AddressOf a70NMWdo9
-		AddHandler H9rmmDUX24.DownloadItemCompleted, AddressOf DU25O91aj
-		H9rmmDUX24.RegisterTaskStartHandler(AddressOf ek)
-		H9rmmDUX24.RegisterTaskEndHandler(AddressOf ej)
+		mDownloadManager = tbPlugins.DownloadManager
+		AddHandler mDownloadManager.TaskStart, AddressOf a70NMWdo9
+		AddHandler mDownloadManager.DownloadItemCompleted, AddressOf DU25O91aj
+		mDownloadManager.RegisterTaskStartHandler(AddressOf ek)
+		mDownloadManager.RegisterTaskEndHandler(AddressOf ej)
 		CopyRight(Me)
 	End Sub
 	
 	Private Sub SetDeviceButtonsReadOnly(ByVal isReadOnly As Boolean)
-		For Each btn As tbRadioButton In ZR7zo7N4y
+		For Each btn As tbRadioButton In mListRadioButtons
 			' Only buttons with a read-only icon can switch to read-only.
 			If btn.tbIconReadOnly IsNot Nothing Then
 				btn.tbReadOnly = isReadOnly
@@ -117,9 +111,9 @@ Partial Class MainForm
 	Private Sub DoConnecting(ByVal sender As Object,ByVal e As EventArgs)
 		Dim lstControls As List(Of System.Windows.Forms.Control)
 		Try
-			SyncLock Me.do0m2nhKte
+			SyncLock Me.mLockObject
 				' Device pages close only when neither a normal nor a recovery device is held.
-				If Me.mDevice Is Nothing AndAlso Me.ed Is Nothing Then
+				If Me.mDevice Is Nothing AndAlso Me.mRecoveryDevice Is Nothing Then
 					lstControls = New List(Of System.Windows.Forms.Control)
 					Dim ctl As Windows.Forms.Control
 					' Snapshot the controls before closing any, since each Close removes a page

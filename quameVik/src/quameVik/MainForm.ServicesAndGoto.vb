@@ -15,11 +15,6 @@ Partial Public Class MainForm
     Inherits tbBaseGuiForm
     Implements IApplication
 
-    Private KRPFDJjoe As ServiceContainer
-    Private YGZ9xoTcv As FunctionKey
-    Private d9gMg7xHn As Dictionary(Of FunctionKey, String)
-    Private qDHmqHK8VR As ActionFuncType
-
     ''' <summary>
     ''' Function for set Label text
     ''' </summary>
@@ -29,13 +24,13 @@ Partial Public Class MainForm
     Public Sub SetLabelText(ByVal func As FunctionKey, ByVal strText As String) Implements IApplication.SetLabelText
         ' The text is shown only when no tab is selected or the caller's tab is current. Text for
         ' other tabs is still stored below.
-        If YGZ9xoTcv = FunctionKey.None OrElse YGZ9xoTcv = func Then
+        If mCurrentFunctionKey = FunctionKey.None OrElse mCurrentFunctionKey = func Then
             UpdateInfoTip(strText)
         End If
         ' Keeps only the latest text for each key. Assigning through the indexer replaces an
         ' existing entry instead of throwing, and None is never stored.
         If func <> FunctionKey.None Then
-            d9gMg7xHn(func) = strText
+            mDictFunctionName(func) = strText
         End If
     End Sub
 #Region "Service method"
@@ -44,25 +39,25 @@ Partial Public Class MainForm
     ''' services registered here.
     ''' </summary>
     Public Sub AddService(ByVal serviceType As System.Type, ByVal serviceInstance As Object) Implements IServiceContainer.AddService
-        KRPFDJjoe.AddService(serviceType, serviceInstance)
+        mServiceContainer.AddService(serviceType, serviceInstance)
     End Sub
     Public Sub AddService(ByVal serviceType As System.Type, ByVal serviceInstance As Object, ByVal promote As Boolean) Implements IServiceContainer.AddService
-        KRPFDJjoe.AddService(serviceType, serviceInstance, promote)
+        mServiceContainer.AddService(serviceType, serviceInstance, promote)
     End Sub
     Public Sub AddService(ByVal serviceType As System.Type, ByVal callback As System.ComponentModel.Design.ServiceCreatorCallback) Implements IServiceContainer.AddService
-        KRPFDJjoe.AddService(serviceType, callback)
+        mServiceContainer.AddService(serviceType, callback)
     End Sub
     Public Sub AddService(ByVal serviceType As System.Type, ByVal callback As System.ComponentModel.Design.ServiceCreatorCallback, ByVal promote As Boolean) Implements IServiceContainer.AddService
-        KRPFDJjoe.AddService(serviceType, callback, promote)
+        mServiceContainer.AddService(serviceType, callback, promote)
     End Sub
     Public Sub RemoveService(ByVal serviceType As System.Type) Implements IServiceContainer.RemoveService
-        KRPFDJjoe.RemoveService(serviceType)
+        mServiceContainer.RemoveService(serviceType)
     End Sub
     Public Sub RemoveService(ByVal serviceType As System.Type, ByVal promote As Boolean) Implements IServiceContainer.RemoveService
-        KRPFDJjoe.RemoveService(serviceType, promote)
+        mServiceContainer.RemoveService(serviceType, promote)
     End Sub
     Public Function GetService(ByVal serviceType As System.Type) As Object Implements System.IServiceProvider.GetService
-        Return KRPFDJjoe.GetService(serviceType)
+        Return mServiceContainer.GetService(serviceType)
     End Function
     Public ReadOnly Property Language() As LanguageInterface Implements IApplication.Language
         Get
@@ -72,16 +67,16 @@ Partial Public Class MainForm
     Public Shadows Event MainFormClosing As FormClosingEventHandler
     Public Property Action As ActionFuncType Implements IApplication.Action
         Get
-            Return qDHmqHK8VR
+            Return mActionFunc
         End Get
         Set(ByVal value As ActionFuncType)
-            qDHmqHK8VR = value
+            mActionFunc = value
         End Set
     End Property
 
 #End Region
     Public Sub GotoWelcome(ByVal frmTag As Object) Implements IApplication.GotoWelcome
-        For Each rdo As tbRadioButton In ZR7zo7N4y
+        For Each rdo As tbRadioButton In mListRadioButtons
             If rdo.IsWelcome Then
                 Try
                     ' Type.GetType is called with throwOnError True, so a button whose Name is not
@@ -101,9 +96,9 @@ Partial Public Class MainForm
         Next
     End Sub
     Public Sub GotoItem(ByVal actType As ActionFuncType) Implements IApplication.GotoItem
-        qDHmqHK8VR = actType
+        mActionFunc = actType
         Dim strTag As String = actType.ToString()
-        For Each rdoMenuType As tbRadioButton In ZR7zo7N4y
+        For Each rdoMenuType As tbRadioButton In mListRadioButtons
             If rdoMenuType.AccessibleName = strTag Then
                 CType(rdoMenuType, RadioButton).Checked = True
                 Return
@@ -113,10 +108,10 @@ Partial Public Class MainForm
 
     Public Sub GotoItemLocal(ByVal actType As ActionFuncType) Implements IApplication.GotoItemLocal
         Dim frm As frmDeviceBase
-        qDHmqHK8VR = actType
+        mActionFunc = actType
         Dim rdo As tbRadioButton = Nothing
         Dim strActionTag As String = actType.ToString()
-        For Each rdoMenuType As tbRadioButton In ZR7zo7N4y
+        For Each rdoMenuType As tbRadioButton In mListRadioButtons
             ' AssistiveTouch has no button of its own here, so it also selects the VirtualHome
             ' button. Only the first matching button is used.
             If rdoMenuType.AccessibleName = strActionTag Or (strActionTag = ActionFuncType.AssistiveTouch.ToString() AndAlso rdoMenuType.AccessibleName = ActionFuncType.VirtualHome.ToString()) Then
@@ -165,7 +160,7 @@ Partial Public Class MainForm
 
         Dim actType As String = ActionFuncType.Site.ToString()
 
-        For Each rdoMenuType As tbRadioButton In ZR7zo7N4y
+        For Each rdoMenuType As tbRadioButton In mListRadioButtons
             If rdoMenuType.AccessibleName = actType Then
                 CType(rdoMenuType, RadioButton).Checked = True
                 ' Gives the messages queued by the tab switch a chance to run before OpenForms is
@@ -245,13 +240,13 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub UpdateDownloadButton()
-        If H9rmmDUX24.GetDownloadingCount() > 0 Then
+        If mDownloadManager.GetDownloadingCount() > 0 Then
             btnDownload.tbIconImage = My.Resources.btn_downloading
         Else
             btnDownload.tbIconImage = My.Resources.btn_download
         End If
 
-        Dim intCount As Integer = H9rmmDUX24.GetDownloadingCount()
+        Dim intCount As Integer = mDownloadManager.GetDownloadingCount()
         If intCount > 0 Then
             btnDownload.Text = MyBase.Language.GetString("Download.String4") & String.Format("Download.String5", intCount)
         Else

@@ -38,10 +38,10 @@ Partial Class MainForm
 		MyBase.OnClosed(e)
 		' These must match the handlers added in InitDownloadManager, so the download manager
 		' stops calling into a closed form.
-		RemoveHandler mDownloadManager.TaskStart, AddressOf a70NMWdo9
-		RemoveHandler mDownloadManager.DownloadItemCompleted, AddressOf DU25O91aj
-		mDownloadManager.UnregisterTaskStartHandler(AddressOf ek)
-		mDownloadManager.UnregisterTaskEndHandler(AddressOf ej)
+		RemoveHandler mDownloadManager.TaskStart, AddressOf OnDownloadTaskStart
+		RemoveHandler mDownloadManager.DownloadItemCompleted, AddressOf OnDownloadItemCompleted
+		mDownloadManager.UnregisterTaskStartHandler(AddressOf OnDownloadTaskAdd)
+		mDownloadManager.UnregisterTaskEndHandler(AddressOf OnDownloadTaskDelete)
 		If mIsExiting Then
 			ProcForm.Instance().Dispose()
 		End If
@@ -83,10 +83,10 @@ Partial Class MainForm
 	
 	Private Sub InitDownloadManager()
 		mDownloadManager = tbPlugins.DownloadManager
-		AddHandler mDownloadManager.TaskStart, AddressOf a70NMWdo9
-		AddHandler mDownloadManager.DownloadItemCompleted, AddressOf DU25O91aj
-		mDownloadManager.RegisterTaskStartHandler(AddressOf ek)
-		mDownloadManager.RegisterTaskEndHandler(AddressOf ej)
+		AddHandler mDownloadManager.TaskStart, AddressOf OnDownloadTaskStart
+		AddHandler mDownloadManager.DownloadItemCompleted, AddressOf OnDownloadItemCompleted
+		mDownloadManager.RegisterTaskStartHandler(AddressOf OnDownloadTaskAdd)
+		mDownloadManager.RegisterTaskEndHandler(AddressOf OnDownloadTaskDelete)
 		CopyRight(Me)
 	End Sub
 	
@@ -140,7 +140,7 @@ Partial Class MainForm
 		While Not Me.IsHandleCreated
 			Application.DoEvents()
 		End While
-		Me.BeginInvoke(New ConnectionChangedEventHandler(AddressOf bTU1sIRKy),sender, args)
+		Me.BeginInvoke(New ConnectionChangedEventHandler(AddressOf DoConnectionChanged),sender, args)
 	End Sub
 	
 End Class

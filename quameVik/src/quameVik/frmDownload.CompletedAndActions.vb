@@ -16,7 +16,7 @@ Partial Public Class frmDownload
         Try
             Dim item As MultiThreadDownloadItem = sender
             ' While the device is syncing and this item is in the sync state, the item goes to
-            ' x6vqBy0Ny with -1 and its row is left untouched.
+            ' UpdateDataRow with -1 and its row is left untouched.
             If item.ItemInfo.ItemState = TaskState.SyncToiPod AndAlso iTodDevice.WorkingState = TaskState.SyncToiPod.ToString() Then
                 UpdateDataRow(item, -1)
                 Return

@@ -50,7 +50,7 @@ Namespace quameVik
                 Return
             End If
             ' Runs only when the first item is selected in a list of five or more. It scrolls to
-            ' item 4 and then back to item 0 before calling esPhLuaZD.
+            ' item 4 and then back to item 0 before calling LoadFilesInfo.
             If lv.SelectedItems(0).Index <> 0 Then
                 Return
             End If
@@ -267,7 +267,7 @@ Namespace quameVik
             End If
             Dim loalobj As WallpaperLoaclObject = Me.dictWallpaper(wallType)
             count = 0
-            ' Only top-level files that pass x6vqBy0Ny are counted. A missing folder gives 0.
+            ' Only top-level files that pass IsPicture are counted. A missing folder gives 0.
             If Directory.Exists(loalobj.WallpaperFolder) Then
                 Dim filelist() As String = Directory.GetFiles(loalobj.WallpaperFolder)
                 For Each file As String In filelist

@@ -537,10 +537,10 @@ Public Class ApplePackageReader
                 If Not dic.ContainsKey(pi.Identifier) Then
                     dic.Add(pi.Identifier, pi)
                 Else
-                    Dim pi1ByDictionary As Welmero.CoreFoundation.PackageInfo = dic.Item(pi.Identifier)
-                    Dim iComp As Integer = Welmero.CoreFoundation.Common.CompareVer(pi1ByDictionary.Version, pi.Version, 4)
+                    Dim piKept As Welmero.CoreFoundation.PackageInfo = dic.Item(pi.Identifier)
+                    Dim iComp As Integer = Welmero.CoreFoundation.Common.CompareVer(piKept.Version, pi.Version, 4)
                     If iComp < 0 Then
-                        result.Add(pi1ByDictionary)
+                        result.Add(piKept)
                         dic.Item(pi.Identifier) = pi
                     ElseIf iComp > 0 Then
                         result.Add(pi)

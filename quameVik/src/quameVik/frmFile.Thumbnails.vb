@@ -77,8 +77,8 @@ Partial Public Class frmFile
         Dim localFile As String
         Dim img As Image
         Dim imageSize As Size
-        Dim flag1 As Boolean
-        Dim flag2 As Boolean
+        Dim skipToVisible As Boolean
+        Dim lastPass As Boolean
         Dim handle As IntPtr
         Dim i As Integer
         Dim listView As tbListView
@@ -95,8 +95,8 @@ Partial Public Class frmFile
                 ' start while an old one is still looping.
                 listView.ResponseIndex += 1
                 i = listView.ResponseIndex
-                flag1 = False
-                flag2 = True
+                skipToVisible = False
+                lastPass = True
                 ' One AFC handle is taken per run and used for every download in it.
                 handle = GetAfcHandle()
                 Do
@@ -105,23 +105,23 @@ Partial Public Class frmFile
                             Return
                         End If
                         ' A scroll sets ScrollBar. Clearing it and restarting the Do makes the
-                        ' pass skip ahead to the first visible item. flag2 = False then forces one
+                        ' pass skip ahead to the first visible item. lastPass = False then forces one
                         ' more full pass, so items above the visible area are still handled
                         ' afterwards.
                         If listView.ScrollBar Then
                             listView.ScrollBar = False
-                            flag1 = True
-                            flag2 = False
+                            skipToVisible = True
+                            lastPass = False
                             Continue Do
                         End If
                         '判断显示区域
-                        If flag1 Then
+                        If skipToVisible Then
                             ' Items are skipped only until the first one that intersects the
                             ' client area. After that, every following item is processed in order.
                             If Not listView.ClientRectangle.IntersectsWith(lvi.Bounds) Then
                                 Continue For
                             End If
-                            flag1 = False
+                            skipToVisible = False
                         End If
                         If listView.View = View.LargeIcon AndAlso listView.LargeImageList.Images.ContainsKey(lvi.Name) Then
                             If lvi.Name <> lvi.ImageKey Then
@@ -162,10 +162,10 @@ Partial Public Class frmFile
                         ' See the ResponseIndex check.
                         Application.DoEvents()
                     Next
-                    If flag2 Then
+                    If lastPass Then
                         Exit Do
                     End If
-                    flag2 = True
+                    lastPass = True
                 Loop
             Catch ex As Exception
                 ' Errors end this run and are only logged. The items processed so far keep their
@@ -183,8 +183,8 @@ Partial Public Class frmFile
         Dim localFile As String
         Dim thumbnail As Image
         Dim clientRect As Rectangle
-        Dim flag1 As Boolean
-        Dim flag2 As Boolean
+        Dim skipToVisible As Boolean
+        Dim lastPass As Boolean
         Dim num As Integer
         Dim listView As tbListView
         Dim downloaded As Boolean
@@ -199,8 +199,8 @@ Partial Public Class frmFile
                 listView.ScrollBar = True
                 listView.ResponseIndex += 1
                 num = listView.ResponseIndex
-                flag1 = False
-                flag2 = True
+                skipToVisible = False
+                lastPass = True
                 Do
                     For Each lvi In listView.Items
                         If num <> listView.ResponseIndex Then
@@ -208,16 +208,16 @@ Partial Public Class frmFile
                         End If
                         If listView.ScrollBar Then
                             listView.ScrollBar = False
-                            flag1 = True
-                            flag2 = False
+                            skipToVisible = True
+                            lastPass = False
                             Continue Do
                         End If
-                        If flag1 Then
+                        If skipToVisible Then
                             clientRect = listView.ClientRectangle
                             If Not clientRect.IntersectsWith(lvi.Bounds) Then
                                 Continue For
                             End If
-                            flag1 = False
+                            skipToVisible = False
                         End If
                         ' A thumbnail already cached under the item name is reused in both views.
                         ' This also keeps Images.Add from adding a duplicate key.
@@ -263,10 +263,10 @@ Partial Public Class frmFile
                         End If
                         Application.DoEvents()
                     Next
-                    If flag2 Then
+                    If lastPass Then
                         Exit Do
                     End If
-                    flag2 = True
+                    lastPass = True
                 Loop
             Catch ex As Exception
                 Common.Log(String.Concat("iTunes文件共享目录更新缩略图倍异常：", ex.ToString))

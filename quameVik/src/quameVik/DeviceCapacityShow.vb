@@ -36,16 +36,16 @@ Partial Public Class DeviceCapacityShow
     ''' it creates a new instance, so a reconnected phone gets fresh state.
     ''' </summary>
     Public Shared Function GetInstance(ByVal device As iPhoneDevice) As DeviceCapacityShow
-        Dim str As String = device.Identifier
-        If DeviceCapacityShow.dicCapacityShows.ContainsKey(str) Then
-            If Not DeviceCapacityShow.dicCapacityShows(str).mDevice.IsConnected Then
-                DeviceCapacityShow.dicCapacityShows.Remove(str)
+        Dim strIdentifier As String = device.Identifier
+        If DeviceCapacityShow.dicCapacityShows.ContainsKey(strIdentifier) Then
+            If Not DeviceCapacityShow.dicCapacityShows(strIdentifier).mDevice.IsConnected Then
+                DeviceCapacityShow.dicCapacityShows.Remove(strIdentifier)
             End If
         End If
-        If Not DeviceCapacityShow.dicCapacityShows.ContainsKey(str) Then
-            DeviceCapacityShow.dicCapacityShows.Add(str, New DeviceCapacityShow(device))
+        If Not DeviceCapacityShow.dicCapacityShows.ContainsKey(strIdentifier) Then
+            DeviceCapacityShow.dicCapacityShows.Add(strIdentifier, New DeviceCapacityShow(device))
         End If
-        Return DeviceCapacityShow.dicCapacityShows(str)
+        Return DeviceCapacityShow.dicCapacityShows(strIdentifier)
     End Function
 
     ''' <summary>
@@ -105,14 +105,14 @@ Partial Public Class DeviceCapacityShow
     ''' </summary>
     Private Sub LoadDiskUsage(ByVal dicCapacity As Dictionary(Of DeviceCapacityType, Long), ByVal blnRefresh As Boolean)
         Try
-            Dim flag As Boolean = False
-            Dim obj As Object
+            Dim blnRetried As Boolean = False
+            Dim objUsage As Object
             While True
-                obj = Me.mDevice.GetDeviceUsageCapacity(blnRefresh)
+                objUsage = Me.mDevice.GetDeviceUsageCapacity(blnRefresh)
                 ' Both Nothing and an empty string count as "no answer yet".
-                If obj Is Nothing OrElse (TypeOf obj Is String AndAlso String.IsNullOrEmpty(CStr(obj))) Then
-                    If Not flag Then
-                        flag = True
+                If objUsage Is Nothing OrElse (TypeOf objUsage Is String AndAlso String.IsNullOrEmpty(CStr(objUsage))) Then
+                    If Not blnRetried Then
+                        blnRetried = True
                         blnRefresh = True
                         Utility.WaitSeconds(1.5)
                     Else
@@ -121,7 +121,7 @@ Partial Public Class DeviceCapacityShow
                 Else
                     ' Keys not matched below are ignored. Values go through CLng, so each matched
                     ' value must convert to a Long.
-                    For Each pair As KeyValuePair(Of Object, Object) In obj
+                    For Each pair As KeyValuePair(Of Object, Object) In objUsage
                         Select Case pair.Key.ToString()
                             Case "AmountDataReserved"
                                 dicCapacity(DeviceCapacityType.MusicsCapacityType) = CLng(pair.Value)
@@ -158,8 +158,8 @@ Partial Public Class DeviceCapacityShow
                     Me.RaiseCapacity(dicCapacity)
                     ' The 8 is the number of keys matched above. After the second read, the loop
                     ' exits no matter how many entries came back.
-                    If CType(obj, Dictionary(Of Object, Object)).Count < 8 AndAlso Not flag Then
-                        flag = True
+                    If CType(objUsage, Dictionary(Of Object, Object)).Count < 8 AndAlso Not blnRetried Then
+                        blnRetried = True
                         blnRefresh = True
                         Utility.WaitSeconds(1.5)
                     Else
@@ -273,7 +273,7 @@ Partial Public Class DeviceCapacityShow
             ' Raised before photos are read, so the UI can show media sizes early.
             Me.RaiseCapacity(dicCapacity)
             Common.Log("Parse video information complete.")
-            Dim num As Long = 0
+            Dim lngPhotoSize As Long = 0
             ' Version 500 and up read the photo database. Older devices scan the camera folder and
             ' the artwork database.
             If Me.mDevice.VersionNumber >= 500 Then
@@ -287,7 +287,7 @@ Partial Public Class DeviceCapacityShow
                     ' Every photo adds to the size. Paths containing "dcim" in any case are left
                     ' out of the count only. Example: 3 photos of 2 MB each, one under DCIM, give
                     ' 6 MB and a count of 2.
-                    num += photoEntry.FileSize
+                    lngPhotoSize += photoEntry.FileSize
                     If photoEntry.FilePathOnPhone.ToLower().Contains("dcim") Then Continue For
                     If dicCapacityCount.ContainsKey(DeviceCapacityType.PhotoCapacityType) Then
                         dicCapacityCount(DeviceCapacityType.PhotoCapacityType) += 1
@@ -297,22 +297,22 @@ Partial Public Class DeviceCapacityShow
                 Next
             Else
                 Common.Log("Parse camera roll information.")
-                Dim str As String = Me.mDevice.iPath.CameraFolder.TrimEnd(New Char() {"/"c})
-                For Each str2 As String In Me.mDevice.GetDirectories(str)
+                Dim strCameraFolder As String = Me.mDevice.iPath.CameraFolder.TrimEnd(New Char() {"/"c})
+                For Each strSubFolder As String In Me.mDevice.GetDirectories(strCameraFolder)
                     ' Only subfolders whose name contains "100" are scanned.
-                    If str2.Contains("100") Then
-                        Dim str3 As String = str & "/" & str2
-                        For Each item As String In Me.mDevice.GetFiles(str3, True)
-                            Dim text As String = System.IO.Path.GetExtension(item).ToUpper()
+                    If strSubFolder.Contains("100") Then
+                        Dim strSubFolderPath As String = strCameraFolder & "/" & strSubFolder
+                        For Each item As String In Me.mDevice.GetFiles(strSubFolderPath, True)
+                            Dim strExt As String = System.IO.Path.GetExtension(item).ToUpper()
                             ' Files with other extensions are neither sized nor counted.
-                            Select Case text
+                            Select Case strExt
                                 Case ".THM", ".WAV"
-                                    Dim str5 As String = str3 & "/" & item
+                                    Dim strFilePath As String = strSubFolderPath & "/" & item
                                     Dim info As iPhoneFileInfo = Nothing
                                     ' IsDirectory fills info by reference, and its st_size is used
                                     ' only for files.
-                                    If Not Me.mDevice.IsDirectory(str5, info) Then
-                                        num += info.st_size
+                                    If Not Me.mDevice.IsDirectory(strFilePath, info) Then
+                                        lngPhotoSize += info.st_size
                                         If dicCapacityCount.ContainsKey(DeviceCapacityType.PhotoCapacityType) Then
                                             dicCapacityCount(DeviceCapacityType.PhotoCapacityType) += 1
                                         Else
@@ -320,10 +320,10 @@ Partial Public Class DeviceCapacityShow
                                         End If
                                     End If
                                 Case ".PNG", ".JPG", ".MOV"
-                                    Dim str5 As String = str3 & "/" & item
+                                    Dim strFilePath As String = strSubFolderPath & "/" & item
                                     Dim info As iPhoneFileInfo = Nothing
-                                    If Not Me.mDevice.IsDirectory(str5, info) Then
-                                        num += info.st_size
+                                    If Not Me.mDevice.IsDirectory(strFilePath, info) Then
+                                        lngPhotoSize += info.st_size
                                         If dicCapacityCount.ContainsKey(DeviceCapacityType.PhotoCapacityType) Then
                                             dicCapacityCount(DeviceCapacityType.PhotoCapacityType) += 1
                                         Else
@@ -347,10 +347,10 @@ Partial Public Class DeviceCapacityShow
                                 ' Only images with zero width and height whose thumbnail file
                                 ' exists on the phone are counted.
                                 If srcImageFormat.Width <> 0 OrElse srcImageFormat.Height <> 0 OrElse Not Me.mDevice.ExistsByAFC(srcImageFormat.iThmbPathOnPhone) Then Continue For
-                                Dim str7 As String = srcImageFormat.iThmbPathOnPhone
+                                Dim strThumbPath As String = srcImageFormat.iThmbPathOnPhone
                                 Dim info As iPhoneFileInfo = Nothing
-                                If Me.mDevice.IsDirectoryByAFC(str7, info) OrElse info Is Nothing Then Continue For
-                                num += info.st_size
+                                If Me.mDevice.IsDirectoryByAFC(strThumbPath, info) OrElse info Is Nothing Then Continue For
+                                lngPhotoSize += info.st_size
                                 If dicCapacityCount.ContainsKey(DeviceCapacityType.PhotoCapacityType) Then
                                     dicCapacityCount(DeviceCapacityType.PhotoCapacityType) += 1
                                 Else
@@ -362,11 +362,11 @@ Partial Public Class DeviceCapacityShow
                     Next
                 End If
                 ' Thumbnail files add to the photo size but not to the count.
-                For Each str8 As String In photos.iThmbFiles
-                    If Me.mDevice.ExistsByAFC(str8) Then
+                For Each strThumbFile As String In photos.iThmbFiles
+                    If Me.mDevice.ExistsByAFC(strThumbFile) Then
                         Dim info As iPhoneFileInfo = Nothing
-                        If Me.mDevice.IsDirectoryByAFC(str8, info) OrElse info Is Nothing Then Continue For
-                        num += info.st_size
+                        If Me.mDevice.IsDirectoryByAFC(strThumbFile, info) OrElse info Is Nothing Then Continue For
+                        lngPhotoSize += info.st_size
                     End If
                 Next
             End If
@@ -374,7 +374,7 @@ Partial Public Class DeviceCapacityShow
             ' Counts user-installed applications only.
             dicCapacityCount(DeviceCapacityType.AppsCapacityType) = Me.mDevice.InstalledApplications(ApplicationType.User, blnRefresh).Count
             ' Sends only the photo size, so listeners must merge it with earlier capacity results.
-            Me.RaiseCapacity(DeviceCapacityType.PhotoCapacityType, num)
+            Me.RaiseCapacity(DeviceCapacityType.PhotoCapacityType, lngPhotoSize)
             Me.RaiseCount(dicCapacityCount)
             ' Contacts are skipped when RunInChina is set, and the contacts count is then never
             ' sent.

@@ -231,8 +231,8 @@ Partial Public Class frmNote
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function FormatText(ByVal text As Object, ByVal length As Integer, ByVal flag1 As Boolean, ByVal flag2 As Boolean) As Object
-        Return Common.StringFormat(DirectCast(text, String), length, flag1, flag2)
+    Friend Shared Function FormatText(ByVal text As Object, ByVal length As Integer, ByVal isAddEllipsis As Boolean, ByVal isWideDouble As Boolean) As Object
+        Return Common.StringFormat(DirectCast(text, String), length, isAddEllipsis, isWideDouble)
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>

@@ -28,11 +28,11 @@ Partial Public Class frmContact
 
 #Region " 事件处理 "
     Private Sub Control_New(ByVal c As Object, ByVal e As System.EventArgs)
-        Dim item2 As ToolStripMenuItem = c
+        Dim fieldMenuItem As ToolStripMenuItem = c
         ' This needs a current row in the grid, whose Tag holds the contact.
         Dim h As Welmero.Device.Contact = Me.dgvContacts.CurrentRow.Tag
         Dim cb As ContactBase = Nothing
-        Select Case item2.Name
+        Select Case fieldMenuItem.Name
             Case "IM"
                 cb = Me.CreateItemControl(ItemType.IM, h)
             Case "Phone"
@@ -56,7 +56,7 @@ Partial Public Class frmContact
         End If
         ' The menu item is hidden even if no field was created. Control_Remove shows it again when
         ' that field is removed.
-        item2.Visible = False
+        fieldMenuItem.Visible = False
     End Sub
 
     Private Sub cms_Opening(ByVal sender As Object, ByVal e As EventArgs)
@@ -80,9 +80,9 @@ Partial Public Class frmContact
             ' rebuild its menu so the label appears in all of them.
             If Not Me.cn.CustomLabels.Contains(e.Label) Then
                 Me.cn.CustomLabels.Add(e.Label)
-                For Each item2 As Control In Me.pnl_Container.Controls
-                    If TypeOf item2 Is ContactBase Then
-                        DirectCast(item2, ContactBase).ReloadMenu()
+                For Each ctl As Control In Me.pnl_Container.Controls
+                    If TypeOf ctl Is ContactBase Then
+                        DirectCast(ctl, ContactBase).ReloadMenu()
                     End If
                 Next
             End If
@@ -107,14 +107,14 @@ Partial Public Class frmContact
     End Sub
 
     Private Sub Control_Remove(ByVal c As Object, ByVal e As FieldEventArgs)
-        Dim item2 As ToolStripMenuItem
+        Dim fieldMenuItem As ToolStripMenuItem
         Try
             Dim strName As String = e.Type.ToString()
             ' The lookup key is the ItemType name, so each field menu item's Name must match its
-            ' ItemType. A missing item leaves item2 Nothing, and the exception this raises is
+            ' ItemType. A missing item leaves fieldMenuItem Nothing, and the exception this raises is
             ' swallowed.
-            item2 = Me.cms.Items(strName)
-            item2.Visible = True
+            fieldMenuItem = Me.cms.Items(strName)
+            fieldMenuItem.Visible = True
         Catch ex As Exception
         End Try
     End Sub

@@ -844,7 +844,7 @@ Public Class frmEBook
 #Region "多线程..."
     Private Delegate Sub ShowEBooksHandler()
     Private Delegate Sub GuideDownloadHandler()
-    Private Delegate Sub ShowProgressHandler(ByVal p0 As String, ByVal p1 As Long, ByVal p2 As Long, ByVal p3 As ProgressAction)
+    Private Delegate Sub ShowProgressHandler(ByVal strFile As String, ByVal longFinish As Long, ByVal longTotal As Long, ByVal action As ProgressAction)
 #End Region
 
 End Class

@@ -186,7 +186,7 @@ Public Class frmIconManage
 #End Region
 
 #Region "分类显示"
-    Private Delegate Sub ChangeLabelDelegate(ByVal p0 As String)
+    Private Delegate Sub ChangeLabelDelegate(ByVal message As String)
     Private Sub SetLabel(ByVal message As String)
         If Me.InvokeRequired Then
             Me.Invoke(New ChangeLabelDelegate(AddressOf Me.SetLabel), New Object() {message})

@@ -160,13 +160,13 @@ Partial Public Class frmPhoto
 
 
                 Dim dir As String
-                Dim flag100 As New List(Of String)()
+                Dim lst100APPLE As New List(Of String)()
                 Dim fla As New List(Of String)()
                 ' Only the exact "100APPLE" folder and folders containing "_FLAS" are read, with
                 ' 100APPLE items added first.
                 For Each dir In mDevice.GetDirectories(photoPath)
                     If dir = "100APPLE" Then
-                        flag100.Add(dir)
+                        lst100APPLE.Add(dir)
 
                     End If
                     If dir.Contains("_FLAS") Then
@@ -176,7 +176,7 @@ Partial Public Class frmPhoto
                 Next
 
 
-                For Each s As String In flag100
+                For Each s As String In lst100APPLE
                     ProSub(photoPath, s, lstPhotoJpg, lstPhotoMov, info)
                 Next
 

@@ -270,23 +270,23 @@ Namespace quameVik
         ''' "&lt;string&gt;". The search ignores case, but the result is cut from the original
         ''' content. Returns an empty string when either part is not found.
         ''' </summary>
-        Private Shared Function GetKeyValue(ByVal content As String, ByVal str2 As String) As String
+        Private Shared Function GetKeyValue(ByVal content As String, ByVal strKey As String) As String
             Dim index1, index2 As Integer
             Dim std As String
             std = ""
             index1 = -1
             index2 = -1
-            If str2.ToLower() = "$null" Then
-                str2 = str2.ToLower()
+            If strKey.ToLower() = "$null" Then
+                strKey = strKey.ToLower()
             Else
-                str2 = "$null" & str2.ToLower()
+                strKey = "$null" & strKey.ToLower()
             End If
 
-            index1 = content.ToLower().IndexOf(str2)
+            index1 = content.ToLower().IndexOf(strKey)
             If index1 >= 0 Then
                 index2 = content.ToLower().IndexOf("<string>", index1 + 1)
                 If index2 > index1 Then
-                    std = content.Substring(index1 + str2.Length(), index2 - index1 - str2.Length()).Trim()
+                    std = content.Substring(index1 + strKey.Length(), index2 - index1 - strKey.Length()).Trim()
                 End If
             End If
             Return std

@@ -127,20 +127,20 @@ Partial Public Class frmMusicLocal
     Private Sub dgvMusic_CellButtonMouseStay(ByVal c As Object, ByVal e As CellButtonEventArgs)
         Try
             '执行鼠标动作
-            Dim pos__1 As Point = MousePosition
+            Dim ptScreen As Point = MousePosition
             '将Point参数从屏幕坐标转换为客户机坐标Point
-            Dim pos__2 As Point = Me.PointToClient(pos__1)
+            Dim ptClient As Point = Me.PointToClient(ptScreen)
 
             ' Offsets the tooltip from the cursor, e.g. a cursor at client (100,40) puts it at
             ' (115,50).
-            Dim p2 As Point = New Point(pos__2.X + 15, pos__2.Y + 10)
+            Dim ptTip As Point = New Point(ptClient.X + 15, ptClient.Y + 10)
 
             If e.CellButton <> CellButtonStyle.Edit Then
                 dgvTip.Hide(Me)
                 Return
             End If
 
-            Me.dgvTip.Show(Language.GetString("mlocal_msg6"), Me, p2)
+            Me.dgvTip.Show(Language.GetString("mlocal_msg6"), Me, ptTip)
         Catch ex As Exception
         End Try
     End Sub

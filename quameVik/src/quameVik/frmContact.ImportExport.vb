@@ -46,34 +46,34 @@ Partial Public Class frmContact
     ''' Counts contacts whose Identifier is in no group's Members. With 10 contacts of which 3
     ''' belong to no group, NodeNumber becomes 3. A Nothing node is ignored.
     ''' </summary>
-    Private Sub UpdateUngroupedNode(ByVal c As Welmero.Components.tbTreeNode)
-        If Not c Is Nothing Then
-            Dim num As Integer = 0
+    Private Sub UpdateUngroupedNode(ByVal node As Welmero.Components.tbTreeNode)
+        If Not node Is Nothing Then
+            Dim intUngrouped As Integer = 0
             Dim strs As List(Of String) = New List(Of String)()
             For Each item In Me.cContact.Contacts
-                Dim flag As Boolean = False
+                Dim blnInGroup As Boolean = False
                 For Each grp As ContactGroup In Me.cContact.Groups
                     If grp.Members.Contains(item.Identifier) Then
-                        flag = True
+                        blnInGroup = True
                     End If
                 Next
-                If Not flag Then
-                    num = num + 1
+                If Not blnInGroup Then
+                    intUngrouped = intUngrouped + 1
                     strs.Add(item.FullName)
                 End If
             Next
-            c.NodeNumber = num
-            Me.SetNodeTip(c, strs)
+            node.NodeNumber = intUngrouped
+            Me.SetNodeTip(node, strs)
         End If
     End Sub
 
-    Private Sub ExportToVCard(Optional ByVal c As Boolean = False)
+    Private Sub ExportToVCard(Optional ByVal blnSelectedOnly As Boolean = False)
         Dim dlg As FolderBrowserDialog = New FolderBrowserDialog()
         If dlg.ShowDialog() = DialogResult.OK Then
             Dim contacts As List(Of Contact) = New List(Of Contact)()
             ' True exports only the selected rows, otherwise every row; each row's Tag must hold a
             ' Contact.
-            If c Then
+            If blnSelectedOnly Then
                 Dim row As DataGridViewRow
                 For Each row In Me.dgvContacts.SelectedRows
                     contacts.Add(CType(row.Tag, Contact))
@@ -95,12 +95,12 @@ Partial Public Class frmContact
         Me.ShowBottomBar(False)
         Me.SendToBack()
         Me.pnlSimple.Visible = False
-        Dim flag As Boolean = ContactHelper.ExportToOutlook(Me.cContact, AddressOf OnSyncProgress, AddressOf OnSyncConflict)
+        Dim blnExported As Boolean = ContactHelper.ExportToOutlook(Me.cContact, AddressOf OnSyncProgress, AddressOf OnSyncConflict)
         Me.pnlProgress.Visible = False
         Me.HasIndexed = True
         Me.AllowRefresh = True
         ' The status text changes only when the export reports success.
-        If flag Then
+        If blnExported Then
             Me.lblFileCount.Text = Language.GetString(&H2B6D0)
         End If
         Me.blnExporting = False

@@ -72,7 +72,7 @@ Namespace quameVik
             Return Instance()
         End Function
 
-        Friend Shared Sub InvokeFormInit(c As Object)
+        Friend Shared Sub InvokeInitMainForm(c As Object)
             DirectCast(c, ProcForm).InitMainForm()
         End Sub
 
@@ -136,7 +136,7 @@ Namespace quameVik
             Return StrComp(DirectCast(c, String), DirectCast(e, String), If(g, CompareMethod.Text, CompareMethod.Binary))
         End Function
 
-        Friend Shared Sub InvokeFormRefresh(c As Object)
+        Friend Shared Sub InvokeShowMainForm(c As Object)
             DirectCast(c, ProcForm).ShowMainForm()
         End Sub
 
@@ -168,15 +168,15 @@ Namespace quameVik
             DirectCast(c, Form).WindowState = e
         End Sub
 
-        Friend Shared Sub InvokeHandleArguments(c As Object, e As Object, g As Object)
+        Friend Shared Sub InvokeHandleListAction(c As Object, e As Object, g As Object)
             DirectCast(c, ProcForm).HandleListAction(DirectCast(e, String), DirectCast(g, String))
         End Sub
 
-        Friend Shared Sub InvokeHandleCommand(c As Object, e As Object, g As Object)
+        Friend Shared Sub InvokeHandleDecryptAction(c As Object, e As Object, g As Object)
             DirectCast(c, ProcForm).HandleDecryptAction(DirectCast(e, String), DirectCast(g, String))
         End Sub
 
-        Friend Shared Sub InvokeHandleMessage(c As Object, e As Object, g As Object)
+        Friend Shared Sub InvokeHandleAnalyseAction(c As Object, e As Object, g As Object)
             DirectCast(c, ProcForm).HandleAnalyseAction(DirectCast(e, String), DirectCast(g, String))
         End Sub
 
@@ -206,7 +206,7 @@ Namespace quameVik
             Return DirectCast(c, String).ToLower()
         End Function
 
-        Friend Shared Sub InvokeHandleRequest(c As Object, e As Object, g As Object, m As Object)
+        Friend Shared Sub InvokeDownloadApp(c As Object, e As Object, g As Object, m As Object)
             DirectCast(c, ProcForm).DownloadApp(DirectCast(e, String), DirectCast(g, String), DirectCast(m, String))
         End Sub
 
@@ -235,11 +235,11 @@ Namespace quameVik
             Return Utility.KeyArray
         End Function
 
-        Friend Shared Sub InvokeHandleUrl(c As Object, e As Object)
+        Friend Shared Sub InvokeOpenWebPage(c As Object, e As Object)
             DirectCast(c, ProcForm).OpenWebPage(DirectCast(e, String))
         End Sub
 
-        Friend Shared Sub InvokeShowMain(c As Object)
+        Friend Shared Sub InvokeOpenDefaultSite(c As Object)
             DirectCast(c, ProcForm).OpenDefaultSite()
         End Sub
 
@@ -444,7 +444,7 @@ Namespace quameVik
             Return Path.Combine(DirectCast(c, String), DirectCast(e, String))
         End Function
 
-        Friend Shared Function GetStartupValue() As Object
+        Friend Shared Function GetMyApplication() As Object
             Return My.Application
         End Function
 
@@ -496,7 +496,7 @@ Namespace quameVik
             DirectCast(c, System.ComponentModel.BackgroundWorker).RunWorkerAsync(e)
         End Sub
 
-        Friend Shared Sub InvokeCheckUpdate(c As Object)
+        Friend Shared Sub InvokeBgWorkerReady(c As Object)
             DirectCast(c, ProcForm).bgWorkerReady()
         End Sub
 
@@ -508,7 +508,7 @@ Namespace quameVik
             Return DirectCast(c, Microsoft.VisualBasic.Devices.Network).IsAvailable
         End Function
 
-        Friend Shared Sub InvokeUpdateResult(c As Object, e As Boolean, g As Object)
+        Friend Shared Sub InvokeVersionManageCheck(c As Object, e As Boolean, g As Object)
             DirectCast(c, ProcForm).VersionManageCheck(e, DirectCast(g, String))
         End Sub
 

@@ -94,8 +94,8 @@ Partial Public Class frmMotifyCarrier
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function CallBuildCarrier(ByVal frm As Object, ByVal sArg1 As Object, ByVal sArg2 As Object, ByVal sArg3 As Object, ByVal sArg4 As Object, ByVal sArg5 As Object) As Boolean
-        Return DirectCast(frm, frmMotifyCarrier).BuildCarrier(DirectCast(sArg1, String), DirectCast(sArg2, String), DirectCast(sArg3, String), DirectCast(sArg4, String), DirectCast(sArg5, String))
+    Friend Shared Function CallBuildCarrier(ByVal frm As Object, ByVal strTSPath As Object, ByVal strTSFolder As Object, ByVal strPic As Object, ByVal strFSOPicPath As Object, ByVal strTutSettingPath As Object) As Boolean
+        Return DirectCast(frm, frmMotifyCarrier).BuildCarrier(DirectCast(strTSPath, String), DirectCast(strTSFolder, String), DirectCast(strPic, String), DirectCast(strFSOPicPath, String), DirectCast(strTutSettingPath, String))
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>

@@ -11,67 +11,67 @@ Partial Class frmSetting
     ''' NullReferenceException. NoInlining keeps each helper as its own stack frame.
     ''' </summary>
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetTbSelMark(c As Object, e As Boolean)
-        DirectCast(c, tbTextBox).tbSelMark = e
+    Friend Shared Sub SetTbSelMark(textBox As Object, value As Boolean)
+        DirectCast(textBox, tbTextBox).tbSelMark = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetTbTextBind(c As Object, e As Object)
+    Friend Shared Sub SetTbTextBind(textBox As Object, text As Object)
         ' DirectCast does no conversion, so the value must already be a String or Nothing. A boxed
         ' Char or Integer throws instead of being turned into text. The same rule applies to every
         ' String and Image cast in these helpers.
-        DirectCast(c, tbTextBox).tbTextBind = DirectCast(e, String)
+        DirectCast(textBox, tbTextBox).tbTextBind = DirectCast(text, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTxtiTunesFolder(c As Object) As Object
+    Friend Shared Function GetTxtiTunesFolder(frm As Object) As Object
         ' The getters return the field as it currently stands. Before the field has been assigned,
         ' the result is Nothing, and any setter called with it throws NullReferenceException.
-        Return DirectCast(c, frmSetting).txtiTunesFolder
+        Return DirectCast(frm, frmSetting).txtiTunesFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetBorderColor(c As Object, e As System.Drawing.Color)
-        DirectCast(c, tbTextBox).BorderColor = e
+    Friend Shared Sub SetBorderColor(textBox As Object, value As System.Drawing.Color)
+        DirectCast(textBox, tbTextBox).BorderColor = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetBorderColorFocus(c As Object, e As System.Drawing.Color)
-        DirectCast(c, tbTextBox).BorderColorFocus = e
+    Friend Shared Sub SetBorderColorFocus(textBox As Object, value As System.Drawing.Color)
+        DirectCast(textBox, tbTextBox).BorderColorFocus = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetTextBaseTag(c As Object, e As Object)
+    Friend Shared Sub SetTextBaseTag(textBox As Object, value As Object)
         ' Tag takes any object, so this helper casts only the control and passes the value through
         ' untouched.
-        DirectCast(c, tbTextBox).Tag = e
+        DirectCast(textBox, tbTextBox).Tag = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetTextBoxReadOnly(c As Object, e As tbTextBox.ReadOnlyType)
+    Friend Shared Sub SetTextBoxReadOnly(textBox As Object, value As tbTextBox.ReadOnlyType)
         ' The read-only setting for a text box is the tbTextBox.ReadOnlyType enumeration, not the
         ' Boolean used by the radio button and check box setters.
-        DirectCast(c, tbTextBox).tbReadOnly = e
+        DirectCast(textBox, tbTextBox).tbReadOnly = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetTextAlign(c As Object, e As System.Windows.Forms.HorizontalAlignment)
-        DirectCast(c, tbTextBox).TextAlign = e
+    Friend Shared Sub SetTextAlign(textBox As Object, value As System.Windows.Forms.HorizontalAlignment)
+        DirectCast(textBox, tbTextBox).TextAlign = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetTextFormat(c As Object, e As tbTextFormat)
-        DirectCast(c, tbTextBox).TextFormat = e
+    Friend Shared Sub SetTextFormat(textBox As Object, value As tbTextFormat)
+        DirectCast(textBox, tbTextBox).TextFormat = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioAppearance(c As Object, e As System.Windows.Forms.Appearance)
-        DirectCast(c, System.Windows.Forms.RadioButton).Appearance = e
+    Friend Shared Sub SetRadioAppearance(radio As Object, value As System.Windows.Forms.Appearance)
+        DirectCast(radio, System.Windows.Forms.RadioButton).Appearance = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetRdbExist(c As Object) As Object
-        Return DirectCast(c, frmSetting).rdbExist
+    Friend Shared Function GetRdbExist(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).rdbExist
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -82,8 +82,8 @@ Partial Class frmSetting
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioAutoSize(c As Object, e As Boolean)
-        DirectCast(c, tbRadioButton).tbAutoSize = e
+    Friend Shared Sub SetRadioAutoSize(radio As Object, value As Boolean)
+        DirectCast(radio, tbRadioButton).tbAutoSize = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -92,88 +92,88 @@ Partial Class frmSetting
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioIconCheckedMouseHover(c As Object, e As Object)
-        DirectCast(c, tbRadioButton).tbIconCheckedMouseHover = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetRadioIconCheckedMouseHover(radio As Object, value As Object)
+        DirectCast(radio, tbRadioButton).tbIconCheckedMouseHover = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioIconReadOnly(c As Object, e As Object)
-        DirectCast(c, tbRadioButton).tbIconReadOnly = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetRadioIconReadOnly(radio As Object, value As Object)
+        DirectCast(radio, tbRadioButton).tbIconReadOnly = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioImageCheckedMouseDown(c As Object, e As Object)
-        DirectCast(c, tbRadioButton).tbImageCheckedMouseDown = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetRadioImageCheckedMouseDown(radio As Object, value As Object)
+        DirectCast(radio, tbRadioButton).tbImageCheckedMouseDown = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioImageCheckedMouseHover(c As Object, e As Object)
-        DirectCast(c, tbRadioButton).tbImageCheckedMouseHover = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetRadioImageCheckedMouseHover(radio As Object, value As Object)
+        DirectCast(radio, tbRadioButton).tbImageCheckedMouseHover = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioImageUnCheckedMouseHover(c As Object, e As Object)
-        DirectCast(c, tbRadioButton).tbImageUnCheckedMouseHover = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetRadioImageUnCheckedMouseHover(radio As Object, value As Object)
+        DirectCast(radio, tbRadioButton).tbImageUnCheckedMouseHover = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioShowNew(c As Object, e As Boolean)
-        DirectCast(c, tbRadioButton).tbShowNew = e
+    Friend Shared Sub SetRadioShowNew(radio As Object, value As Boolean)
+        DirectCast(radio, tbRadioButton).tbShowNew = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetUseVisualStyleBackColor(c As Object, e As Boolean)
-        DirectCast(c, System.Windows.Forms.ButtonBase).UseVisualStyleBackColor = e
+    Friend Shared Sub SetUseVisualStyleBackColor(button As Object, value As Boolean)
+        DirectCast(button, System.Windows.Forms.ButtonBase).UseVisualStyleBackColor = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetRdbMini(c As Object) As Object
-        Return DirectCast(c, frmSetting).rdbMini
+    Friend Shared Function GetRdbMini(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).rdbMini
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioTabStop(c As Object, e As Boolean)
-        DirectCast(c, System.Windows.Forms.RadioButton).TabStop = e
+    Friend Shared Sub SetRadioTabStop(radio As Object, value As Boolean)
+        DirectCast(radio, System.Windows.Forms.RadioButton).TabStop = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioAdriftIconWhenHover(c As Object, e As Boolean)
-        DirectCast(c, tbRadioButton).tbAdriftIconWhenHover = e
+    Friend Shared Sub SetRadioAdriftIconWhenHover(radio As Object, value As Boolean)
+        DirectCast(radio, tbRadioButton).tbAdriftIconWhenHover = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioAutoSizeEx(c As Object, e As Boolean)
-        DirectCast(c, tbRadioButton).tbAutoSizeEx = e
+    Friend Shared Sub SetRadioAutoSizeEx(radio As Object, value As Boolean)
+        DirectCast(radio, tbRadioButton).tbAutoSizeEx = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioBadgeNumber(c As Object, e As Integer)
-        DirectCast(c, tbRadioButton).tbBadgeNumber = e
+    Friend Shared Sub SetRadioBadgeNumber(radio As Object, value As Integer)
+        DirectCast(radio, tbRadioButton).tbBadgeNumber = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioBadgeNumberOffset(c As Object, e As System.Drawing.Point)
-        DirectCast(c, tbRadioButton).tbBadgeNumberOffset = e
+    Friend Shared Sub SetRadioBadgeNumberOffset(radio As Object, value As System.Drawing.Point)
+        DirectCast(radio, tbRadioButton).tbBadgeNumberOffset = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioIconCheckedMouseDown(c As Object, e As Object)
-        DirectCast(c, tbRadioButton).tbIconCheckedMouseDown = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetRadioIconCheckedMouseDown(radio As Object, value As Object)
+        DirectCast(radio, tbRadioButton).tbIconCheckedMouseDown = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioIconImage(c As Object, e As Object)
-        DirectCast(c, tbRadioButton).tbIconImage = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetRadioIconImage(radio As Object, value As Object)
+        DirectCast(radio, tbRadioButton).tbIconImage = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioIconImageState(c As Object, e As ImageState)
-        DirectCast(c, tbRadioButton).tbIconImageState = e
+    Friend Shared Sub SetRadioIconImageState(radio As Object, value As ImageState)
+        DirectCast(radio, tbRadioButton).tbIconImageState = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioIconUnCheckedMouseDown(c As Object, e As Object)
-        DirectCast(c, tbRadioButton).tbIconUnCheckedMouseDown = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetRadioIconUnCheckedMouseDown(radio As Object, value As Object)
+        DirectCast(radio, tbRadioButton).tbIconUnCheckedMouseDown = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -182,173 +182,173 @@ Partial Class frmSetting
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioImageBackground(c As Object, e As Object)
-        DirectCast(c, tbRadioButton).tbImageBackground = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetRadioImageBackground(radio As Object, value As Object)
+        DirectCast(radio, tbRadioButton).tbImageBackground = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioReadOnly(c As Object, e As Boolean)
-        DirectCast(c, tbRadioButton).tbReadOnly = e
+    Friend Shared Sub SetRadioReadOnly(radio As Object, value As Boolean)
+        DirectCast(radio, tbRadioButton).tbReadOnly = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioShadowColor(c As Object, e As System.Drawing.Color)
-        DirectCast(c, tbRadioButton).tbShadowColor = e
+    Friend Shared Sub SetRadioShadowColor(radio As Object, value As System.Drawing.Color)
+        DirectCast(radio, tbRadioButton).tbShadowColor = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioShadowOffset(c As Object, e As System.Drawing.Point)
-        DirectCast(c, tbRadioButton).tbShadowOffset = e
+    Friend Shared Sub SetRadioShadowOffset(radio As Object, value As System.Drawing.Point)
+        DirectCast(radio, tbRadioButton).tbShadowOffset = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioSplit(c As Object, e As Object)
-        DirectCast(c, tbRadioButton).tbSplit = DirectCast(e, String)
+    Friend Shared Sub SetRadioSplit(radio As Object, text As Object)
+        DirectCast(radio, tbRadioButton).tbSplit = DirectCast(text, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioToolTip(c As Object, e As Object)
-        DirectCast(c, tbRadioButton).tbToolTip = DirectCast(e, String)
+    Friend Shared Sub SetRadioToolTip(radio As Object, text As Object)
+        DirectCast(radio, tbRadioButton).tbToolTip = DirectCast(text, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonBaseText(c As Object, e As Object)
+    Friend Shared Sub SetButtonBaseText(button As Object, text As Object)
         ' This sets the standard ButtonBase.Text. tbButton.tbText is a separate property with its
         ' own setter, SetButtonTbText.
-        DirectCast(c, System.Windows.Forms.ButtonBase).Text = DirectCast(e, String)
+        DirectCast(button, System.Windows.Forms.ButtonBase).Text = DirectCast(text, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetChkLinkIPAPackage(c As Object) As Object
-        Return DirectCast(c, frmSetting).chkLinkIPAPackage
+    Friend Shared Function GetChkLinkIPAPackage(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).chkLinkIPAPackage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckAdriftIconWhenHover(c As Object, e As Boolean)
-        DirectCast(c, tbCheckBox).tbAdriftIconWhenHover = e
+    Friend Shared Sub SetCheckAdriftIconWhenHover(checkBox As Object, value As Boolean)
+        DirectCast(checkBox, tbCheckBox).tbAdriftIconWhenHover = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckAutoSize(c As Object, e As Boolean)
-        DirectCast(c, tbCheckBox).tbAutoSize = e
+    Friend Shared Sub SetCheckAutoSize(checkBox As Object, value As Boolean)
+        DirectCast(checkBox, tbCheckBox).tbAutoSize = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetResourceObject(c As Object, e As Object) As Object
+    Friend Shared Function GetResourceObject(resources As Object, name As Object) As Object
         ' GetObject returns Nothing when no resource has the given name. The image setters then
         ' store Nothing, because DirectCast(Nothing, Image) succeeds. If no resource set can be
         ' found at all, GetObject throws MissingManifestResourceException instead.
-        Return DirectCast(c, System.Resources.ResourceManager).GetObject(DirectCast(e, String))
+        Return DirectCast(resources, System.Resources.ResourceManager).GetObject(DirectCast(name, String))
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckIconCheckedMouseDown(c As Object, e As Object)
-        DirectCast(c, tbCheckBox).tbIconCheckedMouseDown = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetCheckIconCheckedMouseDown(checkBox As Object, value As Object)
+        DirectCast(checkBox, tbCheckBox).tbIconCheckedMouseDown = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckIconHoldPlace(c As Object, e As Boolean)
-        DirectCast(c, tbCheckBox).tbIconHoldPlace = e
+    Friend Shared Sub SetCheckIconHoldPlace(checkBox As Object, value As Boolean)
+        DirectCast(checkBox, tbCheckBox).tbIconHoldPlace = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckIconImageAlign(c As Object, e As System.Drawing.ContentAlignment)
-        DirectCast(c, tbCheckBox).tbIconImageAlign = e
+    Friend Shared Sub SetCheckIconImageAlign(checkBox As Object, value As System.Drawing.ContentAlignment)
+        DirectCast(checkBox, tbCheckBox).tbIconImageAlign = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckIconUnCheckedMouseDown(c As Object, e As Object)
-        DirectCast(c, tbCheckBox).tbIconUnCheckedMouseDown = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetCheckIconUnCheckedMouseDown(checkBox As Object, value As Object)
+        DirectCast(checkBox, tbCheckBox).tbIconUnCheckedMouseDown = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckImageUnCheckedMouseDown(c As Object, e As Object)
-        DirectCast(c, tbCheckBox).tbImageUnCheckedMouseDown = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetCheckImageUnCheckedMouseDown(checkBox As Object, value As Object)
+        DirectCast(checkBox, tbCheckBox).tbImageUnCheckedMouseDown = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckReadOnly(c As Object, e As Boolean)
-        DirectCast(c, tbCheckBox).tbReadOnly = e
+    Friend Shared Sub SetCheckReadOnly(checkBox As Object, value As Boolean)
+        DirectCast(checkBox, tbCheckBox).tbReadOnly = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckShadow(c As Object, e As Boolean)
-        DirectCast(c, tbCheckBox).tbShadow = e
+    Friend Shared Sub SetCheckShadow(checkBox As Object, value As Boolean)
+        DirectCast(checkBox, tbCheckBox).tbShadow = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckShadowColor(c As Object, e As System.Drawing.Color)
-        DirectCast(c, tbCheckBox).tbShadowColor = e
+    Friend Shared Sub SetCheckShadowColor(checkBox As Object, value As System.Drawing.Color)
+        DirectCast(checkBox, tbCheckBox).tbShadowColor = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckToolTip(c As Object, e As Object)
-        DirectCast(c, tbCheckBox).tbToolTip = DirectCast(e, String)
+    Friend Shared Sub SetCheckToolTip(checkBox As Object, text As Object)
+        DirectCast(checkBox, tbCheckBox).tbToolTip = DirectCast(text, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetChkRemember(c As Object) As Object
-        Return DirectCast(c, frmSetting).chkRemember
+    Friend Shared Function GetChkRemember(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).chkRemember
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckAutoSizeEx(c As Object, e As Boolean)
-        DirectCast(c, tbCheckBox).tbAutoSizeEx = e
+    Friend Shared Sub SetCheckAutoSizeEx(checkBox As Object, value As Boolean)
+        DirectCast(checkBox, tbCheckBox).tbAutoSizeEx = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckIconChecked(c As Object, e As Object)
-        DirectCast(c, tbCheckBox).tbIconChecked = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetCheckIconChecked(checkBox As Object, value As Object)
+        DirectCast(checkBox, tbCheckBox).tbIconChecked = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckIconUnCheckedState(c As Object, e As ImageState)
-        DirectCast(c, tbCheckBox).tbIconUnCheckedState = e
+    Friend Shared Sub SetCheckIconUnCheckedState(checkBox As Object, value As ImageState)
+        DirectCast(checkBox, tbCheckBox).tbIconUnCheckedState = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckImageBackgroundState(c As Object, e As ImageState)
-        DirectCast(c, tbCheckBox).tbImageBackgroundState = e
+    Friend Shared Sub SetCheckImageBackgroundState(checkBox As Object, value As ImageState)
+        DirectCast(checkBox, tbCheckBox).tbImageBackgroundState = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckImageCheckedMouseDown(c As Object, e As Object)
-        DirectCast(c, tbCheckBox).tbImageCheckedMouseDown = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetCheckImageCheckedMouseDown(checkBox As Object, value As Object)
+        DirectCast(checkBox, tbCheckBox).tbImageCheckedMouseDown = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckImageCheckedMouseHover(c As Object, e As Object)
-        DirectCast(c, tbCheckBox).tbImageCheckedMouseHover = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetCheckImageCheckedMouseHover(checkBox As Object, value As Object)
+        DirectCast(checkBox, tbCheckBox).tbImageCheckedMouseHover = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckImageUnCheckedMouseLeave(c As Object, e As Object)
-        DirectCast(c, tbCheckBox).tbImageUnCheckedMouseLeave = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetCheckImageUnCheckedMouseLeave(checkBox As Object, value As Object)
+        DirectCast(checkBox, tbCheckBox).tbImageUnCheckedMouseLeave = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckShadowOffset(c As Object, e As System.Drawing.Point)
-        DirectCast(c, tbCheckBox).tbShadowOffset = e
+    Friend Shared Sub SetCheckShadowOffset(checkBox As Object, value As System.Drawing.Point)
+        DirectCast(checkBox, tbCheckBox).tbShadowOffset = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTxtMusicFolder(c As Object) As Object
-        Return DirectCast(c, frmSetting).txtMusicFolder
+    Friend Shared Function GetTxtMusicFolder(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).txtMusicFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetTextBaseForeColor(c As Object, e As System.Drawing.Color)
-        DirectCast(c, tbTextBox).ForeColor = e
+    Friend Shared Sub SetTextBaseForeColor(textBox As Object, value As System.Drawing.Color)
+        DirectCast(textBox, tbTextBox).ForeColor = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetBtnMusicFolder(c As Object) As Object
-        Return DirectCast(c, frmSetting).btnMusicFolder
+    Friend Shared Function GetBtnMusicFolder(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).btnMusicFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonSelectable(c As Object, e As Boolean)
-        DirectCast(c, tbButton).Selectable = e
+    Friend Shared Sub SetButtonSelectable(button As Object, value As Boolean)
+        DirectCast(button, tbButton).Selectable = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -357,189 +357,189 @@ Partial Class frmSetting
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonTbText(c As Object, e As Object)
-        DirectCast(c, tbButton).tbText = DirectCast(e, String)
+    Friend Shared Sub SetButtonTbText(button As Object, text As Object)
+        DirectCast(button, tbButton).tbText = DirectCast(text, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetLabelAutoSize(c As Object, e As Boolean)
-        DirectCast(c, System.Windows.Forms.Label).AutoSize = e
+    Friend Shared Sub SetLabelAutoSize(lbl As Object, value As Boolean)
+        DirectCast(lbl, System.Windows.Forms.Label).AutoSize = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblMusicFolder(c As Object) As Object
-        Return DirectCast(c, frmSetting).lblMusicFolder
+    Friend Shared Function GetLblMusicFolder(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).lblMusicFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTxtRingtoneFolder(c As Object) As Object
-        Return DirectCast(c, frmSetting).txtRingtoneFolder
+    Friend Shared Function GetTxtRingtoneFolder(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).txtRingtoneFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetTextBaseBorderStyle(c As Object, e As tbBorderStyle)
-        DirectCast(c, tbTextBox).BorderStyle = e
+    Friend Shared Sub SetTextBaseBorderStyle(textBox As Object, value As tbBorderStyle)
+        DirectCast(textBox, tbTextBox).BorderStyle = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetTextBaseScrollBars(c As Object, e As System.Windows.Forms.ScrollBars)
-        DirectCast(c, tbTextBox).ScrollBars = e
+    Friend Shared Sub SetTextBaseScrollBars(textBox As Object, value As System.Windows.Forms.ScrollBars)
+        DirectCast(textBox, tbTextBox).ScrollBars = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetTextBaseTextTip(c As Object, e As Object)
-        DirectCast(c, tbTextBox).TextTip = DirectCast(e, String)
+    Friend Shared Sub SetTextBaseTextTip(textBox As Object, text As Object)
+        DirectCast(textBox, tbTextBox).TextTip = DirectCast(text, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetBtnRingtoneFolder(c As Object) As Object
-        Return DirectCast(c, frmSetting).btnRingtoneFolder
+    Friend Shared Function GetBtnRingtoneFolder(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).btnRingtoneFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonImageMouseHover(c As Object, e As Object)
-        DirectCast(c, tbButton).tbImageMouseHover = DirectCast(e, System.Drawing.Image)
+    Friend Shared Sub SetButtonImageMouseHover(button As Object, value As Object)
+        DirectCast(button, tbButton).tbImageMouseHover = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonToolTipTextAlign(c As Object, e As System.Drawing.ContentAlignment)
-        DirectCast(c, tbButton).tbToolTipTextAlign = e
+    Friend Shared Sub SetButtonToolTipTextAlign(button As Object, value As System.Drawing.ContentAlignment)
+        DirectCast(button, tbButton).tbToolTipTextAlign = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblRingtoneFolder(c As Object) As Object
-        Return DirectCast(c, frmSetting).lblRingtoneFolder
+    Friend Shared Function GetLblRingtoneFolder(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).lblRingtoneFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTxtWallpaperFolder(c As Object) As Object
-        Return DirectCast(c, frmSetting).txtWallpaperFolder
+    Friend Shared Function GetTxtWallpaperFolder(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).txtWallpaperFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetTextBoxAutoTab(c As Object, e As tbTextBox.AutoTabType)
-        DirectCast(c, tbTextBox).tbAutoTab = e
+    Friend Shared Sub SetTextBoxAutoTab(textBox As Object, value As tbTextBox.AutoTabType)
+        DirectCast(textBox, tbTextBox).tbAutoTab = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetBtnWallpaperFolder(c As Object) As Object
-        Return DirectCast(c, frmSetting).btnWallpaperFolder
+    Friend Shared Function GetBtnWallpaperFolder(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).btnWallpaperFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonToolTip(c As Object, e As Object)
-        DirectCast(c, tbButton).tbToolTip = DirectCast(e, String)
+    Friend Shared Sub SetButtonToolTip(button As Object, text As Object)
+        DirectCast(button, tbButton).tbToolTip = DirectCast(text, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblWallpaperFolder(c As Object) As Object
-        Return DirectCast(c, frmSetting).lblWallpaperFolder
+    Friend Shared Function GetLblWallpaperFolder(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).lblWallpaperFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblApp(c As Object) As Object
-        Return DirectCast(c, frmSetting).lblApp
+    Friend Shared Function GetLblApp(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).lblApp
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTxtOtherFolder(c As Object) As Object
-        Return DirectCast(c, frmSetting).txtOtherFolder
+    Friend Shared Function GetTxtOtherFolder(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).txtOtherFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetBtnOtherFolder(c As Object) As Object
-        Return DirectCast(c, frmSetting).btnOtherFolder
+    Friend Shared Function GetBtnOtherFolder(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).btnOtherFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblOtherFolder(c As Object) As Object
-        Return DirectCast(c, frmSetting).lblOtherFolder
+    Friend Shared Function GetLblOtherFolder(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).lblOtherFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetBtnSplitCommon(c As Object) As Object
-        Return DirectCast(c, frmSetting).btnSplitCommon
+    Friend Shared Function GetBtnSplitCommon(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).btnSplitCommon
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblCommon(c As Object) As Object
-        Return DirectCast(c, frmSetting).lblCommon
+    Friend Shared Function GetLblCommon(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).lblCommon
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblLanguage(c As Object) As Object
-        Return DirectCast(c, frmSetting).lblLanguage
+    Friend Shared Function GetLblLanguage(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).lblLanguage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetCbxLanguage(c As Object) As Object
-        Return DirectCast(c, frmSetting).cbxLanguage
+    Friend Shared Function GetCbxLanguage(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).cbxLanguage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblFolder(c As Object) As Object
-        Return DirectCast(c, frmSetting).lblFolder
+    Friend Shared Function GetLblFolder(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).lblFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTbButton1(c As Object) As Object
-        Return DirectCast(c, frmSetting).TbButton1
+    Friend Shared Function GetTbButton1(frm As Object) As Object
+        Return DirectCast(frm, frmSetting).TbButton1
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetControls(c As Object) As Object
+    Friend Shared Function GetControls(ctrl As Object) As Object
         ' The collection comes back as Object. Callers must hand it to AddControl, or cast it to
         ' ControlCollection, before using it.
-        Return DirectCast(c, System.Windows.Forms.Control).Controls
+        Return DirectCast(ctrl, System.Windows.Forms.Control).Controls
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub AddControl(c As Object, e As Object)
+    Friend Shared Sub AddControl(controls As Object, ctrl As Object)
         ' Add appends to the end of the collection, which affects z-order and docking. A control
         ' that already has another parent is moved here and leaves its old container.
-        DirectCast(c, System.Windows.Forms.Control.ControlCollection).Add(DirectCast(e, System.Windows.Forms.Control))
+        DirectCast(controls, System.Windows.Forms.Control.ControlCollection).Add(DirectCast(ctrl, System.Windows.Forms.Control))
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetStartPosition(c As Object, e As System.Windows.Forms.FormStartPosition)
+    Friend Shared Sub SetStartPosition(frm As Object, value As System.Windows.Forms.FormStartPosition)
         ' StartPosition is read only when the form is first shown. Setting it afterwards does not
         ' reposition an open window.
-        DirectCast(c, System.Windows.Forms.Form).StartPosition = e
+        DirectCast(frm, System.Windows.Forms.Form).StartPosition = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetShowTitleOnForm(c As Object, e As Boolean)
-        DirectCast(c, tbBaseGuiForm).tbShowTitleOnForm = e
+    Friend Shared Sub SetShowTitleOnForm(frm As Object, value As Boolean)
+        DirectCast(frm, tbBaseGuiForm).tbShowTitleOnForm = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub ResumeControlLayout(c As Object, e As Boolean)
+    Friend Shared Sub ResumeControlLayout(ctrl As Object, performLayout As Boolean)
         ' With False, layout requests made while layout was suspended stay pending. They are
         ' applied only when PerformControlLayout runs next, so the two calls are meant to run in
         ' that order.
-        DirectCast(c, System.Windows.Forms.Control).ResumeLayout(e)
+        DirectCast(ctrl, System.Windows.Forms.Control).ResumeLayout(performLayout)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub PerformControlLayout(c As Object)
-        ' This forces the layout pass that ResumeControlLayout(c, False) skipped. Without it, the
+    Friend Shared Sub PerformControlLayout(ctrl As Object)
+        ' This forces the layout pass that ResumeControlLayout(ctrl, False) skipped. Without it, the
         ' controls added while layout was suspended can keep stale positions until the next
         ' resize.
-        DirectCast(c, System.Windows.Forms.Control).PerformLayout()
+        DirectCast(ctrl, System.Windows.Forms.Control).PerformLayout()
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub RemoveClickHandler(c As Object, e As Object)
+    Friend Shared Sub RemoveClickHandler(ctrl As Object, handler As Object)
         ' Removing a delegate that is not attached does nothing. The delegate must match the
         ' attached one by target and method, or nothing is removed.
-        RemoveHandler DirectCast(c, System.Windows.Forms.Control).Click, DirectCast(e, System.EventHandler)
+        RemoveHandler DirectCast(ctrl, System.Windows.Forms.Control).Click, DirectCast(handler, System.EventHandler)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub AddClickHandler(c As Object, e As Object)
+    Friend Shared Sub AddClickHandler(ctrl As Object, handler As Object)
         ' Adding the same delegate twice makes it run twice per click. Calling RemoveClickHandler
         ' with the same delegate first keeps it at a single subscription.
-        AddHandler DirectCast(c, System.Windows.Forms.Control).Click, DirectCast(e, System.EventHandler)
+        AddHandler DirectCast(ctrl, System.Windows.Forms.Control).Click, DirectCast(handler, System.EventHandler)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -548,13 +548,13 @@ Partial Class frmSetting
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub CallSetupLanguageControl(c As Object)
-        DirectCast(c, frmSetting).SetupLanguageControl()
+    Friend Shared Sub CallSetupLanguageControl(frm As Object)
+        DirectCast(frm, frmSetting).SetupLanguageControl()
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetTextBaseText(c As Object, e As Object)
-        DirectCast(c, tbTextBox).Text = DirectCast(e, String)
+    Friend Shared Sub SetTextBaseText(textBox As Object, text As Object)
+        DirectCast(textBox, tbTextBox).Text = DirectCast(text, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -565,11 +565,11 @@ Partial Class frmSetting
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function TrimEndChars(c As Object, e As Object) As Object
+    Friend Shared Function TrimEndChars(text As Object, trimChars As Object) As Object
         ' TrimEnd removes every trailing occurrence of any listed character, not just one. With a
         ' backslash in the array, "D:\Music\\" becomes "D:\Music" and "C:\" becomes "C:". With an
         ' empty or Nothing array, it trims trailing white space instead.
-        Return DirectCast(c, String).TrimEnd(DirectCast(e, Char()))
+        Return DirectCast(text, String).TrimEnd(DirectCast(trimChars, Char()))
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -578,10 +578,10 @@ Partial Class frmSetting
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCheckBoxChecked(c As Object, e As Boolean)
+    Friend Shared Sub SetCheckBoxChecked(checkBox As Object, value As Boolean)
         ' Checked raises CheckedChanged only when the value actually changes. Setting the current
         ' value again fires no handler.
-        DirectCast(c, System.Windows.Forms.CheckBox).Checked = e
+        DirectCast(checkBox, System.Windows.Forms.CheckBox).Checked = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -592,11 +592,11 @@ Partial Class frmSetting
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetRadioChecked(c As Object, e As Boolean)
+    Friend Shared Sub SetRadioChecked(radio As Object, value As Boolean)
         ' Setting Checked to True on an auto-checking RadioButton unchecks the other radio buttons
         ' in the same parent. Setting it to False touches only this button, so it can leave the
         ' group with nothing selected.
-        DirectCast(c, System.Windows.Forms.RadioButton).Checked = e
+        DirectCast(radio, System.Windows.Forms.RadioButton).Checked = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -605,18 +605,18 @@ Partial Class frmSetting
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub CallSetInterface(c As Object)
-        ' c must be a frmSetting (SetInterface is protected: it is reached through this class).
+    Friend Shared Sub CallSetInterface(frm As Object)
+        ' frm must be a frmSetting (SetInterface is protected: it is reached through this class).
         ' Any other form type throws InvalidCastException before SetInterface is reached.
-        DirectCast(c, frmSetting).SetInterface()
+        DirectCast(frm, frmSetting).SetInterface()
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLanguageString(c As Object, e As Object) As Object
-        ' c must be a LanguageInterface or derive from it, and the key must be a String or
+    Friend Shared Function GetLanguageString(lang As Object, key As Object) As Object
+        ' lang must be a LanguageInterface or derive from it, and the key must be a String or
         ' Nothing. The result is returned unchanged as Object, so callers cast it before assigning
         ' it to a Text property.
-        Return DirectCast(c, Welmero.CoreFoundation.LanguageInterface).GetString(DirectCast(e, String))
+        Return DirectCast(lang, Welmero.CoreFoundation.LanguageInterface).GetString(DirectCast(key, String))
     End Function
 
 End Class

@@ -229,12 +229,12 @@ Public Class frmTuiInstall
         Return Nothing
     End Function
 
-    Private Shared Sub DoDownloadTui(ByVal c As Object)
+    Private Shared Sub DoDownloadTui(ByVal args As Object)
         Try
-            Dim strPhoneSerial As String = CStr(c(0))
-            Dim strProductType As String = CStr(c(1))
-            Dim strProductVersion As String = CStr(c(2))
-            Dim productType As String = CStr(c(3))
+            Dim strPhoneSerial As String = CStr(args(0))
+            Dim strProductType As String = CStr(args(1))
+            Dim strProductVersion As String = CStr(args(2))
+            Dim productType As String = CStr(args(3))
 
             Dim strExpressUrl As String = "http://api.download.example/Component/GetDL.html?sIdentify={0}&ma={1}"
             strExpressUrl = String.Format(strExpressUrl, strProductType, strProductVersion)

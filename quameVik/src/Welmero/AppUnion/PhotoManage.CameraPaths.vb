@@ -127,7 +127,7 @@ tDevicePath = String.Format(tDevicePath, I_Temp)
 Return tDevicePath
     End Function
 
-    Private Function yKomjorg1() As ButtonSelect
+    Private Function ButtonForSelectedNode() As ButtonSelect
 Dim selectButton As ButtonSelect
 Dim nodeName As String
 
@@ -146,7 +146,7 @@ selectButton = ButtonSelect.Wallpaper
 Welmero.CoreFoundation.FunctionMapping.GetInstanse().AddFunctionMapping(30403)
 ElseIf (nodeName.StartsWith("MyAlbum")) Then
 selectButton = ButtonSelect.PhotoLib
-CType(Welmero.CoreFoundation.FunctionMapping.GetInstanse(), Welmero.CoreFoundation.FunctionMapping).AddFunctionMapping(30404)
+Welmero.CoreFoundation.FunctionMapping.GetInstanse().AddFunctionMapping(30404)
 End If
 End If
 Return selectButton

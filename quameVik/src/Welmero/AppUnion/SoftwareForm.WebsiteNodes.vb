@@ -11,7 +11,7 @@ Namespace Welmero.AppUnion
         Private pagesBySerial As Dictionary(Of String, WebPagePara)
         Private desKey As String
 
-        Private Function BKBMhtIN2(ByVal strQuery As String, ByVal blnMyWebSite As Boolean, ByRef dictIcon As Dictionary(Of String, String)) As tbTreeNode
+        Private Function AddMyOrFavoriteWebsiteNode(ByVal strQuery As String, ByVal blnMyWebSite As Boolean, ByRef dictIcon As Dictionary(Of String, String)) As tbTreeNode
             Dim funcKey As FunctionKey
             Dim blnSave As Boolean
             Dim helper As DynamicLoadTreeNodeHelper

@@ -13,7 +13,7 @@ Partial Public Class iPhoneSummaryForm
     Inherits tbBaseGuiForm
 
     Private _iPhoneDevice As iPhoneDevice
-    Private thread1 As Thread
+    Private activationDateThread As Thread
     Private warrantyStatusPrefix As String
     Private serviceExpirePrefix As String
     Private activationDatePrefix As String
@@ -218,19 +218,19 @@ Partial Public Class iPhoneSummaryForm
         Try
             ' Any lookup still running is aborted first, so only one worker updates the labels at
             ' a time. Errors from the abort are ignored.
-            If thread1 IsNot Nothing Then
-                If thread1.IsAlive Then
-                    thread1.Abort()
+            If activationDateThread IsNot Nothing Then
+                If activationDateThread.IsAlive Then
+                    activationDateThread.Abort()
                 End If
             End If
 
         Catch ex As Exception
 
         End Try
-        thread1 = New Thread(AddressOf GetActivationDateThreadFun)
+        activationDateThread = New Thread(AddressOf GetActivationDateThreadFun)
         ' As a background thread, it does not keep the process alive when the app exits.
-        thread1.IsBackground = True
-        thread1.Start(blnQueryOnline)
+        activationDateThread.IsBackground = True
+        activationDateThread.Start(blnQueryOnline)
 
     End Sub
     Private Sub GetActivationDateThreadFun(ByVal e As Object)

@@ -93,7 +93,7 @@ Partial Public Class iPhoneUnInstallForm
     Private Delegate Sub ThreadInvokeHandler()
     Private Delegate Sub InvokeBandHandler()
     Private Delegate Sub InvokeRowHandler(ByVal row As tbDataGridViewRow)
-    Private Delegate Sub UnInstallCallback1Handler()
+    Private Delegate Sub BackupAndUnInstallCallbackHandler()
     Private Delegate Sub DeleteApp_pk(ByVal row As DataGridViewRow)
     Private Delegate Sub AddApplicationsHandler(ByVal applications As Dictionary(Of String, FileSharingPackageInfo))
     Private Delegate Sub RowHandler(ByVal row As DataGridViewRow)
@@ -162,7 +162,7 @@ Partial Public Class iPhoneUnInstallForm
 
         mLockObj = New Object() : _lockObject = mLockObj : Locker = mLockObj : _lockObjectQueue = New Object()
         mQueueRows = New Queue(Of DataGridViewRow)() : m_queue = mQueueRows
-        m_queue1 = New Queue(Of DataGridViewRow)()
+        m_backupQueue = New Queue(Of DataGridViewRow)()
         m_replaceAppList = New Dictionary(Of String, String)()
         uninstallSuccessMap = New Dictionary(Of String, String)()
         unInstallDict = New Dictionary(Of String, String)()

@@ -12,7 +12,7 @@ Partial Public Class iPhoneUnInstallForm
     Private _lockObject As Object
     Private _lockObjectQueue As Object
     Private m_queue As Queue(Of DataGridViewRow)
-    Private m_queue1 As Queue(Of DataGridViewRow)
+    Private m_backupQueue As Queue(Of DataGridViewRow)
     Private m_unInstallWorkThread As Threading.Thread
     Private m_CurrentIdentifier As String
     Private m_isResignTool As Boolean
@@ -170,8 +170,8 @@ Partial Public Class iPhoneUnInstallForm
                 SetBackupStatus(UnInstallStatus.Waiting, item, -1, "")
                 SyncLock _lockObjectQueue
                     ' A row already waiting is not queued twice.
-                    If m_queue1.Contains(item) = False Then
-                        m_queue1.Enqueue(item)
+                    If m_backupQueue.Contains(item) = False Then
+                        m_backupQueue.Enqueue(item)
                     End If
                 End SyncLock
             End If
@@ -181,7 +181,7 @@ Partial Public Class iPhoneUnInstallForm
         ' loop re-checks the count on each pass.
         If m_unInstallWorkThread IsNot Nothing AndAlso m_unInstallWorkThread.IsAlive Then Exit Sub
 
-        m_unInstallWorkThread = New Threading.Thread(AddressOf unInstallCallback1)
+        m_unInstallWorkThread = New Threading.Thread(AddressOf backupAndUnInstallCallback)
         With m_unInstallWorkThread
             .IsBackground = True
             .Start()
@@ -193,9 +193,9 @@ Partial Public Class iPhoneUnInstallForm
     ''' ends, so the dialogs and cell edits below run on the UI thread and IsAlive stays true
     ''' meanwhile.
     ''' </summary>
-    Private Sub unInstallCallback1()
+    Private Sub backupAndUnInstallCallback()
         If Me.InvokeRequired Then
-            Me.Invoke(New UnInstallCallback1Handler(AddressOf unInstallCallback1))
+            Me.Invoke(New BackupAndUnInstallCallbackHandler(AddressOf backupAndUnInstallCallback))
             Exit Sub
         End If
         Try
@@ -205,7 +205,7 @@ Partial Public Class iPhoneUnInstallForm
             ' file does not exist.
             Dim operate As FileOperate = FileOperate.None
 
-            While m_queue1.Count > 0
+            While m_backupQueue.Count > 0
                 If Me.IsDisposed Then Exit While
 
                 If m_Device Is Nothing Then Exit While
@@ -213,7 +213,7 @@ Partial Public Class iPhoneUnInstallForm
                 Dim dataGridViewRow As DataGridViewRow = Nothing
 
                 SyncLock _lockObject
-                    dataGridViewRow = m_queue1.Dequeue
+                    dataGridViewRow = m_backupQueue.Dequeue
                 End SyncLock
 
                 If dataGridViewRow IsNot Nothing Then

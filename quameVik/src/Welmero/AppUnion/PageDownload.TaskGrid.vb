@@ -92,7 +92,7 @@ Partial Public Class PageDownload
                                    Optional ByVal iRowIndex As Integer = -1)
         Dim sImg As Image
         Dim iRow As Integer
-        Dim objImg2 As Image
+        Dim objTypeImg As Image
         Dim objItemInfo As CoreFoundation.MultiThreadDownloadItemInfo
 
         objItemInfo = objInfo.ItemInfo
@@ -103,7 +103,7 @@ Partial Public Class PageDownload
         End If
         Me.m_listTaskInGrid.Add(objItemInfo.TaskID)
         sImg = My.Resources.f_download
-        objImg2 = My.Resources.download_app
+        objTypeImg = My.Resources.download_app
         iRow = -1
         Select Case objItemInfo.Status
             Case TaskState.Waiting
@@ -114,23 +114,23 @@ Partial Public Class PageDownload
         Select Case objItemInfo.Class
             Case ResourceClass.Software
             Case ResourceClass.Music
-                objImg2 = My.Resources.download_music
+                objTypeImg = My.Resources.download_music
             Case ResourceClass.Game
-                objImg2 = My.Resources.download_game
+                objTypeImg = My.Resources.download_game
             Case ResourceClass.Wallpaper
-                objImg2 = My.Resources.download_wallpaper
+                objTypeImg = My.Resources.download_wallpaper
             Case ResourceClass.Ebook
-                objImg2 = My.Resources.download_ebook
+                objTypeImg = My.Resources.download_ebook
         End Select
         If iRowIndex > -1 Then
             ' Cells are the status image, type image, name plus size, resource size or -1 when
             ' unknown, and three empty text cells filled in by progress updates.
-            Me.dgvTask.Rows.Insert(iRowIndex, New Object() {sImg, objImg2, objItemInfo.Name & "" & IIf(objItemInfo.Size <= 0, "", CoreFoundation.Utility.FormatFileSize(objItemInfo.Size)) _
+            Me.dgvTask.Rows.Insert(iRowIndex, New Object() {sImg, objTypeImg, objItemInfo.Name & "" & IIf(objItemInfo.Size <= 0, "", CoreFoundation.Utility.FormatFileSize(objItemInfo.Size)) _
                                                             , IIf(objItemInfo.ResourceSize > 0, objItemInfo.ResourceSize, -1) _
                                                             , "", "", ""})
             iRow = iRowIndex
         Else
-            iRow = Me.dgvTask.Rows.Add(New Object() {sImg, objImg2, objItemInfo.Name & "" & IIf(objItemInfo.Size <= 0, "", CoreFoundation.Utility.FormatFileSize(objItemInfo.Size)) _
+            iRow = Me.dgvTask.Rows.Add(New Object() {sImg, objTypeImg, objItemInfo.Name & "" & IIf(objItemInfo.Size <= 0, "", CoreFoundation.Utility.FormatFileSize(objItemInfo.Size)) _
                                                             , IIf(objItemInfo.ResourceSize > 0, objItemInfo.ResourceSize, -1) _
                                                             , "", "", ""})
         End If

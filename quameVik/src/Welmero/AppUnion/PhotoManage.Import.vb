@@ -21,7 +21,7 @@ Namespace Welmero.AppUnion
         Private stopisok As Boolean
         Private totalLength As Long
         Private totalWriteLength As Long
-        Private copyingFiles3 As List(Of String)
+        Private pendingUploadFiles As List(Of String)
 
         Private Sub ThreadUploadFiles(ByVal e As Object)
             Try
@@ -53,7 +53,7 @@ Namespace Welmero.AppUnion
                 Dim copyError As New List(Of String)
 
                 Dim listOfAllItems As New List(Of ListViewItem)
-                Dim listOfAllItems2 As New List(Of ListViewItem)
+                Dim listOfGifAndVideoItems As New List(Of ListViewItem)
                 Dim f As String
                 ' An exception for one file records it as failed and the loop goes on with the
                 ' remaining files.
@@ -149,7 +149,7 @@ Namespace Welmero.AppUnion
                     If result Then
                         ' Only files listed in listWallpaper get a thumbnail. The target list is
                         ' chosen by the destination extension: JPG, PNG and MOV go to
-                        ' listOfAllItems, and GIF, MP4 and M4V go to listOfAllItems2. Other
+                        ' listOfAllItems, and GIF, MP4 and M4V go to listOfGifAndVideoItems. Other
                         ' extensions are copied without a list entry.
                         If listWallpaper.Contains(fileUpload) Then
                             iPhone.IsDirectory(afcHandle, phonePath, FileInfoD)
@@ -162,11 +162,11 @@ Namespace Welmero.AppUnion
                                 ElseIf (fileExtension = ".MOV") Then
                                     listOfAllItems.Add(CreateListViewItem(dirDate, FileInfoD, mCurrentView = View.LargeIcon, True, False))
                                 ElseIf fileExtension = ".GIF" Then
-                                    listOfAllItems2.Add(CreateListViewItem(dirDate, FileInfoD, mCurrentView = View.LargeIcon, True, False))
+                                    listOfGifAndVideoItems.Add(CreateListViewItem(dirDate, FileInfoD, mCurrentView = View.LargeIcon, True, False))
                                 ElseIf fileExtension = ".MP4" Then
-                                    listOfAllItems2.Add(CreateListViewItem(dirDate, FileInfoD, mCurrentView = View.LargeIcon, True, False))
+                                    listOfGifAndVideoItems.Add(CreateListViewItem(dirDate, FileInfoD, mCurrentView = View.LargeIcon, True, False))
                                 ElseIf fileExtension = ".M4V" Then
-                                    listOfAllItems2.Add(CreateListViewItem(dirDate, FileInfoD, mCurrentView = View.LargeIcon, True, False))
+                                    listOfGifAndVideoItems.Add(CreateListViewItem(dirDate, FileInfoD, mCurrentView = View.LargeIcon, True, False))
                                 End If
                             End If
                         End If
@@ -185,7 +185,7 @@ Namespace Welmero.AppUnion
                 Select Case mCurrentSelect
                     Case ButtonSelect.Camera, ButtonSelect.Vedio
                         ItemsAdd(lv_Monent, listOfAllItems, False)
-                        ItemsAdd(lv_PhotoLib, listOfAllItems2, False)
+                        ItemsAdd(lv_PhotoLib, listOfGifAndVideoItems, False)
                     Case ButtonSelect.Wallpaper
                         ItemsAdd(lv_Wallpaper, listOfAllItems, False)
                 End Select
@@ -200,14 +200,14 @@ DoExit:
                 ' The cached checksums are dropped after every run.
                 iPhoneFileImgMd5Dic.Clear()
                 If mCurrentSelect = ButtonSelect.Camera OrElse mCurrentSelect = ButtonSelect.Vedio Then
-                    If listOfAllItems2.Count > 0 OrElse listOfAllItems.Count > 0 Then
+                    If listOfGifAndVideoItems.Count > 0 OrElse listOfAllItems.Count > 0 Then
                         DoRefresh()
                         Dim strMsg As String = ""
                         If listOfAllItems.Count > 0 Then
                             strMsg = strMsg & String.Format(Language.GetString(""), listOfAllItems.Count)
                         End If
-                        If listOfAllItems2.Count > 0 Then
-                            strMsg = strMsg & String.Format(Language.GetString(""), listOfAllItems2.Count)
+                        If listOfGifAndVideoItems.Count > 0 Then
+                            strMsg = strMsg & String.Format(Language.GetString(""), listOfGifAndVideoItems.Count)
                         End If
                         strMsg = strMsg & "" & Language.GetString("")
                         If iPhone.VersionNumber >= 500 Then
@@ -225,12 +225,12 @@ DoExit:
                     ShowTip(Language.GetString(""))
                 End If
                 If copyError.Count > 0 Then
-                    Dim files3 As String = ""
+                    Dim failedFileList As String = ""
                     For Each filterFiles As String In copyError
                         ' Failed files are listed by their relative path in one error box.
-                        files3 = files3 & "" & GetAppDataFileRelativePath(filterFiles)
+                        failedFileList = failedFileList & "" & GetAppDataFileRelativePath(filterFiles)
                     Next filterFiles
-                    MessageBox.Show(Language.GetString("") & Language.GetString("") & files3, Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.[Error])
+                    MessageBox.Show(Language.GetString("") & Language.GetString("") & failedFileList, Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.[Error])
                 End If
                 SetItemCount(lblTotalCount, GetListView().Items.Count)
                 If mCurrentSelect = ButtonSelect.Camera Then
@@ -259,17 +259,17 @@ DoExit:
         ''' is accepted here but not by the photo variant.
         ''' </summary>
         Private Sub ConvertImageFileExAryString(ByVal e As Array)
-            Dim array3 As List(Of String) = New List(Of String)()
-            array3.Add(".JPG")
-            array3.Add(".MP4")
-            array3.Add(".JPEG")
-            array3.Add(".PNG")
-            array3.Add(".BMP")
-            array3.Add(".GIF")
-            array3.Add(".MOV")
-            array3.Add(".M4V")
-            Call ConvertImageFileEx(e, array3)
-            array3.Clear()
+            Dim listExtensions As List(Of String) = New List(Of String)()
+            listExtensions.Add(".JPG")
+            listExtensions.Add(".MP4")
+            listExtensions.Add(".JPEG")
+            listExtensions.Add(".PNG")
+            listExtensions.Add(".BMP")
+            listExtensions.Add(".GIF")
+            listExtensions.Add(".MOV")
+            listExtensions.Add(".M4V")
+            Call ConvertImageFileEx(e, listExtensions)
+            listExtensions.Clear()
         End Sub
 
         Private Sub ConvertImageFileExAryPhoto(ByVal e As Array)
@@ -294,7 +294,7 @@ DoExit:
             Try
                 Dim ext As String
                 Dim extItem As String
-                Dim listOfAllItems2 As List(Of String) = New List(Of String)()
+                Dim listImportFiles As List(Of String) = New List(Of String)()
                 Dim allListDiretories As New Dictionary(Of String, List(Of String))
                 ' An empty selection does nothing.
                 If e.Length > 0 Then
@@ -302,7 +302,7 @@ DoExit:
                     For Each itemPath As String In e
                         ext = Path.GetExtension(itemPath).ToUpper
                         If listExtensions.Contains(ext) Then
-                            listOfAllItems2.Add(itemPath)
+                            listImportFiles.Add(itemPath)
                         ElseIf Directory.Exists(itemPath) Then
                             Dim listdirFolder As String() = Directory.GetFiles(itemPath)
                             Dim listdir As New List(Of String)
@@ -327,11 +327,11 @@ DoExit:
                         Application.DoEvents()
                     Next itemPath
 
-                    If listOfAllItems2.Count > 0 OrElse allListDiretories.Count > 0 Then
+                    If listImportFiles.Count > 0 OrElse allListDiretories.Count > 0 Then
                         If mCurrentSelect = ButtonSelect.PhotoLib Then
                             Dim listfull As New List(Of String)
-                            If listOfAllItems2.Count > 0 Then
-                                listfull.AddRange(listOfAllItems2.ToArray)
+                            If listImportFiles.Count > 0 Then
+                                listfull.AddRange(listImportFiles.ToArray)
                             End If
 
                             For Each pJ As Object In allListDiretories.Values
@@ -350,7 +350,7 @@ DoExit:
                             listfull.Clear()
                             listfull = Nothing
 
-                            AddingPhoto(listOfAllItems2.ToArray, allListDiretories, False)
+                            AddingPhoto(listImportFiles.ToArray, allListDiretories, False)
 
                         Else
                             If Not IsNothing(allListDiretories) AndAlso allListDiretories.Count > 0 Then
@@ -359,28 +359,28 @@ DoExit:
                                         If mCurrentSelect = ButtonSelect.Wallpaper Then
                                             ' Wallpaper images are kept only if their resolution
                                             ' is accepted.
-                                            If Me.canAddImageResolution(tmp) Then listOfAllItems2.Add(tmp)
+                                            If Me.canAddImageResolution(tmp) Then listImportFiles.Add(tmp)
                                         Else
-                                            listOfAllItems2.Add(tmp)
+                                            listImportFiles.Add(tmp)
                                         End If
                                         Application.DoEvents()
                                     Next
                                 Next
 
                             End If
-                            ' When the DCIM move is not allowed, the list is kept in copyingFiles3
+                            ' When the DCIM move is not allowed, the list is kept in pendingUploadFiles
                             ' and nothing is uploaded now. Clear acts on the previous list before
                             ' the reference is replaced.
                             If Not chkPhotoMoveToDcimAllot() Then
-                                If copyingFiles3 Is Nothing Then
-                                    copyingFiles3 = New List(Of String)
+                                If pendingUploadFiles Is Nothing Then
+                                    pendingUploadFiles = New List(Of String)
                                 End If
-                                copyingFiles3.Clear()
-                                copyingFiles3 = listOfAllItems2
+                                pendingUploadFiles.Clear()
+                                pendingUploadFiles = listImportFiles
                                 Return
                             End If
 
-                            UploadToPhoneThread(listOfAllItems2)
+                            UploadToPhoneThread(listImportFiles)
 
                         End If
                     End If

@@ -24,38 +24,38 @@ Namespace Welmero.AppUnion
         Private Function StopIPodService() As Boolean
             Dim ret As Boolean = False
             Dim lstID As New List(Of UInt32)
-            Dim dictVersionFiles As New Dictionary(Of Long, String)
+            Dim dictProcessNames As New Dictionary(Of Long, String)
             For Each p As Process In Process.GetProcesses
                 If String.Compare(p.ProcessName, "", True) = 0 Then
                     lstID.Add(CUInt(p.Id))
                 End If
-                dictVersionFiles.Add(p.Id, p.ProcessName)
+                dictProcessNames.Add(p.Id, p.ProcessName)
             Next
             Dim product_names As String = String.Empty
-            Dim lstid2 As New List(Of UInt32)
-            Dim PID2 As Long
+            Dim lstKillID As New List(Of UInt32)
+            Dim pid As Long
             Dim name As String
             For Each id As UInt32 In lstID
-                PID2 = id
-                If dictVersionFiles.ContainsKey(PID2) Then
-                    name = dictVersionFiles(PID2)
+                pid = id
+                If dictProcessNames.ContainsKey(pid) Then
+                    name = dictProcessNames(pid)
                     ' The current process is never listed or killed. An ID with no name in the
                     ' snapshot is killed without being named in the prompt.
                     If name IsNot Nothing AndAlso name <> Process.GetCurrentProcess.ProcessName Then
                         If Not product_names.Contains(name) Then
                             product_names = product_names & name & ","
                         End If
-                        lstid2.Add(CUInt(PID2))
+                        lstKillID.Add(CUInt(pid))
                     End If
                 Else
-                    lstid2.Add(id)
+                    lstKillID.Add(id)
                 End If
             Next
             product_names = product_names.TrimEnd(","c)
             ' This is the character count of the joined names, so an empty list means nothing
             ' needs confirming.
             If product_names.Count <= 0 Then
-                For Each id As UInt32 In lstid2
+                For Each id As UInt32 In lstKillID
                     Try
                         Diagnostics.Process.GetProcessById(id).Kill()
                     Catch
@@ -66,7 +66,7 @@ Namespace Welmero.AppUnion
             Else
                 Dim msg As String = String.Format(Language.GetString("iPod_ClosePhone_xxxx"), product_names)
                 If MessageBox.Show(msg, Language.GetString("DeviceLockForm_Prompt_Title"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
-                    For Each id As UInt32 In lstid2
+                    For Each id As UInt32 In lstKillID
                         Try
                             Diagnostics.Process.GetProcessById(id).Kill()
                         Catch
@@ -82,7 +82,7 @@ Namespace Welmero.AppUnion
                     ret = False
                 End If
             End If
-            dictVersionFiles.Clear()
+            dictProcessNames.Clear()
             Return ret
         End Function
 

@@ -81,16 +81,16 @@ Partial Public Class iPhoneUpdateForm
     Private Function GetInstallPackagePath(ByVal identifier As String, ByVal version As String, ByVal filePath As String, Optional ByRef package As CoreFoundation.PackageInfo = Nothing) As String
         Dim temppath As String = filePath
         Dim temppackageinfo As CoreFoundation.PackageInfo = GetLocalPackageInfo(identifier, version)
-        Dim temppackageinfo3 As CoreFoundation.PackageInfo = GetFileSharingPackageInfo(identifier, version)
-        If temppackageinfo IsNot Nothing AndAlso temppackageinfo3 IsNot Nothing Then
-            Dim tempversion As String = CoreFoundation.VersionCompare.CompareVersion(temppackageinfo.Version, temppackageinfo3.Version)
+        Dim sharingPackageInfo As CoreFoundation.PackageInfo = GetFileSharingPackageInfo(identifier, version)
+        If temppackageinfo IsNot Nothing AndAlso sharingPackageInfo IsNot Nothing Then
+            Dim tempversion As String = CoreFoundation.VersionCompare.CompareVersion(temppackageinfo.Version, sharingPackageInfo.Version)
             If tempversion = temppackageinfo.Version OrElse tempversion.Length = 0 Then
                 CoreFoundation.MultiThreadDownloadDB.GetInstance.Remove_InstallTask(filePath, Me.Device.Identifier)
                 Return ""
             End If
-        ElseIf temppackageinfo3 IsNot Nothing Then
-            temppath = temppackageinfo3.PackagePath
-            package = temppackageinfo3
+        ElseIf sharingPackageInfo IsNot Nothing Then
+            temppath = sharingPackageInfo.PackagePath
+            package = sharingPackageInfo
         End If
 
         Return temppath

@@ -37,8 +37,8 @@ Partial Public Class PhotoManage
     Private ndAlbumBase_As As Components.tbTreeNode
     Private tvFotoLib As Components.tbTreeNode
     Private mintVersion As Integer
-    Private p1 As System.Drawing.Point
-    Private good As Boolean
+    Private splitterDragStart As System.Drawing.Point
+    Private splitterDragging As Boolean
     Private framewidth As Integer
 
     Protected Overrides Sub InitControls()
@@ -143,10 +143,10 @@ Partial Public Class PhotoManage
     End Sub
 
     Private Sub Spliter1_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
-        ' Only resizes while good is True; a left-button MouseUp clears it.
-        If good Then
+        ' Only resizes while splitterDragging is True; a left-button MouseUp clears it.
+        If splitterDragging Then
             If e.Button = Windows.Forms.MouseButtons.Left Then
-                Dim offset As Integer = (e.X - p1.X)
+                Dim offset As Integer = (e.X - splitterDragStart.X)
                 ' Clamp so both sides keep at least framewidth. Example: client width 800,
                 ' splitter 4, framewidth 150 gives colWidth in 150..646.
                 Dim colWidth As Integer = CInt(Me.tlpMain.ColumnStyles(0).Width + offset)
@@ -162,7 +162,7 @@ Partial Public Class PhotoManage
 
     Private Sub Spliter1_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Spliter1.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            good = False
+            splitterDragging = False
         End If
     End Sub
 

@@ -346,8 +346,8 @@ Partial Public Class PhotoManage
 
     Private Sub Spliter1_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            p1 = e.Location
-            good = True
+            splitterDragStart = e.Location
+            splitterDragging = True
         End If
     End Sub
 

@@ -82,10 +82,10 @@ Partial Public Class PhotoManage
         ' The thumbnails of every selected item are merged into a single JPEG, so one post carries
         ' the whole selection.
         For Each i As ListViewItem In ltv.SelectedItems
-            Dim photo1 As Image = GetPhotoImage(i.Name, i.SubItems(2).Tag)
-            photo1 = GetThumbnail(photo1)
+            Dim photo As Image = GetPhotoImage(i.Name, i.SubItems(2).Tag)
+            photo = GetThumbnail(photo)
 
-            pics.Add(photo1)
+            pics.Add(photo)
         Next
 
         resizeImg = GuiHelper.ImagesMerge(pics.ToArray())
@@ -233,10 +233,10 @@ Partial Public Class PhotoManage
 
                 Dim dirsCamera As List(Of String) = New List(Of String)
                 Dim dirsVideo As List(Of String) = New List(Of String)
-                Dim dirs2() As String = m_device.GetDirectories(root)
+                Dim rootDirs() As String = m_device.GetDirectories(root)
 
                 Dim dirPath As String
-                For Each dirPath In dirs2
+                For Each dirPath In rootDirs
 
                     If (dirPath.Contains("")) Then
                         dirsCamera.Add(dirPath)

@@ -37,16 +37,16 @@ Namespace Welmero.AppUnion
                 UpdateControlEnableState(False)
                 SetBusyState(Me, True)
                 SetFocus(Me, False)
-                Dim json1, json2 As String
-                json1 = ""
-                json2 = ""
+                Dim productType, productVersion As String
+                productType = ""
+                productVersion = ""
                 Dim ver As Integer = 200
-                json1 = iPhone.ProductType
-                json2 = iPhone.ProductVersion
+                productType = iPhone.ProductType
+                productVersion = iPhone.ProductVersion
                 ' The version string becomes a number by dropping the dots and right-padding to
                 ' three digits: "4" gives 400, "5.1.1" gives 511, "6.0" gives 600. A non-numeric
                 ' part throws and lands in the outer Catch.
-                ver = CInt(json2.Replace(".", "").PadRight(3, "0"c))
+                ver = CInt(productVersion.Replace(".", "").PadRight(3, "0"c))
 
                 Dim listCalendar As New List(Of String)
                 Dim listWallpaper As New List(Of String)
@@ -78,7 +78,7 @@ Namespace Welmero.AppUnion
 
                             'copy to dir
                             If mCurrentSelect = ButtonSelect.Wallpaper Then
-                                listCalendar.AddRange(ConvertWallpaperFiles(f, json1, listWallpaper))
+                                listCalendar.AddRange(ConvertWallpaperFiles(f, productType, listWallpaper))
                             ElseIf mCurrentSelect = ButtonSelect.Camera OrElse mCurrentSelect = ButtonSelect.Vedio Then
                                 listCalendar.AddRange(OptimizeGraph(f, ver, listWallpaper))
                             End If
@@ -116,21 +116,21 @@ Namespace Welmero.AppUnion
                 iPhone.StartSync()
                 Try
                 If mCurrentSelect = ButtonSelect.Camera OrElse mCurrentSelect = ButtonSelect.Vedio Then
-                    Dim tmpPath2 As String = Me.photoFilePath
-                    If isApplied Then tmpPath2 = iPhone.FormatToMobilePath(tmpPath2)
-                    iPhone.CheckFolder(tmpPath2, afcHandle)
+                    Dim photoFolder As String = Me.photoFilePath
+                    If isApplied Then photoFolder = iPhone.FormatToMobilePath(photoFolder)
+                    iPhone.CheckFolder(photoFolder, afcHandle)
 
                     ' The date subfolder is created only from version 2.0 on (ver 200).
                     If ver >= 200 Then
-                        photoDatePath = Me.GeneratePhotoDatePath(Me.photoFilePath, json2)
-                        Dim tmpPath3 As String = photoDatePath
-                        If isApplied Then tmpPath3 = iPhone.FormatToMobilePath(tmpPath3)
-                        iPhone.CheckFolder(tmpPath3, afcHandle)
+                        photoDatePath = Me.GeneratePhotoDatePath(Me.photoFilePath, productVersion)
+                        Dim photoDateFolder As String = photoDatePath
+                        If isApplied Then photoDateFolder = iPhone.FormatToMobilePath(photoDateFolder)
+                        iPhone.CheckFolder(photoDateFolder, afcHandle)
                     End If
                 End If
                 ' Each key is a local file to send and each value is its device destination. A
                 ' local file can appear only once.
-                Dim iPhoneListDirectoriesDic As Dictionary(Of String, String) = CreateListDirectoriesDic(listCalendar, json2)
+                Dim iPhoneListDirectoriesDic As Dictionary(Of String, String) = CreateListDirectoriesDic(listCalendar, productVersion)
 
                 For Each item As KeyValuePair(Of String, String) In iPhoneListDirectoriesDic
                     Dim fileUpload As String = item.Key

@@ -84,9 +84,9 @@ Namespace Welmero.AppUnion
                     If str.Length > 0 Then
                         Dim arrFiles As String() = str.Split(New Char() {":"c})
                         For I As Integer = 0 To arrFiles.Length - 1
-                            Dim str3 As String = arrFiles(I)
-                            If Not _iphoneDevice.Exists(str3) Then
-                                missingFiles.Add(str3)
+                            Dim strBackupFile As String = arrFiles(I)
+                            If Not _iphoneDevice.Exists(strBackupFile) Then
+                                missingFiles.Add(strBackupFile)
                             End If
                         Next
                     End If
@@ -193,13 +193,13 @@ Namespace Welmero.AppUnion
                 intCurrent += 1
                 _repairWhiteAppleStartupEvent.Message = String.Format(_languageInt.GetString("<unreadable>"), "<unreadable>", "")
                 RaiseEvent RepairingWhiteApple(Me, _repairWhiteAppleStartupEvent)
-                Dim value2 As String() = GetFilesByTxt(FilePath)
-                For Each value1 As String In value2
-                    colDownloadFiles.Add(value1)
-                    _repairWhiteAppleStartupEvent.Message = value1 & "<unreadable>" & _languageInt.GetString("<unreadable>")
+                Dim listedFiles As String() = GetFilesByTxt(FilePath)
+                For Each listedFile As String In listedFiles
+                    colDownloadFiles.Add(listedFile)
+                    _repairWhiteAppleStartupEvent.Message = listedFile & "<unreadable>" & _languageInt.GetString("<unreadable>")
                     RaiseEvent RepairingWhiteApple(Me, _repairWhiteAppleStartupEvent)
                 Next
-                If value2.Length = 0 Then
+                If listedFiles.Length = 0 Then
                     _repairWhiteAppleStartupEvent.Message = "<unreadable>" & _languageInt.GetString("<unreadable>")
                     RaiseEvent RepairingWhiteApple(Me, _repairWhiteAppleStartupEvent)
                 End If
@@ -208,13 +208,13 @@ Namespace Welmero.AppUnion
                 intCurrent += 1
                 _repairWhiteAppleStartupEvent.Message = String.Format(_languageInt.GetString("<unreadable>"), "<unreadable>", "")
                 RaiseEvent RepairingWhiteApple(Me, _repairWhiteAppleStartupEvent)
-                value2 = GetFilesByTxt(FilePath)
-                For Each value1 As String In value2
-                    colDocumentFiles.Add(value1)
-                    _repairWhiteAppleStartupEvent.Message = value1 & "<unreadable>" & _languageInt.GetString("<unreadable>")
+                listedFiles = GetFilesByTxt(FilePath)
+                For Each listedFile As String In listedFiles
+                    colDocumentFiles.Add(listedFile)
+                    _repairWhiteAppleStartupEvent.Message = listedFile & "<unreadable>" & _languageInt.GetString("<unreadable>")
                     RaiseEvent RepairingWhiteApple(Me, _repairWhiteAppleStartupEvent)
                 Next
-                If value2.Length = 0 Then
+                If listedFiles.Length = 0 Then
                     _repairWhiteAppleStartupEvent.Message = "<unreadable>" & _languageInt.GetString("<unreadable>")
                     RaiseEvent RepairingWhiteApple(Me, _repairWhiteAppleStartupEvent)
                 End If

@@ -46,7 +46,7 @@ Partial Public Class iPodManage
             nodeSelected = Me.tvwDevice.Nodes("Music")
         End If
         Me.UpdateButtonStatus(False)
-        Dim picFile As String
+        Dim strExtension As String
         Try
             Dim path As String
             For Each path In Files
@@ -55,53 +55,53 @@ Partial Public Class iPodManage
                 End If
             Next
             Files = Me.RemoveRepeatNotSupportfile(Files, Keys, addType)
-            Dim NoMatchPic As New List(Of String)
+            Dim QueuedFiles As New List(Of String)
             Dim file As String
             ' For ringtones, an .mp3 that has a matching .jpg queues the .jpg path in place of the
             ' audio file, and an .mp3 without one is reported as unsupported; an .m4r goes as it
             ' is. Other extensions are dropped without a report.
             For Each file In Files
                 If (iMediaType = SharePodLib.Parsers.iTunesDB.MediaType.RINGTONE) Then
-                    picFile = IO.Path.GetExtension(file).ToLower()
-                    Select Case picFile
+                    strExtension = IO.Path.GetExtension(file).ToLower()
+                    Select Case strExtension
                         Case ".mp3", ".M4A"
                             Dim jpgFilePath As String = Me.FindJpgFileName(file)
                             If ((jpgFilePath.Length > 0) AndAlso IO.File.Exists(jpgFilePath)) Then
-                                NoMatchPic.Add(jpgFilePath)
+                                QueuedFiles.Add(jpgFilePath)
                             Else
                                 NoSupportPatch.Add(file)
                             End If
                             Exit Select
                         Case ".jpg", ".m4r"
-                            NoMatchPic.Add(file)
+                            QueuedFiles.Add(file)
                             Exit Select
                     End Select
                 Else
-                    NoMatchPic.Add(file)
+                    QueuedFiles.Add(file)
                 End If
             Next
             Dim onfiles As List(Of SharePodLib.Parsers.iTunesDB.Track) = nodeSelected.Tag
             Dim AddFiles As New List(Of SharePodLib.Parsers.iTunesDB.Track)
             Dim iProgBar As Integer = 0
             Dim nt As SharePodLib.NewTrack = Nothing
-            Dim path2 As String
-            For Each path2 In NoMatchPic
+            Dim queuedFile As String
+            For Each queuedFile In QueuedFiles
                 Try
                     iProgBar = (iProgBar + 1)
-                    Me.mApplication.StatusLabel.Text = String.Concat(String.Format(Language.GetString("tuSO9k3MfopvUyBCa0a"), IO.Path.GetFileName(path2)), String.Format("HLf5ZiwHWuB8g2WgCtUE8uC0lu/LRZQzF0PbTQ6UM6ddn7m5JxRbBnAzzj60NUYSe3WxKMVNmRgUMfmX4j3dsPsPxGhr2CoTSs17F76C4brxA17WFtyFUfiJaCuLd97jUI00lJFN+/yVKMoFiHwwc24ZS3gdE6oLWGg43tA3pjc=", iProgBar, NoMatchPic.Count))
+                    Me.mApplication.StatusLabel.Text = String.Concat(String.Format(Language.GetString("tuSO9k3MfopvUyBCa0a"), IO.Path.GetFileName(queuedFile)), String.Format("HLf5ZiwHWuB8g2WgCtUE8uC0lu/LRZQzF0PbTQ6UM6ddn7m5JxRbBnAzzj60NUYSe3WxKMVNmRgUMfmX4j3dsPsPxGhr2CoTSs17F76C4brxA17WFtyFUfiJaCuLd97jUI00lJFN+/yVKMoFiHwwc24ZS3gdE6oLWGg43tA3pjc=", iProgBar, QueuedFiles.Count))
                     ' Lets the status label repaint between files. The user can also change the
                     ' selected node meanwhile, which is why the grid refresh below checks the
                     ' selection again.
                     Application.DoEvents()
                     If (iMediaType = SharePodLib.Parsers.iTunesDB.MediaType.BOOK) Then
-                        nt = Me.GetBookNewTrack(path2)
-                    ElseIf (IO.Path.GetExtension(path2).ToLower() = ".m4r") Then
-                        nt = Me.GetRingToneNewTrack(path2)
+                        nt = Me.GetBookNewTrack(queuedFile)
+                    ElseIf (IO.Path.GetExtension(queuedFile).ToLower() = ".m4r") Then
+                        nt = Me.GetRingToneNewTrack(queuedFile)
                     Else
-                        If ((iMediaType = SharePodLib.Parsers.iTunesDB.MediaType.PODCAST) AndAlso (path2.EndsWith(".M4b", System.StringComparison.OrdinalIgnoreCase) OrElse path2.EndsWith(".Aa", System.StringComparison.OrdinalIgnoreCase))) Then
+                        If ((iMediaType = SharePodLib.Parsers.iTunesDB.MediaType.PODCAST) AndAlso (queuedFile.EndsWith(".M4b", System.StringComparison.OrdinalIgnoreCase) OrElse queuedFile.EndsWith(".Aa", System.StringComparison.OrdinalIgnoreCase))) Then
                             iMediaType = SharePodLib.Parsers.iTunesDB.MediaType.VIDEOPODCAST
                         End If
-                        nt = Me.MakeNewTrack(path2, iMediaType)
+                        nt = Me.MakeNewTrack(queuedFile, iMediaType)
                         If nt.Cancel Then
                             Continue For
                         End If
@@ -127,8 +127,8 @@ Partial Public Class iPodManage
                         onfiles.Add(item)
                     End If
                 Catch ex As SharePodLib.Exceptions.TrackAlreadyExistsException
-                    ExistFiles.Add(path2)
-                Catch exception2 As Exception
+                    ExistFiles.Add(queuedFile)
+                Catch ex As Exception
                 End Try
             Next
             Me.mApplication.StatusLabel.Text = ""
@@ -153,15 +153,15 @@ Partial Public Class iPodManage
                     End If
                 End If
             End If
-        Catch exception3 As Exception
+        Catch ex As Exception
         End Try
         Try
             ' Scrolls to the last row so newly added tracks are in view.
             If (Me.dgvDetail.RowCount > 0) Then
                 Me.dgvDetail.FirstDisplayedScrollingRowIndex = (Me.dgvDetail.RowCount - 1)
             End If
-        Catch exception4 As Exception
-            CoreFoundation.Common.Log(exception4.ToString)
+        Catch ex As Exception
+            CoreFoundation.Common.Log(ex.ToString)
         End Try
         ' Buttons are re-enabled even when the add failed part way, since both blocks above
         ' swallow their exceptions.

@@ -68,12 +68,12 @@ Partial Public Class iPodManage
             Return
         End If
 
-        For Each row1 As DataGridViewRow In Me.dgvDetail.Rows
-            If row1.Selected Then
-                Dim track As SharePodLib.Parsers.iTunesDB.Track = CType(row1.Tag, SharePodLib.Parsers.iTunesDB.Track)
+        For Each row As DataGridViewRow In Me.dgvDetail.Rows
+            If row.Selected Then
+                Dim track As SharePodLib.Parsers.iTunesDB.Track = CType(row.Tag, SharePodLib.Parsers.iTunesDB.Track)
                 ' Only audio tracks are added. Other selected rows are skipped without notice.
                 If track.MediaType = SharePodLib.Parsers.iTunesDB.MediaType.Audio Then
-                    playlist.AddTrack(CType(row1.Tag, SharePodLib.Parsers.iTunesDB.Track))
+                    playlist.AddTrack(CType(row.Tag, SharePodLib.Parsers.iTunesDB.Track))
                 End If
             End If
         Next
@@ -89,24 +89,24 @@ Partial Public Class iPodManage
             Return
         End If
 
-        Dim track As SharePodLib.Parsers.iTunesDB.Playlist = mIPod.Playlists(CStr(GetTreeNodeName(Me.tvwDevice.SelectedNode)))
+        Dim playlist As SharePodLib.Parsers.iTunesDB.Playlist = mIPod.Playlists(CStr(GetTreeNodeName(Me.tvwDevice.SelectedNode)))
         Dim trackList As New Generic.List(Of DataGridViewRow)
-        If track IsNot Nothing Then
+        If playlist IsNot Nothing Then
             For Each row As DataGridViewRow In Me.dgvDetail.SelectedRows
-                If track.ContainsTrack(CType(row.Tag, SharePodLib.Parsers.iTunesDB.Track)) Then
-                    track.RemoveTrack(CType(row.Tag, SharePodLib.Parsers.iTunesDB.Track))
+                If playlist.ContainsTrack(CType(row.Tag, SharePodLib.Parsers.iTunesDB.Track)) Then
+                    playlist.RemoveTrack(CType(row.Tag, SharePodLib.Parsers.iTunesDB.Track))
                 End If
                 ' Every selected row leaves the grid, even one whose track was not in the
                 ' playlist.
                 trackList.Add(row)
             Next
-            Me.tvwDevice.SelectedNode.Tag = track.Tracks
+            Me.tvwDevice.SelectedNode.Tag = playlist.Tracks
 
             Me.dgvDetail.SuspendLayout()
             ' Rows are gathered first and removed after the loop, so SelectedRows is not changed
             ' while it is being enumerated.
-            For Each row1 As DataGridViewRow In trackList
-                Me.dgvDetail.Rows.Remove(row1)
+            For Each row As DataGridViewRow In trackList
+                Me.dgvDetail.Rows.Remove(row)
             Next
             Me.dgvDetail.ResumeLayout()
 

@@ -185,10 +185,10 @@ Namespace Welmero.AppUnion
                     If MessageBox.Show(Me.Language.GetString("@DLGMsg"), Me.Language.GetString("@DLGCap"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                         Me.isExit = True
                         Me.Close()
-                        Dim ph1 As New Process()
-                        ph1.StartInfo.FileName = Folder.AppFolder & "Installer.exe"
-                        ph1.StartInfo.Arguments = "WorkPath:"
-                        ph1.Start()
+                        Dim installerProcess As New Process()
+                        installerProcess.StartInfo.FileName = Folder.AppFolder & "Installer.exe"
+                        installerProcess.StartInfo.Arguments = "WorkPath:"
+                        installerProcess.Start()
                     End If
                     Exit For
                 End If

@@ -90,7 +90,7 @@ Partial Public Class iPodManage
         End If
 
         Dim playlist As SharePodLib.Parsers.iTunesDB.Playlist = mIPod.Playlists(CStr(GetTreeNodeName(Me.tvwDevice.SelectedNode)))
-        Dim trackList As New Generic.List(Of DataGridViewRow)
+        Dim rowsToRemove As New Generic.List(Of DataGridViewRow)
         If playlist IsNot Nothing Then
             For Each row As DataGridViewRow In Me.dgvDetail.SelectedRows
                 If playlist.ContainsTrack(CType(row.Tag, SharePodLib.Parsers.iTunesDB.Track)) Then
@@ -98,14 +98,14 @@ Partial Public Class iPodManage
                 End If
                 ' Every selected row leaves the grid, even one whose track was not in the
                 ' playlist.
-                trackList.Add(row)
+                rowsToRemove.Add(row)
             Next
             Me.tvwDevice.SelectedNode.Tag = playlist.Tracks
 
             Me.dgvDetail.SuspendLayout()
             ' Rows are gathered first and removed after the loop, so SelectedRows is not changed
             ' while it is being enumerated.
-            For Each row As DataGridViewRow In trackList
+            For Each row As DataGridViewRow In rowsToRemove
                 Me.dgvDetail.Rows.Remove(row)
             Next
             Me.dgvDetail.ResumeLayout()

@@ -30,7 +30,7 @@ Partial Public Class MainForm
         mEnableCloseButton(tbPlayer, e)
     End Sub
     Private Sub SetUrlPara()
-        Dim smtValue1 As WebPagePara '记录  TextBOX对应的值 
+        Dim pagePara As WebPagePara '记录  TextBOX对应的值 
         Dim cateValue As Integer
         Dim cateList() As String
         Dim cateItem As String
@@ -45,15 +45,15 @@ Partial Public Class MainForm
 
             ' Only nodes whose Tag holds a WebPagePara carry a link, so any other node is skipped.
             If node.Tag Is Nothing OrElse (Not TypeOf (node.Tag) Is WebPagePara) Then Continue For
-            smtValue1 = CType(node.Tag, WebPagePara)
+            pagePara = CType(node.Tag, WebPagePara)
             If cateValue = 2 Then
-                smtValue1.URL = smtValue1.URL.Replace("[XXX]", "音乐与视频")
-                smtValue1.URL = smtValue1.URL.Replace("", "")
+                pagePara.URL = pagePara.URL.Replace("[XXX]", "音乐与视频")
+                pagePara.URL = pagePara.URL.Replace("", "")
             Else
-                smtValue1.URL = smtValue1.URL.Replace("", "")
-                smtValue1.URL = smtValue1.URL.Replace("", "")
+                pagePara.URL = pagePara.URL.Replace("", "")
+                pagePara.URL = pagePara.URL.Replace("", "")
             End If
-            node.Tag = smtValue1
+            node.Tag = pagePara
         Next
     End Sub
     Private Function GetSystemCulture() As String

@@ -56,12 +56,12 @@ Partial Public Class SoftwareForm
     ''' </summary>
     Private Function GetElementInnerTextById(ByVal hDoc As HtmlDocument, ByVal id As String) As Object
         Dim ele As HtmlElement
-        Dim str2 As String = ""
+        Dim strText As String = ""
         ele = hDoc.GetElementById(id)
         If Not ele Is Nothing Then
-            str2 = ele.InnerText
+            strText = ele.InnerText
         End If
-        Return str2
+        Return strText
     End Function
 
     Private Function GetDownloadObject(ByVal br As tbWebBrowserEx) As MultiThreadDownloadItemInfo

@@ -177,7 +177,7 @@ Partial Public Class iPodManage
         Dim folders As String()
         Dim albumListTmp As List(Of AlbumListItem)
         Dim artistListTmp As List(Of ArtistListItem)
-        Dim num3 As Integer
+        Dim progressIndex As Integer
 
         If Me.mIPod.Tracks Is Nothing Then
             Return
@@ -186,11 +186,11 @@ Partial Public Class iPodManage
         If Me.mDevice.VersionNumber >= 500 Then
             albumListTmp = New List(Of AlbumListItem)
             artistListTmp = New List(Of ArtistListItem)
-            num3 = 0
+            progressIndex = 0
 
             For Each album As AlbumListItem In Me.mIPod.AlbumList
-                num3 += 1
-                Me.mApplication.StatusLabel.Text = String.Format(Language.GetString(""), num3, Me.mIPod.AlbumList.Count)
+                progressIndex += 1
+                Me.mApplication.StatusLabel.Text = String.Format(Language.GetString(""), progressIndex, Me.mIPod.AlbumList.Count)
                 Application.DoEvents()
                 Dim albumFound As Boolean = False
                 For Each track As Track In Me.mIPod.Tracks
@@ -206,11 +206,11 @@ Partial Public Class iPodManage
                 End If
             Next
 
-            num3 = 0
+            progressIndex = 0
             If Me.mDevice.VersionNumber >= 500 Then
                 For Each artist As ArtistListItem In Me.mIPod.ArtistList
-                    num3 += 1
-                    Me.mApplication.StatusLabel.Text = String.Format(Language.GetString(""), num3, Me.mIPod.ArtistList.Count)
+                    progressIndex += 1
+                    Me.mApplication.StatusLabel.Text = String.Format(Language.GetString(""), progressIndex, Me.mIPod.ArtistList.Count)
                     Application.DoEvents()
                     Dim artistFound As Boolean = False
                     For Each track As Track In Me.mIPod.Tracks

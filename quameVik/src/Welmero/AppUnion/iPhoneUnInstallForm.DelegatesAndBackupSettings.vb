@@ -34,15 +34,15 @@ Namespace Welmero.AppUnion
 
             ''' <summary>
             ''' This constructor overwrites all five fields, so the defaults above are replaced once
-            ''' construction finishes. Passing Nothing for text stores Nothing instead of the empty
+            ''' construction finishes. Passing Nothing for backupPath stores Nothing instead of the empty
             ''' string.
             ''' </summary>
-            Public Sub New(text As String, flag1 As Boolean, flag2 As Boolean, flag3 As Boolean, flag4 As Boolean)
-                Me.targetFile = text
-                Me.batchMode = flag1
-                Me.installResignPackage = flag2
-                Me.removeAfter = flag3
-                Me.isDone = flag4
+            Public Sub New(backupPath As String, batch As Boolean, resignPackage As Boolean, removeLater As Boolean, done As Boolean)
+                Me.targetFile = backupPath
+                Me.batchMode = batch
+                Me.installResignPackage = resignPackage
+                Me.removeAfter = removeLater
+                Me.isDone = done
             End Sub
         End Class
     End Class

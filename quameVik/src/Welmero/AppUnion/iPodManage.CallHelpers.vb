@@ -24,57 +24,57 @@ Namespace Welmero.AppUnion
         ''' separate method on the stack.
         ''' </summary>
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Function GetProgressValue(ByVal e As Object) As Integer
-            Return CType(e, ConvertProgressArgs).ProgressValue
+        Friend Shared Function GetProgressValue(ByVal progressArgs As Object) As Integer
+            Return CType(progressArgs, ConvertProgressArgs).ProgressValue
         End Function
 
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Function GetFileM4r(ByVal e As Object) As Object
-            Return CType(e, RingMaster).FileM4r
+        Friend Shared Function GetFileM4r(ByVal ringtoneMaker As Object) As Object
+            Return CType(ringtoneMaker, RingMaster).FileM4r
         End Function
 
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Sub SetFileWav(ByVal e As Object, ByVal m As Object)
+        Friend Shared Sub SetFileWav(ByVal ringtoneMaker As Object, ByVal value As Object)
             ' CStr converts a non-string value, so a number is stored as its text form under the
             ' current culture.
-            CType(e, RingMaster).FileWav = CStr(m)
+            CType(ringtoneMaker, RingMaster).FileWav = CStr(value)
         End Sub
 
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Sub SetNodeText(ByVal e As Object, ByVal m As Object)
-            CType(e, tbTreeNode).Text = m
+        Friend Shared Sub SetNodeText(ByVal node As Object, ByVal value As Object)
+            CType(node, tbTreeNode).Text = value
         End Sub
 
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Sub NavigateWebSite(ByVal e As Object, ByVal m As Object)
-            CType(e, PluginWebSite).NavigateInTonbutui(CStr(m))
+        Friend Shared Sub NavigateWebSite(ByVal webSite As Object, ByVal url As Object)
+            CType(webSite, PluginWebSite).NavigateInTonbutui(CStr(url))
         End Sub
 
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Function GetButtonEnabled(ByVal e As Object) As Boolean
-            Return CType(e, tbButton).Enabled
+        Friend Shared Function GetButtonEnabled(ByVal targetButton As Object) As Boolean
+            Return CType(targetButton, tbButton).Enabled
         End Function
 
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Function GetItemType(ByVal e As Object) As ResourceType
-            Return CType(e, MultiThreadDownloadItemInfo).Type
+        Friend Shared Function GetItemType(ByVal itemInfo As Object) As ResourceType
+            Return CType(itemInfo, MultiThreadDownloadItemInfo).Type
         End Function
 
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Function GetResourceSize(ByVal e As Object) As Long
-            Return CType(e, MultiThreadDownloadCompletedEventArgs).ResourceSize
+        Friend Shared Function GetResourceSize(ByVal completedArgs As Object) As Long
+            Return CType(completedArgs, MultiThreadDownloadCompletedEventArgs).ResourceSize
         End Function
 
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Function GetItemClass(ByVal e As Object) As ResourceClass
-            Return CType(e, MultiThreadDownloadItemInfo).Class
+        Friend Shared Function GetItemClass(ByVal itemInfo As Object) As ResourceClass
+            Return CType(itemInfo, MultiThreadDownloadItemInfo).Class
         End Function
 
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Sub RemoveDownloadItemCallBack(ByVal e As Object, ByVal m As Object)
+        Friend Shared Sub RemoveDownloadItemCallBack(ByVal downloader As Object, ByVal handler As Object)
             ' Only a handler equal to one that was added, with the same method and target, is
             ' detached; any other delegate leaves the subscription in place.
-            RemoveHandler CType(e, MultiThreadDownload).DownloadItemCallBack, CType(m, MultiThreadDownloadHandler)
+            RemoveHandler CType(downloader, MultiThreadDownload).DownloadItemCallBack, CType(handler, MultiThreadDownloadHandler)
         End Sub
 
         <MethodImpl(MethodImplOptions.NoInlining)>
@@ -83,38 +83,38 @@ Namespace Welmero.AppUnion
         End Function
 
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Sub SetShowVideoPluginNotify(ByVal e As Object, ByVal isShowVideoPluginNotify As Boolean)
-            IniSetting.SetShowVideoPluginNotify(CStr(e), isShowVideoPluginNotify)
+        Friend Shared Sub SetShowVideoPluginNotify(ByVal deviceId As Object, ByVal isShowVideoPluginNotify As Boolean)
+            IniSetting.SetShowVideoPluginNotify(CStr(deviceId), isShowVideoPluginNotify)
         End Sub
 
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Sub RemoveDownloadItemCompleted(ByVal e As Object, ByVal m As Object)
-            RemoveHandler CType(e, MultiThreadDownload).DownloadItemCompleted, CType(m, MultiThreadDownloadCompletedHandler)
+        Friend Shared Sub RemoveDownloadItemCompleted(ByVal downloader As Object, ByVal handler As Object)
+            RemoveHandler CType(downloader, MultiThreadDownload).DownloadItemCompleted, CType(handler, MultiThreadDownloadCompletedHandler)
         End Sub
 
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Function GetExceptionText(ByVal e As Object) As Object
+        Friend Shared Function GetExceptionText(ByVal ex As Object) As Object
             ' ToString gives the type, message, stack trace and inner exceptions, not just
             ' Message, so the logged text carries the full detail.
-            Return CType(e, Exception).ToString()
+            Return CType(ex, Exception).ToString()
         End Function
 
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Sub LogExceptionText(ByVal e As Object)
-            ' e must already be text: pass the result of GetExceptionText, since CStr on an
+        Friend Shared Sub LogExceptionText(ByVal message As Object)
+            ' message must already be text: pass the result of GetExceptionText, since CStr on an
             ' Exception object throws InvalidCastException.
-            Common.LogException(CStr(e))
+            Common.LogException(CStr(message))
         End Sub
 
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Function GetRowCells(ByVal e As Object) As Object
+        Friend Shared Function GetRowCells(ByVal row As Object) As Object
             ' The cell collection comes back as Object, so callers must cast it before indexing.
-            Return CType(e, DataGridViewRow).Cells
+            Return CType(row, DataGridViewRow).Cells
         End Function
 
         <MethodImpl(MethodImplOptions.NoInlining)>
-        Friend Shared Sub SetCellValue(ByVal e As Object, ByVal m As Object)
-            CType(e, DataGridViewCell).Value = m
+        Friend Shared Sub SetCellValue(ByVal cell As Object, ByVal value As Object)
+            CType(cell, DataGridViewCell).Value = value
         End Sub
 
         Private Delegate Sub SetStateHandler(ByVal value As Boolean)

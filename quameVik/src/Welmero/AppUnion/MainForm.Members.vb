@@ -183,7 +183,7 @@ Partial Public Class MainForm
         AddHandler tlMainPanel.MouseMove, AddressOf tlMainPanel_MouseMove
         AddHandler tlMainPanel.MouseUp, AddressOf tlMainPanel_MouseUp
         AddHandler tmrTimer.Tick, AddressOf WorkTimer
-        AddHandler tmrUpgrade.Tick, AddressOf Timer5
+        AddHandler tmrUpgrade.Tick, AddressOf AnimateCheckingIcon
 
         ' The tray icon and its menu.
         AddHandler mNotefyIcon.DoubleClick, AddressOf initMainWindow

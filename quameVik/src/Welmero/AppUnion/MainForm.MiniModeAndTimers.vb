@@ -34,9 +34,9 @@ Namespace Welmero.AppUnion
             Me.mFrmMini.Focus()
         End Sub
 
-        Private Sub tlMainPanel_MouseDown(ByVal e As Object, _
-             ByVal m As MouseEventArgs)
-            If m.Button <> MouseButtons.Left Then
+        Private Sub tlMainPanel_MouseDown(ByVal sender As Object, _
+             ByVal e As MouseEventArgs)
+            If e.Button <> MouseButtons.Left Then
                 Exit Sub
             End If
             mouseSplit = True
@@ -46,7 +46,7 @@ Namespace Welmero.AppUnion
                 With Me.Controls("m_Split")
                     .Height = Me.tlMainPanel.ClientRectangle.Height - 4
                     .Top = Me.tlMainPanel.Top + 2
-                    .Left = CInt(Me.tlMainPanel.Left + Me.tlMainPanel.ColumnStyles(0).Width + m.X - 1)
+                    .Left = CInt(Me.tlMainPanel.Left + Me.tlMainPanel.ColumnStyles(0).Width + e.X - 1)
                     .BringToFront()
                     .Visible = True
                 End With
@@ -60,19 +60,19 @@ Namespace Welmero.AppUnion
                 .Height = Me.tlMainPanel.ClientRectangle.Height - 4
                 .Top = Me.tlMainPanel.Top + 2
                 ' Example: panel Left 0, first column 200 and X 5 give a marker at 204.
-                .Left = CInt(Me.tlMainPanel.Left + Me.tlMainPanel.ColumnStyles(0).Width + m.X - 1)
+                .Left = CInt(Me.tlMainPanel.Left + Me.tlMainPanel.ColumnStyles(0).Width + e.X - 1)
             End With
             Me.Controls.Add(mSplit)
             Me.Controls("m_Split").BringToFront()
             Me.Controls("m_Split").Visible = True
         End Sub
 
-        Private Sub tlMainPanel_MouseMove(ByVal e As Object, _
-             ByVal m As MouseEventArgs)
+        Private Sub tlMainPanel_MouseMove(ByVal sender As Object, _
+             ByVal e As MouseEventArgs)
             Dim nLeft As Integer
             If mouseSplit = True Then
-                If m.Button = MouseButtons.Left Then
-                    nLeft = CInt(Me.tlMainPanel.Left + Me.tlMainPanel.ColumnStyles(0).Width + m.X - 1)
+                If e.Button = MouseButtons.Left Then
+                    nLeft = CInt(Me.tlMainPanel.Left + Me.tlMainPanel.ColumnStyles(0).Width + e.X - 1)
                     ' The marker stays at least tlmWidth from each edge of the panel.
                     If nLeft >= tlmWidth AndAlso nLeft < Me.tlMainPanel.ClientRectangle.Width - tlmWidth Then
                         Me.Controls("m_Split").Left = nLeft
@@ -81,9 +81,9 @@ Namespace Welmero.AppUnion
             End If
         End Sub
 
-        Private Sub tlMainPanel_MouseUp(ByVal e As Object, _
-            ByVal m As MouseEventArgs)
-            If m.Button = MouseButtons.Left Then
+        Private Sub tlMainPanel_MouseUp(ByVal sender As Object, _
+            ByVal e As MouseEventArgs)
+            If e.Button = MouseButtons.Left Then
                 mouseSplit = False
                 Me.Controls("m_Split").Visible = False
                 ' The 4 subtracted here offsets the marker position when sizing the column.
@@ -91,19 +91,19 @@ Namespace Welmero.AppUnion
             End If
         End Sub
 
-        Private Sub Timer3()
+        Private Sub TrimWorkingSet()
             ' GetCurrentProcess returns a pseudo-handle for this process. Passing -1 for both
             ' sizes asks Windows to trim its working set.
-            Dim t As IntPtr = NativeMethods.GetCurrentProcess()
-            NativeMethods.SetProcessWorkingSetSize(t, -1, -1)
+            Dim processHandle As IntPtr = NativeMethods.GetCurrentProcess()
+            NativeMethods.SetProcessWorkingSetSize(processHandle, -1, -1)
         End Sub
 
         ''' <summary>
         ''' Each tick adds one to tbRunTime, and the first matching branch wins. Example: at tick
         ''' 3600, a multiple of 600, the version search runs and the score step does not.
         ''' </summary>
-        Private Sub WorkTimer(ByVal e As Object, _
-             ByVal m As EventArgs)
+        Private Sub WorkTimer(ByVal sender As Object, _
+             ByVal e As EventArgs)
             Dim pluginLogin As IPluginLogin
             Try
                 tbRunTime += 1
@@ -117,7 +117,7 @@ Namespace Welmero.AppUnion
                     Me._pluginLogin.CheckLogin()
                     Exit Sub
                 ElseIf downloadSuccess AndAlso ((loginSuccess AndAlso tbRunTime Mod 7 = 0) OrElse tbRunTime Mod 61 = 0) Then
-                    Me.Timer3()
+                    Me.TrimWorkingSet()
                     loginSuccess = False
                     Exit Sub
                 ElseIf tbRunTime = 10 Then
@@ -146,8 +146,8 @@ Namespace Welmero.AppUnion
             End Try
         End Sub
 
-        Private Sub Timer5(ByVal e As Object, _
-             ByVal m As EventArgs)
+        Private Sub AnimateCheckingIcon(ByVal sender As Object, _
+             ByVal e As EventArgs)
             If needCheck = True Then
                 ' Cycles through four icons, 1→2→3→4→1. A checkNumber outside 1 to 4 leaves the
                 ' icon unchanged.
@@ -171,10 +171,10 @@ Namespace Welmero.AppUnion
             End If
         End Sub
 
-        Private Sub BtnLanguageClick(ByVal e As Object, _
-             ByVal m As EventArgs)
+        Private Sub BtnLanguageClick(ByVal sender As Object, _
+             ByVal e As EventArgs)
             Dim menuItemEx As ToolStripMenuItem
-            menuItemEx = CType(e, ToolStripMenuItem)
+            menuItemEx = CType(sender, ToolStripMenuItem)
             For Each lang As LangInfo In Me.Language.Languages
                 ' Menu items are named by LangName in InitialLanguages, so the name identifies the
                 ' language.

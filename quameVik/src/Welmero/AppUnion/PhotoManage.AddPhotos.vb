@@ -446,9 +446,9 @@ Partial Public Class PhotoManage
         Return result
     End Function
 
-    Private Sub AddAlbum2iPodDevice(ByRef result As Generic.List(Of Object), ByVal e() As String, _
-                                    ByVal m As ImageAlbum, ByVal count As Integer, ByRef _count As Integer)
-        For Each value As String In e
+    Private Sub AddAlbum2iPodDevice(ByRef result As Generic.List(Of Object), ByVal files() As String, _
+                                    ByVal album As ImageAlbum, ByVal count As Integer, ByRef _count As Integer)
+        For Each value As String In files
             ' _count is the number added before this file, so the first file shows 0. It is ByRef
             ' so the count carries across folders and the final loose-file pass.
             CType(Me._app.StatusLabel, Label).Text = String.Format(Language.GetString("PHOTO_MANAGE_ADD_PHOTO_PROGRESS") & _
@@ -456,19 +456,19 @@ Partial Public Class PhotoManage
             ' Keeps the status label repainting during the long import loop.
             Application.DoEvents()
 
-            result.Add(mPhotoDB.AddPhoto(m, value))
+            result.Add(mPhotoDB.AddPhoto(album, value))
             _count += 1
         Next
     End Sub
 
-    Private Sub AddAlbum2iPodDevice(ByRef result As Generic.List(Of Object), ByVal e() As String, _
-                                    ByVal m As AlbumItem, ByVal count As Integer, ByRef _count As Integer)
-        For Each value As String In e
+    Private Sub AddAlbum2iPodDevice(ByRef result As Generic.List(Of Object), ByVal files() As String, _
+                                    ByVal album As AlbumItem, ByVal count As Integer, ByRef _count As Integer)
+        For Each value As String In files
             CType(Me._app.StatusLabel, Label).Text = String.Format(Language.GetString("PHOTO_MANAGE_ADD_PHOTO_PROGRESS") & _
             "{2},{1}/{0}", IO.Path.GetFileName(value), _count, count)
             Application.DoEvents()
 
-            result.Add(mSqlitePhotoDB.AddPhoto(value, m))
+            result.Add(mSqlitePhotoDB.AddPhoto(value, album))
             _count += 1
         Next
     End Sub

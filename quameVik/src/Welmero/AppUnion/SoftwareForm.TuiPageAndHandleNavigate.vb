@@ -73,14 +73,14 @@ Partial Public Class SoftwareForm
                 MessageBox.Show("", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
-            Dim m As Welmero.Components.tbTreeNode
-            For Each mTen As Welmero.Device.iPhoneDevice In dev.ConnectedDevices
-                Dim mShi As Welmero.Components.tbTreeNode = Me.AppContainer.MainTreeView.Nodes("")
-                Dim mBai As Welmero.Components.tbTreeNode = mShi.ChildNodes(mTen.ProductType)
-                If mBai Is Nothing Then Continue For
-                m = mBai.ChildNodes(mTen.Identifier & "")
-                If m IsNot Nothing Then
-                    Me.AppContainer.MainTreeView.SelectedNode = m
+            Dim deviceNode As Welmero.Components.tbTreeNode
+            For Each phone As Welmero.Device.iPhoneDevice In dev.ConnectedDevices
+                Dim devicesNode As Welmero.Components.tbTreeNode = Me.AppContainer.MainTreeView.Nodes("")
+                Dim productNode As Welmero.Components.tbTreeNode = devicesNode.ChildNodes(phone.ProductType)
+                If productNode Is Nothing Then Continue For
+                deviceNode = productNode.ChildNodes(phone.Identifier & "")
+                If deviceNode IsNot Nothing Then
+                    Me.AppContainer.MainTreeView.SelectedNode = deviceNode
                     Exit For
                 End If
             Next

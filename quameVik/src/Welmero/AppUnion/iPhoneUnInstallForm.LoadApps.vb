@@ -129,11 +129,9 @@ Partial Public Class iPhoneUnInstallForm
 
         ' e is passed to Start and read back in loadApp as showImage.
         Me.loadAppThread = New Thread(AddressOf loadApp)
-        Dim m As Thread = Me.loadAppThread
         ' A background thread does not keep the process alive after the forms close.
-        m.IsBackground = True
-        m.Start(e)
-        m = Nothing
+        Me.loadAppThread.IsBackground = True
+        Me.loadAppThread.Start(e)
     End Sub
 
 #Region "加载 app"

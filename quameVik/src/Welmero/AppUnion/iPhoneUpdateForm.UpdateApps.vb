@@ -280,17 +280,17 @@ Namespace Welmero.AppUnion
         End Function
 
         ''' <summary>
-        ''' e = True forces a fresh read from the device; otherwise the cached list is returned.
+        ''' forceRead = True forces a fresh read from the device; otherwise the cached list is returned.
         ''' With no device, the cache is returned as is, even if it is Nothing.
         ''' </summary>
-        Private Function GetInstalledApps(ByVal e As Boolean, Optional ByRef m As List(Of FileSharingPackageInfo) = Nothing) As List(Of FileSharingPackageInfo)
-            If Not e AndAlso Me.appList IsNot Nothing Then
+        Private Function GetInstalledApps(ByVal forceRead As Boolean, Optional ByRef m As List(Of FileSharingPackageInfo) = Nothing) As List(Of FileSharingPackageInfo)
+            If Not forceRead AndAlso Me.appList IsNot Nothing Then
                 Return appList
             End If
             If Me.currentDevice Is Nothing Then
                 Return appList
             End If
-            Dim dict = currentDevice.InstalledApplications(ApplicationType.ALL, e)
+            Dim dict = currentDevice.InstalledApplications(ApplicationType.ALL, forceRead)
             ' Cleared in place so holders of the same list see the new contents.
             appList.Clear()
             Dim soft_item As Dictionary(Of String, String)

@@ -21,11 +21,11 @@ Partial Public Class PageDownload
     Private Sub StartAnalyse115Url(e As MultiThreadDownloadItem)
 
         isAnalyseFileName = True
-        Dim o As Object, name As String
+        Dim analyseForm As Object, name As String
 
         Try
             Dim src As NetDiskSource = Utility.CheckUrlIsNetDisk(e.ItemInfo.SourceUrl)
-            o = CoreDownloadHelper.Instance(Me.app).Analyse115DownloadUrlForm(src, e, Me.Language, CType(Me.app, Form))
+            analyseForm = CoreDownloadHelper.Instance(Me.app).Analyse115DownloadUrlForm(src, e, Me.Language, CType(Me.app, Form))
             name = String.Empty
 
             ' Reflection picks the first public method on this page whose parameters are exactly
@@ -53,7 +53,7 @@ Partial Public Class PageDownload
                 Exit Sub
 
             End If
-            CoreDownloadHelper.Instance(Me.app).LoadCompleteAsyncAnalyseUrlEvent(o, Me, name)
+            CoreDownloadHelper.Instance(Me.app).LoadCompleteAsyncAnalyseUrlEvent(analyseForm, Me, name)
 
             For i As Integer = dgvTask.Rows.Count - 1 To 0 Step -1
                 Dim curr As MultiThreadDownloadItem = DirectCast(dgvTask.Rows(i).Tag, MultiThreadDownloadItem)
@@ -69,7 +69,7 @@ Partial Public Class PageDownload
             End If
             ' Late-bound call: AnalyseStart is resolved at run time on the returned form object,
             ' so a rename will not show up at compile time.
-            With o
+            With analyseForm
                 .AnalyseStart()
             End With
 

@@ -224,10 +224,10 @@ Partial Public Class PageDownload
 #End Region
 
 #Region ""
-    Private Sub DataTransferThread(ByVal o As Object)
+    Private Sub DataTransferThread(ByVal threadArgs As Object)
         Try
-            Dim info As PackageInfo = DirectCast(o(0), PackageInfo)
-            Dim urlID As String = CStr(o(1))
+            Dim info As PackageInfo = DirectCast(threadArgs(0), PackageInfo)
+            Dim urlID As String = CStr(threadArgs(1))
             HtmlHelper.UploadDownloadSoftInfo(info, urlID)
         Catch exp As Exception
             Messager.MsgBox("Msg_UploadSoftInfo_Failed" & HtmlHelper.GetExceptionMessage(exp))

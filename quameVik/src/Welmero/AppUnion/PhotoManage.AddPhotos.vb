@@ -89,28 +89,28 @@ Partial Public Class PhotoManage
         End If
     End Sub
 
-    Private Sub GetFiles(ByVal o As Object)
-        ' Throws InvalidCastException unless o is a String array.
-        Dim files() As String = CType(o, String())
+    Private Sub GetFiles(ByVal fileArray As Object)
+        ' Throws InvalidCastException unless fileArray is a String array.
+        Dim files() As String = CType(fileArray, String())
         AddingPhoto(files, Nothing, False)
     End Sub
 
     '是否是照片
-    Private Function FilterPhotos(ByVal e() As String) As Boolean
-        Dim b As Boolean
+    Private Function FilterPhotos(ByVal files() As String) As Boolean
+        Dim hasPhoto As Boolean
 
-        b = False
+        hasPhoto = False
 
         If dev.VersionNumber >= 500 Then
-            For Each value As String In e
+            For Each value As String In files
                 If value.ToUpper.EndsWith(".JPG") OrElse value.ToUpper.EndsWith(".JPEG") OrElse value.ToUpper.EndsWith("") Then
-                    b = True
+                    hasPhoto = True
                     Exit For
                 End If
             Next
         End If
 
-        Return b
+        Return hasPhoto
     End Function
 
     Private Sub AddingPhoto(ByVal e() As String, Optional ByVal dicFolders As Generic.Dictionary(Of String, Generic.List(Of String)) = Nothing, Optional ByVal isSuccess As Boolean = False)

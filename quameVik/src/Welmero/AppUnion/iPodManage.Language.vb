@@ -230,14 +230,14 @@ Partial Public Class iPodManage
                 btnEdit.tbIconMouseLeave = My.Resources.icon_edit
                 btnEdit.Visible = True
 
-                Dim o As SharePodLib.Parsers.iTunesDB.Playlist
+                Dim playlist As SharePodLib.Parsers.iTunesDB.Playlist
                 ' This needs a selected tree node. The lookup goes by the node's text, so a node
                 ' whose text matches no playlist gives Nothing and falls to the hidden branch.
-                o = Me.mIPod.Playlists.GetPlaylistByName(CStr(Me.tvwDevice.SelectedNode.Text))
+                playlist = Me.mIPod.Playlists.GetPlaylistByName(CStr(Me.tvwDevice.SelectedNode.Text))
                 ' Only an ordinary user playlist gets the add/remove, lyric, Properties and Edit
                 ' items. The master, podcast, smart and any distinguished-kind playlists hide
                 ' them.
-                If o IsNot Nothing AndAlso Not o.IsMaster AndAlso Not o.IsPodcast AndAlso Not o.IsSmartPlaylist AndAlso o.Kind = DistinguishedKind.None Then
+                If playlist IsNot Nothing AndAlso Not playlist.IsMaster AndAlso Not playlist.IsPodcast AndAlso Not playlist.IsSmartPlaylist AndAlso playlist.Kind = DistinguishedKind.None Then
                     Me.tssl2.Visible = True
                     Me.tsmiAddToPlaylist.Visible = True
                     Me.tsmiRemoveFromPlaylist.Visible = True

@@ -181,11 +181,11 @@ Partial Public Class MainForm
     ''' 显示窗口
     ''' </summary>
     ''' <param name="e"></param>
-    Private Sub ShowMainForm(ByVal e As String)
+    Private Sub ShowMainForm(ByVal url As String)
         Dim oWs As PluginWebSite = CType(Me.GetService(GetType(PluginWebSite)), PluginWebSite)
         If oWs IsNot Nothing Then
             '打开页面
-            oWs.NavigateInTonbutui(e)
+            oWs.NavigateInTonbutui(url)
         End If
 
         If Me.WindowState = FormWindowState.Minimized Then

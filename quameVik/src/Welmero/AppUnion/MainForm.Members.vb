@@ -536,15 +536,15 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub _pluginRadio_PlayStatusChanged(ByVal e As WMPPlayState)
+    Private Sub _pluginRadio_PlayStatusChanged(ByVal playState As WMPPlayState)
         If tbPlayer.tbPlaySource <> PlaySource.Radio Then
             tbPlayer.ChangePlaySource(PlaySource.Radio)
         End If
-        tbPlayer.tbButtonState = If(e = WMPPlayState.wmppsPlaying, PlayStatus.Playing, PlayStatus.Pause)
+        tbPlayer.tbButtonState = If(playState = WMPPlayState.wmppsPlaying, PlayStatus.Playing, PlayStatus.Pause)
     End Sub
 
-    Private Sub _pluginRadio_DownLoadStatusChanged(ByVal e As Boolean)
-        tbPlayer.tbShowDownload = e
+    Private Sub _pluginRadio_DownLoadStatusChanged(ByVal showDownload As Boolean)
+        tbPlayer.tbShowDownload = showDownload
     End Sub
 
     Private Sub _pluginRadio_AlbumImageChanged(ByVal sender As Object, ByVal e As EventArgs)

@@ -369,7 +369,7 @@ Partial Public Class MainForm
 
 #Region "原有的基本属性都需要去掉-逐一上面定义,这里不在扩展,只为传递"
 #Region "通用属性//事件"
-  Private Sub ShowAlbumImage(ByVal e As System.Drawing.Image)
+  Private Sub ShowAlbumImage(ByVal albumImage As System.Drawing.Image)
 
 
   End Sub

@@ -12,10 +12,10 @@ Partial Public Class MainForm
 #Region " Windows 窗体设计器生成的代码 "
 
 #End Region
-    Private Sub OnWMPPlayStateChanged(ByVal e As Welmero.Components.WMPPlayState)
+    Private Sub OnWMPPlayStateChanged(ByVal playState As Welmero.Components.WMPPlayState)
         ' Only the playing state shows the pause button. Paused, stopped, buffering and every
         ' other state show the play button.
-        Select Case e
+        Select Case playState
             Case Welmero.Components.WMPPlayState.wmppsPlaying
                 Me.tbPlayer.tbButtonState = PlayStatus.PauseStatus
                 ' Whenever playback starts, the player's source is marked as InternetUrl.
@@ -26,8 +26,8 @@ Partial Public Class MainForm
                 tbPlayer.tbButtonState = PlayStatus.PlayStatus
         End Select
     End Sub
-    Private Sub EnableCloseButton(ByVal e As Boolean)
-        mEnableCloseButton(tbPlayer, e)
+    Private Sub EnableCloseButton(ByVal canClose As Boolean)
+        mEnableCloseButton(tbPlayer, canClose)
     End Sub
     Private Sub SetUrlPara()
         Dim pagePara As WebPagePara '记录  TextBOX对应的值 

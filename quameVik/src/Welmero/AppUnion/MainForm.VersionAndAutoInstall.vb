@@ -154,12 +154,12 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub CheckNetVersionDataThread(ByVal e As tbVersionInfo)
+    Private Sub CheckNetVersionDataThread(ByVal versionInfo As tbVersionInfo)
         Try
             If My.Computer.Network.IsAvailable = False Then
                 Return
             End If
-            e.SendVersionData()
+            versionInfo.SendVersionData()
         Catch ex As Exception
         End Try
     End Sub
@@ -176,10 +176,10 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub SaveWeatherCity(ByVal e As String)
+    Private Sub SaveWeatherCity(ByVal cityName As String)
         Try
             Dim db As MusicDB = GetDB()
-            db.Insert_DBInfo(DBInfoKey.WeatherCityName, e)
+            db.Insert_DBInfo(DBInfoKey.WeatherCityName, cityName)
         Catch ex As Exception
 
         End Try

@@ -165,10 +165,10 @@ Partial Public Class NoteForm
         End If
     End Sub
 
-    Private Sub SetRichTextEditable(ByVal e As Boolean)
+    Private Sub SetRichTextEditable(ByVal editable As Boolean)
         ' The panel is assigned only when the state actually changes.
-        If Me.pnlBaseBottom.Enabled <> e Then
-            Me.pnlBaseBottom.Enabled = e
+        If Me.pnlBaseBottom.Enabled <> editable Then
+            Me.pnlBaseBottom.Enabled = editable
         End If
     End Sub
 

@@ -126,10 +126,10 @@ Partial Public Class NoteForm
     ''' <summary> 导入指定的备忘类型 </summary>
     ''' <param name="e"> 备忘完整路径 </param>
     ''' <returns> 返回结果是否成功导入 </returns>
-    Private Function DoImportNotes(ByVal e As String()) As Boolean
+    Private Function DoImportNotes(ByVal importFiles As String()) As Boolean
         Notes = Nothing
 
-        For Each file As String In e
+        For Each file As String In importFiles
             Dim content As String = ""
             ' If a file cannot be read, content stays empty and a blank note is still added.
             Try

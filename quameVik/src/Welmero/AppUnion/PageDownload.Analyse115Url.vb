@@ -18,14 +18,14 @@ Partial Public Class PageDownload
     Private Shared isAnalyseFileName As Boolean
 
 
-    Private Sub StartAnalyse115Url(e As MultiThreadDownloadItem)
+    Private Sub StartAnalyse115Url(downloadItem As MultiThreadDownloadItem)
 
         isAnalyseFileName = True
         Dim analyseForm As Object, name As String
 
         Try
-            Dim src As NetDiskSource = Utility.CheckUrlIsNetDisk(e.ItemInfo.SourceUrl)
-            analyseForm = CoreDownloadHelper.Instance(Me.app).Analyse115DownloadUrlForm(src, e, Me.Language, CType(Me.app, Form))
+            Dim src As NetDiskSource = Utility.CheckUrlIsNetDisk(downloadItem.ItemInfo.SourceUrl)
+            analyseForm = CoreDownloadHelper.Instance(Me.app).Analyse115DownloadUrlForm(src, downloadItem, Me.Language, CType(Me.app, Form))
             name = String.Empty
 
             ' Reflection picks the first public method on this page whose parameters are exactly
@@ -48,7 +48,7 @@ Partial Public Class PageDownload
             ' is cleared so queued requests are not held back.
             If Len(name) = 0 Then
 
-                downloader.Start(e)
+                downloader.Start(downloadItem)
                 isAnalyseFileName = False
                 Exit Sub
 
@@ -57,15 +57,15 @@ Partial Public Class PageDownload
 
             For i As Integer = dgvTask.Rows.Count - 1 To 0 Step -1
                 Dim curr As MultiThreadDownloadItem = DirectCast(dgvTask.Rows(i).Tag, MultiThreadDownloadItem)
-                If curr.ItemInfo.TaskID = e.ItemInfo.TaskID Then
+                If curr.ItemInfo.TaskID = downloadItem.ItemInfo.TaskID Then
                     dgvTask.Rows(i).Cells("file").Value = SingleLanguageKeys(Me.Language, "解析文件名中1")
                     Exit For
                 End If
             Next
 
             ' Marks the task as awaiting analysis. The completion handler removes it.
-            If Not Me.taskIDList.Contains(e.ItemInfo.TaskID) Then
-                Me.taskIDList.Add(e.ItemInfo.TaskID)
+            If Not Me.taskIDList.Contains(downloadItem.ItemInfo.TaskID) Then
+                Me.taskIDList.Add(downloadItem.ItemInfo.TaskID)
             End If
             ' Late-bound call: AnalyseStart is resolved at run time on the returned form object,
             ' so a rename will not show up at compile time.
@@ -77,7 +77,7 @@ Partial Public Class PageDownload
 
             CoreFoundation.Common.LogException(ex.ToString())
             ' As without a handler: the item downloads from its original address.
-            downloader.Start(e)
+            downloader.Start(downloadItem)
             isAnalyseFileName = False
 
         End Try

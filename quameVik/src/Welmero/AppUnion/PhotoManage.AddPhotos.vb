@@ -22,7 +22,7 @@ Partial Public Class PhotoManage
 
     Private _isOperation As Boolean
 
-    Private Sub DeletePhoto(ByVal e As tbTreeNode)
+    Private Sub DeletePhoto(ByVal albumNode As tbTreeNode)
         If Not CheckFunction(FunctionKey.DeleteAlbum) Then
             Exit Sub
         End If
@@ -31,7 +31,7 @@ Partial Public Class PhotoManage
         ' AlbumItem tags); below that, _photoDb with ImageAlbum tags. The node's Tag must match
         ' the branch, or the cast fails.
         If dev.VersionNumber >= 500 Then
-            Dim item As AlbumItem = e.Tag
+            Dim item As AlbumItem = albumNode.Tag
             If MessageBox.Show(String.Format(Language.GetString("PHOTO_MANAGE_DELCUSTOMFOLDER_INFO"), item.ToString), Language.GetString("PHOTO_MANAGE_DELCUSTOMFOLDER_TITLE"), MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Cancel Then
                 Exit Sub
             End If
@@ -43,7 +43,7 @@ Partial Public Class PhotoManage
             mSqlitePhotoDB.RemoveFolder(item)
 
         Else
-            Dim album As ImageAlbum = e.Tag
+            Dim album As ImageAlbum = albumNode.Tag
             If MessageBox.Show(String.Format(Language.GetString("PHOTO_MANAGE_DELCUSTOMFOLDER_INFO1"), album.Title), Language.GetString("PHOTO_MANAGE_DELCUSTOMFOLDER_TITLE"), MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Cancel Then
                 Exit Sub
             End If
@@ -55,11 +55,11 @@ Partial Public Class PhotoManage
 
         ' If the deleted node was selected, selection moves to the root so the panel does not keep
         ' showing the removed album.
-        If Me.tvwDevice.SelectedNode Is e Then
-            e.Remove()
+        If Me.tvwDevice.SelectedNode Is albumNode Then
+            albumNode.Remove()
             Me.tvwDevice.SelectedNode = Me._rootNode
         Else
-            e.Remove()
+            albumNode.Remove()
         End If
     End Sub
 
@@ -113,7 +113,7 @@ Partial Public Class PhotoManage
         Return hasPhoto
     End Function
 
-    Private Sub AddingPhoto(ByVal e() As String, Optional ByVal dicFolders As Generic.Dictionary(Of String, Generic.List(Of String)) = Nothing, Optional ByVal isSuccess As Boolean = False)
+    Private Sub AddingPhoto(ByVal photoFiles() As String, Optional ByVal dicFolders As Generic.Dictionary(Of String, Generic.List(Of String)) = Nothing, Optional ByVal isSuccess As Boolean = False)
         ' Re-entry is refused while _isOperation is set.
         If Me._isOperation Then Exit Sub
         Dim folders As List(Of String)
@@ -167,7 +167,7 @@ Partial Public Class PhotoManage
             Dim orderTime As Dictionary(Of String, Date)
             orderTime = New Dictionary(Of String, Date)
             _createAlbum = False
-            count = e.Length
+            count = photoFiles.Length
             ' The order dialog is shown only for several files or for folders. Otherwise the
             ' unshown dialog's default option values are used.
             If isSuccess = False Then
@@ -184,9 +184,9 @@ Partial Public Class PhotoManage
             _orderTime = dlg.rbtnOrderByTime.Checked
             _createAlbum = dlg.cbxCreatePhotoLib.Checked
             dlg.Dispose()
-            If _orderTime AndAlso e.Length > 1 Then
+            If _orderTime AndAlso photoFiles.Length > 1 Then
                 ' Sorting is skipped for a single file, since one file has nothing to order.
-                e = GetPhotoByExifTime(e).ToArray
+                photoFiles = GetPhotoByExifTime(photoFiles).ToArray
             End If
 
             If Not dicFolders Is Nothing Then
@@ -244,11 +244,11 @@ Partial Public Class PhotoManage
                 End If
             End If
 
-            If e.Length > 0 Then
+            If photoFiles.Length > 0 Then
                 If dev.VersionNumber >= 500 Then
-                    AddAlbum2iPodDevice(sizeResults, e, CType(item, AlbumItem), count, _count)
+                    AddAlbum2iPodDevice(sizeResults, photoFiles, CType(item, AlbumItem), count, _count)
                 Else
-                    AddAlbum2iPodDevice(sizeResults, e, CType(item, ImageAlbum), count, _count)
+                    AddAlbum2iPodDevice(sizeResults, photoFiles, CType(item, ImageAlbum), count, _count)
 
                 End If
 
@@ -339,7 +339,7 @@ Partial Public Class PhotoManage
 
     End Sub
 
-    Private Function GetPhotoByExifTime(ByVal e() As String) As List(Of String)
+    Private Function GetPhotoByExifTime(ByVal photoFiles() As String) As List(Of String)
         Dim results As List(Of String)
         Dim dic As Dictionary(Of String, Long)
         Dim reader As ExifReader
@@ -356,7 +356,7 @@ Partial Public Class PhotoManage
         results = New List(Of String)()
         dic = New Dictionary(Of String, Long)()
 
-        For Each item As String In e
+        For Each item As String In photoFiles
             reader = New ExifReader
             Try
             info = reader.Reader(item)
@@ -392,17 +392,17 @@ Partial Public Class PhotoManage
         temp = ""
         ' This exchange sort orders by ascending ticks, earliest first. It swaps entries of the
         ' passed array itself, so the caller's array is reordered too.
-        For i = 0 To e.Length - 2
-            For j = i + 1 To e.Length - 1
-                If dic(e(i)) > dic(e(j)) Then
-                    temp = e(i)
-                    e(i) = e(j)
-                    e(j) = temp
+        For i = 0 To photoFiles.Length - 2
+            For j = i + 1 To photoFiles.Length - 1
+                If dic(photoFiles(i)) > dic(photoFiles(j)) Then
+                    temp = photoFiles(i)
+                    photoFiles(i) = photoFiles(j)
+                    photoFiles(j) = temp
                 End If
             Next
         Next
 
-        For Each value In e
+        For Each value In photoFiles
             results.Add(value)
         Next
 

@@ -75,9 +75,9 @@ Namespace Welmero.AppUnion
         ''' <summary>
         ''' Tag holds the selected album. With no album set, the list is left as it is.
         ''' </summary>
-        Private Sub WatchImageThread(ByVal e As Object)
+        Private Sub WatchImageThread(ByVal listViewArg As Object)
             Try
-                Dim lv As tbListView = CType(e, tbListView)
+                Dim lv As tbListView = CType(listViewArg, tbListView)
                 If lv.Tag Is Nothing Then
                     Exit Sub
                 End If
@@ -110,16 +110,16 @@ Namespace Welmero.AppUnion
             End Try
         End Sub
 
-        Private Sub LoadCameraThumbnails(ByVal e As Object)
+        Private Sub LoadCameraThumbnails(ByVal listViewArg As Object)
             ' All work runs on the UI thread because it reads item bounds and edits the image
             ' list. A call from another thread blocks until the UI thread finishes.
             If Me.InvokeRequired Then
-                Me.Invoke(New Action(Of Object)(AddressOf Me.LoadCameraThumbnails), e)
+                Me.Invoke(New Action(Of Object)(AddressOf Me.LoadCameraThumbnails), listViewArg)
                 Exit Sub
             End If
 
             Try
-                Dim lv As tbListView = CType(e, tbListView)
+                Dim lv As tbListView = CType(listViewArg, tbListView)
                 ' Starting with ScrollBar set makes the first item restart the pass with flag on,
                 ' so loading begins at the first item inside the visible area.
                 lv.ScrollBar = True
@@ -232,13 +232,13 @@ Namespace Welmero.AppUnion
             End Try
         End Sub
 
-        Private Sub LoadVideoThumbnails(ByVal e As Object)
+        Private Sub LoadVideoThumbnails(ByVal listViewArg As Object)
             If Me.InvokeRequired Then
-                Me.Invoke(New Action(Of Object)(AddressOf Me.LoadVideoThumbnails), e)
+                Me.Invoke(New Action(Of Object)(AddressOf Me.LoadVideoThumbnails), listViewArg)
                 Exit Sub
             End If
 
-            Dim lv As tbListView = CType(e, tbListView)
+            Dim lv As tbListView = CType(listViewArg, tbListView)
             lv.ScrollBar = True
             lv.ResponseIndex = lv.ResponseIndex + 1
             Dim oldResponseIndex As Integer = lv.ResponseIndex

@@ -166,14 +166,14 @@ Partial Public Class PhotoManage
     ''' Formats the count into labelFormatString on the UI thread. For example, a format of "{0}
     ''' photos" with 12 gives "12 photos".
     ''' </summary>
-    Private Sub SetItemCount(ByVal lable As Welmero.Components.tbLabel, ByVal e As Integer)
+    Private Sub SetItemCount(ByVal lable As Welmero.Components.tbLabel, ByVal itemCount As Integer)
         If (lable.InvokeRequired) Then
             Dim c = New SetItemCountCallback(AddressOf SetItemCount)
-            lable.Invoke(c, lable, e)
+            lable.Invoke(c, lable, itemCount)
             Return
         End If
 
-        lable.Text = String.Format(labelFormatString, e)
+        lable.Text = String.Format(labelFormatString, itemCount)
     End Sub
 
     ''' <summary>

@@ -110,7 +110,7 @@ Partial Public Class PhotoManage
     End Sub
 #End Region
     '加载图像中的图片
-    Private Function getPicture(ByVal e As String, ByVal item As Object) As Image
+    Private Function getPicture(ByVal phonePath As String, ByVal item As Object) As Image
         '根据路径返回我想要的图片
         Dim bmp As Image = Nothing
         Dim imgpath As String
@@ -120,16 +120,16 @@ Partial Public Class PhotoManage
         bmp = Nothing
         ' The cache is keyed by file name alone, so two device files with the same name share one
         ' cached copy.
-        imgpath = Path.Combine(m_CacheThumbPath, Path.GetFileName(e))
+        imgpath = Path.Combine(m_CacheThumbPath, Path.GetFileName(phonePath))
         If mCurrentSelect = ButtonSelect.PhotoLib Then
             Dim pFolder As String = m_CacheThumbPath & ""
             Folder.CheckFolder(pFolder)
-            imgpath = Path.Combine(pFolder, Path.GetFileName(e))
+            imgpath = Path.Combine(pFolder, Path.GetFileName(phonePath))
         End If
         If mCurrentSelect = ButtonSelect.Wallpaper Then
             ' A cached copy is reused; the device is only contacted when no local file exists.
-            If File.Exists(imgpath) OrElse m_device.DownFromPhoneByAFC(e, imgpath) Then
-                If Path.GetExtension(e).ToUpper = "" Then
+            If File.Exists(imgpath) OrElse m_device.DownFromPhoneByAFC(phonePath, imgpath) Then
+                If Path.GetExtension(phonePath).ToUpper = "" Then
                     bmp = iPhonePNG.ImageFromFile(imgpath)
                 Else
                     bmp = Common.ImageFromFile(imgpath)
@@ -137,16 +137,16 @@ Partial Public Class PhotoManage
             End If
             Return bmp
         End If
-        e = e.Replace("<unreadable>", "")
+        phonePath = phonePath.Replace("<unreadable>", "")
         ' Versions below 500 take the thumbnail from the IPodImage passed in, unless the path is
         ' under /Artwork.
         If mCurrentSelect = ButtonSelect.PhotoLib AndAlso m_device.VersionNumber < 500 Then
             pImage = item
-            If e.StartsWith("/Artwork") Then
-                If Not File.Exists(imgpath) AndAlso Not m_device.DownFromPhoneByAFC(e, imgpath) Then
+            If phonePath.StartsWith("/Artwork") Then
+                If Not File.Exists(imgpath) AndAlso Not m_device.DownFromPhoneByAFC(phonePath, imgpath) Then
                     Return bmp
                 End If
-                If Path.GetExtension(e).ToUpper = ".JPG" Then
+                If Path.GetExtension(phonePath).ToUpper = ".JPG" Then
                     bmp = iPhonePNG.ImageFromFile(imgpath)
                 Else
                     bmp = Common.ImageFromFile(imgpath)
@@ -173,8 +173,8 @@ Partial Public Class PhotoManage
                 imgpath = yPhoto.ItemName
             End If
         End If
-        If File.Exists(imgpath) OrElse m_device.DownFromPhoneByAFC(e, imgpath) Then
-            If Path.GetExtension(e).ToUpper = ".DAT" Then
+        If File.Exists(imgpath) OrElse m_device.DownFromPhoneByAFC(phonePath, imgpath) Then
+            If Path.GetExtension(phonePath).ToUpper = ".DAT" Then
                 bmp = iPhonePNG.ImageFromFile(imgpath)
             Else
                 bmp = Common.ImageFromFile(imgpath)

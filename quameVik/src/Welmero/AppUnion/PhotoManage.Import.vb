@@ -23,9 +23,9 @@ Namespace Welmero.AppUnion
         Private totalWriteLength As Long
         Private pendingUploadFiles As List(Of String)
 
-        Private Sub ThreadUploadFiles(ByVal e As Object)
+        Private Sub ThreadUploadFiles(ByVal uploadFiles As Object)
             Try
-                Dim files As List(Of String) = CType(e, List(Of String))
+                Dim files As List(Of String) = CType(uploadFiles, List(Of String))
                 ' An empty or null list returns before any control is disabled, so nothing has to
                 ' be restored.
                 If files Is Nothing OrElse files.Count = 0 Then Return
@@ -258,7 +258,7 @@ DoExit:
         ''' Extensions are uppercase because ConvertImageFileEx uppercases before comparing. ".JPEG"
         ''' is accepted here but not by the photo variant.
         ''' </summary>
-        Private Sub ConvertImageFileExAryString(ByVal e As Array)
+        Private Sub ConvertImageFileExAryString(ByVal droppedPaths As Array)
             Dim listExtensions As List(Of String) = New List(Of String)()
             listExtensions.Add(".JPG")
             listExtensions.Add(".MP4")
@@ -268,16 +268,16 @@ DoExit:
             listExtensions.Add(".GIF")
             listExtensions.Add(".MOV")
             listExtensions.Add(".M4V")
-            Call ConvertImageFileEx(e, listExtensions)
+            Call ConvertImageFileEx(droppedPaths, listExtensions)
             listExtensions.Clear()
         End Sub
 
-        Private Sub ConvertImageFileExAryPhoto(ByVal e As Array)
+        Private Sub ConvertImageFileExAryPhoto(ByVal droppedPaths As Array)
             Dim listExtensions As List(Of String) = New List(Of String)()
             listExtensions.Add(".PNG")
             listExtensions.Add(".GIF")
             listExtensions.Add(".JPG")
-            Call ConvertImageFileEx(e, listExtensions)
+            Call ConvertImageFileEx(droppedPaths, listExtensions)
             listExtensions.Clear()
         End Sub
 
@@ -285,7 +285,7 @@ DoExit:
         ''' Matching files are taken as they are. Folders are scanned one level deep only, without
         ''' subfolders, and grouped under their folder name.
         ''' </summary>
-        Private Sub ConvertImageFileEx(ByVal e As Array, listExtensions As List(Of String))
+        Private Sub ConvertImageFileEx(ByVal droppedPaths As Array, listExtensions As List(Of String))
 
             If (Not EnableOperation(OperationType.Import)) Then
                 Return
@@ -297,9 +297,9 @@ DoExit:
                 Dim listImportFiles As List(Of String) = New List(Of String)()
                 Dim allListDiretories As New Dictionary(Of String, List(Of String))
                 ' An empty selection does nothing.
-                If e.Length > 0 Then
+                If droppedPaths.Length > 0 Then
 
-                    For Each itemPath As String In e
+                    For Each itemPath As String In droppedPaths
                         ext = Path.GetExtension(itemPath).ToUpper
                         If listExtensions.Contains(ext) Then
                             listImportFiles.Add(itemPath)

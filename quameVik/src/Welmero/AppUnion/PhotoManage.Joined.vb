@@ -18,7 +18,7 @@ Partial Public Class PhotoManage
     Private Delegate Sub tbListView_AddItemsCallback(ByVal listview As ListView, ByRef lst As List(Of ListViewItem))
     Private Delegate Sub BaseLogMessageCallback(ByVal logMsg As String)
     Private Delegate Sub SelectPath(ByVal path As String)
-    Private Delegate Sub SetItemCountCallback(ByVal lable As tbLabel, ByVal e As Integer)
+    Private Delegate Sub SetItemCountCallback(ByVal lable As tbLabel, ByVal itemCount As Integer)
     Private Delegate Sub ClearLargeListCallBack(ByVal listview As ListView)
     Private Delegate Sub MethodInviker(ByVal e As Object)
     Private Delegate Sub WriteDelegate(ByVal e As Object)
@@ -563,12 +563,12 @@ Partial Public Class PhotoManage
     End Sub
 
     ''' <summary>Thumbnails of the camera roll (and its videos): the picture, or the video's thumbnail file, fetched from the phone.</summary>
-    Private Sub AddThumbToListView(ByVal e As Object)
+    Private Sub AddThumbToListView(ByVal listViewArg As Object)
         If Me.InvokeRequired Then
-            Me.Invoke(New MethodInviker(AddressOf AddThumbToListView), e)
+            Me.Invoke(New MethodInviker(AddressOf AddThumbToListView), listViewArg)
             Return
         End If
-        Dim lv As ListView = TryCast(e, ListView)
+        Dim lv As ListView = TryCast(listViewArg, ListView)
         If lv Is Nothing OrElse lv.LargeImageList Is Nothing Then Return
         Dim tblv As tbListView = TryCast(lv, tbListView)
         Dim response As Integer = 0
@@ -627,8 +627,8 @@ Partial Public Class PhotoManage
     End Function
 
     ''' <summary>The pictures of the viewer's list (wallpapers) fetched from the phone as they are shown.</summary>
-    Private Sub DownImageFromPhoneNew(ByVal e As Object)
-        AddThumbToListView(e)
+    Private Sub DownImageFromPhoneNew(ByVal listViewArg As Object)
+        AddThumbToListView(listViewArg)
     End Sub
 
     Private Sub PublishWeiboHandler(ByVal sender As Object, ByVal e As ImageEventArgs)

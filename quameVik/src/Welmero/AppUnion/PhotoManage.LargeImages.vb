@@ -12,16 +12,16 @@ Partial Public Class PhotoManage
     Private bw As BackgroundWorker
 
 #Region "获取缩略图"
-    Private Sub GetLargeImg(ByVal e As Object)
+    Private Sub GetLargeImg(ByVal listViewArg As Object)
         If InvokeRequired Then
-            Invoke(New WriteDelegate(AddressOf GetLargeImg), New Object() {e})
+            Invoke(New WriteDelegate(AddressOf GetLargeImg), New Object() {listViewArg})
         Else
             Dim item As ListViewItem
             Dim XmlFilePath As String
             Dim LocalFilePath As String
             Dim ResultImgae As Image
             Try
-                Dim lview As tbListView = DirectCast(e, tbListView)
+                Dim lview As tbListView = DirectCast(listViewArg, tbListView)
                 ' ScrollBar starts True so the first item check restarts the pass and begins
                 ' loading from the first visible item.
                 lview.ScrollBar = True
@@ -121,12 +121,12 @@ Partial Public Class PhotoManage
     ''' </summary>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub GetLargeThumb(ByVal e As Object)
+    Private Sub GetLargeThumb(ByVal listViewArg As Object)
         If InvokeRequired Then
-            Invoke(New WriteDelegate(AddressOf GetLargeThumb), New Object() {e})
+            Invoke(New WriteDelegate(AddressOf GetLargeThumb), New Object() {listViewArg})
             Return
         End If
-        Dim lview As tbListView = DirectCast(e, tbListView)
+        Dim lview As tbListView = DirectCast(listViewArg, tbListView)
 
         lview.ScrollBar = True
 
@@ -223,31 +223,31 @@ Partial Public Class PhotoManage
     ''' </summary>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub DisplayPic(ByVal e As Object)
+    Private Sub DisplayPic(ByVal listViewArg As Object)
         If InvokeRequired Then
-            Invoke(New WriteDelegate(AddressOf DisplayPic), New Object() {e})
+            Invoke(New WriteDelegate(AddressOf DisplayPic), New Object() {listViewArg})
             Return
         End If
 
         ' Nothing changes when the list already shows CurrentView, so cached image keys stay as
         ' they are.
-        If e.View = mCurrentView Then Return
+        If listViewArg.View = mCurrentView Then Return
 
         Dim LvwItem As ListViewItem
-        e.View = mCurrentView
-        e.BeginUpdate()
+        listViewArg.View = mCurrentView
+        listViewArg.BeginUpdate()
 
-        For Each LvwItem In e.Items
-            If e.View = View.LargeIcon AndAlso e.LargeImageList.Images.ContainsKey(LvwItem.Name) Then
+        For Each LvwItem In listViewArg.Items
+            If listViewArg.View = View.LargeIcon AndAlso listViewArg.LargeImageList.Images.ContainsKey(LvwItem.Name) Then
                 LvwItem.ImageKey = LvwItem.Name
             Else
                 ' Items with no cached thumbnail, and every item outside LargeIcon, get a generic
                 ' icon; folders get a folder icon.
-                LvwItem.ImageKey = GetImgPath(LvwItem.Name, e.View = View.LargeIcon, IIf(LvwItem.Tag = ListViewItemType.Folder, True, False))
+                LvwItem.ImageKey = GetImgPath(LvwItem.Name, listViewArg.View = View.LargeIcon, IIf(LvwItem.Tag = ListViewItemType.Folder, True, False))
             End If
         Next
 
-        e.EndUpdate()
+        listViewArg.EndUpdate()
     End Sub
 
     Private Sub LoadContent()

@@ -57,11 +57,11 @@ Partial Public Class PhotoManage
     ''' Reuses the view's existing image lists rather than creating new ones, so both LargeImageList
     ''' and SmallImageList must already be set.
     ''' </summary>
-    Private Sub LoadPhotoList(ByVal e As Components.tbListView)
+    Private Sub LoadPhotoList(ByVal photoListView As Components.tbListView)
 
         Dim maImgLst As ImageList
 
-        maImgLst = e.LargeImageList
+        maImgLst = photoListView.LargeImageList
         ' Clearing drops every thumbnail added earlier, so items that still point at removed keys
         ' lose their image until it is added again.
         maImgLst.Images.Clear()
@@ -69,7 +69,7 @@ Partial Public Class PhotoManage
         maImgLst.Images.Add("loading", My.Resources.ResourceManager.GetObject("loading72"))
         maImgLst.Images.Add("default", My.Resources.ResourceManager.GetObject(""))
 
-        maImgLst = e.SmallImageList
+        maImgLst = photoListView.SmallImageList
         maImgLst.Images.Clear()
         maImgLst.Images.Add("default", My.Resources.ResourceManager.GetObject(""))
         maImgLst.Images.Add("", My.Resources.ResourceManager.GetObject(""))

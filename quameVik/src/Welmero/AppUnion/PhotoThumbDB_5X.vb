@@ -907,16 +907,16 @@ Namespace Welmero.AppUnion
         ''' Only the photo-addition, album-ID and item-ID maxima are stored back. The thumbnail,
         ''' folder-number and album-order counters are not written here.
         ''' </summary>
-        Private Sub RecordMaxIndexValue(ByVal e As StringBuilder)
+        Private Sub RecordMaxIndexValue(ByVal sqlBuilder As StringBuilder)
             Dim strSQL As String
 
             strSQL = ResourceStrings.fuRqFVSDO(19718)
 
-            e.AppendLine(String.Format(strSQL, Me.MAXADD_PHOTO, pNameENT.SortedItemEntity.ToString()))
+            sqlBuilder.AppendLine(String.Format(strSQL, Me.MAXADD_PHOTO, pNameENT.SortedItemEntity.ToString()))
 
-            e.AppendLine(String.Format(strSQL, Me.MAXID_BASE, pNameENT.SimpleAlbumItemID.ToString()))
+            sqlBuilder.AppendLine(String.Format(strSQL, Me.MAXID_BASE, pNameENT.SimpleAlbumItemID.ToString()))
 
-            e.AppendLine(String.Format(strSQL, Me.MAXID_ITEM, pNameENT.PHOTO.ToString()))
+            sqlBuilder.AppendLine(String.Format(strSQL, Me.MAXID_ITEM, pNameENT.PHOTO.ToString()))
         End Sub
 
         Private Sub ReopenConnection()

@@ -123,8 +123,8 @@ Public Partial Class iPhoneIntelligenceBackupForm
         End Select
     End Sub
 
-    Private Sub ChangeView(ByVal e As ViewStyle)
-        Select Case e
+    Private Sub ChangeView(ByVal newStyle As ViewStyle)
+        Select Case newStyle
             Case ViewStyle.CheckDone
                 pnlProgress.Visible = False
                 pnlCheckResult.Visible = True
@@ -143,7 +143,7 @@ Public Partial Class iPhoneIntelligenceBackupForm
                 lblMsg.Text = ""
         End Select
         ' Clicks are dispatched on this state. Clicks while Checking do nothing.
-        ViewState = e
+        ViewState = newStyle
     End Sub
 End Class
 End Namespace

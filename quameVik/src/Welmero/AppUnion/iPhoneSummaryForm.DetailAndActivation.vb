@@ -233,12 +233,12 @@ Partial Public Class iPhoneSummaryForm
         activationDateThread.Start(blnQueryOnline)
 
     End Sub
-    Private Sub GetActivationDateThreadFun(ByVal e As Object)
+    Private Sub GetActivationDateThreadFun(ByVal queryOnline As Object)
         Try
             Dim firstUseDate As String = ""
             Dim serviceExpireDate As String = ""
 
-            Dim flag As Boolean = CBool(e)
+            Dim flag As Boolean = CBool(queryOnline)
 
             ' True forces a fresh query. False first tries the sales info stored under
             ' UniqueDeviceID and queries only when none is stored.

@@ -226,13 +226,13 @@ Partial Public Class iPhoneSummaryForm
         End If
     End Sub
 
-    Private Sub SetScreenShotShow(ByVal e As Boolean)
+    Private Sub SetScreenShotShow(ByVal screenshotVisible As Boolean)
         ' Marshals the call to the UI thread, because ShowScreenshot calls this from the capture
         ' thread.
         If Me.InvokeRequired Then
-            Me.Invoke(New SetScreenShotShowHandler(AddressOf SetScreenShotShow), New Object() {e})
+            Me.Invoke(New SetScreenShotShowHandler(AddressOf SetScreenShotShow), New Object() {screenshotVisible})
         ElseIf screenshotForm IsNot Nothing Then
-            screenshotForm.lblMessage.Visible = e
+            screenshotForm.lblMessage.Visible = screenshotVisible
             If (iPhone.ProductType.ToLower.StartsWith("product_16") OrElse iPhone.ProductType.ToLower.Contains("product_17")) AndAlso IniSettingCommon.GetScreenshotShell() Then
                 screenshotForm.lblMessage.Width = 114
             Else

@@ -61,10 +61,10 @@ Partial Public Class iPhoneUnInstallForm
     ''' Returns True with LastIndex set to the first row whose app key matches; when nothing
     ''' matches, LastIndex keeps the caller's value.
     ''' </summary>
-    Private Function GetCount(ByVal e As PackageInfo, ByRef LastIndex As Integer) As Boolean
+    Private Function GetCount(ByVal package As PackageInfo, ByRef LastIndex As Integer) As Boolean
         Dim Find As Boolean = False
         For Each row As DataGridViewRow In _downloadGrid.Rows
-            If (getAppKey(e) = getAppKey(DirectCast(row.Cells(NameColumn.Name).Tag, FileSharingPackageInfo))) Then
+            If (getAppKey(package) = getAppKey(DirectCast(row.Cells(NameColumn.Name).Tag, FileSharingPackageInfo))) Then
                 Find = True
                 LastIndex = row.Index
                 Exit For
@@ -77,9 +77,9 @@ Partial Public Class iPhoneUnInstallForm
     ''' Although row is optional, every state reads cells from it, so callers must pass the row that
     ''' owns cell. States not listed leave the cells unchanged.
     ''' </summary>
-    Private Sub SetCellBackup(ByVal e As BackupCellState, ByVal cell As tbDataGridViewButtonCell, Optional ByVal row As DataGridViewRow = Nothing, Optional ByVal Message As String = "")
+    Private Sub SetCellBackup(ByVal cellState As BackupCellState, ByVal cell As tbDataGridViewButtonCell, Optional ByVal row As DataGridViewRow = Nothing, Optional ByVal Message As String = "")
 
-        Select Case e
+        Select Case cellState
             Case BackupCellState.Waiting
                 cell.Value = Language.GetString("Welmero.Backup.AppBackUp.BackupSunwait1")
                 cell.Enabled = False
@@ -197,32 +197,32 @@ Partial Public Class iPhoneUnInstallForm
         End If
     End Sub
 
-    Private Function VuAppInfoWithAppInfo(ByVal e As PackageInfo) As FileSharingPackageInfo
+    Private Function VuAppInfoWithAppInfo(ByVal package As PackageInfo) As FileSharingPackageInfo
 
         Dim copackageinfo As FileSharingPackageInfo
         Dim newpackageinfo As FileSharingPackageInfo
         copackageinfo = New FileSharingPackageInfo
         newpackageinfo = copackageinfo
-        newpackageinfo.Name = e.Name
-        ' Version comes from getPrevsionVesrion rather than a direct copy of e.Version.
-        newpackageinfo.Version = getPrevsionVesrion(e)
-        newpackageinfo.Identifier = e.Identifier
-        newpackageinfo.PackagePath = e.PackagePath
-        newpackageinfo.AppIconUrl = e.AppIconUrl
-        newpackageinfo.AppleId = e.AppleId
-        newpackageinfo.ArtistName = e.ArtistName
-        newpackageinfo.ArtistId = e.ArtistId
-        newpackageinfo.Genre = e.Genre
-        newpackageinfo.GenreId = e.GenreId
-        newpackageinfo.DisplayName = e.DisplayName
-        newpackageinfo.Price = e.Price
-        newpackageinfo.FileSize = e.FileSize
-        newpackageinfo.MinimumOSVersion = e.MinimumOSVersion
-        newpackageinfo.PackageType = e.PackageType
-        newpackageinfo.PinyinSort = e.PinyinSort
-        newpackageinfo.UIDeviceFamily = e.UIDeviceFamily
-        newpackageinfo.ShortVersion = e.ShortVersion
-        newpackageinfo.ItemId = e.ItemId
+        newpackageinfo.Name = package.Name
+        ' Version comes from getPrevsionVesrion rather than a direct copy of package.Version.
+        newpackageinfo.Version = getPrevsionVesrion(package)
+        newpackageinfo.Identifier = package.Identifier
+        newpackageinfo.PackagePath = package.PackagePath
+        newpackageinfo.AppIconUrl = package.AppIconUrl
+        newpackageinfo.AppleId = package.AppleId
+        newpackageinfo.ArtistName = package.ArtistName
+        newpackageinfo.ArtistId = package.ArtistId
+        newpackageinfo.Genre = package.Genre
+        newpackageinfo.GenreId = package.GenreId
+        newpackageinfo.DisplayName = package.DisplayName
+        newpackageinfo.Price = package.Price
+        newpackageinfo.FileSize = package.FileSize
+        newpackageinfo.MinimumOSVersion = package.MinimumOSVersion
+        newpackageinfo.PackageType = package.PackageType
+        newpackageinfo.PinyinSort = package.PinyinSort
+        newpackageinfo.UIDeviceFamily = package.UIDeviceFamily
+        newpackageinfo.ShortVersion = package.ShortVersion
+        newpackageinfo.ItemId = package.ItemId
         ' This clears only the local alias; copackageinfo still refers to the same object, so the
         ' returned instance keeps every field set above.
         newpackageinfo = Nothing

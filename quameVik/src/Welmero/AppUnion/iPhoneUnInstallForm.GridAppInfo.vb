@@ -231,8 +231,8 @@ Namespace Welmero.AppUnion
             End Try
         End Sub
 
-        Private Delegate Sub DelegateSetRowAppIcon(ByVal e As Components.tbDataGridViewRow)
-        Private Sub SetRowAppIcon(ByVal e As Components.tbDataGridViewRow)
+        Private Delegate Sub DelegateSetRowAppIcon(ByVal appRow As Components.tbDataGridViewRow)
+        Private Sub SetRowAppIcon(ByVal appRow As Components.tbDataGridViewRow)
             While Me.IsHandleCreated = False
                 If Me.IsDisposed Then Return
                 Utility.WaitSeconds(0.05)
@@ -240,13 +240,13 @@ Namespace Welmero.AppUnion
 
             Try
                 If Me.InvokeRequired = True Then
-                    Me.Invoke(New DelegateSetRowAppIcon(AddressOf SetRowAppIcon), e)
+                    Me.Invoke(New DelegateSetRowAppIcon(AddressOf SetRowAppIcon), appRow)
                 Else
-                    Dim i As FileSharingPackageInfo = e.Cells(&H2C3CA).Tag
+                    Dim i As FileSharingPackageInfo = appRow.Cells(&H2C3CA).Tag
                     Dim icon As Image = i.AppIcon
 
                     If icon Is Nothing = False Then
-                        e.Cells(&H2C42C).Value = icon
+                        appRow.Cells(&H2C42C).Value = icon
                     End If
                 End If
             Catch ex As Exception

@@ -351,9 +351,9 @@ Partial Public Class iPhoneUnInstallForm
 
     End Sub
 
-    Private Sub ThreadMethod(ByVal e As Object)
+    Private Sub ThreadMethod(ByVal backupArgs As Object)
 
-        RaiseEvent UpdateStatusEvent(Me, CType(e, IntelligenceBackupEventArgs))
+        RaiseEvent UpdateStatusEvent(Me, CType(backupArgs, IntelligenceBackupEventArgs))
 
     End Sub
 

@@ -111,7 +111,7 @@ Partial Public Class iPhoneUnInstallForm
         End Try
     End Sub
 
-    Private Sub uninstallApp(ByVal e As Boolean)
+    Private Sub uninstallApp(ByVal showImageArg As Boolean)
         ' Cancel any load still running first: ThCanel makes the row loops in loadApp stop at
         ' their next check, and the Abort ends the thread.
         If Me.loadAppThread IsNot Nothing AndAlso Me.loadAppThread.ThreadState <> Threading.ThreadState.Stopped Then
@@ -127,20 +127,20 @@ Partial Public Class iPhoneUnInstallForm
             End If
         End If
 
-        ' e is passed to Start and read back in loadApp as showImage.
+        ' showImageArg is passed to Start and read back in loadApp as showImage.
         Me.loadAppThread = New Thread(AddressOf loadApp)
         ' A background thread does not keep the process alive after the forms close.
         Me.loadAppThread.IsBackground = True
-        Me.loadAppThread.Start(e)
+        Me.loadAppThread.Start(showImageArg)
     End Sub
 
 #Region "加载 app"
-    Private Sub loadApp(ByVal e As Object)
+    Private Sub loadApp(ByVal showImageArg As Object)
         Dim applications As Dictionary(Of String, FileSharingPackageInfo)  'app uid->app
         Dim showImage As Boolean
         Try
-            ' e is the Boolean given to Thread.Start in uninstallApp.
-            showImage = CBool(e)
+            ' showImageArg is the Boolean given to Thread.Start in uninstallApp.
+            showImage = CBool(showImageArg)
             '初始化数据
             Me.CheckReg = False
             ' Cleared on the new load thread, so a cancel requested before this point is lost.

@@ -94,24 +94,24 @@ Partial Public Class iPhoneUnInstallForm
         End Try
     End Sub
 
-    Private Sub DeleteApp(ByVal e As DataGridViewRow)
+    Private Sub DeleteApp(ByVal gridRow As DataGridViewRow)
         ' Rows can be removed from a non-UI thread, so the call is marshalled. The Contains check
         ' makes removing an already-removed row a no-op.
         If m_dataGridView.InvokeRequired Then
-            m_dataGridView.Invoke(New DeleteApp_pk(AddressOf DeleteApp), e)
+            m_dataGridView.Invoke(New DeleteApp_pk(AddressOf DeleteApp), gridRow)
         Else
-            If m_dataGridView.Rows.Contains(e) Then
-                m_dataGridView.Rows.Remove(e)
+            If m_dataGridView.Rows.Contains(gridRow) Then
+                m_dataGridView.Rows.Remove(gridRow)
             End If
         End If
     End Sub
 #End Region
 
-    Private Sub UnInstall(ByVal e As DataGridViewRow)
+    Private Sub UnInstall(ByVal gridRow As DataGridViewRow)
         Dim deleteList As New List(Of DataGridViewRow)
-        If CanUnInstallRow(e) = False Then Exit Sub
+        If CanUnInstallRow(gridRow) = False Then Exit Sub
 
-        Dim info As FileSharingPackageInfo = e.Cells(COLUMN_APPDATA).Tag
+        Dim info As FileSharingPackageInfo = gridRow.Cells(COLUMN_APPDATA).Tag
         ' The backup options form is created once and reused, so its checkbox states persist
         ' between calls.
         If m_iPhoneSoftAdvanceBackupForm Is Nothing Then
@@ -122,7 +122,7 @@ Partial Public Class iPhoneUnInstallForm
             If .ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
         End With
 
-        Dim package As PackageInfo = e.Cells(COLUMN_APPDATA).Tag
+        Dim package As PackageInfo = gridRow.Cells(COLUMN_APPDATA).Tag
         Dim backupPath As String = CheckBackupPath(CStr(quameVik.iPhoneDeviceHelper.GetBackupFileName(package, m_iPhoneSoftAdvanceBackupForm.ckbBackAllRecord.Checked)), False)
 
         ' An empty path means no backup location was accepted, so nothing is queued.
@@ -140,10 +140,10 @@ Partial Public Class iPhoneUnInstallForm
 
         ' The dialog choices are copied into the row now, because the worker reads them later from
         ' the row rather than the dialog.
-        e.Cells(COLUMN_UIOBJECT).Tag = New BackupSettings(backupPath, False, m_iPhoneSoftAdvanceBackupForm.ckbBackAllRecord.Checked, m_iPhoneSoftAdvanceBackupForm.ckbRemoveAfterBackup.Checked, False)
-        e.Cells(COLUMN_PACKAGEINFO).Tag = package
+        gridRow.Cells(COLUMN_UIOBJECT).Tag = New BackupSettings(backupPath, False, m_iPhoneSoftAdvanceBackupForm.ckbBackAllRecord.Checked, m_iPhoneSoftAdvanceBackupForm.ckbRemoveAfterBackup.Checked, False)
+        gridRow.Cells(COLUMN_PACKAGEINFO).Tag = package
 
-        deleteList.Add(e)
+        deleteList.Add(gridRow)
         UnInstall(deleteList)
     End Sub
 

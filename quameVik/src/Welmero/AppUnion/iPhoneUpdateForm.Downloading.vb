@@ -172,25 +172,25 @@ Partial Public Class iPhoneUpdateForm
         iconImage = Nothing
     End Sub
 #Region "MultiDownLoad"
-    Private Sub DownloadQueueStarted(ByVal e As MultiThreadDownloadItem)
+    Private Sub DownloadQueueStarted(ByVal downloadItem As MultiThreadDownloadItem)
         ' Items without an identifier have no grid row to update.
-        If (String.IsNullOrEmpty(e.ItemInfo.Identifier)) Then
+        If (String.IsNullOrEmpty(downloadItem.ItemInfo.Identifier)) Then
             Return
         End If
-        Me.SetDownloadStatus(Status.Waiting, Me.FindDataGridRowDownloadItem(e.ItemInfo.Identifier), Nothing)
+        Me.SetDownloadStatus(Status.Waiting, Me.FindDataGridRowDownloadItem(downloadItem.ItemInfo.Identifier), Nothing)
     End Sub
-    Private Sub DownloadItemWaiting(ByVal e As MultiThreadDownloadItem)
-        If (String.IsNullOrEmpty(e.ItemInfo.Identifier)) Then
+    Private Sub DownloadItemWaiting(ByVal downloadItem As MultiThreadDownloadItem)
+        If (String.IsNullOrEmpty(downloadItem.ItemInfo.Identifier)) Then
             Return
         End If
-        Me.SetDownloadStatus(Status.Waiting, Me.FindDataGridRowDownloadItem(e.ItemInfo.Identifier), Nothing)
+        Me.SetDownloadStatus(Status.Waiting, Me.FindDataGridRowDownloadItem(downloadItem.ItemInfo.Identifier), Nothing)
     End Sub
-    Private Sub DownLoadStart(ByVal e As MultiThreadDownloadItem)
-        If (String.IsNullOrEmpty(e.ItemInfo.Identifier)) Then
+    Private Sub DownLoadStart(ByVal downloadItem As MultiThreadDownloadItem)
+        If (String.IsNullOrEmpty(downloadItem.ItemInfo.Identifier)) Then
             Return
         End If
 
-        Me.SetDownloadStatus(Status.Downloading, Me.FindDataGridRowDownloadItem(e.ItemInfo.Identifier), Nothing)
+        Me.SetDownloadStatus(Status.Downloading, Me.FindDataGridRowDownloadItem(downloadItem.ItemInfo.Identifier), Nothing)
     End Sub
     Private Sub m_Downloads_DownloadProgressChanged(ByVal sender As Object, ByVal e As MultiThreadDownloadEventArgs)
         If (Me.m_dgv.InvokeRequired) Then
@@ -227,10 +227,10 @@ Partial Public Class iPhoneUpdateForm
         Me.AfterDownloadItem(downloadItem, e.Cancel)
     End Sub
 
-    Private Sub DownLoadLast(ByVal e As MultiThreadDownloadItem)
+    Private Sub DownLoadLast(ByVal downloadItem As MultiThreadDownloadItem)
 
         ' The last item is always finished as not cancelled.
-        Me.AfterDownloadItem(e, False)
+        Me.AfterDownloadItem(downloadItem, False)
 
     End Sub
 #End Region

@@ -193,8 +193,8 @@ Partial Public Class iPhoneUpdateForm
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub _InstallResultButtoncellhander(ByVal e As DataGridViewRow)
-        Dim _datarow As UpdateAppData.RowData = getDataRowCorresponRow(CType(e, tbDataGridViewRow))
+    Private Sub _InstallResultButtoncellhander(ByVal gridRow As DataGridViewRow)
+        Dim _datarow As UpdateAppData.RowData = getDataRowCorresponRow(CType(gridRow, tbDataGridViewRow))
         If _datarow.UpdateParas Is Nothing Then
             Exit Sub
         End If
@@ -207,10 +207,10 @@ Partial Public Class iPhoneUpdateForm
         ' A single update source starts the download alert directly. Two or more sources open a
         ' menu to choose from.
         If _datarow.UpdateParas.Count = 1 Then
-            SetDownLoadAlert(_datarow.UpdateParas(0), CType(e.Cells(tbPicCol.Name).Value, Image), e, _datarow.AppInfo)
+            SetDownLoadAlert(_datarow.UpdateParas(0), CType(gridRow.Cells(tbPicCol.Name).Value, Image), gridRow, _datarow.AppInfo)
             Exit Sub
         End If
-        e.Cells(tbInstallResultCol.Name).Value = Language.GetString("modifyInstallPath")
+        gridRow.Cells(tbInstallResultCol.Name).Value = Language.GetString("modifyInstallPath")
         If ReplaceinstallContextMenu Is Nothing Then
             ReplaceinstallContextMenu = New ContextMenuStrip
         End If
@@ -234,8 +234,8 @@ Partial Public Class iPhoneUpdateForm
         Next
         _listString.Clear()
         _listString = Nothing
-        ReplaceinstallContextMenu.Show(GetRowMenuLocation(e))
-        e.Cells(tbInstallResultCol.Name).Value = Language.GetString("modifyInstallPath")
+        ReplaceinstallContextMenu.Show(GetRowMenuLocation(gridRow))
+        gridRow.Cells(tbInstallResultCol.Name).Value = Language.GetString("modifyInstallPath")
     End Sub
 #End Region
     Public Sub menuItem_Click(ByVal sender As Object, ByVal e As EventArgs)

@@ -64,13 +64,13 @@ Partial Public Class iPhoneUpdateForm
         End If
     End Sub
 
-    Private Sub DownloadItemDeletedEvent(ByVal e As CoreFoundation.MultiThreadDownloadItem)
+    Private Sub DownloadItemDeletedEvent(ByVal downloadItem As CoreFoundation.MultiThreadDownloadItem)
         ' A delete notice is ignored while the database still holds an item with this identifier,
         ' so a re-added download keeps its status.
-        If CoreFoundation.MultiThreadDownloadDB.GetInstance.IsExists(e.ItemInfo.Identifier) Then
+        If CoreFoundation.MultiThreadDownloadDB.GetInstance.IsExists(downloadItem.ItemInfo.Identifier) Then
             Exit Sub
         End If
-        Me.ChangeStatus(Status.DownloadDeleted, Me.GetRow(e.ItemInfo.Version), Nothing)
+        Me.ChangeStatus(Status.DownloadDeleted, Me.GetRow(downloadItem.ItemInfo.Version), Nothing)
     End Sub
 
     ''' <summary>
@@ -201,7 +201,7 @@ Partial Public Class iPhoneUpdateForm
 
     End Sub
 
-    Private Sub UploadDownloadUrlLog(ByVal e As String)
+    Private Sub UploadDownloadUrlLog(ByVal logText As String)
         Try
             If My.Computer.Network.IsAvailable = False Then Exit Sub
             ' Only one upload runs at a time. A log line that arrives while a thread is still
@@ -210,15 +210,15 @@ Partial Public Class iPhoneUpdateForm
                 Me.mythread = New Threading.Thread(AddressOf Me.UploadLogThread)
                 ' Background thread, so a pending upload never keeps the process alive on exit.
                 Me.mythread.IsBackground = True
-                Me.mythread.Start(e)
+                Me.mythread.Start(logText)
             End If
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub UploadLogThread(ByVal e As Object)
+    Private Sub UploadLogThread(ByVal logText As Object)
         Try
-            CoreFoundation.HtmlHelper.UploadLog(CoreFoundation.Common.GetMacAddress, CoreFoundation.Common.GetSoftVersion, CoreFoundation.Common.GetChannel, CoreFoundation.HtmlHelper.ErrorType.DownloadUrl, CStr(e), "")
+            CoreFoundation.HtmlHelper.UploadLog(CoreFoundation.Common.GetMacAddress, CoreFoundation.Common.GetSoftVersion, CoreFoundation.Common.GetChannel, CoreFoundation.HtmlHelper.ErrorType.DownloadUrl, CStr(logText), "")
         Catch ex As Exception
         End Try
     End Sub
@@ -271,16 +271,16 @@ Partial Public Class iPhoneUpdateForm
     ''' The back button takes the refresh button's place. Only one of the two is visible at a time,
     ''' and lblInfo hides along with refresh.
     ''' </summary>
-    Private Sub SetInfoVisible(ByVal e As Boolean)
-        If e = True Then
+    Private Sub SetInfoVisible(ByVal showInfo As Boolean)
+        If showInfo = True Then
             If Me.pnlInfo.Location <> Me.btnRefresh.Location Then
                 Me.btnBack.Location = Me.btnRefresh.Location
             End If
         End If
-        Me.pnlInfo.Visible = e
-        Me.btnBack.Visible = e
-        Me.btnRefresh.Visible = Not e
-        Me.lblInfo.Visible = Not e
+        Me.pnlInfo.Visible = showInfo
+        Me.btnBack.Visible = showInfo
+        Me.btnRefresh.Visible = Not showInfo
+        Me.lblInfo.Visible = Not showInfo
     End Sub
 
 #End Region

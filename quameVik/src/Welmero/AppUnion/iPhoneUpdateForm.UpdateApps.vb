@@ -122,13 +122,13 @@ Namespace Welmero.AppUnion
             progressCell.tbInstallFailedText = ""
         End Sub
 
-        Private Function GetTipLocation(ByVal e As DataGridViewRow) As Point
+        Private Function GetTipLocation(ByVal gridRow As DataGridViewRow) As Point
             Dim op As Point
             Dim gridLocation As Point
             Dim rect As Rectangle
 
             gridLocation = dgvUpdate.Location
-            rect = dgvUpdate.GetCellDisplayRectangle(dgvUpdate.Columns("colStatus").Index, e.Index, False)
+            rect = dgvUpdate.GetCellDisplayRectangle(dgvUpdate.Columns("colStatus").Index, gridRow.Index, False)
             ' The / gives a Double, which is rounded back to an Integer. With a cell 30 high the
             ' tip sits 7 right and 22 down (20 + 2). With 25 high it is 16.67 + 2, which rounds to
             ' 19.
@@ -143,9 +143,9 @@ Namespace Welmero.AppUnion
 
 
         ''' <summary>
-        ''' An empty e updates every group; otherwise only rows whose GroupText equals e.
+        ''' An empty groupText updates every group; otherwise only rows whose GroupText equals groupText.
         ''' </summary>
-        Private Sub UpdateGroup(Optional ByVal e As String = "")
+        Private Sub UpdateGroup(Optional ByVal groupText As String = "")
             Dim item As AppUpdateData.AppUpdateItem
             Dim row As tbDataGridViewRow
 
@@ -161,7 +161,7 @@ Namespace Welmero.AppUnion
                     If Not UpdateButton.Enabled Then
                         ' Disabled rows are counted only inside the target group, so the prompt
                         ' can leave them out of the skipped count.
-                        If e.Length = 0 OrElse String.Compare(e, row.GroupText) = 0 Then
+                        If groupText.Length = 0 OrElse String.Compare(groupText, row.GroupText) = 0 Then
                             disabledCount += 1
                         End If
                         Continue For
@@ -171,7 +171,7 @@ Namespace Welmero.AppUnion
                         Continue For
                     End If
 
-                    If e.Length > 0 AndAlso String.Compare(e, row.GroupText) <> 0 Then
+                    If groupText.Length > 0 AndAlso String.Compare(groupText, row.GroupText) <> 0 Then
                         Continue For
                     End If
                     If item.GetParas()(0).IsLocal Then
@@ -191,8 +191,8 @@ Namespace Welmero.AppUnion
 
                 Dim existRowsCount = updateItems.Count
 
-                If e.Length > 0 Then
-                    existRowsCount = dgvUpdate.DictGroupKeys(e).Rows.Count
+                If groupText.Length > 0 Then
+                    existRowsCount = dgvUpdate.DictGroupKeys(groupText).Rows.Count
                 End If
 
                 ' Example: a group of 10 rows with 6 updatable and 2 disabled reports 6 to update
@@ -240,33 +240,33 @@ Namespace Welmero.AppUnion
             UpdateGroup(row.GroupText)
         End Sub
 
-        Private Function GetUpdateItemByRow(ByVal e As tbDataGridViewRow) As AppUpdateData.AppUpdateItem
+        Private Function GetUpdateItemByRow(ByVal gridRow As tbDataGridViewRow) As AppUpdateData.AppUpdateItem
             ' Gives an empty item instead of Nothing, so callers can call GetParas or GetRow
             ' without a null check.
-            If e.DataGridView Is Nothing OrElse e.Cells("IdentifierEx") Is Nothing Then
+            If gridRow.DataGridView Is Nothing OrElse gridRow.Cells("IdentifierEx") Is Nothing Then
                 Return New AppUpdateData.AppUpdateItem
             End If
-            Return GetUpdateItem(CStr(e.Cells("IdentifierEx").Value))
+            Return GetUpdateItem(CStr(gridRow.Cells("IdentifierEx").Value))
         End Function
 
-        Private Function GetUpdateItem(ByVal e As String) As AppUpdateData.AppUpdateItem
-            If Not updateItems.ContainsKey(e) Then
+        Private Function GetUpdateItem(ByVal identifier As String) As AppUpdateData.AppUpdateItem
+            If Not updateItems.ContainsKey(identifier) Then
                 Return New AppUpdateData.AppUpdateItem()
             End If
-            Return updateItems(e)
+            Return updateItems(identifier)
         End Function
 
 
-        Private Function GetRowByIdentifier(ByVal e As String) As DataGridViewRow
+        Private Function GetRowByIdentifier(ByVal identifier As String) As DataGridViewRow
             Dim item As AppUpdateData.AppUpdateItem
             Dim row As DataGridViewRow = Nothing
             Dim mappedIdentifier As String
 
-            item = GetUpdateItem(e)
+            item = GetUpdateItem(identifier)
             ' An identifier with no paras of its own may be stored under another key in
             ' identifierMap.
-            If item.GetParas().Count = 0 AndAlso identifierMap.ContainsKey(e) Then
-                mappedIdentifier = identifierMap(e)
+            If item.GetParas().Count = 0 AndAlso identifierMap.ContainsKey(identifier) Then
+                mappedIdentifier = identifierMap(identifier)
                 item = GetUpdateItem(mappedIdentifier)
             End If
 

@@ -6,12 +6,12 @@ Imports Welmero.Device
 Namespace Welmero.AppUnion
 Partial Public Class iPodManage : Inherits tbBaseGuiForm
     ''' <summary>
-    ''' Rebuilds the whole device tree; e is passed to GetIPod only on first load, and later calls
+    ''' Rebuilds the whole device tree; refreshIPod is passed to GetIPod only on first load, and later calls
     ''' refresh the existing object instead.
     ''' </summary>
-    Private Sub tvwDeviceInitNode(ByVal e As Boolean)
+    Private Sub tvwDeviceInitNode(ByVal refreshIPod As Boolean)
         If Me.mIPod Is Nothing Then
-            Me.mIPod = Me.mDevice.GetIPod(e)
+            Me.mIPod = Me.mDevice.GetIPod(refreshIPod)
         Else
             Me.mIPod.Refresh()
         End If

@@ -121,9 +121,9 @@ Namespace Welmero.AppUnion
         ''' Runs on the worker thread. The target node and media type are read when it runs, not
         ''' when the files were dropped. Errors are shown with Alert so they do not end the process.
         ''' </summary>
-        Private Sub AddNewFiles(e As Object)
+        Private Sub AddNewFiles(fileArray As Object)
             Try
-                Dim fileList As String() = DirectCast(e, String())
+                Dim fileList As String() = DirectCast(fileArray, String())
                 AddMedia(fileList, tvwDevice.SelectedNode, Me.mMediaType)
             Catch ex As Exception
                 Echo(ex.ToString())
@@ -134,9 +134,9 @@ Namespace Welmero.AppUnion
         ''' <summary>
         ''' The row's Tag must hold an iTunesDB.Track.
         ''' </summary>
-        Private Sub UpdateInfomation(e As DataGridViewRow)
+        Private Sub UpdateInfomation(gridRow As DataGridViewRow)
             Dim t As iTunesDB.Track
-            t = e.Tag
+            t = gridRow.Tag
 
             lblFilePath.Text = t.Details
 

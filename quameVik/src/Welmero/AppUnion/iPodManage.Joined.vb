@@ -22,7 +22,7 @@ Partial Public Class iPodManage
     Friend WithEvents tsmiReload As System.Windows.Forms.ToolStripMenuItem
 
     ' The pieces' callbacks for work handed back to the window's thread.
-    Private Delegate Sub AddItemsToListViewHandler(ByVal e As ListView, ByVal itemList As List(Of ListViewItem), ByVal isReDown As Boolean)
+    Private Delegate Sub AddItemsToListViewHandler(ByVal targetListView As ListView, ByVal itemList As List(Of ListViewItem), ByVal isReDown As Boolean)
     Private Delegate Sub SetMessagesHandler(ByVal text As String)
     Private Delegate Sub ChangePartHandler(ByVal isSyncing As Boolean)
     Private Delegate Sub ShowOperateProgressHandler(ByVal file As String, ByVal current As Long, ByVal total As Long, ByVal [option] As ProgressAction)

@@ -91,11 +91,11 @@ Partial Public Class iPodManage
     ''' Any exception is swallowed and the track is still returned, so fields set before the failure
     ''' keep their values and later ones stay at their defaults.
     ''' </summary>
-    Private Function CreateNewTrack(e As String) As NewTrack
+    Private Function CreateNewTrack(filePath As String) As NewTrack
         Dim track As New NewTrack
         Dim Mp3 As Mp3Info = Nothing
         Try
-            Mp3 = New Mp3Info(e, True)
+            Mp3 = New Mp3Info(filePath, True)
             track.FilePath = Mp3.FilePath
             track.Title = Mp3.Title
             track.Album = Mp3.Album
@@ -137,12 +137,12 @@ Partial Public Class iPodManage
         End Try
         Return track
     End Function
-    Private Sub LoadTracks(e As Object)
+    Private Sub LoadTracks(tracks As Object)
         Me.dgvDetail.SuspendLayout()
         BeginFillGrid()
         Me.ControlBox = bln OrElse mMediaType <> 4194304
         dgvDetail.Rows.Clear()
-        For Each se As Parsers.iTunesDB.Track In e
+        For Each se As Parsers.iTunesDB.Track In tracks
             ' Zero lengths, sizes, years and play counts show as blank cells instead of 0. The row
             ' Tag keeps the Track for later lookups.
             Dim k As Integer = dgvDetail.Rows.Add(se.IsExist, se.Title, IIf(se.Length.Seconds > 0, Common.FormatTime(se.Length.Seconds), ""), IIf(se.FileSize.ByteCount > 0, Utility.FormatFileSize(se.FileSize.ByteCount), ""), se.Artist, se.Album, se.HasArtwork, IIf(se.HasLyrics, LyricsState.Label, LyricsState.Null), se.Genre, IIf(se.Year > 0, se.Year, ""), "", IIf(se.PlayCount > 0, se.PlayCount, ""), "")
@@ -155,7 +155,7 @@ Partial Public Class iPodManage
         If mMediaType = 4194304 Then
             For Each trk In mIPod.BookPlist.Tracks
                 Dim exTrack As Boolean = False
-                For Each dvt As Parsers.iTunesDB.Track In e
+                For Each dvt As Parsers.iTunesDB.Track In tracks
                     If dvt.FilePath = trk.FilePath Then
                         exTrack = True
                         Exit For

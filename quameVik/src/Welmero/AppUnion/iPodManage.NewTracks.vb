@@ -9,10 +9,10 @@ Partial Public Class iPodManage
     Private m_videoMHT As Welmero.CoreFoundation.VideoMaster
     Private m_isFull As Boolean
 
-    Private Sub SetMediaInfo(ByVal e As SharePodLib.NewTrack)
+    Private Sub SetMediaInfo(ByVal mediaTrack As SharePodLib.NewTrack)
 
         '' 检测视频转换
-        Dim iPodMediaType As MediaType = e.MediaType
+        Dim iPodMediaType As MediaType = mediaTrack.MediaType
         Dim info As Welmero.CoreFoundation.VideoInfo
 
         ' Non-video tracks return here only when they already have a length; a track with zero
@@ -23,7 +23,7 @@ Partial Public Class iPodManage
                     iPodMediaType <> MediaType.MusicTVShow AndAlso
                         iPodMediaType <> MediaType.TVShow AndAlso
                             iPodMediaType <> MediaType.VideoPodcast AndAlso
-                                e.Length > 0 Then
+                                mediaTrack.Length > 0 Then
             Exit Sub
         End If
 
@@ -31,12 +31,12 @@ Partial Public Class iPodManage
         If m_videoMHT Is Nothing Then
             m_videoMHT = New Welmero.CoreFoundation.VideoMaster
         End If
-        m_videoMHT.Actived(e.FilePath)
+        m_videoMHT.Actived(mediaTrack.FilePath)
 
         m_videoMHT.OutputImage = Welmero.CoreFoundation.Folder.GetTempFilePath()
         ' The output name depends only on the base name, e.g. "clip.avi" becomes "video_clip.mp4"
         ' in the Mp4 folder, so sources sharing a base name map to one file.
-        m_videoMHT.OutputFile = IO.Path.Combine(Welmero.CoreFoundation.Folder.Mp4Folder, String.Format("video_{0}.mp4", Path.GetFileNameWithoutExtension(e.FilePath)))
+        m_videoMHT.OutputFile = IO.Path.Combine(Welmero.CoreFoundation.Folder.Mp4Folder, String.Format("video_{0}.mp4", Path.GetFileNameWithoutExtension(mediaTrack.FilePath)))
         ' Removing before adding keeps a single ConvertProgress handler on the reused converter,
         ' so repeated calls do not raise duplicate progress updates.
         RemoveHandler m_videoMHT.ConvertProgress, AddressOf ConvertProgress
@@ -50,33 +50,33 @@ Partial Public Class iPodManage
             Exit Sub
         End If
 
-        e.HasLyrics = False
-        e.ArtworkFile = m_videoMHT.OutputImage
+        mediaTrack.HasLyrics = False
+        mediaTrack.ArtworkFile = m_videoMHT.OutputImage
 
         ' 获取视频信息
         info = m_videoMHT.Info
 
         ' Values read from tags take priority; only zero fields are filled from the converted
         ' video.
-        If e.SampleRate = 0 Then
-            e.SampleRate = info.SampleRate
+        If mediaTrack.SampleRate = 0 Then
+            mediaTrack.SampleRate = info.SampleRate
         End If
-        If e.Bitrate = 0 Then
-            e.Bitrate = info.Bitrate
+        If mediaTrack.Bitrate = 0 Then
+            mediaTrack.Bitrate = info.Bitrate
         End If
-        If e.Length = 0 Then
-            e.Length = info.Length
+        If mediaTrack.Length = 0 Then
+            mediaTrack.Length = info.Length
         End If
 
-        e.Width = info.Width
-        e.Height = info.Height
+        mediaTrack.Width = info.Width
+        mediaTrack.Height = info.Height
 
         info = Nothing
         ' While m_converting is True, ConvertProgress cancels the converter instead of showing
         ' progress.
         m_converting = False
 
-        If Not IsDirectMobileVideo(e.FilePath) Then
+        If Not IsDirectMobileVideo(mediaTrack.FilePath) Then
             Exit Sub
         End If
 
@@ -89,7 +89,7 @@ Partial Public Class iPodManage
                                Language.GetString(1110), MessageBoxButtons.YesNo, MessageBoxIcon.Information,
                                MessageBoxDefaultButton.Button1) <> System.Windows.Forms.DialogResult.No Then
                 ' 选定转换的视频
-                e.FilePath = m_videoMHT.OutputFile
+                mediaTrack.FilePath = m_videoMHT.OutputFile
                 m_videoMHT.Cancel = False
             Else
                 ' A failed delete is ignored and conversion still runs.
@@ -98,20 +98,20 @@ Partial Public Class iPodManage
                 Catch ex As Exception
                 End Try
                 If m_videoMHT.ConvertThread() AndAlso IO.File.Exists(m_videoMHT.OutputFile) Then
-                    e.FilePath = m_videoMHT.OutputFile
+                    mediaTrack.FilePath = m_videoMHT.OutputFile
                 End If
             End If
         ElseIf m_videoMHT.ConvertThread() AndAlso IO.File.Exists(m_videoMHT.OutputFile) Then
-            e.FilePath = m_videoMHT.OutputFile
+            mediaTrack.FilePath = m_videoMHT.OutputFile
         End If
 
-        ' The caller sees e.Cancel when the user aborted or no output file exists.
+        ' The caller sees mediaTrack.Cancel when the user aborted or no output file exists.
         If m_videoMHT.Cancel OrElse Not IO.File.Exists(m_videoMHT.OutputFile) Then
-            e.Cancel = True
+            mediaTrack.Cancel = True
         End If
     End Sub
 
-    Private Sub CheckSpace(ByVal e As String)
+    Private Sub CheckSpace(ByVal filePath As String)
 
         Dim strArr As String()
         Dim space As Int64 = 0
@@ -119,7 +119,7 @@ Partial Public Class iPodManage
         Dim limit As Int64 = 2147483648L
         Dim item As String
 
-        If Path.GetExtension(e).ToLower = ".ipa" Then
+        If Path.GetExtension(filePath).ToLower = ".ipa" Then
             Exit Sub
         End If
 

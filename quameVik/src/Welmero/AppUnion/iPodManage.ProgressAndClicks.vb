@@ -103,9 +103,9 @@ Partial Public Class iPodManage
         Me.tsmiRemoveFromPlaylist.Enabled = blnEnable
     End Sub
 
-    Private Sub AddItemsToListView(ByVal e As ListView, ByVal itemList As List(Of ListViewItem), Optional ByVal isReDown As Boolean = False)
-        If e.InvokeRequired Then
-            e.Invoke(New AddItemsToListViewHandler(AddressOf AddItemsToListView), New Object() {e, itemList, isReDown})
+    Private Sub AddItemsToListView(ByVal targetListView As ListView, ByVal itemList As List(Of ListViewItem), Optional ByVal isReDown As Boolean = False)
+        If targetListView.InvokeRequired Then
+            targetListView.Invoke(New AddItemsToListViewHandler(AddressOf AddItemsToListView), New Object() {targetListView, itemList, isReDown})
             Exit Sub
         End If
         ' This returns on an empty list, which also keeps the last-item index below from going to
@@ -114,23 +114,23 @@ Partial Public Class iPodManage
             Exit Sub
         End If
 
-        e.SuspendLayout()
+        targetListView.SuspendLayout()
         For Each item As ListViewItem In itemList
 
             ' On a redo, an existing item with the same key is removed first, so the list never
             ' holds two items with one name.
-            If isReDown AndAlso e.Items.ContainsKey(item.Name) Then
-                e.Items.RemoveByKey(item.Name)
+            If isReDown AndAlso targetListView.Items.ContainsKey(item.Name) Then
+                targetListView.Items.RemoveByKey(item.Name)
             End If
-            e.Items.Add(item)
+            targetListView.Items.Add(item)
         Next
 
         ' This scrolls the last added item into view.
         itemList.Item(itemList.Count - 1).EnsureVisible()
 
-        e.Focus()
+        targetListView.Focus()
 
-        e.ResumeLayout()
+        targetListView.ResumeLayout()
     End Sub
 
     Private Sub SetMessages(ByVal Text As String)

@@ -28,12 +28,12 @@ Namespace Welmero.AppUnion
 
         Dim m_WallpaperFiles As List(Of String)
 
-        Private Sub bg_DoWork(ByVal e As Object, ByVal args As System.ComponentModel.DoWorkEventArgs)
+        Private Sub bg_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
             ' The argument is passed on as the result, so the completion handler reads the same
-            ' force flag from m.Result.
-            args.Result = args.Argument
+            ' force flag from e.Result.
+            e.Result = e.Argument
 
-            Dim mode As Boolean = args.Argument
+            Dim mode As Boolean = e.Argument
 
             Dim UpdataApp As Boolean
             Dim vl As String

@@ -166,7 +166,7 @@ Partial Public Class iPhoneUnInstallForm
         End If
     End Sub
 
-    Private Sub Configuration_Changed(ByVal e As Object, ByVal sender As EventArgs)
+    Private Sub Configuration_Changed(ByVal sender As Object, ByVal e As EventArgs)
         Dim dialog As SaveFileDialog
         Dim path As String
         Dim listPkgName As List(Of String)

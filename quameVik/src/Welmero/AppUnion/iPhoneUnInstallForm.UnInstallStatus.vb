@@ -185,21 +185,21 @@ Namespace Welmero.AppUnion
         ''' uninstalling or failed leaves the row unchanged.
         ''' </summary>
         Private Sub SetUnInstallAppStatus(ByVal e As Welmero.Device.TalkingStatusEventArgs)
-            Dim obj As tbDataGridViewRow = Me.GetDataGridViewRowByIdentifier(Me.packageID)
-            If obj Is Nothing Then
+            Dim row As tbDataGridViewRow = Me.GetDataGridViewRowByIdentifier(Me.packageID)
+            If row Is Nothing Then
                 Return
             End If
             Dim kAppStatus As kApplicationStatus = e.ApplicationStatus
             If kAppStatus = kApplicationStatus.kApplicationStatusUnInstalling Then
-                SetUnInstallStatus(UnInstallState.UnInstalling, obj, e.Progress, "")
+                SetUnInstallStatus(UnInstallState.UnInstalling, row, e.Progress, "")
             ElseIf kAppStatus = kApplicationStatus.kApplicationStatusFailed Then
-                SetUnInstallStatus(UnInstallState.Failed, obj, -1, String.Format("{0}:{1}{2}", Language.GetString("uninstallStatusFailed"), e.ErrMsg, Language.GetString("uninstallStatusFailedShowAlert")))
+                SetUnInstallStatus(UnInstallState.Failed, row, -1, String.Format("{0}:{1}{2}", Language.GetString("uninstallStatusFailed"), e.ErrMsg, Language.GetString("uninstallStatusFailedShowAlert")))
             End If
         End Sub
 
         Private Sub SetCopyAppStatus(ByVal e As Welmero.Device.DataTransferEventArgs)
-            Dim obj As tbDataGridViewRow = GetDataGridViewRowByIdentifier(Me.packageID)
-            If obj Is Nothing Then
+            Dim row As tbDataGridViewRow = GetDataGridViewRowByIdentifier(Me.packageID)
+            If row Is Nothing Then
                 Return
             End If
             ' Once isfind is set, the transfer still in progress is cancelled.
@@ -208,9 +208,9 @@ Namespace Welmero.AppUnion
             End If
             ' Progress is a percentage of bytes copied, e.g. index 5,000,000 of FileSize
             ' 20,000,000 gives 25. A zero FileSize is shown as 100.
-            SetUnInstallStatus(UnInstallState.BackingUp, obj, If(e.FileSize > 0, CInt(((e.index * 100) / e.FileSize)), 100), "")
+            SetUnInstallStatus(UnInstallState.BackingUp, row, If(e.FileSize > 0, CInt(((e.index * 100) / e.FileSize)), 100), "")
             If e.Finished OrElse e.Cancel Then
-                SetUnInstallStatus(UnInstallState.BackupCompleted, obj, -1, "")
+                SetUnInstallStatus(UnInstallState.BackupCompleted, row, -1, "")
             End If
         End Sub
 

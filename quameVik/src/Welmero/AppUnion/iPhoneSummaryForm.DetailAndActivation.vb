@@ -238,11 +238,11 @@ Partial Public Class iPhoneSummaryForm
             Dim firstUseDate As String = ""
             Dim serviceExpireDate As String = ""
 
-            Dim flag As Boolean = CBool(queryOnline)
+            Dim forceQuery As Boolean = CBool(queryOnline)
 
             ' True forces a fresh query. False first tries the sales info stored under
             ' UniqueDeviceID and queries only when none is stored.
-            If flag Then
+            If forceQuery Then
                 SaleInfoThread(firstUseDate, serviceExpireDate)
             Else
                 Dim sales As SalesInfoPara = IniSetting.GetSalesInfo(Me._iPhoneDevice.UniqueDeviceID)

@@ -60,20 +60,20 @@ Partial Public Class MainForm
         Dim ideviceManager As Welmero.Device.IMobileDeviceManager
         ideviceManager = CType(Me.GetService(GetType(Welmero.Device.IMobileDeviceManager)), Welmero.Device.IMobileDeviceManager)
         Dim sDefaultLanguage As String = "zh-cn"
-        Dim obj As Object = Nothing
+        Dim productType As Object = Nothing
         Dim tmpTimerInterval As Integer = 0
         If ideviceManager.ConnectedDevices.Count > 0 Then
-            obj = ideviceManager.ConnectedDevices(ideviceManager.ConnectedDevices.Count - 1).ProductType
+            productType = ideviceManager.ConnectedDevices(ideviceManager.ConnectedDevices.Count - 1).ProductType
             tmpTimerInterval = 0
             ' Polls the newest device's product type up to 10 times at 0.1 s, so this can block
             ' for about one second when the type is not yet known.
-            Do While obj Is Nothing AndAlso tmpTimerInterval < 10
+            Do While productType Is Nothing AndAlso tmpTimerInterval < 10
                 Welmero.CoreFoundation.Utility.WaitSeconds(0.1)
                 tmpTimerInterval += 1
-                obj = ideviceManager.ConnectedDevices(ideviceManager.ConnectedDevices.Count - 1).ProductType
+                productType = ideviceManager.ConnectedDevices(ideviceManager.ConnectedDevices.Count - 1).ProductType
             Loop
-            If obj IsNot Nothing Then
-                Dim strTmp As String = obj.ToString().ToLower()
+            If productType IsNot Nothing Then
+                Dim strTmp As String = productType.ToString().ToLower()
                 ' The "ipad" test runs first, and an iPod is treated as "iphone". With no device,
                 ' no product type, or no match, "zh-cn" is returned.
                 If strTmp.IndexOf("ipad") >= 0 Then

@@ -243,22 +243,22 @@ Partial Public Class iPhoneInstallForm
     End Sub
 
     Private Function CheckIsIPad() As Boolean
-        Dim flag As Boolean = False
+        Dim isIPad As Boolean = False
         ' m_IPadState caches the product-type check: 0 means not yet checked, 1 means an iPad, 2
         ' means any other device. The product type is read only on the first call.
         If Me.m_IPadState = 0 Then
             If Me._iPhone.ProductType.ToLower().Contains("ipad") Then
-                flag = True
+                isIPad = True
             End If
-            If flag Then
+            If isIPad Then
                 Me.m_IPadState = 1
             Else
                 Me.m_IPadState = 2
             End If
         ElseIf Me.m_IPadState = 1 Then
-            flag = True
+            isIPad = True
         End If
-        Return flag
+        Return isIPad
     End Function
 
     Private Function GetDeviceTreeNode() As tbTreeNode

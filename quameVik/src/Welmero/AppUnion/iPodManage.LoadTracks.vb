@@ -13,36 +13,36 @@ Partial Public Class iPodManage
     ''' </summary>
     Private Function GetSelectedMediaType() As Parsers.iTunesDB.MediaType
         Dim nodeName As String = Me.tvwDevice.SelectedNode.Name
-        Dim dn As Parsers.iTunesDB.MediaType = -1
+        Dim selectedType As Parsers.iTunesDB.MediaType = -1
         If nodeName.StartsWith("") Then
-            dn = 16384
+            selectedType = SharePodLib.Parsers.iTunesDB.MediaType.Ringtone
             FunctionMapping.GetInstanse().AddFunctionMapping(FunctionKey.iPodRingtone)
         ElseIf nodeName = "books-node" Then
-            dn = 4194304
+            selectedType = SharePodLib.Parsers.iTunesDB.MediaType.PDFBook
             FunctionMapping.GetInstanse().AddFunctionMapping(FunctionKey.iPodBook)
         ElseIf nodeName.StartsWith("") Then
-            dn = SharePodLib.Parsers.iTunesDB.MediaType.Video
+            selectedType = SharePodLib.Parsers.iTunesDB.MediaType.Video
             FunctionMapping.GetInstanse().AddFunctionMapping(FunctionKey.iPodVideo)
         ElseIf nodeName = "" Then
-            dn = 32
+            selectedType = SharePodLib.Parsers.iTunesDB.MediaType.MusicVideo
             FunctionMapping.GetInstanse().AddFunctionMapping(FunctionKey.iPodVideo)
         ElseIf nodeName.StartsWith("") Then
-            dn = 8
+            selectedType = 8
         ElseIf nodeName.StartsWith("") Then
-            dn = SharePodLib.Parsers.iTunesDB.MediaType.Audio
+            selectedType = SharePodLib.Parsers.iTunesDB.MediaType.Audio
             FunctionMapping.GetInstanse().AddFunctionMapping(FunctionKey.iPodMusic)
         ElseIf nodeName.StartsWith("") Then
-            dn = 4
+            selectedType = SharePodLib.Parsers.iTunesDB.MediaType.Podcast
         ElseIf nodeName.StartsWith("") Then
-            dn = 2097154
+            selectedType = SharePodLib.Parsers.iTunesDB.MediaType.iTunesUVideo
         ElseIf nodeName = "" Then
-            dn = 64
+            selectedType = SharePodLib.Parsers.iTunesDB.MediaType.TVShow
         ElseIf nodeName.StartsWith("") Then
-            dn = 1048577
+            selectedType = SharePodLib.Parsers.iTunesDB.MediaType.VoiceMemo
         ElseIf nodeName.StartsWith("") Then
-            dn = -2
+            selectedType = -2
         End If
-        Return dn
+        Return selectedType
     End Function
     ''' <summary>
     ''' Builds the caption for sMType. Audio and -2 share one caption; any value not listed here,

@@ -18,7 +18,7 @@ Partial Public Class PageSoftware
         Dim state As MultiThreadDownloadItemInfo
         Dim fileExists As Boolean
         Dim row As DataGridViewRow
-        Dim ind As Integer
+        Dim rowIndex As Integer
         Dim packageInfo As Object
         Dim fileName As String
         Dim cell As DataGridViewCell
@@ -27,7 +27,7 @@ Partial Public Class PageSoftware
         fileExists = CBool(IIf(File.Exists(item.ItemInfo.FilePath), True, False))
         statusIcon = CType(IIf(fileExists, GetIosDeviceBindIcon(), GetIosDeviceIcon()), Image)
         appIcon = GetDefaultAppIcon()
-        ind = -1
+        rowIndex = -1
         If fileExists Then
             packageInfo = Welmero.CoreFoundation.PackageInfo.Create(item.ItemInfo.FilePath)
             ' An icon with zero width is treated as missing, so the default icon stays.
@@ -43,12 +43,12 @@ Partial Public Class PageSoftware
         If index > -1 Then
             ' A size of 0 leaves the size text off, so only the name is shown.
             dgvTask.Rows.Insert(index, New Object() {statusIcon, appIcon, state.Name & " " & IIf(state.ResourceSize = 0, "", FormatSize(state.ResourceSize)), state.Version, state.CompletedTime.ToString(""), ""})
-            ind = index
+            rowIndex = index
         Else
-            ind = dgvTask.Rows.Add(New Object() {statusIcon, appIcon, state.Name & " " & IIf(state.ResourceSize = 0, "", FormatSize(state.ResourceSize)), state.Version, state.CompletedTime.ToString(""), ""})
+            rowIndex = dgvTask.Rows.Add(New Object() {statusIcon, appIcon, state.Name & " " & IIf(state.ResourceSize = 0, "", FormatSize(state.ResourceSize)), state.Version, state.CompletedTime.ToString(""), ""})
         End If
 
-        row = dgvTask.Rows(ind)
+        row = dgvTask.Rows(rowIndex)
         UpdateRowState(row, item)
         If Not File.Exists(item.ItemInfo.FilePath) Then
             fileName = Path.GetFileName(item.ItemInfo.FilePath)

@@ -13,7 +13,7 @@ Partial Public Class iPhoneUpdateForm
 
     Private _setCountHandler As SetCountHandler
     Private _getData As GetDeviceDataHandler
-    Private _t As Thread
+    Private getDataThread As Thread
     Private _deviceUpdate As Boolean
     Private _blnStartCheck As Boolean
     Private _blnFromCache As Boolean
@@ -96,7 +96,7 @@ Partial Public Class iPhoneUpdateForm
     Private Sub main_Timer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' The timer is stopped first so the start runs only once.
         main_Timer.Stop()
-        If _t Is Nothing Then
+        If getDataThread Is Nothing Then
             Start2RecordInstalledSoft()
         End If
     End Sub
@@ -107,12 +107,12 @@ Partial Public Class iPhoneUpdateForm
     Public Sub Start2RecordInstalledSoft()
         ' Only one worker runs at a time. A new thread starts only if none exists or the previous
         ' one has stopped.
-        If _t Is Nothing OrElse Not _t.IsAlive Then
-            _t = New Thread(AddressOf BeginGetData)
+        If getDataThread Is Nothing OrElse Not getDataThread.IsAlive Then
+            getDataThread = New Thread(AddressOf BeginGetData)
             ' As a background thread, the worker does not keep the process alive at exit.
-            _t.IsBackground = True
-            _t.Priority = ThreadPriority.Lowest
-            _t.Start()
+            getDataThread.IsBackground = True
+            getDataThread.Priority = ThreadPriority.Lowest
+            getDataThread.Start()
         End If
     End Sub
 

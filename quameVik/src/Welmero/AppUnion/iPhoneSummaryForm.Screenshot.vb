@@ -12,7 +12,7 @@ Partial Public Class iPhoneSummaryForm
     Private iPhone As iPhoneDevice
     Private iphoneApplication As IApplication
     Private bWorking As Boolean
-    Private scrthbtn As tbButton
+    Private screenshotButton As tbButton
     Private screenshotForm As ScreenshotPreviewForm
     Private screenshotThread As Thread
 
@@ -281,7 +281,7 @@ Partial Public Class iPhoneSummaryForm
     End Sub
 
     Private Sub ScreenshotStripButton_Click(ByVal sender As Object, ByVal e As EventArgs)
-        scrthbtn = CType(sender, tbButton)
+        screenshotButton = CType(sender, tbButton)
         SetScreenshotButtonEnable(False)
         ' Blocks until the preview dialog closes, or returns at once on the early exits. Either
         ' way the button is refreshed afterwards.

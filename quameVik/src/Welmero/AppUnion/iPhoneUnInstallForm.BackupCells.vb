@@ -190,14 +190,14 @@ Partial Public Class iPhoneUnInstallForm
         ' Installs that finish while beginUninstall is False add no row.
         If beginUninstall Then
             ModifyAppForSync(package, 0)
-            copackageinfo = VuAppInfoWithAppInfo(package)
+            copackageinfo = FileSharingInfoFromPackage(package)
             AddRowAndSetValue(copackageinfo, 0, 0)
             ' Raised after the row is added, so the count includes the new app.
             RaiseEvent ItemCountChanged(_downloadGrid.Rows.Count)
         End If
     End Sub
 
-    Private Function VuAppInfoWithAppInfo(ByVal package As PackageInfo) As FileSharingPackageInfo
+    Private Function FileSharingInfoFromPackage(ByVal package As PackageInfo) As FileSharingPackageInfo
 
         Dim copackageinfo As FileSharingPackageInfo
         Dim newpackageinfo As FileSharingPackageInfo

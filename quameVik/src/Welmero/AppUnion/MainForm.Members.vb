@@ -409,7 +409,7 @@ Partial Public Class MainForm
         frmUpgrade.Show()
     End Sub
 
-    Private Sub tsCheckUpdate_Click1(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CheckUpdateNow(ByVal sender As Object, ByVal e As EventArgs)
         SearchNewVersion(True)
     End Sub
 
@@ -513,7 +513,7 @@ Partial Public Class MainForm
 
 #Region "Player, radio and lyrics"
 
-    Private Sub RadioPlayAndStop2_Click(ByVal radio As Object)
+    Private Sub PauseRadio(ByVal radio As Object)
         CType(radio, IPluginRadio).Pause()
     End Sub
 

@@ -227,7 +227,7 @@ Partial Public Class MainForm
 #Region "暂停 当前播放器"
   Private Sub tbPlayer_Pause(ByVal sender As Object, ByVal e As EventArgs) Handles tbPlayer.Pause
     If tbPlayer.tbPlaySource = PlaySource.Radio Then
-      Call RadioPlayAndStop2_Click(radioPlugin)
+      Call PauseRadio(radioPlugin)
       Exit Sub
     End If
     CType(playerPlugin, IWMPControls).Pause()

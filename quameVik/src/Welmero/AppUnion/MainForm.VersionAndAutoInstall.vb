@@ -239,7 +239,7 @@ Partial Public Class MainForm
     ''' 检查更新
     ''' </summary>
     Private Sub tsCheckUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Me.tsCheckUpdate_Click1(Me.tsmiCheckUpdate, New EventArgs)
+        Me.CheckUpdateNow(Me.tsmiCheckUpdate, New EventArgs)
     End Sub
 
     Private Sub InitLocalSoftUpdateTools()

@@ -10,7 +10,7 @@ Partial Public Class iPhoneUnInstallForm
     Inherits tbBaseGuiForm
     Implements IAppleIntelligenceBackup
 
-    Private Sub OnDevice_5Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnUnInstallClick(ByVal sender As Object, ByVal e As EventArgs)
         If Me.dgvUnInstall.SelectedRows Is Nothing Then
             Return
         End If

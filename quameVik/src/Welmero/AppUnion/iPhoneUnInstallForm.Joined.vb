@@ -172,7 +172,7 @@ Partial Public Class iPhoneUnInstallForm
         Me.btnSearch.Visible = False
         Me.menuDSActionDownloadList = Me.menuUnInInstalGrid
 
-        AddHandler Me.btnUnInstall.Click, AddressOf Me.OnDevice_5Click
+        AddHandler Me.btnUnInstall.Click, AddressOf Me.OnUnInstallClick
         AddHandler Me.btnBackup.Click, AddressOf Me.OnConnectToDevice
         AddHandler Me.btnBackupList.Click, AddressOf Me.Configuration_Changed
         AddHandler Me.btnRefresh.Click, AddressOf Me.OnRefreshClick

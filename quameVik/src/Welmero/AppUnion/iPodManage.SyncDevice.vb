@@ -269,7 +269,7 @@ Namespace Welmero.AppUnion
         ''' <summary>
         ''' Reported as a database update. ErrType is not recorded here.
         ''' </summary>
-        Private Sub DataTransferFileTransmissionCompleted_700(ByVal e As Welmero.Device.DataTransferEventArgs)
+        Private Sub DataTransferFileTransmissionCompleted(ByVal e As Welmero.Device.DataTransferEventArgs)
             curPos += e.LastTransSize
             ShowOperateProgress(Path.GetFileName(e.FileOnPC), curPos, maxPos, ProgressAction.UpdateDatabase)
             e.Cancel = IsTrans

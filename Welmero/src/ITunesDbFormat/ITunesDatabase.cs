@@ -33,7 +33,7 @@ namespace ITunesDbFormat
 			_hashingScheme = reader.ReadInt16();
 			ReadToHeaderEnd(reader);
 
-			IyrYODyZeC(reader);
+			OnHeaderRead(reader);
 
 			// The body is whatever follows the header, e.g. a section of 1244 bytes with a
 			// 244-byte header leaves 1000.

@@ -192,7 +192,7 @@ namespace DeviceLibraries
         /// </summary>
         protected virtual bool Insert_DbInfo()
         {
-            bool flag = false;
+            bool succeeded = false;
             SQLiteCommand command = null;
             try
             {
@@ -219,12 +219,12 @@ namespace DeviceLibraries
                     command.Dispose();
                 }
             }
-            return flag;
+            return succeeded;
         }
 
         protected virtual bool Insert_VersionInfo()
         {
-            bool flag = false;
+            bool succeeded = false;
             SQLiteCommand command = null;
             try
             {
@@ -243,7 +243,7 @@ namespace DeviceLibraries
                 command.Parameters.Add(new SQLiteParameter(GetString(235128), DbType.AnsiString));
                 command.Parameters.Add(new SQLiteParameter(GetString(235158), 2));
                 command.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
@@ -256,7 +256,7 @@ namespace DeviceLibraries
                     command.Dispose();
                 }
             }
-            return flag;
+            return succeeded;
         }
 
         protected virtual void InitCommand_GenreMap()
@@ -270,12 +270,12 @@ namespace DeviceLibraries
 
         protected virtual bool Insert_GenreMap(Track track)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 if (string.IsNullOrEmpty(track.Genre) || this.GenreIds.ContainsKey(track.Genre))
                 {
-                    return flag;
+                    return succeeded;
                 }
                 // The genre is recorded and the counter advanced before the insert runs, so a
                 // failing insert still leaves the genre mapped and its number used. Ids run 1, 2,
@@ -284,13 +284,13 @@ namespace DeviceLibraries
                 this.GenreCommand.Parameters[GetString(235360)].Value = this.NextGenreId++;
                 this.GenreCommand.Parameters[GetString(235370)].Value = track.Genre;
                 this.GenreCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
                 Welmero.CoreFoundation.Common.Log(GetString(235386) + exception.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         protected virtual void InitCommand_AvformatInfo()
@@ -315,7 +315,7 @@ namespace DeviceLibraries
 
         protected virtual bool Insert_AvformatInfo(Track track)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 this.AvformatCommand.Parameters[GetString(236944)].Value = track.DBId;
@@ -332,13 +332,13 @@ namespace DeviceLibraries
                 this.AvformatCommand.Parameters[GetString(237344)].Value = 0;
                 this.AvformatCommand.Parameters[GetString(237384)].Value = 0;
                 this.AvformatCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
                 Welmero.CoreFoundation.Common.Log(GetString(237444) + exception.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         protected virtual void InitCommand_LocalKindMap()
@@ -352,12 +352,12 @@ namespace DeviceLibraries
 
         protected virtual bool Insert_LocalKindMap(Track track)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 if (string.IsNullOrEmpty(track.FileTypeDescription) || this.FileTypeIds.ContainsKey(track.FileTypeDescription))
                 {
-                    return flag;
+                    return succeeded;
                 }
                 // As with genres, ids count up from 1 in order of first appearance, and the
                 // mapping is kept even if the insert fails. Insert_Location later looks these ids
@@ -366,13 +366,13 @@ namespace DeviceLibraries
                 this.LocalKindCommand.Parameters[GetString(237636)].Value = this.NextFileTypeId++;
                 this.LocalKindCommand.Parameters[GetString(237646)].Value = track.FileTypeDescription;
                 this.LocalKindCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
                 Welmero.CoreFoundation.Common.Log(GetString(237660) + exception.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         protected virtual void InitCommand_Artist()
@@ -395,12 +395,12 @@ namespace DeviceLibraries
         /// </summary>
         protected virtual bool Insert_Artist(Track track)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 if (string.IsNullOrEmpty(track.Artist) || this.ArtistIds.ContainsKey(track.Artist))
                 {
-                    return flag;
+                    return succeeded;
                 }
                 long artistId = this.NewRandomId(this.ArtistIds);
                 this.ArtistIds.Add(track.Artist, artistId);
@@ -412,13 +412,13 @@ namespace DeviceLibraries
                 this.ArtistCommand.Parameters[GetString(238356)].Value = this.FindSortKey(this.SortedArtists, track.Artist);
                 this.ArtistCommand.Parameters[GetString(238382)].Value = track.Artist;
                 this.ArtistCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
                 Welmero.CoreFoundation.Common.Log(GetString(238406) + exception.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         protected virtual void InitCommand_Composer()
@@ -434,12 +434,12 @@ namespace DeviceLibraries
 
         protected virtual bool Insert_Composer(Track track)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 if (string.IsNullOrEmpty(track.Composer) || this.ComposerIds.ContainsKey(track.Composer))
                 {
-                    return flag;
+                    return succeeded;
                 }
                 long composerId = this.NewRandomId(this.ComposerIds);
                 this.ComposerIds.Add(track.Composer, composerId);
@@ -448,13 +448,13 @@ namespace DeviceLibraries
                 this.ComposerCommand.Parameters[GetString(238750)].Value = this.FindSortKey(this.SortedComposers, track.Composer);
                 this.ComposerCommand.Parameters[GetString(238776)].Value = track.Composer;
                 this.ComposerCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
                 Welmero.CoreFoundation.Common.Log(GetString(238800) + exception.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         protected virtual void InitCommand_Album()
@@ -505,12 +505,12 @@ namespace DeviceLibraries
 
         protected virtual bool Insert_Album(Track track)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 if (string.IsNullOrEmpty(track.Album) || this.AlbumIds.ContainsKey(track.Album))
                 {
-                    return flag;
+                    return succeeded;
                 }
                 long albumId = this.NewRandomId(this.AlbumIds);
                 // The id is stored in the map before the insert runs, so the album's first track
@@ -533,13 +533,13 @@ namespace DeviceLibraries
                 this.AlbumCommand.Parameters[GetString(239928)].Value = null;
                 this.AlbumCommand.Parameters[GetString(239950)].Value = 0;
                 this.AlbumCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
                 Welmero.CoreFoundation.Common.Log(GetString(239982) + exception.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         protected virtual void InitCommand_VedioInfo()
@@ -574,7 +574,7 @@ namespace DeviceLibraries
 
         protected virtual bool Insert_VideoInfo(Track track)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 this.VideoInfoCommand.Parameters[GetString(242408)].Value = track.DBId;
@@ -601,13 +601,13 @@ namespace DeviceLibraries
                 this.VideoInfoCommand.Parameters[GetString(243164)].Value = null;
                 this.VideoInfoCommand.Parameters[GetString(243216)].Value = null;
                 this.VideoInfoCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
                 Welmero.CoreFoundation.Common.Log(GetString(243242) + exception.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         protected virtual void InitCommand_Container()
@@ -641,7 +641,7 @@ namespace DeviceLibraries
 
         protected virtual bool Insert_Playlist(PlaylistList playlists)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 int playlistIndex = 0;
@@ -692,13 +692,13 @@ namespace DeviceLibraries
                     this.ContainerCommand.Parameters[GetString(245100)].Value = 0;
                     this.ContainerCommand.ExecuteNonQuery();
                 }
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
                 Welmero.CoreFoundation.Common.Log(GetString(245136) + exception.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         protected virtual void InitCommand_Item()
@@ -757,7 +757,7 @@ namespace DeviceLibraries
 
         protected virtual bool Insert_Item(TrackList tracks)
         {
-            bool flag = false;
+            bool succeeded = false;
             foreach (Track track in tracks)
             {
                 // Order matters here. Insert_Album reads ArtistIds, so Insert_Artist must run
@@ -832,14 +832,14 @@ namespace DeviceLibraries
                     this.ItemCommand.ExecuteNonQuery();
                     // Set on any successful item row, so true means at least one track was
                     // written.
-                    flag = true;
+                    succeeded = true;
                 }
                 catch (Exception exception)
                 {
                     Welmero.CoreFoundation.Common.Log(GetString(250582) + exception.Message);
                 }
             }
-            return flag;
+            return succeeded;
         }
 
         /// <summary>
@@ -915,12 +915,12 @@ namespace DeviceLibraries
 
         protected virtual bool Insert_BaseLocation(string path)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 if (string.IsNullOrEmpty(path) || this.BaseLocations.ContainsKey(path))
                 {
-                    return flag;
+                    return succeeded;
                 }
                 // Ids are ints counting up from 1 in order of first appearance, and
                 // Insert_Location reads them back from BaseLocations. Errors below are swallowed
@@ -929,12 +929,12 @@ namespace DeviceLibraries
                 this.BaseLocationCommand.Parameters[GetString(250834)].Value = this.NextBaseLocationId++;
                 this.BaseLocationCommand.Parameters[GetString(250844)].Value = path;
                 this.BaseLocationCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception)
             {
             }
-            return flag;
+            return succeeded;
         }
 
         protected virtual void InitLocations_Location()
@@ -957,7 +957,7 @@ namespace DeviceLibraries
         {
             // Starts true and turns false on any failing track, so an empty track list returns
             // true.
-            bool flag = true;
+            bool succeeded = true;
             foreach (Track track in tracks)
             {
                 try
@@ -990,10 +990,10 @@ namespace DeviceLibraries
                 }
                 catch (Exception)
                 {
-                    flag = false;
+                    succeeded = false;
                 }
             }
-            return flag;
+            return succeeded;
         }
 
         /// <summary>

@@ -119,19 +119,19 @@ namespace LibraryDatabase
         {
             TextMatcher matcher = new TextMatcher();
             matcher.text = text;
-            int num = 100;
-            int num2 = list.FindIndex(new Predicate<string>(matcher.Matches));
-            if (num2 >= 0)
+            int sortKey = 100;
+            int index = list.FindIndex(new Predicate<string>(matcher.Matches));
+            if (index >= 0)
             {
-                num = (num2 + 1) * 100;
+                sortKey = (index + 1) * 100;
             }
-            return num;
+            return sortKey;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected virtual bool Insert_DbInfo()
         {
-            bool flag = false;
+            bool succeeded = false;
             SQLiteCommand command = null;
             try
             {
@@ -147,7 +147,7 @@ namespace LibraryDatabase
                 command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(368098), (object) null));
                 command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(368110), (object) null));
                 command.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception)
             {
@@ -159,13 +159,13 @@ namespace LibraryDatabase
                     command.Dispose();
                 }
             }
-            return flag;
+            return succeeded;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected virtual bool Insert_VersionInfo()
         {
-            bool flag = false;
+            bool succeeded = false;
             SQLiteCommand command = null;
             try
             {
@@ -181,7 +181,7 @@ namespace LibraryDatabase
                 command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(368378), DbType.AnsiString));
                 command.Parameters.Add(new SQLiteParameter(StringLookup.p18xvyBBA(368408), (object) 2));
                 command.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
@@ -194,7 +194,7 @@ namespace LibraryDatabase
                     command.Dispose();
                 }
             }
-            return flag;
+            return succeeded;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -210,14 +210,14 @@ namespace LibraryDatabase
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected virtual bool Insert_GenreMap(Track track)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 // An empty genre, or one that was already inserted, is skipped and returns false.
                 // That false is normal and does not mean an error.
                 if (string.IsNullOrEmpty(track.Genre) || this.GenreIds.ContainsKey(track.Genre))
                 {
-                    return flag;
+                    return succeeded;
                 }
                 // The id is recorded in GenreIds before the insert runs. If ExecuteNonQuery then
                 // fails, the name still maps to that id and later items will reference it.
@@ -225,13 +225,13 @@ namespace LibraryDatabase
                 this.GenreCommand.Parameters[StringLookup.p18xvyBBA(368610)].Value = this.NextGenreId++;
                 this.GenreCommand.Parameters[StringLookup.p18xvyBBA(368620)].Value = track.Genre;
                 this.GenreCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
                 Welmero.CoreFoundation.Common.Log(StringLookup.p18xvyBBA(368636) + exception.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -258,7 +258,7 @@ namespace LibraryDatabase
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected virtual bool Insert_AvformatInfo(Track track)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 this.AvformatCommand.Parameters[StringLookup.p18xvyBBA(370194)].Value = track.DBId;
@@ -277,13 +277,13 @@ namespace LibraryDatabase
                 this.AvformatCommand.Parameters[StringLookup.p18xvyBBA(370594)].Value = track.FingerPrint;
                 this.AvformatCommand.Parameters[StringLookup.p18xvyBBA(370634)].Value = 0;
                 this.AvformatCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
                 Welmero.CoreFoundation.Common.Log(StringLookup.p18xvyBBA(370694) + exception.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -299,24 +299,24 @@ namespace LibraryDatabase
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected virtual bool Insert_LocalKindMap(Track track)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 if (string.IsNullOrEmpty(track.FileTypeDescription) || this.FileTypeIds.ContainsKey(track.FileTypeDescription))
                 {
-                    return flag;
+                    return succeeded;
                 }
                 this.FileTypeIds.Add(track.FileTypeDescription, this.NextFileTypeId);
                 this.LocalKindCommand.Parameters[StringLookup.p18xvyBBA(370886)].Value = this.NextFileTypeId++;
                 this.LocalKindCommand.Parameters[StringLookup.p18xvyBBA(370896)].Value = track.FileTypeDescription;
                 this.LocalKindCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
                 Welmero.CoreFoundation.Common.Log(StringLookup.p18xvyBBA(370910) + exception.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -337,12 +337,12 @@ namespace LibraryDatabase
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected virtual bool Insert_Artist(Track track)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 if (string.IsNullOrEmpty(track.Artist) || this.ArtistIds.ContainsKey(track.Artist))
                 {
-                    return flag;
+                    return succeeded;
                 }
                 long key = ArtworkHelper.CreatePid();
                 this.ArtistIds.Add(track.Artist, key);
@@ -358,13 +358,13 @@ namespace LibraryDatabase
                 this.ArtistCommand.Parameters[StringLookup.p18xvyBBA(371606)].Value = this.GetIndexKey(this.artistList, track.Artist);
                 this.ArtistCommand.Parameters[StringLookup.p18xvyBBA(371632)].Value = track.Artist;
                 this.ArtistCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
                 Welmero.CoreFoundation.Common.Log(StringLookup.p18xvyBBA(371656) + exception.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -382,27 +382,27 @@ namespace LibraryDatabase
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected virtual bool Insert_Composer(Track track)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 if (string.IsNullOrEmpty(track.Composer) || this.ComposerIds.ContainsKey(track.Composer))
                 {
-                    return flag;
+                    return succeeded;
                 }
-                long num = ArtworkHelper.CreatePid();
-                this.ComposerIds.Add(track.Composer, num);
-                this.ComposerCommand.Parameters[StringLookup.p18xvyBBA(371974)].Value = num;
+                long composerId = ArtworkHelper.CreatePid();
+                this.ComposerIds.Add(track.Composer, composerId);
+                this.ComposerCommand.Parameters[StringLookup.p18xvyBBA(371974)].Value = composerId;
                 this.ComposerCommand.Parameters[StringLookup.p18xvyBBA(371986)].Value = track.Composer;
                 this.ComposerCommand.Parameters[StringLookup.p18xvyBBA(372000)].Value = this.GetIndexKey(this.composerList, track.Composer);
                 this.ComposerCommand.Parameters[StringLookup.p18xvyBBA(372026)].Value = track.Composer;
                 this.ComposerCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
                 Welmero.CoreFoundation.Common.Log(StringLookup.p18xvyBBA(372050) + exception.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -427,12 +427,12 @@ namespace LibraryDatabase
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected virtual bool Insert_Album(Track track)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 if (string.IsNullOrEmpty(track.Album) || this.AlbumIds.ContainsKey(track.Album))
                 {
-                    return flag;
+                    return succeeded;
                 }
                 long key = ArtworkHelper.CreatePid();
                 this.AlbumIds.Add(track.Album, key);
@@ -452,13 +452,13 @@ namespace LibraryDatabase
                 this.AlbumCommand.Parameters[StringLookup.p18xvyBBA(373178)].Value = null;
                 this.AlbumCommand.Parameters[StringLookup.p18xvyBBA(373200)].Value = 0;
                 this.AlbumCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
                 Welmero.CoreFoundation.Common.Log(StringLookup.p18xvyBBA(373232) + exception.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -495,7 +495,7 @@ namespace LibraryDatabase
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected virtual bool Insert_VideoInfo(Track track)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 this.VideoInfoCommand.Parameters[StringLookup.p18xvyBBA(375658)].Value = track.DBId;
@@ -522,13 +522,13 @@ namespace LibraryDatabase
                 this.VideoInfoCommand.Parameters[StringLookup.p18xvyBBA(376414)].Value = null;
                 this.VideoInfoCommand.Parameters[StringLookup.p18xvyBBA(376466)].Value = null;
                 this.VideoInfoCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception)
             {
                 Welmero.CoreFoundation.Common.Log(StringLookup.p18xvyBBA(376492) + exception.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -565,13 +565,13 @@ namespace LibraryDatabase
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected virtual bool Insert_Playlist(PlaylistList playlists)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 int index = 0;
                 foreach (Playlist current in playlists)
                 {
-                    int num = 1;
+                    int position = 1;
                     int mediaTypes = 0;
                     foreach (Track track in current.Tracks)
                     {
@@ -581,11 +581,11 @@ namespace LibraryDatabase
                         {
                             this.ItemToContainerCommand.Parameters[StringLookup.p18xvyBBA(377902)].Value = track.DBId;
                             this.ItemToContainerCommand.Parameters[StringLookup.p18xvyBBA(377924)].Value = current.GetId();
-                            this.ItemToContainerCommand.Parameters[StringLookup.p18xvyBBA(377956)].Value = num;
+                            this.ItemToContainerCommand.Parameters[StringLookup.p18xvyBBA(377956)].Value = position;
                             this.ItemToContainerCommand.Parameters[StringLookup.p18xvyBBA(377990)].Value = null;
                             // The position and the media-type mask advance before the insert runs.
                             // A track whose insert fails still uses up a position number.
-                            num++;
+                            position++;
                             // The container's media-type value is the bitwise OR of all its
                             // tracks' media types. For example, tracks of types 1 and 2 give 3,
                             // and an empty playlist gives 0.
@@ -617,13 +617,13 @@ namespace LibraryDatabase
                 // The method returns true once every playlist has been visited, even if some
                 // individual item links failed. Only an exception outside the per-track try makes
                 // it return false.
-                flag = true;
+                succeeded = true;
             }
             catch (Exception exception2)
             {
                 Welmero.CoreFoundation.Common.Log(StringLookup.p18xvyBBA(378386) + exception2.Message);
             }
-            return flag;
+            return succeeded;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -684,7 +684,7 @@ namespace LibraryDatabase
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected virtual bool Insert_Item(TrackList tracks)
         {
-            bool flag = false;
+            bool succeeded = false;
             foreach (Track current in tracks)
             {
                 this.Insert_LocalKindMap(current);
@@ -763,14 +763,14 @@ namespace LibraryDatabase
                     // The result reports only whether the last successful item insert happened. It
                     // is true if at least one item was written, and failures of other items are
                     // only logged.
-                    flag = true;
+                    succeeded = true;
                 }
                 catch (Exception exception)
                 {
                     Welmero.CoreFoundation.Common.Log(StringLookup.p18xvyBBA(383832) + exception.Message);
                 }
             }
-            return flag;
+            return succeeded;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -846,23 +846,23 @@ namespace LibraryDatabase
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected virtual bool Insert_BaseLocation(string path)
         {
-            bool flag = false;
+            bool succeeded = false;
             try
             {
                 if (string.IsNullOrEmpty(path) || this.LocationIds.ContainsKey(path))
                 {
-                    return flag;
+                    return succeeded;
                 }
                 this.LocationIds.Add(path, this.NextLocationId);
                 this.BaseLocationCommand.Parameters[StringLookup.p18xvyBBA(384084)].Value = this.NextLocationId++;
                 this.BaseLocationCommand.Parameters[StringLookup.p18xvyBBA(384094)].Value = path;
                 this.BaseLocationCommand.ExecuteNonQuery();
-                flag = true;
+                succeeded = true;
             }
             catch (Exception)
             {
             }
-            return flag;
+            return succeeded;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -885,7 +885,7 @@ namespace LibraryDatabase
         [MethodImpl(MethodImplOptions.NoInlining)]
         protected virtual bool Insert_Location(TrackList tracks)
         {
-            bool flag = true;
+            bool succeeded = true;
             foreach (Track track in tracks)
             {
                 try
@@ -896,8 +896,8 @@ namespace LibraryDatabase
                     // example, if the separator is found at index 4, the base path is characters 1
                     // to 3. If no separator is found, IndexOf returns -1, Substring throws, and
                     // the track is skipped.
-                    int num4 = track.FilePath.IndexOf(StringLookup.p18xvyBBA(384826), 1);
-                    string basePath = track.FilePath.Substring(1, num4 - 1);
+                    int separatorIndex = track.FilePath.IndexOf(StringLookup.p18xvyBBA(384826), 1);
+                    string basePath = track.FilePath.Substring(1, separatorIndex - 1);
                     if (!this.LocationIds.ContainsKey(basePath))
                     {
                         this.Insert_BaseLocation(basePath);
@@ -906,7 +906,7 @@ namespace LibraryDatabase
                     this.LocationCommand.Parameters[StringLookup.p18xvyBBA(384854)].Value = 0;
                     this.LocationCommand.Parameters[StringLookup.p18xvyBBA(384872)].Value = this.LocationIds[basePath];
                     this.LocationCommand.Parameters[StringLookup.p18xvyBBA(384910)].Value = 1179208773;
-                    this.LocationCommand.Parameters[StringLookup.p18xvyBBA(384942)].Value = track.FilePath.Substring(num4);
+                    this.LocationCommand.Parameters[StringLookup.p18xvyBBA(384942)].Value = track.FilePath.Substring(separatorIndex);
                     this.LocationCommand.Parameters[StringLookup.p18xvyBBA(384964)].Value = (long) SharePodLib.Parsers.Helpers.cxu(Path.GetExtension(track.FilePathOnPC));
                     // The file-type id is the one assigned in Create_Library. A track whose
                     // description was empty has no entry here and gets null.
@@ -918,10 +918,10 @@ namespace LibraryDatabase
                 }
                 catch (Exception)
                 {
-                    flag = false;
+                    succeeded = false;
                 }
             }
-            return flag;
+            return succeeded;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

@@ -50,7 +50,7 @@ namespace PodEncodedSections
 
         internal override void Read(IPod iPod, BinaryReader binaryReader)
         {
-            byte[] array = null;
+            byte[] textBytes = null;
             _identifier = binaryReader.ReadChars(4);
             _headerSize = binaryReader.ReadInt32();
             ValidateHeader(AppResources.StringTable.OGo3BI1tc(210184));
@@ -66,11 +66,11 @@ namespace PodEncodedSections
             _dataLength = binaryReader.ReadInt32();
             _textEncoding = (EncodingKind)binaryReader.ReadInt32();
             _unknown2 = binaryReader.ReadInt32();
-            array = binaryReader.ReadBytes(_dataLength);
+            textBytes = binaryReader.ReadBytes(_dataLength);
             // Trailing NUL characters are dropped from the decoded text; the length counts the
             // trimmed text that Write emits.
             _data = GetTextEncoding().GetString(
-                        array).TrimEnd(
+                        textBytes).TrimEnd(
                             Convert.ToChar(0));
             _dataLength = GetTextEncoding().GetBytes(_data).Length;
             // Skips the padding so the reader ends at the next section.
@@ -80,9 +80,9 @@ namespace PodEncodedSections
 
         internal override void Write(BinaryWriter binaryWriter)
         {
-            byte[] array = null;
+            byte[] textBytes = null;
             _sectionSize = CalculateSize();
-            array = GetTextEncoding().GetBytes(_data);
+            textBytes = GetTextEncoding().GetBytes(_data);
             binaryWriter.Write(_identifier);
             binaryWriter.Write(_headerSize);
             binaryWriter.Write(_sectionSize);
@@ -92,10 +92,10 @@ namespace PodEncodedSections
             binaryWriter.Write(Options);
             binaryWriter.Write(_unknown1);
             binaryWriter.Write(_unusedHeader);
-            binaryWriter.Write(array.Length);
+            binaryWriter.Write(textBytes.Length);
             binaryWriter.Write((int)_textEncoding);
             binaryWriter.Write(_unknown2);
-            binaryWriter.Write(array);
+            binaryWriter.Write(textBytes);
             ((Stream)binaryWriter.BaseStream).Seek(
                 _paddingLength, SeekOrigin.Current);
         }
@@ -105,10 +105,9 @@ namespace PodEncodedSections
         /// </summary>
         internal override int CalculateSize()
         {
-            var a = _headerSize + 0xC
+            return _headerSize + 0xC
                     + _dataLength
                     + _paddingLength;
-            return a;
         }
         #endregion
         #region Properties
@@ -137,7 +136,7 @@ namespace PodEncodedSections
         #region Methods
         internal void SetText(string text)
         {
-            byte[] array = null;
+            byte[] textBytes = null;
             _data = text;
             // Null or empty text sets the length and padding to zero.
             if (string.IsNullOrEmpty(_data))
@@ -146,13 +145,13 @@ namespace PodEncodedSections
                 _paddingLength = 0;
                 return;
             }
-            array = GetTextEncoding().GetBytes(_data);
-            _dataLength = array.Length;
+            textBytes = GetTextEncoding().GetBytes(_data);
+            _dataLength = textBytes.Length;
             // Rounds the byte count up to a multiple of four: 10 bytes gives 2. An exact multiple
             // such as 8 gives 4, which is reset to 0 below.
             _paddingLength = Convert.ToByte(
-                4 - (array.Length % 4));
-            if ((int)_paddingLength == (int)4)
+                4 - (textBytes.Length % 4));
+            if (_paddingLength == 4)
             {
                 _paddingLength = 0;
             }

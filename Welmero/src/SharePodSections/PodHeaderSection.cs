@@ -40,10 +40,10 @@ namespace SharePodSections
             _textLength = reader.ReadInt32();
             _encodingKind = (aa.TextEncodingKind)ReadInt322(reader);
             _unknownValue2 = ReadInt322(reader);
-            byte[] e = reader.ReadBytes(_textLength);
+            byte[] textBytes = reader.ReadBytes(_textLength);
             // Trailing NUL characters are trimmed, so text that really ends in NUL does not
             // survive a round trip; the length counts the trimmed text that Write emits.
-            _text = GetEncoding().GetString(e).TrimEnd(Convert.ToChar(0));
+            _text = GetEncoding().GetString(textBytes).TrimEnd(Convert.ToChar(0));
             _textLength = ((Array)(EncodeText(GetEncoding(), _text))).Length;
 
             // The padding is skipped without being read, which leaves the stream at the start of
@@ -57,7 +57,7 @@ namespace SharePodSections
             // The size comes from the stored text length and padding, not from the bytes encoded
             // below. These values must therefore match the current text before writing.
             _sectionSize = GetSize();
-            byte[] b = (byte[])EncodeText(GetEncoding(), _text);
+            byte[] textBytes = (byte[])EncodeText(GetEncoding(), _text);
 
             writer.Write(_identifier);
             writer.Write(_headerSize);
@@ -68,10 +68,10 @@ namespace SharePodSections
             writer.Write(Flags);
             writer.Write(_unknownValue1);
             writer.Write(_unusedHeader);
-            WriteInt32(writer, b.Length);
+            WriteInt32(writer, textBytes.Length);
             writer.Write((int)_encodingKind);
             writer.Write(_unknownValue2);
-            WriteByteArray(writer, b);
+            WriteByteArray(writer, textBytes);
             // This seeks past the padding without writing it. The padding bytes therefore hold
             // whatever the stream already had there, or get extended by the stream on its next
             // write.
@@ -122,11 +122,11 @@ namespace SharePodSections
                 return;
             }
 
-            byte[] b = GetEncoding().GetBytes(_text);
-            _textLength = b.Length;
+            byte[] textBytes = GetEncoding().GetBytes(_text);
+            _textLength = textBytes.Length;
             // Padding rounds the text up to a multiple of four bytes. For example, 10 bytes give 4
             // - 2 = 2, and 8 bytes give 4, which the next check turns into 0.
-            _paddingLength = Convert.ToByte(4 - b.Length % 4);
+            _paddingLength = Convert.ToByte(4 - textBytes.Length % 4);
             if (_paddingLength == 4)
             {
                 _paddingLength = 0;

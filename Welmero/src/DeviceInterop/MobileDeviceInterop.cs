@@ -452,7 +452,7 @@ namespace DeviceInterop {
 			nint error = System.IntPtr.Zero;
 			// Serialises the info object to property-list data, because the native create call
 			// takes data and not the dictionary itself.
-			nint infoData = Welmero.Device.CoreFoundation.CreatePropertyListData(System.IntPtr.Zero, infoRef, default(CFNumberKinds.Default), ref error);
+			nint infoData = Welmero.Device.CoreFoundation.CreatePropertyListData(System.IntPtr.Zero, infoRef, default(Welmero.Device.CFPropertyListFormat), ref error);
 			nint operation = DeviceWakeupOperationCreateWithToken(System.IntPtr.Zero, tokenRef, infoData);
 			if (operation != System.IntPtr.Zero) {
 				// The run-loop mode comes from the resource table by id. It is built as a constant

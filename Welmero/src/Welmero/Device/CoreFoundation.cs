@@ -305,9 +305,9 @@ namespace Welmero.Device
             return plist;
         }
 
-        internal static IntPtr CreatePropertyListData(IntPtr allocator, IntPtr plist, CFNumberKinds.Default format, ref IntPtr error)
+        internal static IntPtr CreatePropertyListData(IntPtr allocator, IntPtr plist, CFPropertyListFormat format, ref IntPtr error)
         {
-            if (format == CFNumberKinds.Default.Xml || format == CFNumberKinds.Default.XmlFormat_v1_0)
+            if (format == CFPropertyListFormat.Xml || format == CFPropertyListFormat.XmlFormat_v1_0)
             {
                 return CFPropertyListCreateXMLData(allocator, plist);
             }

@@ -1,10 +1,10 @@
-namespace CFNumberKinds
+namespace Welmero.Device
 {
     /// <summary>
     /// The property list format handed to CoreFoundation.CreatePropertyListData; the default (0)
     /// asks for the XML form.
     /// </summary>
-    internal enum Default
+    internal enum CFPropertyListFormat
     {
         Xml = 0,
         XmlFormat_v1_0 = 100,

@@ -13,7 +13,7 @@ namespace SharePodSections
         private byte _unknownByte;
         private byte _paddingLength;
         private int _unknownValue1;
-        private aa.TextEncodingKind _encodingKind;
+        private SharePodLib.Parsers.EncodingKind _encodingKind;
         private int _unknownValue2;
         private string _text;
         private int _textLength;
@@ -38,7 +38,7 @@ namespace SharePodSections
             ReadToHeaderEnd(reader);
 
             _textLength = reader.ReadInt32();
-            _encodingKind = (aa.TextEncodingKind)ReadInt322(reader);
+            _encodingKind = (SharePodLib.Parsers.EncodingKind)ReadInt322(reader);
             _unknownValue2 = ReadInt322(reader);
             byte[] textBytes = reader.ReadBytes(_textLength);
             // Trailing NUL characters are trimmed, so text that really ends in NUL does not
@@ -147,7 +147,7 @@ namespace SharePodSections
             IPod pod,
             string text,
             int chunkId,
-            aa.TextEncodingKind encodingKind)
+            SharePodLib.Parsers.EncodingKind encodingKind)
         {
             _iPod = pod;
             _identifier = StringLookup.p18xvyBBA(339180).ToCharArray();
@@ -166,12 +166,12 @@ namespace SharePodSections
         {
             // Kind 2 maps to UTF-16 little-endian and kind 0 maps to ASCII. Every other value
             // falls back to UTF-8.
-            if (_encodingKind == (aa.TextEncodingKind)2)
+            if (_encodingKind == SharePodLib.Parsers.EncodingKind.UTF16)
             {
                 return Encoding.Unicode;
             }
 
-            if (_encodingKind == (aa.TextEncodingKind)0)
+            if (_encodingKind == SharePodLib.Parsers.EncodingKind.ASCII)
             {
                 return (Encoding)GetAsciiEncoding();
             }

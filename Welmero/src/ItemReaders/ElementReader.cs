@@ -7,12 +7,12 @@ namespace ItemReaders {
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public static PodSections.SectionHeader ReadElement(SharePodLib.IPod cPod, BinaryReader cFile)
         {
-            PodSections.SectionHeader cDataObj = new PodSections.SectionHeader();
-            cDataObj.Read(cPod, cFile);
-            PodSections.SectionHeader cDataObj2;
+            PodSections.SectionHeader header = new PodSections.SectionHeader();
+            header.Read(cPod, cFile);
+            PodSections.SectionHeader record;
             // The kind code is the header's GetVersion value.
-            int num = ElementReader.GetKind(cDataObj);
-            switch (num)
+            int kind = ElementReader.GetKind(header);
+            switch (kind)
             {
             case 0:
             case 1:
@@ -28,29 +28,29 @@ namespace ItemReaders {
             case 23:
             // All these kind codes are read as text records. Codes in the gaps, such as 7 or 9,
             // fall through to the raw section.
-            cDataObj2 = new SharePodLib.Records.UnicodeDataRecord();
+            record = new SharePodLib.Records.UnicodeDataRecord();
             break;
 
             case 52:
-            cDataObj2 = new TrackIndexing.TrackIndexTable();
+            record = new TrackIndexing.TrackIndexTable();
             break;
 
             case 100:
-            cDataObj2 = new SharePodLib.Headers.BinaryDataRecord();
+            record = new SharePodLib.Headers.BinaryDataRecord();
             break;
 
             default:
             // Any unlisted kind is still read as a raw section rather than rejected.
-            cDataObj2 = new RawSections.RawSection();
+            record = new RawSections.RawSection();
             break;
             }
 
             // The header that was already read is handed to the typed record before the record
             // reads its own body.
-            ElementReader.AddChild(cDataObj2, cDataObj);
-            cDataObj2.Read(cPod, cFile);
+            ElementReader.AddChild(record, header);
+            record.Read(cPod, cFile);
             // The caller gets the typed record, not the generic header.
-            return cDataObj2;
+            return record;
         }
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public ElementReader()

@@ -252,38 +252,38 @@ namespace Welmero.Device
                     string tempPath = Folder.GetTempFilePath();
                     if (DownFromPhone(afc, metadataPath, tempPath))
                     {
-                        Dictionary<object, object> dictionary3 = (Dictionary<object, object>)CoreFoundation.ManagedPropertyListFromXMLData(tempPath);
-                        if (dictionary3 == null)
+                        Dictionary<object, object> metadata = (Dictionary<object, object>)CoreFoundation.ManagedPropertyListFromXMLData(tempPath);
+                        if (metadata == null)
                         {
                             return;
                         }
                         // The item id is read directly from the first key when present. Otherwise
                         // the second key is passed through SetPackageItemId.
-                        if (dictionary3.ContainsKey(ResourceStrings.StringLookup.p18xvyBBA(314842)))
+                        if (metadata.ContainsKey(ResourceStrings.StringLookup.p18xvyBBA(314842)))
                         {
-                            info.ItemId = Conversions.ToString(dictionary3[ResourceStrings.StringLookup.p18xvyBBA(314858)]);
+                            info.ItemId = Conversions.ToString(metadata[ResourceStrings.StringLookup.p18xvyBBA(314858)]);
                         }
-                        else if (dictionary3.ContainsKey(ResourceStrings.StringLookup.p18xvyBBA(314874)))
+                        else if (metadata.ContainsKey(ResourceStrings.StringLookup.p18xvyBBA(314874)))
                         {
-                            SetPackageItemId(info, Conversions.ToString(dictionary3[ResourceStrings.StringLookup.p18xvyBBA(314890)]));
+                            SetPackageItemId(info, Conversions.ToString(metadata[ResourceStrings.StringLookup.p18xvyBBA(314890)]));
                         }
                         // The account id is taken from the top-level key first. Otherwise it is
                         // looked up two dictionaries deep in the nested entry.
-                        if (dictionary3.ContainsKey(ResourceStrings.StringLookup.p18xvyBBA(314906)))
+                        if (metadata.ContainsKey(ResourceStrings.StringLookup.p18xvyBBA(314906)))
                         {
-                            SetPackageAppleId(info, Conversions.ToString(dictionary3[ResourceStrings.StringLookup.p18xvyBBA(314924)]));
+                            SetPackageAppleId(info, Conversions.ToString(metadata[ResourceStrings.StringLookup.p18xvyBBA(314924)]));
                         }
-                        else if (dictionary3.ContainsKey(ResourceStrings.StringLookup.p18xvyBBA(314942)))
+                        else if (metadata.ContainsKey(ResourceStrings.StringLookup.p18xvyBBA(314942)))
                         {
-                            Dictionary<object, object> dictionary4 = (Dictionary<object, object>)dictionary3[ResourceStrings.StringLookup.p18xvyBBA(315014)];
-                            if ((dictionary4 != null) && dictionary4.ContainsKey(ResourceStrings.StringLookup.p18xvyBBA(315086)))
+                            Dictionary<object, object> nestedEntry = (Dictionary<object, object>)metadata[ResourceStrings.StringLookup.p18xvyBBA(315014)];
+                            if ((nestedEntry != null) && nestedEntry.ContainsKey(ResourceStrings.StringLookup.p18xvyBBA(315086)))
                             {
-                                Dictionary<object, object> dictionary5 = (Dictionary<object, object>)dictionary4[ResourceStrings.StringLookup.p18xvyBBA(315112)];
+                                Dictionary<object, object> innerEntry = (Dictionary<object, object>)nestedEntry[ResourceStrings.StringLookup.p18xvyBBA(315112)];
                                 // The inner dictionary is used without a null check. A null there
                                 // throws out of this method before the flag is set.
-                                if (dictionary5.ContainsKey(ResourceStrings.StringLookup.p18xvyBBA(315138)))
+                                if (innerEntry.ContainsKey(ResourceStrings.StringLookup.p18xvyBBA(315138)))
                                 {
-                                    SetPackageAppleId(info, Conversions.ToString(dictionary5[ResourceStrings.StringLookup.p18xvyBBA(315156)]));
+                                    SetPackageAppleId(info, Conversions.ToString(innerEntry[ResourceStrings.StringLookup.p18xvyBBA(315156)]));
                                 }
                             }
                         }

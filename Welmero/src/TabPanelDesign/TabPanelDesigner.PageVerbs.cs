@@ -34,12 +34,12 @@ namespace TabPanelDesign
                 service.SelectionChanged += new EventHandler(this.OnSelectionChanged);
             }
 
-            IComponentChangeService service3 = (IComponentChangeService) this.GetService(typeof(IComponentChangeService));
-            if (service3 != null)
+            IComponentChangeService changeService = (IComponentChangeService) this.GetService(typeof(IComponentChangeService));
+            if (changeService != null)
             {
                 // Any component change in the design surface re-evaluates whether the remove verb
                 // should stay enabled.
-                service3.ComponentChanged += new ComponentChangedEventHandler(this.OnComponentChanged);
+                changeService.ComponentChanged += new ComponentChangedEventHandler(this.OnComponentChanged);
             }
 
             tbTabPanel control = (tbTabPanel) component;

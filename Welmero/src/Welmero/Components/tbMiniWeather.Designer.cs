@@ -87,8 +87,8 @@ namespace Welmero.Components
 			TimeSpan timeOfDay = dateTime.TimeOfDay;
 			TimeSpan dayStart = new TimeSpan(6, 0, 0);
 			bool afterDayStart = timeOfDay >= dayStart;
-			DateTime dateTime2 = GetCurrentTime();
-			TimeSpan laterTimeOfDay = dateTime2.TimeOfDay;
+			DateTime laterDateTime = GetCurrentTime();
+			TimeSpan laterTimeOfDay = laterDateTime.TimeOfDay;
 			TimeSpan dayEnd = new TimeSpan(18, 0, 0);
 			if (afterDayStart & laterTimeOfDay < dayEnd)
 			{

@@ -391,7 +391,7 @@ namespace Welmero.FuncHelper
             Dictionary<string, string> dicResult = new Dictionary<string, string>();
             SetRequestUrl(Url);
             uploadStatus = HtmlHelper.UploadSoftStatus.Ignore;
-            verifyCode2 = string.Empty;
+            verifyRandomCode = string.Empty;
             picCheckCode.Image = null;
             isFormShown = false;
             // isAccountFromUser is reset from scratch: true only when a stored account was passed
@@ -438,9 +438,9 @@ namespace Welmero.FuncHelper
             // analysisDone is reset before posting, or the loop would exit at once on the flag
             // left by the login step.
             analysisDone = false;
-            // The post carries the user's trimmed input together with verifyCode2, which is kept
+            // The post carries the user's trimmed input together with verifyRandomCode, which is kept
             // from the login step.
-            wbNavigate.Navigate(Url, "", Encoding.UTF8.GetBytes(String.Format(RegularClass.GetInstance().VerifyPostString, txtInput.Text.Trim(), verifyCode2)), String.Format(urlMainParam, GetRequestUrl()));
+            wbNavigate.Navigate(Url, "", Encoding.UTF8.GetBytes(String.Format(RegularClass.GetInstance().VerifyPostString, txtInput.Text.Trim(), verifyRandomCode)), String.Format(urlMainParam, GetRequestUrl()));
             DateTime startTime = DateTime.Now;
             while (!analysisDone && DateTime.Now.Subtract(startTime).TotalSeconds < 25)
             {

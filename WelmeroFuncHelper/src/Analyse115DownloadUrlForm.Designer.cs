@@ -79,7 +79,7 @@ namespace Welmero.FuncHelper
         private Welmero.CoreFoundation.NetDiskSource netDiskSource;
         private System.Collections.Generic.Dictionary<string, string> valueMap;
         private Welmero.CoreFoundation.HtmlHelper.UploadSoftStatus uploadStatus;
-        private string verifyCode2;
+        private string verifyRandomCode;
         private bool codeEntered;
         private bool isFormShown;
         private System.Drawing.Point startLocation;

@@ -64,7 +64,7 @@ namespace Welmero.FuncHelper
             InitializeComponent();
             valueMap = new Dictionary<string, string>();
             uploadStatus = HtmlHelper.UploadSoftStatus.Ignore;
-            verifyCode2 = string.Empty;
+            verifyRandomCode = string.Empty;
             netDiskSource = source;
             downloadUrl = url ?? string.Empty;
             sourceUrl = downloadUrl;

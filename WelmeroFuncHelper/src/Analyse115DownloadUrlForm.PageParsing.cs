@@ -57,9 +57,9 @@ namespace Welmero.FuncHelper {
                 else {
                     Common.Log("----浏览器状态 :" + htmlBody);
                 }
-                // The code derived from the page script is cached in verifyCode2, so it is
+                // The code derived from the page script is cached in verifyRandomCode, so it is
                 // extracted only on the first parse that lacks it.
-                if (verifyCode2.Length == 0) {
+                if (verifyRandomCode.Length == 0) {
                     sa = RegularClass.GetInstance().VerifyRandomCode;
                     string p = "";
                     dt = GetMatchStrings(htmlBody, new[] { sa }, new[] { "var" });
@@ -85,15 +85,15 @@ namespace Welmero.FuncHelper {
                                 // closing brace. For example, with p = "function(){return abcd}",
                                 // apos is 11, the brace is at 22, and the substring starts at 17
                                 // with length 5.
-                                verifyCode2 = p.Substring(apos + 6, end - apos - 6);
+                                verifyRandomCode = p.Substring(apos + 6, end - apos - 6);
                             }
                         }
                     }
-                    if (verifyCode2.Length == 0) {
+                    if (verifyRandomCode.Length == 0) {
                         Common.Log("----未知验证码格式 :" + htmlBody);
                     }
                 }
-                if (picCheckCode.Image != null && verifyCode2.Length > 0) {
+                if (picCheckCode.Image != null && verifyRandomCode.Length > 0) {
                     uploadSoftStatus = UploadSoftStatus.VerifyCode;
                 }
                 return VB;

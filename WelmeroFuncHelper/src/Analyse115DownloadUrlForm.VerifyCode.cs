@@ -144,16 +144,16 @@ namespace Welmero.FuncHelper
         }
 
         /// <summary>
-        /// Returns true only when the user has entered a code. When verifyCode2 is empty, no code
+        /// Returns true only when the user has entered a code. When verifyRandomCode is empty, no code
         /// is needed, and this returns false after logging success. Callers therefore have to check
-        /// verifyCode2 themselves and not rely on the return value alone.
+        /// verifyRandomCode themselves and not rely on the return value alone.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         private bool WaitForVerifyCode()
         {
             bool result = false;
             this.ApplyView(Analyse115DownloadUrlForm.View.VerifyGetCode);
-            if (Strings.Len(this.verifyCode2) == 0)
+            if (Strings.Len(this.verifyRandomCode) == 0)
             {
                 Common.Log("Analyse115DownloadUrlForm, verify ok.");
                 return result;

@@ -16,28 +16,28 @@ namespace Welmero.FuncHelper {
     public partial class Analyse115DownloadUrlForm : tbBaseGuiForm {
         [MethodImpl(MethodImplOptions.NoInlining)]
         private Dictionary<string, string> ParseDownloadUrls(string htmlBody, ref UploadSoftStatus uploadSoftStatus) {
-            var VB = new Dictionary<string, string>
+            var downloadUrls = new Dictionary<string, string>
             {
 
             };
             if (htmlBody.Length == 0) {
-                return VB;
+                return downloadUrls;
             }
             // Each status check matches only when IndexOf is greater than zero, so a marker at the
             // very start of the body is not counted. The checks run in order, so an out-of-date
             // page is reported before a missing one, and both come before the unsupported-page
             // test.
-            if (VB.Count == 0 && htmlBody.IndexOf(RegularClass.GetInstance().OutDateString) > 0) {
+            if (downloadUrls.Count == 0 && htmlBody.IndexOf(RegularClass.GetInstance().OutDateString) > 0) {
                 uploadSoftStatus = UploadSoftStatus.OutDate;
-                return VB;
+                return downloadUrls;
             }
-            if (VB.Count == 0 && htmlBody.IndexOf(RegularClass.GetInstance().NotExistString) > 0) {
+            if (downloadUrls.Count == 0 && htmlBody.IndexOf(RegularClass.GetInstance().NotExistString) > 0) {
                 uploadSoftStatus = UploadSoftStatus.NotExists;
-                return VB;
+                return downloadUrls;
             }
-            if (VB.Count == 0 && !CanAnalysePage(htmlBody)) {
+            if (downloadUrls.Count == 0 && !CanAnalysePage(htmlBody)) {
                 uploadSoftStatus = UploadSoftStatus.CannotAnlayse;
-                return VB;
+                return downloadUrls;
             }
             DataTable dt = null;
             string sa = string.Empty;
@@ -45,7 +45,7 @@ namespace Welmero.FuncHelper {
             // When a verification challenge appears, the method always returns an empty
             // dictionary. The status becomes VerifyCode only after both the captcha image and the
             // script-derived code are available.
-            if (VB.Count == 0 && htmlBody.Contains(RegularClass.GetInstance().VerifyIdentifier)) {
+            if (downloadUrls.Count == 0 && htmlBody.Contains(RegularClass.GetInstance().VerifyIdentifier)) {
                 // The captcha image is fetched only once per form, so re-parsing the same
                 // challenge page on a later poll does not replace the picture.
                 if (picCheckCode.Image == null) {
@@ -64,9 +64,9 @@ namespace Welmero.FuncHelper {
                     string p = "";
                     dt = GetMatchStrings(htmlBody, new[] { sa }, new[] { "var" });
                     if (dt != null && dt.Rows.Count > 0) {
-                        var enumerator1 = dt.Rows.GetEnumerator();
-                        while (enumerator1.MoveNext()) {
-                            DataRow dr = (DataRow)enumerator1.Current;
+                        var scriptRowEnumerator = dt.Rows.GetEnumerator();
+                        while (scriptRowEnumerator.MoveNext()) {
+                            DataRow dr = (DataRow)scriptRowEnumerator.Current;
                             // Captured values are URL-decoded first and then HTML-decoded. The
                             // first non-blank capture wins.
                             string value = HttpUtility.HtmlDecode(HttpUtility.UrlDecode(dr["var"].ToString()));
@@ -96,26 +96,26 @@ namespace Welmero.FuncHelper {
                 if (picCheckCode.Image != null && verifyRandomCode.Length > 0) {
                     uploadSoftStatus = UploadSoftStatus.VerifyCode;
                 }
-                return VB;
+                return downloadUrls;
             }
             sa = RegularClass.GetInstance().RegularFor115;
             dt = GetMatchStrings(htmlBody, new[] { sa }, new[] { "var" });
             if (dt != null && dt.Rows.Count > 0) {
-                var enumerator1_1 = dt.Rows.GetEnumerator();
-                while (enumerator1_1.MoveNext()) {
-                    DataRow dr = (DataRow)enumerator1_1.Current;
+                var urlRowEnumerator = dt.Rows.GetEnumerator();
+                while (urlRowEnumerator.MoveNext()) {
+                    DataRow dr = (DataRow)urlRowEnumerator.Current;
                     string value = HttpUtility.HtmlDecode(HttpUtility.UrlDecode(dr["var"].ToString()));
                     // Only the first non-blank capture is stored, under the Others key, and the
                     // loop then stops. The Telecom check guards against adding when a Telecom
                     // entry already exists.
-                    if (value.Trim().Length > 0 && !VB.ContainsKey(Download115Type.Telecom.ToString())) {
-                        VB.Add(Download115Type.Others.ToString(), value);
+                    if (value.Trim().Length > 0 && !downloadUrls.ContainsKey(Download115Type.Telecom.ToString())) {
+                        downloadUrls.Add(Download115Type.Others.ToString(), value);
                         uploadSoftStatus = UploadSoftStatus.Exists;
                         break;
                     }
                 }
             }
-            return VB;
+            return downloadUrls;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

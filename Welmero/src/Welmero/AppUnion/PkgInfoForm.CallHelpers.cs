@@ -250,7 +250,7 @@ namespace Welmero.AppUnion
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetInstallErrorText()
+        internal static object GetInstallErrorIcon()
         {
             return Resources.PkgInstall_installError;
         }
@@ -280,7 +280,7 @@ namespace Welmero.AppUnion
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetInstallSuccessText()
+        internal static object GetInstallSuccessIcon()
         {
             return Resources.PkgInstall_Successed;
         }
@@ -313,7 +313,7 @@ namespace Welmero.AppUnion
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetInstallingText()
+        internal static object GetInstallingIcon()
         {
             return Resources.PkgInstall_Installing;
         }
@@ -509,7 +509,7 @@ namespace Welmero.AppUnion
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetInstallWaitingText()
+        internal static object GetInstallWaitingIcon()
         {
             return Resources.PkgInstall_InstallWaiting;
         }

@@ -122,7 +122,7 @@ namespace Welmero.AppUnion
 					}
 					tbDataGridViewProgressCell.tbInstallFailedText = failureMessage;
 					tbDataGridViewProgressCell.ToolTipText = failureMessage;
-					dataGridViewRow.Cells[ResourceStrings.StringLookup.GetString(11068)].Value = GetInstallErrorText();
+					dataGridViewRow.Cells[ResourceStrings.StringLookup.GetString(11068)].Value = GetInstallErrorIcon();
 					this.lblInstallDeviceInfo1.Text = failureMessage;
 					this.lblInstallDeviceInfo1.Refresh();
 					this.lblInstallMessageRight.Text = "";
@@ -238,7 +238,7 @@ namespace Welmero.AppUnion
 					break;
 				case 4:
 					UpdateDeviceProgressCell(InstallRowState.Succeeded, null, dataGridViewRow, "");
-					dataGridViewRow.Cells[ResourceStrings.StringLookup.GetString(11664)].Value = GetInstallSuccessText();
+					dataGridViewRow.Cells[ResourceStrings.StringLookup.GetString(11664)].Value = GetInstallSuccessIcon();
 					((Label)GetLblInstallMessageRight(this)).Text = Language.GetString(ResourceStrings.StringLookup.GetString(11682));
 					((Welmero.Components.tbProgressBar)GetPbOneIPAProcess(this)).Value = 100L;
 					pbProgress.SendToBack();

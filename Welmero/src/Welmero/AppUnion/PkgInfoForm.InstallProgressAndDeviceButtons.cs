@@ -118,7 +118,7 @@ namespace Welmero.AppUnion
                 return;
             }
 
-            picStatusIcon.Image = (Image)GetInstallingText();
+            picStatusIcon.Image = (Image)GetInstallingIcon();
             RefreshControl(picStatusIcon);
             ((Label)GetInstallDeviceInfoLabel(this)).Text = string.Format(Language.GetString("install_onprocessing"), device.DeviceName, GetDeviceModelName(device));
             SetControlText(lblInstallDeviceInfo1, string.Format(Language.GetString("installfromto"), device.DeviceName, GetDeviceModelName(device)));

@@ -254,7 +254,7 @@ namespace Welmero.AppUnion
             DataGridViewRow row = grid.Rows[index];
             row.Tag = package;
             row.Cells[ResourceStrings.StringLookup.GetString(11186)].Value = GetDisplayName(package);
-            row.Cells[ResourceStrings.StringLookup.GetString(11068)].Value = GetInstallWaitingText();
+            row.Cells[ResourceStrings.StringLookup.GetString(11068)].Value = GetInstallWaitingIcon();
             SetRowInstallState(row, 0);
         }
 

@@ -53,7 +53,7 @@ internal partial class PodcastGroupBuilder
 		// The track links to its group through the group's GroupId, and gets a fresh GroupId of
 		// its own.
 		playlistItem.PodcastGroupParentId = GetItemGroupId(groupItem);
-		playlistItem.GroupId = ((TrackFileHelper)GetDeviceInfo(device)).NextOtherCounter();
+		playlistItem.GroupId = ((TrackFileHelper)GetIdCounter(device)).NextOtherCounter();
 	}
 
 	public void AttachToParentGroup(PlaylistItem item)
@@ -91,7 +91,7 @@ internal partial class PodcastGroupBuilder
 		playlistItem.IsPodcastGroup = true;
 		// Groups sit at the top level with parent 0 and are inserted at position 0.
 		SetParentGroupId(playlistItem, 0);
-		SetGroupId(playlistItem, device.bjn().NextOtherCounter());
+		SetGroupId(playlistItem, device.GetIdCounter().NextOtherCounter());
 		InsertItem(podcastPlaylist, playlistItem, 0);
 		return playlistItem;
 	}
@@ -185,14 +185,14 @@ internal partial class PodcastGroupBuilder
 		return ((PlaylistItem)item).GroupId;
 	}
 
-	internal static object GetDeviceInfo(object iPod)
+	internal static object GetIdCounter(object iPod)
 	{
-		return ((IPod)iPod).bjn();
+		return ((IPod)iPod).GetIdCounter();
 	}
 
 	internal static void RemoveItem(object playlist, object item)
 	{
-		((Playlist)playlist).azl((PlaylistItem)item);
+		((Playlist)playlist).RemoveItem((PlaylistItem)item);
 	}
 
 	internal static bool IsPodcastGroupItem(object item)

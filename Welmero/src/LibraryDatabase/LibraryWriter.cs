@@ -907,7 +907,7 @@ namespace LibraryDatabase
                     this.LocationCommand.Parameters[StringLookup.p18xvyBBA(384872)].Value = this.LocationIds[basePath];
                     this.LocationCommand.Parameters[StringLookup.p18xvyBBA(384910)].Value = 1179208773;
                     this.LocationCommand.Parameters[StringLookup.p18xvyBBA(384942)].Value = track.FilePath.Substring(separatorIndex);
-                    this.LocationCommand.Parameters[StringLookup.p18xvyBBA(384964)].Value = (long) SharePodLib.Parsers.Helpers.cxu(Path.GetExtension(track.FilePathOnPC));
+                    this.LocationCommand.Parameters[StringLookup.p18xvyBBA(384964)].Value = (long) SharePodLib.Parsers.Helpers.GetFileTypeCode(Path.GetExtension(track.FilePathOnPC));
                     // The file-type id is the one assigned in Create_Library. A track whose
                     // description was empty has no entry here and gets null.
                     this.LocationCommand.Parameters[StringLookup.p18xvyBBA(384988)].Value = (track.FileTypeDescription != null) ? this.FileTypeIds[track.FileTypeDescription] : null;

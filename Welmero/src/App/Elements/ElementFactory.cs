@@ -11,20 +11,20 @@ namespace App.Elements
 		/// Reads a chunk header, picks the record type from its numeric id, then reads the body.
 		/// Unlisted ids fall back to a raw block.
 		/// </summary>
-		public static App.Chunks.ChunkHeader ReadChunk(IPod a, BinaryReader b)
+		public static App.Chunks.ChunkHeader ReadChunk(IPod iPod, BinaryReader reader)
 		{
-			App.Chunks.ChunkHeader eCT;
-			App.Chunks.ChunkHeader e_tmp;
+			App.Chunks.ChunkHeader header;
+			App.Chunks.ChunkHeader record;
 			
-			eCT = new App.Chunks.ChunkHeader();
-            eCT.Read(a, b);
-			switch (eCT.GetChunkId())
+			header = new App.Chunks.ChunkHeader();
+            header.Read(iPod, reader);
+			switch (header.GetChunkId())
 			{
 				case 100:
-					e_tmp = new BlobRecords.BlobRecord();
+					record = new BlobRecords.BlobRecord();
 					break;
 				case 52:
-					e_tmp = new TrackIndexElements.TrackIndexBlock();
+					record = new TrackIndexElements.TrackIndexBlock();
 					break;
 				case 0:
 				case 1:
@@ -52,16 +52,16 @@ namespace App.Elements
 				case 304:
 				case 305:
 				case 306:
-					e_tmp = new PodRecords.TextRecord();
+					record = new PodRecords.TextRecord();
 					break;
 				default:
-					e_tmp = new Blocks.RawBlock();
+					record = new Blocks.RawBlock();
 					break;
 			}
 			// The header is attached before Read so the record can use it while reading its body.
-			e_tmp.SetHeader(eCT);
-			e_tmp.Read(a, b);
-			return e_tmp;
+			record.SetHeader(header);
+			record.Read(iPod, reader);
+			return record;
 		}								
 	}
 }

@@ -63,19 +63,19 @@ namespace ITunesDbFormat
 				throw e;
 			}
 
-			BinaryReader mbfd = new BinaryReader(new MemoryStream(memOut));
+			BinaryReader bodyReader = new BinaryReader(new MemoryStream(memOut));
 
 			// The decompressed body is a run of header elements back to back. An empty body adds
 			// none.
-			while (mbfd.BaseStream.Position != mbfd.BaseStream.Length)
+			while (bodyReader.BaseStream.Position != bodyReader.BaseStream.Length)
 			{
-				DatabaseHeaderElement np = new DatabaseHeaderElement();
-				np.Read(iPod, mbfd);
+				DatabaseHeaderElement element = new DatabaseHeaderElement();
+				element.Read(iPod, bodyReader);
 
-				_chunks.Add(np);
+				_chunks.Add(element);
 			}
 
-			mbfd.Close();
+			bodyReader.Close();
 
 			reader.Close();
 

@@ -10,10 +10,10 @@ namespace SharePodInitializers
     /// Every instance runs the startup routine when it is constructed, before any fields are set.
     /// </summary>
     [MethodImpl(MethodImplOptions.NoInlining)]
-    public DefaultPodSection() => InitializeRuntime3();
+    public DefaultPodSection() => InitializeRuntime();
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    internal static void InitializeRuntime3()
+    internal static void InitializeRuntime()
     {
       StartupHelper.Initialize();
     }

@@ -507,7 +507,7 @@ namespace Welmero.AppUnion
         /// Each Add attaches one more copy, so adding the same handler twice makes it run twice per
         /// click.
         /// </summary>
-        internal static void AddClickHandler2(object control, object handler)
+        internal static void AddControlClickHandler(object control, object handler)
         {
             ((Control)control).Click += (EventHandler)handler;
         }

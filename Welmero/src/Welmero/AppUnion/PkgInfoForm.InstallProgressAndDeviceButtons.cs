@@ -208,7 +208,7 @@ namespace Welmero.AppUnion
                 }
 
                 btnDevice1.Click -= new EventHandler(OnDeviceButtonClick);
-                AddClickHandler2(btnDevice1, new EventHandler(OnDeviceButtonClick));
+                AddControlClickHandler(btnDevice1, new EventHandler(OnDeviceButtonClick));
 
                 btnDevice2.Text = Welmero.CoreFoundation.Common.StringFormat(Language.GetString("ipad_pair_more"), deviceCount, true, true, true);
                 SetToolTip(btnDevice2, Language.GetString("ipad_pair_more_tips"));
@@ -253,7 +253,7 @@ namespace Welmero.AppUnion
                         }
 
                         btnDevice1.Click -= new EventHandler(OnDeviceButtonClick);
-                        AddClickHandler2(btnDevice1, new EventHandler(OnDeviceButtonClick));
+                        AddControlClickHandler(btnDevice1, new EventHandler(OnDeviceButtonClick));
                     }
 
                     if (connectedDevices.Count == 2 && index == 1)
@@ -282,7 +282,7 @@ namespace Welmero.AppUnion
 
                         btnDevice2.Click -= new EventHandler(OnDeviceButtonClick);
                         RemoveClickHandler(btnDevice2, new EventHandler(BuildDeviceMenu));
-                        AddClickHandler2(btnDevice2, new EventHandler(OnDeviceButtonClick));
+                        AddControlClickHandler(btnDevice2, new EventHandler(OnDeviceButtonClick));
                     }
                 }
             }

@@ -1,5 +1,5 @@
 using ResourceStrings;
-using Welmero.Taglib;
+using TagLib;
 
 namespace Tagging.Binary
 {

@@ -46,18 +46,18 @@ namespace SharePodLib.Records
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal override void Read(IPod pod, BinaryReader br)
         {
-            this.recordType = ReadInt4(br);
-            this.dataLength = ReadInt4(br);
-            this.unknown1 = ReadInt4(br);
-            this.unknown2 = ReadInt4(br);
+            this.recordType = ReadInt32(br);
+            this.dataLength = ReadInt32(br);
+            this.unknown1 = ReadInt32(br);
+            this.unknown2 = ReadInt32(br);
 
-            byte[] bytes = (byte[])ReadBytes4(br, this.dataLength);
+            byte[] bytes = (byte[])ReadBytes(br, this.dataLength);
             this.data = (string)DecodeUnicode(Encoding.Unicode, bytes);
 
             int remaining = this._sectionSize - (this.dataLength + this._headerSize + 16);
             if (remaining > 0)
             {
-                this.padding = (byte[])ReadBytes4(br, remaining);
+                this.padding = (byte[])ReadBytes(br, remaining);
             }
         }
 
@@ -73,7 +73,7 @@ namespace SharePodLib.Records
             }
 
             writer.Write(this.recordType);
-            WriteInt4(writer, bytes.Length);
+            WriteInt32(writer, bytes.Length);
             writer.Write(this.unknown1);
             writer.Write(this.unknown2);
             WriteBytes(writer, bytes);
@@ -101,13 +101,13 @@ namespace SharePodLib.Records
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int ReadInt4(object reader)
+        internal static int ReadInt32(object reader)
         {
             return ((BinaryReader)reader).ReadInt32();
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ReadBytes4(object reader, int count)
+        internal static object ReadBytes(object reader, int count)
         {
             return ((BinaryReader)reader).ReadBytes((int)count);
         }
@@ -131,7 +131,7 @@ namespace SharePodLib.Records
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void WriteInt4(object writer, int value)
+        internal static void WriteInt32(object writer, int value)
         {
             ((BinaryWriter)writer).Write((int)value);
         }

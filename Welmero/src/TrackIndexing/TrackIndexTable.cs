@@ -30,13 +30,13 @@ internal class TrackIndexTable : SectionHeader
 		// Layout after the section header: sort kind, entry count, 40 reserved bytes, then one
 		// 32-bit index per entry.
 		_sortKind = reader.ReadInt32();
-		int count = ReadInt3(reader);
+		int count = ReadInt32(reader);
 		// Kept as read so Write can copy them back unchanged.
 		_reserved = reader.ReadBytes(40);
 		_trackIndices = new List<int>();
 		for (int index = 0; index < count; index++)
 		{
-			_trackIndices.Add(ReadInt3(reader));
+			_trackIndices.Add(ReadInt32(reader));
 		}
 	}
 
@@ -44,12 +44,12 @@ internal class TrackIndexTable : SectionHeader
 	internal override void Write(BinaryWriter writer)
 	{
 		base.Write(writer);
-		WriteInt3(writer, _sortKind);
+		WriteInt32(writer, _sortKind);
 		writer.Write(CountOf(_trackIndices));
 		WriteBytes(writer, _reserved);
 		foreach (int trackIndex in _trackIndices)
 		{
-			WriteInt3(writer, trackIndex);
+			WriteInt32(writer, trackIndex);
 		}
 	}
 
@@ -116,13 +116,13 @@ internal class TrackIndexTable : SectionHeader
 	}
 
 	[MethodImpl(MethodImplOptions.NoInlining)]
-	internal static int ReadInt3(object reader)
+	internal static int ReadInt32(object reader)
 	{
 		return ((BinaryReader)reader).ReadInt32();
 	}
 
 	[MethodImpl(MethodImplOptions.NoInlining)]
-	internal static void WriteInt3(object writer, int value)
+	internal static void WriteInt32(object writer, int value)
 	{
 		((BinaryWriter)writer).Write(value);
 	}

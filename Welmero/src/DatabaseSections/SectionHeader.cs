@@ -31,7 +31,7 @@ namespace DatabaseSections
 		internal override void Read(IPod ipod, BinaryReader reader)
 		{
 			base.Read(ipod, reader);
-			this._identifier = (char[])ReadChars2(reader, 4);
+			this._identifier = (char[])ReadChars(reader, 4);
 			this._headerSize = reader.ReadInt32();
 			// The identifier and header size must be read before validation, because validation
 			// checks them against the expected values.
@@ -91,7 +91,7 @@ namespace DatabaseSections
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object ReadChars2(object reader, int count)
+		internal static object ReadChars(object reader, int count)
 		{
 			return ((BinaryReader)reader).ReadChars(count);
 		}

@@ -41,7 +41,7 @@ internal override void Read(SharePodLib.IPod iPod, System.IO.BinaryReader reader
 			}
 
 			base.Read(iPod, reader);
-			this._identifier = (char[])ReadChars4(reader, 4);
+			this._identifier = (char[])ReadChars(reader, 4);
 			this._headerSize = reader.ReadInt32();
 
 			// Header size is read before this check and section size after it; Write emits them in
@@ -139,7 +139,7 @@ internal static bool ShouldSkipHeaderWrite()
 		}
 
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
-internal static object ReadChars4(object reader, int count)
+internal static object ReadChars(object reader, int count)
 		{
 			// ReadChars counts characters, not bytes; the bytes taken for 4 characters depend on
 			// the reader's encoding.

@@ -28,9 +28,9 @@ namespace SharePodSections
             ValidateHeader(StringLookup.p18xvyBBA(339156));
 
             _sectionSize = reader.ReadInt32();
-            ChunkId = ReadUInt162(reader);
-            _unknownByte = ReadByte2(reader);
-            _paddingLength = ReadByte2(reader);
+            ChunkId = ReadUInt16(reader);
+            _unknownByte = ReadByte(reader);
+            _paddingLength = ReadByte(reader);
             Flags = reader.ReadInt32();
             _unknownValue1 = reader.ReadInt32();
             // This skips any header bytes beyond the fields read above, so longer headers still
@@ -38,8 +38,8 @@ namespace SharePodSections
             ReadToHeaderEnd(reader);
 
             _textLength = reader.ReadInt32();
-            _encodingKind = (SharePodLib.Parsers.EncodingKind)ReadInt322(reader);
-            _unknownValue2 = ReadInt322(reader);
+            _encodingKind = (SharePodLib.Parsers.EncodingKind)ReadInt32(reader);
+            _unknownValue2 = ReadInt32(reader);
             byte[] textBytes = reader.ReadBytes(_textLength);
             // Trailing NUL characters are trimmed, so text that really ends in NUL does not
             // survive a round trip; the length counts the trimmed text that Write emits.
@@ -186,19 +186,19 @@ namespace SharePodSections
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int ReadInt322(object a)
+        internal static int ReadInt32(object a)
         {
             return ((BinaryReader)a).ReadInt32();
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static ushort ReadUInt162(object a)
+        internal static ushort ReadUInt16(object a)
         {
             return ((BinaryReader)a).ReadUInt16();
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static byte ReadByte2(object a)
+        internal static byte ReadByte(object a)
         {
             return ((BinaryReader)a).ReadByte();
         }

@@ -13,7 +13,7 @@ namespace Welmero.Components
 	public partial class tbMiniWeather : UserControl
 	{
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		private Image GetWeatherIcon(Weather weather)
+		private Image GetSmallWeatherIcon(Weather weather)
 		{
 			Image image = (Image)GetSmallUnknownImage();
 			bool isDay = IsDaytime();

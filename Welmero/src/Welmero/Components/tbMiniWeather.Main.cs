@@ -137,7 +137,7 @@ namespace Welmero.Components
         {
             if (weatherTable == null || weatherTable.Rows.Count == 0)
             {
-                SetPictureImage(picWeather, GetWeatherIcon(Weather.unknow));
+                SetPictureImage(picWeather, GetSmallWeatherIcon(Weather.unknow));
                 SetLabelText(lblWeather, city);
                 isTrackingEnabled = false;
                 return;
@@ -145,7 +145,7 @@ namespace Welmero.Components
             DataRow today = weatherTable.Rows[0];
             string weatherText = Convert.ToString(today["weather"]);
             Weather weather = ParseWeather(weatherText);
-            SetPictureImage(picWeather, GetWeatherIcon(weather));
+            SetPictureImage(picWeather, GetSmallWeatherIcon(weather));
             SetLabelText(lblWeather, (string)FormatText("{0} {1}", city, weatherText + " " + Convert.ToString(today["temp"])));
             System.Collections.Generic.List<tbWeatherData> days = new System.Collections.Generic.List<tbWeatherData>();
             foreach (DataRow row in weatherTable.Rows)
@@ -154,7 +154,7 @@ namespace Welmero.Components
                 int high = 0;
                 ParseTemperatureRange(Convert.ToString(row["temp"]), ref low, ref high);
                 Weather dayWeather = ParseWeather(Convert.ToString(row["weather"]));
-                days.Add(new tbWeatherData(city, low, high, Convert.ToString(row["weather"]), Convert.ToString(row["ws"]), days.Count, dayWeather, GetWeatherIcon2(dayWeather), GetWeatherIcon(dayWeather)));
+                days.Add(new tbWeatherData(city, low, high, Convert.ToString(row["weather"]), Convert.ToString(row["ws"]), days.Count, dayWeather, GetWeatherIcon(dayWeather), GetSmallWeatherIcon(dayWeather)));
             }
             if (detailForm == null || detailForm.IsDisposed)
             {

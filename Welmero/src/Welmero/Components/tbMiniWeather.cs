@@ -263,7 +263,7 @@ namespace Welmero.Components
             return checked((int)RoundValue(ConvertToDouble(digits)));
         }
 
-        private Image GetWeatherIcon2(Weather weather)
+        private Image GetWeatherIcon(Weather weather)
         {
             // Codes not listed below, such as 0 or anything above 33, keep this image.
             Image result = Welmero.Components.My.Resources.Resources.unknow;

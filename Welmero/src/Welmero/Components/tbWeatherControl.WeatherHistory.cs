@@ -17,7 +17,7 @@ namespace Welmero.Components
         /// pieces. A day whose text has no '|' is skipped, so the table can hold fewer than three
         /// rows.
         /// </summary>
-        private DataTable BuildWeatherTable2(string cityName)
+        private DataTable BuildWeatherHistoryTable(string cityName)
         {
             DataTable dt = null;
             string[] rows;

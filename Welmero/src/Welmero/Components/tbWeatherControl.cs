@@ -66,7 +66,7 @@ namespace Welmero.Components
                 strPage = _GetUrlPage(state.ToString());
                 if (strPage.Length > 0)
                 {
-                    weatherTable = BuildWeatherTable2(strPage);
+                    weatherTable = BuildWeatherHistoryTable(strPage);
                 }
             }
             weatherItems.Clear();

@@ -209,7 +209,7 @@ namespace Welmero.Components
         internal bool ShowWebButtons = true;
         internal string Title = "";
         internal Point TextOffset = Point.Empty;
-        internal Image BackgroundImage2;
+        internal Image BarBackgroundImage;
         internal bool ShadowVisible;
         internal Color ShadowColor = Color.Black;
         internal Point ShadowOffset = new Point(0, -1);
@@ -292,8 +292,8 @@ namespace Welmero.Components
         protected override void OnPaint(PaintEventArgs e)
         {
             Graphics g = e.Graphics;
-            if (BackgroundImage2 != null)
-                GuiHelper.DrawBackground(g, ClientRectangle, tbSplitStructure.Empty, BackgroundImage2);
+            if (BarBackgroundImage != null)
+                GuiHelper.DrawBackground(g, ClientRectangle, tbSplitStructure.Empty, BarBackgroundImage);
             g.DrawLine(GuiHelper.GetCachePen(Color.FromArgb(200, 205, 212)), 0, Height - 1, Width, Height - 1);
             int textLeft = 6;
             if (ShowWebButtons)
@@ -602,8 +602,8 @@ namespace Welmero.Components
         [DefaultValue(null)]
         public Image tbBarBackgroundImage
         {
-            get { return mBar.BackgroundImage2; }
-            set { mBar.BackgroundImage2 = value; mBar.Invalidate(); }
+            get { return mBar.BarBackgroundImage; }
+            set { mBar.BarBackgroundImage = value; mBar.Invalidate(); }
         }
 
         /// <summary>Shadow of the bar's title.</summary>

@@ -185,9 +185,9 @@ namespace Welmero.AppUnion
 				// source instead of aborting.
 				Microsoft.Win32.RegistryKey sharedKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\Apple Inc.\\Apple Mobile Device Support\\Shared", true);
 				string[] subKeyNames = sharedKey.GetSubKeyNames();
-				for (int num = 0; num < subKeyNames.Length; num++)
+				for (int index = 0; index < subKeyNames.Length; index++)
 				{
-					Microsoft.Win32.RegistryKey registryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software/Microsoft/Windows/CurrentVersion/App Paths/iTunes.exe" + subKeyNames[num], true);
+					Microsoft.Win32.RegistryKey registryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software/Microsoft/Windows/CurrentVersion/App Paths/iTunes.exe" + subKeyNames[index], true);
 					if (Operators.ConditionalCompareObjectEqual(registryKey.GetValue("AuthorizedUser"), "SYSTEM", false))
 					{
 						result = Conversions.ToString(Operators.ConcatenateObject(registryKey.GetValue("Path"), "/iTunes.exe"));

@@ -40,5 +40,5 @@ namespace AlbumTrackOrdering;
     public AlbumTrackComparer() => StartupHelper.Initialize();
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    internal static object GetAlbum(object a) => ((Track) a).Album;
+    internal static object GetAlbum(object track) => ((Track) track).Album;
   }

@@ -54,19 +54,19 @@ namespace GenreTrackOrdering;
     public GenreTrackComparer() => GenreTrackComparer.Initialize();
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    internal static object GetSortArtist(object a) => ((Track) a).SortArtist;
+    internal static object GetSortArtist(object track) => ((Track) track).SortArtist;
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    internal static object GetAlbum(object a) => ((Track) a).Album;
+    internal static object GetAlbum(object track) => ((Track) track).Album;
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    internal static int GetTrackNumber(object a)
+    internal static int GetTrackNumber(object track)
     {
-      return ((Track) a).TrackNumber;
+      return ((Track) track).TrackNumber;
     }
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    internal static object GetTitle(object a) => ((Track) a).Title;
+    internal static object GetTitle(object track) => ((Track) track).Title;
 
     [MethodImpl(MethodImplOptions.NoInlining)]
     internal static int CompareStrings(object a, object b) => ((string) a).CompareTo((string) b);

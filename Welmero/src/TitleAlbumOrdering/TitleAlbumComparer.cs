@@ -46,10 +46,10 @@ namespace TitleAlbumOrdering;
     public TitleAlbumComparer() => TitleAlbumComparer.Initialize();
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    internal static object GetAlbum(object a) => ((Track) a).Album;
+    internal static object GetAlbum(object track) => ((Track) track).Album;
 
     [MethodImpl(MethodImplOptions.NoInlining)]
-    internal static object GetTitle(object a) => ((Track) a).Title;
+    internal static object GetTitle(object track) => ((Track) track).Title;
 
     [MethodImpl(MethodImplOptions.NoInlining)]
     internal static void Initialize() => StartupHelper.Initialize();

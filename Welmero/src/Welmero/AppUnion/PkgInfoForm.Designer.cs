@@ -1,550 +1,721 @@
+using System.Drawing;
+using System.Windows.Forms;
+using Welmero.Components.My.Resources;
+using Welmero.Components;
+
 namespace Welmero.AppUnion
 {
-    public partial class PkgInfoForm : global::Welmero.Components.tbBaseGuiForm
+    public partial class PkgInfoForm : Components.tbBaseGuiForm
     {
-        internal static void SetLblInstallMessageRight(object form, object value)
-        {
-            ((PkgInfoForm)form).lblInstallMessageRight = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblInstallDeviceInfo1(object form, object value)
-        {
-            ((PkgInfoForm)form).lblInstallDeviceInfo1 = (global::Welmero.Components.tbLabel)value;
-        }
-
-        internal static void SetLblMinOSVersionValue1(object form, object value)
-        {
-            ((PkgInfoForm)form).lblMinOSVersionValue1 = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblMinOSVersion1(object form, object value)
-        {
-            ((PkgInfoForm)form).lblMinOSVersion1 = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblDeviceTypeValue1(object form, object value)
-        {
-            ((PkgInfoForm)form).lblDeviceTypeValue1 = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblDeviceType1(object form, object value)
-        {
-            ((PkgInfoForm)form).lblDeviceType1 = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblByerValue1(object form, object value)
-        {
-            ((PkgInfoForm)form).lblByerValue1 = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblByer1(object form, object value)
-        {
-            ((PkgInfoForm)form).lblByer1 = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblArtistNameValue1(object form, object value)
-        {
-            ((PkgInfoForm)form).lblArtistNameValue1 = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblArtistName1(object form, object value)
-        {
-            ((PkgInfoForm)form).lblArtistName1 = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblTypeValue1(object form, object value)
-        {
-            ((PkgInfoForm)form).lblTypeValue1 = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblType1(object form, object value)
-        {
-            ((PkgInfoForm)form).lblType1 = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblSize1(object form, object value)
-        {
-            ((PkgInfoForm)form).lblSize1 = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetPbProgress(object form, object value)
-        {
-            ((PkgInfoForm)form).pbProgress = (global::System.Windows.Forms.PictureBox)value;
-        }
-
-        internal static void SetBtnOpenOniTunes(object form, object value)
-        {
-            ((PkgInfoForm)form).btnOpenOniTunes = (global::Welmero.Components.tbButton)value;
-        }
-
-        internal static void SetBtnDevice1(object form, object value)
-        {
-            ((PkgInfoForm)form).btnDevice1 = (global::Welmero.Components.tbButton)value;
-        }
-
-        internal static void SetBtnMinimize(object form, object value)
-        {
-            ((PkgInfoForm)form).btn_minimize = (global::Welmero.Components.tbButton)value;
-        }
-
-        internal static void SetBtnClose(object form, object value)
-        {
-            ((PkgInfoForm)form).btn_close = (global::Welmero.Components.tbButton)value;
-        }
-
-        internal static void SetPnlGridView(object form, object value)
-        {
-            ((PkgInfoForm)form).pnlGridView = (global::System.Windows.Forms.Panel)value;
-        }
-
-        internal static void SetTableLayoutPanel1(object form, object value)
-        {
-            ((PkgInfoForm)form).TableLayoutPanel1 = (global::System.Windows.Forms.TableLayoutPanel)value;
-        }
-
-        internal static void SetPanel2(object form, object value)
-        {
-            ((PkgInfoForm)form).Panel2 = (global::System.Windows.Forms.Panel)value;
-        }
-
-        internal static void SetLblInstallDeviceInfo(object form, object value)
-        {
-            ((PkgInfoForm)form).lblInstallDeviceInfo = (global::Welmero.Components.tbLabel)value;
-        }
-
-        internal static void SetLblMinOSVersionValue(object form, object value)
-        {
-            ((PkgInfoForm)form).lblMinOSVersionValue = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblMinOSVersion(object form, object value)
-        {
-            ((PkgInfoForm)form).lblMinOSVersion = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblDeviceTypeValue(object form, object value)
-        {
-            ((PkgInfoForm)form).lblDeviceTypeValue = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblByerValue(object form, object value)
-        {
-            ((PkgInfoForm)form).lblByerValue = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblArtistNameValue(object form, object value)
-        {
-            ((PkgInfoForm)form).lblArtistNameValue = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblArtistName(object form, object value)
-        {
-            ((PkgInfoForm)form).lblArtistName = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblTypeValue(object form, object value)
-        {
-            ((PkgInfoForm)form).lblTypeValue = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblType(object form, object value)
-        {
-            ((PkgInfoForm)form).lblType = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblSizeValue(object form, object value)
-        {
-            ((PkgInfoForm)form).lblSizeValue = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblVersionValue(object form, object value)
-        {
-            ((PkgInfoForm)form).lblVersionValue = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLabIPAName(object form, object value)
-        {
-            ((PkgInfoForm)form).labIPAName = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetPicIconSmall(object form, object value)
-        {
-            ((PkgInfoForm)form).pic_iconSmall = (global::System.Windows.Forms.PictureBox)value;
-        }
-
-        internal static void SetLblLoadingDevice(object form, object value)
-        {
-            ((PkgInfoForm)form).lblLoadingDevice = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetToolStripMenuItem2(object form, object value)
-        {
-            ((PkgInfoForm)form).ToolStripMenuItem2 = (global::System.Windows.Forms.ToolStripMenuItem)value;
-        }
-
-        internal static void SetToolStripMenuItem3(object form, object value)
-        {
-            ((PkgInfoForm)form).ToolStripMenuItem3 = (global::System.Windows.Forms.ToolStripMenuItem)value;
-        }
-
-        internal static void SetLblHome(object form, object value)
-        {
-            ((PkgInfoForm)form).lblHome = (global::System.Windows.Forms.LinkLabel)value;
-        }
-
-        internal static void SetLblClostTime(object form, object value)
-        {
-            ((PkgInfoForm)form).lblClostTime = (global::System.Windows.Forms.Label)value;
-        }
-
-        internal static void SetLblHelp(object form, object value)
-        {
-            ((PkgInfoForm)form).lblHelp = (global::System.Windows.Forms.LinkLabel)value;
-        }
-
-        internal static void SetPicHelp(object form, object value)
-        {
-            ((PkgInfoForm)form).picHelp = (global::System.Windows.Forms.PictureBox)value;
-        }
-
-        internal static object GetPicIconLarge(object form)
-        {
-            return ((PkgInfoForm)form).pic_iconLarge;
-        }
-
-        internal static void BeginInitObject(object target)
-        {
-            ((global::System.ComponentModel.ISupportInitialize)target).BeginInit();
-        }
-
-        internal static void SuspendControlLayout(object control)
-        {
-            ((global::System.Windows.Forms.Control)control).SuspendLayout();
-        }
-
-        internal static object GetPbProgress(object form)
-        {
-            return ((PkgInfoForm)form).pbProgress;
-        }
-
-        internal static object GetFlpBottom(object form)
-        {
-            return ((PkgInfoForm)form).flpBottom;
-        }
-
-        internal static object GetPicIconSmall(object form)
-        {
-            return ((PkgInfoForm)form).pic_iconSmall;
-        }
-
-        internal static object GetPbLoadingDevice(object form)
-        {
-            return ((PkgInfoForm)form).pbLoadingDevice;
-        }
-
-        internal static object GetMenuDevice(object form)
-        {
-            return ((PkgInfoForm)form).menuDevice;
-        }
-
-        internal static global::System.Drawing.Color GetWhiteColor()
-        {
-            return global::System.Drawing.Color.White;
-        }
-
-        internal static void SetControlLocation(object control, global::System.Drawing.Point value)
-        {
-            ((global::System.Windows.Forms.Control)control).Location = value;
-        }
-
-        internal static void SetControlName(object control, object value)
-        {
-            ((global::System.Windows.Forms.Control)control).Name = (string)value;
-        }
-
-        internal static void SetPictureBoxTabIndex(object pictureBox, int value)
-        {
-            ((global::System.Windows.Forms.PictureBox)pictureBox).TabIndex = value;
-        }
-
-        internal static object GetPnlTop(object form)
-        {
-            return ((PkgInfoForm)form).pnlTop;
-        }
-
-        internal static void SetControlBackColor(object control, global::System.Drawing.Color value)
-        {
-            ((global::System.Windows.Forms.Control)control).BackColor = value;
-        }
-
-        internal static object GetLblInstallMessageRight(object form)
-        {
-            return ((PkgInfoForm)form).lblInstallMessageRight;
-        }
-
-        internal static void AddControlToCollection(object collection, object control)
-        {
-            ((global::System.Windows.Forms.Control.ControlCollection)collection).Add((global::System.Windows.Forms.Control)control);
-        }
-
-        internal static object GetPicStatusIcon(object form)
-        {
-            return ((PkgInfoForm)form).picStatusIcon;
-        }
-
-        internal static object GetPbOneIPAProcess(object form)
-        {
-            return ((PkgInfoForm)form).pbOneIPAProcess;
-        }
-
-        internal static object GetLblMinOSVersionValue1(object form)
-        {
-            return ((PkgInfoForm)form).lblMinOSVersionValue1;
-        }
-
-        internal static object GetLblMinOSVersion1(object form)
-        {
-            return ((PkgInfoForm)form).lblMinOSVersion1;
-        }
-
-        internal static object GetControlCollection(object control)
-        {
-            return ((global::System.Windows.Forms.Control)control).Controls;
-        }
-
-        internal static object GetLblDeviceTypeValue1(object form)
-        {
-            return ((PkgInfoForm)form).lblDeviceTypeValue1;
-        }
-
-        internal static object GetLblDeviceType1(object form)
-        {
-            return ((PkgInfoForm)form).lblDeviceType1;
-        }
-
-        internal static object GetLblByerValue1(object form)
-        {
-            return ((PkgInfoForm)form).lblByerValue1;
-        }
-
-        internal static object GetLblByer1(object form)
-        {
-            return ((PkgInfoForm)form).lblByer1;
-        }
-
-        internal static object GetLblArtistNameValue1(object form)
-        {
-            return ((PkgInfoForm)form).lblArtistNameValue1;
-        }
-
-        internal static object GetLblArtistName1(object form)
-        {
-            return ((PkgInfoForm)form).lblArtistName1;
-        }
-
-        internal static object GetLblTypeValue1(object form)
-        {
-            return ((PkgInfoForm)form).lblTypeValue1;
-        }
-
-        internal static object GetLblType1(object form)
-        {
-            return ((PkgInfoForm)form).lblType1;
-        }
-
-        internal static object GetLblSizeValue1(object form)
-        {
-            return ((PkgInfoForm)form).lblSizeValue1;
-        }
-
-        internal static object GetLblVersionValue1(object form)
-        {
-            return ((PkgInfoForm)form).lblVersionValue1;
-        }
-
-        internal static object GetLabIPAName1(object form)
-        {
-            return ((PkgInfoForm)form).labIPAName1;
-        }
-
-        internal static void SetControlDock(object control, global::System.Windows.Forms.DockStyle value)
-        {
-            ((global::System.Windows.Forms.Control)control).Dock = value;
-        }
-
-        internal static void SetControlSize(object control, global::System.Drawing.Size value)
-        {
-            ((global::System.Windows.Forms.Control)control).Size = value;
-        }
-
-        internal static void SetControlTabIndex(object control, int value)
-        {
-            ((global::System.Windows.Forms.Control)control).TabIndex = value;
-        }
-
-        internal static void SetLabelTextAlign(object label, global::System.Drawing.ContentAlignment value)
-        {
-            ((global::System.Windows.Forms.Label)label).TextAlign = value;
-        }
-
-        internal static object GetLblInstallDeviceInfo1(object form)
-        {
-            return ((PkgInfoForm)form).lblInstallDeviceInfo1;
-        }
-
-        internal static void SetLabelAutoEllipsis(object label, bool value)
-        {
-            ((global::Welmero.Components.tbLabel)label).AutoEllipsis = value;
-        }
-
-        internal static void SetTbLabelAdriftWhenHover(object label, bool value)
-        {
-            ((global::Welmero.Components.tbLabel)label).tbAdriftWhenHover = value;
-        }
-
-        internal static void SetTbLabelAutoEllipsis(object label, bool value)
-        {
-            ((global::Welmero.Components.tbLabel)label).tbAutoEllipsis = value;
-        }
-
-        internal static void SetTbLabelHideImage(object label, bool value)
-        {
-            ((global::Welmero.Components.tbLabel)label).tbHideImage = value;
-        }
-
-        internal static void SetTbLabelIconImage(object label, object value)
-        {
-            ((global::Welmero.Components.tbLabel)label).tbIconImage = (global::System.Drawing.Image)value;
-        }
-
-        internal static void SetTbLabelIconImageAlign(object label, global::System.Drawing.ContentAlignment value)
-        {
-            ((global::Welmero.Components.tbLabel)label).tbIconImageAlign = value;
-        }
-
-        internal static void SetTbLabelIconPlaceText(object label, int value)
-        {
-            ((global::Welmero.Components.tbLabel)label).tbIconPlaceText = value;
-        }
-
-        internal static void SetTbLabelShadowColor(object label, global::System.Drawing.Color value)
-        {
-            ((global::Welmero.Components.tbLabel)label).tbShadowColor = value;
-        }
-
-        internal static void SetTbLabelShowScrolling(object label, bool value)
-        {
-            ((global::Welmero.Components.tbLabel)label).tbShowScrolling = value;
-        }
-
-        internal static void SetPictureBoxSizeMode(object pictureBox, global::System.Windows.Forms.PictureBoxSizeMode value)
-        {
-            ((global::System.Windows.Forms.PictureBox)pictureBox).SizeMode = value;
-        }
-
-        internal static void SetPictureBoxTabStop(object pictureBox, bool value)
-        {
-            ((global::System.Windows.Forms.PictureBox)pictureBox).TabStop = value;
-        }
-
-        internal static global::System.Drawing.Color GetTransparentColor()
-        {
-            return global::System.Drawing.Color.Transparent;
-        }
-
-        internal static void SetTbProgressBarMaximum(object progressBar, long value)
-        {
-            ((global::Welmero.Components.tbProgressBar)progressBar).Maximum = value;
-        }
-
-        internal static void SetTbProgressBarProgressColor(object progressBar, global::System.Drawing.Color value)
-        {
-            ((global::Welmero.Components.tbProgressBar)progressBar).ProgressColor = value;
-        }
-
-        internal static void SetTbProgressBarStateTextAlign(object progressBar, global::System.Drawing.ContentAlignment value)
-        {
-            ((global::Welmero.Components.tbProgressBar)progressBar).StateTextTextAlign = value;
-        }
-
-        internal static void SetControlText(object control, object value)
-        {
-            ((global::System.Windows.Forms.Control)control).Text = (string)value;
-        }
-
-        internal static void SetLabelText(object label, object value)
-        {
-            ((global::System.Windows.Forms.Label)label).Text = (string)value;
-        }
-
-        internal static void SetControlFont(object control, object value)
-        {
-            ((global::System.Windows.Forms.Control)control).Font = (global::System.Drawing.Font)value;
-        }
-
-        internal static object GetLblSize1(object form)
-        {
-            return ((PkgInfoForm)form).lblSize1;
-        }
-
-        internal static object GetLblVersion1(object form)
-        {
-            return ((PkgInfoForm)form).lblVersion1;
-        }
-
-        internal static object GetPkgInstallProgressResource()
-        {
-            return global::Welmero.Components.My.Resources.Resources.PkgInstall_Progress;
-        }
-
-        internal static object GetBtnOpenOniTunes(object form)
-        {
-            return ((PkgInfoForm)form).btnOpenOniTunes;
-        }
-
-        internal static void SetTbButtonBindingForm(object button, object value)
-        {
-            ((global::Welmero.Components.tbButton)button).BindingForm = (global::System.Windows.Forms.Form)value;
-        }
-
-        internal static void SetControlPadding(object control, global::System.Windows.Forms.Padding value)
-        {
-            ((global::System.Windows.Forms.Control)control).Padding = value;
-        }
-
-        internal static void SetTbButtonAdriftIconWhenHover(object button, bool value)
-        {
-            ((global::Welmero.Components.tbButton)button).tbAdriftIconWhenHover = value;
-        }
-
-        internal static void SetTbButtonAutoSizeEx(object button, bool value)
-        {
-            ((global::Welmero.Components.tbButton)button).tbAutoSizeEx = value;
-        }
-
-        internal static void SetTbButtonBadgeNumber(object button, int value)
-        {
-            ((global::Welmero.Components.tbButton)button).tbBadgeNumber = value;
-        }
-
-        internal static void SetTbButtonIconImageAlign(object button, global::System.Drawing.ContentAlignment value)
-        {
-            ((global::Welmero.Components.tbButton)button).tbIconImageAlign = value;
-        }
-
-        internal static void SetTbButtonIconMore(object button, bool value)
-        {
-            ((global::Welmero.Components.tbButton)button).tbIconMore = value;
-        }
-
-        internal static void SetTbButtonIconMouseHover(object button, object value)
-        {
-            ((global::Welmero.Components.tbButton)button).tbIconMouseHover = (global::System.Drawing.Image)value;
-        }
-
-        internal static void SetTbButtonIconPlaceText(object button, int value)
-        {
-            ((global::Welmero.Components.tbButton)button).tbIconPlaceText = value;
+        [System.Diagnostics.DebuggerStepThrough()]
+        private void InitializeComponent()
+        {
+            components = new System.ComponentModel.Container();
+            var resources = new System.ComponentModel.ComponentResourceManager(typeof(PkgInfoForm));
+            pic_iconLarge = new Welmero.Components.tbPictureBox();
+            pnlTop = new System.Windows.Forms.Panel();
+            lblInstallMessageRight = new System.Windows.Forms.Label();
+            lblInstallDeviceInfo1 = new Welmero.Components.tbLabel();
+            picStatusIcon = new System.Windows.Forms.PictureBox();
+            pbOneIPAProcess = new Welmero.Components.tbProgressBar();
+            lblMinOSVersionValue1 = new System.Windows.Forms.Label();
+            lblMinOSVersion1 = new System.Windows.Forms.Label();
+            lblDeviceTypeValue1 = new System.Windows.Forms.Label();
+            lblDeviceType1 = new System.Windows.Forms.Label();
+            lblByerValue1 = new System.Windows.Forms.Label();
+            lblByer1 = new System.Windows.Forms.Label();
+            lblArtistNameValue1 = new System.Windows.Forms.Label();
+            lblArtistName1 = new System.Windows.Forms.Label();
+            lblTypeValue1 = new System.Windows.Forms.Label();
+            lblType1 = new System.Windows.Forms.Label();
+            lblSizeValue1 = new System.Windows.Forms.Label();
+            lblSize1 = new System.Windows.Forms.Label();
+            lblVersionValue1 = new System.Windows.Forms.Label();
+            labIPAName1 = new System.Windows.Forms.Label();
+            lblVersion1 = new System.Windows.Forms.Label();
+            pbProgress = new System.Windows.Forms.PictureBox();
+            flpBottom = new System.Windows.Forms.FlowLayoutPanel();
+            btnOpenOniTunes = new Welmero.Components.tbButton();
+            btnDevice1 = new Welmero.Components.tbButton();
+            btnDevice2 = new Welmero.Components.tbButton();
+            btn_minimize = new Welmero.Components.tbButton();
+            btn_close = new Welmero.Components.tbButton();
+            pnlGridView = new System.Windows.Forms.Panel();
+            TableLayoutPanel1 = new System.Windows.Forms.TableLayoutPanel();
+            Panel2 = new System.Windows.Forms.Panel();
+            lnlGridBackground = new System.Windows.Forms.Panel();
+            lblInstallDeviceInfo = new Welmero.Components.tbLabel();
+            lblMinOSVersionValue = new System.Windows.Forms.Label();
+            lblMinOSVersion = new System.Windows.Forms.Label();
+            lblDeviceTypeValue = new System.Windows.Forms.Label();
+            lblDeviceType = new System.Windows.Forms.Label();
+            lblByerValue = new System.Windows.Forms.Label();
+            lblByer = new System.Windows.Forms.Label();
+            lblArtistNameValue = new System.Windows.Forms.Label();
+            lblArtistName = new System.Windows.Forms.Label();
+            lblTypeValue = new System.Windows.Forms.Label();
+            lblType = new System.Windows.Forms.Label();
+            lblSizeValue = new System.Windows.Forms.Label();
+            lblSize = new System.Windows.Forms.Label();
+            lblVersionValue = new System.Windows.Forms.Label();
+            labIPAName = new System.Windows.Forms.Label();
+            lblVersion = new System.Windows.Forms.Label();
+            pic_iconSmall = new System.Windows.Forms.PictureBox();
+            Panel3 = new System.Windows.Forms.Panel();
+            pbLoadingDevice = new System.Windows.Forms.PictureBox();
+            lblLoadingDevice = new System.Windows.Forms.Label();
+            TimerLoadingDevice = new System.Windows.Forms.Timer(components);
+            menuDevice = new System.Windows.Forms.ContextMenuStrip(components);
+            ToolStripMenuItem2 = new System.Windows.Forms.ToolStripMenuItem();
+            ToolStripMenuItem3 = new System.Windows.Forms.ToolStripMenuItem();
+            ToolStripMenuItem4 = new System.Windows.Forms.ToolStripMenuItem();
+            lblHome = new System.Windows.Forms.LinkLabel();
+            lblClostTime = new System.Windows.Forms.Label();
+            TimerCloseForm = new System.Windows.Forms.Timer(components);
+            lblHelp = new System.Windows.Forms.LinkLabel();
+            picHelp = new System.Windows.Forms.PictureBox();
+            ((System.ComponentModel.ISupportInitialize)pic_iconLarge).BeginInit();
+            pnlTop.SuspendLayout();
+            ((System.ComponentModel.ISupportInitialize)picStatusIcon).BeginInit();
+            ((System.ComponentModel.ISupportInitialize)pbProgress).BeginInit();
+            flpBottom.SuspendLayout();
+            TableLayoutPanel1.SuspendLayout();
+            Panel2.SuspendLayout();
+            lnlGridBackground.SuspendLayout();
+            ((System.ComponentModel.ISupportInitialize)pic_iconSmall).BeginInit();
+            Panel3.SuspendLayout();
+            ((System.ComponentModel.ISupportInitialize)pbLoadingDevice).BeginInit();
+            menuDevice.SuspendLayout();
+            ((System.ComponentModel.ISupportInitialize)picHelp).BeginInit();
+            this.SuspendLayout();
+            pic_iconLarge.BackColor = System.Drawing.Color.White;
+            pic_iconLarge.Location = new System.Drawing.Point(13, 25);
+            pic_iconLarge.Name = "pic_iconLarge";
+            pic_iconLarge.Size = new System.Drawing.Size(175, 175);
+            pic_iconLarge.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom;
+            pic_iconLarge.TabIndex = 0;
+            pic_iconLarge.TabStop = false;
+            pic_iconLarge.tbBackgroundImage = null;
+            pnlTop.BackColor = System.Drawing.Color.White;
+            pnlTop.Controls.Add(lblInstallMessageRight);
+            pnlTop.Controls.Add(lblInstallDeviceInfo1);
+            pnlTop.Controls.Add(picStatusIcon);
+            pnlTop.Controls.Add(pbOneIPAProcess);
+            pnlTop.Controls.Add(lblMinOSVersionValue1);
+            pnlTop.Controls.Add(lblMinOSVersion1);
+            pnlTop.Controls.Add(lblDeviceTypeValue1);
+            pnlTop.Controls.Add(lblDeviceType1);
+            pnlTop.Controls.Add(lblByerValue1);
+            pnlTop.Controls.Add(lblByer1);
+            pnlTop.Controls.Add(lblArtistNameValue1);
+            pnlTop.Controls.Add(lblArtistName1);
+            pnlTop.Controls.Add(lblTypeValue1);
+            pnlTop.Controls.Add(lblType1);
+            pnlTop.Controls.Add(lblSizeValue1);
+            pnlTop.Controls.Add(lblSize1);
+            pnlTop.Controls.Add(lblVersionValue1);
+            pnlTop.Controls.Add(labIPAName1);
+            pnlTop.Controls.Add(lblVersion1);
+            pnlTop.Controls.Add(pic_iconLarge);
+            pnlTop.Controls.Add(pbProgress);
+            pnlTop.Dock = System.Windows.Forms.DockStyle.Fill;
+            pnlTop.Location = new System.Drawing.Point(0, 0);
+            pnlTop.Margin = new System.Windows.Forms.Padding(0);
+            pnlTop.Name = "pnlTop";
+            pnlTop.Size = new System.Drawing.Size(467, 300);
+            pnlTop.TabIndex = 5;
+            lblInstallMessageRight.Location = new System.Drawing.Point(259, 252);
+            lblInstallMessageRight.Name = "lblInstallMessageRight";
+            lblInstallMessageRight.Size = new System.Drawing.Size(206, 14);
+            lblInstallMessageRight.TabIndex = 33;
+            lblInstallMessageRight.TextAlign = System.Drawing.ContentAlignment.MiddleRight;
+            lblInstallDeviceInfo1.AutoSize = true;
+            lblInstallDeviceInfo1.Location = new System.Drawing.Point(34, 252);
+            lblInstallDeviceInfo1.Name = "lblInstallDeviceInfo1";
+            lblInstallDeviceInfo1.Size = new System.Drawing.Size(323, 14);
+            lblInstallDeviceInfo1.TabIndex = 40;
+            lblInstallDeviceInfo1.tbAdriftWhenHover = false;
+            lblInstallDeviceInfo1.tbAutoEllipsis = true;
+            lblInstallDeviceInfo1.tbHideImage = false;
+            lblInstallDeviceInfo1.tbIconImage = null;
+            lblInstallDeviceInfo1.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft;
+            lblInstallDeviceInfo1.tbShadow = false;
+            lblInstallDeviceInfo1.tbShadowColor = System.Drawing.Color.FromArgb(22, 74, 160);
+            lblInstallDeviceInfo1.tbShadowOffset = new System.Drawing.Point(1, 1);
+            lblInstallDeviceInfo1.tbShowScrolling = false;
+            lblInstallDeviceInfo1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft;
+            picStatusIcon.Location = new System.Drawing.Point(13, 249);
+            picStatusIcon.Name = "picStatusIcon";
+            picStatusIcon.Size = new System.Drawing.Size(20, 19);
+            picStatusIcon.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom;
+            picStatusIcon.TabIndex = 36;
+            picStatusIcon.TabStop = false;
+            pbOneIPAProcess.BackColor = System.Drawing.Color.Transparent;
+            pbOneIPAProcess.Location = new System.Drawing.Point(13, 273);
+            pbOneIPAProcess.Maximum = 100L;
+            pbOneIPAProcess.Minimum = 0L;
+            pbOneIPAProcess.Name = "pbOneIPAProcess";
+            pbOneIPAProcess.ProgressColor = System.Drawing.Color.FromArgb(60, 152, 223);
+            pbOneIPAProcess.Size = new System.Drawing.Size(440, 15);
+            pbOneIPAProcess.StateText = "";
+            pbOneIPAProcess.StateTextTextAlign = System.Drawing.ContentAlignment.MiddleCenter;
+            pbOneIPAProcess.TabIndex = 34;
+            pbOneIPAProcess.Text = "检测中...";
+            pbOneIPAProcess.Value = 0L;
+            lblMinOSVersionValue1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblMinOSVersionValue1.Location = new System.Drawing.Point(295, 210);
+            lblMinOSVersionValue1.Name = "lblMinOSVersionValue1";
+            lblMinOSVersionValue1.Size = new System.Drawing.Size(162, 17);
+            lblMinOSVersionValue1.TabIndex = 32;
+            lblMinOSVersion1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblMinOSVersion1.Location = new System.Drawing.Point(204, 210);
+            lblMinOSVersion1.Name = "lblMinOSVersion1";
+            lblMinOSVersion1.Size = new System.Drawing.Size(91, 14);
+            lblMinOSVersion1.TabIndex = 31;
+            lblMinOSVersion1.Text = "最低系统要求：";
+            lblMinOSVersion1.TextAlign = System.Drawing.ContentAlignment.TopRight;
+            lblDeviceTypeValue1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblDeviceTypeValue1.Location = new System.Drawing.Point(295, 184);
+            lblDeviceTypeValue1.Name = "lblDeviceTypeValue1";
+            lblDeviceTypeValue1.Size = new System.Drawing.Size(162, 17);
+            lblDeviceTypeValue1.TabIndex = 30;
+            lblDeviceType1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblDeviceType1.Location = new System.Drawing.Point(204, 184);
+            lblDeviceType1.Name = "lblDeviceType1";
+            lblDeviceType1.Size = new System.Drawing.Size(91, 14);
+            lblDeviceType1.TabIndex = 29;
+            lblDeviceType1.Text = "兼容设备：";
+            lblDeviceType1.TextAlign = System.Drawing.ContentAlignment.TopRight;
+            lblByerValue1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblByerValue1.Location = new System.Drawing.Point(295, 158);
+            lblByerValue1.Name = "lblByerValue1";
+            lblByerValue1.Size = new System.Drawing.Size(162, 17);
+            lblByerValue1.TabIndex = 28;
+            lblByer1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblByer1.Location = new System.Drawing.Point(204, 158);
+            lblByer1.Name = "lblByer1";
+            lblByer1.Size = new System.Drawing.Size(91, 14);
+            lblByer1.TabIndex = 27;
+            lblByer1.Text = "购买方式：";
+            lblByer1.TextAlign = System.Drawing.ContentAlignment.TopRight;
+            lblArtistNameValue1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblArtistNameValue1.Location = new System.Drawing.Point(295, 132);
+            lblArtistNameValue1.Name = "lblArtistNameValue1";
+            lblArtistNameValue1.Size = new System.Drawing.Size(162, 17);
+            lblArtistNameValue1.TabIndex = 26;
+            lblArtistName1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblArtistName1.Location = new System.Drawing.Point(204, 132);
+            lblArtistName1.Name = "lblArtistName1";
+            lblArtistName1.Size = new System.Drawing.Size(91, 14);
+            lblArtistName1.TabIndex = 25;
+            lblArtistName1.TextAlign = System.Drawing.ContentAlignment.TopRight;
+            lblTypeValue1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblTypeValue1.Location = new System.Drawing.Point(295, 106);
+            lblTypeValue1.Name = "lblTypeValue1";
+            lblTypeValue1.Size = new System.Drawing.Size(162, 17);
+            lblTypeValue1.TabIndex = 24;
+            lblType1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblType1.Location = new System.Drawing.Point(204, 106);
+            lblType1.Name = "lblType1";
+            lblType1.Size = new System.Drawing.Size(91, 14);
+            lblType1.TabIndex = 23;
+            lblType1.Text = "游戏类型：";
+            lblType1.TextAlign = System.Drawing.ContentAlignment.TopRight;
+            lblSizeValue1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblSizeValue1.Location = new System.Drawing.Point(295, 80);
+            lblSizeValue1.Name = "lblSizeValue1";
+            lblSizeValue1.Size = new System.Drawing.Size(162, 17);
+            lblSizeValue1.TabIndex = 22;
+            lblSize1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblSize1.Location = new System.Drawing.Point(204, 80);
+            lblSize1.Name = "lblSize1";
+            lblSize1.Size = new System.Drawing.Size(91, 14);
+            lblSize1.TabIndex = 21;
+            lblSize1.Text = "程序大小：";
+            lblSize1.TextAlign = System.Drawing.ContentAlignment.TopRight;
+            lblVersionValue1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblVersionValue1.Location = new System.Drawing.Point(295, 54);
+            lblVersionValue1.Name = "lblVersionValue1";
+            lblVersionValue1.Size = new System.Drawing.Size(162, 17);
+            lblVersionValue1.TabIndex = 20;
+            labIPAName1.Font = new System.Drawing.Font("微软雅黑", 12.0f, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, (byte)134);
+            labIPAName1.Location = new System.Drawing.Point(226, 19);
+            labIPAName1.Name = "labIPAName1";
+            labIPAName1.Size = new System.Drawing.Size(230, 22);
+            labIPAName1.TabIndex = 19;
+            lblVersion1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblVersion1.Location = new System.Drawing.Point(204, 54);
+            lblVersion1.Name = "lblVersion1";
+            lblVersion1.Size = new System.Drawing.Size(91, 14);
+            lblVersion1.TabIndex = 18;
+            lblVersion1.Text = "应用程序版本：";
+            lblVersion1.TextAlign = System.Drawing.ContentAlignment.TopRight;
+            pbProgress.Image = Welmero.Components.My.Resources.Resources.PkgInstall_Progress;
+            pbProgress.Location = new System.Drawing.Point(13, 273);
+            pbProgress.Name = "pbProgress";
+            pbProgress.Size = new System.Drawing.Size(440, 15);
+            pbProgress.TabIndex = 35;
+            pbProgress.TabStop = false;
+            flpBottom.Anchor = System.Windows.Forms.AnchorStyles.None;
+            flpBottom.AutoSize = true;
+            flpBottom.Controls.Add(btnOpenOniTunes);
+            flpBottom.Controls.Add(btnDevice1);
+            flpBottom.Controls.Add(btnDevice2);
+            flpBottom.Location = new System.Drawing.Point(0, 19);
+            flpBottom.Name = "flpBottom";
+            flpBottom.Size = new System.Drawing.Size(467, 34);
+            flpBottom.TabIndex = 6;
+            btnOpenOniTunes.BackColor = Color.Transparent;
+            btnOpenOniTunes.BindingForm = null;
+            btnOpenOniTunes.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            btnOpenOniTunes.Location = new System.Drawing.Point(11, 3);
+            btnOpenOniTunes.Margin = new System.Windows.Forms.Padding(11, 3, 3, 3);
+            btnOpenOniTunes.Name = "btnOpenOniTunes";
+            btnOpenOniTunes.Padding = new System.Windows.Forms.Padding(0, 1, 0, 0);
+            btnOpenOniTunes.Selectable = true;
+            btnOpenOniTunes.Size = new System.Drawing.Size(117, 27);
+            btnOpenOniTunes.TabIndex = 1;
+            btnOpenOniTunes.tbAdriftIconWhenHover = false;
+            btnOpenOniTunes.tbAutoSize = false;
+            btnOpenOniTunes.tbAutoSizeEx = false;
+            btnOpenOniTunes.tbBadgeNumber = 0;
+            btnOpenOniTunes.tbBadgeNumberOffset = new System.Drawing.Point(0, 0);
+            btnOpenOniTunes.tbIconHoldPlace = true;
+            btnOpenOniTunes.tbIconImage = null;
+            btnOpenOniTunes.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter;
+            btnOpenOniTunes.tbIconMore = false;
+            btnOpenOniTunes.tbIconMouseDown = null;
+            btnOpenOniTunes.tbIconMouseHover = null;
+            btnOpenOniTunes.tbIconMouseLeave = null;
+            btnOpenOniTunes.tbBackgroundImage = Resources.button_white;
+            btnOpenOniTunes.tbBackgroundImageState = Welmero.Components.ImageState.FourState;
+            btnOpenOniTunes.tbShadow = false;
+            btnOpenOniTunes.tbShadowColor = Color.FromArgb(22, 74, 160);
+            btnOpenOniTunes.tbShadowOffset = new System.Drawing.Point(1, 1);
+            btnOpenOniTunes.tbShowToolTipOnButton = false;
+            btnOpenOniTunes.tbSplit = "|";
+            btnOpenOniTunes.tbText = "打开pp助手";
+            btnOpenOniTunes.tbTextAlign = System.Drawing.ContentAlignment.MiddleCenter;
+            btnOpenOniTunes.tbTextColor = Color.Black;
+            btnOpenOniTunes.tbTextFont = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            btnOpenOniTunes.tbToolTip = "";
+            btnOpenOniTunes.tbToolTipColor = Color.FromArgb(122, 117, 117);
+            btnOpenOniTunes.tbToolTipFont = new System.Drawing.Font("微软雅黑", 9.0f);
+            btnDevice1.BackColor = Color.Transparent;
+            btnDevice1.BindingForm = null;
+            btnDevice1.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            btnDevice1.Location = new System.Drawing.Point(136, 3);
+            btnDevice1.Margin = new System.Windows.Forms.Padding(5, 3, 3, 3);
+            btnDevice1.Name = "btnDevice1";
+            btnDevice1.Padding = new System.Windows.Forms.Padding(8, 1, 0, 0);
+            btnDevice1.Selectable = true;
+            btnDevice1.Size = new System.Drawing.Size(155, 27);
+            btnDevice1.TabIndex = 2;
+            btnDevice1.tbAdriftIconWhenHover = false;
+            btnDevice1.tbAutoSize = false;
+            btnDevice1.tbAutoSizeEx = false;
+            btnDevice1.tbBadgeNumber = 0;
+            btnDevice1.tbBadgeNumberOffset = new System.Drawing.Point(0, 0);
+            btnDevice1.tbIconHoldPlace = true;
+            btnDevice1.tbIconImage = Resources.PkgInstall_IconiPhone;
+            btnDevice1.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft;
+            btnDevice1.tbIconMore = false;
+            btnDevice1.tbIconMouseDown = null;
+            btnDevice1.tbIconMouseHover = null;
+            btnDevice1.tbIconMouseLeave = Resources.PkgInstall_IconiPhone;
+            btnDevice1.tbBackgroundImage = Resources.button_blue;
+            btnDevice1.tbBackgroundImageState = Welmero.Components.ImageState.FourState;
+            btnDevice1.tbShadow = false;
+            btnDevice1.tbShadowColor = Color.FromArgb(22, 74, 160);
+            btnDevice1.tbShadowOffset = new System.Drawing.Point(1, 1);
+            btnDevice1.tbShowToolTipOnButton = false;
+            btnDevice1.tbSplit = "|";
+            btnDevice1.tbText = "     无法检测到可安装此应用的设备";
+            btnDevice1.tbTextAlign = System.Drawing.ContentAlignment.MiddleLeft;
+            btnDevice1.tbTextColor = Color.White;
+            btnDevice1.tbTextFont = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            btnDevice1.tbToolTip = "";
+            btnDevice1.tbToolTipColor = Color.FromArgb(122, 117, 117);
+            btnDevice1.tbToolTipFont = new System.Drawing.Font("微软雅黑", 9.0f);
+            btnDevice1.Visible = false;
+            btnDevice2.BackColor = Color.Transparent;
+            btnDevice2.BindingForm = null;
+            btnDevice2.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            btnDevice2.Location = new System.Drawing.Point(299, 3);
+            btnDevice2.Margin = new System.Windows.Forms.Padding(5, 3, 3, 3);
+            btnDevice2.Name = "btnDevice2";
+            btnDevice2.Padding = new System.Windows.Forms.Padding(8, 1, 0, 0);
+            btnDevice2.Selectable = true;
+            btnDevice2.Size = new System.Drawing.Size(155, 27);
+            btnDevice2.TabIndex = 3;
+            btnDevice2.tbAdriftIconWhenHover = false;
+            btnDevice2.tbAutoSize = false;
+            btnDevice2.tbAutoSizeEx = false;
+            btnDevice2.tbBadgeNumber = 0;
+            btnDevice2.tbBadgeNumberOffset = new System.Drawing.Point(0, 0);
+            btnDevice2.tbIconHoldPlace = true;
+            btnDevice2.tbIconImage = Welmero.Components.My.Resources.Resources.PkgInstall_IconiPhone;
+            btnDevice2.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft;
+            btnDevice2.tbIconMore = true;
+            btnDevice2.tbIconMouseDown = null;
+            btnDevice2.tbIconMouseHover = null;
+            btnDevice2.tbIconMouseLeave = Welmero.Components.My.Resources.Resources.PkgInstall_IconiPhone;
+            btnDevice2.tbBackgroundImage = Welmero.Components.My.Resources.Resources.button_blue;
+            btnDevice2.tbBackgroundImageState = Welmero.Components.ImageState.FourState;
+            btnDevice2.tbShadow = false;
+            btnDevice2.tbShadowColor = Color.FromArgb(22, 74, 160);
+            btnDevice2.tbShadowOffset = new System.Drawing.Point(1, 1);
+            btnDevice2.tbShowToolTipOnButton = false;
+            btnDevice2.tbSplit = "|";
+            btnDevice2.tbText = "     您的设备和应用程序不兼容";
+            btnDevice2.tbTextAlign = System.Drawing.ContentAlignment.MiddleLeft;
+            btnDevice2.tbTextColor = Color.White;
+            btnDevice2.tbTextFont = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            btnDevice2.tbToolTip = "";
+            btnDevice2.tbToolTipColor = Color.FromArgb(122, 117, 117);
+            btnDevice2.tbToolTipFont = new System.Drawing.Font("微软雅黑", 9.0f);
+            btnDevice2.Visible = false;
+            btn_minimize.Anchor = System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Right;
+            btn_minimize.AutoSize = true;
+            btn_minimize.BackColor = Color.Transparent;
+            btn_minimize.BindingForm = null;
+            btn_minimize.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            btn_minimize.Location = new System.Drawing.Point(438, 0);
+            btn_minimize.Name = "btn_minimize";
+            btn_minimize.Padding = new System.Windows.Forms.Padding(0, 1, 0, 0);
+            btn_minimize.Selectable = true;
+            btn_minimize.Size = new System.Drawing.Size(28, 24);
+            btn_minimize.TabIndex = 12;
+            btn_minimize.TabStop = false;
+            btn_minimize.tbAdriftIconWhenHover = false;
+            btn_minimize.tbAutoSize = true;
+            btn_minimize.tbAutoSizeEx = false;
+            btn_minimize.tbBadgeNumber = 0;
+            btn_minimize.tbBadgeNumberOffset = new System.Drawing.Point(0, 0);
+            btn_minimize.tbIconHoldPlace = true;
+            btn_minimize.tbIconImage = null;
+            btn_minimize.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter;
+            btn_minimize.tbIconMore = false;
+            btn_minimize.tbIconMouseDown = null;
+            btn_minimize.tbIconMouseHover = null;
+            btn_minimize.tbIconMouseLeave = null;
+            btn_minimize.tbImageDisabled = null;
+            btn_minimize.tbBackgroundImage = Resources.PkgInstall_min;
+            btn_minimize.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState;
+            btn_minimize.tbShadow = false;
+            btn_minimize.tbShadowColor = Color.FromArgb(22, 74, 160);
+            btn_minimize.tbShadowOffset = new System.Drawing.Point(1, 1);
+            btn_minimize.tbShowToolTipOnButton = false;
+            btn_minimize.tbSplit = "|";
+            btn_minimize.tbText = "";
+            btn_minimize.tbTextAlign = System.Drawing.ContentAlignment.MiddleCenter;
+            btn_minimize.tbTextColor = Color.White;
+            btn_minimize.tbTextFont = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            btn_minimize.tbToolTip = "";
+            btn_minimize.tbToolTipColor = Color.FromArgb(122, 117, 117);
+            btn_minimize.tbToolTipFont = new System.Drawing.Font("微软雅黑", 9.0f);
+            btn_close.Anchor = System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Right;
+            btn_close.AutoSize = true;
+            btn_close.BackColor = Color.Transparent;
+            btn_close.BindingForm = null;
+            btn_close.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            btn_close.Location = new System.Drawing.Point(471, 0);
+            btn_close.Name = "btn_close";
+            btn_close.Padding = new System.Windows.Forms.Padding(0, 1, 0, 0);
+            btn_close.Selectable = true;
+            btn_close.Size = new System.Drawing.Size(28, 24);
+            btn_close.TabIndex = 11;
+            btn_close.TabStop = false;
+            btn_close.tbAdriftIconWhenHover = false;
+            btn_close.tbAutoSize = true;
+            btn_close.tbAutoSizeEx = false;
+            btn_close.tbBadgeNumber = 0;
+            btn_close.tbBadgeNumberOffset = new System.Drawing.Point(0, 0);
+            btn_close.tbIconHoldPlace = true;
+            btn_close.tbIconImage = null;
+            btn_close.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleCenter;
+            btn_close.tbIconMore = false;
+            btn_close.tbIconMouseDown = null;
+            btn_close.tbIconMouseHover = null;
+            btn_close.tbIconMouseLeave = null;
+            btn_close.tbBackgroundImageState = Welmero.Components.ImageState.ThreeState;
+            btn_close.tbBackgroundImage = Resources.PkgInstall_close;
+            btn_close.tbShadow = false;
+            btn_close.tbShadowColor = Color.FromArgb(22, 74, 160);
+            btn_close.tbShadowOffset = new System.Drawing.Point(1, 1);
+            btn_close.tbShowToolTipOnButton = false;
+            btn_close.tbSplit = "|";
+            btn_close.tbText = "";
+            btn_close.tbTextAlign = System.Drawing.ContentAlignment.MiddleCenter;
+            btn_close.tbTextColor = Color.White;
+            btn_close.tbTextFont = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            btn_close.tbToolTip = "";
+            btn_close.tbToolTipColor = Color.FromArgb(122, 117, 117);
+            btn_close.tbToolTipFont = new System.Drawing.Font("微软雅黑", 9.0f);
+            pnlGridView.Anchor = System.Windows.Forms.AnchorStyles.None;
+            pnlGridView.BackColor = Color.White;
+            pnlGridView.Location = new System.Drawing.Point(1, 1);
+            pnlGridView.Name = "pnlGridView";
+            pnlGridView.Size = new System.Drawing.Size(253, 255);
+            pnlGridView.TabIndex = 0;
+            TableLayoutPanel1.BackColor = Color.White;
+            TableLayoutPanel1.ColumnCount = 1;
+            TableLayoutPanel1.ColumnStyles.Add(new System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0f));
+            TableLayoutPanel1.Controls.Add(Panel2, 0, 1);
+            TableLayoutPanel1.Controls.Add(Panel3, 0, 2);
+            TableLayoutPanel1.Controls.Add(pnlTop, 0, 0);
+            TableLayoutPanel1.Location = new System.Drawing.Point(17, 48);
+            TableLayoutPanel1.Name = "TableLayoutPanel1";
+            TableLayoutPanel1.RowCount = 3;
+            TableLayoutPanel1.RowStyles.Add(new System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 300.0f));
+            TableLayoutPanel1.RowStyles.Add(new System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 300.0f));
+            TableLayoutPanel1.RowStyles.Add(new System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 50.0f));
+            TableLayoutPanel1.Size = new System.Drawing.Size(467, 653);
+            TableLayoutPanel1.TabIndex = 14;
+            Panel2.BackColor = Color.White;
+            Panel2.Controls.Add(lnlGridBackground);
+            Panel2.Controls.Add(lblInstallDeviceInfo);
+            Panel2.Controls.Add(lblMinOSVersionValue);
+            Panel2.Controls.Add(lblMinOSVersion);
+            Panel2.Controls.Add(lblDeviceTypeValue);
+            Panel2.Controls.Add(lblDeviceType);
+            Panel2.Controls.Add(lblByerValue);
+            Panel2.Controls.Add(lblByer);
+            Panel2.Controls.Add(lblArtistNameValue);
+            Panel2.Controls.Add(lblArtistName);
+            Panel2.Controls.Add(lblTypeValue);
+            Panel2.Controls.Add(lblType);
+            Panel2.Controls.Add(lblSizeValue);
+            Panel2.Controls.Add(lblSize);
+            Panel2.Controls.Add(lblVersionValue);
+            Panel2.Controls.Add(labIPAName);
+            Panel2.Controls.Add(lblVersion);
+            Panel2.Controls.Add(pic_iconSmall);
+            Panel2.Dock = System.Windows.Forms.DockStyle.Fill;
+            Panel2.Location = new System.Drawing.Point(0, 300);
+            Panel2.Margin = new System.Windows.Forms.Padding(0);
+            Panel2.Name = "Panel2";
+            Panel2.Size = new System.Drawing.Size(467, 300);
+            Panel2.TabIndex = 1;
+            lnlGridBackground.BackColor = Color.FromArgb(145, 182, 226);
+            lnlGridBackground.Controls.Add(pnlGridView);
+            lnlGridBackground.Location = new System.Drawing.Point(199, 36);
+            lnlGridBackground.Name = "lnlGridBackground";
+            lnlGridBackground.Size = new System.Drawing.Size(255, 257);
+            lnlGridBackground.TabIndex = 19;
+            lblInstallDeviceInfo.AutoSize = true;
+            lblInstallDeviceInfo.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblInstallDeviceInfo.Location = new System.Drawing.Point(201, 17);
+            lblInstallDeviceInfo.Name = "lblInstallDeviceInfo";
+            lblInstallDeviceInfo.Size = new System.Drawing.Size(251, 12);
+            lblInstallDeviceInfo.TabIndex = 18;
+            lblInstallDeviceInfo.tbAdriftWhenHover = false;
+            lblInstallDeviceInfo.tbAutoEllipsis = true;
+            lblInstallDeviceInfo.tbHideImage = false;
+            lblInstallDeviceInfo.tbIconImage = null;
+            lblInstallDeviceInfo.tbIconImageAlign = System.Drawing.ContentAlignment.MiddleLeft;
+            lblInstallDeviceInfo.tbShadow = false;
+            lblInstallDeviceInfo.tbShadowColor = Color.FromArgb(22, 74, 160);
+            lblInstallDeviceInfo.tbShadowOffset = new System.Drawing.Point(1, 1);
+            lblInstallDeviceInfo.tbShowScrolling = false;
+            lblMinOSVersionValue.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblMinOSVersionValue.Location = new System.Drawing.Point(81, 282);
+            lblMinOSVersionValue.Name = "lblMinOSVersionValue";
+            lblMinOSVersionValue.Size = new System.Drawing.Size(114, 17);
+            lblMinOSVersionValue.TabIndex = 17;
+            lblMinOSVersion.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblMinOSVersion.Location = new System.Drawing.Point(-8, 282);
+            lblMinOSVersion.Name = "lblMinOSVersion";
+            lblMinOSVersion.Size = new System.Drawing.Size(89, 14);
+            lblMinOSVersion.TabIndex = 16;
+            lblMinOSVersion.Text = "最低系统要求：";
+            lblMinOSVersion.TextAlign = System.Drawing.ContentAlignment.TopRight;
+            lblDeviceTypeValue.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblDeviceTypeValue.Location = new System.Drawing.Point(81, 257);
+            lblDeviceTypeValue.Name = "lblDeviceTypeValue";
+            lblDeviceTypeValue.Size = new System.Drawing.Size(114, 17);
+            lblDeviceTypeValue.TabIndex = 15;
+            lblDeviceType.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblDeviceType.Location = new System.Drawing.Point(-8, 257);
+            lblDeviceType.Name = "lblDeviceType";
+            lblDeviceType.Size = new System.Drawing.Size(89, 14);
+            lblDeviceType.TabIndex = 14;
+            lblDeviceType.Text = "兼容设备：";
+            lblDeviceType.TextAlign = System.Drawing.ContentAlignment.TopRight;
+            lblByerValue.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblByerValue.Location = new System.Drawing.Point(81, 232);
+            lblByerValue.Name = "lblByerValue";
+            lblByerValue.Size = new System.Drawing.Size(114, 17);
+            lblByerValue.TabIndex = 13;
+            lblByer.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblByer.Location = new System.Drawing.Point(-8, 232);
+            lblByer.Name = "lblByer";
+            lblByer.Size = new System.Drawing.Size(89, 14);
+            lblByer.TabIndex = 12;
+            lblByer.TextAlign = System.Drawing.ContentAlignment.TopRight;
+            lblArtistNameValue.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblArtistNameValue.Location = new System.Drawing.Point(81, 207);
+            lblArtistNameValue.Name = "lblArtistNameValue";
+            lblArtistNameValue.Size = new System.Drawing.Size(114, 17);
+            lblArtistNameValue.TabIndex = 11;
+            lblArtistName.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblArtistName.Location = new System.Drawing.Point(-8, 207);
+            lblArtistName.Name = "lblArtistName";
+            lblArtistName.Size = new System.Drawing.Size(89, 14);
+            lblArtistName.TabIndex = 10;
+            lblArtistName.TextAlign = System.Drawing.ContentAlignment.TopRight;
+            lblTypeValue.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblTypeValue.Location = new System.Drawing.Point(81, 182);
+            lblTypeValue.Name = "lblTypeValue";
+            lblTypeValue.Size = new System.Drawing.Size(114, 17);
+            lblTypeValue.TabIndex = 9;
+            lblType.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblType.Location = new System.Drawing.Point(-8, 182);
+            lblType.Name = "lblType";
+            lblType.Size = new System.Drawing.Size(89, 14);
+            lblType.TabIndex = 8;
+            lblType.TextAlign = System.Drawing.ContentAlignment.TopRight;
+            lblSizeValue.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblSizeValue.Location = new System.Drawing.Point(81, 157);
+            lblSizeValue.Name = "lblSizeValue";
+            lblSizeValue.Size = new System.Drawing.Size(114, 17);
+            lblSizeValue.TabIndex = 7;
+            lblSize.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblSize.Location = new System.Drawing.Point(-8, 157);
+            lblSize.Name = "lblSize";
+            lblSize.Size = new System.Drawing.Size(89, 14);
+            lblSize.TabIndex = 6;
+            lblSize.TextAlign = System.Drawing.ContentAlignment.TopRight;
+            lblVersionValue.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblVersionValue.Location = new System.Drawing.Point(81, 132);
+            lblVersionValue.Name = "lblVersionValue";
+            lblVersionValue.Size = new System.Drawing.Size(114, 17);
+            lblVersionValue.TabIndex = 5;
+            labIPAName.Font = new System.Drawing.Font("微软雅黑", 12.0f, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, (byte)134);
+            labIPAName.Location = new System.Drawing.Point(13, 103);
+            labIPAName.Name = "labIPAName";
+            labIPAName.Size = new System.Drawing.Size(179, 22);
+            labIPAName.TabIndex = 4;
+            lblVersion.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblVersion.Location = new System.Drawing.Point(-8, 132);
+            lblVersion.Name = "lblVersion";
+            lblVersion.Size = new System.Drawing.Size(89, 14);
+            lblVersion.TabIndex = 2;
+            lblVersion.TextAlign = System.Drawing.ContentAlignment.TopRight;
+            pic_iconSmall.BackColor = Color.White;
+            pic_iconSmall.Location = new System.Drawing.Point(47, 16);
+            pic_iconSmall.Name = "pic_iconSmall";
+            pic_iconSmall.Size = new System.Drawing.Size(75, 75);
+            pic_iconSmall.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom;
+            pic_iconSmall.TabIndex = 1;
+            pic_iconSmall.TabStop = false;
+            Panel3.Controls.Add(flpBottom);
+            Panel3.Controls.Add(pbLoadingDevice);
+            Panel3.Controls.Add(lblLoadingDevice);
+            Panel3.Dock = System.Windows.Forms.DockStyle.Fill;
+            Panel3.Location = new System.Drawing.Point(0, 600);
+            Panel3.Margin = new System.Windows.Forms.Padding(0);
+            Panel3.Name = "Panel3";
+            Panel3.Size = new System.Drawing.Size(467, 53);
+            Panel3.TabIndex = 2;
+            pbLoadingDevice.Image = Welmero.Components.My.Resources.Resources.PkgInstall_loading;
+            pbLoadingDevice.Location = new System.Drawing.Point(143, 24);
+            pbLoadingDevice.Name = "pbLoadingDevice";
+            pbLoadingDevice.Size = new System.Drawing.Size(24, 25);
+            pbLoadingDevice.TabIndex = 7;
+            pbLoadingDevice.TabStop = false;
+            lblLoadingDevice.AutoSize = true;
+            lblLoadingDevice.Location = new System.Drawing.Point(168, 30);
+            lblLoadingDevice.Name = "lblLoadingDevice";
+            lblLoadingDevice.Size = new System.Drawing.Size(95, 12);
+            lblLoadingDevice.TabIndex = 8;
+            lblLoadingDevice.Text = "检测设备中...";
+            TimerLoadingDevice.Interval = 1000;
+            menuDevice.Items.AddRange(new System.Windows.Forms.ToolStripItem[] { ToolStripMenuItem2, ToolStripMenuItem3, ToolStripMenuItem4 });
+            menuDevice.Name = "menuDevice";
+            menuDevice.Size = new System.Drawing.Size(81, 70);
+            ToolStripMenuItem2.Name = "ToolStripMenuItem2";
+            ToolStripMenuItem2.Size = new System.Drawing.Size(80, 22);
+            ToolStripMenuItem3.Name = "ToolStripMenuItem3";
+            ToolStripMenuItem3.Size = new System.Drawing.Size(80, 22);
+            ToolStripMenuItem4.Name = "ToolStripMenuItem4";
+            ToolStripMenuItem4.Size = new System.Drawing.Size(80, 22);
+            lblHome.Anchor = System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Right;
+            lblHome.AutoSize = true;
+            lblHome.BackColor = System.Drawing.Color.Transparent;
+            lblHome.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblHome.ForeColor = Color.White;
+            lblHome.LinkBehavior = System.Windows.Forms.LinkBehavior.NeverUnderline;
+            lblHome.LinkColor = Color.White;
+            lblHome.Location = new System.Drawing.Point(184, 12);
+            lblHome.Name = "lblHome";
+            lblHome.Size = new System.Drawing.Size(53, 12);
+            lblHome.TabIndex = 15;
+            lblHome.TabStop = true;
+            lblHome.Text = "";
+            lblClostTime.Anchor = System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right;
+            lblClostTime.BackColor = System.Drawing.Color.Transparent;
+            lblClostTime.Location = new System.Drawing.Point(51, 703);
+            lblClostTime.Name = "lblClostTime";
+            lblClostTime.Size = new System.Drawing.Size(420, 16);
+            lblClostTime.TabIndex = 16;
+            lblClostTime.TextAlign = System.Drawing.ContentAlignment.TopRight;
+            TimerCloseForm.Interval = 1000;
+            lblHelp.Anchor = System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Right;
+            lblHelp.AutoSize = true;
+            lblHelp.BackColor = Color.Transparent;
+            lblHelp.Font = new System.Drawing.Font("微软雅黑", 9.0f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)134);
+            lblHelp.ForeColor = Color.White;
+            lblHelp.LinkBehavior = System.Windows.Forms.LinkBehavior.NeverUnderline;
+            lblHelp.LinkColor = Color.White;
+            lblHelp.Location = new System.Drawing.Point(382, 9);
+            lblHelp.Name = "lblHelp";
+            lblHelp.Size = new System.Drawing.Size(53, 12);
+            lblHelp.TabIndex = 17;
+            lblHelp.TabStop = true;
+            picHelp.Anchor = System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Right;
+            picHelp.BackColor = Color.Transparent;
+            picHelp.BackgroundImage = Welmero.Components.My.Resources.Resources.PkgInstall_Help;
+            picHelp.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center;
+            picHelp.Location = new System.Drawing.Point(366, 5);
+            picHelp.Name = "picHelp";
+            picHelp.Size = new System.Drawing.Size(19, 20);
+            picHelp.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize;
+            picHelp.TabIndex = 18;
+            picHelp.TabStop = false;
+            AutoScaleMode = System.Windows.Forms.AutoScaleMode.None;
+            ClientSize = new System.Drawing.Size(500, 724);
+            Controls.Add(picHelp);
+            Controls.Add(lblHelp);
+            Controls.Add(lblClostTime);
+            Controls.Add(TableLayoutPanel1);
+            Controls.Add(lblHome);
+            Controls.Add(btn_minimize);
+            Controls.Add(btn_close);
+            FormBorderStyle = System.Windows.Forms.FormBorderStyle.None;
+            Icon = (System.Drawing.Icon)resources.GetObject("$this.Icon");
+            MaximizeBox = false;
+            Name = "PkgInfoForm";
+            StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen;
+            tbGuiBackground = (Image)resources.GetObject("$this.tbGuiBackground");
+            tbSplit = "====";
+            Text = "PkgInstaller";
+            ((System.ComponentModel.ISupportInitialize)pic_iconLarge).EndInit();
+            pnlTop.ResumeLayout(false);
+            ((System.ComponentModel.ISupportInitialize)picStatusIcon).EndInit();
+            ((System.ComponentModel.ISupportInitialize)pbProgress).EndInit();
+            flpBottom.ResumeLayout(false);
+            TableLayoutPanel1.ResumeLayout(false);
+            Panel2.ResumeLayout(false);
+            lnlGridBackground.ResumeLayout(false);
+            ((System.ComponentModel.ISupportInitialize)pic_iconSmall).EndInit();
+            Panel3.ResumeLayout(false);
+            Panel3.PerformLayout();
+            ((System.ComponentModel.ISupportInitialize)pbLoadingDevice).EndInit();
+            menuDevice.ResumeLayout(false);
+            ((System.ComponentModel.ISupportInitialize)picHelp).EndInit();
+            this.ResumeLayout(false);
+            this.PerformLayout();
         }
     }
 }

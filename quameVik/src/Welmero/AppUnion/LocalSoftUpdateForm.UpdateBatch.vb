@@ -8,7 +8,7 @@ Partial Public Class LocalSoftUpdateForm
     Inherits tbBaseGuiForm
 
     Private updateGrid As tbDataGridView
-    Private d5a4EvGDF As Boolean
+    Private clearedByRefresh As Boolean
     Private checkThread As Thread
     Private appUpdates As Dictionary(Of FileSharingPackageInfo, List(Of SoftUpdatePara))
     Private updateItems As Dictionary(Of String, SoftUpdateItem)
@@ -144,7 +144,7 @@ Partial Public Class LocalSoftUpdateForm
     End Sub
 
     Private Sub iPadWebFormAcceptButton(sender As Object, e As EventArgs) Handles btnRefresh.Click
-        d5a4EvGDF = False
+        clearedByRefresh = False
         Start2CheckUpdate()
     End Sub
 

@@ -120,7 +120,7 @@ Partial Public Class LocalSoftUpdateForm
         Utility.SetVisable(web, False)
     End Sub
 
-    Private Sub iPadWebFormCancel(sender As Object, e As EventArgs) Handles btnBack.Click
+    Private Sub btnBack_Click(sender As Object, e As EventArgs) Handles btnBack.Click
         iPadWebFormBack()
     End Sub
 
@@ -143,7 +143,7 @@ Partial Public Class LocalSoftUpdateForm
         btnUpdateBatch.Visible = Not bln
     End Sub
 
-    Private Sub iPadWebFormAcceptButton(sender As Object, e As EventArgs) Handles btnRefresh.Click
+    Private Sub btnRefresh_Click(sender As Object, e As EventArgs) Handles btnRefresh.Click
         clearedByRefresh = False
         Start2CheckUpdate()
     End Sub

@@ -43,7 +43,7 @@ Partial Public Class EditMusicForm
     ''' <summary>
     ''' Closing always saves the current edits first.
     ''' </summary>
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Me.SaveChanged()
         Me.Close()
     End Sub

@@ -113,7 +113,7 @@ Partial Public Class LocalVideoForm
         Next
     End Sub
 
-    Private Sub btnUnselectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelectRev.Click
+    Private Sub btnSelectRev_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelectRev.Click
         For Each r As DataGridViewRow In dgvVideo.Rows
             ' This toggles each row's selection, so rows that were unselected become selected.
             r.Selected = Not r.Selected

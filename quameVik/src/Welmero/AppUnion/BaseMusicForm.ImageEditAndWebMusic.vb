@@ -175,10 +175,10 @@ Namespace Welmero.AppUnion
             ' Only "albumcover" is handled. Any other type does nothing.
             Select Case downloadType
                 Case "albumcover"
-                    Dim nsdsd As MultiThreadDownloadItemInfo = MultiThreadDownloadItemInfo.CreateDownloadItemFromString(url, name, mApplication)
-                    If nsdsd IsNot Nothing Then
-                        Dim isa As Welmero.Components.IPluginDownloadManager = mApplication.GetService(GetType(Welmero.Components.IPluginDownloadManager))
-                        CType(isa, IMultiThreadDownload).NewTask(nsdsd)
+                    Dim downloadItem As MultiThreadDownloadItemInfo = MultiThreadDownloadItemInfo.CreateDownloadItemFromString(url, name, mApplication)
+                    If downloadItem IsNot Nothing Then
+                        Dim downloadManager As Welmero.Components.IPluginDownloadManager = mApplication.GetService(GetType(Welmero.Components.IPluginDownloadManager))
+                        CType(downloadManager, IMultiThreadDownload).NewTask(downloadItem)
                     Else
                         MessageBox.Show(Language.GetString("msg009"), Language.GetString("msg008"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If

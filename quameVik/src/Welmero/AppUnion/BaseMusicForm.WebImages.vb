@@ -37,7 +37,6 @@ Partial Public Class BaseMusicForm
         Dim mDna As String = ""
         Dim mMp3 As String
         Dim mlist As List(Of String)
-        Dim str1 As String
         Dim webMatchInfo As Welmero.CoreFoundation.WebMatchInfo
 
         mMp3 = Me.GetUrlParam("", e)
@@ -48,15 +47,14 @@ Partial Public Class BaseMusicForm
             If Len(mDna) > 0 Then
                 mlist = Me.db.Get_MusicInfo_FilePath_byDNA(mDna)
                 If mlist.Count > 0 Then
-                    For Each str2 As String In mlist
-                        str1 = str2
-                        If str1.Length > 0 Then
+                    For Each musicPath As String In mlist
+                        If musicPath.Length > 0 Then
                             webMatchInfo = New Welmero.CoreFoundation.WebMatchInfo()
                             With webMatchInfo
                                 .MusicId = Common.ParseLong(Me.GetUrlParam("", e))
                                 .SingerId = Common.ParseLong(Me.GetUrlParam("", e))
                                 .AlbumId = Common.ParseLong(Me.GetUrlParam("", e))
-                                .FilePath = str1
+                                .FilePath = musicPath
                             End With
                             Me.db.Add_MusicInfo(webMatchInfo)
                         End If
@@ -227,10 +225,8 @@ Partial Public Class BaseMusicForm
 
         mList = New List(Of String)()
         Dim strArray As String() = e.Split(New Char() {"|"c})
-        Dim str1 As String
-        For Each str2 As String In strArray
-            str1 = str2
-            o = str1.Split(New Char() {"@"c})
+        For Each entry As String In strArray
+            o = entry.Split(New Char() {"@"c})
             If Not o Is Nothing AndAlso o.Length > 2 Then
                 m = Welmero.CoreFoundation.WebUrl.ParaMainShowImageDetail + o(1)
                 mList.Add(m)

@@ -160,11 +160,11 @@ Partial Public Class frmsetting
 
     End Sub
 
-    Private Sub appReader_PackageReload(ByVal sender As Welmero.CoreFoundation.PackageInfo, ByVal e1 As Integer, ByVal e2 As Integer, ByVal e As String)
+    Private Sub appReader_PackageReload(ByVal sender As Welmero.CoreFoundation.PackageInfo, ByVal index As Integer, ByVal packagesCount As Integer, ByVal e As String)
         If Me.InvokeRequired Then
             ' The reader may raise this from a worker thread; Invoke re-enters on the UI thread
             ' before any control is touched.
-            Me.Invoke(New Welmero.Components.IApplePackageReader.PackageReloadEventHandler(AddressOf appReader_PackageReload), sender, e1, e2, e)
+            Me.Invoke(New Welmero.Components.IApplePackageReader.PackageReloadEventHandler(AddressOf appReader_PackageReload), sender, index, packagesCount, e)
         Else
             ' Reload events reach every subscriber, so events tagged with another window's name
             ' (compared case-insensitively) are dropped here.
@@ -173,11 +173,11 @@ Partial Public Class frmsetting
             End If
 
             If Me._isRecreateIPATempStarting Then
-                Me.lblRecreateMessage.Text = String.Format(Language.GetString("ScanProgress"), sender.Name, e1, e2)
+                Me.lblRecreateMessage.Text = String.Format(Language.GetString("ScanProgress"), sender.Name, index, packagesCount)
             End If
 
             If Me._isScanLowVersionStarting Then
-                Me.lblScanStatus.Text = String.Format("{0} ({1}/{2})", sender.Name, e1, e2)
+                Me.lblScanStatus.Text = String.Format("{0} ({1}/{2})", sender.Name, index, packagesCount)
             End If
         End If
     End Sub

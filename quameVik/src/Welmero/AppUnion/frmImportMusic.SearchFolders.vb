@@ -89,19 +89,19 @@ Partial Public Class frmImportMusic
     ''' <summary>
     ''' 获取提示信息
     ''' </summary>
-    Friend Function GetTitle(ByVal num As String) As String
+    Friend Function GetTitle(ByVal message As String) As String
         Dim _title As String = String.Empty
-        If num.IndexOf(CoreFoundation.tbNotificationInfo.NoMusicFolder) >= 0 Then
+        If message.IndexOf(CoreFoundation.tbNotificationInfo.NoMusicFolder) >= 0 Then
             _title = Language.GetString(CoreFoundation.Language.NoFolder)
-        ElseIf num.IndexOf(CoreFoundation.tbNotificationInfo.NoMusic) >= 0 Then
+        ElseIf message.IndexOf(CoreFoundation.tbNotificationInfo.NoMusic) >= 0 Then
             _title = Language.GetString("NoMusic")
-        ElseIf num.IndexOf("") >= 0 Then
+        ElseIf message.IndexOf("") >= 0 Then
             _title = Language.GetString("")
-        ElseIf num.IndexOf("") >= 0 Then
+        ElseIf message.IndexOf("") >= 0 Then
             _title = Language.GetString("")
-        ElseIf num.IndexOf("") >= 0 Then
+        ElseIf message.IndexOf("") >= 0 Then
             _title = Language.GetString("")
-        ElseIf num.IndexOf("") >= 0 Then
+        ElseIf message.IndexOf("") >= 0 Then
             _title = Language.GetString("")
         End If
         Return _title

@@ -165,12 +165,12 @@ Partial Public Class LocalWallpaperForm
                 listItem.Name = newName
             End If
         Else
-            Dim handler1 As New CancelRenIngEventHandler(AddressOf Me.CancelRenameListViewItem)
+            Dim handler As New CancelRenIngEventHandler(AddressOf Me.CancelRenameListViewItem)
             ' Two elements, matching the two parameters of the delegate.
-            Dim handler As Object() = New Object(1) {}
-            handler(0) = oldName
-            handler(1) = newName
-            Me.Invoke(handler1, handler)
+            Dim args As Object() = New Object(1) {}
+            args(0) = oldName
+            args(1) = newName
+            Me.Invoke(handler, args)
         End If
     End Sub
 
@@ -214,10 +214,10 @@ Partial Public Class LocalWallpaperForm
             imageListView.Items.RemoveByKey(path)
             ShowNoHaveImage()
         Else
-            Dim handler1 As New OperationImageEventHandler(AddressOf Me.DeleteListViewItem)
-            Dim handler As Object() = New Object(0) {}
-            handler(0) = path
-            Me.Invoke(handler1, handler)
+            Dim handler As New OperationImageEventHandler(AddressOf Me.DeleteListViewItem)
+            Dim args As Object() = New Object(0) {}
+            args(0) = path
+            Me.Invoke(handler, args)
         End If
     End Sub
 

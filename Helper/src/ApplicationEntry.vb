@@ -434,19 +434,19 @@ OnExit:
     Private Sub Regester_npWelmeroAddin()
         Try
             Dim keepExisting As Boolean = False
-            Dim RegHKCR As Microsoft.Win32.RegistryKey
+            Dim pluginKey As Microsoft.Win32.RegistryKey
             ' This key name must match the one in Regester_MozillaPlugins and
             ' UnRegister_MozillaPlugins.
-            RegHKCR = Registry.LocalMachine.OpenSubKey("SOFTWARE\MozillaPlugins\@welmero.com/welmero,version=0.1", False)
+            pluginKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\MozillaPlugins\@welmero.com/welmero,version=0.1", False)
             Dim strAddinFile As String = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "Addin\npWelmeroAddin.dll")
             If Not IO.File.Exists(strAddinFile) Then
                 Exit Sub
             End If
             Dim sourcefileVer As String = FileVersionInfo.GetVersionInfo(strAddinFile).FileVersion
-            If RegHKCR IsNot Nothing Then
-                Dim strDestVer As String = RegHKCR.GetValue("Version") & ""
+            If pluginKey IsNot Nothing Then
+                Dim strDestVer As String = pluginKey.GetValue("Version") & ""
                 Dim strDestDllPath As String
-                strDestDllPath = RegHKCR.GetValue("Path") & ""
+                strDestDllPath = pluginKey.GetValue("Path") & ""
                 If strDestDllPath.Length > 0 AndAlso System.IO.File.Exists(strDestDllPath) Then
                     ' An existing entry pointing at a real file is kept only when the compare
                     ' result differs from our version string. In every other case, including when
@@ -458,15 +458,15 @@ OnExit:
                 End If
             End If
             If Not keepExisting Then
-                If RegHKCR IsNot Nothing Then
+                If pluginKey IsNot Nothing Then
                     ' The old key is removed first so that no values from the earlier registration
                     ' survive.
                     Microsoft.Win32.Registry.LocalMachine.DeleteSubKey("SOFTWARE\MozillaPlugins\@welmero.com/welmero,version=0.1")
                 End If
                 Regester_MozillaPlugins(strAddinFile)
             End If
-            If RegHKCR IsNot Nothing Then
-                RegHKCR.Close()
+            If pluginKey IsNot Nothing Then
+                pluginKey.Close()
             End If
         Catch ex As Exception
         End Try

@@ -451,8 +451,8 @@ OnExit:
                     ' An existing entry pointing at a real file is kept only when the compare
                     ' result differs from our version string. In every other case, including when
                     ' no key exists, the key is rewritten for our DLL.
-                    Dim unifiedVersion As String = VersionCompare.CompareVersion(sourcefileVer, strDestVer)
-                    If unifiedVersion <> sourcefileVer Then
+                    Dim higherVersion As String = VersionCompare.CompareVersion(sourcefileVer, strDestVer)
+                    If higherVersion <> sourcefileVer Then
                         keepExisting = True
                     End If
                 End If

@@ -396,10 +396,10 @@ Module ApplicationEntry
             ' DLL registered now.
             RegHKCR = Registry.ClassesRoot.OpenSubKey("TypeLib\{51533B31-EB03-44EA-8673-E6531FC6ED4B}", False)
             If RegHKCR IsNot Nothing Then
-                Dim RegHKCR_1 As Microsoft.Win32.RegistryKey
-                RegHKCR_1 = RegHKCR.OpenSubKey("1.0\0\win32", False)
-                If RegHKCR_1 IsNot Nothing Then
-                    Dim strDllFilePath_reged As String = RegHKCR_1.GetValue("")
+                Dim win32Key As Microsoft.Win32.RegistryKey
+                win32Key = RegHKCR.OpenSubKey("1.0\0\win32", False)
+                If win32Key IsNot Nothing Then
+                    Dim strDllFilePath_reged As String = win32Key.GetValue("")
                     If Not String.IsNullOrEmpty(strDllFilePath_reged) Then
                         ' If the registered file is gone, the version check is skipped and ours is
                         ' registered.
@@ -419,7 +419,7 @@ Module ApplicationEntry
                         End If
                     End If
 OnExit:
-                    RegHKCR_1.Close()
+                    win32Key.Close()
                 End If
                 RegHKCR.Close()
             End If

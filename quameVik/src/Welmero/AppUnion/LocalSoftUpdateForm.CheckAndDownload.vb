@@ -234,9 +234,9 @@ Partial Public Class LocalSoftUpdateForm
                     ' received shows 6 MB. When received exceeds the size, the NetworkIgnored text
                     ' is shown instead.
                     If e.ResourceSize >= e.ReceiveSize Then
-                        UpdateLanguageControl(cell, Utility.FormatFileSize(e.ResourceSize - e.ReceiveSize))
+                        SetLeftFileSize(cell, Utility.FormatFileSize(e.ResourceSize - e.ReceiveSize))
                     Else
-                        UpdateLanguageControl(cell, Language.GetString("NetworkIgnored"))
+                        SetLeftFileSize(cell, Language.GetString("NetworkIgnored"))
                     End If
                     cell.Value = e.Progress
                 End If

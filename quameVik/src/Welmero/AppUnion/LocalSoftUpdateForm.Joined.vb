@@ -99,7 +99,7 @@ Partial Public Class LocalSoftUpdateForm
     End Function
 
     ''' <summary>The progress cell's text: what is left to fetch.</summary>
-    Private Shared Sub UpdateLanguageControl(ByVal cell As tbDataGridViewProgressCell, ByVal text As String)
+    Private Shared Sub SetLeftFileSize(ByVal cell As tbDataGridViewProgressCell, ByVal text As String)
         cell.tbLeftFileSize = text
     End Sub
 

@@ -54,7 +54,7 @@ Partial Public Class LocalSoftUpdateForm
                 cell.tbIsShowAlayse = False
                 cell.Value = Language.GetString("")
                 ' 下载失败
-                UpdateProgress(cell2, String.Format(CStr(Language.GetString("")), ""))
+                ShowFailedText(cell2, String.Format(CStr(Language.GetString("")), ""))
 
             Case Status.Downloading
                 If cell.Enabled Then

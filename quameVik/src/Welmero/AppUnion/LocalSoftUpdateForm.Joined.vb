@@ -104,7 +104,7 @@ Partial Public Class LocalSoftUpdateForm
     End Sub
 
     ''' <summary>The progress cell shows why the download stopped.</summary>
-    Private Shared Sub UpdateProgress(ByVal cell As tbDataGridViewProgressCell, ByVal text As String)
+    Private Shared Sub ShowFailedText(ByVal cell As tbDataGridViewProgressCell, ByVal text As String)
         cell.tbIsInstallFailed = True
         cell.tbInstallFailedText = text
     End Sub

@@ -251,13 +251,13 @@ Namespace Welmero.AppUnion
                     If bcell.Selected = False Then
                         Return
                     End If
-                    OperationMenuItem_GotFocus(r)
+                    OnOperationCellClick(r)
                 End If
             Catch ex As Exception
             End Try
         End Sub
 
-        Private Sub OperationMenuItem_GotFocus(ByVal e As DataGridViewRow)
+        Private Sub OnOperationCellClick(ByVal e As DataGridViewRow)
             Dim item As LocalSoftRowInfo = GetItemByRow(CType(e, tbDataGridViewRow))
             If item.lstUpdatePara Is Nothing Then
                 Return

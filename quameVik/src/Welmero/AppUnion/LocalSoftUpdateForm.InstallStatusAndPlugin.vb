@@ -162,7 +162,7 @@ Partial Public Class LocalSoftUpdateForm
     ''' <summary>
     ''' Never returns Nothing: a blank or unknown identifier gives a new default instance.
     ''' </summary>
-    Private Function GetCert(ByVal rowData As Components.tbDataGridViewRow) As SoftUpdateList.AppEntry
+    Private Function GetAppEntry(ByVal rowData As Components.tbDataGridViewRow) As SoftUpdateList.AppEntry
         Dim lookup As SoftUpdateList.AppEntry
         Dim identifier As String
         lookup = New SoftUpdateList.AppEntry

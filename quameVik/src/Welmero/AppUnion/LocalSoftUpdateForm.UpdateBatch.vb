@@ -20,7 +20,7 @@ Partial Public Class LocalSoftUpdateForm
         End If
         Dim strUrl As String = e.SoftUpdateUrl
         Dim identifier As String = e.Identifier
-        Dim start115Download As Boolean = e.IsBackInfo
+        Dim isBackInfo As Boolean = e.IsBackInfo
         Dim s As FileSharingPackageInfo = GetItemByRow(CType(r, tbDataGridViewRow)).GetPackageInfo()
 
         Select Case e.ShortHandType
@@ -30,7 +30,7 @@ Partial Public Class LocalSoftUpdateForm
                 If Len(strDownloadUrl) = 0 Then
                     MessageBox.Show(Me.Application.Language.GetString(""), Me.Application.Language.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
-                    Dim newDownloadInfo As MultiThreadDownloadItemInfo = CheckDownloadClass.GetNewDownloadInfo(strDownloadUrl, start115Download, identifier, CType(s, PackageInfo))
+                    Dim newDownloadInfo As MultiThreadDownloadItemInfo = CheckDownloadClass.GetNewDownloadInfo(strDownloadUrl, isBackInfo, identifier, CType(s, PackageInfo))
                     CheckDownloadClass.NewTask(True, CType(CType(mainApp, IServiceProvider).GetService(GetType(MultiThreadDownload)), MultiThreadDownload), newDownloadInfo, "")
                 End If
 
@@ -43,7 +43,7 @@ Partial Public Class LocalSoftUpdateForm
                     objForm.ShowDialog()
                     If objResult.IsDownload = True Then
                         If CStr(objForm.Url).Length > 0 Then
-                            Dim downloadInfo As MultiThreadDownloadItemInfo = CType(CheckDownloadClass.GetNewDownloadInfo(CStr(objForm.Url), s.Identifier, s.Version, s.Name, start115Download, identifier, strUrl), MultiThreadDownloadItemInfo)
+                            Dim downloadInfo As MultiThreadDownloadItemInfo = CType(CheckDownloadClass.GetNewDownloadInfo(CStr(objForm.Url), s.Identifier, s.Version, s.Name, isBackInfo, identifier, strUrl), MultiThreadDownloadItemInfo)
                             CheckDownloadClass.NewTask(True, CType(CType(mainApp, IServiceProvider).GetService(GetType(MultiThreadDownload)), MultiThreadDownload), downloadInfo, "")
                             Exit Select
                         End If
@@ -53,7 +53,7 @@ Partial Public Class LocalSoftUpdateForm
                 End If
 
                 If Not CheckDownloadUrlHelper.IsSupport(strUrl) Then
-                    Dim itemInfo As MultiThreadDownloadItemInfo = CType(CheckDownloadClass.GetNewDownloadInfo(strUrl, start115Download, identifier, s), MultiThreadDownloadItemInfo)
+                    Dim itemInfo As MultiThreadDownloadItemInfo = CType(CheckDownloadClass.GetNewDownloadInfo(strUrl, isBackInfo, identifier, s), MultiThreadDownloadItemInfo)
                     Dim blnChecked As Boolean = CBool(CheckDownloadUrlHelper.CheckDownload(mainApp, "", itemInfo, True))
                     If Not blnChecked Then
                         ' The web page is created once per form, found again by name, and only
@@ -70,7 +70,7 @@ Partial Public Class LocalSoftUpdateForm
                         changeDisplay(True)
                         pbIcon.Image = Utility.GetThumbnail(s.AppIcon, pbIcon.Size)
                         lblSoftInfo.Text = s.Name & "" & s.Version & ""
-                        web.ShowGuestUrl(strUrl, Language.GetString(""), s.Identifier, s.Version, s.Name, start115Download, identifier)
+                        web.ShowGuestUrl(strUrl, Language.GetString(""), s.Identifier, s.Version, s.Name, isBackInfo, identifier)
                     End If
                 Else
                     Dim newDownloadInfo2 As MultiThreadDownloadItemInfo = CheckDownloadClass.GetNewDownloadInfo(strUrl, s.Identifier, s.Version, s.Name, "", identifier, "")
@@ -91,7 +91,7 @@ Partial Public Class LocalSoftUpdateForm
                 changeDisplay(True)
                 pbIcon.Image = Utility.GetThumbnail(s.AppIcon, pbIcon.Size)
                 lblSoftInfo.Text = s.Name & "" & s.Version & ""
-                web.ShowGuestUrl(strUrl, Language.GetString(""), s.Identifier, s.Version, s.Name, start115Download, identifier)
+                web.ShowGuestUrl(strUrl, Language.GetString(""), s.Identifier, s.Version, s.Name, isBackInfo, identifier)
         End Select
 
         ' Exit Select continues here, so this clears the text on every path except the early

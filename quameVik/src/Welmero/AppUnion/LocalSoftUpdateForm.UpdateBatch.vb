@@ -65,7 +65,7 @@ Partial Public Class LocalSoftUpdateForm
                             Utility.AddForm2Panel(web, pnlContainer)
                             ' Clearing before setting keeps exactly one back handler attached.
                             web.VisibilityChanged = Nothing
-                            web.VisibilityChanged = AddressOf iPadWebFormBack
+                            web.VisibilityChanged = AddressOf HideUpdateWeb
                         End If
                         changeDisplay(True)
                         pbIcon.Image = Utility.GetThumbnail(s.AppIcon, pbIcon.Size)
@@ -86,7 +86,7 @@ Partial Public Class LocalSoftUpdateForm
                     web.Name = Me.Name & "Web"
                     Utility.AddForm2Panel(web, pnlContainer)
                     web.VisibilityChanged = Nothing
-                    web.VisibilityChanged = AddressOf iPadWebFormBack
+                    web.VisibilityChanged = AddressOf HideUpdateWeb
                 End If
                 changeDisplay(True)
                 pbIcon.Image = Utility.GetThumbnail(s.AppIcon, pbIcon.Size)
@@ -111,7 +111,7 @@ Partial Public Class LocalSoftUpdateForm
         Return updateGrid.PointToScreen(gridLocation + CType(cellPoint, Size))
     End Function
 
-    Private Sub iPadWebFormBack()
+    Private Sub HideUpdateWeb()
         changeDisplay(False)
         Dim web As iPhoneUpdateWebForm = CType(pnlContainer.Controls(Me.Name & "Web"), iPhoneUpdateWebForm)
 
@@ -121,7 +121,7 @@ Partial Public Class LocalSoftUpdateForm
     End Sub
 
     Private Sub btnBack_Click(sender As Object, e As EventArgs) Handles btnBack.Click
-        iPadWebFormBack()
+        HideUpdateWeb()
     End Sub
 
     Private Sub SetControlDock(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -43,7 +43,7 @@ Partial Public Class LocalSoftUpdateForm
                     objForm.ShowDialog()
                     If objResult.IsDownload = True Then
                         If CStr(objForm.Url).Length > 0 Then
-                            Dim downloadInfo As MultiThreadDownloadItemInfo = CType(CheckDownloadClass.GetNewDownloadInfo(CStr(objForm.Url), s.Identifier, s.Version, s.Name, isBackInfo, identifier, strUrl), MultiThreadDownloadItemInfo)
+                            Dim downloadInfo As MultiThreadDownloadItemInfo = CheckDownloadClass.GetNewDownloadInfo(CStr(objForm.Url), s.Identifier, s.Version, s.Name, isBackInfo, identifier, strUrl)
                             CheckDownloadClass.NewTask(True, CType(CType(mainApp, IServiceProvider).GetService(GetType(MultiThreadDownload)), MultiThreadDownload), downloadInfo, "")
                             Exit Select
                         End If
@@ -53,7 +53,7 @@ Partial Public Class LocalSoftUpdateForm
                 End If
 
                 If Not CheckDownloadUrlHelper.IsSupport(strUrl) Then
-                    Dim itemInfo As MultiThreadDownloadItemInfo = CType(CheckDownloadClass.GetNewDownloadInfo(strUrl, isBackInfo, identifier, s), MultiThreadDownloadItemInfo)
+                    Dim itemInfo As MultiThreadDownloadItemInfo = CheckDownloadClass.GetNewDownloadInfo(strUrl, isBackInfo, identifier, s)
                     Dim blnChecked As Boolean = CBool(CheckDownloadUrlHelper.CheckDownload(mainApp, "", itemInfo, True))
                     If Not blnChecked Then
                         ' The web page is created once per form, found again by name, and only

@@ -143,13 +143,13 @@ Partial Public Class frmImportMusic
 
     Private Sub bgwSearch_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
         Try
-            Dim path = New FolderInfo(Me.Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(220948)), CStr(e.Argument))
+            Dim folder = New FolderInfo(Me.Language.GetString(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(220948)), CStr(e.Argument))
             ' Add is reached only after GetFiles returns, so any failure during the recursive scan
             ' drops the whole folder and only logs it.
-            path.SongList.AddRange(My.Computer.FileSystem.GetFiles(CStr(e.Argument), FileIO.SearchOption.SearchAllSubDirectories, New String() {HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(220988), HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(221002), HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(221016), HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(221030)}))
+            folder.SongList.AddRange(My.Computer.FileSystem.GetFiles(CStr(e.Argument), FileIO.SearchOption.SearchAllSubDirectories, New String() {HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(220988), HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(221002), HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(221016), HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(221030)}))
             ' This runs on the worker thread; the completed handler assumes the scanned folder is
             ' appended last.
-            Me.newFolders.Add(path)
+            Me.newFolders.Add(folder)
         Catch exception As Exception
             Common.Log(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(221044) & exception.Message)
         End Try

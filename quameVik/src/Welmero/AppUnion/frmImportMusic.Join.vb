@@ -144,7 +144,7 @@ Partial Public Class frmImportMusic
     End Sub
 
     Private Sub CancelImport()
-        btnOk_Click()
+        CloseWithoutImport()
     End Sub
 
     Private Function ContainsFolder(ByVal folder As String) As Boolean

@@ -136,7 +136,7 @@ Partial Public Class frmImportMusic
         lblTitle.Text = String.Format(Language("ChooseMusicFoldersTitle"), DvgView.Rows.Count, _count)
     End Sub
 
-    Private Sub btnOk_Click()
+    Private Sub CloseWithoutImport()
         ' The host is told before the list is cleared and the form closes with Cancel, so no
         ' import is reported.
         RaiseEvent SaveNotShowGuidFormEventHandler()

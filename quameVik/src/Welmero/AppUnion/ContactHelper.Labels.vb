@@ -3,22 +3,22 @@ Imports Welmero.Device
 Namespace Welmero.AppUnion
     Partial Public Class ContactHelper
         Private Shared Function FullLabel(e As AddressItem) As String
-            Dim a As String
+            Dim labelText As String
             ' Outside obsolete support, Other yields empty text; other label types are formatted
             ' by name.
             If Not ObsoleteSupport Then
                 If e.LabelType <> LabelTypes.Other Then
-                    a = String.Format(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(5792), e.LabelType.ToString())
+                    labelText = String.Format(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(5792), e.LabelType.ToString())
                 Else
-                    a = String.Empty
+                    labelText = String.Empty
                 End If
             Else
-                ' Obsolete support builds text only when the entry has a non-empty label.
+                ' Obsolete support builds text only when the entry has labelText non-empty label.
                 If e.Label.Length > 0 Then
-                    a = String.Format(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(5812), CType(e.LabelType, LabelTypes).ToString())
+                    labelText = String.Format(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(5812), CType(e.LabelType, LabelTypes).ToString())
                 End If
             End If
-            Return a
+            Return labelText
         End Function
         Private Shared Function ToString(e As IMType) As String
             Return String.Format(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(5838), e.ToString())

@@ -13,7 +13,7 @@ Namespace Welmero.AppUnion
                     labelText = String.Empty
                 End If
             Else
-                ' Obsolete support builds text only when the entry has labelText non-empty label.
+                ' Obsolete support builds text only when the entry has a non-empty label.
                 If e.Label.Length > 0 Then
                     labelText = String.Format(HMqGYD3dulHYlmEVsIU.FJHcGb3UHQqy90cQ9b8.dha(5812), CType(e.LabelType, LabelTypes).ToString())
                 End If

@@ -336,7 +336,7 @@ Partial Public Class BaseMusicForm
     End Sub
 
     ''' <summary>Searches title, artist and album as the flags say (all three: the plain search).</summary>
-    Private Shared Sub AdjustControlState(ByVal form As BaseMusicForm, ByVal searchName As Boolean, ByVal searchSinger As Boolean, ByVal searchAlbum As Boolean)
+    Private Shared Sub SearchRowsOf(ByVal form As BaseMusicForm, ByVal searchName As Boolean, ByVal searchSinger As Boolean, ByVal searchAlbum As Boolean)
         form.SearchRows(searchName, searchSinger, searchAlbum)
     End Sub
 

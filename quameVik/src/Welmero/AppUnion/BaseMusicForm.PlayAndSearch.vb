@@ -148,7 +148,7 @@ wait_load:
         ' localized strings 5011, 5010 and 5009.
         Select Case str
             Case "tsmiAll"
-                AdjustControlState(Me, True, True, True)
+                SearchRowsOf(Me, True, True, True)
             Case Language.GetString(5011)
                 Me.SearchRows(True, False, False)
             Case Language.GetString(5010)

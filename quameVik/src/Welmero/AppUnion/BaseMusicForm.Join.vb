@@ -423,7 +423,7 @@ Partial Public Class BaseMusicForm
     End Sub
 
     ''' <summary>Uses an image file as the cover of the song shown.</summary>
-    Private Sub DownloadImageToFolder(ByVal imagePath As String, ByVal showMessage As Boolean)
+    Private Sub UseImageFileIfExists(ByVal imagePath As String, ByVal showMessage As Boolean)
         If File.Exists(imagePath) Then UseImageFromFile(imagePath, showMessage)
     End Sub
 

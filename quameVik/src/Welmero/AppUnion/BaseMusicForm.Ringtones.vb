@@ -263,7 +263,7 @@ Namespace Welmero.AppUnion
         End Sub
 
         Private Sub OnDownloadImage(ByVal imagePath As String, ByVal musicPath As String)
-            DownloadImageToFolder(imagePath, True)
+            UseImageFileIfExists(imagePath, True)
         End Sub
 
         Private Sub OnBaseControl_Resize(ByVal sender As Object, ByVal e As System.EventArgs)

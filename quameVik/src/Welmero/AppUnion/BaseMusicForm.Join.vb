@@ -427,7 +427,7 @@ Partial Public Class BaseMusicForm
         If File.Exists(imagePath) Then UseImageFromFile(imagePath, showMessage)
     End Sub
 
-    Private Sub HiddenImage(ByVal image As Image, ByVal showMessage As Boolean, ByVal mp3 As MusicInfo, ByVal checkAlbum As Boolean)
+    Private Sub UseAsAlbumImage(ByVal image As Image, ByVal showMessage As Boolean, ByVal mp3 As MusicInfo, ByVal checkAlbum As Boolean)
         UseImage2AlbumImage(image, showMessage, mp3, checkAlbum)
     End Sub
 

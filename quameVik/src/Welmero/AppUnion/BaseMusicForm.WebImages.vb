@@ -157,7 +157,7 @@ Partial Public Class BaseMusicForm
 
     Private Sub wbImageView_Click(ByVal sender As Object, ByVal e As ImageEventArgs)
         If e.Image IsNot Nothing Then
-            Me.HiddenImage(e.Image, True, Me.mus, True)
+            Me.UseAsAlbumImage(e.Image, True, Me.mus, True)
         End If
     End Sub
 

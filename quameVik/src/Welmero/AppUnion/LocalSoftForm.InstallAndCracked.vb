@@ -42,30 +42,30 @@ Partial Class LocalSoftForm
                     SetTagText(progressCell, args.ErrorMsg)
                 End If
             Case InstallState.AuthBegin
-                Dim progressCell3 As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
+                Dim progressCell As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
                 ' Clearing the failed flag here and on Waiting stops an earlier failure from
                 ' showing on a retry.
-                SetTagText(progressCell3, Me.Language.GetString("AppInstall_AuthBegin"))
-                progressCell3.tbIsInstallFailed = False
+                SetTagText(progressCell, Me.Language.GetString("AppInstall_AuthBegin"))
+                progressCell.tbIsInstallFailed = False
             Case InstallState.Waiting
-                Dim progressCell2 As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
-                SetTagText(progressCell2, Me.Language.GetString("AppInstall_WaitingInstall"))
-                progressCell2.tbIsInstallFailed = False
+                Dim progressCell As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
+                SetTagText(progressCell, Me.Language.GetString("AppInstall_WaitingInstall"))
+                progressCell.tbIsInstallFailed = False
             Case InstallState.UnSucceed
                 ' A cancel clears the text without marking failure. Otherwise failure shows only
                 ' when ErrorMsg is non-empty.
                 If args.Cancel Then
                     CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell).tbInstallFailedText = ""
                 ElseIf args.ErrorMsg.Length > 0 Then
-                    Dim progressCell4 As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
-                    SetTagText(progressCell4, args.ErrorMsg)
-                    progressCell4.tbIsInstallFailed = True
+                    Dim progressCell As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
+                    SetTagText(progressCell, args.ErrorMsg)
+                    progressCell.tbIsInstallFailed = True
                 End If
             Case InstallState.HaveNotInstall
                 SetTagText(CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell), args.ErrorMsg)
             Case InstallState.Succeed
-                Dim progressCell5 As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
-                progressCell5.tbIsInstallFailed = False
+                Dim progressCell As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
+                progressCell.tbIsInstallFailed = False
                 CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell).tbInstallFailedText = Me.Language.GetString("AppInstall_Succeed")
             Case InstallState.Nomal
                 CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell).tbInstallFailedText = ""

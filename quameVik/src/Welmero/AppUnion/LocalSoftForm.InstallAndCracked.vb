@@ -39,17 +39,17 @@ Partial Class LocalSoftForm
                 If args.InstallApplicationEventArgs.InstallProgress = Device.InstallapplicationProgress.InstallFailed Then
                     Dim progressCell As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
                     progressCell.tbIsInstallFailed = True
-                    SetTagText(progressCell, args.ErrorMsg)
+                    SetCellStatusText(progressCell, args.ErrorMsg)
                 End If
             Case InstallState.AuthBegin
                 Dim progressCell As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
                 ' Clearing the failed flag here and on Waiting stops an earlier failure from
                 ' showing on a retry.
-                SetTagText(progressCell, Me.Language.GetString("AppInstall_AuthBegin"))
+                SetCellStatusText(progressCell, Me.Language.GetString("AppInstall_AuthBegin"))
                 progressCell.tbIsInstallFailed = False
             Case InstallState.Waiting
                 Dim progressCell As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
-                SetTagText(progressCell, Me.Language.GetString("AppInstall_WaitingInstall"))
+                SetCellStatusText(progressCell, Me.Language.GetString("AppInstall_WaitingInstall"))
                 progressCell.tbIsInstallFailed = False
             Case InstallState.UnSucceed
                 ' A cancel clears the text without marking failure. Otherwise failure shows only
@@ -58,11 +58,11 @@ Partial Class LocalSoftForm
                     CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell).tbInstallFailedText = ""
                 ElseIf args.ErrorMsg.Length > 0 Then
                     Dim progressCell As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
-                    SetTagText(progressCell, args.ErrorMsg)
+                    SetCellStatusText(progressCell, args.ErrorMsg)
                     progressCell.tbIsInstallFailed = True
                 End If
             Case InstallState.HaveNotInstall
-                SetTagText(CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell), args.ErrorMsg)
+                SetCellStatusText(CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell), args.ErrorMsg)
             Case InstallState.Succeed
                 Dim progressCell As tbDataGridViewProgressCell = CType(row.Cells(ColumnName.ColSoftSource), tbDataGridViewProgressCell)
                 progressCell.tbIsInstallFailed = False

@@ -137,7 +137,7 @@ Partial Public Class LocalSoftForm
         items.Clear()
     End Sub
 
-    Private Sub SetTagText(ByVal cell As tbDataGridViewProgressCell, ByVal text As String)
+    Private Sub SetCellStatusText(ByVal cell As tbDataGridViewProgressCell, ByVal text As String)
         If cell Is Nothing Then Return
         cell.tbInstallFailedText = text
     End Sub

@@ -142,7 +142,7 @@ Partial Public Class LocalWallpaperForm
     End Sub
 
     Public Sub mfileWatcher_Renamed(ByVal sender As Object, ByVal e As RenamedEventArgs)
-        If Me.ViewLargeImageForm(e.FullPath) Then
+        If Me.IsWallpaperFile(e.FullPath) Then
             ' A rename away from a ".png" name is handled as a new image; any other rename only
             ' rekeys the existing item.
             If Path.GetExtension(e.OldFullPath) = ".png" Then
@@ -175,7 +175,7 @@ Partial Public Class LocalWallpaperForm
     End Sub
 
     Public Sub mfileWatcher_Created(ByVal sender As Object, ByVal e As FileSystemEventArgs)
-        If Me.ViewLargeImageForm(e.FullPath) Then
+        If Me.IsWallpaperFile(e.FullPath) Then
             AddLocalImageNewPath(e.FullPath)
         End If
     End Sub
@@ -199,7 +199,7 @@ Partial Public Class LocalWallpaperForm
     End Sub
 
     Public Sub mfileWatcher_Deleted(ByVal sender As Object, ByVal e As FileSystemEventArgs)
-        If Me.ViewLargeImageForm(e.FullPath) Then
+        If Me.IsWallpaperFile(e.FullPath) Then
             Me.DeleteListViewItem(e.FullPath)
         End If
         ' The empty-list label is refreshed on every delete event, even for paths that were not

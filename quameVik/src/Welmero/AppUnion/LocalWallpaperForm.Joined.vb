@@ -248,7 +248,7 @@ Partial Public Class LocalWallpaperForm
     ''' <summary>
     ''' Whether a changed file is a wallpaper of the page (a picture in the wallpaper folder).
     ''' </summary>
-    Private Function ViewLargeImageForm(ByVal file As String) As Boolean
+    Private Function IsWallpaperFile(ByVal file As String) As Boolean
         Return IsSupportExt(file) AndAlso file.StartsWith(mWatchPath, StringComparison.OrdinalIgnoreCase)
     End Function
 

@@ -52,7 +52,7 @@ Partial Public Class ContactForm
         End Try
         Me.picImage.BackgroundImage = CType(Me.GetImage(Me.picImage.BackgroundImage, Language(421)), Image)
         ' This reads iphone.Identifier, so iphone must already be set when InitControls runs.
-        Me.GetiCloudState(IniSetting.GetShowiCloudContactNotify(Me.iphone.Identifier))
+        Me.SetiCloudNotifyVisible(IniSetting.GetShowiCloudContactNotify(Me.iphone.Identifier))
     End Sub
 End Class
 End Namespace

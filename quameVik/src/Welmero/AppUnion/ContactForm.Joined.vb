@@ -225,7 +225,7 @@ Partial Public Class ContactForm
     End Sub
 
     ''' <summary>The notice about contacts kept in iCloud shows on a phone that has iCloud (iOS 5 and later) unless it was hidden.</summary>
-    Private Sub GetiCloudState(ByVal blnShow As Boolean)
+    Private Sub SetiCloudNotifyVisible(ByVal blnShow As Boolean)
         Me.pnliCloudNotify.Visible = blnShow AndAlso Me.iphone.VersionNumber >= 500
     End Sub
 

@@ -62,7 +62,7 @@ Namespace Welmero.AppUnion
 
 
             m_et = ContactEventType.Plain
-            InsertGroups(cons, cg)
+            AddContactsToGroup(cons, cg)
 
         End Sub
 
@@ -109,9 +109,9 @@ Namespace Welmero.AppUnion
                 End If
             Next
 
-            ' The event type must be set before InsertGroups, which runs after it.
+            ' The event type must be set before RemoveContactsFromGroup, which runs after it.
             m_et = ContactEventType.RemoveFromGroup
-            InsertGroups(cg)
+            RemoveContactsFromGroup(cg)
 
         End Sub
 

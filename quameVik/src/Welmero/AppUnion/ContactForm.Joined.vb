@@ -920,13 +920,13 @@ Partial Public Class ContactForm
     End Sub
 
     ''' <summary>Contacts join a group: the group is written.</summary>
-    Private Sub InsertGroups(ByVal contacts As List(Of Contact), ByVal group As ContactGroup)
+    Private Sub AddContactsToGroup(ByVal contacts As List(Of Contact), ByVal group As ContactGroup)
         Me.mOperateType = OperateType.AddToGroup
         Me.StartUpdate(New Object() {contacts, group})
     End Sub
 
     ''' <summary>Contacts left a group: the group is written and their rows leave the list.</summary>
-    Private Sub InsertGroups(ByVal group As ContactGroup)
+    Private Sub RemoveContactsFromGroup(ByVal group As ContactGroup)
         Me.mOperateType = OperateType.RemoveFromGroup
         Me.StartUpdate(group)
     End Sub

@@ -43,7 +43,7 @@ Partial Public Class ContactForm
 
     Private Sub TsmiAddIPhone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         SimpleForm(False, Nothing)
-        IsBig()
+        SetIsFromBigIcon()
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click

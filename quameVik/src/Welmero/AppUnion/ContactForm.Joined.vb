@@ -767,7 +767,7 @@ Partial Public Class ContactForm
         Me.txtLastNameSimple.Focus()
     End Sub
 
-    Private Sub IsBig()
+    Private Sub SetIsFromBigIcon()
         Me.isFromBigIcon = Me.pnlSimple.Visible
     End Sub
 

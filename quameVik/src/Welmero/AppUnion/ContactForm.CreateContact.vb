@@ -25,7 +25,7 @@ Partial Public Class ContactForm
         email.Value = CStr(Me.txtEmailSimple.GetText())
         contact.PhoneNumbers.Add(telephone)
         contact.Emails.Add(email)
-        Me.btnAdd_Contact_Click(contact)
+        Me.SetSimpleContact(contact)
     End Sub
 
     Private Sub pnlBaseTop_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pnlBaseTop.Click

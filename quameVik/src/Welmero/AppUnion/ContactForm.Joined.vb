@@ -776,7 +776,7 @@ Partial Public Class ContactForm
     End Sub
 
     ''' <summary>The quick-entry contact waits to be added (AddContact(Nothing) adds it).</summary>
-    Private Sub btnAdd_Contact_Click(ByVal c As Contact)
+    Private Sub SetSimpleContact(ByVal c As Contact)
         Me.mSimpleContact = c
     End Sub
 

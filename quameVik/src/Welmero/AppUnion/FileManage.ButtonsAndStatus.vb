@@ -97,7 +97,7 @@ Partial Public Class FileManage
                 Me.btnDownload.Enabled = Me.CanSearch()
                 Me.tsmiOpenFolder.Visible = True
                 Me.tsmiCopyPath.Enabled = Me.CanSearch()
-                Me.tsmiOpenFolder.Enabled = Me.HasSingleSelection()
+                Me.tsmiOpenFolder.Enabled = Me.HasAnySelection()
                 Me.tsmiUploadToPhone.Enabled = False
                 Me.tsmiUploadDirectory.Enabled = False
                 Me.tsmiDownLoadToPC.Enabled = Me.CanSearch()
@@ -116,7 +116,7 @@ Partial Public Class FileManage
             Case TreeNodeType.MyFavorite
                 Me.btnGoUp.Enabled = True
                 Me.btnNewFolder.Enabled = False
-                Me.btnDelete.Enabled = Me.HasSingleSelection()
+                Me.btnDelete.Enabled = Me.HasAnySelection()
                 Me.btnRefresh.Enabled = True
                 Me.btnUpload.Enabled = False
                 Me.btnDownload.Enabled = False
@@ -148,7 +148,7 @@ Partial Public Class FileManage
                 Me.btnDelete.Enabled = False
                 Me.btnRefresh.Enabled = True
                 Me.btnUpload.Enabled = False
-                Me.btnDownload.Enabled = Me.HasSingleSelection()
+                Me.btnDownload.Enabled = Me.HasAnySelection()
                 Me.btnShowPic.Visible = False
                 Me.tsmiOpenFolder.Visible = False
                 Me.tsmiCopyPath.Enabled = Me.CanSearch()
@@ -171,7 +171,7 @@ Partial Public Class FileManage
                 ' Evaluated once and reused, so all write commands in this case agree on the same
                 ' answer.
                 Dim canWrite As Boolean = Me.CheckFileSharingWritable()
-                Dim hasSelection As Boolean = Me.HasSingleSelection()
+                Dim hasSelection As Boolean = Me.HasAnySelection()
                 Me.btnGoUp.Enabled = True
                 Me.btnNewFolder.Enabled = canWrite
                 Me.btnDelete.Enabled = hasSelection
@@ -218,7 +218,7 @@ Partial Public Class FileManage
                 Else
                     Me.btnGoUp.Enabled = True
                     Me.btnNewFolder.Enabled = True
-                    Me.btnDelete.Enabled = Me.HasSingleSelection()
+                    Me.btnDelete.Enabled = Me.HasAnySelection()
                     Me.btnRefresh.Enabled = True
                     Me.btnUpload.Enabled = True
                     Me.btnDownload.Enabled = Me.CanSearch()

@@ -631,7 +631,7 @@ Partial Public Class FileManage
 #End Region
 
 #Region "What may be done"
-    Private Function HasSingleSelection() As Boolean
+    Private Function HasAnySelection() As Boolean
         Return Me.GetCurrentListView().SelectedItems.Count > 0
     End Function
 

@@ -636,7 +636,7 @@ Partial Public Class FileManage
     End Function
 
     ''' <summary>Something is selected that the selection commands can work on.</summary>
-    Private Function CanSearch() As Boolean
+    Private Function HasSelectedItems() As Boolean
         Return Me.GetCurrentListView().SelectedItems.Count > 0
     End Function
 

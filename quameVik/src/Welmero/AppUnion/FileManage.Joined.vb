@@ -796,7 +796,7 @@ Partial Public Class FileManage
 #End Region
 
 #Region "Icons, names and kinds"
-    Private Function SetImageToListView(ByVal name As String, ByVal large As Boolean, ByVal isFile As Boolean) As String
+    Private Function GetItemIconKey(ByVal name As String, ByVal large As Boolean, ByVal isFile As Boolean) As String
         Return CStr(Me.GetIconKey(name, False, Not isFile))
     End Function
 

@@ -54,7 +54,7 @@ Namespace Welmero.AppUnion
                             Else
                                 ' Otherwise the icon is picked by name and view. The last argument
                                 ' is true only when the item's Tag is ListViewItemType.File.
-                                qitem.ImageKey = SetImageToListView(qitem.Name, viewType = View.LargeIcon, IIf(qitem.Tag = ListViewItemType.File, True, False))
+                                qitem.ImageKey = GetItemIconKey(qitem.Name, viewType = View.LargeIcon, IIf(qitem.Tag = ListViewItemType.File, True, False))
                             End If
                         Next
                 End Select

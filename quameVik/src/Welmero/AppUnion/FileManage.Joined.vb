@@ -546,7 +546,7 @@ Partial Public Class FileManage
     End Sub
 
     ''' <summary>A double-clicked item is opened: a folder is gone into, a file opened.</summary>
-    Private Sub DoubleClickEditLabel(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenItemOnDoubleClick(ByVal sender As Object, ByVal e As EventArgs)
         Me.OpenSelectedItem(CType(sender, ListView))
     End Sub
 

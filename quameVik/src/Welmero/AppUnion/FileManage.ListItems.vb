@@ -123,12 +123,12 @@ Partial Public Class FileManage
 
         ' Removing first keeps each handler attached once if this list is wired again; removing a
         ' handler that was never added does nothing.
-        RemoveHandler lstFiles.DoubleClick, AddressOf DoubleClickEditLabel
+        RemoveHandler lstFiles.DoubleClick, AddressOf OpenItemOnDoubleClick
         RemoveHandler lstFiles.DragEnter, AddressOf ListView_DragEnter
         RemoveHandler lstFiles.ItemDrag, AddressOf ListView_ItemDrag
         RemoveHandler lstFiles.KeyDown, AddressOf ListView_KeyDown
         RemoveHandler lstFiles.SelectedIndexChanged, AddressOf ListView_SelectedIndexChanged
-        AddHandler lstFiles.DoubleClick, AddressOf DoubleClickEditLabel
+        AddHandler lstFiles.DoubleClick, AddressOf OpenItemOnDoubleClick
         AddHandler lstFiles.DragEnter, AddressOf ListView_DragEnter
         AddHandler lstFiles.ItemDrag, AddressOf ListView_ItemDrag
         AddHandler lstFiles.KeyDown, AddressOf ListView_KeyDown

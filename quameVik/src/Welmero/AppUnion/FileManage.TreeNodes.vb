@@ -124,7 +124,7 @@ Partial Public Class FileManage
         ' Handlers are removed before being added so repeated calls on the same list never attach
         ' them twice.
         RemoveHandler u.AfterLabelEdit, AddressOf ListView_AfterLabelEdit
-        RemoveHandler u.DoubleClick, AddressOf DoubleClickEditLabel
+        RemoveHandler u.DoubleClick, AddressOf OpenItemOnDoubleClick
         RemoveHandler u.DragDrop, AddressOf ListView_DragDrop
         RemoveHandler u.DragEnter, AddressOf ListView_DragEnter
         RemoveHandler u.ItemDrag, AddressOf ListView_ItemDrag
@@ -134,17 +134,17 @@ Partial Public Class FileManage
             ' Search results and favourites get editing but no drag and drop.
             Case TreeNodeType.FileSearch
                 AddHandler u.AfterLabelEdit, AddressOf ListView_AfterLabelEdit
-                AddHandler u.DoubleClick, AddressOf DoubleClickEditLabel
+                AddHandler u.DoubleClick, AddressOf OpenItemOnDoubleClick
                 AddHandler u.SelectedIndexChanged, AddressOf ListView_SelectedIndexChanged
 
             Case TreeNodeType.MyFavorite
                 AddHandler u.AfterLabelEdit, AddressOf ListView_AfterLabelEdit
-                AddHandler u.DoubleClick, AddressOf DoubleClickEditLabel
+                AddHandler u.DoubleClick, AddressOf OpenItemOnDoubleClick
                 AddHandler u.SelectedIndexChanged, AddressOf ListView_SelectedIndexChanged
 
             Case Else
                 AddHandler u.AfterLabelEdit, AddressOf ListView_AfterLabelEdit
-                AddHandler u.DoubleClick, AddressOf DoubleClickEditLabel
+                AddHandler u.DoubleClick, AddressOf OpenItemOnDoubleClick
                 AddHandler u.DragDrop, AddressOf ListView_DragDrop
                 AddHandler u.DragEnter, AddressOf ListView_DragEnter
                 ' dragSupport only matters for the default branch. It controls whether items can

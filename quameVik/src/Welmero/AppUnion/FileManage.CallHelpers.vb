@@ -12,8 +12,8 @@ Partial Class FileManage
     ''' frame in stack traces.
     ''' </summary>
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonTextColorDisable(ByVal e As Object, ByVal m As System.Drawing.Color)
-        DirectCast(e, Welmero.Components.tbButton).tbTextColorDisable = m
+    Friend Shared Sub SetButtonTextColorDisable(ByVal target As Object, ByVal value As System.Drawing.Color)
+        DirectCast(target, Welmero.Components.tbButton).tbTextColorDisable = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -25,57 +25,57 @@ Partial Class FileManage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonToolTip(ByVal e As Object, ByVal m As Object)
+    Friend Shared Sub SetButtonToolTip(ByVal target As Object, ByVal value As Object)
         ' DirectCast to String accepts only a String or Nothing. Passing the Integer 5 throws
         ' instead of becoming "5", and Nothing reaches tbToolTip unchanged.
-        DirectCast(e, Welmero.Components.tbButton).tbToolTip = DirectCast(m, String)
+        DirectCast(target, Welmero.Components.tbButton).tbToolTip = DirectCast(value, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetPictureBoxImage(ByVal e As Object, ByVal m As Object)
-        DirectCast(e, System.Windows.Forms.PictureBox).Image = DirectCast(m, System.Drawing.Image)
+    Friend Shared Sub SetPictureBoxImage(ByVal target As Object, ByVal value As Object)
+        DirectCast(target, System.Windows.Forms.PictureBox).Image = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetPicReview(ByVal e As Object) As Object
+    Friend Shared Function GetPicReview(ByVal target As Object) As Object
         ' Returns the field's reference itself, so changes made through the result apply to the
         ' control on this form. e must be a FileManage; any other form throws
         ' InvalidCastException.
-        Return DirectCast(e, FileManage).pic_Review
+        Return DirectCast(target, FileManage).pic_Review
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblFilePath(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).lblFilePath
+    Friend Shared Function GetLblFilePath(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).lblFilePath
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetLabelAutoEllipsis(ByVal e As Object, ByVal m As Boolean)
-        DirectCast(e, Welmero.Components.tbLabel).AutoEllipsis = m
+    Friend Shared Sub SetLabelAutoEllipsis(ByVal target As Object, ByVal value As Boolean)
+        DirectCast(target, Welmero.Components.tbLabel).AutoEllipsis = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetLabelTbAutoSize(ByVal e As Object, ByVal m As Boolean)
+    Friend Shared Sub SetLabelTbAutoSize(ByVal target As Object, ByVal value As Boolean)
         ' Sets the component's own tbAutoSize, not Control.AutoSize; the two are separate members
         ' set by separate helpers.
-        DirectCast(e, Welmero.Components.tbLabel).tbAutoSize = m
+        DirectCast(target, Welmero.Components.tbLabel).tbAutoSize = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetLabelHideImage(ByVal e As Object, ByVal m As Boolean)
-        DirectCast(e, Welmero.Components.tbLabel).tbHideImage = m
+    Friend Shared Sub SetLabelHideImage(ByVal target As Object, ByVal value As Boolean)
+        DirectCast(target, Welmero.Components.tbLabel).tbHideImage = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetLabelShadowColor(ByVal e As Object, ByVal m As System.Drawing.Color)
-        DirectCast(e, Welmero.Components.tbLabel).tbShadowColor = m
+    Friend Shared Sub SetLabelShadowColor(ByVal target As Object, ByVal value As System.Drawing.Color)
+        DirectCast(target, Welmero.Components.tbLabel).tbShadowColor = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetTabStop(ByVal e As Object, ByVal m As Boolean)
+    Friend Shared Sub SetTabStop(ByVal target As Object, ByVal value As Boolean)
         ' Accepts any object that is a Control. Most other setters here accept only their one
         ' component type.
-        DirectCast(e, System.Windows.Forms.Control).TabStop = m
+        DirectCast(target, System.Windows.Forms.Control).TabStop = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -87,37 +87,37 @@ Partial Class FileManage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonShowToolTipOnButton(ByVal e As Object, ByVal m As Boolean)
-        DirectCast(e, Welmero.Components.tbButton).tbShowToolTipOnButton = m
+    Friend Shared Sub SetButtonShowToolTipOnButton(ByVal target As Object, ByVal value As Boolean)
+        DirectCast(target, Welmero.Components.tbButton).tbShowToolTipOnButton = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonText(ByVal e As Object, ByVal m As Object)
+    Friend Shared Sub SetButtonText(ByVal target As Object, ByVal value As Object)
         ' m must be a String or Nothing; any other type throws rather than being converted to
         ' text.
-        DirectCast(e, Welmero.Components.tbButton).tbText = DirectCast(m, String)
+        DirectCast(target, Welmero.Components.tbButton).tbText = DirectCast(value, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonTextColor(ByVal e As Object, ByVal m As System.Drawing.Color)
-        DirectCast(e, Welmero.Components.tbButton).tbTextColor = m
+    Friend Shared Sub SetButtonTextColor(ByVal target As Object, ByVal value As System.Drawing.Color)
+        DirectCast(target, Welmero.Components.tbButton).tbTextColor = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonTextColorDown(ByVal e As Object, ByVal m As System.Drawing.Color)
-        DirectCast(e, Welmero.Components.tbButton).tbTextColorDown = m
+    Friend Shared Sub SetButtonTextColorDown(ByVal target As Object, ByVal value As System.Drawing.Color)
+        DirectCast(target, Welmero.Components.tbButton).tbTextColorDown = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetBtnUseOtherApp(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).btnUseOtherApp
+    Friend Shared Function GetBtnUseOtherApp(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).btnUseOtherApp
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetPadding(ByVal e As Object, ByVal m As System.Windows.Forms.Padding)
+    Friend Shared Sub SetPadding(ByVal target As Object, ByVal value As System.Windows.Forms.Padding)
         ' Padding is a structure, so the control stores a copy. Changing the caller's Padding
         ' variable afterwards does not reach the control.
-        DirectCast(e, System.Windows.Forms.Control).Padding = m
+        DirectCast(target, System.Windows.Forms.Control).Padding = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -126,26 +126,26 @@ Partial Class FileManage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonImageMouseDown(ByVal e As Object, ByVal m As Object)
+    Friend Shared Sub SetButtonImageMouseDown(ByVal target As Object, ByVal value As Object)
         ' m must be an Image or Nothing; an object of any other type throws InvalidCastException.
-        DirectCast(e, Welmero.Components.tbButton).tbImageMouseDown = DirectCast(m, System.Drawing.Image)
+        DirectCast(target, Welmero.Components.tbButton).tbImageMouseDown = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonSplit(ByVal e As Object, ByVal m As Object)
-        DirectCast(e, Welmero.Components.tbButton).tbSplit = DirectCast(m, String)
+    Friend Shared Sub SetButtonSplit(ByVal target As Object, ByVal value As Object)
+        DirectCast(target, Welmero.Components.tbButton).tbSplit = DirectCast(value, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblTotalCount(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).lblTotalCount
+    Friend Shared Function GetLblTotalCount(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).lblTotalCount
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonAutoSize(ByVal e As Object, ByVal m As Boolean)
+    Friend Shared Sub SetButtonAutoSize(ByVal target As Object, ByVal value As Boolean)
         ' Sets tbAutoSize on a tbButton. It is a different member from the tbAutoSize of a tbLabel
         ' set above, even though the names match.
-        DirectCast(e, Welmero.Components.tbButton).tbAutoSize = m
+        DirectCast(target, Welmero.Components.tbButton).tbAutoSize = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -154,55 +154,55 @@ Partial Class FileManage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonIconPlaceText(ByVal e As Object, ByVal m As Integer)
-        DirectCast(e, Welmero.Components.tbButton).tbIconPlaceText = m
+    Friend Shared Sub SetButtonIconPlaceText(ByVal target As Object, ByVal value As Integer)
+        DirectCast(target, Welmero.Components.tbButton).tbIconPlaceText = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonImageDisabled(ByVal e As Object, ByVal m As Object)
-        DirectCast(e, Welmero.Components.tbButton).tbImageDisabled = DirectCast(m, System.Drawing.Image)
+    Friend Shared Sub SetButtonImageDisabled(ByVal target As Object, ByVal value As Object)
+        DirectCast(target, Welmero.Components.tbButton).tbImageDisabled = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonImageMouseHover(ByVal e As Object, ByVal m As Object)
-        DirectCast(e, Welmero.Components.tbButton).tbImageMouseHover = DirectCast(m, System.Drawing.Image)
+    Friend Shared Sub SetButtonImageMouseHover(ByVal target As Object, ByVal value As Object)
+        DirectCast(target, Welmero.Components.tbButton).tbImageMouseHover = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonTextAlign(ByVal e As Object, ByVal m As System.Drawing.ContentAlignment)
-        DirectCast(e, Welmero.Components.tbButton).tbTextAlign = m
+    Friend Shared Sub SetButtonTextAlign(ByVal target As Object, ByVal value As System.Drawing.ContentAlignment)
+        DirectCast(target, Welmero.Components.tbButton).tbTextAlign = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetVisible(ByVal e As Object, ByVal m As Boolean)
+    Friend Shared Sub SetVisible(ByVal target As Object, ByVal value As Boolean)
         ' Setting Visible to True on a control whose parent is hidden leaves it hidden until the
         ' parent is shown as well.
-        DirectCast(e, System.Windows.Forms.Control).Visible = m
+        DirectCast(target, System.Windows.Forms.Control).Visible = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetPnlJumpTo(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).pnlJumpTo
+    Friend Shared Function GetPnlJumpTo(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).pnlJumpTo
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetPanelSplit(ByVal e As Object, ByVal m As Object)
-        DirectCast(e, Welmero.Components.tbPanel).tbSplit = DirectCast(m, String)
+    Friend Shared Sub SetPanelSplit(ByVal target As Object, ByVal value As Object)
+        DirectCast(target, Welmero.Components.tbPanel).tbSplit = DirectCast(value, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetBtnGoToPathClose(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).btnGoToPathClose
+    Friend Shared Function GetBtnGoToPathClose(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).btnGoToPathClose
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonIconMore(ByVal e As Object, ByVal m As Boolean)
-        DirectCast(e, Welmero.Components.tbButton).tbIconMore = m
+    Friend Shared Sub SetButtonIconMore(ByVal target As Object, ByVal value As Boolean)
+        DirectCast(target, Welmero.Components.tbButton).tbIconMore = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonIconMouseDown(ByVal e As Object, ByVal m As Object)
-        DirectCast(e, Welmero.Components.tbButton).tbIconMouseDown = DirectCast(m, System.Drawing.Image)
+    Friend Shared Sub SetButtonIconMouseDown(ByVal target As Object, ByVal value As Object)
+        DirectCast(target, Welmero.Components.tbButton).tbIconMouseDown = DirectCast(value, System.Drawing.Image)
     End Sub
 
     ''' <summary>
@@ -210,102 +210,102 @@ Partial Class FileManage
     ''' whose casts match its type.
     ''' </summary>
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetMunSearch(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).munSearch
+    Friend Shared Function GetMunSearch(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).munSearch
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetContextMenuStrip(ByVal e As Object, ByVal m As Object)
+    Friend Shared Sub SetContextMenuStrip(ByVal target As Object, ByVal value As Object)
         ' m must be a ContextMenuStrip or Nothing. One strip may be given to several controls; its
         ' SourceControl then tells which control opened it.
-        DirectCast(e, System.Windows.Forms.Control).ContextMenuStrip = DirectCast(m, System.Windows.Forms.ContextMenuStrip)
+        DirectCast(target, System.Windows.Forms.Control).ContextMenuStrip = DirectCast(value, System.Windows.Forms.ContextMenuStrip)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetSearchMaxLength(ByVal e As Object, ByVal m As Integer)
-        DirectCast(e, Welmero.Components.tbSearch).MaxLength = m
+    Friend Shared Sub SetSearchMaxLength(ByVal target As Object, ByVal value As Integer)
+        DirectCast(target, Welmero.Components.tbSearch).MaxLength = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTxtGoToPath(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).txtGoToPath
+    Friend Shared Function GetTxtGoToPath(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).txtGoToPath
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetSearchReadOnly(ByVal e As Object, ByVal m As Boolean)
-        DirectCast(e, Welmero.Components.tbSearch).ReadOnly = m
+    Friend Shared Sub SetSearchReadOnly(ByVal target As Object, ByVal value As Boolean)
+        DirectCast(target, Welmero.Components.tbSearch).ReadOnly = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetSearchShowMore(ByVal e As Object, ByVal m As Boolean)
-        DirectCast(e, Welmero.Components.tbSearch).ShowMore = m
+    Friend Shared Sub SetSearchShowMore(ByVal target As Object, ByVal value As Boolean)
+        DirectCast(target, Welmero.Components.tbSearch).ShowMore = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetSearchTimerInterval(ByVal e As Object, ByVal m As Double)
+    Friend Shared Sub SetSearchTimerInterval(ByVal target As Object, ByVal value As Double)
         ' The interval is taken as a Double and passed through as is; no rounding happens in this
         ' helper.
-        DirectCast(e, Welmero.Components.tbSearch).TimerInterval = m
+        DirectCast(target, Welmero.Components.tbSearch).TimerInterval = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiSearchFolder(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiSearchFolder
+    Friend Shared Function GetTsmiSearchFolder(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiSearchFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiSearchFolderTop(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiSearchFolderTop
+    Friend Shared Function GetTsmiSearchFolderTop(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiSearchFolderTop
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiSearchApp(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiSearchApp
+    Friend Shared Function GetTsmiSearchApp(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiSearchApp
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub AddToolStripItems(ByVal e As Object, ByVal m As Object)
+    Friend Shared Sub AddToolStripItems(ByVal target As Object, ByVal value As Object)
         ' m must be an array whose runtime type is assignable to ToolStripItem(). .NET arrays are
         ' covariant, so a ToolStripMenuItem() array passes. A List(Of ToolStripItem) throws
         ' InvalidCastException. AddRange throws ArgumentNullException when the array is Nothing,
         ' and the items are appended in array order.
-        DirectCast(e, System.Windows.Forms.ToolStripItemCollection).AddRange(DirectCast(m, System.Windows.Forms.ToolStripItem()))
+        DirectCast(target, System.Windows.Forms.ToolStripItemCollection).AddRange(DirectCast(value, System.Windows.Forms.ToolStripItem()))
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetMenuItemChecked(ByVal e As Object, ByVal m As Boolean)
+    Friend Shared Sub SetMenuItemChecked(ByVal target As Object, ByVal value As Boolean)
         ' Setting Checked from code raises CheckedChanged when the value changes, so handlers on
         ' that event run from this call too.
-        DirectCast(e, System.Windows.Forms.ToolStripMenuItem).Checked = m
+        DirectCast(target, System.Windows.Forms.ToolStripMenuItem).Checked = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetToolStripItemSize(ByVal e As Object, ByVal m As System.Drawing.Size)
+    Friend Shared Sub SetToolStripItemSize(ByVal target As Object, ByVal value As System.Drawing.Size)
         ' Size is a structure, so the item keeps a copy of the value passed in.
-        DirectCast(e, System.Windows.Forms.ToolStripItem).Size = m
+        DirectCast(target, System.Windows.Forms.ToolStripItem).Size = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetToolStripItemText(ByVal e As Object, ByVal m As Object)
-        DirectCast(e, System.Windows.Forms.ToolStripItem).Text = DirectCast(m, String)
+    Friend Shared Sub SetToolStripItemText(ByVal target As Object, ByVal value As Object)
+        DirectCast(target, System.Windows.Forms.ToolStripItem).Text = DirectCast(value, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetPnlContainer(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).pnl_Container
+    Friend Shared Function GetPnlContainer(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).pnl_Container
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetToolStripItems(ByVal e As Object) As Object
+    Friend Shared Function GetToolStripItems(ByVal target As Object) As Object
         ' Returns the strip's live Items collection, not a snapshot, so AddToolStripItems on the
         ' result changes the menu at once. e must be a ToolStrip; a ContextMenuStrip such as
         ' munSearch qualifies because it derives from ToolStrip.
-        Return DirectCast(e, System.Windows.Forms.ToolStrip).Items
+        Return DirectCast(target, System.Windows.Forms.ToolStrip).Items
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiCopyPath(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiCopyPath
+    Friend Shared Function GetTsmiCopyPath(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiCopyPath
     End Function
 
     ''' <summary>
@@ -313,68 +313,68 @@ Partial Class FileManage
     ''' the ToolStripItem setters.
     ''' </summary>
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTssl1(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tssl1
+    Friend Shared Function GetTssl1(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tssl1
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiUploadDirectory(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiUploadDirectory
+    Friend Shared Function GetTsmiUploadDirectory(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiUploadDirectory
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiDownLoadToPC(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiDownLoadToPC
+    Friend Shared Function GetTsmiDownLoadToPC(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiDownLoadToPC
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTssl2(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tssl2
+    Friend Shared Function GetTssl2(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tssl2
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiSnapshot(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiSnapshot
+    Friend Shared Function GetTsmiSnapshot(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiSnapshot
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTssl3(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tssl3
+    Friend Shared Function GetTssl3(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tssl3
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiShareToWeiBo(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiShareToWeiBo
+    Friend Shared Function GetTsmiShareToWeiBo(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiShareToWeiBo
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTssl5(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tssl5
+    Friend Shared Function GetTssl5(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tssl5
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiNewFolder(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiNewFolder
+    Friend Shared Function GetTsmiNewFolder(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiNewFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiCopyFromPC(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiCopyFromPC
+    Friend Shared Function GetTsmiCopyFromPC(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiCopyFromPC
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetToolStripItemName(ByVal e As Object, ByVal m As Object)
+    Friend Shared Sub SetToolStripItemName(ByVal target As Object, ByVal value As Object)
         ' ToolStripItemCollection looks items up by Name through its string indexer and
         ' ContainsKey. With a duplicate Name, the indexer returns only the first match.
-        DirectCast(e, System.Windows.Forms.ToolStripItem).Name = DirectCast(m, String)
+        DirectCast(target, System.Windows.Forms.ToolStripItem).Name = DirectCast(value, String)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetMenuItemShortcutKeys(ByVal e As Object, ByVal m As System.Windows.Forms.Keys)
+    Friend Shared Sub SetMenuItemShortcutKeys(ByVal target As Object, ByVal value As System.Windows.Forms.Keys)
         ' ShortcutKeys rejects combinations that are not valid shortcuts with
         ' InvalidEnumArgumentException. Pass a modifier with the key, such as Keys.Control Or
         ' Keys.A, rather than a plain letter.
-        DirectCast(e, System.Windows.Forms.ToolStripMenuItem).ShortcutKeys = m
+        DirectCast(target, System.Windows.Forms.ToolStripMenuItem).ShortcutKeys = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -383,13 +383,13 @@ Partial Class FileManage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiOpenFolder(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiOpenFolder
+    Friend Shared Function GetTsmiOpenFolder(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiOpenFolder
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiUploadToPhone(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiUploadToPhone
+    Friend Shared Function GetTsmiUploadToPhone(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiUploadToPhone
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -398,15 +398,15 @@ Partial Class FileManage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetToolStripItemImage(ByVal e As Object, ByVal m As Object)
+    Friend Shared Sub SetToolStripItemImage(ByVal target As Object, ByVal value As Object)
         ' m must be an Image or Nothing. This helper works on any ToolStripItem, including labels
         ' and separators.
-        DirectCast(e, System.Windows.Forms.ToolStripItem).Image = DirectCast(m, System.Drawing.Image)
+        DirectCast(target, System.Windows.Forms.ToolStripItem).Image = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiRefresh(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiRefresh
+    Friend Shared Function GetTsmiRefresh(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiRefresh
     End Function
 
     ''' <summary>
@@ -414,13 +414,13 @@ Partial Class FileManage
     ''' AddToolStripItems along with the menu items.
     ''' </summary>
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetToolStripSeparator1(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).ToolStripSeparator1
+    Friend Shared Function GetToolStripSeparator1(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).ToolStripSeparator1
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiOpenFile(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiOpenFile
+    Friend Shared Function GetTsmiOpenFile(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiOpenFile
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -429,28 +429,28 @@ Partial Class FileManage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiRename(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiRename
+    Friend Shared Function GetTsmiRename(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiRename
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiDelete(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiDelete
+    Friend Shared Function GetTsmiDelete(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiDelete
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTtss4(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).ttss4
+    Friend Shared Function GetTtss4(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).ttss4
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiSelectAll(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiSelectAll
+    Friend Shared Function GetTsmiSelectAll(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiSelectAll
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiSelectInv(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiSelectInv
+    Friend Shared Function GetTsmiSelectInv(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiSelectInv
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -459,33 +459,33 @@ Partial Class FileManage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTsmiSelectNone(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tsmiSelectNone
+    Friend Shared Function GetTsmiSelectNone(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tsmiSelectNone
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetPnltbTuiBackground(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).pnltbTuiBackground
+    Friend Shared Function GetPnltbTuiBackground(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).pnltbTuiBackground
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetPnltbTui(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).pnltbTui
+    Friend Shared Function GetPnltbTui(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).pnltbTui
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetDock(ByVal e As Object, ByVal m As System.Windows.Forms.DockStyle)
-        DirectCast(e, System.Windows.Forms.Control).Dock = m
+    Friend Shared Sub SetDock(ByVal target As Object, ByVal value As System.Windows.Forms.DockStyle)
+        DirectCast(target, System.Windows.Forms.Control).Dock = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetPnlLoadAfcFailure(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).pnlLoadAfcFailure
+    Friend Shared Function GetPnlLoadAfcFailure(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).pnlLoadAfcFailure
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetBtnReloadDocFileSharing(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).btnReloadDocFileSharing
+    Friend Shared Function GetBtnReloadDocFileSharing(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).btnReloadDocFileSharing
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -494,100 +494,100 @@ Partial Class FileManage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetPanelBackgroundImage(ByVal e As Object, ByVal m As Object)
+    Friend Shared Sub SetPanelBackgroundImage(ByVal target As Object, ByVal value As Object)
         ' Sets the tbPanel's own image member, which is distinct from Control.BackgroundImage;
         ' SetBackgroundImageLayout acts on the framework member.
-        DirectCast(e, Welmero.Components.tbPanel).tbBackgroundImage = DirectCast(m, System.Drawing.Image)
+        DirectCast(target, Welmero.Components.tbPanel).tbBackgroundImage = DirectCast(value, System.Drawing.Image)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblLoadAfcFailure(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).lblLoadAfcFailure
+    Friend Shared Function GetLblLoadAfcFailure(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).lblLoadAfcFailure
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetPnlLoading(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).pnlLoading
+    Friend Shared Function GetPnlLoading(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).pnlLoading
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetBackgroundImageLayout(ByVal e As Object, ByVal m As System.Windows.Forms.ImageLayout)
-        DirectCast(e, System.Windows.Forms.Control).BackgroundImageLayout = m
+    Friend Shared Sub SetBackgroundImageLayout(ByVal target As Object, ByVal value As System.Windows.Forms.ImageLayout)
+        DirectCast(target, System.Windows.Forms.Control).BackgroundImageLayout = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetPicLoading(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).picLoading
+    Friend Shared Function GetPicLoading(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).picLoading
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetLabelAutoSize(ByVal e As Object, ByVal m As Boolean)
+    Friend Shared Sub SetLabelAutoSize(ByVal target As Object, ByVal value As Boolean)
         ' Casts to the framework Label rather than tbLabel, so it sets the standard AutoSize
         ' property. tbAutoSize on a tbLabel is a separate member, set by SetLabelTbAutoSize.
-        DirectCast(e, System.Windows.Forms.Label).AutoSize = m
+        DirectCast(target, System.Windows.Forms.Label).AutoSize = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblLoadingDocumentSharing(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).lblLoadingDocumentSharing
+    Friend Shared Function GetLblLoadingDocumentSharing(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).lblLoadingDocumentSharing
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetPnlDeviceVersionIsTooLow(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).pnlDeviceVersionIsTooLow
+    Friend Shared Function GetPnlDeviceVersionIsTooLow(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).pnlDeviceVersionIsTooLow
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblDeviceVersionIsTooLow(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).lblDeviceVersionIsTooLow
+    Friend Shared Function GetLblDeviceVersionIsTooLow(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).lblDeviceVersionIsTooLow
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblDownloadApp(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).lblDownloadApp
+    Friend Shared Function GetLblDownloadApp(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).lblDownloadApp
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblNoInstallAppDescription(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).lblNoInstallAppDescription
+    Friend Shared Function GetLblNoInstallAppDescription(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).lblNoInstallAppDescription
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetBtnReCheck(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).btnReCheck
+    Friend Shared Function GetBtnReCheck(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).btnReCheck
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetPnlDocument(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).pnlDocument
+    Friend Shared Function GetPnlDocument(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).pnlDocument
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetPanelSizeMode(ByVal e As Object, ByVal m As Welmero.Components.tbPanel.tbSizeMode)
+    Friend Shared Sub SetPanelSizeMode(ByVal target As Object, ByVal value As Welmero.Components.tbPanel.tbSizeMode)
         ' Visual Basic lets any value of the underlying integer type be cast to an enum, so a
         ' value like CType(99, tbSizeMode) passes this call unchecked.
-        DirectCast(e, Welmero.Components.tbPanel).SizeMode = m
+        DirectCast(target, Welmero.Components.tbPanel).SizeMode = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetBtnDownloadApp(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).btnDownloadApp
+    Friend Shared Function GetBtnDownloadApp(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).btnDownloadApp
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetCursor(ByVal e As Object, ByVal m As Object)
+    Friend Shared Sub SetCursor(ByVal target As Object, ByVal value As Object)
         ' m must be a Cursor or Nothing; any other object throws InvalidCastException.
-        DirectCast(e, System.Windows.Forms.Control).Cursor = DirectCast(m, System.Windows.Forms.Cursor)
+        DirectCast(target, System.Windows.Forms.Control).Cursor = DirectCast(value, System.Windows.Forms.Cursor)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonSelectable(ByVal e As Object, ByVal m As Boolean)
-        DirectCast(e, Welmero.Components.tbButton).Selectable = m
+    Friend Shared Sub SetButtonSelectable(ByVal target As Object, ByVal value As Boolean)
+        DirectCast(target, Welmero.Components.tbButton).Selectable = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetButtonAdriftIconWhenHover(ByVal e As Object, ByVal m As Boolean)
-        DirectCast(e, Welmero.Components.tbButton).tbAdriftIconWhenHover = m
+    Friend Shared Sub SetButtonAdriftIconWhenHover(ByVal target As Object, ByVal value As Boolean)
+        DirectCast(target, Welmero.Components.tbButton).tbAdriftIconWhenHover = value
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -596,8 +596,8 @@ Partial Class FileManage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblNoInstallDocumentApp(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).lblNoInstallDocumentApp
+    Friend Shared Function GetLblNoInstallDocumentApp(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).lblNoInstallDocumentApp
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -606,33 +606,33 @@ Partial Class FileManage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetBtnGettbTui(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).btnGettbTui
+    Friend Shared Function GetBtnGettbTui(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).btnGettbTui
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetPictbTui(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).PictbTui
+    Friend Shared Function GetPictbTui(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).PictbTui
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblGettbTui(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).lblGettbTui
+    Friend Shared Function GetLblGettbTui(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).lblGettbTui
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLbltbTuiDescription(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).lbltbTuiDescription
+    Friend Shared Function GetLbltbTuiDescription(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).lbltbTuiDescription
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLbltbTuiTitle(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).lbltbTuiTitle
+    Friend Shared Function GetLbltbTuiTitle(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).lbltbTuiTitle
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetBtnChecktbTui(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).btnChecktbTui
+    Friend Shared Function GetBtnChecktbTui(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).btnChecktbTui
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -641,25 +641,25 @@ Partial Class FileManage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLblMessage(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).lblMessage
+    Friend Shared Function GetLblMessage(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).lblMessage
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetLbltbTui(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).lbltbTui
+    Friend Shared Function GetLbltbTui(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).lbltbTui
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Function GetTbSearchControl(ByVal e As Object) As Object
-        Return DirectCast(e, FileManage).tbSearch
+    Friend Shared Function GetTbSearchControl(ByVal target As Object) As Object
+        Return DirectCast(target, FileManage).tbSearch
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>
-    Friend Shared Sub SetSearchText(ByVal e As Object, ByVal m As Object)
+    Friend Shared Sub SetSearchText(ByVal target As Object, ByVal value As Object)
         ' Takes the text as Object and accepts only a String or Nothing; a number or other value
         ' throws rather than being formatted.
-        DirectCast(e, Welmero.Components.tbSearch).SearchText = DirectCast(m, String)
+        DirectCast(target, Welmero.Components.tbSearch).SearchText = DirectCast(value, String)
     End Sub
 End Class
 End Namespace

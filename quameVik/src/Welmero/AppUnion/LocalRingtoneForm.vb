@@ -381,7 +381,7 @@ Public Class LocalRingtoneForm
         Next
 
     End Sub
-    Private Delegate Sub DealRingtoneFileRenameHandler(ByVal p0 As String, ByVal p1 As String)
+    Private Delegate Sub DealRingtoneFileRenameHandler(ByVal oldFullPath As String, ByVal fullPath As String)
 
     Public Sub mfileWatcher_Created(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs)
         If Not IsRingtoneFile(e.FullPath) Then
@@ -412,7 +412,7 @@ Public Class LocalRingtoneForm
             Me.dgvMusic.Visible = True
         End If
     End Sub
-    Private Delegate Sub DealRingtoneFileCreateHandler(ByVal p0 As String)
+    Private Delegate Sub DealRingtoneFileCreateHandler(ByVal fullPath As String)
 
     Public Sub mfileWatcher_Deleted(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs)
 
@@ -443,7 +443,7 @@ Public Class LocalRingtoneForm
 
         End If
     End Sub
-    Private Delegate Sub DealRingtoneFileDeleteHandler(ByVal p0 As String)
+    Private Delegate Sub DealRingtoneFileDeleteHandler(ByVal fullPath As String)
 
 End Class
 End Namespace

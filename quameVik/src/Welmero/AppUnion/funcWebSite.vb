@@ -339,7 +339,7 @@ Public Class funcWebSite
     ''' <summary>
     ''' Signature matches RecurDisplayDLInfo so it can be passed to Invoke.
     ''' </summary>
-    Private Delegate Sub DisplayDLInfoHandler(ByVal p0 As tbTreeNode, ByVal p1 As String)
+    Private Delegate Sub DisplayDLInfoHandler(ByVal node As tbTreeNode, ByVal text As String)
 
 End Class
 End Namespace

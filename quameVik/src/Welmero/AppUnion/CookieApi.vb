@@ -4,12 +4,12 @@ Namespace Welmero.AppUnion
     Public Class CookieApi
         Public Shared WelmeroRootUrl As String = "http://www.welmero.com/"
         Private Declare Auto Function InternetSetCookie Lib "wininet.dll" _
-           (ByVal p0 As String, _
-           ByVal p1 As String, ByVal p2 As String) As Boolean
+           (ByVal lpszUrl As String, _
+           ByVal lpszCookieName As String, ByVal lpszCookieData As String) As Boolean
 
         Private Declare Auto Function InternetGetCookie Lib "wininet.dll" _
- (ByVal p0 As String, _
- ByVal p1 As String, ByVal p2 As StringBuilder, ByRef p3 As Integer) As Boolean
+ (ByVal lpszUrl As String, _
+ ByVal lpszCookieName As String, ByVal lpszCookieData As StringBuilder, ByRef lpdwSize As Integer) As Boolean
 
 
         Public Shared Function GetCookie(lbszCookieName As String) As String

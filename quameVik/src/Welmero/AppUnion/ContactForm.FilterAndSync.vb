@@ -47,7 +47,7 @@ Partial Public Class ContactForm
             SetImage(Common.ImageFromFile(ofdOpenFile.FileName))
             btnDelete.Enabled = True
             btnCancel.Enabled = True
-            IsDeletePicture(False)
+            SetPhotoDeleted(False)
             ShowImageForm()
         End If
     End Sub

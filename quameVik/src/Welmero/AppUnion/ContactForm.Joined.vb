@@ -525,7 +525,7 @@ Partial Public Class ContactForm
         End If
         Me.Set_Contact(c)
         Me.mShownContact = c
-        Me.IsDeletePicture(c.Photo Is Nothing)
+        Me.SetPhotoDeleted(c.Photo Is Nothing)
     End Sub
 
     ''' <summary>Empties the editor.</summary>
@@ -718,7 +718,7 @@ Partial Public Class ContactForm
 
     Private Sub SetPicture(ByVal image As Image)
         Me.SetPhoto(image)
-        Me.IsDeletePicture(image Is Nothing)
+        Me.SetPhotoDeleted(image Is Nothing)
     End Sub
 
     Private Sub SetImage(ByVal image As Image)
@@ -726,7 +726,7 @@ Partial Public Class ContactForm
     End Sub
 
     ''' <summary>The photo was removed (True), so only choosing one is offered.</summary>
-    Private Sub IsDeletePicture(ByVal deleted As Boolean)
+    Private Sub SetPhotoDeleted(ByVal deleted As Boolean)
         Me.lblDeletePic.Visible = Not deleted
         Me.tsmiDelPhoto.Enabled = Not deleted
         Me.tsmiEditPhoto.Enabled = Not deleted

@@ -38,16 +38,15 @@ Partial Public Class LocalSoftUpdateForm
                 Dim diskSource As NetDiskSource = HtmlHelper.NetDiskSourceFromShortHandType(e.ShortHandType)
                 ' SkyDrive skips the analyser and goes straight to the support check.
                 If diskSource <> NetDiskSource.SkyDrive Then
-                    Dim objResult As Object = CoreDownloadHelper.Instance(mainApp).Analyse115DownloadUrlForm(diskSource, strUrl, mainApp.Language, CType(mainApp, Form), identifier, "")
-                    Dim objForm As Object = objResult
+                    Dim objForm As Object = CoreDownloadHelper.Instance(mainApp).Analyse115DownloadUrlForm(diskSource, strUrl, mainApp.Language, CType(mainApp, Form), identifier, "")
                     objForm.ShowDialog()
-                    If objResult.IsDownload = True Then
+                    If objForm.IsDownload = True Then
                         If CStr(objForm.Url).Length > 0 Then
                             Dim downloadInfo As MultiThreadDownloadItemInfo = CheckDownloadClass.GetNewDownloadInfo(CStr(objForm.Url), s.Identifier, s.Version, s.Name, isBackInfo, identifier, strUrl)
                             CheckDownloadClass.NewTask(True, CType(CType(mainApp, IServiceProvider).GetService(GetType(MultiThreadDownload)), MultiThreadDownload), downloadInfo, "")
                             Exit Select
                         End If
-                    ElseIf objResult.IsGoTo115Url = False Then
+                    ElseIf objForm.IsGoTo115Url = False Then
                         Exit Select
                     End If
                 End If

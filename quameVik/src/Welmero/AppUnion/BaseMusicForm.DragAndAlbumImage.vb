@@ -246,9 +246,9 @@ Partial Public Class BaseMusicForm
             ' Uploading on a background thread keeps the UI responsive, and IsBackground lets the
             ' process exit without waiting for it. The two-element array matches the length check
             ' in UploadMusicImage.
-            Dim strArray As New System.Threading.Thread(AddressOf Me.UploadMusicImage)
-            strArray.IsBackground = True
-            strArray.Start(New String() {targetUrl, localPath})
+            Dim thread As New System.Threading.Thread(AddressOf Me.UploadMusicImage)
+            thread.IsBackground = True
+            thread.Start(New String() {targetUrl, localPath})
         Catch ex As System.Exception
         End Try
     End Sub

@@ -18,32 +18,23 @@ Partial Public Class BaseMusicForm
 
 #Region "搜索菜单"
     Private Sub tsmiDownloadName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim item As ToolStripMenuItem
-
         ' Only one search mode stays checked. The mode name passed to DisplayContent must match a
         ' grid column name.
-        For Each item_loopVariable As ToolStripMenuItem In menuSearch.Items
-            item = item_loopVariable
+        For Each item As ToolStripMenuItem In menuSearch.Items
             item.Checked = False
         Next
         CType(sender, ToolStripMenuItem).Checked = True
         DisplayContent("Name")
     End Sub
     Private Sub tmsiArtist_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim item As ToolStripMenuItem
-
-        For Each item_loopVariable As ToolStripMenuItem In menuSearch.Items
-            item = item_loopVariable
+        For Each item As ToolStripMenuItem In menuSearch.Items
             item.Checked = False
         Next
         tmsiArtist.Checked = True
         DisplayContent("Artist")
     End Sub
     Private Sub tsmiAlbum_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim item As ToolStripMenuItem
-
-        For Each item_loopVariable As ToolStripMenuItem In menuSearch.Items
-            item = item_loopVariable
+        For Each item As ToolStripMenuItem In menuSearch.Items
             item.Checked = False
         Next
         tsmiAlbum.Checked = True

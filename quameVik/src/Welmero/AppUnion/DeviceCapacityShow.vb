@@ -210,8 +210,8 @@ Namespace Welmero.AppUnion
                     Else
                         pdSqlite = SharePodLib.Parsers.Artwork.SqlitePhotoDBHelper.InstancePhotoDB(Me.mDevice, False)
                     End If
-                    For Each albumx As SharePodLib.Parsers.Artwork.PhotoItem In pdSqlite.Photos
-                        Photossize += albumx.FileSize
+                    For Each photo As SharePodLib.Parsers.Artwork.PhotoItem In pdSqlite.Photos
+                        Photossize += photo.FileSize
                     Next
                 Else
                     CoreFoundation.Common.Log("DeviceCapacityShow PhotoAlbumDirs")

@@ -217,20 +217,20 @@ Namespace Welmero.AppUnion
                     CoreFoundation.Common.Log("DeviceCapacityShow PhotoAlbumDirs")
                     ' The trailing slash is trimmed because each path below adds its own "/".
                     Dim strPhotPath As String = Me.mDevice.iPath.CameraFolder.TrimEnd("/"c)
-                    For Each album1 As String In Me.mDevice.GetDirectories(strPhotPath)
+                    For Each folderName As String In Me.mDevice.GetDirectories(strPhotPath)
                         ' Only folders whose name contains "100APPLE" are scanned.
-                        If album1.Contains("100APPLE") Then
-                            Dim str As String = (strPhotPath & "/") & album1
+                        If folderName.Contains("100APPLE") Then
+                            Dim str As String = (strPhotPath & "/") & folderName
                             For Each photp As String In Me.mDevice.GetFiles(str, True)
                                 Dim strImg As String = System.IO.Path.GetExtension(photp).ToUpper
                                 Select Case strImg
                                     Case ".PNG", ".JPG"
                                         Dim strpath As String = (str & "/") & photp
-                                        Dim fip1 As iPhoneFileInfo = Nothing
+                                        Dim fip As iPhoneFileInfo = Nothing
                                         ' IsDirectory also fills in the file info. Only entries
                                         ' that are not directories add their size.
-                                        If Not Me.mDevice.IsDirectory(strpath, fip1) Then
-                                            Photossize += fip1.st_size
+                                        If Not Me.mDevice.IsDirectory(strpath, fip) Then
+                                            Photossize += fip.st_size
                                         End If
                                     Case ".JPEG", ".GIF", ".EXT"
                                         Dim strPhotoPath As String = (str & "/") & photp

@@ -317,12 +317,12 @@ Namespace Welmero.AppUnion
                         d.Dates.Add(CDate(element.Value), ChangeTypeTovCard(element.LabelType), element.Label)
                     Next
 
-                    For Each item1 As IMItem In e.IMs
-                        d.IMs.Add(item1.Value, ChangeIMType(item1.IMType), ChangeTypeTovCard(item1.LabelType), item1.Label)
+                    For Each item As IMItem In e.IMs
+                        d.IMs.Add(item.Value, ChangeIMType(item.IMType), ChangeTypeTovCard(item.LabelType), item.Label)
                     Next
 
-                    For Each item2 As ContactItem In e.Relateds
-                        d.Relateds.Add(item2.Value, ChangeTypeTovCard(item2.LabelType), item2.Label)
+                    For Each item As ContactItem In e.Relateds
+                        d.Relateds.Add(item.Value, ChangeTypeTovCard(item.LabelType), item.Label)
                     Next
 
                     If e.Notes.Length > 0 Then

@@ -44,11 +44,11 @@ Partial Public Class LocalWallpaperForm
         ' Layout is suspended so that adding every item does not relayout the viewer each time.
         imageForm.ListView.SuspendLayout()
         Dim imageItem As ListViewItem
-        For Each item2 As ListViewItem In listView.Items
+        For Each sourceItem As ListViewItem In listView.Items
             imageItem = New ListViewItem
             ' Item names reuse the image keys, so the viewer can select and report images by key.
-            imageItem.Name = item2.ImageKey
-            imageItem.ImageKey = item2.ImageKey
+            imageItem.Name = sourceItem.ImageKey
+            imageItem.ImageKey = sourceItem.ImageKey
             imageForm.ListView.Items.Add(imageItem)
         Next
         imageForm.ListView.ResumeLayout()

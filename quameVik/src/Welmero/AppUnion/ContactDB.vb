@@ -323,20 +323,20 @@ Namespace Welmero.AppUnion
                     ' Each file is treated as one record kind. The kind comes from the first inner
                     ' record that carries "AddressType", and records before it are skipped.
                     Dim lt As ItemType = ItemType.None
-                    For Each oo As KeyValuePair(Of Object, Object) In item
+                    For Each entry As KeyValuePair(Of Object, Object) In item
                         ' Every inner value must be a dictionary, or the cast throws and loading
                         ' stops.
-                        Dim info2 As Dictionary(Of Object, Object) = oo.Value
+                        Dim record As Dictionary(Of Object, Object) = entry.Value
                         If lt = ItemType.None Then
-                            lt = GetLabelType(info2)
+                            lt = GetLabelType(record)
                         End If
                         Select Case lt
                             Case ItemType.Email, ItemType.PhoneNumber, ItemType.URL, ItemType.Date
-                                LoadEmail(oo.Value, lt)
+                                LoadEmail(entry.Value, lt)
                             Case ItemType.Address
-                                LoadAddress(oo.Value)
+                                LoadAddress(entry.Value)
                             Case ItemType.IM
-                                LoadIM(oo.Value)
+                                LoadIM(entry.Value)
                         End Select
                     Next
                 Next

@@ -4,8 +4,8 @@ Namespace quameVik
 Partial Public Class frmLocalApp
 
     ' The callbacks the page's setters hand to Invoke to run themselves again on the UI thread.
-    Private Delegate Sub SetStateCallback(ByVal flag As Boolean)
-    Private Delegate Sub SetMessageStateCallback(ByVal flag As Boolean, ByVal text As String)
+    Private Delegate Sub SetStateCallback(ByVal value As Boolean)
+    Private Delegate Sub SetMessageStateCallback(ByVal isVisible As Boolean, ByVal text As String)
     Private Delegate Sub AdjustTableHeightCallback(ByVal state As AdjustImportControlState)
     Private Delegate Sub SetControlsStateHandler(ByVal connected As Boolean)
 
@@ -19,14 +19,14 @@ Partial Public Class frmLocalApp
         End Get
     End Property
 
-    ''' <summary>Shows (flag) or hides the state line with the message: the install state line of the page.</summary>
-    Private Sub ShowStateMessage(ByVal flag As Boolean, ByVal strMsg As String)
-        Me.ChangeInstallState(flag, strMsg)
+    ''' <summary>Shows (isVisible) or hides the state line with the message: the install state line of the page.</summary>
+    Private Sub ShowStateMessage(ByVal isVisible As Boolean, ByVal strMsg As String)
+        Me.ChangeInstallState(isVisible, strMsg)
     End Sub
 
-    ''' <summary>Shows (flag) or hides the notice in the state line (the same line as ShowStateMessage).</summary>
-    Private Sub ShowInfoException(ByVal flag As Boolean, ByVal strMsg As String)
-        Me.ChangeInstallState(flag, strMsg)
+    ''' <summary>Shows (isVisible) or hides the notice in the state line (the same line as ShowStateMessage).</summary>
+    Private Sub ShowInfoException(ByVal isVisible As Boolean, ByVal strMsg As String)
+        Me.ChangeInstallState(isVisible, strMsg)
     End Sub
 
     ''' <summary>

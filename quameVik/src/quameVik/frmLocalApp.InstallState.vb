@@ -79,14 +79,14 @@ Partial Public Class frmLocalApp
 
 #Region " 更改安装状态 "
 
-    Private Sub ChangeInstallState(ByVal flag As Boolean)
+    Private Sub ChangeInstallState(ByVal isInstalling As Boolean)
         If Me.InvokeRequired Then
 
-            ' Invoke blocks until the UI thread has run this same method with the flag.
+            ' Invoke blocks until the UI thread has run this same method with isInstalling.
             Dim d As New SetStateCallback(AddressOf ChangeInstallState)
-            Me.Invoke(d, flag)
+            Me.Invoke(d, isInstalling)
         Else
-            If flag Then
+            If isInstalling Then
                 ' The SizeType is switched to Absolute only when isInstall is False. The height is
                 ' set to 30 on every call.
                 If Not Me.isInstall Then
@@ -107,14 +107,14 @@ Partial Public Class frmLocalApp
 
 #Region " 更改安装状态 "
 
-    Private Sub ChangeInstallState(ByVal flag As Boolean, ByVal app_sync_text As String)
+    Private Sub ChangeInstallState(ByVal isVisible As Boolean, ByVal app_sync_text As String)
         If Me.InvokeRequired Then
 
             Dim d As New SetMessageStateCallback(AddressOf ChangeInstallState)
-            Me.Invoke(d, flag, app_sync_text)
+            Me.Invoke(d, isVisible, app_sync_text)
         Else
 
-            If flag Then
+            If isVisible Then
                 Me.lblState.Text = app_sync_text
                 ' If the row is already 30 high it is left alone, but the label text is still
                 ' updated.
@@ -139,42 +139,42 @@ Partial Public Class frmLocalApp
     ''' Unlike the other setters here, this one does not marshal to the UI thread, so callers must
     ''' already be on it.
     ''' </summary>
-    Private Sub ChangeInstallEnable(ByVal flag As Boolean)
+    Private Sub ChangeInstallEnable(ByVal isEnabled As Boolean)
 
-        Me.btnInstall.Enabled = flag
-        Me.chkNotInstall.Enabled = flag
-        Me.itunesToolStripMenuItem.Enabled = flag
+        Me.btnInstall.Enabled = isEnabled
+        Me.chkNotInstall.Enabled = isEnabled
+        Me.itunesToolStripMenuItem.Enabled = isEnabled
     End Sub
 
 #End Region
 
 #Region " 设置相关按钮状态 "
 
-    Private Sub SetButtonEnable(ByVal flag As Boolean)
+    Private Sub SetButtonEnable(ByVal isEnabled As Boolean)
 
         ' Any exception raised here, including one from Invoke, is caught and ignored.
         Try
             If Me.InvokeRequired Then
                 Dim d As New SetStateCallback(AddressOf SetButtonEnable)
-                Me.Invoke(d, flag)
+                Me.Invoke(d, isEnabled)
             Else
                 ' btnAddApp is changed only in AppSync mode. The other modes fix it in
                 ' NotRemindNNMode.
                 If FunctionMappingKey = FunctionKey.AppSync Then
-                    If flag Then
+                    If isEnabled Then
                         btnAddApp.Enabled = True
                     Else
                         btnAddApp.Enabled = False
                     End If
                 End If
 
-                btnImportiTunes.Enabled = flag
-                btnImportFile.Enabled = flag
-                btnImportFolder.Enabled = flag
+                btnImportiTunes.Enabled = isEnabled
+                btnImportFile.Enabled = isEnabled
+                btnImportFolder.Enabled = isEnabled
                 If Not Me.mFrmApp Is Nothing Then
                     ' The node is flagged as in sync while the buttons are disabled, hence Not
-                    ' flag.
-                    Me.mFrmApp.UpdateNodeInSync(FunctionMappingKey, Not flag)
+                    ' isEnabled.
+                    Me.mFrmApp.UpdateNodeInSync(FunctionMappingKey, Not isEnabled)
                 End If
             End If
 
@@ -190,16 +190,16 @@ Partial Public Class frmLocalApp
 #Region " 删除按钮 "
 
     '删除按钮
-    Private Sub SetDeleteButtonEnable(ByVal flag As Boolean)
+    Private Sub SetDeleteButtonEnable(ByVal isEnabled As Boolean)
         If Me.InvokeRequired Then
 
             Dim d As New SetStateCallback(AddressOf SetDeleteButtonEnable)
-            Me.Invoke(d, flag)
+            Me.Invoke(d, isEnabled)
         Else
-            Me.btnDelete.Enabled = flag
+            Me.btnDelete.Enabled = isEnabled
 
             If Not Me.mFrmApp Is Nothing Then
-                Me.mFrmApp.UpdateNodeInSync(FunctionMappingKey, Not flag)
+                Me.mFrmApp.UpdateNodeInSync(FunctionMappingKey, Not isEnabled)
             End If
         End If
     End Sub
@@ -208,13 +208,13 @@ Partial Public Class frmLocalApp
 
 #Region " 刷新 "
 
-    Private Sub SetRefreshButtonEnable(ByVal flag As Boolean)
+    Private Sub SetRefreshButtonEnable(ByVal isEnabled As Boolean)
 
         If Me.InvokeRequired Then
             Dim d As New SetStateCallback(AddressOf SetRefreshButtonEnable)
-            Me.Invoke(d, flag)
+            Me.Invoke(d, isEnabled)
         Else
-            btnRefresh.Enabled = flag
+            btnRefresh.Enabled = isEnabled
         End If
 
     End Sub

@@ -101,8 +101,8 @@ Partial Public Class frmLocalApp
         Me.ShowStateMessage(unactivated, Language.GetString("LocalApp.DeviceUnActivated"))
     End Sub
 
-    Private Sub ShowError(ByVal flag As Boolean, ByVal strMsg As String)
-        Me.ShowInfoException(flag, strMsg)
+    Private Sub ShowError(ByVal isVisible As Boolean, ByVal strMsg As String)
+        Me.ShowInfoException(isVisible, strMsg)
     End Sub
 
     ''' <summary>The import panel stands alone while the page holds no package; otherwise the list is shown.</summary>
@@ -132,8 +132,8 @@ Partial Public Class frmLocalApp
         End If
     End Sub
 
-    Private Sub SetButtonEnable(ByVal btn As tbButton, ByVal flag As Boolean)
-        btn.Enabled = flag
+    Private Sub SetButtonEnable(ByVal btn As tbButton, ByVal isEnabled As Boolean)
+        btn.Enabled = isEnabled
     End Sub
 
     ''' <summary>The page's list has loaded: the waiting timer stops and the loading mark goes.</summary>

@@ -306,12 +306,12 @@ Partial Public Class frmFile
     ''' Calls ReadAppPlist up to five times with the same arguments and returns True at the first success;
     ''' False means all five returned False.
     ''' </summary>
-    Private Function ReadAppPlistRetry(ByVal path As String, ByRef first As String, ByRef second As String, Optional ByVal flag As Boolean = False) As Boolean
-        If Me.ReadAppPlist(path & "", first, second, flag) Then Return True
-        If Me.ReadAppPlist(path & "", first, second, flag) Then Return True
-        If Me.ReadAppPlist(path & "", first, second, flag) Then Return True
-        If Me.ReadAppPlist(path & "", first, second, flag) Then Return True
-        If Me.ReadAppPlist(path & "", first, second, flag) Then Return True
+    Private Function ReadAppPlistRetry(ByVal path As String, ByRef first As String, ByRef second As String, Optional ByVal blnReadName As Boolean = False) As Boolean
+        If Me.ReadAppPlist(path & "", first, second, blnReadName) Then Return True
+        If Me.ReadAppPlist(path & "", first, second, blnReadName) Then Return True
+        If Me.ReadAppPlist(path & "", first, second, blnReadName) Then Return True
+        If Me.ReadAppPlist(path & "", first, second, blnReadName) Then Return True
+        If Me.ReadAppPlist(path & "", first, second, blnReadName) Then Return True
         Return False
     End Function
 #End Region

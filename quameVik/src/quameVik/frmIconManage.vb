@@ -167,11 +167,11 @@ Public Class frmIconManage
         End If
     End Sub
 
-    Private Sub EnableControl(ByVal flag As Boolean)
-        Me.pnlTop.Enabled = flag
-        Me.btnSync.Enabled = flag
-        Me.lblLoadCategory.Visible = Not flag
-        Me.mctlIconManager.Enabled = flag
+    Private Sub EnableControl(ByVal isEnabled As Boolean)
+        Me.pnlTop.Enabled = isEnabled
+        Me.btnSync.Enabled = isEnabled
+        Me.lblLoadCategory.Visible = Not isEnabled
+        Me.mctlIconManager.Enabled = isEnabled
     End Sub
 #End Region
 

@@ -65,8 +65,8 @@ Partial Public Class frmLocalApp
         Return String.Concat(texts)
     End Function
 
-    Private Sub ShowTipMessage(ByVal flag As Boolean, ByVal text As String)
-        Me.ShowStateMessage(flag, text)
+    Private Sub ShowTipMessage(ByVal isVisible As Boolean, ByVal text As String)
+        Me.ShowStateMessage(isVisible, text)
     End Sub
 
     Private Sub SetListState(ByVal state As ListState)

@@ -87,17 +87,17 @@ Partial Public Class ContactHelper
                     ' Text fallback: "Last First", custom name, nickname, then first phone. With
                     ' both names empty the format gives " ", which TrimStart turns into "" so the
                     ' fallback runs.
-                    Dim str As String = String.Format("{0} {1}", pcContact.LastName, pcContact.FirstName).TrimStart()
-                    If (str.Length = 0) Then
-                        str = pcContact.CustomName
-                        If (str.Length = 0) Then
-                            str = pcContact.NickName
-                            If ((str.Length = 0) AndAlso (pcContact.PhoneNumbers.Count > 0)) Then
-                                str = pcContact.PhoneNumbers(0).Value
+                    Dim displayText As String = String.Format("{0} {1}", pcContact.LastName, pcContact.FirstName).TrimStart()
+                    If (displayText.Length = 0) Then
+                        displayText = pcContact.CustomName
+                        If (displayText.Length = 0) Then
+                            displayText = pcContact.NickName
+                            If ((displayText.Length = 0) AndAlso (pcContact.PhoneNumbers.Count > 0)) Then
+                                displayText = pcContact.PhoneNumbers(0).Value
                             End If
                         End If
                     End If
-                    e.StateText = str
+                    e.StateText = displayText
                     saveCallBack(e)
                     ' Leaves ret False but still brings the mail program to the front.
                     If e.Cancel Then GoTo DoExit

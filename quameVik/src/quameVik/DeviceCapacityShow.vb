@@ -407,9 +407,9 @@ Partial Public Class DeviceCapacityShow
     End Sub
 
     Private Sub RaiseCapacity(ByVal dctp As DeviceCapacityType, ByVal nCapacity As Long)
-        Dim obj As New Dictionary(Of DeviceCapacityType, Long)()
-        obj.Add(dctp, nCapacity)
-        Me.RaiseCapacity(obj)
+        Dim capacities As New Dictionary(Of DeviceCapacityType, Long)()
+        capacities.Add(dctp, nCapacity)
+        Me.RaiseCapacity(capacities)
     End Sub
 
     Private Sub RaiseCapacity(ByVal dicCapacityType As Dictionary(Of DeviceCapacityType, Long))

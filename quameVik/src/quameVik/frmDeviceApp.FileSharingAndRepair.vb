@@ -130,7 +130,7 @@ Partial Public Class frmDeviceApp
 
     Private Sub DeviceApp_OnVisitAuthorize(ByVal sender As Object, ByVal e As Welmero.Device.AuthorizeEventArgs)
         Dim authorized As Boolean
-        Dim str As String
+        Dim stateText As String
         ' While authorization is still in progress, or the device has gone, the list is refreshed
         ' but no status message is shown.
         If e.Result = Welmero.Device.AuthorizeResult.Authorizing OrElse Not sender.IsConnected Then
@@ -138,20 +138,20 @@ Partial Public Class frmDeviceApp
             Return
         End If
 
-        str = ""
+        stateText = ""
         authorized = False
         Select Case e.Result
             Case Welmero.Device.AuthorizeResult.Refused
                 authorized = False
-                str = Language.GetString("refuse")
+                stateText = Language.GetString("refuse")
             Case Welmero.Device.AuthorizeResult.Cancel
                 authorized = False
-                str = Language.GetString("cancel")
+                stateText = Language.GetString("cancel")
             Case Welmero.Device.AuthorizeResult.Success
                 authorized = True
             Case Welmero.Device.AuthorizeResult.Failed
                 authorized = True
-                str = Language.GetString("iphone_lock_code_error")
+                stateText = Language.GetString("iphone_lock_code_error")
             Case Welmero.Device.AuthorizeResult.Timeout
                 authorized = False
         End Select
@@ -159,15 +159,15 @@ Partial Public Class frmDeviceApp
         ' The localized reason is appended after the prefix. A timeout leaves the reason empty, so
         ' only the lock-code prompt is shown.
         If authorized Then
-            str = Language.GetString("authorize_success_tip") & str
+            stateText = Language.GetString("authorize_success_tip") & stateText
         Else
-            str = Language.GetString("enter_device_lock_code_tip") & str
+            stateText = Language.GetString("enter_device_lock_code_tip") & stateText
         End If
         RefreshApp(True, False)
         ' The status line appears only when the function value stored for this screen's key
         ' converts to True.
         If CBool(GetFunctionValue(m_Grid, FunctionMappingKey)) Then
-            ShowState(m_CurDevice.DeviceName & ": " & str)
+            ShowState(m_CurDevice.DeviceName & ": " & stateText)
         End If
     End Sub
 

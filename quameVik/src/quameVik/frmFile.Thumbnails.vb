@@ -185,7 +185,7 @@ Partial Public Class frmFile
         Dim clientRect As Rectangle
         Dim skipToVisible As Boolean
         Dim lastPass As Boolean
-        Dim num As Integer
+        Dim responseIndex As Integer
         Dim listView As tbListView
         Dim downloaded As Boolean
         Dim imageSize As Size
@@ -198,12 +198,12 @@ Partial Public Class frmFile
                 ' rather than at the top.
                 listView.ScrollBar = True
                 listView.ResponseIndex += 1
-                num = listView.ResponseIndex
+                responseIndex = listView.ResponseIndex
                 skipToVisible = False
                 lastPass = True
                 Do
                     For Each lvi In listView.Items
-                        If num <> listView.ResponseIndex Then
+                        If responseIndex <> listView.ResponseIndex Then
                             Return
                         End If
                         If listView.ScrollBar Then

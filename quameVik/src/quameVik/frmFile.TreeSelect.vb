@@ -87,20 +87,20 @@ Partial Public Class frmFile
 
     '设置LeftTreeView
     Private Sub SetTreeViewLeft(ByVal treeNode As System.Windows.Forms.TreeNode, ByVal showReadOnly As Boolean, ByVal showVideo As Boolean)
-        Dim str As String
+        Dim nodeText As String
         Dim strHead As String
 
         ' Shared-app and document nodes show their text, but favorites nodes show their Name,
         ' which is the path.
         If mTreeNodeType = TreeNodeType.FileSharing OrElse mTreeNodeType = TreeNodeType.FileSharingApp OrElse mTreeNodeType = TreeNodeType.Document Then
             mCurrentSelectPath = GetSharingNodePath(treeNode.Name)
-            str = treeNode.Text
+            nodeText = treeNode.Text
             If treeNode.Text.StartsWith("Favorites") Then
-                str = treeNode.Name
+                nodeText = treeNode.Name
             End If
-            txtFilePath.Text = str
-            mPathText = str
-            lblAppName.Text = str
+            txtFilePath.Text = nodeText
+            mPathText = nodeText
+            lblAppName.Text = nodeText
 
         ElseIf mTreeNodeType = TreeNodeType.Common OrElse mTreeNodeType = TreeNodeType.FileSystem OrElse _
                mTreeNodeType = TreeNodeType.Device OrElse mTreeNodeType = TreeNodeType.MyFavorite Then

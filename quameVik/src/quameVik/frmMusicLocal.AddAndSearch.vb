@@ -22,8 +22,8 @@ Partial Public Class frmMusicLocal
 
     Private Function IsMusicFile(ByVal strFile As String) As Boolean
         IsMusicFile = False
-        Dim str As String = CStr(Path.GetExtension(strFile)).ToLower
-        If str = Define.filetype_m4a OrElse str = Define.filetype_m4p OrElse str = "" OrElse str = "" Then
+        Dim fileExtension As String = CStr(Path.GetExtension(strFile)).ToLower
+        If fileExtension = Define.filetype_m4a OrElse fileExtension = Define.filetype_m4p OrElse fileExtension = "" OrElse fileExtension = "" Then
             IsMusicFile = True
         End If
     End Function
@@ -151,13 +151,13 @@ Partial Public Class frmMusicLocal
     ''' </summary>
     Private Function IsSearchText(ByVal readonlyrow As String, ByVal txt As String) As Boolean
         Dim readonlyrow2 As String = readonlyrow.ToLower()
-        Dim str As String = PinYinClass.MakePinYin(readonlyrow2, PinYinOptions.Default).ToLower()
+        Dim fullPinYin As String = PinYinClass.MakePinYin(readonlyrow2, PinYinOptions.Default).ToLower()
         Dim pinYin As String = PinYinClass.MakePinYin(readonlyrow2, PinYinOptions.FirstLetterOnly).ToLower()
 
         If readonlyrow2.Contains(txt) Then
             Return True
         End If
-        If str.Contains(txt) Then
+        If fullPinYin.Contains(txt) Then
             Return True
         End If
         If pinYin.Contains(txt) Then

@@ -142,8 +142,8 @@ Partial Public Class frmMusicLocal
             If Me.mPlayer.CurrentUserPlaylist.Name <> Me.Name Then
                 Me.mPlayer.CurrentUserPlaylist = Me.mPlayer.GetUserPlaylist(Me.Name)
             End If
-            Dim str As String = Me.mPlayer.CurrentUserPlaylist.Items(index)
-            If Me.CheckOsIsxp(str) Then
+            Dim filePath As String = Me.mPlayer.CurrentUserPlaylist.Items(index)
+            If Me.CheckOsIsxp(filePath) Then
                 Me.mPlayer.PlaySource = PlaySource.PlayList
                 If isActiveItem Then
                     Me.mPlayer.Play(index)
@@ -153,7 +153,7 @@ Partial Public Class frmMusicLocal
             Else
                 ' The extension is shown without its dot and in upper case, e.g. ".flac" becomes
                 ' "FLAC".
-                tbMessageBox.Show(Me.mApplication, String.Format(Me.Language.GetString("unsupport_type"), Path.GetExtension(str).TrimStart(New Char() {"."c}).ToUpper), Me.Language.GetString("local_music_messagebox_music_play_fail_caption"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                tbMessageBox.Show(Me.mApplication, String.Format(Me.Language.GetString("unsupport_type"), Path.GetExtension(filePath).TrimStart(New Char() {"."c}).ToUpper), Me.Language.GetString("local_music_messagebox_music_play_fail_caption"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             End If
         End If
     End Sub

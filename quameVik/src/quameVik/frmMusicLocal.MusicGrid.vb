@@ -92,14 +92,14 @@ Partial Public Class frmMusicLocal
     ''' player advances through songs as they are shown.
     ''' </summary>
     Private Sub dgvMusic_Sorted(ByVal sender As Object, ByVal e As EventArgs)
-        Dim str As String
+        Dim filePath As String
         Dim playlist As Playlist = Me.mPlayer.GetUserPlaylist(Me.Name)
         Dim i As Integer
         ' Playlist item i is set from grid row i. Every row needs a File value, because ToString
         ' is called on it.
         For i = 0 To dgvMusic.Rows.Count - 1
-            str = dgvMusic.Rows(i).Cells("File").Value.ToString()
-            playlist.SetItem(i, str)
+            filePath = dgvMusic.Rows(i).Cells("File").Value.ToString()
+            playlist.SetItem(i, filePath)
         Next i
     End Sub
 
@@ -114,10 +114,10 @@ Partial Public Class frmMusicLocal
         If (Not TypeOf cell Is tbDataGridViewTextBoxCell) Then
             Exit Sub
         End If
-        Dim str As String = CStr(row.Cells("File").Value)
+        Dim filePath As String = CStr(row.Cells("File").Value)
         ' The comparison is case-sensitive. Clicking the song whose art is already shown does
         ' nothing, which avoids reloading its tags.
-        If Me.mAlbumMusicInfo IsNot Nothing AndAlso String.Compare(str, Me.mAlbumMusicInfo.FilePath, False) = 0 Then
+        If Me.mAlbumMusicInfo IsNot Nothing AndAlso String.Compare(filePath, Me.mAlbumMusicInfo.FilePath, False) = 0 Then
             Exit Sub
         End If
         Dim list As List(Of String)
@@ -126,14 +126,14 @@ Partial Public Class frmMusicLocal
             ' If the check fails, that click ends before any file is read.
             If (Not Me.mPathChecked) Then
                 Me.mPathChecked = True
-                If Not clsFilePath.IsValidLocalPath(str) Then
+                If Not clsFilePath.IsValidLocalPath(filePath) Then
                     Exit Sub
                 End If
             End If
             ' If the file exists, its album art is shown. If it is gone, the file is reported
             ' through the delete handler as a one-item list.
-            If System.IO.File.Exists(str) Then
-                Me.mAlbumMusicInfo = Me.mMusicDB.Get_MusicInfo_ByFilePath(MusicState.Play, str)
+            If System.IO.File.Exists(filePath) Then
+                Me.mAlbumMusicInfo = Me.mMusicDB.Get_MusicInfo_ByFilePath(MusicState.Play, filePath)
                 If (Not Me.mAlbumMusicInfo Is Nothing) Then
                     Me.mAlbumMusicInfo.Reload()
                     If (Not Me.mFrmMusic Is Nothing) Then
@@ -151,7 +151,7 @@ Partial Public Class frmMusicLocal
             Else
                 Dim strId As String = CStr(row.Cells("Id").Value)
                 list = New List(Of String)
-                list.Add(str)
+                list.Add(filePath)
                 If Me.mMusicDelHandler IsNot Nothing Then
                     Me.mMusicDelHandler.Invoke(Me, list)
                 End If

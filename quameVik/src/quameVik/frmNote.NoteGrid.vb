@@ -160,7 +160,7 @@ Partial Class frmNote
     Private Function InsertData(ByVal c As Note, Optional ByVal IsTag As Boolean = True, Optional ByVal RowIndex As Integer = -1) As tbDataGridViewRow
         Dim dr As tbDataGridViewRow
         Dim s As String = ""
-        Dim str As String = ""
+        Dim dateText As String = ""
 
         dr = New tbDataGridViewRow
         ' Calls from another thread are marshalled to the UI thread; the row created above is then
@@ -169,14 +169,14 @@ Partial Class frmNote
             dr = DirectCast(Me.Invoke(New InsertDataHandler(AddressOf InsertData), c, IsTag, RowIndex), tbDataGridViewRow)
         Else
             s = ""
-            str = ""
+            dateText = ""
             s = c.Subject
 
             ' When IsTag is False the date cell stays empty, as for a newly added note.
             If IsTag Then
-                str = FormatDate(c.DateModified)
+                dateText = FormatDate(c.DateModified)
             End If
-            dr.CreateCells(Me.dgvContacts, False, s, str, c.Identifier.ToString)
+            dr.CreateCells(Me.dgvContacts, False, s, dateText, c.Identifier.ToString)
             dr.Tag = c
             ' RowIndex -1 appends after the last row.
             If RowIndex = -1 Then

@@ -166,11 +166,11 @@ Partial Public Class frmPhoto
 #Region " Adding Photos "
 
     ''' <summary>
-    ''' This is the thread-start overload. c must be a String array.
+    ''' This is the thread-start overload. state must be a String array.
     ''' </summary>
-    Private Sub AddPhotos(ByVal c As Object)
-        Dim str() As String = CType(c, String())
-        AddPhotos(str, Nothing, False)
+    Private Sub AddPhotos(ByVal state As Object)
+        Dim files() As String = CType(state, String())
+        AddPhotos(files, Nothing, False)
 
     End Sub
 

@@ -250,8 +250,8 @@ Namespace quameVik
             Dim files As New List(Of String)
             Dim ary() As String = ofd.FileNames
             For i As Integer = 0 To ary.Length - 1
-                Dim str As String = ary(i)
-                files.Add(str)
+                Dim filePath As String = ary(i)
+                files.Add(filePath)
             Next
             UploadToPhoneThread(files)
         End Sub

@@ -156,16 +156,16 @@ Partial Public Class frmPlistEdit
         If Me.rtbShowFile.Text.Length > 0 Then
             ' Only text before the caret is searched, so the match now selected is not found
             ' again.
-            Dim str As String = Me.rtbShowFile.Text.Substring(0, Me.rtbShowFile.SelectionStart)
+            Dim textBeforeCaret As String = Me.rtbShowFile.Text.Substring(0, Me.rtbShowFile.SelectionStart)
             iStartIndex = 0
             iEndIndex = Me.rtbShowFile.TextLength
 
             iIndex = 0
             ' rtFindStyle is only ever None or MatchCase, as set by IsCaseSensitive.
             If Me.rtFindStyle = System.Windows.Forms.RichTextBoxFinds.MatchCase Then
-                iIndex = str.LastIndexOf(Me.txtLookUp.Text)
+                iIndex = textBeforeCaret.LastIndexOf(Me.txtLookUp.Text)
             Else
-                iIndex = str.ToLower().LastIndexOf(Me.txtLookUp.Text.ToLower())
+                iIndex = textBeforeCaret.ToLower().LastIndexOf(Me.txtLookUp.Text.ToLower())
             End If
 
             If iIndex >= 0 Then

@@ -68,19 +68,19 @@ Partial Public Class frmSetting
     End Sub
 
     Private Function GetActualControlRight() As Integer
-        Dim num As Integer = Label7.Right
-        If num < Label1.Right Then
-            num = Label1.Right
+        Dim maxRight As Integer = Label7.Right
+        If maxRight < Label1.Right Then
+            maxRight = Label1.Right
         End If
-        If num < lblRingtoneFolder.Right Then
-            num = lblRingtoneFolder.Right
+        If maxRight < lblRingtoneFolder.Right Then
+            maxRight = lblRingtoneFolder.Right
         End If
-        If num < Button_OpenItunesLocationDirectory.Right Then
-            num = Button_OpenItunesLocationDirectory.Right
+        If maxRight < Button_OpenItunesLocationDirectory.Right Then
+            maxRight = Button_OpenItunesLocationDirectory.Right
         End If
         ' Adds a 10 px gap after the rightmost of the four controls. For example, rights of 120,
         ' 180, 150 and 170 give 190.
-        Return num + 10
+        Return maxRight + 10
     End Function
 
     Private Sub SetDownloadFolderPosition()

@@ -151,9 +151,9 @@ Partial Public Class frmSite
         End If
         Dim plist As String = IO.Path.Combine(Folder.CacheFolder, "Plugin.plist")
         Dim wss As New List(Of WebSiteObject)
-        Dim obj As Object = Welmero.Device.CoreFoundation.ReadPlist_managed(plist)
-        If TypeOf obj Is Dictionary(Of Object, Object) Then
-            Dim dict As Dictionary(Of Object, Object) = CType(obj, Dictionary(Of Object, Object))
+        Dim plistRoot As Object = Welmero.Device.CoreFoundation.ReadPlist_managed(plist)
+        If TypeOf plistRoot Is Dictionary(Of Object, Object) Then
+            Dim dict As Dictionary(Of Object, Object) = CType(plistRoot, Dictionary(Of Object, Object))
             ' Indexing a key that is absent throws KeyNotFoundException. It is not caught here, so
             ' it reaches the caller, where CreateTabPages turns it into False.
             For Each dict_item As Dictionary(Of Object, Object) In CType(dict(key), IEnumerable)

@@ -170,9 +170,9 @@ Partial Public Class frmUpdate
     ''' <summary>
     ''' 设置所有的升级的数量
     ''' </summary>
-    ''' <param name="num"></param>
+    ''' <param name="count"></param>
     ''' <remarks></remarks>
-    Private Sub SetAllUpdateCount(Optional ByVal num As Integer = -1)
+    Private Sub SetAllUpdateCount(Optional ByVal count As Integer = -1)
         Dim type As FunctionKey = FunctionKey.refresh_update
         ' isIngore decides which function button receives the count: updateall when set,
         ' refresh_update otherwise.
@@ -181,10 +181,10 @@ Partial Public Class frmUpdate
         End If
         If frmApp Is Nothing Then Return
         ' -1 means "compute it here": with 12 updates and 3 ignored, the count is 12 - 3 = 9.
-        If num = -1 Then
-            num = dicAllUpdates.Count - lstIgnorePako.Count
+        If count = -1 Then
+            count = dicAllUpdates.Count - lstIgnorePako.Count
         End If
-        frmApp.UpdateButtonCount(type, num)
+        frmApp.UpdateButtonCount(type, count)
     End Sub
 
 

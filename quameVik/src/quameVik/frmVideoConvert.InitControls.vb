@@ -177,16 +177,16 @@ Partial Public Class frmVideoConvert
         If dict Is Nothing OrElse dict.Count <= 0 Then
             Return
         End If
-        For Each str As String In dict.Keys
-            Dim info As MediaConvertInfo = dict.Item(str)
-            Dim o As tbDataGridViewRow = Me.CreateTaskRow(info)
+        For Each taskKey As String In dict.Keys
+            Dim info As MediaConvertInfo = dict.Item(taskKey)
+            Dim taskRow As tbDataGridViewRow = Me.CreateTaskRow(info)
             ' The dictionary key identifies the task, and every loaded job starts in the waiting
             ' state. If NewTask returns Nothing, that job is skipped and the row built for it is
             ' never added.
-            Dim task As MediaMasterTask = Me.mConvertMaster.NewTask(str, "common.convert.waiting|MediaMaster.waiting")
+            Dim task As MediaMasterTask = Me.mConvertMaster.NewTask(taskKey, "common.convert.waiting|MediaMaster.waiting")
             If Not (task Is Nothing) Then
                 task.GetInfo()
-                Me.AddTask2DataGridView(o, task)
+                Me.AddTask2DataGridView(taskRow, task)
             End If
         Next
     End Sub

@@ -212,8 +212,8 @@ Public Class frmiTunes
 
     Private Sub InstalliTunesallback(ByVal sender As Object, ByVal e As EventArgs) Handles tmrCheck.Tick
         Try
-            Dim str As String = String.Format("{0}{1}", IIf(Common.IsOS_Of_64Bit, "iTunes64.exe", "iTunes.exe"), "")
-            Dim arrProcess() As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessesByName(Path.GetFileNameWithoutExtension(str))
+            Dim exeName As String = String.Format("{0}{1}", IIf(Common.IsOS_Of_64Bit, "iTunes64.exe", "iTunes.exe"), "")
+            Dim arrProcess() As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessesByName(Path.GetFileNameWithoutExtension(exeName))
 
             If arrProcess IsNot Nothing AndAlso arrProcess.Length <> 0 Then
                 Return

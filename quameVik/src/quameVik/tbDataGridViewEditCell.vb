@@ -117,9 +117,9 @@ Namespace quameVik
                     Dim state As ImageState = ImageState.FourState
                     ' The image is a horizontal strip of state frames, so one frame is the width
                     ' divided by the frame count.
-                    Dim num As Integer = dgv_4_edit.Width \ CInt(state)
+                    Dim frameWidth As Integer = dgv_4_edit.Width \ CInt(state)
                     ' Centered in the cell: a 100 px cell with a 20 px frame starts 40 px in.
-                    Dim rectD As Rectangle = New Rectangle(cellBounds.Left + ((cellBounds.Width - num) \ 2), cellBounds.Top + ((cellBounds.Height - dgv_4_edit.Height) \ 2), num, dgv_4_edit.Height)
+                    Dim rectD As Rectangle = New Rectangle(cellBounds.Left + ((cellBounds.Width - frameWidth) \ 2), cellBounds.Top + ((cellBounds.Height - dgv_4_edit.Height) \ 2), frameWidth, dgv_4_edit.Height)
                     GuiHelper.DrawImage(g, rectD, tbSplitStructure.Empty, dgv_4_edit, True, Me.mMouseState, state)
                 End If
             End If

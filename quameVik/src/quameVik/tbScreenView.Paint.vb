@@ -249,9 +249,9 @@ Partial Public Class tbScreenView
 
         ' _NoPagaMainList is drawn last so the folder's icons sit above the panel, with labels and
         ' effects.
-        For Each obj As tbIconInfo In _NoPagaMainList
-            If Not obj.Item Is Nothing Then
-                DrawIconBase(grp, obj.Item, obj, False, False)
+        For Each iconInfo As tbIconInfo In _NoPagaMainList
+            If Not iconInfo.Item Is Nothing Then
+                DrawIconBase(grp, iconInfo.Item, iconInfo, False, False)
             End If
         Next
     End Sub

@@ -330,7 +330,7 @@ Partial Public Class tbScreenView
         Dim pagey As Integer = _PageControlRect.Top + (_PageControlRect.Height - diameter) \ 2
 
         _PageControlList.Clear()
-        For num As Integer = 0 To Me.PageCount - 1
+        For pageIndex As Integer = 0 To Me.PageCount - 1
             _PageControlList.Add(New Rectangle(pagex, pagey, diameter, diameter))
             pagex = pagex + (diameter + radiu)
         Next

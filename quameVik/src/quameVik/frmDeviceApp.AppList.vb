@@ -202,7 +202,7 @@ Partial Public Class frmDeviceApp
     ''' Keeps at most one filter thread. Any earlier thread that has not stopped is aborted, and
     ''' errors from the abort are ignored.
     ''' </summary>
-    Private Sub HandleLoadAppThread(ByVal obj As Object)
+    Private Sub HandleLoadAppThread(ByVal searchText As Object)
         Try
             If mLoadAppHandleThread IsNot Nothing Then
                 If Me.mLoadAppHandleThread.ThreadState <> System.Threading.ThreadState.Stopped Then
@@ -213,22 +213,22 @@ Partial Public Class frmDeviceApp
         End Try
         mLoadAppHandleThread = New Thread(AddressOf RefreshList)
         mLoadAppHandleThread.IsBackground = True
-        mLoadAppHandleThread.Start(obj)
+        mLoadAppHandleThread.Start(searchText)
     End Sub
 
     ''' <summary>
-    ''' obj is the search text. The work runs on the UI thread, so the grid is only touched there.
+    ''' searchText is the search text. The work runs on the UI thread, so the grid is only touched there.
     ''' </summary>
-    Private Sub RefreshList(ByVal obj As Object)
+    Private Sub RefreshList(ByVal searchText As Object)
         If InvokeRequired Then
-            Invoke(New FilterTaskHandle(AddressOf RefreshList), obj)
+            Invoke(New FilterTaskHandle(AddressOf RefreshList), searchText)
             Return
         End If
 
         Try
             Utility.WaitSeconds(0.3)
             m_dgvDeviceApp.ClearSelection()
-            Me.SearchItem(CType(obj, String))
+            Me.SearchItem(CType(searchText, String))
         Catch ex As Exception
             Common.LogException(ex.ToString())
         End Try

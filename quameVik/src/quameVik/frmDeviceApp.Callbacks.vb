@@ -8,7 +8,7 @@ Partial Public Class frmDeviceApp
     Private Delegate Sub SetListHandle(ByVal dict As Dictionary(Of String, FileSharingPackageInfo), ByVal bClearItems As Boolean)
     Private Delegate Sub WriteCell(ByVal row As tbDataGridViewRow)
     Private Delegate Sub WriteList()
-    Private Delegate Sub FilterTaskHandle(ByVal obj As Object)
+    Private Delegate Sub FilterTaskHandle(ByVal searchText As Object)
 
     ' The columns of the app list (the names frmDeviceApp.Uninstall and the install code read); the app's
     ' icon stands in its name cell.

@@ -87,9 +87,9 @@ Partial Public Class ContactHelper
         Return FindContactItem(c, folder)
     End Function
 
-    ''' <summary>Writes a phone contact into the mail program's contact obj.</summary>
-    Private Shared Sub SetValue(ByVal obj As Object, ByVal c As Contact)
-        AddContactToComObject(obj, c)
+    ''' <summary>Writes a phone contact into the mail program's contact outlookContact.</summary>
+    Private Shared Sub SetValue(ByVal outlookContact As Object, ByVal phoneContact As Contact)
+        AddContactToComObject(outlookContact, phoneContact)
     End Sub
 
     Private Shared Sub DoEvents()

@@ -10,36 +10,36 @@ Namespace quameVik
         ''' entry is Nothing. Every item it creates is marked Insert, so the result describes a
         ''' contact to be added.
         ''' </summary>
-        Private Shared Function ParseVCard(ByVal c As Object) As Welmero.Device.Contact
-            If c Is Nothing Then
+        Private Shared Function ParseVCard(ByVal outlookContact As Object) As Welmero.Device.Contact
+            If outlookContact Is Nothing Then
                 Return Nothing
             End If
             Dim contact As New Welmero.Device.Contact
             contact.ChangeType = ChangeType.Insert
 
-            contact.LastName = CStr(c.LASTNAME)
-            contact.FirstName = CStr(c.FIRSTNAME)
-            contact.MiddleName = CStr(c.MIDDLENAME)
-            contact.Suffix = CStr(c.SUFFIX)
-            contact.Prefix = CStr(c.PREFIX)
-            contact.NickName = CStr(c.NICKNAME)
-            contact.CompanyName = CStr(c.COMPANY)
-            contact.Department = CStr(c.DEPARTMENT)
-            contact.JobTitle = CStr(c.JOBTITLE)
+            contact.LastName = CStr(outlookContact.LASTNAME)
+            contact.FirstName = CStr(outlookContact.FIRSTNAME)
+            contact.MiddleName = CStr(outlookContact.MIDDLENAME)
+            contact.Suffix = CStr(outlookContact.SUFFIX)
+            contact.Prefix = CStr(outlookContact.PREFIX)
+            contact.NickName = CStr(outlookContact.NICKNAME)
+            contact.CompanyName = CStr(outlookContact.COMPANY)
+            contact.Department = CStr(outlookContact.DEPARTMENT)
+            contact.JobTitle = CStr(outlookContact.JOBTITLE)
 
             ' A date equal to 1899-12-30, the OLE Automation zero date, is treated as unset and
             ' leaves Birthday empty.
-            If DateTime.Compare(CDate(c.BDAY), DateTime.Parse("1899-12-30")) <> 0 Then
-                contact.Birthday = CDate(c.BDAY)
+            If DateTime.Compare(CDate(outlookContact.BDAY), DateTime.Parse("1899-12-30")) <> 0 Then
+                contact.Birthday = CDate(outlookContact.BDAY)
             End If
 
             ' Any failure while saving or loading the picture is swallowed, and the contact keeps
             ' no photo.
-            If c.PHOTO Then
+            If outlookContact.PHOTO Then
                 Dim photoFilePath As String = Nothing
                 Try
                     photoFilePath = Path.GetTempFileName()
-                    c.Picture(1).Save(photoFilePath)
+                    outlookContact.Picture(1).Save(photoFilePath)
                     Using picture As Bitmap = New Bitmap(photoFilePath)
                         contact.Photo = New Bitmap(picture)
                     End Using
@@ -54,245 +54,245 @@ Namespace quameVik
                 End Try
             End If
 
-            If DateTime.Compare(CDate(c.ANNIVERSARY), DateTime.Parse("1899-12-30")) <> 0 Then
+            If DateTime.Compare(CDate(outlookContact.ANNIVERSARY), DateTime.Parse("1899-12-30")) <> 0 Then
                 Dim anniversary As New ContactItem
                 anniversary.ChangeType = ChangeType.Insert
                 anniversary.LabelType = LabelType.Anniversary
                 ' The anniversary is stored as text in whatever form ToString gives the source
                 ' value. The Birthday, by contrast, stays a date.
-                anniversary.Value = c.ANNIVERSARY.ToString()
+                anniversary.Value = outlookContact.ANNIVERSARY.ToString()
                 contact.Dates.Add(anniversary)
             End If
 
             ' Every non-empty phone field adds its own item, in the order checked here. Several
             ' fields share a label (Work, Home and many Other), so the list can hold repeated
             ' labels.
-            If Not String.IsNullOrEmpty(CStr(c.TELASSISTANT)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELASSISTANT)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Assistant
-                phone.Value = CStr(c.TELASSISTANT)
+                phone.Value = CStr(outlookContact.TELASSISTANT)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELBUSINESSFAX)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELBUSINESSFAX)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.WorkFax
-                phone.Value = CStr(c.TELBUSINESSFAX)
+                phone.Value = CStr(outlookContact.TELBUSINESSFAX)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELBUSINESS)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELBUSINESS)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Work
-                phone.Value = CStr(c.TELBUSINESS)
+                phone.Value = CStr(outlookContact.TELBUSINESS)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELBUSINESS2)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELBUSINESS2)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Work
-                phone.Value = CStr(c.TELBUSINESS2)
+                phone.Value = CStr(outlookContact.TELBUSINESS2)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELCALLBACK)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELCALLBACK)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Other
-                phone.Value = CStr(c.TELCALLBACK)
+                phone.Value = CStr(outlookContact.TELCALLBACK)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELCAR)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELCAR)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Other
-                phone.Value = CStr(c.TELCAR)
+                phone.Value = CStr(outlookContact.TELCAR)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELHOME2)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELHOME2)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Home
-                phone.Value = CStr(c.TELHOME2)
+                phone.Value = CStr(outlookContact.TELHOME2)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELHOMEFAX)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELHOMEFAX)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.HomeFax
-                phone.Value = CStr(c.TELHOMEFAX)
+                phone.Value = CStr(outlookContact.TELHOMEFAX)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELHOME)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELHOME)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Home
-                phone.Value = CStr(c.TELHOME)
+                phone.Value = CStr(outlookContact.TELHOME)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELISDN)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELISDN)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Other
-                phone.Value = CStr(c.TELISDN)
+                phone.Value = CStr(outlookContact.TELISDN)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.MOBILE)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.MOBILE)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Mobile
-                phone.Value = CStr(c.MOBILE)
+                phone.Value = CStr(outlookContact.MOBILE)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELOTHERFAX)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELOTHERFAX)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Other
-                phone.Value = CStr(c.TELOTHERFAX)
+                phone.Value = CStr(outlookContact.TELOTHERFAX)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELPAGER)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELPAGER)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Pager
-                phone.Value = CStr(c.TELPAGER)
+                phone.Value = CStr(outlookContact.TELPAGER)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELPRIMARY)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELPRIMARY)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Main
-                phone.Value = CStr(c.TELPRIMARY)
+                phone.Value = CStr(outlookContact.TELPRIMARY)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELRADIO)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELRADIO)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Other
-                phone.Value = CStr(c.TELRADIO)
+                phone.Value = CStr(outlookContact.TELRADIO)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELOTHER)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELOTHER)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Other
-                phone.Value = CStr(c.TELOTHER)
+                phone.Value = CStr(outlookContact.TELOTHER)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELTELEX)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELTELEX)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Other
-                phone.Value = CStr(c.TELTELEX)
+                phone.Value = CStr(outlookContact.TELTELEX)
                 contact.PhoneNumbers.Add(phone)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.TELTTY)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.TELTTY)) Then
                 Dim phone As New ContactItem
                 phone.ChangeType = ChangeType.Insert
                 phone.LabelType = LabelType.Other
-                phone.Value = CStr(c.TELTTY)
+                phone.Value = CStr(outlookContact.TELTTY)
                 contact.PhoneNumbers.Add(phone)
             End If
 
-            If Not String.IsNullOrEmpty(CStr(c.EMAIL1)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.EMAIL1)) Then
                 Dim email As New ContactItem
                 email.ChangeType = ChangeType.Insert
                 email.LabelType = LabelType.Work
-                email.Value = CStr(c.EMAIL1)
+                email.Value = CStr(outlookContact.EMAIL1)
                 contact.Emails.Add(email)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.EMAIL2)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.EMAIL2)) Then
                 Dim email As New ContactItem
                 email.ChangeType = ChangeType.Insert
                 email.LabelType = LabelType.Home
-                email.Value = CStr(c.EMAIL2)
+                email.Value = CStr(outlookContact.EMAIL2)
                 contact.Emails.Add(email)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.EMAIL3)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.EMAIL3)) Then
                 Dim email As New ContactItem
                 email.ChangeType = ChangeType.Insert
                 email.LabelType = LabelType.Other
-                email.Value = CStr(c.EMAIL3)
+                email.Value = CStr(outlookContact.EMAIL3)
                 contact.Emails.Add(email)
             End If
 
-            If Not String.IsNullOrEmpty(CStr(c.BUSINESSHOMEPAGE)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.BUSINESSHOMEPAGE)) Then
                 Dim url As New ContactItem
                 url.ChangeType = ChangeType.Insert
                 url.LabelType = LabelType.Work
-                url.Value = CStr(c.BUSINESSHOMEPAGE)
+                url.Value = CStr(outlookContact.BUSINESSHOMEPAGE)
                 contact.URLs.Add(url)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.PERSONALHOMEPAGE)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.PERSONALHOMEPAGE)) Then
                 Dim url As New ContactItem
                 url.ChangeType = ChangeType.Insert
                 url.LabelType = LabelType.HomePage
-                url.Value = CStr(c.PERSONALHOMEPAGE)
+                url.Value = CStr(outlookContact.PERSONALHOMEPAGE)
                 contact.URLs.Add(url)
             End If
             ' The generic web page is used only when the business home page is empty. The two
             ' never both appear in URLs.
-            If Not String.IsNullOrEmpty(CStr(c.WEBPAGE)) AndAlso String.IsNullOrEmpty(CStr(c.BUSINESSHOMEPAGE)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.WEBPAGE)) AndAlso String.IsNullOrEmpty(CStr(outlookContact.BUSINESSHOMEPAGE)) Then
                 Dim url As New ContactItem
                 url.ChangeType = ChangeType.Insert
                 url.LabelType = LabelType.Other
-                url.Value = CStr(c.WEBPAGE)
+                url.Value = CStr(outlookContact.WEBPAGE)
                 contact.URLs.Add(url)
             End If
 
             ' An address is added when any one of its five parts is non-empty, and parts that are
             ' missing stay empty.
-            If Not String.IsNullOrEmpty(CStr(c.BusinessStreet)) OrElse Not String.IsNullOrEmpty(CStr(c.BusinessCity)) OrElse _
-                Not String.IsNullOrEmpty(CStr(c.BusinessState)) OrElse Not String.IsNullOrEmpty(CStr(c.BusinessPostalCode)) OrElse _
-                Not String.IsNullOrEmpty(CStr(c.BusinessCountry)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.BusinessStreet)) OrElse Not String.IsNullOrEmpty(CStr(outlookContact.BusinessCity)) OrElse _
+                Not String.IsNullOrEmpty(CStr(outlookContact.BusinessState)) OrElse Not String.IsNullOrEmpty(CStr(outlookContact.BusinessPostalCode)) OrElse _
+                Not String.IsNullOrEmpty(CStr(outlookContact.BusinessCountry)) Then
                 Dim address As New AddressItem
                 address.ChangeType = ChangeType.Insert
                 address.LabelType = LabelType.Work
                 ' Appending "" turns a Nothing street into an empty string before Replace. CRLF
                 ' line breaks are reduced to LF, the form that ADR lines from the note also
                 ' produce.
-                address.Street = CStr((c.BusinessStreet & "").Replace(vbCrLf, vbLf))
-                address.City = CStr(c.BusinessCity)
-                address.Province = CStr(c.BusinessState)
-                address.PostalCode = CStr(c.BusinessPostalCode)
-                address.Country = CStr(c.BusinessCountry)
+                address.Street = CStr((outlookContact.BusinessStreet & "").Replace(vbCrLf, vbLf))
+                address.City = CStr(outlookContact.BusinessCity)
+                address.Province = CStr(outlookContact.BusinessState)
+                address.PostalCode = CStr(outlookContact.BusinessPostalCode)
+                address.Country = CStr(outlookContact.BusinessCountry)
                 contact.Addresses.Add(address)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.HomeStreet)) OrElse Not String.IsNullOrEmpty(CStr(c.HomeCity)) OrElse _
-                Not String.IsNullOrEmpty(CStr(c.HomeState)) OrElse Not String.IsNullOrEmpty(CStr(c.HomePostalCode)) OrElse _
-                Not String.IsNullOrEmpty(CStr(c.HomeCountry)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.HomeStreet)) OrElse Not String.IsNullOrEmpty(CStr(outlookContact.HomeCity)) OrElse _
+                Not String.IsNullOrEmpty(CStr(outlookContact.HomeState)) OrElse Not String.IsNullOrEmpty(CStr(outlookContact.HomePostalCode)) OrElse _
+                Not String.IsNullOrEmpty(CStr(outlookContact.HomeCountry)) Then
                 Dim address As New AddressItem
                 address.ChangeType = ChangeType.Insert
                 address.LabelType = LabelType.Home
-                address.Street = CStr((c.HomeStreet & "").Replace(vbCrLf, vbLf))
-                address.City = CStr(c.HomeCity)
-                address.Province = CStr(c.HomeState)
-                address.PostalCode = CStr(c.HomePostalCode)
-                address.Country = CStr(c.HomeCountry)
+                address.Street = CStr((outlookContact.HomeStreet & "").Replace(vbCrLf, vbLf))
+                address.City = CStr(outlookContact.HomeCity)
+                address.Province = CStr(outlookContact.HomeState)
+                address.PostalCode = CStr(outlookContact.HomePostalCode)
+                address.Country = CStr(outlookContact.HomeCountry)
                 contact.Addresses.Add(address)
             End If
-            If Not String.IsNullOrEmpty(CStr(c.OtherStreet)) OrElse Not String.IsNullOrEmpty(CStr(c.OtherCity)) OrElse _
-                Not String.IsNullOrEmpty(CStr(c.OtherState)) OrElse Not String.IsNullOrEmpty(CStr(c.OtherPostalCode)) OrElse _
-                Not String.IsNullOrEmpty(CStr(c.OtherCountry)) Then
+            If Not String.IsNullOrEmpty(CStr(outlookContact.OtherStreet)) OrElse Not String.IsNullOrEmpty(CStr(outlookContact.OtherCity)) OrElse _
+                Not String.IsNullOrEmpty(CStr(outlookContact.OtherState)) OrElse Not String.IsNullOrEmpty(CStr(outlookContact.OtherPostalCode)) OrElse _
+                Not String.IsNullOrEmpty(CStr(outlookContact.OtherCountry)) Then
                 Dim address As New AddressItem
                 address.ChangeType = ChangeType.Insert
                 address.LabelType = LabelType.Other
-                address.Street = CStr((c.OtherStreet & "").Replace(vbCrLf, vbLf))
-                address.City = CStr(c.OtherCity)
-                address.Province = CStr(c.OtherState)
-                address.PostalCode = CStr(c.OtherPostalCode)
-                address.Country = CStr(c.OtherCountry)
+                address.Street = CStr((outlookContact.OtherStreet & "").Replace(vbCrLf, vbLf))
+                address.City = CStr(outlookContact.OtherCity)
+                address.Province = CStr(outlookContact.OtherState)
+                address.PostalCode = CStr(outlookContact.OtherPostalCode)
+                address.Country = CStr(outlookContact.OtherCountry)
                 contact.Addresses.Add(address)
             End If
 
             Dim notebuilder As New StringBuilder
             ' With an empty note the contact is returned here, and Notes is left untouched.
-            If String.IsNullOrEmpty(CStr(c.NOTE)) Then
+            If String.IsNullOrEmpty(CStr(outlookContact.NOTE)) Then
                 Return contact
             End If
             ' The note is turned into UTF-8 bytes and read back with StreamReader, which also
             ' defaults to UTF-8. ReadLine splits on CR, LF or CRLF.
-            Dim data As Byte() = Encoding.UTF8.GetBytes(c.NOTE)
+            Dim data As Byte() = Encoding.UTF8.GetBytes(outlookContact.NOTE)
 
             Dim ms As New MemoryStream(data)
             Dim msr As New StreamReader(ms)

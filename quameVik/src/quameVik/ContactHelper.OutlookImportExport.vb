@@ -133,18 +133,18 @@ Partial Public Class ContactHelper
                 End If
                 ' A non-Nothing result is treated as an existing item that conflicts with
                 ' pcContact.
-                Dim c As Object = (CreateContact(pcContact, groupFolder))
+                Dim outlookContact As Object = (CreateContact(pcContact, groupFolder))
                 ' Contacts with no group folder go to the default contacts folder.
                 If (groupFolder Is Nothing) Then
                     groupFolder = mOutlook
                 End If
-                If (c IsNot Nothing) Then
+                If (outlookContact IsNot Nothing) Then
                     ' args lives for the whole loop, so once UnPrompt is set the last SelectType
                     ' is reused for every later conflict without asking.
                     If Not args.UnPrompt Then
                         args.SelectType = Welmero.Device.SelectType.Unknown
                         args.SrcData = pcContact
-                        args.ConflictInfo = CreateContact(c)
+                        args.ConflictInfo = CreateContact(outlookContact)
                         If (exitCallBack IsNot Nothing) Then
                             exitCallBack(args)
                         End If
@@ -153,11 +153,11 @@ Partial Public Class ContactHelper
                     ' it, Unknown skips this contact and Cancel stops the export with False.
                     Select Case args.SelectType
                         Case Welmero.Device.SelectType.Overwritten
-                            If (c Is Nothing) Then
-                                c = groupFolder.Items.Add(Outlook.OlItemType.olContactItem)
+                            If (outlookContact Is Nothing) Then
+                                outlookContact = groupFolder.Items.Add(Outlook.OlItemType.olContactItem)
                             End If
                         Case Welmero.Device.SelectType.Modify
-                            c = groupFolder.Items.Add(Outlook.OlItemType.olContactItem)
+                            outlookContact = groupFolder.Items.Add(Outlook.OlItemType.olContactItem)
                         Case Welmero.Device.SelectType.Unknown
                             GoTo DoNext
                         Case Welmero.Device.SelectType.Cancel
@@ -166,10 +166,10 @@ Partial Public Class ContactHelper
                         Case Welmero.Device.SelectType.Jump
                     End Select
                 Else
-                    c = groupFolder.Items.Add(Outlook.OlItemType.olContactItem)
+                    outlookContact = groupFolder.Items.Add(Outlook.OlItemType.olContactItem)
                 End If
-                SetValue(c, pcContact)
-                c.Save()
+                SetValue(outlookContact, pcContact)
+                outlookContact.Save()
 DoNext:
                 applyNum += 1
                 ' Lets the UI repaint and the cancel request arrive between contacts.
@@ -190,38 +190,37 @@ DoExit:
 
     Private Shared Function ImportContact(ByVal outlookContactFolder As Object, ByVal group As ContactGroup, ByVal callBack As SyncEventHandler, ByVal e As SyncEventArgs) As List(Of Contact)
         Dim result As New List(Of Contact)
-        For Each obj As Object In outlookContactFolder.Items
-            Dim item As Object = obj
-            Dim c As Contact
-            Dim sb As String
+        For Each item As Object In outlookContactFolder.Items
+            Dim phoneContact As Contact
+            Dim displayText As String
             ' sm refers to the same args as e, so the running count carries across folders.
             Dim sm As SyncEventArgs = e
             sm.Current += 1
             If (callBack IsNot Nothing) Then
-                sb = String.Format("{0} {1}", item.LastName, item.FirstName).TrimStart
-                If sb.Length = 0 Then
-                    sb = item.CompanyName
-                    If sb.Length = 0 Then
-                        sb = item.MobileTelephoneNumber
-                        If sb.Length = 0 Then
-                            sb = item.BusinessTelephoneNumber
-                            If sb.Length = 0 Then
-                                sb = item.JobTitle
+                displayText = String.Format("{0} {1}", item.LastName, item.FirstName).TrimStart
+                If displayText.Length = 0 Then
+                    displayText = item.CompanyName
+                    If displayText.Length = 0 Then
+                        displayText = item.MobileTelephoneNumber
+                        If displayText.Length = 0 Then
+                            displayText = item.BusinessTelephoneNumber
+                            If displayText.Length = 0 Then
+                                displayText = item.JobTitle
                             End If
                         End If
                     End If
                 End If
-                e.StateText = sb
+                e.StateText = displayText
                 callBack(e)
             End If
             ' The same e is shared by every folder, so once Cancel is set each later folder stops
             ' at its first item. The contacts collected so far are still saved.
             If e.Cancel Then Exit For
-            c = CreateContact(item)
+            phoneContact = CreateContact(item)
             If group IsNot Nothing Then
-                group.Members.Add(c.Identifier)
+                group.Members.Add(phoneContact.Identifier)
             End If
-            result.Add(c)
+            result.Add(phoneContact)
             System.Windows.Forms.Application.DoEvents()
         Next
         Return result

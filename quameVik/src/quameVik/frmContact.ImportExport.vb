@@ -11,14 +11,14 @@ Partial Public Class frmContact
     Private blnExporting As Boolean
 
     ''' <summary>
-    ''' c is inverted: True hides the progress row (row 5 collapsed to 0 and the bar hidden), False
+    ''' isHidden: True hides the progress row (row 5 collapsed to 0 and the bar hidden), False
     ''' shows it at 30 px. Calls from worker threads are marshalled to the UI thread first.
     ''' </summary>
-    Private Sub SetProgressVisible(ByVal c As Boolean)
+    Private Sub SetProgressVisible(ByVal isHidden As Boolean)
         If Me.InvokeRequired Then
-            Me.Invoke(New SetProgressVisibleHandler(AddressOf SetProgressVisible), c)
+            Me.Invoke(New SetProgressVisibleHandler(AddressOf SetProgressVisible), isHidden)
         Else
-            Me.pnlProgress.Visible = Not c
+            Me.pnlProgress.Visible = Not isHidden
             If Me.pnlProgress.Visible Then
                 Me.tlpMain.RowStyles(5).SizeType = SizeType.Absolute
                 Me.tlpMain.RowStyles(5).Height = 30

@@ -44,7 +44,7 @@ Partial Public Class frmFile
 		End With
 	End Sub
 
-	Private Sub StartLoadApps(Optional ByVal c As Boolean = False)
+	Private Sub StartLoadApps(Optional ByVal isClearAllCache As Boolean = False)
 		' Only one loader thread runs at a time. A call made while it is still running is dropped,
 		' along with its cache-clearing flag.
 		If mAppLoadThread IsNot Nothing AndAlso mAppLoadThread.IsAlive Then Exit Sub
@@ -52,7 +52,7 @@ Partial Public Class frmFile
 		mAppLoadThread = New Thread(AddressOf LoadAppsThreadRun)
 		mAppLoadThread.IsBackground = True
 		' The flag is boxed for the thread start and unboxed with CBool in LoadAppsThreadRun.
-		mAppLoadThread.Start(c)
+		mAppLoadThread.Start(isClearAllCache)
 	End Sub
 
 	Private Sub LoadAppsThreadRun(ByVal c As Object)

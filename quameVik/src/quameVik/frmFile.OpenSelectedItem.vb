@@ -108,16 +108,16 @@ Partial Public Class frmFile
         End If
     End Sub
 
-    Private Function IsFileInUse(ByVal c As String) As Boolean
+    Private Function IsFileInUse(ByVal filePath As String) As Boolean
         ' A file that does not exist is never reported as in use.
-        If Not File.Exists(c) Then
+        If Not File.Exists(filePath) Then
             Return False
         End If
         Try
             ' If the file opens, it is not locked; any exception counts as in use.
-            Dim e As FileStream = OpenFileUnLock(c)
-            e.Close()
-            e = Nothing
+            Dim openedFile As FileStream = OpenFileUnLock(filePath)
+            openedFile.Close()
+            openedFile = Nothing
         Catch ex As Exception
             Return True
         End Try
@@ -125,23 +125,23 @@ Partial Public Class frmFile
     End Function
 
 
-    Private Function GetImage(ByVal c As String) As Image
-        Dim e As String
-        Dim g As IntPtr
-        e = Path.Combine(mTempFolder, System.IO.Path.GetFileName(c))
-        g = GetAfcHandle()
+    Private Function GetImage(ByVal devicePath As String) As Image
+        Dim localPath As String
+        Dim afcHandle As IntPtr
+        localPath = Path.Combine(mTempFolder, System.IO.Path.GetFileName(devicePath))
+        afcHandle = GetAfcHandle()
         ' A copy already in the temp folder is reused without downloading again, so changes made
         ' on the device after the first download are not shown.
-        If Not (File.Exists(e)) Then
-            If Not mDevice.DownFromPhone(g, c, e) Then
+        If Not (File.Exists(localPath)) Then
+            If Not mDevice.DownFromPhone(afcHandle, devicePath, localPath) Then
                 Return Nothing
             End If
         End If
         ' PNG files are read with the iPhonePNG reader, all other images with the general one.
-        If Path.GetExtension(c).ToUpper = ".PNG" Then
-            Return Welmero.CoreFoundation.iPhonePNG.ImageFromFile(e)
+        If Path.GetExtension(devicePath).ToUpper = ".PNG" Then
+            Return Welmero.CoreFoundation.iPhonePNG.ImageFromFile(localPath)
         End If
-        Return Welmero.CoreFoundation.Common.ImageFromFile(e)
+        Return Welmero.CoreFoundation.Common.ImageFromFile(localPath)
     End Function
 
     Private Sub OnImageDeleteClick(ByVal c As Object, ByVal e As ImageEventArgs)
@@ -158,18 +158,18 @@ Partial Public Class frmFile
         e.Image = GetImage(e.ImagePath)
     End Sub
 
-    Private Function IsOfficeFile(ByVal c As String) As Boolean
+    Private Function IsOfficeFile(ByVal fileName As String) As Boolean
 
         ' Matching is case-sensitive and by substring, so ".doc" anywhere in the name counts.
-        If c.Contains(".doc") _
-            OrElse c.Contains(".docx") _
-            OrElse c.EndsWith(".doc") _
-            OrElse c.Contains(".docx") _
-            OrElse c.Contains(".xls") _
-            OrElse c.Contains(".xlsx") _
-            OrElse c.EndsWith(".xls") _
-            OrElse c.EndsWith(".xls") _
-            OrElse c.Contains(".rtfd") Then
+        If fileName.Contains(".doc") _
+            OrElse fileName.Contains(".docx") _
+            OrElse fileName.EndsWith(".doc") _
+            OrElse fileName.Contains(".docx") _
+            OrElse fileName.Contains(".xls") _
+            OrElse fileName.Contains(".xlsx") _
+            OrElse fileName.EndsWith(".xls") _
+            OrElse fileName.EndsWith(".xls") _
+            OrElse fileName.Contains(".rtfd") Then
             Return True
         Else
             Return False

@@ -20,9 +20,9 @@ namespace Welmero.AppUnion
 	public partial class PkgInfoForm: tbBaseGuiForm
 	{
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetRegistryValue(object a, object b, object e, RegistryValueKind f)
+		internal static void SetRegistryValue(object key, object name, object value, RegistryValueKind valueKind)
 		{
-			((RegistryKey) a).SetValue((string) b, e, f);
+			((RegistryKey) key).SetValue((string) name, value, valueKind);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -32,63 +32,63 @@ namespace Welmero.AppUnion
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetRegistryDefaultValue(object a, object b, object e)
+		internal static void SetRegistryDefaultValue(object key, object name, object value)
 		{
-			((RegistryKey) a).SetValue((string) b, e);
+			((RegistryKey) key).SetValue((string) name, value);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static int GetStringLength(object a)
+		internal static int GetStringLength(object text)
 		{
-			return ((string) a).Length;
+			return ((string) text).Length;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object SplitString(object a, object b)
+		internal static object SplitString(object text, object separators)
 		{
-			return ((string) a).Split((char[]) b);
+			return ((string) text).Split((char[]) separators);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static bool FileExists(object a)
+		internal static bool FileExists(object path)
 		{
-			return System.IO.File.Exists((string) a);
+			return System.IO.File.Exists((string) path);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object CreateRegistrySubKey(object a, object b)
+		internal static object CreateRegistrySubKey(object key, object subKeyName)
 		{
-			return ((RegistryKey) a).CreateSubKey((string) b);
+			return ((RegistryKey) key).CreateSubKey((string) subKeyName);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetLocalizedString(object a, object b)
+		internal static object GetLocalizedString(object language, object key)
 		{
-			return ((LanguageInterface) a).GetString((string) b);
+			return ((LanguageInterface) language).GetString((string) key);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetProjectError(object a)
+		internal static void SetProjectError(object ex)
 		{
-			ProjectData.SetProjectError((Exception) a);
+			ProjectData.SetProjectError((Exception) ex);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetExceptionMessage(object a)
+		internal static object GetExceptionMessage(object ex)
 		{
-			return ((Exception) a).Message;
+			return ((Exception) ex).Message;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object ConcatThreeStrings(object a, object b, object e)
+		internal static object ConcatThreeStrings(object first, object second, object third)
 		{
-			return string.Concat((string) a, (string) b, (string) e);
+			return string.Concat((string) first, (string) second, (string) third);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static DialogResult ShowMessageBox(object a, object b, MessageBoxButtons e, MessageBoxIcon f)
+		internal static DialogResult ShowMessageBox(object text, object caption, MessageBoxButtons buttons, MessageBoxIcon icon)
 		{
-			return MessageBox.Show((string) a, (string) b, e, f);
+			return MessageBox.Show((string) text, (string) caption, buttons, icon);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -98,15 +98,15 @@ namespace Welmero.AppUnion
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void AddFormLoadHandler(object a, object b)
+		internal static void AddFormLoadHandler(object form, object handler)
 		{
-			((Form) a).Load += (EventHandler) b;
+			((Form) form).Load += (EventHandler) handler;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void InvokeFormInit(object a)
+		internal static void InvokeFormInit(object form)
 		{
-			((PkgInfoForm) a).InitForm();
+			((PkgInfoForm) form).InitForm();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -116,51 +116,51 @@ namespace Welmero.AppUnion
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object ReadIniSectionKey(object a, object b, object e)
+		internal static object ReadIniSectionKey(object section, object key, object iniFile)
 		{
-			return IniClass.GetIniSectionKey((string) a, (string) b, (string) e);
+			return IniClass.GetIniSectionKey((string) section, (string) key, (string) iniFile);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void ShowFormType(object a, FormShowType b)
+		internal static void ShowFormType(object form, FormShowType showType)
 		{
-			((PkgInfoForm) a).ApplyFormLayout(b);
+			((PkgInfoForm) form).ApplyFormLayout(showType);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void RunDeferredSetup(object a)
+		internal static void RunDeferredSetup(object form)
 		{
-			((PkgInfoForm) a).NotifyRunningInstance();
+			((PkgInfoForm) form).NotifyRunningInstance();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void ApplyBaseInterface(object a)
+		internal static void ApplyBaseInterface(object form)
 		{
-			((tbBaseForm) a).SetInterface();
+			((tbBaseForm) form).SetInterface();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetLinkLabelText(object a, object b)
+		internal static void SetLinkLabelText(object linkLabel, object text)
 		{
-			((LinkLabel) a).Text = (string) b;
+			((LinkLabel) linkLabel).Text = (string) text;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetButtonText2(object a, object b)
+		internal static void SetButtonText2(object button, object text)
 		{
-			((tbButton) a).Text = (string) b;
+			((tbButton) button).Text = (string) text;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object ConcatTwoStrings(object a, object b)
+		internal static object ConcatTwoStrings(object first, object second)
 		{
-			return string.Concat((string) a, (string) b);
+			return string.Concat((string) first, (string) second);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void WaitSeconds(double a)
+		internal static void WaitSeconds(double seconds)
 		{
-			Utility.WaitSeconds(a);
+			Utility.WaitSeconds(seconds);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -170,171 +170,171 @@ namespace Welmero.AppUnion
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetAssemblyName(object a)
+		internal static object GetAssemblyName(object info)
 		{
-			return ((Microsoft.VisualBasic.ApplicationServices.AssemblyInfo) a).AssemblyName;
+			return ((Microsoft.VisualBasic.ApplicationServices.AssemblyInfo) info).AssemblyName;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static IntPtr GetProcessMainWindowHandle(object a)
+		internal static IntPtr GetProcessMainWindowHandle(object process)
 		{
-			return ((Process) a).MainWindowHandle;
+			return ((Process) process).MainWindowHandle;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object TrimString(object a)
+		internal static object TrimString(object text)
 		{
-			return ((string) a).Trim();
+			return ((string) text).Trim();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetEncodingBytes(object a, object b)
+		internal static object GetEncodingBytes(object encoding, object text)
 		{
-			return ((Encoding) a).GetBytes((string) b);
+			return ((Encoding) encoding).GetBytes((string) text);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static IntPtr IntToIntPtr(int a)
+		internal static IntPtr IntToIntPtr(int value)
 		{
-			return (IntPtr) a;
+			return (IntPtr) value;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void ActivateForm(object a)
+		internal static void ActivateForm(object form)
 		{
-			((Form) a).Activate();
+			((Form) form).Activate();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static bool ContainsPackage(object a, object b)
+		internal static bool ContainsPackage(object form, object packagePath)
 		{
-			return ((PkgInfoForm) a).IsPackageListed((string) b);
+			return ((PkgInfoForm) form).IsPackageListed((string) packagePath);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object LookupPackage(object a, object b)
+		internal static object LookupPackage(object form, object path)
 		{
-			return ((PkgInfoForm) a).FindPackage((string) b);
+			return ((PkgInfoForm) form).FindPackage((string) path);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object ToLowerString(object a)
+		internal static object ToLowerString(object text)
 		{
-			return ((string) a).ToLower();
+			return ((string) text).ToLower();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void StartListeningForDevices(object a)
+		internal static void StartListeningForDevices(object form)
 		{
-			((PkgInfoForm) a).StartDeviceListening();
+			((PkgInfoForm) form).StartDeviceListening();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void StartTimer(object a)
+		internal static void StartTimer(object timer)
 		{
-			((Timer) a).Start();
+			((Timer) timer).Start();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetGridRow(object a, int b)
+		internal static object GetGridRow(object rows, int index)
 		{
-			return ((DataGridViewRowCollection) a)[b];
+			return ((DataGridViewRowCollection) rows)[index];
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetBandTag(object a)
+		internal static object GetBandTag(object band)
 		{
-			return ((DataGridViewBand) a).Tag;
+			return ((DataGridViewBand) band).Tag;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetITunesPath(object a)
+		internal static object GetITunesPath(object form)
 		{
-			return ((PkgInfoForm) a).BrowseForITunesPath();
+			return ((PkgInfoForm) form).BrowseForITunesPath();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetPackagePath(object a)
+		internal static object GetPackagePath(object package)
 		{
-			return ((PackageInfo) a).PackagePath;
+			return ((PackageInfo) package).PackagePath;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object StartProcess(object a, object b)
+		internal static object StartProcess(object fileName, object arguments)
 		{
-			return Process.Start((string) a, (string) b);
+			return Process.Start((string) fileName, (string) arguments);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetControlTag(object a)
+		internal static object GetControlTag(object control)
 		{
-			return ((Control) a).Tag;
+			return ((Control) control).Tag;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetGridRows(object a)
+		internal static object GetGridRows(object grid)
 		{
-			return ((DataGridView) a).Rows;
+			return ((DataGridView) grid).Rows;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void ReloadPackageGrid(object a)
+		internal static void ReloadPackageGrid(object form)
 		{
-			((PkgInfoForm) a).LoadPackageGrid();
+			((PkgInfoForm) form).LoadPackageGrid();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetToolStripItems(object a)
+		internal static object GetToolStripItems(object toolStrip)
 		{
-			return ((ToolStrip) a).Items;
+			return ((ToolStrip) toolStrip).Items;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void ClearToolStripItems(object a)
+		internal static void ClearToolStripItems(object items)
 		{
-			((ToolStripItemCollection) a).Clear();
+			((ToolStripItemCollection) items).Clear();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static int GetDeviceCount(object a)
+		internal static int GetDeviceCount(object devices)
 		{
-			return ((List<iPhoneDevice>) a).Count;
+			return ((List<iPhoneDevice>) devices).Count;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetDeviceIdentifier(object a)
+		internal static object GetDeviceIdentifier(object device)
 		{
-			return ((iPhoneDevice) a).Identifier;
+			return ((iPhoneDevice) device).Identifier;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetToolStripItemTag(object a, object b)
+		internal static void SetToolStripItemTag(object item, object tag)
 		{
-			((ToolStripItem) a).Tag = b;
+			((ToolStripItem) item).Tag = tag;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void RemoveToolStripItemClick(object a, object b)
+		internal static void RemoveToolStripItemClick(object item, object handler)
 		{
-			((ToolStripItem) a).Click -= (EventHandler) b;
+			((ToolStripItem) item).Click -= (EventHandler) handler;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static int GetControlHeight(object a)
+		internal static int GetControlHeight(object control)
 		{
-			return ((Control) a).Height;
+			return ((Control) control).Height;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetToolStripItemTag(object a)
+		internal static object GetToolStripItemTag(object item)
 		{
-			return ((ToolStripItem) a).Tag;
+			return ((ToolStripItem) item).Tag;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static bool IsDeviceConnected(object a)
+		internal static bool IsDeviceConnected(object device)
 		{
-			return ((iPhoneDevice) a).IsConnected;
+			return ((iPhoneDevice) device).IsConnected;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -344,123 +344,123 @@ namespace Welmero.AppUnion
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void StopTimer(object a)
+		internal static void StopTimer(object timer)
 		{
-			((Timer) a).Stop();
+			((Timer) timer).Stop();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static bool IsThreadAlive(object a)
+		internal static bool IsThreadAlive(object thread)
 		{
-			return ((System.Threading.Thread) a).IsAlive;
+			return ((System.Threading.Thread) thread).IsAlive;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void OpenExplorerPath(object a)
+		internal static void OpenExplorerPath(object path)
 		{
-			Common.OpenExplorer((string) a);
+			Common.OpenExplorer((string) path);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object FormatString(object a, object b)
+		internal static object FormatString(object format, object arg0)
 		{
-			return string.Format((string) a, b);
+			return string.Format((string) format, arg0);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static int GetControlLeft(object a)
+		internal static int GetControlLeft(object control)
 		{
-			return ((Control) a).Location.X;
+			return ((Control) control).Location.X;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static int GetControlWidth(object a)
+		internal static int GetControlWidth(object control)
 		{
-			return ((Control) a).Width;
+			return ((Control) control).Width;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static int GetControlTop(object a)
+		internal static int GetControlTop(object control)
 		{
-			return ((Control) a).Location.Y;
+			return ((Control) control).Location.Y;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static System.Threading.ThreadState GetThreadState(object a)
+		internal static System.Threading.ThreadState GetThreadState(object thread)
 		{
-			return ((System.Threading.Thread) a).ThreadState;
+			return ((System.Threading.Thread) thread).ThreadState;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetBusyState(object a, bool b)
+		internal static void SetBusyState(object form, bool busy)
 		{
-			((PkgInfoForm) a).SetBusy(b);
+			((PkgInfoForm) form).SetBusy(busy);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void AddDevice(object a, object b)
+		internal static void AddDevice(object form, object device)
 		{
-			((PkgInfoForm) a).AddDeviceItem((iPhoneDevice) b);
+			((PkgInfoForm) form).AddDeviceItem((iPhoneDevice) device);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void ResetDeviceList(object a)
+		internal static void ResetDeviceList(object form)
 		{
-			((PkgInfoForm) a).ClearDeviceList();
+			((PkgInfoForm) form).ClearDeviceList();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetEnumerator2(object a)
+		internal static object GetEnumerator2(object enumerable)
 		{
-			return ((IEnumerable) a).GetEnumerator();
+			return ((IEnumerable) enumerable).GetEnumerator();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetEnumeratorCurrent(object a)
+		internal static object GetEnumeratorCurrent(object enumerator)
 		{
-			return ((IEnumerator) a).Current;
+			return ((IEnumerator) enumerator).Current;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static int GetBandIndex(object a)
+		internal static int GetBandIndex(object band)
 		{
-			return ((DataGridViewBand) a).Index;
+			return ((DataGridViewBand) band).Index;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static bool IsDeviceSupported(object a, UIDeviceFamily b, object e)
+		internal static bool IsDeviceSupported(object form, UIDeviceFamily family, object device)
 		{
-			return ((PkgInfoForm) a).MatchesDeviceFamily(b, (iPhoneDevice) e);
+			return ((PkgInfoForm) form).MatchesDeviceFamily(family, (iPhoneDevice) device);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetMinimumOSVersion(object a)
+		internal static object GetMinimumOSVersion(object package)
 		{
-			return ((PackageInfo) a).MinimumOSVersion;
+			return ((PackageInfo) package).MinimumOSVersion;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static bool CompareObjectEqual(object a, object b, bool e)
+		internal static bool CompareObjectEqual(object left, object right, bool textCompare)
 		{
-			return Operators.ConditionalCompareObjectEqual(a, b, e);
+			return Operators.ConditionalCompareObjectEqual(left, right, textCompare);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetCellByName(object a, object b)
+		internal static object GetCellByName(object cells, object columnName)
 		{
-			return ((DataGridViewCellCollection) a)[(string) b];
+			return ((DataGridViewCellCollection) cells)[(string) columnName];
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static bool GetIsWaiting(object a)
+		internal static bool GetIsWaiting(object cell)
 		{
-			return ((tbDataGridViewProgressCell) a).tbIsWaiting;
+			return ((tbDataGridViewProgressCell) cell).tbIsWaiting;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetCellToolTip(object a, object b)
+		internal static void SetCellToolTip(object cell, object text)
 		{
-			((DataGridViewCell) a).ToolTipText = (string) b;
+			((DataGridViewCell) cell).ToolTipText = (string) text;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -470,87 +470,87 @@ namespace Welmero.AppUnion
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetCellValue(object a, object b)
+		internal static void SetCellValue(object cell, object value)
 		{
-			((DataGridViewCell) a).Value = b;
+			((DataGridViewCell) cell).Value = value;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void RefreshControl(object a)
+		internal static void RefreshControl(object control)
 		{
-			((Control) a).Refresh();
+			((Control) control).Refresh();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static bool InstallApplication2(object a, object b, object e, object f)
+		internal static bool InstallApplication2(object device, object packagePath, object installHandler, object transferHandler)
 		{
-			return ((iPhoneDevice) a).InstallApplication((string) b, (InstallApplicationEventHandler) e, (DataTransferEventHandler) f);
+			return ((iPhoneDevice) device).InstallApplication((string) packagePath, (InstallApplicationEventHandler) installHandler, (DataTransferEventHandler) transferHandler);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static int GetQueueCount(object a)
+		internal static int GetQueueCount(object queue)
 		{
-			return ((Queue<iPhoneDevice>) a).Count;
+			return ((Queue<iPhoneDevice>) queue).Count;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static bool GetInvokeRequired(object a)
+		internal static bool GetInvokeRequired(object control)
 		{
-			return ((Control) a).InvokeRequired;
+			return ((Control) control).InvokeRequired;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object InvokeDelegate(object a, object b, object e)
+		internal static object InvokeDelegate(object control, object method, object args)
 		{
-			return ((Control) a).Invoke((Delegate) b, (object[]) e);
+			return ((Control) control).Invoke((Delegate) method, (object[]) args);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetCellValue(object a)
+		internal static object GetCellValue(object cell)
 		{
-			return ((DataGridViewCell) a).Value;
+			return ((DataGridViewCell) cell).Value;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetObjectValue(object a)
+		internal static object GetObjectValue(object value)
 		{
-			return RuntimeHelpers.GetObjectValue(a);
+			return RuntimeHelpers.GetObjectValue(value);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static int GetGridRowCount(object a)
+		internal static int GetGridRowCount(object rows)
 		{
-			return ((DataGridViewRowCollection) a).Count;
+			return ((DataGridViewRowCollection) rows).Count;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object FormatStringArgs(object a, object b, object e)
+		internal static object FormatStringArgs(object format, object arg0, object arg1)
 		{
-			return string.Format((string) a, b, e);
+			return string.Format((string) format, arg0, arg1);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static InstallapplicationProgress GetInstallProgress(object a)
+		internal static InstallapplicationProgress GetInstallProgress(object e)
 		{
-			return ((InstallApplicationEventArgs) a).InstallProgress;
+			return ((InstallApplicationEventArgs) e).InstallProgress;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SendControlToBack(object a)
+		internal static void SendControlToBack(object control)
 		{
-			((Control) a).SendToBack();
+			((Control) control).SendToBack();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void BringControlToFront(object a)
+		internal static void BringControlToFront(object control)
 		{
-			((Control) a).BringToFront();
+			((Control) control).BringToFront();
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetRowCells(object a)
+		internal static object GetRowCells(object row)
 		{
-			return ((DataGridViewRow) a).Cells;
+			return ((DataGridViewRow) row).Cells;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -560,21 +560,21 @@ namespace Welmero.AppUnion
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetProgressValue(object a, long b)
+		internal static void SetProgressValue(object progressBar, long value)
 		{
-			((tbProgressBar) a).Value = b;
+			((tbProgressBar) progressBar).Value = value;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetLastErrorMessage(object a)
+		internal static object GetLastErrorMessage(object e)
 		{
-			return ((InstallApplicationEventArgs) a).LastErrMsg;
+			return ((InstallApplicationEventArgs) e).LastErrMsg;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetIsWaiting(object a, bool b)
+		internal static void SetIsWaiting(object cell, bool isWaiting)
 		{
-			((tbDataGridViewProgressCell) a).tbIsWaiting = b;
+			((tbDataGridViewProgressCell) cell).tbIsWaiting = isWaiting;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -584,69 +584,69 @@ namespace Welmero.AppUnion
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetFileOnPc(object a)
+		internal static object GetFileOnPc(object e)
 		{
-			return ((DataTransferEventArgs) a).FileOnPC;
+			return ((DataTransferEventArgs) e).FileOnPC;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static bool IsTransferSuccess(object a)
+		internal static bool IsTransferSuccess(object e)
 		{
-			return ((DataTransferEventArgs) a).Success;
+			return ((DataTransferEventArgs) e).Success;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static int FindLastIndexOf(object a, object b, int e, CompareMethod f)
+		internal static int FindLastIndexOf(object text, object value, int start, CompareMethod compare)
 		{
-			return Strings.InStrRev((string) a, (string) b, e, f);
+			return Strings.InStrRev((string) text, (string) value, start, compare);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetSubstring(object a, int b, int e)
+		internal static object GetSubstring(object text, int start, int length)
 		{
-			return Strings.Mid((string) a, b, e);
+			return Strings.Mid((string) text, start, length);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static int GetReadOnlyCount(object a)
+		internal static int GetReadOnlyCount(object items)
 		{
-			return ((ReadOnlyCollection<string>) a).Count;
+			return ((ReadOnlyCollection<string>) items).Count;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static long GetTransferSize(object a)
+		internal static long GetTransferSize(object e)
 		{
-			return ((DataTransferEventArgs) a).TransSize;
+			return ((DataTransferEventArgs) e).TransSize;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static long GetFileSize(object a)
+		internal static long GetFileSize(object e)
 		{
-			return ((DataTransferEventArgs) a).FileSize;
+			return ((DataTransferEventArgs) e).FileSize;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetInstallFailedText(object a, object b)
+		internal static void SetInstallFailedText(object cell, object text)
 		{
-			((tbDataGridViewProgressCell) a).tbInstallFailedText = (string) b;
+			((tbDataGridViewProgressCell) cell).tbInstallFailedText = (string) text;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static int CompareStrings(object a, object b, bool e)
+		internal static int CompareStrings(object left, object right, bool textCompare)
 		{
-			return Operators.CompareString((string) a, (string) b, e);
+			return Operators.CompareString((string) left, (string) right, textCompare);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetDeviceName(object a)
+		internal static object GetDeviceName(object device)
 		{
-			return ((iPhoneDevice) a).DeviceName;
+			return ((iPhoneDevice) device).DeviceName;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetDeviceInfo(object a, object b)
+		internal static object GetDeviceInfo(object form, object device)
 		{
-			return ((PkgInfoForm) a).GetDeviceModelName((iPhoneDevice) b);
+			return ((PkgInfoForm) form).GetDeviceModelName((iPhoneDevice) device);
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -656,9 +656,9 @@ namespace Welmero.AppUnion
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetPictureImage(object a, object b)
+		internal static void SetPictureImage(object pictureBox, object image)
 		{
-			((PictureBox) a).Image = (Image) b;
+			((PictureBox) pictureBox).Image = (Image) image;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -668,9 +668,9 @@ namespace Welmero.AppUnion
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void AddConnectionChangedHandler(object a, object b)
+		internal static void AddConnectionChangedHandler(object manager, object handler)
 		{
-			((MobileDeviceManager) a).ConnectionChanged += (ConnectionChangedEventHandler) b;
+			((MobileDeviceManager) manager).ConnectionChanged += (ConnectionChangedEventHandler) handler;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -680,15 +680,15 @@ namespace Welmero.AppUnion
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static bool GetIsHandleCreated(object a)
+		internal static bool GetIsHandleCreated(object control)
 		{
-			return ((Control) a).IsHandleCreated;
+			return ((Control) control).IsHandleCreated;
 		}
 		
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object BeginInvokeDelegate(object a, object b, object e)
+		internal static object BeginInvokeDelegate(object control, object method, object args)
 		{
-			return ((Control) a).BeginInvoke((Delegate) b, (object[]) e);
+			return ((Control) control).BeginInvoke((Delegate) method, (object[]) args);
 		}
 	}
 }

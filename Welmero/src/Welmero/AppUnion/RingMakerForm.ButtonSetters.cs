@@ -34,60 +34,60 @@ namespace Welmero.AppUnion
         /// unchanged.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonMouseThreeStateImage(object a, object b) { ((tbButton)a).tbMouseImageThreeState = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonShadowColor(object a, Color b) { ((tbButton)a).tbShadowColor = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonShadowOffset(object a, Point b) { ((tbButton)a).tbShadowOffset = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonLabelText(object a, object b) { ((tbButton)a).tbText = (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonTextAlignment(object a, ContentAlignment b) { ((tbButton)a).tbTextAlign = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonTextFont(object a, object b) { ((tbButton)a).tbTextFont = (Font)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonToolTipText(object a, object b) { ((tbButton)a).tbToolTip = (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonToolTipColor(object a, Color b) { ((tbButton)a).tbToolTipColor = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void AddControlClickHandler(object a, object b) { ((Control)a).Click += (EventHandler)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void BindButtonToForm(object a, object b) { ((tbButton)a).BindingForm = (Form)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonEnabledState(object a, bool b) { ((tbButton)a).Enabled = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetControlTag(object a, object b) { ((Control)a).Tag = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonAdriftIconOnHover(object a, bool b) { ((tbButton)a).tbAdriftIconWhenHover = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonAutoSizeEx(object a, bool b) { ((tbButton)a).tbAutoSizeEx = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonBadgeOffset(object a, Point b) { ((tbButton)a).tbBadgeNumberOffset = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonIconImage(object a, object b) { ((tbButton)a).tbIconImage = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonIconMore(object a, bool b) { ((tbButton)a).tbIconMore = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonIconMouseLeaveImage(object a, object b) { ((tbButton)a).tbIconMouseLeave = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonDisabledImage(object a, object b) { ((tbButton)a).tbImageDisabled = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object LookupResource(object a, object b) { return ((ResourceManager)a).GetObject((string)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonMouseDownImage(object a, object b) { ((tbButton)a).tbImageMouseDown = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonMouseHoverImage(object a, object b) { ((tbButton)a).tbImageMouseHover = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonMouseThreeStateImage(object button, object image) { ((tbButton)button).tbMouseImageThreeState = (Image)image; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonShadowColor(object button, Color color) { ((tbButton)button).tbShadowColor = color; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonShadowOffset(object button, Point offset) { ((tbButton)button).tbShadowOffset = offset; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonLabelText(object button, object text) { ((tbButton)button).tbText = (string)text; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonTextAlignment(object button, ContentAlignment alignment) { ((tbButton)button).tbTextAlign = alignment; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonTextFont(object button, object font) { ((tbButton)button).tbTextFont = (Font)font; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonToolTipText(object button, object text) { ((tbButton)button).tbToolTip = (string)text; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonToolTipColor(object button, Color color) { ((tbButton)button).tbToolTipColor = color; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void AddControlClickHandler(object control, object handler) { ((Control)control).Click += (EventHandler)handler; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void BindButtonToForm(object button, object form) { ((tbButton)button).BindingForm = (Form)form; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonEnabledState(object button, bool enabled) { ((tbButton)button).Enabled = enabled; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetControlTag(object control, object tag) { ((Control)control).Tag = tag; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonAdriftIconOnHover(object button, bool value) { ((tbButton)button).tbAdriftIconWhenHover = value; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonAutoSizeEx(object button, bool value) { ((tbButton)button).tbAutoSizeEx = value; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonBadgeOffset(object button, Point offset) { ((tbButton)button).tbBadgeNumberOffset = offset; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonIconImage(object button, object image) { ((tbButton)button).tbIconImage = (Image)image; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonIconMore(object button, bool value) { ((tbButton)button).tbIconMore = value; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonIconMouseLeaveImage(object button, object image) { ((tbButton)button).tbIconMouseLeave = (Image)image; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonDisabledImage(object button, object image) { ((tbButton)button).tbImageDisabled = (Image)image; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object LookupResource(object resources, object name) { return ((ResourceManager)resources).GetObject((string)name); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonMouseDownImage(object button, object image) { ((tbButton)button).tbImageMouseDown = (Image)image; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonMouseHoverImage(object button, object image) { ((tbButton)button).tbImageMouseHover = (Image)image; } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static object GetButtonCenterImageResource() { return global::Welmero.Components.My.Resources.Resources.ImageEdit_Button_Center; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonShadowEnabled(object a, bool b) { ((tbButton)a).tbShadow = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonToolTipVisible(object a, bool b) { ((tbButton)a).tbShowToolTipOnButton = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonToolTipFont(object a, object b) { ((tbButton)a).tbToolTipFont = (Font)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonIconMouseHoverImage(object a, object b) { ((tbButton)a).tbIconMouseHover = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonSplitText(object a, object b) { ((tbButton)a).tbSplit = (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonShadowEnabled(object button, bool enabled) { ((tbButton)button).tbShadow = enabled; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonToolTipVisible(object button, bool visible) { ((tbButton)button).tbShowToolTipOnButton = visible; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonToolTipFont(object button, object font) { ((tbButton)button).tbToolTipFont = (Font)font; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonIconMouseHoverImage(object button, object image) { ((tbButton)button).tbIconMouseHover = (Image)image; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonSplitText(object button, object text) { ((tbButton)button).tbSplit = (string)text; } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static Color GetBlackColor() { return Color.Black; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonTextColor(object a, Color b) { ((tbButton)a).tbTextColor = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonIconThreeStateImage(object a, object b) { ((tbButton)a).tbIconThreeState = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonMouseLeaveImage(object a, object b) { ((tbButton)a).tbImageMouseLeave = (Image)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetCheckBoxChecked(object a, bool b) { ((CheckBox)a).Checked = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetCheckBoxState(object a, CheckState b) { ((CheckBox)a).CheckState = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetVisualStyleBackColorUsage(object a, bool b) { ((ButtonBase)a).UseVisualStyleBackColor = b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonTextColor(object button, Color color) { ((tbButton)button).tbTextColor = color; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonIconThreeStateImage(object button, object image) { ((tbButton)button).tbIconThreeState = (Image)image; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonMouseLeaveImage(object button, object image) { ((tbButton)button).tbImageMouseLeave = (Image)image; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetCheckBoxChecked(object checkBox, bool value) { ((CheckBox)checkBox).Checked = value; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetCheckBoxState(object checkBox, CheckState state) { ((CheckBox)checkBox).CheckState = state; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetVisualStyleBackColorUsage(object button, bool value) { ((ButtonBase)button).UseVisualStyleBackColor = value; } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static object GetButtonStyleResource() { return global::Welmero.Components.My.Resources.Resources.ButtonStyle0; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetTimerInterval(object a, int b) { ((System.Windows.Forms.Timer)a).Interval = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void AddTimerTickHandler(object a, object b) { ((System.Windows.Forms.Timer)a).Tick += (EventHandler)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonAutoSizeFlag(object a, bool b) { ((tbButton)a).AutoSize = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetControlTabStop(object a, bool b) { ((Control)a).TabStop = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetControlEnabledState(object a, bool b) { ((Control)a).Enabled = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void AddNumericValueChangedHandler(object a, object b) { ((NumericUpDown)a).ValueChanged += (EventHandler)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetControlChildren(object a) { return ((Control)a).Controls; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void AddControlToCollection(object a, object b) { ((Control.ControlCollection)a).Add((Control)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetPanelEndTime(object a, int value) {
-((tbRingPanel)a).ndEndTime = value; }
+        internal static void SetTimerInterval(object timer, int interval) { ((System.Windows.Forms.Timer)timer).Interval = interval; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void AddTimerTickHandler(object timer, object handler) { ((System.Windows.Forms.Timer)timer).Tick += (EventHandler)handler; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonAutoSizeFlag(object button, bool autoSize) { ((tbButton)button).AutoSize = autoSize; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetControlTabStop(object control, bool tabStop) { ((Control)control).TabStop = tabStop; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetControlEnabledState(object control, bool enabled) { ((Control)control).Enabled = enabled; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void AddNumericValueChangedHandler(object numericUpDown, object handler) { ((NumericUpDown)numericUpDown).ValueChanged += (EventHandler)handler; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object GetControlChildren(object control) { return ((Control)control).Controls; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void AddControlToCollection(object controls, object control) { ((Control.ControlCollection)controls).Add((Control)control); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetPanelEndTime(object panel, int value) {
+((tbRingPanel)panel).ndEndTime = value; }
         /// <summary>
         /// SetPanelPlaying only sets the panel's ndIsPlay flag. It does not start or pause audio,
         /// which goes through the MusicHelper wrappers, so the flag and playback are kept in step
         /// by the caller.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetPanelPlaying(object a, bool value) {
-((tbRingPanel)a).ndIsPlay = value; }
+        internal static void SetPanelPlaying(object panel, bool value) {
+((tbRingPanel)panel).ndIsPlay = value; }
         /// <summary>
         /// The TimeChange cast needs an actual tbRingPanel.TimeChanged instance; another delegate
         /// type with the same signature still fails the cast. FinishInitialization throws if the
@@ -97,26 +97,26 @@ namespace Welmero.AppUnion
         /// Read GetSelectedFileName only after ShowDialogResult returns OK; on cancel it holds no
         /// chosen file.
         /// </summary>
-        [MethodImpl(MethodImplOptions.NoInlining)] internal static void AddPanelTimeChangeHandler(object a, object b) { ((tbRingPanel)a).TimeChange += (tbRingPanel.TimeChanged)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetFormClientSize(object a, Size b) { ((Form)a).ClientSize = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetControlCollection(object a) { return ((Control)a).Controls; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetFormCornerRadius(object a, int b) { ((global::Welmero.Components.tbBaseForm)a).FormRoundValue = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetFormIcon(object a, object b) { ((Form)a).Icon = (Icon)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetFormTitleVisible(object a, bool b) { ((global::Welmero.Components.tbBaseGuiForm)a).tbShowTitleOnForm = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void FinishInitialization(object a) { ((ISupportInitialize)a).EndInit(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void ApplyControlLayout(object a) { ((Control)a).PerformLayout(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void ResumeControlLayout(object a, bool b) { ((Control)a).ResumeLayout(b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetApplicationLanguage(object a) { return ((IApplication)a).Language; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void InitializeFormControls(object a) { ((global::Welmero.Components.tbBaseForm)a).InitControls(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void ApplyFormInterface(object a) { ((global::Welmero.Components.tbBaseForm)a).SetInterface(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetButtonCaption(object a, object b) { ((tbButton)a).Text = (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object FormatThreeArguments(object a, object b, object e) { return string.Format((string)a, b, e); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetFileDialogFilter(object a, object b) { ((FileDialog)a).Filter = (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetFileDialogMultiselect(object a, bool b) { ((OpenFileDialog)a).Multiselect = b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static DialogResult ShowDialogResult(object a) { return ((CommonDialog)a).ShowDialog(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetSelectedFileName(object a) { return ((FileDialog)a).FileName; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void StopTimer(object a) {
-((System.Windows.Forms.Timer)a).Stop(); }
+        [MethodImpl(MethodImplOptions.NoInlining)] internal static void AddPanelTimeChangeHandler(object panel, object handler) { ((tbRingPanel)panel).TimeChange += (tbRingPanel.TimeChanged)handler; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetFormClientSize(object form, Size size) { ((Form)form).ClientSize = size; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object GetControlCollection(object control) { return ((Control)control).Controls; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetFormCornerRadius(object form, int radius) { ((global::Welmero.Components.tbBaseForm)form).FormRoundValue = radius; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetFormIcon(object form, object icon) { ((Form)form).Icon = (Icon)icon; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetFormTitleVisible(object form, bool visible) { ((global::Welmero.Components.tbBaseGuiForm)form).tbShowTitleOnForm = visible; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void FinishInitialization(object component) { ((ISupportInitialize)component).EndInit(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void ApplyControlLayout(object control) { ((Control)control).PerformLayout(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void ResumeControlLayout(object control, bool performLayout) { ((Control)control).ResumeLayout(performLayout); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object GetApplicationLanguage(object application) { return ((IApplication)application).Language; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void InitializeFormControls(object form) { ((global::Welmero.Components.tbBaseForm)form).InitControls(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void ApplyFormInterface(object form) { ((global::Welmero.Components.tbBaseForm)form).SetInterface(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetButtonCaption(object button, object text) { ((tbButton)button).Text = (string)text; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object FormatThreeArguments(object format, object arg0, object arg1) { return string.Format((string)format, arg0, arg1); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetFileDialogFilter(object dialog, object filter) { ((FileDialog)dialog).Filter = (string)filter; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetFileDialogMultiselect(object dialog, bool multiselect) { ((OpenFileDialog)dialog).Multiselect = multiselect; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static DialogResult ShowDialogResult(object dialog) { return ((CommonDialog)dialog).ShowDialog(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object GetSelectedFileName(object dialog) { return ((FileDialog)dialog).FileName; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void StopTimer(object timer) {
+((System.Windows.Forms.Timer)timer).Stop(); }
         /// <summary>
         /// RaiseFormClosing calls OnClosing directly. This runs the Closing handlers but does not
         /// close the form; a handler setting Cancel only changes the passed args. File.Exists
@@ -129,34 +129,34 @@ namespace Welmero.AppUnion
         /// null.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void RaiseFormClosing(object a, object b) { ((RingMakerForm)a).OnClosing((CancelEventArgs)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool FileExists(object a) { return File.Exists((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void DeleteFile(object a) { File.Delete((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void AbortThread(object a) { ((Thread)a).Abort(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int GetPanelEndTime(object a) { return ((tbRingPanel)a).ndEndTime; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static decimal GetNumericValue(object a) { return ((NumericUpDown)a).Value; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static decimal MultiplyDecimals(decimal a, decimal b) { return a * b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int ConvertDecimalToInt(decimal a) { return (int)a; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static decimal AddDecimals(decimal a, decimal b) { return a + b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int GetPanelStartTime(object a) { return ((tbRingPanel)a).ndStartTime; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void CloseForm(object a) { ((Form)a).Close(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetControlText(object a) { return ((Control)a).Text; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ExtractBaseFileName(object a) { return Path.GetFileNameWithoutExtension((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetFileDialogFileName(object a, object b) { ((FileDialog)a).FileName = (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ResolveService(object a, Type b) { return ((IServiceProvider)a).GetService(b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetInstallerDeviceId(object a) { return ((IApplePackageInstaller)a).DeviceIdentifier; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int GetStringLength(object a) { return ((string)a).Length; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int GetInstallerListCount(object a) { return ((List<IApplePackageInstaller>)a).Count; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetPanelStartTime(object a, int value) {
-((tbRingPanel)a).ndStartTime = value; }
+        internal static void RaiseFormClosing(object form, object e) { ((RingMakerForm)form).OnClosing((CancelEventArgs)e); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool FileExists(object path) { return File.Exists((string)path); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void DeleteFile(object path) { File.Delete((string)path); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void AbortThread(object thread) { ((Thread)thread).Abort(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static int GetPanelEndTime(object panel) { return ((tbRingPanel)panel).ndEndTime; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static decimal GetNumericValue(object numericUpDown) { return ((NumericUpDown)numericUpDown).Value; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static decimal MultiplyDecimals(decimal left, decimal right) { return left * right; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static int ConvertDecimalToInt(decimal value) { return (int)value; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static decimal AddDecimals(decimal left, decimal right) { return left + right; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static int GetPanelStartTime(object panel) { return ((tbRingPanel)panel).ndStartTime; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void CloseForm(object form) { ((Form)form).Close(); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object GetControlText(object control) { return ((Control)control).Text; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object ExtractBaseFileName(object path) { return Path.GetFileNameWithoutExtension((string)path); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetFileDialogFileName(object dialog, object fileName) { ((FileDialog)dialog).FileName = (string)fileName; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object ResolveService(object provider, Type serviceType) { return ((IServiceProvider)provider).GetService(serviceType); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object GetInstallerDeviceId(object installer) { return ((IApplePackageInstaller)installer).DeviceIdentifier; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static int GetStringLength(object text) { return ((string)text).Length; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static int GetInstallerListCount(object installers) { return ((List<IApplePackageInstaller>)installers).Count; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetPanelStartTime(object panel, int value) {
+((tbRingPanel)panel).ndStartTime = value; }
         /// <summary>
         /// IsAlive is only a snapshot. The thread may end right after this returns true, so a later
         /// call acting on that result may find it already finished.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool IsThreadAlive(object a) { return ((Thread)a).IsAlive; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetPanelMusicLength(object a, int value) {
-((tbRingPanel)a).ndMusicLength = value; }
+        internal static bool IsThreadAlive(object thread) { return ((Thread)thread).IsAlive; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetPanelMusicLength(object panel, int value) {
+((tbRingPanel)panel).ndMusicLength = value; }
         /// <summary>
         /// Delegates from ResolveNativeAddress come back as object and are cast back in
         /// InvokeDecoder and InvokeOpener. The Type passed for a name must be the delegate type the
@@ -172,31 +172,31 @@ namespace Welmero.AppUnion
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal static object GetTempDirectory() { return Path.GetTempPath(); } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static Guid CreateNewGuid() { return Guid.NewGuid(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ConcatThreeStrings(object a, object b, object e) { return string.Concat((string)a, (string)b, (string)e); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ConcatTwoStrings(object a, object b) { return string.Concat((string)a, (string)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool AreIntPtrsEqual(IntPtr a, nint b) { return a == b; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ResolveNativeAddress(nint a, object b, Type e) { return Welmero.CoreFoundation.API.GetAddress(a, (string)b, e); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool InvokeDecoder(object a, object b, object e) { return ((global::Welmero.CoreFoundation.API.Decode)a)((string)b, (string)e); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static float GetWaveFileDuration(object a) { return (float)Welmero.CoreFoundation.MusicHelper.GetWaveDuration((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool InvokeOpener(object a, object b) { return ((global::Welmero.CoreFoundation.API.Open)a)((string)b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static nint LoadNativeLibrary(object a) { return global::Welmero.CoreFoundation.API.LoadLibrary((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool FreeNativeLibrary(nint a) { return global::Welmero.CoreFoundation.API.FreeLibrary(a); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool IsStringEmpty(object a) { return string.IsNullOrEmpty((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ExtractFileName(object a) { return Path.GetFileName((string)a); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object FormatOneArgument(object a, object b) { return string.Format((string)a, b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool IsInvokeRequired(object a) { return ((Control)a).InvokeRequired; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object InvokeOnControl(object a, object b, object e) { return ((Control)a).Invoke((Delegate)b, (object[])e); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetControlVisibility(object a, bool b) {
-((Control)a).Visible = b; }
+        internal static object ConcatThreeStrings(object first, object second, object third) { return string.Concat((string)first, (string)second, (string)third); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object ConcatTwoStrings(object first, object second) { return string.Concat((string)first, (string)second); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool AreIntPtrsEqual(IntPtr left, nint right) { return left == right; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object ResolveNativeAddress(nint library, object name, Type delegateType) { return Welmero.CoreFoundation.API.GetAddress(library, (string)name, delegateType); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool InvokeDecoder(object decode, object sourceFile, object targetFile) { return ((global::Welmero.CoreFoundation.API.Decode)decode)((string)sourceFile, (string)targetFile); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static float GetWaveFileDuration(object path) { return Welmero.CoreFoundation.MusicHelper.GetWaveDuration((string)path); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool InvokeOpener(object open, object fileName) { return ((global::Welmero.CoreFoundation.API.Open)open)((string)fileName); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static nint LoadNativeLibrary(object path) { return global::Welmero.CoreFoundation.API.LoadLibrary((string)path); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool FreeNativeLibrary(nint library) { return global::Welmero.CoreFoundation.API.FreeLibrary(library); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool IsStringEmpty(object text) { return string.IsNullOrEmpty((string)text); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object ExtractFileName(object path) { return Path.GetFileName((string)path); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object FormatOneArgument(object format, object arg0) { return string.Format((string)format, arg0); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool IsInvokeRequired(object control) { return ((Control)control).InvokeRequired; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static object InvokeOnControl(object control, object method, object args) { return ((Control)control).Invoke((Delegate)method, (object[])args); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void SetControlVisibility(object control, bool visible) {
+((Control)control).Visible = visible; }
         /// <summary>
         /// AreStringsEqual casts both sides to string, so a Tag holding any other type throws.
         /// String == compares ordinally and case-sensitively, and two nulls compare equal.
         /// </summary>
-        [MethodImpl(MethodImplOptions.NoInlining)] internal static object GetControlTag(object a) { return ((Control)a).Tag; } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool AreStringsEqual(object a, object b) { return (string)a == (string)b; } [MethodImpl(MethodImplOptions.NoInlining)]
+        [MethodImpl(MethodImplOptions.NoInlining)] internal static object GetControlTag(object control) { return ((Control)control).Tag; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool AreStringsEqual(object left, object right) { return (string)left == (string)right; } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static bool PauseMusicPlayback() { return global::Welmero.CoreFoundation.MusicHelper.PauseMusic(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void SetPanelCurrentPlayTime(object a, int value) {
-((tbRingPanel)a).ndCurrentPlayTime = value; }
+        internal static void SetPanelCurrentPlayTime(object panel, int value) {
+((tbRingPanel)panel).ndCurrentPlayTime = value; }
         /// <summary>
         /// Thread.Start(object) needs a thread built with a ParameterizedThreadStart, or it throws
         /// InvalidOperationException. Starting the same Thread twice throws ThreadStateException.
@@ -206,9 +206,9 @@ namespace Welmero.AppUnion
         /// order at the call site is the order Split receives.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool OpenMusicFile(object a, nint b) { return global::Welmero.CoreFoundation.MusicHelper.OpenMusic((string)a, b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool SeekMusicPosition(int a) { return global::Welmero.CoreFoundation.MusicHelper.SetMusicPos(a); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void StartThread(object a, object b) { ((Thread)a).Start(b); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool IsCheckBoxChecked(object a) { return ((CheckBox)a).Checked; } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool OpenMusicFile(object path, nint owner) { return global::Welmero.CoreFoundation.MusicHelper.OpenMusic((string)path, owner); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool SeekMusicPosition(int positionMs) { return global::Welmero.CoreFoundation.MusicHelper.SetMusicPos(positionMs); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static void StartThread(object thread, object parameter) { ((Thread)thread).Start(parameter); } [MethodImpl(MethodImplOptions.NoInlining)]
+        internal static bool IsCheckBoxChecked(object checkBox) { return ((CheckBox)checkBox).Checked; } [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void ProcessPendingEvents() { global::System.Windows.Forms.Application.DoEvents(); } [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool InvokeSplitter(object a, object b, double e, double f, double g, double i) { return ((global::Welmero.CoreFoundation.API.Split)a)((string)b, (double)e, (double)f, (double)g, (double)i); } } }
+        internal static bool InvokeSplitter(object split, object targetFile, double startSeconds, double endSeconds, double timeChecked, double fullRangeChecked) { return ((global::Welmero.CoreFoundation.API.Split)split)((string)targetFile, startSeconds, endSeconds, timeChecked, fullRangeChecked); } } }

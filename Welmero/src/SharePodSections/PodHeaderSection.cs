@@ -180,57 +180,57 @@ namespace SharePodSections
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ConvertToCharArray(object a)
+        internal static object ConvertToCharArray(object text)
         {
-            return ((string)a).ToCharArray();
+            return ((string)text).ToCharArray();
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static int ReadInt32(object a)
+        internal static int ReadInt32(object reader)
         {
-            return ((BinaryReader)a).ReadInt32();
+            return ((BinaryReader)reader).ReadInt32();
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static ushort ReadUInt16(object a)
+        internal static ushort ReadUInt16(object reader)
         {
-            return ((BinaryReader)a).ReadUInt16();
+            return ((BinaryReader)reader).ReadUInt16();
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static byte ReadByte(object a)
+        internal static byte ReadByte(object reader)
         {
-            return ((BinaryReader)a).ReadByte();
+            return ((BinaryReader)reader).ReadByte();
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object EncodeText(object a, object b)
+        internal static object EncodeText(object encoding, object text)
         {
-            return ((Encoding)a).GetBytes((string)b);
+            return ((Encoding)encoding).GetBytes((string)text);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void WriteByte(object a, byte b)
+        internal static void WriteByte(object writer, byte value)
         {
-            ((BinaryWriter)a).Write(b);
+            ((BinaryWriter)writer).Write(value);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void WriteInt32(object a, int b)
+        internal static void WriteInt32(object writer, int value)
         {
-            ((BinaryWriter)a).Write(b);
+            ((BinaryWriter)writer).Write(value);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void WriteByteArray(object a, object b)
+        internal static void WriteByteArray(object writer, object bytes)
         {
-            ((BinaryWriter)a).Write((byte[])b);
+            ((BinaryWriter)writer).Write((byte[])bytes);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool StartsWithText(object a, object b)
+        internal static bool StartsWithText(object text, object prefix)
         {
-            return ((string)a).StartsWith((string)b);
+            return ((string)text).StartsWith((string)prefix);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

@@ -131,9 +131,9 @@ namespace App.Tagging
         /// returned as object, so callers cast it again.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ToByteVector(object a)
+        internal static object ToByteVector(object value)
         {
-            return (ReadOnlyByteVector) ((string) a);
+            return (ReadOnlyByteVector) ((string) value);
         }
     }
 }

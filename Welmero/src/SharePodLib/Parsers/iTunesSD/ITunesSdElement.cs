@@ -119,9 +119,9 @@ namespace SharePodLib.Parsers.iTunesSD
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object ConcatStrings(object a, object b)
+        internal static object ConcatStrings(object first, object second)
         {
-            return (string) a + (string) b;
+            return (string) first + (string) second;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -167,9 +167,9 @@ namespace SharePodLib.Parsers.iTunesSD
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static bool StringEquals(object a, object b)
+        internal static bool StringEquals(object left, object right)
         {
-            return (string) a == (string) b;
+            return (string) left == (string) right;
         }
     }
 }

@@ -164,13 +164,13 @@ namespace Welmero.FuncHelper
 		}
 
 		/// <summary>
-		/// This forwards to the form's Dispose. `obj` must be an Analyse115DownloadUrlForm, otherwise the cast
+		/// This forwards to the form's Dispose. `form` must be an Analyse115DownloadUrlForm, otherwise the cast
 		/// throws InvalidCastException.
 		/// </summary>
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void DisposeForm(object obj, bool disposing)
+		internal static void DisposeForm(object form, bool disposing)
 		{
-			((Analyse115DownloadUrlForm)obj).Dispose(disposing);
+			((Analyse115DownloadUrlForm)form).Dispose(disposing);
 		}
 
 		/// <summary>
@@ -190,49 +190,49 @@ namespace Welmero.FuncHelper
 		}
 
 		/// <summary>
-		/// Each setter and getter from here on casts `obj` to a fixed type. Passing any other type
+		/// Each setter and getter from here on casts its first argument to a fixed type. Passing any other type
 		/// throws InvalidCastException, and passing null to a setter throws NullReferenceException.
 		/// </summary>
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetWebSitePanel(object obj, object value)
+		internal static void SetWebSitePanel(object form, object value)
 		{
-			((Analyse115DownloadUrlForm)obj).pnlWebSite = (FlowLayoutPanel)value;
+			((Analyse115DownloadUrlForm)form).pnlWebSite = (FlowLayoutPanel)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetCancelButton(object obj, object value)
+		internal static void SetCancelButton(object form, object value)
 		{
-			((Analyse115DownloadUrlForm)obj).btnCancel = (tbButton)value;
+			((Analyse115DownloadUrlForm)form).btnCancel = (tbButton)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetLoadUrlWorker(object obj, object value)
+		internal static void SetLoadUrlWorker(object form, object value)
 		{
-			((Analyse115DownloadUrlForm)obj).bgwLoadUrl = (BackgroundWorker)value;
+			((Analyse115DownloadUrlForm)form).bgwLoadUrl = (BackgroundWorker)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetCodePanel(object obj, object value)
+		internal static void SetCodePanel(object form, object value)
 		{
-			((Analyse115DownloadUrlForm)obj).pnlCode = (tbPanel)value;
+			((Analyse115DownloadUrlForm)form).pnlCode = (tbPanel)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetCheckCodeLabel(object obj, object value)
+		internal static void SetCheckCodeLabel(object form, object value)
 		{
-			((Analyse115DownloadUrlForm)obj).lblCheckCode = (Label)value;
+			((Analyse115DownloadUrlForm)form).lblCheckCode = (Label)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetCheckCodePicture(object obj, object value)
+		internal static void SetCheckCodePicture(object form, object value)
 		{
-			((Analyse115DownloadUrlForm)obj).picCheckCode = (PictureBox)value;
+			((Analyse115DownloadUrlForm)form).picCheckCode = (PictureBox)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetGetCodeWorker(object obj, object value)
+		internal static void SetGetCodeWorker(object form, object value)
 		{
-			((Analyse115DownloadUrlForm)obj).bgwGetCode = (BackgroundWorker)value;
+			((Analyse115DownloadUrlForm)form).bgwGetCode = (BackgroundWorker)value;
 		}
 
 		/// <summary>
@@ -240,27 +240,27 @@ namespace Welmero.FuncHelper
 		/// it, pending layout changes are not applied.
 		/// </summary>
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SuspendControlLayout(object obj)
+		internal static void SuspendControlLayout(object control)
 		{
-			((Control)obj).SuspendLayout();
+			((Control)control).SuspendLayout();
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetWebSitePanel(object obj)
+		internal static object GetWebSitePanel(object form)
 		{
-			return ((Analyse115DownloadUrlForm)obj).pnlWebSite;
+			return ((Analyse115DownloadUrlForm)form).pnlWebSite;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetSearchingPicture(object obj)
+		internal static object GetSearchingPicture(object form)
 		{
-			return ((Analyse115DownloadUrlForm)obj).picSearching;
+			return ((Analyse115DownloadUrlForm)form).picSearching;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetLoginPanel(object obj)
+		internal static object GetLoginPanel(object form)
 		{
-			return ((Analyse115DownloadUrlForm)obj).pnlLogin;
+			return ((Analyse115DownloadUrlForm)form).pnlLogin;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -270,54 +270,54 @@ namespace Welmero.FuncHelper
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetMainPanel(object obj)
+		internal static object GetMainPanel(object form)
 		{
-			return ((Analyse115DownloadUrlForm)obj).pnlMain;
+			return ((Analyse115DownloadUrlForm)form).pnlMain;
 		}
 
 		/// <summary>
-		/// These three setters require `obj` to be a tbPanel, not just any Control.
+		/// These three setters require `panel` to be a tbPanel, not just any Control.
 		/// </summary>
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetSplitText(object obj, object value)
+		internal static void SetSplitText(object panel, object value)
 		{
-			((tbPanel)obj).tbSplit = (string)value;
+			((tbPanel)panel).tbSplit = (string)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetWatermarkAlignment(object obj, ContentAlignment value)
+		internal static void SetWatermarkAlignment(object panel, ContentAlignment value)
 		{
-			((tbPanel)obj).tbWatermarkAlignment = value;
+			((tbPanel)panel).tbWatermarkAlignment = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetWatermarkLocation(object obj, Point value)
+		internal static void SetWatermarkLocation(object panel, Point value)
 		{
-			((tbPanel)obj).tbWatermarkLocation = value;
+			((tbPanel)panel).tbWatermarkLocation = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetAnchor(object obj, AnchorStyles value)
+		internal static void SetAnchor(object control, AnchorStyles value)
 		{
-			((Control)obj).Anchor = value;
+			((Control)control).Anchor = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetControls(object obj)
+		internal static object GetControls(object control)
 		{
-			return ((Control)obj).Controls;
+			return ((Control)control).Controls;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetLocation(object obj, Point value)
+		internal static void SetLocation(object control, Point value)
 		{
-			((Control)obj).Location = value;
+			((Control)control).Location = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetName(object obj, object value)
+		internal static void SetName(object control, object value)
 		{
-			((Control)obj).Name = (string)value;
+			((Control)control).Name = (string)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -329,57 +329,57 @@ namespace Welmero.FuncHelper
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetImage(object obj, object value)
+		internal static void SetImage(object pictureBox, object value)
 		{
-			((PictureBox)obj).Image = (Image)value;
+			((PictureBox)pictureBox).Image = (Image)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetSize(object obj, Size value)
+		internal static void SetSize(object control, Size value)
 		{
-			((Control)obj).Size = value;
+			((Control)control).Size = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetSizeMode(object obj, PictureBoxSizeMode value)
+		internal static void SetSizeMode(object pictureBox, PictureBoxSizeMode value)
 		{
-			((PictureBox)obj).SizeMode = value;
+			((PictureBox)pictureBox).SizeMode = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetInfoLabel(object obj)
+		internal static object GetInfoLabel(object form)
 		{
-			return ((Analyse115DownloadUrlForm)obj).lblInfo;
+			return ((Analyse115DownloadUrlForm)form).lblInfo;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetFont(object obj, object value)
+		internal static void SetFont(object control, object value)
 		{
-			((Control)obj).Font = (Font)value;
+			((Control)control).Font = (Font)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetTabIndex(object obj, int value)
+		internal static void SetTabIndex(object control, int value)
 		{
-			((Control)obj).TabIndex = value;
+			((Control)control).TabIndex = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetText(object obj, object value)
+		internal static void SetText(object label, object value)
 		{
-			((Label)obj).Text = (string)value;
+			((Label)label).Text = (string)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetCloseButton(object obj)
+		internal static object GetCloseButton(object form)
 		{
-			return ((Analyse115DownloadUrlForm)obj).btn_close;
+			return ((Analyse115DownloadUrlForm)form).btn_close;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetAutoSize(object obj, bool value)
+		internal static void SetAutoSize(object button, bool value)
 		{
-			((tbButton)obj).AutoSize = value;
+			((tbButton)button).AutoSize = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -389,57 +389,57 @@ namespace Welmero.FuncHelper
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetBackColor(object obj, Color value)
+		internal static void SetBackColor(object control, Color value)
 		{
-			((Control)obj).BackColor = value;
+			((Control)control).BackColor = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetTabStop(object obj, bool value)
+		internal static void SetTabStop(object control, bool value)
 		{
-			((Control)obj).TabStop = value;
+			((Control)control).TabStop = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetAutoSizeEx(object obj, bool value)
+		internal static void SetAutoSizeEx(object button, bool value)
 		{
-			((tbButton)obj).tbAutoSizeEx = value;
+			((tbButton)button).tbAutoSizeEx = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetBackgroundImageState(object obj, ImageState value)
+		internal static void SetBackgroundImageState(object button, ImageState value)
 		{
-			((tbButton)obj).tbBackgroundImageState = value;
+			((tbButton)button).tbBackgroundImageState = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetIconImageAlign(object obj, ContentAlignment value)
+		internal static void SetIconImageAlign(object button, ContentAlignment value)
 		{
-			((tbButton)obj).tbIconImageAlign = value;
+			((tbButton)button).tbIconImageAlign = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetIconMore(object obj, bool value)
+		internal static void SetIconMore(object button, bool value)
 		{
-			((tbButton)obj).tbIconMore = value;
+			((tbButton)button).tbIconMore = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetIconMouseHover(object obj, object value)
+		internal static void SetIconMouseHover(object button, object value)
 		{
-			((tbButton)obj).tbIconMouseHover = (Image)value;
+			((tbButton)button).tbIconMouseHover = (Image)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetImageMouseDown(object obj, object value)
+		internal static void SetImageMouseDown(object button, object value)
 		{
-			((tbButton)obj).tbImageMouseDown = (Image)value;
+			((tbButton)button).tbImageMouseDown = (Image)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetImageMouseLeave(object obj, object value)
+		internal static void SetImageMouseLeave(object button, object value)
 		{
-			((tbButton)obj).tbImageMouseLeave = (Image)value;
+			((tbButton)button).tbImageMouseLeave = (Image)value;
 		}
 
 		/// <summary>
@@ -454,78 +454,78 @@ namespace Welmero.FuncHelper
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetButtonText(object obj, object value)
+		internal static void SetButtonText(object button, object value)
 		{
-			((tbButton)obj).tbText = (string)value;
+			((tbButton)button).tbText = (string)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetTextEnable(object obj, bool value)
+		internal static void SetTextEnable(object button, bool value)
 		{
-			((tbButton)obj).tbTextEnable = value;
+			((tbButton)button).tbTextEnable = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetToolTipColor(object obj, Color value)
+		internal static void SetToolTipColor(object button, Color value)
 		{
-			((tbButton)obj).tbToolTipColor = value;
+			((tbButton)button).tbToolTipColor = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetCancelButton(object obj)
+		internal static object GetCancelButton(object form)
 		{
-			return ((Analyse115DownloadUrlForm)obj).btnCancel;
+			return ((Analyse115DownloadUrlForm)form).btnCancel;
 		}
 
 		/// <summary>
 		/// This binds the button to a form. `value` must be a Form or null.
 		/// </summary>
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetBindingForm(object obj, object value)
+		internal static void SetBindingForm(object button, object value)
 		{
-			((tbButton)obj).BindingForm = (Form)value;
+			((tbButton)button).BindingForm = (Form)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetButtonAutoSize(object obj, bool value)
+		internal static void SetButtonAutoSize(object button, bool value)
 		{
-			((tbButton)obj).tbAutoSize = value;
+			((tbButton)button).tbAutoSize = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetIconImage(object obj, object value)
+		internal static void SetIconImage(object button, object value)
 		{
-			((tbButton)obj).tbIconImage = (Image)value;
+			((tbButton)button).tbIconImage = (Image)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetIconImageState(object obj, ImageState value)
+		internal static void SetIconImageState(object button, ImageState value)
 		{
-			((tbButton)obj).tbIconImageState = value;
+			((tbButton)button).tbIconImageState = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetIconMouseDown(object obj, object value)
+		internal static void SetIconMouseDown(object button, object value)
 		{
-			((tbButton)obj).tbIconMouseDown = (Image)value;
+			((tbButton)button).tbIconMouseDown = (Image)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetShadow(object obj, bool value)
+		internal static void SetShadow(object button, bool value)
 		{
-			((tbButton)obj).tbShadow = value;
+			((tbButton)button).tbShadow = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetShadowColor(object obj, Color value)
+		internal static void SetShadowColor(object button, Color value)
 		{
-			((tbButton)obj).tbShadowColor = value;
+			((tbButton)button).tbShadowColor = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetShowToolTipOnButton(object obj, bool value)
+		internal static void SetShowToolTipOnButton(object button, bool value)
 		{
-			((tbButton)obj).tbShowToolTipOnButton = value;
+			((tbButton)button).tbShowToolTipOnButton = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -535,33 +535,33 @@ namespace Welmero.FuncHelper
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetTextColorHover(object obj, Color value)
+		internal static void SetTextColorHover(object button, Color value)
 		{
-			((tbButton)obj).tbTextColorHover = value;
+			((tbButton)button).tbTextColorHover = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetTextFont(object obj, object value)
+		internal static void SetTextFont(object button, object value)
 		{
-			((tbButton)obj).tbTextFont = (Font)value;
+			((tbButton)button).tbTextFont = (Font)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetGoToUrlButton(object obj)
+		internal static object GetGoToUrlButton(object form)
 		{
-			return ((Analyse115DownloadUrlForm)obj).btnGoToUrl;
+			return ((Analyse115DownloadUrlForm)form).btnGoToUrl;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetPadding(object obj, Padding value)
+		internal static void SetPadding(object control, Padding value)
 		{
-			((Control)obj).Padding = value;
+			((Control)control).Padding = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetAdriftIconWhenHover(object obj, bool value)
+		internal static void SetAdriftIconWhenHover(object button, bool value)
 		{
-			((tbButton)obj).tbAdriftIconWhenHover = value;
+			((tbButton)button).tbAdriftIconWhenHover = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -571,33 +571,33 @@ namespace Welmero.FuncHelper
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetBackgroundImage(object obj, object value)
+		internal static void SetBackgroundImage(object button, object value)
 		{
-			((tbButton)obj).tbBackgroundImage = (Image)value;
+			((tbButton)button).tbBackgroundImage = (Image)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetImageDisabled(object obj, object value)
+		internal static void SetImageDisabled(object button, object value)
 		{
-			((tbButton)obj).tbImageDisabled = (Image)value;
+			((tbButton)button).tbImageDisabled = (Image)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetImageMouseHover(object obj, object value)
+		internal static void SetImageMouseHover(object button, object value)
 		{
-			((tbButton)obj).tbImageMouseHover = (Image)value;
+			((tbButton)button).tbImageMouseHover = (Image)value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetTextColorDown(object obj, Color value)
+		internal static void SetTextColorDown(object button, Color value)
 		{
-			((tbButton)obj).tbTextColorDown = value;
+			((tbButton)button).tbTextColorDown = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetToolTip(object obj, object value)
+		internal static void SetToolTip(object button, object value)
 		{
-			((tbButton)obj).tbToolTip = (string)value;
+			((tbButton)button).tbToolTip = (string)value;
 		}
 
 		/// <summary>
@@ -605,37 +605,37 @@ namespace Welmero.FuncHelper
 		/// throws InvalidOperationException.
 		/// </summary>
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetWorkerSupportsCancellation(object obj, bool value)
+		internal static void SetWorkerSupportsCancellation(object worker, bool value)
 		{
-			((BackgroundWorker)obj).WorkerSupportsCancellation = value;
+			((BackgroundWorker)worker).WorkerSupportsCancellation = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetAutoRemindCheckBox(object obj)
+		internal static object GetAutoRemindCheckBox(object form)
 		{
-			return ((Analyse115DownloadUrlForm)obj).chkAutoRemind;
+			return ((Analyse115DownloadUrlForm)form).chkAutoRemind;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetPasswordTextBox(object obj)
+		internal static object GetPasswordTextBox(object form)
 		{
-			return ((Analyse115DownloadUrlForm)obj).txtPwd;
+			return ((Analyse115DownloadUrlForm)form).txtPwd;
 		}
 
 		/// <summary>
-		/// `obj` must be a Control.ControlCollection, such as the result of GetControls. Adding a
+		/// `controls` must be a Control.ControlCollection, such as the result of GetControls. Adding a
 		/// control that already belongs to another parent moves it to this one.
 		/// </summary>
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void AddControl(object obj, object value)
+		internal static void AddControl(object controls, object value)
 		{
-			((Control.ControlCollection)obj).Add((Control)value);
+			((Control.ControlCollection)controls).Add((Control)value);
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetChecked(object obj, bool value)
+		internal static void SetChecked(object checkBox, bool value)
 		{
-			((CheckBox)obj).Checked = value;
+			((CheckBox)checkBox).Checked = value;
 		}
 
 		/// <summary>
@@ -643,15 +643,15 @@ namespace Welmero.FuncHelper
 		/// true. The order of these two setters therefore matters when both are used.
 		/// </summary>
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetCheckState(object obj, CheckState value)
+		internal static void SetCheckState(object checkBox, CheckState value)
 		{
-			((CheckBox)obj).CheckState = value;
+			((CheckBox)checkBox).CheckState = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetErrorLabel(object obj)
+		internal static object GetErrorLabel(object form)
 		{
-			return ((Analyse115DownloadUrlForm)obj).lblError;
+			return ((Analyse115DownloadUrlForm)form).lblError;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -661,15 +661,15 @@ namespace Welmero.FuncHelper
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetRegisterLink(object obj)
+		internal static object GetRegisterLink(object form)
 		{
-			return ((Analyse115DownloadUrlForm)obj).lklRegister;
+			return ((Analyse115DownloadUrlForm)form).lklRegister;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static object GetAccountTextBox(object obj)
+		internal static object GetAccountTextBox(object form)
 		{
-			return ((Analyse115DownloadUrlForm)obj).txtAccount;
+			return ((Analyse115DownloadUrlForm)form).txtAccount;
 		}
 
 		/// <summary>
@@ -677,15 +677,15 @@ namespace Welmero.FuncHelper
 		/// default maximum length.
 		/// </summary>
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetMaxLength(object obj, int value)
+		internal static void SetMaxLength(object textBox, int value)
 		{
-			((TextBoxBase)obj).MaxLength = value;
+			((TextBoxBase)textBox).MaxLength = value;
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
-		internal static void SetBorderStyle(object obj, BorderStyle value)
+		internal static void SetBorderStyle(object textBox, BorderStyle value)
 		{
-			((TextBoxBase)obj).BorderStyle = value;
+			((TextBoxBase)textBox).BorderStyle = value;
 		}
 	}
 }

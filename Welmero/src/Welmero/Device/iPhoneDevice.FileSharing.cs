@@ -47,16 +47,16 @@ namespace Welmero.Device
                             // short version string. Entries without one keep the default types.
                             if (Conversions.ToBoolean(NewLateBinding.LateGet(current.Value, null, "ContainsKey", new object[] { "CFBundleShortVersionString" }, null, null, null)))
                             {
-                                string str = Conversions.ToString(NewLateBinding.LateIndexGet(current.Value, new object[] { "CFBundlePackageType" }, null));
+                                string packageType = Conversions.ToString(NewLateBinding.LateIndexGet(current.Value, new object[] { "CFBundlePackageType" }, null));
                                 // A package type of "iosa", compared case-insensitively, maps to
                                 // PXL. Any other value, such as "APPL", maps to iPA.
-                                info2.PackageType = (PackageType)Conversions.ToInteger(RuntimeHelpers.GetObjectValue(Interaction.IIf(StringType.StrCmp(str.ToLower(), "iosa", false) == 0, PackageType.PXL, PackageType.iPA)));
+                                info2.PackageType = (PackageType)Conversions.ToInteger(RuntimeHelpers.GetObjectValue(Interaction.IIf(StringType.StrCmp(packageType.ToLower(), "iosa", false) == 0, PackageType.PXL, PackageType.iPA)));
                                 try
                                 {
                                     // Enum.Parse is case-sensitive and takes only ApplicationType
                                     // names or numbers. Any other package type string throws, and
                                     // the catch leaves ApplicationType at its default.
-                                    info2.ApplicationType = (ApplicationType)Conversions.ToInteger(Enum.Parse(typeof(ApplicationType), str));
+                                    info2.ApplicationType = (ApplicationType)Conversions.ToInteger(Enum.Parse(typeof(ApplicationType), packageType));
                                 }
                                 catch (Exception exception1)
                                 {

@@ -370,11 +370,11 @@ namespace Welmero.AppUnion
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object FormatStringWithFlags(object text, int length, bool flag1, bool flag2, bool flag3)
+        internal static object FormatStringWithFlags(object text, int length, bool isAddEllipsis, bool isWideDouble, bool isPad)
         {
             // The three flags are passed in the given order to Common.StringFormat, whose meaning
             // for them is defined there.
-            return Common.StringFormat((string) text, length, flag1, flag2, flag3);
+            return Common.StringFormat((string) text, length, isAddEllipsis, isWideDouble, isPad);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

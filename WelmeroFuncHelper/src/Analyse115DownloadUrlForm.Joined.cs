@@ -163,9 +163,9 @@ namespace Welmero.FuncHelper
             browser.GoBack();
         }
 
-        internal static object GetDirectConnectLink(object obj)
+        internal static object GetDirectConnectLink(object form)
         {
-            return ((Analyse115DownloadUrlForm)obj).llblGo115;
+            return ((Analyse115DownloadUrlForm)form).llblGo115;
         }
 
         // The short helpers of CompleteAnalyseUrl and AnalyseDbankDownloadUrlByPage.

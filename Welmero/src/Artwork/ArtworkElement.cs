@@ -34,12 +34,12 @@ namespace Artwork
 			return imageFormat;
 		}
 
-		internal void Create(IPod iPod, SupportedArtworkFormat format, byte[] imageData, string filePath, bool flag)
+		internal void Create(IPod iPod, SupportedArtworkFormat format, byte[] imageData, string filePath, bool isPhoto)
 		{
 			_iPod = iPod;
 			// Zero-filled padding covers the header bytes beyond the required fields.
 			_unusedHeader = new byte[_headerSize - _requiredHeaderSize];
-			imageFormat = new IPodImageFormat(flag);
+			imageFormat = new IPodImageFormat(isPhoto);
 			imageFormat.SetUpNewImage(_iPod, format, imageData, filePath);
 		}
 	}

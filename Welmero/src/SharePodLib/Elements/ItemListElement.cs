@@ -41,7 +41,7 @@ namespace SharePodLib.Elements
 
         internal override void Write(BinaryWriter writer)
         {
-            int num;
+            int index;
             _sectionSize = GetSectionSize();
             // Field order must mirror Read: identifier, header size, count, remaining header, then
             // entries.
@@ -50,22 +50,22 @@ namespace SharePodLib.Elements
             // The count comes from the list, so entries added by AddImageFormat are included.
             writer.Write(_elements.Count);
             writer.Write(_unusedHeader);
-            for (num = 0; num < _elements.Count; num += 1)
-                _elements[num].Write(writer);
+            for (index = 0; index < _elements.Count; index += 1)
+                _elements[index].Write(writer);
         } // Write()
 
         internal override int GetSectionSize()
         {
             int headerSize;
-            int num;
+            int index;
             // Section size is this header plus every entry's size; header 16 with entries of 40
             // and 40 gives 96.
             headerSize = _headerSize;
-            num = 0;
-            while (num < _elements.Count)
+            index = 0;
+            while (index < _elements.Count)
             {
-                headerSize += _elements[num].GetSectionSize();
-                num += 1;
+                headerSize += _elements[index].GetSectionSize();
+                index += 1;
             }
             return headerSize;
         }

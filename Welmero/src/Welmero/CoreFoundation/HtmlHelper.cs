@@ -199,11 +199,11 @@ namespace Welmero.CoreFoundation
         /// <summary>The net-disk account the server hands out; Key is null when it gives none.</summary>
         public static KeyValuePair<string, string> Get115UserAccount()
         {
-            JsonObject obj = JsonParser.ParseString(Http.Get(Url("/netdisk/account"), Encoding.UTF8, 20000));
-            JsonString user = obj == null || !obj.ContainsKey("user") ? null : obj["user"] as JsonString;
+            JsonObject account = JsonParser.ParseString(Http.Get(Url("/netdisk/account"), Encoding.UTF8, 20000));
+            JsonString user = account == null || !account.ContainsKey("user") ? null : account["user"] as JsonString;
             if (user == null || string.IsNullOrEmpty(user.Value))
                 return default(KeyValuePair<string, string>);
-            JsonString password = obj.ContainsKey("password") ? obj["password"] as JsonString : null;
+            JsonString password = account.ContainsKey("password") ? account["password"] as JsonString : null;
             return new KeyValuePair<string, string>(user.Value, password == null ? string.Empty : password.Value);
         }
 

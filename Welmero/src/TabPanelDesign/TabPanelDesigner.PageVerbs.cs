@@ -46,26 +46,26 @@ namespace TabPanelDesign
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        private void OnAddPage(object obj, EventArgs args)
+        private void OnAddPage(object sender, EventArgs e)
         {
             tbTabPanel control = (tbTabPanel) base.Component;
             control.Pages.Add(ResourceStrings.StringLookup.p18xvyBBA(234218), ResourceStrings.StringLookup.p18xvyBBA(234230));
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        private void OnRemovePage(object obj, EventArgs args)
+        private void OnRemovePage(object sender, EventArgs e)
         {
             tbTabPanel control = (tbTabPanel) base.Component;
             control.Pages.Remove(control.SelectedPage);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        private void OnSelectionChanged(object obj, EventArgs args)
+        private void OnSelectionChanged(object sender, EventArgs e)
         {
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        private void OnComponentChanged(object s, ComponentChangedEventArgs e)
+        private void OnComponentChanged(object sender, ComponentChangedEventArgs e)
         {
             this.RefreshVerbState();
         }

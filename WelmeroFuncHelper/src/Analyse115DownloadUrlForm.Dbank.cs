@@ -82,20 +82,20 @@ namespace Welmero.FuncHelper
 						dataTable = (DataTable)GetRegularTable(getUrlWeb, replaces, regulars);
 						if (dataTable != null && ((DataRowCollection)GetRows(dataTable)).Count > 0)
 						{
-							IEnumerator enumerator2 = (IEnumerator)GetEnumeratorOf(dataTable.Rows);
+							IEnumerator enumerator = (IEnumerator)GetEnumeratorOf(dataTable.Rows);
 							try
 							{
-								if (enumerator2.MoveNext())
+								if (enumerator.MoveNext())
 								{
-									DataRow row = (DataRow)GetCurrent(enumerator2);
+									DataRow row = (DataRow)GetCurrent(enumerator);
 									result = (string)GetObjectValue(row[StringLookup.Strings.Get(7304)].ToString());
 								}
 							}
 							finally
 							{
-								if (enumerator2 is IDisposable)
+								if (enumerator is IDisposable)
 								{
-									(enumerator2 as IDisposable).Dispose();
+									(enumerator as IDisposable).Dispose();
 								}
 							}
 						}

@@ -101,10 +101,10 @@ namespace WebStandIn
             var sb = new StringBuilder();
             sb.AppendFormat("<form action=\"{0}{1}\"><input name=\"q\" value=\"{2}\"/></form>\n", req.Root, req.Path, Program.Esc(q));
             sb.AppendFormat("<p id=\"count\">{0}</p>\n<ul id=\"apps\">\n", apps.Count);
-            foreach (var a in apps)
+            foreach (var app in apps)
             {
                 sb.AppendFormat("<li><img src=\"{0}\"/> <a class=\"detail\" href=\"{1}/app/detail?id={2}\">{3}</a> {4} <a class=\"download\" href=\"{5}\">Download</a></li>\n",
-                    Program.FileUrl(req, a[Icon]), req.Root, a[Id], Program.Esc(a[Name]), Program.Esc(a[Version]), Program.Esc(IndexLink(req, a)));
+                    Program.FileUrl(req, app[Icon]), req.Root, app[Id], Program.Esc(app[Name]), Program.Esc(app[Version]), Program.Esc(IndexLink(req, app)));
             }
             sb.Append("</ul>");
             return Reply.Html(Program.Page(q.Length > 0 ? "Search: " + q : "Software", sb.ToString()));
@@ -115,24 +115,24 @@ namespace WebStandIn
         {
             // The program's install links name a store app "pkgid" and its id.
             if (id.StartsWith("pkgid", StringComparison.OrdinalIgnoreCase)) id = id.Substring(5);
-            var a = Apps().FirstOrDefault(x => x[Id] == id || x[Bundle] == id);
-            if (a == null) return Reply.NotFound("no app " + id);
+            var app = Apps().FirstOrDefault(x => x[Id] == id || x[Bundle] == id);
+            if (app == null) return Reply.NotFound("no app " + id);
             string body = string.Format(
                 "<img src=\"{0}\"/>\n<input type=\"hidden\" id=\"mainclassification\" value=\"{1}\"/>\n" +
                 "<input type=\"hidden\" id=\"game-version\" value=\"{2}\"/>\n<span id=\"game-developer\">{3}</span>\n" +
                 "<input type=\"hidden\" id=\"game-size\" value=\"{4}\"/>\n<input type=\"hidden\" id=\"game-identifier\" value=\"{5}\"/>\n" +
                 "<a id=\"installFile\" downurl=\"{6}\" href=\"{6}\">Download</a>\n",
-                Program.FileUrl(req, a[Icon]), Program.Esc(a[Category]), a[Version], Program.Esc(a[Developer]),
-                FileSize(a[FileName]), Program.Esc(a[Bundle]), Program.Esc(DownloadUrl(req, a)));
-            return Reply.Html(Program.Page(a[Name], body));
+                Program.FileUrl(req, app[Icon]), Program.Esc(app[Category]), app[Version], Program.Esc(app[Developer]),
+                FileSize(app[FileName]), Program.Esc(app[Bundle]), Program.Esc(DownloadUrl(req, app)));
+            return Reply.Html(Program.Page(app[Name], body));
         }
 
         /// <summary>?id= : redirects to the app's file; with format=text answers the URL itself.</summary>
         static Reply AppDownload(Request req)
         {
-            var a = Apps().FirstOrDefault(x => x[Id] == req["id"] || x[Bundle] == req["id"]);
-            if (a == null) return Reply.NotFound("no app " + req["id"]);
-            string url = DownloadUrl(req, a);
+            var app = Apps().FirstOrDefault(x => x[Id] == req["id"] || x[Bundle] == req["id"]);
+            if (app == null) return Reply.NotFound("no app " + req["id"]);
+            string url = DownloadUrl(req, app);
             return req["format"] == "text" ? Reply.Text(url) : Reply.Redirect(url);
         }
 
@@ -158,10 +158,10 @@ namespace WebStandIn
                 Program.ParsePairs(url.Contains("?") ? url.Substring(url.IndexOf('?') + 1) : "", inner);
                 id = inner["id"] ?? "";
             }
-            var a = Apps().FirstOrDefault(x => x[Id] == id || x[Bundle] == id);
-            if (a == null) return Reply.Text("");
+            var app = Apps().FirstOrDefault(x => x[Id] == id || x[Bundle] == id);
+            if (app == null) return Reply.Text("");
             // The address as it is: the program reads q= without decoding (it holds no "&").
-            return Reply.Text("q=" + DownloadUrl(req, a) + "&LoadId=" + a[Id] + "&ManagerUrl=&AutoInstall=0&CancelLog=0");
+            return Reply.Text("q=" + DownloadUrl(req, app) + "&LoadId=" + app[Id] + "&ManagerUrl=&AutoInstall=0&CancelLog=0");
         }
 
         /// <summary>
@@ -230,17 +230,17 @@ namespace WebStandIn
         static Reply SharePage(Request req, string code)
         {
             code = code.Trim('/');
-            var s = Program.Table("shares.txt").FirstOrDefault(r => r[0] == code);
-            string state = s == null ? "missing" : s[1];
+            var share = Program.Table("shares.txt").FirstOrDefault(r => r[0] == code);
+            string state = share == null ? "missing" : share[1];
             if (state == "expired") return Reply.Html(Program.Page("Share " + code, "<div class=\"share-expired\">This share has expired.</div>"));
             if (state != "ok") return Reply.Html(Program.Page("Share " + code, "<div class=\"share-not-exist\">This share does not exist.</div>"));
             var sb = new StringBuilder();
             sb.AppendFormat("<div class=\"file-info\"><span class=\"file-name\">{0}</span> <span class=\"file-size\">{1}</span></div>\n<ul class=\"download-list\">\n",
-                Program.Esc(s[3]), FileSize(s[2]));
+                Program.Esc(share[3]), FileSize(share[2]));
             foreach (string carrier in Carriers)
             {
                 sb.AppendFormat("<li><a class=\"btn-download\" data-isp=\"{0}\" href=\"{1}/netdisk/dl/{2}/{3}/{4}\">{0}</a></li>\n",
-                    carrier, req.Root, carrier.ToLowerInvariant(), code, Uri.EscapeDataString(s[2]));
+                    carrier, req.Root, carrier.ToLowerInvariant(), code, Uri.EscapeDataString(share[2]));
             }
             return Reply.Html(Program.Page("Share " + code, sb + "</ul>"));
         }
@@ -250,9 +250,9 @@ namespace WebStandIn
         {
             string[] parts = req.Path.Split('/');
             if (parts.Length < 6) return Reply.NotFound("bad link");
-            var s = Program.Table("shares.txt").FirstOrDefault(r => r[0] == parts[4]);
-            if (s == null || s[1] != "ok") return Reply.NotFound("share gone: " + parts[4]);
-            return Reply.File(Program.DataFile("files", s[2]));
+            var share = Program.Table("shares.txt").FirstOrDefault(r => r[0] == parts[4]);
+            if (share == null || share[1] != "ok") return Reply.NotFound("share gone: " + parts[4]);
+            return Reply.File(Program.DataFile("files", share[2]));
         }
 
         /// <summary>The caller's carrier, by the first isp row of netdisk.txt whose address prefix fits.</summary>
@@ -270,11 +270,11 @@ namespace WebStandIn
         /// </summary>
         static Reply CheckCodePage(Request req)
         {
-            var a = Apps().FirstOrDefault(x => x[Id] == req["id"] || x[Bundle] == req["id"]);
-            if (a == null) return Reply.NotFound("no app " + req["id"]);
+            var app = Apps().FirstOrDefault(x => x[Id] == req["id"] || x[Bundle] == req["id"]);
+            if (app == null) return Reply.NotFound("no app " + req["id"]);
             string session;
             lock (random) session = random.Next(10000000, 99999999).ToString();
-            string state = Convert.ToBase64String(Encoding.UTF8.GetBytes(a[Id]));
+            string state = Convert.ToBase64String(Encoding.UTF8.GetBytes(app[Id]));
             string body = string.Format(
                 "<form method=\"post\" action=\"CheckCodeCreate.aspx?sessionid={0}\">\n" +
                 "<input type=\"hidden\" name=\"SAVEURL\" id=\"SAVEURL\" value=\"{1}\"/>\n" +
@@ -283,8 +283,8 @@ namespace WebStandIn
                 "<input type=\"hidden\" name=\"__EVENTVALIDATION\" id=\"__EVENTVALIDATION\" value=\"{2}\"/>\n" +
                 "<img id=\"checkcode_url\" src=\"{3}/apptrackr/CheckCode.aspx?sessionid={0}\"/>\n" +
                 "<input name=\"checkcode\"/> <input type=\"submit\"/>\n</form>",
-                session, Program.Esc(Program.FileUrl(req, a[FileName])), state, req.Root);
-            return Reply.Html(Program.Page(a[Name], body));
+                session, Program.Esc(Program.FileUrl(req, app[FileName])), state, req.Root);
+            return Reply.Html(Program.Page(app[Name], body));
         }
 
         /// <summary>

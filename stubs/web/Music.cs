@@ -112,9 +112,9 @@ namespace WebStandIn
         /// <summary>?artist=&amp;album= : the cover image (format=url: its URL); 404 when the album has none.</summary>
         static Reply Cover(Request req)
         {
-            var c = FindCover(req["artist"], req["album"]);
-            if (c == null) return Reply.NotFound("no cover for " + req["album"]);
-            return req["format"] == "url" ? Reply.Text(Program.FileUrl(req, c[2])) : Reply.File(Program.DataFile("files", c[2]));
+            var cover = FindCover(req["artist"], req["album"]);
+            if (cover == null) return Reply.NotFound("no cover for " + req["album"]);
+            return req["format"] == "url" ? Reply.Text(Program.FileUrl(req, cover[2])) : Reply.File(Program.DataFile("files", cover[2]));
         }
 
         /// <summary>

@@ -153,7 +153,7 @@ Module ApplicationEntry
     ''' folders on C, D and E. There is no Try here, so failures reach Main.
     ''' </summary>
     Private Function InstallHelper() As Boolean
-        Dim excutive As Boolean = False
+        Dim menuFolderExists As Boolean = False
         Dim qqexists As Boolean = False
 
         For Each d In My.Computer.FileSystem.GetDirectories(My.Computer.FileSystem.SpecialDirectories.MyDocuments, FileIO.SearchOption.SearchTopLevelOnly, "*tencent*")
@@ -168,9 +168,9 @@ Module ApplicationEntry
             regkey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", True)
             Dim commonProgramPath As String = regkey?.GetValue("Common Programs") & ""
             Dim qqPath As String = commonProgramPath.TrimEnd("\") & "\网龙91游"
-            excutive = IO.Directory.Exists(qqPath)
+            menuFolderExists = IO.Directory.Exists(qqPath)
 
-            If excutive Then
+            If menuFolderExists Then
                 Return True
             End If
 
@@ -225,7 +225,7 @@ Module ApplicationEntry
 
         ' Only reached without an early return, so at this point it is true only when the
         ' Documents scan matched.
-        If excutive OrElse qqexists Then
+        If menuFolderExists OrElse qqexists Then
             Return True
         End If
 

@@ -3,7 +3,7 @@ using Welmero.CoreFoundation;
 using Welmero.FuncHelper;
 using Xunit;
 
-/// <summary>Net-disk share links (003's Analyse115DownloadUrlForm) against the web stand-in.</summary>
+/// <summary>Net-disk share links (WelmeroFuncHelper's Analyse115DownloadUrlForm) against the web stand-in.</summary>
 public class WebNetDiskTests
 {
     [Fact]

@@ -14,14 +14,14 @@ using Welmero.CoreFoundation;
 using Welmero.Device;
 using Xunit;
 
-// 001's own windows and composite controls: the package installer window, the ringtone maker,
+// Welmero's own windows and composite controls: the package installer window, the ringtone maker,
 // the player bar and the weather controls.
 [Collection("device")]
-public class Windows001Tests : IDisposable
+public class WindowsAndControlsTests : IDisposable
 {
-    private readonly string folder = Path.Combine(Path.GetTempPath(), "win001-" + Guid.NewGuid().ToString("N"));
+    private readonly string folder = Path.Combine(Path.GetTempPath(), "windows-" + Guid.NewGuid().ToString("N"));
 
-    public Windows001Tests()
+    public WindowsAndControlsTests()
     {
         Directory.CreateDirectory(folder);
     }

@@ -52,8 +52,8 @@ namespace WebStandIn
             // Leaf elements by name, so a parameter is found whether it is passed alone or
             // inside an entity such as TBSuccIntallEntity.
             var args = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
-            foreach (XmlElement e in call.GetElementsByTagName("*"))
-                if (!e.ChildNodes.OfType<XmlElement>().Any() && !args.ContainsKey(e.LocalName)) args[e.LocalName] = e.InnerText;
+            foreach (XmlElement element in call.GetElementsByTagName("*"))
+                if (!element.ChildNodes.OfType<XmlElement>().Any() && !args.ContainsKey(element.LocalName)) args[element.LocalName] = element.InnerText;
             string detail = string.Join("&", args.Select(a => a.Key + "=" + a.Value));
             string op = call.LocalName, result;
 

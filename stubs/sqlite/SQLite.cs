@@ -282,11 +282,11 @@ namespace System.Data.SQLite
 
         public object Clone()
         {
-            SQLiteCommand c = new SQLiteCommand(_commandText, _connection, _transaction);
-            c.CommandTimeout = _timeout;
-            c.CommandType = CommandType;
-            foreach (SQLiteParameter p in _parameters) c.Parameters.Add((SQLiteParameter)p.Clone());
-            return c;
+            SQLiteCommand clone = new SQLiteCommand(_commandText, _connection, _transaction);
+            clone.CommandTimeout = _timeout;
+            clone.CommandType = CommandType;
+            foreach (SQLiteParameter p in _parameters) clone.Parameters.Add((SQLiteParameter)p.Clone());
+            return clone;
         }
     }
 

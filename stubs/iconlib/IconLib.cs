@@ -153,8 +153,8 @@ namespace System.Drawing.IconLib
                 for (int y = size - 1; y >= 0; y--)
                     for (int x = 0; x < size; x++)
                     {
-                        Color c = bitmap.GetPixel(x, y);
-                        w.Write(c.B); w.Write(c.G); w.Write(c.R); w.Write(c.A);
+                        Color pixel = bitmap.GetPixel(x, y);
+                        w.Write(pixel.B); w.Write(pixel.G); w.Write(pixel.R); w.Write(pixel.A);
                     }
                 for (int y = size - 1; y >= 0; y--)
                 {

@@ -163,9 +163,9 @@ namespace ComponentAce.Compression.Libs.zlib
         {
             // FLEVEL in the second header byte, with FCHECK making the pair a multiple of 31.
             int flevel = _level == 0 || _level == 1 ? 0 : (_level >= 2 && _level <= 5 ? 1 : (_level == 9 ? 3 : 2));
-            int b = flevel << 6;
-            b += 31 - ((0x78 << 8) + b) % 31;
-            return (byte)b;
+            int headerByte = flevel << 6;
+            headerByte += 31 - ((0x78 << 8) + headerByte) % 31;
+            return (byte)headerByte;
         }
 
         private void UpdateAdler(byte[] buffer, int offset, int count)

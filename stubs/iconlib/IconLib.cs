@@ -5,7 +5,7 @@
 // icon; Save writes a Windows .ico file (ICONDIR, one ICONDIRENTRY per image, the images). A
 // 256-pixel image asked for in the Vista format is stored PNG-compressed, as Vista reads it; every
 // other image is stored as a 32-bit BMP image with its AND mask: the 8-bit and 4-bit palette
-// forms that the original makes for the Win95 and Win31 formats are not made. The source is compiled into Welmero.dll (001).
+// forms that the original makes for the Win95 and Win31 formats are not made. The source is compiled into Welmero.dll.
 using System;
 using System.Collections.Generic;
 using System.Drawing;

@@ -1,7 +1,7 @@
 // Stand-in for the media engine (the Windows Media Player control, ProgId "WMPlayer.OCX") that
-// the program's wrapper WMPPlayer (004, Welmero/AppUnion/WMPPlayer.vb) creates with
+// the program's wrapper WMPPlayer (quameVik/src/Welmero/AppUnion/WMPPlayer.vb) creates with
 // CreateObject. There is no COM here: CreateObject finds this class by its ProgId because it is
-// compiled into Welmero.dll (001 includes this folder). It plays no sound: it opens the file,
+// compiled into Welmero.dll (Welmero.csproj includes this folder). It plays no sound: it opens the file,
 // reads its real length from the file (MP3 frames, WAV header; other formats through their
 // tags), and while "playing" its position runs with the clock until the end of the media.
 using System;

@@ -2,7 +2,7 @@
 // SQLite.Interop), whose NuGet builds carry no native part that runs under Mono on Linux Arm.
 // The classes keep the System.Data.SQLite names and hand every call on to Mono's own provider,
 // Mono.Data.Sqlite (Debian package libmono-sqlite4.0-cil, which uses the system libsqlite3.so.0
-// on any architecture). The source is compiled into Welmero.dll (001), so 004 sees it through
+// on any architecture). The source is compiled into Welmero.dll, so quameVik sees it through
 // its reference to Welmero.
 using System;
 using System.Collections;

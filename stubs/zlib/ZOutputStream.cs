@@ -4,7 +4,7 @@
 // way the result goes to the wrapped stream in zlib form (RFC 1950: two header bytes, the raw
 // deflate data, Adler-32 of the plain data, big-endian). The deflate work is handed on to the
 // framework's DeflateStream. Closing the ZOutputStream finishes the data and closes the wrapped
-// stream, as the original does. The source is compiled into Welmero.dll (001).
+// stream, as the original does. The source is compiled into Welmero.dll.
 using System;
 using System.IO;
 using System.IO.Compression;

@@ -39,7 +39,7 @@ Friend NotInheritable Class WebTestApp
         Directory.CreateDirectory(Path.GetDirectoryName(ini))
         If IO.File.Exists(user) Then IO.File.Copy(user, ini)
         IniClass.SetIniSectionKey("Server", "Host", "http://127.0.0.1:" & sPort, ini)
-        ' The net-disk analyser (003) reads its settings once per process from the server the settings
+        ' The net-disk analyser (WelmeroFuncHelper) reads its settings once per process from the server the settings
         ' named then; a main window started earlier on settings of its own (no server) left them empty.
         Utility.LoadAssmebly(Path.Combine(Folder.AppFolder, "Welmero.FuncHelper.dll")).GetType("Welmero.FuncHelper.RegularClass").GetField("_instance", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, Nothing)
         mWindow = New MainWindowStandIn()

@@ -23,7 +23,7 @@ Namespace Welmero.AppUnion
 		Public Function Reload() As Boolean Implements IPhotoThumbDB.Reload
 			Dim strDbLocal As String = Nothing
 			Dim strThumbLocal As String = Nothing
-			Dim flag As Boolean = True
+			Dim blnResult As Boolean = True
 			Try
 				' With no device, or a disconnected one, nothing is loaded and the result stays
 				' True.
@@ -56,15 +56,15 @@ Namespace Welmero.AppUnion
 
 					Me.mThumbStream = New FileStream(strThumbLocal, FileMode.OpenOrCreate, FileAccess.Read)
 					If Me.mThumbStream Is Nothing Then
-						flag = False
+						blnResult = False
 					End If
 				End If
 			Catch ex As Exception
-				flag = False
+				blnResult = False
 			End Try
 			' Any exception on the way gives False, possibly with the connection or index already
 			' replaced.
-			Return flag
+			Return blnResult
 		End Function
 
 		''' <summary>
@@ -103,22 +103,22 @@ Namespace Welmero.AppUnion
 		End Function
 
 		Private Function CheckProductType() As Boolean
-			Dim flag As Boolean = False
+			Dim blnMatched As Boolean = False
 			Dim strProductType As String = Me.mDevice.ProductType.ToLower()
 			Dim intMainVersion As Integer = CInt(Val(strProductType.Split(","c)(0)))
 			If strProductType.StartsWith(ResourceStrings.fuRqFVSDO(14010)) OrElse _
 			   strProductType.StartsWith(ResourceStrings.fuRqFVSDO(14030)) OrElse _
 			   strProductType.StartsWith(ResourceStrings.fuRqFVSDO(14050)) OrElse _
 			   strProductType.StartsWith(ResourceStrings.fuRqFVSDO(14066)) Then
-				flag = True
+				blnMatched = True
 			End If
-			Return flag
+			Return blnMatched
 		End Function
 
 		Private Function TryLoadPageIndex() As Boolean
 			Dim dataRow As DataRow = Nothing
 			Dim strKey As String = Nothing
-			Dim flag As Boolean
+			Dim blnResult As Boolean
 			Try
 				Dim strSQL As String = ResourceStrings.fuRqFVSDO(14082)
 				Dim dataTable As DataTable = CoreFoundation.SQLiteClass.ExecuteSQL(strSQL, Me.mConnection)
@@ -136,11 +136,11 @@ Namespace Welmero.AppUnion
 						Me.mThumbIndex.Add(strKey, intIndex)
 					Next
 				End If
-				flag = True
+				blnResult = True
 			Catch ex As Exception
-				flag = False
+				blnResult = False
 			End Try
-			Return flag
+			Return blnResult
 		End Function
 
 		Private Sub Dispose() Implements IDisposable.Dispose

@@ -120,14 +120,14 @@ Namespace Welmero.AppUnion
 
             Try
                 Dim lv As tbListView = CType(listViewArg, tbListView)
-                ' Starting with ScrollBar set makes the first item restart the pass with flag on,
+                ' Starting with ScrollBar set makes the first item restart the pass with skipUntilVisible on,
                 ' so loading begins at the first item inside the visible area.
                 lv.ScrollBar = True
                 ' Incrementing ResponseIndex makes any loader already running on this list see a
                 ' mismatch at its next item and stop, so only the latest call keeps working.
                 lv.ResponseIndex = lv.ResponseIndex + 1
                 Dim oldResponseIndex As Integer = lv.ResponseIndex
-                Dim flag As Boolean = False
+                Dim skipUntilVisible As Boolean = False
                 Dim justGetLargeImageView As Boolean = True
                 ' Passes repeat until one runs from the first item to the end with no scroll
                 ' restart. A scroll sets justGetLargeImageView to False, which forces one more
@@ -142,16 +142,16 @@ Namespace Welmero.AppUnion
                         End If
                         If lv.ScrollBar Then
                             lv.ScrollBar = False
-                            flag = True
+                            skipUntilVisible = True
                             justGetLargeImageView = False
                             Continue While
                         End If
-                        If flag Then
+                        If skipUntilVisible Then
                             Dim curBounds As Rectangle = lv.ClientRectangle
                             If Not curBounds.IntersectsWith(lsvThumbnial.Bounds) Then
                                 Continue For
                             End If
-                            flag = False
+                            skipUntilVisible = False
                         End If
 
                         If lv.LargeImageList.Images.ContainsKey(CStr(lsvThumbnial.Tag)) AndAlso lv.View = System.Windows.Forms.View.LargeIcon Then
@@ -242,7 +242,7 @@ Namespace Welmero.AppUnion
             lv.ScrollBar = True
             lv.ResponseIndex = lv.ResponseIndex + 1
             Dim oldResponseIndex As Integer = lv.ResponseIndex
-            Dim flag As Boolean = False
+            Dim skipUntilVisible As Boolean = False
             Dim justGetLargeImageView As Boolean = True
             While True
                 For Each lsvThumbnial As ListViewItem In lv.Items
@@ -253,15 +253,15 @@ Namespace Welmero.AppUnion
                     End If
                     If lv.ScrollBar Then
                         lv.ScrollBar = False
-                        flag = True
+                        skipUntilVisible = True
                         justGetLargeImageView = False
                         Continue While
                     End If
-                    If flag Then
+                    If skipUntilVisible Then
                         If Not lv.ClientRectangle.IntersectsWith(lsvThumbnial.Bounds) Then
                             Continue For
                         End If
-                        flag = False
+                        skipUntilVisible = False
                     End If
 
                     If lv.LargeImageList.Images.ContainsKey(lsvThumbnial.Name) Then

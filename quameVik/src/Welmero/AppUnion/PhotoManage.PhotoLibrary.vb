@@ -285,23 +285,23 @@ Namespace Welmero.AppUnion
         ''' </summary>
         Private Sub LoadPhotoLib(ByVal Force As Boolean)
             Dim Node As Welmero.Components.tbTreeNode = Nothing
-            Dim num As Integer
+            Dim imageCount As Integer
 
             If Me.m_IsPhotoLibLoaded AndAlso Not Force Then
-                num = 0
+                imageCount = 0
 
                 If Me.m_curDevice.VersionNumber < 500 Then
                     Dim selAlbum As PhotoAlbum = CType(Me.tvwDevice.SelectedNode.Tag, PhotoAlbum)
-                    num = selAlbum.ImageCount
+                    imageCount = selAlbum.ImageCount
                 Else
                     ' Here node tags are AlbumItem, so the count comes from its assets.
                     Dim selItem As AlbumItem = CType(Me.tvwDevice.SelectedNode.Tag, AlbumItem)
-                    num = selItem.Assets.Count
+                    imageCount = selItem.Assets.Count
                 End If
 
                 Dim lvw As tbListView = Me.GetListView()
 
-                If lvw.Items.Count = num Then
+                If lvw.Items.Count = imageCount Then
                     Me.ShowPhotoList(lvw)
                 Else
                     Me.WatchImageThread(lvw)

@@ -105,10 +105,10 @@ Partial Public Class iPhoneSummaryForm
         End With
     End Sub
 
-    Private Sub DownloadScreenshotShell(ByVal obj As Object)
+    Private Sub DownloadScreenshotShell(ByVal filePathArg As Object)
         Dim shellImage As Image
         Try
-            Dim filePath As String = CStr(obj)
+            Dim filePath As String = CStr(filePathArg)
             ' The shell image is fetched by the file name of filePath and saved as PNG to that
             ' full path. Any failure is swallowed, so no file may be written.
             shellImage = Common.DownloadImage(WebUrl.ScreenShotShellUrl & Path.GetFileName(filePath), 3000)
@@ -158,9 +158,9 @@ Partial Public Class iPhoneSummaryForm
 
         ' After OK the button stays disabled until ProgressChanged_Backup sees the Finish status.
         btnBackup.Enabled = False
-        Using flag As New iPhoneIntelligenceBackupForm(mApplication)
+        Using backupForm As New iPhoneIntelligenceBackupForm(mApplication)
 
-            If flag.ShowDialog() <> DialogResult.OK Then
+            If backupForm.ShowDialog() <> DialogResult.OK Then
                 btnBackup.Enabled = True
             End If
         End Using

@@ -170,8 +170,8 @@ Partial Public Class MainForm
         DirectCast(form, MainForm).BtnNormalToMini(sender, DirectCast(args, EventArgs))
     End Sub
 
-    Friend Shared Function UtilityGetParamValueFromQuery(query As Object, name As Object, other As Object) As Object
-        Return Utility.GetParamValueFromQuery(DirectCast(query, String), DirectCast(name, String), DirectCast(other, String))
+    Friend Shared Function UtilityGetParamValueFromQuery(name As Object, query As Object, queryStart As Object) As Object
+        Return Utility.GetParamValueFromQuery(DirectCast(name, String), DirectCast(query, String), DirectCast(queryStart, String))
     End Function
 
     ''' <summary>
@@ -219,8 +219,8 @@ Partial Public Class MainForm
         Return WebUrl.AutoInstallInBBSUrl
     End Function
 
-    Friend Shared Function UtilityGetParamValueFromQuery(query As Object, name As Object, other As Object, flag As Boolean) As Object
-        Return Utility.GetParamValueFromQuery(DirectCast(query, String), DirectCast(name, String), DirectCast(other, String), flag)
+    Friend Shared Function UtilityGetParamValueFromQuery(name As Object, query As Object, queryStart As Object, isUrlDecode As Boolean) As Object
+        Return Utility.GetParamValueFromQuery(DirectCast(name, String), DirectCast(query, String), DirectCast(queryStart, String), isUrlDecode)
     End Function
 
     ''' <summary>

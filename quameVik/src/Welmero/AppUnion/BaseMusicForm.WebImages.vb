@@ -69,7 +69,7 @@ Partial Public Class BaseMusicForm
         Dim mlist As List(Of String)
         Dim strUrl As String
         Dim strSelect As String
-        Dim str As String
+        Dim strImageUrl As String
         Dim lvi As ListViewItem
 
         strSelect = Common.GetSubString(e, "", "").Replace("", "")
@@ -92,11 +92,11 @@ Partial Public Class BaseMusicForm
         mlist = Me.HttpImgLoad(strUrl)
         frm = New Welmero.Components.tbImageViewForm(Me.mApplication)
         frm.ListView.SuspendLayout()
-        For Each str In mlist
+        For Each strImageUrl In mlist
             lvi = New ListViewItem()
-            lvi.Name = str
+            lvi.Name = strImageUrl
             lvi.ImageKey = ""
-            lvi.Tag = New ImageEventArgs(str, True)
+            lvi.Tag = New ImageEventArgs(strImageUrl, True)
             frm.ListView.Items.Add(lvi)
         Next
         frm.ListView.ResumeLayout()
@@ -181,7 +181,7 @@ Partial Public Class BaseMusicForm
         Dim lv As tbListView
         Dim img As Image
         Dim l As ListViewItem
-        Dim str As String
+        Dim strImageKey As String
         Try
             lv = CType(e, tbListView)
             ' Runs on the worker thread; any exception stops the remaining downloads and is only
@@ -189,10 +189,10 @@ Partial Public Class BaseMusicForm
             For Each l In lv.Items
                 ' The file name of the URL becomes the image key, so items sharing a file name
                 ' share one key.
-                str = System.IO.Path.GetFileName(l.Name)
+                strImageKey = System.IO.Path.GetFileName(l.Name)
                 img = Common.DownloadImage(l.Name + "")
                 If img IsNot Nothing Then
-                    Me.SetCacheImage(l, img, str)
+                    Me.SetCacheImage(l, img, strImageKey)
                 End If
             Next
         Catch ex As Exception

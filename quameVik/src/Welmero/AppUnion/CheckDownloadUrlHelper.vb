@@ -17,11 +17,11 @@ Public Class CheckDownloadUrlHelper
     Public Shared Function NewAppTrackrDownloadPage(ByVal application As Welmero.Components.IApplication, ByVal strUrl As String, ByRef strDownloadUrl As String, ByRef strAppName As String, ByVal isApptrackr As Boolean, ByRef isBackInfo As Boolean, ByRef strLoadId As String, ByVal sender As Welmero.Components.tbWebBrowserEx) As Welmero.AppUnion.NewAppTrackrDownloadPageResult
         Dim result As Welmero.AppUnion.NewAppTrackrDownloadPageResult = Welmero.AppUnion.NewAppTrackrDownloadPageResult.None
         Try
-            Dim str() As String = strUrl.Split("&"c)
+            Dim strParams() As String = strUrl.Split("&"c)
             Dim i = 0
             Dim strLoadUrl As String = ""
-            While (i < str.Length)
-                Dim sourcePath = str(i)
+            While (i < strParams.Length)
+                Dim sourcePath = strParams(i)
                 i = i + 1
 
                 Dim paths() As String = sourcePath.Split("="c)
@@ -179,7 +179,7 @@ DownloadInfo:
 
 
     Public Shared Function GetItemText(ByVal Language As Welmero.CoreFoundation.LanguageInterface, ByVal shorthand As Welmero.CoreFoundation.ShortHandType, ByRef lstText As List(Of String)) As String
-        Dim str As String = ""
+        Dim strItemText As String = ""
         Dim strName As String = Language.GetString("")
         Select Case shorthand
             Case Welmero.CoreFoundation.ShortHandType.Drive
@@ -191,14 +191,14 @@ DownloadInfo:
             Case Welmero.CoreFoundation.ShortHandType.Music
                 strName = "Music"
         End Select
-        str = strName
+        strItemText = strName
         Dim i = 1
-        Do While lstText.Contains(str)
-            str = String.Format("{0}.{1}", strName, i)
+        Do While lstText.Contains(strItemText)
+            strItemText = String.Format("{0}.{1}", strName, i)
             i = i + 1
         Loop
-        lstText.Add(str)
-        Return str
+        lstText.Add(strItemText)
+        Return strItemText
     End Function
 
 
@@ -241,12 +241,12 @@ DownloadInfo:
     End Function
 
 
-    Private Shared Sub DownloadTbTuiThread(ByVal obj As Object)
+    Private Shared Sub DownloadTbTuiThread(ByVal threadArgs As Object)
         Dim strSerial As String = ""
         Dim strVersion As String = ""
         Try
-            Dim application As Welmero.Components.IApplication = obj(0)
-            strSerial = obj(1)
+            Dim application As Welmero.Components.IApplication = threadArgs(0)
+            strSerial = threadArgs(1)
             Dim device As Welmero.Device.iPhoneDevice = GetDevice(application, strSerial)
             Dim strUrl As String = "http://update.example/tbtui?type={0}&version={1}"
             If device IsNot Nothing Then

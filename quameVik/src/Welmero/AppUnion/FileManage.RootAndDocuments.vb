@@ -30,7 +30,7 @@ Partial Public Class FileManage
     '多语言修改后同步到 tvwleft tvwleftdocument
 #Region "加载根节点"
     Private Sub LoadRoot()
-        Dim str As String
+        Dim jailbreakSuffix As String
         ' Captions are read again on every call, so reloading after a language change relabels the
         ' nodes.
         DeviceFav = Language.GetString("3061")
@@ -57,7 +57,7 @@ Partial Public Class FileManage
 
                 dev = iPhone.DeviceName
 
-                str = ""
+                jailbreakSuffix = ""
 
 
                 ' The caption suffix depends on jailbreak state. Jailbroken and locked gives no
@@ -65,20 +65,20 @@ Partial Public Class FileManage
                 ' installed gives 3045-3046; otherwise 3047.
                 If iPhone.Jailbreaked Then
                     If iPhone.IsCpappslocked Then
-                        str = ""
+                        jailbreakSuffix = ""
                     Else
-                        str = String.Concat(Language.GetString("3059"), "-", Language.GetString("3060"))
+                        jailbreakSuffix = String.Concat(Language.GetString("3059"), "-", Language.GetString("3060"))
                     End If
                 Else
                     If iPhone.InstallCydia Then
-                        str = String.Concat(Language.GetString("3045"), "-", Language.GetString("3046"))
+                        jailbreakSuffix = String.Concat(Language.GetString("3045"), "-", Language.GetString("3046"))
                     Else
-                        str = Language.GetString("3047")
+                        jailbreakSuffix = Language.GetString("3047")
                     End If
                 End If
 
-                If Not String.IsNullOrEmpty(str) Then
-                    dev = dev & String.Format("({0})", str)
+                If Not String.IsNullOrEmpty(jailbreakSuffix) Then
+                    dev = dev & String.Format("({0})", jailbreakSuffix)
                 End If
 
                 ' "Device" is used only when the name is empty and no suffix was added. An empty

@@ -23,17 +23,17 @@ Partial Public Class FileManage
     Private InputDeviceType As InputType
 
     ''' <summary>
-    ''' Returns PhoneDirectory unchanged when nothing exists there. Otherwise num rises until Exists
+    ''' Returns PhoneDirectory unchanged when nothing exists there. Otherwise copyNumber rises until Exists
     ''' reports a free path, so the loop ends only when one is found.
     ''' </summary>
     Private Function ExistFileSaveAs(ByVal PhoneDirectory As String, ByVal hAfc As IntPtr) As String
-        Dim num As Integer
+        Dim copyNumber As Integer
         Dim FileName As String
         Dim ext As String
         Dim ParentDir As String
         Dim MapFolderName As String
 
-        num = 0
+        copyNumber = 0
         MapFolderName = Path.GetFileNameWithoutExtension(PhoneDirectory)
         ext = Path.GetExtension(PhoneDirectory)
         ParentDir = iPhone.GetDirectoryName(PhoneDirectory).TrimEnd("/"c)
@@ -47,8 +47,8 @@ Partial Public Class FileManage
         End If
 
         Do
-            If num > 0 Then
-                Dim NewName As String = String.Format("{0}({1}){2}", MapFolderName, num, ext)
+            If copyNumber > 0 Then
+                Dim NewName As String = String.Format("{0}({1}){2}", MapFolderName, copyNumber, ext)
                 FileName = ParentDir & "/" & NewName
             End If
 
@@ -56,7 +56,7 @@ Partial Public Class FileManage
                 Exit Do
             End If
 
-            num += 1
+            copyNumber += 1
         Loop
 
         Return FileName
@@ -72,15 +72,15 @@ Partial Public Class FileManage
         Dim dict As New Dictionary(Of String, String)
         Dim strPPath As String = ppath
         For Each item As String In UploadFiles
-            Dim str As String = ""
+            Dim phonePath As String = ""
             ' Every node type currently takes the Case Else branch.
             Select Case CurrentNodeType
                 Case Else
-                    str = strPPath.TrimEnd("/"c) & "/" & IO.Path.GetFileName(item)
+                    phonePath = strPPath.TrimEnd("/"c) & "/" & IO.Path.GetFileName(item)
 
             End Select
 
-            dict.Add(item, str)
+            dict.Add(item, phonePath)
         Next
         Return dict
     End Function

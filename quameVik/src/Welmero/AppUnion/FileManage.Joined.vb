@@ -991,8 +991,8 @@ Partial Public Class FileManage
     End Sub
 
     ''' <summary>The pictures of the picture window are read from the phone one after another.</summary>
-    Private Sub LoadImages(ByVal obj As Object)
-        Dim lvw As ListView = TryCast(obj, ListView)
+    Private Sub LoadImages(ByVal listViewArg As Object)
+        Dim lvw As ListView = TryCast(listViewArg, ListView)
         If lvw Is Nothing Then Return
         Dim paths As New List(Of String)
         Try

@@ -63,9 +63,9 @@ Partial Class FileManage
         End If
     End Sub
 
-    Private Sub LoadPathThread(ByVal obj As Object)
+    Private Sub LoadPathThread(ByVal paraArg As Object)
         Try
-            Dim para As ThreadPara = CType(obj, ThreadPara)
+            Dim para As ThreadPara = CType(paraArg, ThreadPara)
             If para Is Nothing Then
                 Return
             End If

@@ -149,17 +149,17 @@ Partial Public Class LocalSoftForm
     Private Sub chkGame_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkGame.CheckedChanged
         chkGame.Enabled = False
 
-        Dim str As String = flpnlCategoryiTunes.Name
+        Dim panelName As String = flpnlCategoryiTunes.Name
         If chkGame.Checked Then
             ' Category radio buttons are found by the panel name followed by a number. If no such
             ' control exists, nothing is checked.
-            If flpnlCategoryiTunes.Controls.ContainsKey(str & 6014) Then
-                DirectCast(flpnlCategoryiTunes.Controls(str & 6014), Components.tbRadioButton).Checked = True
+            If flpnlCategoryiTunes.Controls.ContainsKey(panelName & 6014) Then
+                DirectCast(flpnlCategoryiTunes.Controls(panelName & 6014), Components.tbRadioButton).Checked = True
             End If
         ElseIf skipDefaultCategory Then
             skipDefaultCategory = False
-        ElseIf flpnlCategoryiTunes.Controls.ContainsKey(str & 10) Then
-            DirectCast(flpnlCategoryiTunes.Controls(str & 10), Components.tbRadioButton).Checked = True
+        ElseIf flpnlCategoryiTunes.Controls.ContainsKey(panelName & 10) Then
+            DirectCast(flpnlCategoryiTunes.Controls(panelName & 10), Components.tbRadioButton).Checked = True
         End If
 
         skipDefaultCategory = False

@@ -14,9 +14,9 @@ Partial Public Class LocalVideoForm
     ''' </summary>
     Private Sub dgvVideo_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
         Try
-            Dim obj As Object = e.Data.GetData(DataFormats.FileDrop)
+            Dim dropData As Object = e.Data.GetData(DataFormats.FileDrop)
             ' FileDrop data arrives as a string array; anything else is refused.
-            If Not (TypeOf obj Is Array) Then
+            If Not (TypeOf dropData Is Array) Then
                 e.Effect = DragDropEffects.None
                 Return
             End If

@@ -114,7 +114,7 @@ Partial Public Class LocalVideoForm
     Private Sub AddRowData(ByVal strPath As String, ByRef dataGridView As tbDataGridView, Optional ByVal isAdd As Boolean = True)
 
         Dim item As New ListViewItem
-        Dim str As String = String.Empty
+        Dim resolution As String = String.Empty
         Dim small_image As Image
         Dim info = New MusicInfo(strPath)
 
@@ -142,10 +142,10 @@ Partial Public Class LocalVideoForm
             small_image = My.Resources.localvideo_icon_nullalbum '默认图片
         End If
 
-        str = info.VedioWidth.ToString()
+        resolution = info.VedioWidth.ToString()
         ' Resolution is shown as width*height, e.g. 1920*1080.
-        str = String.Format("{0}*{1}", str, info.VedioHeight)
-        Me.Add2DataGridView(dataGridView, small_image, IO.Path.GetFileNameWithoutExtension(info.FilePath), Utility.FormatFileSize(info.FileSize), str, info.ModifyDate.ToString("yyyy-MM-dd HH:mm:ss"), Language.GetString("Video"), info.FilePath, "")
+        resolution = String.Format("{0}*{1}", resolution, info.VedioHeight)
+        Me.Add2DataGridView(dataGridView, small_image, IO.Path.GetFileNameWithoutExtension(info.FilePath), Utility.FormatFileSize(info.FileSize), resolution, info.ModifyDate.ToString("yyyy-MM-dd HH:mm:ss"), Language.GetString("Video"), info.FilePath, "")
         ' New files are written to the database only after their row is shown; rows rebuilt from
         ' the database pass isAdd = False.
         If isAdd Then
@@ -182,8 +182,8 @@ Partial Public Class LocalVideoForm
                         End If
                     End If
                 End If
-                Dim str As String = String.Format("{0}*{1}", info.VedioWidth.ToString(), info.VedioHeight)
-                Me.Add2DataGridView(dataGridView, small_image, IO.Path.GetFileNameWithoutExtension(info.FilePath), Utility.FormatFileSize(info.FileSize), str, info.ModifyDate.ToString("yyyy-MM-dd HH:mm:ss"), Language.GetString("Video"), info.FilePath, "")
+                Dim resolution As String = String.Format("{0}*{1}", info.VedioWidth.ToString(), info.VedioHeight)
+                Me.Add2DataGridView(dataGridView, small_image, IO.Path.GetFileNameWithoutExtension(info.FilePath), Utility.FormatFileSize(info.FileSize), resolution, info.ModifyDate.ToString("yyyy-MM-dd HH:mm:ss"), Language.GetString("Video"), info.FilePath, "")
                 ' Only entries that were shown are recorded in lstHavePath.
                 lstHavePath.Add(info.FilePath)
             Else

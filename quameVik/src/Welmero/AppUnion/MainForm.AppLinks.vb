@@ -115,7 +115,7 @@ Partial Public Class MainForm
     ''' <remarks></remarks>
     Private Sub bgwAnalyseAppSite_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
 
-        Dim obj As New KeyValuePair(Of String, String)
+        Dim analyseResult As New KeyValuePair(Of String, String)
         Dim sYunDrive As String = ""
         Dim sAppUrl As String = ""
         Dim pageType As NetDiskSource
@@ -123,9 +123,9 @@ Partial Public Class MainForm
         Dim httpDownloadFile As Object = Nothing
         Dim downloadFileResult As Object
 
-        obj = e.Result
-        sYunDrive = obj.Key
-        sAppUrl = obj.Value
+        analyseResult = e.Result
+        sYunDrive = analyseResult.Key
+        sAppUrl = analyseResult.Value
         If Len(sYunDrive) = 0 Then
             ShowAnalyseFailedMessage()
             Return

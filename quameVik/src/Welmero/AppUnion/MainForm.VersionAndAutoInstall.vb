@@ -78,17 +78,17 @@ Partial Public Class MainForm
             Return
         End If
 
-        Dim str As String = ""
+        Dim appleId As String = ""
         Dim accountLogin As PluginLogin
         accountLogin = GetService(GetType(PluginLogin))
 
         If accountLogin Is Nothing OrElse String.IsNullOrEmpty(accountLogin.AppleID) Then
-            str = ""
+            appleId = ""
         Else
-            str = accountLogin.AppleID
+            appleId = accountLogin.AppleID
         End If
 
-        tmapidProvider.LoginWithAppleid(str)
+        tmapidProvider.LoginWithAppleid(appleId)
     End Sub
 
     Private Sub CheckNewVersion()
@@ -132,8 +132,8 @@ Partial Public Class MainForm
                         End If
                     Next
 
-                    For Each str As String In CheckKey
-                        cache.AddCheckedKeys(str)
+                    For Each checkedKey As String In CheckKey
+                        cache.AddCheckedKeys(checkedKey)
                     Next
 
                     ' The upload time moves forward only when something was queued, so an empty

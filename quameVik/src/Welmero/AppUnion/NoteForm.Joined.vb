@@ -226,11 +226,11 @@ Partial Public Class NoteForm
 
     ''' <summary>The subject of a note: its first line of text.</summary>
     Private Function GetSubjectText(ByVal text As String) As String
-        Return Me.Method(text)
+        Return Me.GetFirstLine(text)
     End Function
 
     Private Function GetNoteTitle(ByVal content As String) As String
-        Return Me.Method(content)
+        Return Me.GetFirstLine(content)
     End Function
 
     Private Function IsNoteMatch(ByVal note As Note, ByVal text As String) As Boolean

@@ -52,14 +52,14 @@ Partial Public Class NoteForm
     ''' Plain text must appear exactly and case-sensitively in the subject or body. Pinyin initials
     ''' only match from the start, ignoring case.
     ''' </summary>
-    Private Function SearchContent(ByVal obj As Device.Note, ByVal content As String) As Boolean
+    Private Function SearchContent(ByVal curNote As Device.Note, ByVal content As String) As Boolean
         Dim subjectPinYin As String
         Dim contentPinYin As String
 
-        If obj.Subject.Contains(content) OrElse obj.Content.Contains(content) Then Return True
+        If curNote.Subject.Contains(content) OrElse curNote.Content.Contains(content) Then Return True
 
-        subjectPinYin = Common.GetPinYin(obj.Subject, PinYinOptions.FirstLetterOnly)
-        contentPinYin = Common.GetPinYin(obj.Content, PinYinOptions.FirstLetterOnly)
+        subjectPinYin = Common.GetPinYin(curNote.Subject, PinYinOptions.FirstLetterOnly)
+        contentPinYin = Common.GetPinYin(curNote.Content, PinYinOptions.FirstLetterOnly)
 
         If subjectPinYin.StartsWith(content, StringComparison.OrdinalIgnoreCase) Then Return True
 
@@ -75,21 +75,21 @@ Partial Public Class NoteForm
     ''' Returns the first non-blank line, trimmed, with both image placeholder texts removed.
     ''' Content with no text gives an empty string.
     ''' </summary>
-    Private Function Method(ByVal content As String) As String
-        Dim str As String = ""
+    Private Function GetFirstLine(ByVal content As String) As String
+        Dim firstLine As String = ""
         ' Splitting on LF leaves any CR at the line end; the Trim below removes it.
         Dim splitStr() As String = content.Split(vbLf)
         Dim item As String
 
         For Each item In splitStr
             If item.Trim().Length > 0 Then
-                str = item.Trim()
+                firstLine = item.Trim()
                 Exit For
             End If
         Next
 
-        str = str.Replace(Language.GetString("common_image_3_lbl_tips"), "").Replace(Language.GetString("common_image_4_lbl_tips"), "")
-        Return str
+        firstLine = firstLine.Replace(Language.GetString("common_image_3_lbl_tips"), "").Replace(Language.GetString("common_image_4_lbl_tips"), "")
+        Return firstLine
     End Function
 
     Private Function FormatDate(ByVal dateModified As DateTime) As String
@@ -302,7 +302,7 @@ Partial Public Class NoteForm
 
                 ' The subject cell shows the first line of the text, passed through
                 ' Common.StringFormat with a limit of 25.
-                firstRowContentShortStr = Common.StringFormat(Method(rtbContent.Text.Trim()), 25, False, False)
+                firstRowContentShortStr = Common.StringFormat(GetFirstLine(rtbContent.Text.Trim()), 25, False, False)
 
                 row.Cells("subject").Value = firstRowContentShortStr
                 row.Cells("date").Value = firstRowContent

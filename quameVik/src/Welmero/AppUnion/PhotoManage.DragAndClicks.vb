@@ -6,7 +6,7 @@ Namespace Welmero.AppUnion
 Partial Public Class PhotoManage
     Inherits Welmero.Components.tbBaseGuiForm
 
-    Private obj As DataObject
+    Private mDragData As DataObject
     Private mFocusDirectory As String
     Friend nvFiles As List(Of String)
     Private isInside As Boolean
@@ -80,9 +80,9 @@ Partial Public Class PhotoManage
             Return
         End If
 
-        obj = New DataObject("Folder", list)
+        mDragData = New DataObject("Folder", list)
         Try
-            Me.DoDragDrop(obj, DragDropEffects.Copy)
+            Me.DoDragDrop(mDragData, DragDropEffects.Copy)
         Catch ex As Exception
 
         End Try
@@ -106,7 +106,7 @@ Partial Public Class PhotoManage
             mFocusDirectory = ""
             Dim rect As Rectangle = rectForControlInForm(Me, Me)
             If Not rect.Contains(Control.MousePosition) Then
-                files = CType(obj.GetData("Folder", True), List(Of String))
+                files = CType(mDragData.GetData("Folder", True), List(Of String))
                 If (files IsNot Nothing) AndAlso (files.Count > 0) Then
                     If (mCurrentSelect = ButtonSelect.PhotoLib) Then
                         ' Devices with VersionNumber 320 or higher download the dragged file list.
@@ -125,9 +125,9 @@ Partial Public Class PhotoManage
                     ' Files collected in nvFiles during the download are attached to the outgoing
                     ' data object, so the drop target receives local copies.
                     If (nvFiles IsNot Nothing) AndAlso (nvFiles.Count > 0) Then
-                        Dim data As Object = obj.GetData("Folder")
+                        Dim data As Object = mDragData.GetData("Folder")
                         data = Str2Arr(nvFiles)
-                        obj.SetData(DataFormats.FileDrop, data)
+                        mDragData.SetData(DataFormats.FileDrop, data)
                     End If
                     e.Action = DragAction.Drop
                 End If

@@ -893,8 +893,8 @@ Partial Public Class PhotoManage
         Return result
     End Function
 
-    Private Sub myDispose(ByVal obj As IDisposable)
-        If obj IsNot Nothing Then obj.Dispose()
+    Private Sub myDispose(ByVal disposable As IDisposable)
+        If disposable IsNot Nothing Then disposable.Dispose()
     End Sub
 
     ''' <summary>

@@ -73,16 +73,16 @@ Namespace Welmero.AppUnion
         Private Function GetFilesByTxt(ByVal FileName As String) As String()
             Dim missingFiles As New List(Of String)
             Dim tempPath As String = Folder.TempFolder & Guid.NewGuid.ToString("D")
-            Dim str As String = ""
+            Dim strBackupList As String = ""
             If FileName.ToLower().EndsWith("<unreadable>") Then
                 If _iphoneDevice.DownFromPhone(FileName, tempPath) Then
                     Dim Total As String = ""
                     Using SR As New StreamReader(tempPath)
                         Total = SR.ReadToEnd()
                     End Using
-                    str = Utility.SearchXmlByKey(Total, "<BACKUPS>")
-                    If str.Length > 0 Then
-                        Dim arrFiles As String() = str.Split(New Char() {":"c})
+                    strBackupList = Utility.SearchXmlByKey(Total, "<BACKUPS>")
+                    If strBackupList.Length > 0 Then
+                        Dim arrFiles As String() = strBackupList.Split(New Char() {":"c})
                         For I As Integer = 0 To arrFiles.Length - 1
                             Dim strBackupFile As String = arrFiles(I)
                             If Not _iphoneDevice.Exists(strBackupFile) Then

@@ -427,15 +427,15 @@ Public Class VideoForm
     End Sub
 
     Private Sub webBrowser_NewWindow3(ByVal sender As Components.tbWebBrowserEx, ByRef pDisp As Object, ByRef Cancel As Boolean, ByVal dwFlags As UInt32, ByVal bstrUrlContext As String, ByVal bstrUrl As String)
-        Dim str As String
-        str = bstrUrl.ToLower
+        Dim strLowerUrl As String
+        strLowerUrl = bstrUrl.ToLower
         ' Links containing the download keyword are queued. Others open in a tab keyed by the
         ' lowercased address, so the same link reuses its tab. Cancel stops the browser from
         ' opening its own window.
-        If str.IndexOf(_rewritepath) >= 0 Then
+        If strLowerUrl.IndexOf(_rewritepath) >= 0 Then
             NewDownLoad(bstrUrl)
         Else
-            NewBrowserPage(bstrUrl, Language.GetString("mainTitle"), True, True, False, str, True, False)
+            NewBrowserPage(bstrUrl, Language.GetString("mainTitle"), True, True, False, strLowerUrl, True, False)
         End If
         Cancel = True
     End Sub

@@ -88,7 +88,7 @@ Partial Public Class funcMusic
 
     '主线程下载完歌曲更新视图
     Private Sub OnDownloadItemCompleted(ByVal sender As Object, ByVal e As MultiThreadDownloadCompletedEventArgs)
-        Dim num As Integer
+        Dim downloadedCount As Integer
         Dim itemInfo As MultiThreadDownloadItem = CType(sender, MultiThreadDownloadItem)
         If e.Cancel Then Exit Sub
         If e.ReceiveSize < e.ResourceSize Then Exit Sub
@@ -108,10 +108,10 @@ Partial Public Class funcMusic
         Dim listNode As tbTreeNode = mApplication.MainTreeView.Nodes(BaseMusicForm.ALL_MUSIC_PLAY_LIST)
         ' Tag starts as Nothing, and Nothing & "" is "", which Val reads as 0. So the first
         ' download sets Tag to 1.
-        num = CInt(Val(mApplication.MainTreeView.Tag & ""))
+        downloadedCount = CInt(Val(mApplication.MainTreeView.Tag & ""))
         ' The downloaded-song counter in Tag and the list node's count both grow by the number of
         ' files added, here 1.
-        mApplication.MainTreeView.Tag = num + folder.SongList.Count
+        mApplication.MainTreeView.Tag = downloadedCount + folder.SongList.Count
         listNode.NodeCountNumber = CStr(Val(listNode.NodeCountNumber & "") + folder.SongList.Count)
 
         mMusicManage.AddMusicFolder(folder)

@@ -167,8 +167,8 @@ Partial Public Class iPodManage
         ' swallow their exceptions.
         Me.UpdateButtonStatus(True)
         If (ExistFiles.Count > 0) Then
-            Dim str As String = String.Format(Me.Language.GetString("ImportMagicErrorFiles"), ExistFiles.Count)
-            Me.Echo(str, ExistFiles, "")
+            Dim errorMessage As String = String.Format(Me.Language.GetString("ImportMagicErrorFiles"), ExistFiles.Count)
+            Me.Echo(errorMessage, ExistFiles, "")
         End If
         If (NoSupportPatch.Count > 0) Then
             Me.Echo(Me.Language.GetString("tuSO9k3MfopvUyBCaJc"), NoSupportPatch, "")

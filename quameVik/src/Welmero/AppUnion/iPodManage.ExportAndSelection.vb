@@ -274,7 +274,7 @@ DoExport:
     ''' <returns></returns>
     Private Function GetDuplicateFileName(ByVal destfile As String) As String
         Dim pathname, filename, namename, extname As String
-        Dim num As Integer
+        Dim copyNumber As Integer
         pathname = Path.GetDirectoryName(destfile)
         extname = Path.GetExtension(destfile)
         filename = destfile
@@ -282,9 +282,9 @@ DoExport:
         ' the base name of destfile, so numbers never stack; e.g. if the names for 1 and 2 also
         ' exist, the name built with 3 is returned.
         Do While System.IO.File.Exists(filename) = True
-            num += 1
+            copyNumber += 1
             namename = String.Format(Language.Items.sFilenameandNumber, _
-                Path.GetFileNameWithoutExtension(destfile), num, extname)
+                Path.GetFileNameWithoutExtension(destfile), copyNumber, extname)
             filename = System.IO.Path.Combine(pathname, namename)
         Loop
         Return filename
@@ -312,15 +312,15 @@ DoExport:
     ''' <returns></returns>
     Private Function GetDuplicateFolderName(ByVal destFolder As String) As String
         Dim pathname, filename, namename, extname As String
-        Dim num As Integer
+        Dim copyNumber As Integer
         extname = Path.GetExtension(destFolder)
         pathname = GetWinSavePath(destFolder).TrimEnd("/"c)
         filename = destFolder
         ' Same numbering as for files, but existence is checked on the device, and each candidate
         ' is built from the cleaned parent path.
         Do While mDevice.Exists(mIPod.MobileAfcHandle, filename) = True
-            num += 1
-            namename = String.Format(Language.Items.sFolderandNumber, Path.GetFileNameWithoutExtension(destFolder), num, extname)
+            copyNumber += 1
+            namename = String.Format(Language.Items.sFolderandNumber, Path.GetFileNameWithoutExtension(destFolder), copyNumber, extname)
             filename = pathname & "" & namename
         Loop
         Return filename

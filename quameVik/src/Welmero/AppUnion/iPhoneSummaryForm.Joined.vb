@@ -728,8 +728,8 @@ Partial Public Class iPhoneSummaryForm
         Return Nothing
     End Function
 
-    Private Sub DownloadWallPaper(ByVal obj As Object)
-        Me.DownloadScreenshotShell(obj)
+    Private Sub DownloadWallPaper(ByVal filePathArg As Object)
+        Me.DownloadScreenshotShell(filePathArg)
     End Sub
 
     Private Sub SetScreenshotButtonEnable(ByVal enabled As Boolean)

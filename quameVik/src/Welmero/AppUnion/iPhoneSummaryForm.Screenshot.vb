@@ -194,12 +194,12 @@ Partial Public Class iPhoneSummaryForm
         screenshotForm = Nothing
     End Sub
 
-    Private Sub ShowScreenshot(ByVal obj As Object)
-        If obj Is Nothing Then
+    Private Sub ShowScreenshot(ByVal previewFormArg As Object)
+        If previewFormArg Is Nothing Then
             Return
         End If
 
-        Dim frm As ScreenshotPreviewForm = CType(obj, ScreenshotPreviewForm)
+        Dim frm As ScreenshotPreviewForm = CType(previewFormArg, ScreenshotPreviewForm)
         Dim img As Image = GetScreenshotImage()
         If img Is Nothing Then
             frm.pbScreenshot.Image = Nothing

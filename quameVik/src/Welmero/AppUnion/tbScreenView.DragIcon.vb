@@ -241,11 +241,11 @@ Namespace Welmero.AppUnion
             If Not overSelect.RectDelete.Contains(pt) Then
                 Return
             End If
-            Dim obj As Device.IconBase = dragingList.Items(overSelect.Index)
-            If Not TypeOf obj Is Device.IconItem Then
+            Dim deleteIcon As Device.IconBase = dragingList.Items(overSelect.Index)
+            If Not TypeOf deleteIcon Is Device.IconItem Then
                 Return
             End If
-            Dim iPhoneDrag As Device.IconItem = DirectCast(obj, Device.IconItem)
+            Dim iPhoneDrag As Device.IconItem = DirectCast(deleteIcon, Device.IconItem)
             ' Only items of type ApplicationType.iPhone can be uninstalled from here.
             If iPhoneDrag.Type <> ApplicationType.iPhone Then
                 Return

@@ -542,20 +542,20 @@ Partial Public Class tbScreenView : Inherits Control
     ''' <param name="pt">当前鼠标位置</param>
     ''' <remarks></remarks>
     Private Sub UpdateDockDragEnter(listRect As List(Of tbIconInfo), pt As Point)
-        Dim flag As Boolean
+        Dim found As Boolean
         Dim itemIndex As Integer = 0
-        flag = False
+        found = False
 
         For Each item As tbIconInfo In listRect
             item.DropEnter = False
 
-            If flag = True Then
+            If found = True Then
                 Continue For
             End If
 
             '区分在哪个区域移动'
             If (item.Rectangle.Contains(pt)) Then
-                flag = True
+                found = True
 
                 If (item.Item Is Nothing) Then
                     ' An empty slot past the last dock item puts the gap on the last item's slot.

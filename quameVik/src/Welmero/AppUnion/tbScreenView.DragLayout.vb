@@ -336,8 +336,8 @@ Partial Public Class tbScreenView : Inherits Control
             pageMainIns = _MainPage
         End If
 
-        For Each item1 As tbIconInfo In listRect
-            item1.DropEnter = False
+        For Each iconRect As tbIconInfo In listRect
+            iconRect.DropEnter = False
 
             ' Once a slot under the pointer is found, the remaining slots only have their
             ' highlight cleared.
@@ -349,15 +349,15 @@ Partial Public Class tbScreenView : Inherits Control
             ' inside the screen vertically, and it lies left of the first slot or right of the
             ' last one. The pointer then goes straight to the move logic below, so the bar grows
             ' at either end.
-            If (Not item1.IsMain) OrElse listRect.Count >= _info.ColumnCount OrElse pt.Y <= _screenRect.Top OrElse pt.Y >= _screenRect.Bottom OrElse ((item1.Index <> 0 OrElse pt.X >= listRect(0).Rectangle.Left) AndAlso (item1.Index <> listRect.Count - 1 OrElse pt.X <= listRect(listRect.Count - 1).Rectangle.Right)) Then
+            If (Not iconRect.IsMain) OrElse listRect.Count >= _info.ColumnCount OrElse pt.Y <= _screenRect.Top OrElse pt.Y >= _screenRect.Bottom OrElse ((iconRect.Index <> 0 OrElse pt.X >= listRect(0).Rectangle.Left) AndAlso (iconRect.Index <> listRect.Count - 1 OrElse pt.X <= listRect(listRect.Count - 1).Rectangle.Right)) Then
                 '区分在哪个区域移动'
-                If Not item1.Rectangle.Contains(pt) Then
+                If Not iconRect.Rectangle.Contains(pt) Then
                     Continue For
                 End If
 
                 found = True
-                If (item1.Item Is Nothing) Then
-                    If item1.IsMain Then
+                If (iconRect.Item Is Nothing) Then
+                    If iconRect.IsMain Then
                         ' An empty bar slot is handled only when the bar has a single slot; the
                         ' gap then moves to bar slot 0.
                         If listRect.Count <> 1 Then
@@ -371,7 +371,7 @@ Partial Public Class tbScreenView : Inherits Control
                     ' puts the gap on the last occupied slot, because the dragged icon is already
                     ' counted. For example, with 5 icons that is slot 4, and slot 5 when the icon
                     ' comes from another page.
-                    If (item1.Index >= pageMainIns.ListIcons.Count) Then
+                    If (iconRect.Index >= pageMainIns.ListIcons.Count) Then
                         If m_dragRect.PageIndex = pageMainIns.Index Then
                             m_dragEnterRect = m_listScreen(pageMainIns.ListIcons.Count - 1)
                         Else
@@ -385,22 +385,22 @@ Partial Public Class tbScreenView : Inherits Control
                 End If
 
                 ' The slot the drag started from is ignored until a relayout has happened.
-                If m_sortIconState = False AndAlso item1 Is m_dragRect Then
+                If m_sortIconState = False AndAlso iconRect Is m_dragRect Then
                     Continue For
                 End If
 
                 ' The pointer is on the icon image itself, which means dropping into or forming a
                 ' folder, not moving.
-                If (item1.RectIcon.Contains(pt)) Then
+                If (iconRect.RectIcon.Contains(pt)) Then
                     ' On the bar an app can't be merged with another app; only bar folders accept
                     ' drops.
-                    If item1.IsMain AndAlso item1.Item IsNot Nothing AndAlso TypeOf (item1.Item) Is IconItem Then
+                    If iconRect.IsMain AndAlso iconRect.Item IsNot Nothing AndAlso TypeOf (iconRect.Item) Is IconItem Then
                         Continue For
                     End If
 
                     ' On pages after the first, slots past the icon count are not drop targets
                     ' while dragging within that page.
-                    If pageMainIns.Index > 0 AndAlso (item1.Index >= pageMainIns.ListIcons.Count) AndAlso (m_dragRect.PageIndex = pageMainIns.Index) Then
+                    If pageMainIns.Index > 0 AndAlso (iconRect.Index >= pageMainIns.ListIcons.Count) AndAlso (m_dragRect.PageIndex = pageMainIns.Index) Then
                         Continue For
                     End If
 
@@ -415,19 +415,19 @@ Partial Public Class tbScreenView : Inherits Control
                         Continue For
                     End If
 
-                    Dim target As IconBase = item1.Item
+                    Dim target As IconBase = iconRect.Item
                     If (target Is Nothing) Then
-                        If (item1.IsMain) Then
-                            target = _MainPage.ListIcons(item1.Index)
+                        If (iconRect.IsMain) Then
+                            target = _MainPage.ListIcons(iconRect.Index)
                         Else
-                            target = pageMainIns.ListIcons(item1.Index)
+                            target = pageMainIns.ListIcons(iconRect.Index)
                         End If
                     End If
 
                     '判断应用程序能否放入到文件夹里'
                     If TypeOf target Is IconItem OrElse (DirectCast(target, IconList).Items.Count < _info.IconListCount AndAlso DirectCast(target, IconList).ListType <> iListType.Newsstand) Then
-                        item1.DropEnter = True
-                        m_dragDropRect = item1
+                        iconRect.DropEnter = True
+                        m_dragDropRect = iconRect
                         Invalidate()
                         Tracer("")
                     End If
@@ -439,25 +439,25 @@ Partial Public Class tbScreenView : Inherits Control
             Tracer("")
             ' A page icon can't move onto a bar that already holds IconMainCount icons, so
             ' hovering there only keeps the drop-target test above.
-            If (Not item1.IsMain) OrElse m_dragRect.IsMain OrElse _MainPage.ListIcons.Count <> _info.IconMainCount Then
-                If pt.X < item1.RectIcon.Left Then
-                    If m_dragEnterRect Is item1 Then
+            If (Not iconRect.IsMain) OrElse m_dragRect.IsMain OrElse _MainPage.ListIcons.Count <> _info.IconMainCount Then
+                If pt.X < iconRect.RectIcon.Left Then
+                    If m_dragEnterRect Is iconRect Then
                         Continue For
                     Else
-                        If item1.Index > 0 AndAlso listRect(item1.Index - 1).Item Is Nothing Then
+                        If iconRect.Index > 0 AndAlso listRect(iconRect.Index - 1).Item Is Nothing Then
                             Continue For
                         End If
                     End If
 
-                    If (m_dragEnterRect IsNot item1) Then
+                    If (m_dragEnterRect IsNot iconRect) Then
                         If m_dragEnterRect IsNot Nothing Then
                             ' If the gap is already just before this slot, entering from its left
                             ' changes nothing.
-                            If m_dragEnterRect.Index + 1 = item1.Index Then
+                            If m_dragEnterRect.Index + 1 = iconRect.Index Then
                                 Continue For
                             End If
                         Else
-                            If m_dragRect.Index + 1 = item1.Index Then
+                            If m_dragRect.Index + 1 = iconRect.Index Then
                                 Continue For
                             End If
                         End If
@@ -467,16 +467,16 @@ Partial Public Class tbScreenView : Inherits Control
                         Dim hadDropTarget = m_dragDropRect IsNot Nothing
 
                         m_dragDropRect = Nothing
-                        m_dragEnterRect = item1
-                        If (item1.IsMain) Then
+                        m_dragEnterRect = iconRect
+                        If (iconRect.IsMain) Then
                             UpdateLayoutMain(False)
                             Return
                         End If
                         ' Page slots are relaid out later through m_timer, not at once. The timer
                         ' restarts only when the hovered slot changes, so resting on one slot lets
                         ' it fire.
-                        If (m_dragTimerRect IsNot item1) Then
-                            m_dragTimerRect = item1
+                        If (m_dragTimerRect IsNot iconRect) Then
+                            m_dragTimerRect = iconRect
 
                             ' Stopping first makes Start begin a fresh interval; Start alone on a
                             ' running timer does not reset it.
@@ -492,27 +492,27 @@ Partial Public Class tbScreenView : Inherits Control
                         End If
                         Return
                     End If
-                ElseIf (pt.X > item1.RectIcon.Right) AndAlso (m_dragEnterRect IsNot item1) Then
+                ElseIf (pt.X > iconRect.RectIcon.Right) AndAlso (m_dragEnterRect IsNot iconRect) Then
                     If m_dragEnterRect IsNot Nothing Then
-                        If (m_dragEnterRect.Index - 1 = item1.Index) Then
+                        If (m_dragEnterRect.Index - 1 = iconRect.Index) Then
                             Continue For
                         End If
                     Else
-                        If (m_dragRect.Index - 1 = item1.Index) Then
+                        If (m_dragRect.Index - 1 = iconRect.Index) Then
                             Continue For
                         End If
                     End If
 
                     Dim hadDropTarget = m_dragDropRect IsNot Nothing
                     m_dragDropRect = Nothing
-                    m_dragEnterRect = item1
+                    m_dragEnterRect = iconRect
 
-                    If (item1.IsMain) Then
+                    If (iconRect.IsMain) Then
                         UpdateLayoutMain(True)
                         Return
                     End If
-                    If (m_dragTimerRect IsNot item1) Then
-                        m_dragTimerRect = item1
+                    If (m_dragTimerRect IsNot iconRect) Then
+                        m_dragTimerRect = iconRect
 
                         If (m_timer.Enabled) Then
                             m_timer.Stop()

@@ -81,13 +81,13 @@ Partial Public Class tbScreenView
 
                 For Each child As IconItem In DirectCast(icon, IconList).Items
                     ' Folder contents form a 3x3 grid: count 4 goes to column 1, row 1.
-                    Dim rect2 As New Rectangle(slot.RectIcon.Left + mScreenInfo.IconPaddingSub.Left + (count Mod 3) * (mScreenInfo.IconSizeSub.Width + mScreenInfo.IconHorizontalSub), CInt(slot.RectIcon.Top + mScreenInfo.IconPaddingSub.Top + Math.Floor(count / 3) * (mScreenInfo.IconSizeSub.Height + mScreenInfo.IconVerticalSub)), mScreenInfo.IconSizeSub.Width, mScreenInfo.IconSizeSub.Height)
-                    Dim img2 As Image = child.Icon
-                    If img2 Is Nothing Then img2 = My.Resources.icon_app_blank
+                    Dim childRect As New Rectangle(slot.RectIcon.Left + mScreenInfo.IconPaddingSub.Left + (count Mod 3) * (mScreenInfo.IconSizeSub.Width + mScreenInfo.IconHorizontalSub), CInt(slot.RectIcon.Top + mScreenInfo.IconPaddingSub.Top + Math.Floor(count / 3) * (mScreenInfo.IconSizeSub.Height + mScreenInfo.IconVerticalSub)), mScreenInfo.IconSizeSub.Width, mScreenInfo.IconSizeSub.Height)
+                    Dim childImg As Image = child.Icon
+                    If childImg Is Nothing Then childImg = My.Resources.icon_app_blank
                     If Not slot.Enabled AndAlso Not keepColour Then
-                        img2 = GrayPicture(img2)
+                        childImg = GrayPicture(childImg)
                     End If
-                    g.DrawImage(img2, rect2)
+                    g.DrawImage(childImg, childRect)
                     count += 1
                     ' No more than nine child icons are drawn, whatever the folder holds.
                     If count >= 9 Then Exit For

@@ -173,9 +173,9 @@ Partial Public Class FileManage
 				' row.
 				If IsInFavoriteList(lvi.Name) Then Continue For
 				If Not Me._musicDB.Insert_FavoritePath(Me._ipDevice.Identifier, Me._ipDevice.Jailbreaked, lvi.Name) Then Continue For
-				Dim info1 As iPhoneFileInfo = Nothing
-				Me._ipDevice.IsDirectory(lvi.Name, info1)
-				_lvFavorite.Items.Add(GetFileContent(lvi.Name, info1, Me._lvFavorite.View = View.LargeIcon, True, True, lvi.Name))
+				Dim pathInfo As iPhoneFileInfo = Nothing
+				Me._ipDevice.IsDirectory(lvi.Name, pathInfo)
+				_lvFavorite.Items.Add(GetFileContent(lvi.Name, pathInfo, Me._lvFavorite.View = View.LargeIcon, True, True, lvi.Name))
 				Application.DoEvents()
 			Next
 			If Not hasItem Then

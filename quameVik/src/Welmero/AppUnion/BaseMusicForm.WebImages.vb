@@ -33,15 +33,15 @@ Partial Public Class BaseMusicForm
 #End Region
 
 
-    Private Sub ImgLoad_Web(ByVal e As String)
+    Private Sub ImgLoad_Web(ByVal url As String)
         Dim mDna As String = ""
         Dim mMp3 As String
         Dim mlist As List(Of String)
         Dim webMatchInfo As Welmero.CoreFoundation.WebMatchInfo
 
-        mMp3 = Me.GetUrlParam("", e)
+        mMp3 = Me.GetUrlParam("", url)
         If Trim(mMp3.ToLower()) = "" Then
-            mDna = System.Web.HttpUtility.UrlDecode(Me.GetUrlParam("", e))
+            mDna = System.Web.HttpUtility.UrlDecode(Me.GetUrlParam("", url))
             ' Only a non-empty fingerprint is looked up; every local file matching it gets a match
             ' record.
             If Len(mDna) > 0 Then
@@ -51,9 +51,9 @@ Partial Public Class BaseMusicForm
                         If musicPath.Length > 0 Then
                             webMatchInfo = New Welmero.CoreFoundation.WebMatchInfo()
                             With webMatchInfo
-                                .MusicId = Common.ParseLong(Me.GetUrlParam("", e))
-                                .SingerId = Common.ParseLong(Me.GetUrlParam("", e))
-                                .AlbumId = Common.ParseLong(Me.GetUrlParam("", e))
+                                .MusicId = Common.ParseLong(Me.GetUrlParam("", url))
+                                .SingerId = Common.ParseLong(Me.GetUrlParam("", url))
+                                .AlbumId = Common.ParseLong(Me.GetUrlParam("", url))
                                 .FilePath = musicPath
                             End With
                             Me.db.Add_MusicInfo(webMatchInfo)
@@ -64,7 +64,7 @@ Partial Public Class BaseMusicForm
         End If
     End Sub
 
-    Private Sub ImgLoad_Net(ByVal e As String)
+    Private Sub ImgLoad_Net(ByVal url As String)
         Dim frm As Welmero.Components.tbImageViewForm
         Dim mlist As List(Of String)
         Dim strUrl As String
@@ -72,7 +72,7 @@ Partial Public Class BaseMusicForm
         Dim strImageUrl As String
         Dim lvi As ListViewItem
 
-        strSelect = Common.GetSubString(e, "", "").Replace("", "")
+        strSelect = Common.GetSubString(url, "", "").Replace("", "")
         strUrl = ""
         ' A new list per call; the viewer below uses it as LargeImageList, so downloaded
         ' thumbnails land here.
@@ -161,7 +161,7 @@ Partial Public Class BaseMusicForm
         End If
     End Sub
 
-    Private Sub StartCacheData(ByVal e As Welmero.Components.tbListView)
+    Private Sub StartCacheData(ByVal lv As Welmero.Components.tbListView)
         Try
             ' A previous loader still running is aborted so that two threads never fill the same
             ' list at once; any error from the abort is ignored.
@@ -173,7 +173,7 @@ Partial Public Class BaseMusicForm
         Me.trd = New Thread(New ParameterizedThreadStart(AddressOf Me.BindAsncIMg))
         ' Background thread, so an unfinished download never keeps the process alive on exit.
         Me.trd.IsBackground = True
-        Me.trd.Start(e)
+        Me.trd.Start(lv)
     End Sub
 
 
@@ -218,18 +218,18 @@ Partial Public Class BaseMusicForm
     ''' count, and the second field is appended to the base URL. Example: "a@123@b|x@y" gives one
     ''' URL ending in "123".
     ''' </summary>
-    Private Function HttpImgLoad(ByVal e As String) As List(Of String)
+    Private Function HttpImgLoad(ByVal strEntries As String) As List(Of String)
         Dim mList As List(Of String)
-        Dim m As String
-        Dim o() As String
+        Dim imageUrl As String
+        Dim fields() As String
 
         mList = New List(Of String)()
-        Dim strArray As String() = e.Split(New Char() {"|"c})
+        Dim strArray As String() = strEntries.Split(New Char() {"|"c})
         For Each entry As String In strArray
-            o = entry.Split(New Char() {"@"c})
-            If Not o Is Nothing AndAlso o.Length > 2 Then
-                m = Welmero.CoreFoundation.WebUrl.ParaMainShowImageDetail + o(1)
-                mList.Add(m)
+            fields = entry.Split(New Char() {"@"c})
+            If Not fields Is Nothing AndAlso fields.Length > 2 Then
+                imageUrl = Welmero.CoreFoundation.WebUrl.ParaMainShowImageDetail + fields(1)
+                mList.Add(imageUrl)
             End If
         Next
         Return mList

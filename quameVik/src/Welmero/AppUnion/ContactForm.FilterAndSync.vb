@@ -125,28 +125,28 @@ Partial Public Class ContactForm
         dgvContacts.ResumeLayout()
     End Sub
 
-    Private Sub BeginWork(ByVal e As Boolean)
+    Private Sub BeginWork(ByVal isIdle As Boolean)
         Me.ActiveControl = tvwDevice
-        ' e is True when the form is idle and False while work runs; TreeLoading holds the
+        ' isIdle is True when the form is idle and False while work runs; TreeLoading holds the
         ' opposite.
-        TreeLoading = Not e
+        TreeLoading = Not isIdle
 
-        Me.btnAddField.Enabled = e
-        Me.btnAddGroup.Enabled = e
-        Me.btnImport.Enabled = e
-        Me.btnDelete.Enabled = e
-        Me.btnCancel.Enabled = e
-        Me.btnImport.Enabled = e
-        Me.btnReload.Enabled = e
+        Me.btnAddField.Enabled = isIdle
+        Me.btnAddGroup.Enabled = isIdle
+        Me.btnImport.Enabled = isIdle
+        Me.btnDelete.Enabled = isIdle
+        Me.btnCancel.Enabled = isIdle
+        Me.btnImport.Enabled = isIdle
+        Me.btnReload.Enabled = isIdle
 
-        If Not e Then
-            Me.btnDelete.Enabled = e
+        If Not isIdle Then
+            Me.btnDelete.Enabled = isIdle
         End If
 
-        dgvContacts.Enabled = e
-        tvwDevice.Enabled = e
+        dgvContacts.Enabled = isIdle
+        tvwDevice.Enabled = isIdle
 
-        If e Then
+        If isIdle Then
             Me.btnCancel.Text = Language.GetString("Cancel")
         Else
             Me.btnCancel.Text = Language.GetString("Stop")

@@ -141,15 +141,15 @@ Namespace Welmero.AppUnion
 
         End Sub
 
-        Private Sub UpdateLyricStates(ByVal e As Boolean)
+        Private Sub UpdateLyricStates(ByVal blnEnable As Boolean)
             If InvokeRequired Then
                 ' The button belongs to the UI thread, so the call is marshalled there.
-                Invoke(New HMessageInvokeForm(AddressOf UpdateLyricStates), e)
+                Invoke(New HMessageInvokeForm(AddressOf UpdateLyricStates), blnEnable)
                 Return
             End If
 
             If Not mIOSLyricForm Is Nothing Then
-                mIOSLyricForm.btnImportFromLyric.Enabled = e
+                mIOSLyricForm.btnImportFromLyric.Enabled = blnEnable
             End If
 
         End Sub

@@ -23,11 +23,11 @@ Partial Public Class FileManage
     Private m_CurrentDocumentHandle As IntPtr
     '================================================
 
-    Private Sub OnAfterSelect(ByVal e As TreeNodeType, ByRef treenode As System.Windows.Forms.TreeNode)
+    Private Sub OnAfterSelect(ByVal nodeType As TreeNodeType, ByRef treenode As System.Windows.Forms.TreeNode)
         ' Only a change of section resets the view mode. While m_documentListView is Tile, no
         ' document view is waiting, so the saved phone view is restored.
-        If e <> m_CurrentTreeNodeType Then
-            m_CurrentTreeNodeType = e
+        If nodeType <> m_CurrentTreeNodeType Then
+            m_CurrentTreeNodeType = nodeType
             If m_FileListView.View <> m_iPhoneListView AndAlso m_documentListView = View.Tile Then
                 m_FileListView.View = m_iPhoneListView
             End If
@@ -41,7 +41,7 @@ Partial Public Class FileManage
             m_documentListView = View.Tile
         End If
 
-        If e = TreeNodeType.DocumentFileSharing Then
+        If nodeType = TreeNodeType.DocumentFileSharing Then
             ' A node is matched by comparing its Name with the enum member's ToString. If nothing
             ' matches, the previously selected app type stays current.
             For Each selAppType As FileSharingType In m_documentSharingAppDisplayName.Keys

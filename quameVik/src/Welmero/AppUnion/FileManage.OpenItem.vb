@@ -135,18 +135,18 @@ Partial Public Class FileManage
     End Sub
 #End Region
 
-    Private Sub UploadChangedFile(ByVal e As WatcherFileInfo)
+    Private Sub UploadChangedFile(ByVal watcherInfo As WatcherFileInfo)
         Dim answer As DialogResult
 
-        answer = System.Windows.Forms.MessageBox.Show(String.Format(Language.GetString(""), e.FileOniPhone, ""), Language.GetString(""), MessageBoxButtons.YesNo, MessageBoxIcon.Information)
+        answer = System.Windows.Forms.MessageBox.Show(String.Format(Language.GetString(""), watcherInfo.FileOniPhone, ""), Language.GetString(""), MessageBoxButtons.YesNo, MessageBoxIcon.Information)
 
         If answer = DialogResult.Yes Then
             Try
                 ' File.Move throws if the target exists, so any older "#" copy is removed first.
                 ' The "#" copy is what gets sent to the phone.
-                File.Delete(e.FileOnPC & "#")
-                File.Move(e.FileOnPC, e.FileOnPC & "#")
-                Me.phoneDevice.CopyToPhone(e.FileOnPC & "#", e.FileOniPhone)
+                File.Delete(watcherInfo.FileOnPC & "#")
+                File.Move(watcherInfo.FileOnPC, watcherInfo.FileOnPC & "#")
+                Me.phoneDevice.CopyToPhone(watcherInfo.FileOnPC & "#", watcherInfo.FileOniPhone)
             Catch ex As Exception
             End Try
         End If

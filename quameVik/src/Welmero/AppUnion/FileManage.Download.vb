@@ -49,14 +49,14 @@ Partial Public Class FileManage
         Dim strFileOnPhone As String
 
         ' One connection serves every size query and copy in this batch.
-        Dim n As IntPtr = GetCurrentAfcHandle()
+        Dim hAfc As IntPtr = GetCurrentAfcHandle()
         Dim filesFail As New System.Collections.Generic.List(Of String)
 
         For Each strFileOnPhone In strFilesOnPhone
             Dim intInfo As iPhoneFileInfo = Nothing
 
-            If phoneDevice.IsDirectory(n, strFileOnPhone, intInfo) Then
-                totalBytes += GetiPhoneFileSize(strFileOnPhone, n)
+            If phoneDevice.IsDirectory(hAfc, strFileOnPhone, intInfo) Then
+                totalBytes += GetiPhoneFileSize(strFileOnPhone, hAfc)
             Else
                 If intInfo IsNot Nothing Then
                     totalBytes += intInfo.st_size
@@ -141,7 +141,7 @@ Partial Public Class FileManage
 
             ' Returned paths whose upper-cased name ends with the UpperPngExtension suffix are re-saved in
             ' place by iPhonePNG.ImageSaveAs.
-            If phoneDevice.DownFromPhone(n, strFileOnPhone, strFileOnPC, AddressOf OnDataTransfer, textList) Then
+            If phoneDevice.DownFromPhone(hAfc, strFileOnPhone, strFileOnPC, AddressOf OnDataTransfer, textList) Then
                 For Each jpgFile As String In textList
                     If jpgFile.ToUpper.EndsWith(UpperPngExtension()) Then
                         iPhonePNG.ImageSaveAs(jpgFile, jpgFile)
@@ -189,7 +189,7 @@ Finish:
     ''' <summary>
     ''' Recursively sums file sizes under a phone folder and stops early once operationCanceled is set.
     ''' </summary>
-    Private Function GetiPhoneFileSize(ByVal strFolderOnPhone As String, ByVal n As IntPtr) As Long
+    Private Function GetiPhoneFileSize(ByVal strFolderOnPhone As String, ByVal hAfc As IntPtr) As Long
         Dim size As Long = 0
 
         For Each strFile As String In phoneDevice.GetFiles(strFolderOnPhone, True)
@@ -201,8 +201,8 @@ Finish:
             Dim strFileOnPhone As String = strFolderOnPhone.TrimEnd("/"c) & "/" & strFile
             Dim intInfo As iPhoneFileInfo = Nothing
 
-            If phoneDevice.IsDirectory(n, strFileOnPhone, intInfo) Then
-                size += GetiPhoneFileSize(strFileOnPhone, n)
+            If phoneDevice.IsDirectory(hAfc, strFileOnPhone, intInfo) Then
+                size += GetiPhoneFileSize(strFileOnPhone, hAfc)
             Else
                 If intInfo IsNot Nothing Then
                     size += intInfo.st_size

@@ -106,8 +106,8 @@ Partial Public Class FileManage
     ''' Entry point for the worker thread. The args layout is 0 destination, 1 title, 2 action, 3
     ''' score type and 4 device paths.
     ''' </summary>
-    Private Sub ExportImages(ByVal e As Object)
-        Dim args As Object() = DirectCast(e, Object())
+    Private Sub ExportImages(ByVal threadArgs As Object)
+        Dim args As Object() = DirectCast(threadArgs, Object())
         If args Is Nothing Then
             Return
         End If

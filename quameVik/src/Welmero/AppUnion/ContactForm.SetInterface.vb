@@ -150,11 +150,11 @@ Partial Public Class ContactForm
         SelectContact(Chr(e.KeyValue))
     End Sub
 
-    Private Sub SelectContact(ByVal e As String)
+    Private Sub SelectContact(ByVal searchText As String)
         Dim newFocus As Boolean
         Dim tmpText As String
 
-        tmpText = e
+        tmpText = searchText
         newFocus = False
         If Char.IsLetter(tmpText, 0) Then
             newFocus = True

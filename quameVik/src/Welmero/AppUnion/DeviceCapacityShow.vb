@@ -124,10 +124,10 @@ Namespace Welmero.AppUnion
             End Try
         End Sub
 
-        Private Sub LoadCapacityThread(ByVal e As Object)
+        Private Sub LoadCapacityThread(ByVal objRefresh As Object)
 
             Try
-                Dim blnRefresh As Boolean = CBool(e)
+                Dim blnRefresh As Boolean = CBool(objRefresh)
 
                 CoreFoundation.Common.Log("DeviceCapacityShow ThreadStart")
                 Dim dicCapacity As Dictionary(Of DeviceCapacityType, Long) = New Dictionary(Of DeviceCapacityType, Long)
@@ -220,12 +220,12 @@ Namespace Welmero.AppUnion
                     For Each folderName As String In Me.mDevice.GetDirectories(strPhotPath)
                         ' Only folders whose name contains "100APPLE" are scanned.
                         If folderName.Contains("100APPLE") Then
-                            Dim str As String = (strPhotPath & "/") & folderName
-                            For Each photp As String In Me.mDevice.GetFiles(str, True)
+                            Dim strFolderPath As String = (strPhotPath & "/") & folderName
+                            For Each photp As String In Me.mDevice.GetFiles(strFolderPath, True)
                                 Dim strImg As String = System.IO.Path.GetExtension(photp).ToUpper
                                 Select Case strImg
                                     Case ".PNG", ".JPG"
-                                        Dim strpath As String = (str & "/") & photp
+                                        Dim strpath As String = (strFolderPath & "/") & photp
                                         Dim fip As iPhoneFileInfo = Nothing
                                         ' IsDirectory also fills in the file info. Only entries
                                         ' that are not directories add their size.
@@ -233,7 +233,7 @@ Namespace Welmero.AppUnion
                                             Photossize += fip.st_size
                                         End If
                                     Case ".JPEG", ".GIF", ".EXT"
-                                        Dim strPhotoPath As String = (str & "/") & photp
+                                        Dim strPhotoPath As String = (strFolderPath & "/") & photp
                                         Dim fip As iPhoneFileInfo = Nothing
                                         If Not Me.mDevice.IsDirectory(strPhotoPath, fip) Then
                                             Photossize += fip.st_size
@@ -299,9 +299,9 @@ Namespace Welmero.AppUnion
         ''' <summary>
         ''' This wraps a single value in its own dictionary and posts it like a full set.
         ''' </summary>
-        Private Sub PostCapacity(ByVal e As DeviceCapacityType, ByVal m As Long)
+        Private Sub PostCapacity(ByVal capacityType As DeviceCapacityType, ByVal capacity As Long)
             Dim dictCapacity As Dictionary(Of DeviceCapacityType, Long) = New Dictionary(Of DeviceCapacityType, Long)
-            dictCapacity.Add(e, m)
+            dictCapacity.Add(capacityType, capacity)
             PostCapacity(dictCapacity)
         End Sub
 
@@ -311,8 +311,8 @@ Namespace Welmero.AppUnion
             System.ComponentModel.AsyncOperationManager.CreateOperation(Nothing).PostOperationCompleted(New SendOrPostCallback(AddressOf OnPostCapacity), New DeviceCapacityArgs(Me.mDevice.Identifier, dicCapacityType))
         End Sub
 
-        Private Sub OnPostCapacity(ByVal e As Object)
-            RaiseEvent CapacityCallback(Me, CType(e, DeviceCapacityArgs))
+        Private Sub OnPostCapacity(ByVal capacityArgs As Object)
+            RaiseEvent CapacityCallback(Me, CType(capacityArgs, DeviceCapacityArgs))
         End Sub
 
         ''' <summary>

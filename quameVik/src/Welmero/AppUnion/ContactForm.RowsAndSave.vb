@@ -17,62 +17,62 @@ Partial Public Class ContactForm
     Dim editedRowIndex As Integer
 
     Private Function GetLabelTypeName(ByVal labelKind As LabelType) As String
-        Dim m As String
-        m = ""
+        Dim labelName As String
+        labelName = ""
         ' Label kinds not listed here give "".
         Select Case labelKind
             Case LabelType.Address
-                m = Language.GetString("LabelType.Address")
+                labelName = Language.GetString("LabelType.Address")
             Case LabelType.Company
-                m = Language.GetString("LabelType.Company")
+                labelName = Language.GetString("LabelType.Company")
             Case LabelType.Department
-                m = Language.GetString("LabelType.Department")
+                labelName = Language.GetString("LabelType.Department")
             Case LabelType.Phone
-                m = Language.GetString("LabelType.Phone")
+                labelName = Language.GetString("LabelType.Phone")
             Case LabelType.Email
-                m = Language.GetString("LabelType.Email")
+                labelName = Language.GetString("LabelType.Email")
             Case LabelType.Url
-                m = Language.GetString("LabelType.Url")
+                labelName = Language.GetString("LabelType.Url")
             Case LabelType.JobTitle
-                m = Language.GetString("LabelType.JobTitle")
+                labelName = Language.GetString("LabelType.JobTitle")
             Case LabelType.Group
-                m = Language.GetString("LabelType.Group")
+                labelName = Language.GetString("LabelType.Group")
             Case LabelType.Mobile
-                m = Language.GetString("LabelType.Mobile")
+                labelName = Language.GetString("LabelType.Mobile")
             Case LabelType.PostCode
-                m = Language.GetString("LabelType.PostCode")
+                labelName = Language.GetString("LabelType.PostCode")
             Case LabelType.Home
-                m = Language.GetString("LabelType.Home")
+                labelName = Language.GetString("LabelType.Home")
             Case LabelType.Work
-                m = Language.GetString("LabelType.Work")
+                labelName = Language.GetString("LabelType.Work")
             Case LabelType.Main
-                m = Language.GetString("LabelType.Main")
+                labelName = Language.GetString("LabelType.Main")
             Case LabelType.Pager
-                m = Language.GetString("LabelType.Pager")
+                labelName = Language.GetString("LabelType.Pager")
             Case LabelType.Home2
-                m = Language.GetString("LabelType.Home2")
+                labelName = Language.GetString("LabelType.Home2")
             Case LabelType.Work2
-                m = Language.GetString("LabelType.Work2")
+                labelName = Language.GetString("LabelType.Work2")
             Case LabelType.HomeFax
-                m = Language.GetString("LabelType.HomeFax")
+                labelName = Language.GetString("LabelType.HomeFax")
             Case LabelType.WorkFax
-                m = Language.GetString("LabelType.WorkFax")
+                labelName = Language.GetString("LabelType.WorkFax")
             Case LabelType.OtherFax
-                m = Language.GetString("LabelType.OtherFax")
+                labelName = Language.GetString("LabelType.OtherFax")
             Case LabelType.iPhone
-                m = Language.GetString("LabelType.iPhone")
+                labelName = Language.GetString("LabelType.iPhone")
             Case LabelType.HomepageUrl
-                m = Language.GetString("LabelType.HomepageUrl")
+                labelName = Language.GetString("LabelType.HomepageUrl")
             Case LabelType.BirthdayDate
-                m = Language.GetString("LabelType.BirthdayDate")
+                labelName = Language.GetString("LabelType.BirthdayDate")
             Case LabelType.BlogUrl
-                m = Language.GetString("LabelType.BlogUrl")
+                labelName = Language.GetString("LabelType.BlogUrl")
             Case LabelType.RelatedName
-                m = Language.GetString("LabelType.RelatedName")
+                labelName = Language.GetString("LabelType.RelatedName")
             Case LabelType.Anniversary
-                m = Language.GetString("LabelType.Anniversary")
+                labelName = Language.GetString("LabelType.Anniversary")
         End Select
-        Return m
+        Return labelName
     End Function
 
     Private Function AddContactRow(ByVal contact As Contact) As Integer

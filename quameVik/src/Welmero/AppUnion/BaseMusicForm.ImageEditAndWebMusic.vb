@@ -123,13 +123,13 @@ Namespace Welmero.AppUnion
                 playlist.Clear()
             End If
 
-            Dim m As String = GetUrlParam("tb_upload_music_full_path", parameters)
-            If m.Length <= 0 Then
+            Dim musicFullPath As String = GetUrlParam("tb_upload_music_full_path", parameters)
+            If musicFullPath.Length <= 0 Then
                 Return
             End If
 
             ' Appending "" turns Nothing into an empty string, so the Length check cannot throw.
-            Dim g_url As String = playerPlugin.GetListeningUrlFromGoogle(m) & ""
+            Dim g_url As String = playerPlugin.GetListeningUrlFromGoogle(musicFullPath) & ""
             If g_url.Length <= 0 Then
                 MessageBox.Show(Language.GetString("NeedGoogleListeningUrl00000"), Language.GetString("NeedGoogleListeningUrlcaption0000000"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
@@ -146,7 +146,7 @@ Namespace Welmero.AppUnion
                 .Album = GetUrlParam("tb_Album", parameters)
                 ' CInt throws on a non-numeric id, and this method has no Try.
                 .MusicID = CInt(GetUrlParam("tb_musicid", parameters))
-                .GoogleMusicID = m
+                .GoogleMusicID = musicFullPath
                 albumImage = Me.CurrentAlbumImage
                 If albumImage IsNot Nothing Then
                     If .AlbumImage Is Nothing Then

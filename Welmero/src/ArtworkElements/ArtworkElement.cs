@@ -11,6 +11,9 @@ namespace ArtworkElements {
         SectionHeader header;
         SharePodLib.Parsers.Artwork.ImageList imageList;
 
+        internal ArtworkElement(SectionHeader header) {
+            this.header = header;
+        }
         
         internal override void Read(SharePodLib.IPod iPod, BinaryReader reader) {
             base.Read(iPod, reader);

@@ -275,6 +275,24 @@ public class WindowsAndControlsTests : IDisposable
     }
 
     [Fact]
+    public void PlayerBarRaisesPlayStartedThenPlayStopped()
+    {
+        using (tbMusicPlayer player = new tbMusicPlayer())
+        {
+            List<string> raised = new List<string>();
+            player.PlayStarted += (s, e) => raised.Add("Started");
+            player.PlayStopped += (s, e) => raised.Add("Stopped");
+
+            Call(player, "RaisePlayEvents", player, EventArgs.Empty);
+            Assert.Equal(PlayStatus.Play, player.tbButtonState);
+            Call(player, "RaisePlayEvents", player, EventArgs.Empty);
+
+            Assert.Equal(new[] { "Started", "Stopped" }, raised);
+            Assert.Equal(PlayStatus.Ready, player.tbButtonState);
+        }
+    }
+
+    [Fact]
     public void MiniCoverRaisesPlayPauseAndItsModeOrDownloadButton()
     {
         using (Form host = new Form())
@@ -391,4 +409,5 @@ public class WindowsAndControlsTests : IDisposable
             Assert.Empty(saved);
         }
     }
+
 }

@@ -20,12 +20,12 @@ namespace Welmero.Components
 			if (playStatus != PlayStatus.Ready)
 			{
 				playStatus = PlayStatus.Ready;
-				tmpSC_Handle = this.PlayStarted;
+				tmpSC_Handle = this.PlayStopped;
 			}
 			else
 			{
 				playStatus = PlayStatus.Play;
-				tmpSC_Handle = this.PlayStopped;
+				tmpSC_Handle = this.PlayStarted;
 			}
 			// The handler is copied first so an unsubscribe between the check and the call cannot
 			// leave it null.

@@ -410,4 +410,40 @@ public class WindowsAndControlsTests : IDisposable
         }
     }
 
+    [Fact]
+    public void WeatherWidgetAsksForEachDaysPage()
+    {
+        // A proxy that notes the address asked for and answers 404.
+        System.Net.Sockets.TcpListener proxy = new System.Net.Sockets.TcpListener(IPAddress.Loopback, 0);
+        proxy.Start();
+        IWebProxy before = WebRequest.DefaultWebProxy;
+        WebRequest.DefaultWebProxy = new WebProxy("http://127.0.0.1:" + ((IPEndPoint)proxy.LocalEndpoint).Port);
+        try
+        {
+            using (tbWeatherControl widget = new tbWeatherControl())
+            {
+                List<string> asked = new List<string>();
+                for (int day = 0; day <= 1; day++)
+                {
+                    int d = day;
+                    System.Threading.Tasks.Task<object> fetch = System.Threading.Tasks.Task.Run(() => Call(widget, "FetchWeatherText", "北京", d));
+                    using (System.Net.Sockets.TcpClient client = proxy.AcceptTcpClient())
+                    {
+                        StreamReader reader = new StreamReader(client.GetStream());
+                        asked.Add(reader.ReadLine().Split(' ')[1]);
+                        while (!string.IsNullOrEmpty(reader.ReadLine())) { }
+                        byte[] reply = Encoding.ASCII.GetBytes("HTTP/1.0 404 Not Found\r\nContent-Length: 0\r\n\r\n");
+                        client.GetStream().Write(reply, 0, reply.Length);
+                        Assert.Equal("", fetch.Result);
+                    }
+                }
+                Assert.NotEqual(asked[0], asked[1]);
+            }
+        }
+        finally
+        {
+            WebRequest.DefaultWebProxy = before;
+            proxy.Stop();
+        }
+    }
 }

@@ -86,7 +86,7 @@ namespace Welmero.Components
             // no data.
             try
             {
-                string surl = String.Format("http://i.tianqi.com/index.php?c=code&id=3&ltid=45&cityid={0}", HttpUtility.UrlEncode(cityName), day);
+                string surl = String.Format("http://i.tianqi.com/index.php?c=code&id=3&ltid=45&cityid={0}&day={1}", HttpUtility.UrlEncode(cityName), day);
 
                 // The page is decoded as GB2312.
                 string html = GetHtml(surl, Encoding.GetEncoding("GB2312"));

@@ -80,21 +80,19 @@ Public Class Analyse115DownloadUrlForm
         End With
     End Sub
     ''' <summary>
-    ''' Runs as the background thread's entry point, but Invoke hands the whole lookup to the UI
-    ''' thread, so that thread only waits inside Invoke until the lookup and the control updates
-    ''' finish.
+    ''' Runs as the background thread's entry point: the lookup runs on that thread, then Invoke
+    ''' hands only the control updates to the UI thread.
     ''' </summary>
     Private Sub _DoAnalyse()
-        Dim dicResult As Dictionary(Of String, String)
-        Dim blnIsOutTime As Boolean
+        ' Static, so the result found on the background thread is still there when Invoke runs
+        ' this again on the UI thread.
+        Static dicResult As Dictionary(Of String, String)
+        Static blnIsOutTime As Boolean
         If Me.InvokeRequired Then
-            Me.Invoke(New DoAnalyseHandler(AddressOf _DoAnalyse))
-        Else
-            ' Lets pending messages, such as painting the searching image, run before the lookup
-            ' holds the UI thread.
-            Application.DoEvents()
             blnIsOutTime = False
             dicResult = Common.Analyse115DownloadUrl(_strDownLoadUrl, blnIsOutTime)
+            Me.Invoke(New DoAnalyseHandler(AddressOf _DoAnalyse))
+        Else
             picSearching.Visible = False
             ' Any returned address wins; the expired flag is only looked at when nothing came
             ' back.

@@ -199,6 +199,12 @@ Public Class MusicTests
         Assert.Equal(1, Grid(page).SelectedRows.Count)
         Invoke(page, "DoSelectReverse", page, EventArgs.Empty)
         Assert.Equal(0, Grid(page).SelectedRows.Count)
+
+        ' searching by singer (chosen in the search menu) matches the artist alone
+        Invoke(page, "tmsiArtist_Click", page, EventArgs.Empty)
+        search.Text = "x"
+        Invoke(page, "DoSearch", page, EventArgs.Empty)
+        Assert.Equal(2, Grid(page).Rows.Cast(Of DataGridViewRow)().Count(Function(r) r.Visible))
     End Sub
 
     <Fact>

@@ -144,16 +144,15 @@ wait_load:
 #Region "搜索"
     Private Sub SetSearchMatch(ByVal str As String)
         Me.dgView.SuspendLayout()
-        ' Only "tsmiAll" is matched as a name. The other cases compare the argument with the
-        ' localized strings 5011, 5010 and 5009.
+        ' The argument is the name of the search menu item checked.
         Select Case str
             Case "tsmiAll"
                 SearchRowsOf(Me, True, True, True)
-            Case Language.GetString(5011)
+            Case "tsmiTitle"
                 Me.SearchRows(True, False, False)
-            Case Language.GetString(5010)
+            Case "tmsiArtist"
                 Me.SearchRows(False, True, False)
-            Case Language.GetString(5009)
+            Case "tsmiAlbum"
                 Me.SearchRows(False, False, True)
         End Select
         Me.dgView.ResumeLayout()
@@ -213,7 +212,7 @@ wait_load:
         ' are.
         For Each item As ToolStripMenuItem In menuSearch.Items
             If item.Checked Then
-                Me.SetSearchMatch(If(item Is Me.tsmiAll, item.Name, item.Text))
+                Me.SetSearchMatch(item.Name)
                 Return
             End If
         Next

@@ -233,4 +233,25 @@ Public Class ContactsTests
         PumpUntil(Function() Grid.RowCount = 4)
         Assert.Equal({"Lee Ann", "Lee Ann", "Stone Bob", "Stone Bob"}, Rows().OrderBy(Function(n) n).ToArray())
     End Sub
+
+    <Fact>
+    Public Sub SaveReadsBackTheRecordsLoadWroteToTheDesktop()
+        ' Load keeps copies of the records on the desktop (a temp folder here); Save rebuilds the
+        ' contacts from them.
+        Dim desktop As String = Path.Combine(mPhone.Root, "desktop")
+        Directory.CreateDirectory(desktop)
+        Dim oldDesktop As String = Environment.GetEnvironmentVariable("XDG_DESKTOP_DIR")
+        Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", desktop)
+        Try
+            Dim ann As New Dictionary(Of Object, Object) From {{"ABRecordType", "ABPerson"}, {"FirstName", "Ann"}}
+            Dim phone As New Dictionary(Of Object, Object) From {{"AddressType", "Telephone"}, {"id", New Object() {"1"}}, {"LableName", "Mobile"}, {"Value", "555-0101"}}
+            Dim db As New ContactDB()
+            db.Load(New Object() {New Dictionary(Of Object, Object) From {{"1", ann}}, New List(Of Object) From {New Dictionary(Of Object, Object) From {{"Telephone1-0", phone}}}})
+            Dim saved As Object() = db.Save()
+            Assert.Single(saved)
+            Assert.Contains(CType(saved(0), Object()).Cast(Of Dictionary(Of Object, Object))(), Function(r) r.ContainsKey("Telephone1-0"))
+        Finally
+            Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", oldDesktop)
+        End Try
+    End Sub
 End Class

@@ -305,7 +305,7 @@ Namespace Welmero.AppUnion
                 LoadBasicInfo(info(0))
                 ' Save passes False, so reading the desktop copies back does not write them again.
                 If blnSave Then
-                    Device.CoreFoundation.WritePlist(info(0), Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & "\Contacts.plist")
+                    Device.CoreFoundation.WritePlist(info(0), Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & String.Format("\Contacts{0:0000.plist}", 0))
                 End If
                 If info.Length < 2 Then Return
                 Dim i As Integer = 1

@@ -254,4 +254,17 @@ Public Class ContactsTests
             Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", oldDesktop)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub TheFieldMenuAddsAFieldWithNoCurrentRow()
+        ' With no current row in the list, the menu's "add phone" item still adds an empty phone field.
+        Grid.CurrentCell = Nothing
+        Pump(100)
+        Dim container As Control = CType(Member("pnl_Container"), Control)
+        Dim count As Integer = container.Controls.OfType(Of quameVik.ContactBase)().Count()
+        Dim item As New ToolStripMenuItem() With {.Name = "AddPhone"}
+        CallPage("munOperate_ItemClicked", item, EventArgs.Empty)
+        Assert.Equal(count + 1, container.Controls.OfType(Of quameVik.ContactBase)().Count())
+        Assert.False(item.Enabled)
+    End Sub
 End Class

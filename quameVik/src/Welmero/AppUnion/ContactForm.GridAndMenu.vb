@@ -63,8 +63,8 @@ Partial Public Class ContactForm
 
     Private Sub munOperate_ItemClicked(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim tbtmOperate As System.Windows.Forms.ToolStripMenuItem = sender
-        ' Needs a current row in the grid; the contact is read from its Tag.
-        Dim contact As Device.Contact = Me.dgvContacts.CurrentRow.Tag
+        ' The contact is read from the current row's Tag; with no current row it is Nothing.
+        Dim contact As Device.Contact = Me.GetCurrentContact()
         Dim control As ContactBase = Nothing
         Select Case tbtmOperate.Name
             Case "Contact.Show"

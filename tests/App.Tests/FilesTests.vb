@@ -160,6 +160,21 @@ Public Class FilesTests
     End Sub
 
     <Fact>
+    Public Sub ThumbnailLoaderKeepsTheThumbnailItPutsInTheImageList()
+        Using picture As New Drawing.Bitmap(64, 64)
+            picture.Save(mPhone.OnPhone("DCIM/100APPLE/IMG_0003.JPG"), Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+        Using host As New Form()
+            Dim lvw As New Welmero.Components.tbListView() With {.Dock = DockStyle.Fill, .View = View.LargeIcon, .LargeImageList = New ImageList() With {.ImageSize = New Drawing.Size(48, 48)}}
+            host.Controls.Add(lvw)
+            host.Show()
+            lvw.Items.Add("/DCIM/100APPLE/IMG_0003.JPG", "IMG_0003.JPG", "")
+            CallPage("LoadListViewIconAbandon", lvw)
+            Assert.Equal(48, lvw.LargeImageList.Images("/DCIM/100APPLE/IMG_0003.JPG").Width)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ExportsTheFolderListingToText()
         Open("/DCIM", "/DCIM/100APPLE")
         Dim listing As String = Path.Combine(mPhone.Root, "listing.txt")

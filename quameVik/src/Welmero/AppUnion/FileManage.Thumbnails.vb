@@ -225,7 +225,6 @@ Namespace Welmero.AppUnion
                                         End If
                                         qlistView.LargeImageList.Images.Add(qitem.Name, thumbnail)
                                         qitem.ImageKey = qitem.Name
-                                        thumbnail.Dispose()
                                         thumbnail = Nothing
                                     End If
                                     End If

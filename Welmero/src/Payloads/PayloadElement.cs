@@ -15,6 +15,11 @@ namespace Payloads
         private SectionHeader header;
         private byte[] data;
 
+        internal PayloadElement(SectionHeader header)
+        {
+            this.header = header;
+        }
+
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal override void Read(SharePodLib.IPod a, BinaryReader r)
         {

@@ -272,6 +272,14 @@ Public Class LocalPagesTests
     End Sub
 
     <Fact>
+    Public Sub WallpaperCommandsTakeTheSelection()
+        Dim page As LocalWallpaperForm = Show(New LocalWallpaperForm(mApp.App, FunctionKey.LocalWallpaperForm, HM_XML.LocalWallpaper_CheckWallpaperLayout))
+        ' open folder with nothing selected does nothing
+        CType(CallOn(page, "GetCurList"), ListView).SelectedItems.Clear()
+        CallOn(page, "OnOpenExplorer", Nothing, EventArgs.Empty)
+    End Sub
+
+    <Fact>
     Public Sub SettingsButtonsShowTheirPanels()
         Dim dlg As frmsetting = Show(New frmsetting(mApp.App, FunctionKey.Setting))
 

@@ -250,7 +250,7 @@ Partial Public Class LocalWallpaperForm
 
     Private Sub OnOpenExplorer(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiOpenExplorer.Click
         Dim lvw As tbListView = GetCurList()
-        If lvw.SelectedItems Is Nothing Then
+        If lvw.SelectedItems Is Nothing OrElse lvw.SelectedItems.Count = 0 Then
             Return
         End If
 

@@ -277,6 +277,15 @@ Public Class LocalPagesTests
         ' open folder with nothing selected does nothing
         CType(CallOn(page, "GetCurList"), ListView).SelectedItems.Clear()
         CallOn(page, "OnOpenExplorer", Nothing, EventArgs.Empty)
+        ' the viewer opens on the selected picture
+        Dim list As New ListView()
+        page.Controls.Add(list)
+        list.Items.Add(New ListViewItem() With {.ImageKey = "first.png"})
+        list.Items.Add(New ListViewItem() With {.ImageKey = "second.png"}).Selected = True
+        CallOn(page, "UpdateDownloadWallpaperType", list)
+        Dim viewer As tbImageViewForm = System.Windows.Forms.Application.OpenForms.OfType(Of tbImageViewForm)().Last()
+        mForms.Add(viewer)
+        Assert.Equal("second.png", viewer.SelectItemName)
     End Sub
 
     <Fact>

@@ -39,7 +39,7 @@ Partial Public Class LocalWallpaperForm
         If listView.SelectedItems.Count = 0 Then
             Return
         End If
-        Dim item As ListViewItem = listView.Items(0)
+        Dim item As ListViewItem = listView.SelectedItems(0)
         Dim imageForm As New tbImageViewForm(Me.mApplication)
         ' Layout is suspended so that adding every item does not relayout the viewer each time.
         imageForm.ListView.SuspendLayout()

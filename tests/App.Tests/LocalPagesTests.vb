@@ -295,6 +295,11 @@ Public Class LocalPagesTests
         CType(Member(dlg, "btnLyrics"), RadioButton).Checked = True
         Assert.True(CType(Member(dlg, "pnlLyrics"), Control).Visible)
         Assert.False(CType(Member(dlg, "pnlCommon"), Control).Visible)
+        ' picking a font colour redraws the preview
+        Dim preview As PictureBox = CType(Member(dlg, "picPreview"), PictureBox)
+        Dim before As Object = preview.BackgroundImage
+        CType(Member(dlg, "cboFontColor"), ComboBox).SelectedIndex = 1
+        Assert.NotSame(before, preview.BackgroundImage)
 
         CType(Member(dlg, "btnMusic"), RadioButton).Checked = True
         Assert.True(CType(Member(dlg, "pnlMusic"), Control).Visible)

@@ -47,7 +47,7 @@ Partial Public Class frmsetting
 
     End Sub
 
-    Private Sub cboFontFamily_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboFontFamily.SelectedIndexChanged
+    Private Sub cboFontFamily_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboFontFamily.SelectedIndexChanged, cboFontColor.SelectedIndexChanged
         UpdatePreview()
     End Sub
 

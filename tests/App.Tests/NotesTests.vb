@@ -103,6 +103,18 @@ Public Class NotesTests
         Assert.DoesNotContain("Shopping", Subjects())
     End Sub
 
+    ' A save that ends while no row is selected still takes the deleted note's row away and
+    ' hides the loading panel.
+    <Fact>
+    Public Sub ASaveEndingWithNoRowSelectedTidiesTheList()
+        SelectRow("Shopping")
+        CallPage("DeleteNotes")
+        Grid.ClearSelection()
+        PumpUntil(Function() Not Subjects().Contains("Shopping"))
+        Assert.DoesNotContain("Shopping", Subjects())
+        Assert.False(CType(Member("pnlLoading"), Control).Visible)
+    End Sub
+
     <Fact>
     Public Sub ImportsTextFilesAndExportsANote()
         Dim txt As String = Path.Combine(mPhone.Root, "todo.txt")

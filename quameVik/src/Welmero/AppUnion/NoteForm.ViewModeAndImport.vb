@@ -69,7 +69,7 @@ Partial Public Class NoteForm
                 Case DeviceTask.Export
                     text = Language.GetString("DeviceNoteHasChanged")
 
-                    Dim currentRow As tbDataGridViewRow = DirectCast(dgvContacts.SelectedRows(0), tbDataGridViewRow)
+                    Dim currentRow As tbDataGridViewRow = If(dgvContacts.SelectedRows.Count > 0, DirectCast(dgvContacts.SelectedRows(0), tbDataGridViewRow), Nothing)
                     Dim index = 0
                     For i As Integer = 0 To dgvContacts.Rows.Count - 1
                         ' Rows are matched by reference. If the selected row is not found, index

@@ -33,7 +33,7 @@ Partial Public Class MainForm
         Try
             ' If the key is missing, OpenSubKey returns Nothing and the next line throws into the
             ' Catch, so no watcher starts.
-            Dim regInstaller As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Welmero", True)
+            Dim regInstaller As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Welmero", False)
             Dim val As String = CStr(regInstaller.GetValue("TEMPPATH"))
             ' Ensures exactly one trailing backslash, e.g. "C:\Temp\\" and "C:\Temp" both become
             ' "C:\Temp\".

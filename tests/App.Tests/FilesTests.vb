@@ -84,6 +84,16 @@ Public Class FilesTests
         Open("iTunesFileSharing", "com.example.notes")
     End Sub
 
+    ' A refresh of the sharing choices gives each kind of file a listed app, by its identifier.
+    <Fact>
+    Public Sub RefreshingTheSharingChoicesPicksAListedApp()
+        Open("iTunesFileSharing", "com.example.notes")
+        CallPage("RefreshFileSharing")
+        Dim ids As Dictionary(Of SharingAppType, String) = CType(Member("dictIds"), Dictionary(Of SharingAppType, String))
+        Assert.Equal("com.example.notes", ids(SharingAppType.PhotoSharing))
+        Assert.Equal("com.example.notes", ids(SharingAppType.FileSharing))
+    End Sub
+
     <Fact>
     Public Sub UploadsAFileAndAFolderAndDownloadsThemBack()
         Open("/DCIM", "/DCIM/100APPLE")

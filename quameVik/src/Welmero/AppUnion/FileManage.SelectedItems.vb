@@ -19,7 +19,7 @@ Partial Public Class FileManage
 
     Private Sub RefreshFileSharing()
         For Each app As Welmero.CoreFoundation.FileSharingPackageInfo In fileSharing.Values
-            If app.Identifier = "" OrElse app.Name = "" Then
+            If app.Identifier <> "" AndAlso app.Name <> "" Then
                 If resetSharingApps OrElse Not Me.ContainsFileSharingApp(dictIds(SharingAppType.PhotoSharing)) Then
                     dictIds(SharingAppType.PhotoSharing) = app.Identifier
                 End If
@@ -35,9 +35,10 @@ Partial Public Class FileManage
                 If resetSharingApps OrElse Not Me.ContainsFileSharingApp(dictIds(SharingAppType.BookSharing)) Then
                     dictIds(SharingAppType.BookSharing) = app.Identifier
                 End If
-            ElseIf app.Name = "" OrElse app.Identifier = "" Then
+            End If
+            If app.Name <> "" AndAlso app.Identifier <> "" Then
                 If resetSharingApps OrElse Not Me.IsAppInstalled(dictIds(SharingAppType.FileSharing)) Then
-                    dictIds(SharingAppType.FileSharing) = app.Name
+                    dictIds(SharingAppType.FileSharing) = app.Identifier
                 End If
             End If
         Next

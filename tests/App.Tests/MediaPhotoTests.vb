@@ -173,6 +173,15 @@ Public Class MediaPhotoSystem5Tests
                                                  End Function
                 DevicePagePhone.PumpUntil(Function() names().Length > 0)
                 Assert.Equal({"/DCIM/100APPLE/IMG_0007.JPG"}, names())
+
+                ' Where the photo database could not be had, the photo library still opens.
+                Dim tree As tbTreeView = CType(DevicePagePhone.Member(page, "tvwDevice"), tbTreeView)
+                tree.SelectedNode = tree.Nodes("PhotoLib")
+                DevicePagePhone.PumpUntil(Function() CBool(DevicePagePhone.Member(page, "m_IsPhotoLibLoaded")) AndAlso Not CBool(DevicePagePhone.Member(page, "mIsBusy")))
+                GetType(PhotoManage).GetField("mSqlitePhotoDB", DevicePagePhone.Flags).SetValue(page, Nothing)
+                GetType(PhotoManage).GetField("m_IsPhotoLibLoaded", DevicePagePhone.Flags).SetValue(page, False)
+                DevicePagePhone.CallMember(page, "LoadPhotoLib", False)
+                Assert.True(CBool(DevicePagePhone.Member(page, "m_IsPhotoLibLoaded")))
             Finally
                 answer.Dispose()
                 page.Close()

@@ -280,8 +280,8 @@ Namespace Welmero.AppUnion
         End Sub
 
         ''' <summary>
-        ''' Album tree and photo list built from the SQLite photo database, which must already be
-        ''' set by the background work.
+        ''' Album tree and photo list built from the SQLite photo database, which the background
+        ''' work sets; while it is unset the tree gets no albums.
         ''' </summary>
         Private Sub LoadPhotoLib(ByVal Force As Boolean)
             Dim Node As Welmero.Components.tbTreeNode = Nothing
@@ -333,19 +333,21 @@ Namespace Welmero.AppUnion
 
             Me.img_Node.ChildNodes.Clear()
 
-            For Each albumcollection As AlbumItem In mSqlitePhotoDB.Albums
-                ' Photo stream and camera roll are not added to the album tree.
-                If albumcollection.Kind = Parsers.PhotoAlbumType.PhotoStream OrElse albumcollection.Kind = Parsers.PhotoAlbumType.CameraRoll Then
-                    Continue For
-                End If
+            If mSqlitePhotoDB IsNot Nothing Then
+                For Each albumcollection As AlbumItem In mSqlitePhotoDB.Albums
+                    ' Photo stream and camera roll are not added to the album tree.
+                    If albumcollection.Kind = Parsers.PhotoAlbumType.PhotoStream OrElse albumcollection.Kind = Parsers.PhotoAlbumType.CameraRoll Then
+                        Continue For
+                    End If
 
-                If albumcollection.IsMaster Then
-                    Me.img_Node.Tag = albumcollection
-                    Me.lvwAlbum.Tag = albumcollection
-                Else
-                    Me.CreateOrGetSubNode_AlbumA(albumcollection)
-                End If
-            Next
+                    If albumcollection.IsMaster Then
+                        Me.img_Node.Tag = albumcollection
+                        Me.lvwAlbum.Tag = albumcollection
+                    Else
+                        Me.CreateOrGetSubNode_AlbumA(albumcollection)
+                    End If
+                Next
+            End If
 
             Node = Me.img_Node
 

@@ -314,7 +314,7 @@ Partial Public Class PhotoManage
         Dim nuRegx As String
         Dim fileGuild As Integer
 
-        folder = root & "" & dir
+        folder = root & "/" & dir
         files = m_device.GetFiles(folder, True)
         ' Overwritten for each folder, so it ends up holding the last folder scanned.
         m_camera100ApplePath = folder
@@ -340,7 +340,7 @@ Partial Public Class PhotoManage
 
                     End If
 
-                    fullPath = folder & "" & file
+                    fullPath = folder & "/" & file
                     ' Entries the device reports as directories are skipped.
                     If (m_device.IsDirectory(fullPath, items) = False) Then
                         lstFilesJpg.Add(Me.CreateListViewItem(fullPath, items, mCurrentView = View.LargeIcon, True, False))
@@ -360,7 +360,7 @@ Partial Public Class PhotoManage
 
                     End If
 
-                    fullPath = folder & "" & file
+                    fullPath = folder & "/" & file
                     If m_device.IsDirectory(fullPath, items) = True Then
 
                     Else

@@ -93,6 +93,15 @@ Public Class MediaPhotoTests
     End Sub
 
     <Fact>
+    Public Sub CameraFolderScanListsPicturesAsPhotosAndMoviesAsVideos()
+        File.WriteAllBytes(mPhone.OnPhone("/DCIM/100APPLE/IMG_0003.MOV"), New Byte(99) {})
+        Dim photos As New List(Of ListViewItem), videos As New List(Of ListViewItem)
+        CallPage("GetImagesData", "DCIM", "100APPLE", photos, videos, Nothing)
+        Assert.Equal({"IMG_0001.JPG"}, photos.Select(Function(i) i.Text))
+        Assert.Equal({"IMG_0003.MOV"}, videos.Select(Function(i) i.Text))
+    End Sub
+
+    <Fact>
     Public Sub DeletedPhotoLeavesThePhone()
         SelectOnly("/DCIM/100APPLE/IMG_0001.JPG")
         CallPage("DoDelete")

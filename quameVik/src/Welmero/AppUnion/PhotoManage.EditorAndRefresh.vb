@@ -324,10 +324,10 @@ Partial Public Class PhotoManage
             ' Upper-cased so extensions match regardless of case.
             ext = IO.Path.GetExtension(file).ToUpper()
             Select Case (ext)
-                ' These extensions go to the first list, which fills the camera-roll view, not the
-                ' video view.
-                Case ".MP4", ".MPG", ".MOV"
-                    ' Only 12-character names are parsed; for example, "ABCD0123.MOV" gives
+                ' Pictures go to the first list, which fills the camera-roll view; videos go to the
+                ' second, which fills the video view.
+                Case ".JPG", ".PNG", ".GIF"
+                    ' Only 12-character names are parsed; for example, "IMG_0123.JPG" gives
                     ' Substring(4, 4) = "0123", and Val turns it into 123. A part that does not
                     ' start with a number gives 0.
                     If file.Length = 12 Then
@@ -348,7 +348,7 @@ Partial Public Class PhotoManage
 
                     Exit Select
 
-                Case ".AVI", ".SSM", ".M4A"
+                Case ".MP4", ".MPG", ".MOV", ".AVI", ".SSM", ".M4A"
 
                     If file.Length = 12 Then
                         nuRegx = file.Substring(4, 4)

@@ -34,6 +34,22 @@ Public Class MediaPhotoTests
         End Using
     End Sub
 
+    ' A png as the phone keeps it (2 x 2 pixels): a CgBI chunk first, the data deflated without the
+    ' zlib wrapper; chunk checksums are left 0.
+    Private Shared Sub PhonePng(ByVal file As String)
+        Dim data As New MemoryStream()
+        Using z As New IO.Compression.DeflateStream(data, IO.Compression.CompressionMode.Compress, True)
+            z.Write(New Byte(17) {}, 0, 18)
+        End Using
+        Using w As New BinaryWriter(IO.File.Create(file))
+            w.Write(New Byte() {137, 80, 78, 71, 13, 10, 26, 10})
+            For Each chunk As Tuple(Of String, Byte()) In {Tuple.Create("CgBI", New Byte(3) {}), Tuple.Create("IHDR", New Byte() {0, 0, 0, 2, 0, 0, 0, 2, 8, 6, 0, 0, 0}),
+                                                            Tuple.Create("IDAT", data.ToArray()), Tuple.Create("IEND", New Byte() {})}
+                w.Write(New Byte() {0, 0, 0, CByte(chunk.Item2.Length)}) : w.Write(System.Text.Encoding.ASCII.GetBytes(chunk.Item1)) : w.Write(chunk.Item2) : w.Write(0)
+            Next
+        End Using
+    End Sub
+
     Private Function List() As ListView
         Return CType(CallPage("GetListView"), ListView)
     End Function
@@ -108,6 +124,17 @@ Public Class MediaPhotoTests
         PumpUntil(Function() Not Names().Contains("/DCIM/100APPLE/IMG_0001.JPG"))
         Assert.DoesNotContain("/DCIM/100APPLE/IMG_0001.JPG", Names())
         Assert.False(File.Exists(mPhone.OnPhone("/DCIM/100APPLE/IMG_0001.JPG")))
+    End Sub
+
+    <Fact>
+    Public Sub PhotoLibraryShowsThePhonesPngUnderArtwork()
+        Tree.SelectedNode = Tree.Nodes("PhotoLib")
+        PumpUntil(Function() CBool(Member("m_IsPhotoLibLoaded")) AndAlso Not CBool(Member("mIsBusy")))
+        Directory.CreateDirectory(mPhone.OnPhone("/Artwork"))
+        PhonePng(mPhone.OnPhone("/Artwork/cover.png"))
+        Dim img As Image = CType(CallPage("getPicture", "/Artwork/cover.png", Nothing), Image)
+        Assert.NotNull(img)
+        Assert.Equal(2, img.Width)
     End Sub
 
     <Fact>

@@ -146,7 +146,7 @@ Partial Public Class PhotoManage
                 If Not File.Exists(imgpath) AndAlso Not m_device.DownFromPhoneByAFC(phonePath, imgpath) Then
                     Return bmp
                 End If
-                If Path.GetExtension(phonePath).ToUpper = ".JPG" Then
+                If Path.GetExtension(phonePath).ToUpper = ".PNG" Then
                     bmp = iPhonePNG.ImageFromFile(imgpath)
                 Else
                     bmp = Common.ImageFromFile(imgpath)

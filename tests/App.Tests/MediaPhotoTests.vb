@@ -118,6 +118,21 @@ Public Class MediaPhotoTests
     End Sub
 
     <Fact>
+    Public Sub PhotoDraggedOutOfTheWindowIsFetchedForTheDrop()
+        ' The drag that ListView_ItemDrag starts with the selected photo ends outside the window.
+        Dim drag As New DataObject("Folder", New List(Of String) From {"/DCIM/100APPLE/IMG_0001.JPG"})
+        GetType(PhotoManage).GetField("mDragData", DevicePagePhone.Flags).SetValue(mPage, drag)
+        mPage.Location = New Point(300, 300)
+        Cursor.Position = New Point(5, 5)
+        PumpUntil(Function() Control.MousePosition = New Point(5, 5))
+        CallPage("OnQueryContinueDrag", New QueryContinueDragEventArgs(0, False, DragAction.Drop))
+        PumpUntil(Function() drag.GetDataPresent(DataFormats.FileDrop))
+        Dim dropped As String() = CType(drag.GetData(DataFormats.FileDrop), String())
+        Assert.Equal("IMG_0001.JPG", Path.GetFileName(dropped.Single()))
+        Assert.True(File.Exists(dropped(0)))
+    End Sub
+
+    <Fact>
     Public Sub DeletedPhotoLeavesThePhone()
         SelectOnly("/DCIM/100APPLE/IMG_0001.JPG")
         CallPage("DoDelete")

@@ -100,7 +100,7 @@ Partial Public Class PhotoManage
     ''' Runs only when the drag ends with a drop, and only if the cursor is outside this form's
     ''' rectangle. Drops back onto the form do not trigger a download.
     ''' </summary>
-    Private Sub PhotoManage_QueryContinueDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.QueryContinueDragEventArgs)
+    Private Sub PhotoManage_QueryContinueDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.QueryContinueDragEventArgs) Handles Me.QueryContinueDrag
         Dim files As List(Of String)
         If e.Action = DragAction.Drop Then
             mFocusDirectory = ""

@@ -76,6 +76,12 @@ Public Class DeviceSummaryTests
         page.Show()
         Assert.EndsWith("C39SUMM", Text(page, "lblSerialValue"))
         Assert.Equal("1234", Text(page, "lblEcidValue"))
+        ' The discharge button of another device's node leaves it in recovery.
+        Dim other As Welmero.Components.tbTreeNode = mPhone.Window.Tree.Nodes(0).ChildNodes.Add("C39OTHER", "Other Phone", False)
+        GetType(Welmero.Components.tbTreeView).GetMethod("OnDischargeButtonClick", DevicePagePhone.Flags).Invoke(mPhone.Window.Tree, New Object() {other})
+        DevicePagePhone.Pump(1000)
+        Assert.False(mPhone.Manager.ConnectedDevices.Any(Function(d) d.SerialNumber = "C39SUMM"), "another node's discharge took the phone out of recovery")
+        other.Remove()
         DevicePagePhone.CallMember(page, "btn_EntryRecovery_Click", Nothing, EventArgs.Empty)
         Assert.True(DevicePagePhone.PumpUntil(Function() mPhone.Manager.ConnectedDevices.Any(Function(d) d.SerialNumber = "C39SUMM")), "the phone did not come back")
         ' Its node in the main window's tree goes with it.

@@ -16,8 +16,8 @@ Public Class RecoveryFormTests
         mPhone.Dispose()
     End Sub
 
-    <Fact>
-    Public Sub ExitButtonLeavesRecovery()
+    ' The window over the phone, put into recovery.
+    Private Function OpenForm() As iPhoneRecoveryForm
         Dim recovery As iPhoneRecoveryDevice = Nothing
         AddHandler mPhone.Manager.RecoveryConnectionChanged, Sub(sender, e)
                                                                 If e.Action = DeviceAction.Alive Then recovery = e.Device
@@ -30,11 +30,43 @@ Public Class RecoveryFormTests
         Dim form As New iPhoneRecoveryForm()
         GetType(iPhoneRecoveryForm).GetField("Application", DevicePagePhone.Flags).SetValue(form, mPhone.Window.App)
         GetType(iPhoneRecoveryForm).GetField("DeviceInfo", DevicePagePhone.Flags).SetValue(form, recovery)
+        Return form
+    End Function
+
+    Private Function PhoneIsBack() As Boolean
+        Return mPhone.Manager.ConnectedDevices.Any(Function(d) d.SerialNumber = "C39RECOV")
+    End Function
+
+    <Fact>
+    Public Sub ExitButtonLeavesRecovery()
+        Dim form As iPhoneRecoveryForm = OpenForm()
         Try
             form.Show()
             CType(DevicePagePhone.Member(form, "btn_ExitRecovery"), Welmero.Components.tbButton).PerformClick()
-            Assert.True(DevicePagePhone.PumpUntil(Function() mPhone.Manager.ConnectedDevices.Any(Function(d) d.SerialNumber = "C39RECOV")), "the phone did not come back")
+            Assert.True(DevicePagePhone.PumpUntil(AddressOf PhoneIsBack), "the phone did not come back")
             Assert.True(form.IsDisposed OrElse Not form.Visible)
+        Finally
+            If Not form.IsDisposed Then form.Dispose()
+        End Try
+    End Sub
+
+    ' The discharge button of another device's node leaves this phone in recovery; its own node's
+    ' button takes it out.
+    <Fact>
+    Public Sub OnlyItsOwnNodesDischargeLeavesRecovery()
+        Dim form As iPhoneRecoveryForm = OpenForm()
+        Dim tree As Welmero.Components.tbTreeView = mPhone.Window.Tree
+        Dim discharge As MethodInfo = GetType(Welmero.Components.tbTreeView).GetMethod("OnDischargeButtonClick", DevicePagePhone.Flags)
+        Try
+            form.Show()
+            DevicePagePhone.CallMember(form, "InitTreeNodeIcon")
+            Dim devices As Welmero.Components.tbTreeNode = tree.Nodes("DeviceNode")
+            discharge.Invoke(tree, New Object() {devices.ChildNodes.Add("C39OTHER", "Other Phone", False)})
+            DevicePagePhone.Pump(1000)
+            Assert.False(PhoneIsBack(), "another node's discharge took the phone out of recovery")
+            Assert.True(form.Visible)
+            discharge.Invoke(tree, New Object() {devices.ChildNodes("C39RECOV")})
+            Assert.True(DevicePagePhone.PumpUntil(AddressOf PhoneIsBack), "the phone did not come back")
         Finally
             If Not form.IsDisposed Then form.Dispose()
         End Try

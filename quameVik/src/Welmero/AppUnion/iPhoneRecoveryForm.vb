@@ -135,7 +135,9 @@ Partial Public Class iPhoneRecoveryForm
         Me.lblColorValue.Text = GetDeviceColor(DeviceCache.PhonoeColor)
     End Sub
     Private Sub OnDischargeButtonClick(ByVal sender As Object, ByVal e As Welmero.Components.tbTreeView_DischargeButtonClick_EventArgs)
-        ' A discharge click on the tree is treated exactly like the exit-recovery button.
+        ' A discharge click on this device's own node is treated exactly like the exit-recovery
+        ' button; a click on any other node is not for this form.
+        If e.Node.Name <> Me.Name Then Exit Sub
         btn_ExitRecovery_Click(Me.btn_ExitRecovery, New System.EventArgs())
     End Sub
     Private Sub btn_ExitRecovery_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_ExitRecovery.Click

@@ -266,8 +266,9 @@ Partial Public Class iPhoneSummaryForm
 
 #Region "点击卸载按钮，激活恢复模式按钮"
     Private Sub OnDischargeButtonClick(ByVal sender As System.Object, ByVal e As Components.tbTreeView_DischargeButtonClick_EventArgs)
-        ' A tree node's discharge click is handed to btn_EntryRecovery_Click as if btn_EntryRecovery had raised
-        ' it.
+        ' A discharge click on this device's own node is handed to btn_EntryRecovery_Click as if
+        ' btn_EntryRecovery had raised it; a click on any other node is not for this form.
+        If e.Node.Name <> Me.Name Then Return
         btn_EntryRecovery_Click(Me.btn_EntryRecovery, New EventArgs())
     End Sub
 #End Region

@@ -50,4 +50,30 @@ Public Class DeviceAppUpdateTests
         End Using
     End Sub
 
+    ' The page of an application to get opens over the update list once, however often it is
+    ' shown, and the back button hides it.
+    <Fact>
+    Public Sub GuestPageOpensOnceAndBackHidesIt()
+        Using phone As New DevicePagePhone("C39GUEST", "Guest Phone"), web As New WebTestApp()
+            web.AddService(New quameVik.ApplePackageReader())
+            Dim apps As New iPhoneAppForm(web.App, phone.Device)
+            Using host As New Form()
+                Utility.AddForm2Panel(apps, host)
+                host.Show()
+                DevicePagePhone.Member(apps, "btnUpdate").Checked = True
+                Dim update As iPhoneUpdateForm = CType(DevicePagePhone.Member(apps, "m_objUpdateForm"), iPhoneUpdateForm)
+                Dim container As Control = CType(DevicePagePhone.Member(update, "pnlContainer"), Control)
+                For i As Integer = 1 To 2
+                    DevicePagePhone.CallMember(update, "ShowGuestForm", "about:blank", "com.bar.notes", "1.2", "Notey", Nothing, False, "")
+                Next
+                Dim pages As List(Of iPhoneUpdateWebForm) = container.Controls.OfType(Of iPhoneUpdateWebForm)().ToList()
+                Assert.Equal(1, pages.Count)
+                Assert.True(pages(0).Visible)
+                DevicePagePhone.CallMember(update, "btnBack_Click", Nothing, EventArgs.Empty)
+                Assert.False(pages(0).Visible)
+                apps.Close()
+            End Using
+        End Using
+    End Sub
+
 End Class

@@ -3,7 +3,7 @@ Partial Class iPhoneUpdateForm
     Inherits Components.tbBaseGuiForm
 
     Private Sub HideWebForm()
-        Dim frmWeb As iPhoneUpdateWebForm = CType(Me.pnlContainer.Controls(Me.Name & ""), iPhoneUpdateWebForm)
+        Dim frmWeb As iPhoneUpdateWebForm = CType(Me.pnlContainer.Controls(Me.Name & "tuiguangform"), iPhoneUpdateWebForm)
         ' The lookup returns Nothing when no control has that name; SetWebFormState still runs
         ' either way.
         If frmWeb IsNot Nothing Then

@@ -246,7 +246,7 @@ Partial Public Class iPhoneUpdateForm
     End Sub
 
     Private Sub ShowGuestForm(ByVal url As String, ByVal identifier As String, ByVal version As String, ByVal appName As String, ByVal icon As Image, ByVal isUpdate As Boolean, ByVal extra As String)
-        Dim form As iPhoneUpdateWebForm = Me.pnlContainer.Controls(Me.Name & "form")
+        Dim form As iPhoneUpdateWebForm = Me.pnlContainer.Controls(Me.Name & "tuiguangform")
         If form Is Nothing Then
             form = New iPhoneUpdateWebForm(Me.MainAppObject, Me.Device.Identifier)
             form.Name = Me.Name & "tuiguangform"

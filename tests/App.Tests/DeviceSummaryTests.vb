@@ -37,6 +37,11 @@ Public Class DeviceSummaryTests
         Dim capacity As Welmero.Components.tbDeviceCapacity = CType(DevicePagePhone.Member(page, "tbCapacity"), Welmero.Components.tbDeviceCapacity)
         Assert.True(DevicePagePhone.PumpUntil(Function() capacity.TotalCapacity.Capacity = 16000000000L), "no capacity")
         Assert.Equal(4000000000L, capacity.AvailableCapacity.Capacity)
+        ' The warranty line, which the copied and saved text reads, is filled with the device's values.
+        Dim warranty As Control = CType(DevicePagePhone.Member(page, "lblOverProtectionDate"), Control)
+        warranty.Text = ""
+        DevicePagePhone.CallMember(page, "ShowDeviceInfo", DevicePagePhone.Member(page, "mDeviceInfo"), "", 0)
+        Assert.StartsWith(CStr(DevicePagePhone.Member(page, "protectionCaption")), warranty.Text)
     End Sub
 
     <Fact>

@@ -260,7 +260,7 @@ Namespace Welmero.AppUnion
 			lblPurchaseDate.Text = purchaseCaption & Language.GetString("")
 
 			lblActivationDate.Text = activationDateCaption & Language.GetString("")
-			lblSalesArea.Text = protectionCaption & Language.GetString("")
+			lblOverProtectionDate.Text = protectionCaption & Language.GetString("")
 
 			' Relies on strValue still holding the serial number set earlier; keep that order.
 			lblSerialValue.Text = serialCaption & strValue

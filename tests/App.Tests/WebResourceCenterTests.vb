@@ -126,6 +126,24 @@ Public Class WebResourceCenterTests
         End Using
     End Sub
 
+    ' A row handed over from another thread (the update check's) returns at once and reaches the list.
+    <Fact>
+    Public Sub UpdateRowFromAnotherThreadReachesTheList()
+        Using t As New WebTestApp()
+            Dim form As New LocalSoftUpdateForm(t.App)
+            form.Show()
+            Dim list As IPluginCheckLocalSoftUpdate = form
+            Dim pkg As New FileSharingPackageInfo() With {.Identifier = "com.example.pocketnotes", .Name = "PocketNotes"}
+            Dim caller As New Threading.Thread(Sub() list.InsertRow(pkg, New List(Of SoftUpdatePara) From {New SoftUpdatePara()}, False)) With {.IsBackground = True}
+            caller.Start()
+            Assert.True(caller.Join(10000))
+            Dim grid As DataGridView = CType(GetType(LocalSoftUpdateForm).GetField("_dgv", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(form), DataGridView)
+            WebTestApp.PumpUntil(Function() grid.Rows.Count = 1, 5000)
+            Assert.Equal("com.example.pocketnotes", CStr(Assert.Single(grid.Rows.Cast(Of DataGridViewRow)()).Cells("identifier").Value))
+            form.Dispose()
+        End Using
+    End Sub
+
     Private Shared Sub MakeIpa(ByVal folder As String, ByVal name As String, ByVal id As String, ByVal version As String)
         Using zip As New ZipOutputStream(IO.File.Create(Path.Combine(folder, name & ".ipa")))
             zip.PutNextEntry(New ZipEntry("Payload/" & name & ".app/Info.plist"))

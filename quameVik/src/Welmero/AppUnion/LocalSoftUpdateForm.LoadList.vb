@@ -45,7 +45,7 @@ Namespace Welmero.AppUnion
             SyncLock _lock
                 Try
                     If Me.InvokeRequired Then
-                        Me.Invoke(New InsertRow_S1(AddressOf InsertRow), New Object() {e, lstPara, m_exist})
+                        Me.BeginInvoke(New InsertRow_S1(AddressOf InsertRow), New Object() {e, lstPara, m_exist})
                         Return True
                     End If
                     If e Is Nothing Then

@@ -43,6 +43,20 @@ Public Class WebResourceCenterTests
         End Using
     End Sub
 
+    ' Two tabs of one address: a browser's events go to its own tab.
+    <Fact>
+    Public Sub StorePageFindsTheTabOfEachBrowserOfOneAddress()
+        Using t As New WebTestApp()
+            Dim page As SoftwareForm = t.Open(New SoftwareForm(t.App, FunctionKey.Com, "Search", True, False), "Search")
+            Dim open As Reflection.MethodInfo = GetType(SoftwareForm).GetMethod("OpenUrlInTab", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            Dim url As String = WebUrl.ServerHost & "/apps"
+            open.Invoke(page, New Object() {url, "One", True, False, False, "one", False, False})
+            Dim second As Object = open.Invoke(page, New Object() {url, "Two", True, False, False, "two", False, False})
+            Dim tab As tbTabPanelPage = CType(GetType(SoftwareForm).GetMethod("GetNoActiveTab", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(page, New Object() {second}), tbTabPanelPage)
+            Assert.Equal("two", tab.Name)
+        End Using
+    End Sub
+
     ' "Download all" makes one task a tone, each saved under its name with its file's extension.
     <Fact>
     Public Sub RingtoneDownloadAllLinkFetchesEachToneIntoTheRingtoneFolder()

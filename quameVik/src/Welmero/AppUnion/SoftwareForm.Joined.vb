@@ -100,7 +100,7 @@ Partial Public Class SoftwareForm
         Return CType(m_SoftTabTitle(pnlMain.SelectedPage.Name)(0), tbWebBrowserEx)
     End Function
 
-    ''' <summary>The browser's name is its start address; GetNoActiveTab finds a tab by it.</summary>
+    ''' <summary>The browser's name is its start address.</summary>
     Private Sub SetURL(ByVal browser As tbWebBrowserEx, ByVal url As String)
         browser.Name = url
     End Sub

@@ -250,9 +250,9 @@ Partial Public Class SoftwareForm
         returnPage = Nothing
         pageKey = ""
         If Not m_SoftTabTitle Is Nothing Then
-            ' The first key whose browser Name matches wins. Returns Nothing when no key matches.
+            ' The key whose entry holds this browser. Returns Nothing when no key does.
             For Each loopPageKey As String In m_SoftTabTitle.Keys
-                If m_SoftTabTitle(loopPageKey)(0).Name = br.Name Then
+                If m_SoftTabTitle(loopPageKey)(0) Is br Then
                     pageKey = loopPageKey
                     Exit For
                 End If

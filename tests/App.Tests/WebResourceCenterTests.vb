@@ -57,6 +57,26 @@ Public Class WebResourceCenterTests
         End Using
     End Sub
 
+    ' A share whose text ends with the action's name hands its text to the micro-blog.
+    <Fact>
+    Public Sub StorePageShareWithTheActionNameReachesTheMicroBlog()
+        Using t As New WebTestApp()
+            Folder.CheckFolder() ' as the main window does at its start (the temp folder)
+            Dim blog As New PluginSinaWeiBo(t.App)
+            t.AddService(blog)
+            Dim page As New SoftwareForm(t.App, FunctionKey.Com, "Search", False, False)
+            Dim image As String = Path.Combine(mFolder, "icon.png")
+            Using bmp As New Drawing.Bitmap(4, 4)
+                bmp.Save(image, Drawing.Imaging.ImageFormat.Png)
+            End Using
+            Dim text As String = WebUrl.SinaWeiBoUrl & "Pocket Notes" & "我告诉你，我马上，请你安装" & image & "，#微博下载过iPhone软体，超爽APP超实用装机必备" & "ShareWeiBo"
+            GetType(SoftwareForm).GetField("_weiBoStr", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(page, Uri.EscapeDataString(text))
+            GetType(SoftwareForm).GetMethod("WeiboShareMix", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(page, Nothing)
+            Assert.Equal("Pocket Notes", GetType(PluginSinaWeiBo).GetField("mText", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(blog))
+            page.Dispose()
+        End Using
+    End Sub
+
     ' "Download all" makes one task a tone, each saved under its name with its file's extension.
     <Fact>
     Public Sub RingtoneDownloadAllLinkFetchesEachToneIntoTheRingtoneFolder()

@@ -240,9 +240,8 @@ Partial Public Class SoftwareForm
             totalImage = Nothing
         End If
 
-        ' The text after the end marker is converted to ScoreAction, so it has to convert to that
-        ' enum.
-        _sinaWeiBo.SendTextImg(softActionStr, imageStr, CType(nextProxyName, ScoreAction), Language.GetString("ShareSucceed"))
+        ' The text after the end marker is the ScoreAction's name (or its number).
+        _sinaWeiBo.SendTextImg(softActionStr, imageStr, CType([Enum].Parse(GetType(ScoreAction), nextProxyName), ScoreAction), Language.GetString("ShareSucceed"))
     End Sub
 
     Private Sub ShareSinaWeibo(ByVal text As String)

@@ -231,4 +231,12 @@ Public Class MediaLibraryTests
         CType(Member("btnEdit"), tbButton).PerformClick()
         Assert.Contains("RingMakerForm", mAnswer.Kinds)
     End Sub
+
+    <Fact>
+    Public Sub FileWithoutATrackSentToASystem5PhoneShowsItsProgress()
+        ' A system 5 phone; a property list (no track of the library) is half sent.
+        GetType(iPhoneDevice).GetField("mProductVersion", Flags).SetValue(mPhone.Device, "5.1.1")
+        CallPage("DataTransferCopyToPhone_FileTransferCompleted", New DataTransferEventArgs("Books.plist", "/Books/Books.plist", 1000) With {.TransSize = 500, .LastTransSize = 500})
+        Assert.Equal(500L, CLng(Member("curPos")))
+    End Sub
 End Class

@@ -248,7 +248,7 @@ Namespace Welmero.AppUnion
             _lastpos = intPercent
             ' VB's / operator returns a Double, so _lastpos / 10 is a fraction from 0.0 to 1.0,
             ' not an integer.
-            mDevice.ATHostConnectionSendFileProgress(_transTrack.DBId.ToString, _transTrack.MediaType, _lastpos / 10, CurTrackSpeed)
+            If _transTrack IsNot Nothing Then mDevice.ATHostConnectionSendFileProgress(_transTrack.DBId.ToString, _transTrack.MediaType, _lastpos / 10, CurTrackSpeed)
         End Sub
 
         ''' <summary>

@@ -239,4 +239,11 @@ Public Class MediaLibraryTests
         CallPage("DataTransferCopyToPhone_FileTransferCompleted", New DataTransferEventArgs("Books.plist", "/Books/Books.plist", 1000) With {.TransSize = 500, .LastTransSize = 500})
         Assert.Equal(500L, CLng(Member("curPos")))
     End Sub
+
+    <Fact>
+    Public Sub AddBooksFormStateCanBeCleared()
+        CallPage("SetAddBooksForm", True)
+        CallPage("SetAddBooksForm", False)
+        Assert.False(CBool(Member("_addBooksForm")))
+    End Sub
 End Class

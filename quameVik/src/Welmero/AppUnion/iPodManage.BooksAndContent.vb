@@ -72,7 +72,7 @@ Partial Public Class iPodManage
     End Function
 
     Private Sub SetAddBooksForm(ByVal value As Boolean)
-        _addBooksForm = True
+        _addBooksForm = value
     End Sub
 
     Private Sub DisplayIPodContent(ByVal listTrack As List(Of Parsers.iTunesDB.Track))

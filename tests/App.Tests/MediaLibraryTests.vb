@@ -246,4 +246,18 @@ Public Class MediaLibraryTests
         CallPage("SetAddBooksForm", False)
         Assert.False(CBool(Member("_addBooksForm")))
     End Sub
+
+    <Fact>
+    Public Sub BookOnlyInTheBookListShowsAsThere()
+        ' The phone's book list names a book whose file is there but which the library lacks.
+        Directory.CreateDirectory(Path.Combine(mPhone.Phone, "Books"))
+        File.WriteAllBytes(Path.Combine(mPhone.Phone, "Books", "novel.epub"), New Byte(99) {})
+        File.WriteAllText(Path.Combine(mPhone.Phone, "Books", "Books.plist"), DevicePagePhone.Plist("<key>Books</key><array><dict><key>Name</key><string>Novel</string><key>Path</key><string>novel.epub</string></dict></array>"))
+        Library()
+        ' The books' kind as the page's first mapping of its nodes gives it.
+        mPage.GetType().GetField("mMediaType", Flags).SetValue(mPage, MediaType.PDFBooks)
+        CallPage("LoadTracks", New List(Of Track))
+        Assert.Equal({"Novel"}, Titles())
+        Assert.True(CBool(Grid.Rows(0).Cells(0).Value))
+    End Sub
 End Class

@@ -163,7 +163,7 @@ Partial Public Class iPodManage
                 Next
                 If exTrack = False Then
                     If mDevice.Exists(mIPod.MobileAfcHandle, trk.FilePath) Then
-                        Dim rowIndex As Integer = dgvDetail.Rows.Add(trk.IsVideo, trk.Title, IIf(trk.Length.Seconds > 0, Common.FormatTime(trk.Length.Seconds), ""), IIf(trk.FileSize.ByteCount > 0, Utility.FormatFileSize(trk.FileSize.ByteCount), ""), trk.Artist, trk.Album, trk.HasArtwork, IIf(trk.HasLyrics, LyricsState.Label, LyricsState.Null), trk.Genre, IIf(trk.Year > 0, trk.Year, ""), "", IIf(trk.PlayCount > 0, trk.PlayCount, ""), "")
+                        Dim rowIndex As Integer = dgvDetail.Rows.Add(trk.IsExist, trk.Title, IIf(trk.Length.Seconds > 0, Common.FormatTime(trk.Length.Seconds), ""), IIf(trk.FileSize.ByteCount > 0, Utility.FormatFileSize(trk.FileSize.ByteCount), ""), trk.Artist, trk.Album, trk.HasArtwork, IIf(trk.HasLyrics, LyricsState.Label, LyricsState.Null), trk.Genre, IIf(trk.Year > 0, trk.Year, ""), "", IIf(trk.PlayCount > 0, trk.PlayCount, ""), "")
                         dgvDetail.Rows(rowIndex).Tag = trk
                     End If
                 End If

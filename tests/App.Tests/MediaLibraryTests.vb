@@ -254,9 +254,9 @@ Public Class MediaLibraryTests
         File.WriteAllBytes(Path.Combine(mPhone.Phone, "Books", "novel.epub"), New Byte(99) {})
         File.WriteAllText(Path.Combine(mPhone.Phone, "Books", "Books.plist"), DevicePagePhone.Plist("<key>Books</key><array><dict><key>Name</key><string>Novel</string><key>Path</key><string>novel.epub</string></dict></array>"))
         Library()
-        ' The books' kind as the page's first mapping of its nodes gives it.
-        mPage.GetType().GetField("mMediaType", Flags).SetValue(mPage, MediaType.PDFBooks)
-        CallPage("LoadTracks", New List(Of Track))
+        ' Opening the Books node lists it.
+        Tree.SelectedNode = Tree.Nodes("Books")
+        System.Windows.Forms.Application.DoEvents()
         Assert.Equal({"Novel"}, Titles())
         Assert.True(CBool(Grid.Rows(0).Cells(0).Value))
     End Sub

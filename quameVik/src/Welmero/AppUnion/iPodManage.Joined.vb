@@ -268,7 +268,7 @@ Partial Public Class iPodManage
                 Return Language.GetString("Videos") & "|*.mp4;*.m4v;*.mov|" & Language.GetString("All files") & "|*.*"
             Case MediaType.Ringtone
                 Return Language.GetString("Ringtones") & "|*.m4r|" & Language.GetString("All files") & "|*.*"
-            Case MediaType.Books
+            Case MediaType.PDFBooks
                 Return Language.GetString("Books") & "|*.epub;*.pdf|" & Language.GetString("All files") & "|*.*"
             Case Else
                 Return Language.GetString("Music") & "|*.mp3;*.m4a;*.aac;*.wav|" & Language.GetString("All files") & "|*.*"
@@ -282,7 +282,7 @@ Partial Public Class iPodManage
                 Return Language.GetString("Videos") & "|*.mp4;*.m4v;*.mov;*.avi;*.wmv;*.mpg;*.flv"
             Case MediaType.Ringtone
                 Return Language.GetString("Ringtones") & "|*.m4r;*.mp3;*.m4a"
-            Case MediaType.Books
+            Case MediaType.PDFBooks
                 Return Language.GetString("Books") & "|*.epub;*.pdf"
             Case MediaType.Audiobook
                 Return Language.GetString("Audiobooks") & "|*.m4b;*.mp3"
@@ -315,7 +315,7 @@ Partial Public Class iPodManage
             Case "Ringtones"
                 Return MediaType.Ringtone
             Case "Books"
-                Return MediaType.Books
+                Return MediaType.PDFBooks
             Case "Podcasts"
                 Return MediaType.Podcast
             Case "iTunesU"
@@ -453,7 +453,7 @@ Partial Public Class iPodManage
                 Return ext = ".mp3" OrElse ext = ".wma" OrElse ext = ".m4a" OrElse ext = ".m4b" OrElse ext = ".wav" OrElse ext = ".aac"
             Case MediaType.Ringtone
                 Return ext = ".m4r" OrElse ext = ".mp3" OrElse ext = ".m4a" OrElse ext = ".jpg"
-            Case MediaType.Books
+            Case MediaType.PDFBooks
                 Return ext = ".epub" OrElse ext = ".pdf"
             Case MediaType.Audiobook
                 Return ext = ".m4b" OrElse ext = ".mp3"

@@ -113,6 +113,22 @@ Public Class FilesTests
         Assert.Equal("deep", IO.File.ReadAllText(Path.Combine(down, "album", "inner", "deep.txt")))
     End Sub
 
+    ' A file dragged out of the window (the drag ends on the desktop) is fetched and handed to
+    ' the drop as a file list.
+    <Fact>
+    Public Sub FileDraggedOutOfTheWindowIsFetchedForTheDrop()
+        Open("/Books", "/Books/readme.txt")
+        SelectItem("/Books/readme.txt")
+        Dim drag As New DataObject("FileGuid", New List(Of String) From {"/Books/readme.txt"})
+        GetType(FileManage).GetField("_dataObject", DevicePagePhone.Flags).SetValue(mPage, drag)
+        mPage.Location = New Drawing.Point(300, 300)
+        Cursor.Position = New Drawing.Point(5, 5)
+        PumpUntil(Function() Control.MousePosition = New Drawing.Point(5, 5))
+        CallPage("OnQueryContinueDrag", New QueryContinueDragEventArgs(0, False, DragAction.Drop))
+        Dim dropped As String() = CType(drag.GetData(DataFormats.FileDrop), String())
+        Assert.Equal("a book", IO.File.ReadAllText(dropped.Single()))
+    End Sub
+
     <Fact>
     Public Sub DeletesRenamesAndMakesFolders()
         PhoneFile("Books/old/a.txt", "a")

@@ -56,7 +56,7 @@ Partial Public Class FileManage
         dicAppNodeName = New Dictionary(Of AppNodeType, String)
         m_CurrentSmsSelList = New List(Of String)
         downloadedPcPaths = New List(Of String)
-        listItemPaths = New List(Of String)
+        listItemPaths = downloadedPcPaths
         mDicTypeGuid = New Dictionary(Of Object, Object)
         voiceMemoTypes = mDicTypeGuid
         FolderNameDictionary = New Dictionary(Of CurrentLevel, String)

@@ -222,7 +222,7 @@ Partial Public Class FileManage
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub ListView_QueryContinueDrag(sender As Object, e As System.Windows.Forms.QueryContinueDragEventArgs)
+    Private Sub ListView_QueryContinueDrag(sender As Object, e As System.Windows.Forms.QueryContinueDragEventArgs) Handles Me.QueryContinueDrag
         '如果拖拽到桌面上,可以通过鼠标位置来判断是否是桌面.
         If e.Action = DragAction.Drop Then
             Dim tmpRect As Rectangle = GetControlRect(Me)

@@ -241,6 +241,19 @@ Public Class MediaLibraryTests
     End Sub
 
     <Fact>
+    Public Sub VideoConversionUnderWayCanBeAborted()
+        ' A conversion half done (which may then fail and never reach 100): its abort button can
+        ' be clicked, and the page is not left disabled.
+        Dim clip As String = Path.Combine(mPhone.Root, "clip.avi")
+        File.WriteAllBytes(clip, New Byte(1023) {})
+        Dim converter As New Welmero.CoreFoundation.VideoMaster()
+        converter.Actived(clip)
+        mPage.ConvertProgress(converter, New Welmero.CoreFoundation.ConvertProgressArgs(Welmero.CoreFoundation.ConvertMediaType.VIDEO, clip, clip, 50, 1))
+        Assert.True(CType(Member("btnAbrot"), tbButton).Enabled)
+        Assert.True(mPage.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub AddBooksFormStateCanBeCleared()
         CallPage("SetAddBooksForm", True)
         CallPage("SetAddBooksForm", False)

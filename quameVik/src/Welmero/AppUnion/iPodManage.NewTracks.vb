@@ -170,8 +170,9 @@ Partial Public Class iPodManage
         Me.lblTransSize.Text = ""
 
         Me.pbarShowProgress.Value = e.ProgressValue
-        ' The form stays disabled until progress reaches 100.
-        Me.Enabled = False
+        ' The page's buttons stay disabled while it converts (AddMedia enables them when its files
+        ' are done); the form stays enabled, so the abort button can be clicked.
+        Me.UpdateButtonStatus(False)
 
         If e.ProgressValue >= 100 Then
             Me.Enabled = True

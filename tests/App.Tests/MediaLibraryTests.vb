@@ -109,6 +109,12 @@ Public Class MediaLibraryTests
         Tree.SelectedNode = Tree.Nodes("Ringtones")
         CallPage("AddMedia", New String() {bell}, Tree.Nodes("Ringtones"), MediaType.Ringtone)
         Assert.Contains("bell", Titles())
+        ' An .m4a without its picture is named in the page's report, not dropped.
+        Dim tone As String = Path.Combine(mPhone.Root, "tone.m4a")
+        File.WriteAllBytes(tone, New Byte(1023) {})
+        sMessages.Clear()
+        CallPage("AddMedia", New String() {tone}, Tree.Nodes("Ringtones"), MediaType.Ringtone)
+        Assert.Contains(sMessages, Function(m) m.Contains("tone.m4a"))
 
         CType(Member("btnSync"), tbButton).PerformClick()
         Dim added As Track = Library().Tracks.Cast(Of Track)().Single(Function(t) t.Title = "Second")

@@ -57,14 +57,14 @@ Partial Public Class iPodManage
             Files = Me.RemoveRepeatNotSupportfile(Files, Keys, addType)
             Dim QueuedFiles As New List(Of String)
             Dim file As String
-            ' For ringtones, an .mp3 that has a matching .jpg queues the .jpg path in place of the
-            ' audio file, and an .mp3 without one is reported as unsupported; an .m4r goes as it
+            ' For ringtones, an .mp3 or .m4a that has a matching .jpg queues the .jpg path in place
+            ' of the audio file, and one without it is reported as unsupported; an .m4r goes as it
             ' is. Other extensions are dropped without a report.
             For Each file In Files
                 If (iMediaType = SharePodLib.Parsers.iTunesDB.MediaType.RINGTONE) Then
                     strExtension = IO.Path.GetExtension(file).ToLower()
                     Select Case strExtension
-                        Case ".mp3", ".M4A"
+                        Case ".mp3", ".m4a"
                             Dim jpgFilePath As String = Me.FindJpgFileName(file)
                             If ((jpgFilePath.Length > 0) AndAlso IO.File.Exists(jpgFilePath)) Then
                                 QueuedFiles.Add(jpgFilePath)

@@ -165,4 +165,37 @@ Public Class StartTests
             End Try
         End Using
     End Sub
+
+    ' The other version's tray window (quameVik.ProcForm): its update check and its check of the
+    ' .ipa files' owner use nothing of the window, so they run on one that is not made.
+    Private Shared Function TrayWindow() As quameVik.ProcForm
+        Dim form As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(quameVik.ProcForm))
+        GC.SuppressFinalize(form)
+        Return CType(form, quameVik.ProcForm)
+    End Function
+
+    ' The server's answer is "new version: ", the version in five characters, then the package's address.
+    <Fact>
+    Public Sub TheTrayWindowsUpdateCheckReadsTheVersionAndTheAddress()
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim host As String = "http://127.0.0.1:" & CType(free.LocalEndpoint, Net.IPEndPoint).Port
+        free.Stop()
+        Dim ini As String = Welmero.CoreFoundation.AppSetting.GetConfigIni()
+        Directory.CreateDirectory(Path.GetDirectoryName(ini))
+        Welmero.CoreFoundation.IniClass.SetIniSectionKey("Server", "Host", host, ini)
+        Using server As New Net.HttpListener()
+            server.Prefixes.Add(host & "/")
+            server.Start()
+            server.BeginGetContext(Sub(r)
+                                       Dim bytes As Byte() = Text.Encoding.UTF8.GetBytes("new version: 2.1.0" & host & "/update.zip")
+                                       Using response As Net.HttpListenerResponse = server.EndGetContext(r).Response
+                                           response.OutputStream.Write(bytes, 0, bytes.Length)
+                                       End Using
+                                   End Sub, Nothing)
+            Dim args As Object() = {"1.0.0.0", ""}
+            Assert.Equal(host & "/update.zip", DevicePagePhone.CallMember(TrayWindow(), "GetUpgradeDesc", args))
+            Assert.Equal("2.1.0", args(1))
+        End Using
+    End Sub
 End Class

@@ -214,8 +214,8 @@ Partial Public Class ProcForm
             Return GetUpgradeDesc
         End If
 
-        latestVersion = strData.Substring(2, 5)
-        GetUpgradeDesc = strData.Substring(10)
+        latestVersion = strData.Substring(13, 5)
+        GetUpgradeDesc = strData.Substring(18)
     End Function
 
     Private Sub VersionManageCheck(ByVal isSawTip As Boolean, ByVal msgTips As String)

@@ -1,3 +1,4 @@
+Imports Microsoft.Win32
 Imports System.Windows.Forms
 Imports Welmero.AppUnion
 Imports Welmero.Components
@@ -197,5 +198,26 @@ Public Class StartTests
             Assert.Equal(host & "/update.zip", DevicePagePhone.CallMember(TrayWindow(), "GetUpgradeDesc", args))
             Assert.Equal("2.1.0", args(1))
         End Using
+    End Sub
+
+    ' .ipa files belong to iTunes when their class's open command runs iTunes.exe.
+    <Fact>
+    Public Sub TheTrayWindowFindsIpaFilesOpenedByITunes()
+        Dim write As Action(Of String, String) = Sub(key, value)
+                                                     Using k As RegistryKey = Registry.ClassesRoot.CreateSubKey(key)
+                                                         k.SetValue("", value)
+                                                     End Using
+                                                 End Sub
+        Try
+            write(".ipa", "iTunes.ipa")
+            write("iTunes.ipa", "iTunes.ipaFile")
+            write("iTunes.ipa\shell\open\command", """C:\Program Files\iTunes\iTunes.exe"" ""%1""")
+            Assert.True(TrayWindow().CheckiTunesRegisterExist())
+            write("iTunes.ipa\shell\open\command", """C:\Tools\Viewer.exe"" ""%1""")
+            Assert.False(TrayWindow().CheckiTunesRegisterExist())
+        Finally
+            Registry.ClassesRoot.DeleteSubKeyTree(".ipa", False)
+            Registry.ClassesRoot.DeleteSubKeyTree("iTunes.ipa", False)
+        End Try
     End Sub
 End Class

@@ -153,6 +153,7 @@ Partial Class ProcForm
                 Return result
             End If
             Name = rkey.GetValue("") & ""
+            Value1 = rkey.OpenSubKey("shell\open\command").GetValue("") & ""
             Dim value As String = Value1.ToString.ToLower
             If Name = "iTunes.ipaFile" AndAlso value.Contains("itunes.exe") Then
                 result = True

@@ -257,7 +257,7 @@ Namespace quameVik
             Try
                 ' Only one worker runs at a time. A worker that is still running picks up the rows
                 ' added above, because its loop rereads the queue count.
-                If mThreadInstallApp IsNot Nothing AndAlso mThreadInstallApp.ThreadState <> ThreadState.Stopped Then
+                If mThreadInstallApp IsNot Nothing AndAlso mThreadInstallApp.IsAlive Then
                     Exit Sub
                 End If
                 mThreadInstallApp = New Thread(AddressOf InvUninstallApp)

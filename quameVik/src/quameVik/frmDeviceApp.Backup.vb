@@ -14,10 +14,10 @@ Partial Public Class frmDeviceApp
     Private _Device As Welmero.Device.iPhoneDevice
 
     Private _thWorking As Thread
-    Private _appsQueWaitForHandle As Queue(Of DataGridViewRow)
-    Private _lockAppQue As Object
+    Private _appsQueWaitForHandle As New Queue(Of DataGridViewRow)
+    Private _lockAppQue As New Object
 
-    Private _lstDeleteApp As List(Of String)
+    Private _lstDeleteApp As New List(Of String)
     Private _uninstingAppId As String
     Private _IsCancel As Boolean
 

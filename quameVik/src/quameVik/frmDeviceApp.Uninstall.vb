@@ -27,13 +27,13 @@ Namespace quameVik
         ''' 卸载应用的队列
         ''' </summary>
         ''' <remarks></remarks>
-        Private mQueueUninstall As Queue(Of DataGridViewRow)
-        Private mLockInstall As Object
+        Private mQueueUninstall As New Queue(Of DataGridViewRow)
+        Private mLockInstall As New Object
         ''' <summary>
         ''' 用户取消锁定的队列
         ''' </summary>
         ''' <remarks></remarks>
-        Private mIcloudLock As List(Of String)
+        Private mIcloudLock As New List(Of String)
 
         ''' <summary>
         ''' 是否处理安装队列中

@@ -474,4 +474,23 @@ Public Class LocalPagesTests
             MusicDB.Instance().Delete_MusicInfo(video)
         End Try
     End Sub
+
+    ' The other version's local app page (quameVik.frmLocalApp), made as its app screen makes it.
+    Private Function LocalAppPage() As quameVik.frmLocalApp
+        Dim ctor As ConstructorInfo = GetType(quameVik.frmLocalApp).GetConstructors(Flags)(0)
+        Dim page As quameVik.frmLocalApp = CType(ctor.Invoke(New Object() {mApp.App, Nothing, Nothing, "local", FunctionKey.LI_LOCALAPP}), quameVik.frmLocalApp)
+        mForms.Add(page)
+        Return page
+    End Function
+
+    <Fact>
+    Public Sub LocalAppRowShowsThePackageDate()
+        Dim page As quameVik.frmLocalApp = LocalAppPage()
+        CallOn(page, "InitListView")
+        Dim stamp As New DateTime(2024, 3, 5, 14, 7, 9)
+        Dim info As New PackageInfo() With {.Name = "Dated", .PackagePath = Path.Combine(mRoot, "dated.ipa"), .LastModifyDate = stamp}
+        CallOn(page, "AddPackageRows", New PackageInfo() {info}, False, True)
+        Dim grid As DataGridView = CType(Member(page, "mDgvApp"), DataGridView)
+        Assert.Equal(stamp.ToString("yyyy-MM-dd HH:mm:ss"), CStr(grid.Rows(0).Cells(8).Value))
+    End Sub
 End Class

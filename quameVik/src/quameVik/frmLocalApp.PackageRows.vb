@@ -209,7 +209,7 @@ Partial Public Class frmLocalApp
                             End If
                         End If
 
-                        Dim strDate As String = apkPackage.LastModifyDate.ToString("DATE_FORMAT")
+                        Dim strDate As String = apkPackage.LastModifyDate.ToString("yyyy-MM-dd HH:mm:ss")
 
                         Dim dgvRowInfo As Object()
                         ' Upper bound 10 gives the 11 cells of a grid row.

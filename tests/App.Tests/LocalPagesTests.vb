@@ -493,4 +493,16 @@ Public Class LocalPagesTests
         Dim grid As DataGridView = CType(Member(page, "mDgvApp"), DataGridView)
         Assert.Equal(stamp.ToString("yyyy-MM-dd HH:mm:ss"), CStr(grid.Rows(0).Cells(8).Value))
     End Sub
+
+    <Fact>
+    Public Sub FirstClickOnTheKindButtonChecksTheAllItem()
+        Dim page As quameVik.frmLocalApp = LocalAppPage()
+        For Each pair As String() In {New String() {"btnKind", "menuDeviceType", "CUSTOM_TYPE"}}
+            Dim button As Control = CType(Member(page, pair(0)), Control)
+            CallOn(page, pair(0) & "_Click", button, EventArgs.Empty)
+            Dim menu As ContextMenuStrip = CType(Member(page, pair(1)), ContextMenuStrip)
+            Assert.True(CType(menu.Items(pair(2)), ToolStripMenuItem).Checked, pair(0))
+            menu.Close()
+        Next
+    End Sub
 End Class

@@ -60,7 +60,7 @@ Partial Public Class frmLocalApp
 
         If String.IsNullOrEmpty(deviceType) Then
 
-            CType(Me.menuDeviceType.Items("ALL"), ToolStripMenuItem).Checked = True
+            CType(Me.menuDeviceType.Items("CUSTOM_TYPE"), ToolStripMenuItem).Checked = True
 
         Else
 
@@ -70,7 +70,7 @@ Partial Public Class frmLocalApp
 
             Else
 
-                CType(Me.menuDeviceType.Items("ALL"), ToolStripMenuItem).Checked = True
+                CType(Me.menuDeviceType.Items("CUSTOM_TYPE"), ToolStripMenuItem).Checked = True
 
             End If
 

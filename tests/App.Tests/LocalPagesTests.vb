@@ -495,9 +495,9 @@ Public Class LocalPagesTests
     End Sub
 
     <Fact>
-    Public Sub FirstClickOnTheKindButtonChecksTheAllItem()
+    Public Sub FirstClickOnEachFilterButtonChecksTheAllItem()
         Dim page As quameVik.frmLocalApp = LocalAppPage()
-        For Each pair As String() In {New String() {"btnKind", "menuDeviceType", "CUSTOM_TYPE"}}
+        For Each pair As String() In {New String() {"btnKind", "menuDeviceType", "CUSTOM_TYPE"}, New String() {"btnAccount", "menuAppleId", "ALL"}, New String() {"btnCategory", "menuCategory", "ALL"}}
             Dim button As Control = CType(Member(page, pair(0)), Control)
             CallOn(page, pair(0) & "_Click", button, EventArgs.Empty)
             Dim menu As ContextMenuStrip = CType(Member(page, pair(1)), ContextMenuStrip)

@@ -193,7 +193,7 @@ Partial Public Class frmLocalApp
 
         Else
 
-            CType(Me.menuAppleId.Items("APPLEID_CUSTOM"), ToolStripMenuItem).Checked = True
+            CType(Me.menuAppleId.Items("ALL"), ToolStripMenuItem).Checked = True
 
         End If
 
@@ -308,7 +308,7 @@ Partial Public Class frmLocalApp
 
         Else
 
-            CType(Me.menuCategory.Items("CUSTOM_TYPE"), ToolStripMenuItem).Checked = True
+            CType(Me.menuCategory.Items("ALL"), ToolStripMenuItem).Checked = True
 
         End If
 

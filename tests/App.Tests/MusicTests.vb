@@ -400,4 +400,12 @@ Public Class MusicTests
         lyricsForm.PositionChange(5.5)
         Assert.Equal("three", items(CInt(Member(drawing, "mPlayIndex"))).Content)
     End Sub
+
+    <Fact>
+    Public Sub TheSongEditorsNextButtonHasAnImageLikePrevious()
+        Using editor As New quameVik.frmMusicInfo(mApp.App, "music")
+            Assert.NotNull(CType(Member(editor, "btnPrev"), tbButton).tbBackgroundImage)
+            Assert.NotNull(CType(Member(editor, "btnNext"), tbButton).tbBackgroundImage)
+        End Using
+    End Sub
 End Class

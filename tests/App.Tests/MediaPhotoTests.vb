@@ -241,3 +241,46 @@ Public Class MediaPhotoSystem5Tests
         End Using
     End Sub
 End Class
+
+' The other version's photo screen (quameVik.frmPhoto), shown over a phone with only its own
+' designed controls (its lists and tree are put in by each test).
+<Collection("device")>
+Public Class QuameVikPhotoTests
+
+    Private Class Screen
+        Inherits quameVik.frmPhoto
+        Public Sub New(ByVal phone As DevicePagePhone)
+            mApplication = phone.Window.App
+            mDevice = phone.Device
+        End Sub
+        Protected Overrides Sub InitControls()
+        End Sub
+        Protected Overrides Sub SetInterface()
+        End Sub
+        Protected Overrides Sub CheckInit()
+        End Sub
+        Public Sub Delete(ByVal kind As quameVik.ButtonSelect)
+            mButtonSelect = kind
+            OnDelete()
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub CameraPhotoDeleteAnsweredNoKeepsThePhonesCameraDatabase()
+        Using phone As New DevicePagePhone("C39QVPHOTO1", "Photo4 Phone", productType:="iPhone3,1", version:="4.3.3"),
+              answer As New DialogAnswerer(Function(f) DialogResult.No),
+              screen As New Screen(phone)
+            Directory.CreateDirectory(phone.OnPhone("/PhotoData"))
+            File.WriteAllText(phone.OnPhone("/PhotoData/Photos.sqlitedb"), "db")
+            screen.Show()
+            Dim list As New Welmero.Components.tbListView()
+            CType(DevicePagePhone.Member(screen, "pnlContainer"), Control).Controls.Add(list)
+            list.Items.Add("/DCIM/100APPLE/IMG_0001.JPG", "IMG_0001.JPG", 0).Selected = True
+
+            screen.Delete(quameVik.ButtonSelect.Camera)
+            Assert.Equal({"tbMessageBox"}, answer.Kinds)
+            Assert.True(File.Exists(phone.OnPhone("/PhotoData/Photos.sqlitedb")))
+            Assert.Equal(1, list.Items.Count)
+        End Using
+    End Sub
+End Class

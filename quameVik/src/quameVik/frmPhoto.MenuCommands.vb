@@ -111,7 +111,6 @@ Namespace quameVik
 
             If mDevice.VersionNumber < 500 Then
                 If mButtonSelect = ButtonSelect.Camera OrElse mButtonSelect = ButtonSelect.Vedio Then
-                    DeleteCameraDBFiles()
                     param = ShowWarn2(param, "NoDelDBFiles", Language.GetString(LS.quameVik_NO_DEL_DB_FILES))
                 End If
             End If
@@ -120,6 +119,7 @@ Namespace quameVik
             If tbMessageBox.Show(mApplication, param, Language.GetString(LS.quameVik_WARNING_DLG_TITLE), MessageBoxButtons.YesNo, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button2) = DialogResult.No Then
                 Exit Sub
             End If
+            If mDevice.VersionNumber < 500 AndAlso (mButtonSelect = ButtonSelect.Camera OrElse mButtonSelect = ButtonSelect.Vedio) Then DeleteCameraDBFiles()
 
             ' Items are copied to a separate list because OnDeleteItems removes them from lvw,
             ' which would change SelectedItems while it was being walked.

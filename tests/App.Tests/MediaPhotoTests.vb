@@ -263,6 +263,10 @@ Public Class QuameVikPhotoTests
             mButtonSelect = kind
             OnDelete()
         End Sub
+        Public Function List(ByVal kind As quameVik.ButtonSelect) As Welmero.Components.tbListView
+            mButtonSelect = kind
+            Return GetCurrentListView()
+        End Function
     End Class
 
     <Fact>
@@ -282,5 +286,27 @@ Public Class QuameVikPhotoTests
             Assert.True(File.Exists(phone.OnPhone("/PhotoData/Photos.sqlitedb")))
             Assert.Equal(1, list.Items.Count)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub AllPhotosAlbumShowsThePhotoLibraryList()
+        Dim langs As String = Path.Combine(Path.GetTempPath(), "qvlang-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(langs)
+        File.WriteAllText(Path.Combine(langs, "en-US.xml"), "<Language LangName=""en-US""><String Key=""Album_All"">All Photos</String></Language>")
+        Using phone As New DevicePagePhone("C39QVPHOTO2", "Photo5 Phone"),
+              screen As New Screen(phone)
+            Welmero.CoreFoundation.LanguageInterface.Instance()
+            screen.Language = New Welmero.CoreFoundation.LanguageInterface(langs, Globalization.CultureInfo.GetCultureInfo("en-US"))
+            Dim library As New Welmero.Components.tbListView(), own As New Welmero.Components.tbListView() With {.Name = "1"}
+            GetType(quameVik.frmPhoto).GetField("mPhotoLibListView", DevicePagePhone.Flags).SetValue(screen, library)
+            CType(DevicePagePhone.Member(screen, "pnlContainer"), Control).Controls.Add(own)
+            Dim tree As Welmero.Components.tbTreeView = CType(DevicePagePhone.Member(screen, "tvwDevice"), Welmero.Components.tbTreeView)
+            Dim node As Welmero.Components.tbTreeNode = tree.Nodes.Add("IDS_TITLE_ALBUM_1", "All Photos")
+            node.Tag = New SharePodLib.Parsers.Artwork.AlbumItem() With {.ID = 1}
+            tree.SelectedNode = node
+
+            Assert.Same(library, screen.List(quameVik.ButtonSelect.PhotoLib))
+        End Using
+        Directory.Delete(langs, True)
     End Sub
 End Class

@@ -96,7 +96,7 @@ Partial Public Class frmPhoto
                     Return lstView
                 End If
 
-                If tvwDevice.SelectedNode.Text = LanguageItem.Album_All Then
+                If tvwDevice.SelectedNode.Text = Language.GetString(LanguageItem.Album_All) Then
                     lstView = mPhotoLibListView
                     Return lstView
                 End If

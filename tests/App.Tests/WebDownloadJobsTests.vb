@@ -182,6 +182,26 @@ Public Class WebDownloadJobsTests
         End Try
     End Sub
 
+    ' The other version's download window (quameVik.frmDownload): a task that stops unfinished
+    ' gets its start button and its progress back on its row.
+    <Fact>
+    Public Sub OtherDownloadWindowShowsAStoppedTask()
+        Using window As New quameVik.frmDownload()
+            DevicePagePhone.CallMember(window, "InitDatagrid")
+            Dim grid As DataGridView = CType(DevicePagePhone.Member(window, "dgvTask"), DataGridView)
+            Dim info As New MultiThreadDownloadItemInfo() With {.TaskID = 4711, .Name = "stopped.mp3", .ResourceSize = 1000, .ReceiveSize = 400, .Status = TaskState.Paused}
+            Dim item As New MultiThreadDownloadItem(info)
+            Dim row As DataGridViewRow = grid.Rows(grid.Rows.Add(False, info.Name, "", "", "", ""))
+            row.Tag = item
+            DevicePagePhone.CallMember(window, "OnDownloadCompleted", item, New MultiThreadDownloadCompletedEventArgs(item, True))
+            Dim button As tbDataGridViewProgressCellEx = CType(row.Cells("Process"), tbDataGridViewProgressCellEx)
+            Assert.NotNull(button.tbButtonImgFirst)
+            Assert.Equal(CInt(quameVik.CellButtonStyle.CrakedInfo), button.tbCellButtonEnable)
+            Assert.Equal(40, CType(row.Cells("Progressbar"), tbDataGridViewProgressCellEx).tbProgressValue)
+            Assert.Equal("Stopped", row.Cells("Progressbar").Tag.ToString())
+        End Using
+    End Sub
+
     Private Shared Sub Click(ByVal page As PageDownload, ByVal name As String)
         Dim item As Object = Member(page, name)
         If TypeOf item Is ToolStripItem Then

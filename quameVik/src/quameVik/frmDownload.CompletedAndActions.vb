@@ -48,22 +48,22 @@ Partial Public Class frmDownload
                     ' Order matters: emulation takes priority over the eD2K waiting check. Only
                     ' the waiting case swaps the start image for the pause image.
                     If e.Emulation Then
-                        row.Cells("_StatusFieldIcon").Tag = RunStatus.Normal
+                        row.Cells(mColDowloadStatus.Index).Tag = RunStatus.Normal
                         speedText = Language.GetString("cracking")
                     ElseIf item.ItemInfo.Source = TaskSource.eD2K AndAlso GetTaskLinkState(item.ItemInfo) Then
                         speedText = Language.GetString("waiting")
-                        row.Cells("_StatusFieldIcon").Tag = RunStatus.Normal
+                        row.Cells(mColDowloadStatus.Index).Tag = RunStatus.Normal
                         statusImage = My.Resources.dgv_4_download_pause
                     Else
-                        row.Cells("_StatusFieldIcon").Tag = RunStatus.Stopped
+                        row.Cells(mColDowloadStatus.Index).Tag = RunStatus.Stopped
                         speedText = Language.GetString("stop")
                     End If
 
-                    buttonCell = row.Cells("_StatusField")
+                    buttonCell = row.Cells(mColDowloadProgress.Index)
                     buttonCell.tbButtonImgFirst = statusImage
                     buttonCell.tbCellButtonEnable = CellButtonStyle.CrakedInfo
 
-                    progressCell = row.Cells("_StatusField")
+                    progressCell = row.Cells(mColDowloadStatus.Index)
                     progressCell.tbProgressValue = e.Progress
                     progressCell.tbSpeed = speedText
                     ' The remaining time is cleared because the task is no longer transferring.

@@ -112,12 +112,12 @@ Partial Public Class frmFile
 
                 tnChildNode = tnApplication.Nodes.Add(CType(mDevice.iPath, iPhonePath).UserApplictionFolder, strUserApplicationNode, TreeIconIndex.Application)
                 tnChildNode.SelectedImageKey = TreeIconIndex.Application
-                tnChildNode.Tag = TreeNodeType.SystemApp
+                tnChildNode.Tag = TreeNodeType.UserApp
                 tnChildNode.Nodes.Add("")
 
                 tnChildNode = tnApplication.Nodes.Add(CType(mDevice.iPath, iPhonePath).SystemApplictionFolder, strSystemApplicationNode, TreeIconIndex.Application)
                 tnChildNode.SelectedImageKey = TreeIconIndex.Application
-                tnChildNode.Tag = TreeNodeType.UserApp
+                tnChildNode.Tag = TreeNodeType.SystemApp
                 tnChildNode.Nodes.Add("")
 
                 tnChildNode = tnFileSystem.Nodes.Add(mDevice.iPath.MediaFolder, "Media", TreeIconIndex.MediaFolder)

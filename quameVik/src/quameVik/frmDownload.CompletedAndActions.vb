@@ -91,7 +91,7 @@ Partial Public Class frmDownload
             For Each row As DataGridViewRow In dgvTask.Rows
                 Dim rowItem As MultiThreadDownloadItem = row.Tag
                 If rowItem.ItemInfo.TaskID = item.ItemInfo.TaskID Then
-                    Dim iconCell As tbDataGridViewTextBoxCellEx = row.Cells("_NameField")
+                    Dim iconCell As tbDataGridViewTextBoxCellEx = row.Cells(ServerParameter.ColumnName_ExportInfo)
                     iconCell.tbIconSize = Size_Icon
                     ' The cell gets its own copy, because the original is disposed after the loop.
                     iconCell.tbIcon = icon.Clone()

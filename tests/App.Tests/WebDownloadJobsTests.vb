@@ -182,8 +182,8 @@ Public Class WebDownloadJobsTests
         End Try
     End Sub
 
-    ' The other version's download window (quameVik.frmDownload): a task that stops unfinished
-    ' gets its start button and its progress back on its row.
+    ' The other version's download window (quameVik.frmDownload): a task it lists, and that
+    ' stops unfinished, gets its start button and its progress back on its row.
     <Fact>
     Public Sub OtherDownloadWindowShowsAStoppedTask()
         Using window As New quameVik.frmDownload()
@@ -191,8 +191,9 @@ Public Class WebDownloadJobsTests
             Dim grid As DataGridView = CType(DevicePagePhone.Member(window, "dgvTask"), DataGridView)
             Dim info As New MultiThreadDownloadItemInfo() With {.TaskID = 4711, .Name = "stopped.mp3", .ResourceSize = 1000, .ReceiveSize = 400, .Status = TaskState.Paused}
             Dim item As New MultiThreadDownloadItem(info)
-            Dim row As DataGridViewRow = grid.Rows(grid.Rows.Add(False, info.Name, "", "", "", ""))
-            row.Tag = item
+            DevicePagePhone.CallMember(window, "UpdateDataRow", item, -1)
+            Dim row As DataGridViewRow = grid.Rows(0)
+            Assert.Same(item, row.Tag)
             DevicePagePhone.CallMember(window, "OnDownloadCompleted", item, New MultiThreadDownloadCompletedEventArgs(item, True))
             Dim button As tbDataGridViewProgressCellEx = CType(row.Cells("Process"), tbDataGridViewProgressCellEx)
             Assert.NotNull(button.tbButtonImgFirst)

@@ -4,6 +4,10 @@ Namespace quameVik
 Public Class tbDataGridViewTextBoxColumnEx
     Inherits tbDataGridViewTextBoxColumn
 
+    Protected Overrides Function NewCellTemplate() As DataGridViewCell
+        Return New tbDataGridViewTextBoxCellEx()
+    End Function
+
     ''' <summary>
     ''' Gets or sets the cell template.
     ''' </summary>

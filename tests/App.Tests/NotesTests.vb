@@ -134,4 +134,24 @@ Public Class NotesTests
         CallPage("ExportSelectedNotes")
         Assert.Contains("Paint the fence", File.ReadAllText(mAnswer.SaveAs))
     End Sub
+
+    ' The other version's notes screen (quameVik.frmNote): its abort button puts the selected
+    ' note's subject and text back.
+    <Fact>
+    Public Sub TheOtherNotesScreenAbortPutsTheNoteBack()
+        Using screen As New quameVik.frmNote(mPhone.Window.App, mPhone.Device)
+            screen.Show()
+            Dim list As DataGridView = CType(Member(screen, "dgvContacts"), DataGridView)
+            PumpUntil(Function() list.RowCount = 2)
+            Dim text As RichTextBox = CType(Member(screen, "rtbContent"), RichTextBox)
+            Dim row As DataGridViewRow = list.Rows(1)
+            list.ClearSelection()
+            row.Selected = True
+            row.Cells(1).Value = "Scribble"
+            text.Text = "Scribble"
+            DevicePagePhone.CallMember(screen, "btnAbrot_Click", screen, EventArgs.Empty)
+            Assert.Equal(CType(row.Tag, Note).Subject, row.Cells(1).Value)
+            Assert.Contains("Buy milk", text.Text)
+        End Using
+    End Sub
 End Class

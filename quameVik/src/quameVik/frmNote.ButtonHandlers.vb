@@ -194,7 +194,8 @@ Partial Public Class frmNote
         If Me.dgvContacts.SelectedRows.Count > 0 Then
             note = Me.dgvContacts.SelectedRows(0).Tag
             If note IsNot Nothing Then
-                Me.dgvContacts.SelectedRows(0).Cells("dgvColSubject").Value = note.Subject
+                ' The subject shows in the grid's second column, keyed Content (Init, InsertData).
+                Me.dgvContacts.SelectedRows(0).Cells("Content").Value = note.Subject
                 ' Notes with attachments go through AttachmentLinkToText; all others go through
                 ' ParseNoteContent.
                 If note.ContentType = ContentType.TextAndAttachment Then

@@ -154,4 +154,33 @@ Public Class NotesTests
             Assert.Contains("Buy milk", text.Text)
         End Using
     End Sub
+
+    ' The other notes screen: opening it leaves the phone's notes as they were; a note's text
+    ' edited there is written to the phone when the user moves to another note, and a note only
+    ' looked at stays as it was.
+    <Fact>
+    Public Sub TheOtherNotesScreenKeepsThePhonesNotesAndSavesAnEdit()
+        Dim before As Dictionary(Of String, String) = PhoneNotes()
+        Using screen As New quameVik.frmNote(mPhone.Window.App, mPhone.Device)
+            screen.Show()
+            Dim list As DataGridView = CType(Member(screen, "dgvContacts"), DataGridView)
+            Dim text As RichTextBox = CType(Member(screen, "rtbContent"), RichTextBox)
+            Dim choose As Action(Of String) = Sub(subject) list.CurrentCell = list.Rows.Cast(Of DataGridViewRow)().First(Function(r) CType(r.Tag, Note).Subject = subject).Cells(1)
+            PumpUntil(Function() list.RowCount = 2)
+            Pump(300)
+            Assert.Equal(before, PhoneNotes())
+
+            ' Ideas (the newest) is shown: its text is edited, then Shopping is chosen.
+            Assert.Contains("Paint the fence", text.Text)
+            text.Text = "Ideas" & vbLf & "Paint the fence blue"
+            choose("Shopping")
+            PumpUntil(Function() PhoneNotes()("Ideas").Contains("blue"))
+            Assert.Equal("Ideas" & vbLf & "Paint the fence blue", PhoneNotes()("Ideas"))
+            Assert.Contains("Buy milk", text.Text)
+            choose("Ideas")
+            Pump(300)
+            Assert.Equal(2, PhoneNotes().Count)
+            Assert.Equal(before("Shopping"), PhoneNotes()("Shopping"))
+        End Using
+    End Sub
 End Class

@@ -202,11 +202,11 @@ Partial Public Class frmNote
 #End Region
 
 #Region "Saving"
-    ''' <summary>Writes the note of the row to the phone when it was changed here (the editor's text is taken first).</summary>
+    ''' <summary>Writes the note of the row to the phone when it was changed here (the editor's text is taken first, when it is not the text SetContentControlData showed).</summary>
     Private Sub SaveNote(ByVal row As tbDataGridViewRow)
         Dim item As Note = TryCast(row.Tag, Note)
         If item Is Nothing OrElse updateing Then Return
-        If item.Content <> rtbContent.Text AndAlso rtbContent.Text.Trim().Length > 0 Then
+        If If(item.ContentType = ContentType.Html, htmlString2Text(item.Content), ContentToText(item.Content)) <> rtbContent.Text AndAlso rtbContent.Text.Trim().Length > 0 Then
             SetCellText(item, row)
         End If
         If item.ChangeType = ChangeType.None Then Return

@@ -139,6 +139,8 @@ Partial Class frmNote
         ' Descending order puts the newest note in row 0, which is then made the only selected row
         ' and the current row.
         dgvContacts.Sort(DirectCast(dgvContacts.Columns("DateModified"), tbDataGridViewColumn), ListSortDirection.Descending)
+        ' The sort moved the rows under selectedRowIndex, and the note shown was just read: none is saved.
+        selectedRowIndex = -1
         For Each row As tbDataGridViewRow In Me.dgvContacts.Rows
             row.Selected = (False)
         Next

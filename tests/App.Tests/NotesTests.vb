@@ -183,4 +183,17 @@ Public Class NotesTests
             Assert.Equal(before("Shopping"), PhoneNotes()("Shopping"))
         End Using
     End Sub
+
+    ' On a phone with no notes the screen shows a blank new note, and the phone still has none.
+    <Fact>
+    Public Sub TheOtherNotesScreenWritesNothingToAPhoneWithNoNotes()
+        File.WriteAllText(Records(), DevicePagePhone.Plist(""))
+        Using screen As New quameVik.frmNote(mPhone.Window.App, mPhone.Device)
+            screen.Show()
+            Dim list As DataGridView = CType(Member(screen, "dgvContacts"), DataGridView)
+            PumpUntil(Function() list.RowCount = 1)
+            Pump(300)
+            Assert.Empty(PhoneNotes())
+        End Using
+    End Sub
 End Class

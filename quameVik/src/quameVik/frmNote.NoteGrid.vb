@@ -9,7 +9,7 @@ Partial Class frmNote
 
     Private updateing As Boolean
     Private blnRowClickPreScroll As Boolean
-    Private selectedRowIndex As Integer 'current selected row
+    Private selectedRowIndex As Integer = -1 'current selected row, -1 for none
     Private phoneNote As iPhoneNote
 
     Private Delegate Function InsertDataHandler(ByVal c As Note, ByVal IsTag As Boolean, ByVal RowIndex As Integer) As tbDataGridViewRow

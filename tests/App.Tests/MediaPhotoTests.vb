@@ -309,4 +309,20 @@ Public Class QuameVikPhotoTests
         End Using
         Directory.Delete(langs, True)
     End Sub
+
+    <Fact>
+    Public Sub ListAskingForACameraPictureGetsItFromThePhone()
+        Using phone As New DevicePagePhone("C39QVPHOTO3", "Photo6 Phone", productType:="iPhone3,1", version:="4.3.3"),
+              screen As New Screen(phone)
+            Directory.CreateDirectory(phone.OnPhone("/DCIM/100APPLE"))
+            Using bmp As New Bitmap(8, 6)
+                bmp.Save(phone.OnPhone("/DCIM/100APPLE/IMG_0007.JPG"), ImageFormat.Jpeg)
+            End Using
+            screen.List(quameVik.ButtonSelect.Camera)
+            Dim e As New ImageEventArgs("/DCIM/100APPLE/IMG_0007.JPG", False)
+            GetType(quameVik.frmPhotoBase).GetMethod("lvw_RetrieveImage", DevicePagePhone.Flags).Invoke(screen, {New Welmero.Components.tbListView(), e})
+            Assert.NotNull(e.Image)
+            Assert.Equal(8, e.Image.Width)
+        End Using
+    End Sub
 End Class

@@ -16,15 +16,15 @@ Partial Public Class frmPhotoBase
 
     ''' <summary>
     ''' Reuses the cached image only on version 500 and up when the list already holds one under
-    ''' this path. Otherwise it downloads only paths that pass IsVideoFile, and leaves e.Image unset for the
-    ''' rest.
+    ''' this path. Otherwise it downloads only paths that fail IsVideoFile, and leaves e.Image unset for
+    ''' videos.
     ''' </summary>
     Private Sub lvw_RetrieveImage(ByVal sender As Object, ByVal e As ImageEventArgs)
         Dim lvw As ListView = DirectCast(sender, ListView)
         If mDevice.VersionNumber >= 500 AndAlso lvw.LargeImageList.Images.Keys.Contains(e.ImagePath) Then
             e.Image = lvw.LargeImageList.Images.Item(e.ImagePath)
         Else
-            If IsVideoFile(e.ImagePath) Then
+            If Not IsVideoFile(e.ImagePath) Then
                 e.Image = DownloadImage(e.ImagePath, e.Tag)
             End If
         End If

@@ -325,4 +325,18 @@ Public Class QuameVikPhotoTests
             Assert.Equal(8, e.Image.Width)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ViewerShowsALibraryPictureOfASystem5Phone()
+        Using phone As New DevicePagePhone("C39QVPHOTO4", "Photo7 Phone"),
+              screen As New Screen(phone)
+            Using bmp As New Bitmap(9, 6)
+                bmp.Save(phone.OnPhone("/DCIM/IMG_0009.JPG"), ImageFormat.Jpeg)
+            End Using
+            screen.List(quameVik.ButtonSelect.PhotoLib)
+            Dim e As New ImageEventArgs("/DCIM/IMG_0009.JPG", False, New SharePodLib.Parsers.Artwork.PhotoItem("/DCIM/IMG_0009.JPG"))
+            GetType(quameVik.frmPhotoBase).GetMethod("ChangeImage", DevicePagePhone.Flags).Invoke(screen, {Nothing, e})
+            Assert.Equal(9, e.Image.Width)
+        End Using
+    End Sub
 End Class

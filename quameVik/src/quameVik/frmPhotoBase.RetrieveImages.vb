@@ -130,7 +130,7 @@ Partial Public Class frmPhotoBase
         If TypeOf tag Is PhotoItem Then
             Dim pi As PhotoItem = DirectCast(tag, PhotoItem)
             ' A PhotoItem with a known PC copy overrides the temp-folder location.
-            If pi.FilePathOnPC.Length > 0 Then
+            If Not String.IsNullOrEmpty(pi.FilePathOnPC) Then
                 strLocalFile = pi.FilePathOnPC
             End If
         End If

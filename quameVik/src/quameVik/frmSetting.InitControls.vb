@@ -23,7 +23,7 @@ Partial Public Class frmSetting
         Me.txtOtherFolder.Text = Me.myOtherFolder
         Me.DownloadSoftFolder = IniSetting.GetDownloadSoftFolder()
         Me.txtDownloadFolder.Text = Me.DownloadSoftFolder.TrimEnd("\"c)
-        Me.myoutputFolder = IniSetting.GetMusicFolder()
+        Me.myoutputFolder = IniSetting.GetDownloadMusicFolder()
         Me.txtMusicFolder.Text = Me.myoutputFolder.TrimEnd("\"c)
         Me.outputFolder = IniSetting.GetDownloadRingtoneFolder()
         Me.txtRingtoneFolder.Text = Me.outputFolder.TrimEnd("\"c)

@@ -175,6 +175,31 @@ Public Class StartTests
         Return CType(form, quameVik.ProcForm)
     End Function
 
+    ' The tray window's settings (quameVik.frmSetting): OK keeps the other-files folder typed, also
+    ' when it is the iTunes folder, and leaves the music download folder it showed as it was.
+    <Fact>
+    Public Sub TheTrayWindowsSettingsKeepTheOtherFolderOnOK()
+        Dim tray As Reflection.FieldInfo = GetType(quameVik.ProcForm).GetField("ProcInstance", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
+        Dim music As String = IniSetting.GetDownloadMusicFolder(), oldITunes As String = IniSetting.GetiTunesFolder()
+        Dim iTunes As String = Directory.CreateDirectory(Path.Combine(mData, "iTunes")).FullName
+        IniSetting.SetiTunesFolder(iTunes)
+        IniSetting.SetDownloadMusicFolder(Directory.CreateDirectory(Path.Combine(mData, "music")).FullName)
+        tray.SetValue(Nothing, TrayWindow())
+        Try
+            Using frm As New quameVik.frmSetting(Welmero.CoreFoundation.FunctionKey.None)
+                frm.Show()
+                CType(DevicePagePhone.Member(frm, "txtOtherFolder"), Control).Text = iTunes
+                CType(DevicePagePhone.Member(frm, "btnOK"), tbButton).PerformClick()
+            End Using
+            Assert.Equal(iTunes, IniSetting.GetOtherFolder())
+            Assert.Equal(Path.Combine(mData, "music"), IniSetting.GetDownloadMusicFolder())
+        Finally
+            tray.SetValue(Nothing, Nothing)
+            IniSetting.SetDownloadMusicFolder(music)
+            IniSetting.SetiTunesFolder(oldITunes)
+        End Try
+    End Sub
+
     ' The server's answer is "new version: ", the version in five characters, then the package's address.
     <Fact>
     Public Sub TheTrayWindowsUpdateCheckReadsTheVersionAndTheAddress()

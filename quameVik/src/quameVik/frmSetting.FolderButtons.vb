@@ -7,7 +7,7 @@ Namespace quameVik
 Partial Public Class frmSetting
     Inherits Welmero.Components.tbBaseGuiForm
 
-    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
         SaveSettingFromTxt(folderiTunes, txtiTunesFolder.Text, FolderType.iTunes)
         SaveSettingFromTxt(myOtherFolder, txtOtherFolder.Text, FolderType.Other)

@@ -85,10 +85,10 @@ Partial Public Class frmSite
         Return bmp
     End Function
 
-    ''' <summary>Downloads the song of the row (its song address, else its address) under the file name given.</summary>
+    ''' <summary>Downloads the song of the row (its song address, else the address the search gave as its code) under the file name given.</summary>
     Private Sub DownloadMusic(ByVal musicName As String, ByVal rowIndex As Integer, ByVal fileName As String, ByVal btnCell As tbDataGridViewButtonCell)
         Dim url As String = CStr(dgvMusic("colSong", rowIndex).Value) & ""
-        If url.Length = 0 Then url = CStr(dgvMusic("colUrl", rowIndex).Value) & ""
+        If url.Length = 0 Then url = CStr(dgvMusic("colCode", rowIndex).Value) & ""
         Dim info As MultiThreadDownloadItemInfo = MP3Download.Download(url, fileName, musicName)
         If info Is Nothing Then Return
         Dim item As MultiThreadDownloadItem = multiThreadDownload.NewTask(info)

@@ -112,6 +112,27 @@ Public Class WebResourceCenterTests
         End Using
     End Sub
 
+    ' The song search of the other version's site page (quameVik.frmSite): the download button of a
+    ' result's row fetches the row's song.
+    <Fact>
+    Public Sub SiteSearchDownloadButtonFetchesTheSongOfTheRow()
+        Using t As New WebTestApp()
+            Dim page As quameVik.frmSite = t.Open(New quameVik.frmSite(t.App, Nothing), "Site")
+            Dim url As String = WebUrl.ServerHost & "/files/river-song.mp3" ' stubs/web/data/songs.txt
+            Dim result As DataTable = quameVik.DownloadCache.Search(Guid.NewGuid().ToString())
+            result.Rows.Add("River Song", "Sample Singer", "Blue Album", 5, 0, "mp3", url, "2")
+            GetType(quameVik.frmSite).GetField("searchResult", DevicePagePhone.Flags).SetValue(page, result)
+            DevicePagePhone.CallMember(page, "bgwSearch_RunWorkerCompleted", Nothing, Nothing)
+            Dim grid As DataGridView = CType(DevicePagePhone.Member(page, "dgvMusic"), DataGridView)
+            GetType(DataGridView).GetMethod("OnCellClick", DevicePagePhone.Flags).Invoke(grid, New Object() {New DataGridViewCellEventArgs(grid.Columns("colDownload").Index, 0)})
+            Dim task As MultiThreadDownloadItem = MultiThreadDownload.Instance().GetItems(ResourceClass.All, ResourceType.All, TaskState.All).FirstOrDefault(Function(i) i.ItemInfo.Url = url)
+            Assert.NotNull(task)
+            WebTestApp.PumpUntil(Function() IO.File.Exists(task.ItemInfo.FilePath))
+            Assert.True(IO.File.Exists(task.ItemInfo.FilePath))
+            MultiThreadDownload.Instance().Delete(task, True)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ShareLinkResolvesThroughTheAnalyserTheHelperLoadsByName()
         Using t As New WebTestApp()

@@ -20,9 +20,9 @@ Partial Public Class frmSite
         Select Case objColumnName
             Case "colDownload"
                 btnCell = dgvMusic.Rows(e.RowIndex).Cells("colDownload")
-                ' Only a row showing the ready text starts a download. Rows already downloading or
-                ' finished ignore further clicks.
-                If btnCell.Value <> Language.GetString("sponsor_button_ready") Then
+                ' Only a row still showing the download text the search gave it starts a download.
+                ' Rows already downloading or finished ignore further clicks.
+                If btnCell.Value <> Language.GetString("Search_Download") Then
                     Exit Sub
                 End If
 

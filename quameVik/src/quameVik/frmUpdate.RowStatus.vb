@@ -21,7 +21,7 @@ Partial Public Class frmUpdate
     ''' Updates present in the grid but hidden because their identifier is ignored. This list is
     ''' emptied whenever the grid is rebuilt.
     ''' </summary>
-    Private mListIgnoredUpdates As List(Of Welmero.CoreFoundation.UpdatePackageInfo)
+    Private mListIgnoredUpdates As New List(Of Welmero.CoreFoundation.UpdatePackageInfo)
     ''' <summary>
     ''' When set, every row is grouped as cracked and rows keep their entries in dictUnFiltered
     ''' after a download succeeds.

@@ -92,7 +92,7 @@ Partial Public Class frmUpdate
             Case CellButtonStyle.Uninstall
                 UpdateOrInstallRow(e, False)
             Case CellButtonStyle.Document
-                IngoreSelectedPackageInfos(m_dataGridViewEx.SelectedRows)
+                mdgvPackage_KeyDown(sender, e)
             Case CellButtonStyle.Info
                 Dim umPackageInfo As PackageInfo = DirectCast(m_dataGridViewEx.Rows(e.Cell.RowIndex).Tag, PackageInfo)
                 Me.tipDgvCell.Hide(Me)

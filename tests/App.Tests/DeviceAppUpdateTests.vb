@@ -3,7 +3,8 @@ Imports Welmero.AppUnion
 Imports Welmero.CoreFoundation
 
 ' The update tab of the applications page (iPhoneUpdateForm) asks the store (the web stand-in,
-' stubs/web) for newer versions of the phone's applications.
+' stubs/web) for newer versions of the phone's applications; the other version's update page of
+' the phone's apps (quameVik.frmUpdate) is tried on its app screen (quameVik.frmApp).
 <Collection("device")>
 Public Class DeviceAppUpdateTests
 
@@ -73,6 +74,24 @@ Public Class DeviceAppUpdateTests
                 Assert.False(pages(0).Visible)
                 apps.Close()
             End Using
+        End Using
+    End Sub
+
+    ' A refresh of the other version's update page holds the search box and marks the page's node
+    ' while it reads the phone; on a phone without apps both are freed when it is done.
+    <Fact>
+    Public Sub QuameVikRefreshFreesSearchAndNodeWhenDone()
+        Using phone As New DevicePagePhone("C39QVUPD", "Update Phone"), screen As New quameVik.frmApp(), host As New Form()
+            Dim node As New Welmero.Components.tbTreeNode("deviceupdate", "update")
+            CType(DevicePagePhone.Member(screen, "tvwApp"), Welmero.Components.tbTreeView).Nodes.Add(node)
+            Dim page As quameVik.frmUpdate = CType(GetType(quameVik.frmUpdate).GetConstructors(DevicePagePhone.Flags)(0).Invoke(New Object() {phone.Window.App, screen, phone.Device, "deviceupdate", True}), quameVik.frmUpdate)
+            Utility.AddForm2Panel(page, host) ' as the app screen places it
+            host.Show()
+            Dim grid As Object = DevicePagePhone.Member(page, "BinDgv")
+            Dim search As Object = DevicePagePhone.Member(page, "txtSearch")
+            grid.tbShowNoData = False ' the page marks the empty list when it has read the phone
+            DevicePagePhone.CallMember(page, "btnRefresh_Click", Nothing, EventArgs.Empty)
+            Assert.True(DevicePagePhone.PumpUntil(Function() grid.tbShowNoData AndAlso Not search.ReadOnly AndAlso Not node.InSync), "search read-only " & search.ReadOnly & ", node in sync " & node.InSync)
         End Using
     End Sub
 

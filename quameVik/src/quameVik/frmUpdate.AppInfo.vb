@@ -79,8 +79,9 @@ Partial Public Class frmUpdate
                 If Not mAppManager Is Nothing Then mAppManager.UpdateNodeNumber(FunctionKey.SoftWareManage, dicInstalledSoft.Count)
                 If dicInstalledSoft.Count = 0 Then
                     ShowNoUpdate(True)
-                    ' Exit Try skips the node count and setUI(True) below, but the
-                    ' ShowLoading(False) after the Try still runs.
+                    setUI(True)
+                    ' Exit Try skips the node count below, but the ShowLoading(False) after the
+                    ' Try still runs.
                     Exit Try
                 End If
 

@@ -257,8 +257,8 @@ Partial Public Class frmUpdate
     End Sub
 
     ''' <summary>
-    ''' Marshalled onto the UI thread. True makes the search box read-only and sets InSync to False
-    ''' on this view's tab node; False reverses both.
+    ''' Marshalled onto the UI thread. True makes the search box read-only and sets InSync to True
+    ''' (the sync sign) on this view's tab node; False reverses both.
     ''' </summary>
     Private Sub SetLoadingStatus(ByVal isLoading As Boolean)
         Dim i As Integer = 0
@@ -276,7 +276,7 @@ Partial Public Class frmUpdate
             Me.SetLoadingStatus(Me.btnIngore, isLoading)
             node = CType(mfrmMyApp.tabMain.Nodes(Me.Name), tbTreeNode)
             If Not node Is Nothing Then
-                node.InSync = Not isLoading
+                node.InSync = isLoading
             End If
         End If
     End Sub

@@ -203,9 +203,9 @@ Partial Public Class frmUpdate
         Dim tempDict As Dictionary(Of String, UpdatePackageInfo)
         '开始处理新数据
         If Not listPackages Is Nothing Then
-            ' An empty list returns at once, so even with isClear True the grid is left as it was.
-            ' A Nothing list also does nothing.
-            If listPackages.Count = 0 Then
+            ' An empty list returns at once unless isClear is True, which clears the grid.
+            ' A Nothing list does nothing.
+            If listPackages.Count = 0 AndAlso Not isClear Then
                 Return
             End If
             tempDict = New Dictionary(Of String, UpdatePackageInfo)
